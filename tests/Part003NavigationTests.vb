@@ -158,11 +158,11 @@ Public Class Part003NavigationTests
         Try
             Main.Show()
             Answer.Start()
-            For Each Item In {("Export", clsEnums.eMenuConstants.cMenu_Export_DarwinCore), ("Export", clsEnums.eMenuConstants.cMenu_Export_Herausgabeassistent), ("Import", clsEnums.eMenuConstants.cMenu_Import_REST_Werbeo)}
+            For Each Item In {("Export", clsEnums.eMenuConstants.cMenu_Export_DarwinCore), ("Export", clsEnums.eMenuConstants.cMenu_Export_Herausgabeassistent), ("Import", clsEnums.eMenuConstants.cMenu_Import_REST_Werbeo), ("Export", clsEnums.eMenuConstants.cMenu_Export_XLSX), ("Import", clsEnums.eMenuConstants.cMenu_Import_XLSX_VorlageBeobachtungen)}
                 Dim Menu = Main.MainMenuStrip.Items.Cast(Of ToolStripMenuItem).First(Function(m) m.Text = Item.Item1)
                 Menu.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(m) m.Name = Item.Item2.ToString).PerformClick()
             Next
-            Assert.Equal({"frmAssiExportDarwinCore", "frmAssiHerausgabe", "frmAssiImportWerbeo"}, Seen)
+            Assert.Equal({"frmAssiExportDarwinCore", "frmAssiHerausgabe", "frmAssiImportWerbeo", "frmAssiExportShape", "frmAssiImportXLSX"}, Seen)
             Assert.False(Main.Application.IsBusy)
         Finally
             Answer.Stop()

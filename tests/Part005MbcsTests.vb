@@ -196,12 +196,12 @@ Public Class Part005MbcsTests
         IO.File.Delete(FileName)
     End Sub
 
-    ' Job: the import dispatcher picks the step before an import by type: Excel observations have no wizard and go on
+    ' Job: the import dispatcher picks the step before an import by type: the FFH-Monitoring XML import has no wizard and goes on
     ' with the busy state kept for the import; the data converter has none and stops, ending the busy state it began.
     <Fact>
     Public Sub ImportDispatcher_ShowAssistent_PicksStepByType()
         Dim App As New clsApplication
-        Dim Imp As New NORNERIO.MultiBaseCS.Interfaces.clsImport With {.Application = App, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Excel_Beobachtungen}
+        Dim Imp As New NORNERIO.MultiBaseCS.Interfaces.clsImport With {.Application = App, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.XML_FFH_Monitoring}
         Assert.True(Imp.ShowAssistent())
         Assert.True(App.IsBusy)
         App.BusyEnd("Import")

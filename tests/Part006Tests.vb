@@ -68,4 +68,71 @@ Public Class Part006Tests
         End Using
     End Sub
 
+    ' Job: a tile file is imported into the local tile cache and exported again to a new file; the exported file holds the same tiles.
+    <Fact>
+    Public Sub ImportThenExport_TileFile_RoundTripsTheTiles()
+        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "p006rt_" & Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
+        Dim InFile As String = Dir & "in.sdf", OutFile As String = Dir & "out.sdf"
+        Dim Provider = NORNERIO.Standard.GIS.clsGMapMaps.ValidMapProvidersSorted().Values.First()
+        Dim App As New clsApplication
+        Dim Name = "mbcs_p006rt_" & Guid.NewGuid.ToString("N").Substring(0, 8), ErrorMsg As String = ""
+        Using c As New Npgsql.NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New Npgsql.NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New Npgsql.NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        IO.Directory.CreateDirectory(Dir & "TileDBv5/en")
+        IO.File.WriteAllBytes(Dir & "TileDBv5/en/Data.gmdb", {})
+        App.Parameter.WebTileFileCache.ParameterValue = Dir
+        With App.NetObjects.Access
+            Dim Cache As Data.SQLite.SQLiteConnection = .ConnectDatabase(Dir & "TileDBv5/en/Data.gmdb", "", True, False)
+            Cache.Open()
+            .Execute(Cache, "CREATE TABLE Tiles (id INTEGER PRIMARY KEY, X INTEGER, Y INTEGER, Zoom INTEGER, Type INTEGER, CacheTime DATETIME)", 0, Nothing)
+            .Execute(Cache, "CREATE TABLE TilesData (id INTEGER PRIMARY KEY, Tile BLOB)", 0, Nothing)
+            Cache.Close()
+            Assert.True(.CreateDatabase(InFile, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact))
+            Dim Conn As Data.SqlServerCe.SqlCeConnection = .ConnectDatabase(InFile, "", True, False)
+            .Execute(Conn, "CREATE TABLE Tiles(ID int,Type int,Zoom int,X int,Y int,Tile ntext,InsertDate datetime)", 0, Nothing)
+            .Execute(Conn, "INSERT INTO Tiles (ID,Type,Zoom,X,Y,Tile,InsertDate) VALUES (1," & Provider.DbId & ",3,4,3,'AQID','6/1/2024 10:00:00')", 0, Nothing)
+            .Execute(Conn, "INSERT INTO Tiles (ID,Type,Zoom,X,Y,Tile,InsertDate) VALUES (2," & Provider.DbId & ",3,5,2,'BAUG','6/1/2024 11:00:00')", 0, Nothing)
+            Conn.Close()
+        End With
+        Using f As New NORNERIO.MultiBaseCS.MapControl.frmGMapEditor, t As New Timer With {.Interval = 200}
+            f.Application = App
+            f.Show()
+            Application.DoEvents()
+            AddHandler t.Tick, Sub()
+                                   For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox)).ToList()
+                                       m.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            CObj(Find(Of Control)(f, "txtImportFile")).Value = InFile
+            Find(Of Button)(f, "cmdImportData").PerformClick()
+            ' Export area: longitude 0..80 (x), latitude 0..60 (y) at zoom 3 covers tiles X 4..5, Y 2..4.
+            Dim Values = {"txtExportFile", OutFile, "txtExportData_xMin", "0", "txtExportData_xMax", "80", "txtExportData_yMin", "0", "txtExportData_yMax", "60",
+                          "cboExportData_Layer", Provider.DbId.ToString, "cboExportData_ZoomStep_Min", "3", "cboExportData_ZoomStep_Max", "3"}
+            For i As Integer = 0 To Values.Length - 1 Step 2
+                CObj(Find(Of Control)(f, Values(i))).Value = Values(i + 1)
+            Next
+            Find(Of Button)(f, "cmdExportData").PerformClick()
+            t.Stop()
+        End Using
+        Dim Exported As DataSet
+        With App.NetObjects.Access
+            Dim Conn As Data.SqlServerCe.SqlCeConnection = .ConnectDatabase(OutFile, "", True, False)
+            Conn.Open()
+            Exported = .GetDataSet(Conn, "SELECT Type,Zoom,X,Y,Tile FROM Tiles ORDER BY X", 0, False, Nothing)
+            Conn.Close()
+        End With
+        Assert.Equal({Provider.DbId & "|3|4|3|AQID", Provider.DbId & "|3|5|2|BAUG"},
+                     Exported.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray())
+    End Sub
+
 End Class

@@ -120,4 +120,32 @@ Public Class Part009MonitoringTests
         Assert.Empty(StoredCounts(Cs, Nothing))
     End Sub
 
+    ' Rule: the monitoring page opens an otter monitoring record in the otter panel, filled with its data, and then a
+    ' wolf record in the wolf panel (the page takes the record's type before it fills the panels).
+    <Fact>
+    Public Sub Monitoring_OpensOtterRecordInOtterPanel()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim Otter As New clsBeobachtung(App) With {.ID_Art = 158, .ID_AddIn = clsEnums.eAddInType.Fischotter_Monitoring, .Datum = New DateTime(2024, 5, 1)}
+        Dim Wolf As New clsBeobachtung(App) With {.ID_Art = 146, .ID_AddIn = clsEnums.eAddInType.Wolf_Losung, .Datum = New DateTime(2024, 5, 2)}
+        Assert.True(Otter.Store() And Wolf.Store())
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Using Host As New Form, Page As New Monitoring
+                Host.Controls.Add(Page)
+                Host.Show()
+                Page.Application = App
+                Dim OtterPanel = Page.Controls.Find("Monitoring_Fischotter_Allgemein", True)(0), WolfPanel = Page.Controls.Find("Monitoring_Wolf_Allgemein", True)(0)
+                Assert.True(Page.LoadBeobachtung(Otter.GUID_Daten))
+                Assert.True(OtterPanel.Visible And Not WolfPanel.Visible)
+                Assert.Equal("01.05.2024", CType(OtterPanel.Controls.Find("txtDatum", True)(0), Eingabe).Value)
+                Assert.True(Page.LoadBeobachtung(Wolf.GUID_Daten))
+                Assert.True(WolfPanel.Visible And Not OtterPanel.Visible)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
 End Class

@@ -226,13 +226,13 @@ Partial Public Class frmAssiCheckMBCS
                         ' neither is set, execution leaves the Select and the property returns
                         ' none.
                         If Not _DataBase Is Nothing Then
-                            Return BaseClasses.clsEnums.eMBCEDataSourceModus.Datenbank
+                            Return BaseClasses.clsEnums.eMBCEDataSourceModus.DataBase
                         End If
                         If Not _Dataset Is Nothing Then
-                            Return BaseClasses.clsEnums.eMBCEDataSourceModus.Datensatz
+                            Return BaseClasses.clsEnums.eMBCEDataSourceModus.Dataset
                         End If
                     Case Else
-                        Return BaseClasses.clsEnums.eMBCEDataSourceModus.Datei
+                        Return BaseClasses.clsEnums.eMBCEDataSourceModus.Online
                 End Select
                 Return BaseClasses.clsEnums.eMBCEDataSourceModus.none
             End If
@@ -528,15 +528,15 @@ Partial Public Class frmAssiCheckMBCS
         End If
         ' The table is rebuilt when it is missing or the combo dataset is no longer cached.
         ' Because this is Or and not OrElse, InCache is called even when DataTable is Nothing.
-        If txtCheckGroup.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AufbereitungCheckGruppen) = False Then
+        If txtCheckGroup.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CheckGroups) = False Then
             DarfNichtSein.Clear()
-            DarfNichtSein.Add(CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AufbereitungCheckGruppen)))
+            DarfNichtSein.Add(CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CheckGroups)))
             With txtCheckGroup
-                .Type = Standard.Controls.FilterTextBox.eType.FilterOnly
+                .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                 .OwnerForm = Me.ParentForm
                 ' The rows are filtered to the current Bundesland, for example a Bundesland value
                 ' of 5 gives the filter "Bundesland=5".
-                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AufbereitungCheckGruppen, True, 0, BaseClasses.clsEnums.eAddInType.none, "Bundesland=" & CStr(CInt(Application.System.Bundesland)), "Benutzerdefinierte Datenprüfung"), CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AufbereitungCheckGruppen)), CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AufbereitungCheckGruppen)), DarfNichtSein)
+                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CheckGroups, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "Bundesland=" & CStr(CInt(Application.System.Bundesland)), "Benutzerdefinierte Datenprüfung"), CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CheckGroups)), CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CheckGroups)), DarfNichtSein)
                 .IsShowAllIfOnlyOneLeft = True
             End With
         End If
@@ -548,7 +548,7 @@ Partial Public Class frmAssiCheckMBCS
         txtCheckGroup.Tag = Application.System.Bundesland
         ' A saved group that is not in the current table, such as one stored under another
         ' Bundesland, falls back to "0".
-        If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtCheckGroup.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AufbereitungCheckGruppen, OrtsTypWert) = True Then
+        If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtCheckGroup.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CheckGroups, OrtsTypWert) = True Then
             txtCheckGroup.Value = OrtsTypWert
         Else
             txtCheckGroup.Value = "0"

@@ -207,16 +207,16 @@ Partial Public Class frmAssiCheckMBCS
 	Private Sub RefreshImportDBData()
 		' Datenvorschau laden
 		Select Case DatasourceModus_Extern
-			Case clsEnums.eMBCEDataSourceModus.MBCSDatabase
+			Case clsEnums.eMBCEDataSourceModus.DataBase
 				If DataBase Is Nothing Then Exit Sub
 				If DataBase.OLEDBConnection Is Nothing Then Exit Sub
 
 				DataBase.OpenConnection()
-			Case clsEnums.eMBCEDataSourceModus.MBCSFile
+			Case clsEnums.eMBCEDataSourceModus.Dataset
 				' A file source counts only when its dataset is named "MultiBaseCS_Datenbank",
 				' compared case-insensitively.
 				If Not Dataset.DataSetName.Trim.ToLower = "MultiBaseCS_Datenbank".ToLower Then Exit Sub
-			Case clsEnums.eMBCEDataSourceModus.MBCSStorage
+			Case clsEnums.eMBCEDataSourceModus.Online
 				If MBCSStorage_ID_Storage.Trim = "" Then Exit Sub
 		End Select
 
@@ -229,10 +229,10 @@ Partial Public Class frmAssiCheckMBCS
 		Cursor = Cursors.Default
 
 		Select Case DatasourceModus_Extern
-			Case clsEnums.eMBCEDataSourceModus.MBCSDatabase
+			Case clsEnums.eMBCEDataSourceModus.DataBase
 				DataBase.CloseConnection()
-			Case clsEnums.eMBCEDataSourceModus.MBCSFile
-			Case clsEnums.eMBCEDataSourceModus.MBCSStorage
+			Case clsEnums.eMBCEDataSourceModus.Dataset
+			Case clsEnums.eMBCEDataSourceModus.Online
 		End Select
 
 	End Sub
@@ -250,7 +250,7 @@ Partial Public Class frmAssiCheckMBCS
 
 		With oPropertiesDataTable
 			Select Case DatasourceModus_Extern
-				Case clsEnums.eMBCEDataSourceModus.MBCSDatabase
+				Case clsEnums.eMBCEDataSourceModus.DataBase
 					' MultiBaseCS Datenbank
 					If DataBase Is Nothing Then Exit Sub
 					If DataBase.OLEDBConnection Is Nothing Then Exit Sub
@@ -269,7 +269,7 @@ Partial Public Class frmAssiCheckMBCS
 					.AddItem("Anzahl Herkunfts-Einträge", _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblHerkunft", "", _App.Database.CommandTimeOut, DataBase.OLEDBTransaction, True))
 					.AddItem("Anzahl FFH-Bewertungen (Arten)", _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblFFHBewertung", "", _App.Database.CommandTimeOut, DataBase.OLEDBTransaction, True))
 					.AddItem("Anzahl FFH-Bewertungen (LRT)", _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblFFHLRTBewertung", "", _App.Database.CommandTimeOut, DataBase.OLEDBTransaction, True))
-				Case clsEnums.eMBCEDataSourceModus.MBCSFile
+				Case clsEnums.eMBCEDataSourceModus.Dataset
 					' MultiBaseCS Exportdatei
 					.AddItem("Dateiname", Path.GetFileName(Dataset.LoadedFileName))
 					.AddItem("Erstellungsdatum", File.GetCreationTime(Dataset.LoadedFileName).ToString("dd.MM.yyyy"))
@@ -311,7 +311,7 @@ Partial Public Class frmAssiCheckMBCS
 					iCount = 0
 					If Dataset.ContainsTable("tblFFHLRTBewertung") Then iCount = Dataset.GetTable("tblFFHLRTBewertung").Rows.Count
 					.AddItem("Anzahl FFH-Bewertungen (LRT)", iCount)
-				Case clsEnums.eMBCEDataSourceModus.MBCSStorage
+				Case clsEnums.eMBCEDataSourceModus.Online
 					' MultiBaseCS Online-Speicher
 
 					.AddItem("Zugangscode", MBCSStorage_ID_Storage)

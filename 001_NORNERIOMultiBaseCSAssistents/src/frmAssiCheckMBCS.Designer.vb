@@ -496,7 +496,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtFile.TextActiveBackColor = System.Drawing.Color.White
         Me.txtFile.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtFile.TextBackColor = System.Drawing.Color.White
-        Me.txtFile.TextBorderColor = New System.Nullable(Of System.Drawing.Color)()
+        Me.txtFile.TextBorderColor = System.Drawing.Color.Empty
         Me.txtFile.TextColor = System.Drawing.Color.Black
         Me.txtFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFile.TextReadOnlyColor = System.Drawing.Color.Gray
@@ -650,7 +650,7 @@ Partial Class frmAssiCheckMBCS
         Me.GridGrouping.ColumnCaptions = CType(resources.GetObject("GridGrouping.ColumnCaptions"), System.Collections.Generic.Dictionary(Of String, String))
         Me.GridGrouping.ColumnMinWidth = 80
         Me.GridGrouping.ExcludeColumns = CType(resources.GetObject("GridGrouping.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGrouping.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Komfort
+        Me.GridGrouping.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Extended
         Me.GridGrouping.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGrouping.InternContextmenuOnHeaders_Enabled = False
         Me.GridGrouping.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -671,8 +671,8 @@ Partial Class frmAssiCheckMBCS
         Me.GridGrouping.IsUseGridLines = False
         Me.GridGrouping.IsUseInternColumnRemove = False
         Me.GridGrouping.IsUseInternColumnSelection = False
-        Me.GridGrouping.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Standard
-        Me.GridGrouping.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Standard
+        Me.GridGrouping.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Default
+        Me.GridGrouping.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Default
         Me.GridGrouping.Location = New System.Drawing.Point(3, 3)
         Me.GridGrouping.MaxRowsFilterBar = 50000
         Me.GridGrouping.MultiSelect = True
@@ -740,7 +740,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtCheckGroup.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtCheckGroup.DataFilter = ""
         Me.txtCheckGroup.DataTable = Nothing
-        Me.txtCheckGroup.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Show_Column
+        Me.txtCheckGroup.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtCheckGroup.DisplayMember = ""
         Me.txtCheckGroup.ExcludeSearchColumns = CType(resources.GetObject("txtCheckGroup.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtCheckGroup.InfoText = ""
@@ -782,12 +782,12 @@ Partial Class frmAssiCheckMBCS
         Me.txtCheckGroup.TagExt = Nothing
         Me.txtCheckGroup.TextActiveBackColor = System.Drawing.Color.White
         Me.txtCheckGroup.TextBackColor = System.Drawing.Color.White
-        Me.txtCheckGroup.TextBorderColor = New System.Nullable(Of System.Drawing.Color)()
+        Me.txtCheckGroup.TextBorderColor = System.Drawing.Color.Empty
         Me.txtCheckGroup.TextColor = System.Drawing.Color.Black
         Me.txtCheckGroup.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCheckGroup.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtCheckGroup.Ticks = 0L
-        Me.txtCheckGroup.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+        Me.txtCheckGroup.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtCheckGroup.Value = ""
         Me.txtCheckGroup.ValueMember = ""
         Me.txtCheckGroup.VisibleColumns = CType(resources.GetObject("txtCheckGroup.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -899,7 +899,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtPuffer.TextActiveBackColor = System.Drawing.Color.White
         Me.txtPuffer.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtPuffer.TextBackColor = System.Drawing.Color.White
-        Me.txtPuffer.TextBorderColor = New System.Nullable(Of System.Drawing.Color)()
+        Me.txtPuffer.TextBorderColor = System.Drawing.Color.Empty
         Me.txtPuffer.TextColor = System.Drawing.Color.Black
         Me.txtPuffer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPuffer.TextReadOnlyColor = System.Drawing.Color.Gray
@@ -1078,7 +1078,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtCheckCompareDBExtern.TextActiveBackColor = System.Drawing.Color.White
         Me.txtCheckCompareDBExtern.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtCheckCompareDBExtern.TextBackColor = System.Drawing.Color.White
-        Me.txtCheckCompareDBExtern.TextBorderColor = New System.Nullable(Of System.Drawing.Color)()
+        Me.txtCheckCompareDBExtern.TextBorderColor = System.Drawing.Color.Empty
         Me.txtCheckCompareDBExtern.TextColor = System.Drawing.Color.Black
         Me.txtCheckCompareDBExtern.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtCheckCompareDBExtern.TextReadOnlyColor = System.Drawing.Color.Black
@@ -1189,7 +1189,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtFilesFolder.TextActiveBackColor = System.Drawing.Color.White
         Me.txtFilesFolder.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtFilesFolder.TextBackColor = System.Drawing.Color.White
-        Me.txtFilesFolder.TextBorderColor = New System.Nullable(Of System.Drawing.Color)()
+        Me.txtFilesFolder.TextBorderColor = System.Drawing.Color.Empty
         Me.txtFilesFolder.TextColor = System.Drawing.Color.Black
         Me.txtFilesFolder.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtFilesFolder.TextReadOnlyColor = System.Drawing.Color.Black

@@ -44,9 +44,9 @@ Public Class frmAssiExportBirdBase
     Public ReadOnly Property Filename As String
         Get
             Select Case ExportType
-                Case eExport_BirdBase_Type.Export_Beringungen_SD4
+                Case eExport_BirdBase_Type.Beobachtungen_SDF_4
                     Return ""
-                Case eExport_BirdBase_Type.Export_Beringungen_SDF
+                Case eExport_BirdBase_Type.Beobachtungen_SDF
                     Return ""
                 Case Else
                     Return txtFileName.Value
@@ -60,9 +60,9 @@ Public Class frmAssiExportBirdBase
     Public ReadOnly Property Filename_Beringungen As String
         Get
             Select Case ExportType
-                Case eExport_BirdBase_Type.Export_Beringungen_SD4
+                Case eExport_BirdBase_Type.Beobachtungen_SDF_4
                     Return txtFileName.Value
-                Case eExport_BirdBase_Type.Export_Beringungen_SDF
+                Case eExport_BirdBase_Type.Beobachtungen_SDF
                     Return txtFileName.Value
             End Select
             Return ""
@@ -71,9 +71,9 @@ Public Class frmAssiExportBirdBase
     Public ReadOnly Property Filename_Wiederfunde As String
         Get
             Select Case ExportType
-                Case eExport_BirdBase_Type.Export_Beringungen_SD4
+                Case eExport_BirdBase_Type.Beobachtungen_SDF_4
                     Return txtFileName2.Value
-                Case eExport_BirdBase_Type.Export_Beringungen_SDF
+                Case eExport_BirdBase_Type.Beobachtungen_SDF
                     Return txtFileName2.Value
             End Select
             Return ""
@@ -180,19 +180,19 @@ Public Class frmAssiExportBirdBase
             ' member therefore appears in the ring-data list unless it gets its own Case here.
             For Each xItem As eExport_BirdBase_Type In [Enum].GetValues(GetType(eExport_BirdBase_Type))
                 Select Case xItem
-                    Case eExport_BirdBase_Type.Export_Arten_DBF
+                    Case eExport_BirdBase_Type.Arten_DBF
                         If Export_Stammdaten Then .AddItem(CInt(xItem), GetEnumDescription(xItem), "", Nothing)
-                    Case eExport_BirdBase_Type.Export_Arten_SDF
+                    Case eExport_BirdBase_Type.Arten_SDF
                         If Export_Stammdaten Then .AddItem(CInt(xItem), GetEnumDescription(xItem), "", Nothing)
-                    Case eExport_BirdBase_Type.Export_Kreise_DBF
+                    Case eExport_BirdBase_Type.Kreise_DBF
                         If Export_Stammdaten Then .AddItem(CInt(xItem), GetEnumDescription(xItem), "", Nothing)
-                    Case eExport_BirdBase_Type.Export_Kreise_SDF
+                    Case eExport_BirdBase_Type.Kreise_SDF
                         If Export_Stammdaten Then .AddItem(CInt(xItem), GetEnumDescription(xItem), "", Nothing)
-                    Case eExport_BirdBase_Type.Export_Orte_DBF
+                    Case eExport_BirdBase_Type.Orte_DBF
                         If Export_Stammdaten Then .AddItem(CInt(xItem), GetEnumDescription(xItem), "", Nothing)
-                    Case eExport_BirdBase_Type.Export_Orte_SDF
+                    Case eExport_BirdBase_Type.Orte_SDF
                         If Export_Stammdaten Then .AddItem(CInt(xItem), GetEnumDescription(xItem), "", Nothing)
-                    Case eExport_BirdBase_Type.Export_Rasterfunde_SDF, eExport_BirdBase_Type.Export_Rasterfunde_DBF
+                    Case eExport_BirdBase_Type.Orte_SDF_4, eExport_BirdBase_Type.Orte_DBF_4
                         If Export_Stammdaten Then .AddItem(CInt(xItem), GetEnumDescription(xItem), "", Nothing)
                     Case Else
                         If Export_Stammdaten = False Then .AddItem(CInt(xItem), GetEnumDescription(xItem), "", Nothing)
@@ -202,9 +202,9 @@ Public Class frmAssiExportBirdBase
             ' holds a value that is not in its list.
             .IsSorted = True
             If Export_Stammdaten Then
-                cboExportType.Value = eExport_BirdBase_Type.Export_Arten_DBF
+                cboExportType.Value = eExport_BirdBase_Type.Arten_DBF
             Else
-                cboExportType.Value = eExport_BirdBase_Type.Export_Beringungen_SDF
+                cboExportType.Value = eExport_BirdBase_Type.Beobachtungen_SDF
             End If
         End With
 
@@ -235,27 +235,27 @@ Public Class frmAssiExportBirdBase
             ' The filter and default extension follow the selected type. Case Else covers SDF ring
             ' data.
             Select Case ExportType
-                Case eExport_BirdBase_Type.Export_Arten_DBF,
-                    eExport_BirdBase_Type.Export_Kreise_DBF,
-                    eExport_BirdBase_Type.Export_Orte_DBF,
-                    eExport_BirdBase_Type.Export_Rasterfunde_DBF
+                Case eExport_BirdBase_Type.Arten_DBF,
+                    eExport_BirdBase_Type.Kreise_DBF,
+                    eExport_BirdBase_Type.Orte_DBF,
+                    eExport_BirdBase_Type.Orte_DBF_4
                     .Filter = "dBase IV-Dateien (*.dbf)|*.dbf"
                     .DefaultExt = ".dbf"
-                Case eExport_BirdBase_Type.Export_Arten_SDF,
-                    eExport_BirdBase_Type.Export_Kreise_SDF,
-                    eExport_BirdBase_Type.Export_Orte_SDF,
-                    eExport_BirdBase_Type.Export_Rasterfunde_SDF
+                Case eExport_BirdBase_Type.Arten_SDF,
+                    eExport_BirdBase_Type.Kreise_SDF,
+                    eExport_BirdBase_Type.Orte_SDF,
+                    eExport_BirdBase_Type.Orte_SDF_4
                     .Filter = "SDF-Dateien (*.sdf)|*.sdf"
                     .DefaultExt = ".sdf"
-                Case eExport_BirdBase_Type.Export_Beringungen_EURING
+                Case eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus
                     .Filter = "EURing-Dateien (*.euring)|*.euring"
                     .DefaultExt = ".euring"
-                Case eExport_BirdBase_Type.Export_Beringungen_SD4
+                Case eExport_BirdBase_Type.Beobachtungen_SDF_4
                     .Filter = "SD4-Dateien (*.sd4)|*.sd4"
                     .DefaultExt = ".sd4"
-                Case eExport_BirdBase_Type.Export_Beringungen_ExcelSample,
-                    eExport_BirdBase_Type.Export_Beringungen_ExcelSimple,
-                    eExport_BirdBase_Type.Export_Beringungen_ExcelFull
+                Case eExport_BirdBase_Type.Beobachtungen_Excel_mit_Familienangaben,
+                    eExport_BirdBase_Type.Beobachtungen_Excel_mit_Bundesland,
+                    eExport_BirdBase_Type.Beobachtungen_Excel_Wiederfunde_mit_Beringungsdaten
                     .Filter = "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods"
                     .FilterIndex = 1
                     .DefaultExt = "*.xlsx"
@@ -292,27 +292,27 @@ Public Class frmAssiExportBirdBase
         ' variants share "LastSaveExcel", so choosing a path for one changes the default for the
         ' others.
         Select Case ExportType
-            Case eExport_BirdBase_Type.Export_Arten_DBF
+            Case eExport_BirdBase_Type.Arten_DBF
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveDBFArten", xNewPath)
-            Case eExport_BirdBase_Type.Export_Kreise_DBF
+            Case eExport_BirdBase_Type.Kreise_DBF
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveDBFKreise", xNewPath)
-            Case eExport_BirdBase_Type.Export_Orte_DBF, eExport_BirdBase_Type.Export_Rasterfunde_DBF
+            Case eExport_BirdBase_Type.Orte_DBF, eExport_BirdBase_Type.Orte_DBF_4
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveDBFOrte", xNewPath)
-            Case eExport_BirdBase_Type.Export_Arten_SDF
+            Case eExport_BirdBase_Type.Arten_SDF
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSDFArten", xNewPath)
-            Case eExport_BirdBase_Type.Export_Kreise_SDF
+            Case eExport_BirdBase_Type.Kreise_SDF
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSDFKreise", xNewPath)
-            Case eExport_BirdBase_Type.Export_Orte_SDF, eExport_BirdBase_Type.Export_Rasterfunde_SDF
+            Case eExport_BirdBase_Type.Orte_SDF, eExport_BirdBase_Type.Orte_SDF_4
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSDFOrte", xNewPath)
-            Case eExport_BirdBase_Type.Export_Beringungen_EURING
+            Case eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveEURing", xNewPath)
-            Case eExport_BirdBase_Type.Export_Beringungen_SD4
+            Case eExport_BirdBase_Type.Beobachtungen_SDF_4
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSD4Beringungen", xNewPath)
-            Case eExport_BirdBase_Type.Export_Beringungen_ExcelFull
+            Case eExport_BirdBase_Type.Beobachtungen_Excel_Wiederfunde_mit_Beringungsdaten
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveExcel", xNewPath)
-            Case eExport_BirdBase_Type.Export_Beringungen_ExcelSample
+            Case eExport_BirdBase_Type.Beobachtungen_Excel_mit_Familienangaben
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveExcel", xNewPath)
-            Case eExport_BirdBase_Type.Export_Beringungen_ExcelSimple
+            Case eExport_BirdBase_Type.Beobachtungen_Excel_mit_Bundesland
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveExcel", xNewPath)
             Case Else
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSDFBeringungen", xNewPath)
@@ -334,7 +334,7 @@ Public Class frmAssiExportBirdBase
 #Region "Set dialog options"
         With xDialog
             Select Case ExportType
-                Case eExport_BirdBase_Type.Export_Beringungen_SD4
+                Case eExport_BirdBase_Type.Beobachtungen_SDF_4
                     .Filter = "SD4-Dateien (*.sd4)|*.sd4"
                     .DefaultExt = ".sd4"
                 Case Else
@@ -363,7 +363,7 @@ Public Class frmAssiExportBirdBase
 
         ' These keys must match the ones read for the second field in cboExportType_ValueChanged.
         Select Case ExportType
-            Case eExport_BirdBase_Type.Export_Beringungen_SD4
+            Case eExport_BirdBase_Type.Beobachtungen_SDF_4
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSD4Wiederfunde", xFolder)
             Case Else
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSDFWiederfunde", xFolder)
@@ -380,7 +380,7 @@ Public Class frmAssiExportBirdBase
     ''' </summary>
     Private Sub WizardControl_BeforeFinish(sender As Object, e As ComponentModel.CancelEventArgs) Handles WizardControl.BeforeFinish
         Select Case ExportType
-            Case eExport_BirdBase_Type.Export_Beringungen_SDF, eExport_BirdBase_Type.Export_Beringungen_SD4
+            Case eExport_BirdBase_Type.Beobachtungen_SDF, eExport_BirdBase_Type.Beobachtungen_SDF_4
                 If txtFileName.Value.Trim = "" Then
                     MsgBox("Bitte geben Sie einen Dateinamen für die Beringungsdaten an.", MsgBoxStyle.Exclamation, _App.Version.AppTitle)
                     e.Cancel = True
@@ -420,39 +420,39 @@ Public Class frmAssiExportBirdBase
     ''' </summary>
     Private Sub cboExportType_ValueChanged(Sender As Object) Handles cboExportType.ValueChanged
         Select Case ExportType
-            Case eExport_BirdBase_Type.Export_Arten_DBF
+            Case eExport_BirdBase_Type.Arten_DBF
                 txtFileName.Label = "Ausgabedatei"
                 txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveDBFArten", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\ARTEN.DBF")
                 txtFileName2.Visible = False
-            Case eExport_BirdBase_Type.Export_Kreise_DBF
+            Case eExport_BirdBase_Type.Kreise_DBF
                 txtFileName.Label = "Ausgabedatei"
                 txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveDBFKreise", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\KREISE.DBF")
                 txtFileName2.Visible = False
-            Case eExport_BirdBase_Type.Export_Orte_DBF, eExport_BirdBase_Type.Export_Rasterfunde_DBF
+            Case eExport_BirdBase_Type.Orte_DBF, eExport_BirdBase_Type.Orte_DBF_4
                 txtFileName.Label = "Ausgabedatei"
                 txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveDBFOrte", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\BEZUGORT.DBF")
                 txtFileName2.Visible = False
-            Case eExport_BirdBase_Type.Export_Arten_SDF
+            Case eExport_BirdBase_Type.Arten_SDF
                 txtFileName.Label = "Ausgabedatei"
                 txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSDFArten", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\ARTEN.SDF")
                 txtFileName2.Visible = False
-            Case eExport_BirdBase_Type.Export_Kreise_SDF
+            Case eExport_BirdBase_Type.Kreise_SDF
                 txtFileName.Label = "Ausgabedatei"
                 txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSDFKreise", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\KREISE.SDF")
                 txtFileName2.Visible = False
-            Case eExport_BirdBase_Type.Export_Orte_SDF, eExport_BirdBase_Type.Export_Rasterfunde_SDF
+            Case eExport_BirdBase_Type.Orte_SDF, eExport_BirdBase_Type.Orte_SDF_4
                 txtFileName.Label = "Ausgabedatei"
                 txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSDFOrte", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\BEZUGORT.SDF")
                 txtFileName2.Visible = False
-            Case eExport_BirdBase_Type.Export_Beringungen_EURING
+            Case eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus
                 txtFileName.Label = "Ausgabedatei"
                 txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveEURing", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\BEOBACHTUNGEN.euring")
                 txtFileName2.Visible = False
-            Case eExport_BirdBase_Type.Export_Beringungen_ExcelSample, eExport_BirdBase_Type.Export_Beringungen_ExcelSimple, eExport_BirdBase_Type.Export_Beringungen_ExcelFull
+            Case eExport_BirdBase_Type.Beobachtungen_Excel_mit_Familienangaben, eExport_BirdBase_Type.Beobachtungen_Excel_mit_Bundesland, eExport_BirdBase_Type.Beobachtungen_Excel_Wiederfunde_mit_Beringungsdaten
                 txtFileName.Label = "Ausgabedatei"
                 txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveExcel", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\BEOBACHTUNGEN.xlsx")
                 txtFileName2.Visible = False
-            Case eExport_BirdBase_Type.Export_Beringungen_SD4
+            Case eExport_BirdBase_Type.Beobachtungen_SDF_4
                 txtFileName.Label = "Beringungen"
                 txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSD4Beringungen", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\BERINGUNGEN.SD4")
                 txtFileName2.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveSD4Wiederfunde", Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\WIEDERFUNDE.SD4")

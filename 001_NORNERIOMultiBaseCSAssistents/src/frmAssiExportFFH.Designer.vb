@@ -423,7 +423,7 @@ Partial Class frmAssiExportFFH
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.StandardDatatable
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -469,7 +469,7 @@ Partial Class frmAssiExportFFH
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -486,7 +486,7 @@ Partial Class frmAssiExportFFH
         Me.txtLRT.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLRT.DataFilter = ""
         Me.txtLRT.DataTable = Nothing
-        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.StandardDatatable
+        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtLRT.DisplayMember = ""
         Me.txtLRT.ExcludeSearchColumns = CType(resources.GetObject("txtLRT.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtLRT.InfoText = ""
@@ -532,7 +532,7 @@ Partial Class frmAssiExportFFH
         Me.txtLRT.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLRT.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtLRT.Ticks = CType(0, Long)
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtLRT.Value = ""
         Me.txtLRT.ValueMember = ""
         Me.txtLRT.Visible = False

@@ -1,7 +1,6 @@
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.Standard.Controls
 Imports NORNERIO.Standard.BaseClasses
-Imports NORNERIO.Standard.BaseClasses.clsGlobalFunctions
 Imports NORNERIO.Standard.Components.clsGlobalFunctions
 Imports System.Text
 Imports NORNERIO.Standard.GIS
@@ -69,7 +68,7 @@ Public Class frmAssiExportFFH
     End Property
     Public ReadOnly Property BioReg As clsEnums.eBioGeogrRegion
         Get
-            If IsNumber(cboBioGeoRegion.Value) = False Then Return clsEnums.eBioGeogrRegion.KeineAngabe
+            If IsNumber(cboBioGeoRegion.Value) = False Then Return clsEnums.eBioGeogrRegion.Nicht_Erkannt
 
             Return CInt(cboBioGeoRegion.Value)
         End Get
@@ -177,7 +176,7 @@ Public Class frmAssiExportFFH
 
                 ' The default KeineAngabe and the Bundesland default 0 are rejected on the first
                 ' page, so a first run forces both choices.
-                cboBioGeoRegion.Value = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "BioGeoRegionArten", CInt(clsEnums.eBioGeogrRegion.KeineAngabe)))
+                cboBioGeoRegion.Value = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "BioGeoRegionArten", CInt(clsEnums.eBioGeogrRegion.Nicht_Erkannt)))
 
                 ' Both filter boxes default to checked when nothing has been saved yet.
                 chkBundesmonitoring.Checked = CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "OnlyBundesmonitoringArten", "1"))
@@ -191,7 +190,7 @@ Public Class frmAssiExportFFH
                 cboJahr.Value = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "JahrLRT", CStr(intAktJahr)))
                 txtPersonenkennzeichen.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "PersonenkennzeichenLRT", "")
 
-                cboBioGeoRegion.Value = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "BioGeoRegionLRT", CInt(clsEnums.eBioGeogrRegion.KeineAngabe)))
+                cboBioGeoRegion.Value = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "BioGeoRegionLRT", CInt(clsEnums.eBioGeogrRegion.Nicht_Erkannt)))
 
                 chkBundesmonitoring.Checked = CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "OnlyBundesmonitoringLRT", "1"))
                 chkOnlyUsedUGs.Checked = CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "OnlyUsedUGsLRT", "1"))
@@ -284,7 +283,7 @@ Public Class frmAssiExportFFH
             .IsSorted = True
             ' KeineAngabe is the "nothing chosen" entry. BioReg maps a non-numeric value to it as
             ' well.
-            .AddItem(CInt(clsEnums.eBioGeogrRegion.KeineAngabe), "- keine Auswahl -")
+            .AddItem(CInt(clsEnums.eBioGeogrRegion.Nicht_Erkannt), "- keine Auswahl -")
             .AddItem(CInt(clsEnums.eBioGeogrRegion.Alpin), "Alpin")
             .AddItem(CInt(clsEnums.eBioGeogrRegion.Atlantisch), "Atlantisch")
             .AddItem(CInt(clsEnums.eBioGeogrRegion.Kontinental), "Kontinental")
@@ -323,7 +322,7 @@ Public Class frmAssiExportFFH
         Dim colIDs As New List(Of String)
 
         If Jahr = 0 Then Return False
-        If BioReg = clsEnums.eBioGeogrRegion.KeineAngabe Then Return False
+        If BioReg = clsEnums.eBioGeogrRegion.Nicht_Erkannt Then Return False
 
         lstUGs.Items.Clear()
 
@@ -356,7 +355,7 @@ Public Class frmAssiExportFFH
                         Case Enums.eDBMS.eSQLServer
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
                         Case Enums.eDBMS.ePostGreSQL
-                            strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
+                            strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS TEXT)='1')")
                         Case Else
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
                     End Select
@@ -385,7 +384,7 @@ Public Class frmAssiExportFFH
                         Case Enums.eDBMS.eSQLServer
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
                         Case Enums.eDBMS.ePostGreSQL
-                            strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
+                            strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS TEXT)='1')")
                         Case Else
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
                     End Select
@@ -417,7 +416,7 @@ Public Class frmAssiExportFFH
                 enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(strID_Ort_FFH_BFN)
 
                 'Wenn enuBioReg=KeineAngabe, dann Wert ermitteln
-                If enuBioReg = clsEnums.eBioGeogrRegion.KeineAngabe Then enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(lngXWGS84, lngYWGS84)
+                If enuBioReg = clsEnums.eBioGeogrRegion.Nicht_Erkannt Then enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(lngXWGS84, lngYWGS84)
 
                 ' Only places in the selected region are listed and remembered in colIDs. A
                 ' skipped GUID is evaluated again if it shows up in a later row.
@@ -460,7 +459,7 @@ Public Class frmAssiExportFFH
                         Case Enums.eDBMS.eSQLServer
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
                         Case Enums.eDBMS.ePostGreSQL
-                            strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
+                            strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS TEXT)='1')")
                         Case Else
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
                     End Select
@@ -489,7 +488,7 @@ Public Class frmAssiExportFFH
                         Case Enums.eDBMS.eSQLServer
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
                         Case Enums.eDBMS.ePostGreSQL
-                            strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
+                            strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS TEXT)='1')")
                         Case Else
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
                     End Select
@@ -516,7 +515,7 @@ Public Class frmAssiExportFFH
                 enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(strID_Ort_FFH_BFN)
 
                 'Wenn enuBioReg=KeineAngabe, dann Wert ermitteln
-                If enuBioReg = clsEnums.eBioGeogrRegion.KeineAngabe Then enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(lngXWGS84, lngYWGS84)
+                If enuBioReg = clsEnums.eBioGeogrRegion.Nicht_Erkannt Then enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(lngXWGS84, lngYWGS84)
 
                 If enuBioReg = BioReg Then
                     objItemLabel = New ComponentFactory.Krypton.Toolkit.KryptonListItem(CStr(NZ(dataRow("Ortsbezeichnung"), "")))
@@ -557,15 +556,15 @@ Public Class frmAssiExportFFH
 
             If sValue.Trim = "" Then sValue = "0"
 
-            If txtArt.DataTable Is Nothing OrElse _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArtBfN) = False Then
+            If txtArt.DataTable Is Nothing OrElse _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False Then
                 colVisibleColumns.Clear()
                 colVisibleColumns.Add(strDisplayMember)
 
                 With txtArt
-                    .Type = FilterTextBox.eType.ComboBox
+                    .Type = FilterTextBox.eType.DropDownList
 
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArtBfN, True, 0), strDisplayMember, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArtBfN)), colVisibleColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0), strDisplayMember, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten)), colVisibleColumns)
 
                     .IsShowAllIfOnlyOneLeft = True
                 End With
@@ -575,7 +574,7 @@ Public Class frmAssiExportFFH
 
                 txtArt.VisibleColumns = colVisibleColumns
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArtBfN)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
             End If
 
             If txtArt.DisplayMember <> strDisplayMember Then txtArt.DisplayMember = strDisplayMember
@@ -591,20 +590,20 @@ Public Class frmAssiExportFFH
         If Control Is txtLRT Then
             If sValue.Trim = "" Then sValue = "0"
 
-            If txtLRT.DataTable Is Nothing OrElse _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT_BfN) = False Then
+            If txtLRT.DataTable Is Nothing OrElse _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) = False Then
                 colVisibleColumns.Clear()
-                colVisibleColumns.Add(CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT_BfN)))
+                colVisibleColumns.Add(CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)))
 
                 With txtLRT
-                    .Type = FilterTextBox.eType.ComboBox
+                    .Type = FilterTextBox.eType.DropDownList
 
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT_BfN, True, 0), CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT_BfN)), CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT_BfN)), colVisibleColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0), CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)), CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)), colVisibleColumns)
 
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT_BfN)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
 
             With txtLRT
@@ -675,7 +674,7 @@ Public Class frmAssiExportFFH
                 Exit Sub
             End If
 
-            If BioReg = clsEnums.eBioGeogrRegion.KeineAngabe Then
+            If BioReg = clsEnums.eBioGeogrRegion.Nicht_Erkannt Then
                 MsgBox("Bitte wählen Sie eine Biogeographische Region für den Export aus.", MsgBoxStyle.Exclamation, _App.Version.AppTitle)
                 e.Cancel = True
                 Exit Sub
@@ -712,9 +711,9 @@ Public Class frmAssiExportFFH
             objStringBuilder.Append(Now.ToString("yyyy-MM-dd") & "_")
 
             Select Case Bundesland
-                Case Is = Enums.eBundeslaender.BW
+                Case Is = Enums.eBundeslaender.Baden_Wuerttemberg
                     strBundesland = "BW"
-                Case Is = Enums.eBundeslaender.BY
+                Case Is = Enums.eBundeslaender.Bayern
                     strBundesland = "BY"
                 Case Is = Enums.eBundeslaender.Berlin
                     strBundesland = "BE"
@@ -728,11 +727,11 @@ Public Class frmAssiExportFFH
                     strBundesland = "HH"
                 Case Is = Enums.eBundeslaender.Mecklenburg_Vorpommern
                     strBundesland = "MV"
-                Case Is = Enums.eBundeslaender.Niedersachen
+                Case Is = Enums.eBundeslaender.Niedersachsen
                     strBundesland = "NI"
-                Case Is = Enums.eBundeslaender.NRW
+                Case Is = Enums.eBundeslaender.Nordrhein_Westfalen
                     strBundesland = "NW"
-                Case Is = Enums.eBundeslaender.RLP
+                Case Is = Enums.eBundeslaender.Rheinland_Pfalz
                     strBundesland = "RP"
                 Case Is = Enums.eBundeslaender.Schleswig_Holstein
                     strBundesland = "SH"
@@ -742,9 +741,9 @@ Public Class frmAssiExportFFH
                     strBundesland = "SN"
                 Case Is = Enums.eBundeslaender.Sachsen_Anhalt
                     strBundesland = "ST"
-                Case Is = Enums.eBundeslaender.Thueringen
+                Case Is = Enums.eBundeslaender.Thüringen
                     strBundesland = "TH"
-                Case Is = Enums.eBundeslaender.Ausschliesslische_Wirtschaftszone
+                Case Is = Enums.eBundeslaender.AWZone
                     strBundesland = "AW"
                 ' Any Bundesland value not listed above yields "TEMP" in the file name.
                 Case Else

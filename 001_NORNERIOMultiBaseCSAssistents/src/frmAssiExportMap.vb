@@ -125,9 +125,9 @@ Public Class frmAssiExportMap
         ' set. Unknown stored values fall back to Fundpunktkarte.
         Select Case CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastMapType", CStr(eMapType.Fundpunktkarte)))
             Case eMapType.Fundpunktkarte : optMapType_Fundpunktkarte.Checked = True
-            Case eMapType.Anzahlkarte_Art : optMapType_AnzahlKarteArten.Checked = True
-            Case eMapType.Anzahlkarte_Datensatz : optMapType_AnzahlKarteBeobachtungen.Checked = True
-            Case eMapType.Zeitraumkarte_Diagramme : optMapType_ZeitraumkarteDiagramme.Checked = True
+            Case eMapType.Anzahl_Arten : optMapType_AnzahlKarteArten.Checked = True
+            Case eMapType.Anzahl_Beobachtungen : optMapType_AnzahlKarteBeobachtungen.Checked = True
+            Case eMapType.Zeitraumkarte_Diagramm : optMapType_ZeitraumkarteDiagramme.Checked = True
             Case eMapType.Zeitraumkarte_Icons : optMapType_ZeitraumkarteIcons.Checked = True
             Case eMapType.Nachweissicherheit : optMapType_Nachweissicherheit.Checked = True
             Case Else
@@ -399,9 +399,9 @@ Public Class frmAssiExportMap
 
         'Alle Kartenvorlagen suchen
         If optMapType_Fundpunktkarte.Checked Then MapType = eMapType.Fundpunktkarte
-        If optMapType_AnzahlKarteArten.Checked Then MapType = eMapType.Anzahlkarte_Art
-        If optMapType_AnzahlKarteBeobachtungen.Checked Then MapType = eMapType.Anzahlkarte_Datensatz
-        If optMapType_ZeitraumkarteDiagramme.Checked Then MapType = eMapType.Zeitraumkarte_Diagramme
+        If optMapType_AnzahlKarteArten.Checked Then MapType = eMapType.Anzahl_Arten
+        If optMapType_AnzahlKarteBeobachtungen.Checked Then MapType = eMapType.Anzahl_Beobachtungen
+        If optMapType_ZeitraumkarteDiagramme.Checked Then MapType = eMapType.Zeitraumkarte_Diagramm
         If optMapType_ZeitraumkarteIcons.Checked Then MapType = eMapType.Zeitraumkarte_Icons
         If optMapType_Nachweissicherheit.Checked Then MapType = eMapType.Nachweissicherheit
 

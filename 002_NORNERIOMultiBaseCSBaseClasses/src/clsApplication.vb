@@ -66,7 +66,7 @@ Partial Public Class clsApplication
   Private _SessionValid As Boolean
   Private _SessionRenewInProgress As Boolean
   Private _BusyContainer As New List(Of String)
-  Private _RefreshItems As List(Of eRefreshItems)
+  Private _RefreshItems As New List(Of eRefreshItems)
 
   Private _GUIDs_Regionen_Export As List(Of String)
   Private _GUIDs_Orte_Export As List(Of String)

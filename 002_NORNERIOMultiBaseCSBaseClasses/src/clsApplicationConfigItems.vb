@@ -1,9 +1,9 @@
 Partial Public Class clsApplicationConfigItems
     Private _DataTable As DataTable
     ''' <summary>
-    ''' Starts as Nothing; callers can replace the whole list.
+    ''' Starts empty; callers can replace the whole list.
     ''' </summary>
-    Public Property ApplicationConfigItems As List(Of clsApplicationConfigItem)
+    Public Property ApplicationConfigItems As New List(Of clsApplicationConfigItem)
     Private Property Application As clsApplication
 
 End Class

@@ -1312,8 +1312,8 @@ Public Class clsAufnahme
       ' searched only when nothing was found there.
       If WhereClause.Trim = "" Then
          Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Firebird2_1_ODBC
-               ' For Firebird, columns whose name contains GUID_ are read with DLookup of any
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Firebird2_1_ODBC, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
+               ' For Firebird and PostgreSQL (no MAX of a uuid), columns whose name contains GUID_ are read with DLookup of any
                ' non-null value instead of DMax. In that case the result is not necessarily the
                ' maximum.
                If FieldName.ToUpper.Contains("GUID_") Then
@@ -1334,7 +1334,7 @@ Public Class clsAufnahme
          If mResult.Trim = "" Then
             'Dann erst den Max von den Papierkorbdaten:
             Select Case Application.Database.DBMS
-               Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Firebird2_1_ODBC
+               Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Firebird2_1_ODBC, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                   If FieldName.ToUpper.Contains("GUID_") Then
                      mResult = clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, FieldName, "tblTrash", "GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, Application.Database.OLEDBConnection, ",", True) & " AND NOT " & FieldName & " IS NULL", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False), "").ToString
                   Else
@@ -1346,7 +1346,7 @@ Public Class clsAufnahme
          End If
       Else
          Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Firebird2_1_ODBC
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Firebird2_1_ODBC, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                If FieldName.ToUpper.Contains("GUID_") Then
                   'Erst in den Lebenden nachsehen:
                   mResult = clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, FieldName, "tblDaten", "GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, Application.Database.OLEDBConnection, ",", True) & " AND NOT " & FieldName & " IS NULL AND (" & WhereClause & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False), "").ToString
@@ -1364,7 +1364,7 @@ Public Class clsAufnahme
          If mResult.Trim = "" Then
             'Dann erst den Max von den Papierkorbdaten:
             Select Case Application.Database.DBMS
-               Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Firebird2_1_ODBC
+               Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Firebird2_1_ODBC, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                   If FieldName.ToUpper.Contains("GUID_") Then
                      mResult = clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, FieldName, "tblTrash", "GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, Application.Database.OLEDBConnection, ",", True) & " AND NOT " & FieldName & " IS NULL AND (" & WhereClause & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False), "").ToString
                   Else

@@ -68,7 +68,7 @@ Partial Public Class clsBeobachtungenEdit
             Select Case New_Fundpunkt.Toleranz
                 ' For the imprecise MTB and MTBQ tolerances no raster name is stored, even when a
                 ' cell exists. RasterIndex is therefore never used for them.
-                Case clsEnums.eToleranz.Raster_MTB_ungenau, clsEnums.eToleranz.MTBQ_ungenau
+                Case clsEnums.eToleranz.Raster_TK25_Quadrant_ungenau
                     PrecisionName = ""
                     MTBQ = "NULL"
                 Case Else
@@ -85,7 +85,7 @@ Partial Public Class clsBeobachtungenEdit
             LAEARaster = ""
         Else
             Select Case New_Fundpunkt.Toleranz
-                Case clsEnums.eToleranz.Raster_MTB_ungenau, clsEnums.eToleranz.MTBQ_ungenau
+                Case clsEnums.eToleranz.Raster_TK25_Quadrant_ungenau
                     LAEARaster = ""
                 Case Else
                     LAEARaster = _App.NetObjects.Fundpunkt.LAEA10RasterValue(RasterIndex)

@@ -41,8 +41,7 @@ Partial Public Class clsBeobachtungenEdit
                 Next
                 Return Count_Error = 0
             Case Else
-                Errors.Add("Das Feld '" & EditDataFieldCaption(Field) & "' kann hier nicht gespeichert werden.")
-                Return False
+                Return SaveDataFields(Field, NewValue, SpecialFunction, NewValueExt, NewValueExt2)
         End Select
     End Function
 

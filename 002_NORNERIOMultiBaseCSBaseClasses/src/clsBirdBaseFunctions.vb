@@ -1955,7 +1955,7 @@ Public Class clsBirdBaseFunctions
                 strSQL.Append("WHERE ")
                 ' Only records created in the current year count. This matches the year suffix
                 ' that GetAktenzeichen puts on every case number.
-                strSQL.Append("YEAR(tblDaten.Date_Create)=" & Now.Year & " ")
+                strSQL.Append(If(Application.Database.DBMS = eDBMS.ePostGreSQL, "EXTRACT(YEAR FROM tblDaten.Date_Create)=", "YEAR(tblDaten.Date_Create)=") & Now.Year & " ")
 
                 Select Case lngCounter
                     Case 1

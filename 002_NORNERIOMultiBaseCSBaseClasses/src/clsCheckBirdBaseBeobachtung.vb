@@ -48,6 +48,10 @@ Public Class clsCheckBirdBaseBeobachtung
         End If
     End Sub
 
+    Public Sub ResetDisabledKorrekturTyp()
+        _DisabledKorrekturTyp.Clear()
+    End Sub
+
     Private Sub AddKorrekturData(ByVal ID_KorrekturTyp As eKorrekturTyp, ByVal GUID_Daten As String, Optional ByVal Bemerkung As String = "")
         If _DisabledKorrekturTyp.Contains(ID_KorrekturTyp) Then Return
         For Each oItem As clsKorrekturInformationenItem In _KorrekturData

@@ -296,6 +296,8 @@ Partial Public Class clsComboBoxDatasets
         Motiv = 178
         Freigabe = 179
         CheckGroups = 180
+        FFHKBS = 181 ' criteria lists of the FFH selector (refreshed with it)
+        FFHKBSGesamt = 182
 
 
         auto = 0

@@ -174,8 +174,8 @@ Public Class clsDatenAnzahl
     Public Function FromRow(oRow As DataRow) As Boolean
         ClearData(True)
         With oRow
-            _GUID_DatenAnzahl = clsGlobalFunctions.FormatGUID_Std(CStr(clsGlobalFunctions.NZ(.Item("GUID_DatenAnzahl"), "")).ToString)
-            _GUID_Daten = clsGlobalFunctions.FormatGUID_Std(CStr(clsGlobalFunctions.NZ(.Item("GUID_Daten"), "")).ToString)
+            _GUID_DatenAnzahl = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(.Item("GUID_DatenAnzahl"), "").ToString)
+            _GUID_Daten = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(.Item("GUID_Daten"), "").ToString)
             _ID_AnzahlTyp = CInt(clsGlobalFunctions.NZ(.Item("ID_AnzahlTyp"), 0))
             _Anzahl = clsGlobalFunctions.DBValueToNullableInteger(.Item("Anzahl"))
 

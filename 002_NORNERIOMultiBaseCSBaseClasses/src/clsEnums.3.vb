@@ -94,6 +94,11 @@ Partial Public Class clsEnums
         Verbreitung = 45
         Vorkommen = 46
         Vorkommen_CH = 47
+        ' species and sample types of the monitoring page (009 Monitoring)
+        Wolf = 48 : Luchs = 49 : Goldschakal = 50 : Braunbaer = 51 : Wildkatze = 52 : Feldhamster = 53 : Elch = 54
+        FledermausException = 55 : FledermausVorkommen = 56 : Molch = 57 : DBU_VSP = 58 : Schiffshalter = 59 : Quappen = 60
+        Tagfalter = 61 : Insekten = 62 : ProbeGamsBaer = 63 : ProbeLuchs = 64 : ProbeWildkatze = 65 : ProbeFischotter = 66
+        Wolf_HaeufigRastplatz = 67
     End Enum
 
     ''' <summary>
@@ -123,6 +128,7 @@ Partial Public Class clsEnums
         LetzteNachverschiebungParallel = 531
         toFixLaterringnummer = 532
         Hilfsnummer = 533 : Alt_Hilfsnummer = 534 : PrivatNNummer = 535
+        Vorberingung = 536
     End Enum
 
     ''' <summary>
@@ -295,6 +301,7 @@ Partial Public Class clsEnums
         NewDataPreserveFields = 20
         <Description("Optionen: Kontextmenü-Einträge")>
         ContextMenuItems = 21
+        NichtDefiniert = 0
     End Enum
 
     Public Enum eApplicationConfigType

@@ -282,6 +282,7 @@ Partial Public Class clsEnums
     End Enum
 
     Enum eEditDataFieldOrte
+        None = 0
         Synchronisation = 1
         Betreuer = 2
         Nummer = 3

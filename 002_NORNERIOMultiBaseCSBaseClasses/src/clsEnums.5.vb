@@ -80,6 +80,8 @@ Partial Public Class clsEnums
         Umberingung = 541
         Unbekannt = 0
         Fund_Ablesung = 543
+        Totfund = 544
+        Berichtigung = 545
     End Enum
 
     ''' <summary>
@@ -746,6 +748,9 @@ Partial Public Class clsEnums
         Sankey_Bewertungen = 9
         ABC_Auswertung = 10
         Bewertungsverlauf = 11
+        MASSNAHMENBEARBEITUNG = 12
+        MASSNAHMENDOKUMENTATION = 13
+        MASSNAHMENAUSWERTUNG = 14
     End Enum
 
     Enum eFFHLRTAnalysisTool
@@ -761,6 +766,9 @@ Partial Public Class clsEnums
         ABC_Auswertung = 10
         Bewertungsverlauf = 11
         LRTArtenListe = 12
+        Trendaussage = 13
+        Altdatenvergleich = 14
+        TrendanalyseLRT = 15
     End Enum
 
     ''' <summary>

@@ -209,6 +209,7 @@ Partial Public Class clsEnums
     <Description("Zeitraumkarte (Diagramme)")> Zeitraumkarte_Diagramm = 4
     <Description("Zeitraumkarte (Icons)")> Zeitraumkarte_Icons = 5
     <Description("Nachweissicherheit")> Nachweissicherheit = 6
+    <Description("Einzelpunktkarte mit Beschriftung")> Einzelpunktkarte_mit_Beschriftung = 7
   End Enum
   '--------------------------------------------------------------------------------
 
@@ -339,6 +340,32 @@ Partial Public Class clsEnums
     <Description("Das Geschlecht des Tieres wurde im Vergleich zur letzten Beobachtung geändert.")> BatBase_Geschlecht_Changed_Last = 118
     <Description("Das Geschlecht des Tieres wurde im Vergleich zur Beringung geändert.")> BatBase_Geschlecht_Changed_Beringung = 119
     <Description("Es ist bereits eine Beringung zu dieser Ringnummer vorhanden.")> BatBase_More_than_One_Beringung = 120
+    <Description("Das Aktenzeichen des Wiederfundes ist ungültig.")> SDF_Refinde_Invalid_Akte = 201
+    <Description("Das erwartete Feld des Wiederfundes ist ungültig.")> SDF_Refinde_Invalid_Erwartet = 202
+    <Description("Die Region des Wiederfundes ist ungültig.")> SDF_Refinde_Invalid_Region = 203
+    <Description("Das Aktenzeichen (Muster) ist ungültig.")> SDF_Muster_Invalid_Akte = 204
+    <Description("Das erwartete Feld (Muster) ist ungültig.")> SDF_Muster_Invalid_Erwartet = 205
+    <Description("Die Region (Muster) ist ungültig.")> SDF_Muster_Invalid_Region = 206
+    <Description("Nachricht der Landesringzentrale.")> Nachricht_LRZS = 207
+    <Description("Die Angabe der Landesringzentrale ist ungültig.")> LRZS_Invalid = 208
+    <Description("Der Beringercode ist ungültig.")> SDF_BeringerCode_Invalid = 209
+    <Description("Der Beringercode fehlt.")> SDF_BeringerCode_Missing = 210
+    <Description("Der Beringercode enthält keine Nummer.")> SDF_BeringerCode_Without_Nummer = 211
+    <Description("Die Beringung ist identisch vorhanden und wird aktualisiert.")> BeringungEsIstExaktIdenitischVorhanden_AberEsWirdAktualisiert = 212
+    <Description("Die Beringung ist mit anderer Genauigkeit vorhanden und wird aktualisiert.")> BeringungEsIstMitAndererGenauigkeitVorhanden_AberEsWirdAktualisiert = 213
+    <Description("Die Beringung ist mit ähnlicher Koordinate vorhanden und wird aktualisiert.")> BeringungEsIstMitAehnlicherKoordinateVorhanden_AberEsWirdAktualisiert = 214
+    <Description("Der Wiederfund ist identisch vorhanden und wird aktualisiert.")> WiederfundEsIstExaktIdenitischVorhanden_AberEsWirdAktualisiert = 215
+    <Description("Der Wiederfund ist mit anderer Genauigkeit vorhanden und wird aktualisiert.")> WiederfundEsIstMitAndererGenauigkeitVorhanden_AberEsWirdAktualisiert = 216
+    <Description("Der Wiederfund ist mit ähnlicher Koordinate vorhanden und wird aktualisiert.")> WiederfundEsIstMitAehnlicherKoordinateVorhanden_AberEsWirdAktualisiert = 217
+    <Description("Es wurde nur eine der Uhrzeiten angegeben.")> FelderNurDieEineUhrzeitAngegeben = 218
+    <Description("Es wurde keine Uhrzeit angegeben.")> FelderKeineUhrzeitAngegeben = 219
+    <Description("Die Uhrzeit ist ungenau.")> FelderUhrzeitUngenau = 220
+    <Description("Die Uhrzeit ist nicht plausibel.")> FelderUhrzeitNichtPlausibel = 221
+    <Description("Die Art wurde automatisch angepasst.")> BeobachtungDieArtwrdeAutomatischAngepasst = 222
+    <Description("Die Beobachtung ist bereits vorhanden.")> BeobachtungVorhanden = 223
+    <Description("Der Beringer ist in der Beringererweiterung eingetragen.")> Beringer_in_Beringererweiterung = 224
+    <Description("Der Beringer ist nicht in der Datenbank vorhanden.")> Beringer_nicht_im_NDB_vorhanden = 225
+    <Description("Das Beringerfeld ist fehlerhaft.")> FehlerhaftesBeringer_Feld = 226
 
   End Enum
   ''' <summary>
@@ -413,6 +440,7 @@ Partial Public Class clsEnums
 #Region "Bearbeiten der Kopfdaten"
   Public Enum eMBCEDataSourceModus
 
+    none = 0
     Dataset = 1
     Online = 2
     DataBase = 3

@@ -219,6 +219,7 @@ Partial Public Class clsEnums
     <Description("BirdBase: Gruppe")> BirdBase_BeringerGruppe = 7   'Beringergruppe
     <Description("BirdBase: EWF-Gruppe")> BirdBase_EWFBeringerGruppe = 8   'Standard-EWF-Finder für BirdBase-EWF-Wiederfunde
     <Description("BirdBase: Helfer")> BirdBase_Helfer = 9
+    <Description("Privat")> Privat = 10
     KeineAuswahl = 0
   End Enum
 
@@ -252,6 +253,7 @@ Partial Public Class clsEnums
     <Description("Bundesland: Karte Schutzstrategie")> Bundesland_Schutzstrategie = 11
     <Description("Bundesland: Vorkommenskarte")> Bundesland_Vorkommenskarte = 12
     <Description("Bundesland: Beschreibung (Phänologie)")> Beschreibung_Phaenologie = 13
+    None = 0
   End Enum
   Public Enum eReferenzArtImageType
     <Description("Artenbilder")> Artenbilder = 1
@@ -260,6 +262,7 @@ Partial Public Class clsEnums
     <Description("Naturräume")> Naturraeume = 4
     <Description("Verbreitung")> Verbreitung = 5
     <Description("Schutzstrategie")> Schutzstrategie = 6
+    None = 0
   End Enum
   Public Enum eRegionTyp
     <Description("Kontinent")> Kontinent = 1
@@ -405,6 +408,11 @@ Partial Public Class clsEnums
         Gefunden = 14
         Metergenau = 15
         Genau = 16
+        GrobeFeinkoordinaten = 17
+        Top50 = 18
+        bis_25_km = 19
+        Bis_2000_Meter = 20
+        Koordinate_nicht_verifiziert = 21
   End Enum
   ''' <summary>
   ''' Member names and values mirror eToleranz, but the labels differ, so a value cast between the
@@ -492,6 +500,7 @@ Partial Public Class clsEnums
   End Enum
   Public Enum eVerweisTyp 'für BirdBase
     Altvogel = 515
+    Nestgeschwister = 516
     Jungvogel = 517
     keiner = 0
   End Enum

@@ -6,5 +6,9 @@ Partial Public Class clsEnums
   Public Enum eEinheit
     Nest = 9001
     Zweige_mit_Holzbohrmehl = 9002
+    Individuen = 9003
+    Paar = 9004
+    Rufer = 9005
+    JungvogelRufer = 9006
   End Enum
 End Class

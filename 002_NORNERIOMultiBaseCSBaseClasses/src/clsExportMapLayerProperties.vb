@@ -1,5 +1,6 @@
 Imports NORNERIO.Standard.BaseClasses
 Imports NORNERIO.Standard.RessourcenFiles
+Imports NORNERIO.Standard.GIS
 
 
 

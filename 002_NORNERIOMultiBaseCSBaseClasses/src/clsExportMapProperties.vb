@@ -36,7 +36,7 @@ Public Class clsExportMapProperties
     Private _Position_Legend As Point = Nothing
     Private _Position_Logo As Point = Nothing
     Private _Position_Text As Point = Nothing
-    Private _Bundesland As eBundeslaender = eBundeslaender.unbekannt
+    Private _Bundesland As eBundeslaender = eBundeslaender.Uninitialized
 
     Private _Grundkarte_FileName As String = ""
     Private _Grundkarte_URL As String = ""
@@ -1695,7 +1695,7 @@ Public Class clsExportMapProperties
 
         For Each objLayer As clsExportMapLayerProperties In LayerProperties
             ' Same download rule for each layer's icon.
-            If objLayer.Item(Me.FolderName).Trim = "" And objLayer.Icon_FileName.Trim <> "" And objLayer.Icon_URL.Trim <> "" Then
+            If objLayer.Icon_Path(Me.FolderName).Trim = "" And objLayer.Icon_FileName.Trim <> "" And objLayer.Icon_URL.Trim <> "" Then
                 Dim strFile As String = _App.System.TemplateDataFolder
                 If Not strFile.EndsWith("\") Then strFile = strFile & "\"
                 strFile = strFile & FolderName & "\" & Path.GetFileName(objLayer.Icon_FileName.Trim)

@@ -53,15 +53,15 @@ Public Class clsFFHKBSLRTItem
     Public ReadOnly Property Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender
         Get
             ' The dictionary indexer throws for a state that is not a stored key, and only 20001
-            ' to 20017 are stored. Spezifisch takes priority over the system state only when
+            ' to 20017 are stored. The federal list (Deutschland) takes priority over the system state only when
             ' ID_Mapping > 0.
-            If _Flags(Enums.eBundeslaender.Spezifisch) = True AndAlso ID_Mapping > 0 Then
-                Return Enums.eBundeslaender.Spezifisch
+            If _Flags(Enums.eBundeslaender.Deutschland) = True AndAlso ID_Mapping > 0 Then
+                Return Enums.eBundeslaender.Deutschland
             Else
                 If _Flags(_App.System.Bundesland) = True Then
                     Return _App.System.Bundesland
                 Else
-                    Return Enums.eBundeslaender.Spezifisch
+                    Return Enums.eBundeslaender.Deutschland
                 End If
             End If
         End Get
@@ -186,18 +186,18 @@ Public Class clsFFHKBSLRTItem
             ' The data type is checked before the group, so the additional-information types show
             ' "Zusatzinformationen" whatever group is stored.
             Select Case _ID_DataType
-                Case clsEnums.eFFHDataType.DT_Kopfdaten,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_allgemein,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_lrt,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_vegstufe,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_kt,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_beeintraechtigung,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_lvs,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_invasivepfl,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_lrtpotenziale,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_path,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_eingaenge,
-                        clsEnums.eFFHDataType.DT_Zusatzinformationen_tgf
+                Case clsEnums.eFFHDataType.DT_Zusatzinfo,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_UG,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_TG,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_Integer,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_Integer_UG,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_Integer_TG,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_Double,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_Double_UG,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_Double_TG,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_Prozent,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_Prozent_UG,
+                        clsEnums.eFFHDataType.DT_Zusatzinfo_Prozent_TG
                     Return "Zusatzinformationen"
             End Select
 

@@ -12,7 +12,7 @@ Partial Public Class clsFunctions
         Dim sb As New System.Text.StringBuilder
         sb.Append("SELECT K.ID_KBS AS ID_KBS, K.ID_Art AS ID_Art, K.ID_KBSGruppe AS ID_KBSGruppe, ")
         sb.Append(GetFFHKBSColumnsSQL("K"))
-        sb.Append(", K.ID_Wichtung AS ID_Wichtung, K.ID_Mapping AS ID_Mapping, ")
+        sb.Append(", K.ID_Wichtung AS ID_Wichtung, K.ID_Mapping AS ID_Mapping, K.ID_Projekt AS ID_Projekt, (SELECT COUNT(*) FROM tblFFHKBSLog L WHERE L.ID_KBS = K.ID_KBS) AS Anzahl_Logs, ")
         sb.Append(GetFFHBewertungColumnsSQL("B"))
         sb.Append(" FROM tblFFHKBS K LEFT OUTER JOIN tblFFHBewertung B ON B.ID_KBS = K.ID_KBS AND B.ID_Art = " & CInt(ID_Art))
         sb.Append(" AND B.Jahr = " & CInt(Jahr) & " AND B.GUID_Ort = " & FormatGUID(GUID_Ort, oCnn, ",", True))
@@ -30,7 +30,7 @@ Partial Public Class clsFunctions
         Dim sb As New System.Text.StringBuilder
         sb.Append("SELECT K.ID_KBSLRT AS ID_KBSLRT, K.ID_LRT AS ID_LRT, K.ID_KBSLRTGruppe AS ID_KBSLRTGruppe, K.ID_LRTArtenliste AS ID_LRTArtenliste, ")
         sb.Append(GetFFHKBSColumnsSQL("K"))
-        sb.Append(", K.ID_Mapping AS ID_Mapping, ")
+        sb.Append(", K.ID_Mapping AS ID_Mapping, (SELECT COUNT(*) FROM tblFFHKBSLRTLog L WHERE L.ID_KBSLRT = K.ID_KBSLRT) AS Anzahl_Logs, ")
         sb.Append(GetFFHBewertungColumnsSQL("B"))
         sb.Append(" FROM tblFFHKBSLRT K LEFT OUTER JOIN tblFFHLRTBewertung B ON B.ID_KBSLRT = K.ID_KBSLRT AND B.ID_LRT = " & CInt(ID_LRT))
         sb.Append(" AND B.Jahr = " & CInt(Jahr) & " AND B.GUID_Ort = " & FormatGUID(GUID_Ort, oCnn, ",", True))

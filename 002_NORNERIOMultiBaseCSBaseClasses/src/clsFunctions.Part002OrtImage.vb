@@ -55,7 +55,7 @@ Partial Public Class clsFunctions
         Dim oOrte As New List(Of String) From {FormatGUID_Std(GUID_Ort)}
         If ChildOrte Then oOrte.AddRange(GetChildOrteList(oOrte.ToList, App, "", True))
         Dim sOrte As String = String.Join(",", oOrte.Select(Function(g) FormatGUID(g, oCnn, ",", True)))
-        Return "ID_Art=" & CInt(ID_Art) & " AND GUID_Ort IN (" & sOrte & ") AND Jahr IN (" & If(WholePeriod, GetFFHDataPeriodJahrInSQL(Jahr), CStr(CInt(Jahr))) & ")"
+        Return "tblDaten.ID_Art=" & CInt(ID_Art) & " AND tblDaten.GUID_Ort IN (" & sOrte & ") AND tblDaten.Jahr IN (" & If(WholePeriod, GetFFHDataPeriodJahrInSQL(Jahr), CStr(CInt(Jahr))) & ")"
     End Function
 
 End Class

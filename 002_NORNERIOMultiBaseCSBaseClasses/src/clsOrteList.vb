@@ -799,7 +799,7 @@ Public Class clsOrteList
     SQL.Append(LeftEnd & "LEFT OUTER JOIN tblQualitaet ON tblGeometrie.ID_Qualitaet=tblQualitaet.ID_Qualitaet ")
 
     Select Case _App.Database.DBMS
-      Case eDBMS.eSQLServer, eDBMS.eOracle, eDBMS.eSQLite, eDBMS.Firebird2_1_ODBC
+      Case eDBMS.eSQLServer, eDBMS.eOracle, eDBMS.eSQLite, eDBMS.Firebird2_1_ODBC, eDBMS.ePostGreSQL
         If Not _App.Database.FilterTableOrte.Trim = "" Then SQL.Append("LEFT OUTER JOIN " & _App.Database.FilterTableOrte & " ON tblGeometrie.GUID_Ort=" & _App.Database.FilterTableOrte & ".GUID_Ort ")
     End Select
 

@@ -50,7 +50,7 @@ Public Class clsRangeList
     Public Property IsShowJahre As Boolean = False
     Public Property FillAllRasters As Boolean = True
     Public Property Genauigkeit As clsEnums.eToleranz = clsEnums.eToleranz.Raster_MTB
-    Public Property RasterType As clsFunctions.eRasterType = clsFunctions.eRasterType.clsGIS_LAEA10
+    Public Property RasterType As NORNERIO.Standard.GIS.clsFunctions.eRasterType = NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_10
     Public Property GUIDsDaten As clsGUIDCollection = Nothing
     Public Property Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.Mecklenburg_Vorpommern
 
@@ -485,15 +485,15 @@ Public Class clsRangeList
 
         oBundesland = New clsBundesland(Bundesland)
 
-        sBundeslandCoordinates = clsFunctions.GeometryToString(oBundesland.Geometry)
-        _GeometryBundesland = clsFunctions.StringToGeometry(sBundeslandCoordinates)
+        sBundeslandCoordinates = NORNERIO.Standard.GIS.clsFunctions.GeometryToString(oBundesland.Geometry)
+        _GeometryBundesland = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(sBundeslandCoordinates)
         ' The application coordinate system is set to the one of the state geometry. The
         ' IsEqual checks and the EPSG source used below refer to it.
         Application.NetObjects.CoordSys.FromPROJ4String(oBundesland.GeometryPROJ4)
 
         Select Case RasterType
 
-            Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.clsGIS_LAEA1, NORNERIO.Standard.GIS.clsFunctions.eRasterType.clsGIS_LAEA10
+            Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_1, NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_10
                 ' LAEA grids are compared in EPSG:3035 and all other grids in EPSG:4258. The
                 ' state geometry is reprojected only when its system differs.
                 If Not Application.NetObjects.CoordSys.IsEqual(3035) Then
@@ -725,7 +725,7 @@ Public Class clsRangeList
 
                     Else
 
-                        If Application.NetObjects.Functions(ID_Art) Then
+                        If Application.NetObjects.Functions.IsDummyArt(ID_Art) Then
                             sKeyRasterArten = "D:" & Standard.Components.clsGlobalFunctions.NZ(oRow.Item("DummyArt"), "")
                             ID_Art = ID_Art
                         Else
@@ -766,10 +766,10 @@ Public Class clsRangeList
 
                     Select Case RasterType
 
-                        Case clsFunctions.eRasterType.clsGIS_LAEA10
+                        Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_10
                             oRasterItem = Application.NetObjects.GISFunctions.GetLAEA10Item(nXProjected, nYProjected, clsCoordinateSystems.Proj4_WGS84)
 
-                        Case clsFunctions.eRasterType.clsGIS_LAEA1
+                        Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_1
                             oRasterItem = Application.NetObjects.GISFunctions.GetLAEA1Item(nXProjected, nYProjected, clsCoordinateSystems.Proj4_WGS84)
 
                         Case Else

@@ -84,7 +84,7 @@ Partial Public Class clsReferenzEditor
         End Get
     End Property
 
-    Public ReadOnly Property DataBase_Tables As clsTables
+    Public ReadOnly Property DataBase_Tables As New clsTables
 
     Public ReadOnly Property IsVersionValid As Boolean
         Get

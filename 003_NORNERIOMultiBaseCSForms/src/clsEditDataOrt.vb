@@ -23,7 +23,7 @@ Public Class clsEditDataOrt
     ''' Dieser Eigenschaft muss eine Ganzzahl angegeben werden, die in der Enumeration eEditDataFieldOrt definiert wird.
     ''' </summary>
     Public Property Init_EditDataField As clsEnums.eEditDataFieldOrte = clsEnums.eEditDataFieldOrte.NONE
-    Public Property EditMode As clsEnums.eEditDataModeOrte = clsEnums.eEditDataModeOrte.Edit_Field
+    Public Property EditMode As clsEnums.eEditDataModeOrte = clsEnums.eEditDataModeOrte.Daten
     ''' <summary>
     ''' Interne Eigenschaft
     ''' Enthält die GUIDs von dem Ort.
@@ -138,7 +138,7 @@ Public Class clsEditDataOrt
 
         Select Case EditMode
 
-            Case clsEnums.eEditDataModeOrte.Edit_Field
+            Case clsEnums.eEditDataModeOrte.Daten
 
                 With frmEditData
                     .MemoModus = False
@@ -156,36 +156,36 @@ Public Class clsEditDataOrt
                     End If
                 End With
 
-            Case clsEnums.eEditDataModeOrte.SwitchStatus_TupleList_Ja
+            Case clsEnums.eEditDataModeOrte.SynchronisationOn
                 With frmEditData
                     .MemoModus = False
                     .Clear_GUID_Ort()
                     .GUID_Ort = GUIDs_Ort
                     ' The _Ja mode writes 1 and the _Nein mode writes 0. These modes always save
                     ' directly and never show the dialog.
-                    Return .SaveData(clsEnums.eEditDataFieldOrte.TupleList_Ja_Nein, 1, False)
+                    Return .SaveData(clsEnums.eEditDataFieldOrte.Synchronisation, 1, False)
                 End With
 
-            Case clsEnums.eEditDataModeOrte.SwitchStatus_TupleList_Nein
+            Case clsEnums.eEditDataModeOrte.SynchronisationOff
                 With frmEditData
                     .MemoModus = False
                     .Clear_GUID_Ort()
                     .GUID_Ort = GUIDs_Ort
-                    Return .SaveData(clsEnums.eEditDataFieldOrte.TupleList_Ja_Nein, 0, False)
+                    Return .SaveData(clsEnums.eEditDataFieldOrte.Synchronisation, 0, False)
                 End With
-            Case clsEnums.eEditDataModeOrte.Freetext_Sobek_S_Name_Ja
+            Case clsEnums.eEditDataModeOrte.FilterOn
                 With frmEditData
                     .MemoModus = False
                     .Clear_GUID_Ort()
                     .GUID_Ort = GUIDs_Ort
-                    Return .SaveData(clsEnums.eEditDataFieldOrte.Freetext_Sobek_S_Name, 1, False)
+                    Return .SaveData(clsEnums.eEditDataFieldOrte.Filter, 1, False)
                 End With
-            Case clsEnums.eEditDataModeOrte.Freetext_Sobek_S_Name_Nein
+            Case clsEnums.eEditDataModeOrte.FilterOff
                 With frmEditData
                     .MemoModus = False
                     .Clear_GUID_Ort()
                     .GUID_Ort = GUIDs_Ort
-                    Return .SaveData(clsEnums.eEditDataFieldOrte.Freetext_Sobek_S_Name, 0, False)
+                    Return .SaveData(clsEnums.eEditDataFieldOrte.Filter, 0, False)
                 End With
 
             Case Else

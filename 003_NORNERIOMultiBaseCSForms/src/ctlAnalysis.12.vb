@@ -48,11 +48,11 @@ Partial Public Class ctlAnalysis
 
 		'Zwischenstand beurteilen und ggf. Tabelle ausfüllen
 		Select Case _SPAAuswertung_Modus
-			Case clsEnums.eSPAAuswertungModus.eSPATrendVerlauf
+			Case clsEnums.eSPAAuswertungModus.SummaryFull
 				tmpDataTable = mySPABestandszahlenList.DataTableSummaryFull
-			Case clsEnums.eSPAAuswertungModus.eSPAFortschreibung
+			Case clsEnums.eSPAAuswertungModus.DataShort
 				tmpDataTable = mySPABestandszahlenList.DataTableDataShort
-			Case clsEnums.eSPAAuswertungModus.eSPABrutBestandszahlenXLS
+			Case clsEnums.eSPAAuswertungModus.DataFull
 				tmpDataTable = mySPABestandszahlenList.DataTableDataFull
 			Case Else
 				tmpDataTable = mySPABestandszahlenList.DataTableSummaryShort
@@ -72,7 +72,7 @@ Partial Public Class ctlAnalysis
 
 			'Spaltenüberschriften ändern
 			Select Case _SPAAuswertung_Modus
-				Case clsEnums.eSPAAuswertungModus.eSPATrendVerlauf
+				Case clsEnums.eSPAAuswertungModus.SummaryFull
 					GridGroupingControl.TableDescriptor.Columns("Jahr_Ersterfassung").HeaderText = "Jahre (Ersterfassung)"
 					GridGroupingControl.TableDescriptor.Columns("Anzahl_Min_Ersterfassung").HeaderText = "Brutpaare (Min, Ersterfassung)"
 					GridGroupingControl.TableDescriptor.Columns("Anzahl_Max_Ersterfassung").HeaderText = "Brutpaare (Max, Ersterfassung)"
@@ -99,7 +99,7 @@ Partial Public Class ctlAnalysis
 
 					GridGroupingControl.TableDescriptor.SortedColumns.Add("Artname", System.ComponentModel.ListSortDirection.Ascending)
 
-				Case clsEnums.eSPAAuswertungModus.eSPAFortschreibung
+				Case clsEnums.eSPAAuswertungModus.DataShort
 					GridGroupingControl.TableDescriptor.Columns("Jahr_LetzteErfassung").HeaderText = "Jahr (jüngste Erfassung)"
 					GridGroupingControl.TableDescriptor.Columns("Durchgang_LetzteErfassung").HeaderText = "Durchgang (jüngste Erfassung)"
 					GridGroupingControl.TableDescriptor.Columns("Anzahl_Min_LetzteErfassung").HeaderText = "Brutpaare (Min, jüngste Erfassung)"
@@ -118,7 +118,7 @@ Partial Public Class ctlAnalysis
 					GridGroupingControl.TableDescriptor.SortedColumns.Add("Artname", System.ComponentModel.ListSortDirection.Ascending)
 					GridGroupingControl.TableDescriptor.SortedColumns.Add("Ortsbezeichnung", System.ComponentModel.ListSortDirection.Ascending)
 
-				Case clsEnums.eSPAAuswertungModus.eSPABrutBestandszahlenXLS
+				Case clsEnums.eSPAAuswertungModus.DataFull
 					GridGroupingControl.TableDescriptor.Columns("Jahr_Ersterfassung").HeaderText = "Jahr (Ersterfassung)"
 					GridGroupingControl.TableDescriptor.Columns("Anzahl_Min_Ersterfassung").HeaderText = "Brutpaare (Min, Ersterfassung)"
 					GridGroupingControl.TableDescriptor.Columns("Anzahl_Max_Ersterfassung").HeaderText = "Brutpaare (Max, Ersterfassung)"
@@ -298,7 +298,7 @@ Partial Public Class ctlAnalysis
 						' Pullus, nestling and pullus/nestling count as pulli. Every other age,
 						' including 0 from a null ID_Alter, counts as older.
 						Select Case myIDAlter
-							Case clsEnums.eAlter.PullusNestling, clsEnums.eAlter.Pullus, clsEnums.eAlter.Nestling
+							Case clsEnums.eAlter.RufusNestling, clsEnums.eAlter.ThreeWeekOld
 								myArtAlterData.Anzahl_Pulli += 1
 							Case Else
 								myArtAlterData.Anzahl_Older += 1

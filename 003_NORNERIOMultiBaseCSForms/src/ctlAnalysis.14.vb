@@ -82,7 +82,7 @@ Partial Public Class ctlAnalysis
 
       ' With no GUIDs, only DB mode goes on, and it queries all Wolf data at once in the branch at
       ' 256.
-      If _GUIDs.Count = 0 And _DataSourceMode <> eDataSourceMode.DB Then
+      If _GUIDs.Count = 0 And _DataSourceMode <> eDataSourceMode.DataBase Then
          SetError("Es sind keine Daten für die Auswertung vorhanden.")
          Return False
 
@@ -164,7 +164,7 @@ Partial Public Class ctlAnalysis
                mStringBuilder2.Append("INNER JOIN tblMonitoringDaten ON tblDaten.GUID_Daten = tblMonitoringDaten.GUID_Daten AND tblMonitoringDaten.ID_Parameter=187 ")
                mStringBuilder2.Append("INNER JOIN tblMonitoringReferenz ON tblMonitoringDaten.ID_Referenz = tblMonitoringReferenz.ID_Referenz ")
 
-               mStringBuilder2.Append("WHERE ID_AddIn=" & eAddIn.Wolf & " AND GUID_Daten IN (" & mStringBuilder.ToString() & ") ")
+               mStringBuilder2.Append("WHERE ID_AddIn=" & eAddInType.Wolf & " AND tblDaten.GUID_Daten IN (" & mStringBuilder.ToString() & ") ")
 
                ' Wenn ein Zeitraum angegeben wurde nach diesem filtern
                If mWhere_GebietsID.Trim() <> "" Then
@@ -275,7 +275,7 @@ Partial Public Class ctlAnalysis
          mStringBuilder2.Append("INNER JOIN tblMonitoringDaten ON tblDaten.GUID_Daten = tblMonitoringDaten.GUID_Daten AND tblMonitoringDaten.ID_Parameter=187 ")
          mStringBuilder2.Append("INNER JOIN tblMonitoringReferenz ON tblMonitoringDaten.ID_Referenz = tblMonitoringReferenz.ID_Referenz ")
 
-         mStringBuilder2.Append("WHERE ID_AddIn=" & eAddIn.Wolf & " ")
+         mStringBuilder2.Append("WHERE ID_AddIn=" & eAddInType.Wolf & " ")
 
          ' Wenn ein Zeitraum angegeben wurde nach diesem filtern
          If mWhere_GebietsID.Trim() <> "" Then

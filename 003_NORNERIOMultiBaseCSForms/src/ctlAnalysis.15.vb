@@ -18,201 +18,199 @@ Partial Public Class ctlAnalysis
 
 #Region "private Methods"
 
-    ' set aside: 002 clsRangeList is not in the build
-'    Private Function Analysis_RangeList() As Boolean
-'        Dim table As DataTable = Nothing
+    Private Function Analysis_RangeList() As Boolean
+        Dim table As DataTable = Nothing
 
-'        Dim analysis As New clsRangeList(_App)
+        Dim analysis As New clsRangeList(_App)
 
-'        With analysis
-'            .Application = _App
-'            .GUIDsDaten = _GUIDs
-'            .IsShowJahre = False
-'            .RasterType = _RangeList_Raster
-'            .Genauigkeit = _RangeList_RasterGenauigkeit
-'            .Bundesland = _RangeList_Bundesland
-'            .JoinSynonyme = _JoinSynonyme
+        With analysis
+            .Application = _App
+            .GUIDsDaten = _GUIDs
+            .IsShowJahre = False
+            .RasterType = _RangeList_Raster
+            .Genauigkeit = _RangeList_RasterGenauigkeit
+            .Bundesland = _RangeList_Bundesland
+            .JoinSynonyme = _JoinSynonyme
 
-'            ' The result of DoWork is not checked here; only a missing table counts as failure
-'            ' below.
-'            .DoWork(ShowProgress)
-'        End With
+            ' The result of DoWork is not checked here; only a missing table counts as failure
+            ' below.
+            .DoWork(ShowProgress)
+        End With
 
-'        table = analysis.DataTable
+        table = analysis.DataTable
 
-'        ' A null table shows the error text and leaves the grid as it is.
-'        If table Is Nothing Then
-'            SetError("Es konnten keine Daten ermittelt werden.")
-'            Return False
-'        Else
-'            Call FillGrid(table, False, False, Nothing)
+        ' A null table shows the error text and leaves the grid as it is.
+        If table Is Nothing Then
+            SetError("Es konnten keine Daten ermittelt werden.")
+            Return False
+        Else
+            Call FillGrid(table, False, False, Nothing)
 
-'            ' Which columns exist depends on the table the analysis built, so each header rename
-'            ' is guarded by Contains.
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Deutsch") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("Art_Deutsch").HeaderText = "Art deutsch"
-'            End If
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Wissenschaftlich") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("Art_Wissenschaftlich").HeaderText = "Art wissenschaftlich"
-'            End If
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("BfN_Code") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("BfN_Code").HeaderText = "BfN-Kürzel"
-'            End If
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("Letzter_Fund").HeaderText = "Letzter Fund"
-'            End If
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund_Jahr") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("Letzter_Fund_Jahr").HeaderText = "Letzter Fund Jahr"
-'            End If
+            ' Which columns exist depends on the table the analysis built, so each header rename
+            ' is guarded by Contains.
+            If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Deutsch") = True Then
+                GridGroupingControl.TableDescriptor.Columns("Art_Deutsch").HeaderText = "Art deutsch"
+            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Wissenschaftlich") = True Then
+                GridGroupingControl.TableDescriptor.Columns("Art_Wissenschaftlich").HeaderText = "Art wissenschaftlich"
+            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("BfN_Code") = True Then
+                GridGroupingControl.TableDescriptor.Columns("BfN_Code").HeaderText = "BfN-Kürzel"
+            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund") = True Then
+                GridGroupingControl.TableDescriptor.Columns("Letzter_Fund").HeaderText = "Letzter Fund"
+            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund_Jahr") = True Then
+                GridGroupingControl.TableDescriptor.Columns("Letzter_Fund_Jahr").HeaderText = "Letzter Fund Jahr"
+            End If
 
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("RasterName") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("RasterName").HeaderText = "Raster Name"
-'            End If
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("RasterElement") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("RasterElement").HeaderText = "Raster Code"
-'            End If
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("RasterWert") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("RasterWert").HeaderText = "Rasterwert"
-'            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("RasterName") = True Then
+                GridGroupingControl.TableDescriptor.Columns("RasterName").HeaderText = "Raster Name"
+            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("RasterElement") = True Then
+                GridGroupingControl.TableDescriptor.Columns("RasterElement").HeaderText = "Raster Code"
+            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("RasterWert") = True Then
+                GridGroupingControl.TableDescriptor.Columns("RasterWert").HeaderText = "Rasterwert"
+            End If
 
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("Family") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("Family").HeaderText = "Familie"
-'            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("Family") = True Then
+                GridGroupingControl.TableDescriptor.Columns("Family").HeaderText = "Familie"
+            End If
 
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("SystemCode") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("SystemCode").HeaderText = "System-Code"
-'            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("SystemCode") = True Then
+                GridGroupingControl.TableDescriptor.Columns("SystemCode").HeaderText = "System-Code"
+            End If
 
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("Anzahl_Beobachtungen") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("Anzahl_Beobachtungen").HeaderText = "Anzahl Beobachtungen"
-'            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("Anzahl_Beobachtungen") = True Then
+                GridGroupingControl.TableDescriptor.Columns("Anzahl_Beobachtungen").HeaderText = "Anzahl Beobachtungen"
+            End If
 
-'            If GridGroupingControl.TableDescriptor.Columns.Contains("Max_Reproduktion") = True Then
-'                GridGroupingControl.TableDescriptor.Columns("Max_Reproduktion").HeaderText = "Höchster Reproduktionsstatus"
-'            End If
+            If GridGroupingControl.TableDescriptor.Columns.Contains("Max_Reproduktion") = True Then
+                GridGroupingControl.TableDescriptor.Columns("Max_Reproduktion").HeaderText = "Höchster Reproduktionsstatus"
+            End If
 
 
-'            ' Columns are made visible in the table's own column order, and only when the grid
-'            ' descriptor also has them.
-'            For Each column As DataColumn In table.Columns
-'                If GridGroupingControl.TableDescriptor.Columns.Contains(column.ColumnName) = True Then
-'                    GridGroupingControl.TableDescriptor.VisibleColumns.Add(column.ColumnName)
-'                End If
-'            Next
+            ' Columns are made visible in the table's own column order, and only when the grid
+            ' descriptor also has them.
+            For Each column As DataColumn In table.Columns
+                If GridGroupingControl.TableDescriptor.Columns.Contains(column.ColumnName) = True Then
+                    GridGroupingControl.TableDescriptor.VisibleColumns.Add(column.ColumnName)
+                End If
+            Next
 
-'            ' Clearing first drops any sort left from an earlier analysis. Sorting by species,
-'            ' then grid code, then grid value keeps each species' cells together.
-'            GridGroupingControl.TableDescriptor.SortedColumns.Clear()
-'            GridGroupingControl.TableDescriptor.SortedColumns.Add("Art_Deutsch", System.ComponentModel.ListSortDirection.Ascending)
-'            GridGroupingControl.TableDescriptor.SortedColumns.Add("RasterElement", System.ComponentModel.ListSortDirection.Ascending)
-'            GridGroupingControl.TableDescriptor.SortedColumns.Add("RasterWert", System.ComponentModel.ListSortDirection.Ascending)
-'            GridGroupingControl.EndUpdate(True)
-'            GridGroupingControl.Invalidate()
+            ' Clearing first drops any sort left from an earlier analysis. Sorting by species,
+            ' then grid code, then grid value keeps each species' cells together.
+            GridGroupingControl.TableDescriptor.SortedColumns.Clear()
+            GridGroupingControl.TableDescriptor.SortedColumns.Add("Art_Deutsch", System.ComponentModel.ListSortDirection.Ascending)
+            GridGroupingControl.TableDescriptor.SortedColumns.Add("RasterElement", System.ComponentModel.ListSortDirection.Ascending)
+            GridGroupingControl.TableDescriptor.SortedColumns.Add("RasterWert", System.ComponentModel.ListSortDirection.Ascending)
+            GridGroupingControl.EndUpdate(True)
+            GridGroupingControl.Invalidate()
 
-'            ' An empty table yields no rows, so the first row is selected only when one exists.
-'            If GridGroupingControl.TableModel.RowCount > 0 Then
-'                GridGroupingControl.SelectRow(0)
-'            End If
+            ' An empty table yields no rows, so the first row is selected only when one exists.
+            If GridGroupingControl.TableModel.RowCount > 0 Then
+                GridGroupingControl.SelectRow(0)
+            End If
 
-'            GridGroupingControl.Refresh()
+            GridGroupingControl.Refresh()
 
-'            Return True
-'        End If
-'    End Function
+            Return True
+        End If
+    End Function
 
-    ' set aside: 002 clsGroupList/clsRangeList are not in the build
-'    Private Function Analysis_GruppierteArtenliste() As Boolean
-'        Dim Result As Boolean = False
-'        Dim table As DataTable = Nothing
+    Private Function Analysis_GruppierteArtenliste() As Boolean
+        Dim Result As Boolean = False
+        Dim table As DataTable = Nothing
 
-'        Dim analysis As New clsGroupList(_App)
+        Dim analysis As New clsGroupList(_App)
 
-'        With analysis
-'            .Application = _App
-'            .GUIDsDaten = _GUIDs
-'            .JoinSynonyme = _JoinSynonyme
-'        End With
+        With analysis
+            .Application = _App
+            .GUIDsDaten = _GUIDs
+            .JoinSynonyme = _JoinSynonyme
+        End With
 
-'        ' Unlike the range list, a false result from DoWork ends the method without an error text.
-'        Result = analysis.DoWork(ShowProgress)
+        ' Unlike the range list, a false result from DoWork ends the method without an error text.
+        Result = analysis.DoWork(ShowProgress)
 
-'        If Result = False Then
-'            Return Result
-'        Else
-'            ' GroupListFields is assigned only after DoWork succeeded and before DataTable is
-'            ' read.
-'            analysis.GroupListFields = _GroupListFields
+        If Result = False Then
+            Return Result
+        Else
+            ' GroupListFields is assigned only after DoWork succeeded and before DataTable is
+            ' read.
+            analysis.GroupListFields = _GroupListFields
 
-'            table = analysis.DataTable
+            table = analysis.DataTable
 
-'            If table Is Nothing Then
-'                SetError("Es konnten keine Daten ermittelt werden.")
-'                Return False
-'            Else
-'                Call FillGrid(table, False, False, Nothing)
+            If table Is Nothing Then
+                SetError("Es konnten keine Daten ermittelt werden.")
+                Return False
+            Else
+                Call FillGrid(table, False, False, Nothing)
 
-'                ' The same source columns get different headers here than in the range list, e.g.
-'                ' "Artbezeichnung (deutsch)" instead of "Art deutsch".
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Deutsch") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("Art_Deutsch").HeaderText = "Artbezeichnung (deutsch)"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Wissenschaftlich") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("Art_Wissenschaftlich").HeaderText = "Artbezeichnung (wissenschaftlich)"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("Rote_Liste") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("Rote_Liste").HeaderText = "Rote Liste"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("Rote_Liste_Deutschland") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("Rote_Liste_Deutschland").HeaderText = "Rote Liste (Deutschland)"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("FFH") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("FFH").HeaderText = "Natura 2000"
-'                End If
+                ' The same source columns get different headers here than in the range list, e.g.
+                ' "Artbezeichnung (deutsch)" instead of "Art deutsch".
+                If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Deutsch") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("Art_Deutsch").HeaderText = "Artbezeichnung (deutsch)"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Wissenschaftlich") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("Art_Wissenschaftlich").HeaderText = "Artbezeichnung (wissenschaftlich)"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("Rote_Liste") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("Rote_Liste").HeaderText = "Rote Liste"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("Rote_Liste_Deutschland") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("Rote_Liste_Deutschland").HeaderText = "Rote Liste (Deutschland)"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("FFH") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("FFH").HeaderText = "Natura 2000"
+                End If
 
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("Letzter_Fund").HeaderText = "Letzter Fund"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund_Jahr") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("Letzter_Fund_Jahr").HeaderText = "Letzter Fund (Jahr)"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("wwSysCode") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("wwSysCode").HeaderText = "SysCode (weltweit)"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("BNatSchG") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("BNatSchG").HeaderText = "BNatSchG"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("AnzahlPullus") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("AnzahlPullus").HeaderText = "Anzahl (Pullus)"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("Family") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("Family").HeaderText = "Familie"
-'                End If
-'                If GridGroupingControl.TableDescriptor.Columns.Contains("SystemCode") = True Then
-'                    GridGroupingControl.TableDescriptor.Columns("SystemCode").HeaderText = "System-Code"
-'                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("Letzter_Fund").HeaderText = "Letzter Fund"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund_Jahr") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("Letzter_Fund_Jahr").HeaderText = "Letzter Fund (Jahr)"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("wwSysCode") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("wwSysCode").HeaderText = "SysCode (weltweit)"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("BNatSchG") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("BNatSchG").HeaderText = "BNatSchG"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("AnzahlPullus") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("AnzahlPullus").HeaderText = "Anzahl (Pullus)"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("Family") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("Family").HeaderText = "Familie"
+                End If
+                If GridGroupingControl.TableDescriptor.Columns.Contains("SystemCode") = True Then
+                    GridGroupingControl.TableDescriptor.Columns("SystemCode").HeaderText = "System-Code"
+                End If
 
-'                For Each column As DataColumn In table.Columns
-'                    If GridGroupingControl.TableDescriptor.Columns.Contains(column.ColumnName) = True Then
-'                        GridGroupingControl.TableDescriptor.VisibleColumns.Add(column.ColumnName)
-'                    End If
-'                Next
+                For Each column As DataColumn In table.Columns
+                    If GridGroupingControl.TableDescriptor.Columns.Contains(column.ColumnName) = True Then
+                        GridGroupingControl.TableDescriptor.VisibleColumns.Add(column.ColumnName)
+                    End If
+                Next
 
-'                ' The grouped list is sorted by the German species name only.
-'                GridGroupingControl.TableDescriptor.SortedColumns.Clear()
-'                GridGroupingControl.TableDescriptor.SortedColumns.Add("Art_Deutsch", System.ComponentModel.ListSortDirection.Ascending)
-'                GridGroupingControl.EndUpdate(True)
-'                GridGroupingControl.Invalidate()
+                ' The grouped list is sorted by the German species name only.
+                GridGroupingControl.TableDescriptor.SortedColumns.Clear()
+                GridGroupingControl.TableDescriptor.SortedColumns.Add("Art_Deutsch", System.ComponentModel.ListSortDirection.Ascending)
+                GridGroupingControl.EndUpdate(True)
+                GridGroupingControl.Invalidate()
 
-'                If GridGroupingControl.TableModel.RowCount > 0 Then
-'                    GridGroupingControl.SelectRow(0)
-'                End If
+                If GridGroupingControl.TableModel.RowCount > 0 Then
+                    GridGroupingControl.SelectRow(0)
+                End If
 
-'                GridGroupingControl.Refresh()
+                GridGroupingControl.Refresh()
 
-'                Return True
-'            End If
-'        End If
-'    End Function
+                Return True
+            End If
+        End If
+    End Function
 
     ''' <summary>
     ''' Maps a year to survey period 1 to 4, or 0 when it falls in none. A year equal to a period's

@@ -36,18 +36,16 @@ Partial Public Class ctlAnalysis
 
     Public Property ErrorsTableJoined As DataTable
 
-    ' set aside: clsCheck_MBCS (005) is not in the build
-'    Private _CheckData As clsCheck_MBCS.udtCheckData
+    Private _CheckData As clsCheck_MBCS.udtCheckData
 
-    ' set aside: clsCheck_MBCS (005) is not in the build
-'    Public Property CheckData As clsCheck_MBCS.udtCheckData
-'        Get
-'            Return _CheckData
-'        End Get
-'        Set(value As clsCheck_MBCS.udtCheckData)
-'            _CheckData = value
-'        End Set
-'    End Property
+    Public Property CheckData As clsCheck_MBCS.udtCheckData
+        Get
+            Return _CheckData
+        End Get
+        Set(value As clsCheck_MBCS.udtCheckData)
+            _CheckData = value
+        End Set
+    End Property
 
 #End Region
 
@@ -152,15 +150,14 @@ Partial Public Class ctlAnalysis
         End Get
     End Property
 
-    ' set aside: clsGroupList (002 clsGroupList.vb) is not in the build
-'    Property GroupListFields As clsGroupList.udtGroupListFields
-'        Get
-'            Return _GroupListFields
-'        End Get
-'        Set(value As clsGroupList.udtGroupListFields)
-'            _GroupListFields = value
-'        End Set
-'    End Property
+    Property GroupListFields As clsGroupList.udtGroupListFields
+        Get
+            Return _GroupListFields
+        End Get
+        Set(value As clsGroupList.udtGroupListFields)
+            _GroupListFields = value
+        End Set
+    End Property
 
     ReadOnly Property IsShowErrors() As Boolean
         Get
@@ -351,7 +348,7 @@ Partial Public Class ctlAnalysis
 
         ' Starts as a fresh instance so GroupListFields has a value before any caller sets
         ' one.
-        ' set aside: clsGroupList (002 clsGroupList.vb) is not in the build: _GroupListFields = New clsGroupList.udtGroupListFields
+        _GroupListFields = New clsGroupList.udtGroupListFields
     End Sub
 
     ' Anwendung initialisieren

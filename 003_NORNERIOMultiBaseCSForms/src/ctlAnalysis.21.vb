@@ -30,16 +30,16 @@ Partial Public Class ctlAnalysis
         Analysis_BatBase_Clear_Objects()
 
         Select Case oAnalysis
-            Case eAnalysisTypeBatBase.ArtData,
-                 eAnalysisTypeBatBase.BeringungData,
-                 eAnalysisTypeBatBase.BeringungWiederfundData_num,
-                 eAnalysisTypeBatBase.BeringungWiederfundData_Prozent,
-                 eAnalysisTypeBatBase.BeringungWiederfundData_Prozent_Rundung,
-                 eAnalysisTypeBatBase.BeringungWiederfundData_Prozent_Rundung2,
-                 eAnalysisTypeBatBase.WiederfundData,
-                 eAnalysisTypeBatBase.Bestandsgroesse,
-                 eAnalysisTypeBatBase.Funddichte,
-                 eAnalysisTypeBatBase.RingnummernListe
+            Case eAnalysisTypeBatBase.BatBaseMatrix,
+                 eAnalysisTypeBatBase.Beringungen_Jahr,
+                 eAnalysisTypeBatBase.Wiederfunde_Art,
+                 eAnalysisTypeBatBase.Wiederfunde_Jahr,
+                 eAnalysisTypeBatBase.Beringungen_Zeitraeume,
+                 eAnalysisTypeBatBase.Wiederfunde_Zeitraeume,
+                 eAnalysisTypeBatBase.Wiederfunde_Zeitraeume_Tiere,
+                 eAnalysisTypeBatBase.Beringungen_Alter_Geschlecht,
+                 eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht,
+                 eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht_Tiere, eAnalysisTypeBatBase.Beringungen_Sommer_Winter, eAnalysisTypeBatBase.Wiederfunde_Sommer_Winter, eAnalysisTypeBatBase.Wiederfunde_Sommer_Winter_Tiere
 
                 ' tblBeobachter is joined a second time under an alias to resolve
                 ' GUID_Ansprechberinger to a name. The older text column is kept as
@@ -49,13 +49,9 @@ Partial Public Class ctlAnalysis
                 ItemFields.Add("tblDaten.GUID_Beobachter AS GUID_Beobachter")
                 ItemFields.Add("tblBeobachter.Ansprechberinger AS Ansprechberinger_veraltet")
                 ItemFields.Add("tblBeobachterAnsprechberinger.Beobachter AS Ansprechberinger")
-            Case eAnalysisTypeBatBase.RegionData
+            Case eAnalysisTypeBatBase.Laender_Auswertung, eAnalysisTypeBatBase.Habides_Auswertung_Details_BL, eAnalysisTypeBatBase.Habides_Auswertung_Details_Shape, eAnalysisTypeBatBase.Habides_Auswertung_Zusammengefasst_BL, eAnalysisTypeBatBase.Habides_Auswertung_Zusammengefasst_Shape
                 ItemFields.Add("Region AS Region,xWGS84 AS xWGS84,yWGS84 AS yWGS84")
-            Case eAnalysisTypeBatBase.Distance,
-                 eAnalysisTypeBatBase.Entfernung,
-                 eAnalysisTypeBatBase.Richtung,
-                 eAnalysisTypeBatBase.Winter,
-                 eAnalysisTypeBatBase.Zugweg
+            Case eAnalysisTypeBatBase.Entfernungsauswertung
                 ItemFields.Add("xWGS84 AS xWGS84,yWGS84 AS yWGS84")
         End Select
 
@@ -115,7 +111,7 @@ Partial Public Class ctlAnalysis
                     ' Records without ring number or date are dropped here, so every loaded
                     ' record can be grouped by ring and given a period.
                     SqlText.Append(" tblDaten.GUID_Daten IN (" & SubSQLText.ToString & ") AND NOT Ringnummer IS NULL AND NOT Datum IS NULL AND")
-                    SqlText.Append(" ID_AddIn=" & eAnalysisTypes.BatBase)
+                    SqlText.Append(" ID_AddIn=" & eAddInType.BatBase)
 
                     oDataset = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
                                                                  SqlText.ToString,
@@ -183,7 +179,7 @@ Partial Public Class ctlAnalysis
                     ' A NULL Ringnummer can never match the IN list, so only the date needs an
                     ' explicit check here.
                     SqlText.Append(" tblDaten.Ringnummer IN (" & SubSQLText.ToString & ") AND NOT Datum IS NULL AND")
-                    SqlText.Append(" ID_AddIn=" & eAnalysisTypes.BatBase)
+                    SqlText.Append(" ID_AddIn=" & eAddInType.BatBase)
 
                     oDataset = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
                                                                  SqlText.ToString,
@@ -248,35 +244,33 @@ Partial Public Class ctlAnalysis
             End If
 
 
-            ' Season mode filter. With BeringungOnlyBrut only recoveries from the same period
-            ' as the ringing stay (Brutzeit ringing drops NonBrut recoveries and vice versa).
-            ' With BeringungOnlyNonBrut only recoveries from the opposite period stay. A
+            ' Season mode filter. With Gleicher_Zeitraum only recoveries from the same period
+            ' as the ringing stay (Sommer ringing drops Winter recoveries and vice versa).
+            ' With Anderer_Zeitraum only recoveries from the opposite period stay. A
             ' ringing in any other period keeps all its recoveries.
             If BatBase_Zeitraum_ModusBeriWF <> eBatBaseZeitraumModusBeriWF.None Then
                 If Data.HasBeringung Then
                     Select Case BatBase_Zeitraum_ModusBeriWF
-                        Case eBatBaseZeitraumModusBeriWF.BeringungOnlyBrut
+                        Case eBatBaseZeitraumModusBeriWF.Gleicher_Zeitraum
                             Select Case Data.BeringungData.Zeitraum
-                                Case eBatBaseZeitraum.Brutzeit
-                                    Data.RemoveWiederfundZeitraum(eBatBaseZeitraum.NonBrut)
-                                Case eBatBaseZeitraum.NonBrut
-                                    Data.RemoveWiederfundZeitraum(eBatBaseZeitraum.Brutzeit)
+                                Case eBatBaseZeitraum.Sommer
+                                    Data.RemoveWiederfundZeitraum(eBatBaseZeitraum.Winter)
+                                Case eBatBaseZeitraum.Winter
+                                    Data.RemoveWiederfundZeitraum(eBatBaseZeitraum.Sommer)
                             End Select
-                        Case eBatBaseZeitraumModusBeriWF.BeringungOnlyNonBrut
+                        Case eBatBaseZeitraumModusBeriWF.Anderer_Zeitraum
                             Select Case Data.BeringungData.Zeitraum
-                                Case eBatBaseZeitraum.Brutzeit
-                                    Data.RemoveWiederfundZeitraum(eBatBaseZeitraum.Brutzeit)
-                                Case eBatBaseZeitraum.NonBrut
-                                    Data.RemoveWiederfundZeitraum(eBatBaseZeitraum.NonBrut)
+                                Case eBatBaseZeitraum.Sommer
+                                    Data.RemoveWiederfundZeitraum(eBatBaseZeitraum.Sommer)
+                                Case eBatBaseZeitraum.Winter
+                                    Data.RemoveWiederfundZeitraum(eBatBaseZeitraum.Winter)
                             End Select
                     End Select
                 End If
             End If
 
             Select Case oAnalysis
-                Case eAnalysisTypeBatBase.Distance,
-                     eAnalysisTypeBatBase.Entfernung,
-                     eAnalysisTypeBatBase.Richtung
+                Case eAnalysisTypeBatBase.Entfernungsauswertung
 
                     ' Missing values (0) on recoveries are filled in place from the ringing.
                     ' Sex is copied. Age becomes 2 if the ringing year is earlier than the
@@ -302,27 +296,27 @@ Partial Public Class ctlAnalysis
             End Select
 
             Select Case oAnalysis
-                ' Route type follows ringing period, then recovery period: Brutzeit to
-                ' Brutzeit and NonBrut to NonBrut give MigrationRetouren, Brutzeit to NonBrut
-                ' gives Zugorientierung, and NonBrut to Brutzeit gives Wanderung. Any other
+                ' Route type follows ringing period, then recovery period: Sommer to
+                ' Sommer and Winter to Winter give Sonstige, Sommer to Winter
+                ' gives SoWi, and Winter to Sommer gives WiSo. Any other
                 ' combination leaves Zugweg as it was.
-                Case eAnalysisTypeBatBase.Zugweg
+                Case eAnalysisTypeBatBase.Entfernungsauswertung
                     If Data.HasBeringung And Data.HasWiederfunde Then
                         For Each BeoData In Data.WiederfundData
                             Select Case Data.BeringungData.Zeitraum
-                                Case eBatBaseZeitraum.Brutzeit
+                                Case eBatBaseZeitraum.Sommer
                                     Select Case BeoData.Zeitraum
-                                        Case eBatBaseZeitraum.Brutzeit
-                                            BeoData.Zugweg = clsRingnummernDataBeobachtung.eZugweg.MigrationRetouren
-                                        Case eBatBaseZeitraum.NonBrut
-                                            BeoData.Zugweg = clsRingnummernDataBeobachtung.eZugweg.Zugorientierung
+                                        Case eBatBaseZeitraum.Sommer
+                                            BeoData.Zugweg = clsRingnummernDataBeobachtung.eZugweg.Sonstige
+                                        Case eBatBaseZeitraum.Winter
+                                            BeoData.Zugweg = clsRingnummernDataBeobachtung.eZugweg.SoWi
                                     End Select
-                                Case eBatBaseZeitraum.NonBrut
+                                Case eBatBaseZeitraum.Winter
                                     Select Case BeoData.Zeitraum
-                                        Case eBatBaseZeitraum.Brutzeit
-                                            BeoData.Zugweg = clsRingnummernDataBeobachtung.eZugweg.Wanderung
-                                        Case eBatBaseZeitraum.NonBrut
-                                            BeoData.Zugweg = clsRingnummernDataBeobachtung.eZugweg.MigrationRetouren
+                                        Case eBatBaseZeitraum.Sommer
+                                            BeoData.Zugweg = clsRingnummernDataBeobachtung.eZugweg.WiSo
+                                        Case eBatBaseZeitraum.Winter
+                                            BeoData.Zugweg = clsRingnummernDataBeobachtung.eZugweg.Sonstige
                                     End Select
                             End Select
 
@@ -383,23 +377,23 @@ Partial Public Class ctlAnalysis
                                                                     _BatBase_JoinWinter)
 
                 ' Ringing rows are filtered by BatBase_Zeitraum_Beringung, all other rows by
-                ' BatBase_Zeitraum_Wiederfund. A filter set to Brutzeit only drops NonBrut
+                ' BatBase_Zeitraum_Wiederfund. A filter set to Sommer only drops Winter
                 ' rows and the reverse, so rows in any other period always pass, as does every
                 ' row when the setting is neither value.
                 Select Case FundTyp
                     Case eFundTyp.Beringung
                         Select Case BatBase_Zeitraum_Beringung
-                            Case eBatBaseZeitraum.Brutzeit
-                                If BatBaseZeitraum.BatBaseZeitraum = eBatBaseZeitraum.NonBrut Then Continue For
-                            Case eBatBaseZeitraum.NonBrut
-                                If BatBaseZeitraum.BatBaseZeitraum = eBatBaseZeitraum.Brutzeit Then Continue For
+                            Case eBatBaseZeitraum.Sommer
+                                If BatBaseZeitraum.BatBaseZeitraum = eBatBaseZeitraum.Winter Then Continue For
+                            Case eBatBaseZeitraum.Winter
+                                If BatBaseZeitraum.BatBaseZeitraum = eBatBaseZeitraum.Sommer Then Continue For
                         End Select
                     Case Else
                         Select Case BatBase_Zeitraum_Wiederfund
-                            Case eBatBaseZeitraum.Brutzeit
-                                If BatBaseZeitraum.BatBaseZeitraum = eBatBaseZeitraum.NonBrut Then Continue For
-                            Case eBatBaseZeitraum.NonBrut
-                                If BatBaseZeitraum.BatBaseZeitraum = eBatBaseZeitraum.Brutzeit Then Continue For
+                            Case eBatBaseZeitraum.Sommer
+                                If BatBaseZeitraum.BatBaseZeitraum = eBatBaseZeitraum.Winter Then Continue For
+                            Case eBatBaseZeitraum.Winter
+                                If BatBaseZeitraum.BatBaseZeitraum = eBatBaseZeitraum.Sommer Then Continue For
                         End Select
                 End Select
 

@@ -23,7 +23,7 @@ Partial Public Class ctlAnalysis
 
         Dim IDBeobachter As String = ""
         Dim BL As eBundeslaender
-        Dim RN As clsRingnummernData
+        Dim RN As Interfaces.clsRingnummernData
         Dim AddTable As New clsAnalysisMemoryTable(_App)
         Dim Key As String = ""
         Dim MinJahr As Integer = 0
@@ -47,24 +47,24 @@ Partial Public Class ctlAnalysis
         AddTable.AddColumn("Jahr", Type.GetType("System.Int32"))
         ' Intermediate columns exist only for these six states. The result loop reads them for
         ' every state in BatBase_Bundeslaender, using the same BL & suffix names written below.
-        AddTable.AddColumn(eBundeslaender.BW & "_Beringungen_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.BW & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.BW & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
-        AddTable.AddColumn(eBundeslaender.BY & "_Beringungen_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.BY & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.BY & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
-        AddTable.AddColumn(eBundeslaender.HE & "_Beringungen_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.HE & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.HE & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
-        AddTable.AddColumn(eBundeslaender.RP & "_Beringungen_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.RP & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.RP & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
-        AddTable.AddColumn(eBundeslaender.SN & "_Beringungen_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.SN & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.SN & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
-        AddTable.AddColumn(eBundeslaender.SH & "_Beringungen_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.SH & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
-        AddTable.AddColumn(eBundeslaender.SH & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
+        AddTable.AddColumn(eBundeslaender.Baden_Wuerttemberg & "_Beringungen_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Baden_Wuerttemberg & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Baden_Wuerttemberg & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
+        AddTable.AddColumn(eBundeslaender.Bayern & "_Beringungen_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Bayern & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Bayern & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
+        AddTable.AddColumn(eBundeslaender.Hessen & "_Beringungen_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Hessen & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Hessen & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
+        AddTable.AddColumn(eBundeslaender.Rheinland_Pfalz & "_Beringungen_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Rheinland_Pfalz & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Rheinland_Pfalz & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
+        AddTable.AddColumn(eBundeslaender.Sachsen & "_Beringungen_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Sachsen & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Sachsen & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
+        AddTable.AddColumn(eBundeslaender.Schleswig_Holstein & "_Beringungen_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Schleswig_Holstein & "_Wiederfunde_Ringnummern", Type.GetType("System.String"))
+        AddTable.AddColumn(eBundeslaender.Schleswig_Holstein & "_Wiederfunde_Anzahl", Type.GetType("System.Int32"))
         For i As Integer = 0 To _Ringnummer_Sorted.Count - 1
             If _Progress IsNot Nothing Then _Progress.PerformStep()
             ' Cancel is checked once per ring number. The progress window is closed and the state
@@ -98,7 +98,7 @@ Partial Public Class ctlAnalysis
                 If MaxJahr = 0 Or RN.BeringungData.Jahr > MaxJahr Then MaxJahr = RN.BeringungData.Jahr
             End If
             If RN.HasWiederfunde Then
-                For Each Wiederfund As clsRingnummernDataBeobachtung In RN.WiederfundData
+                For Each Wiederfund As Interfaces.clsRingnummernDataBeobachtung In RN.WiederfundData
                     Found = False
                     If Wiederfund.X <> 0 Or Wiederfund.Y <> 0 Then BL = SpatialData.GetBundesland(Wiederfund.X, Wiederfund.Y) Else BL = Nothing
                     If BatBase_Bundeslaender.Contains(BL) Then Found = True
@@ -179,7 +179,7 @@ Partial Public Class ctlAnalysis
     ''' </summary>
     Private Function Analysis_BatBase_Result_Beringungen_Alter_Geschlecht() As Boolean
         Dim IDBeobachter As String = ""
-        Dim RN As clsRingnummernData
+        Dim RN As Interfaces.clsRingnummernData
         Dim AddTable As New clsAnalysisMemoryTable(_App)
         Dim IDAddKeyPrevious As String = ""
         Dim MinJahr As Integer = 0
@@ -287,12 +287,12 @@ Partial Public Class ctlAnalysis
                 DataRowAdded.Item("Beringer") = Beobachter
             Else
                 Beobachter = DataRow.Item("GUID_Beobachter")
-                Beobachter = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.meBeobachter, Beobachter, eSprache.Wissenschaftlich)
+                Beobachter = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Beobachter, eSprache.German)
                 DataRowAdded.Item("Beringer") = Beobachter
             End If
             ' ID_Art is stored as text and must be numeric for the species lookup.
             DataInt = CInt(DataRow.Item("ID_Art"))
-            Beobachter = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.meArt, DataInt, eSprache.Wissenschaftlich)
+            Beobachter = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BatBaseKuerzel, DataInt, eSprache.German)
             DataRowAdded.Item("Art") = Beobachter
             DataRowAdded.Item("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(Beobachter).Art_Wissenschaftlich_Autor
             DataRowAdded.Item("Art Deutsch") = GetArtDataFromBatBaseKuerzel(Beobachter).Art_Deutsch

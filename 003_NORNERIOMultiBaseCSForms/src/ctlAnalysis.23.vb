@@ -24,7 +24,7 @@ Partial Public Class ctlAnalysis
     ''' </summary>
     Private Function Analysis_BatBase_Result_Wiederfunde_Alter_Geschlecht(UseForIndiviuals As Boolean) As Boolean
         Dim RingNr As String = ""
-        Dim RingnummerData As clsRingnummernData
+        Dim RingnummerData As Interfaces.clsRingnummernData
         Dim SortedData As New clsAnalysisMemoryTable(_App)
         Dim SortKey As String = ""
 
@@ -74,7 +74,7 @@ Partial Public Class ctlAnalysis
 
             RingNr = CType(_Ringnummer_Sorted.Keys(i), String)
 
-            RingnummerData = CType(_Ringnummer_Data(RingNr), clsRingnummernData)
+            RingnummerData = CType(_Ringnummer_Data(RingNr), Interfaces.clsRingnummernData)
 
             If RingnummerData Is Nothing Then Continue For
             If RingnummerData.HasWiederfunde = False Then Continue For
@@ -166,14 +166,14 @@ Partial Public Class ctlAnalysis
                 ResultRow("Beringer") = Ansprechberinger
             Else
                 Ansprechberinger = SortedLine("GUID_Beobachter")
-                Ansprechberinger = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Ansprechberinger, clsEnums.eSprache.Deutsch)
+                Ansprechberinger = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Ansprechberinger, clsEnums.eSprache.German)
                 ResultRow("Beringer") = Ansprechberinger
             End If
 
             ' Ansprechberinger is reused as a scratch string from here on; it holds the species
             ' abbreviation, then age/sex and counts, not a ringer.
             ID_Art = SortedLine("ID_Art")
-            Ansprechberinger = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.AkZentrale_Arten, ID_Art, clsEnums.eSprache.Deutsch)
+            Ansprechberinger = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BatBaseKuerzel, ID_Art, clsEnums.eSprache.German)
             ResultRow("Art") = Ansprechberinger
             ResultRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(Ansprechberinger).Art_Wissenschaftlich_Autor
             ResultRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(Ansprechberinger).Art_Deutsch
@@ -256,7 +256,7 @@ Partial Public Class ctlAnalysis
     ''' </summary>
     Private Function Analysis_BatBase_Result_Beringungen_SoWi() As Boolean
         Dim RingNr As String = ""
-        Dim RingnummerData As clsRingnummernData
+        Dim RingnummerData As Interfaces.clsRingnummernData
         Dim SortedData As New clsAnalysisMemoryTable(_App)
         Dim SortKey As String = ""
 
@@ -304,7 +304,7 @@ Partial Public Class ctlAnalysis
 
             RingNr = CType(_Ringnummer_Sorted.Keys(i), String)
 
-            RingnummerData = CType(_Ringnummer_Data(RingNr), clsRingnummernData)
+            RingnummerData = CType(_Ringnummer_Data(RingNr), Interfaces.clsRingnummernData)
 
             If RingnummerData Is Nothing Then Continue For
             If RingnummerData.HasBeringung = False Then Continue For
@@ -387,12 +387,12 @@ Partial Public Class ctlAnalysis
                 ResultRow("Beringer") = Ansprechberinger
             Else
                 Ansprechberinger = SortedLine("GUID_Beobachter")
-                Ansprechberinger = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Ansprechberinger, clsEnums.eSprache.Deutsch)
+                Ansprechberinger = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Ansprechberinger, clsEnums.eSprache.German)
                 ResultRow("Beringer") = Ansprechberinger
             End If
 
             ID_Art = SortedLine("ID_Art")
-            Ansprechberinger = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.AkZentrale_Arten, ID_Art, clsEnums.eSprache.Deutsch)
+            Ansprechberinger = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BatBaseKuerzel, ID_Art, clsEnums.eSprache.German)
             ResultRow("Art") = Ansprechberinger
             ResultRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(Ansprechberinger).Art_Wissenschaftlich_Autor
             ResultRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(Ansprechberinger).Art_Deutsch
@@ -453,7 +453,7 @@ Partial Public Class ctlAnalysis
     ''' </summary>
     Private Function Analysis_BatBase_Result_Entfernungsauswertung() As Boolean
         Dim RingNr As String = ""
-        Dim RingnummerData As clsRingnummernData
+        Dim RingnummerData As Interfaces.clsRingnummernData
         Dim SortedData As New clsAnalysisMemoryTable(_App)
         Dim SortKey As String = ""
 
@@ -473,8 +473,8 @@ Partial Public Class ctlAnalysis
         Dim iZug As Integer
         ' DirectCast to Integer() only succeeds while both enums keep Integer as their underlying
         ' type; with any other base type this cast fails at run time.
-        Dim Entfernungsgruppen As Integer() = DirectCast([Enum].GetValues(GetType(clsRingnummernDataBeobachtung.eEntfernungsgruppe)), Integer())
-        Dim Zugwege As Integer() = DirectCast([Enum].GetValues(GetType(clsRingnummernDataBeobachtung.eZugweg)), Integer())
+        Dim Entfernungsgruppen As Integer() = DirectCast([Enum].GetValues(GetType(Interfaces.clsRingnummernDataBeobachtung.eEntfernungsgruppe)), Integer())
+        Dim Zugwege As Integer() = DirectCast([Enum].GetValues(GetType(Interfaces.clsRingnummernDataBeobachtung.eZugweg)), Integer())
 
         If _Progress IsNot Nothing Then
             With _Progress
@@ -509,7 +509,7 @@ Partial Public Class ctlAnalysis
 
             RingNr = CType(_Ringnummer_Sorted.Keys(i), String)
 
-            RingnummerData = CType(_Ringnummer_Data(RingNr), clsRingnummernData)
+            RingnummerData = CType(_Ringnummer_Data(RingNr), Interfaces.clsRingnummernData)
 
             If RingnummerData Is Nothing Then Continue For
             If RingnummerData.HasWiederfunde = False Then Continue For
@@ -517,9 +517,9 @@ Partial Public Class ctlAnalysis
             For Each objData In RingnummerData.WiederfundData
                 ' Only recoveries with a distance group count here; no year range and no observer
                 ' check applies in this analysis.
-                If objData.Entfernungsgruppe = clsRingnummernDataBeobachtung.eEntfernungsgruppe.None Then Continue For
+                If objData.Entfernungsgruppe = Interfaces.clsRingnummernDataBeobachtung.eEntfernungsgruppe.Entfernung_0 Then Continue For
 
-                ID_Art = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.AkZentrale_Arten, objData.ID_Art, clsEnums.eSprache.Deutsch)
+                ID_Art = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BatBaseKuerzel, objData.ID_Art, clsEnums.eSprache.German)
                 ' The key uses the species abbreviation looked up from ID_Art, not the numeric ID,
                 ' and the enum values as integers, e.g. abbreviation_2_1.
                 SortKey = ID_Art & "_" & CInt(objData.Entfernungsgruppe) & "_" & CInt(objData.Zugweg)

@@ -15,7 +15,7 @@ Partial Public Class ctlAnalysis
     Private Function Analysis_BatBase_Result_Wiederfunde_SoWi(ByVal UseForIndiviuals As Boolean) As Boolean
         '------------------------------------------------
         Dim vKey As String = ""
-        Dim vRingnummernData As clsRingnummernData
+        Dim vRingnummernData As Interfaces.clsRingnummernData
         Dim vAnalyseTable As New clsAnalysisMemoryTable(Me._App)
         Dim vIndivKey As String = ""
         Dim vBeringer As String
@@ -219,7 +219,7 @@ Partial Public Class ctlAnalysis
                 vDataRow("Beringer") = vBeringer
             Else
                 vBeringer = CStr(DR("GUID_Beobachter"))
-                vBeringer = Me._App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, vBeringer, clsEnums.eSprache.Abk_Wiss)
+                vBeringer = Me._App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, vBeringer, clsEnums.eSprache.German)
                 vDataRow("Beringer") = vBeringer
             End If
 
@@ -228,7 +228,7 @@ Partial Public Class ctlAnalysis
             intVal = CInt(DR("ID_Art"))
             ' vBeringer now holds the species abbreviation, which is also used to look up the
             ' scientific and German names.
-            vBeringer = Me._App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Art, CStr(intVal), clsEnums.eSprache.Abk_Wiss)
+            vBeringer = Me._App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(intVal), clsEnums.eSprache.German)
             vDataRow("Art") = vBeringer
             vDataRow("Art Wissenschaftlich") = Me.GetArtDataFromBatBaseKuerzel(vBeringer).Art_Wissenschaftlich_Autor
             vDataRow("Art Deutsch") = Me.GetArtDataFromBatBaseKuerzel(vBeringer).Art_Deutsch
@@ -316,7 +316,7 @@ Partial Public Class ctlAnalysis
     Private Function Analysis_BatBase_Result_Wiederfunde_Zeitraeume(ByVal UseForIndiviuals As Boolean) As Boolean
         '------------------------------------------------
         Dim vKey As String = ""
-        Dim vRingnummernData As clsRingnummernData
+        Dim vRingnummernData As Interfaces.clsRingnummernData
         Dim vAnalyseTable As New clsAnalysisMemoryTable(Me._App)
         Dim vIndivKey As String = ""
         Dim vTable2 As SortedList(Of String, String) = New SortedList(Of String, String)
@@ -395,7 +395,7 @@ Partial Public Class ctlAnalysis
                     Else
                         '------------------------------------------------
                         '-- Art
-                        vStringValue = Me._App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Art, CStr(vWiederfundData.ID_Art), clsEnums.eSprache.Abk_Wiss)
+                        vStringValue = Me._App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(vWiederfundData.ID_Art), clsEnums.eSprache.German)
                         ' A species abbreviation becomes a column the first time it is seen.
                         ' vTable2 keeps the abbreviations sorted, which sets the column order of
                         ' the result table.
@@ -540,7 +540,7 @@ Partial Public Class ctlAnalysis
     Private Function Analysis_BatBase_Result_Beringungen_Zeitraeume() As Boolean
         '------------------------------------------------
         Dim vKey As String = ""
-        Dim vRingnummernData As clsRingnummernData
+        Dim vRingnummernData As Interfaces.clsRingnummernData
         Dim vAnalyseTable As New clsAnalysisMemoryTable(Me._App)
         Dim vIndivKey As String = ""
         Dim vTable2 As SortedList(Of String, String) = New SortedList(Of String, String)
@@ -614,7 +614,7 @@ Partial Public Class ctlAnalysis
 
             '------------------------------------------------
             '-- Art
-            vStringValue = Me._App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Art, CStr(vRingnummernData.BeringungData.ID_Art), clsEnums.eSprache.Abk_Wiss)
+            vStringValue = Me._App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(vRingnummernData.BeringungData.ID_Art), clsEnums.eSprache.German)
             If Not vTable2.ContainsKey(vStringValue) Then
                 ' Cells always collect ring numbers as text here, and counts come from
                 ' GetCountFromString. There is no separate counts mode.

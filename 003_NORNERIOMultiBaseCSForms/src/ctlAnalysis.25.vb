@@ -2,7 +2,6 @@ Imports clsEnums = NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.Standard.Components.Forms
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.MultiBaseCS.BaseClasses
-Imports NORNERIO.MultiBaseCS.Interfaces
 Imports System.Data.OleDb
 Imports NORNERIO.Standard.BaseClasses
 Imports Syncfusion.Grouping
@@ -24,7 +23,7 @@ Partial Public Class ctlAnalysis
     ''' </summary>
     Private Function Analysis_BatBase_Result_Beringungen_Jahr() As Boolean
         Dim Ringnummer As String = ""
-        Dim RingnummerData As clsRingnummernData
+        Dim RingnummerData As Interfaces.clsRingnummernData
         Dim ResultTable As New clsAnalysisMemoryTable(_App)
         Dim Key As String = ""
         Dim StartJahr As Integer = 0
@@ -67,7 +66,7 @@ Partial Public Class ctlAnalysis
                 Return False
             End If
             Ringnummer = CStr(_Ringnummer_Sorted.Keys(Ckey))
-            RingnummerData = CType(_Ringnummer_Data.Item(Ringnummer), clsRingnummernData)
+            RingnummerData = CType(_Ringnummer_Data.Item(Ringnummer), Interfaces.clsRingnummernData)
             If RingnummerData Is Nothing Then Continue For
             If RingnummerData.HasBeringung = False Then Continue For
             If RingnummerData.BeringungData.GUID_Beobachter.Trim = "" Then Continue For
@@ -148,14 +147,14 @@ Partial Public Class ctlAnalysis
                 ResultBatBaseRow("Beringer") = TmpString
             Else
                 TmpString = CStr(RowResult("GUID_Beobachter"))
-                TmpString = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, TmpString, clsEnums.eSprache.International)
+                TmpString = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, TmpString, clsEnums.eSprache.German)
                 ResultBatBaseRow("Beringer") = TmpString
             End If
 
             TmpArt = CInt(RowResult("ID_Art"))
             ' The species ID is first resolved to text, and that text is the key for the
             ' scientific and German names.
-            TmpString = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Art, CStr(TmpArt), clsEnums.eSprache.International)
+            TmpString = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(TmpArt), clsEnums.eSprache.German)
             ResultBatBaseRow("Art") = TmpString
             ResultBatBaseRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(TmpString).Art_Wissenschaftlich_Autor
             ResultBatBaseRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(TmpString).Art_Deutsch
@@ -203,8 +202,8 @@ Partial Public Class ctlAnalysis
     ''' </summary>
     Private Function Analysis_BatBase_Result_Wiederfunde_Jahr() As Boolean
         Dim Ringnummer As String = ""
-        Dim RingnummerData As clsRingnummernData
-        Dim Wiederfang As clsRingnummernDataBeobachtung
+        Dim RingnummerData As Interfaces.clsRingnummernData
+        Dim Wiederfang As Interfaces.clsRingnummernDataBeobachtung
         Dim ResultTable As New clsAnalysisMemoryTable(_App)
         Dim Key As String = ""
         Dim StartJahr As Integer = 0
@@ -244,7 +243,7 @@ Partial Public Class ctlAnalysis
                 Return False
             End If
             Ringnummer = CStr(_Ringnummer_Sorted.Keys(Ckey))
-            RingnummerData = CType(_Ringnummer_Data.Item(Ringnummer), clsRingnummernData)
+            RingnummerData = CType(_Ringnummer_Data.Item(Ringnummer), Interfaces.clsRingnummernData)
             If RingnummerData Is Nothing Then Continue For
             If RingnummerData.HasWiederfunde = False Then Continue For
 
@@ -315,12 +314,12 @@ Partial Public Class ctlAnalysis
                 ResultBatBaseRow("Beringer") = TmpString
             Else
                 TmpString = CStr(RowResult("GUID_Beobachter"))
-                TmpString = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, TmpString, clsEnums.eSprache.International)
+                TmpString = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, TmpString, clsEnums.eSprache.German)
                 ResultBatBaseRow("Beringer") = TmpString
             End If
 
             TmpArt = CInt(RowResult("ID_Art"))
-            TmpString = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Art, CStr(TmpArt), clsEnums.eSprache.International)
+            TmpString = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(TmpArt), clsEnums.eSprache.German)
             ResultBatBaseRow("Art") = TmpString
             ResultBatBaseRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(TmpString).Art_Wissenschaftlich_Autor
             ResultBatBaseRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(TmpString).Art_Deutsch

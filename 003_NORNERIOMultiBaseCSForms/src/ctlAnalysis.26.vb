@@ -6,7 +6,7 @@ Partial Public Class ctlAnalysis
     Private Function Analysis_BatBase_Result_Wiederfunde_Art() As Boolean
 
         Dim Ringnummer As String = ""
-        Dim Tierdata As BaseClasses.clsRingnummernData
+        Dim Tierdata As Interfaces.clsRingnummernData
         Dim Data As New BaseClasses.clsAnalysisMemoryTable(_App)
         Dim oData As DataTable
         Dim oRow As DataRow
@@ -54,7 +54,7 @@ Partial Public Class ctlAnalysis
             ' Keys come from the sorted list, so rows are produced in ring-number order, while the
             ' record itself is looked up in the hashtable.
             Ringnummer = CType(_Ringnummer_Sorted.Keys(i), String)
-            Tierdata = CType(_Ringnummer_Data.Item(Ringnummer), BaseClasses.clsRingnummernData)
+            Tierdata = CType(_Ringnummer_Data.Item(Ringnummer), Interfaces.clsRingnummernData)
 
             If Tierdata Is Nothing Then Continue For 'does not need to be happening, only if working points have been deleted without updating the DB
             ' An animal without a ringing, or with a ringing that has no observer (next line), is
@@ -83,7 +83,7 @@ Partial Public Class ctlAnalysis
 
             If Tierdata.HasWiederfunde Then
 
-                For Each Beobachtung As BaseClasses.clsRingnummernDataBeobachtung In Tierdata.WiederfundData
+                For Each Beobachtung As Interfaces.clsRingnummernDataBeobachtung In Tierdata.WiederfundData
 
                     If Beobachtung.GUID_Beobachter.Trim = "" Then
                         'does not need to be happening, only if working points have been deleted without updating the DB
@@ -187,7 +187,7 @@ Partial Public Class ctlAnalysis
                 oRow("Beringer") = KeyString
             Else
                 KeyString = CStr(r("GUID_Beobachter"))
-                KeyString = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Beobachter, KeyString, BaseClasses.clsEnums.eSprache.Deutsch)
+                KeyString = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Beobachter, KeyString, BaseClasses.clsEnums.eSprache.German)
                 oRow("Beringer") = KeyString
             End If
 
@@ -195,7 +195,7 @@ Partial Public Class ctlAnalysis
             ' KeyString now holds the species code from memory data, and
             ' GetArtDataFromBatBaseKuerzel maps it back to an ID. An unknown code yields an empty
             ' clsArtData instead of an error.
-            KeyString = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Art, CStr(ID_Art), BaseClasses.clsEnums.eSprache.Deutsch)
+            KeyString = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(ID_Art), BaseClasses.clsEnums.eSprache.German)
             oRow("Art") = KeyString
             oRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(KeyString).Art_Wissenschaftlich_Autor
             oRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(KeyString).Art_Deutsch
@@ -324,8 +324,8 @@ Partial Public Class ctlAnalysis
     Private Function Analysis_BatBase_Result_Habides_Details(IsForShapeFile As Boolean) As Boolean
 
         Dim Ringnummer As String = ""
-        Dim Tierdata As BaseClasses.clsRingnummernData
-        Dim Beringungsdata As BaseClasses.clsRingnummernDataBeobachtung
+        Dim Tierdata As Interfaces.clsRingnummernData
+        Dim Beringungsdata As Interfaces.clsRingnummernDataBeobachtung
 
         Dim Data As DataTable
         Dim oRow As DataRow
@@ -373,7 +373,7 @@ Partial Public Class ctlAnalysis
             End If
 
             Ringnummer = CType(_Ringnummer_Sorted.Keys(i), String)
-            Tierdata = CType(_Ringnummer_Data.Item(Ringnummer), BaseClasses.clsRingnummernData)
+            Tierdata = CType(_Ringnummer_Data.Item(Ringnummer), Interfaces.clsRingnummernData)
 
             ' Unlike the per-ringer analysis, an animal without a ringing still has its recaptures
             ' listed.
@@ -407,9 +407,9 @@ Partial Public Class ctlAnalysis
                     oRow("Beri/WF") = "Beri"
                     oRow("Jahr") = Tierdata.BeringungData.Jahr
                     oRow("Ringnummer") = Ringnummer
-                    oRow("Art") = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Art, CStr(Tierdata.BeringungData.ID_Art), BaseClasses.clsEnums.eSprache.Deutsch)
-                    oRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(_App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Art, CStr(Tierdata.BeringungData.ID_Art), BaseClasses.clsEnums.eSprache.Deutsch)).Art_Wissenschaftlich_Autor
-                    oRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(_App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Art, CStr(Tierdata.BeringungData.ID_Art), BaseClasses.clsEnums.eSprache.Deutsch)).Art_Deutsch
+                    oRow("Art") = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(Tierdata.BeringungData.ID_Art), BaseClasses.clsEnums.eSprache.German)
+                    oRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(_App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(Tierdata.BeringungData.ID_Art), BaseClasses.clsEnums.eSprache.German)).Art_Wissenschaftlich_Autor
+                    oRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(_App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(Tierdata.BeringungData.ID_Art), BaseClasses.clsEnums.eSprache.German)).Art_Deutsch
                     oRow("Region") = Region
                     Data.Rows.Add(oRow)
                 End If
@@ -441,9 +441,9 @@ Partial Public Class ctlAnalysis
                         oRow("Beri/WF") = "WF"
                         oRow("Jahr") = Beringungsdata.Jahr
                         oRow("Ringnummer") = Ringnummer
-                        oRow("Art") = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Art, CStr(Beringungsdata.ID_Art), BaseClasses.clsEnums.eSprache.Deutsch)
-                        oRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(_App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Art, CStr(Beringungsdata.ID_Art), BaseClasses.clsEnums.eSprache.Deutsch)).Art_Wissenschaftlich_Autor
-                        oRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(_App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Art, CStr(Beringungsdata.ID_Art), BaseClasses.clsEnums.eSprache.Deutsch)).Art_Deutsch
+                        oRow("Art") = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(Beringungsdata.ID_Art), BaseClasses.clsEnums.eSprache.German)
+                        oRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(_App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(Beringungsdata.ID_Art), BaseClasses.clsEnums.eSprache.German)).Art_Wissenschaftlich_Autor
+                        oRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(_App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.BatBaseKuerzel, CStr(Beringungsdata.ID_Art), BaseClasses.clsEnums.eSprache.German)).Art_Deutsch
                         oRow("Region") = Region
                         Data.Rows.Add(oRow)
                     End If
@@ -468,7 +468,7 @@ Partial Public Class ctlAnalysis
     ''' </summary>
     Private Function GetArtDataFromBatBaseKuerzel(BatBaseKuerzel As String) As BaseClasses.clsArtData
 
-        Dim ID As Integer = _App.NetObjects.MemoryData.GetID(BaseClasses.clsMemoryData.eMemoryDataType.Art, BatBaseKuerzel)
+        Dim ID As Integer = _App.NetObjects.MemoryData.GetID(BaseClasses.clsMemoryData.eMemoryDataType.BatBaseKuerzel, BatBaseKuerzel)
 
         If ID = 0 Then
             Return New BaseClasses.clsArtData

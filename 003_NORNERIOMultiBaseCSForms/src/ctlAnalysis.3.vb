@@ -276,36 +276,35 @@ Partial Public Class ctlAnalysis
     ''' Shows the BatBase wizard and, only on OK, copies all of its choices into this control.
     ''' Cancelling keeps the earlier choices.
     ''' </summary>
-    ' set aside: 001 frmAssiAnalysisBatBase is not in the build
-'    Public Function ShowAssistent_BatBase() As clsEnums.eAnalysisTypeBatBase
-'        Dim assistent As New Assistents.frmAssiAnalysisBatBase(_App)
+    Public Function ShowAssistent_BatBase() As clsEnums.eAnalysisTypeBatBase
+        Dim assistent As New Assistents.DevEx.frmAssiAnalysisBatBase(_App)
 
-'        With assistent
-'            If .ShowDialog = Windows.Forms.DialogResult.OK Then
-'                Me._DataSourceMode = .DataSourceModus
-'                Me._BatBase_UseAllDataFromRingnummer = .UseAllDataFromRingnummer
-'                Me._BatBase_JoinWinter = .JoinWinter
-'                Me._BatBase_ResultPercent = .ResultPercent
-'                Me._BatBase_UseAnsprechberinger = .UseAnsprechberinger
-'                Me._BatBase_Zeitraum_Artensteckbrief = .UseArtensteckbrief
-'                Me._BatBase_Zeitraum_Beringung = .Zeitraum_Beringung
-'                Me._BatBase_Zeitraum_Wiederfund = .Zeitraum_Wiederfund
-'                Me._BatBase_Zeitraum_ModusBeriWF = .Zeitraum_ModusBeriWF
-'                Me._BatBase_Zeitraum_Winter_Ende = .WinterEnde
-'                Me._BatBase_Zeitraum_Winter_Start = .WinterStart
-'                Me._BatBase_Zeitraeume = .Zeitraeume
-'                Me._BatBase_Bundeslaender = .Bundeslaender
-'                Me._BatBase_StartJahr = .StartJahr
-'                Me._BatBase_EndJahr = .EndJahr
-'                Me._BatBase_ShapeField = .ShapeField
-'                Me._BatBase_ShapeFile = .ShapeFile
+        With assistent
+            If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                Me._DataSourceMode = .DataSourceModus
+                Me._BatBase_UseAllDataFromRingnummer = .UseAllDataFromRingnummer
+                Me._BatBase_JoinWinter = .JoinWinter
+                Me._BatBase_ResultPercent = .ResultPercent
+                Me._BatBase_UseAnsprechberinger = .UseAnsprechberinger
+                Me._BatBase_Zeitraum_Artensteckbrief = .UseArtensteckbrief
+                Me._BatBase_Zeitraum_Beringung = .Zeitraum_Beringung
+                Me._BatBase_Zeitraum_Wiederfund = .Zeitraum_Wiederfund
+                Me._BatBase_Zeitraum_ModusBeriWF = .Zeitraum_ModusBeriWF
+                Me._BatBase_Zeitraum_Winter_Ende = .WinterEnde
+                Me._BatBase_Zeitraum_Winter_Start = .WinterStart
+                Me._BatBase_Zeitraeume = .Zeitraeume
+                Me._BatBase_Bundeslaender = .Bundeslaender
+                Me._BatBase_StartJahr = .StartJahr
+                Me._BatBase_EndJahr = .EndJahr
+                Me._BatBase_ShapeField = .ShapeField
+                Me._BatBase_ShapeFile = .ShapeFile
 
-'                Return .AnalysisType
-'            End If
-'        End With
+                Return .AnalysisType
+            End If
+        End With
 
-'        ' Nothing converts to the enum's zero value, which is what callers get on cancel.
-'        Return Nothing
-'    End Function
+        ' Nothing converts to the enum's zero value, which is what callers get on cancel.
+        Return Nothing
+    End Function
 
 End Class

@@ -54,20 +54,19 @@ Partial Public Class ctlAnalysis
           Return False
         End With
 
-      ' set aside: 001 frmAssiAnalysisSPA is not in the build
-'      Case eAnalysisType.SPAAuswertung
-'        Dim FrmSPA As New frmAssiAnalysisSPA(_App)
-'        With FrmSPA
-'          If .ShowDialog() = DialogResult.OK Then
-'            _SPAIDsArten = .IDsArten
-'            _GUIDs = .GUIDsOrte
-'            _SPAAuswertung_Modus = .Auswertung_Modus
-'            _SPAGUID_Herkunft = .GUID_Herkunft
-'            Return True
-'          End If
-'          Return False
-'        End With
-'
+      Case eAnalysisType.SPABrutbestandszahlen
+        Dim FrmSPA As New frmAssiAnalysisSPA(_App)
+        With FrmSPA
+          If .ShowDialog() = DialogResult.OK Then
+            _SPAIDsArten = .IDsArten
+            _GUIDs = .GUIDsOrte
+            _SPAAuswertung_Modus = .Auswertung_Modus
+            _SPAGUID_Herkunft = .GUID_Herkunft
+            Return True
+          End If
+          Return False
+        End With
+
       ' set aside: no eAnalysisType.Beobachterliste in this version
 '      Case eAnalysisType.Beobachterliste
 '        Dim Frm As New frmAssiAnalysis(_App)
@@ -227,22 +226,21 @@ Partial Public Class ctlAnalysis
           If .ShowDialog() = DialogResult.OK Then
             _DataSourceMode = .DataSourceModus
             _JoinSynonyme = .JoinSynonymeGroupList
-            ' set aside: clsGroupList (002 clsGroupList.vb) is not in the build
-'            _GroupListFields.Artengruppe = .ShowArtengruppe
-'            _GroupListFields.Autor = .ShowAutor
-'            _GroupListFields.Family = .ShowFamily
-'            _GroupListFields.SystemCode = .ShowSystemCode
-'            _GroupListFields.Beobachter = .ShowBeobachter
-'            _GroupListFields.Herkunft = .ShowHerkunft
-'            _GroupListFields.LetzterFund = .ShowLetzterFund
-'            _GroupListFields.Nachweisjahre = .ShowNachweisjahre
-'            _GroupListFields.Nachweisdaten = .ShowNachweisdaten
-'            _GroupListFields.Reproduktion = .ShowReproduktion
-'            _GroupListFields.Quartiertyp = .ShowQuartiertyp
-'            _GroupListFields.Schutzstatus = .ShowSchutzstatus
-'            _GroupListFields.SysCode = .ShowSysCode
-'            _GroupListFields.Euring = .ShowEuring
-'            _GroupListFields.Pullus = .ShowPullus
+            _GroupListFields.Artengruppe = .ShowArtengruppe
+            _GroupListFields.Autor = .ShowAutor
+            _GroupListFields.Family = .ShowFamily
+            _GroupListFields.SystemCode = .ShowSystemCode
+            _GroupListFields.Beobachter = .ShowBeobachter
+            _GroupListFields.Herkunft = .ShowHerkunft
+            _GroupListFields.LetzterFund = .ShowLetzterFund
+            _GroupListFields.Nachweisjahre = .ShowNachweisjahre
+            _GroupListFields.Nachweisdaten = .ShowNachweisdaten
+            _GroupListFields.Reproduktion = .ShowReproduktion
+            _GroupListFields.Quartiertyp = .ShowQuartiertyp
+            _GroupListFields.Schutzstatus = .ShowSchutzstatus
+            _GroupListFields.SysCode = .ShowSysCode
+            _GroupListFields.Euring = .ShowEuring
+            _GroupListFields.Pullus = .ShowPullus
             Return True
           End If
           Return False
@@ -443,21 +441,19 @@ Partial Public Class ctlAnalysis
   ''' </summary>
   Public Sub CheckData_ShowReport(ByVal IsShowDetails As Boolean)
     Dim PDF As Syncfusion.Pdf.PdfDocument
-    ' set aside: 005 clsCheck_DataPDF is not in the build
-'    Dim mCheck As NORNERIO.MultiBaseCS.Interfaces.clsCheck_DataPDF
+    Dim mCheck As NORNERIO.MultiBaseCS.Interfaces.clsCheck_DataPDF
     Dim Frm As Standard.Components.Forms.DevEx.frmShowPDF
 
     Cursor.Current = Cursors.WaitCursor
-    ' set aside: 005 clsCheck_DataPDF is not in the build
-'    mCheck = New clsCheck_DataPDF(Me.Application)
-'    With mCheck
-'      .CheckData = Me.CheckData
-'      .ErrorsTable = Me.ErrorsTable
-'      .ErrorsTableJoined = Me.ErrorsTableJoined
-'      .IsShowJoinedData = Me.IsShowJoinedData
-'      .IsShowDetails = IsShowDetails
-'      PDF = .GetPDFDocument
-'    End With
+    mCheck = New clsCheck_DataPDF(Me.Application)
+    With mCheck
+      .CheckData = Me.CheckData
+      .ErrorsTable = Me.ErrorsTable
+      .ErrorsTableJoined = Me.ErrorsTableJoined
+      .IsShowJoinedData = Me.IsShowJoinedData
+      .IsShowDetails = IsShowDetails
+      PDF = .GetPDFDocument
+    End With
     ' The wait cursor is reset on this exit path as well.
     If PDF Is Nothing Then
       Cursor.Current = Cursors.Default

@@ -378,7 +378,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.Biberbestandserfassung
 
-                ' set aside: ctlAnalysis_Biber_Biberbestandserfassung (needs AddProzent of ctlAnalysis.26) is not in the build: Ergebnis = Analysis_Biberbestandserfassung()
+                Ergebnis = Analysis_Biberbestandserfassung()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -487,7 +487,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.GruppierteArtenliste
 
-                ' set aside: ctlAnalysis.15 (002 clsGroupList/clsRangeList) is not in the build: Ergebnis = Analysis_GruppierteArtenliste()
+                Ergebnis = Analysis_GruppierteArtenliste()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -503,7 +503,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.RangeListe
 
-                ' set aside: ctlAnalysis.15 (002 clsRangeList) is not in the build: Ergebnis = Analysis_RangeList()
+                Ergebnis = Analysis_RangeList()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -519,7 +519,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.RangeListeJahr
 
-                ' set aside: ctlAnalysis.14 (002 clsRangeList) is not in the build: Ergebnis = Analysis_RangeListJahr()
+                Ergebnis = Analysis_RangeListJahr()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -550,7 +550,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.WolfNutztierrisse
 
-                ' set aside: ctlAnalysis.14 is not in the build: Ergebnis = Analysis_Wolf_Nutztierrisse()
+                Ergebnis = Analysis_Wolf_Nutztierrisse()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -580,7 +580,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.BirdBaseBeringerStatistik
 
-                ' set aside: ctlAnalysis.12 is not in the build: Ergebnis = Analysis_BirdBase_BeringerStatistik()
+                Ergebnis = Analysis_BirdBase_BeringerStatistik()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -595,7 +595,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.SPABrutbestandszahlen
 
-                ' set aside: ctlAnalysis.12 is not in the build: Ergebnis = Analysis_SPABrutbestandszahlen()
+                Ergebnis = Analysis_SPABrutbestandszahlen()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -605,18 +605,14 @@ Partial Public Class ctlAnalysis
                     ' title empty.
                     Select Case _SPAAuswertung_Modus
 
-                        ' set aside: no eSPAAuswertungModus.BestaendeInOrtNachDurchgaengen in this version
-'                        Case clsEnums.eSPAAuswertungModus.BestaendeInOrtNachDurchgaengen
-'                            _Title = "Bestände in Orten nach Durchgängen"
-                        ' set aside: no eSPAAuswertungModus.BestaendeInOrtGesamtentwicklung in this version
-'                        Case clsEnums.eSPAAuswertungModus.BestaendeInOrtGesamtentwicklung
-'                            _Title = "Bestände in Orten, Gesamtentwicklung"
-                        ' set aside: no eSPAAuswertungModus.BestaendeNachDurchgaengen in this version
-'                        Case clsEnums.eSPAAuswertungModus.BestaendeNachDurchgaengen
-'                            _Title = "Gesamtentwicklung Bestände nach Durchgängen"
-                        ' set aside: no eSPAAuswertungModus.BestaendeGesamtentwicklung in this version
-'                        Case clsEnums.eSPAAuswertungModus.BestaendeGesamtentwicklung
-'                            _Title = "Gesamtentwicklung Bestände"
+                        Case clsEnums.eSPAAuswertungModus.DataFull
+                            _Title = "Bestände in Orten nach Durchgängen"
+                        Case clsEnums.eSPAAuswertungModus.DataShort
+                            _Title = "Bestände in Orten, Gesamtentwicklung"
+                        Case clsEnums.eSPAAuswertungModus.SummaryFull
+                            _Title = "Gesamtentwicklung Bestände nach Durchgängen"
+                        Case clsEnums.eSPAAuswertungModus.SummaryShort
+                            _Title = "Gesamtentwicklung Bestände"
                     End Select
 
                     _ShowControl = True

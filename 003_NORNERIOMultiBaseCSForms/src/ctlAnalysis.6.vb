@@ -15,363 +15,362 @@ Partial Public Class ctlAnalysis
     ''' False when there is no data or a step fails; in those cases SetError is called first, except
     ''' for an unknown type.
     ''' </summary>
-    ' set aside: the BatBase analyses (ctlAnalysis.21-.26) are not in the build
-'    Public Function DoAnalysis_BatBase(oAnalysisTypeBatBase As BaseClasses.clsEnums.eAnalysisTypeBatBase) As Boolean
+    Public Function DoAnalysis_BatBase(oAnalysisTypeBatBase As BaseClasses.clsEnums.eAnalysisTypeBatBase) As Boolean
 
-'        Dim bResult As Boolean = False
+        Dim bResult As Boolean = False
 
-'        ' Cleared first so that a failed run leaves no title from an earlier result.
-'        _Title = ""
-'        ' Checked before the progress window is created, so an empty selection returns without
-'        ' showing it.
-'        If _GUIDs.Count = 0 Then
-'            SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'            Return False
-'        End If
+        ' Cleared first so that a failed run leaves no title from an earlier result.
+        _Title = ""
+        ' Checked before the progress window is created, so an empty selection returns without
+        ' showing it.
+        If _GUIDs.Count = 0 Then
+            SetError("Es sind keine Daten für die Auswertung vorhanden.")
+            Return False
+        End If
 
-'        _WorkState = eWorkState.InProgress
-'        _WorkedItems = 0
-'        ' The list is emptied on every run because its count at the end decides whether the
-'        ' ring-number message appears. Without this, numbers from a previous run would trigger it.
-'        _Ringnummern.Clear()
+        _WorkState = eWorkState.InProgress
+        _WorkedItems = 0
+        ' The list is emptied on every run because its count at the end decides whether the
+        ' ring-number message appears. Without this, numbers from a previous run would trigger it.
+        _Ringnummern.Clear()
 
-'        If _ShowProgress Then
-'            _Progress = New NORNERIO.Standard.Components.Forms.frmProgress(False)
-'            With _Progress
-'                .AllowCancel = True
-'                .Title = _App.Version.AppTitle
-'                .MinValue = 0
-'                ' One progress step per GUID, so the bar runs from 0 to the number of selected
-'                ' records.
-'                .MaxValue = _GUIDs.Count
-'                .Value = 0
-'                .Increment = 1
-'                .InfoText = ""
-'                .Show(_App.System.MainWindow)
-'                .Refresh()
-'            End With
-'        End If
+        If _ShowProgress Then
+            _Progress = New NORNERIO.Standard.Components.Forms.frmProgress(False)
+            With _Progress
+                .AllowCancel = True
+                .Title = _App.Version.AppTitle
+                .MinValue = 0
+                ' One progress step per GUID, so the bar runs from 0 to the number of selected
+                ' records.
+                .MaxValue = _GUIDs.Count
+                .Value = 0
+                .Increment = 1
+                .InfoText = ""
+                .Show(_App.System.MainWindow)
+                .Refresh()
+            End With
+        End If
 
-'        ' With this option on, the input is widened to all records sharing a ring number. The
-'        ' widened set must not be empty, or the analysis stops here.
-'        If BatBase_UseAllDataFromRingnummer Then
-'            If _ShowProgress And _Progress IsNot Nothing Then
-'                _Progress.InfoText = "Ringnummern werden zusammengestellt... Bitte warten..."
-'                _Progress.Refresh()
-'            End If
+        ' With this option on, the input is widened to all records sharing a ring number. The
+        ' widened set must not be empty, or the analysis stops here.
+        If BatBase_UseAllDataFromRingnummer Then
+            If _ShowProgress And _Progress IsNot Nothing Then
+                _Progress.InfoText = "Ringnummern werden zusammengestellt... Bitte warten..."
+                _Progress.Refresh()
+            End If
 
-'            If Not Analysis_BatBase_Fill_Ringnummern() Then
-'                SetError("Bei der Verarbeitung der Daten ist ein Fehler aufgetreten.")
-'                Return False
-'            End If
+            If Not Analysis_BatBase_Fill_Ringnummern() Then
+                SetError("Bei der Verarbeitung der Daten ist ein Fehler aufgetreten.")
+                Return False
+            End If
 
-'            If _Ringnummern.Count = 0 Then
-'                SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                Return False
-'            End If
-'        End If
+            If _Ringnummern.Count = 0 Then
+                SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                Return False
+            End If
+        End If
 
-'        ' The steps run in a fixed order: objects are filled, then checked, then the chosen result
-'        ' table is built. Each step works on what the previous one produced.
-'        If Not Analysis_BatBase_Fill_Objects(oAnalysisTypeBatBase) Then
-'            SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'            Return False
-'        End If
+        ' The steps run in a fixed order: objects are filled, then checked, then the chosen result
+        ' table is built. Each step works on what the previous one produced.
+        If Not Analysis_BatBase_Fill_Objects(oAnalysisTypeBatBase) Then
+            SetError("Es sind keine Daten für die Auswertung vorhanden.")
+            Return False
+        End If
 
-'        If Not Analysis_BatBase_Check_Data(oAnalysisTypeBatBase) Then
-'            SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'            Return False
-'        End If
+        If Not Analysis_BatBase_Check_Data(oAnalysisTypeBatBase) Then
+            SetError("Es sind keine Daten für die Auswertung vorhanden.")
+            Return False
+        End If
 
-'        Select Case oAnalysisTypeBatBase
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.BatBaseMatrix
-'                If Not Analysis_BatBase_Result_BatBaseMatrix() Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                ' Every BatBase result is a table: the grid is shown, the chart is hidden and
-'                ' _HasChart is cleared. The chart print and save methods then return without
-'                ' acting until a chart result is loaded.
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "BatBase-Matrix"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+        Select Case oAnalysisTypeBatBase
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.BatBaseMatrix
+                If Not Analysis_BatBase_Result_BatBaseMatrix() Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                ' Every BatBase result is a table: the grid is shown, the chart is hidden and
+                ' _HasChart is cleared. The chart print and save methods then return without
+                ' acting until a chart result is loaded.
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "BatBase-Matrix"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Art
-'                If Not Analysis_BatBase_Result_Wiederfunde_Art() Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Wiederfunde nach Art"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Art
+                If Not Analysis_BatBase_Result_Wiederfunde_Art() Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Wiederfunde nach Art"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Jahr
-'                If Not Analysis_BatBase_Result_Wiederfunde_Jahr() Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Wiederfunde nach Jahr"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Jahr
+                If Not Analysis_BatBase_Result_Wiederfunde_Jahr() Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Wiederfunde nach Jahr"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Beringungen_Jahr
-'                If Not Analysis_BatBase_Result_Beringungen_Jahr() Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Beringungen nach Jahr"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Beringungen_Jahr
+                If Not Analysis_BatBase_Result_Beringungen_Jahr() Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Beringungen nach Jahr"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Beringungen_Zeitraeume
-'                If Not Analysis_BatBase_Result_Beringungen_Zeitraeume() Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Beringungen nach Zeiträumen"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Beringungen_Zeitraeume
+                If Not Analysis_BatBase_Result_Beringungen_Zeitraeume() Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Beringungen nach Zeiträumen"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Zeitraeume
-'                If Not Analysis_BatBase_Result_Wiederfunde_Zeitraeume(False) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Wiederfunde nach Zeiträumen"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Zeitraeume
+                If Not Analysis_BatBase_Result_Wiederfunde_Zeitraeume(False) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Wiederfunde nach Zeiträumen"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Zeitraeume_Individuell
-'                If Not Analysis_BatBase_Result_Wiederfunde_Zeitraeume(True) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Wiederfunde nach Zeiträumen (Individuelle Tiere)"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Zeitraeume_Tiere
+                If Not Analysis_BatBase_Result_Wiederfunde_Zeitraeume(True) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Wiederfunde nach Zeiträumen (Individuelle Tiere)"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Beringungen_SoWi
-'                If Not Analysis_BatBase_Result_Beringungen_SoWi() Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Beringungen nach Sommer/Winter"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Beringungen_Sommer_Winter
+                If Not Analysis_BatBase_Result_Beringungen_SoWi() Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Beringungen nach Sommer/Winter"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_SoWi
-'                If Not Analysis_BatBase_Result_Wiederfunde_SoWi(False) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Wiederfunde nach Sommer/Winter"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Sommer_Winter
+                If Not Analysis_BatBase_Result_Wiederfunde_SoWi(False) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Wiederfunde nach Sommer/Winter"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_SoWi_Individuell
-'                If Not Analysis_BatBase_Result_Wiederfunde_SoWi(True) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Wiederfunde nach Sommer/Winter (Individuelle Tiere)"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Sommer_Winter_Tiere
+                If Not Analysis_BatBase_Result_Wiederfunde_SoWi(True) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Wiederfunde nach Sommer/Winter (Individuelle Tiere)"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Beringungen_Alter_Geschlecht
-'                If Not Analysis_BatBase_Result_Beringungen_Alter_Geschlecht() Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Beringungen nach Alter/Geschlecht"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Beringungen_Alter_Geschlecht
+                If Not Analysis_BatBase_Result_Beringungen_Alter_Geschlecht() Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Beringungen nach Alter/Geschlecht"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht
-'                If Not Analysis_BatBase_Result_Wiederfunde_Alter_Geschlecht(False) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Wiederfunde nach Alter/Geschlecht"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht
+                If Not Analysis_BatBase_Result_Wiederfunde_Alter_Geschlecht(False) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Wiederfunde nach Alter/Geschlecht"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht_Individuell
-'                If Not Analysis_BatBase_Result_Wiederfunde_Alter_Geschlecht(True) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Wiederfunde nach Alter/Geschlecht (Individuelle Tiere)"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht_Tiere
+                If Not Analysis_BatBase_Result_Wiederfunde_Alter_Geschlecht(True) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Wiederfunde nach Alter/Geschlecht (Individuelle Tiere)"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Laenderauswertung
-'                If Not Analysis_BatBase_Result_Laenderauswertung() Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Beobachtungen nach Bundesländern"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Laender_Auswertung
+                If Not Analysis_BatBase_Result_Laenderauswertung() Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Beobachtungen nach Bundesländern"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Habides_Details_Bundeslaender
-'                If Not Analysis_BatBase_Result_Habides_Details(False) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Habides nach Bundesländern"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Habides_Auswertung_Details_BL
+                If Not Analysis_BatBase_Result_Habides_Details(False) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Habides nach Bundesländern"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Habides_Details_Shape
-'                If Not Analysis_BatBase_Result_Habides_Details(True) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Habides nach einer Shape-Datei"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Habides_Auswertung_Details_Shape
+                If Not Analysis_BatBase_Result_Habides_Details(True) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Habides nach einer Shape-Datei"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Habides_Zusammenfassung_Bundeslaender
-'                If Not Analysis_BatBase_Result_Habides_Zusammenfassung(False) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Habides nach Bundesländern (Zusammengefasst)"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Habides_Auswertung_Zusammengefasst_BL
+                If Not Analysis_BatBase_Result_Habides_Zusammenfassung(False) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Habides nach Bundesländern (Zusammengefasst)"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Habides_Zusammenfassung_Shape
-'                If Not Analysis_BatBase_Result_Habides_Zusammenfassung(True) Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Habides nach einer Shape-Datei (Zusammengefasst)"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Habides_Auswertung_Zusammengefasst_Shape
+                If Not Analysis_BatBase_Result_Habides_Zusammenfassung(True) Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Habides nach einer Shape-Datei (Zusammengefasst)"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Entfernungsauswertung
-'                If Not Analysis_BatBase_Result_Entfernungsauswertung() Then
-'                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
-'                    Return False
-'                End If
-'                GridGroupingControl.Visible = True
-'                ChartControl.Visible = False
-'                _Title = "Entfernungsauswertung"
-'                _ShowControl = True
-'                _HasGrid = True
-'                _HasChart = False
-'                bResult = True
+            Case BaseClasses.clsEnums.eAnalysisTypeBatBase.Entfernungsauswertung
+                If Not Analysis_BatBase_Result_Entfernungsauswertung() Then
+                    SetError("Es sind keine Daten für die Auswertung vorhanden.")
+                    Return False
+                End If
+                GridGroupingControl.Visible = True
+                ChartControl.Visible = False
+                _Title = "Entfernungsauswertung"
+                _ShowControl = True
+                _HasGrid = True
+                _HasChart = False
+                bResult = True
 
-'            ' An unknown analysis type returns False without SetError, so the caller gets no error
-'            ' text for it.
-'            Case Else
-'                _Progress?.CloseProgress()
-'                _Progress = Nothing
-'                _HasGrid = False
-'                _HasChart = False
-'                bResult = False
+            ' An unknown analysis type returns False without SetError, so the caller gets no error
+            ' text for it.
+            Case Else
+                _Progress?.CloseProgress()
+                _Progress = Nothing
+                _HasGrid = False
+                _HasChart = False
+                bResult = False
 
-'        End Select
+        End Select
 
-'        ' Closing here covers every successful case. The null-conditional call does nothing when
-'        ' Case Else has already closed and cleared the window.
-'        _Progress?.CloseProgress()
-'        _Progress = Nothing
+        ' Closing here covers every successful case. The null-conditional call does nothing when
+        ' Case Else has already closed and cleared the window.
+        _Progress?.CloseProgress()
+        _Progress = Nothing
 
-'        If bResult Then
-'            ' _AnalysisType is reset to None so the current result counts as a BatBase analysis.
-'            ' These state fields change only on success, so a failed run keeps the previous types.
-'            _AnalysisType = BaseClasses.clsEnums.eAnalysisType.None
-'            _AnalysisTypeBatBase = oAnalysisTypeBatBase
-'            RefreshStyle()
+        If bResult Then
+            ' _AnalysisType is reset to Nicht_Festgelegt so the current result counts as a BatBase analysis.
+            ' These state fields change only on success, so a failed run keeps the previous types.
+            _AnalysisType = BaseClasses.clsEnums.eAnalysisType.Nicht_Festgelegt
+            _AnalysisTypeBatBase = oAnalysisTypeBatBase
+            RefreshStyle()
 
-'            ' _Ringnummern is only filled when the ring-number option is on, so this message
-'            ' appears only for widened input. _WorkedItems is shown as the number of records.
-'            If _Ringnummern.Count > 0 Then
-'                MessageBox.Show("Die Eingangsdaten wurden auf alle Beobachtungen mit entsprechenden Ringnummern erweitert." & vbCrLf & vbCrLf &
-'                                "Anzahl Ringnummern: " & vbTab & clsGlobalFunctions.FormatTausendertrennzeichen(_Ringnummern.Count) & vbCrLf &
-'                                "Anzahl Datensätze: " & vbTab & vbTab & clsGlobalFunctions.FormatTausendertrennzeichen(_WorkedItems),
-'                                _App.Version.AppTitle,
-'                                MessageBoxButtons.OK,
-'                                MessageBoxIcon.Information)
-'            End If
-'        End If
+            ' _Ringnummern is only filled when the ring-number option is on, so this message
+            ' appears only for widened input. _WorkedItems is shown as the number of records.
+            If _Ringnummern.Count > 0 Then
+                MessageBox.Show("Die Eingangsdaten wurden auf alle Beobachtungen mit entsprechenden Ringnummern erweitert." & vbCrLf & vbCrLf &
+                                "Anzahl Ringnummern: " & vbTab & clsGlobalFunctions.FormatTausendertrennzeichen(_Ringnummern.Count) & vbCrLf &
+                                "Anzahl Datensätze: " & vbTab & vbTab & clsGlobalFunctions.FormatTausendertrennzeichen(_WorkedItems),
+                                _App.Version.AppTitle,
+                                MessageBoxButtons.OK,
+                                MessageBoxIcon.Information)
+            End If
+        End If
 
-'        Return bResult
+        Return bResult
 
-'    End Function
+    End Function
 
 #End Region    'BatBase-Auswertungen
 

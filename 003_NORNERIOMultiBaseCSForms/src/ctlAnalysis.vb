@@ -314,7 +314,7 @@ Partial Public Class ctlAnalysis
 
     Private _Biber_ShapeFile As Shapefile
 
-    ' set aside: clsGroupList (002 clsGroupList.vb) is not in the build: Private _GroupListFields As clsGroupList.udtGroupListFields
+    Private _GroupListFields As clsGroupList.udtGroupListFields
     ''' <summary>
     ''' The wolf date bounds are nullable too and need the same Nothing check.
     ''' </summary>

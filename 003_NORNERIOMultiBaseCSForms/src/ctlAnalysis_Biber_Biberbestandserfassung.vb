@@ -52,7 +52,7 @@ Partial Public Class ctlAnalysis
         ' Only Oracle and PostgreSQL are accepted; any other DBMS ends the analysis with an
         ' error.
         Select Case _App.Database.DBMS
-            Case eDBMS.Oracle, eDBMS.PostgreSQL '---------------------------------------------------------------------------------------------
+            Case eDBMS.eOracle, eDBMS.ePostGreSQL '---------------------------------------------------------------------------------------------
             Case Else
                 SetError("Diese Auswertung kann mit dieser Datenbank nicht erstellt werden.")
                 Return False
@@ -534,7 +534,7 @@ Partial Public Class ctlAnalysis
             GridGroupingControl.TableDescriptor.ChildGroupOptions.ShowAddNewRecordAfterDetails = False
             GridGroupingControl.TableDescriptor.ChildGroupOptions.ShowAddNewRecordBeforeDetails = False
             GridGroupingControl.TableDescriptor.ChildGroupOptions.CaptionText = BiberShapeField & ": {Category}"
-            GridGroupingControl.TableDescriptor.GroupedColumns.Add(COL_ORTSTEIL, System.ComponentModel.ListSortDirection.Ascending)
+            GridGroupingControl.TableDescriptor.GroupedColumns.Add(COL_ORTSTEIL)
             GridGroupingControl.TableDescriptor.ChildGroupOptions.ShowCaption = True
         Else
             GridGroupingControl.TableDescriptor.ChildGroupOptions.CaptionText = ""

@@ -149,7 +149,7 @@ Public Class ctlExportMap
     Public Sub EditTemplate()
         Dim frmE As New frmAssiExportMap(_App)
         frmE.Init_XMLTemplateFile = ""
-        frmE.Modus = frmAssiExportMap.eModus.Edit_Template_xml
+        frmE.Modus = frmAssiExportMap.eModus.EditTemplate
         frmE.ShowDialog(Me)
         frmE?.Dispose()
     End Sub
@@ -164,7 +164,7 @@ Public Class ctlExportMap
 
         Dim frmA As New frmAssiExportMap(_App)
         frmA.Init_XMLTemplateFile = frmE.XML_TemplateFile
-        frmA.Modus = frmAssiExportMap.eModus.Edit_Template_xml
+        frmA.Modus = frmAssiExportMap.eModus.EditTemplate
         frmA.ShowDialog()
         frmA?.Dispose()
     End Sub
@@ -461,7 +461,7 @@ Public Class ctlExportMap
 
         Dim frmE As New frmAssiExportMap(_App)
         frmE.Init_XMLTemplateFile = ""
-        frmE.Modus = frmAssiExportMap.eModus.Edit_Database
+        frmE.Modus = frmAssiExportMap.eModus.CreateMap
 
         Dim dRes = frmE.ShowDialog(Me)
 
@@ -520,7 +520,7 @@ Public Class ctlExportMap
             PictureBox.Image = GeoRefImage.Image
             PictureBox.SizeMode = PictureBoxSizeMode.Zoom
         Else
-            PictureBox.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons.Bild)
+            PictureBox.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons.Picture)
             PictureBox.SizeMode = PictureBoxSizeMode.CenterImage
         End If
 

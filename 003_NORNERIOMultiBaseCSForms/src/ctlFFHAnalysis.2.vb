@@ -45,7 +45,7 @@ Partial Public Class ctlFFHAnalysis
     ''' <summary>
     ''' Gets or Sets the objects Mode [eFFHMode]. 
     ''' </summary>
-    Public Property Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.LastUpdated
+    Public Property Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
     Public Property CancelRequested As Boolean = False
     Public Property IsUseAnzahl As Boolean = False
     Public Property IsUseTGInfos As Boolean = False
@@ -53,7 +53,7 @@ Partial Public Class ctlFFHAnalysis
     Public Property IsUsePartPlaces As Boolean = False
     Public Property IsUseRatings_Year As Boolean = False
     Public Property IsUseCRatings As Boolean = False
-    Public Property TableModus As eTableModus = eTableModus.ArtenTable
+    Public Property TableModus As eTableModus = eTableModus.Beobachtungen
     Public Property EndJahr As Integer = 0
     Public Property StartJahr As Integer = 0
     Public Property EPSG As Integer = 4326
@@ -74,7 +74,7 @@ Partial Public Class ctlFFHAnalysis
 	Public Property ID_Artengruppe As Integer = 0
 	Public Property ID_SpezielleGruppe As Integer = 0
 	Public Property Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.Nordrhein_Westfalen
-	Public Property SanKeyMode As clsEnums.eFFHSanKeyMode = clsEnums.eFFHSanKeyMode.ArtenVorkommen
+	Public Property SanKeyMode As clsEnums.eFFHSanKeyMode = clsEnums.eFFHSanKeyMode.Gesamtbewertung
 	Public Property BioGeoReg As List(Of String) = New List(Of String)()
 	Public Property Ratings As List(Of String) = New List(Of String)()
 	Public Property Orte As List(Of String) = New List(Of String)()
@@ -274,7 +274,7 @@ Partial Public Class ctlFFHAnalysis
         Analysis_Start()
 
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.AccessODBC
+            Case Enums.eDBMS.eAccess
 
                 ' The Access, SQL Server and PostgreSQL statements differ only in how the site key
                 ' is cast. A change to one branch has to be repeated in the other two.
@@ -298,7 +298,7 @@ Partial Public Class ctlFFHAnalysis
                 SQL.Append("WHERE A.Anzahl > 1 ")
                 SQL.Append("ORDER BY Art_Wissenschaftlich, Jahr, Ortsbezeichnung, ID_KBSGruppe")
 
-            Case Enums.eDBMS.MSSQL
+            Case Enums.eDBMS.eSQLServer
                 SQL.Append("SELECT tblArten.Art_Wissenschaftlich AS Art_Wissenschaftlich, tblArten.Art_Deutsch AS Art_Deutsch, A.ID_KBS AS ID_KBS, A.Jahr AS Jahr, tblGeometrie.Ortsbezeichnung, '' AS Gruppe, A.GUID_Ort AS GUID_Ort, A.ID_Art AS ID_Art, tblFFHKBS.Kriterium AS Kriterium, tblFFHKBS.ID_KBSGruppe AS ID_KBSGruppe FROM (")
                 ' SQL Server does not accept a uniqueidentifier in MIN, so the site key is
                 ' aggregated as its 36-character text form. The join below must cast
@@ -315,7 +315,7 @@ Partial Public Class ctlFFHAnalysis
                 SQL.Append("WHERE A.Anzahl > 1 ")
                 SQL.Append("ORDER BY Art_Wissenschaftlich, Jahr, Ortsbezeichnung, ID_KBSGruppe")
 
-            Case Enums.eDBMS.PgSQL
+            Case Enums.eDBMS.ePostGreSQL
                 SQL.Append("SELECT tblArten.Art_Wissenschaftlich AS Art_Wissenschaftlich, tblArten.Art_Deutsch AS Art_Deutsch, A.ID_KBS AS ID_KBS, A.Jahr AS Jahr, tblGeometrie.Ortsbezeichnung, '' AS Gruppe, A.GUID_Ort AS GUID_Ort, A.ID_Art AS ID_Art, tblFFHKBS.Kriterium AS Kriterium, tblFFHKBS.ID_KBSGruppe AS ID_KBSGruppe FROM (")
                 SQL.Append("SELECT MIN(tblFFHBewertung.ID_Art) AS ID_Art, MIN(tblFFHBewertung.ID_KBS) AS ID_KBS, MIN(tblFFHBewertung.Jahr) AS Jahr, MIN(tblFFHBewertung.GUID_Ort) AS GUID_Ort, COUNT(tblFFHBewertung.ID_KBS) AS Anzahl FROM tblFFHBewertung ")
                 SQL.Append("INNER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS ")
@@ -341,7 +341,7 @@ Partial Public Class ctlFFHAnalysis
 		' This binding runs once per control instance, because _IsFirstLoad is cleared right
 		' after.
 		If Me._IsFirstLoad = True Then
-			With New clsMasterData(Me._App, clsEnums.eMasterData.tblKBS)
+			With New clsMasterData(Me._App, clsEnums.eMasterData.FFHKBS)
 				Me.GridControl.DataSource = .Dataset.Tables(0)
 				Me.GridControl.DataSource = Nothing
 			End With

@@ -111,10 +111,10 @@ Partial Public Class ctlFFHAnalysis
             Bundesland = _App.NetObjects.Functions.GetBundeslandFromFFHCode(BFNCode)
 
             'Nun die Bioreg anhand der Koordinaten bestimmen, wenn der Wert 0 ist, dann zuerst die Bioreg aus dem Code bestimmen
-            If BioReg = eBioGeogrRegion.Keine_Region And (x <> 0 Or y <> 0) Then BioReg = _App.NetObjects.Functions.GetFFHBioReg(x, y)
-            If Bundesland = eBundeslaender.Ohne_Zuordnung And (x <> 0 Or y <> 0) Then Bundesland = _App.NetObjects.Bundesland.BundeslandFromWGS84Point(New NetTopologySuite.Geometries.Coordinate(x, y))
+            If BioReg = eBioGeogrRegion.Nicht_Erkannt And (x <> 0 Or y <> 0) Then BioReg = _App.NetObjects.Functions.GetFFHBioReg(x, y)
+            If Bundesland = eBundeslaender.None And (x <> 0 Or y <> 0) Then Bundesland = _App.NetObjects.Bundesland.BundeslandFromPoint(New NetTopologySuite.Geometries.Coordinate(x, y), "+proj=longlat +ellps=WGS84 +datum=WGS84 +no_defs")
             'Die Bioregion und das Bundesland darf nicht unbekannt sein
-            If BioReg = eBioGeogrRegion.Keine_Region Or Bundesland = eBundeslaender.Ohne_Zuordnung Then Continue For
+            If BioReg = eBioGeogrRegion.Nicht_Erkannt Or Bundesland = eBundeslaender.None Then Continue For
 
             'Dann das Jahr und die Bioreg festlegen,
             Key = ID_Art & "-" & Jahr & "-" & Bundesland & "-" & BioReg
@@ -230,7 +230,7 @@ Partial Public Class ctlFFHAnalysis
         'Jetzt die Daten anzeigen
         'Wenn es die erste Datenanzeige ist, dann muss einmal die Struktur von Hand erzeugt werden
         If _IsFirstLoad = True Then
-            Dim MdtArtenliste As New clsMasterData(_App, eMasterData.strMD_tblFFH_Arten)
+            Dim MdtArtenliste As New clsMasterData(_App, eMasterData.FFHKBS)
             GridControl.DataSource = MdtArtenliste.Dataset.Tables(0)
             GridControl.DataSource = Nothing
             _IsFirstLoad = False

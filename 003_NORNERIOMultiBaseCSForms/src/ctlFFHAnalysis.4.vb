@@ -9,11 +9,12 @@ Partial Public Class ctlFFHAnalysis
 
     '------------------------------------------------------------------------
 
-    Public Property GUID_Ort As String
-    Public Property Mode As clsEnums.eFFHMode
-    Public Property Jahr As Integer
-    Public Property ID_Art As Integer
-    Public Property Bundesland As Standard.BaseClasses.Enums.eBundeslaender
+    ' set aside: repeat of the properties in ctlFFHAnalysis.2.vb
+'    Public Property GUID_Ort As String
+'    Public Property Mode As clsEnums.eFFHMode
+'    Public Property Jahr As Integer
+'    Public Property ID_Art As Integer
+'    Public Property Bundesland As Standard.BaseClasses.Enums.eBundeslaender
 
     '------------------------------------------------------------------------
 
@@ -62,11 +63,11 @@ Partial Public Class ctlFFHAnalysis
         sql.Append("FROM tblFFHBewertung ")
         sql.Append("INNER JOIN tblGeometrie ON tblFFHBewertung.GUID_Ort = tblGeometrie.GUID_Ort ")
         Select Case Mode
-            Case clsEnums.eFFHMode.ffhArtenUndHabitateKompakt
+            Case clsEnums.eFFHMode.FFHMonitoring
                 ' Only sites of the site type tied to the mode are taken in; modes without a case
                 ' here get no site-type filter.
                 sql.Append("INNER JOIN tblGeometrieOrtstypen ON tblGeometrie.GUID_Ort=tblGeometrieOrtstypen.GUID_Ort AND tblGeometrieOrtstypen.ID_Ortstyp=12 ")
-            Case clsEnums.eFFHMode.ffhKompensationen
+            Case clsEnums.eFFHMode.FFHManagement
                 sql.Append("INNER JOIN tblGeometrieOrtstypen ON tblGeometrie.GUID_Ort=tblGeometrieOrtstypen.GUID_Ort AND tblGeometrieOrtstypen.ID_Ortstyp=44 ")
         End Select
         sql.Append("INNER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS ")
@@ -105,7 +106,7 @@ Partial Public Class ctlFFHAnalysis
                 Case clsEnums.eBioGeogrRegion.Atlantisch
                     faunistic = intID_Mapping & "-ATL"
                     If Not lstAbcs_ATL.Contains(intID_Mapping) Then lstAbcs_ATL.Add(intID_Mapping)
-                Case clsEnums.eBioGeogrRegion.ContinentalOstseeuebergangsbereich
+                Case clsEnums.eBioGeogrRegion.Kontinental
                     faunistic = intID_Mapping & "-KON"
                     If Not lstAbcs_KON.Contains(intID_Mapping) Then lstAbcs_KON.Add(intID_Mapping)
                 ' Sites outside these three regions count nowhere, not even in the site total.
@@ -288,7 +289,7 @@ Partial Public Class ctlFFHAnalysis
 
         GridControl.BeginUpdate()
         If _IsFirstLoad = True Then
-            Dim ClassMaster As New clsMasterData(_App, clsEnums.eMasterData.FFHBewertungskriterien)
+            Dim ClassMaster As New clsMasterData(_App, clsEnums.eMasterData.FFHKBS)
             GridControl.DataSource = ClassMaster.Dataset.Tables(0)
             GridControl.DataSource = Nothing
             _IsFirstLoad = False

@@ -9,43 +9,45 @@ Partial Public Class ctlFFHAnalysis
     Inherits System.Windows.Forms.UserControl
 
 #Region "private vars"
-    Private _App As clsApplication
-    Private _IsFirstLoad As Boolean
-    Private _DoWork As Boolean
-
-    Private _Mode As clsEnums.eFFHMode
-
-    Friend WithEvents ProgressBar As System.Windows.Forms.ProgressBar
-    Friend WithEvents GridControl As NORNERIO.Standard.Controls.GridGroupingEx
-    Friend WithEvents SankeyDiagramControl As DevExpress.XtraCharts.Sankey.SankeyDiagramControl
+    ' set aside: repeat of the fields of ctlFFHAnalysis.vb/.2.vb and the controls of ctlFFHAnalysis.designer.vb
+'    Private _App As clsApplication
+'    Private _IsFirstLoad As Boolean
+'    Private _DoWork As Boolean
+'
+'    Private _Mode As clsEnums.eFFHMode
+'
+'    Friend WithEvents ProgressBar As System.Windows.Forms.ProgressBar
+'    Friend WithEvents GridControl As NORNERIO.Standard.Controls.GridGroupingEx
+'    Friend WithEvents SankeyDiagramControl As DevExpress.XtraCharts.Sankey.SankeyDiagramControl
 
 #End Region
 
 #Region "public properties"
-    Public Property GUID_Ort As String
-    Public Property Mode As clsEnums.eFFHMode
-        Get
-            Return _Mode
-        End Get
-        Set(value As clsEnums.eFFHMode)
-            _Mode = value
-        End Set
-    End Property
-
-    Public Property CancelRequested As Boolean
-
-    Public Property TableModus As eTableModus
-    Public Property EndJahr As Integer
-    Public Property StartJahr As Integer
-    Public ReadOnly Property Period As Integer
-
-    Public Property ID_Art As Integer
-    Public Property Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender
-    Public Property SanKeyMode As clsEnums.eFFHSanKeyMode
-    Public Property BioGeoReg As List(Of String)
-    Public Property Ratings As List(Of String)
-    Public Property Orte As List(Of String)
-    Public Property Application As clsApplication
+    ' set aside: repeat of the properties in ctlFFHAnalysis.2.vb
+'    Public Property GUID_Ort As String
+'    Public Property Mode As clsEnums.eFFHMode
+'        Get
+'            Return _Mode
+'        End Get
+'        Set(value As clsEnums.eFFHMode)
+'            _Mode = value
+'        End Set
+'    End Property
+'
+'    Public Property CancelRequested As Boolean
+'
+'    Public Property TableModus As eTableModus
+'    Public Property EndJahr As Integer
+'    Public Property StartJahr As Integer
+'    Public ReadOnly Property Period As Integer
+'
+'    Public Property ID_Art As Integer
+'    Public Property Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender
+'    Public Property SanKeyMode As clsEnums.eFFHSanKeyMode
+'    Public Property BioGeoReg As List(Of String)
+'    Public Property Ratings As List(Of String)
+'    Public Property Orte As List(Of String)
+'    Public Property Application As clsApplication
 
 #End Region
 
@@ -98,7 +100,7 @@ Partial Public Class ctlFFHAnalysis
                     .Minimum = 0
                     ' The maximum is sites times years. For example, 3 sites from 2013 to 2018
                     ' give 3 × 6 = 18.
-                    .Maximum = Me.GetNumTotal(clsEnums.eFFHAnalysisTool.Sankey, Nothing, Me.StartJahr, Me.EndJahr, False, Me.Orte)
+                    .Maximum = Me.GetNumTotal(clsEnums.eFFHAnalysisTool.Sankey_Bewertungen, Nothing, Me.StartJahr, Me.EndJahr, False, Me.Orte)
                 End With
                 For Each GUID_Ort As String In Orte
                     ID_Ort_FFH += 1
@@ -110,9 +112,9 @@ Partial Public Class ctlFFHAnalysis
                         Dim BewertungNew As clsFFHStandardBewertung
 
                         Select Case Me.SanKeyMode
-                            Case clsEnums.eFFHSanKeyMode.SandT
-                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Total)
-                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Total)
+                            Case clsEnums.eFFHSanKeyMode.Gesamtbewertung
+                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Gesamtbewertung_Jahr)
+                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Gesamtbewertung_Jahr)
                                 ' The key is "source period|old rating|new rating", and its value
                                 ' counts the sites making that move. For example, "4|1|2" counts
                                 ' sites rated 1 in period 4 and 2 in the following period. Keying
@@ -122,39 +124,39 @@ Partial Public Class ctlFFHAnalysis
                                 If Not Matrix.ContainsKey(Key) Then Matrix.Add(Key, 0)
                                 Matrix(Key) += 1
                             ' In this mode each site adds three counts per transition, one each
-                            ' for fauna, vegetation and habitat, into the same keys. Flow totals
+                            ' for population, impairments and habitat, into the same keys. Flow totals
                             ' are then three times the number of sites.
-                            Case clsEnums.eFFHSanKeyMode.Gruppen
-                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Fauna)
-                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Fauna)
+                            Case clsEnums.eFFHSanKeyMode.Einzelbewertungen
+                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population)
+                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population)
                                 Key = listPeriods(IndexP - 1) & "|" & BewertungOld.Bewertung_Total & "|" & BewertungNew.Bewertung_Total
                                 If Not Matrix.ContainsKey(Key) Then Matrix.Add(Key, 0)
                                 Matrix(Key) += 1
-                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Vegetation)
-                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Vegetation)
+                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
+                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
                                 Key = listPeriods(IndexP - 1) & "|" & BewertungOld.Bewertung_Total & "|" & BewertungNew.Bewertung_Total
                                 If Not Matrix.ContainsKey(Key) Then Matrix.Add(Key, 0)
                                 Matrix(Key) += 1
-                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Habitat)
-                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Habitat)
+                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
+                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
                                 Key = listPeriods(IndexP - 1) & "|" & BewertungOld.Bewertung_Total & "|" & BewertungNew.Bewertung_Total
                                 If Not Matrix.ContainsKey(Key) Then Matrix.Add(Key, 0)
                                 Matrix(Key) += 1
-                            Case clsEnums.eFFHSanKeyMode.Fauna
-                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Fauna)
-                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Fauna)
+                            Case clsEnums.eFFHSanKeyMode.Zustand_Population
+                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population)
+                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population)
                                 Key = listPeriods(IndexP - 1) & "|" & BewertungOld.Bewertung_Total & "|" & BewertungNew.Bewertung_Total
                                 If Not Matrix.ContainsKey(Key) Then Matrix.Add(Key, 0)
                                 Matrix(Key) += 1
-                            Case clsEnums.eFFHSanKeyMode.Vegetaion
-                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Vegetation)
-                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Vegetation)
+                            Case clsEnums.eFFHSanKeyMode.Beeintraechtigungen
+                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
+                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
                                 Key = listPeriods(IndexP - 1) & "|" & BewertungOld.Bewertung_Total & "|" & BewertungNew.Bewertung_Total
                                 If Not Matrix.ContainsKey(Key) Then Matrix.Add(Key, 0)
                                 Matrix(Key) += 1
-                            Case clsEnums.eFFHSanKeyMode.Habitat
-                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Habitat)
-                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Habitat)
+                            Case clsEnums.eFFHSanKeyMode.Zustand_Habitat
+                                BewertungOld = Ort.StandardbewertungPeriod(listPeriods(IndexP - 1), clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
+                                BewertungNew = Ort.StandardbewertungPeriod(listPeriods(IndexP), clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
                                 Key = listPeriods(IndexP - 1) & "|" & BewertungOld.Bewertung_Total & "|" & BewertungNew.Bewertung_Total
                                 If Not Matrix.ContainsKey(Key) Then Matrix.Add(Key, 0)
                                 Matrix(Key) += 1
@@ -193,7 +195,7 @@ Partial Public Class ctlFFHAnalysis
                 Me.SankeyDiagramControl.WeightDataMember = "Count"
                 Me.SankeyDiagramControl.DataSource = Data
                 Me.SankeyDiagramControl.NodeLabel.TextOrientation = TextOrientation.Horizontal
-                Me.SankeyDiagramControl.NodeComparer = New clsSankeyFFHDataNodeComparer
+                Me.SankeyDiagramControl.NodeComparer = New clsFFHSankeyDataNodeComparer
                 Me.SankeyDiagramControl.Colorizer = New clsSankeyFFHColorizer
                 Me.Analysis_Stop()
             End If
@@ -251,7 +253,7 @@ Partial Public Class ctlFFHAnalysis
                         .Value = 0
                         .Step = 1
                         .Minimum = 0
-                        .Maximum = Me.GetNumTotal(clsEnums.eFFHAnalysisTool.FFH_Management, IDArts, , , , )
+                        .Maximum = Me.GetNumTotal(clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen, IDArts, , , , )
                     End With
                     KMon = New clsFFHMonitoring(_App, Me.ID_Art, Me._Mode)
                     For Index = 0 To KMon.FFHUGs_Art.Count - 1
@@ -304,8 +306,8 @@ Partial Public Class ctlFFHAnalysis
                         ' For example, yearly ratings 2, 0 and 3 give 2. Ratings of 0 are ignored,
                         ' and a site with no positive rating stays at 0, which is the "Ohne
                         ' Angabe" bucket.
-                        For Jahr = piStartJahr To piEndJahr
-                            Bewertung = KMon_Ort.Standardbewertung(Jahr, clsEnums.eKBSGruppe.Total)
+                        For Jahr As Integer = piStartJahr To piEndJahr
+                            Bewertung = KMon_Ort.Standardbewertung(Jahr, clsEnums.eKBSGruppe.Gesamtbewertung_Jahr)
                             If Bewertung.Bewertung_Total > 0 Then
                                 If (Bewertung.Bewertung_Total < iBewertung) Or iBewertung = 0 Then
                                     iBewertung = Bewertung.Bewertung_Total
@@ -389,7 +391,7 @@ Partial Public Class ctlFFHAnalysis
                     Else
                         Row = dt.Rows.Add()
                         Select Case Me.Mode
-                            Case clsEnums.eFFHMode.Management
+                            Case clsEnums.eFFHMode.FFHManagement
                                 Row.Item("Auswertung") = "keine FFH-Management Gebiete für den ausgewählten Zeitraum zugeweisen"
                             Case Else
                                 Row.Item("Auswertung") = "keine FFH-Untersuchungsgebiete für den ausgewählten Zeitraum zugeweisen"
@@ -400,7 +402,7 @@ Partial Public Class ctlFFHAnalysis
                         .BeginUpdate()
                         If Me._IsFirstLoad Then
 
-                            Dim masterData As New clsMasterData(_App, clsEnums.eMasterData.FFH_Zeitraeume)
+                            Dim masterData As New clsMasterData(_App, clsEnums.eMasterData.FFHKBS)
 
                             GridControl.DataSource = masterData.Dataset.Tables(0)
                             GridControl.DataSource = Nothing
@@ -422,7 +424,7 @@ Partial Public Class ctlFFHAnalysis
 
     ''' <summary>
     ''' Returns the number of steps used as a progress maximum, counted differently for each tool.
-    ''' GIS, FFH_Checkliste and FFH_Management read ID_Arts; KBS, Sankey and MASSNAHMENBEARBEITUNG
+    ''' Art_Jahr_Zeitraum, Art_Jahr_Details and Anzahl_UG_Flächen read ID_Arts; Bestandsentwicklung, Sankey and MASSNAHMENBEARBEITUNG
     ''' read Orte. Passing Nothing for the list a tool reads fails.
     ''' </summary>
     Private Function GetNumTotal(ByVal Type As clsEnums.eFFHAnalysisTool, _
@@ -431,10 +433,10 @@ Partial Public Class ctlFFHAnalysis
                                      Optional ByVal EndJahr As Integer = 0, _
                                      Optional ByVal UseParts As Boolean = False, _
                                      Optional ByVal Orte As List(Of String) = Nothing, _
-                                     Optional ByVal Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.AlleBundeslaender) As Integer
+                                     Optional ByVal Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Uninitialized) As Integer
         Dim Num As Integer = 0
         Select Case Type
-            Case clsEnums.eFFHAnalysisTool.GIS
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                 Dim sql As String
                 Dim Ds As DataSet
                 Dim GUID_OrtN As String
@@ -455,7 +457,7 @@ Partial Public Class ctlFFHAnalysis
                     ' loops add nothing.
                     For Each Row As DataRow In Ds.Tables(0).Rows
                         'Geometriezähler
-                        For Jahr = StartJahr To EndJahr
+                        For Jahr As Integer = StartJahr To EndJahr
                             Num += 1
                         Next
                         If UseParts Then
@@ -466,7 +468,7 @@ Partial Public Class ctlFFHAnalysis
                             For Each GUID_Ort As String In GUID_OrtNParts
                                 If GUID_Ort.Trim <> "" Then
                                     'Parts Geometriezähler
-                                    For Jahr = StartJahr To EndJahr
+                                    For Jahr As Integer = StartJahr To EndJahr
                                         Num += 1
                                     Next
                                 End If
@@ -474,7 +476,7 @@ Partial Public Class ctlFFHAnalysis
                         End If
                     Next
                 Next
-            Case clsEnums.eFFHAnalysisTool.FFH_Checkliste
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                 If ID_Arts.Count = 0 Then Return 0
                 Dim sql As String
                 Dim Ds As DataSet
@@ -502,7 +504,7 @@ Partial Public Class ctlFFHAnalysis
                         End If
                     Next
                 Next
-            Case clsEnums.eFFHAnalysisTool.FFH_Management
+            Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen
                 If ID_Arts.Count = 0 Then Return 0
                 Dim sql As String
                 Dim Ds As DataSet
@@ -520,19 +522,19 @@ Partial Public Class ctlFFHAnalysis
                     Next
                 Next
 
-            Case clsEnums.eFFHAnalysisTool.KBS
+            Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung
                 If Orte.Count = 0 Then Return 0
                 For Each GUID_Ort As String In Orte
-                    For Jahr = StartJahr To EndJahr
+                    For Jahr As Integer = StartJahr To EndJahr
                         Num += 1
                     Next
                 Next
-            Case clsEnums.eFFHAnalysisTool.Sankey
+            Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen
                 ' Sites times years, or 0 for an empty list. For example, 4 sites from 2015 to
                 ' 2020 give 24.
                 If Orte.Count = 0 Then Return 0
                 For Each GUID_Ort As String In Orte
-                    For Jahr = StartJahr To EndJahr
+                    For Jahr As Integer = StartJahr To EndJahr
                         Num += 1
                     Next
                 Next
@@ -541,8 +543,9 @@ Partial Public Class ctlFFHAnalysis
             ' Both remaining tools leave Num at 0.
             Case clsEnums.eFFHAnalysisTool.MASSNAHMENDOKUMENTATION
                 Select Case Me.TableModus
-                    Case eTableModus.Karteikarte
-                    Case eTableModus.Zaehlbogen
+                    ' set aside: FFH_Analysis_5.eTableModus has no Karteikarte/Zaehlbogen in this version (both cases were empty)
+'                    Case eTableModus.Karteikarte
+'                    Case eTableModus.Zaehlbogen
                 End Select
             Case clsEnums.eFFHAnalysisTool.MASSNAHMENAUSWERTUNG
 

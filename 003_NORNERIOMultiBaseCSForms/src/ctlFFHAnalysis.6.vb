@@ -180,19 +180,14 @@ Partial Public Class ctlFFHAnalysis
         If NZ(row("ID_KBS"), 0) < 1 Then Continue For
         ' These overall groups are skipped because they get the fixed Gesamtbewertung columns
         ' further down.
-        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.ZustandPopulation) Then Continue For
-        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.ZustandHabitatqualitaet) Then Continue For
-        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Beeintraechtigungen) Then Continue For
-        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.FFHBericht_Jahr) Then Continue For
-        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.FFHErhaltungszustand) Then Continue For
+        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Population) Then Continue For
+        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Habitat) Then Continue For
+        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) Then Continue For
+        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Jahr) Then Continue For
+        If NZ(row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Jahr) Then Continue For
 
         Select Case CType(NZ(row("ID_DataType"), 0), eFFHDataType)
-          Case eFFHDataType.Bewertung_3_0, eFFHDataType.Bewertung_5, eFFHDataType.Bewertung_9, eFFHDataType.Bewertung_3_0_5,
-          eFFHDataType.EinfachAuswahlliste, eFFHDataType.EinfachAuswahlliste_Ganzzahl, eFFHDataType.EinfachAuswahlliste_Dezimalzahl,
-          eFFHDataType.EinfachAuswahlliste_Erhaltungszustand, eFFHDataType.EinfachAuswahlliste_gutachterlich_Ganzzahl,
-          eFFHDataType.EinfachAuswahlliste_gutachterlich_Dezimalzahl, eFFHDataType.EinfachAuswahlliste_gutachterlich_Erhaltungszustand,
-          eFFHDataType.EinfachAuswahlliste_gutachterlich,
-          eFFHDataType.Bewertung_3_0_Gutachterlich, eFFHDataType.Bewertung_5_Gutachterlich, eFFHDataType.Bewertung_9_Gutachterlich, eFFHDataType.Bewertung_3_0_5_Gutachterlich
+          Case eFFHDataType.DT_Integer To eFFHDataType.DT_Text, eFFHDataType.DT_Integer_ohne_Bewertung To eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Integer_Wert_Optional To eFFHDataType.DT_Text_Wert_Optional
             col = New System.Data.DataColumn("FFH_Parameter_Wert_" & NZ(row("ID_KBS"), 0))
             col.DataType = System.Type.GetType("System.String")
             col.Caption = NZ(row("Kriterium"), "")
@@ -204,8 +199,7 @@ Partial Public Class ctlFFHAnalysis
         ' The To ranges rely on the numeric order of eFFHDataType members. A type can get both a
         ' value column and a rating column.
         Select Case CType(NZ(row("ID_DataType"), 0), eFFHDataType)
-          Case eFFHDataType.Bewertung_3_0 To eFFHDataType.Bewertung_3_0_5,
-            eFFHDataType.Bewertung_3_0_Gutachterlich To eFFHDataType.Bewertung_3_0_5_Gutachterlich
+          Case eFFHDataType.DT_Integer To eFFHDataType.DT_Text, eFFHDataType.DT_Integer_Wert_Optional To eFFHDataType.DT_Text_Wert_Optional
             col = New System.Data.DataColumn("FFH_Parameter_" & NZ(row("ID_KBS"), 0))
             col.DataType = System.Type.GetType("System.String")
             col.Caption = "Bewertung: " & NZ(row("Kriterium"), "")
@@ -244,7 +238,7 @@ Partial Public Class ctlFFHAnalysis
       .Step = 1
       .Minimum = 0
       ' The progress bar advances once per area that passes the period filter, not once per year.
-      .Maximum = Me.GetNumTotal(eFFHAnalysisTool.eTool_Art_Jahr_Details, lArtenListe, Jahr, Jahr)
+      .Maximum = Me.GetNumTotal(eFFHAnalysisTool.Art_Jahr_Details, lArtenListe, Jahr, Jahr)
     End With
 
     Dim iStartJahr As Integer = _App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)
@@ -297,8 +291,8 @@ Partial Public Class ctlFFHAnalysis
         For Each rowCheck As System.Data.DataRow In aFFHKBSItems.Dataset.Tables(0).Rows
 
 					If (Not (NZ(rowCheck("Bewertung"), 0) <> 0) AndAlso Not (NZ(rowCheck("Bewertung_Gutachterlich"), 0) <> 0) AndAlso (NZ(rowCheck("Wert_String"), "")).ToString.Trim = "") Then
-						If Not IsNumber(NZ(rowCheck("Wert_Long"), "")) OrElse CInt(NZ(rowCheck("Wert_Long"), 0)) = 0 Then
-							If Not IsNumber(NZ(rowCheck("Wert_Double"), "")) OrElse CDbl_DE(NZ(rowCheck("Wert_Double"), 0)) = 0 Then
+						If Not Standard.Components.clsGlobalFunctions.IsNumber(NZ(rowCheck("Wert_Long"), "")) OrElse CInt(NZ(rowCheck("Wert_Long"), 0)) = 0 Then
+							If Not Standard.Components.clsGlobalFunctions.IsNumber(NZ(rowCheck("Wert_Double"), "")) OrElse CDbl_DE(NZ(rowCheck("Wert_Double"), 0)) = 0 Then
 								Continue For
 							End If
 						End If
@@ -344,8 +338,7 @@ Partial Public Class ctlFFHAnalysis
           ' Ratings 1 to 3 map to A to C, with the expert rating in parentheses. For example,
           ' Bewertung 2 with Gutachterlich 3 gives "B (C)". Any other value contributes nothing.
           Select Case CType(NZ(rowKBS("ID_DataType"), 0), eFFHDataType)
-            Case eFFHDataType.Bewertung_3_0 To eFFHDataType.Bewertung_3_0_5,
-              eFFHDataType.Bewertung_3_0_Gutachterlich To eFFHDataType.Bewertung_3_0_5_Gutachterlich
+            Case eFFHDataType.DT_Integer To eFFHDataType.DT_Text, eFFHDataType.DT_Integer_Wert_Optional To eFFHDataType.DT_Text_Wert_Optional
 
               Select Case NZ(rowKBS("Bewertung"), 0)
                 Case 1
@@ -379,34 +372,30 @@ Partial Public Class ctlFFHAnalysis
           bd.Clear()
 
           Select Case CType(NZ(rowKBS("ID_DataType"), 0), eFFHDataType)
-            Case eFFHDataType.Textfeld
+            Case eFFHDataType.DT_Zusatzinfo, eFFHDataType.DT_Zusatzinfo_UG, eFFHDataType.DT_Zusatzinfo_TG
 
 							'--- Wert_Text
 							If NZ(rowKBS("Wert_Text"), "").Trim <> "" Then bd.Append(NZ(rowKBS("Wert_Text"), "").Trim)
 
-						Case eFFHDataType.Bewertung_3_0_5, eFFHDataType.Textzeile, eFFHDataType.EinfachAuswahlliste,
-						eFFHDataType.EinfachAuswahlliste_gutachterlich, eFFHDataType.Bewertung_3_0_5_Gutachterlich
+						Case eFFHDataType.DT_Text, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_Wert_Optional, eFFHDataType.DT_Auswahl
 
 							'--- Wert_String
 							If NZ(rowKBS("Wert_String"), "").Trim <> "" Then bd.Append(NZ(rowKBS("Wert_String"), "").Trim)
 
-						Case eFFHDataType.Bewertung_3_0, eFFHDataType.Zahlenfeld, eFFHDataType.EinfachAuswahlliste_Ganzzahl,
-						eFFHDataType.EinfachAuswahlliste_gutachterlich_Ganzzahl, eFFHDataType.Bewertung_3_0_Gutachterlich
+						Case eFFHDataType.DT_Integer, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_Wert_Optional
 
 							'--- Wert_Long
-							If IsNumber(NZ(rowKBS("Wert_Long"), "")) Then bd.Append(NZ(rowKBS("Wert_Long"), "").ToString.Trim)
+							If Standard.Components.clsGlobalFunctions.IsNumber(NZ(rowKBS("Wert_Long"), "")) Then bd.Append(NZ(rowKBS("Wert_Long"), "").ToString.Trim)
 
-						Case eFFHDataType.Bewertung_5, eFFHDataType.Dezimalzahl, eFFHDataType.EinfachAuswahlliste_Dezimalzahl,
-											eFFHDataType.EinfachAuswahlliste_gutachterlich_Dezimalzahl, eFFHDataType.Bewertung_5_Gutachterlich
-
-							'--- Wert_Double
-							If IsNumber(NZ(rowKBS("Wert_Double"), "")) Then bd.Append(NZ(rowKBS("Wert_Double"), "").ToString.Replace(".", ",").Trim)
-
-						Case eFFHDataType.Bewertung_9, eFFHDataType.Erhaltungszustand_berechnet, eFFHDataType.EinfachAuswahlliste_Erhaltungszustand,
-											eFFHDataType.EinfachAuswahlliste_gutachterlich_Erhaltungszustand, eFFHDataType.Bewertung_9_Gutachterlich
+						Case eFFHDataType.DT_Double, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Double_Wert_Optional
 
 							'--- Wert_Double
-							If IsNumber(NZ(rowKBS("Wert_Double"), "")) Then bd.Append((CDbl_DE(NZ(rowKBS("Wert_Double"), "")) * 100).ToString.Replace(".", ",").Trim)
+							If Standard.Components.clsGlobalFunctions.IsNumber(NZ(rowKBS("Wert_Double"), "")) Then bd.Append(NZ(rowKBS("Wert_Double"), "").ToString.Replace(".", ",").Trim)
+
+						Case eFFHDataType.DT_Prozent, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_Wert_Optional
+
+							'--- Wert_Double
+							If Standard.Components.clsGlobalFunctions.IsNumber(NZ(rowKBS("Wert_Double"), "")) Then bd.Append((CDbl_DE(NZ(rowKBS("Wert_Double"), "")) * 100).ToString.Replace(".", ",").Trim)
 
           End Select
 
@@ -419,10 +408,10 @@ Partial Public Class ctlFFHAnalysis
 			End If
 
         ' Overall assessments are written on the area row only. Sub-area rows leave them empty.
-        row("FFH_Gesamtbewertung_Zustand_Population") = aFFHMonitoringOrt.Standardbewertung(iYear, eKBSGruppe.ZustandPopulation).Bewertung_Text
-        row("FFH_Gesamtbewertung_Zustand_Habitat") = aFFHMonitoringOrt.Standardbewertung(iYear, eKBSGruppe.ZustandHabitatqualitaet).Bewertung_Text
-        row("FFH_Gesamtbewertung_Beeinträchtigungen") = aFFHMonitoringOrt.Standardbewertung(iYear, eKBSGruppe.Beeintraechtigungen).Bewertung_Text
-        row("FFH_Gesamtbewertung_Jahr") = aFFHMonitoringOrt.Standardbewertung(iYear, eKBSGruppe.FFHBericht_Jahr).Bewertung_Text
+        row("FFH_Gesamtbewertung_Zustand_Population") = aFFHMonitoringOrt.Standardbewertung(iYear, eKBSGruppe.Gesamtbewertung_Zustand_Population).Bewertung_Text
+        row("FFH_Gesamtbewertung_Zustand_Habitat") = aFFHMonitoringOrt.Standardbewertung(iYear, eKBSGruppe.Gesamtbewertung_Zustand_Habitat).Bewertung_Text
+        row("FFH_Gesamtbewertung_Beeinträchtigungen") = aFFHMonitoringOrt.Standardbewertung(iYear, eKBSGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
+        row("FFH_Gesamtbewertung_Jahr") = aFFHMonitoringOrt.Standardbewertung(iYear, eKBSGruppe.Gesamtbewertung_Jahr).Bewertung_Text
 
 
         '--- Anzahl
@@ -498,20 +487,20 @@ Partial Public Class ctlFFHAnalysis
 
                 If tblResults.Columns.Contains("FFH_Parameter_Wert_" & NZ(rowKBS("ID_KBS"), 0)) Then
                   Select Case CType(NZ(rowKBS("ID_DataType"), 0), eFFHDataType)
-                    Case eFFHDataType.MehrfachauswahlListe_priorisiert
-                      If IsNumber(NZ(rowKBS("Wert_Double"), "")) Then
+                    Case eFFHDataType.DT_Zusatzinfo_Double To eFFHDataType.DT_Zusatzinfo_Double_TG
+                      If Standard.Components.clsGlobalFunctions.IsNumber(NZ(rowKBS("Wert_Double"), "")) Then
                         row("FFH_Parameter_Wert_" & NZ(rowKBS("ID_KBS"), 0)) = CDbl_DE(NZ(rowKBS("Wert_Double"), "")).ToString.Replace(".", ",")
                       End If
-                    Case eFFHDataType.Ganzzahl
-                      If IsNumber(NZ(rowKBS("Wert_Long"), "")) Then
+                    Case eFFHDataType.DT_Zusatzinfo_Integer To eFFHDataType.DT_Zusatzinfo_Integer_TG
+                      If Standard.Components.clsGlobalFunctions.IsNumber(NZ(rowKBS("Wert_Long"), "")) Then
                         row("FFH_Parameter_Wert_" & NZ(rowKBS("ID_KBS"), 0)) = CInt(NZ(rowKBS("Wert_Long"), "")).ToString
                       End If
-                    Case eFFHDataType.prozentualeZahl
-                      If IsNumber(NZ(rowKBS("Wert_Double"), "")) Then
+                    Case eFFHDataType.DT_Zusatzinfo_Prozent To eFFHDataType.DT_Zusatzinfo_Prozent_TG
+                      If Standard.Components.clsGlobalFunctions.IsNumber(NZ(rowKBS("Wert_Double"), "")) Then
                         ' For example, 0.25 is shown as "25 %".
                         row("FFH_Parameter_Wert_" & NZ(rowKBS("ID_KBS"), 0)) = (CDbl_DE(NZ(rowKBS("Wert_Double"), "")) * 100).ToString.Replace(".", ",") & " %"
                       End If
-                    Case eFFHDataType.Text
+                    Case eFFHDataType.DT_Zusatzinfo To eFFHDataType.DT_Zusatzinfo_TG
                       row("FFH_Parameter_Wert_" & NZ(rowKBS("ID_KBS"), 0)) = NZ(rowKBS("Wert_String"), "").Trim
                   End Select
                 End If
@@ -556,7 +545,7 @@ Partial Public Class ctlFFHAnalysis
 
     If Me._IsFirstLoad Then
       '--- Hack, damit das Grid richtig fokussiert dargestellt wird. In der Designphase geht das offensichtlich nicht.
-      Dim MasterDataTmp As New clsMasterData(_App, clsEnums.eMasterData.FFHBericht_Jahre)
+      Dim MasterDataTmp As New clsMasterData(_App, clsEnums.eMasterData.FFHKBS)
       GridControl.DataSource = MasterDataTmp.Dataset.Tables(0)
       GridControl.DataSource = Nothing
       '--- FirstLoaded

@@ -276,7 +276,7 @@ Partial Public Class ctlFFHAnalysis
                     i4 = _App.NetObjects.Functions.GetFFHDataPeriodEndJahr(i2)
                     With dr
                         'if habitatfläche is number so take this instead of Größe des Ortes
-                        s = o_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Ortsbezeichnung).Wert
+                        s = o_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Zusatzinfo_Habitat_Flaeche).Wert
                         If IsNumber(s.Trim) Then
                             ' CInt rounds a fractional value to the nearest integer, with
                             ' halves going to the even neighbour (12.5 gives 12). It throws
@@ -287,24 +287,24 @@ Partial Public Class ctlFFHAnalysis
                             .Item(i2 & ": Habitatfläche") = o_Ort.Ort.Area
                         End If
                         'hasnachweis
-                        .Item(i2 & ": Art vorhanden") = o_Ort.get_HasNachweis(i2)
+                        .Item(i2 & ": Art vorhanden") = o_Ort.HasNachweis(i2)
                         'höchster Reproduktionsstatus
-                        .Item(i2 & ": höchster Reproduktionsstatus") = o_Ort.get_MaxReproduktion(i2)
+                        .Item(i2 & ": höchster Reproduktionsstatus") = o_Ort.MaxReproduktion(i2)
                         If IsUseRatings_Year Then
                             'bewertungen
-                            .Item(i2 & ": Bewertung - Population") = o_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Population).Bewertung_Text
-                            ' The Habitat column is filled from the Relief rating group.
-                            .Item(i2 & ": Bewertung - Habitat") = o_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Relief).Bewertung_Text
-                            .Item(i2 & ": Bewertung - Beeinträchtigungen") = o_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Beeinträchtigungen).Bewertung_Text
-                            .Item(i2 & ": Gesamtbewertung") = o_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung).Bewertung_Text
+                            .Item(i2 & ": Bewertung - Population") = o_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population).Bewertung_Text
+                            ' The Habitat column is filled from the habitat rating group.
+                            .Item(i2 & ": Bewertung - Habitat") = o_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat).Bewertung_Text
+                            .Item(i2 & ": Bewertung - Beeinträchtigungen") = o_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
+                            .Item(i2 & ": Gesamtbewertung") = o_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Jahr).Bewertung_Text
                             ' These DoEvents calls keep the UI responsive between the rating
                             ' lookups of a single year.
                             System.Windows.Forms.Application.DoEvents()
                             If IsUseCRatings Then
                                 'c merkmale
-                                .Item(i2 & ": C Merkmal - Habitat") = o_Ort.get_FFHKBSItems(i2).Get_C_Bewertungen(clsEnums.eKBSGruppe.Relief)
+                                .Item(i2 & ": C Merkmal - Habitat") = o_Ort.FFHKBSItems(i2).Get_C_Bewertungen(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
                                 System.Windows.Forms.Application.DoEvents()
-                                .Item(i2 & ": C Merkmal - Beeinträchtigungen") = o_Ort.get_FFHKBSItems(i2).Get_C_Bewertungen(clsEnums.eKBSGruppe.Beeinträchtigungen)
+                                .Item(i2 & ": C Merkmal - Beeinträchtigungen") = o_Ort.FFHKBSItems(i2).Get_C_Bewertungen(clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
                                 System.Windows.Forms.Application.DoEvents()
                             End If
                         End If
@@ -354,7 +354,7 @@ Partial Public Class ctlFFHAnalysis
                                 End If
                                 With dr
                                     'habitatfläche
-                                    s = o_Teil_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Ortsbezeichnung).Wert
+                                    s = o_Teil_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Zusatzinfo_Habitat_Flaeche).Wert
                                     If IsNumber(s.Trim) Then
                                         .Item(i2 & ": Habitatfläche") = CInt(s.Trim)
                                     Else
@@ -362,22 +362,22 @@ Partial Public Class ctlFFHAnalysis
 
                                     End If
                                     'hasnachweis
-                                    .Item(i2 & ": Art vorhanden") = o_Teil_Ort.get_HasNachweis(i2)
+                                    .Item(i2 & ": Art vorhanden") = o_Teil_Ort.HasNachweis(i2)
                                     'höchster Reproduktionsstatus
-                                    .Item(i2 & ": höchster Reproduktionsstatus") = o_Teil_Ort.get_MaxReproduktion(i2)
+                                    .Item(i2 & ": höchster Reproduktionsstatus") = o_Teil_Ort.MaxReproduktion(i2)
                                     System.Windows.Forms.Application.DoEvents()
                                     If IsUseRatings_Year Then
                                         'bewertungen
-                                        .Item(i2 & ": Bewertung - Population") = o_Teil_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Population).Bewertung_Text
-                                        .Item(i2 & ": Bewertung - Habitat") = o_Teil_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Relief).Bewertung_Text
-                                        .Item(i2 & ": Bewertung - Beeinträchtigungen") = o_Teil_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Beeinträchtigungen).Bewertung_Text
-                                        .Item(i2 & ": Gesamtbewertung") = o_Teil_Ort.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung).Bewertung_Text
+                                        .Item(i2 & ": Bewertung - Population") = o_Teil_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population).Bewertung_Text
+                                        .Item(i2 & ": Bewertung - Habitat") = o_Teil_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat).Bewertung_Text
+                                        .Item(i2 & ": Bewertung - Beeinträchtigungen") = o_Teil_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
+                                        .Item(i2 & ": Gesamtbewertung") = o_Teil_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Jahr).Bewertung_Text
                                         System.Windows.Forms.Application.DoEvents()
                                         If IsUseCRatings Then
                                             'c merkmale
-                                            .Item(i2 & ": C Merkmal - Habitat") = o_Teil_Ort.get_FFHKBSItems(i2).Get_C_Bewertungen(clsEnums.eKBSGruppe.Relief)
+                                            .Item(i2 & ": C Merkmal - Habitat") = o_Teil_Ort.FFHKBSItems(i2).Get_C_Bewertungen(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
                                             System.Windows.Forms.Application.DoEvents()
-                                            .Item(i2 & ": C Merkmal - Beeinträchtigungen") = o_Teil_Ort.get_FFHKBSItems(i2).Get_C_Bewertungen(clsEnums.eKBSGruppe.Beeinträchtigungen)
+                                            .Item(i2 & ": C Merkmal - Beeinträchtigungen") = o_Teil_Ort.FFHKBSItems(i2).Get_C_Bewertungen(clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
                                             System.Windows.Forms.Application.DoEvents()
                                         End If
                                     End If
@@ -396,7 +396,7 @@ Partial Public Class ctlFFHAnalysis
                     'art
                     .Item("Artbezeichnung") = o_Art.DisplayText
                     Select Case Mode
-                        Case clsEnums.eFFHMode.FFHMArten
+                        Case clsEnums.eFFHMode.FFHManagement
                             .Item("Name Untersuchungsgebiet") = "keine FFH-Management Gebiete für den ausgewählten Zeitraum zugeweisen"
                         Case Else
                             .Item("Name Untersuchungsgebiet") = "keine FFH-Untersuchungsgebiete für den ausgewählten Zeitraum zugeweisen"
@@ -415,7 +415,7 @@ Partial Public Class ctlFFHAnalysis
             '###################################################################################
             ' keine daten selektieren um prozedur zu beschleuningen
             '###################################################################################
-            Dim o_Test As New clsMasterData(_App, clsEnums.eMasterData.FFHMonitoringOrteErfassung)
+            Dim o_Test As New clsMasterData(_App, clsEnums.eMasterData.FFHKBS)
             GridControl.DataSource = o_Test.Dataset.Tables(0)
             GridControl.DataSource = Nothing
             _IsFirstLoad = False
@@ -552,10 +552,10 @@ Partial Public Class ctlFFHAnalysis
                 With dr
                     'bewertungen
 
-                    .Item(i2 & ": Bewertung - Population") = o.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Population).Bewertung_Text
-                    .Item(i2 & ": Bewertung - Habitat") = o.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Relief).Bewertung_Text
-                    .Item(i2 & ": Bewertung - Beeinträchtigungen") = o.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Beeinträchtigungen).Bewertung_Text
-                    .Item(i2 & ": Gesamtbewertung") = o.get_Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung).Bewertung_Text
+                    .Item(i2 & ": Bewertung - Population") = o.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population).Bewertung_Text
+                    .Item(i2 & ": Bewertung - Habitat") = o.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat).Bewertung_Text
+                    .Item(i2 & ": Bewertung - Beeinträchtigungen") = o.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
+                    .Item(i2 & ": Gesamtbewertung") = o.Standardbewertung(i2, clsEnums.eKBSGruppe.Gesamtbewertung_Jahr).Bewertung_Text
                 End With
             Next
         Next
@@ -564,7 +564,7 @@ Partial Public Class ctlFFHAnalysis
             '###################################################################################
             ' keine daten selektieren um prozedur zu beschleuningen
             '###################################################################################
-            Dim o_Test As New clsMasterData(_App, clsEnums.eMasterData.FFHMonitoringOrteErfassung)
+            Dim o_Test As New clsMasterData(_App, clsEnums.eMasterData.FFHKBS)
             GridControl.DataSource = o_Test.Dataset.Tables(0)
             GridControl.DataSource = Nothing
             _IsFirstLoad = False

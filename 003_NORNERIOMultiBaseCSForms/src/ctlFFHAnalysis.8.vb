@@ -64,7 +64,7 @@ Partial Public Class ctlFFHAnalysis
         Beob = New BaseClasses.clsBeobachtungen(_App)
 
         With Beob
-            .DatasetTyp = BaseClasses.clsBeobachtungen.eDatasetTyp.AsPlainDataset
+            .DatasetTyp = BaseClasses.clsBeobachtungen.eDatasetTyp.tblDatenFFHAnalysisBeobachtungen
             ' Observations are filtered by year and by the formatted place list from above.
             .WhereClause = "tblDaten.Jahr=" & Jahr & " AND tblDaten.GUID_Ort IN (" & FormattedGUIDs & ")"
             ds = .Dataset
@@ -79,7 +79,7 @@ Partial Public Class ctlFFHAnalysis
         ' unbound again before the real result is set.
         If _IsFirstLoad = True Then
 
-            Dim MasterDataGroupings As New BaseClasses.clsMasterData(_App, BaseClasses.clsEnums.eMasterData.Groupings)
+            Dim MasterDataGroupings As New BaseClasses.clsMasterData(_App, BaseClasses.clsEnums.eMasterData.FFHKBS)
             Me.GridControl.DataSource = MasterDataGroupings.Dataset.Tables(0)
             Me.GridControl.DataSource = Nothing
 
@@ -253,7 +253,7 @@ Partial Public Class ctlFFHAnalysis
             .Item("Jahr") = Jahr
             .Item("Name Untersuchungsgebiet") = Ort.Ort.Ortsbezeichnung
             .Item("Bewertungsmerkmal") = "Gesamtbewertung Zustand der Population"
-            .Item("Bewertung") = Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Zustand_der_Population).Bewertung_Text
+            .Item("Bewertung") = Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamtbewertung_Zustand_Population).Bewertung_Text
             .Item("Wert") = ""
         End With
 
@@ -267,7 +267,7 @@ Partial Public Class ctlFFHAnalysis
             .Item("Jahr") = Jahr
             .Item("Name Untersuchungsgebiet") = Ort.Ort.Ortsbezeichnung
             .Item("Bewertungsmerkmal") = "Gesamtbewertung Zustand der Habitatqualität"
-            .Item("Bewertung") = Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Habitatqualitaet).Bewertung_Text
+            .Item("Bewertung") = Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamtbewertung_Zustand_Habitat).Bewertung_Text
             .Item("Wert") = ""
         End With
 
@@ -282,7 +282,7 @@ Partial Public Class ctlFFHAnalysis
             .Item("Jahr") = Jahr
             .Item("Name Untersuchungsgebiet") = Ort.Ort.Ortsbezeichnung
             .Item("Bewertungsmerkmal") = "Gesamtbewertung Beeinträchtigungen"
-            .Item("Bewertung") = Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Beeintraechtigungen).Bewertung_Text
+            .Item("Bewertung") = Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
             .Item("Wert") = ""
         End With
 
@@ -297,7 +297,7 @@ Partial Public Class ctlFFHAnalysis
             .Item("Jahr") = Jahr
             .Item("Name Untersuchungsgebiet") = Ort.Ort.Ortsbezeichnung
             .Item("Bewertungsmerkmal") = "Gesamtbewertung " & Me.Jahr
-            .Item("Bewertung") = Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamt).Bewertung_Text
+            .Item("Bewertung") = Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamtbewertung_Jahr).Bewertung_Text
             .Item("Wert") = ""
         End With
 
@@ -305,7 +305,7 @@ Partial Public Class ctlFFHAnalysis
 
         If _IsFirstLoad = True Then
 
-            Dim MasterDataGroupings As New BaseClasses.clsMasterData(_App, BaseClasses.clsEnums.eMasterData.Groupings)
+            Dim MasterDataGroupings As New BaseClasses.clsMasterData(_App, BaseClasses.clsEnums.eMasterData.FFHKBS)
             Me.GridControl.DataSource = MasterDataGroupings.Dataset.Tables(0)
             Me.GridControl.DataSource = Nothing
 
@@ -420,7 +420,7 @@ Partial Public Class ctlFFHAnalysis
             .Minimum = 0
             ' The loop below takes one progress step per area, so the maximum comes from
             ' GetNumTotal for the same species, year, areas and state.
-            .Maximum = GetNumTotal(eFFHAnalysisTool.Datenkontrolle, FieldIDs, Jahr, 0, False, Orte, _App.System.Bundesland)
+            .Maximum = GetNumTotal(eFFHAnalysisTool.Datenqualität, FieldIDs, Jahr, 0, False, Orte, _App.System.Bundesland)
         End With
 
         For Each Ortsbezeichnung As String In Orte
@@ -460,7 +460,7 @@ Partial Public Class ctlFFHAnalysis
             Next
 
             'Gesamtbewertung
-            If Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Zustand_der_Population).Bewertung_Total < 1 Then
+            If Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamtbewertung_Zustand_Population).Bewertung_Total < 1 Then
 
                 Row = Ausgabetabelle.Rows.Add
                 With Row
@@ -474,7 +474,7 @@ Partial Public Class ctlFFHAnalysis
                 IsValueMissing = True
             End If
 
-            If Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Habitatqualitaet).Bewertung_Total < 1 Then
+            If Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamtbewertung_Zustand_Habitat).Bewertung_Total < 1 Then
 
                 Row = Ausgabetabelle.Rows.Add
                 With Row
@@ -488,7 +488,7 @@ Partial Public Class ctlFFHAnalysis
                 IsValueMissing = True
             End If
 
-            If Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Beeintraechtigungen).Bewertung_Total < 1 Then
+            If Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Total < 1 Then
 
                 Row = Ausgabetabelle.Rows.Add
                 With Row
@@ -502,7 +502,7 @@ Partial Public Class ctlFFHAnalysis
                 IsValueMissing = True
             End If
 
-            If Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamt).Bewertung_Total < 1 Then
+            If Ort.Standardbewertung(Me.Jahr, eKBSGruppe.Gesamtbewertung_Jahr).Bewertung_Total < 1 Then
 
                 Row = Ausgabetabelle.Rows.Add
                 With Row
@@ -574,7 +574,7 @@ Partial Public Class ctlFFHAnalysis
         Me.GridControl.BeginUpdate()
 
         If _IsFirstLoad = True Then
-            Dim MasterDataGroupings As New BaseClasses.clsMasterData(_App, BaseClasses.clsEnums.eMasterData.Groupings)
+            Dim MasterDataGroupings As New BaseClasses.clsMasterData(_App, BaseClasses.clsEnums.eMasterData.FFHKBS)
             Me.GridControl.DataSource = MasterDataGroupings.Dataset.Tables(0)
             Me.GridControl.DataSource = Nothing
             _IsFirstLoad = False

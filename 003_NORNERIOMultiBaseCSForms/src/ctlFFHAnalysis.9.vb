@@ -172,7 +172,7 @@ Partial Public Class ctlFFHAnalysis
             For Each col In .SortedColumns
                 If Not DataTab.Columns.Contains(col.Name) Then Continue For
                 If sort.Length > 0 Then sort.Append(", ")
-                If col.SortDirection = ComponentModel.ListSortDirection.Ascending Then
+                If col.SortDirection = System.ComponentModel.ListSortDirection.Ascending Then
                     sort.Append(col.Name & " ASC")
                 Else
                     sort.Append(col.Name & " DESC")
@@ -324,7 +324,7 @@ Partial Public Class ctlFFHAnalysis
     Private Sub GridControl_QueryCellStyleInfo(sender As Object, e As GridTableCellStyleInfoEventArgs)
         If e.TableCellIdentity.Column Is Nothing Then Exit Sub
 
-        If (e.TableCellIdentity.TableCellType = GridTableCellType.TopCaptionCell _
+        If (e.TableCellIdentity.TableCellType = GridTableCellType.CaptionCell _
             Or e.TableCellIdentity.TableCellType = GridTableCellType.RecordFieldCell) Then
             Dim rec As GridRecord
             rec = CType(e.TableCellIdentity.DisplayElement.ParentRecord, GridRecord)

@@ -79,7 +79,7 @@ Partial Class ctlFFHAnalysis
         Me.GridControl.ColumnMinWidth = 100
         Me.GridControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridControl.ExcludeColumns = CType(resources.GetObject("GridControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Combo
+        Me.GridControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.DropDown
         Me.GridControl.HeaderTextColor = System.Drawing.Color.Black
         Me.GridControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridControl.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -100,8 +100,8 @@ Partial Class ctlFFHAnalysis
         Me.GridControl.IsUseGridLines = False
         Me.GridControl.IsUseInternColumnRemove = False
         Me.GridControl.IsUseInternColumnSelection = False
-        Me.GridControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font_8
-        Me.GridControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Size_16
+        Me.GridControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridControl.Location = New System.Drawing.Point(0, 26)
         Me.GridControl.MaxRowsFilterBar = 50000
         Me.GridControl.MultiSelect = True
@@ -110,7 +110,7 @@ Partial Class ctlFFHAnalysis
         Me.GridControl.RegistryType = ""
         Me.GridControl.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridControl.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideSelection
+        Me.GridControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideAlways
         Me.GridControl.Size = New System.Drawing.Size(792, 534)
         Me.GridControl.StandardColumns = CType(resources.GetObject("GridControl.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridControl.TabIndex = 6

@@ -19,10 +19,11 @@ Partial Public Class ctlFFHAnalysis
     Private Const cMenu_Export_PDF As Integer = 100002
 
 
-    ''' <summary>
-    ''' Heißt Arten/Reproduktionsnachweise/Bewertungen oder Einzelne Funddaten
-    ''' </summary>
-    Private Property Mode As clsEnums.eFFHMode
+    ' set aside: repeat of the Mode property in ctlFFHAnalysis.2.vb
+'    ''' <summary>
+'    ''' Heißt Arten/Reproduktionsnachweise/Bewertungen oder Einzelne Funddaten
+'    ''' </summary>
+'    Private Property Mode As clsEnums.eFFHMode
 
     ''' <summary>
     ''' Read-only view of _DoWork. Host code can read it, but only this class can change it.
@@ -33,50 +34,51 @@ Partial Public Class ctlFFHAnalysis
         End Get
     End Property
 
-    ''' <summary>
-    ''' Private, so only this control can set or clear a cancel request.
-    ''' </summary>
-    Private Property CancelRequested As Boolean
-
-
-
-
-    Private Property IsUseAnzahl As Boolean
-    Private Property IsUseTGInfos As Boolean
-    Private Property IsUseUGBewertungen As Boolean
-    Private Property IsUsePartPlaces As Boolean
-    Private Property IsUseRatings_Year As Boolean
-    Private Property IsUseCRatings As Boolean
-
-    Private Property TableModus As FFH_Analysis_5.eTableModus
-
-    Private Property EndJahr As Integer
-    Private Property StartJahr As Integer
-
-    Private Property EPSG As Integer
-    Private Property Jahr As Integer
-
-    Private Property ID_Art As Integer
-
-
-    Private Property ID_Artengruppe As Integer
-
-    Private Property ID_SpezielleGruppe As Integer
-
-    Private Property Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender
-
-    ''' <summary>
-    ''' Gibt an, ob die SanKey-Daten Arten, Ratings oder Testgebiete/Orte enthalten
-    ''' </summary>
-    Private Property SanKeyMode As clsEnums.eFFHSanKeyMode
-
-    ''' <summary>
-    ''' Enthält die Gebietsbezeichnungen der Bioregionen (Bezeichnungen, nicht GUIDs)
-    ''' </summary>
-    Private Property BioGeoReg As List(Of String)
-    Private Property Ratings As List(Of String)
-
-
-    Private Property Orte As List(Of String)
-
+    ' set aside: repeat of the public properties in ctlFFHAnalysis.2.vb
+'    ''' <summary>
+'    ''' Private, so only this control can set or clear a cancel request.
+'    ''' </summary>
+'    Private Property CancelRequested As Boolean
+'
+'
+'
+'
+'    Private Property IsUseAnzahl As Boolean
+'    Private Property IsUseTGInfos As Boolean
+'    Private Property IsUseUGBewertungen As Boolean
+'    Private Property IsUsePartPlaces As Boolean
+'    Private Property IsUseRatings_Year As Boolean
+'    Private Property IsUseCRatings As Boolean
+'
+'    Private Property TableModus As FFH_Analysis_5.eTableModus
+'
+'    Private Property EndJahr As Integer
+'    Private Property StartJahr As Integer
+'
+'    Private Property EPSG As Integer
+'    Private Property Jahr As Integer
+'
+'    Private Property ID_Art As Integer
+'
+'
+'    Private Property ID_Artengruppe As Integer
+'
+'    Private Property ID_SpezielleGruppe As Integer
+'
+'    Private Property Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender
+'
+'    ''' <summary>
+'    ''' Gibt an, ob die SanKey-Daten Arten, Ratings oder Testgebiete/Orte enthalten
+'    ''' </summary>
+'    Private Property SanKeyMode As clsEnums.eFFHSanKeyMode
+'
+'    ''' <summary>
+'    ''' Enthält die Gebietsbezeichnungen der Bioregionen (Bezeichnungen, nicht GUIDs)
+'    ''' </summary>
+'    Private Property BioGeoReg As List(Of String)
+'    Private Property Ratings As List(Of String)
+'
+'
+'    Private Property Orte As List(Of String)
+'
 End Class

@@ -19,7 +19,7 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
     Private WithEvents _ContextMenu As New ContextMenuStrip
     Private _IsUseUGBewertungen As Boolean = False
     Private _IsUsePartPlaces As Boolean = False
-    Private _SanKeyMode As clsEnums.eFFHLRTSanKeyMode = clsEnums.eFFHLRTSanKeyMode.Undefiniert
+    Private _SanKeyMode As clsEnums.eFFHLRTSanKeyMode = clsEnums.eFFHLRTSanKeyMode.Gesamtbewertung
     Private _IsUseRatings_Year As Boolean = False
     Private _EndJahr As Integer = 0
     Private _StartJahr As Integer = 0
@@ -162,8 +162,8 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
     End Property
 #End Region
 
-    <Browsable(False)>
-    <EditorBrowsable(EditorBrowsableState.Never)>
+    <System.ComponentModel.Browsable(False)>
+    <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
     Public Property Application() As clsApplication
         Get
             Return _App
@@ -353,7 +353,7 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
         ' Nach doppelte Bewertungen suchen und auflisten
 
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 ' mehr als eine Bewertung LRT-Merkmal, Jahr, Ort (Kriterien)
                 strSQL.Append("SELECT tblFFHLRT.Bezeichnung AS Bezeichnung, A.ID_KBSLRT AS ID_KBSLRT, A.Jahr AS Jahr, '' AS Zeitraum, tblGeometrie.Ortsbezeichnung, '' AS Gruppe, A.GUID_Ort AS GUID_Ort, A.ID_LRT AS ID_LRT, tblFFHKBSLRT.Kriterium AS Kriterium, tblFFHKBSLRT.ID_KBSLRTGruppe AS ID_KBSLRTGruppe FROM (")
                 ' Every MIN here is taken over a column that is also in the GROUP BY, so it just
@@ -376,7 +376,7 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
                 ' single row however many copies it has.
                 strSQL.Append("WHERE A.Anzahl > 1 ")
                 strSQL.Append("ORDER BY tblFFHLRT.Bezeichnung, Jahr, Ortsbezeichnung, ID_KBSLRTGruppe")
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 ' mehr als eine Bewertung LRT-Merkmal, Jahr, Ort (Kriterien)
                 strSQL.Append("SELECT tblFFHLRT.Bezeichnung AS Bezeichnung, A.ID_KBSLRT AS ID_KBSLRT, A.Jahr AS Jahr, '' AS Zeitraum, tblGeometrie.Ortsbezeichnung, '' AS Gruppe, A.GUID_Ort AS GUID_Ort, A.ID_LRT AS ID_LRT, tblFFHKBSLRT.Kriterium AS Kriterium, tblFFHKBSLRT.ID_KBSLRTGruppe AS ID_KBSLRTGruppe FROM (")
                 ' Casting the site key to VARCHAR(36) lets MIN run on it in PostgreSQL, and the
@@ -391,7 +391,7 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
                 strSQL.Append("INNER JOIN tblFFHLRT ON A.ID_LRT = tblFFHLRT.ID_LRT ")
                 strSQL.Append("WHERE A.Anzahl > 1 ")
                 strSQL.Append("ORDER BY tblFFHLRT.Bezeichnung, Jahr, Ortsbezeichnung, ID_KBSLRTGruppe")
-            Case Enums.eDBMS.SQLite
+            Case Enums.eDBMS.eSQLite
                 ' mehr als eine Bewertung LRT-Merkmal, Jahr, Ort (Kriterien)
                 strSQL.Append("SELECT tblFFHLRT.Bezeichnung AS Bezeichnung, A.ID_KBSLRT AS ID_KBSLRT, A.Jahr AS Jahr, '' AS Zeitraum, tblGeometrie.Ortsbezeichnung, '' AS Gruppe, A.GUID_Ort AS GUID_Ort, A.ID_LRT AS ID_LRT, tblFFHKBSLRT.Kriterium AS Kriterium, tblFFHKBSLRT.ID_KBSLRTGruppe AS ID_KBSLRTGruppe FROM (")
                 strSQL.Append("SELECT MIN(tblFFHLRTBewertung.ID_LRT) AS ID_LRT, MIN(tblFFHLRTBewertung.ID_KBSLRT) AS ID_KBSLRT, MIN(tblFFHLRTBewertung.Jahr) AS Jahr, MIN(tblFFHLRTBewertung.GUID_Ort) AS GUID_Ort, COUNT(tblFFHLRTBewertung.ID_KBSLRT) AS Anzahl FROM tblFFHLRTBewertung ")
@@ -419,7 +419,7 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
         ' The master data is bound and then released only once per control instance, because
         ' _IsFirstLoad is never set back to True.
         If _IsFirstLoad Then
-            Dim objMasterData As New clsMasterData(_App, clsEnums.eMasterData.LRTAnalysis)
+            Dim objMasterData As New clsMasterData(_App, clsEnums.eMasterData.FFHKBSLRT)
             ' Hauptdatenfilterung nur initial, da sonst bei wechselnden Filtern (z.B. Jahre) Kriterien abgewählt werden
             GridControl.DataSource = objMasterData.Dataset.Tables(0)
             GridControl.DataSource = Nothing

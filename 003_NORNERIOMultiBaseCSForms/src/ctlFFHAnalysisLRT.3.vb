@@ -63,9 +63,9 @@ Partial Public Class ctlFFHAnalysisLRT
         ' Wert is compared as text. The cast syntax differs per DBMS, and any other DBMS compares
         ' the column directly.
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 sbSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 sbSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
             Case Else
                 sbSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
@@ -101,17 +101,17 @@ Partial Public Class ctlFFHAnalysisLRT
 
             ' The coordinates are used only when the site code yields no region. A point at
             ' exactly 0/0 counts as having no coordinates.
-            If eBiogeogrRegion = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBioGeogrRegion.NONE And (dblXWGS84 <> 0 Or dblYWGS84 <> 0) Then
+            If eBiogeogrRegion = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBioGeogrRegion.Nicht_Erkannt And (dblXWGS84 <> 0 Or dblYWGS84 <> 0) Then
                 eBiogeogrRegion = _App.NetObjects.Functions.GetFFHBioReg(dblXWGS84, dblYWGS84)
             End If
 
             If eBundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.NONE And (dblXWGS84 <> 0 Or dblYWGS84 <> 0) Then
-                eBundesland = _App.NetObjects.Bundesland.BundeslandFromWGS84Point(New Coordinate(dblXWGS84, dblYWGS84))
+                eBundesland = _App.NetObjects.Bundesland.BundeslandFromPoint(New Coordinate(dblXWGS84, dblYWGS84), "+proj=longlat +ellps=WGS84 +datum=WGS84 +no_defs")
             End If
 
             ' Rows whose region or state cannot be resolved are dropped without a message, so they
             ' are never checked and never listed.
-            If eBiogeogrRegion = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBioGeogrRegion.NONE Or eBundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.NONE Then Continue For
+            If eBiogeogrRegion = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBioGeogrRegion.Nicht_Erkannt Or eBundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.NONE Then Continue For
 
             ' The group key joins the enum values as numbers. For example, habitat type 17, period
             ' end 2024, state value 3 and region value 1 give "17-2024-3-1".
@@ -224,7 +224,7 @@ Partial Public Class ctlFFHAnalysisLRT
         Me.GridControl.BeginUpdate()
 
         If _IsFirstLoad = True Then
-            Dim MasterData As New NORNERIO.MultiBaseCS.BaseClasses.clsMasterData(_App, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMasterData.FFH_BfN_GUI_Ort_Typen)
+            Dim MasterData As New NORNERIO.MultiBaseCS.BaseClasses.clsMasterData(_App, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMasterData.FFHKBSLRT)
             Me.GridControl.DataSource = MasterData.Dataset.Tables(0)
             Me.GridControl.DataSource = Nothing
             _IsFirstLoad = False

@@ -63,9 +63,9 @@ Partial Public Class ctlFFHAnalysisLRT
         SQL.Append("INNER JOIN tblGeometrie ON tblFFHLRTBewertung.GUID_Ort = tblGeometrie.GUID_Ort ")
         ' Any other mode adds no site-type join, so sites of every type are read.
         Select Case Mode
-            Case eFFHMode.LRT
+            Case eFFHMode.FFHMonitoring
                 SQL.Append("INNER JOIN tblGeometrieOrtstypen ON tblGeometrie.GUID_Ort=tblGeometrieOrtstypen.GUID_Ort AND tblGeometrieOrtstypen.ID_Ortstyp=12 ")
-            Case eFFHMode.KBSLRT
+            Case eFFHMode.FFHManagement
                 SQL.Append("INNER JOIN tblGeometrieOrtstypen ON tblGeometrie.GUID_Ort=tblGeometrieOrtstypen.GUID_Ort AND tblGeometrieOrtstypen.ID_Ortstyp=44 ")
         End Select
         SQL.Append("INNER JOIN tblFFHKBSLRT ON tblFFHLRTBewertung.ID_KBSLRT = tblFFHKBSLRT.ID_KBSLRT ")
@@ -90,15 +90,15 @@ Partial Public Class ctlFFHAnalysisLRT
             LastLRT_Verglichen = CInt(NZ(Row("ID_LRT"), 0))
             LastKriterium_Verglichen = CInt(NZ(Row("ID_KBSLRT"), 0))
             ' With a state set, only sites whose code maps to that state are counted.
-            If Bundesland > eBundeslaender.unbekannt AndAlso _App.NetObjects.Functions.GetBundeslandFromFFHCode(CStr(NZ(Row("ID_Ort_FFH_BfN"), ""))) <> Bundesland Then Continue For
+            If Bundesland > eBundeslaender.Uninitialized AndAlso _App.NetObjects.Functions.GetBundeslandFromFFHCode(CStr(NZ(Row("ID_Ort_FFH_BfN"), ""))) <> Bundesland Then Continue For
 
 
             If Not LRTList.Contains(LastLRT_Verglichen) Then LRTList.Add(LastLRT_Verglichen)
             Select Case _App.NetObjects.Functions.GetFFHBioReg(CStr(NZ(Row("ID_Ort_FFH_BfN"), "")))
-                Case eBioGeogrRegion.Alpine
+                Case eBioGeogrRegion.Alpin
                     LastBioReg_Verglichen = LastLRT_Verglichen & "-ALP"
                     If Not BioRegList_ALP.Contains(LastLRT_Verglichen) Then BioRegList_ALP.Add(LastLRT_Verglichen)
-                Case eBioGeogrRegion.Atlantic
+                Case eBioGeogrRegion.Atlantisch
                     LastBioReg_Verglichen = LastLRT_Verglichen & "-ATL"
                     If Not BioRegList_ATL.Contains(LastLRT_Verglichen) Then BioRegList_ATL.Add(LastLRT_Verglichen)
                 Case eBioGeogrRegion.Kontinental
@@ -277,7 +277,7 @@ Partial Public Class ctlFFHAnalysisLRT
 
                     LRTRow = MyTable.Rows.Add()
                     LRTRow("LRT") = _App.NetObjects.Functions.GetFFHBFNLRTCode(_App, LastLRT_Verglichen)
-                    LRTRow("LRT_Name") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRTName, LastLRT_Verglichen, eSprache.Deutsch)
+                    LRTRow("LRT_Name") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRT, LastLRT_Verglichen, eSprache.German)
 
                     Select Case i
                         Case 1
@@ -373,7 +373,7 @@ Partial Public Class ctlFFHAnalysisLRT
         If _IsFirstLoad Then
 
             ' Initial data
-            Dim MasterData As New clsMasterData(_App, eMasterData.BiogeographischeRegionen)
+            Dim MasterData As New clsMasterData(_App, eMasterData.FFHKBSLRT)
             GridControl.DataSource = MasterData.Dataset.Tables(0)
             GridControl.DataSource = Nothing
 

@@ -58,7 +58,7 @@ Partial Public Class ctlFFHAnalysisLRT
             .Value = 0
             .Step = 1
             .Minimum = 0
-            .Maximum = Me.GetNumTotal(clsEnums.eFFHLRTAnalysisTool.SankeyOrte, StartJahr:=Me.StartJahr, EndJahr:=Me.EndJahr, Orte:=Me.Orte)
+            .Maximum = Me.GetNumTotal(clsEnums.eFFHLRTAnalysisTool.Sankey_Bewertungen, StartJahr:=Me.StartJahr, EndJahr:=Me.EndJahr, Orte:=Me.Orte)
         End With
 
 
@@ -73,9 +73,9 @@ Partial Public Class ctlFFHAnalysisLRT
             For i As Integer = 1 To BewertungsNummern.Count - 1
                 Select Case SanKeyMode
 
-                    Case eFFHLRTSanKeyMode.Total
-                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.Total)
-                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.Total)
+                    Case eFFHLRTSanKeyMode.Gesamtbewertung
+                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr)
+                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr)
 
                         ' The key is reference period, old rating and new rating joined by "|".
                         ' For example, "4|2|3" counts sites rated 2 in period 4 and 3 in the next
@@ -85,50 +85,50 @@ Partial Public Class ctlFFHAnalysisLRT
                         If KeysStatistik.ContainsKey(Key) = False Then KeysStatistik.Add(Key, 0)
                         KeysStatistik(Key) = KeysStatistik(Key) + 1
 
-                    Case eFFHLRTSanKeyMode.MerkmaleArten
-                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.StrukturUndArtRepeaters)
-                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.StrukturUndArtRepeaters)
+                    Case eFFHLRTSanKeyMode.Einzelbewertungen
+                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
+                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
 
-                        ' In this mode each site adds three transitions per period pair: combined,
+                        ' In this mode each site adds three transitions per period pair: impairments,
                         ' habitat structure and species spectrum. All three share one key space,
                         ' so link weights add up to three times the site count.
                         Key = BewertungsNummern(i - 1) & "|" & CStr(mStdBewRef.Bewertung_Total) & "|" & CStr(mStdBewNeu.Bewertung_Total)
                         If KeysStatistik.ContainsKey(Key) = False Then KeysStatistik.Add(Key, 0)
                         KeysStatistik(Key) = KeysStatistik(Key) + 1
 
-                        mStdBewRef = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.HabitatstrukturMitKeyStructures)
-                        mStdBewNeu = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.HabitatstrukturMitKeyStructures)
+                        mStdBewRef = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
+                        mStdBewNeu = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
 
                         Key = BewertungsNummern(i - 1) & "|" & CStr(mStdBewRef.Bewertung_Total) & "|" & CStr(mStdBewNeu.Bewertung_Total)
                         If KeysStatistik.ContainsKey(Key) = False Then KeysStatistik.Add(Key, 0)
                         KeysStatistik(Key) = KeysStatistik(Key) + 1
 
-                        mStdBewRef = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.ArtenspektrumMitTypischenArten)
-                        mStdBewNeu = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.ArtenspektrumMitTypischenArten)
+                        mStdBewRef = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
+                        mStdBewNeu = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
 
                         Key = BewertungsNummern(i - 1) & "|" & CStr(mStdBewRef.Bewertung_Total) & "|" & CStr(mStdBewNeu.Bewertung_Total)
                         If KeysStatistik.ContainsKey(Key) = False Then KeysStatistik.Add(Key, 0)
                         KeysStatistik(Key) = KeysStatistik(Key) + 1
 
-                    Case eFFHLRTSanKeyMode.Arten
-                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.StrukturUndArtRepeaters)
-                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.StrukturUndArtRepeaters)
+                    Case eFFHLRTSanKeyMode.Beeintraechtigungen
+                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
+                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
 
                         Key = BewertungsNummern(i - 1) & "|" & CStr(mStdBewRef.Bewertung_Total) & "|" & CStr(mStdBewNeu.Bewertung_Total)
                         If KeysStatistik.ContainsKey(Key) = False Then KeysStatistik.Add(Key, 0)
                         KeysStatistik(Key) = KeysStatistik(Key) + 1
 
-                    Case eFFHLRTSanKeyMode.Habitatstuktur
-                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.HabitatstrukturMitKeyStructures)
-                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.HabitatstrukturMitKeyStructures)
+                    Case eFFHLRTSanKeyMode.Zustand_Habitatstrukturen
+                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
+                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
 
                         Key = BewertungsNummern(i - 1) & "|" & CStr(mStdBewRef.Bewertung_Total) & "|" & CStr(mStdBewNeu.Bewertung_Total)
                         If KeysStatistik.ContainsKey(Key) = False Then KeysStatistik.Add(Key, 0)
                         KeysStatistik(Key) = KeysStatistik(Key) + 1
 
-                    Case eFFHLRTSanKeyMode.ArtenspektrumMitTypischenArten
-                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.ArtenspektrumMitTypischenArten)
-                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.ArtenspektrumMitTypischenArten)
+                    Case eFFHLRTSanKeyMode.Zustand_Arteninventar
+                        Dim mStdBewRef As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i - 1), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
+                        Dim mStdBewNeu As clsFFHStandardBewertung = mMonOrt.StandardbewertungPeriod(BewertungsNummern(i), clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
 
                         Key = BewertungsNummern(i - 1) & "|" & CStr(mStdBewRef.Bewertung_Total) & "|" & CStr(mStdBewNeu.Bewertung_Total)
                         If KeysStatistik.ContainsKey(Key) = False Then KeysStatistik.Add(Key, 0)
@@ -168,7 +168,7 @@ Partial Public Class ctlFFHAnalysisLRT
         Me.SankeyDiagramControl.WeightDataMember = "Count"
         Me.SankeyDiagramControl.DataSource = SankeyData
         Me.SankeyDiagramControl.NodeLabel.TextOrientation = DevExpress.XtraCharts.TextOrientation.Horizontal
-        Me.SankeyDiagramControl.NodeComparer = New clsSankeyFFHDataNodeComparer()
+        Me.SankeyDiagramControl.NodeComparer = New clsFFHSankeyDataNodeComparer()
         Me.SankeyDiagramControl.Colorizer = New clsSankeyFFHColorizer()
 
         Analysis_Stop()
@@ -300,7 +300,7 @@ Partial Public Class ctlFFHAnalysisLRT
             ' yearly ratings 2, 0, 3 give 2. If no year has a rating above 0, lngBewertung stays 0
             ' ("Ohne Angabe").
             For j As Integer = _App.NetObjects.Functions.GetFFHDataPeriodStartJahrByPeriod(Me.Period) To _App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Me.Period)
-                mStdBew = mLRTO.Standardbewertung(j, clsEnums.eKBSLRTGruppe.Total)
+                mStdBew = mLRTO.Standardbewertung(j, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr)
 
                 If mStdBew.Bewertung_Total > 0 Then
                     If mStdBew.Bewertung_Total < lngBewertung Or lngBewertung = 0 Then lngBewertung = mStdBew.Bewertung_Total
@@ -417,7 +417,7 @@ Partial Public Class ctlFFHAnalysisLRT
         Me.GridControl.BeginUpdate()
         ' The master-data binding runs only once per control, before the grid is first styled.
         If _IsFirstLoad = True Then
-            Dim mMD As New clsMasterData(_App, clsEnums.eMasterData.FFHStandardSpalten)
+            Dim mMD As New clsMasterData(_App, clsEnums.eMasterData.FFHKBSLRT)
             Me.GridControl.DataSource = mMD.Dataset.Tables(0)
             Me.GridControl.DataSource = Nothing
             _IsFirstLoad = False
@@ -438,18 +438,18 @@ Partial Public Class ctlFFHAnalysisLRT
     ''' so each site counts as one step.
     ''' </summary>
     Private Function GetNumTotal(Type As eFFHLRTAnalysisTool, Optional ID_LRTs As List(Of Integer) = Nothing, Optional StartJahr As Integer = Nothing, Optional EndJahr As Integer = Nothing, Optional UseParts As Boolean = False,
-                                 Optional Orte As List(Of String) = Nothing, Optional Bundesland As eBundeslaender = eBundeslaender.Dummy) As Integer
+                                 Optional Orte As List(Of String) = Nothing, Optional Bundesland As eBundeslaender = eBundeslaender.Uninitialized) As Integer
 
         GetNumTotal = 0
 
         ' Types without a case here return 0, as do Altdatenvergleich and TrendanalyseLRT.
         Select Case Type
                 'Sankey
-            Case eFFHLRTAnalysisTool.Sankey
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
 
                 ' ID_LRTs must be passed for this case, since a Nothing list raises a
                 ' NullReferenceException.
-                For Each mID In ID_LRTs
+                For Each mID As Integer In ID_LRTs
                     Dim sql As String
                     ' Only undeleted geometries of site type 12 with the given habitat type are
                     ' counted.
@@ -483,7 +483,7 @@ Partial Public Class ctlFFHAnalysisLRT
 
                 Next mID
 
-            Case eFFHLRTAnalysisTool.SankeyAlt
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                 If ID_LRTs.Count = 0 Then Return 0
 
                 Dim sql As String
@@ -506,7 +506,7 @@ Partial Public Class ctlFFHAnalysisLRT
             Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                 If ID_LRTs.Count = 0 Then Return 0
 
-                For Each mID In ID_LRTs
+                For Each mID As Integer In ID_LRTs
                     Dim sql As String
                     sql = "SELECT GUID_Ort AS GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (12)) AND ID_LRT_FFH_BfN=" & mID
 
@@ -517,7 +517,7 @@ Partial Public Class ctlFFHAnalysisLRT
                 Next mID
 
                 'Standarddarstellung
-            Case eFFHLRTAnalysisTool.Standarddarstellung
+            Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                 ' Each site counts once per year in the range.
                 If Orte.Count = 0 Then Return 0
                 For Each Ort In Orte

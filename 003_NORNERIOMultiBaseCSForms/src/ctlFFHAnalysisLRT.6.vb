@@ -143,13 +143,13 @@ Partial Public Class ctlFFHAnalysisLRT
         ' including group 7, because the fixed Gesamtbewertung columns below hold them.
         If clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) < 1 Then
 
-        ElseIf clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamt) Then
+        ElseIf clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Jahr) Then
 
-        ElseIf clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Arteninventar) Then
+        ElseIf clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Arteninventar) Then
 
-        ElseIf clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Beeinträchtigungen) Then
+        ElseIf clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen) Then
 
-        ElseIf clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Habitatstrukturen) Then
+        ElseIf clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen) Then
 
         ElseIf clsGlobalFunctions.NZ(pDataRow("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(CType(7, eKBSLRTGruppe)) Then
 
@@ -350,10 +350,10 @@ Partial Public Class ctlFFHAnalysisLRT
       End If
 
       ' Overall assessments are filled for every area row, even when criterion columns are off.
-      pDataRow("FFH_Gesamtbewertung_Habitatstrukturen") = LRTTeilflächen.Standardbewertung(Jahr, eKBSLRTGruppe.Habitatstrukturen).Bewertung_Text
-      pDataRow("FFH_Gesamtbewertung_Arteninventar") = LRTTeilflächen.Standardbewertung(Jahr, eKBSLRTGruppe.Arteninventar).Bewertung_Text
-      pDataRow("FFH_Gesamtbewertung_Beeinträchtigungen") = LRTTeilflächen.Standardbewertung(Jahr, eKBSLRTGruppe.Beeinträchtigungen).Bewertung_Text
-      pDataRow("FFH_Gesamtbewertung_Jahr") = LRTTeilflächen.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamt).Bewertung_Text
+      pDataRow("FFH_Gesamtbewertung_Habitatstrukturen") = LRTTeilflächen.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen).Bewertung_Text
+      pDataRow("FFH_Gesamtbewertung_Arteninventar") = LRTTeilflächen.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Arteninventar).Bewertung_Text
+      pDataRow("FFH_Gesamtbewertung_Beeinträchtigungen") = LRTTeilflächen.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
+      pDataRow("FFH_Gesamtbewertung_Jahr") = LRTTeilflächen.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Jahr).Bewertung_Text
 
       Dim ChildOrte As clsFFHLRTMonitoringOrte = LRTTeilflächen.ChildOrte
 

@@ -149,7 +149,7 @@ Public Sub DoTool_LRT_Jahr_Zeitraum()
         .Value = 0
         .Step = 1
         .Minimum = 0
-        .Maximum = GetNumTotal(clsEnums.eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum, lstIDLRT, StartJahr, EndJahr, IsUsePartPlaces, Nothing, Standard.BaseClasses.Enums.eBundeslaender.Thueringen)
+        .Maximum = GetNumTotal(clsEnums.eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum, lstIDLRT, StartJahr, EndJahr, IsUsePartPlaces, Nothing, Standard.BaseClasses.Enums.eBundeslaender.Thüringen)
     End With
 
     ' The cancel check comes before the monitoring data is loaded, so a cancel during progress
@@ -219,7 +219,7 @@ Public Sub DoTool_LRT_Jahr_Zeitraum()
                     End If
 
                     StartYear = _App.NetObjects.Functions.GetFFHDataPeriodEndJahr(IDLRT)
-                    sText = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Area).Wert
+                    sText = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Zusatzinfo_LRT_Flaeche).Wert
                     ' A numeric rating value is used as the area. Anything else, including blank,
                     ' falls back to the area stored for the site.
                     If IsNumber(sText.Trim) Then
@@ -228,10 +228,10 @@ Public Sub DoTool_LRT_Jahr_Zeitraum()
                         .Item(IDLRT & ": LRT-Fläche") = oFFHLRTMonitoringUG.Ort.Area
                     End If
                     If IsUseRatings_Year Then
-                        .Item(IDLRT & ": Bewertung - Habitatstrukturen") = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Structures).Bewertung_Text
-                        .Item(IDLRT & ": Bewertung - Arteninventar") = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Species).Bewertung_Text
-                        .Item(IDLRT & ": Bewertung - Beeinträchtigungen") = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Risk).Bewertung_Text
-                        .Item(IDLRT & ": Gesamtbewertung") = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Total).Bewertung_Text
+                        .Item(IDLRT & ": Bewertung - Habitatstrukturen") = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen).Bewertung_Text
+                        .Item(IDLRT & ": Bewertung - Arteninventar") = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar).Bewertung_Text
+                        .Item(IDLRT & ": Bewertung - Beeinträchtigungen") = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
+                        .Item(IDLRT & ": Gesamtbewertung") = oFFHLRTMonitoringUG.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr).Bewertung_Text
                         System.Windows.Forms.Application.DoEvents()
                     End If
                 Next
@@ -270,7 +270,7 @@ Public Sub DoTool_LRT_Jahr_Zeitraum()
                                     Analysis_Stop()
                                     Exit Sub
                                 End If
-                                sText = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Area).Wert
+                                sText = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Zusatzinfo_LRT_Flaeche).Wert
                                 If IsNumber(sText.Trim) Then
                                     .Item(IDLRT & ": LRT-Fläche") = CType(sText.Trim, Integer)
                                 Else
@@ -278,10 +278,10 @@ Public Sub DoTool_LRT_Jahr_Zeitraum()
                                 End If
                                 System.Windows.Forms.Application.DoEvents()
                                 If IsUseRatings_Year Then
-                                    .Item(IDLRT & ": Bewertung - Habitatstrukturen") = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Structures).Bewertung_Text
-                                    .Item(IDLRT & ": Bewertung - Arteninventar") = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Species).Bewertung_Text
-                                    .Item(IDLRT & ": Bewertung - Beeinträchtigungen") = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Risk).Bewertung_Text
-                                    .Item(IDLRT & ": Gesamtbewertung") = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.LRT_Total).Bewertung_Text
+                                    .Item(IDLRT & ": Bewertung - Habitatstrukturen") = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen).Bewertung_Text
+                                    .Item(IDLRT & ": Bewertung - Arteninventar") = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar).Bewertung_Text
+                                    .Item(IDLRT & ": Bewertung - Beeinträchtigungen") = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
+                                    .Item(IDLRT & ": Gesamtbewertung") = oFFHLRTMonitoringTF.Standardbewertung(IDLRT, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr).Bewertung_Text
                                     System.Windows.Forms.Application.DoEvents()
                                 End If
                             Next
@@ -299,7 +299,7 @@ Public Sub DoTool_LRT_Jahr_Zeitraum()
         With oRow
             .Item("LRT-Typ") = sLRTTyp
             Select Case Mode
-                Case clsEnums.eFFHMode.Management
+                Case clsEnums.eFFHMode.FFHManagement
                     .Item("Name Untersuchungsgebiet") = "keine FFH-Management Gebiete für den ausgewählten Zeitraum zugeweisen"
                 Case Else
                     .Item("Name Untersuchungsgebiet") = "keine FFH-Untersuchungsgebiete für den ausgewählten Zeitraum zugeweisen"
@@ -427,7 +427,7 @@ Public Sub DoTool_Bestandsentwicklung()
         If iyear = lastyear Or iyear = EndJahr Then years.Add(lastyear)
     Next
 
-    For Each year In years
+    For Each year As Integer In years
         oColumn = New DataColumn(year & ": Bewertung - Habitatstrukturen")
         oColumn.DataType = System.Type.GetType("System.String")
         oColumn.Caption = _App.NetObjects.Functions.GetFFHDataPeriodStartJahr(year) + 1 & " - " & _App.NetObjects.Functions.GetFFHDataPeriodEndJahr(year) + 1 & ": Bewertung - Habitatstrukturen"
@@ -454,7 +454,7 @@ Public Sub DoTool_Bestandsentwicklung()
         .Step = 1
         .Minimum = 0
         ' One step per selected site per period, matching the PerformStep calls in the loop below.
-        .Maximum = GetNumTotal(clsEnums.eFFHLRTAnalysisTool.Bestandsentwicklung, Nothing, StartJahr, EndJahr, False, Orte, Standard.BaseClasses.Enums.eBundeslaender.Thueringen)
+        .Maximum = GetNumTotal(clsEnums.eFFHLRTAnalysisTool.Bestandsentwicklung, Nothing, StartJahr, EndJahr, False, Orte, Standard.BaseClasses.Enums.eBundeslaender.Thüringen)
     End With
 
     Dim ort As clsFFHLRTMonitoringOrt
@@ -472,7 +472,7 @@ Public Sub DoTool_Bestandsentwicklung()
         ' period end year.
         ort = New clsFFHLRTMonitoringOrt(_App, ID_LRT, _Mode, sort)
 
-        For Each year In years
+        For Each year As Integer In years
             ProgressBar.PerformStep()
             ProgressBar.Refresh()
             System.Windows.Forms.Application.DoEvents()
@@ -486,10 +486,10 @@ Public Sub DoTool_Bestandsentwicklung()
                 .Item("LRT-Typ") = sLRTTyp
                 .Item("Name Untersuchungsgebiet") = ort.Ort.Ortsbezeichnung
             End With
-            row.Item(year & ": Bewertung - Habitatstrukturen") = ort.Standardbewertung(year, clsEnums.eKBSLRTGruppe.LRT_Structures).Bewertung_Text
-            row.Item(year & ": Bewertung - Arteninventar") = ort.Standardbewertung(year, clsEnums.eKBSLRTGruppe.LRT_Species).Bewertung_Text
-            row.Item(year & ": Bewertung - Beeinträchtigungen") = ort.Standardbewertung(year, clsEnums.eKBSLRTGruppe.LRT_Risk).Bewertung_Text
-            row.Item(year & ": Gesamtbewertung") = ort.Standardbewertung(year, clsEnums.eKBSLRTGruppe.LRT_Total).Bewertung_Text
+            row.Item(year & ": Bewertung - Habitatstrukturen") = ort.Standardbewertung(year, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen).Bewertung_Text
+            row.Item(year & ": Bewertung - Arteninventar") = ort.Standardbewertung(year, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar).Bewertung_Text
+            row.Item(year & ": Bewertung - Beeinträchtigungen") = ort.Standardbewertung(year, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
+            row.Item(year & ": Gesamtbewertung") = ort.Standardbewertung(year, clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr).Bewertung_Text
         Next
 
     Next

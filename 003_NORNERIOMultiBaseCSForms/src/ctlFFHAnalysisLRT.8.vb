@@ -155,7 +155,7 @@ Partial Public Class ctlFFHAnalysisLRT
             .Item("Zeitraum") = xPeriod
             .Item("Name Untersuchungsgebiet") = xOrt.Ort.Ortsbezeichnung
             .Item("Bewertungsmerkmal") = "Gesamtbewertung Habitatstrukturen"
-            .Item("Bewertung") = xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Habitatstrukturen).Bewertung_Text
+            .Item("Bewertung") = xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen).Bewertung_Text
             .Item("Wert") = ""
         End With
         ProgressBar.PerformStep()
@@ -170,7 +170,7 @@ Partial Public Class ctlFFHAnalysisLRT
             .Item("Zeitraum") = xPeriod
             .Item("Name Untersuchungsgebiet") = xOrt.Ort.Ortsbezeichnung
             .Item("Bewertungsmerkmal") = "Gesamtbewertung Arteninventar"
-            .Item("Bewertung") = xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Arteninventar).Bewertung_Text
+            .Item("Bewertung") = xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Arteninventar).Bewertung_Text
             .Item("Wert") = ""
         End With
         ProgressBar.PerformStep()
@@ -184,7 +184,7 @@ Partial Public Class ctlFFHAnalysisLRT
             .Item("Zeitraum") = xPeriod
             .Item("Name Untersuchungsgebiet") = xOrt.Ort.Ortsbezeichnung
             .Item("Bewertungsmerkmal") = "Gesamtbewertung Beeinträchtigungen"
-            .Item("Bewertung") = xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Beeintraechtigung).Bewertung_Text
+            .Item("Bewertung") = xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Text
             .Item("Wert") = ""
         End With
         ProgressBar.PerformStep()
@@ -199,7 +199,7 @@ Partial Public Class ctlFFHAnalysisLRT
             .Item("Name Untersuchungsgebiet") = xOrt.Ort.Ortsbezeichnung
             ' This row is labelled with the single year, not with the period string.
             .Item("Bewertungsmerkmal") = "Gesamtbewertung " & Jahr
-            .Item("Bewertung") = xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung).Bewertung_Text
+            .Item("Bewertung") = xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Jahr).Bewertung_Text
             .Item("Wert") = ""
         End With
 
@@ -209,7 +209,7 @@ Partial Public Class ctlFFHAnalysisLRT
         ' This runs once per control instance. The grid is bound to the master-data table and
         ' then unbound before styling, and the flag makes later runs skip this step.
         If _IsFirstLoad Then
-            Dim xMasterData = New clsMasterData(_App, eMasterData.ctlFFHAnalysisLRB)
+            Dim xMasterData = New clsMasterData(_App, eMasterData.FFHKBSLRT)
             GridControl.DataSource = xMasterData.Dataset.Tables(0)
             GridControl.DataSource = Nothing
             _IsFirstLoad = False
@@ -291,7 +291,7 @@ Partial Public Class ctlFFHAnalysisLRT
             .Minimum = 0
             ' The loop below advances one step per entry in Orte, so this total sets how far
             ' the bar gets.
-            .Maximum = GetNumTotal(eFFHLRTAnalysisTool.Datenqualitaet, xLRTen, Jahr, 0, False, Orte, _App.System.Bundesland)
+            .Maximum = GetNumTotal(eFFHLRTAnalysisTool.Datenqualität, xLRTen, Jahr, 0, False, Orte, _App.System.Bundesland)
         End With
 
         For Each xGUID_Ort In Orte
@@ -323,7 +323,7 @@ Partial Public Class ctlFFHAnalysisLRT
             Next
 
             'Gesamtbewertung Habitatstrukturen
-            If xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Habitatstrukturen).Bewertung_Total < 1 Then
+            If xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen).Bewertung_Total < 1 Then
                 xRow = xDataTable.Rows.Add
                 With xRow
                     .Item("LRT-Typ") = xLRT
@@ -336,7 +336,7 @@ Partial Public Class ctlFFHAnalysisLRT
             End If
 
             'Gesamtbewertung Arteninventar
-            If xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Arteninventar).Bewertung_Total < 1 Then
+            If xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Arteninventar).Bewertung_Total < 1 Then
                 xRow = xDataTable.Rows.Add
                 With xRow
                     .Item("LRT-Typ") = xLRT
@@ -349,7 +349,7 @@ Partial Public Class ctlFFHAnalysisLRT
             End If
 
             'Gesamtbewertung Beeinträchtigungen
-            If xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Beeintraechtigung).Bewertung_Total < 1 Then
+            If xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen).Bewertung_Total < 1 Then
                 xRow = xDataTable.Rows.Add
                 With xRow
                     .Item("LRT-Typ") = xLRT
@@ -362,7 +362,7 @@ Partial Public Class ctlFFHAnalysisLRT
             End If
 
             'Gesamtbewertung 
-            If xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung).Bewertung_Total < 1 Then
+            If xOrt.Standardbewertung(Jahr, eKBSLRTGruppe.Gesamtbewertung_Jahr).Bewertung_Total < 1 Then
                 xRow = xDataTable.Rows.Add
                 With xRow
                     .Item("LRT-Typ") = xLRT
@@ -420,7 +420,7 @@ Partial Public Class ctlFFHAnalysisLRT
 
         GridControl.BeginUpdate()
         If _IsFirstLoad Then
-            Dim xMasterData = New clsMasterData(_App, eMasterData.ctlFFHAnalysisLRB)
+            Dim xMasterData = New clsMasterData(_App, eMasterData.FFHKBSLRT)
             GridControl.DataSource = xMasterData.Dataset.Tables(0)
             GridControl.DataSource = Nothing
             _IsFirstLoad = False

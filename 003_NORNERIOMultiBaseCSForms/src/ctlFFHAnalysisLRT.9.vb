@@ -82,7 +82,7 @@ Partial Public Class ctlFFHAnalysisLRT
     End If
 
     ' ggf. nach der aktuellen Sortierfolge sorter
-    For Each curColumn As Syncfusion.Grouping.SortColumnDescriptor In me.GridControl.TableDescriptor.SortedColumns
+    For Each curColumn As Syncfusion.Windows.Forms.Grid.Grouping.SortColumnDescriptor In me.GridControl.TableDescriptor.SortedColumns
       ' Sort columns missing from the table are skipped, since an unknown name in DataView.Sort
       ' fails.
       If m_Data.Columns.Contains(curColumn.Name) = False Then

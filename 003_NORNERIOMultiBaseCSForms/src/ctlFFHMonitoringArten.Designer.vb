@@ -34,13 +34,13 @@ Partial Class ctlFFHMonitoringArten
         Me.PageBewertungen = New ComponentFactory.Krypton.Navigator.KryptonPage()
         Me.FfH_Selector = New NORNERIO.MultiBaseCS.UserControls.FFH_Selector()
         Me.PageAnalysis = New ComponentFactory.Krypton.Navigator.KryptonPage()
-        Me.FfH_Analysis_Selector = New NORNERIO.MultiBaseCS.UserControls.FFH_Analysis_Selector()
+        Me.FfH_Analysis_Selector = New NORNERIO.MultiBaseCS.UserControls.DevEx.FFH_Analysis_Selector()
         Me.PageSummary = New ComponentFactory.Krypton.Navigator.KryptonPage()
         Me.FfH_Summary_Selector = New NORNERIO.MultiBaseCS.UserControls.FFH_Summary_Selector()
         Me.Panel_Zusammenfassung = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
         Me.FfH_Summary = New NORNERIO.MultiBaseCS.UserControls.FFH_Summary()
         Me.Panel_Beobachtungen = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
-        Me.FFH_Beobachtungen = New NORNERIO.MultiBaseCS.UserControls.FFH_Beobachtungen()
+        Me.FFH_Beobachtungen = New NORNERIO.MultiBaseCS.UserControls.DevEx.FFH_Beobachtungen()
         Me.Panel_Auswertungen = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
         Me.CtlFFHAnalysis = New NORNERIO.MultiBaseCS.Forms.ctlFFHAnalysis()
         Me.Panel_Bewertungen = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
@@ -222,7 +222,7 @@ Partial Class ctlFFHMonitoringArten
         Me.FfH_Summary.ID_Art = 0
         Me.FfH_Summary.Jahr = 0
         Me.FfH_Summary.Location = New System.Drawing.Point(0, 0)
-        Me.FfH_Summary.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Europa
+        Me.FfH_Summary.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
         Me.FfH_Summary.Name = "FfH_Summary"
         Me.FfH_Summary.Size = New System.Drawing.Size(269, 247)
         Me.FfH_Summary.TabIndex = 0
@@ -275,7 +275,7 @@ Partial Class ctlFFHMonitoringArten
         Me.CtlFFHAnalysis.IsUseUGBewertungen = False
         Me.CtlFFHAnalysis.Jahr = 0
         Me.CtlFFHAnalysis.Location = New System.Drawing.Point(0, 0)
-        Me.CtlFFHAnalysis.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Europa
+        Me.CtlFFHAnalysis.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
         Me.CtlFFHAnalysis.Name = "CtlFFHAnalysis"
         Me.CtlFFHAnalysis.Orte = CType(resources.GetObject("CtlFFHAnalysis.Orte"), System.Collections.Generic.List(Of String))
         Me.CtlFFHAnalysis.Ratings = CType(resources.GetObject("CtlFFHAnalysis.Ratings"), System.Collections.Generic.List(Of String))
@@ -363,7 +363,7 @@ Partial Class ctlFFHMonitoringArten
 
     End Sub
     Friend WithEvents SplittContainer As ComponentFactory.Krypton.Toolkit.KryptonSplitContainer
-    Friend WithEvents FFH_Beobachtungen As UserControls.FFH_Beobachtungen
+    Friend WithEvents FFH_Beobachtungen As UserControls.DevEx.FFH_Beobachtungen
     Friend WithEvents Panel_Zusammenfassung As ComponentFactory.Krypton.Toolkit.KryptonPanel
     Friend WithEvents Panel_Beobachtungen As ComponentFactory.Krypton.Toolkit.KryptonPanel
     Friend WithEvents Panel_Auswertungen As ComponentFactory.Krypton.Toolkit.KryptonPanel
@@ -379,7 +379,7 @@ Partial Class ctlFFHMonitoringArten
     Friend WithEvents PageAnalysis As ComponentFactory.Krypton.Navigator.KryptonPage
     Friend WithEvents PageSummary As ComponentFactory.Krypton.Navigator.KryptonPage
     Friend WithEvents FfH_Selector As UserControls.FFH_Selector
-    Friend WithEvents FfH_Analysis_Selector As UserControls.FFH_Analysis_Selector
+    Friend WithEvents FfH_Analysis_Selector As UserControls.DevEx.FFH_Analysis_Selector
     Friend WithEvents FfH_Summary_Selector As UserControls.FFH_Summary_Selector
 
 End Class

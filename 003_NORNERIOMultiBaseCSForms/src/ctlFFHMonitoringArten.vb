@@ -21,7 +21,7 @@ Public Class ctlFFHMonitoringArten
     Private WithEvents _Map As UserControls.clsMap = Nothing
     Private WithEvents _EditOrt As frmEditOrt = Nothing
     Private WithEvents _ColSelection As UserControls.frmColumnSelection = Nothing
-    Private WithEvents _Export As clsExport
+    Private WithEvents _Export As Interfaces.clsExport
     Private _AddBeobachtung As frmAddFFHBeobachtung = Nothing
 
 
@@ -317,7 +317,7 @@ Public Class ctlFFHMonitoringArten
         _ColSelection.ClearTypes()
 
         Dim oBeobachtungen As New clsBeobachtungen(_App)
-        oBeobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.FFH_Beobachtungen
+        oBeobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenFFHMonitoring
 
         Dim sSB As New Text.StringBuilder
         For Each Value As String In oBeobachtungen.StdFields
@@ -470,7 +470,7 @@ Public Class ctlFFHMonitoringArten
             If sTemp.Trim = "" Then Exit Sub
 
             'Das neue Teilgebiet anlegen und speichern
-            oOrt = New clsOrt(_App)
+            oOrt = New clsOrt(_App, "")
 
             With oOrt
                 .Ortsbezeichnung = sTemp.Trim
@@ -568,11 +568,11 @@ Public Class ctlFFHMonitoringArten
 
         ' Reused across exports; as a WithEvents field, its wait-bar events are passed on by the
         ' handlers in the Export region.
-        If _Export Is Nothing Then _Export = New clsExport
+        If _Export Is Nothing Then _Export = New Interfaces.clsExport
 
         With _Export
             .Application = Application
-            .Type = BaseClasses.clsEnums.eExportTypes.XML_Monitoring_Art
+            .Type = BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
             .ShowProgress = False
             .FileName = sFileName
             .Properties_Export_XML_Monitoring_Art.ID_Art = FfH_Bewertungen.ID_Art
@@ -602,11 +602,11 @@ Public Class ctlFFHMonitoringArten
         Select Case SelectedPage
             Case ePages_FFHMonitoring.Beobachtungen
                 If FfH_Bewertungen.ID_Art = 0 Then Return "Arten"
-                Return _App.NetObjects.ArtData.get_ArtData(FfH_Bewertungen.ID_Art).DisplayText
+                Return _App.NetObjects.ArtData.ArtData(FfH_Bewertungen.ID_Art).DisplayText
 
             Case ePages_FFHMonitoring.Bewertungen
                 If FfH_Bewertungen.ID_Art = 0 Then Return "Arten"
-                Return _App.NetObjects.ArtData.get_ArtData(FfH_Bewertungen.ID_Art).DisplayText
+                Return _App.NetObjects.ArtData.ArtData(FfH_Bewertungen.ID_Art).DisplayText
         End Select
 
         Return "Arten"
@@ -696,10 +696,10 @@ Public Class ctlFFHMonitoringArten
             .AllowEdit = False
 
             ' The map form is reused, so geometry from a previous call is removed first.
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.FFH_Referenzpunkt)
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Trimble)
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.GPS)
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Orte)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Fundpunkt)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Points)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Lines)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Polygons)
 
             ' (0, 0) counts as no coordinates; 4326 is the EPSG code for WGS 84, matching the
             ' xWGS84 and yWGS84 values.
@@ -770,28 +770,28 @@ Public Class ctlFFHMonitoringArten
             ' The tool is taken from the selector's SelectedTool; a tool with no case here, or
             ' DatenAusgabe with any other TableModus, does nothing.
             Select Case FfH_Analysis_Selector.SelectedTool
-                Case BaseClasses.clsEnums.eFFHAnalysisTool.ArtAnzahlUGFlaechen
+                Case BaseClasses.clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen
                     .DoTool_Anzahl_UG_Flaechen()
-                Case BaseClasses.clsEnums.eFFHAnalysisTool.ArtJahreszeitraum
+                Case BaseClasses.clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     .DoTool_Art_Jahr_Zeitraum()
                 Case BaseClasses.clsEnums.eFFHAnalysisTool.Bestandsentwicklung
                     .DoTool_Bestandsentwicklung()
-                Case BaseClasses.clsEnums.eFFHAnalysisTool.DatenAusgabe
+                Case BaseClasses.clsEnums.eFFHAnalysisTool.Datenausgabe
                     Select Case FfH_Analysis_Selector.TableModus
                         Case UserControls.FFH_Analysis_5.eTableModus.Beobachtungen
                             .DoTool_Datenausgabe_Beobachtungen()
                         Case UserControls.FFH_Analysis_5.eTableModus.Bewertungen
                             .DoTool_Datenausgabe_Bewertungen()
                     End Select
-                Case BaseClasses.clsEnums.eFFHAnalysisTool.Datenqualitaet
+                Case BaseClasses.clsEnums.eFFHAnalysisTool.Datenqualität
                     .DoTool_Datenqualitaet()
-                Case BaseClasses.clsEnums.eFFHAnalysisTool.DoppelteBewertungen
+                Case BaseClasses.clsEnums.eFFHAnalysisTool.Doppelte_Bewertungen
                     .DoTool_Doppelte_Bewertungen()
-                Case BaseClasses.clsEnums.eFFHAnalysisTool.ArtenJahrDetails
+                Case BaseClasses.clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                     .DoTool_Art_Jahr_Details()
-                Case BaseClasses.clsEnums.eFFHAnalysisTool.XMLErrors
+                Case BaseClasses.clsEnums.eFFHAnalysisTool.XML_Export_Errors
                     .DoTool_XML_Erros()
-                Case BaseClasses.clsEnums.eFFHAnalysisTool.SankeyDiagramm
+                Case BaseClasses.clsEnums.eFFHAnalysisTool.Sankey_Bewertungen
                     .DoTool_Sankey()
                 Case BaseClasses.clsEnums.eFFHAnalysisTool.ABC_Auswertung
                     .DoTool_ABC_Auswertung()
@@ -878,7 +878,7 @@ Public Class ctlFFHMonitoringArten
 
         ' Only on SQL Server is the stored GUID compared in upper case.
         Select Case Application.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.SQLServer
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 sCode = clsGlobalFunctions.NZ(Application.Database.DLookup("ID_Ort_FFH_BFN", "tblGeometrie", "UPPER(GUID_Ort)=" & clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True)), "").ToString
             Case Else
                 sCode = clsGlobalFunctions.NZ(Application.Database.DLookup("ID_Ort_FFH_BFN", "tblGeometrie", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True)), "").ToString

@@ -39,7 +39,7 @@ Partial Class ctlFFHMonitoringLRT
         Me.Panel_Bewertungen = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
         Me.FFHLRT_Bewertungen = New NORNERIO.MultiBaseCS.UserControls.FFHLRT_Bewertungen()
         Me.imlModulauswahl = New System.Windows.Forms.ImageList(Me.components)
-        Me.FFHLRT_Analysis_Selector = New NORNERIO.MultiBaseCS.UserControls.FFHLRT_Analysis_Selector()
+        Me.FFHLRT_Analysis_Selector = New NORNERIO.MultiBaseCS.UserControls.DevEx.FFHLRT_Analysis_Selector()
         CType(Me.SplittContainer, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.SplittContainer.Panel1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SplittContainer.Panel1.SuspendLayout()
@@ -194,7 +194,7 @@ Partial Class ctlFFHMonitoringLRT
         Me.CtlFFHAnalysisLRT.IsUseUGBewertungen = False
         Me.CtlFFHAnalysisLRT.Jahr = 0
         Me.CtlFFHAnalysisLRT.Location = New System.Drawing.Point(0, 0)
-        Me.CtlFFHAnalysisLRT.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFH_LRT
+        Me.CtlFFHAnalysisLRT.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
         Me.CtlFFHAnalysisLRT.Name = "CtlFFHAnalysisLRT"
         Me.CtlFFHAnalysisLRT.Orte = CType(resources.GetObject("CtlFFHAnalysisLRT.Orte"), System.Collections.Generic.List(Of String))
         Me.CtlFFHAnalysisLRT.Ratings = CType(resources.GetObject("CtlFFHAnalysisLRT.Ratings"), System.Collections.Generic.List(Of String))
@@ -218,7 +218,7 @@ Partial Class ctlFFHMonitoringLRT
         Me.FfHLRT_Summary.ID_LRT = 0
         Me.FfHLRT_Summary.Jahr = 0
         Me.FfHLRT_Summary.Location = New System.Drawing.Point(0, 0)
-        Me.FfHLRT_Summary.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFH_LRT
+        Me.FfHLRT_Summary.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
         Me.FfHLRT_Summary.Name = "FfHLRT_Summary"
         Me.FfHLRT_Summary.Size = New System.Drawing.Size(269, 247)
         Me.FfHLRT_Summary.TabIndex = 0
@@ -273,7 +273,7 @@ Partial Class ctlFFHMonitoringLRT
         Me.FFHLRT_Analysis_Selector.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FFHLRT_Analysis_Selector.Location = New System.Drawing.Point(0, 0)
         Me.FFHLRT_Analysis_Selector.Name = "FFHLRT_Analysis_Selector"
-        Me.FFHLRT_Analysis_Selector.SelectedTool = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHLRTAnalysisTool.LRT_JahrZeitraum
+        Me.FFHLRT_Analysis_Selector.SelectedTool = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
         Me.FFHLRT_Analysis_Selector.Size = New System.Drawing.Size(298, 437)
         Me.FFHLRT_Analysis_Selector.TabIndex = 16
         '
@@ -324,5 +324,5 @@ Partial Class ctlFFHMonitoringLRT
     Friend WithEvents PageAuswertung As ComponentFactory.Krypton.Navigator.KryptonPage
     Friend WithEvents Panel_Auswertungen As ComponentFactory.Krypton.Toolkit.KryptonPanel
     Friend WithEvents CtlFFHAnalysisLRT As ctlFFHAnalysisLRT
-    Friend WithEvents FFHLRT_Analysis_Selector As UserControls.FFHLRT_Analysis_Selector
+    Friend WithEvents FFHLRT_Analysis_Selector As UserControls.DevEx.FFHLRT_Analysis_Selector
 End Class

@@ -302,7 +302,7 @@ Public Class ctlFFHMonitoringLRT
             sNewOrtsbezeichnung = frm.Value
             ' Blank or whitespace-only input cancels without a message.
             If sNewOrtsbezeichnung.Trim = "" Then Exit Sub
-            Ort = New clsOrt(_App)
+            Ort = New clsOrt(_App, "")
             With Ort
                 .Ortsbezeichnung = sNewOrtsbezeichnung.Trim
                 ' The parent is always the study area from the selector, even when a part area is
@@ -421,7 +421,7 @@ Public Class ctlFFHMonitoringLRT
 
         With _Export
             .Application = Application
-            .Type = clsEnums.eExportTypes.ff_XML_Monitoring_LRT
+            .Type = clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
             .ShowProgress = False
             .FileName = sFileName
             .Properties_Export_XML_Monitoring_LRT.ID_LRT = FFHLRT_Bewertungen.ID_LRT
@@ -453,7 +453,7 @@ Public Class ctlFFHMonitoringLRT
             Case ePages_FFHLRTMonitoring.Bewertungen
                 ' ID 0 means no habitat type is selected.
                 If FFHLRT_Bewertungen.ID_LRT = 0 Then Return "LRT"
-                Return _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FFH_LRT, CStr(FFHLRT_Bewertungen.ID_LRT), clsEnums.eSprache.eSprache_Wissenschaftlich)
+                Return _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRT, CStr(FFHLRT_Bewertungen.ID_LRT), clsEnums.eSprache.Original)
         End Select
         Return "LRT"
     End Function
@@ -533,13 +533,13 @@ Public Class ctlFFHMonitoringLRT
             .AllowEdit = False
             ' The map object is reused, so all geometry types are cleared to drop the previous
             ' place.
-            .ClearGeometries(clsMap.eGeometrieTypes.Polyline)
-            .ClearGeometries(clsMap.eGeometrieTypes.Point)
-            .ClearGeometries(clsMap.eGeometrieTypes.Polygon)
-            .ClearGeometries(clsMap.eGeometrieTypes.FFH_Biotop)
+            .ClearGeometries(clsMap.eGeometrieTypes.Lines)
+            .ClearGeometries(clsMap.eGeometrieTypes.Points)
+            .ClearGeometries(clsMap.eGeometrieTypes.Polygons)
+            .ClearGeometries(clsMap.eGeometrieTypes.UserGeometries)
             ' A coordinate of exactly 0/0 counts as unset and no point is placed.
             If Ort.xWGS84 <> 0 OrElse Ort.yWGS84 <> 0 Then
-                .SetFundpunkt(Ort.xWGS84, Ort.yWGS84)
+                .SetFundpunkt(Ort.xWGS84, Ort.yWGS84, 4326)
             End If
             If Ort.Geometry IsNot Nothing Then
                 .AddGeometrie(Ort.Geometry, 30, True)
@@ -624,25 +624,25 @@ Public Class ctlFFHMonitoringLRT
             ' here do nothing.
             .CancelRequested = False
             Select Case FFHLRT_Analysis_Selector.SelectedTool
-                Case clsEnums.eFFHLRTAnalysisTool.FlaechenEntwicklung
+                Case clsEnums.eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                     .DoTool_Anzahl_UG_Flaechen()
-                Case clsEnums.eFFHLRTAnalysisTool.LRT_JahrZeitraum
+                Case clsEnums.eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                     .DoTool_LRT_Jahr_Zeitraum()
-                Case clsEnums.eFFHLRTAnalysisTool.EntwicklungsVerlauf
+                Case clsEnums.eFFHLRTAnalysisTool.Bestandsentwicklung
                     .DoTool_Bestandsentwicklung()
-                Case clsEnums.eFFHLRTAnalysisTool.Bewertungen
+                Case clsEnums.eFFHLRTAnalysisTool.Datenausgabe
                     .DoTool_Datenausgabe_Bewertungen()
-                Case clsEnums.eFFHLRTAnalysisTool.Datenqualitaet
+                Case clsEnums.eFFHLRTAnalysisTool.Datenqualität
                     .DoTool_Datenqualitaet()
-                Case clsEnums.eFFHLRTAnalysisTool.Doppelts
+                Case clsEnums.eFFHLRTAnalysisTool.Doppelte_Bewertungen
                     .DoTool_Doppelte_Bewertungen()
                 Case clsEnums.eFFHLRTAnalysisTool.LRT_Jahr_Details
                     .DoTool_LRT_Jahr_Details()
-                Case clsEnums.eFFHLRTAnalysisTool.ausXMLImportierteFehler
+                Case clsEnums.eFFHLRTAnalysisTool.XML_Export_Errors
                     .DoTool_XML_Erros()
-                Case clsEnums.eFFHLRTAnalysisTool.Sankey
+                Case clsEnums.eFFHLRTAnalysisTool.Sankey_Bewertungen
                     .DoTool_Sankey()
-                Case clsEnums.eFFHLRTAnalysisTool.ABC
+                Case clsEnums.eFFHLRTAnalysisTool.ABC_Auswertung
                     .DoTool_ABC_Auswertung()
             End Select
         End With
@@ -661,10 +661,10 @@ Public Class ctlFFHMonitoringLRT
         Dim sIDFFHOrt As String = ""
         Dim Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender
 
-        ' On Postgres the upper-cased GUID column is compared. Other database systems compare the
-        ' column as stored.
+        ' Only on SQL Server is the upper-cased GUID column compared (as in ctlFFHMonitoringArten);
+        ' other database systems compare the column as stored (PostgreSQL keeps it as uuid).
         Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Postgres
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 sIDFFHOrt = CStr(NZ(Application.Database.DLookup("ID_Ort_FFH_BFN" _
                                         , "tblGeometrie" _
                                         , "UPPER(GUID_Ort)=" & FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True)), ""))

@@ -66,7 +66,7 @@ Partial Class ctlFischkataster
         '
         Me.Fischkataster.Application = Nothing
         Me.Fischkataster.BackColor = System.Drawing.SystemColors.ControlLightLight
-        Me.Fischkataster.DetailModus = NORNERIO.MultiBaseCS.UserControls.Fischkataster.eDetailModus.eFischkataster_Table
+        Me.Fischkataster.DetailModus = NORNERIO.MultiBaseCS.UserControls.Fischkataster.eDetailModus.None
         Me.Fischkataster.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Fischkataster.IsPreserveOrt = False
         Me.Fischkataster.IsWriteProtected = False

@@ -61,7 +61,7 @@ Public Class ctlFischkataster
     ''' Delays loading the details panel after a selection change.
     ''' </summary>
     WithEvents _Timer As New System.Windows.Forms.Timer
-    WithEvents _Daten_Details As Daten_Details = Nothing
+    WithEvents _Daten_Details As UserControls.DevEx.Daten_Details = Nothing
 #End Region
 
 #End Region
@@ -95,11 +95,11 @@ Public Class ctlFischkataster
     Private ReadOnly Property SearchOrte() As frmSearchOrte
         Get
             If _frmSearchOrte Is Nothing Then
-                If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrte) = False Then
+                If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) = False Then
                     Dim _SearchOrte As New frmSearchOrte(Application, "", "")
-                    Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrte, _SearchOrte)
+                    Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, _SearchOrte)
                 End If
-                _frmSearchOrte = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrte), frmSearchOrte)
+                _frmSearchOrte = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt), frmSearchOrte)
             End If
             ' The form is shared through Application.Objects, so filter and selection options are
             ' reapplied on every access, not only on creation.
@@ -323,7 +323,7 @@ Public Class ctlFischkataster
             If _Daten_Details Is Nothing Then
                 RaiseEvent ShowWaitBar("Zusatzfelder werden geladen...")
                 IsWaitBar = True
-                _Daten_Details = New Daten_Details
+                _Daten_Details = New UserControls.DevEx.Daten_Details
                 _Daten_Details.RegistryType = "Fischkataster"
                 _Daten_Details.Application = Application
                 SplitterMain.Panel2.Controls.Add(_Daten_Details)
@@ -376,13 +376,13 @@ Public Class ctlFischkataster
         Dim sKlammerAuf As String = ""
         Dim sKlammerZu As String = ""
         Dim sGUID_Aufnahme As String = ""
-        Dim frmSearch As frmListSearch
+        Dim frmSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
 
         ' Access needs the first join wrapped in parentheses when a second join follows. The
         ' result reads FROM (tblAufnahme LEFT OUTER JOIN tblGeometrie ON ...) LEFT OUTER JOIN
         ' tblBeobachter ON .... Other DBMS get the joins without parentheses.
         Select Case Application.Database.DBMS
-            Case eDBMS.Access
+            Case eDBMS.eAccess
                 sKlammerAuf = "("
                 sKlammerZu = ")"
         End Select
@@ -400,7 +400,7 @@ Public Class ctlFischkataster
             ' The join keyword is rewritten only when the open connection is Access. The
             ' parentheses above follow Application.Database.DBMS instead.
             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     sSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
             End Select
         End If
@@ -411,7 +411,7 @@ Public Class ctlFischkataster
         _SearchDataTable = Nothing
         _SearchDataTable = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, sSQL.ToString, Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0).Tables(0)
 
-        frmSearch = New frmListSearch("", "")
+        frmSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         _App.NetObjects.Functions.SetStyle_ListSearch(frmSearch, _App)
         With frmSearch
             .ExcludeSearchColumns.Clear()
@@ -531,13 +531,13 @@ Public Class ctlFischkataster
         Dim _clsMap As clsMap = Map
         With _clsMap
             .AllowEdit = CanEdit
-            .MapControlModus = clsMap.eMapControlModus.View
+            .MapControlModus = clsMap.eMapControlModus.Fundpunktanzeige
             ' The map instance is shared, so geometries left over from an earlier call are removed
             ' first.
             .ClearGeometries(clsMap.eGeometrieTypes.Fundpunkt)
-            .ClearGeometries(clsMap.eGeometrieTypes.Linie)
-            .ClearGeometries(clsMap.eGeometrieTypes.Flaeche)
-            .ClearGeometries(clsMap.eGeometrieTypes.Punkt)
+            .ClearGeometries(clsMap.eGeometrieTypes.Lines)
+            .ClearGeometries(clsMap.eGeometrieTypes.Polygons)
+            .ClearGeometries(clsMap.eGeometrieTypes.Points)
 
             ' Zero in both axes means no find point, so a point lying exactly at 0/0 is not drawn.
             If xWGS84 <> 0 Or yWGS84 <> 0 Then
@@ -568,11 +568,11 @@ Public Class ctlFischkataster
         Dim _clsMap As clsMap = Map
         With _clsMap
             .AllowEdit = False
-            .MapControlModus = clsMap.eMapControlModus.View
+            .MapControlModus = clsMap.eMapControlModus.Fundpunktanzeige
             .ClearGeometries(clsMap.eGeometrieTypes.Fundpunkt)
-            .ClearGeometries(clsMap.eGeometrieTypes.Linie)
-            .ClearGeometries(clsMap.eGeometrieTypes.Flaeche)
-            .ClearGeometries(clsMap.eGeometrieTypes.Punkt)
+            .ClearGeometries(clsMap.eGeometrieTypes.Lines)
+            .ClearGeometries(clsMap.eGeometrieTypes.Polygons)
+            .ClearGeometries(clsMap.eGeometrieTypes.Points)
 
             If Not GUID_Empty(GUID_Ort) Then
                 Geom3 = Application.NetObjects.Functions.GetFundpunktFromGUID_Ort(Application, GUID_Ort)
@@ -716,21 +716,21 @@ Public Class ctlFischkataster
                 ' Looks for an existing negative finding of this species in the current protocol
                 ' under either add-in type. If one is found, its GUID is handed to clsBeobachtung,
                 ' so that record is the one written.
-                sGUID_Daten = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "ID_Art=" & CStr(10000002) & " AND ID_Art_Negativnachweis=" & CStr(ID_Art) & " AND GUID_Group=" & FormatGUID(Fischkataster.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn IN (" & CStr(eAddInType.Fischkataster) & "," & CStr(eAddInType.Fischkataster_Beifang) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False), "").ToString
+                sGUID_Daten = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "ID_Art=" & CStr(10000002) & " AND ID_Art_Negativnachweis=" & CStr(ID_Art) & " AND GUID_Group=" & FormatGUID(Fischkataster.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn IN (" & CStr(eAddInType.Fischkataster) & "," & CStr(eAddInType.Fischkataster_Beifaenge) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False), "").ToString
                 oBeobachtung = New clsBeobachtung(Application, sGUID_Daten)
                 With oBeobachtung
                     ' The record is saved as by-catch whatever add-in type a found record had.
                     ' Observer, date, site and find point are copied from the protocol, and count,
                     ' unit and mass are cleared.
-                    .ID_AddIn = eAddInType.Fischkataster_Beifang
+                    .ID_AddIn = eAddInType.Fischkataster_Beifaenge
                     .GUID_Group = Fischkataster.GUID_Aufnahme
                     .GUID_Beobachter = Fischkataster.Aufnahme.GUID_Beobachter
                     .Datum = Fischkataster.Aufnahme.Datum
                     .Set_GUID_Ort(Fischkataster.Aufnahme.GUID_Ort, True)
-                    .SetNewFundpunkt(Fischkataster.Aufnahme.xWGS84, Fischkataster.Aufnahme.yWGS84, eToleranz.Exakt)
+                    .SetNewFundpunkt(Fischkataster.Aufnahme.xWGS84, Fischkataster.Aufnahme.yWGS84, eToleranz.genau_bis_100_m)
                     .Set_Negativnachweis(ID_Kategorie, ID_Art)
                     .Ortsbezeichnung = Fischkataster.Aufnahme.Ort.Ortsbezeichnung
-                    .GenauigkeitAnzahl = eGenauigkeit_Anzahl.Keine_Angabe
+                    .GenauigkeitAnzahl = eGenauigkeit_Anzahl.Keine_Angaben
                     .ID_Einheit = 0
                     .AnzahlMin = Nothing
                     .Masse_kg_gesamt = Nothing
@@ -742,18 +742,18 @@ Public Class ctlFischkataster
                 If IsNichtKartiert Then
                     ' Same lookup and rewrite as for negative findings, applied to unmapped
                     ' entries.
-                    sGUID_Daten = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "ID_Art=" & CStr(10000012) & " AND ID_Art_NichtKartiert=" & CStr(ID_Art) & " AND GUID_Group=" & FormatGUID(Fischkataster.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn IN (" & CStr(eAddInType.Fischkataster) & "," & CStr(eAddInType.Fischkataster_Beifang) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False), "").ToString
+                    sGUID_Daten = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "ID_Art=" & CStr(10000012) & " AND ID_Art_NichtKartiert=" & CStr(ID_Art) & " AND GUID_Group=" & FormatGUID(Fischkataster.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn IN (" & CStr(eAddInType.Fischkataster) & "," & CStr(eAddInType.Fischkataster_Beifaenge) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False), "").ToString
                     oBeobachtung = New clsBeobachtung(Application, sGUID_Daten)
                     With oBeobachtung
-                        .ID_AddIn = eAddInType.Fischkataster_Beifang
+                        .ID_AddIn = eAddInType.Fischkataster_Beifaenge
                         .GUID_Group = Fischkataster.GUID_Aufnahme
                         .GUID_Beobachter = Fischkataster.Aufnahme.GUID_Beobachter
                         .Datum = Fischkataster.Aufnahme.Datum
                         .Set_GUID_Ort(Fischkataster.Aufnahme.GUID_Ort, True)
-                        .SetNewFundpunkt(Fischkataster.Aufnahme.xWGS84, Fischkataster.Aufnahme.yWGS84, eToleranz.Exakt)
+                        .SetNewFundpunkt(Fischkataster.Aufnahme.xWGS84, Fischkataster.Aufnahme.yWGS84, eToleranz.genau_bis_100_m)
                         .Set_NichtKartiert(ID_Kategorie, ID_Art)
                         .Ortsbezeichnung = Fischkataster.Aufnahme.Ort.Ortsbezeichnung
-                        .GenauigkeitAnzahl = eGenauigkeit_Anzahl.Keine_Angabe
+                        .GenauigkeitAnzahl = eGenauigkeit_Anzahl.Keine_Angaben
                         .ID_Einheit = 0
                         .AnzahlMin = Nothing
                         .Masse_kg_gesamt = Nothing
@@ -765,7 +765,7 @@ Public Class ctlFischkataster
                     If IsBeifang Then
                         ' By-catch is matched only among the by-catch records of this protocol. A
                         ' found GUID opens the form on that record.
-                        sGUID_Daten = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "ID_Art=" & CStr(ID_Art) & " AND GUID_Group=" & FormatGUID(Fischkataster.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn = " & CStr(eAddInType.Fischkataster_Beifang), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False), "").ToString
+                        sGUID_Daten = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "ID_Art=" & CStr(ID_Art) & " AND GUID_Group=" & FormatGUID(Fischkataster.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn = " & CStr(eAddInType.Fischkataster_Beifaenge), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False), "").ToString
                         With EditBeobachtungBeifang
                             ' CanEdit here is this control's property. In
                             ' Fischkataster_EditBeobachtung the same name is the event argument.
@@ -816,7 +816,7 @@ Public Class ctlFischkataster
         ' the list is still refreshed.
         ID_AddIn = CType(NZ(Application.Database.DLookup("ID_AddIn", "tblDaten", "GUID_Daten=" & FormatGUID(GUID_Daten, Application.Database.OLEDBConnection, ",", True)), 0), eAddInType)
         Select Case ID_AddIn
-            Case eAddInType.Fischkataster_Beifang
+            Case eAddInType.Fischkataster_Beifaenge
                 With EditBeobachtungBeifang
                     .IsWriteProtected = Not CanEdit
                     .Aufnahme = Fischkataster.Aufnahme
@@ -882,7 +882,7 @@ Public Class ctlFischkataster
 
         If Fischkataster.GUID_Aufnahme.Trim = "" Then Exit Sub
         If Not _App.UserRights.AllowLockItems Then Exit Sub
-        If Not _App.User.HasRights(eUserRights.LockItems, "", "", "") Then Exit Sub
+        If Not _App.User.HasRights(eUserRights.eEditLockStatus, "", "", "") Then Exit Sub
 
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
@@ -896,7 +896,7 @@ Public Class ctlFischkataster
             frmLock = New frmEditLockStatus
             With frmLock
                 .Application = _App
-                .ID_Entity = eLockEntity.Daten
+                .ID_Entity = eLockEntity.Beobachtungen
                 .GUIDs_Clear()
                 For Each sGUID_Daten As String In lstGUID_Daten
                     .GUID_Add(sGUID_Daten)
@@ -1050,7 +1050,7 @@ Public Class ctlFischkataster
                     .Datum = oAufnahme.Datum
                     .Set_GUID_Ort(oAufnahme.GUID_Ort, True)
                     .Ortsbezeichnung = oAufnahme.Ort.Ortsbezeichnung
-                    .SetNewFundpunkt(oAufnahme.xWGS84, oAufnahme.yWGS84, eToleranz.Exakt)
+                    .SetNewFundpunkt(oAufnahme.xWGS84, oAufnahme.yWGS84, eToleranz.genau_bis_100_m)
                     ' These assignments follow SetNewFundpunkt, so ID_Toleranz from the target
                     ' replaces the exact tolerance set there.
                     If IsTakeOver Then
@@ -1071,7 +1071,7 @@ Public Class ctlFischkataster
                     .Datum = oAufnahme.Datum
                     .Set_GUID_Ort(oAufnahme.GUID_Ort, True)
                     .Ortsbezeichnung = oAufnahme.Ort.Ortsbezeichnung
-                    .SetNewFundpunkt(oAufnahme.xWGS84, oAufnahme.yWGS84, eToleranz.Exakt)
+                    .SetNewFundpunkt(oAufnahme.xWGS84, oAufnahme.yWGS84, eToleranz.genau_bis_100_m)
                     If IsTakeOver Then
                         .ID_Toleranz = ID_Toleranz
                         .ID_Herausgabegenauigkeit = ID_Herausgabegenauigkeit

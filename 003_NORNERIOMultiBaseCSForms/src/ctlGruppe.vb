@@ -40,8 +40,7 @@ Public Class ctlGruppe
     Event VisibleFieldsChanged()
 
     Private WithEvents _Timer As New Timer
-    ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
-    ' Private WithEvents _frmAssiBeobachtungenEdit As frmAssiBeobachtungenEdit = Nothing
+    Private WithEvents _frmAssiBeobachtungenEdit As Assistents.DevEx.frmAssiBeobachtungenEdit = Nothing
     Private WithEvents _EditOrt As frmEditOrt = Nothing
     Private WithEvents _Daten_Details As UserControls.DevEx.Daten_Details = Nothing
 
@@ -115,16 +114,15 @@ Public Class ctlGruppe
         End Set
     End Property
 
-    ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
-    ' Private ReadOnly Property frmAssiBeobachtungenEdit() As frmAssiBeobachtungenEdit
-        ' Get
-            ' ' The wizard is created on first use and kept. Because it is a WithEvents field, its
-            ' ' BeobachtungenEdited event keeps reaching this control and refreshes the list.
-            ' If _frmAssiBeobachtungenEdit Is Nothing Then _frmAssiBeobachtungenEdit = New frmAssiBeobachtungenEdit(_App)
+    Private ReadOnly Property frmAssiBeobachtungenEdit() As Assistents.DevEx.frmAssiBeobachtungenEdit
+        Get
+            ' The wizard is created on first use and kept. Because it is a WithEvents field, its
+            ' BeobachtungenEdited event keeps reaching this control and refreshes the list.
+            If _frmAssiBeobachtungenEdit Is Nothing Then _frmAssiBeobachtungenEdit = New Assistents.DevEx.frmAssiBeobachtungenEdit(_App)
 
-            ' Return _frmAssiBeobachtungenEdit
-        ' End Get
-    ' End Property
+            Return _frmAssiBeobachtungenEdit
+        End Get
+    End Property
 
     Public Property IsShowZusatzfelder As Boolean
         Get
@@ -825,33 +823,31 @@ Public Class ctlGruppe
     End Sub
 
     Private Sub Gruppenbeobachtung_EditItems(ByVal GUIDs_Daten As System.Collections.Generic.List(Of String)) Handles Gruppenbeobachtung.EditItems
-        ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
-        ' With frmAssiBeobachtungenEdit
-            ' ' Mode selection is switched off, so the wizard works only on the records passed in,
-            ' ' as a group.
-            ' .DataSourceModusSelectEnabled = False
-            ' .GUID_Daten_SelectedEntrys = GUIDs_Daten
-            ' .DataSourceModus = eDataSourceMode.SelectedEntrys
-            ' .IsGroupModus = True
-            ' .EditDataField_Init = eEditDataField.None
-            ' .EditDataField_Locked = False
-            ' .ShowDialog(_App.System.MainWindow)
-        ' End With
+        With frmAssiBeobachtungenEdit
+            ' Mode selection is switched off, so the wizard works only on the records passed in,
+            ' as a group.
+            .DataSourceModusSelectEnabled = False
+            .GUID_Daten_SelectedEntrys = GUIDs_Daten
+            .DataSourceModus = eDataSourceMode.SelectedEntrys
+            .IsGroupModus = True
+            .EditDataField_Init = eEditDataField.None
+            .EditDataField_Locked = False
+            .ShowDialog(_App.System.MainWindow)
+        End With
     End Sub
 
     Private Sub Gruppenbeobachtung_EditItemsMemo(ByVal GUIDs_Daten As System.Collections.Generic.List(Of String)) Handles Gruppenbeobachtung.EditItemsMemo
-        ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
-        ' With frmAssiBeobachtungenEdit
-            ' .DataSourceModusSelectEnabled = False
-            ' .GUID_Daten_SelectedEntrys = GUIDs_Daten
-            ' .DataSourceModus = eDataSourceMode.SelectedEntrys
-            ' .IsGroupModus = True
-            ' ' The memo field is preset and locked, so only the memo of the given records is
-            ' ' edited.
-            ' .EditDataField_Init = eEditDataField.Bemerkung
-            ' .EditDataField_Locked = True
-            ' .ShowDialog(_App.System.MainWindow)
-        ' End With
+        With frmAssiBeobachtungenEdit
+            .DataSourceModusSelectEnabled = False
+            .GUID_Daten_SelectedEntrys = GUIDs_Daten
+            .DataSourceModus = eDataSourceMode.SelectedEntrys
+            .IsGroupModus = True
+            ' The memo field is preset and locked, so only the memo of the given records is
+            ' edited.
+            .EditDataField_Init = eEditDataField.Bemerkung
+            .EditDataField_Locked = True
+            .ShowDialog(_App.System.MainWindow)
+        End With
     End Sub
 
     Private Sub SplitterMain_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitterMain.SplitterMoved
@@ -919,12 +915,11 @@ Public Class ctlGruppe
 
     End Sub
 
-    ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
-    ' Private Sub _frmAssiBeobachtungenEdit_BeobachtungenEdited() Handles _frmAssiBeobachtungenEdit.BeobachtungenEdited
+    Private Sub _frmAssiBeobachtungenEdit_BeobachtungenEdited() Handles _frmAssiBeobachtungenEdit.BeobachtungenEdited
 
-        ' Gruppenbeobachtung.RefreshList(True)
+        Gruppenbeobachtung.RefreshList(True)
 
-    ' End Sub
+    End Sub
 
     Private Sub ctlGruppe_DockChanged(sender As Object, e As EventArgs) Handles Me.DockChanged
         Select Case Me.Dock

@@ -74,18 +74,17 @@ Public Class ctlListe
     Private WithEvents _frmEditDetails As frmEditDetail = Nothing
     Private WithEvents _frmEditAnzahl As frmEditAnzahl = Nothing
     Private WithEvents _frmEditReferenzort As BirdBase.frmEditReferenzort = Nothing
-    ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (001 plain version uses ~100 combo lists that exist nowhere)
-    ' Private WithEvents _frmAssiBeobachtungenEdit As Assistents.frmAssiBeobachtungenEdit = Nothing
+    Private WithEvents _frmAssiBeobachtungenEdit As Assistents.DevEx.frmAssiBeobachtungenEdit = Nothing
 
-    ' Private ReadOnly Property frmAssiBeobachtungenEdit() As Assistents.frmAssiBeobachtungenEdit
-        ' Get
-            ' If _frmAssiBeobachtungenEdit Is Nothing Then
-                ' _frmAssiBeobachtungenEdit = New Assistents.frmAssiBeobachtungenEdit(_App)
-            ' End If
+    Private ReadOnly Property frmAssiBeobachtungenEdit() As Assistents.DevEx.frmAssiBeobachtungenEdit
+        Get
+            If _frmAssiBeobachtungenEdit Is Nothing Then
+                _frmAssiBeobachtungenEdit = New Assistents.DevEx.frmAssiBeobachtungenEdit(_App)
+            End If
 
-            ' Return _frmAssiBeobachtungenEdit
-        ' End Get
-    ' End Property
+            Return _frmAssiBeobachtungenEdit
+        End Get
+    End Property
 
 #End Region
 
@@ -643,25 +642,24 @@ Public Class ctlListe
             Case clsEnums.eEditDataMode.Edit_WithAssi
 
                 ' Assistent anzeigen und bearbeiten
-                ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (001 plain version uses ~100 combo lists that exist nowhere)
-                ' With frmAssiBeobachtungenEdit
-                    ' If Beobachtungen_List.FilterModus <> clsBeobachtungenList.eFilterModus.KeinFilter Then
-                        ' ' Filter-Beobachtungen
-                        ' .GUID_Daten_Filter = (From Item In Beobachtungen_List.Beobachtungen.FilterItems Select Item.ToString).ToList
-                    ' Else
-                        ' ' KEINE Filter-Beobachtungen
-                        ' .GUID_Daten_Filter = Nothing
-                    ' End If
+                With frmAssiBeobachtungenEdit
+                    If Beobachtungen_List.FilterModus <> clsBeobachtungenList.eFilterModus.KeinFilter Then
+                        ' Filter-Beobachtungen
+                        .GUID_Daten_Filter = Beobachtungen_List.FilterItems_List
+                    Else
+                        ' KEINE Filter-Beobachtungen
+                        .GUID_Daten_Filter = Nothing
+                    End If
 
-                    ' .GUID_Daten_SelectedEntrys = Me.SelectedListItems_List
+                    .GUID_Daten_SelectedEntrys = Me.SelectedListItems_List
 
-                    ' .IsGroupModus = False
+                    .IsGroupModus = False
 
-                    ' .EditDataField_Init = clsEnums.eEditDataField.None
-                    ' .EditDataField_Locked = False
+                    .EditDataField_Init = clsEnums.eEditDataField.None
+                    .EditDataField_Locked = False
 
-                    ' .ShowDialog(_App.System.MainWindow)
-                ' End With
+                    .ShowDialog(_App.System.MainWindow)
+                End With
 
             Case clsEnums.eEditDataMode.Edit_NeuerOrt_Ankunft
                 With SearchOrte
@@ -732,25 +730,24 @@ Public Class ctlListe
                 End With
 
             Case clsEnums.eEditDataMode.GruppierenUngruppieren
-                ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (001 plain version uses ~100 combo lists that exist nowhere)
-                ' With frmAssiBeobachtungenEdit
-                    ' If Beobachtungen_List.FilterModus <> clsBeobachtungenList.eFilterModus.KeinFilter Then
-                        ' ' Filter-Beobachtungen
-                        ' .GUID_Daten_Filter = (From Item In Beobachtungen_List.Beobachtungen.FilterItems Select Item.ToString).ToList
-                    ' Else
-                        ' ' KEINE Filter-Beobachtungen
-                        ' .GUID_Daten_Filter = Nothing
-                    ' End If
+                With frmAssiBeobachtungenEdit
+                    If Beobachtungen_List.FilterModus <> clsBeobachtungenList.eFilterModus.KeinFilter Then
+                        ' Filter-Beobachtungen
+                        .GUID_Daten_Filter = Beobachtungen_List.FilterItems_List
+                    Else
+                        ' KEINE Filter-Beobachtungen
+                        .GUID_Daten_Filter = Nothing
+                    End If
 
-                    ' .GUID_Daten_SelectedEntrys = Me.SelectedListItems_List
+                    .GUID_Daten_SelectedEntrys = Me.SelectedListItems_List
 
-                    ' .IsGroupModus = False
+                    .IsGroupModus = False
 
-                    ' .EditDataField_Init = clsEnums.eEditDataField.ID_Situation
-                    ' .EditDataField_Locked = True
+                    .EditDataField_Init = clsEnums.eEditDataField.ID_Situation
+                    .EditDataField_Locked = True
 
-                    ' .ShowDialog(_App.System.MainWindow)
-                ' End With
+                    .ShowDialog(_App.System.MainWindow)
+                End With
 
             Case clsEnums.eEditDataMode.EditSplitt
                 ' set aside: clsDataFunctions has no Split work mode (no splitting logic in this version)
@@ -1307,8 +1304,7 @@ Public Class ctlListe
     Private Sub Beobachtungen_List_SQLStatement_SyntaxClicked(ShortText As String, Tag As Object) Handles Beobachtungen_List.SQLStatement_SyntaxClicked
         Dim FilterType As clsFilterFields.eFilterType
         Dim frmSearchQuery As frmEditQuery
-        ' set aside: DevEx.frmQueryBuilder is not yet compiling
-        ' Dim frmQueryBuilder As frmQueryBuilder
+        Dim frmQueryBuilder As DevEx.frmQueryBuilder
         Dim Map As clsMap
         Dim FilterField As clsFilterField
         Dim GeoWhereClause As String = ""
@@ -1326,41 +1322,40 @@ Public Class ctlListe
 
         Select Case FilterType
             Case clsFilterFields.eFilterType.Beobachtungen_Query_Builder
-                ' set aside: DevEx.frmQueryBuilder is not yet compiling
-                ' frmQueryBuilder = New frmQueryBuilder
+                frmQueryBuilder = New DevEx.frmQueryBuilder
 
-                ' With frmQueryBuilder
-                    ' .Application = _App
+                With frmQueryBuilder
+                    .Application = _App
 
-                    ' Select Case _App.Version.AppEdition
-                        ' Case clsEnums.eAppEdition.BirdBase
-                            ' .FilterEntity = clsEnums.eFilterEntity.BirdBase
-                        ' Case Else
-                            ' If _App.Optionen.AddInSettings.IsShowModul_BatBase = True Then
-                                ' .FilterEntity = clsEnums.eFilterEntity.BatBase
-                            ' Else
-                                ' .FilterEntity = clsEnums.eFilterEntity.Beobachtungen
-                            ' End If
-                    ' End Select
+                    Select Case _App.Version.AppEdition
+                        Case clsEnums.eAppEdition.BirdBase
+                            .FilterEntity = clsEnums.eFilterEntity.BirdBase
+                        Case Else
+                            If _App.Optionen.AddInSettings.IsShowModul_BatBase = True Then
+                                .FilterEntity = clsEnums.eFilterEntity.BatBase
+                            Else
+                                .FilterEntity = clsEnums.eFilterEntity.Beobachtungen
+                            End If
+                    End Select
 
-                    ' If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        ' If Beobachtungen_List.FilterText.ToLower.Replace("where", "").Trim <> "" Then
-                            ' Select Case MessageBox.Show("Der benutzerdefinierte Filter enthält bereits einen SQL-Ausdruck." & vbCrLf & vbCrLf &
-                                                        ' "Möchten Sie den vorhandenen SQL-Ausdruck durch den neuen ersetzen?",
-                                                        ' _App.Version.AppTitle, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
-                                ' Case Windows.Forms.DialogResult.Yes
-                                    ' Beobachtungen_List.FilterText = .ResultQuery
-                                ' Case Windows.Forms.DialogResult.No
-                                    ' Beobachtungen_List.AddFilterText(.ResultQuery)
-                                ' Case Else
-                                    ' ' Abbrechen durch Anwender, nichts tun
-                            ' End Select
-                        ' Else
-                            ' ' noch kein SQL-Statement eingegeben => entsprechend fortfahren
-                            ' Beobachtungen_List.FilterText = .ResultQuery
-                        ' End If
-                    ' End If
-                ' End With
+                    If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                        If Beobachtungen_List.FilterText.ToLower.Replace("where", "").Trim <> "" Then
+                            Select Case MessageBox.Show("Der benutzerdefinierte Filter enthält bereits einen SQL-Ausdruck." & vbCrLf & vbCrLf &
+                                                        "Möchten Sie den vorhandenen SQL-Ausdruck durch den neuen ersetzen?",
+                                                        _App.Version.AppTitle, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                                Case Windows.Forms.DialogResult.Yes
+                                    Beobachtungen_List.FilterText = .ResultQuery
+                                Case Windows.Forms.DialogResult.No
+                                    Beobachtungen_List.AddFilterText(.ResultQuery)
+                                Case Else
+                                    ' Abbrechen durch Anwender, nichts tun
+                            End Select
+                        Else
+                            ' noch kein SQL-Statement eingegeben => entsprechend fortfahren
+                            Beobachtungen_List.FilterText = .ResultQuery
+                        End If
+                    End If
+                End With
 
             Case clsFilterFields.eFilterType.Beobachtungen_Spatial_Rect
                 Map = New clsMap
@@ -1532,7 +1527,7 @@ Public Class ctlListe
         RaiseEvent CloseWaitBar()
     End Sub
 
-    Private Sub _frmAssiBeobachtungenEdit_BeobachtungenEdited() Handles _frmEditAnzahl.BeobachtungenEdited, _frmEditDetails.BeobachtungenEdited
+    Private Sub _frmAssiBeobachtungenEdit_BeobachtungenEdited() Handles _frmAssiBeobachtungenEdit.BeobachtungenEdited, _frmEditAnzahl.BeobachtungenEdited, _frmEditDetails.BeobachtungenEdited
         ' Zusatzfelder neu laden, wegen geänderter Inhalte der Zusatzfelder
         If Not _Daten_Details Is Nothing Then
             ' Zusatzfelder laden

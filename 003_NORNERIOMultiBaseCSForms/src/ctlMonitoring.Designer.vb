@@ -30,7 +30,7 @@ Partial Class ctlMonitoring
         '
         Me.Monitoring.Application = Nothing
         Me.Monitoring.BackColor = System.Drawing.SystemColors.ControlLightLight
-        Me.Monitoring.DetailModus = NORNERIO.MultiBaseCS.UserControls.Monitoring.eDetailModus.All
+        Me.Monitoring.DetailModus = NORNERIO.MultiBaseCS.UserControls.Monitoring.eDetailModus.GMapViewer
         Me.Monitoring.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Monitoring.IsShowParameterInfos = True
         Me.Monitoring.IsWriteProtected = False
@@ -43,7 +43,7 @@ Partial Class ctlMonitoring
         '
         Me.MonitoringWolf.Application = Nothing
         Me.MonitoringWolf.BackColor = System.Drawing.SystemColors.ControlLightLight
-        Me.MonitoringWolf.DetailModus = NORNERIO.MultiBaseCS.UserControls.Monitoring.eDetailModus.All
+        Me.MonitoringWolf.DetailModus = NORNERIO.MultiBaseCS.UserControls.Monitoring.eDetailModus.GMapViewer
         Me.MonitoringWolf.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MonitoringWolf.IsShowParameterInfos = True
         Me.MonitoringWolf.IsWriteProtected = False

@@ -1856,8 +1856,7 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Private Sub Gebiete_List_SQLStatement_SyntaxClicked(ByVal ShortText As String, ByVal Tag As Object) Handles Gebiete_List.SQLStatement_SyntaxClicked
         Dim EditQry As frmEditQuery
-        ' set aside: frmQueryBuilder exists only as a DevEx form that is not in the build
-'        Dim EQry As frmQueryBuilder
+        Dim EQry As DevEx.frmQueryBuilder
         Dim SelectMap As clsMap
         Dim SpatialQuery As clsSpatialQuery_Orte
         Dim Filter As clsFilterField = Nothing
@@ -1867,8 +1866,7 @@ Public Class ctlOrteUndGebiete
         Dim Region As clsRegion = Nothing
         Dim GUIDs As String
         Dim GUIDList As List(Of String)
-        ' set aside: clsEditDataOrt (with frmEditDataOrt) is not in the build
-'        Dim EditData As New clsEditDataOrt
+        Dim EditData As New clsEditDataOrt
 
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
@@ -1886,22 +1884,21 @@ Public Class ctlOrteUndGebiete
 
         Select Case FilterType
             Case clsFilterFields.eFilterType.Orte_Query_Builder
-                ' set aside: frmQueryBuilder exists only as a DevEx form that is not in the build
-'                EQry = New frmQueryBuilder
-'                With EQry
-'                    .Application = _App
-'                    .FilterEntity = eFilterEntity.OrteUndGebiete
-'                    If .ShowDialog() = DialogResult.OK Then
-'                        'Wenn Filtertext nur aus Leerzeichen besteht:
-'                        If Gebiete_List.FilterText.ToLower().Replace("where", "").Trim() <> "" Then
-'                            ' Yes replaces the existing expression. No appends the new one to it.
-'                            ' A filter holding only the word WHERE counts as empty.
-'                            If MessageBox.Show("Der benutzerdefinierte Filter enthält bereits einen SQL-Ausdruck." & vbNewLine & vbNewLine & "Möchten Sie den vorhandenen SQL-Ausdruck ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then Gebiete_List.SetFilterText(.ResultQuery) Else Gebiete_List.AddFilterText(.ResultQuery)
-'                        Else
-'                            Gebiete_List.SetFilterText(.ResultQuery)
-'                        End If
-'                    End If
-'                End With 'EQry
+                EQry = New DevEx.frmQueryBuilder
+                With EQry
+                    .Application = _App
+                    .FilterEntity = eFilterEntity.OrteUndGebiete
+                    If .ShowDialog() = DialogResult.OK Then
+                        'Wenn Filtertext nur aus Leerzeichen besteht:
+                        If Gebiete_List.FilterText.ToLower().Replace("where", "").Trim() <> "" Then
+                            ' Yes replaces the existing expression. No appends the new one to it.
+                            ' A filter holding only the word WHERE counts as empty.
+                            If MessageBox.Show("Der benutzerdefinierte Filter enthält bereits einen SQL-Ausdruck." & vbNewLine & vbNewLine & "Möchten Sie den vorhandenen SQL-Ausdruck ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then Gebiete_List.SetFilterText(.ResultQuery) Else Gebiete_List.AddFilterText(.ResultQuery)
+                        Else
+                            Gebiete_List.SetFilterText(.ResultQuery)
+                        End If
+                    End If
+                End With 'EQry
 
             Case clsFilterFields.eFilterType.Orte_Spatial_Geometry,
                  clsFilterFields.eFilterType.Orte_Spatial_Rect
@@ -1945,13 +1942,12 @@ Public Class ctlOrteUndGebiete
                 SpatialQuery = New clsSpatialQuery_Orte(_App)
                 SpatialQuery.ClearFilterTable()
 
-                ' set aside: clsEditDataOrt (with frmEditDataOrt) is not in the build
-'                With EditData
-'                    .Application = _App
-'                    .GUIDs_Ort = GUIDList
-'                    .EditMode = eEditDataModeOrte.FilterOn
-'                    If .EditData Then Gebiete_List.AddFilterText("tblFilterOrte.Flag_Filter=1")
-'                End With 'EditData
+                With EditData
+                    .Application = _App
+                    .GUIDs_Ort = GUIDList
+                    .EditMode = eEditDataModeOrte.FilterOn
+                    If .EditData Then Gebiete_List.AddFilterText("tblFilterOrte.Flag_Filter=1")
+                End With 'EditData
 
             Case Else
                 EditQry = New frmEditQuery(_App, eFilterEntity.OrteUndGebiete)
@@ -1993,107 +1989,105 @@ Public Class ctlOrteUndGebiete
     Private Sub Gebiete_Tree_ExportGeoPackage(ByVal GUIDs_Ort As List(Of String),
                                         ByVal ShapeFieldList As clsShapeFieldList) Handles Gebiete_Tree.ExportGeoPackage,
                                                                                            Gebiete_List.ExportGeoPackage
-        ' set aside: body needs 001 frmAssiExportShape, which is not in the build
-'        Dim Msg As String = ""
-'        Dim Result As Boolean = False
-'        Dim Assi As New frmAssiExportShape(_App)
-'
-'        Me.UseWaitCursor = True
-'        Me.Cursor = Cursors.WaitCursor
-'        System.Windows.Forms.Application.DoEvents()
-'
-'        With Assi
-'            .Type = frmAssiExportShape.eExportAssiType.GeoPackage
-'            .ShapeFieldList = ShapeFieldList
-'            If .ShowDialog() <> DialogResult.OK Then
-'                Me.UseWaitCursor = False
-'                Me.Cursor = Cursors.Default
-'                System.Windows.Forms.Application.DoEvents()
-'                Exit Sub
-'            End If
-'        End With 'Assi
-'
-'        ' The exporter is kept in a WithEvents field so that cancel and wait-bar events reach it.
-'        If _Export Is Nothing Then
-'            _Export = New Interfaces.clsExport
-'        End If
-'
-'        With _Export
-'            .ShowProgress = True
-'            .Type = eExportTypes.Orte_Geopackage
-'            .Properties_Export_Shape_Orte.IsUseVerwendung = False
-'            .Properties_Export_Shape_Orte.ShapeFieldList = Assi.ShapeFieldList
-'            .Properties_Export_Shape_Orte.Geopackage_LayerName = Assi.Layername
-'            .Application = _App
-'            For Each MyPlace As String In GUIDs_Ort
-'                .AddPlace(MyPlace)
-'            Next
-'            .EPSG = CInt(Assi.EPSG)
-'            .FileName = Assi.ShapeFile
-'            Result = .StartExport(Msg)
-'            If Not Msg = "" Then
-'                MessageBox.Show("Beim Export der Daten ist ein Fehler aufgetreten." & vbNewLine & vbNewLine & Msg,
-'                                "MultiBaseCS",
-'                                MessageBoxButtons.OK,
-'                                MessageBoxIcon.Exclamation)
-'            End If
-'        End With '_Export
-'
-'        Me.UseWaitCursor = False
-'        Me.Cursor = Cursors.Default
-'        System.Windows.Forms.Application.DoEvents()
+        Dim Msg As String = ""
+        Dim Result As Boolean = False
+        Dim Assi As New Assistents.DevEx.frmAssiExportShape(_App)
+
+        Me.UseWaitCursor = True
+        Me.Cursor = Cursors.WaitCursor
+        System.Windows.Forms.Application.DoEvents()
+
+        With Assi
+            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.GeoPackage_Orte
+            .ShapeFieldList = ShapeFieldList
+            If .ShowDialog() <> DialogResult.OK Then
+                Me.UseWaitCursor = False
+                Me.Cursor = Cursors.Default
+                System.Windows.Forms.Application.DoEvents()
+                Exit Sub
+            End If
+        End With 'Assi
+
+        ' The exporter is kept in a WithEvents field so that cancel and wait-bar events reach it.
+        If _Export Is Nothing Then
+            _Export = New Interfaces.clsExport
+        End If
+
+        With _Export
+            .ShowProgress = True
+            .Type = eExportTypes.GeoPackage_Orte
+            .Properties_Export_Shape_Orte.IsUseVerwendung = False
+            .Properties_Export_Shape_Orte.ShapeFieldList = Assi.ShapeFieldList
+            .Properties_Export_Shape_Orte.Geopackage_LayerName = Assi.Layername
+            .Application = _App
+            For Each MyPlace As String In GUIDs_Ort
+                .AddPlace(MyPlace)
+            Next
+            .EPSG = CInt(Assi.EPSG)
+            .FileName = Assi.ShapeFile
+            Result = .StartExport(Msg)
+            If Not Msg = "" Then
+                MessageBox.Show("Beim Export der Daten ist ein Fehler aufgetreten." & vbNewLine & vbNewLine & Msg,
+                                "MultiBaseCS",
+                                MessageBoxButtons.OK,
+                                MessageBoxIcon.Exclamation)
+            End If
+        End With '_Export
+
+        Me.UseWaitCursor = False
+        Me.Cursor = Cursors.Default
+        System.Windows.Forms.Application.DoEvents()
     End Sub
 
     Private Sub Gebiete_Tree_ExportShapeFile(ByVal GUIDs_Ort As List(Of String),
                                              ByVal ShapeFieldList As clsShapeFieldList) Handles Gebiete_Tree.ExportShapeFile,
                                                                                                 Gebiete_List.ExportShapeFile
-        ' set aside: body needs 001 frmAssiExportShape, which is not in the build
-'        Dim Msg As String = ""
-'        Dim Result As Boolean = False
-'        Dim Assi As New frmAssiExportShape(_App)
-'
-'        Me.UseWaitCursor = True
-'        Me.Cursor = Cursors.WaitCursor
-'        System.Windows.Forms.Application.DoEvents()
-'
-'        With Assi
-'            .Type = frmAssiExportShape.eExportAssiType.ShapeFile
-'            .ShapeFieldList = ShapeFieldList
-'            If .ShowDialog() <> DialogResult.OK Then
-'                Me.UseWaitCursor = False
-'                Me.Cursor = Cursors.Default
-'                System.Windows.Forms.Application.DoEvents()
-'                Exit Sub
-'            End If
-'        End With 'Assi
-'
-'        If _Export Is Nothing Then
-'            _Export = New Interfaces.clsExport
-'        End If
-'
-'        With _Export
-'            .ShowProgress = True
-'            .Type = eExportTypes.Orte_Shape
-'            .Properties_Export_Shape_Orte.IsUseVerwendung = False
-'            .Properties_Export_Shape_Orte.ShapeFieldList = Assi.ShapeFieldList
-'            .Application = _App
-'            For Each MyPlace As String In GUIDs_Ort
-'                .AddPlace(MyPlace)
-'            Next
-'            .EPSG = CInt(Assi.EPSG)
-'            .FileName = Assi.ShapeFile
-'            Result = .StartExport(Msg)
-'            If Not Msg = "" Then
-'                MessageBox.Show("Beim Export der Daten ist ein Fehler aufgetreten." & vbNewLine & vbNewLine & Msg,
-'                                "MultiBaseCS",
-'                                MessageBoxButtons.OK,
-'                                MessageBoxIcon.Exclamation)
-'            End If
-'        End With '_Export
-'
-'        Me.UseWaitCursor = False
-'        Me.Cursor = Cursors.Default
-'        System.Windows.Forms.Application.DoEvents()
+        Dim Msg As String = ""
+        Dim Result As Boolean = False
+        Dim Assi As New Assistents.DevEx.frmAssiExportShape(_App)
+
+        Me.UseWaitCursor = True
+        Me.Cursor = Cursors.WaitCursor
+        System.Windows.Forms.Application.DoEvents()
+
+        With Assi
+            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.Shape_Orte
+            .ShapeFieldList = ShapeFieldList
+            If .ShowDialog() <> DialogResult.OK Then
+                Me.UseWaitCursor = False
+                Me.Cursor = Cursors.Default
+                System.Windows.Forms.Application.DoEvents()
+                Exit Sub
+            End If
+        End With 'Assi
+
+        If _Export Is Nothing Then
+            _Export = New Interfaces.clsExport
+        End If
+
+        With _Export
+            .ShowProgress = True
+            .Type = eExportTypes.Shape_Orte
+            .Properties_Export_Shape_Orte.IsUseVerwendung = False
+            .Properties_Export_Shape_Orte.ShapeFieldList = Assi.ShapeFieldList
+            .Application = _App
+            For Each MyPlace As String In GUIDs_Ort
+                .AddPlace(MyPlace)
+            Next
+            .EPSG = CInt(Assi.EPSG)
+            .FileName = Assi.ShapeFile
+            Result = .StartExport(Msg)
+            If Not Msg = "" Then
+                MessageBox.Show("Beim Export der Daten ist ein Fehler aufgetreten." & vbNewLine & vbNewLine & Msg,
+                                "MultiBaseCS",
+                                MessageBoxButtons.OK,
+                                MessageBoxIcon.Exclamation)
+            End If
+        End With '_Export
+
+        Me.UseWaitCursor = False
+        Me.Cursor = Cursors.Default
+        System.Windows.Forms.Application.DoEvents()
     End Sub
 
     ''' <summary>
@@ -2591,29 +2585,28 @@ Public Class ctlOrteUndGebiete
                                        ByVal DisableFieldSelection As Boolean) Handles Gebiete_List.EditItems,
                                                                                        Gebiete_Tree.EditItems
 
-        ' set aside: clsEditDataOrt (with frmEditDataOrt) is not in the build
-'        Dim EditData As New clsEditDataOrt
-'
-'        With EditData
-'            .Application = _App
-'            .GUIDs_Ort = GUIDs_Ort
-'            .EditMode = EditMode
-'            .NewValue = NewValue
-'
-'            .Init_EditDataField = InitDataField
-'            .EditDataFieldLocked = DisableFieldSelection
-'
-'            .EditData()
-'
-'            If .HasSaved Then
-'                Select Case DisplayType
-'                    Case eOrteDisplayType.List
-'                        RefreshList()
-'                    Case eOrteDisplayType.Tree
-'                        Gebiete_Tree.UpdateList()
-'                End Select
-'            End If
-'        End With 'EditData
+        Dim EditData As New clsEditDataOrt
+
+        With EditData
+            .Application = _App
+            .GUIDs_Ort = GUIDs_Ort
+            .EditMode = EditMode
+            .NewValue = NewValue
+
+            .Init_EditDataField = InitDataField
+            .EditDataFieldLocked = DisableFieldSelection
+
+            .EditData()
+
+            If .HasSaved Then
+                Select Case DisplayType
+                    Case eOrteDisplayType.List
+                        RefreshList()
+                    Case eOrteDisplayType.Tree
+                        Gebiete_Tree.UpdateList()
+                End Select
+            End If
+        End With 'EditData
     End Sub
 
     Private Sub SplitterMain_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitterMain.SplitterMoved

@@ -47,7 +47,7 @@ Partial Class ctlReferenzEditApplicationConfig
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.AlwaysUnderLastHeader
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -67,8 +67,8 @@ Partial Class ctlReferenzEditApplicationConfig
         Me.GridGroupingControl.IsUseGridLines = False
         Me.GridGroupingControl.IsUseInternColumnRemove = False
         Me.GridGroupingControl.IsUseInternColumnSelection = False
-        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Small_7
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Normal
+        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingControl.Location = New System.Drawing.Point(0, 39)
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
         Me.GridGroupingControl.MultiSelect = True
@@ -76,7 +76,7 @@ Partial Class ctlReferenzEditApplicationConfig
         Me.GridGroupingControl.RegistryName = ""
         Me.GridGroupingControl.RegistryType = ""
         Me.GridGroupingControl.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.GrayAlways
+        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.GrayWhenLostFocus
         Me.GridGroupingControl.Size = New System.Drawing.Size(1135, 616)
         Me.GridGroupingControl.StandardColumns = CType(resources.GetObject("GridGroupingControl.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControl.TabIndex = 32
@@ -92,11 +92,11 @@ Partial Class ctlReferenzEditApplicationConfig
         Me.txtFilterHeader.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFilterHeader.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFilterHeader.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFilterHeader.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dropdown
+        Me.txtFilterHeader.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFilterHeader.ButtonTabStop = False
         Me.txtFilterHeader.ButtonToolTip = ""
         Me.txtFilterHeader.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFilterHeader.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleCheck
+        Me.txtFilterHeader.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFilterHeader.ContextMenuInt = Nothing
         Me.txtFilterHeader.DisplayMember = ""
         Me.txtFilterHeader.DisplayText = ""
@@ -136,7 +136,7 @@ Partial Class ctlReferenzEditApplicationConfig
         Me.txtFilterHeader.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtFilterHeader.TextColor = System.Drawing.Color.Black
         Me.txtFilterHeader.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFilterHeader.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtFilterHeader.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtFilterHeader.Value = ""
         Me.txtFilterHeader.ValueMember = ""
         '
@@ -146,7 +146,7 @@ Partial Class ctlReferenzEditApplicationConfig
         Me.panFilterHeader.Dock = System.Windows.Forms.DockStyle.Top
         Me.panFilterHeader.Location = New System.Drawing.Point(0, 0)
         Me.panFilterHeader.Name = "panFilterHeader"
-        Me.panFilterHeader.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlToolTip
+        Me.panFilterHeader.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
         Me.panFilterHeader.Size = New System.Drawing.Size(1135, 39)
         Me.panFilterHeader.TabIndex = 33
         '

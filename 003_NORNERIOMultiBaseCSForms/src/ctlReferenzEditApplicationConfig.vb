@@ -172,19 +172,19 @@ Public Class ctlReferenzEditApplicationConfig
         ' Booleans are stored as "0"/"1". Int accepts digits only, so a minus sign cannot be
         ' typed. Any other data type opens the dialog without a preset value.
         Select Case oItem.ID_DataType
-            Case eApplicationConfigItemDataType.Boolean
-                frmEingabe.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+            Case clsEnums.eDataType.eBoolean
+                frmEingabe.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
                 frmEingabe.ClearItems()
                 frmEingabe.AddItem("0", "Nein")
                 frmEingabe.AddItem("1", "Ja")
                 frmEingabe.Value = oItem.ConfigValue
-            Case eApplicationConfigItemDataType.Int
+            Case clsEnums.eDataType.eInteger
                 frmEingabe.AllowedChars = "0123456789"
-                frmEingabe.Type = Standard.Controls.Eingabe.eType.Edit
+                frmEingabe.Type = Standard.Controls.Eingabe.eType.Textbox
                 frmEingabe.Value = oItem.ConfigValue
-            Case eApplicationConfigItemDataType.Text
+            Case clsEnums.eDataType.eText
                 frmEingabe.AllowedChars = ""
-                frmEingabe.Type = Standard.Controls.Eingabe.eType.Edit
+                frmEingabe.Type = Standard.Controls.Eingabe.eType.Textbox
                 frmEingabe.Value = oItem.ConfigValue
         End Select
 

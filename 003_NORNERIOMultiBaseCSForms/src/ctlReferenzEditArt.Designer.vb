@@ -33,7 +33,7 @@ Partial Class ctlReferenzEditArt
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume = New NORNERIO.MultiBaseCS.Forms.ctlReferenzEditArtSteckbriefVorkommenskarte()
         Me.panSchutzStatusVorkommen = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
         Me.tlpSchutzStatusVorkommen = New System.Windows.Forms.TableLayoutPanel()
-        Me.CtlReferenzEditArtDataSchutzstatus = New NORNERIO.MultiBaseCS.Forms.ctlReferenzEditArtDataSchutzstatus()
+        Me.CtlReferenzEditArtDataSchutzstatus = New NORNERIO.MultiBaseCS.Forms.DevEx.ctlReferenzEditArtDataSchutzstatus()
         Me.CtlReferenzEditArtDataVorkommen = New NORNERIO.MultiBaseCS.Forms.ctlReferenzEditArtDataVorkommen()
         Me.CtlReferenzEditArtDataIDMapping = New NORNERIO.MultiBaseCS.Forms.ctlReferenzEditArtDataIDMapping()
         Me.CtlReferenzEditArtChangeLog = New NORNERIO.MultiBaseCS.Forms.ctlReferenzEditArtChangeLog()
@@ -168,8 +168,8 @@ Partial Class ctlReferenzEditArt
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.Application = Nothing
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.ArtNode = Nothing
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
-        Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.ID_ImageType = Global.NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eReferenzArtImageType.Phaenogramm_Niederlande_NlKreisbelegung
+        Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
+        Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.ID_ImageType = Global.NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eReferenzArtImageType.Landkreise
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.Location = New System.Drawing.Point(120, 0)
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteKreise.Name = "CtlReferenzEditArtSteckbriefVorkommenskarteKreise"
@@ -182,8 +182,8 @@ Partial Class ctlReferenzEditArt
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.Application = Nothing
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.ArtNode = Nothing
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
-        Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.ID_ImageType = Global.NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eReferenzArtImageType.Phaenogramm_Niederlande_NlKreisbelegung
+        Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
+        Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.ID_ImageType = Global.NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eReferenzArtImageType.Landkreise
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.Location = New System.Drawing.Point(0, 0)
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.Margin = New System.Windows.Forms.Padding(0)
         Me.CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.Name = "CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume"
@@ -264,8 +264,8 @@ Partial Class ctlReferenzEditArt
         'CtlReferenzEditArtDataBilder
         '
         Me.CtlReferenzEditArtDataBilder.Application = Nothing
-        Me.CtlReferenzEditArtDataBilder.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
-        Me.CtlReferenzEditArtDataBilder.ID_ImageType = Global.NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eReferenzArtImageType.Detail
+        Me.CtlReferenzEditArtDataBilder.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
+        Me.CtlReferenzEditArtDataBilder.ID_ImageType = Global.NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eReferenzArtImageType.Verbreitung
         Me.CtlReferenzEditArtDataBilder.Location = New System.Drawing.Point(147, 97)
         Me.CtlReferenzEditArtDataBilder.Name = "CtlReferenzEditArtDataBilder"
         Me.CtlReferenzEditArtDataBilder.ReferenzEditor = Nothing
@@ -296,7 +296,7 @@ Partial Class ctlReferenzEditArt
         '
         Me.CtlReferenzEditArtDataBeschreibung.Application = Nothing
         Me.CtlReferenzEditArtDataBeschreibung.CancelSave = False
-        Me.CtlReferenzEditArtDataBeschreibung.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
+        Me.CtlReferenzEditArtDataBeschreibung.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
         Me.CtlReferenzEditArtDataBeschreibung.Location = New System.Drawing.Point(436, 3)
         Me.CtlReferenzEditArtDataBeschreibung.Name = "CtlReferenzEditArtDataBeschreibung"
         Me.CtlReferenzEditArtDataBeschreibung.ReferenzEditor = Nothing
@@ -308,7 +308,7 @@ Partial Class ctlReferenzEditArt
         Me.CtlReferenzEditArtSteckbriefDetails.Application = Nothing
         Me.CtlReferenzEditArtSteckbriefDetails.ArtNode = Nothing
         Me.CtlReferenzEditArtSteckbriefDetails.ID_ArtenDetailGruppe = 1
-        Me.CtlReferenzEditArtSteckbriefDetails.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
+        Me.CtlReferenzEditArtSteckbriefDetails.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
         Me.CtlReferenzEditArtSteckbriefDetails.Location = New System.Drawing.Point(3, 97)
         Me.CtlReferenzEditArtSteckbriefDetails.Name = "CtlReferenzEditArtSteckbriefDetails"
         Me.CtlReferenzEditArtSteckbriefDetails.ReferenzEditor = Nothing
@@ -329,7 +329,7 @@ Partial Class ctlReferenzEditArt
         '
         Me.CtlReferenzEditArtDataBeschreibungPhaenogramm.Application = Nothing
         Me.CtlReferenzEditArtDataBeschreibungPhaenogramm.CancelSave = False
-        Me.CtlReferenzEditArtDataBeschreibungPhaenogramm.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
+        Me.CtlReferenzEditArtDataBeschreibungPhaenogramm.ID_Bundesland = Global.NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
         Me.CtlReferenzEditArtDataBeschreibungPhaenogramm.Location = New System.Drawing.Point(294, 4)
         Me.CtlReferenzEditArtDataBeschreibungPhaenogramm.Name = "CtlReferenzEditArtDataBeschreibungPhaenogramm"
         Me.CtlReferenzEditArtDataBeschreibungPhaenogramm.ReferenzEditor = Nothing
@@ -371,7 +371,7 @@ Partial Class ctlReferenzEditArt
     Friend WithEvents CtlReferenzEditArtSteckbriefDetails As ctlReferenzEditArtSteckbriefDetails
     Friend WithEvents CtlReferenzEditArtDataBeschreibung As ctlReferenzEditArtDataBeschreibung
     Friend WithEvents CtlReferenzEditArtDataSynonyme As ctlReferenzEditArtDataSynonyme
-    Friend WithEvents CtlReferenzEditArtDataSchutzstatus As ctlReferenzEditArtDataSchutzstatus
+    Friend WithEvents CtlReferenzEditArtDataSchutzstatus As DevEx.ctlReferenzEditArtDataSchutzstatus
     Friend WithEvents PanelAllgemein As ComponentFactory.Krypton.Toolkit.KryptonPanel
     Friend WithEvents PanelData As ComponentFactory.Krypton.Toolkit.KryptonPanel
     Friend WithEvents CtlReferenzEditArtData As ctlReferenzEditArtData

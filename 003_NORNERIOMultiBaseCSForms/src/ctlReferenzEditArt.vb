@@ -21,12 +21,12 @@ Public Class ctlReferenzEditArt
     ''' </summary>
     Private _ID_ArtenDetailGruppe As Integer = 1
 
-    Private _ID_Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.MecklenburgVorpommern
+    Private _ID_Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.Mecklenburg_Vorpommern
     Private _CancelSave As Boolean = False
     ''' <summary>
     ''' Starts as AddNew, which is also the mode shown for a species with ID_Art 0.
     ''' </summary>
-    Private _EditMode As clsEnums.eReferenzArtEditMode = clsEnums.eReferenzArtEditMode.AddNew
+    Private _EditMode As clsEnums.eReferenzArtEditMode = clsEnums.eReferenzArtEditMode.Data
     Private _Logs As DataTable = Nothing
 
     Public Event DataChanged(ByVal SystemCode As String, ID_Art As Integer)
@@ -50,7 +50,7 @@ Public Class ctlReferenzEditArt
             ' A species with ID_Art 0 is not saved yet, so it always shows the AddNew section
             ' whatever mode is selected. Visibility and data loading follow this value, while
             ' Store and ID_ImageType follow EditMode.
-            If ArtNode.ID_Art = 0 Then Return clsEnums.eReferenzArtEditMode.AddNew
+            If ArtNode.ID_Art = 0 Then Return clsEnums.eReferenzArtEditMode.Data
             Return _EditMode
         End Get
     End Property
@@ -74,10 +74,10 @@ Public Class ctlReferenzEditArt
     ''' </summary>
     Private ReadOnly Property ID_ImageType As clsEnums.eReferenzArtImageType
         Get
-            If EditMode = clsEnums.eReferenzArtEditMode.Foto_Spore_Oeko Then Return clsEnums.eReferenzArtImageType.Detail_Oekologie
-            If EditMode = clsEnums.eReferenzArtEditMode.Foto_Url_Detail Then Return clsEnums.eReferenzArtImageType.Detail
-            If EditMode = clsEnums.eReferenzArtEditMode.Foto_Url_Habitat Then Return clsEnums.eReferenzArtImageType.Habitats
-            If EditMode = clsEnums.eReferenzArtEditMode.Phänogramme Then Return clsEnums.eReferenzArtImageType.Phaenogramm
+            If EditMode = clsEnums.eReferenzArtEditMode.Bundesland_Schutzstrategie Then Return clsEnums.eReferenzArtImageType.Schutzstrategie
+            If EditMode = clsEnums.eReferenzArtEditMode.Bundesland_Verbreitung Then Return clsEnums.eReferenzArtImageType.Verbreitung
+            If EditMode = clsEnums.eReferenzArtEditMode.Artenbilder Then Return clsEnums.eReferenzArtImageType.Artenbilder
+            If EditMode = clsEnums.eReferenzArtEditMode.Phaenogramm Then Return clsEnums.eReferenzArtImageType.Phaenogramm
             Return clsEnums.eReferenzArtImageType.None
         End Get
     End Property
@@ -210,9 +210,9 @@ Public Class ctlReferenzEditArt
         ' Both map controls get the Kreise image type from the designer, so the Naturräume map is
         ' set here.
         CtlReferenzEditArtSteckbriefVorkommenskarteKreise.ID_ImageType =
-            clsEnums.eReferenzArtImageType.Phaenogramm_Niederlande_NlKreisbelegung
+            clsEnums.eReferenzArtImageType.Landkreise
         CtlReferenzEditArtSteckbriefVorkommenskarteNaturräume.ID_ImageType =
-            clsEnums.eReferenzArtImageType.Phaenogramm_Niederlande_NlNaturraumBelegung
+            clsEnums.eReferenzArtImageType.Naturraeume
 
         panSchutzStatusVorkommen.Dock = DockStyle.Fill
         panVorkommenskarte.Dock = DockStyle.Fill
@@ -222,15 +222,15 @@ Public Class ctlReferenzEditArt
         ' setting back nor reloads.
         If clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(
                                            _App.Version.AppTitle, cRegistryName, "Bundesland",
-                                           CType(Enums.eBundeslaender.MecklenburgVorpommern, String))) Then
+                                           CType(Enums.eBundeslaender.Mecklenburg_Vorpommern, String))) Then
             _ID_Bundesland = CType(_App.NetObjects.Registry.Get34uFormSetting(
                     _App.Version.AppTitle, cRegistryName, "Bundesland",
-                    CType(Enums.eBundeslaender.MecklenburgVorpommern, String)), Enums.eBundeslaender)
+                    CType(Enums.eBundeslaender.Mecklenburg_Vorpommern, String)), Enums.eBundeslaender)
         End If
 
         ' _EditMode already starts as AddNew, so this call returns True without saving or raising
         ' EditModeChanged.
-        SetNewEditMode(clsEnums.eReferenzArtEditMode.AddNew)
+        SetNewEditMode(clsEnums.eReferenzArtEditMode.Data)
 
     End Sub
 
@@ -256,21 +256,21 @@ Public Class ctlReferenzEditArt
 
         Select Case EditMode
 
-            Case clsEnums.eReferenzArtEditMode.Text_Beschreibung_Merkmale
+            Case clsEnums.eReferenzArtEditMode.Beschreibung
                 If CtlReferenzEditArtDataBeschreibung.ArtNode IsNot Nothing Then
                     If CtlReferenzEditArtDataBeschreibung.ArtNode.ID_Art = ArtNode.ID_Art Then
                         If Not CtlReferenzEditArtDataBeschreibung.Store Then Return False
                     End If
                 End If
 
-            Case clsEnums.eReferenzArtEditMode.Text_Beschreibung_Phaenogramm
+            Case clsEnums.eReferenzArtEditMode.Beschreibung_Phaenologie
                 If CtlReferenzEditArtDataBeschreibungPhaenogramm.ArtNode IsNot Nothing Then
                     If CtlReferenzEditArtDataBeschreibungPhaenogramm.ArtNode.ID_Art = ArtNode.ID_Art Then
                         If Not CtlReferenzEditArtDataBeschreibungPhaenogramm.Store Then Return False
                     End If
                 End If
 
-            Case clsEnums.eReferenzArtEditMode.AddNew
+            Case clsEnums.eReferenzArtEditMode.Data
                 If CtlReferenzEditArtData.ArtNode IsNot Nothing Then
                     If CtlReferenzEditArtData.ArtNode.ID_Art = ArtNode.ID_Art Then
                         If ReferenzEditor.User_AllowEditArten Then
@@ -334,16 +334,16 @@ Public Class ctlReferenzEditArt
         If ArtNode Is Nothing Then Exit Sub
 
         ' Exactly one section or panel is visible for each edit mode.
-        panSchutzStatusVorkommen.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Vorkommen_Schutz
-        panVorkommenskarte.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Vorkommenskarten
-        CtlReferenzEditArtDataSynonyme.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Text_Synonyme_Nachweise
-        CtlReferenzEditArtData.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.AddNew
-        CtlReferenzEditArtChangeLog.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Log
-        CtlReferenzEditArtDataBeschreibung.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Text_Beschreibung_Merkmale
-        CtlReferenzEditArtDataBeschreibungPhaenogramm.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Text_Beschreibung_Phaenogramm
-        CtlReferenzEditArtSteckbriefDetails.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Arten_Detail_Gruppieren
-        CtlReferenzEditArtSteckbriefPhaenogramm.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Phänogramme
-        CtlReferenzEditArtDataIDMapping.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.ID_Mapping
+        panSchutzStatusVorkommen.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.SchutzstatusBundeslandvorkommen
+        panVorkommenskarte.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Bundesland_Vorkommenskarte
+        CtlReferenzEditArtDataSynonyme.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Synonyme
+        CtlReferenzEditArtData.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Data
+        CtlReferenzEditArtChangeLog.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.ChangeLog
+        CtlReferenzEditArtDataBeschreibung.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Beschreibung
+        CtlReferenzEditArtDataBeschreibungPhaenogramm.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Beschreibung_Phaenologie
+        CtlReferenzEditArtSteckbriefDetails.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Bundesland_Details
+        CtlReferenzEditArtSteckbriefPhaenogramm.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.Phaenogramm
+        CtlReferenzEditArtDataIDMapping.Visible = EditModeInt = clsEnums.eReferenzArtEditMode.IDMapping
 
         ' These four stay visible because the panels that hold them already follow the edit mode.
         CtlReferenzEditArtDataVorkommen.Visible = True
@@ -354,9 +354,9 @@ Public Class ctlReferenzEditArt
         ' The picture section serves all three photo modes; ID_ImageType tells it which images to
         ' load.
         Select Case EditModeInt
-            Case clsEnums.eReferenzArtEditMode.Foto_Url_Habitat,
-                 clsEnums.eReferenzArtEditMode.Foto_Url_Detail,
-                 clsEnums.eReferenzArtEditMode.Foto_Spore_Oeko
+            Case clsEnums.eReferenzArtEditMode.Artenbilder,
+                 clsEnums.eReferenzArtEditMode.Bundesland_Verbreitung,
+                 clsEnums.eReferenzArtEditMode.Bundesland_Schutzstrategie
                 CtlReferenzEditArtDataBilder.Visible = True
             Case Else
                 CtlReferenzEditArtDataBilder.Visible = False
@@ -375,7 +375,7 @@ Public Class ctlReferenzEditArt
 
         If Force Then Changes = True
         Select Case EditModeInt
-            Case clsEnums.eReferenzArtEditMode.Vorkommen_Schutz
+            Case clsEnums.eReferenzArtEditMode.SchutzstatusBundeslandvorkommen
                 If CtlReferenzEditArtDataVorkommen.ArtNode Is Nothing Then
                     CtlReferenzEditArtDataVorkommen.ArtNode = ArtNode
                     Changes = True
@@ -397,7 +397,7 @@ Public Class ctlReferenzEditArt
                 End If
                 If Changes Then CtlReferenzEditArtDataSchutzstatus.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Text_Synonyme_Nachweise
+            Case clsEnums.eReferenzArtEditMode.Synonyme
                 If CtlReferenzEditArtDataSynonyme.ArtNode Is Nothing Then
                     CtlReferenzEditArtDataSynonyme.ArtNode = ArtNode
                     Changes = True
@@ -409,7 +409,7 @@ Public Class ctlReferenzEditArt
                 End If
                 If Changes Then CtlReferenzEditArtDataSynonyme.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.AddNew
+            Case clsEnums.eReferenzArtEditMode.Data
                 If CtlReferenzEditArtData.ArtNode Is Nothing Then
                     CtlReferenzEditArtData.SetNewArtNode(ArtNode)
                     Changes = True
@@ -421,7 +421,7 @@ Public Class ctlReferenzEditArt
                 End If
                 If Changes Then CtlReferenzEditArtData.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Log
+            Case clsEnums.eReferenzArtEditMode.ChangeLog
                 If CtlReferenzEditArtChangeLog.ArtNode Is Nothing Then
                     CtlReferenzEditArtChangeLog.SetNewArtNode(ArtNode)
                     Changes = True
@@ -433,7 +433,7 @@ Public Class ctlReferenzEditArt
                 End If
                 If Changes Then CtlReferenzEditArtChangeLog.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.ID_Mapping
+            Case clsEnums.eReferenzArtEditMode.IDMapping
                 If CtlReferenzEditArtDataIDMapping.ArtNode Is Nothing Then
                     CtlReferenzEditArtDataIDMapping.ArtNode = ArtNode
                     Changes = True
@@ -445,9 +445,9 @@ Public Class ctlReferenzEditArt
                 End If
                 If Changes Then CtlReferenzEditArtDataIDMapping.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Foto_Url_Habitat,
-                 clsEnums.eReferenzArtEditMode.Foto_Url_Detail,
-                 clsEnums.eReferenzArtEditMode.Foto_Spore_Oeko
+            Case clsEnums.eReferenzArtEditMode.Artenbilder,
+                 clsEnums.eReferenzArtEditMode.Bundesland_Verbreitung,
+                 clsEnums.eReferenzArtEditMode.Bundesland_Schutzstrategie
                 If CtlReferenzEditArtDataBilder.ArtNode Is Nothing Then
                     CtlReferenzEditArtDataBilder.SetNewArtNode(ArtNode)
                     Changes = True
@@ -471,7 +471,7 @@ Public Class ctlReferenzEditArt
 
                 If Changes Then CtlReferenzEditArtDataBilder.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Text_Beschreibung_Merkmale
+            Case clsEnums.eReferenzArtEditMode.Beschreibung
                 If CtlReferenzEditArtDataBeschreibung.ArtNode Is Nothing Then
                     CtlReferenzEditArtDataBeschreibung.SetNewArtNode(ArtNode)
                     Changes = True
@@ -487,7 +487,7 @@ Public Class ctlReferenzEditArt
                 End If
                 If Changes Then CtlReferenzEditArtDataBeschreibung.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Text_Beschreibung_Phaenogramm
+            Case clsEnums.eReferenzArtEditMode.Beschreibung_Phaenologie
                 If CtlReferenzEditArtDataBeschreibungPhaenogramm.ArtNode Is Nothing Then
                     CtlReferenzEditArtDataBeschreibungPhaenogramm.SetNewArtNode(ArtNode)
                     Changes = True
@@ -503,7 +503,7 @@ Public Class ctlReferenzEditArt
                 End If
                 If Changes Then CtlReferenzEditArtDataBeschreibungPhaenogramm.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Arten_Detail_Gruppieren
+            Case clsEnums.eReferenzArtEditMode.Bundesland_Details
                 If CtlReferenzEditArtSteckbriefDetails.ArtNode Is Nothing Then
                     CtlReferenzEditArtSteckbriefDetails.ArtNode = ArtNode
                     Changes = True
@@ -524,7 +524,7 @@ Public Class ctlReferenzEditArt
                 End If
                 If Changes Then CtlReferenzEditArtSteckbriefDetails.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Phänogramme
+            Case clsEnums.eReferenzArtEditMode.Phaenogramm
                 If CtlReferenzEditArtSteckbriefPhaenogramm.ArtNode Is Nothing Then
                     CtlReferenzEditArtSteckbriefPhaenogramm.ArtNode = ArtNode
                     Changes = True
@@ -536,7 +536,7 @@ Public Class ctlReferenzEditArt
                 End If
                 If Changes Then CtlReferenzEditArtSteckbriefPhaenogramm.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Vorkommenskarten
+            Case clsEnums.eReferenzArtEditMode.Bundesland_Vorkommenskarte
 
                 If CtlReferenzEditArtSteckbriefVorkommenskarteKreise.ArtNode Is Nothing Then
                     CtlReferenzEditArtSteckbriefVorkommenskarteKreise.ArtNode = ArtNode
@@ -581,28 +581,28 @@ Public Class ctlReferenzEditArt
     Private Sub CtlReferenzEditArtAllgemein_ReloadData() Handles CtlReferenzEditArtAllgemein.ReloadData
 
         Select Case EditMode
-            Case clsEnums.eReferenzArtEditMode.Text_Synonyme_Nachweise
+            Case clsEnums.eReferenzArtEditMode.Synonyme
                 CtlReferenzEditArtDataSynonyme.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.AddNew
+            Case clsEnums.eReferenzArtEditMode.Data
                 CtlReferenzEditArtData.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Log
+            Case clsEnums.eReferenzArtEditMode.ChangeLog
                 CtlReferenzEditArtChangeLog.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.ID_Mapping
+            Case clsEnums.eReferenzArtEditMode.IDMapping
                 CtlReferenzEditArtDataIDMapping.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Foto_Url_Habitat
+            Case clsEnums.eReferenzArtEditMode.Artenbilder
                 CtlReferenzEditArtDataBilder.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Text_Beschreibung_Merkmale
+            Case clsEnums.eReferenzArtEditMode.Beschreibung
                 CtlReferenzEditArtDataBeschreibung.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Text_Beschreibung_Phaenogramm
+            Case clsEnums.eReferenzArtEditMode.Beschreibung_Phaenologie
                 CtlReferenzEditArtDataBeschreibungPhaenogramm.RefreshData()
 
-            Case clsEnums.eReferenzArtEditMode.Vorkommen_Schutz
+            Case clsEnums.eReferenzArtEditMode.SchutzstatusBundeslandvorkommen
                 CtlReferenzEditArtDataVorkommen.RefreshData()
                 CtlReferenzEditArtDataSchutzstatus.RefreshData()
 

@@ -56,7 +56,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.PanelMain.Location = New System.Drawing.Point(0, 0)
         Me.PanelMain.Name = "PanelMain"
         Me.PanelMain.Padding = New System.Windows.Forms.Padding(0, 0, 0, 3)
-        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.FormDocument
+        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.FormClient
         Me.PanelMain.Size = New System.Drawing.Size(821, 279)
         Me.PanelMain.TabIndex = 0
         '
@@ -152,7 +152,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.PanelLeft.Margin = New System.Windows.Forms.Padding(0)
         Me.PanelLeft.Name = "PanelLeft"
         Me.PanelLeft.Padding = New System.Windows.Forms.Padding(0, 3, 0, 0)
-        Me.PanelLeft.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.FormDocument
+        Me.PanelLeft.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.FormClient
         Me.PanelLeft.Size = New System.Drawing.Size(410, 250)
         Me.PanelLeft.TabIndex = 8
         '
@@ -164,12 +164,12 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtSubgenus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtSubgenus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtSubgenus.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtSubgenus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ios7_minus
+        Me.txtArtSubgenus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtSubgenus.ButtonImageUser = Nothing
         Me.txtArtSubgenus.ButtonTabStop = False
         Me.txtArtSubgenus.ButtonToolTip = "Art mit Untergattung ändern"
         Me.txtArtSubgenus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtSubgenus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ColorSet
+        Me.txtArtSubgenus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtSubgenus.ContextMenuInt = Nothing
         Me.txtArtSubgenus.DisplayMember = ""
         Me.txtArtSubgenus.DisplayText = ""
@@ -211,7 +211,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtSubgenus.TextColor = System.Drawing.Color.Black
         Me.txtArtSubgenus.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtArtSubgenus.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtSubgenus.Type = NORNERIO.Standard.Controls.Eingabe.eType.isText
+        Me.txtArtSubgenus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtSubgenus.Value = ""
         Me.txtArtSubgenus.ValueMember = ""
         '
@@ -223,12 +223,12 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtPfad.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPfad.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPfad.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPfad.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ios7_minus
+        Me.txtPfad.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPfad.ButtonImageUser = Nothing
         Me.txtPfad.ButtonTabStop = False
         Me.txtPfad.ButtonToolTip = ""
         Me.txtPfad.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPfad.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ColorSet
+        Me.txtPfad.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtPfad.ContextMenuInt = Nothing
         Me.txtPfad.DisplayMember = ""
         Me.txtPfad.DisplayText = ""
@@ -270,7 +270,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtPfad.TextColor = System.Drawing.Color.Black
         Me.txtPfad.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtPfad.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtPfad.Type = NORNERIO.Standard.Controls.Eingabe.eType.isText
+        Me.txtPfad.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPfad.Value = ""
         Me.txtPfad.ValueMember = ""
         '
@@ -282,12 +282,12 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtWissenschaftlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtWissenschaftlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtWissenschaftlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ios7_minus
+        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtWissenschaftlich.ButtonImageUser = Nothing
         Me.txtArtWissenschaftlich.ButtonTabStop = False
         Me.txtArtWissenschaftlich.ButtonToolTip = "Art Wissenschaftlich ändern"
         Me.txtArtWissenschaftlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ColorSet
+        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtWissenschaftlich.ContextMenuInt = Nothing
         Me.txtArtWissenschaftlich.DisplayMember = ""
         Me.txtArtWissenschaftlich.DisplayText = ""
@@ -329,7 +329,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtWissenschaftlich.TextColor = System.Drawing.Color.Black
         Me.txtArtWissenschaftlich.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtArtWissenschaftlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.isText
+        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtWissenschaftlich.Value = ""
         Me.txtArtWissenschaftlich.ValueMember = ""
         '
@@ -342,7 +342,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtTaxaStatus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtTaxaStatus.DataFilter = ""
         Me.txtTaxaStatus.DataTable = Nothing
-        Me.txtTaxaStatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.TabelleExtern
+        Me.txtTaxaStatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtTaxaStatus.DisplayMember = ""
         Me.txtTaxaStatus.ExcludeSearchColumns = CType(resources.GetObject("txtTaxaStatus.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtTaxaStatus.InfoText = ""
@@ -387,7 +387,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtTaxaStatus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTaxaStatus.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtTaxaStatus.Ticks = CType(0, Long)
-        Me.txtTaxaStatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.isText
+        Me.txtTaxaStatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtTaxaStatus.Value = ""
         Me.txtTaxaStatus.ValueMember = ""
         Me.txtTaxaStatus.VisibleColumns = CType(resources.GetObject("txtTaxaStatus.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -402,7 +402,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtenTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArtenTyp.DataFilter = ""
         Me.txtArtenTyp.DataTable = Nothing
-        Me.txtArtenTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.TabelleExtern
+        Me.txtArtenTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtArtenTyp.DisplayMember = ""
         Me.txtArtenTyp.ExcludeSearchColumns = CType(resources.GetObject("txtArtenTyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArtenTyp.InfoText = ""
@@ -447,7 +447,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtenTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtenTyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArtenTyp.Ticks = CType(0, Long)
-        Me.txtArtenTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.isText
+        Me.txtArtenTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtArtenTyp.Value = ""
         Me.txtArtenTyp.ValueMember = ""
         Me.txtArtenTyp.VisibleColumns = CType(resources.GetObject("txtArtenTyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -462,7 +462,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtSecundum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSecundum.DataFilter = ""
         Me.txtSecundum.DataTable = Nothing
-        Me.txtSecundum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.TabelleExtern
+        Me.txtSecundum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtSecundum.DisplayMember = ""
         Me.txtSecundum.ExcludeSearchColumns = CType(resources.GetObject("txtSecundum.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSecundum.InfoText = ""
@@ -507,7 +507,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtSecundum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSecundum.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSecundum.Ticks = CType(0, Long)
-        Me.txtSecundum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.isText
+        Me.txtSecundum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtSecundum.Value = ""
         Me.txtSecundum.ValueMember = ""
         Me.txtSecundum.VisibleColumns = CType(resources.GetObject("txtSecundum.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -521,12 +521,12 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtKuerzel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtKuerzel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtKuerzel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ios7_minus
+        Me.txtArtKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtKuerzel.ButtonImageUser = Nothing
         Me.txtArtKuerzel.ButtonTabStop = False
         Me.txtArtKuerzel.ButtonToolTip = ""
         Me.txtArtKuerzel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ColorSet
+        Me.txtArtKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtKuerzel.ContextMenuInt = Nothing
         Me.txtArtKuerzel.DisplayMember = ""
         Me.txtArtKuerzel.DisplayText = ""
@@ -568,7 +568,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtKuerzel.TextColor = System.Drawing.Color.Black
         Me.txtArtKuerzel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtKuerzel.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.isText
+        Me.txtArtKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtKuerzel.Value = ""
         Me.txtArtKuerzel.ValueMember = ""
         '
@@ -580,12 +580,12 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtDeutsch.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtDeutsch.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtDeutsch.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ios7_minus
+        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtDeutsch.ButtonImageUser = Nothing
         Me.txtArtDeutsch.ButtonTabStop = False
         Me.txtArtDeutsch.ButtonToolTip = "Art Deutsch ändern"
         Me.txtArtDeutsch.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ColorSet
+        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtDeutsch.ContextMenuInt = Nothing
         Me.txtArtDeutsch.DisplayMember = ""
         Me.txtArtDeutsch.DisplayText = ""
@@ -627,7 +627,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtArtDeutsch.TextColor = System.Drawing.Color.Black
         Me.txtArtDeutsch.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtArtDeutsch.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.isText
+        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtDeutsch.Value = ""
         Me.txtArtDeutsch.ValueMember = ""
         '
@@ -639,12 +639,12 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtAutor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAutor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAutor.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ios7_minus
+        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAutor.ButtonImageUser = Nothing
         Me.txtAutor.ButtonTabStop = False
         Me.txtAutor.ButtonToolTip = ""
         Me.txtAutor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ColorSet
+        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAutor.ContextMenuInt = Nothing
         Me.txtAutor.DisplayMember = ""
         Me.txtAutor.DisplayText = ""
@@ -686,7 +686,7 @@ Partial Class ctlReferenzEditArtAllgemein
         Me.txtAutor.TextColor = System.Drawing.Color.Black
         Me.txtAutor.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAutor.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.isText
+        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAutor.Value = ""
         Me.txtAutor.ValueMember = ""
         '

@@ -220,7 +220,7 @@ Public Class ctlReferenzEditArtAllgemein
 		VisibleColumns.Add("Secundum")
 
 		With txtSecundum
-			.Type = FilterTextBox.eType.isCombo
+			.Type = FilterTextBox.eType.DropDown
 			.OwnerForm = Me.ParentForm
 
 			.AddDataTable(ReferenzEditor.Arten_GetSecundumData(), "Secundum", "ID_Secundum", VisibleColumns)
@@ -233,7 +233,7 @@ Public Class ctlReferenzEditArtAllgemein
 		VisibleColumns.Clear()
 		VisibleColumns.Add("Artentyp")
 		With txtArtenTyp
-			.Type = FilterTextBox.eType.isCombo
+			.Type = FilterTextBox.eType.DropDown
 			.OwnerForm = Me.ParentForm
 
 			.AddDataTable(ReferenzEditor.Arten_GetArtenTypData(), "Artentyp", "ID_Artentyp", VisibleColumns)
@@ -252,7 +252,7 @@ Public Class ctlReferenzEditArtAllgemein
 		VisibleColumns.Clear()
 		VisibleColumns.Add("TaxaStatus")
 		With txtTaxaStatus
-			.Type = FilterTextBox.eType.isCombo
+			.Type = FilterTextBox.eType.DropDown
 			.OwnerForm = Me.ParentForm
 
 			.AddDataTable(ReferenzEditor.Arten_GetTaxaStatusData(doShowSynonyme), "TaxaStatus", "ID_TaxaStatus", VisibleColumns)
@@ -400,21 +400,21 @@ Public Class ctlReferenzEditArtAllgemein
 				Return False
 			End If
 
-			txtArtWissenschaftlich.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Wissenschaftlich", eBundeslaender.ALL))
-			txtArtDeutsch.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Deutsch", eBundeslaender.ALL))
-			txtAutor.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Autor", eBundeslaender.ALL))
-			txtArtKuerzel.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Kuerzel", eBundeslaender.ALL))
-			txtArtenTyp.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_ArtenTyp", eBundeslaender.ALL))
+			txtArtWissenschaftlich.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Wissenschaftlich", eBundeslaender.Deutschland))
+			txtArtDeutsch.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Deutsch", eBundeslaender.Deutschland))
+			txtAutor.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Autor", eBundeslaender.Deutschland))
+			txtArtKuerzel.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Kuerzel", eBundeslaender.Deutschland))
+			txtArtenTyp.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_ArtenTyp", eBundeslaender.Deutschland))
 			' Same fallback as ID_ArtenTyp: a stored 0 is shown as type 140.
 			If txtArtenTyp.Value = "0" Then txtArtenTyp.Value = "140"
-			txtSecundum.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_Secundum", eBundeslaender.ALL))
-			txtTaxaStatus.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_TaxaStatus", eBundeslaender.ALL))
-			txtArtSubgenus.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Subgenus", eBundeslaender.ALL))
+			txtSecundum.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_Secundum", eBundeslaender.Deutschland))
+			txtTaxaStatus.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_TaxaStatus", eBundeslaender.Deutschland))
+			txtArtSubgenus.Value = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Subgenus", eBundeslaender.Deutschland))
 
 
 			If ArtNode IsNot Nothing Then
 				If ArtNode.ID_Art <> 0 Then
-					mySync = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Flag_Sync", eBundeslaender.ALL))
+					mySync = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Flag_Sync", eBundeslaender.Deutschland))
 					' The header gets the bullet_delete icon only when Flag_Sync reads "0", "nein"
 					' or "False". Any other value leaves newImage as Nothing.
 					If mySync <> "0" AndAlso mySync <> "nein" AndAlso mySync <> "False" Then
@@ -443,13 +443,13 @@ Public Class ctlReferenzEditArtAllgemein
 			' entries follow, one per mapping row.
 			myIndex = aPropGrid.Items.Add("ID_Art", _ArtNode.ID_Art, True, "ID-Werte", "ID_Art der Art", True)
 
-			myValue = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_Parent", eBundeslaender.ALL))
+			myValue = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_Parent", eBundeslaender.Deutschland))
 			myIndex = aPropGrid.Items.Add("ID_Parent", myValue, True, "ID-Werte", "ID_Parent der Art", True)
 
-			myValue = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_Version", eBundeslaender.ALL))
+			myValue = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_Version", eBundeslaender.Deutschland))
 			myIndex = aPropGrid.Items.Add("ID_Version", myValue, True, "ID-Werte", "ID_Version der Art", True)
 
-			myValue = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "SystemCode", eBundeslaender.ALL))
+			myValue = CStr(ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "SystemCode", eBundeslaender.Deutschland))
 			myIndex = aPropGrid.Items.Add("System-Code", myValue, True, "ID-Werte", "System-Code der Art", True)
 
 			myIndex = aPropGrid.Items.Add("ID_Kategorie", _ArtNode.ID_Kategorie, True, "Kategorie", "ID_Kategorie der Art", True)
@@ -630,33 +630,33 @@ Public Class ctlReferenzEditArtAllgemein
         ' If one name is empty, both columns get the other name. For example, scientific "Parus
         ' major" with an empty German name stores "Parus major" in both columns.
         If txtArtWissenschaftlich.Value.Trim = "" Then
-            ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Wissenschaftlich", txtArtDeutsch.Value, eBundeslaender.ALL)
-            ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Deutsch", txtArtDeutsch.Value, eBundeslaender.ALL)
+            ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Wissenschaftlich", txtArtDeutsch.Value, eBundeslaender.Deutschland)
+            ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Deutsch", txtArtDeutsch.Value, eBundeslaender.Deutschland)
         Else
             If txtArtDeutsch.Value.Trim = "" Then
-                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Wissenschaftlich", txtArtWissenschaftlich.Value, eBundeslaender.ALL)
-                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Deutsch", txtArtWissenschaftlich.Value, eBundeslaender.ALL)
+                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Wissenschaftlich", txtArtWissenschaftlich.Value, eBundeslaender.Deutschland)
+                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Deutsch", txtArtWissenschaftlich.Value, eBundeslaender.Deutschland)
             Else
-                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Wissenschaftlich", txtArtWissenschaftlich.Value, eBundeslaender.ALL)
-                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Deutsch", txtArtDeutsch.Value, eBundeslaender.ALL)
+                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Wissenschaftlich", txtArtWissenschaftlich.Value, eBundeslaender.Deutschland)
+                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Deutsch", txtArtDeutsch.Value, eBundeslaender.Deutschland)
             End If
         End If
 
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Subgenus", txtArtSubgenus.Value, eBundeslaender.ALL)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Autor", txtAutor.Value, eBundeslaender.ALL)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "Art_Kuerzel", txtArtKuerzel.Value, eBundeslaender.ALL)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_ArtenTyp", ID_ArtenTyp.ToString, eBundeslaender.ALL)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_Secundum", ID_Secundum.ToString, eBundeslaender.ALL)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_TaxaStatus", ID_TaxaStatus.ToString, eBundeslaender.ALL)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Subgenus", txtArtSubgenus.Value, eBundeslaender.Deutschland)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Autor", txtAutor.Value, eBundeslaender.Deutschland)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Kuerzel", txtArtKuerzel.Value, eBundeslaender.Deutschland)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_ArtenTyp", ID_ArtenTyp.ToString, eBundeslaender.Deutschland)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_Secundum", ID_Secundum.ToString, eBundeslaender.Deutschland)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_TaxaStatus", ID_TaxaStatus.ToString, eBundeslaender.Deutschland)
 
         ' No changes means success without a database write and without raising DataChanged.
-        If ReferenzEditor.Arten_HasChanges(clsReferenzEditor.eArtenTables.hauptTabelle) = False Then Return True
+        If ReferenzEditor.Arten_HasChanges(clsReferenzEditor.eArtenTables.ArtData) = False Then Return True
 
         ' Edit rights are checked again right before the write, because the synonym dialog above
         ' may have kept the form waiting.
         If ReferenzEditor.Arten_CanEdit(ArtNode, False) = False Then Return False
 
-        If ReferenzEditor.Arten_Store(clsReferenzEditor.eArtenTables.hauptTabelle, eBundeslaender.ALL) = False Then Return False
+        If ReferenzEditor.Arten_Store(clsReferenzEditor.eArtenTables.ArtData, eBundeslaender.Deutschland) = False Then Return False
 
         ' Reloads so the form shows the stored values, for example the copied name or the type
         ' fallback of 140.
@@ -794,11 +794,11 @@ Public Class ctlReferenzEditArtAllgemein
 			If DetailData = True Then
 				' These five detail tables make up the "details" of a species. Name and key field
 				' of each table come from DataBase_Tables.
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_VERBREITUNG_BUNDESLAENDER)
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_AUSBREITUNG_BUNDESLAENDER)
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_ZENSUS)
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_STATUS_BUNDESLAENDER)
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_ROTE_LISTE)
+				myTableList.Add(clsTables.eTables.tblArtenRegion)
+				myTableList.Add(clsTables.eTables.tblArtenPhaenogramm)
+				myTableList.Add(clsTables.eTables.tblArtenDetails)
+				myTableList.Add(clsTables.eTables.tblArtenImages)
+				myTableList.Add(clsTables.eTables.tblArtenRLStand)
 
 				For Each aTable As clsTables.eTables In myTableList
 					myIDListTemp = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.DataBase_Tables.Table(aTable).TableName, ReferenzEditor.DataBase_Tables.Table(aTable).KeyFieldName, "ID_Art=" & ArtNode.ID_Art)
@@ -881,11 +881,11 @@ Public Class ctlReferenzEditArtAllgemein
 			End If
 
 			If DetailData = True Then
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_VERBREITUNG_BUNDESLAENDER)
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_AUSBREITUNG_BUNDESLAENDER)
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_ZENSUS)
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_STATUS_BUNDESLAENDER)
-				myTableList.Add(clsTables.eTables.TBL_ARTEN_ROTE_LISTE)
+				myTableList.Add(clsTables.eTables.tblArtenRegion)
+				myTableList.Add(clsTables.eTables.tblArtenPhaenogramm)
+				myTableList.Add(clsTables.eTables.tblArtenDetails)
+				myTableList.Add(clsTables.eTables.tblArtenImages)
+				myTableList.Add(clsTables.eTables.tblArtenRLStand)
 
 				For Each aTable As clsTables.eTables In myTableList
 					myIDListTemp = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.DataBase_Tables.Table(aTable).TableName, ReferenzEditor.DataBase_Tables.Table(aTable).KeyFieldName, "ID_Art=" & ArtNode.ID_Art)
@@ -936,7 +936,7 @@ Public Class ctlReferenzEditArtAllgemein
 				' A synonym needs a parent node.
 				If ArtNode.ID_Parent = 0 Then
 					MessageBox.Show("Der Taxon-Status »Synonym« kann nicht verwendet werden, da der Artknoten nicht unterhalb eines anderen Artknotens angeordnet ist.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-					txtTaxaStatus.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_TaxaStatus", eBundeslaender.ALL)
+					txtTaxaStatus.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_TaxaStatus", eBundeslaender.Deutschland)
 					Exit Sub
 				End If
 
@@ -944,7 +944,7 @@ Public Class ctlReferenzEditArtAllgemein
 				' block the synonym status. The query uses the editor's open transaction.
 				If _App.NetObjects.Access.DCount(_RefEditor.DataBase.Connection, "*", "tblArten", "ID_Parent=" & ArtNode.ID_Art & " AND Flag_Deleted=0" & " AND ID_Art NOT IN (SELECT ID_Art_Old FROM tblDeletedArten)", 0, _RefEditor.DataBase.Transaction, False) > 0 Then
 					MessageBox.Show("Der Taxon-Status »Synonym« kann nicht verwendet werden, da der Artknoten untergeordnete Elemente enthält.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-					txtTaxaStatus.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.hauptTabelle, "ID_TaxaStatus", eBundeslaender.ALL)
+					txtTaxaStatus.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "ID_TaxaStatus", eBundeslaender.Deutschland)
 					Exit Sub
 				End If
 

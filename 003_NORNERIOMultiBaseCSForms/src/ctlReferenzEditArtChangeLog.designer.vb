@@ -59,7 +59,7 @@ Partial Class ctlReferenzEditArtChangeLog
         Me.GridGroupingEx.ColumnMinWidth = 100
         Me.GridGroupingEx.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingEx.ExcludeColumns = CType(resources.GetObject("GridGroupingEx.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.RIBBON_FULL
+        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -79,7 +79,7 @@ Partial Class ctlReferenzEditArtChangeLog
         Me.GridGroupingEx.IsUseGridLines = False
         Me.GridGroupingEx.IsUseInternColumnRemove = False
         Me.GridGroupingEx.IsUseInternColumnSelection = False
-        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Standard_8_25
+        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
         Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGroupingEx.Location = New System.Drawing.Point(0, 22)
         Me.GridGroupingEx.MaxRowsFilterBar = 50000
@@ -88,7 +88,7 @@ Partial Class ctlReferenzEditArtChangeLog
         Me.GridGroupingEx.RegistryName = ""
         Me.GridGroupingEx.RegistryType = ""
         Me.GridGroupingEx.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.GridGroupingEx.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideNoFocus
+        Me.GridGroupingEx.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.WhenGridActive
         Me.GridGroupingEx.Size = New System.Drawing.Size(622, 368)
         Me.GridGroupingEx.StandardColumns = CType(resources.GetObject("GridGroupingEx.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingEx.TabIndex = 2

@@ -183,7 +183,7 @@ Public Class ctlReferenzEditArtChangeLog
             .InternContextmenuOnHeaders_ShowRemoveColumn = False
             .InternContextmenuOnHeaders_Enabled = False
 
-            .FilterBarModus = GridGroupingEx.eFilterBarModus.RIBBON
+            .FilterBarModus = GridGroupingEx.eFilterBarModus.Simple
             .IsShowFilterBar = True
 
             ' Overrides the designer settings: a single selection and no editing.
@@ -228,7 +228,7 @@ Public Class ctlReferenzEditArtChangeLog
         '-- Daten vorhanden?
         If ReferenzEditor Is Nothing Then Exit Sub
 
-        Header.Text = clsEnums.GetEnumDescription(clsEnums.eReferenzArtEditMode.Log)
+        Header.Text = clsEnums.GetEnumDescription(clsEnums.eReferenzArtEditMode.ChangeLog)
 
 
     End Sub

@@ -91,11 +91,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtSysCode.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSysCode.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSysCode.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSysCode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtSysCode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtSysCode.ButtonTabStop = False
         Me.txtSysCode.ButtonToolTip = ""
         Me.txtSysCode.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSysCode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtSysCode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSysCode.ContextMenuInt = Nothing
         Me.txtSysCode.DisplayMember = ""
         Me.txtSysCode.DisplayText = ""
@@ -137,7 +137,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtSysCode.TextColor = System.Drawing.Color.Black
         Me.txtSysCode.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSysCode.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSysCode.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtSysCode.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSysCode.Value = ""
         Me.txtSysCode.ValueMember = ""
         '
@@ -149,11 +149,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtEUNomen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEUNomen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEUNomen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEUNomen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtEUNomen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtEUNomen.ButtonTabStop = False
         Me.txtEUNomen.ButtonToolTip = "EU-Nomen GUID ermitteln"
         Me.txtEUNomen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEUNomen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtEUNomen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEUNomen.ContextMenuInt = Nothing
         Me.txtEUNomen.DisplayMember = ""
         Me.txtEUNomen.DisplayText = ""
@@ -195,7 +195,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtEUNomen.TextColor = System.Drawing.Color.Black
         Me.txtEUNomen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEUNomen.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEUNomen.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtEUNomen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEUNomen.Value = ""
         Me.txtEUNomen.ValueMember = ""
         '
@@ -207,11 +207,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtSysCodeWeltweit.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSysCodeWeltweit.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSysCodeWeltweit.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSysCodeWeltweit.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtSysCodeWeltweit.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtSysCodeWeltweit.ButtonTabStop = False
         Me.txtSysCodeWeltweit.ButtonToolTip = ""
         Me.txtSysCodeWeltweit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSysCodeWeltweit.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtSysCodeWeltweit.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSysCodeWeltweit.ContextMenuInt = Nothing
         Me.txtSysCodeWeltweit.DisplayMember = ""
         Me.txtSysCodeWeltweit.DisplayText = ""
@@ -253,7 +253,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtSysCodeWeltweit.TextColor = System.Drawing.Color.Black
         Me.txtSysCodeWeltweit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSysCodeWeltweit.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSysCodeWeltweit.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtSysCodeWeltweit.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSysCodeWeltweit.Value = ""
         Me.txtSysCodeWeltweit.ValueMember = ""
         '
@@ -265,11 +265,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtBirdBaseKuerzel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtBirdBaseKuerzel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtBirdBaseKuerzel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtBirdBaseKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtArtBirdBaseKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtArtBirdBaseKuerzel.ButtonTabStop = False
         Me.txtArtBirdBaseKuerzel.ButtonToolTip = ""
         Me.txtArtBirdBaseKuerzel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtBirdBaseKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtArtBirdBaseKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtBirdBaseKuerzel.ContextMenuInt = Nothing
         Me.txtArtBirdBaseKuerzel.DisplayMember = ""
         Me.txtArtBirdBaseKuerzel.DisplayText = ""
@@ -311,7 +311,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtBirdBaseKuerzel.TextColor = System.Drawing.Color.Black
         Me.txtArtBirdBaseKuerzel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtBirdBaseKuerzel.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtBirdBaseKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtArtBirdBaseKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtBirdBaseKuerzel.Value = ""
         Me.txtArtBirdBaseKuerzel.ValueMember = ""
         '
@@ -323,11 +323,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtBFN_Code.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBFN_Code.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBFN_Code.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBFN_Code.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtBFN_Code.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtBFN_Code.ButtonTabStop = False
         Me.txtBFN_Code.ButtonToolTip = ""
         Me.txtBFN_Code.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBFN_Code.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtBFN_Code.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBFN_Code.ContextMenuInt = Nothing
         Me.txtBFN_Code.DisplayMember = ""
         Me.txtBFN_Code.DisplayText = ""
@@ -369,7 +369,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtBFN_Code.TextColor = System.Drawing.Color.Black
         Me.txtBFN_Code.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBFN_Code.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBFN_Code.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtBFN_Code.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBFN_Code.Value = ""
         Me.txtBFN_Code.ValueMember = ""
         '
@@ -381,11 +381,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtBirdBase.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtBirdBase.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtBirdBase.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtBirdBase.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtArtBirdBase.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtArtBirdBase.ButtonTabStop = False
         Me.txtArtBirdBase.ButtonToolTip = ""
         Me.txtArtBirdBase.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtBirdBase.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtArtBirdBase.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtBirdBase.ContextMenuInt = Nothing
         Me.txtArtBirdBase.DisplayMember = ""
         Me.txtArtBirdBase.DisplayText = ""
@@ -427,7 +427,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtBirdBase.TextColor = System.Drawing.Color.Black
         Me.txtArtBirdBase.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtBirdBase.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtBirdBase.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtArtBirdBase.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtBirdBase.Value = ""
         Me.txtArtBirdBase.ValueMember = ""
         '
@@ -439,11 +439,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtEuring.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEuring.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEuring.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEuring.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtEuring.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtEuring.ButtonTabStop = False
         Me.txtEuring.ButtonToolTip = ""
         Me.txtEuring.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEuring.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtEuring.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEuring.ContextMenuInt = Nothing
         Me.txtEuring.DisplayMember = ""
         Me.txtEuring.DisplayText = ""
@@ -485,7 +485,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtEuring.TextColor = System.Drawing.Color.Black
         Me.txtEuring.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEuring.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEuring.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtEuring.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEuring.Value = ""
         Me.txtEuring.ValueMember = ""
         '
@@ -497,11 +497,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtSpanish.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtSpanish.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtSpanish.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtSpanish.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtArtSpanish.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtArtSpanish.ButtonTabStop = False
         Me.txtArtSpanish.ButtonToolTip = ""
         Me.txtArtSpanish.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtSpanish.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtArtSpanish.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtSpanish.ContextMenuInt = Nothing
         Me.txtArtSpanish.DisplayMember = ""
         Me.txtArtSpanish.DisplayText = ""
@@ -543,7 +543,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtSpanish.TextColor = System.Drawing.Color.Black
         Me.txtArtSpanish.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtSpanish.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtSpanish.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtArtSpanish.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtSpanish.Value = ""
         Me.txtArtSpanish.ValueMember = ""
         '
@@ -555,11 +555,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtCodeEU.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCodeEU.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCodeEU.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCodeEU.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtCodeEU.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCodeEU.ButtonTabStop = False
         Me.txtCodeEU.ButtonToolTip = ""
         Me.txtCodeEU.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCodeEU.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtCodeEU.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCodeEU.ContextMenuInt = Nothing
         Me.txtCodeEU.DisplayMember = ""
         Me.txtCodeEU.DisplayText = ""
@@ -601,7 +601,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtCodeEU.TextColor = System.Drawing.Color.Black
         Me.txtCodeEU.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCodeEU.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCodeEU.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtCodeEU.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCodeEU.Value = ""
         Me.txtCodeEU.ValueMember = ""
         '
@@ -613,11 +613,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtFrench.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtFrench.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtFrench.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtFrench.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtArtFrench.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtArtFrench.ButtonTabStop = False
         Me.txtArtFrench.ButtonToolTip = ""
         Me.txtArtFrench.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtFrench.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtArtFrench.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtFrench.ContextMenuInt = Nothing
         Me.txtArtFrench.DisplayMember = ""
         Me.txtArtFrench.DisplayText = ""
@@ -659,7 +659,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtFrench.TextColor = System.Drawing.Color.Black
         Me.txtArtFrench.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtFrench.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtFrench.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtArtFrench.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtFrench.Value = ""
         Me.txtArtFrench.ValueMember = ""
         '
@@ -671,11 +671,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtRefID.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRefID.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRefID.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRefID.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtRefID.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtRefID.ButtonTabStop = False
         Me.txtRefID.ButtonToolTip = ""
         Me.txtRefID.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRefID.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtRefID.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtRefID.ContextMenuInt = Nothing
         Me.txtRefID.DisplayMember = ""
         Me.txtRefID.DisplayText = ""
@@ -717,7 +717,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtRefID.TextColor = System.Drawing.Color.Black
         Me.txtRefID.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRefID.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtRefID.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtRefID.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRefID.Value = ""
         Me.txtRefID.ValueMember = ""
         '
@@ -729,11 +729,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtEnglish.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtEnglish.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtEnglish.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtEnglish.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtArtEnglish.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtArtEnglish.ButtonTabStop = False
         Me.txtArtEnglish.ButtonToolTip = ""
         Me.txtArtEnglish.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtEnglish.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtArtEnglish.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtEnglish.ContextMenuInt = Nothing
         Me.txtArtEnglish.DisplayMember = ""
         Me.txtArtEnglish.DisplayText = ""
@@ -775,7 +775,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtEnglish.TextColor = System.Drawing.Color.Black
         Me.txtArtEnglish.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtEnglish.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtEnglish.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtArtEnglish.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtEnglish.Value = ""
         Me.txtArtEnglish.ValueMember = ""
         '
@@ -787,11 +787,11 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtGerman.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtGerman.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtGerman.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtGerman.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtArtGerman.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtArtGerman.ButtonTabStop = False
         Me.txtArtGerman.ButtonToolTip = ""
         Me.txtArtGerman.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtGerman.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtArtGerman.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtGerman.ContextMenuInt = Nothing
         Me.txtArtGerman.DisplayMember = ""
         Me.txtArtGerman.DisplayText = ""
@@ -833,7 +833,7 @@ Partial Class ctlReferenzEditArtData
         Me.txtArtGerman.TextColor = System.Drawing.Color.Black
         Me.txtArtGerman.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtGerman.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtGerman.Type = NORNERIO.Standard.Controls.Eingabe.eType.AsString
+        Me.txtArtGerman.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtGerman.Value = ""
         Me.txtArtGerman.ValueMember = ""
         '

@@ -24,10 +24,10 @@ Public Class ctlReferenzEditArtData
     ''' While this is True, Store writes nothing and reports success, both on a species change and
     ''' on focus loss.
     ''' </summary>
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property CancelSave As Boolean = False
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Private ReadOnly Property REST_EUNomen As clsREST_EUNomen
         Get
             ' This is built with whatever _App holds at first use and is kept afterwards, so
@@ -39,14 +39,14 @@ Public Class ctlReferenzEditArtData
         End Get
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public ReadOnly Property ArtNode As clsArtNodeData
         Get
             Return _ArtNode
         End Get
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property Application As clsApplication
         Set(value As clsApplication)
             ' This is a shared Syncfusion setting, so it applies to the whole process. It is set
@@ -63,7 +63,7 @@ Public Class ctlReferenzEditArtData
         End Get
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property ReferenzEditor() As clsReferenzEditor
         Set(ByVal value As clsReferenzEditor)
             ' Nothing is ignored, so the editor cannot be cleared through this property.
@@ -121,25 +121,25 @@ Public Class ctlReferenzEditArtData
             Return False
         End If
 
-        txtBFN_Code.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "BFN_Code", Enums.eBundeslaender.UNDEFINED)
-        txtCodeEU.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Code_EU", Enums.eBundeslaender.UNDEFINED)
-        txtEuring.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Euring", Enums.eBundeslaender.UNDEFINED)
-        txtRefID.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "RefID", Enums.eBundeslaender.UNDEFINED)
-        txtEUNomen.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "EUNomen", Enums.eBundeslaender.UNDEFINED)
-        txtSysCode.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "SysCode", Enums.eBundeslaender.UNDEFINED)
-        txtSysCodeWeltweit.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "wwSysCode", Enums.eBundeslaender.UNDEFINED)
-        txtArtEnglish.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_English", Enums.eBundeslaender.UNDEFINED)
-        txtArtGerman.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_German", Enums.eBundeslaender.UNDEFINED)
-        txtArtSpanish.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_Spanish", Enums.eBundeslaender.UNDEFINED)
-        txtArtFrench.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_French", Enums.eBundeslaender.UNDEFINED)
-        txtArtBirdBase.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_BirdBase", Enums.eBundeslaender.UNDEFINED)
-        txtArtBirdBaseKuerzel.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_Kuerzel_BirdBase", Enums.eBundeslaender.UNDEFINED)
+        txtBFN_Code.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "BFN_Code", Enums.eBundeslaender.Uninitialized)
+        txtCodeEU.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Code_EU", Enums.eBundeslaender.Uninitialized)
+        txtEuring.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Euring", Enums.eBundeslaender.Uninitialized)
+        txtRefID.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "RefID", Enums.eBundeslaender.Uninitialized)
+        txtEUNomen.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "EUNomen", Enums.eBundeslaender.Uninitialized)
+        txtSysCode.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "SysCode", Enums.eBundeslaender.Uninitialized)
+        txtSysCodeWeltweit.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "wwSysCode", Enums.eBundeslaender.Uninitialized)
+        txtArtEnglish.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_English", Enums.eBundeslaender.Uninitialized)
+        txtArtGerman.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_German", Enums.eBundeslaender.Uninitialized)
+        txtArtSpanish.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Spanish", Enums.eBundeslaender.Uninitialized)
+        txtArtFrench.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_French", Enums.eBundeslaender.Uninitialized)
+        txtArtBirdBase.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_BirdBase", Enums.eBundeslaender.Uninitialized)
+        txtArtBirdBaseKuerzel.Value = ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Kuerzel_BirdBase", Enums.eBundeslaender.Uninitialized)
 
         If ArtNode IsNot Nothing Then
             If ArtNode.ID_Art <> 0 Then
                 ' Only "0", "nein" or "False" show the sync icon. Any other value, including an
                 ' empty one, leaves img as Nothing and clears the header image.
-                Select Case ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Flag_Sync", Enums.eBundeslaender.UNDEFINED)
+                Select Case ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Flag_Sync", Enums.eBundeslaender.Uninitialized)
                     Case "0", "nein", "False"   ' Flag_Sync = false!
                         img = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Globe_User_New)
                     Case Else
@@ -186,7 +186,7 @@ Public Class ctlReferenzEditArtData
             cmdStore.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
         End If
 
-        Header.Text = clsEnums.GetEnumDescription(clsEnums.eReferenzArtEditMode.Details)
+        Header.Text = clsEnums.GetEnumDescription(clsEnums.eReferenzArtEditMode.Data)
     End Sub
 
     Private Sub ClearData()
@@ -221,27 +221,27 @@ Public Class ctlReferenzEditArtData
 
         If Not ReferenzEditor.Arten_SetItem(ArtNode.ID_Art) Then Return False
 
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "BFN_Code", txtBFN_Code.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Code_EU", txtCodeEU.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Euring", txtEuring.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "RefID", txtRefID.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "EUNomen", txtEUNomen.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "SysCode", txtSysCode.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "wwSysCode", txtSysCodeWeltweit.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_English", txtArtEnglish.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_German", txtArtGerman.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_Spanish", txtArtSpanish.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_French", txtArtFrench.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_BirdBase", txtArtBirdBase.Value, Enums.eBundeslaender.UNDEFINED)
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.Arten_detail, "Art_Kuerzel_BirdBase", txtArtBirdBaseKuerzel.Value, Enums.eBundeslaender.UNDEFINED)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "BFN_Code", txtBFN_Code.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Code_EU", txtCodeEU.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Euring", txtEuring.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "RefID", txtRefID.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "EUNomen", txtEUNomen.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "SysCode", txtSysCode.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "wwSysCode", txtSysCodeWeltweit.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_English", txtArtEnglish.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_German", txtArtGerman.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Spanish", txtArtSpanish.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_French", txtArtFrench.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_BirdBase", txtArtBirdBase.Value, Enums.eBundeslaender.Uninitialized)
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtData, "Art_Kuerzel_BirdBase", txtArtBirdBaseKuerzel.Value, Enums.eBundeslaender.Uninitialized)
 
         ' Values are written first and compared afterwards, so an unchanged form causes no store
         ' and no refresh.
-        If Not ReferenzEditor.Arten_HasChanges(clsReferenzEditor.eArtenTables.Arten_detail) Then Return True
+        If Not ReferenzEditor.Arten_HasChanges(clsReferenzEditor.eArtenTables.ArtData) Then Return True
 
         If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Return False
 
-        If Not ReferenzEditor.Arten_Store(clsReferenzEditor.eArtenTables.Arten_detail, Enums.eBundeslaender.UNDEFINED) Then Return False
+        If Not ReferenzEditor.Arten_Store(clsReferenzEditor.eArtenTables.ArtData, Enums.eBundeslaender.Uninitialized) Then Return False
 
         RefreshData()
         RaiseEvent RefreshButtons()

@@ -155,12 +155,12 @@ Partial Class ctlReferenzEditArtDataBeschreibung
         Me.cboVerbreitung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboVerbreitung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboVerbreitung.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboVerbreitung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.cboVerbreitung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboVerbreitung.ButtonImageUser = Nothing
         Me.cboVerbreitung.ButtonTabStop = False
         Me.cboVerbreitung.ButtonToolTip = ""
         Me.cboVerbreitung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboVerbreitung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllowAddAndSelect
+        Me.cboVerbreitung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboVerbreitung.ContextMenuInt = Nothing
         Me.cboVerbreitung.DisplayMember = ""
         Me.cboVerbreitung.DisplayText = ""
@@ -207,7 +207,7 @@ Partial Class ctlReferenzEditArtDataBeschreibung
         Me.cboVerbreitung.TextColor = System.Drawing.Color.Black
         Me.cboVerbreitung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboVerbreitung.TextReadOnlyColor = System.Drawing.Color.White
-        Me.cboVerbreitung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Multi_Check
+        Me.cboVerbreitung.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownListExt
         Me.cboVerbreitung.Value = ""
         Me.cboVerbreitung.ValueMember = ""
         '
@@ -221,12 +221,12 @@ Partial Class ctlReferenzEditArtDataBeschreibung
         Me.cboBiologie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBiologie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBiologie.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBiologie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.cboBiologie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBiologie.ButtonImageUser = Nothing
         Me.cboBiologie.ButtonTabStop = False
         Me.cboBiologie.ButtonToolTip = ""
         Me.cboBiologie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBiologie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllowAddAndSelect
+        Me.cboBiologie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboBiologie.ContextMenuInt = Nothing
         Me.cboBiologie.DisplayMember = ""
         Me.cboBiologie.DisplayText = ""
@@ -273,7 +273,7 @@ Partial Class ctlReferenzEditArtDataBeschreibung
         Me.cboBiologie.TextColor = System.Drawing.Color.Black
         Me.cboBiologie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBiologie.TextReadOnlyColor = System.Drawing.Color.White
-        Me.cboBiologie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Multi_Check
+        Me.cboBiologie.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownListExt
         Me.cboBiologie.Value = ""
         Me.cboBiologie.ValueMember = ""
         '
@@ -287,12 +287,12 @@ Partial Class ctlReferenzEditArtDataBeschreibung
         Me.cboKennzeichen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboKennzeichen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboKennzeichen.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboKennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.cboKennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboKennzeichen.ButtonImageUser = Nothing
         Me.cboKennzeichen.ButtonTabStop = False
         Me.cboKennzeichen.ButtonToolTip = ""
         Me.cboKennzeichen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboKennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllowAddAndSelect
+        Me.cboKennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboKennzeichen.ContextMenuInt = Nothing
         Me.cboKennzeichen.DisplayMember = ""
         Me.cboKennzeichen.DisplayText = ""
@@ -339,7 +339,7 @@ Partial Class ctlReferenzEditArtDataBeschreibung
         Me.cboKennzeichen.TextColor = System.Drawing.Color.Black
         Me.cboKennzeichen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboKennzeichen.TextReadOnlyColor = System.Drawing.Color.White
-        Me.cboKennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Multi_Check
+        Me.cboKennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownListExt
         Me.cboKennzeichen.Value = ""
         Me.cboKennzeichen.ValueMember = ""
         '
@@ -353,12 +353,12 @@ Partial Class ctlReferenzEditArtDataBeschreibung
         Me.cboBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.cboBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBemerkung.ButtonImageUser = Nothing
         Me.cboBemerkung.ButtonTabStop = False
         Me.cboBemerkung.ButtonToolTip = ""
         Me.cboBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllowAddAndSelect
+        Me.cboBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboBemerkung.ContextMenuInt = Nothing
         Me.cboBemerkung.DisplayMember = ""
         Me.cboBemerkung.DisplayText = ""
@@ -405,7 +405,7 @@ Partial Class ctlReferenzEditArtDataBeschreibung
         Me.cboBemerkung.TextColor = System.Drawing.Color.Black
         Me.cboBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBemerkung.TextReadOnlyColor = System.Drawing.Color.White
-        Me.cboBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Multi_Check
+        Me.cboBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownListExt
         Me.cboBemerkung.Value = ""
         Me.cboBemerkung.ValueMember = ""
         '

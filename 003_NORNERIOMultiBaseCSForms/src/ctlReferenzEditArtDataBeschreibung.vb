@@ -35,7 +35,7 @@ Public Class ctlReferenzEditArtDataBeschreibung
 #End Region
 
 #Region "Properties"
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property ID_Bundesland() As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender
         Get
             Return Me._ID_Bundesland
@@ -45,7 +45,7 @@ Public Class ctlReferenzEditArtDataBeschreibung
         End Set
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property CancelSave() As Boolean
         Get
             Return Me._CancelSave
@@ -55,14 +55,14 @@ Public Class ctlReferenzEditArtDataBeschreibung
         End Set
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public ReadOnly Property ArtNode() As NORNERIO.MultiBaseCS.BaseClasses.clsArtNodeData
         Get
             Return Me._ArtNode
         End Get
     End Property 'Property ArtNode
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property Application() As NORNERIO.MultiBaseCS.BaseClasses.clsApplication
         Get
             Return Me._App
@@ -78,7 +78,7 @@ Public Class ctlReferenzEditArtDataBeschreibung
         End Set
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property ReferenzEditor() As NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor
         Get
             Return Me._RefEditor
@@ -106,24 +106,24 @@ Public Class ctlReferenzEditArtDataBeschreibung
         Me.cmdStore.Image = Me._App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.save)
 
         Me.cboBemerkung.Clear()
-        Me.cboBemerkung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide), "", Nothing)
-        Me.cboBemerkung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Lokal), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Lokal), "", Nothing)
-        Me.cboBemerkung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Bundesland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Bundesland), "", Nothing)
+        Me.cboBemerkung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland), "", Nothing)
+        Me.cboBemerkung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurDeutschland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurDeutschland), "", Nothing)
+        Me.cboBemerkung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurBundesland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurBundesland), "", Nothing)
 
         Me.cboBiologie.Clear()
-        Me.cboBiologie.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide), "", Nothing)
-        Me.cboBiologie.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Lokal), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Lokal), "", Nothing)
-        Me.cboBiologie.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Bundesland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Bundesland), "", Nothing)
+        Me.cboBiologie.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland), "", Nothing)
+        Me.cboBiologie.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurDeutschland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurDeutschland), "", Nothing)
+        Me.cboBiologie.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurBundesland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurBundesland), "", Nothing)
 
         Me.cboKennzeichen.Clear()
-        Me.cboKennzeichen.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide), "", Nothing)
-        Me.cboKennzeichen.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Lokal), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Lokal), "", Nothing)
-        Me.cboKennzeichen.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Bundesland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Bundesland), "", Nothing)
+        Me.cboKennzeichen.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland), "", Nothing)
+        Me.cboKennzeichen.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurDeutschland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurDeutschland), "", Nothing)
+        Me.cboKennzeichen.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurBundesland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurBundesland), "", Nothing)
 
         Me.cboVerbreitung.Clear()
-        Me.cboVerbreitung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide), "", Nothing)
-        Me.cboVerbreitung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Lokal), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Lokal), "", Nothing)
-        Me.cboVerbreitung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Bundesland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Bundesland), "", Nothing)
+        Me.cboVerbreitung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland), "", Nothing)
+        Me.cboVerbreitung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurDeutschland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurDeutschland), "", Nothing)
+        Me.cboVerbreitung.AddItem(CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurBundesland), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.NurBundesland), "", Nothing)
     End Sub 'InitControl
 
     ''' <summary>
@@ -151,15 +151,15 @@ Public Class ctlReferenzEditArtDataBeschreibung
 
         If Not Me.ReferenzEditor.Arten_SetItem(Me.ArtNode.ID_Art) Then Return False
 
-        Me.txtBemerkung.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "BemerkungTaxonomie", Me.ID_Bundesland)
-        Me.txtBiologie.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "BiologieOekologie", Me.ID_Bundesland)
-        Me.txtKennzeichen.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "Erscheinung", Me.ID_Bundesland)
-        Me.txtVerbreitung.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "VerbreitungHerkunft", Me.ID_Bundesland)
-        Me.txtBeschreibung.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "Bemerkung", Me.ID_Bundesland)
+        Me.txtBemerkung.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "BemerkungTaxonomie", Me.ID_Bundesland)
+        Me.txtBiologie.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "BiologieOekologie", Me.ID_Bundesland)
+        Me.txtKennzeichen.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "Erscheinung", Me.ID_Bundesland)
+        Me.txtVerbreitung.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "VerbreitungHerkunft", Me.ID_Bundesland)
+        Me.txtBeschreibung.Text = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "Bemerkung", Me.ID_Bundesland)
 
         ' Only "0", "nein" and "False" clear the header image. Any other value, including an empty
         ' one, shows the spinner icon.
-        Select Case Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "Flag_Sync", Me.ID_Bundesland)
+        Select Case Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "Flag_Sync", Me.ID_Bundesland)
 
             Case "0", "nein", "False"
                 Me.Header.Values.Image = Nothing
@@ -170,27 +170,27 @@ Public Class ctlReferenzEditArtDataBeschreibung
         ' For Deutschland the mode columns are not read, and all four modes show Beide.
         Select Case Me.ID_Bundesland
             Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Deutschland
-                Me.cboBemerkung.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide
-                Me.cboBiologie.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide
-                Me.cboKennzeichen.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide
-                Me.cboVerbreitung.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.Beide
+                Me.cboBemerkung.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland
+                Me.cboBiologie.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland
+                Me.cboKennzeichen.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland
+                Me.cboVerbreitung.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eModusArtenMemoBundesland.BundeslandNachDeutschland
 
             Case Else
-                ModusValue = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "ID_Modus_BemerkungTaxonomie", Me.ID_Bundesland)
+                ModusValue = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "ID_Modus_BemerkungTaxonomie", Me.ID_Bundesland)
                 ' An empty mode becomes "0" so that CInt does not fail on it. Non-numeric text
                 ' would still throw.
                 If ModusValue.Trim = "" Then ModusValue = "0"
                 Me.cboBemerkung.Value = CInt(ModusValue)
 
-                ModusValue = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "ID_Modus_BiologieOekologie", Me.ID_Bundesland)
+                ModusValue = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "ID_Modus_BiologieOekologie", Me.ID_Bundesland)
                 If ModusValue.Trim = "" Then ModusValue = "0"
                 Me.cboBiologie.Value = CInt(ModusValue)
 
-                ModusValue = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "ID_Modus_Erscheinung", Me.ID_Bundesland)
+                ModusValue = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "ID_Modus_Erscheinung", Me.ID_Bundesland)
                 If ModusValue.Trim = "" Then ModusValue = "0"
                 Me.cboKennzeichen.Value = CInt(ModusValue)
 
-                ModusValue = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "ID_Modus_VerbreitungHerkunft", Me.ID_Bundesland)
+                ModusValue = Me.ReferenzEditor.Arten_GetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "ID_Modus_VerbreitungHerkunft", Me.ID_Bundesland)
                 If ModusValue.Trim = "" Then ModusValue = "0"
                 Me.cboVerbreitung.Value = CInt(ModusValue)
         End Select
@@ -212,7 +212,7 @@ Public Class ctlReferenzEditArtDataBeschreibung
         If Me.ArtNode Is Nothing Then
             CanEdit = False
         Else
-            If Me.ArtNode.ID_TaxaStatus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eTaxaStatus.Ungültig Then CanEdit = False
+            If Me.ArtNode.ID_TaxaStatus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eTaxaStatus.TaxaUngueltig Then CanEdit = False
 
             If CanEdit Then CanEdit = Me.ReferenzEditor.Arten_CanEdit(Me.ArtNode, False)
             If CanEdit Then CanEdit = Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland)
@@ -283,7 +283,7 @@ Public Class ctlReferenzEditArtDataBeschreibung
         If Me._ArtNode.ID_Art = 0 Then Return True
 
 
-        If Me._ArtNode.ID_TaxaStatus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eTaxaStatus.Ungültig Then Return True
+        If Me._ArtNode.ID_TaxaStatus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eTaxaStatus.TaxaUngueltig Then Return True
 
         If Not Me.ReferenzEditor.Arten_CanEdit(Me._ArtNode, False) Then Return True
         If Not Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) Then Return True
@@ -302,11 +302,11 @@ Public Class ctlReferenzEditArtDataBeschreibung
         ' The texts are set under the tblArtenMemos key together with ID_Bundesland for every
         ' region. For a federal state, the change check and the store below use
         ' tblArtenMemosBundesland instead.
-        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "BemerkungTaxonomie", Me.txtBemerkung.Text, Me.ID_Bundesland)
-        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "BiologieOekologie", Me.txtBiologie.Text, Me.ID_Bundesland)
-        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "Erscheinung", Me.txtKennzeichen.Text, Me.ID_Bundesland)
-        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "VerbreitungHerkunft", Me.txtVerbreitung.Text, Me.ID_Bundesland)
-        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "Bemerkung", Me.txtBeschreibung.Text, Me.ID_Bundesland)
+        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "BemerkungTaxonomie", Me.txtBemerkung.Text, Me.ID_Bundesland)
+        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "BiologieOekologie", Me.txtBiologie.Text, Me.ID_Bundesland)
+        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "Erscheinung", Me.txtKennzeichen.Text, Me.ID_Bundesland)
+        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "VerbreitungHerkunft", Me.txtVerbreitung.Text, Me.ID_Bundesland)
+        Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "Bemerkung", Me.txtBeschreibung.Text, Me.ID_Bundesland)
 
         ' Only federal states write the four display modes.
         Select Case Me.ID_Bundesland
@@ -314,10 +314,10 @@ Public Class ctlReferenzEditArtDataBeschreibung
                 'Keinesfalls speichern; nur das Feld auf Lesezugriff setzen
 
             Case Else
-                Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "ID_Modus_BemerkungTaxonomie", Me.cboBemerkung.Value, Me.ID_Bundesland)
-                Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "ID_Modus_BiologieOekologie", Me.cboBiologie.Value, Me.ID_Bundesland)
-                Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "ID_Modus_Erscheinung", Me.cboKennzeichen.Value, Me.ID_Bundesland)
-                Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, "ID_Modus_VerbreitungHerkunft", Me.cboVerbreitung.Value, Me.ID_Bundesland)
+                Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "ID_Modus_BemerkungTaxonomie", Me.cboBemerkung.Value, Me.ID_Bundesland)
+                Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "ID_Modus_BiologieOekologie", Me.cboBiologie.Value, Me.ID_Bundesland)
+                Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "ID_Modus_Erscheinung", Me.cboKennzeichen.Value, Me.ID_Bundesland)
+                Me.ReferenzEditor.Arten_SetValue(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, "ID_Modus_VerbreitungHerkunft", Me.cboVerbreitung.Value, Me.ID_Bundesland)
         End Select
 
         ' These permission checks run again after the values were set, but a failure now returns
@@ -325,19 +325,19 @@ Public Class ctlReferenzEditArtDataBeschreibung
         Select Case Me.ID_Bundesland
             Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Deutschland
                 ' When there are no changes, nothing is stored and RefreshButtons is not raised.
-                If Not Me.ReferenzEditor.Arten_HasChanges(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos) Then Return True
+                If Not Me.ReferenzEditor.Arten_HasChanges(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData) Then Return True
                 If Not Me.ReferenzEditor.Arten_CanEdit(Me._ArtNode, False) Then Return False
                 If Not Me.ReferenzEditor.Arten_CanEditTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblArtenMemos) Then Return False
 
-                If Not Me.ReferenzEditor.Arten_Store(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemos, Me.ID_Bundesland) Then Return False
+                If Not Me.ReferenzEditor.Arten_Store(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoData, Me.ID_Bundesland) Then Return False
 
             Case Else
-                If Not Me.ReferenzEditor.Arten_HasChanges(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemosBundesland) Then Return True
+                If Not Me.ReferenzEditor.Arten_HasChanges(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland) Then Return True
                 If Not Me.ReferenzEditor.Arten_CanEdit(Me._ArtNode, False) Then Return False
                 If Not Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) Then Return False
                 If Not Me.ReferenzEditor.Arten_CanEditTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblArtenMemosBundesland) Then Return False
 
-                If Not Me.ReferenzEditor.Arten_Store(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.tblArtenMemosBundesland, Me.ID_Bundesland) Then Return False
+                If Not Me.ReferenzEditor.Arten_Store(NORNERIO.MultiBaseCS.BaseClasses.clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland, Me.ID_Bundesland) Then Return False
 
         End Select
 

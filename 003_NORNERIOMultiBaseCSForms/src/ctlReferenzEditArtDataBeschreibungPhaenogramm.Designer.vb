@@ -88,12 +88,12 @@ Partial Class ctlReferenzEditArtDataBeschreibungPhaenogramm
         Me.cboPhaenogramm.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboPhaenogramm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboPhaenogramm.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboPhaenogramm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Report
+        Me.cboPhaenogramm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboPhaenogramm.ButtonImageUser = Nothing
         Me.cboPhaenogramm.ButtonTabStop = False
         Me.cboPhaenogramm.ButtonToolTip = ""
         Me.cboPhaenogramm.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboPhaenogramm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StoreNumericItems
+        Me.cboPhaenogramm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboPhaenogramm.ContextMenuInt = Nothing
         Me.cboPhaenogramm.DisplayMember = ""
         Me.cboPhaenogramm.DisplayText = ""
@@ -140,7 +140,7 @@ Partial Class ctlReferenzEditArtDataBeschreibungPhaenogramm
         Me.cboPhaenogramm.TextColor = System.Drawing.Color.Black
         Me.cboPhaenogramm.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboPhaenogramm.TextReadOnlyColor = System.Drawing.Color.White
-        Me.cboPhaenogramm.Type = NORNERIO.Standard.Controls.Eingabe.eType.AutoCompleteByList
+        Me.cboPhaenogramm.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboPhaenogramm.Value = ""
         Me.cboPhaenogramm.ValueMember = ""
         '

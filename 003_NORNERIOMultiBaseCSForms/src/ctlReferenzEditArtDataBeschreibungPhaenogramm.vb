@@ -13,7 +13,7 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
     Private _App As clsApplication = Nothing
     Private _RefEditor As clsReferenzEditor = Nothing
     Private _ArtNode As clsArtNodeData = Nothing
-    Private _ID_Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.Bundesweit
+    Private _ID_Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.Deutschland
     <System.ComponentModel.Browsable(False)>
     Public Property ID_Bundesland() As Enums.eBundeslaender
         Get
@@ -80,9 +80,9 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
 
         '-- Komboboxen füllen
         cboPhaenogramm.Clear()
-        cboPhaenogramm.AddItem(CInt(eModusArtenMemoBundesland.NEIN), GetEnumDescription(eModusArtenMemoBundesland.NEIN), "", Nothing)
-        cboPhaenogramm.AddItem(CInt(eModusArtenMemoBundesland.IntensivSortiert), GetEnumDescription(eModusArtenMemoBundesland.IntensivSortiert), "", Nothing)
-        cboPhaenogramm.AddItem(CInt(eModusArtenMemoBundesland.DiskretChronologisch), GetEnumDescription(eModusArtenMemoBundesland.DiskretChronologisch), "", Nothing)
+        cboPhaenogramm.AddItem(CInt(eModusArtenMemoBundesland.NurDeutschland), GetEnumDescription(eModusArtenMemoBundesland.NurDeutschland), "", Nothing)
+        cboPhaenogramm.AddItem(CInt(eModusArtenMemoBundesland.BundeslandNachDeutschland), GetEnumDescription(eModusArtenMemoBundesland.BundeslandNachDeutschland), "", Nothing)
+        cboPhaenogramm.AddItem(CInt(eModusArtenMemoBundesland.NurBundesland), GetEnumDescription(eModusArtenMemoBundesland.NurBundesland), "", Nothing)
 
 
     End Sub
@@ -116,11 +116,11 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
 
         '-- Daten auslesen
         txtPhaenogramm.Text =
-            ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.tblArtenMemosBundesland,
+            ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland,
                                           "Phaenologie", ID_Bundesland)
 
         '-- Kein manueller Textblock, dann Sync-Image einblenden
-        Select Case ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.tblArtenMemosBundesland,
+        Select Case ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland,
                                           "Flag_Sync", ID_Bundesland)
             ' Only these flag spellings show the info image. Any other value, including an empty
             ' one, clears it.
@@ -136,13 +136,13 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
 
 
         Select Case ID_Bundesland
-            Case Enums.eBundeslaender.Bundesweit
+            Case Enums.eBundeslaender.Deutschland
                 ' The nationwide description has no display mode, so the list is always fixed to
                 ' NEIN.
-                cboPhaenogramm.Value = CInt(eModusArtenMemoBundesland.NEIN)
+                cboPhaenogramm.Value = CInt(eModusArtenMemoBundesland.NurDeutschland)
             Case Else
                 Mode =
-                    ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.tblArtenMemosBundesland,
+                    ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland,
                                                   "ID_Modus_Phaenologie", ID_Bundesland)
                 ' A blank mode becomes 0. A non-numeric value would make CInt throw.
                 If Mode.Trim = "" Then Mode = "0"
@@ -167,13 +167,13 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
         Else
             ' Each check runs only while the earlier ones passed. An external taxon never reaches
             ' the editor permission calls.
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaExtern Then BEnable = False
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then BEnable = False
             If BEnable = True Then BEnable = ReferenzEditor.Arten_CanEdit(ArtNode, False)
             If BEnable = True Then BEnable = ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland)
 
             If BEnable = True Then
                 Select Case ID_Bundesland
-                    Case Enums.eBundeslaender.Bundesweit
+                    Case Enums.eBundeslaender.Deutschland
                         BEnable = ReferenzEditor.Arten_CanEditTable(clsTables.eTables.tblArtenMemos)
                     Case Else
                         BEnable = ReferenzEditor.Arten_CanEditTable(clsTables.eTables.tblArtenMemosBundesland)
@@ -195,7 +195,7 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
         End If
 
         Select Case ID_Bundesland
-            Case Enums.eBundeslaender.Bundesweit
+            Case Enums.eBundeslaender.Deutschland
                 ' The mode applies only per state, so it stays disabled nationwide whatever the
                 ' permissions.
                 cboPhaenogramm.Enabled = False
@@ -220,12 +220,12 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
         If ArtNode.ID_Art = 0 Then Return True
 
         '-- Darf der Datensatz gespeichert werden ?
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaExtern Then Return True
+        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Return True
         If ReferenzEditor.Arten_CanEdit(ArtNode, False) = False Then Return True
         If ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) = False Then Return True
 
         Select Case ID_Bundesland
-            Case Enums.eBundeslaender.Bundesweit
+            Case Enums.eBundeslaender.Deutschland
                 If ReferenzEditor.Arten_CanEditTable(clsTables.eTables.tblArtenMemos) = False Then Return True
             Case Else
                 If ReferenzEditor.Arten_CanEditTable(clsTables.eTables.tblArtenMemosBundesland) = False Then Return True
@@ -234,14 +234,14 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
 
         If ReferenzEditor.Arten_SetItem(_ArtNode.ID_Art) = False Then Return False
 
-        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.tblArtenMemosBundesland, "Phaenologie",
+        ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland, "Phaenologie",
                                       txtPhaenogramm.Text, ID_Bundesland)
         ' The display mode is written only for a state. The nationwide save writes the text alone.
         Select Case ID_Bundesland
-            Case Enums.eBundeslaender.Bundesweit
+            Case Enums.eBundeslaender.Deutschland
                 '-- Do nothing
             Case Else
-                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.tblArtenMemosBundesland, "ID_Modus_Phaenologie",
+                ReferenzEditor.Arten_SetValue(clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland, "ID_Modus_Phaenologie",
                                           cboPhaenogramm.Value, ID_Bundesland)
         End Select
 
@@ -249,28 +249,28 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
         ' The change check and the store use a different table per case: tblArtenMemosBundesland
         ' nationwide, tblArtenMemosBundeslandPhaenogramm for a state.
         Select Case ID_Bundesland
-            Case Enums.eBundeslaender.Bundesweit
+            Case Enums.eBundeslaender.Deutschland
 
                 '-- Keine Änderungen, dann nicht speichern
-                If ReferenzEditor.Arten_HasChanges(clsReferenzEditor.eArtenTables.tblArtenMemosBundesland) = False Then Return True
+                If ReferenzEditor.Arten_HasChanges(clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland) = False Then Return True
                 ' The permissions are checked again after the values were written. Failing here
                 ' returns False, unlike the early checks, which return True.
                 If ReferenzEditor.Arten_CanEdit(ArtNode, False) = False Then Return False
                 If ReferenzEditor.Arten_CanEditTable(clsTables.eTables.tblArtenMemos) = False Then Return False
 
-                If ReferenzEditor.Arten_Store(clsReferenzEditor.eArtenTables.tblArtenMemosBundesland, ID_Bundesland) =
+                If ReferenzEditor.Arten_Store(clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland, ID_Bundesland) =
                     False Then Return False
 
             Case Else
 
                 '-- Keine Änderungen, dann nicht speichern
-                If ReferenzEditor.Arten_HasChanges(clsReferenzEditor.eArtenTables.tblArtenMemosBundeslandPhaenogramm) = _
+                If ReferenzEditor.Arten_HasChanges(clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland) = _
                     False Then Return True
                 If ReferenzEditor.Arten_CanEdit(ArtNode, False) = False Then Return False
                 If ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) = False Then Return False
                 If ReferenzEditor.Arten_CanEditTable(clsTables.eTables.tblArtenMemosBundesland) = False Then Return False
 
-                If ReferenzEditor.Arten_Store(clsReferenzEditor.eArtenTables.tblArtenMemosBundeslandPhaenogramm,
+                If ReferenzEditor.Arten_Store(clsReferenzEditor.eArtenTables.ArtenMemoDataBundesland,
                                               ID_Bundesland) = False Then Return False
 
         End Select
@@ -302,7 +302,7 @@ Public Class ctlReferenzEditArtDataBeschreibungPhaenogramm
         If _ArtNode Is Nothing Then Exit Sub
 
         Select Case ID_Bundesland
-            Case Enums.eBundeslaender.Bundesweit
+            Case Enums.eBundeslaender.Deutschland
                 ' The nationwide log comes from tblArtenMemos with state 0. A state log passes the
                 ' state id as an integer.
                 tblData = ReferenzEditor.Server_GetLogData("tblArtenMemos", "ID_Art", 0, 0, 0, _

@@ -51,7 +51,7 @@ Public Class ctlReferenzEditArtDataBilder
     Private ReadOnly Property IsAllowMultiImages As Boolean
         Get
             Select Case ID_ImageType
-                Case eReferenzArtImageType.Artenbild
+                Case eReferenzArtImageType.Artenbilder
 
                     Return True
 
@@ -63,20 +63,20 @@ Public Class ctlReferenzEditArtDataBilder
         End Get
     End Property
 
-    <ComponentModel.Browsable(False)>
-    Public Property ID_ImageType As eReferenzArtImageType = eReferenzArtImageType.Verbreitungskarte_DEU
+    <System.ComponentModel.Browsable(False)>
+    Public Property ID_ImageType As eReferenzArtImageType = eReferenzArtImageType.Verbreitung
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property ID_Bundesland As eBundeslaender = eBundeslaender.NONE
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public ReadOnly Property ArtNode As clsArtNodeData
         Get
             Return _ArtNode
         End Get
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property Application As clsApplication
         Get
             Return _App
@@ -91,7 +91,7 @@ Public Class ctlReferenzEditArtDataBilder
         End Set
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property ReferenzEditor As clsReferenzEditor
         Get
             Return _RefEditor
@@ -147,7 +147,7 @@ Public Class ctlReferenzEditArtDataBilder
 
             '-- Daten laden
             Select Case ID_ImageType
-                Case eReferenzArtImageType.Artenbild
+                Case eReferenzArtImageType.Artenbilder
 
                     ' Species pictures are not kept per state, so NONE is passed regardless of
                     ' ID_Bundesland.
@@ -158,13 +158,13 @@ Public Class ctlReferenzEditArtDataBilder
                         tmpIsEditAllowed = False
                     Else
                         '-- können Daten für Art bearbeitet werden?
-                        If ArtNode.ID_TaxaStatus = eTaxaStatus.DELETED Then tmpIsEditAllowed = False
+                        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then tmpIsEditAllowed = False
                         ' Arten_CanEdit is only asked when the species is not DELETED.
                         If tmpIsEditAllowed = True Then tmpIsEditAllowed = ReferenzEditor.Arten_CanEdit(ArtNode, False)
                     End If
 
 
-                Case eReferenzArtImageType.Verbreitungskarte_DEU
+                Case eReferenzArtImageType.Verbreitung
 
                     tmpdata = ReferenzEditor.Arten_GetImageData(ID_Bundesland, ID_ImageType)
 
@@ -173,13 +173,13 @@ Public Class ctlReferenzEditArtDataBilder
                         tmpIsEditAllowed = False
                     Else
                         '-- können Daten für Art bearbeitet werden?
-                        If ArtNode.ID_TaxaStatus = eTaxaStatus.DELETED Then tmpIsEditAllowed = False
+                        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then tmpIsEditAllowed = False
                         If tmpIsEditAllowed = True Then tmpIsEditAllowed = ReferenzEditor.Arten_CanEdit(ArtNode, False)
                         ' Map types also need write permission for the selected state.
                         If tmpIsEditAllowed = True Then tmpIsEditAllowed = ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland)
                     End If
 
-                Case eReferenzArtImageType.Schutzstrategie_Link
+                Case eReferenzArtImageType.Schutzstrategie
 
                     tmpdata = ReferenzEditor.Arten_GetImageData(ID_Bundesland, ID_ImageType)
 
@@ -188,7 +188,7 @@ Public Class ctlReferenzEditArtDataBilder
                         tmpIsEditAllowed = False
                     Else
                         '-- können Daten für Art bearbeitet werden?
-                        If ArtNode.ID_TaxaStatus = eTaxaStatus.DELETED Then tmpIsEditAllowed = False
+                        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then tmpIsEditAllowed = False
                         If tmpIsEditAllowed = True Then tmpIsEditAllowed = ReferenzEditor.Arten_CanEdit(ArtNode, False)
                         If tmpIsEditAllowed = True Then tmpIsEditAllowed = ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland)
                     End If
@@ -226,15 +226,15 @@ Public Class ctlReferenzEditArtDataBilder
                     .IsChanged = False
 
                     Select Case ID_ImageType
-                        Case eReferenzArtImageType.Artenbild
+                        Case eReferenzArtImageType.Artenbilder
 
                             .Title = "Neues Artenbild hinzufügen"
 
-                        Case eReferenzArtImageType.Verbreitungskarte_DEU
+                        Case eReferenzArtImageType.Verbreitung
 
                             .Title = "Neue Karte zur Verbreitung hinzufügen (" & GetBundeslandName(ID_Bundesland) & ")"
 
-                        Case eReferenzArtImageType.Schutzstrategie_Link
+                        Case eReferenzArtImageType.Schutzstrategie
 
                             .Title = "Neue Karte zur Schutzstrategie hinzufügen (" & GetBundeslandName(ID_Bundesland) & ")"
 
@@ -285,18 +285,18 @@ Public Class ctlReferenzEditArtDataBilder
                         If .IsChanged = True Then tmpFlagChanged = True
 
                         Select Case ID_ImageType
-                            Case eReferenzArtImageType.Artenbild
+                            Case eReferenzArtImageType.Artenbilder
 
                                 ' Numbering counts down from the row count, so the last added
                                 ' control, shown topmost, gets the lowest number. Rows skipped for
                                 ' an empty FileName do not lower tmpCount.
                                 .Title = "Artenbild " & tmpCount
 
-                            Case eReferenzArtImageType.Verbreitungskarte_DEU
+                            Case eReferenzArtImageType.Verbreitung
 
                                 .Title = "Karte zur Verbreitung (" & GetBundeslandName(ID_Bundesland) & ")"
 
-                            Case eReferenzArtImageType.Schutzstrategie_Link
+                            Case eReferenzArtImageType.Schutzstrategie
 
                                 .Title = "Karte zur Schutzstrategie (" & GetBundeslandName(ID_Bundesland) & ")"
 
@@ -317,17 +317,17 @@ Public Class ctlReferenzEditArtDataBilder
 
             '-- PanelMain
             Select Case ID_ImageType
-                Case eReferenzArtImageType.Artenbild
+                Case eReferenzArtImageType.Artenbilder
 
                     Header.Text = "Artenbilder"
 
-                Case eReferenzArtImageType.Schutzstrategie_Link
+                Case eReferenzArtImageType.Schutzstrategie
 
-                    Header.Text = eReferenzArtEditMode.Schutzstrategie.GetEnumDescription & " (" & GetBundeslandName(ID_Bundesland) & ")"
+                    Header.Text = clsEnums.GetEnumDescription(eReferenzArtEditMode.Bundesland_Schutzstrategie) & " (" & GetBundeslandName(ID_Bundesland) & ")"
 
-                Case eReferenzArtImageType.Verbreitungskarte_DEU
+                Case eReferenzArtImageType.Verbreitung
 
-                    Header.Text = eReferenzArtEditMode.Verbreitungskarte.GetEnumDescription & " (" & GetBundeslandName(ID_Bundesland) & ")"
+                    Header.Text = clsEnums.GetEnumDescription(eReferenzArtEditMode.Bundesland_Verbreitung) & " (" & GetBundeslandName(ID_Bundesland) & ")"
 
             End Select
 
@@ -426,7 +426,7 @@ Public Class ctlReferenzEditArtDataBilder
 
             tmpCommitResult = ShowTaskDialog2(_App.System.MainWindow,
             "MultiBaseCS", "Änderungen veröffentlichen?",
-            AKTaskDialogMainIcon.Question,
+            AKTaskDialogMainIcon.Information,
             "Möchten Sie Ihre Änderungen jetzt veröffentlichen?",
             TaskDialogCommonButtons.Yes Or TaskDialogCommonButtons.No, "", 150, "", TaskDialogIcon.Information)
 
@@ -439,7 +439,7 @@ Public Class ctlReferenzEditArtDataBilder
             _App.BusyStart("ReferenzCommitData")
 
             '-- Werte zusammenstellen
-            ReferenzEditor.Do_SetList(clsTables.eTables.tblArten_Images, 0, 0)
+            ReferenzEditor.Do_SetList(clsTables.eTables.tblArtenImages, 0, 0)
 
             '-- Liste erstellen
             tmp_SyncID_Values = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & CInt(ID_ImageType))
@@ -498,7 +498,7 @@ Public Class ctlReferenzEditArtDataBilder
             _App.BusyStart("ReferenzCancelData")
 
             '-- Werte zusammenstellen
-            ReferenzEditor.Do_SetList(clsTables.eTables.tblArten_Images, 0, 0)
+            ReferenzEditor.Do_SetList(clsTables.eTables.tblArtenImages, 0, 0)
 
             '-- Liste erstellen
             tmp_SyncID_Values = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & CInt(ID_ImageType))

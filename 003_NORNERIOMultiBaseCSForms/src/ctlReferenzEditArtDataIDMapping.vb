@@ -29,13 +29,13 @@ Public Class ctlReferenzEditArtDataIDMapping
     ' -----------------------------------------------------------------------
     Public Event RefreshButtons()
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property ArtNode As clsArtNodeData = Nothing
 
     ''' <summary>
     ''' Hidden from the designer; it is set at runtime.
     ''' </summary>
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property Application As clsApplication
         Get
             Return _App
@@ -51,7 +51,7 @@ Public Class ctlReferenzEditArtDataIDMapping
     End Property
 
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public Property ReferenzEditor As clsReferenzEditor
         Get
             Return _RefEditor
@@ -121,7 +121,7 @@ Public Class ctlReferenzEditArtDataIDMapping
         ' ---- alle Einträge in das Kontext-Menü übertragen
         For Each oEntry As KeyValuePair(Of String, clsEnums.eSubSystem) In oList
             Dim sEntry As String = oEntry.ToString
-            oControls.AddToolStripMenuItem(_ContextMenu_Add, sEntry, oEntry.Key, oEntry.Value, Nothing, "Mapping Eintrag für " & oEntry.Key & " hinzufügen", 1, Sub(a, e) Menu_Clicked(a, e, ""), Keys.None)
+            oControls.AddToolStripMenuItem(_ContextMenu_Add, sEntry, oEntry.Key, oEntry.Value, Nothing, "Mapping Eintrag für " & oEntry.Key & " hinzufügen", ToolStripItemDisplayStyle.Text, Sub(a, e) Menu_Clicked(a, e, ""), Keys.None)
         Next
 
         ' ----------------------------------------------------------
@@ -138,7 +138,7 @@ Public Class ctlReferenzEditArtDataIDMapping
         With oControls
             ' The item is named "1001"; the Opening handler finds it by this name, so both must
             ' use cCMenu_RemoveData.ToString.
-            .AddToolStripMenuItem(_ContextMenu_List, cCMenu_RemoveData.ToString, "Einträge entfernen", cCMenu_RemoveData, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.editdelete), "Ausgewählte Einträge entfernen", 1, Sub(a, e) Menu_Clicked(a, e, ""), Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_List, cCMenu_RemoveData.ToString, "Einträge entfernen", cCMenu_RemoveData, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.editdelete), "Ausgewählte Einträge entfernen", ToolStripItemDisplayStyle.Text, Sub(a, e) Menu_Clicked(a, e, ""), Keys.None)
         End With
 
 
@@ -248,10 +248,10 @@ Public Class ctlReferenzEditArtDataIDMapping
 
         Dim iSubSystemArt As String
         Select Case ID_SubSystem
-            Case clsEnums.eSubSystem.Infoline_OA,
-                clsEnums.eSubSystem.SARIS,
-                clsEnums.eSubSystem.WebInfokarte,
-                clsEnums.eSubSystem.PRSWeb
+            Case clsEnums.eSubSystem.MBCS_Beutegreifer,
+                clsEnums.eSubSystem.MBCS_Fledermäuse,
+                clsEnums.eSubSystem.MBCS_Pilzwirte,
+                clsEnums.eSubSystem.MBCS_Traegerbaeume
 
                 ' For these systems no ID is asked for: the foreign ID is the own ID_Art,
                 ' converted to text, e.g. ID_Art 4711 gives "4711".
@@ -423,12 +423,12 @@ Public Class ctlReferenzEditArtDataIDMapping
             cmdRemove.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
         End If
 
-        Header.Text = clsEnums.GetEnumDescription(clsEnums.eReferenzArtEditMode.eIDMapping)
+        Header.Text = clsEnums.GetEnumDescription(clsEnums.eReferenzArtEditMode.IDMapping)
 
         ' ------------------------------------------------------------
         ' -Sync-Flag Anzeigen
         ' ------------------------------------------------------------
-        Dim sSync As String = Me.ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.metaAllg, "Flag_Sync", Standard.BaseClasses.Enums.eBundeslaender.Brandenburg)
+        Dim sSync As String = Me.ReferenzEditor.Arten_GetValue(clsReferenzEditor.eArtenTables.ArtData, "Flag_Sync", Standard.BaseClasses.Enums.eBundeslaender.Brandenburg)
 
         Select Case sSync
             ' Only these three values show the sync icon; any other value removes it.
@@ -496,7 +496,7 @@ Public Class ctlReferenzEditArtDataIDMapping
         Call RemoveSelectedItems()
     End Sub
 
-    Private Sub _ContextMenu_List_Opening(sender As Object, e As ComponentModel.CancelEventArgs) Handles _ContextMenu_List.Opening
+    Private Sub _ContextMenu_List_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles _ContextMenu_List.Opening
         Dim isCanChange As Boolean = False
 
         If Not Me.ArtNode Is Nothing Then

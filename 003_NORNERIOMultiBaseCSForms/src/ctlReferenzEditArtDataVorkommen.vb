@@ -152,8 +152,8 @@ Public Class ctlReferenzEditArtDataVorkommen
 
 			Me.Header.Text = "Bundeslandvorkommen"
 
-			Dim sFlag As String = Me.ReferenzEditor.Arten_GetValue(BaseClasses.clsReferenzEditor.eArtenTables.T_Data_Art_BundeslandTableVorkommen, "Flag_Sync",
-			   Standard.BaseClasses.Enums.eBundeslaender.BadenWuerttemberg)
+			Dim sFlag As String = Me.ReferenzEditor.Arten_GetValue(BaseClasses.clsReferenzEditor.eArtenTables.ArtData, "Flag_Sync",
+			   Standard.BaseClasses.Enums.eBundeslaender.Baden_Wuerttemberg)
 			' Only these three spellings count as false and show the icon. Any other value,
 			' including an empty one, clears the icon.
 			If sFlag = "0" OrElse sFlag = "nein" OrElse sFlag = "False" Then
@@ -258,7 +258,7 @@ Public Class ctlReferenzEditArtDataVorkommen
 		If Me.ArtNode Is Nothing Then
 			enable = False
 		Else
-			If Me.ArtNode.ID_TaxaStatus = BaseClasses.clsEnums.eTaxaStatus.Synonym Then enable = False
+			If Me.ArtNode.ID_TaxaStatus = BaseClasses.clsEnums.eTaxaStatus.TaxaSynonym Then enable = False
 			If enable = True Then
 				enable = Me.ReferenzEditor.Arten_CanEdit(Me.ArtNode, False)
 			End If
@@ -278,7 +278,7 @@ Public Class ctlReferenzEditArtDataVorkommen
 
 		' The method is public, so it repeats the menu's checks: synonyms and records that can't
 		' be edited are never changed.
-		If Me.ArtNode.ID_TaxaStatus = BaseClasses.clsEnums.eTaxaStatus.Synonym Then Exit Sub
+		If Me.ArtNode.ID_TaxaStatus = BaseClasses.clsEnums.eTaxaStatus.TaxaSynonym Then Exit Sub
 		If Me.ReferenzEditor.Arten_CanEdit(Me.ArtNode, False) = False Then Exit Sub
 
 		If Me.ReferenzEditor.Arten_SetItem(Me.ArtNode.ID_Art) = False Then Exit Sub
@@ -290,14 +290,14 @@ Public Class ctlReferenzEditArtDataVorkommen
 			Else
 				' The field name is built from the state ID; for example, ID 3 with True writes
 				' "True" into "BL3". Non-numeric IDs are skipped.
-				Me.ReferenzEditor.Arten_SetValue(BaseClasses.clsReferenzEditor.eArtenTables.T_Data_Art_BundeslandTableVorkommen, "BL" & str, CStr(NewValue),
-				   Standard.BaseClasses.Enums.eBundeslaender.BadenWuerttemberg)
+				Me.ReferenzEditor.Arten_SetValue(BaseClasses.clsReferenzEditor.eArtenTables.ArtData, "BL" & str, CStr(NewValue),
+				   Standard.BaseClasses.Enums.eBundeslaender.Baden_Wuerttemberg)
 			End If
 		Next
 
 		' All selected states are stored in one call after every value is set.
-		Me.ReferenzEditor.Arten_Store(BaseClasses.clsReferenzEditor.eArtenTables.T_Data_Art_BundeslandTableVorkommen,
-		   Standard.BaseClasses.Enums.eBundeslaender.BadenWuerttemberg)
+		Me.ReferenzEditor.Arten_Store(BaseClasses.clsReferenzEditor.eArtenTables.ArtData,
+		   Standard.BaseClasses.Enums.eBundeslaender.Baden_Wuerttemberg)
 
 
 		' The events fire only after the reload succeeds, because a failed reload throws before

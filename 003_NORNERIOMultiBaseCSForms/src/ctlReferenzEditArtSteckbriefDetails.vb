@@ -286,14 +286,14 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         If ArtNode Is Nothing Then
             bEnable = False
         Else
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Historisch Then bEnable = False
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then bEnable = False
             ' Each check runs only while bEnable is still True, so the editor is not asked about a
             ' historic taxon.
             If bEnable Then bEnable = Me.ReferenzEditor.Arten_CanEdit(ArtNode)
             If bEnable Then bEnable = Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland)
         End If
 
-        Me.Header.Text = clsEnums.GetEnumDescription(eReferenzArtEditMode.Bundesland) & " (" & Standard.Components.clsGlobalFunctions.GetBundeslandName(_ID_Bundesland) & ")"
+        Me.Header.Text = BaseClasses.clsEnums.GetEnumDescription(eReferenzArtEditMode.Bundesland_Details) & " (" & Standard.Components.clsGlobalFunctions.GetBundeslandName(_ID_Bundesland) & ")"
 
         If bEnable Then
             cmdAdd.Enabled = Krypton.Toolkit.ButtonEnabled.True
@@ -374,7 +374,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
     ''' set.
     ''' </summary>
     Private Sub EditDetail(ID_Referenz As Integer, ByVal ID_ArtenDetails As Integer, ByVal Wert As String)
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.Historisch Then Exit Sub
+        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEdit(ArtNode) = False Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) = False Then Exit Sub
 
@@ -382,7 +382,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         If Row Is Nothing Then Exit Sub
         Dim Input As Components.Forms.frmInput = Nothing
         Dim InputExt As Components.Forms.frmInputExt = Nothing
-        Dim ListSearch As Components.Forms.frmListSearch = Nothing
+        Dim ListSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch = Nothing
 
         ' Dispatches on the field's value type; any other type opens no dialog and only refreshes
         ' the grid. Cancelling a dialog exits without a refresh.
@@ -393,7 +393,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
 
                 Input = New Components.Forms.frmInput
                 With Input
-                    .Type = eType.YesNoBox
+                    .Type = eType.DropDownList
                     .Title = _App.Version.AppTitle
                     .HeaderText = CStr(Standard.Components.clsGlobalFunctions.NZ(Row("ArtenDetailTyp"), ""))
                     .IsHeaderVisible = True
@@ -443,7 +443,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
             Case 5 'Wert aus Liste Auswählen
                 If IsNumber(Wert) = False Then Wert = ""
 
-                ListSearch = New Components.Forms.frmListSearch("", "")
+                ListSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
                 Application.NetObjects.Functions.SetStyle_ListSearch(ListSearch, Application)
                 With ListSearch
                     .Datatable = ReferenzEditor.Arten_GetDetailReferenzValuesDataTable(CType(Me.ID_Bundesland, Integer), ID_Referenz)
@@ -482,7 +482,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         ' Needs at least one selected row; all selected rows are changed.
         If GridGroupingEx.Table.SelectedRecords.Count = 0 Then Exit Sub
 
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.Historisch Then Exit Sub
+        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEdit(ArtNode) = False Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) = False Then Exit Sub
 
@@ -499,7 +499,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         ' Editing needs exactly one selected row; with several selected nothing happens.
         If GridGroupingEx.Table.SelectedRecords.Count <> 1 Then Exit Sub
 
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.Historisch Then Exit Sub
+        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEdit(ArtNode) = False Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) = False Then Exit Sub
 
@@ -509,7 +509,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
     End Sub
 
     Private Sub RemoveSelectedItems()
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.Historisch Then Exit Sub
+        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEdit(ArtNode) = False Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) = False Then Exit Sub
 
@@ -567,7 +567,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         If ArtNode Is Nothing Then
             bCanEdit = False
         Else
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Historisch Then bCanEdit = False
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then bCanEdit = False
             If bCanEdit Then bCanEdit = Me.ReferenzEditor.Arten_CanEdit(ArtNode)
             If bCanEdit Then bCanEdit = Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland)
         End If
@@ -593,7 +593,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         Dim ListIDs As New List(Of Integer)
 
         Try
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Historisch Then Exit Sub
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Exit Sub
             If Me.ReferenzEditor.Arten_CanEdit(ArtNode) = False Then Exit Sub
             If Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) = False Then Exit Sub
 
@@ -614,7 +614,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
             _App.BusyStart("ReferenzCommitData")
 
             ' List_Table is read right after this call, so the call has to come first.
-            ReferenzEditor.Do_SetList(eTables.tblArtenDetail, 0, 0)
+            ReferenzEditor.Do_SetList(eTables.tblArtenDetails, 0, 0)
             ' Only ids for this species, this state and fields of the current detail group are
             ' selected. All values in the filter are integers.
             ListRepID_Ref = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & CStr(ArtNode.ID_Art) & " AND ID_Bundesland=" & CStr(CInt(Me.ID_Bundesland)) & " AND ID_Referenz IN (SELECT ID_Referenz FROM tblArtenDetailTyp WHERE ID_ArtenDetailGruppe=" & Me.ID_ArtenDetailGruppe & ")")
@@ -625,7 +625,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
                 ' at the last index. 120 ids are sent as 51, 51 and 18; an empty list sends
                 ' nothing.
                 If ListIDs.Count > 50 Or i = ListRepID_Ref.Count - 1 Then
-                    ReferenzEditor.Do_SendData(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, ListIDs)
+                    ReferenzEditor.Do_SendData(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, ListIDs, False)
                     ListIDs.Clear()
                 End If
             Next
@@ -656,7 +656,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         Dim ListIDs As New List(Of Integer)
 
         Try
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Historisch Then Exit Sub
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Exit Sub
             If Me.ReferenzEditor.Arten_CanEdit(ArtNode) = False Then Exit Sub
             If Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) = False Then Exit Sub
 
@@ -673,7 +673,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
 
             _App.BusyStart("ReferenzCancelData")
 
-            ReferenzEditor.Do_SetList(eTables.tblArtenDetail, 0, 0)
+            ReferenzEditor.Do_SetList(eTables.tblArtenDetails, 0, 0)
             ListRepID_Ref = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & CStr(ArtNode.ID_Art) & " AND ID_Bundesland=" & CStr(CInt(Me.ID_Bundesland)) & " AND ID_Referenz IN (SELECT ID_Referenz FROM tblArtenDetailTyp WHERE ID_ArtenDetailGruppe=" & Me.ID_ArtenDetailGruppe & ")")
 
             For i As Integer = 0 To ListRepID_Ref.Count - 1

@@ -249,12 +249,12 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
         If ArtNode Is Nothing Then
             IsEditValid = False
         Else
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Synonym Then IsEditValid = False
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaSynonym Then IsEditValid = False
             ' Arten_CanEdit is only asked when the species is not a synonym.
             If IsEditValid Then IsEditValid = ReferenzEditor.Arten_CanEdit(ArtNode, False)
         End If
 
-        Header.Text = clsEnums.GetEnumDescription(eReferenzArtEditMode.SteckbriefPhaenogramme)
+        Header.Text = clsEnums.GetEnumDescription(eReferenzArtEditMode.Phaenogramm)
 
         If IsEditValid Then
             cmdAdd.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.True
@@ -321,7 +321,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
     ''' must be set. The data is reloaded only when the dialog returns OK.
     ''' </summary>
     Private Sub EditData(ID_Phaenogrammtyp As Integer, ID_Phaenogramm As Integer)
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.Synonym Then Exit Sub
+        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaSynonym Then Exit Sub
         If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
         ' One dialog instance is reused for all later edits and keeps the application it was
         ' created with.
@@ -346,7 +346,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
 
         Try
 
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Synonym Then Exit Sub
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaSynonym Then Exit Sub
             If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
 
             ' A negative ID_Art marks a species that is not published yet, so nothing can be sent
@@ -365,7 +365,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
                 With _App.System
                     If NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog2(.MainWindow,
                                                           "MultiBaseCS", "Änderungen veröffentlichen?",
-                                                          NORNERIO.Standard.Components.clsGlobalFunctions.AKTaskDialogMainIcon.NoIcon, "Möchten Sie Ihre Änderungen jetzt veröffentlichen?", Microsoft.Samples.TaskDialogCommonButtons.Yes Or Microsoft.Samples.TaskDialogCommonButtons.No,
+                                                          NORNERIO.Standard.Components.clsGlobalFunctions.AKTaskDialogMainIcon.None, "Möchten Sie Ihre Änderungen jetzt veröffentlichen?", Microsoft.Samples.TaskDialogCommonButtons.Yes Or Microsoft.Samples.TaskDialogCommonButtons.No,
                                                           "", 150, "",
                                                           Microsoft.Samples.TaskDialogIcon.Information) <> NORNERIO.Standard.Components.clsGlobalFunctions.AKTaskDialogCommonButtons.Yes Then Exit Sub
                 End With
@@ -379,7 +379,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
                     ' or the last ID has been added. For example, 120 IDs are sent as 51, 51 and
                     ' 18.
                     If iIDsToProcess.Count > 50 Or i = iIDs.Count - 1 Then
-                        ReferenzEditor.Do_SendData(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, iIDsToProcess)
+                        ReferenzEditor.Do_SendData(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, iIDsToProcess, False)
                         iIDsToProcess.Clear()
                     End If
                 Next
@@ -414,7 +414,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
 
         Try
 
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Synonym Then Exit Sub
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaSynonym Then Exit Sub
             If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
 
 
@@ -465,7 +465,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
     Private Sub EditSelectedItem()
         With GridGroupingEx
             If .Table.SelectedRecords.Count = 1 Then
-                If ArtNode.ID_TaxaStatus = eTaxaStatus.Synonym Then Exit Sub
+                If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaSynonym Then Exit Sub
                 If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
 
                 EditData(CInt(.Table.SelectedRecords(0).Record.GetData.Item("ID_Phaenogrammtyp")),
@@ -482,7 +482,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
     Private Sub RemoveSelectedItems()
 
 
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.Synonym Then Exit Sub
+        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaSynonym Then Exit Sub
         If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
 
         With GridGroupingEx
@@ -558,7 +558,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
         If ArtNode Is Nothing Then
             IsEditValid = False
         Else
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Synonym Then IsEditValid = False
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaSynonym Then IsEditValid = False
             If IsEditValid Then IsEditValid = ReferenzEditor.Arten_CanEdit(ArtNode, False)
         End If
 

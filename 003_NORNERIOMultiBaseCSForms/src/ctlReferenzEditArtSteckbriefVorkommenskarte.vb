@@ -166,7 +166,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             Select Case ID_ImageType
                 Case clsEnums.eReferenzArtImageType.Landkreise
                     Header.Text = "Landkreise"
-                Case clsEnums.eReferenzArtImageType.Naturräume
+                Case clsEnums.eReferenzArtImageType.Naturraeume
                     Header.Text = "Naturräume"
             End Select
 
@@ -200,7 +200,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
         ' Without a species, every button is disabled, including the map and log buttons that do
         ' not edit anything.
         If ArtNode Is Nothing Then bCanEdit = False
-        If bCanEdit Then If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.DeleteTaxa Then bCanEdit = False
+        If bCanEdit Then If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaUngueltig Then bCanEdit = False
         If bCanEdit Then bCanEdit = ReferenzEditor.Arten_CanEdit(ArtNode, False)
         If bCanEdit Then bCanEdit = ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland)
 
@@ -324,11 +324,11 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
     Private Sub EditSelectedItems()
         'Add- oder Edit-Funktion für den oder die ausgewählten Einträge
         If GridGroupingEx.Table.SelectedRecords.Count = 0 Then Exit Sub
-        If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.DeleteTaxa Then Exit Sub
+        If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaUngueltig Then Exit Sub
         If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
         If Not ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) Then Exit Sub
 
-        Dim frmList As New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+        Dim frmList As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         _App.NetObjects.Functions.SetStyle_ListSearch(frmList, _App)
         With frmList
             .Datatable = ReferenzEditor.Arten_GetRegionTypenDataTable(ID_Bundesland, ID_ImageType)
@@ -360,7 +360,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
 
     Private Sub RemoveSelectedItems()
         'Löschfunktion für mono- und multi-selektierte Einträge
-        If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.DeleteTaxa Then Exit Sub
+        If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaUngueltig Then Exit Sub
         If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
         If Not ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) Then Exit Sub
 
@@ -392,7 +392,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
         Dim bCanEdit As Boolean = True
 
         If ArtNode Is Nothing Then bCanEdit = False
-        If bCanEdit Then If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.DeleteTaxa Then bCanEdit = False
+        If bCanEdit Then If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaUngueltig Then bCanEdit = False
         If bCanEdit Then bCanEdit = ReferenzEditor.Arten_CanEdit(ArtNode, False)
         If bCanEdit Then bCanEdit = ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland)
 
@@ -416,7 +416,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
         Dim iSelectedRecords As List(Of Integer) = New List(Of Integer)
 
         Try
-            If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.DeleteTaxa Then Exit Sub
+            If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaUngueltig Then Exit Sub
             If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
             If Not ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) Then Exit Sub
 
@@ -428,7 +428,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             End If
 
             'nicht-veröffentlichte (Flag_Sync=0) Records
-            ReferenzEditor.Do_SetList(clsTables.eTables.ArtenRegion, 0, 0)
+            ReferenzEditor.Do_SetList(clsTables.eTables.tblArtenRegion, 0, 0)
             iNotSynedRecords = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ArtenRegion IN (SELECT ID_ArtenRegion FROM tblArtenRegion WHERE Bundesland=" & ID_Bundesland & " AND ID_ImageType=" & ID_ImageType & ")")
 
 
@@ -494,7 +494,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
         Dim iSelectedRecords As List(Of Integer) = New List(Of Integer)
 
         Try
-            If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.DeleteTaxa Then Exit Sub
+            If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaUngueltig Then Exit Sub
             If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
             If Not ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) Then Exit Sub
 
@@ -510,7 +510,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             Me.Cursor = Cursors.WaitCursor
             _App.BusyStart("ReferenzCancelData")
 
-            ReferenzEditor.Do_SetList(clsTables.eTables.ArtenRegion, 0, 0)
+            ReferenzEditor.Do_SetList(clsTables.eTables.tblArtenRegion, 0, 0)
             iNotSynedRecords = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ArtenRegion IN (SELECT ID_ArtenRegion FROM tblArtenRegion WHERE Bundesland=" & ID_Bundesland & " AND ID_ImageType=" & ID_ImageType & ")")
             For iItem As Integer = 0 To iNotSynedRecords.Count - 1
                 iSelectedRecords.Add(iNotSynedRecords.Item(iItem))

@@ -75,7 +75,7 @@ Partial Class ctlReferenzEditArten
         Me.CtlReferenzEditArt.CancelSave = False
         Me.CtlReferenzEditArt.Dock = System.Windows.Forms.DockStyle.Fill
         Me.CtlReferenzEditArt.ID_ArtenDetailGruppe = 1
-        Me.CtlReferenzEditArt.ID_Bundesland = CType(20016, NORNERIO.Standard.BaseClasses.Enums.eBundeslaender)
+        Me.CtlReferenzEditArt.ID_Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
         Me.CtlReferenzEditArt.Location = New System.Drawing.Point(0, 0)
         Me.CtlReferenzEditArt.Name = "CtlReferenzEditArt"
         Me.CtlReferenzEditArt.ReferenzEditor = Nothing

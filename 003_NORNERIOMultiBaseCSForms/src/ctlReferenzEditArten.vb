@@ -26,7 +26,7 @@ Public Class ctlReferenzEditArten
 
    Private _App As clsApplication
    Private _RefEditor As clsReferenzEditor = Nothing
-   Private _ListSearch As frmListSearch = Nothing
+   Private _ListSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch = Nothing
    Private WithEvents _ContextMenu_Tree As New ContextMenuStrip
 
    Public Event DataChanged()
@@ -57,10 +57,10 @@ Public Class ctlReferenzEditArten
    ''' Created on first use and kept for the control's lifetime; the Dispose override in the
    ''' designer file releases it. _App must be set before the first access.
    ''' </summary>
-   Private ReadOnly Property ListSearch As frmListSearch
+   Private ReadOnly Property ListSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
       Get
          If _ListSearch Is Nothing Then
-            _ListSearch = New frmListSearch("", "")
+            _ListSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
             _App.NetObjects.Functions.SetStyle_ListSearch(_ListSearch, _App)
             With _ListSearch
                .ExcludeSearchColumns.Clear()
@@ -602,15 +602,15 @@ Public Class ctlReferenzEditArten
    Private Function GetNodeText(oData As clsArtNodeData) As String
       If oData Is Nothing Then Return ""
       Select Case _App.Optionen.Options.ArtDisplayModus
-         Case clsEnums.eArtDisplayModus.Deutsch
+         Case clsEnums.eArtDisplayModus.Art_Deutsch
             Return oData.Art_Deutsch
-         Case clsEnums.eArtDisplayModus.Subgenus
+         Case clsEnums.eArtDisplayModus.Art_Subgenus
             Return oData.Art_Subgenus
-         Case clsEnums.eArtDisplayModus.Subgenus_Autor
+         Case clsEnums.eArtDisplayModus.Art_Subgenus_Autor
             Return oData.Art_Subgenus_Autor
-         Case clsEnums.eArtDisplayModus.Wissenschaftlich
+         Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich
             Return oData.Art_Wissenschaftlich
-         Case clsEnums.eArtDisplayModus.Wissenschaftlich_Autor
+         Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich_Autor
             Return oData.Art_Wissenschaftlich_Autor
          Case Else
             Return oData.Art_Wissenschaftlich_Autor
@@ -622,7 +622,7 @@ Public Class ctlReferenzEditArten
    ''' so each expand means a fresh query. Nothing and untagged nodes are ignored.
    ''' </summary>
    Private Sub UpdateNodeChilds(oNode As TreeNode)
-      Dim oNodeStyle As clsFunctions.udtNodeStyle
+      Dim oNodeStyle As BaseClasses.clsFunctions.udtNodeStyle
       Dim oNewNode As TreeNode
       Try
          If oNode Is Nothing Then Return
@@ -677,10 +677,10 @@ Public Class ctlReferenzEditArten
    ''' value no lower than the target's. The user needs edit rights on both nodes.
    ''' </summary>
    Private Function CanDrop(oDataSource As clsArtNodeData, oDataTarget As clsArtNodeData) As Boolean
-      If oDataSource.Table <> clsTables.eTables.tblReferenzen Then Return False
+      If oDataSource.Table <> clsTables.eTables.tblArten Then Return False
       If oDataSource.Path = oDataTarget.Path Then Return False
       If oDataTarget.ID_Gruppe = 0 Then Return False
-      If oDataTarget.Table = clsTables.eTables.tblReferenzen Then
+      If oDataTarget.Table = clsTables.eTables.tblArten Then
          ' Both paths get a trailing dot so only whole segments match. Source "3.12" rejects
          ' target "3.12.45" because "3.12.45." contains "3.12.". It accepts "3.120" because
          ' "3.120." does not contain "3.12.".
@@ -688,9 +688,9 @@ Public Class ctlReferenzEditArten
          Dim sSearch As String = oDataSource.Path & "."
          If sNew.Contains(sSearch) Then Return False
       End If
-      If oDataSource.ID_TaxaStatus = clsEnums.eTaxaStatus.Synonymum AndAlso oDataTarget.ID_Art = 0 Then Return False
-      If oDataTarget.ID_TaxaStatus = clsEnums.eTaxaStatus.Synonymum Then Return False
-      If Not oDataSource.ID_TaxaStatus = clsEnums.eTaxaStatus.Synonymum Then
+      If oDataSource.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaSynonym AndAlso oDataTarget.ID_Art = 0 Then Return False
+      If oDataTarget.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaSynonym Then Return False
+      If Not oDataSource.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaSynonym Then
          If oDataSource.ID_ArtenTyp < oDataTarget.ID_ArtenTyp Then Return False
       End If
       If Not _RefEditor.Arten_CanEdit(oDataSource, False) Then Return False
@@ -706,7 +706,7 @@ Public Class ctlReferenzEditArten
       Dim oDataTarget As clsArtNodeData
       Dim sParent As String = ""
       Dim oNode As TreeNode
-      Dim oStyle As clsFunctions.udtNodeStyle
+      Dim oStyle As BaseClasses.clsFunctions.udtNodeStyle
       Dim sb As New Text.StringBuilder
       If oNodeTarget Is Nothing Then Exit Sub
       If oNodeTarget.Tag Is Nothing Then Exit Sub
@@ -735,7 +735,7 @@ Public Class ctlReferenzEditArten
       End If
       If oDataTarget.ID_ArtenTyp > 0 Then
          sb.Append(" (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, _
-                                                              oDataTarget.ID_ArtenTyp, clsEnums.eSprache.Deutsch) & ")")
+                                                              oDataTarget.ID_ArtenTyp, clsEnums.eSprache.German) & ")")
       End If
       Select Case clsGlobalFunctions.ShowTaskDialog(_App.System.MainWindow, "MultiBaseCS",
                                                     "Möchten Sie dieses Taxon wirklich verschieben?",
@@ -835,7 +835,7 @@ Public Class ctlReferenzEditArten
                iError += 1
                Continue For
             Else
-               oDataTarget = _App.NetObjects.Functions.GetArtNode(_RefEditor.DataBase.Connection, ID_ParentTarget)
+               oDataTarget = _RefEditor.Arten_ArtenNode(ID_ParentTarget)
             End If
 
             _RefEditor.Arten_SetNewParent(oArtNodeData, oDataTarget)
@@ -916,7 +916,7 @@ Public Class ctlReferenzEditArten
                                                              0, Nothing, True),
                               0)
          If ID_ParentTarget > 0 Then
-            oDataTarget = _App.NetObjects.Functions.GetArtNode(_RefEditor.DataBase.Connection, ID_ParentTarget)
+            oDataTarget = _RefEditor.Arten_ArtenNode(ID_ParentTarget)
             dGenus.Add(sKey.Trim.ToUpper, oDataTarget)
          End If
       Next
@@ -929,8 +929,8 @@ Public Class ctlReferenzEditArten
             sGenus = sKey.Substring(0, 1).ToUpper & sKey.Substring(1).ToLower
             ID_ParentTarget = _RefEditor.Arten_AddNew(oNodeData, sGenus, sGenus, "", "", _
                                                       clsEnums.eArtenTyp.Gattung, ID_Secundum, _
-                                                      clsEnums.eTaxaStatus.Unbearbeitet_In_Arbeit)
-            oDataTarget = _App.NetObjects.Functions.GetArtNode(_RefEditor.DataBase.Connection, ID_ParentTarget)
+                                                      clsEnums.eTaxaStatus.TaxaGueltig)
+            oDataTarget = _RefEditor.Arten_ArtenNode(ID_ParentTarget)
             dGenus.Add(sKey.Trim.ToUpper, oDataTarget)
          End If
       Next
@@ -1068,7 +1068,7 @@ Public Class ctlReferenzEditArten
          Dim dr As DataRow = dt.NewRow()
          With dr
             .Item("Bezeichnung") = oTaxaItm.Key.Trim
-            .Item("Artentyp") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, oTaxaItm.Value, clsEnums.eSprache.Deutsch)
+            .Item("Artentyp") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, oTaxaItm.Value, clsEnums.eSprache.German)
             .Item("ID_Art") = ID_Art
          End With
          dt.Rows.Add(dr)
@@ -1336,7 +1336,7 @@ Public Class ctlReferenzEditArten
             sb.Append(" / " & sGattung.Trim)
          End If
          If iArtTyp > 0 Then
-            sb.Append(" (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, iArtTyp, clsEnums.eSprache.Deutsch) & ")")
+            sb.Append(" (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, iArtTyp, clsEnums.eSprache.German) & ")")
          End If
          yDlg = clsGlobalFunctions.ShowTaskDialog(_App.System.MainWindow, "MultiBaseCS",
                                                   "Möchten Sie dieses Taxon wirklich verschieben?",
@@ -1345,7 +1345,7 @@ Public Class ctlReferenzEditArten
                                                   "", 200UI, "", Microsoft.Samples.TaskDialogIcon.Information)
          If yDlg <> clsGlobalFunctions.AKTaskDialogCommonButtons.OK Then Return False
       End If
-      oNodeTargetData = _App.NetObjects.Functions.GetArtNode(_RefEditor.DataBase.Connection, iID_Parent)
+      oNodeTargetData = _RefEditor.Arten_ArtenNode(iID_Parent)
       _RefEditor.Arten_SetNewParent(oData, oNodeTargetData)
       Return True
    End Function
@@ -1469,7 +1469,7 @@ Public Class ctlReferenzEditArten
             Else
                sb.Append(sName2.Trim)
             End If
-            sb.Append(" (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, iArtTyp, clsEnums.eSprache.Deutsch) & ")")
+            sb.Append(" (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, iArtTyp, clsEnums.eSprache.German) & ")")
 
             If MessageBox.Show(sb.ToString, Application.Version.AppTitle,
                                MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
@@ -1587,7 +1587,7 @@ Public Class ctlReferenzEditArten
                .Item("Art_Wissenschaftlich") = itm.Value.Art_Wissenschaftlich
                .Item("Art_Deutsch") = itm.Value.Art_Deutsch
                .Item("Autor") = itm.Value.Autor
-               .Item("Artentyp") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, oArt.ID_ArtenTyp, clsEnums.eSprache.Deutsch)
+               .Item("Artentyp") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, oArt.ID_ArtenTyp, clsEnums.eSprache.German)
                .Item("Status") = sb.ToString
             End With
             dtTrees.Rows.Add(oRowTree)
@@ -1602,7 +1602,7 @@ Public Class ctlReferenzEditArten
                .Item("Art_Wissenschaftlich") = itm.Value.Art_Wissenschaftlich
                .Item("Art_Deutsch") = itm.Value.Art_Deutsch
                .Item("Autor") = itm.Value.Autor
-               .Item("Artentyp") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, itm.Value.ID_ArtenTyp, clsEnums.eSprache.Deutsch)
+               .Item("Artentyp") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, itm.Value.ID_ArtenTyp, clsEnums.eSprache.German)
                .Item("Status") = sb.ToString
             End With
             dtTrees.Rows.Add(oRowTree)
@@ -1741,7 +1741,7 @@ Public Class ctlReferenzEditArten
    ''' </summary>
    Private Sub UpdateNodeData(oNode As TreeNode)
       Dim oData As clsArtNodeData
-      Dim oNodeStyle As clsFunctions.udtNodeStyle
+      Dim oNodeStyle As BaseClasses.clsFunctions.udtNodeStyle
       If oNode Is Nothing Then Exit Sub
       If oNode.Tag Is Nothing Then Exit Sub
       If Not TypeOf oNode.Tag Is clsArtNodeData Then Exit Sub
@@ -1889,7 +1889,7 @@ Public Class ctlReferenzEditArten
       Dim iAdded As Integer = 0
       Dim iNoAdded As Integer = 0
       frmSearch = New Referenz.frmReferenzAddArtFromEOL(Application, _RefEditor)
-      frmSearch.ExcludeArte = ""
+      ' set aside: frmReferenzAddArtFromEOL has no ExcludeArte: frmSearch.ExcludeArte = ""
       If frmSearch.ShowDialog(_App.System.MainWindow) = Windows.Forms.DialogResult.OK Then
          sTaxa = frmSearch.Art_Wissenschaftlich.Trim
          sTaxa = sTaxa.Replace(vbCrLf, "|")
@@ -2037,10 +2037,10 @@ Public Class ctlReferenzEditArten
                   Continue For
                End If
             End If
-            oNodeData = _App.NetObjects.Functions.GetArtNode(_RefEditor.DataBase.Connection, iID_Parent)
+            oNodeData = _RefEditor.Arten_ArtenNode(iID_Parent)
             ' These guards repeat those in AddArt: no synonym parent, no category node, no
             ' unpublished group, and edit rights required.
-            If oNodeData.ID_TaxaStatus = clsEnums.eTaxaStatus.Synonymum Then
+            If oNodeData.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaSynonym Then
                If sa.Count = 1 Then
                   MessageBox.Show("Sie können kein Taxon unterhalb eines Synonyms anlegen.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                   Return 0
@@ -2113,7 +2113,7 @@ Public Class ctlReferenzEditArten
                   Return .ID_Art_New
                End With
             Else
-               If _RefEditor.Arten_AddNew(oNodeData, sTaxon, sTaxon, sAutor, "", ID_ArtenTyp, 53, clsEnums.eTaxaStatus.Unbearbeitet_In_Arbeit) = 0 Then
+               If _RefEditor.Arten_AddNew(oNodeData, sTaxon, sTaxon, sAutor, "", ID_ArtenTyp, 53, clsEnums.eTaxaStatus.TaxaGueltig) = 0 Then
                   iNoAdded = iNoAdded + 1
                Else
                   iAdded = iAdded + 1
@@ -2202,7 +2202,7 @@ Public Class ctlReferenzEditArten
       If oNode.Tag Is Nothing Then Return 0
       If Not TypeOf oNode.Tag Is clsArtNodeData Then Return 0
       oNodeData = oNode.Tag
-      If oNodeData.ID_TaxaStatus = clsEnums.eTaxaStatus.Synonymum Then
+      If oNodeData.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaSynonym Then
          MessageBox.Show("Sie können kein Taxon unterhalb eines Synonyms anlegen.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
          Return 0
       End If

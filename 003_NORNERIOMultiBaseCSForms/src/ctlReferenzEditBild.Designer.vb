@@ -43,11 +43,11 @@ Partial Class ctlReferenzEditBild
         Me.txtBemerkungen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkungen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkungen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei
+        Me.txtBemerkungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtBemerkungen.ButtonTabStop = False
         Me.txtBemerkungen.ButtonToolTip = ""
         Me.txtBemerkungen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.gemischt
+        Me.txtBemerkungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkungen.ContextMenuInt = Nothing
         Me.txtBemerkungen.DisplayMember = ""
         Me.txtBemerkungen.DisplayText = ""
@@ -84,7 +84,7 @@ Partial Class ctlReferenzEditBild
         Me.txtBemerkungen.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkungen.TextColor = System.Drawing.Color.Black
         Me.txtBemerkungen.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBemerkungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkungen.Value = ""
         Me.txtBemerkungen.ValueMember = ""
         '
@@ -96,11 +96,11 @@ Partial Class ctlReferenzEditBild
         Me.txtCopyright.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCopyright.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCopyright.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCopyright.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei
+        Me.txtCopyright.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCopyright.ButtonTabStop = False
         Me.txtCopyright.ButtonToolTip = ""
         Me.txtCopyright.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCopyright.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.gemischt
+        Me.txtCopyright.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCopyright.ContextMenuInt = Nothing
         Me.txtCopyright.DisplayMember = ""
         Me.txtCopyright.DisplayText = ""
@@ -137,7 +137,7 @@ Partial Class ctlReferenzEditBild
         Me.txtCopyright.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtCopyright.TextColor = System.Drawing.Color.Black
         Me.txtCopyright.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCopyright.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCopyright.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCopyright.Value = ""
         Me.txtCopyright.ValueMember = ""
         '

@@ -164,43 +164,43 @@ Public Class ctlReferenzEditList
 
 
         With Menu
-            .AddToolStripMenuItem(_ContextMenu, cCMenu_CopyValue.ToString, "Kopieren", cCMenu_CopyValue, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iCopy), "Kopieren", 3, AddressOf Me.Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenu, cCMenu_CopyValue.ToString, "Kopieren", cCMenu_CopyValue, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iCopy), "Kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Me.Menu_Clicked)
             .AddToolStripSeparator(_ContextMenu, cCMenu_Seperator_CopyValue.ToString)
 
-            .AddToolStripMenuItem(_ContextMenu, cCMenu_Add_Item.ToString, "Neuen Eintrag hinzufügen", cCMenu_Add_Item, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iAdd), "Neuen Eintrag hinzufügen...", 3, AddressOf Me.Menu_Clicked)
-            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Item.ToString, "Eintrag bearbeiten", cCMenu_Edit_Item, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iEdit), "Eintrag bearbeiten...", 1, AddressOf Me.Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenu, cCMenu_Add_Item.ToString, "Neuen Eintrag hinzufügen", cCMenu_Add_Item, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iAdd), "Neuen Eintrag hinzufügen...", ToolStripItemDisplayStyle.ImageAndText, AddressOf Me.Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Item.ToString, "Eintrag bearbeiten", cCMenu_Edit_Item, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iEdit), "Eintrag bearbeiten...", ToolStripItemDisplayStyle.Text, AddressOf Me.Menu_Clicked)
 
-            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_GeoItems_Simplify.ToString, "Elemente vereinfachen", cCMenu_Edit_GeoItems_Simplify, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iEdit), "Reduziert die Länge der Stützpunkte auf 5 Nachkommastellen", 1, AddressOf Me.Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_GeoItems_Simplify.ToString, "Elemente vereinfachen", cCMenu_Edit_GeoItems_Simplify, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iEdit), "Reduziert die Länge der Stützpunkte auf 5 Nachkommastellen", ToolStripItemDisplayStyle.Text, AddressOf Me.Menu_Clicked)
 
             ' This separator has an empty key, so _ContextMenu_Opening cannot reach it and it is
             ' always shown.
             .AddToolStripSeparator(_ContextMenu, "")
-            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Logs_Add.ToString, "Änderungsprotokolleintrag hinzufügen", cCMenu_Edit_Logs_Add, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iGroupMark), "Änderungslog hinzufügen", 3, AddressOf Me.Menu_Clicked)
-            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Logs_Show.ToString, "Änderungsprotokoll anzeigen", cCMenu_Edit_Logs_Show, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iList), "Änderungslogs anzeigen", 1, AddressOf Me.Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Logs_Add.ToString, "Änderungsprotokolleintrag hinzufügen", cCMenu_Edit_Logs_Add, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iGroupMark), "Änderungslog hinzufügen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Me.Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Logs_Show.ToString, "Änderungsprotokoll anzeigen", cCMenu_Edit_Logs_Show, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iList), "Änderungslogs anzeigen", ToolStripItemDisplayStyle.Text, AddressOf Me.Menu_Clicked)
 
             ' Keyed separators like this one are shown or hidden in _ContextMenu_Opening.
             .AddToolStripSeparator(_ContextMenu, cCMenu_Seperator_Edit_Logs.ToString, cCMenu_Seperator_Edit_Logs)
-            MainItem = .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Kategorie.ToString, "Kategoriezuordnung", cCMenu_Edit_Kategorie, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iAdd), "Kategoriezuordnung", 1, Nothing)
+            MainItem = .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Kategorie.ToString, "Kategoriezuordnung", cCMenu_Edit_Kategorie, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iAdd), "Kategoriezuordnung", ToolStripItemDisplayStyle.Text, Nothing)
             ' Loop bounds must match the category loop in Menu_Clicked (1 to 7); each number needs
             ' a description in eKategorie.
             For i As Integer = 1 To 7
                 Title = clsEnums.GetEnumDescription(CType(i, clsEnums.eKategorie))
-                SubItem = Menu.AddToolStripMenuItem(MainItem, (cCMenu_Edit_Kategorie + i).ToString, Title, (cCMenu_Edit_Kategorie + i), Nothing, Title, 1, Nothing)
-                Menu.AddToolStripMenuItem(SubItem, (cCMenu_Edit_Kategorie_On + i).ToString, "einschalten", (cCMenu_Edit_Kategorie_On + i), _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iCheck), "einschalten", 3, AddressOf Me.Menu_Clicked)
-                Menu.AddToolStripMenuItem(SubItem, (cCMenu_Edit_Kategorie_Off + i).ToString, "ausschalten", (cCMenu_Edit_Kategorie_Off + i), _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iRemove), "ausschalten", 3, AddressOf Me.Menu_Clicked)
+                SubItem = Menu.AddToolStripMenuItem(MainItem, (cCMenu_Edit_Kategorie + i).ToString, Title, (cCMenu_Edit_Kategorie + i), Nothing, Title, ToolStripItemDisplayStyle.Text, Nothing)
+                Menu.AddToolStripMenuItem(SubItem, (cCMenu_Edit_Kategorie_On + i).ToString, "einschalten", (cCMenu_Edit_Kategorie_On + i), _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iCheck), "einschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Me.Menu_Clicked)
+                Menu.AddToolStripMenuItem(SubItem, (cCMenu_Edit_Kategorie_Off + i).ToString, "ausschalten", (cCMenu_Edit_Kategorie_Off + i), _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iRemove), "ausschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Me.Menu_Clicked)
             Next
-            MainItem = .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Modul.ToString, "Modulzuordnung", cCMenu_Edit_Modul, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iEdit), "Modulzuordnung", 1, AddressOf Me.Menu_Clicked)
+            MainItem = .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Modul.ToString, "Modulzuordnung", cCMenu_Edit_Modul, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iEdit), "Modulzuordnung", ToolStripItemDisplayStyle.Text, AddressOf Me.Menu_Clicked)
             ' Same for modules: 1 to 15 here and in Menu_Clicked, with descriptions from
             ' eAddInType.
             For i As Integer = 1 To 15
                 Title = clsEnums.GetEnumDescription(CType(i, clsEnums.eAddInType))
-                SubItem = Menu.AddToolStripMenuItem(MainItem, (cCMenu_Edit_Modul + i).ToString, Title, (cCMenu_Edit_Modul + i), Nothing, Title, 1, Nothing)
-                Menu.AddToolStripMenuItem(SubItem, (cCMenu_Edit_Modul_On + i).ToString, "einschalten", (cCMenu_Edit_Modul_On + i), _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iCheck), "einschalten", 3, AddressOf Me.Menu_Clicked)
-                Menu.AddToolStripMenuItem(SubItem, (cCMenu_Edit_Modul_Off + i).ToString, "ausschalten", (cCMenu_Edit_Modul_Off + i), _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iRemove), "ausschalten", 3, AddressOf Me.Menu_Clicked)
+                SubItem = Menu.AddToolStripMenuItem(MainItem, (cCMenu_Edit_Modul + i).ToString, Title, (cCMenu_Edit_Modul + i), Nothing, Title, ToolStripItemDisplayStyle.Text, Nothing)
+                Menu.AddToolStripMenuItem(SubItem, (cCMenu_Edit_Modul_On + i).ToString, "einschalten", (cCMenu_Edit_Modul_On + i), _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iCheck), "einschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Me.Menu_Clicked)
+                Menu.AddToolStripMenuItem(SubItem, (cCMenu_Edit_Modul_Off + i).ToString, "ausschalten", (cCMenu_Edit_Modul_Off + i), _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iRemove), "ausschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Me.Menu_Clicked)
             Next
             .AddToolStripSeparator(_ContextMenu, cCMenu_Seperator_Kategorie.ToString, cCMenu_Seperator_Kategorie)
-            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Commit.ToString, "Änderungen veröffentlichen", cCMenu_Edit_Commit, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iAdd), "Ausgewählte Änderungen zum Server übertragen", 1, AddressOf Me.Menu_Clicked)
-            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Cancel.ToString, "Änderungen zurücksetzen", cCMenu_Edit_Cancel, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iEdit), "Ausgewählte Änderungen verwerfen", 1, AddressOf Me.Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Commit.ToString, "Änderungen veröffentlichen", cCMenu_Edit_Commit, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iAdd), "Ausgewählte Änderungen zum Server übertragen", ToolStripItemDisplayStyle.Text, AddressOf Me.Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenu, cCMenu_Edit_Cancel.ToString, "Änderungen zurücksetzen", cCMenu_Edit_Cancel, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.iEdit), "Ausgewählte Änderungen verwerfen", ToolStripItemDisplayStyle.Text, AddressOf Me.Menu_Clicked)
         End With
 
         GridGroupingEx.ContextMenuStrip = _ContextMenu
@@ -218,7 +218,7 @@ Public Class ctlReferenzEditList
         Select Case Index
             Case cCMenu_CopyValue
                 If Me.GridGroupingEx.LastContextMenuValue.Length = 0 Then Exit Sub
-                System.Windows.Clipboard.SetText(Me.GridGroupingEx.LastContextMenuValue)
+                Clipboard.SetText(Me.GridGroupingEx.LastContextMenuValue)
             Case cCMenu_Add_Item
                 AddItem()
             Case cCMenu_Edit_Item
@@ -305,7 +305,7 @@ Public Class ctlReferenzEditList
         KBS_ID = CInt(Value)
         If KBS_ID < 1 Then Exit Sub
 
-        Dim frmInput As New frmInputExt
+        Dim frmInput As New NORNERIO.Standard.Components.Forms.frmInputExt
         With frmInput
             .Caption = Application.Version.AppTitle
             .IsShowHeader = True
@@ -334,7 +334,7 @@ Public Class ctlReferenzEditList
                 Data.Append("LogText,Datum,ID_Version,Flag_Sync,Flag_Deleted,Flag_DownloadQuery) VALUES (")
                 Data.Append(LogID & "," & KBS_ID & ",")
                 Data.Append(Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True) & "," & Standard.Components.clsGlobalFunctions.FormatDate(Now, ReferenzEditor.DataBase.Connection) & ",NULL,0,0,0)")
-            Case eTables.tblFFHKBSL
+            Case eTables.tblFFHKBS
                 KBSLogID = Standard.Components.clsGlobalFunctions.NZ(ReferenzEditor.DataBase_ExecuteScalar("SELECT MIN(ID_KBSLog) FROM tblFFHKBSLog"), 0)
                 KBSLogID -= 1
                 If KBSLogID > -1 Then KBSLogID = -1
@@ -451,7 +451,7 @@ Public Class ctlReferenzEditList
         Select Case ReferenzEditor.List_Table.Table
             Case eTables.tblFFHKBSLRT
                 DS = ReferenzEditor.DataBase_GetDataset("SELECT Datum AS Datum, LogText AS LogText FROM tblFFHKBSLRTLog WHERE ID_KBSLRT=" & KBS_ID & " ORDER BY Datum DESC")
-            Case eTables.tblFFHKBSL
+            Case eTables.tblFFHKBS
                 DS = ReferenzEditor.DataBase_GetDataset("SELECT Datum AS Datum, LogText AS LogText FROM tblFFHKBSLog WHERE ID_KBS=" & KBS_ID & " ORDER BY Datum DESC")
         End Select
         If DS Is Nothing Then Exit Sub
@@ -632,7 +632,7 @@ Public Class ctlReferenzEditList
             Next
             ' Nothing is sent when no row qualified, but the list is still reloaded and the events
             ' raised.
-            If DeletedIDs.Count > 0 Then Me.ReferenzEditor.Do_SendData(Me.ReferenzEditor.List_Table.TableName, Me.ReferenzEditor.List_Table.KeyFieldName, DeletedIDs)
+            If DeletedIDs.Count > 0 Then Me.ReferenzEditor.Do_SendData(Me.ReferenzEditor.List_Table.TableName, Me.ReferenzEditor.List_Table.KeyFieldName, DeletedIDs, False)
             Me.ReferenzEditor.List_ResetDataTable()
             Me.RefreshGrid(True)
             RaiseEvent ListChanged()
@@ -782,7 +782,7 @@ Public Class ctlReferenzEditList
         FieldsDefault = _App.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, GetRegistryKey("Columns"), Fields.ToString)
         Dim StdFields() As String = FieldsDefault.Split(CChar("|"))
         With _ColSelection
-            .AddType(ReferenzEditor.List_Table.TableName)
+            .AddType(ReferenzEditor.List_Table.TableName, Nothing)
             Dim IsChecked As Boolean
             For Each v As String In ReferenzEditor.List_AllFields
                 If v.Trim = "" Then Continue For
@@ -797,9 +797,9 @@ Public Class ctlReferenzEditList
             Next
 
             ' The extra WKTText column is offered only for DokumentenText on SQL Server.
-            If ReferenzEditor.List_Table.Table = eTables.DokumentenText Then
+            If ReferenzEditor.List_Table.Table = eTables.tblGeographicItems Then
                 Dim User As Standard.BaseClasses.Enums.eDBMS = Me.Application.NetObjects.Access.DBMS(ReferenzEditor.DataBase.Connection)
-                If User = eDBMS.MSSQLServer Then
+                If User = eDBMS.eSQLServer Then
                     IsChecked = False
                     For Each vStd In StdFields
                         If vStd.ToLower.Trim = "WKTText".Trim.ToLower Then
@@ -929,7 +929,7 @@ Public Class ctlReferenzEditList
         _ContextMenu.Items(cCMenu_Edit_GeoItems_Simplify.ToString).Visible = Me.ReferenzEditor.List_AllFieldsList.Contains("ID_GeographicItem")
         Select Case Me.ReferenzEditor.List_Table.Table
             ' Log entries exist only for these two tables.
-            Case eTables.tblFFHKBSL, eTables.tblFFHKBSLRT
+            Case eTables.tblFFHKBS, eTables.tblFFHKBSLRT
                 _ContextMenu.Items(cCMenu_Seperator_Edit_Logs.ToString).Visible = True
                 _ContextMenu.Items(cCMenu_Edit_Logs_Add.ToString).Visible = True
                 _ContextMenu.Items(cCMenu_Edit_Logs_Show.ToString).Visible = True

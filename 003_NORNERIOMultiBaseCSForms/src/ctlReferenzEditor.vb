@@ -114,22 +114,22 @@ Public Class ctlReferenzEditor
     Public ReadOnly Property Bundesland_Image32() As Image
         Get
             Select Case ID_Bundesland
-                Case eBundeslaender.BE : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Berlin)
-                Case eBundeslaender.BB : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Brandenburg)
-                Case eBundeslaender.BS : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Bremen)
-                Case eBundeslaender.HH : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Hamburg)
-                Case eBundeslaender.HE : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Hessen)
-                Case eBundeslaender.MV : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_MecklenburgVorpommern)
-                Case eBundeslaender.NI : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Niedersachsen)
-                Case eBundeslaender.NW : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_NordrheinWestfalen)
-                Case eBundeslaender.RP : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_RheinlandPfalz)
-                Case eBundeslaender.SL : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Saarland)
-                Case eBundeslaender.SN : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Sachsen)
-                Case eBundeslaender.ST : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_SachsenAnhalt)
-                Case eBundeslaender.SH : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_SchleswigHolstein)
-                Case eBundeslaender.TH : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Thueringen)
-                Case eBundeslaender.BUND : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Bund)
-                Case eBundeslaender.LANA : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_LANA)
+                Case eBundeslaender.Berlin : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Berlin)
+                Case eBundeslaender.Brandenburg : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Brandenburg)
+                Case eBundeslaender.Bremen : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Bremen)
+                Case eBundeslaender.Hamburg : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Hamburg)
+                Case eBundeslaender.Hessen : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Hessen)
+                Case eBundeslaender.Mecklenburg_Vorpommern : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_MecklenburgVorpommern)
+                Case eBundeslaender.Niedersachsen : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Niedersachsen)
+                Case eBundeslaender.Nordrhein_Westfalen : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_NordrheinWestfalen)
+                Case eBundeslaender.Rheinland_Pfalz : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_RheinlandPfalz)
+                Case eBundeslaender.Saarland : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Saarland)
+                Case eBundeslaender.Sachsen : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Sachsen)
+                Case eBundeslaender.Sachsen_Anhalt : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_SachsenAnhalt)
+                Case eBundeslaender.Schleswig_Holstein : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_SchleswigHolstein)
+                Case eBundeslaender.Thüringen : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Thueringen)
+                Case eBundeslaender.Deutschland : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_Bund)
+                Case eBundeslaender.Other_Region : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_LANA)
                 Case Else : Return Application.NetObjects.RessourcenFiles.GetImage(eIcons32.Bundesland_32_unknown)
             End Select
         End Get
@@ -669,7 +669,7 @@ Public Class ctlReferenzEditor
         Dim RoteListeStand As Integer = 0
         Dim ImportTable As DataTable
 
-        With New frmAssiImportReferenzDataBase(Application)
+        With New NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportReferenzDataBase(Application)
             ' Any result other than OK cancels the import before anything is read from the
             ' assistant.
             If Not .ShowDialog() = DialogResult.OK Then Exit Sub

@@ -45,9 +45,9 @@ Partial Class ctlReferenzEditor
         'ctlReferenzEditArten
         '
         Me.ctlReferenzEditArten.Application = Nothing
-        Me.ctlReferenzEditArten.EditMode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eReferenzArtEditMode.Standard
+        Me.ctlReferenzEditArten.EditMode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eReferenzArtEditMode.Data
         Me.ctlReferenzEditArten.ID_ArtenDetailGruppe = 1
-        Me.ctlReferenzEditArten.ID_Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.unknown
+        Me.ctlReferenzEditArten.ID_Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
         Me.ctlReferenzEditArten.Location = New System.Drawing.Point(14, 25)
         Me.ctlReferenzEditArten.Name = "ctlReferenzEditArten"
         Me.ctlReferenzEditArten.ReferenzEditor = Nothing

@@ -133,7 +133,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtAnzahlGenauigkeit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAnzahlGenauigkeit.DataFilter = ""
         Me.txtAnzahlGenauigkeit.DataTable = Nothing
-        Me.txtAnzahlGenauigkeit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Combo
+        Me.txtAnzahlGenauigkeit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtAnzahlGenauigkeit.DisplayMember = ""
         Me.txtAnzahlGenauigkeit.ExcludeSearchColumns = CType(resources.GetObject("txtAnzahlGenauigkeit.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAnzahlGenauigkeit.InfoText = ""
@@ -180,7 +180,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtAnzahlGenauigkeit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlGenauigkeit.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAnzahlGenauigkeit.Ticks = CType(0, Long)
-        Me.txtAnzahlGenauigkeit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Uninitialized
+        Me.txtAnzahlGenauigkeit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtAnzahlGenauigkeit.Value = ""
         Me.txtAnzahlGenauigkeit.ValueMember = ""
         Me.txtAnzahlGenauigkeit.VisibleColumns = CType(resources.GetObject("txtAnzahlGenauigkeit.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -192,7 +192,7 @@ Partial Class frmAddFFHBeobachtung
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Anzahl.AnzahlMax = Nothing
         Me.Anzahl.AnzahlMin = Nothing
-        Me.Anzahl.ID_GenauigkeitAnzahl = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eGenauigkeit_Anzahl.Anzahl_UnbekannteGenauigkeit_Bluehend_NichtBbluehend
+        Me.Anzahl.ID_GenauigkeitAnzahl = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
         Me.Anzahl.IsButtonEnabled = True
         Me.Anzahl.IsReadOnly = False
         Me.Anzahl.IsShowActiveField = False
@@ -224,12 +224,12 @@ Partial Class frmAddFFHBeobachtung
         Me.txtAnzahlWeiblich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlWeiblich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlWeiblich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtAnzahlWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlWeiblich.ButtonImageUser = Nothing
         Me.txtAnzahlWeiblich.ButtonTabStop = False
         Me.txtAnzahlWeiblich.ButtonToolTip = ""
         Me.txtAnzahlWeiblich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StandardModus
+        Me.txtAnzahlWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnzahlWeiblich.ContextMenuInt = Nothing
         Me.txtAnzahlWeiblich.DisplayMember = ""
         Me.txtAnzahlWeiblich.DisplayText = ""
@@ -277,7 +277,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtAnzahlWeiblich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlWeiblich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlWeiblich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Uninitialized
+        Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlWeiblich.Value = ""
         Me.txtAnzahlWeiblich.ValueMember = ""
         '
@@ -300,12 +300,12 @@ Partial Class frmAddFFHBeobachtung
         Me.txtAnzahlMaennlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlMaennlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlMaennlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtAnzahlMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlMaennlich.ButtonImageUser = Nothing
         Me.txtAnzahlMaennlich.ButtonTabStop = False
         Me.txtAnzahlMaennlich.ButtonToolTip = ""
         Me.txtAnzahlMaennlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StandardModus
+        Me.txtAnzahlMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnzahlMaennlich.ContextMenuInt = Nothing
         Me.txtAnzahlMaennlich.DisplayMember = ""
         Me.txtAnzahlMaennlich.DisplayText = ""
@@ -353,7 +353,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtAnzahlMaennlich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaennlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaennlich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Uninitialized
+        Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaennlich.Value = ""
         Me.txtAnzahlMaennlich.ValueMember = ""
         '
@@ -369,7 +369,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Combo
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -416,7 +416,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Uninitialized
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -450,12 +450,12 @@ Partial Class frmAddFFHBeobachtung
         Me.txtMonat.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMonat.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMonat.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMonat.ButtonImageUser = Nothing
         Me.txtMonat.ButtonTabStop = False
         Me.txtMonat.ButtonToolTip = ""
         Me.txtMonat.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StandardModus
+        Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMonat.ContextMenuInt = Nothing
         Me.txtMonat.DisplayMember = ""
         Me.txtMonat.DisplayText = ""
@@ -503,7 +503,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtMonat.TextColor = System.Drawing.Color.Black
         Me.txtMonat.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMonat.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.Uninitialized
+        Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMonat.Value = ""
         Me.txtMonat.ValueMember = ""
         '
@@ -518,7 +518,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtNachweistyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtNachweistyp.DataFilter = ""
         Me.txtNachweistyp.DataTable = Nothing
-        Me.txtNachweistyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Combo
+        Me.txtNachweistyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtNachweistyp.DisplayMember = ""
         Me.txtNachweistyp.ExcludeSearchColumns = CType(resources.GetObject("txtNachweistyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtNachweistyp.InfoText = ""
@@ -565,7 +565,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtNachweistyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNachweistyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtNachweistyp.Ticks = CType(0, Long)
-        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Uninitialized
+        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtNachweistyp.Value = ""
         Me.txtNachweistyp.ValueMember = ""
         Me.txtNachweistyp.VisibleColumns = CType(resources.GetObject("txtNachweistyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -600,7 +600,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Combo
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtHerkunft.InfoText = ""
@@ -647,7 +647,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerkunft.Ticks = CType(0, Long)
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Uninitialized
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -664,7 +664,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtVerhalten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerhalten.DataFilter = ""
         Me.txtVerhalten.DataTable = Nothing
-        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Combo
+        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerhalten.DisplayMember = ""
         Me.txtVerhalten.ExcludeSearchColumns = CType(resources.GetObject("txtVerhalten.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerhalten.InfoText = ""
@@ -711,7 +711,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtVerhalten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerhalten.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerhalten.Ticks = CType(0, Long)
-        Me.txtVerhalten.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Uninitialized
+        Me.txtVerhalten.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtVerhalten.Value = ""
         Me.txtVerhalten.ValueMember = ""
         Me.txtVerhalten.VisibleColumns = CType(resources.GetObject("txtVerhalten.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -747,7 +747,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeobachter.DataFilter = ""
         Me.txtBeobachter.DataTable = Nothing
-        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Combo
+        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBeobachter.DisplayMember = ""
         Me.txtBeobachter.ExcludeSearchColumns = CType(resources.GetObject("txtBeobachter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBeobachter.InfoText = ""
@@ -794,7 +794,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeobachter.Ticks = CType(0, Long)
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Uninitialized
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtBeobachter.Value = ""
         Me.txtBeobachter.ValueMember = ""
         Me.txtBeobachter.VisibleColumns = CType(resources.GetObject("txtBeobachter.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -811,7 +811,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtReproduktion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtReproduktion.DataFilter = ""
         Me.txtReproduktion.DataTable = Nothing
-        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Combo
+        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtReproduktion.DisplayMember = ""
         Me.txtReproduktion.ExcludeSearchColumns = CType(resources.GetObject("txtReproduktion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtReproduktion.InfoText = ""
@@ -858,7 +858,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtReproduktion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReproduktion.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtReproduktion.Ticks = CType(0, Long)
-        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Uninitialized
+        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtReproduktion.Value = ""
         Me.txtReproduktion.ValueMember = ""
         Me.txtReproduktion.VisibleColumns = CType(resources.GetObject("txtReproduktion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -894,12 +894,12 @@ Partial Class frmAddFFHBeobachtung
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StandardModus
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -947,7 +947,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Uninitialized
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -961,12 +961,12 @@ Partial Class frmAddFFHBeobachtung
         Me.txtDetails.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDetails.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDetails.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDetails.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtDetails.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDetails.ButtonImageUser = Nothing
         Me.txtDetails.ButtonTabStop = False
         Me.txtDetails.ButtonToolTip = ""
         Me.txtDetails.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDetails.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StandardModus
+        Me.txtDetails.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDetails.ContextMenuInt = Nothing
         Me.txtDetails.DisplayMember = ""
         Me.txtDetails.DisplayText = ""
@@ -1014,7 +1014,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtDetails.TextColor = System.Drawing.Color.Black
         Me.txtDetails.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDetails.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDetails.Type = NORNERIO.Standard.Controls.Eingabe.eType.Uninitialized
+        Me.txtDetails.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDetails.Value = ""
         Me.txtDetails.ValueMember = ""
         '
@@ -1056,7 +1056,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtEinheit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtEinheit.DataFilter = ""
         Me.txtEinheit.DataTable = Nothing
-        Me.txtEinheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Combo
+        Me.txtEinheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtEinheit.DisplayMember = ""
         Me.txtEinheit.ExcludeSearchColumns = CType(resources.GetObject("txtEinheit.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtEinheit.InfoText = ""
@@ -1103,7 +1103,7 @@ Partial Class frmAddFFHBeobachtung
         Me.txtEinheit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEinheit.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtEinheit.Ticks = CType(0, Long)
-        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Uninitialized
+        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtEinheit.Value = ""
         Me.txtEinheit.ValueMember = ""
         Me.txtEinheit.VisibleColumns = CType(resources.GetObject("txtEinheit.VisibleColumns"), System.Collections.Generic.List(Of String))

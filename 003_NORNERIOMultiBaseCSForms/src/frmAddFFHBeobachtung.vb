@@ -110,7 +110,7 @@ Public Class frmAddFFHBeobachtung
             ' the button has no image unless the property is set.
             _App = value
 
-            cmdDatum.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons.Kalender)
+            cmdDatum.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Calendar)
 
         End Set
     End Property
@@ -121,7 +121,7 @@ Public Class frmAddFFHBeobachtung
             ' While no species was set from outside (_ID_Art = 0), the current numeric selection
             ' in txtArt serves as the species. So the value can change as the user picks a
             ' species.
-            If _ID_Art = 0 And IsNumber(txtArt.Value) Then
+            If _ID_Art = 0 And Standard.Components.clsGlobalFunctions.IsNumber(txtArt.Value) Then
                 Return txtArt.Value
 
             Else
@@ -212,9 +212,9 @@ Public Class frmAddFFHBeobachtung
             If TypeOf sender Is ToolStripMenuItem Then
                 iTag = CType(sender, ToolStripMenuItem).Tag
             End If
-            If Not IsNumber(iTag) Then Exit Sub
+            If Not Standard.Components.clsGlobalFunctions.IsNumber(iTag) Then Exit Sub
         Else
-            If Not IsNumber(sTag) Then Exit Sub
+            If Not Standard.Components.clsGlobalFunctions.IsNumber(sTag) Then Exit Sub
             iTag = sTag
         End If
 
@@ -255,7 +255,7 @@ Public Class frmAddFFHBeobachtung
         With Anzahl
             .AnzahlMin = Nothing
             .AnzahlMax = Nothing
-            .ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Anzahl_UnbekannteGenauigkeit_unbekannt
+            .ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
         End With
 
         CheckCombo(txtHerkunft, "")
@@ -265,7 +265,7 @@ Public Class frmAddFFHBeobachtung
         CheckCombo(txtEinheit, "0")
         ' The combo takes the enum's numeric value as a string, matching the accuracy set on
         ' Anzahl above.
-        CheckCombo(txtAnzahlGenauigkeit, CInt(clsEnums.eGenauigkeit_Anzahl.Anzahl_UnbekannteGenauigkeit_unbekannt).ToString)
+        CheckCombo(txtAnzahlGenauigkeit, CInt(clsEnums.eGenauigkeit_Anzahl.Keine_Angaben).ToString)
 
         CheckCombo(txtBeobachter, _GUID_Beobachter)
 
@@ -309,7 +309,7 @@ Public Class frmAddFFHBeobachtung
         Dim oColumns As New List(Of String)
         Dim sColumn As String = ""
         Dim sFilter As String = ""
-        Dim eTyp As clsComboBoxDatasets.eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.None
+        Dim eTyp As clsComboBoxDatasets.eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Unbekannt
 
         ' txtArt.Tag holds the category its table was built for, as a string. When the category
         ' differs, the table is dropped and rebuilt for the new category.
@@ -332,9 +332,9 @@ Public Class frmAddFFHBeobachtung
                 oColumns.Add(sColumn)
 
                 With txtArt
-                    .Type = FilterTextBox.eType.WithDBDatasets
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eTyp, True, Me.ID_Kategorie, clsEnums.eAddInType.None, sFilter, ""), sColumn,
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eTyp, True, Me.ID_Kategorie, clsEnums.eAddInType.Unbekannt, sFilter, ""), sColumn,
                                   _App.NetObjects.ComboBoxDatasets.ValueMember(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(Me.ID_Kategorie)),
                                   oColumns)
                     .IsShowAllIfOnlyOneLeft = True
@@ -379,29 +379,29 @@ Public Class frmAddFFHBeobachtung
             ' Person and database tables are rebuilt when absent or when the shared cache no
             ' longer holds them. The category-bound lists below are rebuilt on a category change
             ' instead.
-            If txtBeobachter.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Person) Then
+            If txtBeobachter.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Beobachter) Then
 
                 oColumns.Clear()
-                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Person))
+                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
                 With txtBeobachter
-                    .Type = FilterTextBox.eType.WithDBDatasets
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Person, True, Me.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
-                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Person),
-                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Person),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, Me.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
+                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
                                              oColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
             Else
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Person)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Person, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Person, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
             End If
 
             With txtBeobachter
@@ -415,29 +415,29 @@ Public Class frmAddFFHBeobachtung
 
             If sValue.Trim = "" Then sValue = FormatGUID_Std(Guid.Empty.ToString)
 
-            If txtHerkunft.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Databases) Then
+            If txtHerkunft.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft) Then
 
                 oColumns.Clear()
-                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Databases))
+                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft))
 
                 With txtHerkunft
-                    .Type = FilterTextBox.eType.WithDBDatasets
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Databases, True, Me.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
-                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Databases),
-                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Databases),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft, True, Me.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft),
+                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft),
                                              oColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
             Else
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Databases)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Databases, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Databases, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft, sValue)
             End If
 
             With txtHerkunft
@@ -458,26 +458,26 @@ Public Class frmAddFFHBeobachtung
             If txtNachweistyp.DataTable Is Nothing Then
 
                 oColumns.Clear()
-                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.TaxonomieNachweistypen))
+                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp))
 
                 With txtNachweistyp
-                    .Type = FilterTextBox.eType.WithDBDatasets
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.TaxonomieNachweistypen, True, Me.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
-                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.TaxonomieNachweistypen),
-                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.TaxonomieNachweistypen),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, True, Me.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp),
+                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp),
                                              oColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
             Else
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.TaxonomieNachweistypen)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.TaxonomieNachweistypen, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.TaxonomieNachweistypen, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, sValue)
             End If
 
             With txtNachweistyp
@@ -497,26 +497,26 @@ Public Class frmAddFFHBeobachtung
             If txtVerhalten.DataTable Is Nothing Then
 
                 oColumns.Clear()
-                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.AktivitaetBBDSID))
+                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten))
 
                 With txtVerhalten
-                    .Type = FilterTextBox.eType.WithDBDatasets
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.AktivitaetBBDSID, True, Me.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
-                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.AktivitaetBBDSID),
-                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.AktivitaetBBDSID),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, Me.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten),
+                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten),
                                              oColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
             Else
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerhalten.DataTable, clsComboBoxDatasets.eComboDatasetTyp.AktivitaetBBDSID)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerhalten.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verhalten)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerhalten.DataTable, clsComboBoxDatasets.eComboDatasetTyp.AktivitaetBBDSID, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerhalten.DataTable, clsComboBoxDatasets.eComboDatasetTyp.AktivitaetBBDSID, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerhalten.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verhalten, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerhalten.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verhalten, sValue)
             End If
 
             With txtVerhalten
@@ -536,26 +536,26 @@ Public Class frmAddFFHBeobachtung
             If txtReproduktion.DataTable Is Nothing Then
 
                 oColumns.Clear()
-                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsstatusID))
+                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion))
 
                 With txtReproduktion
-                    .Type = FilterTextBox.eType.WithDBDatasets
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsstatusID, True, Me.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
-                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsstatusID),
-                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsstatusID),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, Me.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion),
+                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion),
                                              oColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
             Else
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsstatusID)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Reproduktion)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsstatusID, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsstatusID, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, sValue)
             End If
 
             With txtReproduktion
@@ -575,26 +575,26 @@ Public Class frmAddFFHBeobachtung
             If txtEinheit.DataTable Is Nothing Then
 
                 oColumns.Clear()
-                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.EinheitID))
+                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit))
 
                 With txtEinheit
-                    .Type = FilterTextBox.eType.WithDBDatasets
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.EinheitID, True, Me.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
-                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.EinheitID),
-                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.EinheitID),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, Me.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit),
+                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit),
                                              oColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
             Else
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.EinheitID)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einheit)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.EinheitID, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.EinheitID, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einheit, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einheit, sValue)
             End If
 
             With txtEinheit
@@ -609,32 +609,32 @@ Public Class frmAddFFHBeobachtung
 
             ' The accuracy table is dropped whenever the shared cache no longer holds it, whatever
             ' the category.
-            If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.enumSysAnzahl_GenauigkeitAnzahlID) Then txtAnzahlGenauigkeit.ClearDataTable()
+            If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl) Then txtAnzahlGenauigkeit.ClearDataTable()
 
             If txtAnzahlGenauigkeit.DataTable Is Nothing Then
 
                 oColumns.Clear()
-                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.enumSysAnzahl_GenauigkeitAnzahlID))
+                oColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl))
 
                 With txtAnzahlGenauigkeit
-                    .Type = FilterTextBox.eType.WithDBDatasets
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.enumSysAnzahl_GenauigkeitAnzahlID, True, Me.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
-                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.enumSysAnzahl_GenauigkeitAnzahlID),
-                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.enumSysAnzahl_GenauigkeitAnzahlID),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, True, Me.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl),
+                                             _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl),
                                              oColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
             Else
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.enumSysAnzahl_GenauigkeitAnzahlID)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl)
 
             End If
 
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.enumSysAnzahl_GenauigkeitAnzahlID, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.enumSysAnzahl_GenauigkeitAnzahlID, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, sValue)
             End If
 
             With txtAnzahlGenauigkeit
@@ -740,10 +740,10 @@ Public Class frmAddFFHBeobachtung
             ' uses ID_Art, which may come from the txtArt selection. It also clears both special
             ' markers so only one kind is stored.
             If Me.IsNegativnachweis Then
-                .Set_Negativnachweis(Me.ID_Kategorie, Me.Art.ID_Art)
+                .Set_Negativnachweis(CType(Me.ID_Kategorie, clsEnums.eKategorie), Me.Art.ID_Art)
 
             ElseIf Me.IsNichtKartiert Then
-                .Set_NichtKartiert(Me.ID_Kategorie, Me.Art.ID_Art)
+                .Set_NichtKartiert(CType(Me.ID_Kategorie, clsEnums.eKategorie), Me.Art.ID_Art)
 
             Else
                 .ID_Art_Negativnachweis = 0
@@ -755,26 +755,26 @@ Public Class frmAddFFHBeobachtung
 
             ' Non-numeric selections leave the clsBeobachtung value untouched instead of writing
             ' 0.
-            If IsNumber(txtNachweistyp.Value) Then .ID_Nachweistyp = txtNachweistyp.Value
-            If IsNumber(txtVerhalten.Value) Then .ID_Verhalten = txtVerhalten.Value
-            If IsNumber(txtReproduktion.Value) Then .ID_Reproduktion = txtReproduktion.Value
+            If Standard.Components.clsGlobalFunctions.IsNumber(txtNachweistyp.Value) Then .ID_Nachweistyp = txtNachweistyp.Value
+            If Standard.Components.clsGlobalFunctions.IsNumber(txtVerhalten.Value) Then .ID_Verhalten = txtVerhalten.Value
+            If Standard.Components.clsGlobalFunctions.IsNumber(txtReproduktion.Value) Then .ID_Reproduktion = txtReproduktion.Value
 
             .AnzahlMin = Anzahl.AnzahlMin
             .AnzahlMax = Anzahl.AnzahlMax
-            If IsNumber(txtAnzahlGenauigkeit.Value) Then .ID_GenauigkeitAnzahl = txtAnzahlGenauigkeit.Value
+            If Standard.Components.clsGlobalFunctions.IsNumber(txtAnzahlGenauigkeit.Value) Then .ID_GenauigkeitAnzahl = txtAnzahlGenauigkeit.Value
 
-            If IsNumber(txtEinheit.Value) Then .ID_Einheit = txtEinheit.Value
+            If Standard.Components.clsGlobalFunctions.IsNumber(txtEinheit.Value) Then .ID_Einheit = txtEinheit.Value
 
-            ' For the Helgoland flora categories, the male and female fields are stored as
+            ' For plants, the male and female fields are stored as
             ' flowering and non-flowering counts. The labels stay unchanged.
             Select Case Me.ID_Kategorie
-                Case clsEnums.eKategorie.FloraHelgolandGefaesspflanze, clsEnums.eKategorie.FloraHelgolandMoos
-                    If IsNumber(txtAnzahlMaennlich.Value) Then .AnzahlBluehend = txtAnzahlMaennlich.Value
-                    If IsNumber(txtAnzahlWeiblich.Value) Then .AnzahlNichtBluehend = txtAnzahlWeiblich.Value
+                Case clsEnums.eKategorie.Pflanzen
+                    If Standard.Components.clsGlobalFunctions.IsNumber(txtAnzahlMaennlich.Value) Then .AnzahlBluehend = txtAnzahlMaennlich.Value
+                    If Standard.Components.clsGlobalFunctions.IsNumber(txtAnzahlWeiblich.Value) Then .AnzahlNichtBluehend = txtAnzahlWeiblich.Value
 
                 Case Else
-                    If IsNumber(txtAnzahlMaennlich.Value) Then .AnzahlMaennlich = txtAnzahlMaennlich.Value
-                    If IsNumber(txtAnzahlWeiblich.Value) Then .AnzahlWeiblich = txtAnzahlWeiblich.Value
+                    If Standard.Components.clsGlobalFunctions.IsNumber(txtAnzahlMaennlich.Value) Then .AnzahlMaennlich = txtAnzahlMaennlich.Value
+                    If Standard.Components.clsGlobalFunctions.IsNumber(txtAnzahlWeiblich.Value) Then .AnzahlWeiblich = txtAnzahlWeiblich.Value
 
             End Select
 
@@ -837,7 +837,7 @@ Public Class frmAddFFHBeobachtung
         ' This sets the accuracy to unknown again after InitForm, so the count control ends up in
         ' that state whatever the combo's value change did.
         With Anzahl
-            .ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Anzahl_UnbekannteGenauigkeit_unbekannt
+            .ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
 
         End With
 
@@ -923,7 +923,7 @@ Public Class frmAddFFHBeobachtung
     End Sub
 
     Private Sub txtArt_ValueChanged(Sender As Object) Handles txtArt.ValueChanged
-        If IsNumber(txtArt.Value) Then
+        If Standard.Components.clsGlobalFunctions.IsNumber(txtArt.Value) Then
 
             Dim iSelectedArt As Integer = txtArt.Value, iNewSelectedArt As Integer
             ' CheckSelectedArt may substitute another species. The substitute is written back only

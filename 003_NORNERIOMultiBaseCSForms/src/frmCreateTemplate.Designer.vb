@@ -92,11 +92,11 @@ Partial Class frmCreateTemplate
         Me.txtBeschreibung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeschreibung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeschreibung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ordner
+        Me.txtBeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBeschreibung.ButtonTabStop = False
         Me.txtBeschreibung.ButtonToolTip = ""
         Me.txtBeschreibung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Leerzeichen_und_Kommata
+        Me.txtBeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBeschreibung.ContextMenuInt = Nothing
         Me.txtBeschreibung.DisplayMember = ""
         Me.txtBeschreibung.DisplayText = ""
@@ -138,7 +138,7 @@ Partial Class frmCreateTemplate
         Me.txtBeschreibung.TextColor = System.Drawing.Color.Black
         Me.txtBeschreibung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeschreibung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeschreibung.Value = ""
         Me.txtBeschreibung.ValueMember = ""
         '
@@ -146,7 +146,7 @@ Partial Class frmCreateTemplate
         '
         Me.cboBundesland.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboBundesland.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Unknown
+        Me.cboBundesland.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Uninitialized
         Me.cboBundesland.IsLabelBold = False
         Me.cboBundesland.IsLabelVisible = True
         Me.cboBundesland.IsReadOnly = False
@@ -165,11 +165,11 @@ Partial Class frmCreateTemplate
         Me.txtBezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ordner
+        Me.txtBezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBezeichnung.ButtonTabStop = False
         Me.txtBezeichnung.ButtonToolTip = ""
         Me.txtBezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Leerzeichen_und_Kommata
+        Me.txtBezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBezeichnung.ContextMenuInt = Nothing
         Me.txtBezeichnung.DisplayMember = ""
         Me.txtBezeichnung.DisplayText = ""
@@ -211,7 +211,7 @@ Partial Class frmCreateTemplate
         Me.txtBezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtBezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBezeichnung.Value = ""
         Me.txtBezeichnung.ValueMember = ""
         '
@@ -220,7 +220,7 @@ Partial Class frmCreateTemplate
         Me.cboEPSG.AllowedSystems = ""
         Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unknown
+        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
         Me.cboEPSG.IsLabelBold = False
         Me.cboEPSG.IsLabelVisible = True
         Me.cboEPSG.Label = "Referenzsystem"
@@ -240,11 +240,11 @@ Partial Class frmCreateTemplate
         Me.txtImageFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtImageFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtImageFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtImageFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ordner
+        Me.txtImageFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtImageFile.ButtonTabStop = False
         Me.txtImageFile.ButtonToolTip = "Hintergrundkarte auswählen ..."
         Me.txtImageFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtImageFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Leerzeichen_und_Kommata
+        Me.txtImageFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtImageFile.ContextMenuInt = Nothing
         Me.txtImageFile.DisplayMember = ""
         Me.txtImageFile.DisplayText = ""
@@ -286,7 +286,7 @@ Partial Class frmCreateTemplate
         Me.txtImageFile.TextColor = System.Drawing.Color.Black
         Me.txtImageFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtImageFile.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtImageFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtImageFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtImageFile.Value = ""
         Me.txtImageFile.ValueMember = ""
         '
@@ -298,11 +298,11 @@ Partial Class frmCreateTemplate
         Me.cboMapType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboMapType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboMapType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboMapType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ordner
+        Me.cboMapType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboMapType.ButtonTabStop = False
         Me.cboMapType.ButtonToolTip = ""
         Me.cboMapType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboMapType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Leerzeichen_und_Kommata
+        Me.cboMapType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboMapType.ContextMenuInt = Nothing
         Me.cboMapType.DisplayMember = ""
         Me.cboMapType.DisplayText = ""
@@ -344,7 +344,7 @@ Partial Class frmCreateTemplate
         Me.cboMapType.TextColor = System.Drawing.Color.Black
         Me.cboMapType.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboMapType.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboMapType.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.cboMapType.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboMapType.Value = ""
         Me.cboMapType.ValueMember = ""
         '

@@ -48,13 +48,13 @@ Public Class frmCreateTemplate
 
         With Me.cboMapType
             .Clear()
-            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Fundpunktkarte_Rasterkarte), "Fundpunktkarte / Rasterkarte", "", Nothing)
-            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Anzahlkarte_Arten_pro_Rastereinheit), "Anzahlkarte: Arten pro Rastereinheit", "", Nothing)
-            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Anzahlkarte_Beobachtungen_pro_Rastereinheit), "Anzahlkarte: Beobachtungen pro Rastereinheit", "", Nothing)
-            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Zeitraumkarte_Diagramme), "Zeitraumkarte: Diagrammdarstellung", "", Nothing)
-            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Zeitraumkarte_Image_Farbig), "Zeitraumkarte: Icondarstellung", "", Nothing)
+            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Fundpunktkarte), "Fundpunktkarte / Rasterkarte", "", Nothing)
+            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Anzahl_Arten), "Anzahlkarte: Arten pro Rastereinheit", "", Nothing)
+            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Anzahl_Beobachtungen), "Anzahlkarte: Beobachtungen pro Rastereinheit", "", Nothing)
+            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Zeitraumkarte_Diagramm), "Zeitraumkarte: Diagrammdarstellung", "", Nothing)
+            .AddItem(CInt(BaseClasses.clsEnums.eMapType.Zeitraumkarte_Icons), "Zeitraumkarte: Icondarstellung", "", Nothing)
             .AddItem(CInt(BaseClasses.clsEnums.eMapType.Nachweissicherheit), "Nachweissicherheit", "", Nothing)
-            .Value = BaseClasses.clsEnums.eMapType.Fundpunktkarte_Rasterkarte
+            .Value = BaseClasses.clsEnums.eMapType.Fundpunktkarte
         End With
     End Sub
 
@@ -119,7 +119,7 @@ Public Class frmCreateTemplate
             ' The EPSG choice is reset and locked before any check. Every rejecting return leaves
             ' it Unknown and disabled, and only a fully accepted image re-enables it.
             With Me.cboEPSG
-                .EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unknown
+                .EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
                 .Enabled = False
             End With
 
@@ -153,17 +153,17 @@ Public Class frmCreateTemplate
                 Dim xM As Double = (GeorefImage.xRight + GeorefImage.xLeft) / 2
 
                 If xM < 180 Then
-                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.WGS84_WorldGeodeticSystem_1984
+                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
                 ElseIf xM < 3000000 Then
-                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_3_Degree_Gauss_zone_2
+                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
                 ElseIf xM < 4000000 Then
-                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_3_Degree_Gauss_zone_3
+                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_3_Streifen
                 ElseIf xM < 5000000 Then
-                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_3_Degree_Gauss_zone_4
+                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_4_Streifen
                 ElseIf xM < 6000000 Then
-                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_3_Degree_Gauss_zone_5
+                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_5_Streifen
                 Else
-                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.ETRS89_UTM_zone_33N_zE_N
+                    cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.UTM_ETRS_89_Zone_33_N_MV
                 End If
             End If
 
@@ -240,7 +240,7 @@ Public Class frmCreateTemplate
             .UseLogo = False
             .UseText = False
             ' RasterType is fixed regardless of the map type chosen above.
-            .RasterType = BaseClasses.clsEnums.eRasterType.Fundpunktkarte_Rasterkarte
+            .RasterType = BaseClasses.clsEnums.eRasterType.TK25
         End With
 
         Dim clsExportMapLayerProperties As New BaseClasses.clsExportMapLayerProperties(Application)

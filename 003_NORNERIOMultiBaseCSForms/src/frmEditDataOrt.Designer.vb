@@ -98,11 +98,11 @@ Partial Class frmEditDataOrt
         Me.txtWertText.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWertText.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWertText.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWertText.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.txtWertText.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWertText.ButtonTabStop = False
         Me.txtWertText.ButtonToolTip = ""
         Me.txtWertText.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWertText.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.RemoveGroupSettings
+        Me.txtWertText.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtWertText.ContextMenuInt = Nothing
         Me.txtWertText.DisplayMember = ""
         Me.txtWertText.DisplayText = ""
@@ -139,7 +139,7 @@ Partial Class frmEditDataOrt
         Me.txtWertText.TextBackColor = System.Drawing.Color.White
         Me.txtWertText.TextColor = System.Drawing.Color.Black
         Me.txtWertText.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtWertText.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtWertText.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWertText.Value = ""
         Me.txtWertText.ValueMember = ""
         Me.txtWertText.Visible = False
@@ -189,7 +189,7 @@ Partial Class frmEditDataOrt
         Me.txtWert.TextActiveBackColor = System.Drawing.Color.White
         Me.txtWert.TextBackColor = System.Drawing.Color.White
         Me.txtWert.Ticks = CType(0, Long)
-        Me.txtWert.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+        Me.txtWert.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtWert.Value = ""
         Me.txtWert.ValueMember = ""
         Me.txtWert.VisibleColumns = CType(resources.GetObject("txtWert.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -202,11 +202,11 @@ Partial Class frmEditDataOrt
         Me.cboField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.cboField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboField.ButtonTabStop = False
         Me.cboField.ButtonToolTip = ""
         Me.cboField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.RemoveGroupSettings
+        Me.cboField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboField.ContextMenuInt = Nothing
         Me.cboField.DisplayMember = ""
         Me.cboField.DisplayText = ""
@@ -243,7 +243,7 @@ Partial Class frmEditDataOrt
         Me.cboField.TextBackColor = System.Drawing.Color.White
         Me.cboField.TextColor = System.Drawing.Color.Black
         Me.cboField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.cboField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboField.Value = ""
         Me.cboField.ValueMember = ""
         '

@@ -283,31 +283,31 @@ Public Class frmEditDataOrt
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Bemerkung : Return "Bemerkung"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Besitzer : Return "Besitzer"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Betreuer : Return "Betreuer"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Pächter : Return "Pächter"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Paechter : Return "Pächter"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Bearbeiter : Return "Bearbeiter"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Eigentümer : Return "Eigentümer"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Eigentuemer : Return "Eigentümer"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Biotop : Return "Biotop"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewässer : Return "Gewässer"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewässertyp : Return "Gewässertyp"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Höhe : Return "Höhe"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewaesser : Return "Gewässer"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewaessertyp : Return "Gewässertyp"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe : Return "Höhe"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Kastentyp : Return "Kastentyp"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Landschaftstyp : Return "Landschaftstyp"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Nummer : Return "Nummer"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Region : Return "Region"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Service : Return "Synchronisation"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Synchronisation : Return "Synchronisation"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Filter : Return "Filtermarkierung"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Synonyme : Return "Synonyme"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Toleranz : Return "Toleranz"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Qualität : Return "Qualität"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Qualitaet : Return "Qualität"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Einzugsgebiet : Return "Einzugsgebiet"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Naturraum : Return "Naturraum"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Ortsstatus : Return "Ortsstatus"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Biberrevierdetail : Return "Biberrevierdetail"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwürdigkeit : Return "Schutzwürdigkeit"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Item25 : Return "Berichtszeitraum 2013 - 2018"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Item26 : Return "Berichtszeitraum 2019 - 2024"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Item27 : Return "Berichtszeitraum 2025 - 2030"
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Item28 : Return "Berichtszeitraum 2031 - 2036"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwuerdigkeit : Return "Schutzwürdigkeit"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_4 : Return "Berichtszeitraum 2013 - 2018"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_5 : Return "Berichtszeitraum 2019 - 2024"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_6 : Return "Berichtszeitraum 2025 - 2030"
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_7 : Return "Berichtszeitraum 2031 - 2036"
             Case BaseClasses.clsEnums.eEditDataFieldOrte.None : Return "- Feld auswählen -"
         End Select
 
@@ -317,17 +317,18 @@ Public Class frmEditDataOrt
 
     Public Function CanDisbaleLockStatus(Field As BaseClasses.clsEnums.eEditDataFieldOrte) As Boolean
         Select Case Field
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Item25 : Return True
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_4 : Return True
         End Select
         Return False
     End Function
 
-    Public Function CanEditDataWithLockedGUIDDaten(Field As BaseClasses.clsEnums.eEditDataField) As Boolean
+    Public Function CanEditDataWithLockedGUIDDaten(Field As BaseClasses.clsEnums.eEditDataFieldOrte) As Boolean
         Select Case Field
-            Case BaseClasses.clsEnums.eEditDataField.Typ : Return False
-            Case BaseClasses.clsEnums.eEditDataField.Nummer : Return False
-            Case BaseClasses.clsEnums.eEditDataField.Höhe : Return False
-            Case BaseClasses.clsEnums.eEditDataField.Toleranz : Return False
+            ' set aside: eEditDataFieldOrte has no Typ field
+            ' Case BaseClasses.clsEnums.eEditDataField.Typ : Return False
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Nummer : Return False
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe : Return False
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Toleranz : Return False
         End Select
         Return True
     End Function
@@ -388,18 +389,18 @@ Public Class frmEditDataOrt
                 Select Case Field
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Besitzer : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_User AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Betreuer : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Betreuer AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Pächter : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Paechter AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Paechter : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Paechter AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Bearbeiter : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Bearbeiter AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Eigentümer : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Eigentuemer AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Eigentuemer : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Eigentuemer AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Toleranz : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Toleranz AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Qualität : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Qualitaet AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Qualitaet : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Qualitaet AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Region : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Region AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Höhe : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Hoehe AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Hoehe AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Biotop : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Biotop AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Service : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_Service AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewässer : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Gewaesser AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewässertyp : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Gewaessertyp AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwürdigkeit : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_Schutzwuerdigkeit AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Synchronisation : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_Service AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewaesser : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Gewaesser AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewaessertyp : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Gewaessertyp AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwuerdigkeit : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_Schutzwuerdigkeit AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Kastentyp : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Kastentyp AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Landschaftstyp : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Landschaftstyp AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Nummer : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Nummer AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
@@ -408,10 +409,10 @@ Public Class frmEditDataOrt
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Naturraum : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Naturraum AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Ortsstatus : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Status AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case BaseClasses.clsEnums.eEditDataFieldOrte.Biberrevierdetail : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT ID_Biberrevierdetail AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Item25 : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_FFHZeitraum_4 AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Item26 : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_FFHZeitraum_5 AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Item27 : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_FFHZeitraum_6 AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Item28 : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_FFHZeitraum_7 AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_4 : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_FFHZeitraum_4 AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_5 : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_FFHZeitraum_5 AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_6 : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_FFHZeitraum_6 AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_7 : iDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT Flag_FFHZeitraum_7 AS Value FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Ort IN (" & SQL.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     Case Else : iDs = Nothing
                 End Select
                 If iDs IsNot Nothing Then
@@ -455,7 +456,7 @@ Public Class frmEditDataOrt
 
             If CDbl(cboField.Value) < 1 Or _App.Database.OLEDBConnection Is Nothing Or GUID_Ort_SQL = "" Then
                 txtWertText.Value = ""
-                txtWertText.Type = Standard.Controls.Eingabe.eType.Text
+                txtWertText.Type = Standard.Controls.Eingabe.eType.Textbox
                 txtWertText.Value = ""
                 txtWertText.Visible = True
                 txtWert.Visible = False
@@ -468,7 +469,7 @@ Public Class frmEditDataOrt
             Value = GetFieldValue(CInt(cboField.Value))
 
             Select Case CInt(cboField.Value)
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Höhe
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe
                     With FormFooter
                         .HelpButtonVisible = True
                         .HelpButtonEnabled = True
@@ -487,7 +488,7 @@ Public Class frmEditDataOrt
             End Select
 
             Select Case CInt(cboField.Value)
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Bemerkung, BaseClasses.clsEnums.eEditDataFieldOrte.Gewässer, BaseClasses.clsEnums.eEditDataFieldOrte.Synonyme, BaseClasses.clsEnums.eEditDataFieldOrte.Nummer, BaseClasses.clsEnums.eEditDataFieldOrte.Region, BaseClasses.clsEnums.eEditDataFieldOrte.Höhe
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Bemerkung, BaseClasses.clsEnums.eEditDataFieldOrte.Gewaesser, BaseClasses.clsEnums.eEditDataFieldOrte.Synonyme, BaseClasses.clsEnums.eEditDataFieldOrte.Nummer, BaseClasses.clsEnums.eEditDataFieldOrte.Region, BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe
                     txtWertText.Visible = True
                     txtWertText.IsButtonVisible = False
                     txtWert.Visible = False
@@ -500,21 +501,21 @@ Public Class frmEditDataOrt
 
             Select Case CInt(cboField.Value)
 
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Betreuer, BaseClasses.clsEnums.eEditDataFieldOrte.Bearbeiter, BaseClasses.clsEnums.eEditDataFieldOrte.Eigentümer, BaseClasses.clsEnums.eEditDataFieldOrte.Pächter
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Betreuer, BaseClasses.clsEnums.eEditDataFieldOrte.Bearbeiter, BaseClasses.clsEnums.eEditDataFieldOrte.Eigentuemer, BaseClasses.clsEnums.eEditDataFieldOrte.Paechter
 
                     If Value.Trim = "" Then
                         sID = System.Guid.Empty.ToString
                         Value = clsGlobalFunctions.FormatGUID_Std(sID)
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bediener))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Ticks
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Bediener, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bediener), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Bediener), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bediener, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bediener, Value)
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
@@ -525,14 +526,14 @@ Public Class frmEditDataOrt
                         Value = clsGlobalFunctions.FormatGUID_Std(sID)
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Org))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Benutzer))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Ticks
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Org, False, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Org), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Org), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Benutzer, False, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Benutzer), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Benutzer), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Org, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Org, Value)
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Benutzer, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Benutzer, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
@@ -544,29 +545,29 @@ Public Class frmEditDataOrt
                     oLst.Clear()
                     oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Ticks
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Toleranz, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Toleranz, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Qualität
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Qualitaet
 
                     If Value.Trim = "" Then
                         Value = "0"
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualität))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Ticks
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualität, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualität), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualität), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualität, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualität, Value)
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
@@ -578,9 +579,9 @@ Public Class frmEditDataOrt
                     oLst.Clear()
                     oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Region))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Standard
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Region, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Region), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Region), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Region, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Region), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Region), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Region, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Region, Value)
@@ -595,9 +596,9 @@ Public Class frmEditDataOrt
                     oLst.Clear()
                     oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Ticks
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Biotop, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Biotop, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Biotop, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Biotop, Value)
@@ -612,9 +613,9 @@ Public Class frmEditDataOrt
                     oLst.Clear()
                     oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Standard
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp, Value)
@@ -627,31 +628,31 @@ Public Class frmEditDataOrt
                         Value = ""
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Kastentyp))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Standard
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Kastentyp, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Kastentyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Kastentyp), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Kastentyp, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Kastentyp, Value)
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewässertyp
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewaessertyp
 
                     If Value.Trim = "" Then
                         Value = ""
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Standard
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp, Value)
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
@@ -661,18 +662,18 @@ Public Class frmEditDataOrt
                         Value = ""
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BiberRevierDetail))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Standard
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BiberRevierDetail, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BiberRevierDetail), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BiberRevierDetail), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BiberRevierDetail, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BiberRevierDetail, Value)
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Service
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Synchronisation
 
                     If Value.Trim = "" Then
                         Value = "0"
@@ -680,9 +681,9 @@ Public Class frmEditDataOrt
                     oLst.Clear()
                     oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Ticks
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     txtWert.Refresh()
@@ -698,11 +699,11 @@ Public Class frmEditDataOrt
                         Value = "0"
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FilterMarkierungOrte))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Ticks
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FilterMarkierungOrte, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FilterMarkierungOrte), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FilterMarkierungOrte), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNein, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     txtWert.Refresh()
@@ -712,17 +713,17 @@ Public Class frmEditDataOrt
                         txtWert.Value = CStr(CInt(Value))
                     End If
 
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwürdigkeit
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwuerdigkeit
 
                     If Value.Trim = "" Then
                         Value = "0"
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CheckListItems))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Ticks
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CheckListItems, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CheckListItems), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.CheckListItems), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNein, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     txtWert.Refresh()
@@ -732,17 +733,17 @@ Public Class frmEditDataOrt
                         txtWert.Value = CStr(CInt(Value))
                     End If
 
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Item25, BaseClasses.clsEnums.eEditDataFieldOrte.Item26, BaseClasses.clsEnums.eEditDataFieldOrte.Item27, BaseClasses.clsEnums.eEditDataFieldOrte.Item28
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_4, BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_5, BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_6, BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_7
 
                     If Value.Trim = "" Then
                         Value = "0"
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CheckListItems))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Ticks
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CheckListItems, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CheckListItems), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.CheckListItems), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNein, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     txtWert.Refresh()
@@ -758,14 +759,14 @@ Public Class frmEditDataOrt
                         Value = ""
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einzugsgebiet))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Einzugsgebiet))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Standard
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einzugsgebiet, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einzugsgebiet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einzugsgebiet), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Einzugsgebiet, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Einzugsgebiet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Einzugsgebiet), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einzugsgebiet, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einzugsgebiet, Value)
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Einzugsgebiet, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Einzugsgebiet, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
@@ -775,14 +776,14 @@ Public Class frmEditDataOrt
                         Value = ""
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Naturraum))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Naturraum))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Standard
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Naturraum, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Naturraum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Naturraum), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Naturraum, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Naturraum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Naturraum), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Naturraum, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Naturraum, Value)
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Naturraum, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Naturraum, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
@@ -792,14 +793,14 @@ Public Class frmEditDataOrt
                         Value = ""
                     End If
                     oLst.Clear()
-                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.OrteStatus))
+                    oLst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus))
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.Standard
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.OrteStatus, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.OrteStatus), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.OrteStatus), oLst)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus), oLst)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.OrteStatus, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.OrteStatus, Value)
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus, Value) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtWert.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus, Value)
                     txtWert.Refresh()
                     txtWert.Value = Value
 
@@ -905,7 +906,7 @@ Public Class frmEditDataOrt
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Pächter
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Paechter
                 If Value.Trim = "" Or clsGlobalFunctions.GUID_Equal(Value, System.Guid.Empty.ToString) Then
                     SQL = "UPDATE tblGeometrie SET GUID_Paechter=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
@@ -921,7 +922,7 @@ Public Class frmEditDataOrt
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Eigentümer
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Eigentuemer
                 If Value.Trim = "" Or clsGlobalFunctions.GUID_Equal(Value, System.Guid.Empty.ToString) Then
                     SQL = "UPDATE tblGeometrie SET GUID_Eigentuemer=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
@@ -933,23 +934,23 @@ Public Class frmEditDataOrt
                 If Value.Trim = "" Or clsGlobalFunctions.GUID_Equal(Value, System.Guid.Empty.ToString) Then
                     SQL = "UPDATE tblGeometrie SET Bemerkung=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET Bemerkung=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET Bemerkung=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewässer
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewaesser
                 If Value.Trim = "" Or clsGlobalFunctions.GUID_Equal(Value, System.Guid.Empty.ToString) Then
                     SQL = "UPDATE tblGeometrie SET Gewaesser=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET Gewaesser=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET Gewaesser=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewässertyp
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Gewaessertyp
                 If Value.Trim = "" Then
                     SQL = "UPDATE tblGeometrie SET ID_Gewaessertyp=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET ID_Gewaessertyp=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET ID_Gewaessertyp=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -957,7 +958,7 @@ Public Class frmEditDataOrt
                 If Value.Trim = "" Then
                     SQL = "UPDATE tblGeometrie SET ID_Einzugsgebiet=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET ID_Einzugsgebiet=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET ID_Einzugsgebiet=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -965,7 +966,7 @@ Public Class frmEditDataOrt
                 If Value.Trim = "" Then
                     SQL = "UPDATE tblGeometrie SET ID_Naturraum=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET ID_Naturraum=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET ID_Naturraum=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -973,7 +974,7 @@ Public Class frmEditDataOrt
                 If Value.Trim = "" Then
                     SQL = "UPDATE tblGeometrie SET ID_Status=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET ID_Status=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET ID_Status=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -981,7 +982,7 @@ Public Class frmEditDataOrt
                 If Value.Trim = "" Then
                     SQL = "UPDATE tblGeometrie SET ID_Kastentyp=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET ID_Kastentyp=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET ID_Kastentyp=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -989,7 +990,7 @@ Public Class frmEditDataOrt
                 If Value.Trim = "" Then
                     SQL = "UPDATE tblGeometrie SET ID_Landschaftstyp=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET ID_Landschaftstyp=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET ID_Landschaftstyp=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -997,7 +998,7 @@ Public Class frmEditDataOrt
                 If Value.Trim = "" Then
                     SQL = "UPDATE tblGeometrie SET ID_Biberrevierdetail=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET ID_Biberrevierdetail=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET ID_Biberrevierdetail=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -1005,7 +1006,7 @@ Public Class frmEditDataOrt
                 If Value.Trim = "" Or clsGlobalFunctions.GUID_Equal(Value, System.Guid.Empty.ToString) Then
                     SQL = "UPDATE tblGeometrie SET Nummer=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET Nummer=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET Nummer=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -1013,7 +1014,7 @@ Public Class frmEditDataOrt
                 If Value.Trim = "" Or clsGlobalFunctions.GUID_Equal(Value, System.Guid.Empty.ToString) Then
                     SQL = "UPDATE tblGeometrie SET Synonyme=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET Synonyme=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET Synonyme=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -1035,8 +1036,8 @@ Public Class frmEditDataOrt
                     SQL = "UPDATE tblGeometrie SET Biotop=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                     SQLTemp = "UPDATE #TABELLE# SET Biotop=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET Biotop=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
-                    SQLTemp = "UPDATE #TABELLE# SET Biotop=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET Biotop=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQLTemp = "UPDATE #TABELLE# SET Biotop=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQLTemp.Replace("#TABELLE#", "tblDaten"), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -1047,35 +1048,35 @@ Public Class frmEditDataOrt
                     SQL = "UPDATE tblGeometrie SET ID_Toleranz=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                     SQLTemp = "UPDATE #TABELLE# SET ID_Toleranz=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET ID_Toleranz=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
-                    SQLTemp = "UPDATE #TABELLE# SET ID_Toleranz=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET ID_Toleranz=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQLTemp = "UPDATE #TABELLE# SET ID_Toleranz=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQLTemp.Replace("#TABELLE#", "tblDaten"), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQLTemp.Replace("#TABELLE#", "tblTrash"), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Qualität
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Qualitaet
                 If Value.Trim = "" Then
                     SQL = "UPDATE tblGeometrie SET ID_Qualitaet=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET ID_Qualitaet=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET ID_Qualitaet=" & clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Höhe
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe
                 If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) = False Then Exit Sub
                 If Value.Trim = "0" Then
                     SQL = "UPDATE tblGeometrie SET Hoehe=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                     SQLTemp = "UPDATE #TABELLE# SET Hoehe=NULL, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 Else
-                    SQL = "UPDATE tblGeometrie SET Hoehe=" & clsGlobalFunctions.FormatValue(Value, False, False, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
-                    SQLTemp = "UPDATE #TABELLE# SET Hoehe=" & clsGlobalFunctions.FormatValue(Value, False, False, "", Standard.BaseClasses.Enums.eDBMS.DBMS_None, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQL = "UPDATE tblGeometrie SET Hoehe=" & clsGlobalFunctions.FormatValue(Value, False, False, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
+                    SQLTemp = "UPDATE #TABELLE# SET Hoehe=" & clsGlobalFunctions.FormatValue(Value, False, False, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQLTemp.Replace("#TABELLE#", "tblDaten"), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQLTemp.Replace("#TABELLE#", "tblTrash"), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Service
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Synchronisation
                 If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) = False Then Exit Sub
                 If Value.Trim = "0" Then
                     SQL = "UPDATE tblGeometrie SET Flag_Service=0, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ") AND Date_Service_Upload IS NULL"
@@ -1084,7 +1085,7 @@ Public Class frmEditDataOrt
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwürdigkeit
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwuerdigkeit
                 If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) = False Then Exit Sub
                 If Value.Trim = "0" Then
                     SQL = "UPDATE tblGeometrie SET Flag_Schutzwuerdigkeit=0, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
@@ -1093,7 +1094,7 @@ Public Class frmEditDataOrt
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Item25
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_4
                 If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) = False Then Exit Sub
                 If Value.Trim = "0" Then
                     SQL = "UPDATE tblGeometrie SET Flag_FFHZeitraum_4=0, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
@@ -1102,7 +1103,7 @@ Public Class frmEditDataOrt
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Item26
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_5
                 If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) = False Then Exit Sub
                 If Value.Trim = "0" Then
                     SQL = "UPDATE tblGeometrie SET Flag_FFHZeitraum_5=0, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
@@ -1111,7 +1112,7 @@ Public Class frmEditDataOrt
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Item27
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_6
                 If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) = False Then Exit Sub
                 If Value.Trim = "0" Then
                     SQL = "UPDATE tblGeometrie SET Flag_FFHZeitraum_6=0, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
@@ -1120,7 +1121,7 @@ Public Class frmEditDataOrt
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Item28
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_7
                 If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) = False Then Exit Sub
                 If Value.Trim = "0" Then
                     SQL = "UPDATE tblGeometrie SET Flag_FFHZeitraum_7=0, Date_Changed=" & DateChanged & " WHERE GUID_Ort IN (" & GUIDs & ")"
@@ -1131,8 +1132,8 @@ Public Class frmEditDataOrt
 
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Filter
                 Select Case _App.Database.DBMS
-                    Case Standard.BaseClasses.Enums.eDBMS.DBMS_MsAccess
-                    Case Standard.BaseClasses.Enums.eDBMS.DBMS_MsSQLServer
+                    Case Standard.BaseClasses.Enums.eDBMS.eAccess
+                    Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) = False Then Exit Sub
                         SQL = "DELETE FROM " & _App.Database.FilterTableOrte & " WHERE GUID_Ort IN (" & GUIDs & ")"
                         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -1192,15 +1193,15 @@ Public Class frmEditDataOrt
             If CalledFromExtern = False Then
                 Select Case eField
 
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Service, BaseClasses.clsEnums.eEditDataFieldOrte.Biotop, BaseClasses.clsEnums.eEditDataFieldOrte.Kastentyp, BaseClasses.clsEnums.eEditDataFieldOrte.Landschaftstyp, BaseClasses.clsEnums.eEditDataFieldOrte.Gewässertyp, BaseClasses.clsEnums.eEditDataFieldOrte.Qualität, BaseClasses.clsEnums.eEditDataFieldOrte.Einzugsgebiet, BaseClasses.clsEnums.eEditDataFieldOrte.Naturraum, BaseClasses.clsEnums.eEditDataFieldOrte.Ortsstatus, BaseClasses.clsEnums.eEditDataFieldOrte.Biberrevierdetail, BaseClasses.clsEnums.eEditDataFieldOrte.Filter, BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwürdigkeit, BaseClasses.clsEnums.eEditDataFieldOrte.Item25, BaseClasses.clsEnums.eEditDataFieldOrte.Item26, BaseClasses.clsEnums.eEditDataFieldOrte.Item27, BaseClasses.clsEnums.eEditDataFieldOrte.Item28
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Synchronisation, BaseClasses.clsEnums.eEditDataFieldOrte.Biotop, BaseClasses.clsEnums.eEditDataFieldOrte.Kastentyp, BaseClasses.clsEnums.eEditDataFieldOrte.Landschaftstyp, BaseClasses.clsEnums.eEditDataFieldOrte.Gewaessertyp, BaseClasses.clsEnums.eEditDataFieldOrte.Qualitaet, BaseClasses.clsEnums.eEditDataFieldOrte.Einzugsgebiet, BaseClasses.clsEnums.eEditDataFieldOrte.Naturraum, BaseClasses.clsEnums.eEditDataFieldOrte.Ortsstatus, BaseClasses.clsEnums.eEditDataFieldOrte.Biberrevierdetail, BaseClasses.clsEnums.eEditDataFieldOrte.Filter, BaseClasses.clsEnums.eEditDataFieldOrte.Schutzwuerdigkeit, BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_4, BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_5, BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_6, BaseClasses.clsEnums.eEditDataFieldOrte.Flag_FFHZeitraum_7
                         Value = txtWert.Value
                         If CheckDeleteData(Value, True) = False Then Return False
 
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Betreuer, BaseClasses.clsEnums.eEditDataFieldOrte.Besitzer, BaseClasses.clsEnums.eEditDataFieldOrte.Pächter, BaseClasses.clsEnums.eEditDataFieldOrte.Eigentümer, BaseClasses.clsEnums.eEditDataFieldOrte.Bearbeiter
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Betreuer, BaseClasses.clsEnums.eEditDataFieldOrte.Besitzer, BaseClasses.clsEnums.eEditDataFieldOrte.Paechter, BaseClasses.clsEnums.eEditDataFieldOrte.Eigentuemer, BaseClasses.clsEnums.eEditDataFieldOrte.Bearbeiter
                         Value = txtWert.Value
                         If CheckDeleteData(Value, False) = False Then Return False
 
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Nummer, BaseClasses.clsEnums.eEditDataFieldOrte.Region, BaseClasses.clsEnums.eEditDataFieldOrte.Gewässer, BaseClasses.clsEnums.eEditDataFieldOrte.Bemerkung, BaseClasses.clsEnums.eEditDataFieldOrte.Synonyme
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Nummer, BaseClasses.clsEnums.eEditDataFieldOrte.Region, BaseClasses.clsEnums.eEditDataFieldOrte.Gewaesser, BaseClasses.clsEnums.eEditDataFieldOrte.Bemerkung, BaseClasses.clsEnums.eEditDataFieldOrte.Synonyme
                         Value = txtWertText.Value
                         If CheckDeleteData(Value, False) = False Then Return False
 
@@ -1213,7 +1214,7 @@ Public Class frmEditDataOrt
                                 If CheckDeleteData(Value, True) = False Then Return False
                         End Select
 
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Höhe
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe
                         Select Case NewValue
                             Case "CALCHOEHE"
                                 Value = NewValue
@@ -1233,10 +1234,10 @@ Public Class frmEditDataOrt
             _GUID_Ort_GUID_Daten_Locked = Nothing
             _GUID_Ort_In_Service = Nothing
 
-            _App.NetObjects.LockItems.Items(clsEnums.eLockEntity.Orte) = _GUID_Ort
-            _App.NetObjects.EditableItems.Items(clsEnums.eEditableEntity.Orte) = _GUID_Ort
-            _GUID_Ort_Locked = _App.NetObjects.LockItems.Locked_Items(clsEnums.eLockEntity.Orte)
-            _GUID_Ort_NoRight = _App.NetObjects.EditableItems.No_Editable_Items(clsEnums.eLockEntity.Orte)
+            _App.NetObjects.LockItems.Items(clsEnums.eLockEntity.OrteUndGebiete) = _GUID_Ort
+            _App.NetObjects.EditableItems.Items(clsEnums.eEditableEntity.OrteUndGebiete) = _GUID_Ort
+            _GUID_Ort_Locked = _App.NetObjects.LockItems.Locked_Items(clsEnums.eLockEntity.OrteUndGebiete)
+            _GUID_Ort_NoRight = _App.NetObjects.EditableItems.No_Editable_Items(clsEnums.eLockEntity.OrteUndGebiete)
 
             For Each sGUID_Ort As String In _GUID_Ort
                 HasNumericValue = True
@@ -1259,7 +1260,7 @@ Public Class frmEditDataOrt
             End If
 
             Select Case eField
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Service
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Synchronisation
                     If Value.Trim.ToLower = "0" Then
                         For Each GUID_In_Serive As String In GUID_Ort_In_Service
                             If GUIDs_Daten_Locked.Contains(GUID_In_Serive) Then GUIDs_Daten_Locked.Remove(GUID_In_Serive)
@@ -1293,9 +1294,9 @@ Public Class frmEditDataOrt
 
             If CanDisbaleLockStatus(eField) Then
                 _App.Database.BeginTransaction()
-                _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Orte)
-                _App.NetObjects.LockItems.Items(clsEnums.eLockEntity.Orte) = _GUID_Ort_Locked
-                _App.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.Orte, False)
+                _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.OrteUndGebiete)
+                _App.NetObjects.LockItems.Items(clsEnums.eLockEntity.OrteUndGebiete) = _GUID_Ort_Locked
+                _App.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.OrteUndGebiete, False)
             End If
 
             For i As Integer = 0 To GUIDs_Daten_Locked.Count - 1
@@ -1305,7 +1306,7 @@ Public Class frmEditDataOrt
                     SQL.Append("," & clsGlobalFunctions.FormatGUID(GUIDs_Daten_Locked(i), _App.Database.OLEDBConnection, ",", True))
                 End If
                 If SQL.Length > _App.Database.MaxQueryLength Or i = GUIDs_Daten_Locked.Count - 1 Then
-                    If eField = BaseClasses.clsEnums.eEditDataFieldOrte.Höhe And Value = "CALCHOEHE" Then
+                    If eField = BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe And Value = "CALCHOEHE" Then
                         CalcHoehe(SQL.ToString, DateChanged, CalledFromExtern, frmProgressInfo)
                     Else
                         If eField = BaseClasses.clsEnums.eEditDataFieldOrte.Toleranz And Value = "CALCTOLERANZ" Then
@@ -1316,7 +1317,7 @@ Public Class frmEditDataOrt
                     End If
                     SQL.Clear()
                 End If
-                If eField = BaseClasses.clsEnums.eEditDataFieldOrte.Höhe And Value = "CALCHOEHE" Then Continue For
+                If eField = BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe And Value = "CALCHOEHE" Then Continue For
                 If eField = BaseClasses.clsEnums.eEditDataFieldOrte.Toleranz And Value = "CALCTOLERANZ" Then Continue For
                 If CalledFromExtern Then
                     If Not frmProgressInfo Is Nothing Then frmProgressInfo.PerformStep()
@@ -1326,9 +1327,9 @@ Public Class frmEditDataOrt
             Next
 
             If CanDisbaleLockStatus(eField) Then
-                _App.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Orte, False)
+                _App.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.OrteUndGebiete, False)
                 _App.Database.CommitTransaction()
-                _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Orte)
+                _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.OrteUndGebiete)
                 _GUID_Ort_Locked.Clear()
             End If
 
@@ -1354,7 +1355,7 @@ Public Class frmEditDataOrt
             End If
 
             Select Case eField
-                Case BaseClasses.clsEnums.eEditDataFieldOrte.Service
+                Case BaseClasses.clsEnums.eEditDataFieldOrte.Synchronisation
                     If Value.Trim.ToLower = "0" Then
                         CountItems += GUID_Ort_In_Service.Count
                     End If
@@ -1389,7 +1390,7 @@ Public Class frmEditDataOrt
                 End If
 
                 Select Case eField
-                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Service
+                    Case BaseClasses.clsEnums.eEditDataFieldOrte.Synchronisation
                         If Value.Trim.ToLower = "0" Then
                             Select Case GUID_Ort_In_Service.Count
                                 Case 0
@@ -1468,7 +1469,7 @@ Public Class frmEditDataOrt
             If CBool(clsGlobalFunctions.NZ(iRow("xWGS84"), 0) = 0 And clsGlobalFunctions.NZ(iRow("yWGS84"), 0) = 0) Then Continue For
             If clsGlobalFunctions.NZ(iRow("GUID_Ort").ToString, "") = "" Then Continue For
             nHoehe = _App.NetObjects.MultiBaseCSAPI.GetElevation(CDbl(clsGlobalFunctions.NZ(iRow("xWGS84"), 0)), CDbl(clsGlobalFunctions.NZ(iRow("yWGS84"), 0)))
-            If nHoehe > -1000 Then SaveDataEx(BaseClasses.clsEnums.eEditDataFieldOrte.Höhe, CStr(nHoehe), clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(iRow("GUID_Ort").ToString, ""), _App.Database.OLEDBConnection), DateChanged)
+            If nHoehe > -1000 Then SaveDataEx(BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe, CStr(nHoehe), clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(iRow("GUID_Ort").ToString, ""), _App.Database.OLEDBConnection), DateChanged)
         Next
 
     End Sub
@@ -1477,7 +1478,7 @@ Public Class frmEditDataOrt
 
         FormFooter.HelpButtonVisible = False
         Select Case CInt(cboField.Value)
-            Case BaseClasses.clsEnums.eEditDataFieldOrte.Höhe : SaveData(BaseClasses.clsEnums.eEditDataFieldOrte.Höhe, "CALCHOEHE", True) : txtWertText.Value = ""
+            Case BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe : SaveData(BaseClasses.clsEnums.eEditDataFieldOrte.Hoehe, "CALCHOEHE", True) : txtWertText.Value = ""
             Case BaseClasses.clsEnums.eEditDataFieldOrte.Toleranz : SaveData(BaseClasses.clsEnums.eEditDataFieldOrte.Toleranz, "CALCTOLERANZ", True) : txtWertText.Value = ""
         End Select
         FormFooter.HelpButtonVisible = True
@@ -1498,10 +1499,10 @@ Public Class frmEditDataOrt
         Dim Message As String = ""
 
         Select Case _App.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.DBMS_PostGreSQL
-            Case Standard.BaseClasses.Enums.eDBMS.DBMS_MsAccess
+            Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
+            Case Standard.BaseClasses.Enums.eDBMS.eAccess
             Case Else
-                If _App.User.HasRights(clsEnums.eUserRights.UserDataEdit, "", Message, "") = False Then
+                If _App.User.HasRights(clsEnums.eUserRights.eEditOrt, "", Message, "") = False Then
                     If Message.Trim = "" Then Message = "Sie besitzen keine Berechtigung für diese Aktion."
                     MessageBox.Show(Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Me.Close()

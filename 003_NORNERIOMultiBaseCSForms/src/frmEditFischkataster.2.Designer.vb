@@ -22,7 +22,7 @@ Partial Class frmEditFischkataster
         Me.txtMasseKgGesamt.TextColor = System.Drawing.Color.Black
         Me.txtMasseKgGesamt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMasseKgGesamt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMasseKgGesamt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtMasseKgGesamt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMasseKgGesamt.Value = ""
         Me.txtMasseKgGesamt.ValueMember = ""
         '
@@ -129,12 +129,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_100.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_100.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_100.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_100.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_100.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_100.ButtonImageUser = Nothing
         Me.txtAnzahl_100.ButtonTabStop = False
         Me.txtAnzahl_100.ButtonToolTip = ""
         Me.txtAnzahl_100.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_100.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_100.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_100.ContextMenuInt = Nothing
         Me.txtAnzahl_100.DisplayMember = ""
         Me.txtAnzahl_100.DisplayText = ""
@@ -183,7 +183,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_100.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_100.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_100.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_100.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_100.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_100.Value = ""
         Me.txtAnzahl_100.ValueMember = ""
         '
@@ -195,12 +195,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_70_80.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_70_80.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_70_80.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_70_80.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_70_80.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_70_80.ButtonImageUser = Nothing
         Me.txtAnzahl_70_80.ButtonTabStop = False
         Me.txtAnzahl_70_80.ButtonToolTip = ""
         Me.txtAnzahl_70_80.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_70_80.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_70_80.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_70_80.ContextMenuInt = Nothing
         Me.txtAnzahl_70_80.DisplayMember = ""
         Me.txtAnzahl_70_80.DisplayText = ""
@@ -249,7 +249,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_70_80.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_70_80.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_70_80.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_70_80.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_70_80.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_70_80.Value = ""
         Me.txtAnzahl_70_80.ValueMember = ""
         '
@@ -261,12 +261,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_60_70.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_60_70.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_60_70.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_60_70.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_60_70.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_60_70.ButtonImageUser = Nothing
         Me.txtAnzahl_60_70.ButtonTabStop = False
         Me.txtAnzahl_60_70.ButtonToolTip = ""
         Me.txtAnzahl_60_70.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_60_70.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_60_70.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_60_70.ContextMenuInt = Nothing
         Me.txtAnzahl_60_70.DisplayMember = ""
         Me.txtAnzahl_60_70.DisplayText = ""
@@ -315,7 +315,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_60_70.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_60_70.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_60_70.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_60_70.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_60_70.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_60_70.Value = ""
         Me.txtAnzahl_60_70.ValueMember = ""
         '
@@ -327,12 +327,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_90_100.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_90_100.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_90_100.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_90_100.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_90_100.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_90_100.ButtonImageUser = Nothing
         Me.txtAnzahl_90_100.ButtonTabStop = False
         Me.txtAnzahl_90_100.ButtonToolTip = ""
         Me.txtAnzahl_90_100.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_90_100.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_90_100.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_90_100.ContextMenuInt = Nothing
         Me.txtAnzahl_90_100.DisplayMember = ""
         Me.txtAnzahl_90_100.DisplayText = ""
@@ -381,7 +381,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_90_100.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_90_100.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_90_100.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_90_100.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_90_100.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_90_100.Value = ""
         Me.txtAnzahl_90_100.ValueMember = ""
         '
@@ -393,12 +393,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_80_90.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_80_90.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_80_90.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_80_90.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_80_90.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_80_90.ButtonImageUser = Nothing
         Me.txtAnzahl_80_90.ButtonTabStop = False
         Me.txtAnzahl_80_90.ButtonToolTip = ""
         Me.txtAnzahl_80_90.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_80_90.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_80_90.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_80_90.ContextMenuInt = Nothing
         Me.txtAnzahl_80_90.DisplayMember = ""
         Me.txtAnzahl_80_90.DisplayText = ""
@@ -447,7 +447,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_80_90.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_80_90.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_80_90.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_80_90.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_80_90.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_80_90.Value = ""
         Me.txtAnzahl_80_90.ValueMember = ""
         '
@@ -459,12 +459,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_45_50.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_45_50.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_45_50.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_45_50.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_45_50.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_45_50.ButtonImageUser = Nothing
         Me.txtAnzahl_45_50.ButtonTabStop = False
         Me.txtAnzahl_45_50.ButtonToolTip = ""
         Me.txtAnzahl_45_50.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_45_50.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_45_50.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_45_50.ContextMenuInt = Nothing
         Me.txtAnzahl_45_50.DisplayMember = ""
         Me.txtAnzahl_45_50.DisplayText = ""
@@ -513,7 +513,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_45_50.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_45_50.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_45_50.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_45_50.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_45_50.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_45_50.Value = ""
         Me.txtAnzahl_45_50.ValueMember = ""
         '
@@ -525,12 +525,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_40_45.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_40_45.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_40_45.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_40_45.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_40_45.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_40_45.ButtonImageUser = Nothing
         Me.txtAnzahl_40_45.ButtonTabStop = False
         Me.txtAnzahl_40_45.ButtonToolTip = ""
         Me.txtAnzahl_40_45.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_40_45.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_40_45.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_40_45.ContextMenuInt = Nothing
         Me.txtAnzahl_40_45.DisplayMember = ""
         Me.txtAnzahl_40_45.DisplayText = ""
@@ -579,7 +579,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_40_45.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_40_45.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_40_45.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_40_45.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_40_45.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_40_45.Value = ""
         Me.txtAnzahl_40_45.ValueMember = ""
         '
@@ -591,12 +591,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_55_60.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_55_60.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_55_60.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_55_60.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_55_60.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_55_60.ButtonImageUser = Nothing
         Me.txtAnzahl_55_60.ButtonTabStop = False
         Me.txtAnzahl_55_60.ButtonToolTip = ""
         Me.txtAnzahl_55_60.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_55_60.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_55_60.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_55_60.ContextMenuInt = Nothing
         Me.txtAnzahl_55_60.DisplayMember = ""
         Me.txtAnzahl_55_60.DisplayText = ""
@@ -645,7 +645,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_55_60.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_55_60.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_55_60.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_55_60.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_55_60.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_55_60.Value = ""
         Me.txtAnzahl_55_60.ValueMember = ""
         '
@@ -657,12 +657,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_50_55.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_50_55.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_50_55.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_50_55.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_50_55.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_50_55.ButtonImageUser = Nothing
         Me.txtAnzahl_50_55.ButtonTabStop = False
         Me.txtAnzahl_50_55.ButtonToolTip = ""
         Me.txtAnzahl_50_55.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_50_55.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_50_55.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_50_55.ContextMenuInt = Nothing
         Me.txtAnzahl_50_55.DisplayMember = ""
         Me.txtAnzahl_50_55.DisplayText = ""
@@ -711,7 +711,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_50_55.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_50_55.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_50_55.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_50_55.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_50_55.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_50_55.Value = ""
         Me.txtAnzahl_50_55.ValueMember = ""
         '
@@ -723,12 +723,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_37.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_37.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_37.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_37.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_37.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_37.ButtonImageUser = Nothing
         Me.txtAnzahl_37.ButtonTabStop = False
         Me.txtAnzahl_37.ButtonToolTip = ""
         Me.txtAnzahl_37.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_37.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_37.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_37.ContextMenuInt = Nothing
         Me.txtAnzahl_37.DisplayMember = ""
         Me.txtAnzahl_37.DisplayText = ""
@@ -777,7 +777,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_37.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_37.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_37.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_37.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_37.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_37.Value = ""
         Me.txtAnzahl_37.ValueMember = ""
         '
@@ -789,12 +789,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_36.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_36.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_36.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_36.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_36.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_36.ButtonImageUser = Nothing
         Me.txtAnzahl_36.ButtonTabStop = False
         Me.txtAnzahl_36.ButtonToolTip = ""
         Me.txtAnzahl_36.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_36.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_36.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_36.ContextMenuInt = Nothing
         Me.txtAnzahl_36.DisplayMember = ""
         Me.txtAnzahl_36.DisplayText = ""
@@ -843,7 +843,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_36.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_36.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_36.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_36.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_36.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_36.Value = ""
         Me.txtAnzahl_36.ValueMember = ""
         '
@@ -855,12 +855,12 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_40.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_40.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_40.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_40.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_40.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_40.ButtonImageUser = Nothing
         Me.txtAnzahl_40.ButtonTabStop = False
         Me.txtAnzahl_40.ButtonToolTip = ""
         Me.txtAnzahl_40.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_40.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.none
+        Me.txtAnzahl_40.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     End Sub
 
 End Class

@@ -33,12 +33,12 @@ Partial Public Class frmEditFischkataster
             ' A pair counts as new only while neither the adult nor the juvenile record has a
             ' GUID.
             If Beobachtung_IsNew = True Then
-                Return _App.User.HasRights(eUserRights.WriteAllow, "", "", "")
+                Return _App.User.HasRights(eUserRights.eAddNew, "", "", "")
             Else
                 If IsWriteProtected = True Then Return False
                 If IsLocked = True Then Return False
 
-                Return _App.User.HasRights(eUserRights.WriteOwner, Beobachtung.GUID_User, "", Beobachtung.GUID_Herkunft)
+                Return _App.User.HasRights(eUserRights.eEdit, Beobachtung.GUID_User, "", Beobachtung.GUID_Herkunft)
             End If
         End Get
     End Property
@@ -98,7 +98,7 @@ Partial Public Class frmEditFischkataster
             ' Defaults apply only while the adult record has no GUID, which means it has not been
             ' saved yet. This runs on every access until then.
             If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(_Beobachtung.GUID_Daten) Then
-                _Beobachtung.ID_Kategorie = eKategorie.Fischbeobachtung
+                _Beobachtung.ID_Kategorie = eKategorie.Fische
                 ' A setting is used only if it reads as a number. A missing setting yields "0". A
                 ' non-numeric value leaves the record's current value as it is.
                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0")) Then _

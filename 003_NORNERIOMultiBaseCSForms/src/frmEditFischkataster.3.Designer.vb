@@ -53,7 +53,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_40.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_40.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_40.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_40.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_40.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_40.Value = ""
         Me.txtAnzahl_40.ValueMember = ""
         '
@@ -70,7 +70,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_38.ButtonTabStop = False
         Me.txtAnzahl_38.ButtonToolTip = ""
         Me.txtAnzahl_38.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_38.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_38.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_38.ContextMenuInt = Nothing
         Me.txtAnzahl_38.DisplayMember = ""
         Me.txtAnzahl_38.DisplayText = ""
@@ -119,7 +119,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_38.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_38.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_38.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_38.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_38.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_38.Value = ""
         Me.txtAnzahl_38.ValueMember = ""
         '
@@ -136,7 +136,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_39.ButtonTabStop = False
         Me.txtAnzahl_39.ButtonToolTip = ""
         Me.txtAnzahl_39.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_39.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_39.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_39.ContextMenuInt = Nothing
         Me.txtAnzahl_39.DisplayMember = ""
         Me.txtAnzahl_39.DisplayText = ""
@@ -185,7 +185,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_39.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_39.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_39.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_39.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_39.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_39.Value = ""
         Me.txtAnzahl_39.ValueMember = ""
         '
@@ -202,7 +202,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_34.ButtonTabStop = False
         Me.txtAnzahl_34.ButtonToolTip = ""
         Me.txtAnzahl_34.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_34.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_34.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_34.ContextMenuInt = Nothing
         Me.txtAnzahl_34.DisplayMember = ""
         Me.txtAnzahl_34.DisplayText = ""
@@ -251,7 +251,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_34.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_34.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_34.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_34.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_34.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_34.Value = ""
         Me.txtAnzahl_34.ValueMember = ""
         '
@@ -268,7 +268,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_35.ButtonTabStop = False
         Me.txtAnzahl_35.ButtonToolTip = ""
         Me.txtAnzahl_35.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_35.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_35.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_35.ContextMenuInt = Nothing
         Me.txtAnzahl_35.DisplayMember = ""
         Me.txtAnzahl_35.DisplayText = ""
@@ -317,7 +317,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_35.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_35.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_35.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_35.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_35.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_35.Value = ""
         Me.txtAnzahl_35.ValueMember = ""
         '
@@ -334,7 +334,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_31.ButtonTabStop = False
         Me.txtAnzahl_31.ButtonToolTip = ""
         Me.txtAnzahl_31.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_31.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_31.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_31.ContextMenuInt = Nothing
         Me.txtAnzahl_31.DisplayMember = ""
         Me.txtAnzahl_31.DisplayText = ""
@@ -383,7 +383,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_31.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_31.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_31.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_31.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_31.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_31.Value = ""
         Me.txtAnzahl_31.ValueMember = ""
         '
@@ -400,7 +400,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_33.ButtonTabStop = False
         Me.txtAnzahl_33.ButtonToolTip = ""
         Me.txtAnzahl_33.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_33.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_33.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_33.ContextMenuInt = Nothing
         Me.txtAnzahl_33.DisplayMember = ""
         Me.txtAnzahl_33.DisplayText = ""
@@ -449,7 +449,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_33.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_33.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_33.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_33.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_33.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_33.Value = ""
         Me.txtAnzahl_33.ValueMember = ""
         '
@@ -466,7 +466,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_32.ButtonTabStop = False
         Me.txtAnzahl_32.ButtonToolTip = ""
         Me.txtAnzahl_32.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_32.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_32.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_32.ContextMenuInt = Nothing
         Me.txtAnzahl_32.DisplayMember = ""
         Me.txtAnzahl_32.DisplayText = ""
@@ -515,7 +515,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_32.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_32.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_32.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_32.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_32.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_32.Value = ""
         Me.txtAnzahl_32.ValueMember = ""
         '
@@ -532,7 +532,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_29.ButtonTabStop = False
         Me.txtAnzahl_29.ButtonToolTip = ""
         Me.txtAnzahl_29.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_29.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_29.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_29.ContextMenuInt = Nothing
         Me.txtAnzahl_29.DisplayMember = ""
         Me.txtAnzahl_29.DisplayText = ""
@@ -581,7 +581,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_29.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_29.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_29.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_29.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_29.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_29.Value = ""
         Me.txtAnzahl_29.ValueMember = ""
         '
@@ -598,7 +598,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_30.ButtonTabStop = False
         Me.txtAnzahl_30.ButtonToolTip = ""
         Me.txtAnzahl_30.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_30.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_30.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_30.ContextMenuInt = Nothing
         Me.txtAnzahl_30.DisplayMember = ""
         Me.txtAnzahl_30.DisplayText = ""
@@ -647,7 +647,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_30.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_30.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_30.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_30.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_30.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_30.Value = ""
         Me.txtAnzahl_30.ValueMember = ""
         '
@@ -664,7 +664,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_26.ButtonTabStop = False
         Me.txtAnzahl_26.ButtonToolTip = ""
         Me.txtAnzahl_26.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_26.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_26.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_26.ContextMenuInt = Nothing
         Me.txtAnzahl_26.DisplayMember = ""
         Me.txtAnzahl_26.DisplayText = ""
@@ -713,7 +713,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_26.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_26.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_26.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_26.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_26.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_26.Value = ""
         Me.txtAnzahl_26.ValueMember = ""
         '
@@ -730,7 +730,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_27.ButtonTabStop = False
         Me.txtAnzahl_27.ButtonToolTip = ""
         Me.txtAnzahl_27.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_27.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_27.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_27.ContextMenuInt = Nothing
         Me.txtAnzahl_27.DisplayMember = ""
         Me.txtAnzahl_27.DisplayText = ""
@@ -779,7 +779,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_27.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_27.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_27.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_27.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_27.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_27.Value = ""
         Me.txtAnzahl_27.ValueMember = ""
         '
@@ -796,7 +796,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_25.ButtonTabStop = False
         Me.txtAnzahl_25.ButtonToolTip = ""
         Me.txtAnzahl_25.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_25.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_25.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_25.ContextMenuInt = Nothing
         Me.txtAnzahl_25.DisplayMember = ""
         Me.txtAnzahl_25.DisplayText = ""
@@ -845,7 +845,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_25.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_25.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_25.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_25.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_25.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_25.Value = ""
         Me.txtAnzahl_25.ValueMember = ""
         '
@@ -862,7 +862,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_28.ButtonTabStop = False
         Me.txtAnzahl_28.ButtonToolTip = ""
         Me.txtAnzahl_28.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_28.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheck
+        Me.txtAnzahl_28.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_28.ContextMenuInt = Nothing
         Me.txtAnzahl_28.DisplayMember = ""
         Me.txtAnzahl_28.DisplayText = ""
@@ -911,7 +911,7 @@ Partial Class frmEditFischkataster
         Me.txtAnzahl_28.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_28.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_28.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_28.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtAnzahl_28.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_28.Value = ""
         Me.txtAnzahl_28.ValueMember = ""
         '

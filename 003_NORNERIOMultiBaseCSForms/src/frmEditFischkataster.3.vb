@@ -51,7 +51,7 @@ Partial Public Class frmEditFischkataster
         ' Combo datasets are refreshed before the three filter boxes drop their tables, so that
         ' any table they build again comes from the refreshed data.
         If ReloadCombos = True Then
-            _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.All)
+            _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.auto)
 
             txtQualitaet.ClearDataTable()
             txtVerhalten.ClearDataTable()
@@ -77,9 +77,9 @@ Partial Public Class frmEditFischkataster
 
         'Header
         If Beobachtung_IsNew = True Then
-            HeaderMain.Text = "Neue Beobachtung erfassen (" & BaseClasses.clsEnums.GetEnumDescription(BaseClasses.clsEnums.eAddInType.Fischkataster) & "): " & _App.NetObjects.ArtData.get_ArtData(ID_Art).DisplayText
+            HeaderMain.Text = "Neue Beobachtung erfassen (" & BaseClasses.clsEnums.GetEnumDescription(BaseClasses.clsEnums.eAddInType.Fischkataster) & "): " & _App.NetObjects.ArtData.ArtData(ID_Art).DisplayText
         Else
-            HeaderMain.Text = "Beobachtung bearbeiten (" & BaseClasses.clsEnums.GetEnumDescription(BaseClasses.clsEnums.eAddInType.Fischkataster) & "): " & _App.NetObjects.ArtData.get_ArtData(ID_Art).DisplayText
+            HeaderMain.Text = "Beobachtung bearbeiten (" & BaseClasses.clsEnums.GetEnumDescription(BaseClasses.clsEnums.eAddInType.Fischkataster) & "): " & _App.NetObjects.ArtData.ArtData(ID_Art).DisplayText
         End If
 
         ' With no record set, the lock button is not touched at all, so its visibility and state

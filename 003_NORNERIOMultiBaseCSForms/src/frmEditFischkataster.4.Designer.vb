@@ -17,12 +17,12 @@ Partial Public Class frmEditFischkataster
 
         Me.txtAnzahl_21.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_21.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_21.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_21.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_21.ButtonImageUser = Nothing
         Me.txtAnzahl_21.ButtonTabStop = False
         Me.txtAnzahl_21.ButtonToolTip = ""
         Me.txtAnzahl_21.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_21.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_21.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_21.ContextMenuInt = Nothing
         Me.txtAnzahl_21.DisplayMember = ""
         Me.txtAnzahl_21.DisplayText = ""
@@ -71,7 +71,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_21.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_21.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_21.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_21.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_21.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_21.Value = ""
         Me.txtAnzahl_21.ValueMember = ""
         '
@@ -83,12 +83,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_24.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_24.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_24.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_24.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_24.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_24.ButtonImageUser = Nothing
         Me.txtAnzahl_24.ButtonTabStop = False
         Me.txtAnzahl_24.ButtonToolTip = ""
         Me.txtAnzahl_24.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_24.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_24.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_24.ContextMenuInt = Nothing
         Me.txtAnzahl_24.DisplayMember = ""
         Me.txtAnzahl_24.DisplayText = ""
@@ -137,7 +137,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_24.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_24.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_24.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_24.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_24.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_24.Value = ""
         Me.txtAnzahl_24.ValueMember = ""
         '
@@ -149,12 +149,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_23.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_23.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_23.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_23.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_23.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_23.ButtonImageUser = Nothing
         Me.txtAnzahl_23.ButtonTabStop = False
         Me.txtAnzahl_23.ButtonToolTip = ""
         Me.txtAnzahl_23.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_23.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_23.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_23.ContextMenuInt = Nothing
         Me.txtAnzahl_23.DisplayMember = ""
         Me.txtAnzahl_23.DisplayText = ""
@@ -203,7 +203,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_23.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_23.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_23.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_23.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_23.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_23.Value = ""
         Me.txtAnzahl_23.ValueMember = ""
         '
@@ -215,12 +215,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_22.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_22.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_22.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_22.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_22.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_22.ButtonImageUser = Nothing
         Me.txtAnzahl_22.ButtonTabStop = False
         Me.txtAnzahl_22.ButtonToolTip = ""
         Me.txtAnzahl_22.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_22.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_22.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_22.ContextMenuInt = Nothing
         Me.txtAnzahl_22.DisplayMember = ""
         Me.txtAnzahl_22.DisplayText = ""
@@ -269,7 +269,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_22.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_22.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_22.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_22.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_22.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_22.Value = ""
         Me.txtAnzahl_22.ValueMember = ""
         '
@@ -281,12 +281,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_19.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_19.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_19.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_19.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_19.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_19.ButtonImageUser = Nothing
         Me.txtAnzahl_19.ButtonTabStop = False
         Me.txtAnzahl_19.ButtonToolTip = ""
         Me.txtAnzahl_19.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_19.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_19.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_19.ContextMenuInt = Nothing
         Me.txtAnzahl_19.DisplayMember = ""
         Me.txtAnzahl_19.DisplayText = ""
@@ -335,7 +335,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_19.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_19.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_19.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_19.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_19.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_19.Value = ""
         Me.txtAnzahl_19.ValueMember = ""
         '
@@ -347,12 +347,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_20.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_20.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_20.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_20.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_20.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_20.ButtonImageUser = Nothing
         Me.txtAnzahl_20.ButtonTabStop = False
         Me.txtAnzahl_20.ButtonToolTip = ""
         Me.txtAnzahl_20.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_20.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_20.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_20.ContextMenuInt = Nothing
         Me.txtAnzahl_20.DisplayMember = ""
         Me.txtAnzahl_20.DisplayText = ""
@@ -401,7 +401,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_20.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_20.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_20.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_20.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_20.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_20.Value = ""
         Me.txtAnzahl_20.ValueMember = ""
         '
@@ -413,12 +413,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_15.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_15.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_15.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_15.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_15.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_15.ButtonImageUser = Nothing
         Me.txtAnzahl_15.ButtonTabStop = False
         Me.txtAnzahl_15.ButtonToolTip = ""
         Me.txtAnzahl_15.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_15.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_15.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_15.ContextMenuInt = Nothing
         Me.txtAnzahl_15.DisplayMember = ""
         Me.txtAnzahl_15.DisplayText = ""
@@ -467,7 +467,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_15.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_15.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_15.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_15.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_15.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_15.Value = ""
         Me.txtAnzahl_15.ValueMember = ""
         '
@@ -479,12 +479,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_16.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_16.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_16.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_16.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_16.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_16.ButtonImageUser = Nothing
         Me.txtAnzahl_16.ButtonTabStop = False
         Me.txtAnzahl_16.ButtonToolTip = ""
         Me.txtAnzahl_16.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_16.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_16.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_16.ContextMenuInt = Nothing
         Me.txtAnzahl_16.DisplayMember = ""
         Me.txtAnzahl_16.DisplayText = ""
@@ -533,7 +533,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_16.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_16.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_16.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_16.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_16.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_16.Value = ""
         Me.txtAnzahl_16.ValueMember = ""
         '
@@ -545,12 +545,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_18.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_18.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_18.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_18.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_18.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_18.ButtonImageUser = Nothing
         Me.txtAnzahl_18.ButtonTabStop = False
         Me.txtAnzahl_18.ButtonToolTip = ""
         Me.txtAnzahl_18.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_18.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_18.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_18.ContextMenuInt = Nothing
         Me.txtAnzahl_18.DisplayMember = ""
         Me.txtAnzahl_18.DisplayText = ""
@@ -599,7 +599,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_18.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_18.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_18.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_18.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_18.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_18.Value = ""
         Me.txtAnzahl_18.ValueMember = ""
         '
@@ -611,12 +611,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_17.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_17.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_17.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_17.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_17.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_17.ButtonImageUser = Nothing
         Me.txtAnzahl_17.ButtonTabStop = False
         Me.txtAnzahl_17.ButtonToolTip = ""
         Me.txtAnzahl_17.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_17.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_17.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_17.ContextMenuInt = Nothing
         Me.txtAnzahl_17.DisplayMember = ""
         Me.txtAnzahl_17.DisplayText = ""
@@ -665,7 +665,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_17.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_17.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_17.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_17.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_17.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_17.Value = ""
         Me.txtAnzahl_17.ValueMember = ""
         '
@@ -677,12 +677,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_13.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_13.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_13.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_13.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_13.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_13.ButtonImageUser = Nothing
         Me.txtAnzahl_13.ButtonTabStop = False
         Me.txtAnzahl_13.ButtonToolTip = ""
         Me.txtAnzahl_13.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_13.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_13.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_13.ContextMenuInt = Nothing
         Me.txtAnzahl_13.DisplayMember = ""
         Me.txtAnzahl_13.DisplayText = ""
@@ -731,7 +731,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_13.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_13.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_13.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_13.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_13.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_13.Value = ""
         Me.txtAnzahl_13.ValueMember = ""
         '
@@ -743,12 +743,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_11.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_11.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_11.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_11.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_11.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_11.ButtonImageUser = Nothing
         Me.txtAnzahl_11.ButtonTabStop = False
         Me.txtAnzahl_11.ButtonToolTip = ""
         Me.txtAnzahl_11.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_11.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_11.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_11.ContextMenuInt = Nothing
         Me.txtAnzahl_11.DisplayMember = ""
         Me.txtAnzahl_11.DisplayText = ""
@@ -797,7 +797,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_11.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_11.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_11.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_11.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_11.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_11.Value = ""
         Me.txtAnzahl_11.ValueMember = ""
         '
@@ -809,12 +809,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_12.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_12.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_12.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_12.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_12.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_12.ButtonImageUser = Nothing
         Me.txtAnzahl_12.ButtonTabStop = False
         Me.txtAnzahl_12.ButtonToolTip = ""
         Me.txtAnzahl_12.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_12.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_12.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_12.ContextMenuInt = Nothing
         Me.txtAnzahl_12.DisplayMember = ""
         Me.txtAnzahl_12.DisplayText = ""
@@ -863,7 +863,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_12.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_12.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_12.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_12.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtAnzahl_12.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_12.Value = ""
         Me.txtAnzahl_12.ValueMember = ""
         '
@@ -875,12 +875,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahl_14.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_14.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_14.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_14.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl_14.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_14.ButtonImageUser = Nothing
         Me.txtAnzahl_14.ButtonTabStop = False
         Me.txtAnzahl_14.ButtonToolTip = ""
         Me.txtAnzahl_14.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_14.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckJaNein
+        Me.txtAnzahl_14.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_14.ContextMenuInt = Nothing
         Me.txtAnzahl_14.DisplayMember = ""
         Me.txtAnzahl_14.DisplayText = ""

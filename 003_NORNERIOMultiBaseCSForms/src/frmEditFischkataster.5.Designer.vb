@@ -19,7 +19,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_14.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_14.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_14.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_14.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_14.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_14.Value = ""
     Me.txtAnzahl_14.ValueMember = ""
     '
@@ -36,7 +36,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_10.ButtonTabStop = False
     Me.txtAnzahl_10.ButtonToolTip = ""
     Me.txtAnzahl_10.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_10.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_10.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_10.ContextMenuInt = Nothing
     Me.txtAnzahl_10.DisplayMember = ""
     Me.txtAnzahl_10.DisplayText = ""
@@ -85,7 +85,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_10.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_10.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_10.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_10.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_10.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_10.Value = ""
     Me.txtAnzahl_10.ValueMember = ""
     '
@@ -102,7 +102,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_05.ButtonTabStop = False
     Me.txtAnzahl_05.ButtonToolTip = ""
     Me.txtAnzahl_05.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_05.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_05.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_05.ContextMenuInt = Nothing
     Me.txtAnzahl_05.DisplayMember = ""
     Me.txtAnzahl_05.DisplayText = ""
@@ -151,7 +151,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_05.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_05.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_05.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_05.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_05.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_05.Value = ""
     Me.txtAnzahl_05.ValueMember = ""
     '
@@ -168,7 +168,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_06.ButtonTabStop = False
     Me.txtAnzahl_06.ButtonToolTip = ""
     Me.txtAnzahl_06.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_06.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_06.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_06.ContextMenuInt = Nothing
     Me.txtAnzahl_06.DisplayMember = ""
     Me.txtAnzahl_06.DisplayText = ""
@@ -217,7 +217,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_06.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_06.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_06.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_06.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_06.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_06.Value = ""
     Me.txtAnzahl_06.ValueMember = ""
     '
@@ -234,7 +234,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_09.ButtonTabStop = False
     Me.txtAnzahl_09.ButtonToolTip = ""
     Me.txtAnzahl_09.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_09.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_09.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_09.ContextMenuInt = Nothing
     Me.txtAnzahl_09.DisplayMember = ""
     Me.txtAnzahl_09.DisplayText = ""
@@ -283,7 +283,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_09.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_09.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_09.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_09.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_09.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_09.Value = ""
     Me.txtAnzahl_09.ValueMember = ""
     '
@@ -300,7 +300,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_08.ButtonTabStop = False
     Me.txtAnzahl_08.ButtonToolTip = ""
     Me.txtAnzahl_08.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_08.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_08.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_08.ContextMenuInt = Nothing
     Me.txtAnzahl_08.DisplayMember = ""
     Me.txtAnzahl_08.DisplayText = ""
@@ -349,7 +349,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_08.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_08.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_08.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_08.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_08.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_08.Value = ""
     Me.txtAnzahl_08.ValueMember = ""
     '
@@ -366,7 +366,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_07.ButtonTabStop = False
     Me.txtAnzahl_07.ButtonToolTip = ""
     Me.txtAnzahl_07.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_07.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_07.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_07.ContextMenuInt = Nothing
     Me.txtAnzahl_07.DisplayMember = ""
     Me.txtAnzahl_07.DisplayText = ""
@@ -415,7 +415,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_07.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_07.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_07.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_07.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_07.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_07.Value = ""
     Me.txtAnzahl_07.ValueMember = ""
     '
@@ -432,7 +432,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_04.ButtonTabStop = False
     Me.txtAnzahl_04.ButtonToolTip = ""
     Me.txtAnzahl_04.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_04.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_04.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_04.ContextMenuInt = Nothing
     Me.txtAnzahl_04.DisplayMember = ""
     Me.txtAnzahl_04.DisplayText = ""
@@ -481,7 +481,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_04.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_04.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_04.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_04.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_04.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_04.Value = ""
     Me.txtAnzahl_04.ValueMember = ""
     '
@@ -498,7 +498,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_03.ButtonTabStop = False
     Me.txtAnzahl_03.ButtonToolTip = ""
     Me.txtAnzahl_03.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_03.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_03.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_03.ContextMenuInt = Nothing
     Me.txtAnzahl_03.DisplayMember = ""
     Me.txtAnzahl_03.DisplayText = ""
@@ -547,7 +547,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_03.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_03.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_03.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_03.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_03.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_03.Value = ""
     Me.txtAnzahl_03.ValueMember = ""
     '
@@ -564,7 +564,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_02.ButtonTabStop = False
     Me.txtAnzahl_02.ButtonToolTip = ""
     Me.txtAnzahl_02.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_02.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_02.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_02.ContextMenuInt = Nothing
     Me.txtAnzahl_02.DisplayMember = ""
     Me.txtAnzahl_02.DisplayText = ""
@@ -613,7 +613,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_02.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_02.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_02.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_02.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_02.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_02.Value = ""
     Me.txtAnzahl_02.ValueMember = ""
     '
@@ -630,7 +630,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_01.ButtonTabStop = False
     Me.txtAnzahl_01.ButtonToolTip = ""
     Me.txtAnzahl_01.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAnzahl_01.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Replace
+    Me.txtAnzahl_01.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
     Me.txtAnzahl_01.ContextMenuInt = Nothing
     Me.txtAnzahl_01.DisplayMember = ""
     Me.txtAnzahl_01.DisplayText = ""
@@ -679,7 +679,7 @@ Partial Public Class frmEditFischkataster
     Me.txtAnzahl_01.TextColor = System.Drawing.Color.Black
     Me.txtAnzahl_01.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAnzahl_01.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAnzahl_01.Type = NORNERIO.Standard.Controls.Eingabe.eType.cmbList
+    Me.txtAnzahl_01.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAnzahl_01.Value = ""
     Me.txtAnzahl_01.ValueMember = ""
     '

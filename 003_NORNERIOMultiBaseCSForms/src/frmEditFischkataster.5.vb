@@ -221,8 +221,8 @@ Partial Public Class frmEditFischkataster
         CheckCombo(txtVerhalten, "0")
         txtMasseKgGesamt.value = ""
         txtGrenzlaenge.Value = ""
-        ' The remark is cleared through the UserControl Text property, not through value.
-        CType(txtBemerkung, UserControl).Text = ""
+        ' The remark is cleared through the Control Text property, not through value.
+        CType(txtBemerkung, Control).Text = ""
 
         ' Totals and chart must be refreshed after the class fields are emptied, or they keep
         ' showing the old sums.
@@ -250,7 +250,7 @@ Partial Public Class frmEditFischkataster
                     ColumnsToShow.Clear()
                     ColumnsToShow.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Verhalten))
                     With txtVerhalten
-                        .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.GridList
+                        .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Verhalten, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Verhalten), _App.NetObjects.ComboBoxDatasets.ValueMember(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Verhalten), ColumnsToShow)
                         .IsShowAllIfOnlyOneLeft = True
@@ -283,7 +283,7 @@ Partial Public Class frmEditFischkataster
                     ColumnsToShow.Clear()
                     ColumnsToShow.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Qualitaet))
                     With txtQualitaet
-                        .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.GridList
+                        .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Qualitaet, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Qualitaet), ColumnsToShow)
                         .IsShowAllIfOnlyOneLeft = True
@@ -307,7 +307,7 @@ Partial Public Class frmEditFischkataster
                     ColumnsToShow.Clear()
                     ColumnsToShow.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Reproduktion))
                     With txtReproduktion
-                        .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.GridList
+                        .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Reproduktion, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Reproduktion), _App.NetObjects.ComboBoxDatasets.ValueMember(_App.NetObjects.ComboBoxDatasets.eComboDatasetTyp.Reproduktion), ColumnsToShow)
                         .IsShowAllIfOnlyOneLeft = True

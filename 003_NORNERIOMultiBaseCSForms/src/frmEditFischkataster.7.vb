@@ -49,9 +49,9 @@ Partial Public Class frmEditFischkataster
                 .Ortsbezeichnung = Aufnahme.Ort.Ortsbezeichnung
                 ' Both observations take the survey's WGS84 point with exact tolerance. A point of
                 ' their own is not kept.
-                .SetNewFundpunkt(Aufnahme.xWGS84, Aufnahme.yWGS84, clsEnums.eToleranz.Genau)
+                .SetNewFundpunkt(Aufnahme.xWGS84, Aufnahme.yWGS84, BaseClasses.clsEnums.eToleranz.genau_bis_100_m)
                 .Bemerkung = txtBemerkung.Value
-                .GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Exakt
+                .GenauigkeitAnzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.Genau
             End With
             Beobachtung.ID_Art = ID_Art
             ' An adult unit that is already set is kept, and 8 is only the default when it is 0.
@@ -96,10 +96,10 @@ Partial Public Class frmEditFischkataster
                 .Datum = Aufnahme.Datum
                 .Set_GUID_Ort(Aufnahme.GUID_Ort, True)
                 .Ortsbezeichnung = Aufnahme.Ort.Ortsbezeichnung
-                .SetNewFundpunkt(Aufnahme.xWGS84, Aufnahme.yWGS84, clsEnums.eToleranz.Genau)
+                .SetNewFundpunkt(Aufnahme.xWGS84, Aufnahme.yWGS84, BaseClasses.clsEnums.eToleranz.genau_bis_100_m)
                 .ID_Art = ID_Art
                 .ID_Einheit = 9
-                .GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Exakt
+                .GenauigkeitAnzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.Genau
                 .AnzahlMin = _Anzahl_Juvenil
                 .Bemerkung = txtBemerkung.Value
             End With

@@ -194,7 +194,7 @@ Partial Public Class frmEditFischkataster
         Me.txtVerhalten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerhalten.DataFilter = ""
         Me.txtVerhalten.DataTable = Nothing
-        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Table
+        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerhalten.DisplayMember = ""
         Me.txtVerhalten.ExcludeSearchColumns = CType(resources.GetObject("txtVerhalten.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerhalten.InfoText = ""
@@ -257,12 +257,12 @@ Partial Public Class frmEditFischkataster
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreFalse
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -309,7 +309,7 @@ Partial Public Class frmEditFischkataster
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -325,7 +325,7 @@ Partial Public Class frmEditFischkataster
         Me.txtReproduktion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtReproduktion.DataFilter = ""
         Me.txtReproduktion.DataTable = Nothing
-        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Table
+        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtReproduktion.DisplayMember = ""
         Me.txtReproduktion.ExcludeSearchColumns = CType(resources.GetObject("txtReproduktion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtReproduktion.InfoText = ""
@@ -402,7 +402,7 @@ Partial Public Class frmEditFischkataster
         Me.txtQualitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQualitaet.DataFilter = ""
         Me.txtQualitaet.DataTable = Nothing
-        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Table
+        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQualitaet.DisplayMember = ""
         Me.txtQualitaet.ExcludeSearchColumns = CType(resources.GetObject("txtQualitaet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtQualitaet.InfoText = ""
@@ -482,12 +482,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahlWeiblich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlWeiblich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlWeiblich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahlWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlWeiblich.ButtonImageUser = Nothing
         Me.txtAnzahlWeiblich.ButtonTabStop = False
         Me.txtAnzahlWeiblich.ButtonToolTip = ""
         Me.txtAnzahlWeiblich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreFalse
+        Me.txtAnzahlWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlWeiblich.ContextMenuInt = Nothing
         Me.txtAnzahlWeiblich.DisplayMember = ""
         Me.txtAnzahlWeiblich.DisplayText = ""
@@ -534,7 +534,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahlWeiblich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlWeiblich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlWeiblich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlWeiblich.Value = ""
         Me.txtAnzahlWeiblich.ValueMember = ""
         '
@@ -548,12 +548,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahlMaennlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlMaennlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlMaennlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahlMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlMaennlich.ButtonImageUser = Nothing
         Me.txtAnzahlMaennlich.ButtonTabStop = False
         Me.txtAnzahlMaennlich.ButtonToolTip = ""
         Me.txtAnzahlMaennlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreFalse
+        Me.txtAnzahlMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlMaennlich.ContextMenuInt = Nothing
         Me.txtAnzahlMaennlich.DisplayMember = ""
         Me.txtAnzahlMaennlich.DisplayText = ""
@@ -600,7 +600,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahlMaennlich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaennlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaennlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaennlich.Value = ""
         Me.txtAnzahlMaennlich.ValueMember = ""
         '
@@ -627,12 +627,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahlGesamtAdultJuvenil.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlGesamtAdultJuvenil.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlGesamtAdultJuvenil.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlGesamtAdultJuvenil.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahlGesamtAdultJuvenil.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlGesamtAdultJuvenil.ButtonImageUser = Nothing
         Me.txtAnzahlGesamtAdultJuvenil.ButtonTabStop = False
         Me.txtAnzahlGesamtAdultJuvenil.ButtonToolTip = ""
         Me.txtAnzahlGesamtAdultJuvenil.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlGesamtAdultJuvenil.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreFalse
+        Me.txtAnzahlGesamtAdultJuvenil.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlGesamtAdultJuvenil.ContextMenuInt = Nothing
         Me.txtAnzahlGesamtAdultJuvenil.DisplayMember = ""
         Me.txtAnzahlGesamtAdultJuvenil.DisplayText = ""
@@ -679,7 +679,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahlGesamtAdultJuvenil.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlGesamtAdultJuvenil.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlGesamtAdultJuvenil.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlGesamtAdultJuvenil.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtAnzahlGesamtAdultJuvenil.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlGesamtAdultJuvenil.Value = ""
         Me.txtAnzahlGesamtAdultJuvenil.ValueMember = ""
         '
@@ -693,12 +693,12 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahlGesamt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlGesamt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlGesamt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlGesamt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahlGesamt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlGesamt.ButtonImageUser = Nothing
         Me.txtAnzahlGesamt.ButtonTabStop = False
         Me.txtAnzahlGesamt.ButtonToolTip = ""
         Me.txtAnzahlGesamt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlGesamt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreFalse
+        Me.txtAnzahlGesamt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlGesamt.ContextMenuInt = Nothing
         Me.txtAnzahlGesamt.DisplayMember = ""
         Me.txtAnzahlGesamt.DisplayText = ""
@@ -745,7 +745,7 @@ Partial Public Class frmEditFischkataster
         Me.txtAnzahlGesamt.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlGesamt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlGesamt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlGesamt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtAnzahlGesamt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlGesamt.Value = ""
         Me.txtAnzahlGesamt.ValueMember = ""
         '
@@ -759,12 +759,12 @@ Partial Public Class frmEditFischkataster
         Me.txtGrenzlaenge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGrenzlaenge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGrenzlaenge.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGrenzlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtGrenzlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGrenzlaenge.ButtonImageUser = Nothing
         Me.txtGrenzlaenge.ButtonTabStop = False
         Me.txtGrenzlaenge.ButtonToolTip = ""
         Me.txtGrenzlaenge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGrenzlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreFalse
+        Me.txtGrenzlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGrenzlaenge.ContextMenuInt = Nothing
         Me.txtGrenzlaenge.DisplayMember = ""
         Me.txtGrenzlaenge.DisplayText = ""
@@ -811,7 +811,7 @@ Partial Public Class frmEditFischkataster
         Me.txtGrenzlaenge.TextColor = System.Drawing.Color.Black
         Me.txtGrenzlaenge.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGrenzlaenge.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGrenzlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtGrenzlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGrenzlaenge.Value = ""
         Me.txtGrenzlaenge.ValueMember = ""
         '
@@ -825,12 +825,12 @@ Partial Public Class frmEditFischkataster
         Me.txtMasseKgGesamt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMasseKgGesamt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMasseKgGesamt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMasseKgGesamt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtMasseKgGesamt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMasseKgGesamt.ButtonImageUser = Nothing
         Me.txtMasseKgGesamt.ButtonTabStop = False
         Me.txtMasseKgGesamt.ButtonToolTip = ""
         Me.txtMasseKgGesamt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMasseKgGesamt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreFalse
+        Me.txtMasseKgGesamt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMasseKgGesamt.ContextMenuInt = Nothing
         Me.txtMasseKgGesamt.DisplayMember = ""
         Me.txtMasseKgGesamt.DisplayText = ""

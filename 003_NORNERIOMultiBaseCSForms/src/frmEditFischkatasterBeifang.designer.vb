@@ -67,7 +67,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtEinheit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtEinheit.DataFilter = ""
         Me.txtEinheit.DataTable = Nothing
-        Me.txtEinheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FillDataTable
+        Me.txtEinheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtEinheit.DisplayMember = ""
         Me.txtEinheit.ExcludeSearchColumns = CType(resources.GetObject("txtEinheit.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtEinheit.InfoText = ""
@@ -113,7 +113,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtEinheit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEinheit.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtEinheit.Ticks = CType(0, Long)
-        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropList
+        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtEinheit.Value = ""
         Me.txtEinheit.ValueMember = ""
         Me.txtEinheit.VisibleColumns = CType(resources.GetObject("txtEinheit.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -129,12 +129,12 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtMasseKgGesamt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMasseKgGesamt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMasseKgGesamt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMasseKgGesamt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.SearchList
+        Me.txtMasseKgGesamt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtMasseKgGesamt.ButtonImageUser = Nothing
         Me.txtMasseKgGesamt.ButtonTabStop = False
         Me.txtMasseKgGesamt.ButtonToolTip = ""
         Me.txtMasseKgGesamt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMasseKgGesamt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IllegalSignInTooltip
+        Me.txtMasseKgGesamt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMasseKgGesamt.ContextMenuInt = Nothing
         Me.txtMasseKgGesamt.DisplayMember = ""
         Me.txtMasseKgGesamt.DisplayText = ""
@@ -181,7 +181,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtMasseKgGesamt.TextColor = System.Drawing.Color.Black
         Me.txtMasseKgGesamt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMasseKgGesamt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMasseKgGesamt.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropList
+        Me.txtMasseKgGesamt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMasseKgGesamt.Value = ""
         Me.txtMasseKgGesamt.ValueMember = ""
         '
@@ -197,7 +197,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtReproduktion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtReproduktion.DataFilter = ""
         Me.txtReproduktion.DataTable = Nothing
-        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FillDataTable
+        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtReproduktion.DisplayMember = ""
         Me.txtReproduktion.ExcludeSearchColumns = CType(resources.GetObject("txtReproduktion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtReproduktion.InfoText = ""
@@ -243,7 +243,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtReproduktion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReproduktion.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtReproduktion.Ticks = CType(0, Long)
-        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropList
+        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtReproduktion.Value = ""
         Me.txtReproduktion.ValueMember = ""
         Me.txtReproduktion.VisibleColumns = CType(resources.GetObject("txtReproduktion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -261,7 +261,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtVerhalten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerhalten.DataFilter = ""
         Me.txtVerhalten.DataTable = Nothing
-        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FillDataTable
+        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerhalten.DisplayMember = ""
         Me.txtVerhalten.ExcludeSearchColumns = CType(resources.GetObject("txtVerhalten.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerhalten.InfoText = ""
@@ -307,7 +307,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtVerhalten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerhalten.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerhalten.Ticks = CType(0, Long)
-        Me.txtVerhalten.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropList
+        Me.txtVerhalten.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtVerhalten.Value = ""
         Me.txtVerhalten.ValueMember = ""
         Me.txtVerhalten.VisibleColumns = CType(resources.GetObject("txtVerhalten.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -325,7 +325,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtQualitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQualitaet.DataFilter = ""
         Me.txtQualitaet.DataTable = Nothing
-        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FillDataTable
+        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQualitaet.DisplayMember = ""
         Me.txtQualitaet.ExcludeSearchColumns = CType(resources.GetObject("txtQualitaet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtQualitaet.InfoText = ""
@@ -371,7 +371,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtQualitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQualitaet.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQualitaet.Ticks = CType(0, Long)
-        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropList
+        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtQualitaet.Value = ""
         Me.txtQualitaet.ValueMember = ""
         Me.txtQualitaet.VisibleColumns = CType(resources.GetObject("txtQualitaet.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -388,12 +388,12 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.SearchList
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IllegalSignInTooltip
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -440,7 +440,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropList
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -454,12 +454,12 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtAnzahlWeiblich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlWeiblich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlWeiblich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.SearchList
+        Me.txtAnzahlWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtAnzahlWeiblich.ButtonImageUser = Nothing
         Me.txtAnzahlWeiblich.ButtonTabStop = False
         Me.txtAnzahlWeiblich.ButtonToolTip = ""
         Me.txtAnzahlWeiblich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IllegalSignInTooltip
+        Me.txtAnzahlWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlWeiblich.ContextMenuInt = Nothing
         Me.txtAnzahlWeiblich.DisplayMember = ""
         Me.txtAnzahlWeiblich.DisplayText = ""
@@ -506,7 +506,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtAnzahlWeiblich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlWeiblich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlWeiblich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropList
+        Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlWeiblich.Value = ""
         Me.txtAnzahlWeiblich.ValueMember = ""
         '
@@ -520,12 +520,12 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtAnzahlMaennlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlMaennlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlMaennlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.SearchList
+        Me.txtAnzahlMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtAnzahlMaennlich.ButtonImageUser = Nothing
         Me.txtAnzahlMaennlich.ButtonTabStop = False
         Me.txtAnzahlMaennlich.ButtonToolTip = ""
         Me.txtAnzahlMaennlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IllegalSignInTooltip
+        Me.txtAnzahlMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlMaennlich.ContextMenuInt = Nothing
         Me.txtAnzahlMaennlich.DisplayMember = ""
         Me.txtAnzahlMaennlich.DisplayText = ""
@@ -572,7 +572,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtAnzahlMaennlich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaennlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaennlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropList
+        Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaennlich.Value = ""
         Me.txtAnzahlMaennlich.ValueMember = ""
         '
@@ -586,12 +586,12 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtAnzahlGesamt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlGesamt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlGesamt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlGesamt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.SearchList
+        Me.txtAnzahlGesamt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtAnzahlGesamt.ButtonImageUser = Nothing
         Me.txtAnzahlGesamt.ButtonTabStop = False
         Me.txtAnzahlGesamt.ButtonToolTip = ""
         Me.txtAnzahlGesamt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlGesamt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IllegalSignInTooltip
+        Me.txtAnzahlGesamt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlGesamt.ContextMenuInt = Nothing
         Me.txtAnzahlGesamt.DisplayMember = ""
         Me.txtAnzahlGesamt.DisplayText = ""
@@ -638,7 +638,7 @@ Partial Class frmEditFischkatasterBeifang
         Me.txtAnzahlGesamt.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlGesamt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlGesamt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlGesamt.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropList
+        Me.txtAnzahlGesamt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlGesamt.Value = ""
         Me.txtAnzahlGesamt.ValueMember = ""
         '

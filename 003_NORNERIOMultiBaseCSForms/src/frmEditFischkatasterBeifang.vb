@@ -30,11 +30,11 @@ Public Class frmEditFischkatasterBeifang
             If _App.CanEditFileDataBase = False Then Return False
             If Beobachtung Is Nothing Then Return False
             If Beobachtung_IsNew = True Then
-                Return _App.User.HasRights(clsEnums.eUserRights.Create, "", "", "")
+                Return _App.User.HasRights(clsEnums.eUserRights.eAddNew, "", "", "")
             Else
                 If IsWriteProtected = True Then Return False
                 If IsLocked = True Then Return False
-                Return _App.User.HasRights(clsEnums.eUserRights.Change, Beobachtung.GUID_User, "", Beobachtung.GUID_Herkunft)
+                Return _App.User.HasRights(clsEnums.eUserRights.eEdit, Beobachtung.GUID_User, "", Beobachtung.GUID_Herkunft)
             End If
         End Get
     End Property
@@ -92,13 +92,13 @@ Public Class frmEditFischkatasterBeifang
             End If
             If GUID_Empty(_Beobachtung.GUID_Daten) = True Then
                 _Beobachtung.ID_Kategorie = _ID_Kategorie
-                If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0")) = True Then
+                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0")) = True Then
                     _Beobachtung.ID_Herausgabegenauigkeit = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0"))
                 End If
-                If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0")) = True Then
+                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0")) = True Then
                     _Beobachtung.ID_Verwendung = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0"))
                 End If
-                If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0")) = True Then
+                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0")) = True Then
                     _Beobachtung.ID_Qualitaet = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0"))
                 End If
             End If
@@ -183,7 +183,7 @@ Public Class frmEditFischkatasterBeifang
                 With txtEinheit
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, _ID_Kategorie, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), slNotShow)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, _ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), slNotShow)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -214,7 +214,7 @@ Public Class frmEditFischkatasterBeifang
                 With txtVerhalten
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, _ID_Kategorie, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), slNotShow)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, _ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), slNotShow)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -235,7 +235,7 @@ Public Class frmEditFischkatasterBeifang
         If oFilterTextBox Is txtQualitaet Then
             ' A non-numeric value becomes "0" so the list lookup and later integer conversions see
             ' a number.
-            If IsNumber(sValue) = False Then sValue = "0"
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) = False Then sValue = "0"
 
             If txtQualitaet.DataTable Is Nothing OrElse _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet) = False Then
                 slNotShow.Clear()
@@ -243,7 +243,7 @@ Public Class frmEditFischkatasterBeifang
                 With txtQualitaet
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), slNotShow)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), slNotShow)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -271,7 +271,7 @@ Public Class frmEditFischkatasterBeifang
                 With txtReproduktion
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, _ID_Kategorie, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), slNotShow)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, _ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), slNotShow)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -372,7 +372,7 @@ Public Class frmEditFischkatasterBeifang
 
         If ReloadCombos = True Then
             ' Alle Comboboxen entfernen
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.None)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.auto)
             ' Datagridview neu aufbauen
             txtQualitaet.ClearDataTable()
             txtVerhalten.ClearDataTable()
@@ -450,9 +450,9 @@ Public Class frmEditFischkatasterBeifang
         Dim bWriteLocked As Boolean = CanEditBeobachtung
 
         If Beobachtung_IsNew = True Then
-            KryptonHeader.Text = "Neuen Beifang erfassen (" & clsEnums.GetEnumDescription(clsEnums.eAddInType.Fischkataster_Beifang) & "): " & _App.NetObjects.ArtData.ArtData(ID_Art).DisplayText
+            KryptonHeader.Text = "Neuen Beifang erfassen (" & clsEnums.GetEnumDescription(clsEnums.eAddInType.Fischkataster_Beifaenge) & "): " & _App.NetObjects.ArtData.ArtData(ID_Art).DisplayText
         Else
-            KryptonHeader.Text = "Beifang bearbeiten (" & clsEnums.GetEnumDescription(clsEnums.eAddInType.Fischkataster_Beifang) & "): " & _App.NetObjects.ArtData.ArtData(ID_Art).DisplayText
+            KryptonHeader.Text = "Beifang bearbeiten (" & clsEnums.GetEnumDescription(clsEnums.eAddInType.Fischkataster_Beifaenge) & "): " & _App.NetObjects.ArtData.ArtData(ID_Art).DisplayText
         End If
 
         ' The lock button is set only for an existing observation. For a new one it keeps its
@@ -588,7 +588,7 @@ Public Class frmEditFischkatasterBeifang
         ' Open popups are closed first so a pending selection is committed before the values are
         ' read.
         Call CloseCombos()
-        If IsNumber(txtAnzahlGesamt.Value) = True Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtAnzahlGesamt.Value) = True Then
             iAnzahlGesamt = CInt(txtAnzahlGesamt.Value)
         End If
         ' Nothing is written for a new observation unless its count is above zero. Example: a new
@@ -660,7 +660,7 @@ Public Class frmEditFischkatasterBeifang
         Dim iAnzahlMaennlich As Integer = 0
 
         ' Die Werte aus Eingabe holen
-        If IsNumber(txtAnzahlGesamt.Value) = True Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtAnzahlGesamt.Value) = True Then
             iAnzahlGesamt = CInt(txtAnzahlGesamt.Value)
         End If
         ' Group, observer, date, place, point and place name come from Aufnahme. Aufnahme must be
@@ -673,10 +673,10 @@ Public Class frmEditFischkatasterBeifang
                 .GUID_Beobachter = Aufnahme.GUID_Beobachter
                 .Datum = Aufnahme.Datum
                 .Set_GUID_Ort(Aufnahme.GUID_Ort, True)
-                .SetNewFundpunkt(Aufnahme.xWGS84, Aufnahme.yWGS84, clsEnums.eToleranz.Punktgenau)
+                .SetNewFundpunkt(Aufnahme.xWGS84, Aufnahme.yWGS84, clsEnums.eToleranz.genau_bis_100_m)
                 .Ortsbezeichnung = Aufnahme.Ort.Ortsbezeichnung
                 .Bemerkung = txtBemerkung.Value
-                .GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Zugewiesen
+                .GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Genau
             End With
             ' Die Daten in den Fischdaten ablegen
             Beobachtung.ID_Art = ID_Art
@@ -686,33 +686,33 @@ Public Class frmEditFischkatasterBeifang
             Beobachtung.AnzahlMax = Nothing
             ' The list IDs are only overwritten when the box holds a number. A non-numeric box
             ' keeps the previous ID.
-            If IsNumber(txtEinheit.Value) = True Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtEinheit.Value) = True Then
                 Beobachtung.ID_Einheit = CInt(txtEinheit.Value)
             End If
-            If IsNumber(txtVerhalten.Value) = True Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtVerhalten.Value) = True Then
                 Beobachtung.ID_Verhalten = CInt(txtVerhalten.Value)
             End If
-            If IsNumber(txtQualitaet.Value) = True Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtQualitaet.Value) = True Then
                 Beobachtung.ID_Qualitaet = CInt(txtQualitaet.Value)
             End If
-            If IsNumber(txtReproduktion.Value) = True Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtReproduktion.Value) = True Then
                 Beobachtung.ID_Reproduktion = CInt(txtReproduktion.Value)
             End If
 
             ' The weight box accepts only digits and a comma, so the text is parsed with CDbl_DE.
             ' Clearing the box, or any non-numeric text, stores Nothing.
-            If IsNumber(txtMasseKgGesamt.Value) = True Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtMasseKgGesamt.Value) = True Then
                 Beobachtung.Masse_kg_gesamt = CDbl_DE(txtMasseKgGesamt.Value)
             Else
                 Beobachtung.Masse_kg_gesamt = Nothing
             End If
             ' Clearing a count box stores Nothing, which removes a previously saved value.
-            If IsNumber(txtAnzahlMaennlich.Value) = True Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtAnzahlMaennlich.Value) = True Then
                 Beobachtung.AnzahlMaennlich = CInt(txtAnzahlMaennlich.Value)
             Else
                 Beobachtung.AnzahlMaennlich = Nothing
             End If
-            If IsNumber(txtAnzahlWeiblich.Value) = True Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtAnzahlWeiblich.Value) = True Then
                 Beobachtung.AnzahlWeiblich = CInt(txtAnzahlWeiblich.Value)
             Else
                 Beobachtung.AnzahlWeiblich = Nothing

@@ -9,33 +9,57 @@ Partial Public Class frmMain
     Private Shared ReadOnly _ImportMenu As New Dictionary(Of eMenuConstants, eImportTypes) From {
         {eMenuConstants.cMenu_Import_MBCE, eImportTypes.MBCS_File},
         {eMenuConstants.cMenu_Import_File_Beobachtungen, eImportTypes.FILE_Beobachtungen},
+        {eMenuConstants.cMenu_Import_XLSX_VorlageBeobachtungen, eImportTypes.Excel_Beobachtungen},
         {eMenuConstants.cMenu_Import_Cloud, eImportTypes.MBCS_Cloud},
-        {eMenuConstants.cMenu_Import_REST_Werbeo, eImportTypes.REST_Werbeo}}
+        {eMenuConstants.cMenu_Import_REST_Werbeo, eImportTypes.REST_Werbeo},
+        {eMenuConstants.cMenu_Import_REST_Ornitho, eImportTypes.REST_Ornitho}}
 
     Private Shared ReadOnly _ExportMenu As New Dictionary(Of eMenuConstants, eExportTypes) From {
         {eMenuConstants.cMenu_Export_MBCE, eExportTypes.MBCS_MultiBaseCS},
         {eMenuConstants.cMenu_Export_Shape_ShapeFile, eExportTypes.Shape_Beobachtungen},
         {eMenuConstants.cMenu_Export_GeoPackage, eExportTypes.GeoPackage_Beobachtungen},
+        {eMenuConstants.cMenu_Export_XLSX, eExportTypes.Excel_Beobachtungen},
+        {eMenuConstants.cMenu_Export_Shape_TransponierteListe, eExportTypes.Shape_Orte_Transponiert},
         {eMenuConstants.cMenu_Export_DarwinCore, eExportTypes.DarwinCore},
         {eMenuConstants.cMenu_Export_Wolf_CSV, eExportTypes.CSV_Wolf},
         {eMenuConstants.cMenu_Export_Cloud, eExportTypes.MBCS_Cloud},
         {eMenuConstants.cMenu_Export_REST_Naturgucker, eExportTypes.REST_Naturgucker},
         {eMenuConstants.cMenu_Export_REST_InSax, eExportTypes.REST_InSax},
         {eMenuConstants.cMenu_Export_REST_Werbeo, eExportTypes.REST_Werbeo},
-        {eMenuConstants.cMenu_Export_REST_Coleoweb, eExportTypes.REST_Coleoweb}}
+        {eMenuConstants.cMenu_Export_REST_Coleoweb, eExportTypes.REST_Coleoweb},
+        {eMenuConstants.cMenu_Export_REST_Ornitho, eExportTypes.REST_Ornitho},
+        {eMenuConstants.cMenu_Export_BatBase_CSV, eExportTypes.CSV_BatBase},
+        {eMenuConstants.cMenu_Export_BatBase_ShapeFile, eExportTypes.Shape_BatBase},
+        {eMenuConstants.cMenu_Export_SDF, eExportTypes.BirdBase},
+        {eMenuConstants.cMenu_Export_Euring, eExportTypes.BirdBase},
+        {eMenuConstants.cMenu_Export_XML_FFH_Monitoring_Arten, eExportTypes.XML_BFN_Monitoring_Arten},
+        {eMenuConstants.cMenu_Export_XML_FFH_Monitoring_LRT, eExportTypes.XML_BFN_Monitoring_LRT},
+        {eMenuConstants.cMenu_Export_XML_FFH_Monitoring_Arten_Bulk, eExportTypes.XML_BFN_Monitoring_Arten_Bulk},
+        {eMenuConstants.cMenu_Export_XML_FFH_Monitoring_LRT_Bulk, eExportTypes.XML_BFN_Monitoring_LRT_Bulk},
+        {eMenuConstants.cMenu_Export_FFH_Verbreitung_Arten, eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung},
+        {eMenuConstants.cMenu_Export_Shape_FFH_Monitoring_Arten, eExportTypes.Shape_BFN_Monitoring_Arten},
+        {eMenuConstants.cMenu_Export_Shape_FFH_Monitoring_LRT, eExportTypes.Shape_BFN_Monitoring_LRT},
+        {eMenuConstants.cMenu_Export_FFH_Excel_Arten, eExportTypes.Excel_FFH_Bewertungen_Arten},
+        {eMenuConstants.cMenu_Export_FFH_Excel_LRT, eExportTypes.Excel_FFH_Bewertungen_LRT},
+        {eMenuConstants.cMenu_Export_XML_Habides_Plus, eExportTypes.XML_Habides_Plus}}
 
     Private Sub InitImportExport()
         Dim ImportMenu As New ToolStripMenuItem("Import")
         AddMenu(eMenuConstants.cMenu_Import_MBCE, "MultiBaseCS-Datei", ImportMenu)
         AddMenu(eMenuConstants.cMenu_Import_File_Beobachtungen, "Universalimport, Beobachtungen", ImportMenu)
+        AddMenu(eMenuConstants.cMenu_Import_XLSX_VorlageBeobachtungen, "Excel-Importvorlage, Beobachtungen", ImportMenu)
         AddMenu(eMenuConstants.cMenu_Import_Cloud, "MultiBaseCS-Cloud", ImportMenu)
         AddMenu(eMenuConstants.cMenu_Import_REST_Werbeo, "Webservice, Werbeo", ImportMenu)
+        AddMenu(eMenuConstants.cMenu_Import_REST_Ornitho, "Webservice, Ornitho", ImportMenu)
+        AddMenu(eMenuConstants.cMenu_Import_CheckDataBase, "Datenprüfung", ImportMenu)
         _Menu.Items.Add(ImportMenu)
 
         Dim ExportMenu As New ToolStripMenuItem("Export")
         AddMenu(eMenuConstants.cMenu_Export_MBCE, "MultiBaseCS-Datei", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Shape_ShapeFile, "Shape-Datei", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_GeoPackage, "GeoPackage", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_XLSX, "Excel-Datei", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_Shape_TransponierteListe, "Shape-Datei, transponierte Liste", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_DarwinCore, "Darwin Core-Archiv", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Wolf_CSV, "CSV-Datei, Wolf", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Cloud, "MultiBaseCS-Cloud", ExportMenu)
@@ -43,16 +67,47 @@ Partial Public Class frmMain
         AddMenu(eMenuConstants.cMenu_Export_REST_InSax, "Webservice, Insekten-Portale", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_REST_Werbeo, "Webservice, Werbeo", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_REST_Coleoweb, "Webservice, Coleoweb", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_REST_Ornitho, "Webservice, Ornitho", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_BatBase_CSV, "BatBase, CSV-Datei", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_BatBase_ShapeFile, "BatBase, Shape-Datei", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_SDF, "BirdBase, SDF-Datei", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_Euring, "BirdBase, EURING", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_XML_FFH_Monitoring_Arten, "FFH-Monitoring, XML Art", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_XML_FFH_Monitoring_LRT, "FFH-Monitoring, XML LRT", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_XML_FFH_Monitoring_Arten_Bulk, "FFH-Monitoring, XML Arten (alle)", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_XML_FFH_Monitoring_LRT_Bulk, "FFH-Monitoring, XML LRT (alle)", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_FFH_Verbreitung_Arten, "FFH-Monitoring, Verbreitung Arten", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_Shape_FFH_Monitoring_Arten, "FFH-Monitoring, Shape Arten", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_Shape_FFH_Monitoring_LRT, "FFH-Monitoring, Shape LRT", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_FFH_Excel_Arten, "FFH-Bewertungen, Excel Arten", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_FFH_Excel_LRT, "FFH-Bewertungen, Excel LRT", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_XML_Habides_Plus, "Habides+ (XML)", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Herausgabeassistent, "Herausgabeassistent", ExportMenu)
         _Menu.Items.Add(ExportMenu)
     End Sub
 
     Private Sub ImportMenu_Clicked(MenuItem As eMenuConstants)
+        If MenuItem = eMenuConstants.cMenu_Import_CheckDataBase Then
+            Dim Check As New Interfaces.clsCheck_MBCS(_App) With {.IsCheckInternDataBase = True}
+            If Check.ShowAssistent() AndAlso Check.Do_CheckData() Then ShowCheckResult(Check)
+            Exit Sub
+        End If
         If Not _ImportMenu.ContainsKey(MenuItem) Then Exit Sub
         Dim Import As New Interfaces.clsImport With {.Application = _App, .Type = _ImportMenu(MenuItem)}
         If Import.ShowAssistent() Then Import.StartImport()
         RefreshStatusBar()
     End Sub
+
+    ''' <summary>Hands the data check's errors and report to the Auswertung page and shows them there.</summary>
+    Public Function ShowCheckResult(Check As Interfaces.clsCheck_MBCS) As ctlAnalysis
+        ShowModule(UserControls.ShortcutBar.eModule.Auswertung)
+        Dim Analysis As ctlAnalysis = CType(Page, ctlAnalysis)
+        Analysis.ErrorsTable = Check.ErrorsTable
+        Analysis.ErrorsTableJoined = Check.ErrorsTableJoined
+        Analysis.CheckData = Check.CheckData
+        Analysis.DoShowTable(eAnalysisType.CheckDatabase_Intern)
+        Return Analysis
+    End Function
 
     Private Sub ExportMenu_Clicked(MenuItem As eMenuConstants)
         If MenuItem = eMenuConstants.cMenu_Export_Herausgabeassistent Then

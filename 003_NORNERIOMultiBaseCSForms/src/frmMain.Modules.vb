@@ -10,6 +10,7 @@ Partial Public Class frmMain
     ''' <summary>Module selection commands of the modules whose page is in the build (the navigator hides some, e.g. Explorer).</summary>
     Private ReadOnly _ModuleMenu As New Dictionary(Of eMenuConstants, ShortcutBar.eModule) From {
         {eMenuConstants.cMenu_Modulauswahl_Explorer, ShortcutBar.eModule.Explorer},
+        {eMenuConstants.cMenu_Modulauswahl_ExportMap, ShortcutBar.eModule.ExportMap},
         {eMenuConstants.cMenu_Modulauswahl_Importe, ShortcutBar.eModule.Importe},
         {eMenuConstants.cMenu_Modulauswahl_KorrekturElemente, ShortcutBar.eModule.KorrekturElemente},
         {eMenuConstants.cMenu_Modulauswahl_Eingabe, ShortcutBar.eModule.Eingabe},
@@ -25,7 +26,11 @@ Partial Public Class frmMain
         {eMenuConstants.cMenu_Modulauswahl_Erweiterungen, ShortcutBar.eModule.Erweiterungen},
         {eMenuConstants.cMenu_Modulauswahl_WebTileKarte, ShortcutBar.eModule.WebTileKarte},
         {eMenuConstants.cMenu_Modulauswahl_BirdBase, ShortcutBar.eModule.BirdBase},
-        {eMenuConstants.cMenu_Modulauswahl_BatBase, ShortcutBar.eModule.BatBase}}
+        {eMenuConstants.cMenu_Modulauswahl_BatBase, ShortcutBar.eModule.BatBase},
+        {eMenuConstants.cMenu_Modulauswahl_FFHMonitoring, ShortcutBar.eModule.FFHMonitoring},
+        {eMenuConstants.cMenu_Modulauswahl_Referenzpflege, ShortcutBar.eModule.ReferenzPflege},
+        {eMenuConstants.cMenu_Modulauswahl_Fischkataster, ShortcutBar.eModule.Fischkataster},
+        {eMenuConstants.cMenu_Modulauswahl_MonitoringWolf, ShortcutBar.eModule.MonitoringWolf}}
 
     Public ReadOnly Property Navigator As ShortcutBar
         Get
@@ -91,6 +96,8 @@ Partial Public Class frmMain
                 Return New ctlOrteUndGebiete With {.Application = _App}
             Case ShortcutBar.eModule.Liste
                 Return New ctlListe With {.Application = _App}
+            Case ShortcutBar.eModule.ExportMap
+                Return New ctlExportMap(_App)
             Case ShortcutBar.eModule.Karte
                 Return New GMapMap With {.Application = _App}
             Case ShortcutBar.eModule.WebTileKarte
@@ -115,8 +122,20 @@ Partial Public Class frmMain
                 Return New BirdBase.ctlBirdBase With {.Application = _App}
             Case ShortcutBar.eModule.BatBase
                 Return New BatBase.ctlBatBase With {.Application = _App}
+            Case ShortcutBar.eModule.ImportBirdBase
+                Return New Interfaces.ctlImportBirdBase With {.Application = _App}
+            Case ShortcutBar.eModule.Fischkataster
+                Return New ctlFischkataster With {.Application = _App}
             Case ShortcutBar.eModule.Erweiterungen
                 Return New ctlZusatzmodule With {.Application = _App}
+            Case ShortcutBar.eModule.FFHMonitoring
+                Return New ctlFFHMonitoring With {.Application = _App}
+            Case ShortcutBar.eModule.MonitoringWolf
+                Return New ctlMonitoring With {.Application = _App}
+            Case ShortcutBar.eModule.ReferenzPflege
+                Dim Referenz As New ctlReferenzEditor(_App)
+                Referenz.Init()
+                Return Referenz
         End Select
         Return Nothing
     End Function

@@ -37,6 +37,8 @@ Partial Public Class frmMain
         ElseIf TypeOf Page Is ctlGruppe Then
             AddHandler CType(Page, ctlGruppe).ShowDatensatz, AddressOf ShowBeobachtung
             AddHandler CType(Page, ctlGruppe).ShowAddIn, Sub(GUID_Daten, ID_AddIn) ShowAddIn(GUID_Daten)
+        ElseIf TypeOf Page Is ctlFischkataster Then
+            AddHandler CType(Page, ctlFischkataster).ShowDatensatz, AddressOf ShowBeobachtung
         ElseIf TypeOf Page Is ctlOrteUndGebiete Then
             AddHandler CType(Page, ctlOrteUndGebiete).ShowInGMapMap, Sub(ItemsKey, LayerKey)
                                                                          Dim Map = CType(Navigate(ShortcutBar.eModule.Karte), GMapMap)
@@ -66,6 +68,11 @@ Partial Public Class frmMain
             AddHandler Map.MapRefreshed, Sub() _ShortcutBar.SetMapLayers(ShortcutBar.eModule.WebTileKarte, Map.MapLayers)
         ElseIf TypeOf Page Is ctlZusatzmodule Then
             AddHandler CType(Page, ctlZusatzmodule).ShowDatensatz, AddressOf ShowBeobachtung
+        ElseIf TypeOf Page Is ctlMonitoring Then
+            AddHandler CType(Page, ctlMonitoring).ShowDatensatz, AddressOf ShowBeobachtung
+        ElseIf TypeOf Page Is ctlFFHMonitoring Then
+            AddHandler CType(Page, ctlFFHMonitoring).ShowEingabe, AddressOf ShowBeobachtung
+            AddHandler CType(Page, ctlFFHMonitoring).ShowGroup, AddressOf ShowGroup
         End If
     End Sub
 

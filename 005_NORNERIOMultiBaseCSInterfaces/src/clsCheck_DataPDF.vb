@@ -166,7 +166,7 @@ Public Class clsCheck_DataPDF
     aList.Add(160)
     aList.Add(305)
 
-    _Doc.AddDataTable(DTDetails, Font.GetFont(7, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+    _Doc.AddDataTable(DTDetails, Font.GetFont(7, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
 
     aTable.Dispose()
     aTable = Nothing
@@ -213,7 +213,7 @@ Public Class clsCheck_DataPDF
     aList.Add(160)
     aList.Add(305)
 
-    _Doc.AddDataTable(DTDetails, Font.GetFont(7, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+    _Doc.AddDataTable(DTDetails, Font.GetFont(7, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
 
     DTDetails.Dispose()
     DTDetails = Nothing
@@ -282,8 +282,8 @@ Public Class clsCheck_DataPDF
 
     ' This is always true because rows were added above, so this section is always printed.
     If DTHeader.Rows.Count > 0 Then
-      _Doc.AddText("Informationen zur Datenprüfung", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddDataTable(DTHeader, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList)
+      _Doc.AddText("Informationen zur Datenprüfung", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddDataTable(DTHeader, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList)
     End If
 
   End Sub
@@ -332,8 +332,8 @@ Public Class clsCheck_DataPDF
 
     If DTErrors.Rows.Count > 1 Then
       If _Doc.PosY > cYNewPage Then _Doc.NewPage()
-      _Doc.AddText("Übersicht über vorhandene Fehler", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddDataTable(DTErrors, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+      _Doc.AddText("Übersicht über vorhandene Fehler", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddDataTable(DTErrors, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
     End If
 
   End Sub
@@ -386,8 +386,8 @@ Public Class clsCheck_DataPDF
 
     If DT.Rows.Count > 1 Then
       If _Doc.PosY > cYNewPage Then _Doc.NewPage()
-      _Doc.AddText("Übersicht über Werte im Feld [Negativnachweis] (Beobachtungen)", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddDataTable(DT, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+      _Doc.AddText("Übersicht über Werte im Feld [Negativnachweis] (Beobachtungen)", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddDataTable(DT, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
     End If
 
     'Nicht kartierte Arten
@@ -422,8 +422,8 @@ Public Class clsCheck_DataPDF
 
     If DT.Rows.Count > 1 Then
       If _Doc.PosY > cYNewPage Then _Doc.NewPage()
-      _Doc.AddText("Übersicht über Werte im Feld [Nicht kartiert] (Beobachtungen)", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddDataTable(DT, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+      _Doc.AddText("Übersicht über Werte im Feld [Nicht kartiert] (Beobachtungen)", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddDataTable(DT, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
     End If
 
     'Nicht eingepflegte Arten
@@ -458,8 +458,8 @@ Public Class clsCheck_DataPDF
 
     If DT.Rows.Count > 1 Then
       If _Doc.PosY > cYNewPage Then _Doc.NewPage()
-      _Doc.AddText("Übersicht über Werte im Feld [Nicht eingepflegte Art] (Beobachtungen)", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddDataTable(DT, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+      _Doc.AddText("Übersicht über Werte im Feld [Nicht eingepflegte Art] (Beobachtungen)", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddDataTable(DT, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
     End If
 
     'störungsempfindliche Arten
@@ -498,11 +498,11 @@ Public Class clsCheck_DataPDF
     ' empty branch does not check cYNewPage.
     If DT.Rows.Count > 1 Then
       If _Doc.PosY > cYNewPage Then _Doc.NewPage()
-      _Doc.AddText("Übersicht über störungsempfindliche Arten (Beobachtungen)", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddDataTable(DT, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+      _Doc.AddText("Übersicht über störungsempfindliche Arten (Beobachtungen)", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddDataTable(DT, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
     Else
-      _Doc.AddText("Übersicht über störungsempfindliche Arten (Beobachtungen)", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddText("Keine besonders störungsempfindlichen Arten vorhanden.", Font.GetFont(8, , , ), System.Drawing.Color.Black, , , 5)
+      _Doc.AddText("Übersicht über störungsempfindliche Arten (Beobachtungen)", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddText("Keine besonders störungsempfindlichen Arten vorhanden.", Font.GetFont(8, False, False, False), System.Drawing.Color.Black, , , 5)
     End If
 
   End Sub
@@ -553,12 +553,12 @@ Public Class clsCheck_DataPDF
       If lVerwend = 0 Then
         sVerwendung = "keine Angabe"
       Else
-        sVerwendung = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.palZeigeVerwendung, lVerwend, clsEnums.eSprache.German)
+        sVerwendung = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Verwendung, lVerwend, clsEnums.eSprache.German)
       End If
       If lHerausgabe = 0 Then
         sHerausgabe = "keine Angabe"
       Else
-        sHerausgabe = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.palZeigeHerausgabe, lHerausgabe, clsEnums.eSprache.German)
+        sHerausgabe = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herausgabe, lHerausgabe, clsEnums.eSprache.German)
       End If
 
       If sVerwendung.Trim = "" Then sVerwendung = "ID_Verwendung: " & lVerwend
@@ -588,8 +588,8 @@ Public Class clsCheck_DataPDF
 
     If DT.Rows.Count > 1 Then
       If _Doc.PosY > cYNewPage Then _Doc.NewPage()
-      _Doc.AddText("Übersicht über Kombination in den Feldern [Verwendung] und [Herausgabe] (Beobachtungen)", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddDataTable(DT, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+      _Doc.AddText("Übersicht über Kombination in den Feldern [Verwendung] und [Herausgabe] (Beobachtungen)", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddDataTable(DT, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
     End If
 
   End Sub
@@ -634,8 +634,8 @@ Public Class clsCheck_DataPDF
 
       If DT.Rows.Count > 1 Then
         If _Doc.PosY > cYNewPage Then _Doc.NewPage()
-        _Doc.AddText("Übersicht über bereits vorhandene Beobachter in der Vergleichsdatenbank", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-        _Doc.AddDataTable(DT, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+        _Doc.AddText("Übersicht über bereits vorhandene Beobachter in der Vergleichsdatenbank", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+        _Doc.AddDataTable(DT, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
       End If
 
     End If
@@ -674,8 +674,8 @@ Public Class clsCheck_DataPDF
 
     If DT.Rows.Count > 1 Then
       If _Doc.PosY > cYNewPage Then _Doc.NewPage()
-      _Doc.AddText("Übersicht über Bilder und Dokumente", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddDataTable(DT, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+      _Doc.AddText("Übersicht über Bilder und Dokumente", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddDataTable(DT, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
     End If
 
   End Sub
@@ -700,7 +700,7 @@ Public Class clsCheck_DataPDF
       If aKeyValuePair.Key = 0 Then
         sText = "keine Angabe"
       Else
-        sText = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.palZeigeQualitaet, aKeyValuePair.Key, clsEnums.eSprache.German)
+        sText = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Qualitaet, aKeyValuePair.Key, clsEnums.eSprache.German)
       End If
 
       If sText.Trim = "" Then sText = "ID_Qualitaet: " & aKeyValuePair.Key
@@ -727,8 +727,8 @@ Public Class clsCheck_DataPDF
 
     If DT.Rows.Count > 1 Then
       If _Doc.PosY > cYNewPage Then _Doc.NewPage()
-      _Doc.AddText("Übersicht über Werte im Feld [Qualität] (Beobachtungen)", Font.GetFont(10, True, , ), System.Drawing.Color.Black, , 10, 5)
-      _Doc.AddDataTable(DT, Font.GetFont(8, , , ), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
+      _Doc.AddText("Übersicht über Werte im Feld [Qualität] (Beobachtungen)", Font.GetFont(10, True, False, False), System.Drawing.Color.Black, , 10, 5)
+      _Doc.AddDataTable(DT, Font.GetFont(8, False, False, False), System.Drawing.Color.Black, aList, , 0.1F, System.Drawing.Color.DarkGray)
     End If
 
   End Sub
@@ -748,7 +748,7 @@ Public Class clsCheck_DataPDF
       ' different from the dd.MM.yyyy HH:mm form used in the header table.
       sText.Append("Prüfbericht vom " & CheckData.Datum & vbNewLine)
       sText.Append("Datenbank: " & CheckData.DataBaseName)
-      oDoc.Pages(i).Graphics.DrawString(sText.ToString, Font.GetFont(9, True, , ), New Syncfusion.Pdf.Graphics.PdfSolidBrush(New Syncfusion.Pdf.Graphics.PdfColor(System.Drawing.Color.Black)), New System.Drawing.PointF(_Doc.GetPointX(oDoc, 25), _Doc.GetPointY(oDoc, 8)))
+      oDoc.Pages(i).Graphics.DrawString(sText.ToString, Font.GetFont(9, True, False, False), New Syncfusion.Pdf.Graphics.PdfSolidBrush(New Syncfusion.Pdf.Graphics.PdfColor(System.Drawing.Color.Black)), New System.Drawing.PointF(_Doc.GetPointX(oDoc, 25), _Doc.GetPointY(oDoc, 8)))
 
       ' The top rule at y 50 and the bottom rule at y 800 span x 70 to 535. Content must stay
       ' between them, which cYNewPage helps with.
@@ -757,7 +757,7 @@ Public Class clsCheck_DataPDF
       sText.Clear()
       sText.Append("Seite " & CStr(i + 1) & " von " & oDoc.Pages.Count)
       oDoc.Pages(i).Graphics.DrawLine(New Syncfusion.Pdf.Graphics.PdfPen(System.Drawing.Color.Black, 0.1F), 70, 800, 535, 800)  'unten
-      oDoc.Pages(i).Graphics.DrawString(sText.ToString, Font.GetFont(8, , , ), New Syncfusion.Pdf.Graphics.PdfSolidBrush(New Syncfusion.Pdf.Graphics.PdfColor(System.Drawing.Color.Black)), New System.Drawing.PointF(70, 805))
+      oDoc.Pages(i).Graphics.DrawString(sText.ToString, Font.GetFont(8, False, False, False), New Syncfusion.Pdf.Graphics.PdfSolidBrush(New Syncfusion.Pdf.Graphics.PdfColor(System.Drawing.Color.Black)), New System.Drawing.PointF(70, 805))
     Next
 
   End Sub

@@ -21,12 +21,12 @@ Partial Public Class clsCheck_MBCS
 
         If oRow.Table.Columns.Contains("ID_Verwendung") Then
             ID_String = NZ(oRow("ID_Verwendung"), "").ToString.Trim
-            If IsNumber(ID_String) Then ID_Verwendung = CType(ID_String, Integer)
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(ID_String) Then ID_Verwendung = CType(ID_String, Integer)
         End If
 
         If oRow.Table.Columns.Contains("ID_Herausgabegenauigkeit") Then
             ID_String = NZ(oRow("ID_Herausgabegenauigkeit"), "").ToString.Trim
-            If IsNumber(ID_String) Then ID_Herausgabe = CType(ID_String, Integer)
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(ID_String) Then ID_Herausgabe = CType(ID_String, Integer)
         End If
 
         ' Missing or non-numeric values count as 0, so every row is counted here. For example,
@@ -44,7 +44,7 @@ Partial Public Class clsCheck_MBCS
             ' Unlike the usage key, a row with no numeric quality value is left out of the quality
             ' tally entirely.
             ID_String = NZ(oRow("ID_Qualitaet"), "").ToString.Trim
-            If IsNumber(ID_String) Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(ID_String) Then
                 If _CheckData.Beobachtungen_DataQualitaet.ContainsKey(ID_String) Then
                     _CheckData.Beobachtungen_DataQualitaet(ID_String) = _CheckData.Beobachtungen_DataQualitaet.Item(ID_String) + 1
                 Else
@@ -55,7 +55,7 @@ Partial Public Class clsCheck_MBCS
 
         If oRow.Table.Columns.Contains("ID_Art") Then
             ID_String = NZ(oRow("ID_Art"), "").ToString.Trim
-            If IsNumber(ID_String) Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(ID_String) Then
                 ' The branches exclude each other in this order. A species that is both a negative
                 ' finding and disturbance-sensitive is counted only as a negative finding.
                 If Me.Application.NetObjects.Functions.IsNegativNachweis(ID_String) Then
@@ -64,7 +64,7 @@ Partial Public Class clsCheck_MBCS
                         ' The replacement species ID is used only if it is numeric. Otherwise the
                         ' original ID_Art stays as the key.
                         ID_Art_neu = NZ(oRow("ID_Art_Negativnachweis"), "").ToString.Trim
-                        If IsNumber(ID_Art_neu) Then
+                        If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(ID_Art_neu) Then
                             ID_String = ID_Art_neu
                         End If
                     End If
@@ -81,7 +81,7 @@ Partial Public Class clsCheck_MBCS
                         ' Same fallback as for negative findings: a non-numeric value keeps the
                         ' original ID_Art.
                         ID_Art_neu = NZ(oRow("ID_Art_NichtKartiert"), "").ToString.Trim
-                        If IsNumber(ID_Art_neu) Then
+                        If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(ID_Art_neu) Then
                             ID_String = ID_Art_neu
                         End If
                     End If

@@ -34,7 +34,7 @@ Partial Public Class clsCheck_MBCS
 		Select Case UserCheck.Modus
 			' Only rules in ShowInCheckAndMapData mode are evaluated; all others return without an
 			' entry.
-			Case clsUserCheck.eModus.ShowInCheckAndMapData
+			Case clsUserCheck.eModus.Beobachtungen
 
 			Case Else
 				Exit Sub
@@ -60,7 +60,7 @@ Partial Public Class clsCheck_MBCS
 					' Keys that are not numbers are ignored. A detail only matches when its Wert
 					' is non-empty.
 					For Each aKey In ValueList
-						If IsNumber(aKey.Trim) = False Then Continue For
+						If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(aKey.Trim) = False Then Continue For
 						For Each oRow2 In aRows
 							If NZ(oRow2("ID_UF"), 0) = CInt(aKey.Trim) Then
 								If NZ(oRow2("Wert"), "").ToString.Trim <> "" Then
@@ -73,15 +73,15 @@ Partial Public Class clsCheck_MBCS
 					' IsValue counts an error when no filled detail carries one of the keys. Every
 					' other relation counts one when such a detail exists.
 					Select Case oFieldValue.Relation
-						Case clsEnums.eRelation.IsValue
+						Case clsEnums.eRelation.Gleich
 							If bMatch = True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 						Case Else
 							If bMatch <> True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
@@ -105,15 +105,15 @@ Partial Public Class clsCheck_MBCS
 					Next
 
 					Select Case oFieldValue.Relation
-						Case clsEnums.eRelation.IsValue
+						Case clsEnums.eRelation.Gleich
 							If bMatch = True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 						Case Else
 							If bMatch <> True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
@@ -156,57 +156,57 @@ Partial Public Class clsCheck_MBCS
 						' example, IsLowerValue with limit 10 counts an error for 7 and lets 12
 						' pass. More than one limit, or a non-numeric limit or value, skips the
 						' condition without counting anything.
-						Case clsEnums.eRelation.IsLowerValue
+						Case clsEnums.eRelation.Kleiner
 							If oFieldValue.ValueList.Count > 1 Then Continue For
-							If IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
-							If IsNumber(Value) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = False Then Continue For
 							If CInt(Value) < CInt(oFieldValue.ValueList(0)) Then bMatch = True
 
 							If bMatch <> True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 
-						Case clsEnums.eRelation.IsLowerOrEqualValue
+						Case clsEnums.eRelation.KleinerGleich
 							If oFieldValue.ValueList.Count > 1 Then Continue For
-							If IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
-							If IsNumber(Value) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = False Then Continue For
 							If CInt(Value) <= CInt(oFieldValue.ValueList(0)) Then bMatch = True
 
 							If bMatch <> True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 
-						Case clsEnums.eRelation.IsGreaterOrEqualValue
+						Case clsEnums.eRelation.GroesserGleich
 							If oFieldValue.ValueList.Count > 1 Then Continue For
-							If IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
-							If IsNumber(Value) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = False Then Continue For
 							If CInt(Value) >= CInt(oFieldValue.ValueList(0)) Then bMatch = True
 
 							If bMatch <> True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 
-						Case clsEnums.eRelation.IsGreaterValue
+						Case clsEnums.eRelation.Groesser
 							If oFieldValue.ValueList.Count > 1 Then Continue For
-							If IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
-							If IsNumber(Value) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = False Then Continue For
 							If CInt(Value) > CInt(oFieldValue.ValueList(0)) Then bMatch = True
 
 							If bMatch <> True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 
 						' IsValue counts an error when no list entry equals the value. The Case
 						' Else branch below is the reverse and counts one when an entry does.
-						Case clsEnums.eRelation.IsValue
+						Case clsEnums.eRelation.Gleich
 							For Each String1 In ValueList
 								String2 = String1.Trim.ToLower
 								If IsGUID(String2) = True Then
@@ -216,7 +216,7 @@ Partial Public Class clsCheck_MBCS
 							Next
 
 							If bMatch = True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
@@ -225,7 +225,7 @@ Partial Public Class clsCheck_MBCS
 						' outcomes. A hit counts an error for IsPartOfValue, and a miss counts one
 						' for IsContainValue. A list entry that trims to empty is contained in
 						' every value, so it always hits.
-						Case clsEnums.eRelation.IsPartOfValue
+						Case clsEnums.eRelation.Enthaelt
 							For Each String1 In ValueList
 								String2 = String1.Trim.ToLower
 								If IsGUID(String2) = True Then
@@ -235,12 +235,12 @@ Partial Public Class clsCheck_MBCS
 							Next
 
 							If bMatch <> True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 
-						Case clsEnums.eRelation.IsContainValue
+						Case clsEnums.eRelation.Enthaelt
 							For Each String1 In ValueList
 								String2 = String1.Trim.ToLower
 								If IsGUID(String2) = True Then
@@ -250,14 +250,14 @@ Partial Public Class clsCheck_MBCS
 							Next
 
 							If bMatch = True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 
 						' IsStartingValue counts an error when the value starts with a list entry.
 						' IsNotStartingValue below counts one when none does.
-						Case clsEnums.eRelation.IsStartingValue
+						Case clsEnums.eRelation.BeginntMit
 							For Each String1 In ValueList
 								String2 = String1.Trim.ToLower
 								If IsGUID(String2) = True Then
@@ -267,12 +267,12 @@ Partial Public Class clsCheck_MBCS
 							Next
 
 							If bMatch <> True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 
-						Case clsEnums.eRelation.IsNotStartingValue
+						Case clsEnums.eRelation.BeginntNichtMit
 							For Each String1 In ValueList
 								String2 = String1.Trim.ToLower
 								If IsGUID(String2) = True Then
@@ -282,7 +282,7 @@ Partial Public Class clsCheck_MBCS
 							Next
 
 							If bMatch = True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
@@ -297,7 +297,7 @@ Partial Public Class clsCheck_MBCS
 							Next
 
 							If bMatch <> True Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
@@ -347,7 +347,7 @@ Partial Public Class clsCheck_MBCS
 						If aRows2(0).Table.Columns.Contains("ID_Zusatzinfo") = False Then Continue For
 
 						For Each aKey In ValueList
-							If IsNumber(aKey.Trim) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(aKey.Trim) = False Then Continue For
 							For Each oRow2 In aRows2
 								If NZ(oRow2("ID_Zusatzinfo"), 0) = CInt(aKey.Trim) Then
 									If NZ(oRow2("Wert"), "").ToString.Trim <> "" Then
@@ -358,15 +358,15 @@ Partial Public Class clsCheck_MBCS
 						Next
 
 						Select Case oFieldValue.Relation
-							Case clsEnums.eRelation.IsValue
+							Case clsEnums.eRelation.Gleich
 								If bMatch = True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 							Case Else
 								If bMatch <> True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
@@ -379,7 +379,7 @@ Partial Public Class clsCheck_MBCS
 						If aRows2(0).Table.Columns.Contains("ID_Ortstyp") = False Then Continue For
 
 						For Each aKey In ValueList
-							If IsNumber(aKey.Trim) = False Then Continue For
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(aKey.Trim) = False Then Continue For
 							For Each oRow2 In aRows2
 								' Place types need no Wert; any row with a listed ID_Ortstyp
 								' matches.
@@ -388,15 +388,15 @@ Partial Public Class clsCheck_MBCS
 						Next
 
 						Select Case oFieldValue.Relation
-							Case clsEnums.eRelation.IsValue
+							Case clsEnums.eRelation.Gleich
 								If bMatch = True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 							Case Else
 								If bMatch <> True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
@@ -419,55 +419,55 @@ Partial Public Class clsCheck_MBCS
 
 						Select Case oFieldValue.Relation
 
-							Case clsEnums.eRelation.IsLowerValue
+							Case clsEnums.eRelation.Kleiner
 								If oFieldValue.ValueList.Count > 1 Then Continue For
-								If IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
-								If IsNumber(Value) = False Then Continue For
+								If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
+								If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = False Then Continue For
 								If CInt(Value) < CInt(oFieldValue.ValueList(0)) Then bMatch = True
 
 								If bMatch <> True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 
-							Case clsEnums.eRelation.IsLowerOrEqualValue
+							Case clsEnums.eRelation.KleinerGleich
 								If oFieldValue.ValueList.Count > 1 Then Continue For
-								If IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
-								If IsNumber(Value) = False Then Continue For
+								If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
+								If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = False Then Continue For
 								If CInt(Value) <= CInt(oFieldValue.ValueList(0)) Then bMatch = True
 
 								If bMatch <> True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 
-							Case clsEnums.eRelation.IsGreaterOrEqualValue
+							Case clsEnums.eRelation.GroesserGleich
 								If oFieldValue.ValueList.Count > 1 Then Continue For
-								If IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
-								If IsNumber(Value) = False Then Continue For
+								If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
+								If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = False Then Continue For
 								If CInt(Value) >= CInt(oFieldValue.ValueList(0)) Then bMatch = True
 
 								If bMatch <> True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 
-							Case clsEnums.eRelation.IsGreaterValue
+							Case clsEnums.eRelation.Groesser
 								If oFieldValue.ValueList.Count > 1 Then Continue For
-								If IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
-								If IsNumber(Value) = False Then Continue For
+								If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(oFieldValue.ValueList(0)) = False Then Continue For
+								If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = False Then Continue For
 								If CInt(Value) > CInt(oFieldValue.ValueList(0)) Then bMatch = True
 
 								If bMatch <> True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 
-							Case clsEnums.eRelation.IsValue
+							Case clsEnums.eRelation.Gleich
 								For Each String1 In ValueList
 									String2 = String1.Trim.ToLower
 									If IsGUID(String2) = True Then
@@ -477,12 +477,12 @@ Partial Public Class clsCheck_MBCS
 								Next
 
 								If bMatch = True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 
-							Case clsEnums.eRelation.IsPartOfValue
+							Case clsEnums.eRelation.Enthaelt
 								For Each String1 In ValueList
 									String2 = String1.Trim.ToLower
 									If IsGUID(String2) = True Then
@@ -492,12 +492,12 @@ Partial Public Class clsCheck_MBCS
 								Next
 
 								If bMatch <> True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 
-							Case clsEnums.eRelation.IsContainValue
+							Case clsEnums.eRelation.Enthaelt
 								For Each String1 In ValueList
 									String2 = String1.Trim.ToLower
 									If IsGUID(String2) = True Then
@@ -507,12 +507,12 @@ Partial Public Class clsCheck_MBCS
 								Next
 
 								If bMatch = True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 
-							Case clsEnums.eRelation.IsStartingValue
+							Case clsEnums.eRelation.BeginntMit
 								For Each String1 In ValueList
 									String2 = String1.Trim.ToLower
 									If IsGUID(String2) = True Then
@@ -522,12 +522,12 @@ Partial Public Class clsCheck_MBCS
 								Next
 
 								If bMatch <> True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
 
-							Case clsEnums.eRelation.IsNotStartingValue
+							Case clsEnums.eRelation.BeginntNichtMit
 								For Each String1 In ValueList
 									String2 = String1.Trim.ToLower
 									If IsGUID(String2) = True Then
@@ -537,7 +537,7 @@ Partial Public Class clsCheck_MBCS
 								Next
 
 								If bMatch = True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
@@ -552,7 +552,7 @@ Partial Public Class clsCheck_MBCS
 								Next
 
 								If bMatch <> True Then
-									If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+									If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 								Else
 									ErrorCount += 1
 								End If
@@ -583,13 +583,13 @@ Partial Public Class clsCheck_MBCS
 						Distance = oGeometrie1.Distance(oGeometrie)
 
 						If oSpatialValue.MaxDistance > -1 AndAlso Distance >= oSpatialValue.MaxDistance Then
-							If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+							If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 						Else
 							ErrorCount += 1
 						End If
 
 						If oSpatialValue.MinDistance > -1 AndAlso Distance <= oSpatialValue.MinDistance Then
-							If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+							If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 						Else
 							ErrorCount += 1
 						End If
@@ -620,7 +620,7 @@ Partial Public Class clsCheck_MBCS
 			' Stored WKB takes precedence. The coordinate columns are only used when no geometry
 			' came from it.
 			If NZ(aRows(0)("WKB"), "").ToString.Trim <> "" Then
-				oGeometrie2 = clsFunctions.BinaryToGeometry(CType(aRows(0)("WKB"), Byte()))
+				oGeometrie2 = NORNERIO.Standard.GIS.clsFunctions.BinaryToGeometry(CType(aRows(0)("WKB"), Byte()))
 			End If
 
 			If oGeometrie2 Is Nothing Then
@@ -630,7 +630,7 @@ Partial Public Class clsCheck_MBCS
 				xWGS84 = 0
 				yWGS84 = 0
 				Value = NZ(aRows(0)("xWGS84"), "").ToString.Trim
-				If IsNumber(Value) = True Then
+				If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = True Then
 					' CDbl_DE parses the text, and values outside -180..180 are reset to 0. A
 					' place that ends at 0/0 gets no point and skips the place distance rules.
 					xWGS84 = CDbl_DE(Value)
@@ -638,7 +638,7 @@ Partial Public Class clsCheck_MBCS
 				End If
 
 				Value = NZ(aRows(0)("yWGS84"), "").ToString.Trim
-				If IsNumber(Value) = True Then
+				If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = True Then
 					yWGS84 = CDbl_DE(Value)
 					If yWGS84 < -180 Or yWGS84 > 180 Then yWGS84 = 0
 				End If
@@ -658,13 +658,13 @@ Partial Public Class clsCheck_MBCS
 							Distance = oGeometrie2.Distance(oGeometrie)
 
 							If oSpatialValue.MaxDistance > -1 AndAlso Distance >= oSpatialValue.MaxDistance Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
 
 							If oSpatialValue.MinDistance > -1 AndAlso Distance <= oSpatialValue.MinDistance Then
-								If UserCheck.ResultModus = clsUserCheck.eResultModus.Return1ifCheckIsPositiv Then Exit Sub
+								If UserCheck.ResultModus = clsUserCheck.eResultModus.One Then Exit Sub
 							Else
 								ErrorCount += 1
 							End If
@@ -687,30 +687,30 @@ Partial Public Class clsCheck_MBCS
 				' Numeric IDs of the listed fields are shown as text from MemoryData. The pairing
 				' of field and lookup type is fixed here, and any other numeric field keeps its
 				' number.
-				If IsNumber(ErrorFieldValue) = True Then
+				If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(ErrorFieldValue) = True Then
 					Select Case UserCheck.ErrorFieldValueFieldName.Trim.ToLower
 						Case "ID_Nachweistyp".ToLower 'Nachweistyp
-							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweisart, ErrorFieldValue, clsEnums.eSprache.Einheit)
+							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweistyp, ErrorFieldValue, clsEnums.eSprache.German)
 						Case "ID_Nachweissicherheit".ToLower 'Nachweisqualität
-							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Genauigkeit, ErrorFieldValue, clsEnums.eSprache.Einheit)
+							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweissicherheit, ErrorFieldValue, clsEnums.eSprache.German)
 						Case "ID_Verhalten".ToLower 'Verhalten
-							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BeobachtetesVerhalten, ErrorFieldValue, clsEnums.eSprache.Einheit)
+							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Verhalten, ErrorFieldValue, clsEnums.eSprache.German)
 						Case "ID_Reproduktion".ToLower 'Reproduktion
-							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UntersuchungZurReproduktion, ErrorFieldValue, clsEnums.eSprache.Einheit)
+							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Reproduktion, ErrorFieldValue, clsEnums.eSprache.German)
 						Case "ID_Einheit".ToLower 'Einheit
-							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ZeiteinheitZugvorhersage, ErrorFieldValue, clsEnums.eSprache.Einheit)
+							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Einheit, ErrorFieldValue, clsEnums.eSprache.German)
 						Case "ID_Toleranz".ToLower 'Toleranz
-							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Hoehe, ErrorFieldValue, clsEnums.eSprache.Einheit)
+							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Toleranz, ErrorFieldValue, clsEnums.eSprache.German)
 						Case "ID_Alter".ToLower 'Alter
-							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.AlterAltersklasse, ErrorFieldValue, clsEnums.eSprache.Einheit)
+							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Alter, ErrorFieldValue, clsEnums.eSprache.German)
 						Case "ID_Qualitaet".ToLower 'Qualitaet
-							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.NachweisQualitaet, ErrorFieldValue, clsEnums.eSprache.Einheit)
+							ErrorFieldValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Qualitaet, ErrorFieldValue, clsEnums.eSprache.German)
 					End Select
 				End If
 			End If
 		End If
 		' One entry per row and rule, however many conditions failed; it is keyed by GUID_Daten.
-		_Errors.Add(New clsCheck_MBCS_Item() With {.ErrorMsg = UserCheck.Message, .TableName = UserCheck.TableName, .CheckGroup = UserCheck.Caption, .ErrorFieldName = UserCheck.ErrorFieldName, .ErrorFieldValue = ErrorFieldValue, .ErrorMsgShort = UserCheck.MessageShort, .KeyFieldName = "GUID_Daten", .KeyValue = GUID_Daten, .Type = clsEnums.eCheckMBCSItemType.Other})
+		_Errors.Add(New clsCheck_MBCS_Item() With {.ErrorMsg = UserCheck.Message, .TableName = UserCheck.TableName, .CheckGroup = UserCheck.Caption, .ErrorFieldName = UserCheck.ErrorFieldName, .ErrorFieldValue = ErrorFieldValue, .ErrorMsgShort = UserCheck.MessageShort, .KeyFieldName = "GUID_Daten", .KeyValue = GUID_Daten, .Type = clsEnums.eCheckMBCSItemType.UserChecks_Beobachtungen})
 
 	End Sub
 

@@ -32,7 +32,7 @@ Partial Public Class clsCheck_MBCS
         Dim sDummy As String = ""
 
         Select Case UserCheck.Modus
-            Case clsUserCheck.eModus.PropExist
+            Case clsUserCheck.eModus.Orte
                 'nur vorhandene Properties prüfen
 
             Case Else
@@ -76,7 +76,7 @@ Partial Public Class clsCheck_MBCS
                     ' present. With any other relation, it is flagged only when at least one is
                     ' present. With no child rows, nothing is found.
                     Select Case oFieldValue.Relation
-                        Case BaseClasses.clsEnums.eRelation.equal
+                        Case BaseClasses.clsEnums.eRelation.Gleich
                             If (bFieldFound) Then Exit Sub
 
                         Case Else
@@ -102,7 +102,7 @@ Partial Public Class clsCheck_MBCS
                     Next
 
                     Select Case oFieldValue.Relation
-                        Case BaseClasses.clsEnums.eRelation.equal
+                        Case BaseClasses.clsEnums.eRelation.Gleich
                             If (bFieldFound) Then Exit Sub
 
                         Case Else
@@ -128,7 +128,7 @@ Partial Public Class clsCheck_MBCS
                     ' the result. That happens with more than one list entry or with non-numeric
                     ' operands.
                     Select Case oFieldValue.Relation
-                        Case BaseClasses.clsEnums.eRelation.greater_equal
+                        Case BaseClasses.clsEnums.eRelation.GroesserGleich
                             If oFieldValue.ValueList.Count > 1 Then Exit Select
 
                             If Not IsNumber(oFieldValue.ValueList(0)) Then Exit Select
@@ -140,7 +140,7 @@ Partial Public Class clsCheck_MBCS
 
                             If Not bFieldFound Then Exit Sub
 
-                        Case BaseClasses.clsEnums.eRelation.greater_than
+                        Case BaseClasses.clsEnums.eRelation.Groesser
                             If oFieldValue.ValueList.Count > 1 Then Exit Select
 
                             If Not IsNumber(oFieldValue.ValueList(0)) Then Exit Select
@@ -152,7 +152,7 @@ Partial Public Class clsCheck_MBCS
 
                             If Not bFieldFound Then Exit Sub
 
-                        Case BaseClasses.clsEnums.eRelation.smaller_than
+                        Case BaseClasses.clsEnums.eRelation.Kleiner
                             If oFieldValue.ValueList.Count > 1 Then Exit Select
 
                             If Not IsNumber(oFieldValue.ValueList(0)) Then Exit Select
@@ -164,7 +164,7 @@ Partial Public Class clsCheck_MBCS
 
                             If Not bFieldFound Then Exit Sub
 
-                        Case BaseClasses.clsEnums.eRelation.smaller_equal
+                        Case BaseClasses.clsEnums.eRelation.KleinerGleich
                             If oFieldValue.ValueList.Count > 1 Then Exit Select
 
                             If Not IsNumber(oFieldValue.ValueList(0)) Then Exit Select
@@ -177,7 +177,7 @@ Partial Public Class clsCheck_MBCS
                             If Not bFieldFound Then Exit Sub
 
                         ' The row is flagged only when the value equals none of the list entries.
-                        Case BaseClasses.clsEnums.eRelation.equal
+                        Case BaseClasses.clsEnums.eRelation.Gleich
 
                             For Each sValCheck In Values
                                 sDummy = sValCheck.Trim.ToLower
@@ -192,7 +192,7 @@ Partial Public Class clsCheck_MBCS
 
                         ' Unlike "equal", a match here flags the row. Any entry that is contained
                         ' in the value counts.
-                        Case BaseClasses.clsEnums.eRelation.like_
+                        Case BaseClasses.clsEnums.eRelation.Enthaelt
                             For Each sValCheck In Values
                                 sDummy = sValCheck.Trim.ToLower
                                 If IsGUID(sDummy) Then sDummy = FormatGUID_Std(sDummy)
@@ -205,7 +205,7 @@ Partial Public Class clsCheck_MBCS
                             If Not bFieldFound Then Exit Sub
 
                         ' The row is flagged only when no entry is contained in the value.
-                        Case BaseClasses.clsEnums.eRelation.notlike_
+                        Case BaseClasses.clsEnums.eRelation.EnthaeltNicht
                             For Each sValCheck In Values
                                 sDummy = sValCheck.Trim.ToLower
                                 If IsGUID(sDummy) Then sDummy = FormatGUID_Std(sDummy)
@@ -219,7 +219,7 @@ Partial Public Class clsCheck_MBCS
 
                         ' The row is flagged when the value starts with any entry.
                         ' not_first_letters flags it when it starts with none.
-                        Case BaseClasses.clsEnums.eRelation.first_letters
+                        Case BaseClasses.clsEnums.eRelation.BeginntMit
                             For Each sValCheck In Values
                                 sDummy = sValCheck.Trim.ToLower
                                 If IsGUID(sDummy) Then sDummy = FormatGUID_Std(sDummy)
@@ -231,7 +231,7 @@ Partial Public Class clsCheck_MBCS
 
                             If Not bFieldFound Then Exit Sub
 
-                        Case BaseClasses.clsEnums.eRelation.not_first_letters
+                        Case BaseClasses.clsEnums.eRelation.BeginntNichtMit
                             For Each sValCheck In Values
                                 sDummy = sValCheck.Trim.ToLower
                                 If IsGUID(sDummy) Then sDummy = FormatGUID_Std(sDummy)
@@ -312,7 +312,7 @@ Partial Public Class clsCheck_MBCS
                         .ErrorMsgShort = UserCheck.MessageShort,
                         .KeyFieldName = "GUID_Ort",
                         .KeyValue = GUID_Ort,
-                        .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Rule_Violation})
+                        .Type = BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte})
 
     End Sub
 
@@ -407,7 +407,7 @@ Partial Public Class clsCheck_MBCS
         'Dataset definiert?
         '------------------
         If _Dataset Is Nothing Then
-            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Kein Dataset für die Datenprüfung vorhanden.", .TableName = "", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Definition_Dataset})
+            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Kein Dataset für die Datenprüfung vorhanden.", .TableName = "", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Fehler})
             Exit Sub
         End If
 
@@ -415,7 +415,7 @@ Partial Public Class clsCheck_MBCS
         '-------------------
 
         If Not _Dataset.Tables.Contains("tblGeometrie") Then
-            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Tabelle »tblGeometrie« ist im Dataset für die Datenprüfung nicht vorhanden.", .TableName = "tblGeometrie", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Definition_Dataset})
+            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Tabelle »tblGeometrie« ist im Dataset für die Datenprüfung nicht vorhanden.", .TableName = "tblGeometrie", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Fehler})
             Exit Sub
         End If
 
@@ -616,7 +616,7 @@ Partial Public Class clsCheck_MBCS
         'Dataset definiert?
         '------------------
         If _Dataset Is Nothing Then
-            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Kein Dataset für die Datenprüfung vorhanden.", .TableName = "", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Definition_Dataset})
+            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Kein Dataset für die Datenprüfung vorhanden.", .TableName = "", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Fehler})
             Exit Sub
         End If
 
@@ -624,12 +624,12 @@ Partial Public Class clsCheck_MBCS
         '-------------------
 
         If Not _Dataset.Tables.Contains("tblDaten") Then
-            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Tabelle »tblDaten« ist im Dataset für die Datenprüfung nicht vorhanden.", .TableName = "tblDaten", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Definition_Dataset})
+            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Tabelle »tblDaten« ist im Dataset für die Datenprüfung nicht vorhanden.", .TableName = "tblDaten", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Fehler})
             Exit Sub
         End If
 
         If Not _Dataset.Tables.Contains("tblDatenZusatz") Then
-            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Tabelle »tblDatenZusatz« ist im Dataset für die Datenprüfung nicht vorhanden.", .TableName = "tblDatenZusatz", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Definition_Dataset})
+            _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Tabelle »tblDatenZusatz« ist im Dataset für die Datenprüfung nicht vorhanden.", .TableName = "tblDatenZusatz", .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Fehler})
             Exit Sub
         End If
 

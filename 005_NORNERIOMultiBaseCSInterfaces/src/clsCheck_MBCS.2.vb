@@ -37,7 +37,7 @@ Partial Public Class clsCheck_MBCS
     ' the storage pool when it does not.
     If IsCheckInternDataBase Then
       '--> Die zu verarbeitenden Datasets nur aus der Datenbank laden (Die Datengruppe wurde vorher in die Datenbank geschrieben).
-      If Datasource_DataSourceMode = clsEnums.eDataSourceMode.Baum_Denken Then
+      If Datasource_DataSourceMode = clsEnums.eDataSourceMode.DataBase Then
         '--> DataBase_DataSource = Table
         SetProgressText("Lade Beobachtungen")
         ' In this mode tblDaten is read without an ID filter, so IDs_Daten is not used. The other

@@ -74,9 +74,9 @@ Partial Public Class clsCheck_MBCS
         If Check_UserChecks = True Then
             For Each _check In User_Checks
                 Select Case _check.Modus
-                    Case clsUserCheck.eModus.Sphinx_FreizeitbarometerArt
+                    Case clsUserCheck.eModus.Orte
                         Select Case _check.SpecialFunction
-                            Case clsUserCheck.eSpecialFunction.Check_Habitate
+                            Case clsUserCheck.eSpecialFunction.HLNUG_Orte_OrtstypHabitat
                                 myUserChecks_Special1 = True
                         End Select
                 End Select
@@ -195,7 +195,7 @@ Partial Public Class clsCheck_MBCS
                          .KeyFieldName = "GUID_Ort",
                          .KeyValue = myGUID_HT,
                          .KorrekturInfo = "Der Ort [" & myHTBez & "] besitzt keine Angabe zur Habitatart.",
-                         .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                         .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                     })
                     Continue For
                 End If
@@ -251,7 +251,7 @@ Partial Public Class clsCheck_MBCS
                              .KeyFieldName = "GUID_Ort",
                              .KeyValue = myGUID_HT,
                              .KorrekturInfo = "Sie haben für das Habitat [" & myHTBez & "] die Zielart erfasst. Der Ortstyp darf nicht [Monitoring Potentielles Habitat] sein.",
-                             .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                             .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                         })
                         Continue For
                     End If
@@ -273,7 +273,7 @@ Partial Public Class clsCheck_MBCS
                               .KeyFieldName = "GUID_Ort",
                               .KeyValue = myGUID_HT,
                               .KorrekturInfo = "Sie haben für das Habitat [" & myHTBez & "] einen Negativnachweis der Zielart erfasst. Der Ortstyp [Monitoring Potentielles Habitat] muss für dieses Habitat vergeben sein.",
-                              .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                              .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                         })
                         Continue For
 
@@ -291,7 +291,7 @@ Partial Public Class clsCheck_MBCS
                         .KeyFieldName = "GUID_Ort",
                         .KeyValue = myGUID_HT,
                         .KorrekturInfo = "Sie haben für das Habitat [" & myHTBez & "] nicht die Zielart erfasst. Tragen Sie entweder einen Artnachweis der Zielart zu diesem Habitat oder einen Negativnachwies und den Ortstyp [Monitoring Potentielles Habitat] ein.",
-                        .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                        .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                     })
                     Continue For
                 End If
@@ -313,7 +313,7 @@ Partial Public Class clsCheck_MBCS
                                      .KeyFieldName = "GUID_Ort",
                                      .KeyValue = myGUID_Ort,
                                      .KorrekturInfo = "Der Ordner [" & myOrtsbez & "] besitzt kein untergeordnetes Habitat.",
-                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                                 })
             End If
         Next
@@ -335,9 +335,9 @@ Partial Public Class clsCheck_MBCS
         If Check_UserChecks = True Then
             For Each _check In User_Checks
                 Select Case _check.Modus
-                    Case clsUserCheck.eModus.Sphinx_FreizeitbarometerArt
+                    Case clsUserCheck.eModus.Orte
                         Select Case _check.SpecialFunction
-                            Case clsUserCheck.eSpecialFunction.Check_WerkverträgeUGs
+                            Case clsUserCheck.eSpecialFunction.HLNUG_Orte_UGsWerkvertrag
                                 myUserChecks_Special1 = True
                         End Select
                 End Select
@@ -420,7 +420,7 @@ Partial Public Class clsCheck_MBCS
                                      .KeyFieldName = "GUID_Ort",
                                      .KeyValue = myGUID_Ort,
                                      .KorrekturInfo = "Der Ordner [" & myOrtsbez & "] besitzt keine Geometrie.",
-                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                                 })
             End If
 
@@ -467,7 +467,7 @@ Partial Public Class clsCheck_MBCS
                                      .KeyFieldName = "GUID_Ort",
                                      .KeyValue = mySecondUGGUID,
                                      .KorrekturInfo = "Das Untersuchungsgebiet [" & mySecondUGBez & "] besitzt keine Geometrie.",
-                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                                 })
                 Else
 
@@ -487,7 +487,7 @@ Partial Public Class clsCheck_MBCS
                                         .KeyFieldName = "GUID_Ort",
                                         .KeyValue = myGUID_Ort,
                                         .KorrekturInfo = "Das Untersuchungsgebiet [" & mySecondUGBez & "] hat die gleiche Geometrie wie das vorherige Untersuchungsgebiet [" & myLastOrtBez & "]. Untersuchungsgebiete dürfen nur neu erfasst werden, wenn sich die Geometrie zum vorherigen Untersuchungsgebiet geändert hat.",
-                                        .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                                        .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                                   })
 
                         End If
@@ -517,7 +517,7 @@ Partial Public Class clsCheck_MBCS
                                      .KeyFieldName = "GUID_Ort",
                                      .KeyValue = myGUID_Ort,
                                      .KorrekturInfo = "Der Ordner [" & myOrtsbez & "] besitzt kein untergeordnetes Untersuchungsgebiet.",
-                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                                 })
             End If
 
@@ -540,7 +540,7 @@ Partial Public Class clsCheck_MBCS
                                      .KeyFieldName = "GUID_Ort",
                                      .KeyValue = myGUID_Ort,
                                      .KorrekturInfo = "Der Ordner [" & myOrtsbez & "] hat nicht die gleiche Geometrie wie das Untersuchungsgebiet [" & myLastOrtBez & "]. Ordner sollen immer die Geometrie des aktuellen Untersuchungsgebietes besitzen.",
-                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.DataCheck_Objekt
+                                     .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                                  })
                 End If
             End If

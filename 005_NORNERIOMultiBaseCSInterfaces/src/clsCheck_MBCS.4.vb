@@ -39,7 +39,7 @@ Partial Public Class clsCheck_MBCS
 		If IsGUID(_GUID_File) = False Then
 			_Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Keine gültige Angabe für GUID_File vorhanden.", .TableName = "tblFiles", .ErrorFieldName = "GUID_File",
 				.ErrorFieldValue = _GUID_File, .ErrorMsgShort = "GUID_File fehlt", .KeyFieldName = "GUID_File", .KeyValue = _GUID_File,
-					.Type = BaseClasses.clsEnums.eCheckMBCSItemType.Konstanten})
+					.Type = BaseClasses.clsEnums.eCheckMBCSItemType.FileMissing})
 		End If
 
 		' The expected path is Check_FilesFolder, then the GUID in standard format, then
@@ -65,7 +65,7 @@ Partial Public Class clsCheck_MBCS
 				If _Count_Daten > 0 Then
 					_Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Datei nicht vorhanden.", .TableName = "tblDaten", .ErrorFieldName = "Datei",
 				  .ErrorFieldValue = _FileName, .ErrorMsgShort = "Datei nicht vorhanden", .KeyFieldName = "GUID_Daten", .KeyValue = FormatGUID_Std(_GUID_Parent),
-						 .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Konstanten})
+						 .Type = BaseClasses.clsEnums.eCheckMBCSItemType.FileMissing})
 					Continue For
 				End If
 
@@ -74,7 +74,7 @@ Partial Public Class clsCheck_MBCS
 				If _Count_Geometrie > 0 Then
 					_Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Datei nicht vorhanden.", .TableName = "tblGeometrie", .ErrorFieldName = "Datei",
 				  .ErrorFieldValue = _FileName, .ErrorMsgShort = "Datei nicht vorhanden", .KeyFieldName = "GUID_Ort", .KeyValue = FormatGUID_Std(_GUID_Parent),
-						 .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Konstanten})
+						 .Type = BaseClasses.clsEnums.eCheckMBCSItemType.FileMissing})
 					Continue For
 				End If
 
@@ -87,7 +87,7 @@ Partial Public Class clsCheck_MBCS
 
 					_Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Datei nicht vorhanden (Gefährdungen, Konflikte, Maßnahmen).", .TableName = "tblGeometrie", .ErrorFieldName = "Datei",
 				   .ErrorFieldValue = _FileName, .ErrorMsgShort = "Datei nicht vorhanden (Gefährdungen, Konflikte, Maßnahmen)", .KeyFieldName = "GUID_Ort",
-							 .KeyValue = FormatGUID_Std(_GUID_Parent), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Konstanten})
+							 .KeyValue = FormatGUID_Std(_GUID_Parent), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.FileMissing})
 					Continue For
 				End If
 
@@ -99,7 +99,7 @@ Partial Public Class clsCheck_MBCS
 
 					_Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Datei nicht vorhanden (Dokumentation).", .TableName = "tblGeometrie", .ErrorFieldName = "Datei",
 				   .ErrorFieldValue = _FileName, .ErrorMsgShort = "Datei nicht vorhanden (Dokumentation)", .KeyFieldName = "GUID_Ort",
-							 .KeyValue = FormatGUID_Std(_GUID_Parent), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Konstanten})
+							 .KeyValue = FormatGUID_Std(_GUID_Parent), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.FileMissing})
 					Continue For
 				End If
 
@@ -168,7 +168,7 @@ Partial Public Class clsCheck_MBCS
 			If _con Is Nothing Then
 				' --> Keine Verbindung möglich
 				_Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Keine Verbindung zur Vergleichsdatenbank möglich.", .TableName = "",
-						  .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Allgemein})
+						  .ErrorFieldName = "", .ErrorFieldValue = "", .KeyFieldName = "", .KeyValue = "", .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Fehler})
 				Exit Sub
 			Else
 				' --> Verbindung öffnen
@@ -179,7 +179,7 @@ Partial Public Class clsCheck_MBCS
 		If Check_CompareDBArten = True Then
 
 			SetProgressText("Vergleichsdatenbank: Prüfe Arten")
-			SetProgressValues(1)
+			SetProgressValues(1, 0)
 
 			' _Liste_GUIDDaten maps each species to all of its observation GUIDs, so one
 			' flagged species yields one finding per observation. _List_ArtenInDb holds each
@@ -208,7 +208,7 @@ Partial Public Class clsCheck_MBCS
 			Next
 
 			SetProgressText("Vergleichsdatenbank: Prüfe Arten")
-			SetProgressValues(_List_ArtenInDb.Count)
+			SetProgressValues(_List_ArtenInDb.Count, 0)
 
 			_Counter = 0
 			_StrSqlWhere.Clear()
@@ -224,13 +224,13 @@ Partial Public Class clsCheck_MBCS
 				' CancelQuestioned is turned into NoWork before WorkCanceled is raised, so
 				' later checks also stop. NoWork exits without raising the event.
 				Select Case _WorkState
-					Case clsEnums.eExportState.CancelQuestioned
-						_WorkState = clsEnums.eExportState.NoWork
+					Case eExportState.CancelQuestioned
+						_WorkState = eExportState.NoWork
 
 						RaiseEvent WorkCanceled()
 						Exit Sub
 
-					Case clsEnums.eExportState.NoWork
+					Case eExportState.NoWork
 						Exit Sub
 				End Select
 
@@ -270,7 +270,7 @@ Partial Public Class clsCheck_MBCS
 						For Each _GUID_Daten In _Liste_GUIDDaten(_ID_Art)
 							_Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Art in den letzten 10 Jahren nicht in Vergleichsdatenbank vorhanden.", .TableName = "tblDaten", .ErrorFieldName = "Art",
 										  .ErrorFieldValue = _Name_ArtDaten, .ErrorMsgShort = "kein Nachweis in letzten 10 Jahren",
-										  .KeyFieldName = "GUID_Daten", .KeyValue = FormatGUID_Std(_GUID_Daten), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.DateInconsistency})
+										  .KeyFieldName = "GUID_Daten", .KeyValue = FormatGUID_Std(_GUID_Daten), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Compare_ArtMissing})
 						Next
 
 					Next
@@ -287,7 +287,7 @@ Partial Public Class clsCheck_MBCS
 		If Check_CompareDBBeobachtungen = True Then
 
 			SetProgressText("Vergleichsdatenbank: Prüfe Beobachtungen")
-			SetProgressValues(_Dataset.Tables("tblDaten").Rows.Count)
+			SetProgressValues(_Dataset.Tables("tblDaten").Rows.Count, 0)
 
 			_Counter = 0
 			_StrSqlWhere.Clear()
@@ -301,13 +301,13 @@ Partial Public Class clsCheck_MBCS
 				End If
 
 				Select Case _WorkState
-					Case clsEnums.eExportState.CancelQuestioned
-						_WorkState = clsEnums.eExportState.NoWork
+					Case eExportState.CancelQuestioned
+						_WorkState = eExportState.NoWork
 
 						RaiseEvent WorkCanceled()
 						Exit Sub
 
-					Case clsEnums.eExportState.NoWork
+					Case eExportState.NoWork
 						Exit Sub
 				End Select
 
@@ -338,7 +338,7 @@ Partial Public Class clsCheck_MBCS
 						_GUID_Daten = CStr(NZ(_Row_Arten("GUID_Daten"), "")).ToString
 						_Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Beobachtung in Vergleichsdatenbank bereits vorhanden.", .TableName = "tblDaten", .ErrorFieldName = "GUID_Daten",
 									.ErrorFieldValue = _GUID_Daten, .ErrorMsgShort = "Beobachtung bereits vorhanden", .KeyFieldName = "GUID_Daten",
-										 .KeyValue = FormatGUID_Std(_GUID_Daten), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.DoubleNachweise})
+										 .KeyValue = FormatGUID_Std(_GUID_Daten), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Compare_BeobachtungExists})
 					Next
 
 
@@ -355,7 +355,7 @@ Partial Public Class clsCheck_MBCS
 						_GUID_Daten = CStr(NZ(_Row_Arten("GUID_Daten"), "")).ToString
 						_Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Beobachtung in Vergleichsdatenbank bereits vorhanden (Papierkorb).", .TableName = "tblTrash", .ErrorFieldName = "GUID_Daten",
 									.ErrorFieldValue = _GUID_Daten, .ErrorMsgShort = "Beobachtung bereits vorhanden (Papierkorb)",
-										 .KeyFieldName = "GUID_Daten", .KeyValue = FormatGUID_Std(_GUID_Daten), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.DoubleNachweise})
+										 .KeyFieldName = "GUID_Daten", .KeyValue = FormatGUID_Std(_GUID_Daten), .Type = BaseClasses.clsEnums.eCheckMBCSItemType.Compare_BeobachtungExists})
 					Next
 
 					_StrSqlWhere.Clear()
@@ -369,7 +369,7 @@ Partial Public Class clsCheck_MBCS
 		If Check_CompareDBBeobachter Then
 
 			SetProgressText("Vergleichsdatenbank: Prüfe Beobachter")
-			SetProgressValues(1)
+			SetProgressValues(1, 0)
 
 			' - Datenfeld für Beobachter erzeugen
 			For Each _Row As DataRow In _Dataset.Tables("tblDaten").Rows
@@ -396,7 +396,7 @@ Partial Public Class clsCheck_MBCS
 			Next
 
 			SetProgressText("Vergleichsdatenbank: Prüfe Beobachter")
-			SetProgressValues(1)
+			SetProgressValues(1, 0)
 
 			_Counter = 0
 			_StrSqlWhere.Clear()
@@ -410,13 +410,13 @@ Partial Public Class clsCheck_MBCS
 				End If
 
 				Select Case _WorkState
-					Case clsEnums.eExportState.CancelQuestioned
-						_WorkState = clsEnums.eExportState.NoWork
+					Case eExportState.CancelQuestioned
+						_WorkState = eExportState.NoWork
 
 						RaiseEvent WorkCanceled()
 						Exit Sub
 
-					Case clsEnums.eExportState.NoWork
+					Case eExportState.NoWork
 						Exit Sub
 				End Select
 
@@ -471,7 +471,7 @@ Partial Public Class clsCheck_MBCS
 											"anderer GUID_Beobachter bereits vorhanden. (" & FormatGUID_Std(_GUID_Beobachter) & ")", .TableName = "tblBeobachter", .ErrorFieldName = "Beobachter",
 											.ErrorFieldValue = _KeyPair.Value, .ErrorMsgShort = "Beobachter bereits vorhanden",
 											.KeyFieldName = "GUID_Beobachter", .KeyValue = FormatGUID_Std(_KeyPair.Key),
-											.Type = BaseClasses.clsEnums.eCheckMBCSItemType.Double_GUIDBeobachter})
+											.Type = BaseClasses.clsEnums.eCheckMBCSItemType.Compare_BeobachterExists})
 								End If
 							End If
 						Next
@@ -514,13 +514,13 @@ Partial Public Class clsCheck_MBCS
 			If _TableName = clsTables.eTables.tblGeometrieTimeLine Then Continue For
 
 			Select Case _WorkState
-				Case clsEnums.eExportState.CancelQuestioned
-					_WorkState = clsEnums.eExportState.NoWork
+				Case eExportState.CancelQuestioned
+					_WorkState = eExportState.NoWork
 
 					RaiseEvent WorkCanceled()
 					Exit Sub
 
-				Case clsEnums.eExportState.NoWork
+				Case eExportState.NoWork
 					Exit Sub
 
 				Case Else
@@ -542,13 +542,13 @@ Partial Public Class clsCheck_MBCS
 			If _TableName = clsTables.eTables.tblGeometrieTimeLine Then Continue For
 
 			Select Case _WorkState
-				Case clsEnums.eExportState.CancelQuestioned
-					_WorkState = clsEnums.eExportState.NoWork
+				Case eExportState.CancelQuestioned
+					_WorkState = eExportState.NoWork
 
 					RaiseEvent WorkCanceled()
 					Exit Sub
 
-				Case clsEnums.eExportState.NoWork
+				Case eExportState.NoWork
 					Exit Sub
 
 				Case Else
@@ -564,13 +564,13 @@ Partial Public Class clsCheck_MBCS
 			If _TableName = clsTables.eTables.tblGeometrieTimeLine Then Continue For
 
 			Select Case _WorkState
-				Case clsEnums.eExportState.CancelQuestioned
-					_WorkState = clsEnums.eExportState.NoWork
+				Case eExportState.CancelQuestioned
+					_WorkState = eExportState.NoWork
 
 					RaiseEvent WorkCanceled()
 					Exit Sub
 
-				Case clsEnums.eExportState.NoWork
+				Case eExportState.NoWork
 					Exit Sub
 
 				Case Else

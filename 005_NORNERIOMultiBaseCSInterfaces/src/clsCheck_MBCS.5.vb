@@ -34,16 +34,16 @@ Partial Public Class clsCheck_MBCS
 
         _WorkTables = New List(Of clsTables.eTables)
 
-        _WorkTables.Add(clsTables.eTables.tblBeobachtungen)
-        _WorkTables.Add(clsTables.eTables.tblBeobachtungDetails)
-        _WorkTables.Add(clsTables.eTables.tblBeobachtungen_Check)
-        _WorkTables.Add(clsTables.eTables.tblBeobachtung_Taxa)
-        _WorkTables.Add(clsTables.eTables.tblDaten_Fledermaus)
-        _WorkTables.Add(clsTables.eTables.tblDaten_Reptil)
-        _WorkTables.Add(clsTables.eTables.tblDaten_Sammlung)
-        _WorkTables.Add(clsTables.eTables.tblDaten_MarderSäugerSpur)
-        _WorkTables.Add(clsTables.eTables.tblOrte_Fotos)
-        _WorkTables.Add(clsTables.eTables.tblOrte)
+        _WorkTables.Add(clsTables.eTables.tblDaten)
+        _WorkTables.Add(clsTables.eTables.tblAufnahme)
+        _WorkTables.Add(clsTables.eTables.tblTrash)
+        _WorkTables.Add(clsTables.eTables.tblFFHBewertung)
+        _WorkTables.Add(clsTables.eTables.tblFFHLRTBewertung)
+        _WorkTables.Add(clsTables.eTables.tblBeobachter)
+        _WorkTables.Add(clsTables.eTables.tblSammlung)
+        _WorkTables.Add(clsTables.eTables.tblHerkunft)
+        _WorkTables.Add(clsTables.eTables.tblRegionen)
+        _WorkTables.Add(clsTables.eTables.tblGeometrie)
 
         If Check_UpdatedItems = True Then
 
@@ -51,20 +51,20 @@ Partial Public Class clsCheck_MBCS
 
                 _WorkTables.Add(clsTables.eTables.tblArten)
 
-                _WorkTables.Add(clsTables.eTables.tblCryptogramme)
-                _WorkTables.Add(clsTables.eTables.tblCryptogramme_Eingaben)
+                _WorkTables.Add(clsTables.eTables.tblAtlas)
+                _WorkTables.Add(clsTables.eTables.tblLiteratur)
 
-                _WorkTables.Add(clsTables.eTables.tblLebensraumtyp_Kartierung)
+                _WorkTables.Add(clsTables.eTables.tblFFHLRT)
 
-                _WorkTables.Add(clsTables.eTables.tblReferenzliste_Landesspezifisch)
-                _WorkTables.Add(clsTables.eTables.tblReferenzenBibliografie)
-                _WorkTables.Add(clsTables.eTables.tblBenutzer)
-                _WorkTables.Add(clsTables.eTables.tblUserRechte_BasicUsers)
-                _WorkTables.Add(clsTables.eTables.tblUserRechte_BasicUsers_Details)
+                _WorkTables.Add(clsTables.eTables.tblUserRefList)
+                _WorkTables.Add(clsTables.eTables.tblLiteraturMapping)
+                _WorkTables.Add(clsTables.eTables.tblUser)
+                _WorkTables.Add(clsTables.eTables.tblUserFields)
+                _WorkTables.Add(clsTables.eTables.tblUserSettings)
 
-                _WorkTables.Add(clsTables.eTables.tblFlora_Arten_Anhang)
+                _WorkTables.Add(clsTables.eTables.tblArtenDetails)
 
-                _WorkTables.Add(clsTables.eTables.tblVegetationseinheiten)
+                _WorkTables.Add(clsTables.eTables.tblBiotop)
 
             End If
 

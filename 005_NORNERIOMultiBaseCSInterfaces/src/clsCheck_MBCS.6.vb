@@ -80,7 +80,7 @@ Partial Public Class clsCheck_MBCS
         End Select
 
         Select Case nTable
-            Case Tables.clsTables.eTables.tblBeobachter, Tables.clsTables.eTables.tblDaten, Tables.clsTables.eTables.tblOrt, Tables.clsTables.eTables.tblHerkunft, Tables.clsTables.eTables.tblTrash
+            Case Tables.clsTables.eTables.tblBeobachter, Tables.clsTables.eTables.tblDaten, Tables.clsTables.eTables.tblGeometrie, Tables.clsTables.eTables.tblHerkunft, Tables.clsTables.eTables.tblTrash
                 GUIDs_LockedItems = GUIDs_Locked(nTable)
         End Select
 
@@ -116,7 +116,7 @@ Partial Public Class clsCheck_MBCS
             If sIDs.ToString.Length > Application.Database.MaxQueryLength Or lCounter = GUIDs_All.Count - 1 Then
 
                 Select Case nTable
-                    Case Tables.clsTables.eTables.tblBeobachter, Tables.clsTables.eTables.tblDaten, Tables.clsTables.eTables.tblOrt, Tables.clsTables.eTables.tblHerkunft, Tables.clsTables.eTables.tblTrash
+                    Case Tables.clsTables.eTables.tblBeobachter, Tables.clsTables.eTables.tblDaten, Tables.clsTables.eTables.tblGeometrie, Tables.clsTables.eTables.tblHerkunft, Tables.clsTables.eTables.tblTrash
                         ' LEFT OUTER JOIN keeps records that have no tblLockStatus row. Their
                         ' ID_LockType is NULL, which NZ turns into 0, meaning not locked.
                         sSQL = "SELECT " & KeyField & " AS " & KeyField & ", ID_LockType AS ID_LockType FROM " & oTable.TableName & " LEFT OUTER JOIN tblLockStatus ON " & oTable.TableName & "." & KeyField & "=tblLockStatus.GUID_Item WHERE " & KeyField & " IN (" & sIDs.ToString & ")"
@@ -140,7 +140,7 @@ Partial Public Class clsCheck_MBCS
 
                     If AllowRemoveLockedItems Then
                         Select Case nTable
-                            Case Tables.clsTables.eTables.tblBeobachter, Tables.clsTables.eTables.tblDaten, Tables.clsTables.eTables.tblOrt, Tables.clsTables.eTables.tblHerkunft, Tables.clsTables.eTables.tblTrash
+                            Case Tables.clsTables.eTables.tblBeobachter, Tables.clsTables.eTables.tblDaten, Tables.clsTables.eTables.tblGeometrie, Tables.clsTables.eTables.tblHerkunft, Tables.clsTables.eTables.tblTrash
                                 ' Any ID_LockType above 0 counts as locked.
                                 If NZ(oRow("ID_LockType"), 0) > 0 Then
                                     GUIDs_LockedItems.Add(sGUID)
@@ -200,13 +200,13 @@ Partial Public Class clsCheck_MBCS
 
                 ' Überprüfung, ob Daten gelöscht wurden
                 Select Case nTable
-                    Case Tables.clsTables.eTables.tblAtlasProjekte,
+                    Case Tables.clsTables.eTables.tblAtlas,
                         Tables.clsTables.eTables.tblAufnahme,
                         Tables.clsTables.eTables.tblBeobachter,
                         Tables.clsTables.eTables.tblDaten,
-                        Tables.clsTables.eTables.tblOrt,
+                        Tables.clsTables.eTables.tblGeometrie,
                         Tables.clsTables.eTables.tblHerkunft,
-                        Tables.clsTables.eTables.tblPublikation,
+                        Tables.clsTables.eTables.tblLiteratur,
                         Tables.clsTables.eTables.tblRegionen,
                         Tables.clsTables.eTables.tblSammlung,
                         Tables.clsTables.eTables.tblTrash
@@ -244,7 +244,7 @@ Partial Public Class clsCheck_MBCS
                 GUIDs_Update(Tables.clsTables.eTables.tblDaten) = GUIDs_Trash
         End Select
         Select Case nTable
-            Case Tables.clsTables.eTables.tblBeobachter, Tables.clsTables.eTables.tblDaten, Tables.clsTables.eTables.tblOrt, Tables.clsTables.eTables.tblHerkunft, Tables.clsTables.eTables.tblTrash
+            Case Tables.clsTables.eTables.tblBeobachter, Tables.clsTables.eTables.tblDaten, Tables.clsTables.eTables.tblGeometrie, Tables.clsTables.eTables.tblHerkunft, Tables.clsTables.eTables.tblTrash
                 GUIDs_Locked(nTable) = GUIDs_LockedItems
         End Select
 
@@ -292,7 +292,7 @@ Partial Public Class clsCheck_MBCS
         sExcludeFields_UpdateRefMaster.Add("Flag_DownloadQuery")
         sExcludeFields_UpdateRefMaster.Add("Flag_LastImport")
         Select Case nTable
-            Case Tables.clsTables.eTables.tblAtlasProjekte
+            Case Tables.clsTables.eTables.tblAtlas
                 sExcludeFields_UpdateRefMaster.Add("ID_Atlas")
                 sExcludeFields_UpdateRefMaster.Add("Flag_Visible")
                 sExcludeFields_UpdateRefMaster.Add("GUID_Import")
@@ -318,19 +318,19 @@ Partial Public Class clsCheck_MBCS
             Case Tables.clsTables.eTables.tblTrash
                 sExcludeFields_UpdateRefMaster.Add("ID_Daten")
                 sExcludeFields_UpdateRefMaster.Add("GUID_Import")
-            Case Tables.clsTables.eTables.tblOrt
+            Case Tables.clsTables.eTables.tblGeometrie
                 sExcludeFields_UpdateRefMaster.Add("ID_Ort")
                 sExcludeFields_UpdateRefMaster.Add("GUID_Import")
             Case Tables.clsTables.eTables.tblAufnahme
                 sExcludeFields_UpdateRefMaster.Add("ID_Aufnahme")
                 sExcludeFields_UpdateRefMaster.Add("GUID_Import")
-            Case Tables.clsTables.eTables.tblBewertung
+            Case Tables.clsTables.eTables.tblFFHBewertung
                 sExcludeFields_UpdateRefMaster.Add("ID_Bewertung")
                 sExcludeFields_UpdateRefMaster.Add("GUID_Import")
-            Case Tables.clsTables.eTables.tblForm_PESData
+            Case Tables.clsTables.eTables.tblFFHLRTBewertung
                 sExcludeFields_UpdateRefMaster.Add("ID_Bewertung")
                 sExcludeFields_UpdateRefMaster.Add("GUID_Import")
-            Case Tables.clsTables.eTables.tblFilterdefine
+            Case Tables.clsTables.eTables.tblFilterDaten
                 sExcludeFields_UpdateRefMaster.Add("GUID_Parent")
         End Select
 
@@ -470,7 +470,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = oChange.OldValue & " -> " & oChange.NewValue,
                             .KeyFieldName = oTable.KeyFieldName,
                             .KeyValue = sGUID_Update,
-                            .Type = clsEnums.eCheckMBCSItemType.Changed_Data
+                            .Type = clsEnums.eCheckMBCSItemType.ChangedItems
                             })
 
                 Next
@@ -484,27 +484,27 @@ Partial Public Class clsCheck_MBCS
         Select Case oTable.Table
 
             Case Tables.clsTables.eTables.tblAufnahme
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tbl_Join_Aufnahme_Stratum), "GUID_Aufnahme", oRows, "GUID_Aufnahme", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblAufnahmeDetails), "GUID_Aufnahme", oRows, "GUID_Aufnahme", ID_Source.ToString)
 
             Case Tables.clsTables.eTables.tblBeobachter
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblBeobachterLogin), "GUID_Beobachter", oRows, "GUID_Beobachter", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblBeobachterLizenzen), "GUID_Beobachter", oRows, "GUID_Beobachter", ID_Source.ToString)
 
             Case Tables.clsTables.eTables.tblDaten, Tables.clsTables.eTables.tblTrash
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblForm), "GUID_Daten", oRows, "GUID_Daten", ID_Source.ToString)
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblAuswertungen), "GUID_Daten", oRows, "GUID_Daten", ID_Source.ToString)
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblMedien_Join_3_Objekte), "GUID_Parent", oRows, "GUID_Daten", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblDatenAnzahl), "GUID_Daten", oRows, "GUID_Daten", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblDetails), "GUID_Daten", oRows, "GUID_Daten", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblFilesMapping), "GUID_Parent", oRows, "GUID_Daten", ID_Source.ToString)
 
-            Case Tables.clsTables.eTables.tblOrt
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblHoehenlage), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblOrtZusatz1), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblOrtZusatz2), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblOrtZusatz3), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblBiotope), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblOrtComplex), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblMedien_Join_3_Objekte), "GUID_Parent", oRows, "GUID_Ort", ID_Source.ToString)
+            Case Tables.clsTables.eTables.tblGeometrie
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblGeometrieOrtstypen), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblGeometrieRegionMapping), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblGeometrieShapeData), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblGeometrieTimeLine), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblGeometrieJournal), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblGeometrieDetails), "GUID_Ort", oRows, "GUID_Ort", ID_Source.ToString)
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblFilesMapping), "GUID_Parent", oRows, "GUID_Ort", ID_Source.ToString)
 
-            Case Tables.clsTables.eTables.tblForm_PESData
-                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblForm_PESData_Taxon), "GUID_Bewertung", oRows, "GUID_Bewertung", ID_Source.ToString)
+            Case Tables.clsTables.eTables.tblFFHLRTBewertung
+                CheckUpdateRowsDetails(New Tables.clsTable(Tables.clsTables.eTables.tblFFHLRTBewertungArten), "GUID_Bewertung", oRows, "GUID_Bewertung", ID_Source.ToString)
 
         End Select
 

@@ -29,69 +29,69 @@ Partial Public Class clsCheck_MBCS
         Dim ID_Ref As Integer = 0
 
         Select Case oTable.Table
-            Case clsTables.eTables.tblTrollHole_Enter_DetailData
+            Case clsTables.eTables.tblAufnahmeDetails
                 ID_Ref = NZ(oRow_Details("ID_Referenz"), 0)
                 ' With a reference ID the referenced herd text is shown in place of Wert, so a
                 ' change of either the reference or the value shows as a different detail.
                 If ID_Ref > 0 Then
-                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.MemBaseData_Component_dBase3ValueKey, NZ(oRow_Details("ID_Zusatzinfo"), 0), clsEnums.eSprache.User_Land) & ": " & Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.MemBaseData_Herds_Key, ID_Ref, clsEnums.eSprache.User_Land).ToString.Trim & ")"
+                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserFields, NZ(oRow_Details("ID_Zusatzinfo"), 0), clsEnums.eSprache.German) & ": " & Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, ID_Ref, clsEnums.eSprache.German).ToString.Trim & ")"
                 Else
-                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.MemBaseData_Component_dBase3ValueKey, NZ(oRow_Details("ID_Zusatzinfo"), 0), clsEnums.eSprache.User_Land) & ": " & NZ(oRow_Details("Wert"), "").ToString.Trim
+                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserFields, NZ(oRow_Details("ID_Zusatzinfo"), 0), clsEnums.eSprache.German) & ": " & NZ(oRow_Details("Wert"), "").ToString.Trim
                 End If
 
-            Case clsTables.eTables.tblBeobachter_Geometrie_Tag
+            Case clsTables.eTables.tblBeobachterLizenzen
                 rtn_Value = "Datum_Start: " & NZ(oRow_Details("Datum_Start"), "").ToString.Trim & "; " _
                             & "Datum_Ende: " & NZ(oRow_Details("Datum_Ende"), "").ToString.Trim & "; " _
                             & "ID_Bundesland: " & NZ(oRow_Details("ID_Bundesland"), 0).ToString.Trim & "; " _
                             & "Bemerkung: " & NZ(oRow_Details("Bemerkung"), 0).ToString.Trim & "; " _
                             & "GUID_Region: " & FormatGUID_Std(NZ(oRow_Details("GUID_Region"), "").ToString).Trim
 
-            Case clsTables.eTables.tblTrollHole_Enter_Anzahl_Creature
-                rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.MemBaseData_Component_PrimaryValueKey, NZ(oRow_Details("ID_AnzahlTyp"), 0), clsEnums.eSprache.User_Land) & ": " & NZ(oRow_Details("Anzahl"), "").ToString.Trim
+            Case clsTables.eTables.tblDatenAnzahl
+                rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.AnzahlTyp, NZ(oRow_Details("ID_AnzahlTyp"), 0), clsEnums.eSprache.German) & ": " & NZ(oRow_Details("Anzahl"), "").ToString.Trim
 
-            Case clsTables.eTables.tblDaten_Zusatz
+            Case clsTables.eTables.tblDetails
                 ID_Ref = NZ(oRow_Details("ID_UF"), 0)
                 If ID_Ref > 0 Then
-                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.MemBaseData_Component_dBase3ValueKey, ID_Ref, clsEnums.eSprache.User_Land) & ": " & NZ(oRow_Details("Wert"), "").ToString.Trim
+                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserFields, ID_Ref, clsEnums.eSprache.German) & ": " & NZ(oRow_Details("Wert"), "").ToString.Trim
                 Else
                     rtn_Value = NZ(oRow_Details("UserItem"), "").ToString.Trim & ": " & NZ(oRow_Details("Wert"), "").ToString.Trim
                 End If
 
-            Case clsTables.eTables.tblDaten_Referenz
+            Case clsTables.eTables.tblGeometrieDetails
                 ID_Ref = NZ(oRow_Details("ID_Referenz"), 0)
                 If ID_Ref > 0 Then
-                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.MemBaseData_Component_dBaseType_Key, NZ(oRow_Details("ID_Zusatzinfo"), 0), clsEnums.eSprache.User_Land) & ": " & Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.MemBaseData_Component_Reference_Key, ID_Ref, clsEnums.eSprache.User_Land).ToString.Trim & ")"
+                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GeometrieZusatzinfo, NZ(oRow_Details("ID_Zusatzinfo"), 0), clsEnums.eSprache.German) & ": " & Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GeometrieReferenzen, ID_Ref, clsEnums.eSprache.German).ToString.Trim & ")"
                 Else
-                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.MemBaseData_Component_dBaseType_Key, NZ(oRow_Details("ID_Zusatzinfo"), 0), clsEnums.eSprache.User_Land) & ": " & NZ(oRow_Details("Wert"), "").ToString.Trim
+                    rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GeometrieZusatzinfo, NZ(oRow_Details("ID_Zusatzinfo"), 0), clsEnums.eSprache.German) & ": " & NZ(oRow_Details("Wert"), "").ToString.Trim
                 End If
 
-            Case clsTables.eTables.tblOrt_Typ
-                rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.MemBaseData_Component_LocationType_Key, NZ(oRow_Details("ID_Ortstyp"), 0), clsEnums.eSprache.User_Land)
+            Case clsTables.eTables.tblGeometrieOrtstypen
+                rtn_Value = Me.Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Ortstyp, NZ(oRow_Details("ID_Ortstyp"), 0), clsEnums.eSprache.German)
 
-            Case clsTables.eTables.tblOrt_Region
+            Case clsTables.eTables.tblGeometrieRegionMapping
                 rtn_Value = "Datum_Start: " & NZ(oRow_Details("Datum_Start"), "").ToString.Trim & "; " _
                             & "Datum_Ende: " & NZ(oRow_Details("Datum_Ende"), "").ToString.Trim & "; " _
                             & "GUID_Region: " & FormatGUID_Std(NZ(oRow_Details("GUID_Region"), "").ToString).Trim
 
-            Case clsTables.eTables.tblGeometrie_Info
+            Case clsTables.eTables.tblGeometrieShapeData
                 rtn_Value = NZ(oRow_Details("FieldName"), "").ToString.Trim & ": " & NZ(oRow_Details("Wert"), "").ToString.Trim
 
-            Case clsTables.eTables.tblGeometrie_Timeline_Dokumentation
+            Case clsTables.eTables.tblGeometrieTimeLine
                 rtn_Value = "Beschreibung: " & NZ(oRow_Details("Beschreibung"), "").ToString.Trim & "; " _
                             & "ID_TimeLineTyp: " & NZ(oRow_Details("ID_TimeLineTyp"), 0).ToString.Trim & "; " _
                             & "Bemerkung: " & NZ(oRow_Details("Bemerkung"), "").ToString.Trim & "; " _
                             & "Datum: " & NZ(oRow_Details("Datum"), "").ToString.Trim
 
-            Case clsTables.eTables.tblGeometrie_Journal_Dokumentation
+            Case clsTables.eTables.tblGeometrieJournal
                 rtn_Value = "Beschreibung: " & NZ(oRow_Details("Beschreibung"), "").ToString.Trim & "; " _
                             & "ID_JournalTyp: " & NZ(oRow_Details("ID_JournalTyp"), 0).ToString.Trim & "; " _
                             & "Bemerkung: " & NZ(oRow_Details("Bemerkung"), "").ToString.Trim & "; " _
                             & "Datum: " & NZ(oRow_Details("Datum"), "").ToString.Trim
 
-            Case clsTables.eTables.tblFileAssign
+            Case clsTables.eTables.tblFilesMapping
                 rtn_Value = FormatGUID_Std(NZ(oRow_Details("GUID_File"), "").ToString).Trim
 
-            Case clsTables.eTables.tblFFH_LRT_Bewertung_Arten
+            Case clsTables.eTables.tblFFHLRTBewertungArten
                 ID_Ref = NZ(oRow_Details("ID_LRTArt"), 0)
                 If ID_Ref > 0 Then
                     ' Two-step lookup: the LRT species row gives ID_Art, and the species
@@ -140,42 +140,42 @@ Partial Public Class clsCheck_MBCS
         End If
 
         Select Case oTable.Table
-            Case clsTables.eTables.tblTrollHole_Enter_DetailData
+            Case clsTables.eTables.tblAufnahmeDetails
                 ' This label prefixes each added or deleted message. Both extra-information
                 ' tables share one label.
                 TableName_IntendedChange = "Aufnahmedetail"
 
-            Case clsTables.eTables.tblBeobachter_Geometrie_Tag
+            Case clsTables.eTables.tblBeobachterLizenzen
                 TableName_IntendedChange = "Beobachter-Lizenz"
 
-            Case clsTables.eTables.tblTrollHole_Enter_Anzahl_Creature
+            Case clsTables.eTables.tblDatenAnzahl
                 TableName_IntendedChange = "Anzahlinformation"
 
-            Case clsTables.eTables.tblDaten_Zusatz
+            Case clsTables.eTables.tblDetails
                 TableName_IntendedChange = "Zusatzinformation"
 
-            Case clsTables.eTables.tblDaten_Referenz
+            Case clsTables.eTables.tblGeometrieDetails
                 TableName_IntendedChange = "Zusatzinformation"
 
-            Case clsTables.eTables.tblOrt_Typ
+            Case clsTables.eTables.tblGeometrieOrtstypen
                 TableName_IntendedChange = "Ortstyp"
 
-            Case clsTables.eTables.tblOrt_Region
+            Case clsTables.eTables.tblGeometrieRegionMapping
                 TableName_IntendedChange = "Regionszuordnung"
 
-            Case clsTables.eTables.tblGeometrie_Info
+            Case clsTables.eTables.tblGeometrieShapeData
                 TableName_IntendedChange = "Shape-Informationen"
 
-            Case clsTables.eTables.tblGeometrie_Timeline_Dokumentation
+            Case clsTables.eTables.tblGeometrieTimeLine
                 TableName_IntendedChange = "Dokumentation"
 
-            Case clsTables.eTables.tblGeometrie_Journal_Dokumentation
+            Case clsTables.eTables.tblGeometrieJournal
                 TableName_IntendedChange = "Journal"
 
-            Case clsTables.eTables.tblFileAssign
+            Case clsTables.eTables.tblFilesMapping
                 TableName_IntendedChange = "Dateizuordnung"
 
-            Case clsTables.eTables.tblFFH_LRT_Bewertung_Arten
+            Case clsTables.eTables.tblFFHLRTBewertungArten
                 TableName_IntendedChange = "LRT-Bewertung Art"
 
         End Select
@@ -249,13 +249,13 @@ Partial Public Class clsCheck_MBCS
                 ' and are reported as deleted. The value goes before the arrow: old value, no
                 ' new value.
                 For Each Value_Name In SortedList_DetailsValue_Captured.Keys
-                    _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = TableName_IntendedChange & " gelöscht", .TableName = oTable.TableName, .ErrorFieldName = "", .ErrorFieldValue = Value_Name & " -> ", .KeyFieldName = GUIDFieldName, .KeyValue = GUID_Daten, .Type = clsEnums.eCheckMBCSItemType.Info})
+                    _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = TableName_IntendedChange & " gelöscht", .TableName = oTable.TableName, .ErrorFieldName = "", .ErrorFieldValue = Value_Name & " -> ", .KeyFieldName = GUIDFieldName, .KeyValue = GUID_Daten, .Type = clsEnums.eCheckMBCSItemType.ChangedItems})
                 Next
 
                 ' Entries left only in the imported data are reported as added, with the value
                 ' after the arrow. Both kinds are Info items, not structure errors.
                 For Each Value_Name In SortedList_DetailsValue_Table.Keys
-                    _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = TableName_IntendedChange & " hinzugefügt", .TableName = oTable.TableName, .ErrorFieldName = "", .ErrorFieldValue = " -> " & Value_Name, .KeyFieldName = GUIDFieldName, .KeyValue = GUID_Daten, .Type = clsEnums.eCheckMBCSItemType.Info})
+                    _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = TableName_IntendedChange & " hinzugefügt", .TableName = oTable.TableName, .ErrorFieldName = "", .ErrorFieldValue = " -> " & Value_Name, .KeyFieldName = GUIDFieldName, .KeyValue = GUID_Daten, .Type = clsEnums.eCheckMBCSItemType.ChangedItems})
                 Next
 
                 'Untergeordneten Zieltabellendaten prüfen
@@ -265,7 +265,7 @@ Partial Public Class clsCheck_MBCS
                     ' rows, and the same comparison runs one level down with GUID_Parent as
                     ' key.
                     Select Case oTable.Table
-                        Case clsTables.eTables.tblGeometrie_Timeline_Dokumentation 'Unterfälle: Löschung und Neuzuordnung von Dateiassign
+                        Case clsTables.eTables.tblGeometrieTimeLine 'Unterfälle: Löschung und Neuzuordnung von Dateiassign
                             sbDetailsGUIDs.Clear()
                             For Each oDataRow_Find In oDataRows_Target
                                 If sbDetailsGUIDs.Length > 0 Then
@@ -276,9 +276,9 @@ Partial Public Class clsCheck_MBCS
                             ' The imported timeline rows serve as the source rows here, so
                             ' each one's GUID_GeometrieTimeLine is the key its file
                             ' assignments are matched on.
-                            CheckUpdateRowsDetails(New clsTable(clsTables.eTables.tblFileAssign), "GUID_Parent", oDataRows_Target, "GUID_GeometrieTimeLine", sbDetailsGUIDs.ToString)
+                            CheckUpdateRowsDetails(New clsTable(clsTables.eTables.tblFilesMapping), "GUID_Parent", oDataRows_Target, "GUID_GeometrieTimeLine", sbDetailsGUIDs.ToString)
 
-                        Case clsTables.eTables.tblGeometrie_Journal_Dokumentation 'Unterfälle: Löschung und Neuzuordnung von Dateiassign
+                        Case clsTables.eTables.tblGeometrieJournal 'Unterfälle: Löschung und Neuzuordnung von Dateiassign
                             sbDetailsGUIDs.Clear()
                             For Each oDataRow_Find In oDataRows_Target
                                 If sbDetailsGUIDs.Length > 0 Then
@@ -286,7 +286,7 @@ Partial Public Class clsCheck_MBCS
                                 End If
                                 sbDetailsGUIDs.Append(FormatGUID(NZ(oDataRow_Find("GUID_GeometrieJournal"), "").ToString, Me.Application.Database.OLEDBConnection, ",", True))
                             Next
-                            CheckUpdateRowsDetails(New clsTable(clsTables.eTables.tblFileAssign), "GUID_Parent", oDataRows_Target, "GUID_GeometrieJournal", sbDetailsGUIDs.ToString)
+                            CheckUpdateRowsDetails(New clsTable(clsTables.eTables.tblFilesMapping), "GUID_Parent", oDataRows_Target, "GUID_GeometrieJournal", sbDetailsGUIDs.ToString)
 
                     End Select
                 End If
@@ -357,7 +357,7 @@ Partial Public Class clsCheck_MBCS
 
         For Each name In lst_names
             If Not _Dataset.Tables("tblDatenZusatz").Columns.Contains(name) Then
-                _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Spalte " & name & " ist nicht vorhanden.", .TableName = "tblDatenZusatz", .Type = clsEnums.eCheckMBCSItemType.Structure})
+                _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Spalte " & name & " ist nicht vorhanden.", .TableName = "tblDatenZusatz", .Type = clsEnums.eCheckMBCSItemType.Fehler})
                 err = True
             End If
         Next
@@ -385,7 +385,7 @@ Partial Public Class clsCheck_MBCS
 
         For Each name In lst_names
             If Not _Dataset.Tables("tblGeometrie").Columns.Contains(name) Then
-                _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Spalte " & name & " ist nicht vorhanden.", .TableName = "tblGeometrie", .Type = clsEnums.eCheckMBCSItemType.Structure})
+                _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Spalte " & name & " ist nicht vorhanden.", .TableName = "tblGeometrie", .Type = clsEnums.eCheckMBCSItemType.Fehler})
                 err = True
             End If
         Next
@@ -416,7 +416,7 @@ Partial Public Class clsCheck_MBCS
 
         For Each name In lst_names
             If Not _Dataset.Tables("tblDaten").Columns.Contains(name) Then
-                _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Spalte " & name & " ist nicht vorhanden.", .TableName = "tblDaten", .Type = clsEnums.eCheckMBCSItemType.Structure})
+                _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Die Spalte " & name & " ist nicht vorhanden.", .TableName = "tblDaten", .Type = clsEnums.eCheckMBCSItemType.Fehler})
                 err = True
             End If
         Next

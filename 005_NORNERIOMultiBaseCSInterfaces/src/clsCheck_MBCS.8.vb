@@ -47,7 +47,7 @@ Partial Public Class clsCheck_MBCS
                                                      .ErrorFieldValue = strRead,
                                                      .KeyFieldName = "GUID_Ort",
                                                      .KeyValue = strRead,
-                                                     .Type = eCheckMBCSItemType.Error})
+                                                     .Type = eCheckMBCSItemType.RequiredFields})
         End If
         strActGUID = FormatGUID_Std(strRead)
 
@@ -65,7 +65,7 @@ Partial Public Class clsCheck_MBCS
                                                          .ErrorFieldValue = strRead,
                                                          .KeyFieldName = "GUID_Ort",
                                                          .KeyValue = strActGUID,
-                                                         .Type = eCheckMBCSItemType.Error})
+                                                         .Type = eCheckMBCSItemType.RequiredFields})
 
             Else
                 bLn_WGS84 = True
@@ -84,7 +84,7 @@ Partial Public Class clsCheck_MBCS
                                                          .ErrorFieldValue = strRead,
                                                          .KeyFieldName = "GUID_Ort",
                                                          .KeyValue = strActGUID,
-                                                         .Type = eCheckMBCSItemType.Error})
+                                                         .Type = eCheckMBCSItemType.RequiredFields})
             Else
                 bLt_WGS84 = True
             End If
@@ -137,7 +137,7 @@ Partial Public Class clsCheck_MBCS
                                                                      .ErrorFieldValue = (readAccuracy / 1000).ToString("0.0") & " km",
                                                                      .KeyFieldName = "GUID_Ort",
                                                                      .KeyValue = strActGUID,
-                                                                     .Type = eCheckMBCSItemType.Warning})
+                                                                     .Type = eCheckMBCSItemType.PlaceNotInTheState})
 
 
                             ' Standard Bemaßung 
@@ -148,7 +148,7 @@ Partial Public Class clsCheck_MBCS
                                                                      .ErrorFieldValue = (readAccuracy / 1000).ToString("0.0") & " km",
                                                                      .KeyFieldName = "GUID_Ort",
                                                                      .KeyValue = strActGUID,
-                                                                     .Type = eCheckMBCSItemType.Warning})
+                                                                     .Type = eCheckMBCSItemType.PlaceNotInTheState})
 
                         End If
                     Else
@@ -160,7 +160,7 @@ Partial Public Class clsCheck_MBCS
                                                                  .ErrorFieldValue = (readAccuracy / 1000).ToString("0.0") & " km",
                                                                  .KeyFieldName = "GUID_Ort",
                                                                  .KeyValue = strActGUID,
-                                                                 .Type = eCheckMBCSItemType.Warning})
+                                                                 .Type = eCheckMBCSItemType.PlaceNotInTheState})
                     End If
 
                 ElseIf readAccuracy = -1 Then
@@ -170,7 +170,7 @@ Partial Public Class clsCheck_MBCS
                                                              .ErrorFieldValue = "? km",
                                                              .KeyFieldName = "GUID_Ort",
                                                              .KeyValue = strActGUID,
-                                                             .Type = eCheckMBCSItemType.Warning})
+                                                             .Type = eCheckMBCSItemType.PlaceNotInTheState})
                 End If
 
             End If
@@ -183,9 +183,9 @@ Partial Public Class clsCheck_MBCS
             For Each oCheck As clsUserCheck In User_Checks
                 ' Only checks without a special function, and only those in UserOrt mode, apply to
                 ' location rows.
-                If oCheck.SpecialFunction <= eCheck_MBCS_Functions.NONE Then
+                If oCheck.SpecialFunction <= 0 Then
                     Select Case oCheck.Modus
-                        Case clsUserCheck.eModus.UserOrt
+                        Case clsUserCheck.eModus.Orte
 
                             Do_CheckOrte_Row_UserCheck(oCheck, oRow, strActGUID, oGeom)
 

@@ -65,7 +65,7 @@ Partial Public Class clsCheck_MBCS
             .ErrorFieldValue = sGUID_Daten,
             .KeyFieldName = "GUID_Daten",
             .KeyValue = sGUID_Daten,
-            .Type = clsEnums.eCheckMBCSItemType.Text})
+            .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
         End If
 
@@ -86,7 +86,7 @@ Partial Public Class clsCheck_MBCS
                 .ErrorFieldValue = sValue,
                 .KeyFieldName = "GUID_Daten",
                 .KeyValue = sGUID_Daten_Std,
-                .Type = clsEnums.eCheckMBCSItemType.Text})
+                .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
         Else
             lID_Art = CInt(sValue)
 
@@ -101,7 +101,7 @@ Partial Public Class clsCheck_MBCS
                     .ErrorFieldValue = sValue,
                     .KeyFieldName = "GUID_Daten",
                     .KeyValue = sGUID_Daten_Std,
-                    .Type = clsEnums.eCheckMBCSItemType.Text})
+                    .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 ' Setting lID_Art back to 0 makes every species-dependent step skip. The
                 ' taxa-status and biometric checks test lID_Art > 0. lID_Kategorie and the
@@ -140,7 +140,7 @@ Partial Public Class clsCheck_MBCS
                 ' Only the invalid and synonym statuses are reported; every other status
                 ' passes. The error shows the species' display text, not its ID.
                 Select Case APPLICATION.NetObjects.ArtData.ArtData(lID_Art).ID_TaxaStatus
-                    Case clsEnums.eTaxaStatus.invalid_incorrect
+                    Case clsEnums.eTaxaStatus.TaxaUngueltig
                         _Errors.Add(New clsCheck_MBCS_Item With {
                             .ErrorMsg = "Es wurde ein ungültiges Taxa verwendet.",
                             .TableName = "tblDaten",
@@ -148,9 +148,9 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = APPLICATION.NetObjects.ArtData.ArtData(lID_Art).DisplayText,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Taxa})
+                            .Type = clsEnums.eCheckMBCSItemType.SynonymOrInvalidSpecies})
 
-                    Case clsEnums.eTaxaStatus.nomenclature_synonym
+                    Case clsEnums.eTaxaStatus.TaxaSynonym
                         _Errors.Add(New clsCheck_MBCS_Item With {
                             .ErrorMsg = "Es wurde ein Synonym verwendet.",
                             .TableName = "tblDaten",
@@ -158,7 +158,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = APPLICATION.NetObjects.ArtData.ArtData(lID_Art).DisplayText,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Taxa})
+                            .Type = clsEnums.eCheckMBCSItemType.SynonymOrInvalidSpecies})
 
 
                 End Select
@@ -179,7 +179,7 @@ Partial Public Class clsCheck_MBCS
                 .ErrorFieldValue = sValue,
                 .KeyFieldName = "GUID_Daten",
                 .KeyValue = sGUID_Daten_Std,
-                .Type = clsEnums.eCheckMBCSItemType.Text})
+                .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
         Else
             lValue = CInt(sValue)
 
@@ -194,7 +194,7 @@ Partial Public Class clsCheck_MBCS
                     .ErrorFieldValue = sValue,
                     .KeyFieldName = "GUID_Daten",
                     .KeyValue = sGUID_Daten_Std,
-                    .Type = clsEnums.eCheckMBCSItemType.Text})
+                    .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
             End If
         End If
@@ -224,7 +224,7 @@ Partial Public Class clsCheck_MBCS
                                 .ErrorFieldValue = dz.Value.ToString("0.0") & " g",
                                 .KeyFieldName = "GUID_Daten",
                                 .KeyValue = sGUID_Daten_Std,
-                                .Type = clsEnums.eCheckMBCSItemType.Biometrie})
+                                .Type = clsEnums.eCheckMBCSItemType.InvalidBiometricData})
                         End If
                     End If
 
@@ -238,7 +238,7 @@ Partial Public Class clsCheck_MBCS
                                 .ErrorFieldValue = dz.Value.ToString("0.0") & " g",
                                 .KeyFieldName = "GUID_Daten",
                                 .KeyValue = sGUID_Daten_Std,
-                                .Type = clsEnums.eCheckMBCSItemType.Biometrie})
+                                .Type = clsEnums.eCheckMBCSItemType.InvalidBiometricData})
                         End If
                     End If
 
@@ -271,7 +271,7 @@ Partial Public Class clsCheck_MBCS
                                     .ErrorFieldValue = dz.Value.ToString("0.0") & " mm",
                                     .KeyFieldName = "GUID_Daten",
                                     .KeyValue = sGUID_Daten_Std,
-                                    .Type = clsEnums.eCheckMBCSItemType.Biometrie})
+                                    .Type = clsEnums.eCheckMBCSItemType.InvalidBiometricData})
                             End If
                         End If
 
@@ -285,7 +285,7 @@ Partial Public Class clsCheck_MBCS
                                     .ErrorFieldValue = dz.Value.ToString("0.0") & " mm",
                                     .KeyFieldName = "GUID_Daten",
                                     .KeyValue = sGUID_Daten_Std,
-                                    .Type = clsEnums.eCheckMBCSItemType.Biometrie})
+                                    .Type = clsEnums.eCheckMBCSItemType.InvalidBiometricData})
                             End If
                         End If
 
@@ -306,7 +306,7 @@ Partial Public Class clsCheck_MBCS
                                     .ErrorFieldValue = dz.Value.ToString("0.0") & " mm",
                                     .KeyFieldName = "GUID_Daten",
                                     .KeyValue = sGUID_Daten_Std,
-                                    .Type = clsEnums.eCheckMBCSItemType.Biometrie})
+                                    .Type = clsEnums.eCheckMBCSItemType.InvalidBiometricData})
                             End If
                         End If
 
@@ -320,7 +320,7 @@ Partial Public Class clsCheck_MBCS
                                     .ErrorFieldValue = dz.Value.ToString("0.0") & " mm",
                                     .KeyFieldName = "GUID_Daten",
                                     .KeyValue = sGUID_Daten_Std,
-                                    .Type = clsEnums.eCheckMBCSItemType.Biometrie})
+                                    .Type = clsEnums.eCheckMBCSItemType.InvalidBiometricData})
                             End If
                         End If
 
@@ -347,7 +347,7 @@ Partial Public Class clsCheck_MBCS
                 .ErrorFieldValue = sValue,
                 .KeyFieldName = "GUID_Daten",
                 .KeyValue = sGUID_Daten_Std,
-                .Type = clsEnums.eCheckMBCSItemType.Text})
+                .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
 
             End If
@@ -377,7 +377,7 @@ Partial Public Class clsCheck_MBCS
                     .ErrorFieldValue = sValue,
                     .KeyFieldName = "GUID_Daten",
                     .KeyValue = sGUID_Daten_Std,
-                    .Type = clsEnums.eCheckMBCSItemType.Text})
+                    .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
             Else
                 bKoordOK = True
@@ -400,7 +400,7 @@ Partial Public Class clsCheck_MBCS
                     .ErrorFieldValue = sValue,
                     .KeyFieldName = "GUID_Daten",
                     .KeyValue = sGUID_Daten_Std,
-                    .Type = clsEnums.eCheckMBCSItemType.Text})
+                    .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
             Else
                 bKoordYOK = True
@@ -423,7 +423,7 @@ Partial Public Class clsCheck_MBCS
                         .ErrorFieldValue = Components.clsGlobalFunctions.NZ(oRow.Item("xWGS84"), "").ToString.Trim & "; " & Components.clsGlobalFunctions.NZ(oRow.Item("yWGS84"), "").ToString.Trim,
                         .KeyFieldName = "GUID_Daten",
                         .KeyValue = sGUID_Daten_Std,
-                        .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                        .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 End If
             End If
@@ -469,7 +469,7 @@ Partial Public Class clsCheck_MBCS
                                                         .ErrorFieldValue = (dist / 1000).ToString("0.0") & " km",
                                                         .KeyFieldName = "GUID_Daten",
                                                         .KeyValue = sGUID_Daten_Std,
-                                                        .Type = clsEnums.eCheckMBCSItemType.Koordinate})
+                                                        .Type = clsEnums.eCheckMBCSItemType.PlaceNotInTheState})
                             Else
                                 _Errors.Add(New clsCheck_MBCS_Item With {
                                                         .ErrorMsg = "Abstand zum Bundesland größer als 10 km",
@@ -478,7 +478,7 @@ Partial Public Class clsCheck_MBCS
                                                         .ErrorFieldValue = (dist / 1000).ToString("0.0") & " km",
                                                         .KeyFieldName = "GUID_Daten",
                                                         .KeyValue = sGUID_Daten_Std,
-                                                        .Type = clsEnums.eCheckMBCSItemType.Koordinate})
+                                                        .Type = clsEnums.eCheckMBCSItemType.PlaceNotInTheState})
                             End If
                         Else
                             _Errors.Add(New clsCheck_MBCS_Item With {
@@ -488,7 +488,7 @@ Partial Public Class clsCheck_MBCS
                                                     .ErrorFieldValue = (dist / 1000).ToString("0.0") & " km",
                                                     .KeyFieldName = "GUID_Daten",
                                                     .KeyValue = sGUID_Daten_Std,
-                                                    .Type = clsEnums.eCheckMBCSItemType.Koordinate})
+                                                    .Type = clsEnums.eCheckMBCSItemType.PlaceNotInTheState})
                         End If
 
 
@@ -502,7 +502,7 @@ Partial Public Class clsCheck_MBCS
                                         .ErrorFieldValue = "? km",
                                         .KeyFieldName = "GUID_Daten",
                                         .KeyValue = sGUID_Daten_Std,
-                                        .Type = clsEnums.eCheckMBCSItemType.Koordinate})
+                                        .Type = clsEnums.eCheckMBCSItemType.PlaceNotInTheState})
 
                 End If
 
@@ -542,7 +542,7 @@ Partial Public Class clsCheck_MBCS
                         ' ktToleranz list, so the error shows a readable value. Non-numeric
                         ' input is shown as given.
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktToleranz, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Toleranz, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -552,7 +552,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = sValue,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Wertebereich})
+                            .Type = clsEnums.eCheckMBCSItemType.InvalidRefListValues})
 
                     End If
 
@@ -571,7 +571,7 @@ Partial Public Class clsCheck_MBCS
                 ' rejected value, so the message shows what was actually found.
                 If bOK = False Then
                     If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                        sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktToleranz, sValue, clsEnums.eSprache.Defaultsprache)
+                        sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Toleranz, sValue, clsEnums.eSprache.German)
                     End If
 
                     _Errors.Add(New clsCheck_MBCS_Item With {
@@ -581,7 +581,7 @@ Partial Public Class clsCheck_MBCS
                          .ErrorFieldValue = sValue,
                          .KeyFieldName = "GUID_Daten",
                          .KeyValue = sGUID_Daten_Std,
-                         .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                         .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 End If
 
@@ -606,7 +606,7 @@ Partial Public Class clsCheck_MBCS
                     .ErrorFieldValue = sValue,
                     .KeyFieldName = "GUID_Daten",
                     .KeyValue = sGUID_Daten_Std,
-                    .Type = clsEnums.eCheckMBCSItemType.Text})
+                    .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
             ElseIf CDate(sValue).Year < 1753 Then
                 ' A date that parses but lies before the year 1753 is rejected with the same
@@ -619,7 +619,7 @@ Partial Public Class clsCheck_MBCS
                     .ErrorFieldValue = sValue,
                     .KeyFieldName = "GUID_Daten",
                     .KeyValue = sGUID_Daten_Std,
-                    .Type = clsEnums.eCheckMBCSItemType.Text})
+                    .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
             Else
                 bDatumOK = True
@@ -641,7 +641,7 @@ Partial Public Class clsCheck_MBCS
                         .ErrorFieldValue = sValue,
                         .KeyFieldName = "GUID_Daten",
                         .KeyValue = sGUID_Daten_Std,
-                        .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                        .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
                 End If
             End If
         End If
@@ -664,7 +664,7 @@ Partial Public Class clsCheck_MBCS
                         .ErrorFieldValue = sValue,
                         .KeyFieldName = "GUID_Daten",
                         .KeyValue = sGUID_Daten_Std,
-                        .Type = clsEnums.eCheckMBCSItemType.Text})
+                        .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 ElseIf CInt(sValue) < 0 Then
                     _Errors.Add(New clsCheck_MBCS_Item With {
@@ -674,7 +674,7 @@ Partial Public Class clsCheck_MBCS
                         .ErrorFieldValue = sValue,
                         .KeyFieldName = "GUID_Daten",
                         .KeyValue = sGUID_Daten_Std,
-                        .Type = clsEnums.eCheckMBCSItemType.Text})
+                        .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 ElseIf CInt(sValue) > 12 Then
                     _Errors.Add(New clsCheck_MBCS_Item With {
@@ -684,7 +684,7 @@ Partial Public Class clsCheck_MBCS
                         .ErrorFieldValue = sValue,
                         .KeyFieldName = "GUID_Daten",
                         .KeyValue = sGUID_Daten_Std,
-                        .Type = clsEnums.eCheckMBCSItemType.Text})
+                        .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 End If
             End If
@@ -704,7 +704,7 @@ Partial Public Class clsCheck_MBCS
                         .ErrorFieldValue = sValue,
                         .KeyFieldName = "GUID_Daten",
                         .KeyValue = sGUID_Daten_Std,
-                        .Type = clsEnums.eCheckMBCSItemType.Text})
+                        .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
                 Else
                     bOK = True
 
@@ -724,7 +724,7 @@ Partial Public Class clsCheck_MBCS
                              .ErrorFieldValue = sValue,
                              .KeyFieldName = "GUID_Daten",
                              .KeyValue = sGUID_Daten_Std,
-                             .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                             .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                     End If
                 End If
@@ -759,7 +759,7 @@ Partial Public Class clsCheck_MBCS
                          .ErrorFieldValue = sValue,
                          .KeyFieldName = "GUID_Daten",
                          .KeyValue = sGUID_Daten_Std,
-                         .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                         .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 End If
             End If
@@ -787,7 +787,7 @@ Partial Public Class clsCheck_MBCS
                         End If
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktVerhalten, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Verhalten, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -797,7 +797,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = sValue,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Wertebereich})
+                            .Type = clsEnums.eCheckMBCSItemType.InvalidRefListValues})
 
                     End If
                 Else
@@ -821,7 +821,7 @@ Partial Public Class clsCheck_MBCS
                     If bNegativNachweis = False And bNichtKartiert = False Then
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktVerhalten, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Verhalten, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -831,7 +831,7 @@ Partial Public Class clsCheck_MBCS
                          .ErrorFieldValue = sValue,
                          .KeyFieldName = "GUID_Daten",
                          .KeyValue = sGUID_Daten_Std,
-                         .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                         .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                     End If
                 End If
@@ -860,7 +860,7 @@ Partial Public Class clsCheck_MBCS
                         End If
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktNachweistyp, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweistyp, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -870,7 +870,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = sValue,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Wertebereich})
+                            .Type = clsEnums.eCheckMBCSItemType.InvalidRefListValues})
 
                     End If
                 Else
@@ -889,7 +889,7 @@ Partial Public Class clsCheck_MBCS
                     If bNegativNachweis = False And bNichtKartiert = False Then
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktNachweistyp, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweistyp, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -899,7 +899,7 @@ Partial Public Class clsCheck_MBCS
                          .ErrorFieldValue = sValue,
                          .KeyFieldName = "GUID_Daten",
                          .KeyValue = sGUID_Daten_Std,
-                         .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                         .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                     End If
                 End If
@@ -929,7 +929,7 @@ Partial Public Class clsCheck_MBCS
                         End If
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktReproduktion, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Reproduktion, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -939,7 +939,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = sValue,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Wertebereich})
+                            .Type = clsEnums.eCheckMBCSItemType.InvalidRefListValues})
 
                     End If
                 Else
@@ -958,7 +958,7 @@ Partial Public Class clsCheck_MBCS
                     If bNegativNachweis = False And bNichtKartiert = False Then
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktReproduktion, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Reproduktion, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -968,7 +968,7 @@ Partial Public Class clsCheck_MBCS
                          .ErrorFieldValue = sValue,
                          .KeyFieldName = "GUID_Daten",
                          .KeyValue = sGUID_Daten_Std,
-                         .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                         .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                     End If
 
@@ -999,7 +999,7 @@ Partial Public Class clsCheck_MBCS
                         End If
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktEinheit, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Einheit, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -1009,7 +1009,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = sValue,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Wertebereich})
+                            .Type = clsEnums.eCheckMBCSItemType.InvalidRefListValues})
 
                     End If
                 Else
@@ -1028,7 +1028,7 @@ Partial Public Class clsCheck_MBCS
                     If bNegativNachweis = False And bNichtKartiert = False Then
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktEinheit, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Einheit, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -1038,7 +1038,7 @@ Partial Public Class clsCheck_MBCS
                          .ErrorFieldValue = sValue,
                          .KeyFieldName = "GUID_Daten",
                          .KeyValue = sGUID_Daten_Std,
-                         .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                         .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                     End If
                 End If
@@ -1075,7 +1075,7 @@ Partial Public Class clsCheck_MBCS
                      .ErrorFieldValue = sValue,
                      .KeyFieldName = "GUID_Daten",
                      .KeyValue = sGUID_Daten_Std,
-                     .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                     .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
                 End If
             End If
         End If
@@ -1108,7 +1108,7 @@ Partial Public Class clsCheck_MBCS
                      .ErrorFieldValue = sValue,
                      .KeyFieldName = "GUID_Daten",
                      .KeyValue = sGUID_Daten_Std,
-                     .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                     .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 End If
             End If
@@ -1141,7 +1141,7 @@ Partial Public Class clsCheck_MBCS
                      .ErrorFieldValue = sValue,
                      .KeyFieldName = "GUID_Daten",
                      .KeyValue = sGUID_Daten_Std,
-                     .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                     .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 End If
             End If
@@ -1175,7 +1175,7 @@ Partial Public Class clsCheck_MBCS
                      .ErrorFieldValue = sValue,
                      .KeyFieldName = "GUID_Daten",
                      .KeyValue = sGUID_Daten_Std,
-                     .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                     .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 End If
             End If
@@ -1215,7 +1215,7 @@ Partial Public Class clsCheck_MBCS
                          .ErrorFieldValue = sValue,
                          .KeyFieldName = "GUID_Daten",
                          .KeyValue = sGUID_Daten_Std,
-                         .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                         .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                     End If
                 End If
@@ -1246,7 +1246,7 @@ Partial Public Class clsCheck_MBCS
                         End If
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktAnzahlQualitaet, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Qualitaet, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -1256,7 +1256,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = sValue,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Wertebereich})
+                            .Type = clsEnums.eCheckMBCSItemType.InvalidRefListValues})
 
                     End If
                 Else
@@ -1276,7 +1276,7 @@ Partial Public Class clsCheck_MBCS
                     If bNegativNachweis = False And bNichtKartiert = False Then
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktAnzahlQualitaet, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Qualitaet, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -1286,7 +1286,7 @@ Partial Public Class clsCheck_MBCS
                              .ErrorFieldValue = sValue,
                              .KeyFieldName = "GUID_Daten",
                              .KeyValue = sGUID_Daten_Std,
-                             .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                             .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                     End If
                 End If
@@ -1318,7 +1318,7 @@ Partial Public Class clsCheck_MBCS
                         End If
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktGenauigkeitAm, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -1328,7 +1328,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = sValue,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Wertebereich})
+                            .Type = clsEnums.eCheckMBCSItemType.InvalidRefListValues})
 
                     End If
                 Else
@@ -1346,7 +1346,7 @@ Partial Public Class clsCheck_MBCS
                     If bNegativNachweis = False And bNichtKartiert = False Then
 
                         If clsGlobalFunctions.IsNumber(sValue.Trim) Then
-                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ktGenauigkeitAm, sValue, clsEnums.eSprache.Defaultsprache)
+                            sValue = APPLICATION.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, sValue, clsEnums.eSprache.German)
                         End If
 
                         _Errors.Add(New clsCheck_MBCS_Item With {
@@ -1356,7 +1356,7 @@ Partial Public Class clsCheck_MBCS
                              .ErrorFieldValue = sValue,
                              .KeyFieldName = "GUID_Daten",
                              .KeyValue = sGUID_Daten_Std,
-                             .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                             .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                     End If
                 End If
@@ -1393,7 +1393,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = sValue,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Wertebereich})
+                            .Type = clsEnums.eCheckMBCSItemType.InvalidRefListValues})
 
                     End If
                 Else
@@ -1416,7 +1416,7 @@ Partial Public Class clsCheck_MBCS
                          .ErrorFieldValue = sValue,
                          .KeyFieldName = "GUID_Daten",
                          .KeyValue = sGUID_Daten_Std,
-                         .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                         .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
 
                 End If
             End If
@@ -1454,7 +1454,7 @@ Partial Public Class clsCheck_MBCS
                             .ErrorFieldValue = sValue,
                             .KeyFieldName = "GUID_Daten",
                             .KeyValue = sGUID_Daten_Std,
-                            .Type = clsEnums.eCheckMBCSItemType.Wertebereich})
+                            .Type = clsEnums.eCheckMBCSItemType.InvalidRefListValues})
 
                     End If
                 Else
@@ -1480,7 +1480,7 @@ Partial Public Class clsCheck_MBCS
                          .ErrorFieldValue = sValue,
                          .KeyFieldName = "GUID_Daten",
                          .KeyValue = sGUID_Daten_Std,
-                         .Type = clsEnums.eCheckMBCSItemType.Pflichtfeld})
+                         .Type = clsEnums.eCheckMBCSItemType.RequiredFields})
                 End If
             End If
         End If
@@ -1509,7 +1509,7 @@ Partial Public Class clsCheck_MBCS
                     ' row, whether or not errors were found.
                     Select Case oUserCheck.Modus
 
-                        Case clsUserCheck.eModus.Standard
+                        Case clsUserCheck.eModus.Beobachtungen
                             'Standardprüfung:
                             Do_CheckBeobachtungen_Row_UserCheck(oUserCheck, oRow, sGUID_Daten_Std, dX_WGS84, dY_WGS84)
 

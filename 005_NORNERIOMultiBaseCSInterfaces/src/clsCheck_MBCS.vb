@@ -92,7 +92,7 @@ Partial Public Class clsCheck_MBCS
 
     Public Property QueryString As String = ""
     Public Property Datasource_UseAllAdditionalData As Boolean = True
-    Public Property Datasource_DataSourceMode As eDataSourceMode = eDataSourceMode.allData
+    Public Property Datasource_DataSourceMode As eDataSourceMode = eDataSourceMode.DataBase
     Public Property User_Checks As List(Of clsUserCheck) = New List(Of clsUserCheck)
     Public Property IsCheckInternDataBase As Boolean = False
     Public Property MBCSStorage_ID_Storage As String = ""
@@ -119,7 +119,7 @@ Partial Public Class clsCheck_MBCS
     ''' never returns Nothing. Each read therefore adds a key to _GUIDs. The setter replaces any
     ''' collection already held for that table.
     ''' </summary>
-    Default Private Property GUIDs(Table As clsTables.eTables) As clsGUIDCollection
+    Default Friend Property GUIDs(Table As clsTables.eTables) As clsGUIDCollection
         Get
             If _GUIDs.ContainsKey(Table) = False Then
                 Dim oGUIDs As New clsGUIDCollection(Application)
@@ -243,7 +243,7 @@ Partial Public Class clsCheck_MBCS
             ' This is the default inside the check data only. It is independent of the public
             ' IsCheckInternDataBase property, which starts as False.
             .IsCheckInternDataBase = True
-            .DataSourceMode = eDataSourceMode.allData
+            .DataSourceMode = eDataSourceMode.DataBase
 
             ' All counting dictionaries are created here, so later counting can add to them
             ' without a Nothing check.

@@ -20,7 +20,7 @@ Partial Public Class clsConverter_BirdBase
     ''' a value that fails its check leaves the object's default. bIsOk is never cleared here,
     ''' so any non-null item yields an object.
     ''' </summary>
-    Public Function XMLItemToBeobachtung(ByVal oItem As XPath.XPathNodeIterator, ByVal Force As Boolean) As clsBirdBaseBeobachtung
+    Public Function XMLItemToBeobachtung(ByVal oItem As XPathNodeIterator, ByVal Force As Boolean) As clsBirdBaseBeobachtung
 
         Dim oBeobachtung As clsBirdBaseBeobachtung
 

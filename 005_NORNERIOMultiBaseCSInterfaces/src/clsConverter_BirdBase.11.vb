@@ -106,11 +106,11 @@ Partial Public Class clsConverter_BirdBase
                         AddError("Keine gültige Angabe für Nestverweise vorhanden.", "Nestverweise: " & sNestverweise.Trim, True, "")
                     Else
                         For Each NV As String In lstNVs
-                            bResult = bResult AndAlso AddNestverweise(NV, BaseClasses.clsEnums.eVerweisTyp.Nestverweise, oBeobachtung)
+                            bResult = bResult AndAlso AddNestverweise(NV, BaseClasses.clsEnums.eVerweisTyp.Nestgeschwister, oBeobachtung)
                         Next
 
                         'Eigenen Ring als Verweis hinterlegen
-                        AddNestverweise(oBeobachtung.Zentrale & " " & oBeobachtung.Ringserie & " " & oBeobachtung.Ringnummer, BaseClasses.clsEnums.eVerweisTyp.Nestverweise, oBeobachtung)
+                        AddNestverweise(oBeobachtung.Zentrale & " " & oBeobachtung.Ringserie & " " & oBeobachtung.Ringnummer, BaseClasses.clsEnums.eVerweisTyp.Nestgeschwister, oBeobachtung)
                     End If
 
                 End If
@@ -135,15 +135,15 @@ Partial Public Class clsConverter_BirdBase
                         AddError("Keine gültige Angabe für Nestverweise vorhanden.", "Nestverweise: " & sNestverweise.Trim, True, "")
                     Else
                         ' For E markers the listed rings are attached as
-                        ' eNestjunger_oder_eJogger, but the observation's own ring is attached
-                        ' as Nestverweise. J markers do the reverse. N markers use
-                        ' Nestverweise and P markers use eNestjunger_oder_eJogger for both.
+                        ' Jungvogel, but the observation's own ring is attached
+                        ' as Nestgeschwister. J markers do the reverse. N markers use
+                        ' Nestgeschwister and P markers use Jungvogel for both.
                         For Each NV As String In lstNVs
-                            bResult = bResult And AddNestverweise(NV, BaseClasses.clsEnums.eVerweisTyp.eNestjunger_oder_eJogger, oBeobachtung)
+                            bResult = bResult And AddNestverweise(NV, BaseClasses.clsEnums.eVerweisTyp.Jungvogel, oBeobachtung)
                         Next
 
                         'Eigenen Ring als Verweis hinterlegen
-                        AddNestverweise(oBeobachtung.Zentrale & " " & oBeobachtung.Ringserie & " " & oBeobachtung.Ringnummer, BaseClasses.clsEnums.eVerweisTyp.Nestverweise, oBeobachtung)
+                        AddNestverweise(oBeobachtung.Zentrale & " " & oBeobachtung.Ringserie & " " & oBeobachtung.Ringnummer, BaseClasses.clsEnums.eVerweisTyp.Nestgeschwister, oBeobachtung)
                     End If
 
                 End If
@@ -168,11 +168,11 @@ Partial Public Class clsConverter_BirdBase
                         AddError("Keine gültige Angabe für Nestverweise vorhanden.", "Nestverweise: " & sNestverweise.Trim, True, "")
                     Else
                         For Each NV As String In lstNVs
-                            bResult = bResult And AddNestverweise(NV, BaseClasses.clsEnums.eVerweisTyp.Nestverweise, oBeobachtung)
+                            bResult = bResult And AddNestverweise(NV, BaseClasses.clsEnums.eVerweisTyp.Nestgeschwister, oBeobachtung)
                         Next
 
                         'Eigenen Ring als Verweis hinterlegen
-                        AddNestverweise(oBeobachtung.Zentrale & " " & oBeobachtung.Ringserie & " " & oBeobachtung.Ringnummer, BaseClasses.clsEnums.eVerweisTyp.eNestjunger_oder_eJogger, oBeobachtung)
+                        AddNestverweise(oBeobachtung.Zentrale & " " & oBeobachtung.Ringserie & " " & oBeobachtung.Ringnummer, BaseClasses.clsEnums.eVerweisTyp.Jungvogel, oBeobachtung)
                     End If
 
                 End If
@@ -197,11 +197,11 @@ Partial Public Class clsConverter_BirdBase
                         AddError("Keine gültige Angabe für Nestverweise vorhanden.", "Nestverweise: " & sNestverweise.Trim, True, "")
                     Else
                         For Each NV As String In lstNVs
-                            bResult = bResult And AddNestverweise(NV, BaseClasses.clsEnums.eVerweisTyp.eNestjunger_oder_eJogger, oBeobachtung)
+                            bResult = bResult And AddNestverweise(NV, BaseClasses.clsEnums.eVerweisTyp.Jungvogel, oBeobachtung)
                         Next
 
                         'Eigenen Ring als Verweis hinterlegen
-                        AddNestverweise(oBeobachtung.Zentrale & " " & oBeobachtung.Ringserie & " " & oBeobachtung.Ringnummer, BaseClasses.clsEnums.eVerweisTyp.eNestjunger_oder_eJogger, oBeobachtung)
+                        AddNestverweise(oBeobachtung.Zentrale & " " & oBeobachtung.Ringserie & " " & oBeobachtung.Ringnummer, BaseClasses.clsEnums.eVerweisTyp.Jungvogel, oBeobachtung)
                     End If
 
                 End If

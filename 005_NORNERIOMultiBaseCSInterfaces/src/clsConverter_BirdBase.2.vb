@@ -240,7 +240,7 @@ Partial Public Class clsConverter_BirdBase
         iGrad = 0
         iMinuten = 0
         iSekunden = 0
-        Application.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(oBeobachtung.yWGS84, iGrad, iMinuten, iSekunden)
+        Application.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(oBeobachtung.yWGS84, iGrad, iMinuten, iSekunden, 0D)
         ' Latitude degrees use 2 digits and longitude degrees 3. The hemisphere letter comes
         ' from the sign of the decimal value.
         sbNewLine.Append(SetLineText(iGrad, 2, True, "0"))
@@ -250,7 +250,7 @@ Partial Public Class clsConverter_BirdBase
         iGrad = 0
         iMinuten = 0
         iSekunden = 0
-        Application.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(oBeobachtung.xWGS84, iGrad, iMinuten, iSekunden)
+        Application.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(oBeobachtung.xWGS84, iGrad, iMinuten, iSekunden, 0D)
         sbNewLine.Append(SetLineText(iGrad, 3, True, "0"))
         sbNewLine.Append(SetLineText(iMinuten, 2, True, "0"))
         sbNewLine.Append(SetLineText(iSekunden, 2, True, "0"))
@@ -478,7 +478,7 @@ Partial Public Class clsConverter_BirdBase
         iGrad = 0
         iMin = 0
         iSek = 0
-        Application.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(oBeobachtung.yWGS84, iGrad, iMin, iSek)
+        Application.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(oBeobachtung.yWGS84, iGrad, iMin, iSek, 0D)
         ' The sign is written once from the decimal value, and the degrees go through Math.Abs
         ' so no second minus appears. For longitude -8.25 the output starts "-" then "008".
         sbNewLine.Append(SetLineText(IIf(oBeobachtung.yWGS84 < 0, "-", "+"), 1, False))
@@ -488,7 +488,7 @@ Partial Public Class clsConverter_BirdBase
         iGrad = 0
         iMin = 0
         iSek = 0
-        Application.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(oBeobachtung.xWGS84, iGrad, iMin, iSek)
+        Application.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(oBeobachtung.xWGS84, iGrad, iMin, iSek, 0D)
         sbNewLine.Append(SetLineText(IIf(oBeobachtung.xWGS84 < 0, "-", "+"), 1, False))
         sbNewLine.Append(SetLineText(Math.Abs(iGrad), 3, True, "0"))
         sbNewLine.Append(SetLineText(iMin, 2, True, "0"))

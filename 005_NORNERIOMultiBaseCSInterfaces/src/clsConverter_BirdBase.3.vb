@@ -343,7 +343,7 @@ Partial Public Class clsConverter_BirdBase
         oBeobachtung = New clsBirdBaseBeobachtung(Me.Application)
 
         With oBeobachtung
-            .ID_FundTyp = BaseClasses.clsEnums.eFundTyp.Fund
+            .ID_FundTyp = BaseClasses.clsEnums.eFundTyp.Wiederfund
             .GUID_Beobachter = Me.GUID_Beobachter
             .GUID_Datenbankherkunft = "{0866db8c-4cdd-479b-9469-9d4949dc6ae9}"
 
@@ -455,7 +455,7 @@ Partial Public Class clsConverter_BirdBase
         ' the next year, and day 0 gives the previous 31 December.
         oBeobachtung.Datum = DateAdd(DateInterval.Day, DayOfYear - 1, New Date(Year, 1, 1))
 
-        oBeobachtung.ID_GenauigkeitDatum = BaseClasses.clsEnums.eGenauigkeit_Datum.Tagesgenau
+        oBeobachtung.ID_GenauigkeitDatum = BaseClasses.clsEnums.eGenauigkeit_Datum.GenauesDatum
 
         sRecovery = ""
         ' Of the four column spellings the last one present wins. CInt rounds a fractional value.
@@ -480,7 +480,7 @@ Partial Public Class clsConverter_BirdBase
         ' Only f or w (female) and m (male) set the sex; any other value leaves it unset.
         Select Case sRecovery.Trim.ToLower
             Case "f", "w" : oBeobachtung.ID_Geschlecht = BaseClasses.clsEnums.eGeschlecht.weiblich
-            Case "m" : oBeobachtung.ID_Geschlecht = BaseClasses.clsEnums.eGeschlecht.männlich
+            Case "m" : oBeobachtung.ID_Geschlecht = BaseClasses.clsEnums.eGeschlecht.Maennlich
         End Select
 
         ' Remarks are joined with CRLF in a fixed order: remarks, nest, nest remarks. Empty fields

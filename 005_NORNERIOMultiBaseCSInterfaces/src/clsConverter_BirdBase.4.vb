@@ -73,13 +73,13 @@ Partial Public Class clsConverter_BirdBase
         ' Only a category starting with "o" or "v" is accepted. The "?|" prefix appears only in
         ' the error text for a skipped row.
         If s_Col.Trim.ToLower.StartsWith("o") Then
-            oBeobachtung.ID_FundTyp = clsEnums.eFundTyp.Ringfund
+            oBeobachtung.ID_FundTyp = clsEnums.eFundTyp.Fund_Ablesung
             ' The reference number is built from the bird's own ring parts. The parent and chick
             ' parsing further down overwrites s_Zentrale, s_Ringserie and s_Ringnummer, so they no
             ' longer hold this bird's ring after that point.
             oBeobachtung.Beobachtung.ReferenzNr = "B|" & s_Zentrale & " " & s_Ringserie & " " & s_Ringnummer
         ElseIf s_Col.Trim.ToLower.StartsWith("v") Then
-            oBeobachtung.ID_FundTyp = clsEnums.eFundTyp.Kontrolle
+            oBeobachtung.ID_FundTyp = clsEnums.eFundTyp.Wiederfund
             oBeobachtung.Beobachtung.ReferenzNr = "W|" & s_Zentrale & " " & s_Ringserie & " " & s_Ringnummer
         Else
             oBeobachtung.Beobachtung.ReferenzNr = "?|" & s_Zentrale & " " & s_Ringserie & " " & s_Ringnummer
@@ -118,7 +118,7 @@ Partial Public Class clsConverter_BirdBase
             Return Nothing
         End If
         ' The precision is set only after a date has been parsed successfully.
-        oBeobachtung.ID_GenauigkeitDatum = clsEnums.eGenauigkeit_Datum.Tagesgenau
+        oBeobachtung.ID_GenauigkeitDatum = clsEnums.eGenauigkeit_Datum.GenauesDatum
 
         s_Col = ""
         If oRow.Table.Columns.Contains("Sex") Then s_Col = NZ(oRow("Sex"), "").ToString.Trim
@@ -126,7 +126,7 @@ Partial Public Class clsConverter_BirdBase
         s_Col = s_Col.Replace("*", "")
         Select Case s_Col.ToLower
             Case "f" : oBeobachtung.ID_Geschlecht = clsEnums.eGeschlecht.Weiblich
-            Case "m" : oBeobachtung.ID_Geschlecht = clsEnums.eGeschlecht.Männlich
+            Case "m" : oBeobachtung.ID_Geschlecht = clsEnums.eGeschlecht.Maennlich
         End Select
 
         s_Col = ""
@@ -316,7 +316,7 @@ Partial Public Class clsConverter_BirdBase
             End If
 
             ' The tolerance is 1 m in both branches.
-            oBeobachtung.ID_Toleranz = clsEnums.eToleranz._1m
+            oBeobachtung.ID_Toleranz = clsEnums.eToleranz.Metergenau
         Else
             ' An unparsable value and an absent value log different messages, but both skip the
             ' row.
@@ -336,7 +336,7 @@ Partial Public Class clsConverter_BirdBase
         If oRow.Table.Columns.Contains("Adult 1") Then s_Col = s_Col & NZ(oRow("Adult 1"), "").ToString.Trim
         If s_Col.Trim <> "" Then
             If Me.ParseRingnummer_Zwergseeschwalbe(s_Col, s_Zentrale, s_Ringserie, s_Ringnummer) Then
-                Me.AddNestverweise(s_Zentrale & " " & s_Ringserie & " " & s_Ringnummer, clsEnums.eVerweisTyp.Elter, oBeobachtung)
+                Me.AddNestverweise(s_Zentrale & " " & s_Ringserie & " " & s_Ringnummer, clsEnums.eVerweisTyp.Altvogel, oBeobachtung)
             End If
         End If
 
@@ -344,7 +344,7 @@ Partial Public Class clsConverter_BirdBase
         If oRow.Table.Columns.Contains("Adult 2") Then s_Col = s_Col & NZ(oRow("Adult 2"), "").ToString.Trim
         If s_Col.Trim <> "" Then
             If Me.ParseRingnummer_Zwergseeschwalbe(s_Col, s_Zentrale, s_Ringserie, s_Ringnummer) Then
-                Me.AddNestverweise(s_Zentrale & " " & s_Ringserie & " " & s_Ringnummer, clsEnums.eVerweisTyp.Elter, oBeobachtung)
+                Me.AddNestverweise(s_Zentrale & " " & s_Ringserie & " " & s_Ringnummer, clsEnums.eVerweisTyp.Altvogel, oBeobachtung)
             End If
         End If
 

@@ -58,7 +58,7 @@ Partial Public Class clsConverter_BirdBase
         End If
 
         ' "B|" marks observations, "W|" every other find type.
-        If ID_Fundtyp = clsEnums.eFundTyp.Beobachtung Then
+        If ID_Fundtyp = clsEnums.eFundTyp.Fund_Ablesung Then
             oBeobachtung.Beobachtung.ReferenzNr = "B|" & strRingnummer
         Else
             oBeobachtung.Beobachtung.ReferenzNr = "W|" & strRingnummer
@@ -80,7 +80,7 @@ Partial Public Class clsConverter_BirdBase
         oBeobachtung.Ringserie = Ringnummer.Ringserie
         oBeobachtung.Ringnummer = Ringnummer.Ringnummer
 
-        If ID_Fundtyp = clsEnums.eFundTyp.Beobachtung Then
+        If ID_Fundtyp = clsEnums.eFundTyp.Fund_Ablesung Then
             oBeobachtung.Beobachtung.ReferenzNr = "B|" & oBeobachtung.RingnummerText(True, False, "")
         Else
             oBeobachtung.Beobachtung.ReferenzNr = "W|" & oBeobachtung.RingnummerText(True, False, "")
@@ -580,8 +580,8 @@ Partial Public Class clsConverter_BirdBase
                         Try
                             oBeobachtung.Datum = Date.FromOADate(strDatum)
                             If oBeobachtung.Datum.HasValue = True Then
-                                oBeobachtung.Datum = DateAdd(DateInterval.Hour, intZeit_H, oBeobachtung.Datum)
-                                oBeobachtung.Datum = DateAdd(DateInterval.Minute, intZeit_M, oBeobachtung.Datum)
+                                oBeobachtung.Datum = DateAdd(DateInterval.Hour, intZeit_H, oBeobachtung.Datum.Value)
+                                oBeobachtung.Datum = DateAdd(DateInterval.Minute, intZeit_M, oBeobachtung.Datum.Value)
                             End If
                         Catch ex As ArgumentException
                             'nichts, passt
@@ -637,7 +637,7 @@ Partial Public Class clsConverter_BirdBase
 
             oBeobachtung.xWGS84 = dblWGS84_X
             oBeobachtung.yWGS84 = dblWGS84_Y
-            oBeobachtung.ID_Toleranz = clsEnums.eToleranz.Bis_100_Meter
+            oBeobachtung.ID_Toleranz = clsEnums.eToleranz.genau_bis_100_m
         Else
             AddError("Keine gültige Koordinate vorhanden.", , , "ID_Sighting: " & oBeobachtung.Beobachtung.ReferenzNr & ", Zeile: " & LineNumber)
         End If

@@ -294,7 +294,7 @@ Partial Public Class clsConverter_BirdBase
                     End Select
                     If sString.Trim <> "" Then
                         Select Case sString.Trim.ToLower
-                            Case "m" : oBeobachtung.ID_Geschlecht = eGeschlecht.Männlich
+                            Case "m" : oBeobachtung.ID_Geschlecht = eGeschlecht.Maennlich
                             Case "w", "f" : oBeobachtung.ID_Geschlecht = eGeschlecht.Weiblich
                             Case "" : ' nothing
                             Case Else
@@ -356,7 +356,7 @@ Partial Public Class clsConverter_BirdBase
                             ' The point is tied to the nearest known place. The vector from that
                             ' place's reference coordinate to the point is stored in metres and
                             ' degrees.
-                            sGUID = Functions.GetNearGUID_Ort(dX, dY, oBeobachtung.GUID_Ort, False)
+                            sGUID = Functions.GetNearGUID_Ort(dX, dY, oBeobachtung.GUID_Ort, False, False)
                             oBeobachtung.GUID_Ort = sGUID
                             oRefOrt_Coordinate = Mapping_Euring.Get_Referenzort_Coordinate(sGUID)
                             If oBeobachtung.Ortsbezeichnung.Trim = "" Then

@@ -139,7 +139,7 @@ Partial Public Class clsConverter_BirdBase
                 Case 2 ' weiblich
                     Beobachtung.ID_Geschlecht = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eGeschlecht.weiblich
                 Case 1 ' männlich
-                    Beobachtung.ID_Geschlecht = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eGeschlecht.männlich
+                    Beobachtung.ID_Geschlecht = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eGeschlecht.Maennlich
             End Select
         End If
 
@@ -202,7 +202,7 @@ Partial Public Class clsConverter_BirdBase
 
             ' Tolerance is set to Gut whenever any coordinate is present, whatever the distance to
             ' the reference place.
-            Beobachtung.ID_Toleranz = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eToleranz.Gut
+            Beobachtung.ID_Toleranz = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eToleranz.Genau
         Else
             AddError("Keine gültige Koordinate vorhanden.", , , "ID: " & DirectCast(Beobachtung, clsBirdBaseBeobachtung).Beobachtung.ReferenzNr)
         End If

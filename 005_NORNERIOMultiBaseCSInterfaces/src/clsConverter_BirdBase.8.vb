@@ -1,7 +1,6 @@
 Imports System.Text
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.Standard.Components.clsGlobalFunctions
-Imports NORNERIO.Standard.BaseClasses.clsGlobalFunctions
 Imports NetTopologySuite.Geometries
 
 Partial Public Class clsConverter_BirdBase
@@ -95,7 +94,7 @@ Partial Public Class clsConverter_BirdBase
                 Case "F", "W"
                     oBeobachtung.ID_Geschlecht = clsEnums.eGeschlecht.Weiblich
                 Case "M"
-                    oBeobachtung.ID_Geschlecht = clsEnums.eGeschlecht.Männlich
+                    oBeobachtung.ID_Geschlecht = clsEnums.eGeschlecht.Maennlich
             End Select
         End If
 
@@ -182,7 +181,7 @@ Partial Public Class clsConverter_BirdBase
             oBeobachtung.yWGS84 = dYWGS84
 
             'Toleranz
-            oBeobachtung.ID_Toleranz = clsEnums.eToleranz.Exakt
+            oBeobachtung.ID_Toleranz = clsEnums.eToleranz.Metergenau
 
         End If
 

@@ -200,7 +200,7 @@ Partial Public Class clsConverter_BirdBase
             Case "F"
                 oBeobachtung.ID_Geschlecht = clsEnums.eGeschlecht.weiblich
             Case "M"
-                oBeobachtung.ID_Geschlecht = clsEnums.eGeschlecht.männlich
+                oBeobachtung.ID_Geschlecht = clsEnums.eGeschlecht.Maennlich
             Case Else
 
         End Select
@@ -212,14 +212,14 @@ Partial Public Class clsConverter_BirdBase
             ' centre as the main ring.
             oRingnummern = GetRingnummern_ICora(sValue, sZentrale)
             For Each oRingnummer In oRingnummern
-                oBeobachtung.AddVerweis(oRingnummer, clsEnums.eVerweisTyp.GeschwisterringUnbestimmt, False)
+                oBeobachtung.AddVerweis(oRingnummer, clsEnums.eVerweisTyp.Nestgeschwister, False)
             Next
         End If
         sValue = CStr(NZ(oRow("Metallring_Eltern"), ""))
         If sValue.Trim <> "" Then
             oRingnummern = GetRingnummern_ICora(sValue, sZentrale)
             For Each oRingnummer In oRingnummern
-                oBeobachtung.AddVerweis(oRingnummer, clsEnums.eVerweisTyp.Eltern, False)
+                oBeobachtung.AddVerweis(oRingnummer, clsEnums.eVerweisTyp.Altvogel, False)
             Next
         End If
 
@@ -227,7 +227,7 @@ Partial Public Class clsConverter_BirdBase
         If sValue.Trim <> "" Then
             oRingnummern = GetRingnummern_ICora(sValue, sZentrale)
             For Each oRingnummer In oRingnummern
-                oBeobachtung.AddVerweis(oRingnummer, clsEnums.eVerweisTyp.GeschwisterringUnbestimmt, False)
+                oBeobachtung.AddVerweis(oRingnummer, clsEnums.eVerweisTyp.Nestgeschwister, False)
             Next
         End If
 
@@ -235,7 +235,7 @@ Partial Public Class clsConverter_BirdBase
         If sValue.Trim <> "" Then
             oRingnummern = GetRingnummern_ICora(sValue, sZentrale)
             For Each oRingnummer In oRingnummern
-                oBeobachtung.AddVerweis(oRingnummer, clsEnums.eVerweisTyp.Eltern, False)
+                oBeobachtung.AddVerweis(oRingnummer, clsEnums.eVerweisTyp.Altvogel, False)
             Next
         End If
         sValue = CStr(NZ(oRow("Metallring_Umberingung"), ""))

@@ -119,7 +119,7 @@ Partial Public Class clsConverter_BirdBase
     ''' <summary>
     ''' Errors and hints are collected in LastErrors instead of stopping the conversion.
     ''' </summary>
-    Private Sub AddError(Message As String, Bemerkung As String, IsHinweis As Boolean, Optional ReferenzNummer As String = "")
+    Private Sub AddError(Message As String, Optional Bemerkung As String = "", Optional IsHinweis As Boolean = True, Optional ReferenzNummer As String = "")
         Dim Err As New clsConverter_Error
         Err.Message = Message
         Err.IsHinweis = IsHinweis
@@ -463,7 +463,7 @@ Partial Public Class clsConverter_BirdBase
 
         Text = ""
         ' A very imprecise position is marked "*" instead of a mapped accuracy code.
-        If oBeobachtung.ID_Toleranz = BaseClasses.clsEnums.eToleranz.sehrUngenau Then
+        If oBeobachtung.ID_Toleranz = BaseClasses.clsEnums.eToleranz.ungenau Then
             Text = "*"
         Else
             Text = Application.NetObjects.BirdBaseMapping.Get_G_ID(oBeobachtung.ID_Toleranz)
@@ -549,7 +549,7 @@ Partial Public Class clsConverter_BirdBase
             Text = ""
             oLine.Append(clsGlobalFunctions.SetLineText(Text, 250, False, " "))
 
-            Text = oBeobachtung.get_Familienangaben(False, True, True)
+            Text = oBeobachtung.Familienangaben(False, True, True)
             oLine.Append(clsGlobalFunctions.SetLineText(Text, 250, False, " "))
 
         Else
@@ -593,7 +593,7 @@ Partial Public Class clsConverter_BirdBase
             Text = ""
             oLine.Append(clsGlobalFunctions.SetLineText(Text, 250, False, " "))
 
-            Text = oBeobachtung.get_Familienangaben(False, True, True)
+            Text = oBeobachtung.Familienangaben(False, True, True)
             oLine.Append(clsGlobalFunctions.SetLineText(Text, 250, False, " "))
         End If
 

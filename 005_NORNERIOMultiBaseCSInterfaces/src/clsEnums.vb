@@ -48,6 +48,12 @@ Public Class clsEnums
         Mandarinente_Wiederfunde_XLSX = 20
         Zwergseeschwalbe_XLSX = 21
         Buntfußsturmschwalbe_XLSX = 22
+        DoProgeBinDaten = 23
+        BirdringerDaten = 24
+        Kopenhagen = 25
+        Kopenhagen_Neunredder_Exporte = 26
+        Seevoegel_Beringungen_XLSX = 27
+        Seevoegel_Wiederfunde_XLSX = 28
     End Enum
 
     ''' <summary>

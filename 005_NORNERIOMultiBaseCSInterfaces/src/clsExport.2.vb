@@ -18,25 +18,25 @@ Partial Public Class clsExport
     ''' kind is tracked: assigning a second stops the first job's events reaching the handlers, even
     ''' while it still runs.
     ''' </summary>
-    ' set aside: clsExport_BFN_Monitoring_Arten not in the build: Private WithEvents _Export_BFN_Monitoring_Arten As clsExport_BFN_Monitoring_Arten
-    ' set aside: clsExport_BFN_Monitoring_LRT not in the build: Private WithEvents _Export_BFN_Monitoring_LRT As clsExport_BFN_Monitoring_LRT
-    ' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Private WithEvents _Export_BFN_Monitoring_Arten_Bulk As clsExport_BFN_Monitoring_Arten_Bulk
-    ' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Private WithEvents _Export_BFN_Monitoring_LRT_Bulk As clsExport_BFN_Monitoring_LRT_Bulk
-    ' set aside: clsExport_Shape_BatBase not in the build: Private WithEvents _Export_Shape_BatBase As clsExport_Shape_BatBase
+    Private WithEvents _Export_BFN_Monitoring_Arten As clsExport_BFN_Monitoring_Arten
+    Private WithEvents _Export_BFN_Monitoring_LRT As clsExport_BFN_Monitoring_LRT
+    Private WithEvents _Export_BFN_Monitoring_Arten_Bulk As clsExport_BFN_Monitoring_Arten_Bulk
+    Private WithEvents _Export_BFN_Monitoring_LRT_Bulk As clsExport_BFN_Monitoring_LRT_Bulk
+    Private WithEvents _Export_Shape_BatBase As clsExport_Shape_BatBase
     Private WithEvents _Export_Mark_BatBase As clsExport_Mark_BatBase
-    ' set aside: clsExport_CSV_BatBase not in the build: Private WithEvents _Export_CSV_BatBase As clsExport_CSV_BatBase
+    Private WithEvents _Export_CSV_BatBase As clsExport_CSV_BatBase
     Private WithEvents _Export_Shape_Verbreitungsgebiet As clsExport_Shape_Verbreitungsgebiet
     ' set aside: clsExport_XML_Beobachtungen not in the build: Private WithEvents _Export_XML_Beobachtungen As clsExport_XML_Beobachtungen
     Private WithEvents _Export_MBCS_MultiBaseCS As clsExport_MBCS_MultiBaseCS
-    ' set aside: clsExport_XML_Habides_Plus not in the build: Private WithEvents _Export_XML_Habides_Plus As clsExport_XML_Habides_Plus
-    ' set aside: clsExport_Excel_Beobachtungen not in the build: Private WithEvents _Export_Excel_Beobachtungen As clsExport_Excel_Beobachtungen
+    Private WithEvents _Export_XML_Habides_Plus As clsExport_XML_Habides_Plus
+    Private WithEvents _Export_Excel_Beobachtungen As clsExport_Excel_Beobachtungen
     Private WithEvents _Export_MDB_BatBase As clsExport_MDB_BatBase
-    ' set aside: clsExport_BirdBase not in the build: Private WithEvents _Export_BirdBase As clsExport_BirdBase
+    Private WithEvents _Export_BirdBase As clsExport_BirdBase
     Private WithEvents _Export_REST_Naturgucker As clsExport_REST_Naturgucker
     Private WithEvents _Export_REST_Coleoweb As clsExport_REST_Coleoweb
     Private WithEvents _Export_Insectis As clsExport_Insectis
     ' set aside: clsExport_MDB_Beobachtungen not in the build: Private WithEvents _Export_MDB_Beobachtungen As clsExport_MDB_Beobachtungen
-    ' set aside: clsExport_REST_Ornitho not in the build: Private WithEvents _Export_REST_Ornitho As clsExport_REST_Ornitho
+    Private WithEvents _Export_REST_Ornitho As clsExport_REST_Ornitho
     Private WithEvents _Export_MDB_Bundeslandvorkommen As clsExport_MDB_Bundeslandvorkommen
     Private WithEvents _Export_Table As clsExport_Table
     Private WithEvents _Export_REST_InSax As clsExport_REST_InSax
@@ -48,6 +48,6 @@ Partial Public Class clsExport
     ''' A new export kind needs its own WithEvents field here before a Handles clause can name its
     ''' events.
     ''' </summary>
-    ' set aside: clsExport_BFN_Monitoring_Arten_Verbreitung not in the build: Private WithEvents _Export_BFN_Monitoring_Arten_Verbreitung As clsExport_BFN_Monitoring_Arten_Verbreitung
+    Private WithEvents _Export_BFN_Monitoring_Arten_Verbreitung As clsExport_BFN_Monitoring_Arten_Verbreitung
 
 End Class

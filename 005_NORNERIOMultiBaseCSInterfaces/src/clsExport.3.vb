@@ -14,8 +14,8 @@ Partial Public Class clsExport
     ' Die Klassen für die Exports zu verschiedenen Zielen
     ' set aside: clsExport_REST_Batlas not in the build: Private WithEvents _Export_REST_Batlas As clsExport_REST_Batlas
 
-    ' set aside: clsExport_BFN_Monitoring_Shape not in the build: Private WithEvents _Export_BFN_Monitoring_Shape As clsExport_BFN_Monitoring_Shape
-    ' set aside: clsExport_FFH_Excel not in the build: Private WithEvents _Export_FFH_Excel As clsExport_FFH_Excel
+    Private WithEvents _Export_BFN_Monitoring_Shape As clsExport_BFN_Monitoring_Shape
+    Private WithEvents _Export_FFH_Excel As clsExport_FFH_Excel
     Private WithEvents _Export_DarwinCore As clsExport_DarwinCore
     ' set aside: clsExport_FFH_PDF not in the build: Private WithEvents _Export_FFH_PDF As clsExport_FFH_PDF
 
@@ -32,12 +32,15 @@ Partial Public Class clsExport
                 _Export_FlorWin.WorkDone, _
                 _Export_Insectis.WorkDone, _
                 _Export_Mark_BatBase.WorkDone, _
+                _Export_CSV_BatBase.WorkDone, _
+                _Export_BirdBase.WorkDone, _
                 _Export_MBCS_MultiBaseCS.WorkDone, _
                 _Export_MDB_BatBase.WorkDone, _
                 _Export_REST_Coleoweb.WorkDone, _
                 _Export_REST_InSax.WorkDone, _
                 _Export_REST_Naturgucker.WorkDone, _
                 _Export_REST_Werbeo.WorkDone, _
+                _Export_REST_Ornitho.WorkDone, _
                 _Export_Shape_Verbreitungsgebiet.WorkDone, _
                 _Export_Table.WorkDone, _
                 _Export_Cloud.WorkDone, _
@@ -256,12 +259,16 @@ Partial Public Class clsExport
                     _Export_FlorWin.WorkCanceled,
                     _Export_Insectis.WorkCanceled,
                     _Export_Mark_BatBase.WorkCanceled,
+                    _Export_CSV_BatBase.WorkCanceled,
+                    _Export_Shape_BatBase.WorkCanceled,
+                    _Export_BirdBase.WorkCanceled,
                     _Export_MBCS_MultiBaseCS.WorkCanceled,
                     _Export_MDB_BatBase.WorkCanceled,
                     _Export_REST_Coleoweb.WorkCanceled,
                     _Export_REST_InSax.WorkCanceled,
                     _Export_REST_Naturgucker.WorkCanceled,
                     _Export_REST_Werbeo.WorkCanceled,
+                    _Export_REST_Ornitho.WorkCanceled,
                     _Export_Shape_Verbreitungsgebiet.WorkCanceled,
                     _Export_Table.WorkCanceled,
                     _Export_Cloud.WorkCanceled,

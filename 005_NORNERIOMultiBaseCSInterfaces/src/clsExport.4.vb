@@ -24,21 +24,21 @@ Partial Public Class clsExport
             ' export object not yet created, yields a new empty list, so callers never get
             ' Nothing.
             Select Case _Type
-                ' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_Arten
-                    ' If _Export_BFN_Monitoring_Arten Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
-                    ' Return _Export_BFN_Monitoring_Arten.FFHExportErrors
+                Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
+                    If _Export_BFN_Monitoring_Arten Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
+                    Return _Export_BFN_Monitoring_Arten.FFHExportErrors
 
-                ' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_LRT
-                    ' If _Export_BFN_Monitoring_LRT Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
-                    ' Return _Export_BFN_Monitoring_LRT.FFHExportErrors
+                Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
+                    If _Export_BFN_Monitoring_LRT Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
+                    Return _Export_BFN_Monitoring_LRT.FFHExportErrors
 
-                ' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_Arten_Bulk
-                    ' If _Export_BFN_Monitoring_Arten_Bulk Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
-                    ' Return _Export_BFN_Monitoring_Arten_Bulk.FFHExportErrors
+                Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk
+                    If _Export_BFN_Monitoring_Arten_Bulk Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
+                    Return _Export_BFN_Monitoring_Arten_Bulk.FFHExportErrors
 
-                ' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_LRT_Bulk
-                    ' If _Export_BFN_Monitoring_LRT_Bulk Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
-                    ' Return _Export_BFN_Monitoring_LRT_Bulk.FFHExportErrors
+                Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
+                    If _Export_BFN_Monitoring_LRT_Bulk Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
+                    Return _Export_BFN_Monitoring_LRT_Bulk.FFHExportErrors
 
                 Case Else
                     Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
@@ -60,9 +60,9 @@ Partial Public Class clsExport
                     If _Export_REST_Naturgucker Is Nothing Then Return New List(Of clsLogItem)
                     Return _Export_REST_Naturgucker.ExportErrors
 
-                ' set aside: clsExport_REST_Ornitho not in the build: Case clsEnums.eExportTypes.REST_Ornitho
-                    ' If _Export_REST_Ornitho Is Nothing Then Return New List(Of clsLogItem)
-                    ' Return _Export_REST_Ornitho.ExportErrors
+                Case clsEnums.eExportTypes.REST_Ornitho
+                    If _Export_REST_Ornitho Is Nothing Then Return New List(Of clsLogItem)
+                    Return _Export_REST_Ornitho.ExportErrors
 
                 Case clsEnums.eExportTypes.REST_InSax
                     If _Export_REST_InSax Is Nothing Then Return New List(Of clsLogItem)

@@ -297,22 +297,22 @@ Partial Public Class clsExport
                         .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Coleoweb.NumToWork - _Export_REST_Coleoweb.NumWorkDone)
                     End With
 
-                ' set aside: clsExport_REST_Ornitho not in the build: Case clsEnums.eExportTypes.REST_Ornitho
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "zu verarbeitende Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumToWork)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "exportierte Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumWorkDone)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "übersprunge Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumToWork - _Export_REST_Ornitho.NumWorkDone)
-                    ' End With
+                Case clsEnums.eExportTypes.REST_Ornitho
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "zu verarbeitende Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumToWork)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "exportierte Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumWorkDone)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "übersprunge Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumToWork - _Export_REST_Ornitho.NumWorkDone)
+                    End With
 
                 Case clsEnums.eExportTypes.REST_InSax
                     dr = dt.Rows.Add()
@@ -407,32 +407,32 @@ Partial Public Class clsExport
 
                 ' Excel reports the same rows as Shape minus the no-coordinate and both tolerance
                 ' rows. MDB below follows the same layout.
-                ' set aside: clsExport_Excel_Beobachtungen not in the build: Case clsEnums.eExportTypes.Excel_Beobachtungen
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "zu verarbeitende Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumToWork)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "exportierte Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumWorkDone)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumNoUsage)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumNoReproject)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumUseHerausgabe)
-                    ' End With
+                Case clsEnums.eExportTypes.Excel_Beobachtungen
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "zu verarbeitende Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumToWork)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "exportierte Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumWorkDone)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumNoUsage)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumNoReproject)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumUseHerausgabe)
+                    End With
 
                 ' set aside: clsExport_MDB_Beobachtungen not in the build: Case clsEnums.eExportTypes.MDB_Beobachtungen
                     ' dr = dt.Rows.Add()

@@ -31,14 +31,14 @@ Partial Public Class clsExport
 					If _Export_DarwinCore Is Nothing Then Return eExportState.NoWork Else Return _Export_DarwinCore.WorkState
 				' Both report types go to the same _Export_FFH_Excel instance. Switching _Type
 				' between them keeps the state that was set under the other type.
-				' set aside: clsExport_FFH_Excel not in the build: Case eExportTypes.FFH_Bericht, eExportTypes.FFH_BerichtProjekt
-					' If _Export_FFH_Excel Is Nothing Then Return eExportState.NoWork Else Return _Export_FFH_Excel.WorkState
+				Case eExportTypes.Excel_FFH_Bewertungen_Arten, eExportTypes.Excel_FFH_Bewertungen_LRT
+					If _Export_FFH_Excel Is Nothing Then Return eExportState.NoWork Else Return _Export_FFH_Excel.WorkState
 				' FFH_BerichtPDF and FFH_Protokoll likewise share _Export_FFH_PDF, so their
 				' state is one value.
 				' set aside: clsExport_FFH_PDF not in the build: Case eExportTypes.FFH_BerichtPDF, eExportTypes.FFH_Protokoll
 					' If _Export_FFH_PDF Is Nothing Then Return eExportState.NoWork Else Return _Export_FFH_PDF.WorkState
-				' set aside: clsExport_BFN_Monitoring_Arten_Verbreitung not in the build: Case eExportTypes.BFN_Monitoring_Arten_Verbreitung
-					' If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_Arten_Verbreitung.WorkState
+				Case eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
+					If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_Arten_Verbreitung.WorkState
 				Case eExportTypes.CSV_Wolf
 					If _Export_CSV_Wolf Is Nothing Then Return eExportState.NoWork Else Return _Export_CSV_Wolf.WorkState
 				' set aside: eExportTypes declares no CSV_KBS/CSV_KBS_Plus (format of another version): Case eExportTypes.CSV_KBS, eExportTypes.CSV_KBS_Plus
@@ -62,24 +62,24 @@ Partial Public Class clsExport
 					' If _Export_Shape_Raster Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Raster.WorkState
 				Case eExportTypes.XML_FloraMV
 					If _Export_FloraMV Is Nothing Then Return eExportState.NoWork Else Return _Export_FloraMV.WorkState
-				' set aside: clsExport_Shape_Orte_Transponiert not in the build: Case eExportTypes.Shape_Orte_Transponiert
-					' If _Export_Shape_Orte_Transponiert Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Orte_Transponiert.WorkState
-				' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case eExportTypes.BFN_Monitoring_Arten
-					' If _Export_BFN_Monitoring_Arten Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_Arten.WorkState
-				' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case eExportTypes.BFN_Monitoring_LRT
-					' If _Export_BFN_Monitoring_LRT Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_LRT.WorkState
-				' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case eExportTypes.BFN_Monitoring_Arten_Bulk
-					' If _Export_BFN_Monitoring_Arten_Bulk Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_Arten_Bulk.WorkState
-				' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case eExportTypes.BFN_Monitoring_LRT_Bulk
-					' If _Export_BFN_Monitoring_LRT_Bulk Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_LRT_Bulk.WorkState
-				' set aside: clsExport_Shape_BatBase not in the build: Case eExportTypes.Shape_BatBase
-					' If _Export_Shape_BatBase Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_BatBase.WorkState
+				Case eExportTypes.Shape_Orte_Transponiert
+					If _Export_Shape_Orte_Transponiert Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Orte_Transponiert.WorkState
+				Case eExportTypes.XML_BFN_Monitoring_Arten
+					If _Export_BFN_Monitoring_Arten Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_Arten.WorkState
+				Case eExportTypes.XML_BFN_Monitoring_LRT
+					If _Export_BFN_Monitoring_LRT Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_LRT.WorkState
+				Case eExportTypes.XML_BFN_Monitoring_Arten_Bulk
+					If _Export_BFN_Monitoring_Arten_Bulk Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_Arten_Bulk.WorkState
+				Case eExportTypes.XML_BFN_Monitoring_LRT_Bulk
+					If _Export_BFN_Monitoring_LRT_Bulk Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_LRT_Bulk.WorkState
+				Case eExportTypes.Shape_BatBase
+					If _Export_Shape_BatBase Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_BatBase.WorkState
 				Case eExportTypes.Shape_Verbreitungsgebiet
 					If _Export_Shape_Verbreitungsgebiet Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Verbreitungsgebiet.WorkState
 				Case eExportTypes.Mark_BatBase
 					If _Export_Mark_BatBase Is Nothing Then Return eExportState.NoWork Else Return _Export_Mark_BatBase.WorkState
-				' set aside: clsExport_CSV_BatBase not in the build: Case eExportTypes.CSV_BatBase
-					' If _Export_CSV_BatBase Is Nothing Then Return eExportState.NoWork Else Return _Export_CSV_BatBase.WorkState
+				Case eExportTypes.CSV_BatBase
+					If _Export_CSV_BatBase Is Nothing Then Return eExportState.NoWork Else Return _Export_CSV_BatBase.WorkState
 				' set aside: clsExport_XML_Beobachtungen not in the build: Case eExportTypes.XML_Beobachtungen
 					' If _Export_XML_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_XML_Beobachtungen.WorkState
 				Case eExportTypes.MBCS_MultiBaseCS
@@ -93,16 +93,16 @@ Partial Public Class clsExport
 					' If _Export_MBCS_MultiBaseCS Is Nothing Then Return eExportState.NoWork Else Return _Export_MBCS_MultiBaseCS.WorkState
 				' set aside: eExportTypes declares no NAS_MBCS_Sox (format of another version): Case eExportTypes.NAS_MBCS_Sox
 					' If _Export_MBCS_MultiBaseCS Is Nothing Then Return eExportState.NoWork Else Return _Export_MBCS_MultiBaseCS.WorkState
-				' set aside: clsExport_XML_Habides_Plus not in the build: Case eExportTypes.XML_Habides_Plus
-					' If _Export_XML_Habides_Plus Is Nothing Then Return eExportState.NoWork Else Return _Export_XML_Habides_Plus.WorkState
-				' set aside: clsExport_Excel_Beobachtungen not in the build: Case eExportTypes.Excel_Beobachtungen
-					' If _Export_Excel_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_Excel_Beobachtungen.WorkState
+				Case eExportTypes.XML_Habides_Plus
+					If _Export_XML_Habides_Plus Is Nothing Then Return eExportState.NoWork Else Return _Export_XML_Habides_Plus.WorkState
+				Case eExportTypes.Excel_Beobachtungen
+					If _Export_Excel_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_Excel_Beobachtungen.WorkState
 				' set aside: clsExport_MDB_Beobachtungen not in the build: Case eExportTypes.MDB_Beobachtungen
 					' If _Export_MDB_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_MDB_Beobachtungen.WorkState
 				Case eExportTypes.MDB_BatBase
 					If _Export_MDB_BatBase Is Nothing Then Return eExportState.NoWork Else Return _Export_MDB_BatBase.WorkState
-				' set aside: clsExport_BirdBase not in the build: Case eExportTypes.BirdBase
-					' If _Export_BirdBase Is Nothing Then Return eExportState.NoWork Else Return _Export_BirdBase.WorkState
+				Case eExportTypes.BirdBase
+					If _Export_BirdBase Is Nothing Then Return eExportState.NoWork Else Return _Export_BirdBase.WorkState
 				Case eExportTypes.REST_Naturgucker
 					If _Export_REST_Naturgucker Is Nothing Then Return eExportState.NoWork Else Return _Export_REST_Naturgucker.WorkState
 				Case eExportTypes.REST_Coleoweb
@@ -118,8 +118,8 @@ Partial Public Class clsExport
 					' ' prefix the other REST fields carry. Keep this name in sync across all
 					' ' three Select blocks.
 					' If _Export_Insectis Is Nothing Then Return eExportState.NoWork Else Return _Export_Insectis.WorkState
-				' set aside: clsExport_REST_Ornitho not in the build: Case eExportTypes.REST_Ornitho
-					' If _Export_REST_Ornitho Is Nothing Then Return eExportState.NoWork Else Return _Export_REST_Ornitho.WorkState
+				Case eExportTypes.REST_Ornitho
+					If _Export_REST_Ornitho Is Nothing Then Return eExportState.NoWork Else Return _Export_REST_Ornitho.WorkState
 				Case eExportTypes.MBCS_Cloud
 					If _Export_Cloud Is Nothing Then Return eExportState.NoWork Else Return _Export_Cloud.WorkState
 				Case eExportTypes.MDB_Bundeslandvorkommen
@@ -129,8 +129,8 @@ Partial Public Class clsExport
 				' Both coordinate variants of the BFN monitoring shape export share
 				' _Export_BFN_Monitoring_Shape. The getter groups them in one Case, while the
 				' setter and NumToWork list them separately.
-				' set aside: clsExport_BFN_Monitoring_Shape not in the build: Case eExportTypes.BFN_Monitoring_Shape_EPSG4326, eExportTypes.BFN_Monitoring_Shape_EPSG25833
-					' If _Export_BFN_Monitoring_Shape Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_Shape.WorkState
+				Case eExportTypes.Shape_BFN_Monitoring_Arten, eExportTypes.Shape_BFN_Monitoring_LRT
+					If _Export_BFN_Monitoring_Shape Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_Shape.WorkState
 				' Any type not listed, including one added to eExportTypes later, reads as
 				' NoWork rather than raising an error.
 				Case Else
@@ -146,16 +146,16 @@ Partial Public Class clsExport
 					If _Export_DarwinCore IsNot Nothing Then _Export_DarwinCore.WorkState = value
 				' FFH_Bericht and FFH_BerichtProjekt write the same _Export_FFH_Excel field,
 				' so a write under either type changes what both read.
-				' set aside: clsExport_FFH_Excel not in the build: Case eExportTypes.FFH_Bericht
-					' If _Export_FFH_Excel IsNot Nothing Then _Export_FFH_Excel.WorkState = value
-				' set aside: clsExport_FFH_Excel not in the build: Case eExportTypes.FFH_BerichtProjekt
-					' If _Export_FFH_Excel IsNot Nothing Then _Export_FFH_Excel.WorkState = value
+				Case eExportTypes.Excel_FFH_Bewertungen_Arten
+					If _Export_FFH_Excel IsNot Nothing Then _Export_FFH_Excel.WorkState = value
+				Case eExportTypes.Excel_FFH_Bewertungen_LRT
+					If _Export_FFH_Excel IsNot Nothing Then _Export_FFH_Excel.WorkState = value
 				' set aside: clsExport_FFH_PDF not in the build: Case eExportTypes.FFH_BerichtPDF
 					' If _Export_FFH_PDF IsNot Nothing Then _Export_FFH_PDF.WorkState = value
 				' set aside: clsExport_FFH_PDF not in the build: Case eExportTypes.FFH_Protokoll
 					' If _Export_FFH_PDF IsNot Nothing Then _Export_FFH_PDF.WorkState = value
-				' set aside: clsExport_BFN_Monitoring_Arten_Verbreitung not in the build: Case eExportTypes.BFN_Monitoring_Arten_Verbreitung
-					' If _Export_BFN_Monitoring_Arten_Verbreitung IsNot Nothing Then _Export_BFN_Monitoring_Arten_Verbreitung.WorkState = value
+				Case eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
+					If _Export_BFN_Monitoring_Arten_Verbreitung IsNot Nothing Then _Export_BFN_Monitoring_Arten_Verbreitung.WorkState = value
 				Case eExportTypes.CSV_Wolf
 					If _Export_CSV_Wolf IsNot Nothing Then _Export_CSV_Wolf.WorkState = value
 				' The plain and Plus KBS types share _Export_CSV_KBS, the same as in the
@@ -178,22 +178,22 @@ Partial Public Class clsExport
 					' If _Export_Shape_Raster IsNot Nothing Then _Export_Shape_Raster.WorkState = value
 				Case eExportTypes.XML_FloraMV
 					If _Export_FloraMV IsNot Nothing Then _Export_FloraMV.WorkState = value
-				' set aside: clsExport_Shape_Orte_Transponiert not in the build: Case eExportTypes.Shape_Orte_Transponiert
-					' If _Export_Shape_Orte_Transponiert IsNot Nothing Then _Export_Shape_Orte_Transponiert.WorkState = value
-				' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case eExportTypes.BFN_Monitoring_Arten
-					' If _Export_BFN_Monitoring_Arten IsNot Nothing Then _Export_BFN_Monitoring_Arten.WorkState = value
-				' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case eExportTypes.BFN_Monitoring_LRT
-					' If _Export_BFN_Monitoring_LRT IsNot Nothing Then _Export_BFN_Monitoring_LRT.WorkState = value
-				' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case eExportTypes.BFN_Monitoring_Arten_Bulk
-					' If _Export_BFN_Monitoring_Arten_Bulk IsNot Nothing Then _Export_BFN_Monitoring_Arten_Bulk.WorkState = value
-				' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case eExportTypes.BFN_Monitoring_LRT_Bulk
-					' If _Export_BFN_Monitoring_LRT_Bulk IsNot Nothing Then _Export_BFN_Monitoring_LRT_Bulk.WorkState = value
-				' set aside: clsExport_Shape_BatBase not in the build: Case eExportTypes.Shape_BatBase
-					' If _Export_Shape_BatBase IsNot Nothing Then _Export_Shape_BatBase.WorkState = value
+				Case eExportTypes.Shape_Orte_Transponiert
+					If _Export_Shape_Orte_Transponiert IsNot Nothing Then _Export_Shape_Orte_Transponiert.WorkState = value
+				Case eExportTypes.XML_BFN_Monitoring_Arten
+					If _Export_BFN_Monitoring_Arten IsNot Nothing Then _Export_BFN_Monitoring_Arten.WorkState = value
+				Case eExportTypes.XML_BFN_Monitoring_LRT
+					If _Export_BFN_Monitoring_LRT IsNot Nothing Then _Export_BFN_Monitoring_LRT.WorkState = value
+				Case eExportTypes.XML_BFN_Monitoring_Arten_Bulk
+					If _Export_BFN_Monitoring_Arten_Bulk IsNot Nothing Then _Export_BFN_Monitoring_Arten_Bulk.WorkState = value
+				Case eExportTypes.XML_BFN_Monitoring_LRT_Bulk
+					If _Export_BFN_Monitoring_LRT_Bulk IsNot Nothing Then _Export_BFN_Monitoring_LRT_Bulk.WorkState = value
+				Case eExportTypes.Shape_BatBase
+					If _Export_Shape_BatBase IsNot Nothing Then _Export_Shape_BatBase.WorkState = value
 				Case eExportTypes.Mark_BatBase
 					If _Export_Mark_BatBase IsNot Nothing Then _Export_Mark_BatBase.WorkState = value
-				' set aside: clsExport_CSV_BatBase not in the build: Case eExportTypes.CSV_BatBase
-					' If _Export_CSV_BatBase IsNot Nothing Then _Export_CSV_BatBase.WorkState = value
+				Case eExportTypes.CSV_BatBase
+					If _Export_CSV_BatBase IsNot Nothing Then _Export_CSV_BatBase.WorkState = value
 				Case eExportTypes.Shape_Verbreitungsgebiet
 					If _Export_Shape_Verbreitungsgebiet IsNot Nothing Then _Export_Shape_Verbreitungsgebiet.WorkState = value
 				' set aside: clsExport_XML_Beobachtungen not in the build: Case eExportTypes.XML_Beobachtungen
@@ -208,14 +208,14 @@ Partial Public Class clsExport
 					' If _Export_MBCS_MultiBaseCS IsNot Nothing Then _Export_MBCS_MultiBaseCS.WorkState = value
 				' set aside: eExportTypes declares no NAS_MBCS_Sox (format of another version): Case eExportTypes.NAS_MBCS_Sox
 					' If _Export_MBCS_MultiBaseCS IsNot Nothing Then _Export_MBCS_MultiBaseCS.WorkState = value
-				' set aside: clsExport_XML_Habides_Plus not in the build: Case eExportTypes.XML_Habides_Plus
-					' If _Export_XML_Habides_Plus IsNot Nothing Then _Export_XML_Habides_Plus.WorkState = value
-				' set aside: clsExport_Excel_Beobachtungen not in the build: Case eExportTypes.Excel_Beobachtungen
-					' If _Export_Excel_Beobachtungen IsNot Nothing Then _Export_Excel_Beobachtungen.WorkState = value
+				Case eExportTypes.XML_Habides_Plus
+					If _Export_XML_Habides_Plus IsNot Nothing Then _Export_XML_Habides_Plus.WorkState = value
+				Case eExportTypes.Excel_Beobachtungen
+					If _Export_Excel_Beobachtungen IsNot Nothing Then _Export_Excel_Beobachtungen.WorkState = value
 				Case eExportTypes.MDB_BatBase
 					If _Export_MDB_BatBase IsNot Nothing Then _Export_MDB_BatBase.WorkState = value
-				' set aside: clsExport_BirdBase not in the build: Case eExportTypes.BirdBase
-					' If _Export_BirdBase IsNot Nothing Then _Export_BirdBase.WorkState = value
+				Case eExportTypes.BirdBase
+					If _Export_BirdBase IsNot Nothing Then _Export_BirdBase.WorkState = value
 				Case eExportTypes.REST_Naturgucker
 					If _Export_REST_Naturgucker IsNot Nothing Then _Export_REST_Naturgucker.WorkState = value
 				' set aside: eExportTypes declares no REST_Insectis (format of another version): Case eExportTypes.REST_Insectis
@@ -224,8 +224,8 @@ Partial Public Class clsExport
 					If _Export_REST_Coleoweb IsNot Nothing Then _Export_REST_Coleoweb.WorkState = value
 				' set aside: clsExport_MDB_Beobachtungen not in the build: Case eExportTypes.MDB_Beobachtungen
 					' If _Export_MDB_Beobachtungen IsNot Nothing Then _Export_MDB_Beobachtungen.WorkState = value
-				' set aside: clsExport_REST_Ornitho not in the build: Case eExportTypes.REST_Ornitho
-					' If _Export_REST_Ornitho IsNot Nothing Then _Export_REST_Ornitho.WorkState = value
+				Case eExportTypes.REST_Ornitho
+					If _Export_REST_Ornitho IsNot Nothing Then _Export_REST_Ornitho.WorkState = value
 				Case eExportTypes.MDB_Bundeslandvorkommen
 					If _Export_MDB_Bundeslandvorkommen IsNot Nothing Then _Export_MDB_Bundeslandvorkommen.WorkState = value
 				Case eExportTypes.Table
@@ -238,10 +238,10 @@ Partial Public Class clsExport
 					If _Export_REST_Werbeo IsNot Nothing Then _Export_REST_Werbeo.WorkState = value
 				' set aside: clsExport_REST_Batlas not in the build: Case eExportTypes.REST_Batlas
 					' If _Export_REST_Batlas IsNot Nothing Then _Export_REST_Batlas.WorkState = value
-				' set aside: clsExport_BFN_Monitoring_Shape not in the build: Case eExportTypes.BFN_Monitoring_Shape_EPSG4326
-					' If _Export_BFN_Monitoring_Shape IsNot Nothing Then _Export_BFN_Monitoring_Shape.WorkState = value
-				' set aside: clsExport_BFN_Monitoring_Shape not in the build: Case eExportTypes.BFN_Monitoring_Shape_EPSG25833
-					' If _Export_BFN_Monitoring_Shape IsNot Nothing Then _Export_BFN_Monitoring_Shape.WorkState = value
+				Case eExportTypes.Shape_BFN_Monitoring_Arten
+					If _Export_BFN_Monitoring_Shape IsNot Nothing Then _Export_BFN_Monitoring_Shape.WorkState = value
+				Case eExportTypes.Shape_BFN_Monitoring_LRT
+					If _Export_BFN_Monitoring_Shape IsNot Nothing Then _Export_BFN_Monitoring_Shape.WorkState = value
 			End Select
 		End Set
 	End Property
@@ -259,12 +259,12 @@ Partial Public Class clsExport
 			Select Case _Type
 				Case eExportTypes.DarwinCore
 					If _Export_DarwinCore Is Nothing Then Return 0 Else Return _Export_DarwinCore.NumToWork
-				' set aside: clsExport_FFH_Excel not in the build: Case eExportTypes.FFH_Bericht, eExportTypes.FFH_BerichtProjekt
-					' If _Export_FFH_Excel Is Nothing Then Return 0 Else Return _Export_FFH_Excel.NumToWork
+				Case eExportTypes.Excel_FFH_Bewertungen_Arten, eExportTypes.Excel_FFH_Bewertungen_LRT
+					If _Export_FFH_Excel Is Nothing Then Return 0 Else Return _Export_FFH_Excel.NumToWork
 				' set aside: clsExport_FFH_PDF not in the build: Case eExportTypes.FFH_BerichtPDF, eExportTypes.FFH_Protokoll
 					' If _Export_FFH_PDF Is Nothing Then Return 0 Else Return _Export_FFH_PDF.NumToWork
-				' set aside: clsExport_BFN_Monitoring_Arten_Verbreitung not in the build: Case eExportTypes.BFN_Monitoring_Arten_Verbreitung
-					' If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Arten_Verbreitung.NumToWork
+				Case eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
+					If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Arten_Verbreitung.NumToWork
 				Case eExportTypes.CSV_Wolf
 					If _Export_CSV_Wolf Is Nothing Then Return 0 Else Return _Export_CSV_Wolf.NumToWork
 				' set aside: eExportTypes declares no CSV_KBS/CSV_KBS_Plus (format of another version): Case eExportTypes.CSV_KBS, eExportTypes.CSV_KBS_Plus
@@ -285,22 +285,22 @@ Partial Public Class clsExport
 					' If _Export_Shape_Raster Is Nothing Then Return 0 Else Return _Export_Shape_Raster.NumToWork
 				Case eExportTypes.XML_FloraMV
 					If _Export_FloraMV Is Nothing Then Return 0 Else Return _Export_FloraMV.NumToWork
-				' set aside: clsExport_Shape_Orte_Transponiert not in the build: Case eExportTypes.Shape_Orte_Transponiert
-					' If _Export_Shape_Orte_Transponiert Is Nothing Then Return 0 Else Return _Export_Shape_Orte_Transponiert.NumToWork
-				' set aside: clsExport_Shape_BatBase not in the build: Case eExportTypes.Shape_BatBase
-					' If _Export_Shape_BatBase Is Nothing Then Return 0 Else Return _Export_Shape_BatBase.NumToWork
-				' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case eExportTypes.BFN_Monitoring_Arten
-					' If _Export_BFN_Monitoring_Arten Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Arten.NumToWork
-				' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case eExportTypes.BFN_Monitoring_LRT
-					' If _Export_BFN_Monitoring_LRT Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_LRT.NumToWork
-				' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case eExportTypes.BFN_Monitoring_Arten_Bulk
-					' If _Export_BFN_Monitoring_Arten_Bulk Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Arten_Bulk.NumToWork
-				' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case eExportTypes.BFN_Monitoring_LRT_Bulk
-					' If _Export_BFN_Monitoring_LRT_Bulk Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_LRT_Bulk.NumToWork
+				Case eExportTypes.Shape_Orte_Transponiert
+					If _Export_Shape_Orte_Transponiert Is Nothing Then Return 0 Else Return _Export_Shape_Orte_Transponiert.NumToWork
+				Case eExportTypes.Shape_BatBase
+					If _Export_Shape_BatBase Is Nothing Then Return 0 Else Return _Export_Shape_BatBase.NumToWork
+				Case eExportTypes.XML_BFN_Monitoring_Arten
+					If _Export_BFN_Monitoring_Arten Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Arten.NumToWork
+				Case eExportTypes.XML_BFN_Monitoring_LRT
+					If _Export_BFN_Monitoring_LRT Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_LRT.NumToWork
+				Case eExportTypes.XML_BFN_Monitoring_Arten_Bulk
+					If _Export_BFN_Monitoring_Arten_Bulk Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Arten_Bulk.NumToWork
+				Case eExportTypes.XML_BFN_Monitoring_LRT_Bulk
+					If _Export_BFN_Monitoring_LRT_Bulk Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_LRT_Bulk.NumToWork
 				Case eExportTypes.Mark_BatBase
 					If _Export_Mark_BatBase Is Nothing Then Return 0 Else Return _Export_Mark_BatBase.NumToWork
-				' set aside: clsExport_CSV_BatBase not in the build: Case eExportTypes.CSV_BatBase
-					' If _Export_CSV_BatBase Is Nothing Then Return 0 Else Return _Export_CSV_BatBase.NumToWork
+				Case eExportTypes.CSV_BatBase
+					If _Export_CSV_BatBase Is Nothing Then Return 0 Else Return _Export_CSV_BatBase.NumToWork
 				Case eExportTypes.Shape_Verbreitungsgebiet
 					If _Export_Shape_Verbreitungsgebiet Is Nothing Then Return 0 Else Return _Export_Shape_Verbreitungsgebiet.NumToWork
 				' set aside: clsExport_XML_Beobachtungen not in the build: Case eExportTypes.XML_Beobachtungen
@@ -316,24 +316,24 @@ Partial Public Class clsExport
 					' If _Export_MBCS_MultiBaseCS Is Nothing Then Return 0 Else Return 0
 				' set aside: eExportTypes declares no NAS_MBCS_Sox (format of another version): Case eExportTypes.NAS_MBCS_Sox
 					' If _Export_MBCS_MultiBaseCS Is Nothing Then Return 0 Else Return 0
-				' set aside: clsExport_XML_Habides_Plus not in the build: Case eExportTypes.XML_Habides_Plus
-					' ' XML_Habides_Plus also returns 0 in both branches, while WorkState for
-					' ' this type does forward to the exporter.
-					' If _Export_XML_Habides_Plus Is Nothing Then Return 0 Else Return 0
-				' set aside: clsExport_Excel_Beobachtungen not in the build: Case eExportTypes.Excel_Beobachtungen
-					' If _Export_Excel_Beobachtungen Is Nothing Then Return 0 Else Return _Export_Excel_Beobachtungen.NumToWork
+				Case eExportTypes.XML_Habides_Plus
+					' XML_Habides_Plus also returns 0 in both branches, while WorkState for
+					' this type does forward to the exporter.
+					If _Export_XML_Habides_Plus Is Nothing Then Return 0 Else Return 0
+				Case eExportTypes.Excel_Beobachtungen
+					If _Export_Excel_Beobachtungen Is Nothing Then Return 0 Else Return _Export_Excel_Beobachtungen.NumToWork
 				' set aside: clsExport_MDB_Beobachtungen not in the build: Case eExportTypes.MDB_Beobachtungen
 					' If _Export_MDB_Beobachtungen Is Nothing Then Return 0 Else Return _Export_MDB_Beobachtungen.NumToWork
 				Case eExportTypes.MDB_BatBase
 					If _Export_MDB_BatBase Is Nothing Then Return 0 Else Return _Export_MDB_BatBase.NumToWork
-				' set aside: clsExport_BirdBase not in the build: Case eExportTypes.BirdBase
-					' If _Export_BirdBase Is Nothing Then Return 0 Else Return _Export_BirdBase.NumToWork
+				Case eExportTypes.BirdBase
+					If _Export_BirdBase Is Nothing Then Return 0 Else Return _Export_BirdBase.NumToWork
 				Case eExportTypes.REST_Naturgucker
 					If _Export_REST_Naturgucker Is Nothing Then Return 0 Else Return _Export_REST_Naturgucker.NumToWork
 				Case eExportTypes.REST_Coleoweb
 					If _Export_REST_Coleoweb Is Nothing Then Return 0 Else Return _Export_REST_Coleoweb.NumToWork
-				' set aside: clsExport_REST_Ornitho not in the build: Case eExportTypes.REST_Ornitho
-					' If _Export_REST_Ornitho Is Nothing Then Return 0 Else Return _Export_REST_Ornitho.NumToWork
+				Case eExportTypes.REST_Ornitho
+					If _Export_REST_Ornitho Is Nothing Then Return 0 Else Return _Export_REST_Ornitho.NumToWork
 				Case eExportTypes.REST_InSax
 					If _Export_REST_InSax Is Nothing Then Return 0 Else Return _Export_REST_InSax.NumToWork
 				Case eExportTypes.REST_Werbeo
@@ -348,10 +348,10 @@ Partial Public Class clsExport
 					If _Export_Table Is Nothing Then Return 0 Else Return _Export_Table.NumToWork
 				' Unlike the getter of WorkState, the two shape variants sit in separate Cases
 				' here. Both still read the same _Export_BFN_Monitoring_Shape.
-				' set aside: clsExport_BFN_Monitoring_Shape not in the build: Case eExportTypes.BFN_Monitoring_Shape_EPSG4326
-					' If _Export_BFN_Monitoring_Shape Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Shape.NumToWork
-				' set aside: clsExport_BFN_Monitoring_Shape not in the build: Case eExportTypes.BFN_Monitoring_Shape_EPSG25833
-					' If _Export_BFN_Monitoring_Shape Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Shape.NumToWork
+				Case eExportTypes.Shape_BFN_Monitoring_Arten
+					If _Export_BFN_Monitoring_Shape Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Shape.NumToWork
+				Case eExportTypes.Shape_BFN_Monitoring_LRT
+					If _Export_BFN_Monitoring_Shape Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Shape.NumToWork
 				' MDB_Bundeslandvorkommen has no Case in this block, so it lands here and
 				' reads 0, even though WorkState forwards to _Export_MDB_Bundeslandvorkommen.
 				Case Else

@@ -26,9 +26,9 @@ Partial Public Class clsExport
 
                 ' The Sachsen variant has no exporter of its own and reports progress from the
                 ' same FFH Excel object.
-                ' set aside: clsExport_FFH_Excel not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_FFH_Excel, clsEnums.eExportTypes.BFN_Monitoring_FFH_Excel_Sachsen
-                    ' If _Export_FFH_Excel Is Nothing = True Then Return 0
-                    ' Return _Export_FFH_Excel.NumWorkDone
+                Case clsEnums.eExportTypes.Excel_FFH_Bewertungen_Arten, clsEnums.eExportTypes.Excel_FFH_Bewertungen_LRT
+                    If _Export_FFH_Excel Is Nothing = True Then Return 0
+                    Return _Export_FFH_Excel.NumWorkDone
 
                 ' The Sachsen variant reads the same FFH PDF object as the plain variant.
                 ' set aside: clsExport_FFH_PDF not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_FFH_PDF, clsEnums.eExportTypes.BFN_Monitoring_FFH_PDF_Sachsen
@@ -39,9 +39,9 @@ Partial Public Class clsExport
                     If _Export_DarwinCore Is Nothing = True Then Return 0
                     Return _Export_DarwinCore.NumWorkDone
 
-                ' set aside: clsExport_BFN_Monitoring_Arten_Verbreitung not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_Excel_Art_Verbreitung
-                    ' If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing = True Then Return 0
-                    ' Return _Export_BFN_Monitoring_Arten_Verbreitung.NumWorkDone
+                Case clsEnums.eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
+                    If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing = True Then Return 0
+                    Return _Export_BFN_Monitoring_Arten_Verbreitung.NumWorkDone
 
                 Case clsEnums.eExportTypes.CSV_Wolf
                     If _Export_CSV_Wolf Is Nothing = True Then Return 0
@@ -88,39 +88,37 @@ Partial Public Class clsExport
                     If _Export_FloraMV Is Nothing = True Then Return 0
                     Return _Export_FloraMV.NumWorkDone
 
-                ' set aside: clsExport_Shape_Orte_Transponiert not in the build: Case clsEnums.eExportTypes.Shape_Orte_Transponiert
-                    ' If _Export_Shape_Orte_Transponiert Is Nothing = True Then Return 0
-                    ' Return _Export_Shape_Orte_Transponiert.NumWorkDone
+                Case clsEnums.eExportTypes.Shape_Orte_Transponiert
+                    If _Export_Shape_Orte_Transponiert Is Nothing = True Then Return 0
+                    Return _Export_Shape_Orte_Transponiert.NumWorkDone
 
-                ' set aside: clsExport_Shape_BatBase not in the build: Case clsEnums.eExportTypes.Shape_BatBase
-                    ' If _Export_Shape_BatBase Is Nothing = True Then Return 0
-                    ' Return _Export_Shape_BatBase.NumWorkDone
+                Case clsEnums.eExportTypes.Shape_BatBase
+                    If _Export_Shape_BatBase Is Nothing = True Then Return 0
+                    Return _Export_Shape_BatBase.NumWorkDone
 
-                ' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art
-                    ' If _Export_BFN_Monitoring_Arten Is Nothing = True Then Return 0
-                    ' Return _Export_BFN_Monitoring_Arten.NumWorkDone
+                Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
+                    If _Export_BFN_Monitoring_Arten Is Nothing = True Then Return 0
+                    Return _Export_BFN_Monitoring_Arten.NumWorkDone
 
-                ' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
-                    ' If _Export_BFN_Monitoring_LRT Is Nothing = True Then Return 0
-                    ' Return _Export_BFN_Monitoring_LRT.NumWorkDone
+                Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
+                    If _Export_BFN_Monitoring_LRT Is Nothing = True Then Return 0
+                    Return _Export_BFN_Monitoring_LRT.NumWorkDone
 
-                ' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art_Bulk
-                    ' If _Export_BFN_Monitoring_Arten_Bulk Is Nothing = True Then Return 0
-                    ' Return _Export_BFN_Monitoring_Arten_Bulk.NumWorkDone
+                Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk
+                    If _Export_BFN_Monitoring_Arten_Bulk Is Nothing = True Then Return 0
+                    Return _Export_BFN_Monitoring_Arten_Bulk.NumWorkDone
 
-                ' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
-                    ' If _Export_BFN_Monitoring_LRT_Bulk Is Nothing = True Then Return 0
-                    ' Return _Export_BFN_Monitoring_LRT_Bulk.NumWorkDone
+                Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
+                    If _Export_BFN_Monitoring_LRT_Bulk Is Nothing = True Then Return 0
+                    Return _Export_BFN_Monitoring_LRT_Bulk.NumWorkDone
 
                 Case clsEnums.eExportTypes.Mark_Batbase
                     If _Export_Mark_BatBase Is Nothing = True Then Return 0
                     Return _Export_Mark_BatBase.NumWorkDone
 
-                ' BatMap takes its progress from the BatBase CSV exporter, not from an exporter of
-                ' its own.
-                ' set aside: clsExport_CSV_BatBase not in the build: Case clsEnums.eExportTypes.BatMap
-                    ' If _Export_CSV_BatBase Is Nothing = True Then Return 0
-                    ' Return _Export_CSV_BatBase.NumWorkDone
+                Case clsEnums.eExportTypes.CSV_BatBase
+                    If _Export_CSV_BatBase Is Nothing = True Then Return 0
+                    Return _Export_CSV_BatBase.NumWorkDone
 
                 Case clsEnums.eExportTypes.Shape_Verbreitungsgebiet
                     If _Export_Shape_Verbreitungsgebiet Is Nothing = True Then Return 0
@@ -146,13 +144,13 @@ Partial Public Class clsExport
                     ' If _Export_MBCS_MultiBaseCS Is Nothing = True Then Return 0
                     ' Return 0
 
-                ' set aside: clsExport_XML_Habides_Plus not in the build: Case clsEnums.eExportTypes.XML_Habides_Plus
-                    ' If _Export_XML_Habides_Plus Is Nothing = True Then Return 0
-                    ' Return 0
+                Case clsEnums.eExportTypes.XML_Habides_Plus
+                    If _Export_XML_Habides_Plus Is Nothing = True Then Return 0
+                    Return 0
 
-                ' set aside: clsExport_Excel_Beobachtungen not in the build: Case clsEnums.eExportTypes.Excel_Beobachtungen
-                    ' If _Export_Excel_Beobachtungen Is Nothing = True Then Return 0
-                    ' Return _Export_Excel_Beobachtungen.NumWorkDone
+                Case clsEnums.eExportTypes.Excel_Beobachtungen
+                    If _Export_Excel_Beobachtungen Is Nothing = True Then Return 0
+                    Return _Export_Excel_Beobachtungen.NumWorkDone
 
                 ' set aside: clsExport_MDB_Beobachtungen not in the build: Case clsEnums.eExportTypes.MDB_Beobachtungen
                     ' If _Export_MDB_Beobachtungen Is Nothing = True Then Return 0
@@ -162,9 +160,9 @@ Partial Public Class clsExport
                     If _Export_MDB_BatBase Is Nothing = True Then Return 0
                     Return _Export_MDB_BatBase.NumWorkDone
 
-                ' set aside: clsExport_BirdBase not in the build: Case clsEnums.eExportTypes.BirdBase
-                    ' If _Export_BirdBase Is Nothing = True Then Return 0
-                    ' Return _Export_BirdBase.NumWorkDone
+                Case clsEnums.eExportTypes.BirdBase
+                    If _Export_BirdBase Is Nothing = True Then Return 0
+                    Return _Export_BirdBase.NumWorkDone
 
                 Case clsEnums.eExportTypes.REST_Naturgucker
                     If _Export_REST_Naturgucker Is Nothing = True Then Return 0
@@ -174,9 +172,9 @@ Partial Public Class clsExport
                     If _Export_REST_Coleoweb Is Nothing = True Then Return 0
                     Return _Export_REST_Coleoweb.NumWorkDone
 
-                ' set aside: clsExport_REST_Ornitho not in the build: Case clsEnums.eExportTypes.REST_Ornitho
-                    ' If _Export_REST_Ornitho Is Nothing = True Then Return 0
-                    ' Return _Export_REST_Ornitho.NumWorkDone
+                Case clsEnums.eExportTypes.REST_Ornitho
+                    If _Export_REST_Ornitho Is Nothing = True Then Return 0
+                    Return _Export_REST_Ornitho.NumWorkDone
 
                 Case clsEnums.eExportTypes.REST_InSax
                     If _Export_REST_InSax Is Nothing = True Then Return 0
@@ -204,10 +202,10 @@ Partial Public Class clsExport
 
                 ' Both upload-file types read the single BFN monitoring shape exporter. If one of
                 ' them is changed, the other branch needs the same change.
-                ' set aside: clsExport_BFN_Monitoring_Shape not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_All_Uploaded_Files_As_ZIP
+                ' set aside: eExportTypes declares no BFN_Monitoring_All_Uploaded_Files_As_ZIP (another version): Case clsEnums.eExportTypes.BFN_Monitoring_All_Uploaded_Files_As_ZIP
                     ' If _Export_BFN_Monitoring_Shape Is Nothing = True Then Return 0
                     ' Return _Export_BFN_Monitoring_Shape.NumWorkDone
-                ' set aside: clsExport_BFN_Monitoring_Shape not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_Last_Uploaded_Files
+                ' set aside: eExportTypes declares no BFN_Monitoring_Last_Uploaded_Files (another version): Case clsEnums.eExportTypes.BFN_Monitoring_Last_Uploaded_Files
                     ' If _Export_BFN_Monitoring_Shape Is Nothing = True Then Return 0
                     ' Return _Export_BFN_Monitoring_Shape.NumWorkDone
 
@@ -260,14 +258,14 @@ Partial Public Class clsExport
     ''' <summary>
     ''' Settings for the BFN monitoring shape export, whose exporter serves both upload-file types.
     ''' </summary>
-    ' set aside: clsExport_Shape_BFN_Monitoring_Properties not in the build: Public Property Properties_Export_Shape_Monitoring() As clsExport_Shape_BFN_Monitoring_Properties
-        ' Get
-            ' Return _Properties_Export_Shape_Monitoring
-        ' End Get
-        ' Set(ByVal value As clsExport_Shape_BFN_Monitoring_Properties)
-            ' _Properties_Export_Shape_Monitoring = value
-        ' End Set
-    ' End Property
+    Public Property Properties_Export_Shape_Monitoring() As clsExport_Shape_BFN_Monitoring_Properties
+        Get
+            Return _Properties_Export_Shape_Monitoring
+        End Get
+        Set(ByVal value As clsExport_Shape_BFN_Monitoring_Properties)
+            _Properties_Export_Shape_Monitoring = value
+        End Set
+    End Property
 
 
     Public Property Properties_Export_CSV_Wolf() As clsExport_CSV_Wolf_Properties
@@ -432,23 +430,23 @@ Partial Public Class clsExport
     ''' Settings for the Habides XML export. This file declares no exporter field for it and has no
     ''' NumWorkDone branch for it.
     ''' </summary>
-    ' set aside: clsExport_XML_Habides_Properties not in the build: Public Property Properties_Export_XML_Habides() As clsExport_XML_Habides_Properties
-        ' Get
-            ' Return _Properties_Export_XML_Habides
-        ' End Get
-        ' Set(ByVal value As clsExport_XML_Habides_Properties)
-            ' _Properties_Export_XML_Habides = value
-        ' End Set
-    ' End Property
+    Public Property Properties_Export_XML_Habides() As clsExport_XML_Habides_Properties
+        Get
+            Return _Properties_Export_XML_Habides
+        End Get
+        Set(ByVal value As clsExport_XML_Habides_Properties)
+            _Properties_Export_XML_Habides = value
+        End Set
+    End Property
 
-    ' set aside: clsExport_XML_Habides_Plus_Properties not in the build: Public Property Properties_Export_XML_Habides_Plus() As clsExport_XML_Habides_Plus_Properties
-        ' Get
-            ' Return _Properties_Export_XML_Habides_Plus
-        ' End Get
-        ' Set(ByVal value As clsExport_XML_Habides_Plus_Properties)
-            ' _Properties_Export_XML_Habides_Plus = value
-        ' End Set
-    ' End Property
+    Public Property Properties_Export_XML_Habides_Plus() As clsExport_XML_Habides_Plus_Properties
+        Get
+            Return _Properties_Export_XML_Habides_Plus
+        End Get
+        Set(ByVal value As clsExport_XML_Habides_Plus_Properties)
+            _Properties_Export_XML_Habides_Plus = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Settings for the MultiBaseCS export, whose exporter is shared by the MultiBaseCS, DONGov,
@@ -486,14 +484,14 @@ Partial Public Class clsExport
     End Property
 
 
-    ' set aside: clsExport_Shape_BatBase_Properties not in the build: Public Property Properties_Export_Shape_BatBase() As clsExport_Shape_BatBase_Properties
-        ' Get
-            ' Return _Properties_Export_Shape_BatBase
-        ' End Get
-        ' Set(ByVal value As clsExport_Shape_BatBase_Properties)
-            ' _Properties_Export_Shape_BatBase = value
-        ' End Set
-    ' End Property
+    Public Property Properties_Export_Shape_BatBase() As clsExport_Shape_BatBase_Properties
+        Get
+            Return _Properties_Export_Shape_BatBase
+        End Get
+        Set(ByVal value As clsExport_Shape_BatBase_Properties)
+            _Properties_Export_Shape_BatBase = value
+        End Set
+    End Property
 
     Public Property Properties_Export_Shape_Verbreitungsgebiet() As clsExport_Shape_Verbreitungsgebiet_Properties
         Get
@@ -687,33 +685,33 @@ Partial Public Class clsExport
         ' matching exporter must therefore already exist when this is called for one of those
         ' types. For any other type the Heading keeps the form's own default.
         Select Case Type
-            ' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art
-                ' If _Export_BFN_Monitoring_Arten.HasErrors = True Then
-                    ' ' With HasErrors set, the list is presented as a plain error log.
-                    ' mForm.Heading = "Fehlerprotokoll"
-                ' Else
-                    ' ' Without HasErrors, the items are presented as notes on the export rather
-                    ' ' than as errors.
-                    ' mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
-                ' End If
-            ' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
-                ' If _Export_BFN_Monitoring_LRT.HasErrors = True Then
-                    ' mForm.Heading = "Fehlerprotokoll"
-                ' Else
-                    ' mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
-                ' End If
-            ' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art_Bulk
-                ' If _Export_BFN_Monitoring_Arten_Bulk.HasErrors = True Then
-                    ' mForm.Heading = "Fehlerprotokoll"
-                ' Else
-                    ' mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
-                ' End If
-            ' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
-                ' If _Export_BFN_Monitoring_LRT_Bulk.HasErrors = True Then
-                    ' mForm.Heading = "Fehlerprotokoll"
-                ' Else
-                    ' mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
-                ' End If
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
+                If _Export_BFN_Monitoring_Arten.HasErrors = True Then
+                    ' With HasErrors set, the list is presented as a plain error log.
+                    mForm.Heading = "Fehlerprotokoll"
+                Else
+                    ' Without HasErrors, the items are presented as notes on the export rather
+                    ' than as errors.
+                    mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
+                End If
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
+                If _Export_BFN_Monitoring_LRT.HasErrors = True Then
+                    mForm.Heading = "Fehlerprotokoll"
+                Else
+                    mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
+                End If
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk
+                If _Export_BFN_Monitoring_Arten_Bulk.HasErrors = True Then
+                    mForm.Heading = "Fehlerprotokoll"
+                Else
+                    mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
+                End If
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
+                If _Export_BFN_Monitoring_LRT_Bulk.HasErrors = True Then
+                    mForm.Heading = "Fehlerprotokoll"
+                Else
+                    mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
+                End If
         End Select
 
         ' The dialog is shown only after the heading has been chosen. It is modal and owned by the

@@ -366,32 +366,32 @@ Partial Public Class clsExport
 
                 Return False
 
-            ' set aside: clsExport_Shape_BatBase_Properties, frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Shape_BatBase
+            Case clsEnums.eExportTypes.Shape_BatBase
 
-                ' Dim f As New frmAssiExportShape(_App)
-                ' With f
-                    ' .Type = frmAssiExportShape.eExportAssiType.Shape_BatBase
+                Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
+                With f
+                    .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.Shape_BatBase
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _FileName = .ShapeFile
-                        ' _EPSG = .EPSG
-                        ' _DataSourceMode = .DataSourceModus
-                        ' _Properties_Export_Shape_BatBase.ExportModus = .BatBase_ExportModus
-                        ' _Properties_Export_Shape_BatBase.ID_OrtstypAggregiert = .BatBase_ID_OrtstypAggregieren
-                        ' _Properties_Export_Shape_BatBase.Zentralpunkt_X = .BatBase_Zentralpunkt_X
-                        ' _Properties_Export_Shape_BatBase.Zentralpunkt_Y = .BatBase_Zentralpunkt_Y
-                        ' _Properties_Export_Shape_BatBase.UseAllDataFromRingnummer = .BatBase_UseAllDataFromRingnummer
-                        ' _Properties_Export_Shape_BatBase.UseArtensteckbrief = .BatBase_UseArtensteckbrief
-                        ' _Properties_Export_Shape_BatBase.WinterEnde = .BatBase_WinterEnde
-                        ' _Properties_Export_Shape_BatBase.WinterStart = .BatBase_WinterStart
-                        ' _Properties_Export_Shape_BatBase.Zeitraum_Beringung = .BatBase_Zeitraum_Beringung
-                        ' _Properties_Export_Shape_BatBase.Zeitraum_Wiederfund = .BatBase_Zeitraum_Wiederfund
+                    If .ShowDialog = DialogResult.OK Then
+                        _FileName = .ShapeFile
+                        _EPSG = .EPSG
+                        _DataSourceMode = .DataSourceModus
+                        _Properties_Export_Shape_BatBase.ExportModus = .BatBase_ExportModus
+                        _Properties_Export_Shape_BatBase.ID_OrtstypAggregiert = .BatBase_ID_OrtstypAggregieren
+                        _Properties_Export_Shape_BatBase.Zentralpunkt_X = .BatBase_Zentralpunkt_X
+                        _Properties_Export_Shape_BatBase.Zentralpunkt_Y = .BatBase_Zentralpunkt_Y
+                        _Properties_Export_Shape_BatBase.UseAllDataFromRingnummer = .BatBase_UseAllDataFromRingnummer
+                        _Properties_Export_Shape_BatBase.UseArtensteckbrief = .BatBase_UseArtensteckbrief
+                        _Properties_Export_Shape_BatBase.WinterEnde = .BatBase_WinterEnde
+                        _Properties_Export_Shape_BatBase.WinterStart = .BatBase_WinterStart
+                        _Properties_Export_Shape_BatBase.Zeitraum_Beringung = .BatBase_Zeitraum_Beringung
+                        _Properties_Export_Shape_BatBase.Zeitraum_Wiederfund = .BatBase_Zeitraum_Wiederfund
 
-                        ' Return True
-                    ' End If
-                ' End With
+                        Return True
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
             Case clsEnums.eExportTypes.MDB_Bundeslandvorkommen
 
@@ -465,44 +465,44 @@ Partial Public Class clsExport
 
                 Return False
 
-            ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Excel_Beobachtungen
+            Case clsEnums.eExportTypes.Excel_Beobachtungen
 
-                ' ' This is the same rebuild as for the shape export, but with the Excel field
-                ' ' list type. It replaces the previous list even on cancel.
-                ' _Properties_Export_Excel_Beobachtungen.ShapeFieldList = New clsShapeFieldList(_App)
-                ' With _Properties_Export_Excel_Beobachtungen.ShapeFieldList
-                    ' .FieldListType = clsShapeFieldList.eFieldListType.ExcelBeobachtungen
-                    ' .IsInsertOrtsDetails = True
-                    ' .IsInsertShapeData = True
-                    ' .IsInsertDetails = True
-                    ' .IsInsertMonitoringDaten = True
-                    ' .IsInsertAnzahlen = True
-                    ' .IsInsertArtenDetails = True
-                    ' .IsInsertAufnahmeDaten = True
-                    ' .IsInsertAufnahmeDetails = True
-                    ' .UseForAllGUIDs = True
-                    ' .Init()
-                ' End With
+                ' This is the same rebuild as for the shape export, but with the Excel field
+                ' list type. It replaces the previous list even on cancel.
+                _Properties_Export_Excel_Beobachtungen.ShapeFieldList = New clsShapeFieldList(_App)
+                With _Properties_Export_Excel_Beobachtungen.ShapeFieldList
+                    .FieldListType = clsShapeFieldList.eFieldListType.Excel
+                    .IsInsertOrtsDetails = True
+                    .IsInsertShapeData = True
+                    .IsInsertDetails = True
+                    .IsInsertMonitoringDaten = True
+                    .IsInsertAnzahlen = True
+                    .IsInsertArtenDetails = True
+                    .IsInsertAufnahmeDaten = True
+                    .IsInsertAufnahmeDetails = True
+                    .UseForAllGUIDs = True
+                    .Init()
+                End With
 
-                ' Dim f As New frmAssiExportShape(_App)
-                ' With f
-                    ' .Type = frmAssiExportShape.eExportAssiType.Excel_Beobachtungen
-                    ' .ShapeFieldList = _Properties_Export_Excel_Beobachtungen.ShapeFieldList
+                Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
+                With f
+                    .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.Excel_Beobachtungen
+                    .ShapeFieldList = _Properties_Export_Excel_Beobachtungen.ShapeFieldList
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _Properties_Export_Excel_Beobachtungen.ShapeFieldList = .ShapeFieldList
-                        ' _Properties_Export_Excel_Beobachtungen.IsUseVerwendung = .IsUseVerwendung
-                        ' _Properties_Export_Excel_Beobachtungen.IsUseHerausgabe = .IsUseHerausgabe
-                        ' _Properties_Export_Excel_Beobachtungen.IsExportBehoerdenintern = .IsExportBehoerdenintern
-                        ' _Properties_Export_Excel_Beobachtungen.AddWorkerItems = .AddWorkerItems
-                        ' _FileName = .ShapeFile
-                        ' _EPSG = .EPSG
-                        ' _DataSourceMode = .DataSourceModus
-                        ' Return True
-                    ' End If
-                ' End With
+                    If .ShowDialog = DialogResult.OK Then
+                        _Properties_Export_Excel_Beobachtungen.ShapeFieldList = .ShapeFieldList
+                        _Properties_Export_Excel_Beobachtungen.IsUseVerwendung = .IsUseVerwendung
+                        _Properties_Export_Excel_Beobachtungen.IsUseHerausgabe = .IsUseHerausgabe
+                        _Properties_Export_Excel_Beobachtungen.IsExportBehoerdenintern = .IsExportBehoerdenintern
+                        _Properties_Export_Excel_Beobachtungen.AddWorkerItems = .AddWorkerItems
+                        _FileName = .ShapeFile
+                        _EPSG = .EPSG
+                        _DataSourceMode = .DataSourceModus
+                        Return True
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
             ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.MDB_Beobachtungen
 
@@ -523,7 +523,7 @@ Partial Public Class clsExport
                     ' .Init()
                 ' End With
 
-                ' Dim f As New frmAssiExportShape(_App)
+                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                 ' With f
                     ' .Type = frmAssiExportShape.eExportAssiType.MDB_Beobachtungen
                     ' .ShapeFieldList = _Properties_Export_MDB_Beobachtungen.ShapeFieldList
@@ -545,7 +545,7 @@ Partial Public Class clsExport
 
             ' set aside: clsExport_Shape_Raster_Properties, frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Shape_Raster
 
-                ' Dim f As New frmAssiExportShape(_App)
+                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                 ' With f
                     ' .Type = frmAssiExportShape.eExportAssiType.Shape_Raster
 
@@ -580,7 +580,7 @@ Partial Public Class clsExport
                     ' .Init()
                 ' End With
 
-                ' Dim f As New frmAssiExportShape(_App)
+                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                 ' With f
 
                     ' 'NEU: Raumbeo
@@ -609,37 +609,37 @@ Partial Public Class clsExport
                 ' End With
 
 
-            ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Shape_Orte_Transponiert
+            Case clsEnums.eExportTypes.Shape_Orte_Transponiert
 
-                ' _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList = New clsShapeFieldList(_App)
-                ' With _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList
-                    ' ' Unlike the plain place export, the transposed list leaves out shape
-                    ' ' data.
-                    ' .FieldListType = clsShapeFieldList.eFieldListType.Orte_Transponiert
-                    ' .IsInsertOrtsDetails = True
-                    ' .IsInsertShapeData = False
-                    ' .IsInsertDetails = True
-                    ' .UseForAllGUIDs = True
-                    ' .Init()
-                ' End With
+                _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList = New clsShapeFieldList(_App)
+                With _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList
+                    ' Unlike the plain place export, the transposed list leaves out shape
+                    ' data.
+                    .FieldListType = clsShapeFieldList.eFieldListType.TransponierteOrte
+                    .IsInsertOrtsDetails = True
+                    .IsInsertShapeData = False
+                    .IsInsertDetails = True
+                    .UseForAllGUIDs = True
+                    .Init()
+                End With
 
-                ' Dim f As New frmAssiExportShape(_App)
-                ' With f
-                    ' .Type = frmAssiExportShape.eExportAssiType.Shape_Orte_Transponiert
+                Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
+                With f
+                    .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.Shape_Transponierte_Orte
 
-                    ' .ShapeFieldList = _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList
+                    .ShapeFieldList = _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _FileName = .ShapeFile
-                        ' _EPSG = .EPSG
-                        ' _DataSourceMode = .DataSourceModus
-                        ' _Properties_Export_Shape_Orte_Transponiert.JahrVon = .Transponiert_Jahr_Start
-                        ' _Properties_Export_Shape_Orte_Transponiert.JahrBis = .Transponiert_Jahr_Ende
-                        ' _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList = .ShapeFieldList
-                    ' Else
-                        ' Return False
-                    ' End If
-                ' End With
+                    If .ShowDialog = DialogResult.OK Then
+                        _FileName = .ShapeFile
+                        _EPSG = .EPSG
+                        _DataSourceMode = .DataSourceModus
+                        _Properties_Export_Shape_Orte_Transponiert.JahrVon = .Transponiert_Jahr_Start
+                        _Properties_Export_Shape_Orte_Transponiert.JahrBis = .Transponiert_Jahr_Ende
+                        _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList = .ShapeFieldList
+                    Else
+                        Return False
+                    End If
+                End With
 
             Case clsEnums.eExportTypes.MDB_BatBase
 
@@ -683,41 +683,41 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            ' set aside: frmAssiExportCSVBatBase not in the build: Case clsEnums.eExportTypes.CSV_BatBase
+            Case clsEnums.eExportTypes.CSV_BatBase
 
-                ' Dim f As New Assistents.DevEx.frmAssiExportCSVBatBase(_App)
-                ' With f
+                Dim f As New Assistents.DevEx.frmAssiExportCSVBatBase(_App)
+                With f
 
-                    ' If .ShowDialog = DialogResult.OK Then
+                    If .ShowDialog = DialogResult.OK Then
 
-                        ' _FileName = .CSVFile
-                        ' _DataSourceMode = .DataSourceModus
-                        ' _EPSG = .EPSG
-                        ' _Properties_Export_CSV_BatBase.StartJahr = .Jahr_Start
-                        ' _Properties_Export_CSV_BatBase.EndJahr = .Jahr_Ende
-                        ' _Properties_Export_CSV_BatBase.ModusCSVAusgabe = .ModusCSVAusgabe
-                        ' _Properties_Export_CSV_BatBase.Zeitraum_Beringung = .Zeitraum_Beringung
-                        ' _Properties_Export_CSV_BatBase.Zeitraum_Wiederfund = .Zeitraum_Wiederfund
-                        ' _Properties_Export_CSV_BatBase.Zeitraum_ModusBeriWF = .Zeitraum_ModusBeriWF
-                        ' _Properties_Export_CSV_BatBase.ModusZeitraumWinterquartier = .ModusZeitraumWinterquartier
-                        ' _Properties_Export_CSV_BatBase.UseArtensteckbrief = .UseArtensteckbrief
-                        ' _Properties_Export_CSV_BatBase.WinterStart = .WinterStart
-                        ' _Properties_Export_CSV_BatBase.WinterEnde = .WinterEnde
-                        ' _Properties_Export_CSV_BatBase.MetaArt = .MetaArt
-                        ' _Properties_Export_CSV_BatBase.MetaUntersuchungsgebiet = .MetaUntersuchungsgebiet
-                        ' _Properties_Export_CSV_BatBase.MetaBemerkung = .MetaBemerkung
-                        ' _Properties_Export_CSV_BatBase.UseAllDataFromRingnummer = .UseAllDataFromRingnummer
-                        ' _Properties_Export_CSV_BatBase.CoFaktoren_ID_UF = .CoFaktoren_ID_UF
-                        ' _Properties_Export_CSV_BatBase.CoFaktoren_UserItem = .CoFaktoren_UserItem
+                        _FileName = .CSVFile
+                        _DataSourceMode = .DataSourceModus
+                        _EPSG = .EPSG
+                        _Properties_Export_CSV_BatBase.StartJahr = .Jahr_Start
+                        _Properties_Export_CSV_BatBase.EndJahr = .Jahr_Ende
+                        _Properties_Export_CSV_BatBase.ModusCSVAusgabe = .ModusCSVAusgabe
+                        _Properties_Export_CSV_BatBase.Zeitraum_Beringung = .Zeitraum_Beringung
+                        _Properties_Export_CSV_BatBase.Zeitraum_Wiederfund = .Zeitraum_Wiederfund
+                        _Properties_Export_CSV_BatBase.Zeitraum_ModusBeriWF = .Zeitraum_ModusBeriWF
+                        _Properties_Export_CSV_BatBase.ModusZeitraumWinterquartier = .ModusZeitraumWinterquartier
+                        _Properties_Export_CSV_BatBase.UseArtensteckbrief = .UseArtensteckbrief
+                        _Properties_Export_CSV_BatBase.WinterStart = .WinterStart
+                        _Properties_Export_CSV_BatBase.WinterEnde = .WinterEnde
+                        _Properties_Export_CSV_BatBase.MetaArt = .MetaArt
+                        _Properties_Export_CSV_BatBase.MetaUntersuchungsgebiet = .MetaUntersuchungsgebiet
+                        _Properties_Export_CSV_BatBase.MetaBemerkung = .MetaBemerkung
+                        _Properties_Export_CSV_BatBase.UseAllDataFromRingnummer = .UseAllDataFromRingnummer
+                        _Properties_Export_CSV_BatBase.CoFaktoren_ID_UF = .CoFaktoren_ID_UF
+                        _Properties_Export_CSV_BatBase.CoFaktoren_UserItem = .CoFaktoren_UserItem
 
-                    ' Else
-                        ' Return False
-                    ' End If
-                ' End With
+                    Else
+                        Return False
+                    End If
+                End With
 
             ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Shape_Verbreitungsgebiet
 
-                ' Dim f As New frmAssiExportShape(_App)
+                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                 ' With f
                     ' .Type = frmAssiExportShape.eExportAssiType.Shape_Verbreitungsgebiet
 
@@ -770,7 +770,7 @@ Partial Public Class clsExport
                 ' End Select
 
 
-                ' Dim f As New frmAssiExportShape(_App)
+                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                 ' With f
 
                     ' ' For an Export_Type not listed here, no mode is assigned to the wizard.
@@ -802,98 +802,98 @@ Partial Public Class clsExport
 
                 ' Return False
 
-            ' set aside: clsExport_XML_Habides_Plus_Properties not in the build: Case clsEnums.eExportTypes.XML_Habides_Plus
+            Case clsEnums.eExportTypes.XML_Habides_Plus
 
-                ' Dim f As New frmAssiExportHabidesPlus(_App)
-                ' With f
-                    ' ' The previous species selection is handed to the wizard so it opens with
-                    ' ' it, and the selection is read back after OK.
-                    ' .IDs_Art = Properties_Export_XML_Habides_Plus.IDs_Art
+                Dim f As New frmAssiExportHabidesPlus(_App)
+                With f
+                    ' The previous species selection is handed to the wizard so it opens with
+                    ' it, and the selection is read back after OK.
+                    .IDs_Art = Properties_Export_XML_Habides_Plus.IDs_Art
 
-                    ' If .ShowDialog = DialogResult.OK Then
+                    If .ShowDialog = DialogResult.OK Then
 
-                        ' _FileName = .Filename
+                        _FileName = .Filename
 
-                        ' _Properties_Export_XML_Habides_Plus.AllBirdSpecies = .AllBirdSpecies
-                        ' _Properties_Export_XML_Habides_Plus.AnforderungAnwendungSelektiv = .AnforderungAnwendungSelektiv
-                        ' _Properties_Export_XML_Habides_Plus.AnforderungGeringeBegrenzteAnzahl = .AnforderungGeringeBegrenzteAnzahl
-                        ' _Properties_Export_XML_Habides_Plus.AnforderungUeberwachteBedingungen = .AnforderungUeberwachteBedingungen
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlMaxAndere = .AnzahlMaxAndere
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlMaxBegruendung = .AnzahlMaxBegruendung
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlMaxBrutstaetten = .AnzahlMaxBrutstaetten
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlMaxEier = .AnzahlMaxEier
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlMaxIndividuen = .AnzahlMaxIndividuen
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlMaxNester = .AnzahlMaxNester
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlMaxNoValues = .AnzahlMaxNoValues
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlMaxRastplaetze = .AnzahlMaxRastplaetze
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlRealAndere = .AnzahlRealAndere
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlRealBegruendung = .AnzahlRealBegruendung
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlRealBrutstaetten = .AnzahlRealBrutstaetten
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlRealEier = .AnzahlRealEier
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlRealIndividuen = .AnzahlRealIndividuen
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlRealNester = .AnzahlRealNester
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlRealNoValues = .AnzahlRealNoValues
-                        ' _Properties_Export_XML_Habides_Plus.AnzahlRealRastplaetze = .AnzahlRealRastplaetze
-                        ' _Properties_Export_XML_Habides_Plus.Behoerde = .Behoerde
-                        ' _Properties_Export_XML_Habides_Plus.Bemerkungen = .Bemerkungen
-                        ' _Properties_Export_XML_Habides_Plus.ChecksAlternativen = .ChecksAlternativen
-                        ' _Properties_Export_XML_Habides_Plus.ChecksBernerAbkommen = .ChecksBernerAbkommen
-                        ' _Properties_Export_XML_Habides_Plus.ChecksKeineAlternative = .ChecksKeineAlternative
-                        ' _Properties_Export_XML_Habides_Plus.ChecksNichtSchaedlich = .ChecksNichtSchaedlich
-                        ' _Properties_Export_XML_Habides_Plus.ChecksVSRL = .ChecksVSRL
-                        ' _Properties_Export_XML_Habides_Plus.GueltigBis = .GueltigBis
-                        ' _Properties_Export_XML_Habides_Plus.GueltigVon = .GueltigVon
-                        ' _Properties_Export_XML_Habides_Plus.IDs_Art = .IDs_Art
-                        ' _Properties_Export_XML_Habides_Plus.IDs_Befoerderungsmittel = .IDs_Befoerderungsmittel
-                        ' _Properties_Export_XML_Habides_Plus.IDs_Begruendung = .IDs_Begruendung
-                        ' _Properties_Export_XML_Habides_Plus.IDs_Grund = .IDs_Grund
-                        ' _Properties_Export_XML_Habides_Plus.IDs_Methoden = .IDs_Methoden
-                        ' _Properties_Export_XML_Habides_Plus.IDs_Regionen = .IDs_Regionen
-                        ' _Properties_Export_XML_Habides_Plus.IDs_Taetigkeit = .IDs_Taetigkeit
-                        ' _Properties_Export_XML_Habides_Plus.IDs_WeitereTaetigkeit = .IDs_WeitereTaetigkeit
-                        ' _Properties_Export_XML_Habides_Plus.IsSensible = .IsSensible
-                        ' _Properties_Export_XML_Habides_Plus.Kontrollen = .Kontrollen
-                        ' _Properties_Export_XML_Habides_Plus.Lagebeschreibung = .Lagebeschreibung
-                        ' _Properties_Export_XML_Habides_Plus.MethodeWeiteres = .MethodeWeiteres
-                        ' _Properties_Export_XML_Habides_Plus.RechtlicheBegruendung = .RechtlicheBegruendung
-                        ' _Properties_Export_XML_Habides_Plus.Referenznummer = .Referenznummer
-                        ' _Properties_Export_XML_Habides_Plus.ReferenznummerUser = .ReferenznummerUser
-                        ' _Properties_Export_XML_Habides_Plus.TaetigkeitWeitereAngaben = .TaetigkeitWeitereAngaben
-                        ' _Properties_Export_XML_Habides_Plus.UserID = .UserID
+                        _Properties_Export_XML_Habides_Plus.AllBirdSpecies = .AllBirdSpecies
+                        _Properties_Export_XML_Habides_Plus.AnforderungAnwendungSelektiv = .AnforderungAnwendungSelektiv
+                        _Properties_Export_XML_Habides_Plus.AnforderungGeringeBegrenzteAnzahl = .AnforderungGeringeBegrenzteAnzahl
+                        _Properties_Export_XML_Habides_Plus.AnforderungUeberwachteBedingungen = .AnforderungUeberwachteBedingungen
+                        _Properties_Export_XML_Habides_Plus.AnzahlMaxAndere = .AnzahlMaxAndere
+                        _Properties_Export_XML_Habides_Plus.AnzahlMaxBegruendung = .AnzahlMaxBegruendung
+                        _Properties_Export_XML_Habides_Plus.AnzahlMaxBrutstaetten = .AnzahlMaxBrutstaetten
+                        _Properties_Export_XML_Habides_Plus.AnzahlMaxEier = .AnzahlMaxEier
+                        _Properties_Export_XML_Habides_Plus.AnzahlMaxIndividuen = .AnzahlMaxIndividuen
+                        _Properties_Export_XML_Habides_Plus.AnzahlMaxNester = .AnzahlMaxNester
+                        _Properties_Export_XML_Habides_Plus.AnzahlMaxNoValues = .AnzahlMaxNoValues
+                        _Properties_Export_XML_Habides_Plus.AnzahlMaxRastplaetze = .AnzahlMaxRastplaetze
+                        _Properties_Export_XML_Habides_Plus.AnzahlRealAndere = .AnzahlRealAndere
+                        _Properties_Export_XML_Habides_Plus.AnzahlRealBegruendung = .AnzahlRealBegruendung
+                        _Properties_Export_XML_Habides_Plus.AnzahlRealBrutstaetten = .AnzahlRealBrutstaetten
+                        _Properties_Export_XML_Habides_Plus.AnzahlRealEier = .AnzahlRealEier
+                        _Properties_Export_XML_Habides_Plus.AnzahlRealIndividuen = .AnzahlRealIndividuen
+                        _Properties_Export_XML_Habides_Plus.AnzahlRealNester = .AnzahlRealNester
+                        _Properties_Export_XML_Habides_Plus.AnzahlRealNoValues = .AnzahlRealNoValues
+                        _Properties_Export_XML_Habides_Plus.AnzahlRealRastplaetze = .AnzahlRealRastplaetze
+                        _Properties_Export_XML_Habides_Plus.Behoerde = .Behoerde
+                        _Properties_Export_XML_Habides_Plus.Bemerkungen = .Bemerkungen
+                        _Properties_Export_XML_Habides_Plus.ChecksAlternativen = .ChecksAlternativen
+                        _Properties_Export_XML_Habides_Plus.ChecksBernerAbkommen = .ChecksBernerAbkommen
+                        _Properties_Export_XML_Habides_Plus.ChecksKeineAlternative = .ChecksKeineAlternative
+                        _Properties_Export_XML_Habides_Plus.ChecksNichtSchaedlich = .ChecksNichtSchaedlich
+                        _Properties_Export_XML_Habides_Plus.ChecksVSRL = .ChecksVSRL
+                        _Properties_Export_XML_Habides_Plus.GueltigBis = .GueltigBis
+                        _Properties_Export_XML_Habides_Plus.GueltigVon = .GueltigVon
+                        _Properties_Export_XML_Habides_Plus.IDs_Art = .IDs_Art
+                        _Properties_Export_XML_Habides_Plus.IDs_Befoerderungsmittel = .IDs_Befoerderungsmittel
+                        _Properties_Export_XML_Habides_Plus.IDs_Begruendung = .IDs_Begruendung
+                        _Properties_Export_XML_Habides_Plus.IDs_Grund = .IDs_Grund
+                        _Properties_Export_XML_Habides_Plus.IDs_Methoden = .IDs_Methoden
+                        _Properties_Export_XML_Habides_Plus.IDs_Regionen = .IDs_Regionen
+                        _Properties_Export_XML_Habides_Plus.IDs_Taetigkeit = .IDs_Taetigkeit
+                        _Properties_Export_XML_Habides_Plus.IDs_WeitereTaetigkeit = .IDs_WeitereTaetigkeit
+                        _Properties_Export_XML_Habides_Plus.IsSensible = .IsSensible
+                        _Properties_Export_XML_Habides_Plus.Kontrollen = .Kontrollen
+                        _Properties_Export_XML_Habides_Plus.Lagebeschreibung = .Lagebeschreibung
+                        _Properties_Export_XML_Habides_Plus.MethodeWeiteres = .MethodeWeiteres
+                        _Properties_Export_XML_Habides_Plus.RechtlicheBegruendung = .RechtlicheBegruendung
+                        _Properties_Export_XML_Habides_Plus.Referenznummer = .Referenznummer
+                        _Properties_Export_XML_Habides_Plus.ReferenznummerUser = .ReferenznummerUser
+                        _Properties_Export_XML_Habides_Plus.TaetigkeitWeitereAngaben = .TaetigkeitWeitereAngaben
+                        _Properties_Export_XML_Habides_Plus.UserID = .UserID
 
-                        ' Return True
+                        Return True
 
-                    ' End If
-                ' End With
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
 
-            ' set aside: frmAssiExportFFH not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
 
-                ' Dim f As New frmAssiExportFFH(_App)
-                ' With f
-                    ' .ExportType = frmAssiExportFFH.eType.Arten
+                Dim f As New frmAssiExportFFH(_App)
+                With f
+                    .ExportType = frmAssiExportFFH.eType.Arten
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _FileName = .Filename
-                        ' ' The study areas chosen in the wizard are kept in _Places for the
-                        ' ' export.
-                        ' _Places = .UGs
+                    If .ShowDialog = DialogResult.OK Then
+                        _FileName = .Filename
+                        ' The study areas chosen in the wizard are kept in _Places for the
+                        ' export.
+                        _Places = .UGs
 
-                        ' _Properties_Export_XML_Monitoring_Art.ID_Art = .ID_Art
-                        ' _Properties_Export_XML_Monitoring_Art.Jahr = .Jahr
-                        ' _Properties_Export_XML_Monitoring_Art.BioReg = .BioReg
-                        ' _Properties_Export_XML_Monitoring_Art.Bundesland = .Bundesland
-                        ' ' Exports started from this wizard are never marked as test exports.
-                        ' _Properties_Export_XML_Monitoring_Art.IsTestExport = False
-                        ' _Properties_Export_XML_Monitoring_Art.Personenkennzeichen = .Personenkennzeichen
+                        _Properties_Export_XML_Monitoring_Art.ID_Art = .ID_Art
+                        _Properties_Export_XML_Monitoring_Art.Jahr = .Jahr
+                        _Properties_Export_XML_Monitoring_Art.BioReg = .BioReg
+                        _Properties_Export_XML_Monitoring_Art.Bundesland = .Bundesland
+                        ' Exports started from this wizard are never marked as test exports.
+                        _Properties_Export_XML_Monitoring_Art.IsTestExport = False
+                        _Properties_Export_XML_Monitoring_Art.Personenkennzeichen = .Personenkennzeichen
 
-                        ' Return True
-                    ' End If
-                ' End With
+                        Return True
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
 
             Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk
@@ -913,28 +913,28 @@ Partial Public Class clsExport
 
                 Return False
 
-            ' set aside: frmAssiExportFFH not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
 
-                ' Dim f As New frmAssiExportFFH(_App)
-                ' With f
-                    ' .ExportType = frmAssiExportFFH.eType.LRT
+                Dim f As New frmAssiExportFFH(_App)
+                With f
+                    .ExportType = frmAssiExportFFH.eType.LRT
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _FileName = .Filename
-                        ' _Places = .UGs
+                    If .ShowDialog = DialogResult.OK Then
+                        _FileName = .Filename
+                        _Places = .UGs
 
-                        ' _Properties_Export_XML_Monitoring_LRT.ID_LRT = .ID_LRT
-                        ' _Properties_Export_XML_Monitoring_LRT.Jahr = .Jahr
-                        ' _Properties_Export_XML_Monitoring_LRT.BioReg = .BioReg
-                        ' _Properties_Export_XML_Monitoring_LRT.Bundesland = .Bundesland
-                        ' _Properties_Export_XML_Monitoring_LRT.IsTestExport = False
-                        ' _Properties_Export_XML_Monitoring_LRT.Personenkennzeichen = .Personenkennzeichen
+                        _Properties_Export_XML_Monitoring_LRT.ID_LRT = .ID_LRT
+                        _Properties_Export_XML_Monitoring_LRT.Jahr = .Jahr
+                        _Properties_Export_XML_Monitoring_LRT.BioReg = .BioReg
+                        _Properties_Export_XML_Monitoring_LRT.Bundesland = .Bundesland
+                        _Properties_Export_XML_Monitoring_LRT.IsTestExport = False
+                        _Properties_Export_XML_Monitoring_LRT.Personenkennzeichen = .Personenkennzeichen
 
-                        ' Return True
-                    ' End If
-                ' End With
+                        Return True
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
             Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
 
@@ -953,48 +953,48 @@ Partial Public Class clsExport
 
                 Return False
 
-            ' set aside: clsExport_Shape_BFN_Monitoring_Properties not in the build: Case clsEnums.eExportTypes.Shape_BFN_Monitoring_Arten
+            Case clsEnums.eExportTypes.Shape_BFN_Monitoring_Arten
 
-                ' Dim f As New Assistents.DevEx.frmAssiExportFFHShape(_App)
-                ' With f
-                    ' .ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.Arten
+                Dim f As New Assistents.DevEx.frmAssiExportFFHShape(_App)
+                With f
+                    .ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.Arten
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _FileName = .FileName
-                        ' _EPSG = .EPSG
+                    If .ShowDialog = DialogResult.OK Then
+                        _FileName = .FileName
+                        _EPSG = .EPSG
 
-                        ' ' The stored export type is the wizard's own enum value, fixed by the
-                        ' ' branch rather than read back from the dialog.
-                        ' _Properties_Export_Shape_Monitoring.ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.Arten
-                        ' _Properties_Export_Shape_Monitoring.Jahr = .Jahr
-                        ' _Properties_Export_Shape_Monitoring.OnlyBundesmonitoring = .OnlyBundesmonitoring
-                        ' _Properties_Export_Shape_Monitoring.LayerName = .Layername
-                        ' _Properties_Export_Shape_Monitoring.CheckFFHData = .CheckFFHData
-                        ' Return True
-                    ' End If
-                ' End With
+                        ' The stored export type is the wizard's own enum value, fixed by the
+                        ' branch rather than read back from the dialog.
+                        _Properties_Export_Shape_Monitoring.ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.Arten
+                        _Properties_Export_Shape_Monitoring.Jahr = .Jahr
+                        _Properties_Export_Shape_Monitoring.OnlyBundesmonitoring = .OnlyBundesmonitoring
+                        _Properties_Export_Shape_Monitoring.LayerName = .Layername
+                        _Properties_Export_Shape_Monitoring.CheckFFHData = .CheckFFHData
+                        Return True
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
-            ' set aside: clsExport_Shape_BFN_Monitoring_Properties not in the build: Case clsEnums.eExportTypes.Shape_BFN_Monitoring_LRT
+            Case clsEnums.eExportTypes.Shape_BFN_Monitoring_LRT
 
-                ' Dim f As New Assistents.DevEx.frmAssiExportFFHShape(_App)
-                ' With f
-                    ' .ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
+                Dim f As New Assistents.DevEx.frmAssiExportFFHShape(_App)
+                With f
+                    .ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _FileName = .FileName
-                        ' _EPSG = .EPSG
-                        ' _Properties_Export_Shape_Monitoring.ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
-                        ' _Properties_Export_Shape_Monitoring.Jahr = .Jahr
-                        ' _Properties_Export_Shape_Monitoring.OnlyBundesmonitoring = .OnlyBundesmonitoring
-                        ' _Properties_Export_Shape_Monitoring.LayerName = .Layername
-                        ' _Properties_Export_Shape_Monitoring.CheckFFHData = .CheckFFHData
-                        ' Return True
-                    ' End If
-                ' End With
+                    If .ShowDialog = DialogResult.OK Then
+                        _FileName = .FileName
+                        _EPSG = .EPSG
+                        _Properties_Export_Shape_Monitoring.ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
+                        _Properties_Export_Shape_Monitoring.Jahr = .Jahr
+                        _Properties_Export_Shape_Monitoring.OnlyBundesmonitoring = .OnlyBundesmonitoring
+                        _Properties_Export_Shape_Monitoring.LayerName = .Layername
+                        _Properties_Export_Shape_Monitoring.CheckFFHData = .CheckFFHData
+                        Return True
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
             Case clsEnums.eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
 
@@ -1014,7 +1014,7 @@ Partial Public Class clsExport
                 Return False
 
             ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.exp_Shape_FFH_Area
-                ' Dim f As New frmAssiExportShape(_App)
+                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                 ' With f
                     ' .Type = frmAssiExportShape.eExportAssiType.Shape_FFH_Area
 
@@ -1028,7 +1028,7 @@ Partial Public Class clsExport
 
             ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.exp_Shape_Verbreitungshinweise
 
-                ' Dim f As New frmAssiExportShape(_App)
+                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                 ' With f
                     ' .Type = frmAssiExportShape.eExportAssiType.Shape_Verbreitungshinweise
 
@@ -1043,25 +1043,25 @@ Partial Public Class clsExport
                     ' End If
                 ' End With
 
-            ' set aside: frmAssiExportBirdBase not in the build: Case clsEnums.eExportTypes.BirdBase
+            Case clsEnums.eExportTypes.BirdBase
 
-                ' Dim f As New frmAssiExportBirdBase(_App)
-                ' With f
-                    ' ' The current master data choice is passed in as the wizard's starting
-                    ' ' value and is not read back afterwards.
-                    ' .Export_Stammdaten = Properties_Export_BirdBase.Export_Stammdaten
+                Dim f As New frmAssiExportBirdBase(_App)
+                With f
+                    ' The current master data choice is passed in as the wizard's starting
+                    ' value and is not read back afterwards.
+                    .Export_Stammdaten = Properties_Export_BirdBase.Export_Stammdaten
 
-                    ' If .ShowDialog = DialogResult.OK Then
+                    If .ShowDialog = DialogResult.OK Then
 
-                        ' _FileName = .Filename
-                        ' _Properties_Export_BirdBase.Export_Type = .ExportType
-                        ' _Properties_Export_BirdBase.FileName_Beringungen = .Filename_Beringungen
-                        ' _Properties_Export_BirdBase.FileName_Wiederfunde = .Filename_Wiederfunde
-                        ' _DataSourceMode = .DataSourceModus
-                    ' Else
-                        ' Return False
-                    ' End If
-                ' End With
+                        _FileName = .Filename
+                        _Properties_Export_BirdBase.Export_Type = .ExportType
+                        _Properties_Export_BirdBase.FileName_Beringungen = .Filename_Beringungen
+                        _Properties_Export_BirdBase.FileName_Wiederfunde = .Filename_Wiederfunde
+                        _DataSourceMode = .DataSourceModus
+                    Else
+                        Return False
+                    End If
+                End With
 
             ' The wizard depends on the ExportType already set on the MBFiles settings.
             ' Observations use the shape wizard, and places and areas use the MBFiles wizard.
@@ -1069,7 +1069,7 @@ Partial Public Class clsExport
                 ' Select Case Properties_Export_MBFiles.ExportType
                     ' Case clsExport_MBFiles_Properties.eExportType.Beobachtungen
 
-                        ' Dim f As New frmAssiExportShape(_App)
+                        ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                         ' With f
                             ' .Type = frmAssiExportShape.eExportAssiType.MBFiles_Beob
 
@@ -1198,22 +1198,22 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            ' set aside: frmAssiExportOrnitho not in the build: Case clsEnums.eExportTypes.REST_Ornitho
+            Case clsEnums.eExportTypes.REST_Ornitho
 
-                ' Dim f As New frmAssiExportOrnitho(_App)
-                ' With f
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _Properties_Export_REST_Ornitho.EMailAdresse = .EMailAdresse
-                        ' _Properties_Export_REST_Ornitho.Password = .Password
-                        ' _Properties_Export_REST_Ornitho.GUID_Beobachter = .GUID_Beobachter
-                        ' _Properties_Export_REST_Ornitho.DatumEnde = .DatumEnde
-                        ' _Properties_Export_REST_Ornitho.DatumStart = .DatumStart
-                        ' _Properties_Export_REST_Ornitho.ChangedBeobachtungen = .ChangedBeobachtungen
-                        ' _DataSourceMode = .DataSourceModus
-                    ' Else
-                        ' Return False
-                    ' End If
-                ' End With
+                Dim f As New frmAssiExportOrnitho(_App)
+                With f
+                    If .ShowDialog = DialogResult.OK Then
+                        _Properties_Export_REST_Ornitho.EMailAdresse = .EMailAdresse
+                        _Properties_Export_REST_Ornitho.Password = .Password
+                        _Properties_Export_REST_Ornitho.GUID_Beobachter = .GUID_Beobachter
+                        _Properties_Export_REST_Ornitho.DatumEnde = .DatumEnde
+                        _Properties_Export_REST_Ornitho.DatumStart = .DatumStart
+                        _Properties_Export_REST_Ornitho.ChangedBeobachtungen = .ChangedBeobachtungen
+                        _DataSourceMode = .DataSourceModus
+                    Else
+                        Return False
+                    End If
+                End With
 
             Case clsEnums.eExportTypes.MDB_Insectis
 

@@ -307,29 +307,29 @@ Partial Public Class clsExport
 							' For the monitoring shape types, the old file is removed only
 							' when LayerName is blank. When a layer name is set, the existing
 							' file stays in place.
-							' set aside: clsExport_Shape_BFN_Monitoring_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TSN,
-								 ' BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TLN
-								' With Properties_Export_Shape_Monitoring
-									' If .LayerName.Trim = "" Then
-										' ' A False result from the GIS helper shows a message
-										' ' and stops the export. A file that still exists after
-										' ' a True result also stops it, but without a message.
-										' If Not NORNERIO.Standard.GIS.clsFunctions.DeleteShapeFile(_FileName) Then
-											' MessageBox.Show("Die Exportdatei ist bereits vorhanden, konnte jedoch nicht gelöscht werden.",
-															' _App.Version.AppTitle,
-															' MessageBoxButtons.OK,
-															' MessageBoxIcon.Exclamation)
+							Case BaseClasses.clsEnums.eExportTypes.Shape_BFN_Monitoring_Arten,
+								 BaseClasses.clsEnums.eExportTypes.Shape_BFN_Monitoring_LRT
+								With Properties_Export_Shape_Monitoring
+									If .LayerName.Trim = "" Then
+										' A False result from the GIS helper shows a message
+										' and stops the export. A file that still exists after
+										' a True result also stops it, but without a message.
+										If Not NORNERIO.Standard.GIS.clsFunctions.DeleteShapeFile(_FileName) Then
+											MessageBox.Show("Die Exportdatei ist bereits vorhanden, konnte jedoch nicht gelöscht werden.",
+															_App.Version.AppTitle,
+															MessageBoxButtons.OK,
+															MessageBoxIcon.Exclamation)
 
-											' _App.BusyEnd("Export")
-											' Return False
-										' End If
+											_App.BusyEnd("Export")
+											Return False
+										End If
 
-										' If IO.File.Exists(_FileName) Then
-											' _App.BusyEnd("Export")
-											' Return False
-										' End If
-									' End If
-								' End With
+										If IO.File.Exists(_FileName) Then
+											_App.BusyEnd("Export")
+											Return False
+										End If
+									End If
+								End With
 							Case BaseClasses.clsEnums.eExportTypes.Shape_Raster,
 								 BaseClasses.clsEnums.eExportTypes.Shape_Orte_Transponiert,
 								 BaseClasses.clsEnums.eExportTypes.Shape_BatBase,
@@ -498,8 +498,8 @@ Partial Public Class clsExport
 
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (" & sXMLType & ", " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				' set aside: eExportTypes declares no klsMDB_BfN (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsMDB_BfN
-					' _App.AddLog(LogAction, "Export gestartet: Excel-Datei (BFN, Verbreitungsdaten)", "Exportdatei: " & _FileName, -1, -1)
+				Case BaseClasses.clsEnums.eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
+					_App.AddLog(LogAction, "Export gestartet: Excel-Datei (BFN, Verbreitungsdaten)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
 				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (BFN, ID_Art: " & _Properties_Export_XML_Monitoring_Art.ID_Art & ")", "Exportdatei: " & _FileName, -1, -1)
@@ -732,41 +732,41 @@ Partial Public Class clsExport
 						End If
 					End With
 
-				' set aside: clsExport_FFH_Excel not in the build: Case BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_Arten
-					' _Export_FFH_Excel = New clsExport_FFH_Excel(_App)
+				Case BaseClasses.clsEnums.eExportTypes.Excel_FFH_Bewertungen_Arten
+					_Export_FFH_Excel = New clsExport_FFH_Excel(_App)
 
-					' ' Both FFH Excel types share _Properties_Export_FFH_Excel. IsExportArten
-					' ' must therefore be set on every run, and it keeps the last value once the
-					' ' call is over.
-					' _Properties_Export_FFH_Excel.IsExportArten = True
+					' Both FFH Excel types share _Properties_Export_FFH_Excel. IsExportArten
+					' must therefore be set on every run, and it keeps the last value once the
+					' call is over.
+					_Properties_Export_FFH_Excel.IsExportArten = True
 
-					' With _Export_FFH_Excel
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_FFH_Excel
+					With _Export_FFH_Excel
+						.FileName = _FileName
+						.Properties = _Properties_Export_FFH_Excel
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
-				' set aside: clsExport_FFH_Excel not in the build: Case BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_LRT
-					' _Export_FFH_Excel = New clsExport_FFH_Excel(_App)
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
+				Case BaseClasses.clsEnums.eExportTypes.Excel_FFH_Bewertungen_LRT
+					_Export_FFH_Excel = New clsExport_FFH_Excel(_App)
 
-					' _Properties_Export_FFH_Excel.IsExportArten = False
+					_Properties_Export_FFH_Excel.IsExportArten = False
 
-					' With _Export_FFH_Excel
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_FFH_Excel
+					With _Export_FFH_Excel
+						.FileName = _FileName
+						.Properties = _Properties_Export_FFH_Excel
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 				' Both PDF types create the same exporter with the same properties. The export
 				' type itself is not passed on.
 				' set aside: clsExport_FFH_PDF not in the build: Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF
@@ -857,24 +857,24 @@ Partial Public Class clsExport
 							' Return .DoExport
 						' End If
 					' End With
-				' set aside: clsExport_XML_Habides_Plus, clsExport_XML_Habides_Plus_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsHabides_Plus
-					' ' Unlike every other exporter here, the Habides-Plus exporter is created
-					' ' only once and reused on later calls.
-					' If _Export_XML_Habides_Plus Is Nothing Then
-						' _Export_XML_Habides_Plus = New clsExport_XML_Habides_Plus(_App)
-					' End If
+				Case BaseClasses.clsEnums.eExportTypes.XML_Habides_Plus
+					' Unlike every other exporter here, the Habides-Plus exporter is created
+					' only once and reused on later calls.
+					If _Export_XML_Habides_Plus Is Nothing Then
+						_Export_XML_Habides_Plus = New clsExport_XML_Habides_Plus(_App)
+					End If
 
-					' With _Export_XML_Habides_Plus
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_XML_Habides_Plus
+					With _Export_XML_Habides_Plus
+						.FileName = _FileName
+						.Properties = _Properties_Export_XML_Habides_Plus
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 				Case BaseClasses.clsEnums.eExportTypes.XML_FlorWin
 					_Export_FlorWin = New clsExport_FlorWin(_App)
 					With _Export_FlorWin
@@ -892,109 +892,109 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art
-					' _Export_BFN_Monitoring_Arten = New clsExport_BFN_Monitoring_Arten(_App)
-					' With _Export_BFN_Monitoring_Arten
-						' .FileName = _FileName
-						' .Places = _Places
-						' .Properties = _Properties_Export_XML_Monitoring_Art
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
+					_Export_BFN_Monitoring_Arten = New clsExport_BFN_Monitoring_Arten(_App)
+					With _Export_BFN_Monitoring_Arten
+						.FileName = _FileName
+						.Places = _Places
+						.Properties = _Properties_Export_XML_Monitoring_Art
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport(True)
-						' End If
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport(True)
+						End If
 
-					' End With
-				' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT
-					' _Export_BFN_Monitoring_LRT = New clsExport_BFN_Monitoring_LRT(_App)
-					' With _Export_BFN_Monitoring_LRT
-						' .FileName = _FileName
-						' .Places = _Places
-						' .Properties = _Properties_Export_XML_Monitoring_LRT
+					End With
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
+					_Export_BFN_Monitoring_LRT = New clsExport_BFN_Monitoring_LRT(_App)
+					With _Export_BFN_Monitoring_LRT
+						.FileName = _FileName
+						.Places = _Places
+						.Properties = _Properties_Export_XML_Monitoring_LRT
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport(True)
-						' End If
-					' End With
-				' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art_Bulk
-					' _Export_BFN_Monitoring_Arten_Bulk = New clsExport_BFN_Monitoring_Arten_Bulk(_App)
-					' With _Export_BFN_Monitoring_Arten_Bulk
-						' .Properties = _Properties_Export_XML_Monitoring_Art_Bulk
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport(True)
+						End If
+					End With
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk
+					_Export_BFN_Monitoring_Arten_Bulk = New clsExport_BFN_Monitoring_Arten_Bulk(_App)
+					With _Export_BFN_Monitoring_Arten_Bulk
+						.Properties = _Properties_Export_XML_Monitoring_Art_Bulk
 
-						' .ShowProgress = _ShowProgress
+						.ShowProgress = _ShowProgress
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
-				' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT_Bulk
-					' _Export_BFN_Monitoring_LRT_Bulk = New clsExport_BFN_Monitoring_LRT_Bulk(_App)
-					' With _Export_BFN_Monitoring_LRT_Bulk
-						' .Properties = _Properties_Export_XML_Monitoring_LRT_Bulk
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
+					_Export_BFN_Monitoring_LRT_Bulk = New clsExport_BFN_Monitoring_LRT_Bulk(_App)
+					With _Export_BFN_Monitoring_LRT_Bulk
+						.Properties = _Properties_Export_XML_Monitoring_LRT_Bulk
 
-						' .ShowProgress = _ShowProgress
+						.ShowProgress = _ShowProgress
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 				' TSN and TLN share one exporter and Properties_Export_Shape_Monitoring. The
 				' export type is not passed on.
-				' set aside: clsExport_BFN_Monitoring_Shape, clsExport_Shape_BFN_Monitoring_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TSN
-					' _Export_BFN_Monitoring_Shape = New clsExport_BFN_Monitoring_Shape(_App)
-					' With _Export_BFN_Monitoring_Shape
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_Shape_Monitoring
-						' .EPSG = _EPSG
+				Case BaseClasses.clsEnums.eExportTypes.Shape_BFN_Monitoring_Arten
+					_Export_BFN_Monitoring_Shape = New clsExport_BFN_Monitoring_Shape(_App)
+					With _Export_BFN_Monitoring_Shape
+						.FileName = _FileName
+						.Properties = _Properties_Export_Shape_Monitoring
+						.EPSG = _EPSG
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
 
-					' End With
-				' set aside: clsExport_BFN_Monitoring_Shape, clsExport_Shape_BFN_Monitoring_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TLN
-					' _Export_BFN_Monitoring_Shape = New clsExport_BFN_Monitoring_Shape(_App)
-					' With _Export_BFN_Monitoring_Shape
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_Shape_Monitoring
-						' .EPSG = _EPSG
+					End With
+				Case BaseClasses.clsEnums.eExportTypes.Shape_BFN_Monitoring_LRT
+					_Export_BFN_Monitoring_Shape = New clsExport_BFN_Monitoring_Shape(_App)
+					With _Export_BFN_Monitoring_Shape
+						.FileName = _FileName
+						.Properties = _Properties_Export_Shape_Monitoring
+						.EPSG = _EPSG
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
-				' set aside: clsExport_BFN_Monitoring_Arten_Verbreitung not in the build: Case BaseClasses.clsEnums.eExportTypes.klsMDB_BfN
-					' _Export_BFN_Monitoring_Arten_Verbreitung = New clsExport_BFN_Monitoring_Arten_Verbreitung(_App)
-					' With _Export_BFN_Monitoring_Arten_Verbreitung
-						' .Properties = _Properties_Export_Excel_BFN_Monitoring_Art_Verbreitung
-						' .FileName = _FileName
-						' .Observations = _Observations
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
+				Case BaseClasses.clsEnums.eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
+					_Export_BFN_Monitoring_Arten_Verbreitung = New clsExport_BFN_Monitoring_Arten_Verbreitung(_App)
+					With _Export_BFN_Monitoring_Arten_Verbreitung
+						.Properties = _Properties_Export_Excel_BFN_Monitoring_Art_Verbreitung
+						.FileName = _FileName
+						.Observations = _Observations
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
 
-					' End With
+					End With
 				Case BaseClasses.clsEnums.eExportTypes.XML_FloraMV
 					_Export_FloraMV = New clsExport_FloraMV(_App)
 					With _Export_FloraMV
@@ -1010,28 +1010,28 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				' set aside: clsExport_BirdBase not in the build: Case BaseClasses.clsEnums.eExportTypes.BirdBase
-					' _Export_BirdBase = New clsExport_BirdBase(_App)
-					' With _Export_BirdBase
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_BirdBase
-						' .ShowProgress = _ShowProgress
-						' .Observations = _Observations
+				Case BaseClasses.clsEnums.eExportTypes.BirdBase
+					_Export_BirdBase = New clsExport_BirdBase(_App)
+					With _Export_BirdBase
+						.FileName = _FileName
+						.Properties = _Properties_Export_BirdBase
+						.ShowProgress = _ShowProgress
+						.Observations = _Observations
 
-						' ' BirdBase is the only branch that checks _Export for Nothing. Whether
-						' ' a record exists depends on the subtype range above, so some BirdBase
-						' ' runs have a GUID and others do not.
-						' If _Export IsNot Nothing Then
-							' .GUID_Export = _Export.GUID_Export
-						' End If
+						' BirdBase is the only branch that checks _Export for Nothing. Whether
+						' a record exists depends on the subtype range above, so some BirdBase
+						' runs have a GUID and others do not.
+						If _Export IsNot Nothing Then
+							.GUID_Export = _Export.GUID_Export
+						End If
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 
 				' set aside: clsExport_MBFiles not in the build: Case BaseClasses.clsEnums.eExportTypes.klsDocuments
 					' _Export_MBFiles = New clsExport_MBFiles(_App)
@@ -1050,26 +1050,26 @@ Partial Public Class clsExport
 
 					' End With
 
-				' set aside: clsExport_Excel_Beobachtungen not in the build: Case BaseClasses.clsEnums.eExportTypes.klsExcel_Beobachtung
-					' _Export_Excel_Beobachtungen = New clsExport_Excel_Beobachtungen(_App)
-					' With _Export_Excel_Beobachtungen
-						' .Observations = _Observations
-						' .FileName = _FileName
-						' .EPSG = _EPSG
-						' .Properties = _Properties_Export_Excel_Beobachtungen
-						' .ShowProgress = _ShowProgress
-						' .GUID_Export = _Export.GUID_Export
+				Case BaseClasses.clsEnums.eExportTypes.Excel_Beobachtungen
+					_Export_Excel_Beobachtungen = New clsExport_Excel_Beobachtungen(_App)
+					With _Export_Excel_Beobachtungen
+						.Observations = _Observations
+						.FileName = _FileName
+						.EPSG = _EPSG
+						.Properties = _Properties_Export_Excel_Beobachtungen
+						.ShowProgress = _ShowProgress
+						.GUID_Export = _Export.GUID_Export
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' ' Only the Excel and shape observation exporters receive sError,
-							' ' so only they can fill it without an exception.
-							' Return .DoExport(sError)
-						' End If
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							' Only the Excel and shape observation exporters receive sError,
+							' so only they can fill it without an exception.
+							Return .DoExport(sError)
+						End If
 
-					' End With
+					End With
 
 				' set aside: clsExport_MDB_Beobachtungen not in the build: Case BaseClasses.clsEnums.eExportTypes.klsMDB_Beobachtung
 					' _Export_MDB_Beobachtungen = New clsExport_MDB_Beobachtungen(_App)
@@ -1156,38 +1156,38 @@ Partial Public Class clsExport
 							' Return .DoExport
 						' End If
 					' End With
-				' set aside: clsExport_Shape_Orte_Transponiert not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB_Transponiert
-					' _Export_Shape_Orte_Transponiert = New clsExport_Shape_Orte_Transponiert(_App)
-					' With _Export_Shape_Orte_Transponiert
-						' .FileName = _FileName
-						' .Observations = _Observations
-						' .Properties = _Properties_Export_Shape_Orte_Transponiert
-						' .EPSG = _EPSG
-						' .ShowProgress = _ShowProgress
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Orte_Transponiert
+					_Export_Shape_Orte_Transponiert = New clsExport_Shape_Orte_Transponiert(_App)
+					With _Export_Shape_Orte_Transponiert
+						.FileName = _FileName
+						.Observations = _Observations
+						.Properties = _Properties_Export_Shape_Orte_Transponiert
+						.EPSG = _EPSG
+						.ShowProgress = _ShowProgress
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
-				' set aside: clsExport_Shape_BatBase, clsExport_Shape_BatBase_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB
-					' _Export_Shape_BatBase = New clsExport_Shape_BatBase(_App)
-					' With _Export_Shape_BatBase
-						' .Observations = _Observations
-						' .Properties = _Properties_Export_Shape_BatBase
-						' .FileName = _FileName
-						' .EPSG = _EPSG
-						' .ShowProgress = _ShowProgress
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
+				Case BaseClasses.clsEnums.eExportTypes.Shape_BatBase
+					_Export_Shape_BatBase = New clsExport_Shape_BatBase(_App)
+					With _Export_Shape_BatBase
+						.Observations = _Observations
+						.Properties = _Properties_Export_Shape_BatBase
+						.FileName = _FileName
+						.EPSG = _EPSG
+						.ShowProgress = _ShowProgress
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 
 				Case BaseClasses.clsEnums.eExportTypes.Mark_BatBase
 					_Export_Mark_BatBase = New clsExport_Mark_BatBase(_App)
@@ -1206,22 +1206,22 @@ Partial Public Class clsExport
 						End If
 					End With
 
-				' set aside: clsExport_CSV_BatBase not in the build: Case BaseClasses.clsEnums.eExportTypes.CSV_BatBase
-					' _Export_CSV_BatBase = New clsExport_CSV_BatBase(_App)
-					' With _Export_CSV_BatBase
-						' .Observations = _Observations
-						' .Properties = _Properties_Export_CSV_BatBase
-						' .FileName = _FileName
-						' .EPSG = _EPSG
-						' .ShowProgress = _ShowProgress
+				Case BaseClasses.clsEnums.eExportTypes.CSV_BatBase
+					_Export_CSV_BatBase = New clsExport_CSV_BatBase(_App)
+					With _Export_CSV_BatBase
+						.Observations = _Observations
+						.Properties = _Properties_Export_CSV_BatBase
+						.FileName = _FileName
+						.EPSG = _EPSG
+						.ShowProgress = _ShowProgress
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 
 				Case BaseClasses.clsEnums.eExportTypes.Shape_Verbreitungsgebiet
 					_Export_Shape_Verbreitungsgebiet = New clsExport_Shape_Verbreitungsgebiet(_App)
@@ -1335,21 +1335,21 @@ Partial Public Class clsExport
 						' End If
 
 					' End With
-				' set aside: clsExport_REST_Ornitho not in the build: Case BaseClasses.clsEnums.eExportTypes.REST_Ornitho
-					' _Export_REST_Ornitho = New clsExport_REST_Ornitho(_App)
-					' With _Export_REST_Ornitho
-						' .Observations = _Observations
-						' .GUID_Export = _Export.GUID_Export
-						' .ShowProgress = _ShowProgress
-						' .Properties = _Properties_Export_REST_Ornitho
+				Case BaseClasses.clsEnums.eExportTypes.REST_Ornitho
+					_Export_REST_Ornitho = New clsExport_REST_Ornitho(_App)
+					With _Export_REST_Ornitho
+						.Observations = _Observations
+						.GUID_Export = _Export.GUID_Export
+						.ShowProgress = _ShowProgress
+						.Properties = _Properties_Export_REST_Ornitho
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 				Case BaseClasses.clsEnums.eExportTypes.REST_Coleoweb
 					_Export_REST_Coleoweb = New clsExport_REST_Coleoweb(_App)
 					With _Export_REST_Coleoweb

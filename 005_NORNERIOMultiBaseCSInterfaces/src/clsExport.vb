@@ -58,14 +58,14 @@ Partial Public Class clsExport
     Private _Properties_Export_XML_Monitoring_LRT As clsExport_XML_BFN_Monitoring_LRT_Properties = New clsExport_XML_BFN_Monitoring_LRT_Properties
     Private _Properties_Export_XML_Monitoring_Art_Bulk As clsExport_XML_BFN_Monitoring_Art_Bulk_Properties = New clsExport_XML_BFN_Monitoring_Art_Bulk_Properties
     Private _Properties_Export_XML_Monitoring_LRT_Bulk As clsExport_XML_BFN_Monitoring_LRT_Bulk_Properties = New clsExport_XML_BFN_Monitoring_LRT_Bulk_Properties
-    ' set aside: clsExport_Shape_BatBase_Properties not in the build: Private _Properties_Export_Shape_BatBase As clsExport_Shape_BatBase_Properties = New clsExport_Shape_BatBase_Properties
+    Private _Properties_Export_Shape_BatBase As clsExport_Shape_BatBase_Properties = New clsExport_Shape_BatBase_Properties
     Private _Properties_Export_Mark_BatBase As clsExport_Mark_BatBase_Properties = New clsExport_Mark_BatBase_Properties
     Private _Properties_Export_CSV_BatBase As clsExport_CSV_BatBase_Properties = New clsExport_CSV_BatBase_Properties
     Private _Properties_Export_Shape_Verbreitungsgebiet As clsExport_Shape_Verbreitungsgebiet_Properties = New clsExport_Shape_Verbreitungsgebiet_Properties
     Private _Properties_Export_XML_Beobachtungen As clsExport_XML_Beobachtungen_Properties = New clsExport_XML_Beobachtungen_Properties
     Private _Properties_Export_MBCS_MultiBaseCS As clsExport_MBCS_MultiBaseCS_Properties = New clsExport_MBCS_MultiBaseCS_Properties
-    ' set aside: clsExport_XML_Habides_Properties not in the build: Private _Properties_Export_XML_Habides As clsExport_XML_Habides_Properties = New clsExport_XML_Habides_Properties
-    ' set aside: clsExport_XML_Habides_Plus_Properties not in the build: Private _Properties_Export_XML_Habides_Plus As clsExport_XML_Habides_Plus_Properties = New clsExport_XML_Habides_Plus_Properties
+    Private _Properties_Export_XML_Habides As clsExport_XML_Habides_Properties = New clsExport_XML_Habides_Properties
+    Private _Properties_Export_XML_Habides_Plus As clsExport_XML_Habides_Plus_Properties = New clsExport_XML_Habides_Plus_Properties
     Private _Properties_Export_Excel_Beobachtungen As clsExport_Excel_Beobachtungen_Properties = New clsExport_Excel_Beobachtungen_Properties
     Private _Properties_Export_MDB_BatBase As clsExport_MDB_BatBase_Properties = New clsExport_MDB_BatBase_Properties
     Private _Properties_Export_XML_Orte As clsExport_XML_Orte_Properties = New clsExport_XML_Orte_Properties
@@ -86,7 +86,7 @@ Partial Public Class clsExport
     Private _Properties_Export_CSV_Wolf As clsExport_CSV_Wolf_Properties = New clsExport_CSV_Wolf_Properties
     Private _Properties_Export_Excel_BFN_Monitoring_Art_Verbreitung As clsExport_Excel_BFN_Monitoring_Art_Verbreitung_Properties = New clsExport_Excel_BFN_Monitoring_Art_Verbreitung_Properties
     Private _Properties_Export_REST_Batlas As clsExport_REST_Batlas_Properties = New clsExport_REST_Batlas_Properties
-    ' set aside: clsExport_Shape_BFN_Monitoring_Properties not in the build: Private _Properties_Export_Shape_Monitoring As clsExport_Shape_BFN_Monitoring_Properties = New clsExport_Shape_BFN_Monitoring_Properties
+    Private _Properties_Export_Shape_Monitoring As clsExport_Shape_BFN_Monitoring_Properties = New clsExport_Shape_BFN_Monitoring_Properties
     Private _Properties_Export_FFH_Excel As clsExport_FFH_Excel_Properties = New clsExport_FFH_Excel_Properties
     Private _Properties_Export_FFH_PDF As clsExport_FFH_PDF_Properties = New clsExport_FFH_PDF_Properties
     Private _Properties_Export_DarwinCore As clsExport_DarwinCore_Properties = New clsExport_DarwinCore_Properties
@@ -103,7 +103,7 @@ Partial Public Class clsExport
     ' set aside: clsExport_Shape_Orte not in the build: Private WithEvents _Export_Shape_Orte As clsExport_Shape_Orte
     ' set aside: clsExport_Shape_Raster not in the build: Private WithEvents _Export_Shape_Raster As clsExport_Shape_Raster
     Private WithEvents _Export_FloraMV As clsExport_FloraMV
-    ' set aside: clsExport_Shape_Orte_Transponiert not in the build: Private WithEvents _Export_Shape_Orte_Transponiert As clsExport_Shape_Orte_Transponiert
+    Private WithEvents _Export_Shape_Orte_Transponiert As clsExport_Shape_Orte_Transponiert
 
     Public Event ShowWaitBar As ShowWaitBarEventHandler
     Public Event CloseWaitBar As CloseWaitBarEventHandler

@@ -441,7 +441,7 @@ Public Class clsExport_BFN_Monitoring_Arten
             'Zuerst alle Jahre checken, ob die wichtigen Werte eingetragen sind. Das geht schneller, denn die Bewertungen haben so viele
             'werte, dass eine Bewertungensfunktion (macht viel) ewig Ausführungszeit braucht
             For Each UntersuchungsJahr As Integer In UntersuchungsJahre
-                _App.NetObjects.Functions.CheckFFHBewertungen(_App, Me.Properties.ID_Art, Places.Item(I), UntersuchungsJahr, Me.Properties.Bundesland, False, clsEnums.eFFHDataPeriodErfasserType.Monitoring_Fauna)
+                _App.NetObjects.Functions.CheckFFHBewertungen(_App, Me.Properties.ID_Art, Places.Item(I), UntersuchungsJahr, Me.Properties.Bundesland, False)
             Next
 
             '
@@ -516,13 +516,13 @@ Public Class clsExport_BFN_Monitoring_Arten
         SQL.Append("INNER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS ")
         SQL.Append("WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) &
                        " AND tblFFHBewertung.ID_Art IN (0," & Me.Properties.ID_Art & ") AND NOT tblFFHBewertung.ID_KBS IN (")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ART) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_HABITAT) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_BEEINTRAECHTIGUNGEN) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_TOPSZENARIA) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ZEIT) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_NACHWEIS) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_GUTACHT_KARTIEREINHEIT) & ") AND ")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Jahr) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Begang) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Bemerkungen) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Habitat_Flaeche) & ") AND ")
         SQL.Append("Jahr IN (" & _App.NetObjects.Functions.GetFFHDataPeriodJahrInSQL(Me.Properties.Jahr) & ") AND Flag_Deleted=0")
 
         DS = _App.Database.GetDataset(SQL.ToString())
@@ -568,11 +568,11 @@ Public Class clsExport_BFN_Monitoring_Arten
         _XMLobj.WriteStartElement("BiogeografischeRegion")
         ' An unmatched region leaves the region text empty unless the state below sets it.
         Select Case Properties.BioReg
-            Case BaseClasses.clsEnums.eBioGeogrRegion.alp
+            Case BaseClasses.clsEnums.eBioGeogrRegion.Alpin
                 Bioreg = "ALP"
-            Case BaseClasses.clsEnums.eBioGeogrRegion.ata
+            Case BaseClasses.clsEnums.eBioGeogrRegion.Atlantisch
                 Bioreg = "ATL"
-            Case BaseClasses.clsEnums.eBioGeogrRegion.con
+            Case BaseClasses.clsEnums.eBioGeogrRegion.Kontinental
                 Bioreg = "KON"
         End Select
 
@@ -617,7 +617,7 @@ Public Class clsExport_BFN_Monitoring_Arten
             Case Standard.BaseClasses.Enums.eBundeslaender.Thüringen
                 Res = "TH"
                 Bioreg = "KON"
-            Case Standard.BaseClasses.Enums.eBundeslaender.Ausland
+            Case Standard.BaseClasses.Enums.eBundeslaender.AWZone
                 Res = "AW"
         End Select
 
@@ -629,8 +629,8 @@ Public Class clsExport_BFN_Monitoring_Arten
 
         '
         'Taxon- und Artinfos
-        clsGlobalFunctions.WriteXMLElement(_XMLobj, "Taxtyp", _App.NetObjects.Functions.GetFFHBFNTaxTyp(_App, Me.Properties.ID_Art), "")
-        Res = _App.NetObjects.Functions.GetFFHBFNArtCodeWithoutTaxType(_App, Properties.ID_Art)
+        clsGlobalFunctions.WriteXMLElement(_XMLobj, "Taxtyp", _App.NetObjects.Functions.GetFFHBFNTaxTyp(_App.NetObjects.Functions.GetFFHBFNArtCode(_App, Me.Properties.ID_Art)), "")
+        Res = _App.NetObjects.Functions.GetFFHBFNArtCode(_App, Properties.ID_Art)
 
         ' The comparison ignores case and surrounding blanks. Every other code is written as
         ' returned.
@@ -753,7 +753,7 @@ Public Class clsExport_BFN_Monitoring_Arten
         ' A missing loss reason becomes 0. Its text is looked up as a German shortcut for that
         ' number.
         Verlustgrund = CInt(NZ(DS.Tables(0).Rows(0)("Verlustgrund"), "0").ToString.Trim())
-        VerlustgrundText = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.cShortcut, CStr(Verlustgrund), BaseClasses.clsEnums.eSprache.cDeu)
+        VerlustgrundText = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GeometrieReferenzen, CStr(Verlustgrund), BaseClasses.clsEnums.eSprache.German)
         VerlustZusatz = NZ(DS.Tables(0).Rows(0)("VerlustZusatz"), "").ToString.Trim()
         GrundAenderung = NZ(DS.Tables(0).Rows(0)("Grund_Ortskennung"), "").ToString.Trim()
         Lagebeschreibung = NZ(DS.Tables(0).Rows(0)("Lagebeschreibung"), "").ToString.Trim()
@@ -993,9 +993,9 @@ Public Class clsExport_BFN_Monitoring_Arten
 
         SQL.Append("ID_Art=" & Me.Properties.ID_Art & " AND Jahr=" & Jahr & " AND Flag_Zeitraum=0 AND ")
         SQL.Append("ID_KBS IN (")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ART) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_HABITAT) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_BEEINTRAECHTIGUNGEN))
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen))
         SQL.Append(")")
 
         Dim DS As DataSet = _App.Database.GetDataset(SQL.ToString())
@@ -1038,13 +1038,13 @@ Public Class clsExport_BFN_Monitoring_Arten
 
         SQL.Append("tblFFHBewertung.ID_Art=" & Me.Properties.ID_Art & " AND tblFFHBewertung.Jahr=" & Jahr & " AND tblFFHBewertung.Flag_Zeitraum=0 AND tblFFHKBS.ID_Mapping > 0 AND ")
         SQL.Append("tblFFHBewertung.ID_KBS NOT IN (")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ART) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_HABITAT) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_BEEINTRAECHTIGUNGEN) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_TOPSZENARIA) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ZEIT) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_NACHWEIS) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_GUTACHT_KARTIEREINHEIT))
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Jahr) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Begang) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Bemerkungen) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Habitat_Flaeche))
         SQL.Append(") ORDER BY tblFFHKBS.ID_KBSGruppe, tblFFHKBS.ID_Sort")
 
         Dim DS As DataSet = _App.Database.GetDataset(SQL.ToString())
@@ -1137,10 +1137,10 @@ Public Class clsExport_BFN_Monitoring_Arten
         SQL.Append("WHERE tblFFHBewertung.GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ")
         SQL.Append("ID_Art=" & Me.Properties.ID_Art & " AND Jahr=" & Jahr & " AND Flag_Zeitraum=0 AND ")
         SQL.Append("ID_KBS IN (")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ART) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_HABITAT) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_BEEINTRAECHTIGUNGEN) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_TOPSZENARIA))
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Jahr))
         SQL.Append(")")
 
         ' The query has no ORDER BY. When a group has several rows, the last one read sets the
@@ -1148,22 +1148,22 @@ Public Class clsExport_BFN_Monitoring_Arten
         DS = _App.Database.GetDataset(SQL.ToString())
         If DS.Tables(0).Rows.Count > 0 Then
             For Each Row As DataRow In DS.Tables(0).Rows
-                If NZ(Row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ART) Then
+                If NZ(Row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) Then
                     Pop_Auto_ABC = CInt(NZ(Row("Bewertung"), 0))
                     Pop_ABC = CInt(NZ(Row("Bewertung_Gutachterlich"), 0))
                     Pop_Begruendung = CStr(NZ(Row("Gutachterlich_Begruendung"), ""))
                 End If
-                If NZ(Row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_HABITAT) Then
+                If NZ(Row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat) Then
                     Hab_Auto_ABC = CInt(NZ(Row("Bewertung"), 0))
                     Hab_ABC = CInt(NZ(Row("Bewertung_Gutachterlich"), 0))
                     Hab_Begruendung = CStr(NZ(Row("Gutachterlich_Begruendung"), ""))
                 End If
-                If NZ(Row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_BEEINTRAECHTIGUNGEN) Then
+                If NZ(Row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) Then
                     Bee_Auto_ABC = CInt(NZ(Row("Bewertung"), 0))
                     Bee_ABC = CInt(NZ(Row("Bewertung_Gutachterlich"), 0))
                     Bee_Begruendung = CStr(NZ(Row("Gutachterlich_Begruendung"), ""))
                 End If
-                If NZ(Row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_TOPSZENARIA) Then
+                If NZ(Row("ID_KBS"), 0) = _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Jahr) Then
                     Ges_Auto_ABC = CInt(NZ(Row("Bewertung"), 0))
                     Ges_ABC = CInt(NZ(Row("Bewertung_Gutachterlich"), 0))
                     Ges_Begruendung = CStr(NZ(Row("Gutachterlich_Begruendung"), ""))
@@ -1263,7 +1263,7 @@ Public Class clsExport_BFN_Monitoring_Arten
         SQL.Clear()
         SQL.Append("SELECT Wert_Long AS Groesse_Long, Wert_Double AS Groesse_Double FROM tblFFHBewertung ")
         SQL.Append("WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ")
-        SQL.Append("ID_KBS=" & _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_GUTACHT_KARTIEREINHEIT) & " AND ")
+        SQL.Append("ID_KBS=" & _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Habitat_Flaeche) & " AND ")
         SQL.Append("ID_Art=" & Me.Properties.ID_Art & " AND Jahr=" & Jahr)
 
         DS = _App.Database.GetDataset(SQL.ToString())
@@ -1324,7 +1324,7 @@ Public Class clsExport_BFN_Monitoring_Arten
         SQL.Clear()
         SQL.Append("SELECT DISTINCT(Wert_String) AS Begang FROM tblFFHBewertung ")
         SQL.Append("WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ")
-        SQL.Append("ID_KBS=" & _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ZEIT) & " AND ")
+        SQL.Append("ID_KBS=" & _App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Begang) & " AND ")
         SQL.Append("ID_Art=" & Me.Properties.ID_Art & " AND Jahr=" & Jahr)
         DS = _App.Database.GetDataset(SQL.ToString())
 
@@ -1470,13 +1470,13 @@ Public Class clsExport_BFN_Monitoring_Arten
         SQL.Append("WHERE tblFFHBewertung.GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ")
         SQL.Append("tblFFHBewertung.ID_Art=" & Me.Properties.ID_Art & " AND tblFFHBewertung.Jahr=" & Jahr & " AND tblFFHBewertung.Flag_Zeitraum=0 AND ")
         SQL.Append("tblFFHBewertung.ID_KBS NOT IN (")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ART) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_HABITAT) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_BEEINTRAECHTIGUNGEN) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_TOPSZENARIA) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_ZEIT) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_NACHWEIS) & ",")
-        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.cKBSGruppe_GUTACHT_KARTIEREINHEIT))
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Jahr) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Begang) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Bemerkungen) & ",")
+        SQL.Append(_App.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Zusatzinfo_Habitat_Flaeche))
         SQL.Append(") ORDER BY tblFFHKBS.ID_KBSGruppe, tblFFHKBS.ID_Sort")
 
         DS = _App.Database.GetDataset(SQL.ToString())
@@ -1503,43 +1503,28 @@ Public Class clsExport_BFN_Monitoring_Arten
                 If Mapping = 0 Then
                     'Sollte sich nicht ereignen
                 Else
-                    ' The data type picks the value column. String and choice types read
-                    ' Wert_String, double and integer types read Wert_Double, and long types read
-                    ' Wert_Long. Remarks are written only when Flag_Begruendung is set, and other
-                    ' types give an empty value.
+                    ' The data type picks the value column. Text and choice types read Wert_String,
+                    ' double and percent types read Wert_Double, and integer types read Wert_Long.
+                    ' Other types give an empty value.
                     Select Case CType(CInt(NZ(R("ID_DataType"), 0)), BaseClasses.clsEnums.eFFHDataType)
-                        Case BaseClasses.clsEnums.eFFHDataType.paratypString, BaseClasses.clsEnums.eFFHDataType.paraTypEinfachauswahl,
-                            BaseClasses.clsEnums.eFFHDataType.paraTypMehrfachauswahl, BaseClasses.clsEnums.eFFHDataType.paraTypMehrfachauswahlZeigerliste,
-                             BaseClasses.clsEnums.eFFHDataType.paratypZahlenFormatierung_V3, BaseClasses.clsEnums.eFFHDataType.AutoFieldBewertung_String
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Text, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_Wert_Optional,
+                            BaseClasses.clsEnums.eFFHDataType.DT_Auswahl, BaseClasses.clsEnums.eFFHDataType.DT_Zusatzinfo To BaseClasses.clsEnums.eFFHDataType.DT_Zusatzinfo_TG
 
                             Wert = CStr(NZ(R("Wert_String"), ""))
 
-                        Case BaseClasses.clsEnums.eFFHDataType.paraTypDouble, BaseClasses.clsEnums.eFFHDataType.paratypExtension_Double,
-                            BaseClasses.clsEnums.eFFHDataType.paraTypPercent, BaseClasses.clsEnums.eFFHDataType.paraTypZeigerliste,
-                            BaseClasses.clsEnums.eFFHDataType.paratypZahlenFormatierung, BaseClasses.clsEnums.eFFHDataType.AutoFieldBewertung_Double
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Double, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_Wert_Optional,
+                            BaseClasses.clsEnums.eFFHDataType.DT_Prozent, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_Wert_Optional,
+                            BaseClasses.clsEnums.eFFHDataType.DT_Zusatzinfo_Double To BaseClasses.clsEnums.eFFHDataType.DT_Zusatzinfo_Prozent_TG
 
                             Wert = CStr(NZ(R("Wert_Double"), ""))
 
-                        Case BaseClasses.clsEnums.eFFHDataType.paraTypInteger, BaseClasses.clsEnums.eFFHDataType.paratypExtension_Integer,
-                            BaseClasses.clsEnums.eFFHDataType.paraTypFlaeche, BaseClasses.clsEnums.eFFHDataType.paraTypAnzahl,
-                            BaseClasses.clsEnums.eFFHDataType.paratypZahlenFormatierung_V2, BaseClasses.clsEnums.eFFHDataType.AutoFieldBewertung_Integer
-
-                            Wert = CStr(NZ(R("Wert_Double"), ""))
-
-                        Case BaseClasses.clsEnums.eFFHDataType.paratypKartiercode, BaseClasses.clsEnums.eFFHDataType.paraTypLange,
-                             BaseClasses.clsEnums.eFFHDataType.paraTypExtension_Long, BaseClasses.clsEnums.eFFHDataType.paraTypXY,
-                             BaseClasses.clsEnums.eFFHDataType.paraTypEinzelZahl, BaseClasses.clsEnums.eFFHDataType.AutoFieldBewertung_Long
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Integer, BaseClasses.clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Integer_Wert_Optional,
+                            BaseClasses.clsEnums.eFFHDataType.DT_Zusatzinfo_Integer To BaseClasses.clsEnums.eFFHDataType.DT_Zusatzinfo_Integer_TG
 
                             Wert = CStr(NZ(R("Wert_Long"), ""))
 
-                        Case BaseClasses.clsEnums.eFFHDataType.paraTypeBemerkung
-                            'in einer zweiten Zeile
-                            If CBool(NZ(R("Flag_Begruendung"), 0)) Then
-                                Wert = CStr(NZ(R("Wert_String"), ""))
-                            Else
-                                Wert = ""
-                            End If
-
+                        ' set aside: eFFHDataType declares no long/coordinate/remark kinds (another version): Case paraTypKartiercode, paraTypLange, paraTypExtension_Long, paraTypXY, paraTypEinzelZahl, AutoFieldBewertung_Long: Wert = Wert_Long
+                        ' set aside: Case paraTypeBemerkung: Wert = Wert_String when Flag_Begruendung, else ""
                         Case Else
                             Wert = ""
                     End Select

@@ -169,7 +169,7 @@ Public Class clsExport_BFN_Monitoring_Arten_Bulk
       Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
         strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
       Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
-        strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
+        strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR)='1')")
       Case Else
         strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
     End Select
@@ -208,7 +208,7 @@ Public Class clsExport_BFN_Monitoring_Arten_Bulk
       End If
 
       If Bundesland = 0 And (xWGS84 <> 0 Or yWGS84 <> 0) Then
-        Bundesland = _App.NetObjects.Bundesland.BundeslandFromWGS84Point(New NetTopologySuite.Geometries.Coordinate(xWGS84, yWGS84))
+        Bundesland = _App.NetObjects.Bundesland.BundeslandFromPoint(New NetTopologySuite.Geometries.Coordinate(xWGS84, yWGS84), "+proj=longlat +ellps=WGS84 +datum=WGS84 +no_defs")
       End If
 
       ' Rows whose region or state is still unknown after the coordinate fallback are dropped

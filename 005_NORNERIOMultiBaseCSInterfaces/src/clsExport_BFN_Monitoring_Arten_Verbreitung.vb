@@ -284,7 +284,8 @@ Public Class clsExport_BFN_Monitoring_Arten_Verbreitung
 
             ' The state outline is taken in EPSG 3035, the same system as the grid extents
             ' tested below.
-            BundschlandGemetry = Bundeland.GetGeometry(3035)
+            BundschlandGemetry = Bundeland.Geometry
+            Call New clsProjection().ProjectGeometry(BundschlandGemetry, 4326, 3035)
 
             For i As Integer = 0 To _Observations.Count - 1
 
@@ -311,7 +312,7 @@ Public Class clsExport_BFN_Monitoring_Arten_Verbreitung
                 If BfNCodes.ToString.Length > _App.Database.MaxQueryLength OrElse i = _Observations.Count - 1 Then
 
                     Beobs.WhereClause = "tblDaten.GUID_Daten IN (" & BfNCodes.ToString & ")"
-                    Beobs.DatasetTyp = clsBeobachtungen.eDatasetTyp.eAnalyse
+                    Beobs.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenFFHAnalysisBeobachtungen
 
                     For Each Reader In Beobs.Dataset.Tables(0).Rows
 
@@ -538,12 +539,8 @@ Public Class clsExport_BFN_Monitoring_Arten_Verbreitung
 
                 ArtRaster = DataRaster(BfNCodeParent)
 
-                ' Each key is expected to hold a four-character taxon type, one separator
-                ' character, then the species code. A key shorter than five characters makes
-                ' Substring throw, and the Catch below ends the whole export. Example:
-                ' "ABCD_1234" gives TaxTyp "ABCD" and Art "1234".
-                TaxTyp = BfNCodeParent.Substring(0, 4)
-                BfNCodeParent = BfNCodeParent.Substring(5)
+                ' The key is the species' BfN code; its taxon type is looked up from that code.
+                TaxTyp = _App.NetObjects.Functions.GetFFHBFNTaxTyp(BfNCodeParent)
 
                 For Each LAEA10CellCode In ArtRaster.Keys
 

@@ -290,13 +290,13 @@ Public Class clsExport_BFN_Monitoring_LRT
         sql.Append("INNER JOIN tblFFHKBSLRT ON tblFFHLRTBewertung.ID_KBSLRT = tblFFHKBSLRT.ID_KBSLRT ")
         ' Rows with ID_LRT 0 count as well as rows for the exported habitat type.
         sql.Append("WHERE GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND tblFFHLRTBewertung.ID_LRT IN (0," & Properties.ID_LRT & ") AND NOT tblFFHLRTBewertung.ID_KBSLRT IN (")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Kartierungsdatum_Begang) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Flaechengroesse_Berichtete) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Flaechengroesse_durch_Monitoring_ermittelt) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Habitatstruktur) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Arteninventar) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Beeintraechtigungen) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung) & ") AND ")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Zusatzinfo_Begang) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Zusatzinfo_Bemerkungen) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Zusatzinfo_LRT_Flaeche) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr) & ") AND ")
         sql.Append("Jahr IN (" & _App.NetObjects.Functions.GetFFHDataPeriodJahrInSQL(Properties.Jahr) & ") AND Flag_Deleted=0")
         FFHDataSet = _App.Database.GetDataset(sql.ToString)
 
@@ -334,7 +334,7 @@ Public Class clsExport_BFN_Monitoring_LRT
         '   Alle zu exportierenden Orte analysieren
         For i = 0 To Places.Count - 1
             '   Nur Orte, die auch zulässige Ortstypen sind -> Landesweite Erfassungen (12)
-            If Not _App.NetObjects.Functions.Ortstyp_Contains(Places.Item(i), _App, CInt(BaseClasses.clsEnums.eOrtstyp.Landesweite_Erfassungen).ToString) Then
+            If Not _App.NetObjects.Functions.Ortstyp_Contains(Places.Item(i), _App, CInt(BaseClasses.clsEnums.eOrtstypen.FFH_Monitoring_Untersuchungsgebiet).ToString) Then
                 ' DLookup only supplies the place name for the error message. A missing name
                 ' becomes "".
                 Ortsbezeichnung = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ortsbezeichnung", "tblGeometrie", "GUID_Ort=" & FormatGUID(Places.Item(i), _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False), "")
@@ -453,11 +453,11 @@ Public Class clsExport_BFN_Monitoring_LRT
 
         '   Biogeografische Region
         Select Case Properties.BioReg
-            Case BaseClasses.clsEnums.eBioGeogrRegion.ALP
+            Case BaseClasses.clsEnums.eBioGeogrRegion.Alpin
                 BioReg = "ALP"
-            Case BaseClasses.clsEnums.eBioGeogrRegion.ATL
+            Case BaseClasses.clsEnums.eBioGeogrRegion.Atlantisch
                 BioReg = "ATL"
-            Case BaseClasses.clsEnums.eBioGeogrRegion.KON
+            Case BaseClasses.clsEnums.eBioGeogrRegion.Kontinental
                 BioReg = "KON"
         End Select
 
@@ -498,7 +498,7 @@ Public Class clsExport_BFN_Monitoring_LRT
                 Bundesland = "ST"
             Case eBundeslaender.Thüringen
                 Bundesland = "TH" : BioReg = "KON"
-            Case eBundeslaender.Meer
+            Case eBundeslaender.AWZone
                 Bundesland = "AW"
         End Select
         _XMLobj.WriteAttributeString("Bundesland", Bundesland)
@@ -585,7 +585,7 @@ Public Class clsExport_BFN_Monitoring_LRT
         ' A missing loss reason becomes 0. A non-numeric value makes CInt throw.
         ErloschenGrund_Num = CInt(NZ(Datensatz.Tables(0).Rows(0).Item("Verlustgrund"), "0").ToString.Trim)
 
-        ErloschenGrund = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Grund, CStr(ErloschenGrund_Num), BaseClasses.clsEnums.eSprache.DE)
+        ErloschenGrund = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GeometrieReferenzen, CStr(ErloschenGrund_Num), BaseClasses.clsEnums.eSprache.German)
 
         ErloschenZusatz = NZ(Datensatz.Tables(0).Rows(0).Item("VerlustZusatz"), "").ToString.Trim
         GrundOrtskennung = NZ(Datensatz.Tables(0).Rows(0).Item("Grund_Ortskennung"), "").ToString.Trim
@@ -832,32 +832,32 @@ Public Class clsExport_BFN_Monitoring_LRT
         sql.Append("WHERE tblFFHLRTBewertung.GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ")
         sql.Append("ID_LRT=" & Properties.ID_LRT & " AND Jahr=" & Jahr & " AND ")
         sql.Append("ID_KBSLRT IN (")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Arteninventar) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Beeintraechtigungen) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Habitatstruktur) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung))
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr))
         sql.Append(")")
         FFHDataSet = _App.Database.GetDataset(sql.ToString)
 
         If FFHDataSet.Tables(0).Rows.Count > 0 Then
             For Each RecordSet As DataRow In FFHDataSet.Tables(0).Rows
                 ' If several rows share a group, the last row read wins.
-                If NZ(RecordSet.Item("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Arteninventar) Then
+                If NZ(RecordSet.Item("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar) Then
                     AutoBewertung = CInt(NZ(RecordSet.Item("Bewertung"), 0))
                     AutoBewertung_Gutachterlich = CInt(NZ(RecordSet.Item("Bewertung_Gutachterlich"), 0))
                     GutachterlicheBewertung_Begruendung = CStr(NZ(RecordSet.Item("Gutachterlich_Begruendung"), ""))
                 End If
-                If NZ(RecordSet.Item("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Habitatstruktur) Then
+                If NZ(RecordSet.Item("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen) Then
                     Habitat_AutoBewertung = CInt(NZ(RecordSet.Item("Bewertung"), 0))
                     Habitat_AutoBewertung_Gutachterlich = CInt(NZ(RecordSet.Item("Bewertung_Gutachterlich"), 0))
                     Habitat_GutachterlicheBewertung_Begruendung = CStr(NZ(RecordSet.Item("Gutachterlich_Begruendung"), ""))
                 End If
-                If NZ(RecordSet.Item("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Beeintraechtigungen) Then
+                If NZ(RecordSet.Item("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen) Then
                     Beeintraechtigung_AutoBewertung = CInt(NZ(RecordSet.Item("Bewertung"), 0))
                     Beeintraechtigung_AutoBewertung_Gutachterlich = CInt(NZ(RecordSet.Item("Bewertung_Gutachterlich"), 0))
                     Beeintraechtigung_GutachterlicheBewertung_Begruendung = CStr(NZ(RecordSet.Item("Gutachterlich_Begruendung"), ""))
                 End If
-                If NZ(RecordSet.Item("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung) Then
+                If NZ(RecordSet.Item("ID_KBSLRT"), 0) = _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr) Then
                     GesamtBewertung_AutoBewertung = CInt(NZ(RecordSet.Item("Bewertung"), 0))
                     GesamtBewertung_AutoBewertung_Gutachterlich = CInt(NZ(RecordSet.Item("Bewertung_Gutachterlich"), 0))
                     GesamtBewertung_GutachterlicheBewertung_Begruendung = CStr(NZ(RecordSet.Item("Gutachterlich_Begruendung"), ""))
@@ -919,7 +919,7 @@ Public Class clsExport_BFN_Monitoring_LRT
         sql.Clear()
         sql.Append("SELECT Wert_Long AS Groesse_Long, Wert_Double AS Groesse_Double FROM tblFFHLRTBewertung ")
         sql.Append("WHERE GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ")
-        sql.Append("ID_KBSLRT=" & _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Flaechengroesse_durch_Monitoring_ermittelt) & " AND ")
+        sql.Append("ID_KBSLRT=" & _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Zusatzinfo_LRT_Flaeche) & " AND ")
         sql.Append("ID_LRT=" & Properties.ID_LRT & " AND Jahr=" & Jahr)
         FFHDataSet = _App.Database.GetDataset(sql.ToString)
 
@@ -956,7 +956,7 @@ Public Class clsExport_BFN_Monitoring_LRT
         sql.Clear()
         sql.Append("SELECT DISTINCT(Wert_String) AS Begang FROM tblFFHLRTBewertung ")
         sql.Append("WHERE GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ")
-        sql.Append("ID_KBSLRT=" & _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Kartierungsdatum_Begang) & " AND ")
+        sql.Append("ID_KBSLRT=" & _App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Zusatzinfo_Begang) & " AND ")
         sql.Append("ID_LRT=" & Properties.ID_LRT & " AND Jahr=" & Jahr)
         FFHDataSet = _App.Database.GetDataset(sql.ToString)
 
@@ -1055,13 +1055,13 @@ Public Class clsExport_BFN_Monitoring_LRT
         sql.Append("WHERE tblFFHLRTBewertung.GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ")
         sql.Append("tblFFHLRTBewertung.ID_LRT=" & Properties.ID_LRT & " AND tblFFHLRTBewertung.Jahr=" & Jahr & " AND ")
         sql.Append("tblFFHLRTBewertung.ID_KBSLRT NOT IN (")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Arteninventar) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Habitatstruktur) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Beeintraechtigungen) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Flaechengroesse_durch_Monitoring_ermittelt) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Flaechengroesse_Berichtete) & ",")
-        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Kartierungsdatum_Begang))
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Zusatzinfo_LRT_Flaeche) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Zusatzinfo_Bemerkungen) & ",")
+        sql.Append(_App.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Zusatzinfo_Begang))
         sql.Append(") ORDER BY tblFFHKBSLRT.ID_KBSLRTGruppe, tblFFHKBSLRT.ID_Sort")
 
         FFHDataSet = _App.Database.GetDataset(sql.ToString)

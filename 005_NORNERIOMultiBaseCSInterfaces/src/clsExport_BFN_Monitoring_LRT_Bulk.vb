@@ -175,7 +175,7 @@ Public Class clsExport_BFN_Monitoring_LRT_Bulk
             Case Enums.eDBMS.eSQLServer
                 SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
             Case Enums.eDBMS.eOracle
-                SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
+                SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR)='1')")
             Case Else
                 SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
         End Select
@@ -204,7 +204,7 @@ Public Class clsExport_BFN_Monitoring_LRT_Bulk
             tmpBundesland = _App.NetObjects.Functions.GetBundeslandFromFFHCode(tmpIDOrtBFN)
             ' Coordinates of exactly 0/0 count as missing, so no fallback lookup is made for them.
             If tmpBioGeoReg = 0 And (tmp_xWGS84 <> 0 Or tmp_yWGS84 <> 0) Then tmpBioGeoReg = _App.NetObjects.Functions.GetFFHBioReg(tmp_xWGS84, tmp_yWGS84)
-            If tmpBundesland = 0 And (tmp_xWGS84 <> 0 Or tmp_yWGS84 <> 0) Then tmpBundesland = _App.NetObjects.Bundesland.BundeslandFromWGS84Point(New NetTopologySuite.Geometries.Coordinate(tmp_xWGS84, tmp_yWGS84))
+            If tmpBundesland = 0 And (tmp_xWGS84 <> 0 Or tmp_yWGS84 <> 0) Then tmpBundesland = _App.NetObjects.Bundesland.BundeslandFromPoint(New NetTopologySuite.Geometries.Coordinate(tmp_xWGS84, tmp_yWGS84), "+proj=longlat +ellps=WGS84 +datum=WGS84 +no_defs")
             ' Places with no region or federal state are dropped without any message.
             If tmpBioGeoReg = 0 Or tmpBundesland = 0 Then Continue For
 

@@ -164,7 +164,7 @@ Public Class clsExport_BFN_Monitoring_Shape
         ' exported.
         Sql.Append("Flag_FFHZeitraum_" & Application.NetObjects.Functions.GetFFHDataPeriodNumber(Properties.Jahr) & "=1")
         Select Case Properties.ExportType
-            Case frmAssiExportFFHShape.eType.LRT
+            Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                 Sql.Append(" AND ID_LRT_FFH_BfN > 0")
             Case Else
                 Sql.Append(" AND ID_Art_FFH_BfN > 0")
@@ -435,7 +435,7 @@ Public Class clsExport_BFN_Monitoring_Shape
         Sql.Append("tblGeometrie.ID_LRT_FFH_BfN AS ID_LRT_FFH_BfN, tblGeometrie.ID_Ort_FFH_BfN AS ID_Ort_FFH_BfN, ")
         Sql.Append("tblGeometrie.ID_Ort_FFH_Land AS ID_Ort_FFH_Land, tblGeometrie.Geometrietyp AS Geometrietyp, ")
         Select Case Properties.ExportType
-            Case frmAssiExportFFHShape.eType.LRT
+            Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                 Sql.Append("tblFFHLRT.CodeFFH AS CodeFFH, tblFFHLRT.Bezeichnung AS Bezeichnung ")
             Case Else
                 Sql.Append("tblArten.BfN_Code AS BfN_Code, tblArten.Art_Deutsch AS Art_Deutsch, tblArten.Art_Wissenschaftlich AS Art_Wissenschaftlich ")
@@ -444,7 +444,7 @@ Public Class clsExport_BFN_Monitoring_Shape
         Sql.Append("FROM tblGeometrie ")
 
         Select Case Properties.ExportType
-            Case frmAssiExportFFHShape.eType.LRT
+            Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                 Sql.Append("INNER JOIN tblFFHLRT ON tblGeometrie.ID_LRT_FFH_BfN=tblFFHLRT.ID_LRT ")
             Case Else
                 Sql.Append("INNER JOIN tblArten ON tblGeometrie.ID_Art_FFH_BfN=tblArten.ID_Art ")
@@ -455,7 +455,7 @@ Public Class clsExport_BFN_Monitoring_Shape
         ' maximum.
         Sql.Append("Flag_FFHZeitraum_" & Application.NetObjects.Functions.GetFFHDataPeriodNumber(Properties.Jahr) & "=1")
         Select Case Properties.ExportType
-            Case frmAssiExportFFHShape.eType.LRT
+            Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                 Sql.Append(" AND ID_LRT_FFH_BfN > 0")
             Case Else
                 Sql.Append(" AND ID_Art_FFH_BfN > 0")
@@ -467,7 +467,7 @@ Public Class clsExport_BFN_Monitoring_Shape
         End If
 
         Select Case Properties.ExportType
-            Case frmAssiExportFFHShape.eType.LRT
+            Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                 Sql.Append("ORDER BY tblFFHLRT.CodeFFH, tblGeometrie.Ortsbezeichnung")
             Case Else
                 Sql.Append("ORDER BY tblArten.BfN_Code, tblGeometrie.Ortsbezeichnung")
@@ -503,7 +503,7 @@ Public Class clsExport_BFN_Monitoring_Shape
                 End If
 
                 Select Case Properties.ExportType
-                    Case frmAssiExportFFHShape.eType.LRT
+                    Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                         ' Habitat types are checked for the last year of the period only, matching
                         ' their single set of rating columns. Species are checked for every year.
                         Application.NetObjects.Functions.CheckFFHLRTBewertungen(Application, ID_LRT_FFH_BfN, GUID_Ort, JahrBis, _App.System.Bundesland, False)
@@ -522,13 +522,13 @@ Public Class clsExport_BFN_Monitoring_Shape
         End If
 
         Select Case Properties.ExportType
-            Case frmAssiExportFFHShape.eType.Artdaten
+            Case Assistents.DevEx.frmAssiExportFFHShape.eType.Arten
                 Sql.Clear()
                 Sql.Append("SELECT * FROM tblFFHBewertung ")
                 ' All assessments of the period are loaded once and filtered per site in memory
                 ' below, instead of being queried site by site.
                 Sql.Append("WHERE Jahr IN (" & Application.NetObjects.Functions.GetFFHDataPeriodJahrInSQL(Properties.Jahr) & ")")
-            Case frmAssiExportFFHShape.eType.LRT
+            Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                 Sql.Clear()
                 Sql.Append("SELECT * FROM tblFFHLRTBewertung ")
                 Sql.Append("WHERE Jahr IN (" & Application.NetObjects.Functions.GetFFHDataPeriodJahrInSQL(Properties.Jahr) & ")")
@@ -539,40 +539,40 @@ Public Class clsExport_BFN_Monitoring_Shape
         _FeatureSet_Points = New FeatureSet(FeatureType.Point)
         _FeatureSet_Polygons = New FeatureSet(FeatureType.Polygon)
 
-        AddFieldToFeatureSet("GUID_Ort", Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 50)
+        AddFieldToFeatureSet("GUID_Ort", Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 50)
 
-        AddFieldToFeatureSet("Ortsname", Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 255)
-        AddFieldToFeatureSet("ID_Ort_BfN", Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 255)
-        AddFieldToFeatureSet("ID_Ort_Lnd", Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 255)
+        AddFieldToFeatureSet("Ortsname", Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 255)
+        AddFieldToFeatureSet("ID_Ort_BfN", Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 255)
+        AddFieldToFeatureSet("ID_Ort_Lnd", Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 255)
 
         Select Case Properties.ExportType
-            Case frmAssiExportFFHShape.eType.LRT
-                AddFieldToFeatureSet("LRT_Code", Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 255)
-                AddFieldToFeatureSet("LRT_Name", Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 255)
+            Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
+                AddFieldToFeatureSet("LRT_Code", Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 255)
+                AddFieldToFeatureSet("LRT_Name", Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 255)
             Case Else
-                AddFieldToFeatureSet("BfN_Code", Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 15)
-                AddFieldToFeatureSet("Art_Deut", Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 255)
-                AddFieldToFeatureSet("Art_Wiss", Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 255)
+                AddFieldToFeatureSet("BfN_Code", Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 15)
+                AddFieldToFeatureSet("Art_Deut", Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 255)
+                AddFieldToFeatureSet("Art_Wiss", Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 255)
         End Select
 
-        AddFieldToFeatureSet("Area_Geom", Type.GetType("System.Int64"), clsFunctions.eShapeFieldType.tLong, 20, 0)
+        AddFieldToFeatureSet("Area_Geom", Type.GetType("System.Int64"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 20, 0)
 
         Select Case Properties.ExportType
-            Case frmAssiExportFFHShape.eType.LRT
-                AddFieldToFeatureSet("Hab_" & JahrBis, Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 5)
-                AddFieldToFeatureSet("Arten_" & JahrBis, Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 5)
-                AddFieldToFeatureSet("Beein_" & JahrBis, Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 5)
-                AddFieldToFeatureSet("Ges_" & JahrBis, Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 5)
+            Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
+                AddFieldToFeatureSet("Hab_" & JahrBis, Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 5)
+                AddFieldToFeatureSet("Arten_" & JahrBis, Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 5)
+                AddFieldToFeatureSet("Beein_" & JahrBis, Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 5)
+                AddFieldToFeatureSet("Ges_" & JahrBis, Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 5)
             Case Else
                 ' Species get four columns per year of the period, and habitat types get four for
                 ' the last year only. A six-year period therefore gives 24 rating columns for
                 ' species. "Beein_" plus a four-digit year is exactly 10 characters, the dBase
                 ' field-name limit, so longer prefixes would not fit in a shapefile.
                 For Jahr = JahrVon To JahrBis
-                    AddFieldToFeatureSet("Pop_" & Jahr, Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 5)
-                    AddFieldToFeatureSet("Hab_" & Jahr, Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 5)
-                    AddFieldToFeatureSet("Beein_" & Jahr, Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 5)
-                    AddFieldToFeatureSet("Ges_" & Jahr, Type.GetType("System.String"), clsFunctions.eShapeFieldType.tChar, 5)
+                    AddFieldToFeatureSet("Pop_" & Jahr, Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 5)
+                    AddFieldToFeatureSet("Hab_" & Jahr, Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 5)
+                    AddFieldToFeatureSet("Beein_" & Jahr, Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 5)
+                    AddFieldToFeatureSet("Ges_" & Jahr, Type.GetType("System.String"), NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField, 5)
                 Next
         End Select
 
@@ -601,7 +601,7 @@ Public Class clsExport_BFN_Monitoring_Shape
             End If
 
             If NZ(dRowGeometrie.Item("WKB"), "").ToString.Trim <> "" Then
-                Geometry = clsFunctions.BinaryToGeometry(CType(dRowGeometrie.Item("WKB"), Byte()))
+                Geometry = NORNERIO.Standard.GIS.clsFunctions.BinaryToGeometry(CType(dRowGeometrie.Item("WKB"), Byte()))
             End If
 
             If Geometry Is Nothing Then
@@ -655,7 +655,7 @@ Public Class clsExport_BFN_Monitoring_Shape
             iFeature.DataRow.Item("Area_Geom") = Area_Geom
 
             Select Case Properties.ExportType
-                Case frmAssiExportFFHShape.eType.LRT
+                Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                     iFeature.DataRow.Item("LRT_Code") = NZ(dRowGeometrie.Item("CodeFFH"), "").ToString
                     iFeature.DataRow.Item("LRT_Name") = NZ(dRowGeometrie.Item("Bezeichnung"), "").ToString
                 Case Else
@@ -673,7 +673,7 @@ Public Class clsExport_BFN_Monitoring_Shape
                 Bewertung_Gutachterlich = NZ(dRowBewertung.Item("Bewertung_Gutachterlich"), 0)
 
                 Select Case Properties.ExportType
-                    Case frmAssiExportFFHShape.eType.LRT
+                    Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                         ' Rows outside the years that have columns must be skipped. The
                         ' Pop_/Hab_/Beein_/Ges_ column for that year would not exist, and writing
                         ' to an unknown DataRow column throws.
@@ -702,30 +702,30 @@ Public Class clsExport_BFN_Monitoring_Shape
 
                 Select Case Properties.ExportType
 
-                    Case frmAssiExportFFHShape.eType.LRT
+                    Case Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                         Dim ID_KBSLRT As Object = NZ(dRowBewertung.Item("ID_KBSLRT"), 0)
 
                         ' Assessments of any other group are ignored. If several rows share a
                         ' group and year, the last one read wins.
-                        If ID_KBSLRT = Application.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Arten) Then
+                        If ID_KBSLRT = Application.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar) Then
                             iFeature.DataRow.Item("Arten_" & JahrBis) = Bewertung_Text
-                        ElseIf ID_KBSLRT = Application.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Habitatstrukturen) Then
+                        ElseIf ID_KBSLRT = Application.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen) Then
                             iFeature.DataRow.Item("Hab_" & JahrBis) = Bewertung_Text
-                        ElseIf ID_KBSLRT = Application.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Beeintraechtigungen) Then
+                        ElseIf ID_KBSLRT = Application.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen) Then
                             iFeature.DataRow.Item("Beein_" & JahrBis) = Bewertung_Text
-                        ElseIf ID_KBSLRT = Application.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamt) Then
+                        ElseIf ID_KBSLRT = Application.NetObjects.Functions.GetIDKBSLRT(BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr) Then
                             iFeature.DataRow.Item("Ges_" & JahrBis) = Bewertung_Text
                         End If
                     Case Else
                         Dim ID_KBS As Object = NZ(dRowBewertung.Item("ID_KBS"), 0)
 
-                        If ID_KBS = Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Population) Then
+                        If ID_KBS = Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) Then
                             iFeature.DataRow.Item("Pop_" & Jahr) = Bewertung_Text
-                        ElseIf ID_KBS = Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Habitat) Then
+                        ElseIf ID_KBS = Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat) Then
                             iFeature.DataRow.Item("Hab_" & Jahr) = Bewertung_Text
-                        ElseIf ID_KBS = Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Beeintraechtigungen) Then
+                        ElseIf ID_KBS = Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) Then
                             iFeature.DataRow.Item("Beein_" & Jahr) = Bewertung_Text
-                        ElseIf ID_KBS = Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamt) Then
+                        ElseIf ID_KBS = Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Jahr) Then
                             iFeature.DataRow.Item("Ges_" & Jahr) = Bewertung_Text
                         End If
                 End Select
@@ -750,7 +750,7 @@ Public Class clsExport_BFN_Monitoring_Shape
     ''' be written. The sets must exist before this is called. For shapefiles, length and precision
     ''' are converted to Byte, so they must lie between 0 and 255.
     ''' </summary>
-    Private Function AddFieldToFeatureSet(ColumnName As String, DataColumnFieldType As Type, ShapeFieldType As clsFunctions.eShapeFieldType, Optional ShapeFieldLenth As Integer = 0, Optional ShapeFieldPrecision As Integer = 0) As Boolean
+    Private Function AddFieldToFeatureSet(ColumnName As String, DataColumnFieldType As Type, ShapeFieldType As NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType, Optional ShapeFieldLenth As Integer = 0, Optional ShapeFieldPrecision As Integer = 0) As Boolean
         Dim Extension As String = System.IO.Path.GetExtension(FileName).Trim.ToLower
 
         Select Case Extension

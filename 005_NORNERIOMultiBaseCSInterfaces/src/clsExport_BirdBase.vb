@@ -125,16 +125,16 @@ Friend Class clsExport_BirdBase
         ' sync. The count becomes the progress maximum, and several exports later force the
         ' progress to this value, so a mismatch shows wrong progress.
         Select Case Properties.Export_Type
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset, BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset_4Modify, BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_DAV_Berlin, BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset_Wiederfund_Beringung, BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Bundesland, BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_FamilienAngaben
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF_4, BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus, BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_Excel_Wiederfunde_mit_Beringungsdaten, BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_Excel_mit_Bundesland, BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_Excel_mit_Familienangaben
                 _NumToWork = Observations.Count
 
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Arten_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Arten_DBASE
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_DBF
                 _NumToWork = Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblArten", "NOT Art_Kuerzel_BirdBase IS NULL AND Art_Kuerzel_BirdBase <> ''", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Kreise_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Kreise_DBASE
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_DBF
                 _NumToWork = Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblRegionen", "Flag_Deleted=0 AND ID_Regiontyp=" & BaseClasses.clsEnums.eRegionTyp.Kreis & " AND Flag_BirdBaseRegion=1", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase_DBASE, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB_DBASE
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF_4, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF_4
                 _NumToWork = Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblGeometrie", "Flag_Deleted=0 AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=28)", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
 
         End Select
@@ -197,7 +197,7 @@ Friend Class clsExport_BirdBase
             End If
         End If
 
-        _Progress.CloseProgress()
+        _Progress?.CloseProgress()
         _Progress = Nothing
         System.Windows.Forms.Application.DoEvents()
 
@@ -207,22 +207,22 @@ Friend Class clsExport_BirdBase
         Dim Ret_Val As Boolean
 
         Select Case Properties.Export_Type
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Arten_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Arten_DBASE
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_DBF
                 Ret_Val = DoExport_Arten()
 
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Kreise_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Kreise_DBASE
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_DBF
                 Ret_Val = DoExport_Kreise()
 
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase_DBASE, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB_DBASE
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF_4, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF_4
                 Ret_Val = DoExport_Orte()
 
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset_Wiederfund_Beringung
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_Excel_Wiederfunde_mit_Beringungsdaten
                 Ret_Val = DoExport_Beobachtungen_Dataset_Wiederfund_mit_Beringungsdaten()
 
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Bundesland
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_Excel_mit_Bundesland
                 Ret_Val = DoExport_Beobachtungen_Dataset_Bundesland()
 
-            Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_FamilienAngaben
+            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_Excel_mit_Familienangaben
                 Ret_Val = DoExport_Beobachtungen_Dataset_Familienangaben()
 
             ' Handles the Dataset, 4Modify and DAV Berlin types. These are the remaining values
@@ -297,7 +297,7 @@ Friend Class clsExport_BirdBase
 
         Try
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase_DBASE, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB_DBASE
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF_4, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF_4
                     ' Any earlier file is removed first. If it cannot be removed, for example
                     ' because it is still open, the export stops with False instead of writing
                     ' into it.
@@ -357,9 +357,9 @@ Friend Class clsExport_BirdBase
             ' The place name is 22 wide for the plain BirdBase type and 40 wide for the MTB type.
             ' The text writer below uses the same widths.
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase_DBASE
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF
                     DictFieldLengths.Add(cMapFieldname_Ort, 22)
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB_DBASE
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF_4, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF_4
                     DictFieldLengths.Add(cMapFieldname_Ort, 40)
             End Select
             DictFieldLengths.Add(cMapFieldname_Laen, 7)
@@ -421,7 +421,7 @@ Friend Class clsExport_BirdBase
                 ' Fallback for places with no Kreis mapping of the matching validity.
                 For Each MapRegion As clsRegionMappingDaten In Regionen
                     Select Case MapRegion.ID_Regiontyp
-                        Case BaseClasses.clsEnums.eRegionTyp.Kreis_FauneuropeInternational
+                        Case BaseClasses.clsEnums.eRegionTyp.EuringRegion
                             If MapRegion.IsValid Then
                                 If KreisNeu.Trim = "" Then KreisNeu = MapRegion.Kuerzel
                             Else
@@ -492,7 +492,7 @@ Friend Class clsExport_BirdBase
             Next
 
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase_DBASE, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB_DBASE
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF_4
                     If _Progress IsNot Nothing Then
                         _Progress.InfoText = "DBF-Datei wird geschrieben... Bitte warten..."
                         _Progress.Refresh()
@@ -505,7 +505,7 @@ Friend Class clsExport_BirdBase
                         _Progress.Value = _NumWorkDone
                         System.Windows.Forms.Application.DoEvents()
                     End If
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF_4
                     ' Fixed-width record. BirdBase type: 22 + 1 + 7 + 6 + 4 + 4 + 70 + 1 = 115
                     ' characters. MTB type: the 9-wide ID is added in front and the name is 40
                     ' wide, giving 142 characters. The widths here must match DictFieldLengths.
@@ -513,9 +513,9 @@ Friend Class clsExport_BirdBase
                     For Each DROut In DT_Orte.Rows
                         SB_SQL.Clear()
                         Select Case Properties.Export_Type
-                            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_BirdBase
+                            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF
                                 SB_SQL.Append(SetLineText(DROut.Item(cMapFieldname_Ort), 22, False, " "))
-                            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Orte_MTB
+                            Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF_4
                                 SB_SQL.Append(SetLineText(DROut.Item("ID"), 9, False, " "))
                                 SB_SQL.Append(SetLineText(DROut.Item("ORT"), 40, False, " "))
                         End Select
@@ -601,7 +601,7 @@ Friend Class clsExport_BirdBase
 
         Try
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Kreise_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Kreise_DBASE
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_DBF
                     If File.Exists(FileName) Then File.Delete(FileName)
                     If File.Exists(FileName) Then Return False
                     ' Same two-pass progress as for places: one step while the table is built and
@@ -681,7 +681,7 @@ Friend Class clsExport_BirdBase
                     ' text. Otherwise the last state in the list remains and no state goes into
                     ' the search text.
                     For Each rd As BaseClasses.clsFunctions.udtRegionsdatenSimple In RegionsdatenListe
-                        If rd.ID_Regiontyp = BaseClasses.clsEnums.eRegionTyp.Staat Then
+                        If rd.ID_Regiontyp = BaseClasses.clsEnums.eRegionTyp.Land Then
                             .Item(cMapFieldname_Kreisstaat) = rd.Region
                             If Not rd.Region.ToLower.Trim = "Deutschland".ToLower.Trim Then Continue For
 
@@ -715,7 +715,7 @@ Friend Class clsExport_BirdBase
             Next
 
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Kreise_DBASE
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_DBF
                     If _Progress IsNot Nothing Then
                         _Progress.InfoText = "DBF-Datei wird geschrieben... Bitte warten..."
                         _Progress.Refresh()
@@ -728,7 +728,7 @@ Friend Class clsExport_BirdBase
                     End If
                 ' Fixed-width record: 4 + 29 + 20 + 20 + 70 + 1 = 144 characters, in the same
                 ' widths as DictFieldLengths.
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Kreise_BirdBase
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_SDF
                     TextWriter = New StreamWriter(FileName)
                     For Each DROut In DT_Kreise.Rows
                         SB_SQL.Clear()
@@ -814,7 +814,7 @@ Friend Class clsExport_BirdBase
 
         Try
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Arten_BirdBase, BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Arten_DBASE
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_DBF
                     If File.Exists(FileName) Then File.Delete(FileName)
                     If File.Exists(FileName) Then Return False
                     ' Two-pass progress as for places and districts.
@@ -965,7 +965,7 @@ Friend Class clsExport_BirdBase
             Next
 
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Arten_DBASE
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_DBF
                     If _Progress IsNot Nothing Then
                         _Progress.InfoText = "DBF-Datei wird geschrieben... Bitte warten..."
                         _Progress.Refresh()
@@ -976,7 +976,7 @@ Friend Class clsExport_BirdBase
                         _Progress.Value = _NumWorkDone
                         System.Windows.Forms.Application.DoEvents()
                     End If
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Olddata_Arten_BirdBase
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_SDF
                     ' Fixed-width record: 7 + 28 + 35 + 4 + 5 + 5 + 5 + 3 + 3 = 95 characters.
                     ' Unlike the other text files, it has no search text and no marker.
                     TextWriter = New StreamWriter(FileName)
@@ -1245,18 +1245,18 @@ Friend Class clsExport_BirdBase
                         ' parent with young is Kinder, young with parent is Eltern, and young with
                         ' young is Nestgeschwister. Other combinations are ignored.
                         Select Case Verweistyp
-                            Case BaseClasses.clsEnums.eVerweisTyp.Eltern
+                            Case BaseClasses.clsEnums.eVerweisTyp.Altvogel
                                 Select Case Verweistyp_Fremd
-                                    Case BaseClasses.clsEnums.eVerweisTyp.Eltern
+                                    Case BaseClasses.clsEnums.eVerweisTyp.Altvogel
                                         T_EinerVon1Ust_Partner.Add(Koordinaten)
-                                    Case BaseClasses.clsEnums.eVerweisTyp.Kind
+                                    Case BaseClasses.clsEnums.eVerweisTyp.Jungvogel
                                         T_ZweierVon1Ust_Kinder.Add(Koordinaten)
                                 End Select
-                            Case BaseClasses.clsEnums.eVerweisTyp.Kind
+                            Case BaseClasses.clsEnums.eVerweisTyp.Jungvogel
                                 Select Case Verweistyp_Fremd
-                                    Case BaseClasses.clsEnums.eVerweisTyp.Eltern
+                                    Case BaseClasses.clsEnums.eVerweisTyp.Altvogel
                                         T_EinerVon2Ust_Eltern.Add(Koordinaten)
-                                    Case BaseClasses.clsEnums.eVerweisTyp.Kind
+                                    Case BaseClasses.clsEnums.eVerweisTyp.Jungvogel
                                         T_ZweierVon2Ust_Nestgeschwister.Add(Koordinaten)
                                 End Select
                         End Select
@@ -1479,7 +1479,7 @@ Friend Class clsExport_BirdBase
                         ' looked up again for every observation.
                         GUID_Ort = FormatGUID_Std(NZ(DataRowIn.Item("GUID_Ort"), "").ToString)
                         If Not Regionen_Staat.ContainsKey(GUID_Ort) Then
-                            Region = MappingRegion.GetFirstRegion_Valid(GUID_Ort, BaseClasses.clsEnums.eRegionTyp.Staat, Nothing, Nothing)
+                            Region = MappingRegion.GetFirstRegion_Valid(GUID_Ort, BaseClasses.clsEnums.eRegionTyp.Land, Nothing, Nothing)
                             If Region IsNot Nothing Then Regionen_Staat.Add(GUID_Ort, Region)
                         End If
                         ' Country and federal state are written as region names, not short codes.
@@ -1735,7 +1735,7 @@ Friend Class clsExport_BirdBase
                     ' Only the two recovery types produce a row. Ringing and other records are
                     ' skipped.
                     Select Case NZ(DataRowIn.Item("F_ID_Fundtyp"), 0)
-                        Case BaseClasses.clsEnums.eFundTyp.Wiederfundmeldung_Beringungsdaten, BaseClasses.clsEnums.eFundTyp.Wiederfundmeldung
+                        Case BaseClasses.clsEnums.eFundTyp.Umberingung, BaseClasses.clsEnums.eFundTyp.Wiederfund
                         Case Else
                             _NumWorkDone += 1
                             If _Progress IsNot Nothing Then _Progress?.PerformStep()
@@ -1838,7 +1838,7 @@ Friend Class clsExport_BirdBase
                             End If
 
                             If Not Regionen_Staat.ContainsKey(PartText) Then
-                                Region = MappingRegion.GetFirstRegion_Valid(PartText, BaseClasses.clsEnums.eRegionTyp.Staat, Nothing, Nothing)
+                                Region = MappingRegion.GetFirstRegion_Valid(PartText, BaseClasses.clsEnums.eRegionTyp.Land, Nothing, Nothing)
                                 If Region IsNot Nothing Then Regionen_Staat.Add(PartText, Region)
                             End If
                             If Regionen_Staat.ContainsKey(PartText) Then .Item("BLAN") = Regionen_Staat(PartText).Kuerzel
@@ -1850,7 +1850,7 @@ Friend Class clsExport_BirdBase
                                 If Region IsNot Nothing Then Regionen_Bundesland.Add(PartText, Region)
                             End If
                             If Not Regionen_Bundesland.ContainsKey(PartText) Then
-                                Region = MappingRegion.GetFirstRegion_Valid(PartText, BaseClasses.clsEnums.eRegionTyp.Kreis_FauneuropeInternational, Nothing, Nothing)
+                                Region = MappingRegion.GetFirstRegion_Valid(PartText, BaseClasses.clsEnums.eRegionTyp.EuringRegion, Nothing, Nothing)
                                 If Region IsNot Nothing Then Regionen_Bundesland.Add(PartText, Region)
                             End If
                             If Regionen_Bundesland.ContainsKey(PartText) Then .Item("BKRS") = Regionen_Bundesland(PartText).Kuerzel
@@ -1897,24 +1897,24 @@ Friend Class clsExport_BirdBase
                             ' Code "0" is exported as blank. BST stays blank when no code exists,
                             ' while ST1, ST3 and ST4 below fall back to "-" for anything
                             ' non-numeric.
-                            If IsNumber(NZ(DataRowIn.Item("B_ID_BStatus_2"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.eBrutstatus, CStr(CInt(NZ(DataRowIn.Item("B_ID_BStatus_2"), 0))))
+                            If IsNumber(NZ(DataRowIn.Item("B_ID_BStatus_2"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.Brutstatus, CStr(CInt(NZ(DataRowIn.Item("B_ID_BStatus_2"), 0))))
                             If OutText.Trim = "0" Then OutText = ""
                             .Item("BST") = OutText
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("B_ID_BStatus_1"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.eAllgemeinstatus, CStr(CInt(NZ(DataRowIn.Item("B_ID_BStatus_1"), 0))))
+                            If IsNumber(NZ(DataRowIn.Item("B_ID_BStatus_1"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.BStatus1, CStr(CInt(NZ(DataRowIn.Item("B_ID_BStatus_1"), 0))))
                             If OutText.Trim = "0" Then OutText = ""
                             If Not IsNumber(OutText) Then OutText = "-"
                             .Item("ST1") = OutText
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("B_ID_BStatus_3"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.eStatusFang, CStr(CInt(NZ(DataRowIn.Item("B_ID_BStatus_3"), 0))))
+                            If IsNumber(NZ(DataRowIn.Item("B_ID_BStatus_3"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.BStatus3, CStr(CInt(NZ(DataRowIn.Item("B_ID_BStatus_3"), 0))))
                             If OutText.Trim = "0" Then OutText = ""
                             If Not IsNumber(OutText) Then OutText = "-"
                             .Item("ST3") = OutText
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("B_ID_BStatus_4"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.eStatusAufgabeneinheiten, CStr(CInt(NZ(DataRowIn.Item("B_ID_BStatus_4"), 0))))
+                            If IsNumber(NZ(DataRowIn.Item("B_ID_BStatus_4"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.BStatus4, CStr(CInt(NZ(DataRowIn.Item("B_ID_BStatus_4"), 0))))
                             If OutText.Trim = "0" Then OutText = ""
                             If Not IsNumber(OutText) Then OutText = "-"
                             .Item("ST4") = OutText
@@ -1922,12 +1922,12 @@ Friend Class clsExport_BirdBase
                             .Item("BPROG") = NZ(DataRowIn.Item("B_Herkunft"), "")
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("B_ID_ArtSonderkennzeichen"), "")) Then OutText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.eSonderkennzeichenArt, CStr(CInt(NZ(DataRowIn.Item("B_ID_ArtSonderkennzeichen"), 0))), BaseClasses.clsEnums.eSprache.KeineAenderung)
+                            If IsNumber(NZ(DataRowIn.Item("B_ID_ArtSonderkennzeichen"), "")) Then OutText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.SonderkennzeichenArt, CStr(CInt(NZ(DataRowIn.Item("B_ID_ArtSonderkennzeichen"), 0))), BaseClasses.clsEnums.eSprache.Original)
                             If OutText.Trim = "0" Then OutText = ""
                             .Item("BSKZART") = OutText
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("B_ID_InhaltSonderkennzeichen"), "")) Then OutText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.eSonderkennzeichen, CStr(CInt(NZ(DataRowIn.Item("B_ID_InhaltSonderkennzeichen"), 0))), BaseClasses.clsEnums.eSprache.KeineAenderung)
+                            If IsNumber(NZ(DataRowIn.Item("B_ID_InhaltSonderkennzeichen"), "")) Then OutText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.SonderkennzeichenInhalt, CStr(CInt(NZ(DataRowIn.Item("B_ID_InhaltSonderkennzeichen"), 0))), BaseClasses.clsEnums.eSprache.Original)
                             If OutText.Trim = "0" Then OutText = ""
                             .Item("BSKZINHALT") = OutText
 
@@ -1938,7 +1938,7 @@ Friend Class clsExport_BirdBase
 
                         ' The recovery block. The filter above lets only the two recovery types
                         ' reach this point.
-                        If NZ(DataRowIn.Item("F_ID_Fundtyp"), 0) = BaseClasses.clsEnums.eFundTyp.Wiederfundmeldung_Beringungsdaten Or NZ(DataRowIn.Item("F_ID_Fundtyp"), 0) = BaseClasses.clsEnums.eFundTyp.Wiederfundmeldung Then
+                        If NZ(DataRowIn.Item("F_ID_Fundtyp"), 0) = BaseClasses.clsEnums.eFundTyp.Umberingung Or NZ(DataRowIn.Item("F_ID_Fundtyp"), 0) = BaseClasses.clsEnums.eFundTyp.Wiederfund Then
                             If Not DataRowIn("F_Datum") Is DBNull.Value Then Datum_F = CDate(DataRowIn("F_Datum")) Else Datum_F = Nothing
                             PartText = FormatGUID_Std(NZ(DataRowIn.Item("F_GUID_Ort"), "").ToString)
                             If Datum_F.HasValue Then
@@ -1956,7 +1956,7 @@ Friend Class clsExport_BirdBase
                             End If
 
                             If Not Regionen_Staat.ContainsKey(PartText) Then
-                                Region = MappingRegion.GetFirstRegion_Valid(PartText, BaseClasses.clsEnums.eRegionTyp.Staat, Nothing, Nothing)
+                                Region = MappingRegion.GetFirstRegion_Valid(PartText, BaseClasses.clsEnums.eRegionTyp.Land, Nothing, Nothing)
                                 If Region IsNot Nothing Then Regionen_Staat.Add(PartText, Region)
                             End If
                             If Regionen_Staat.ContainsKey(PartText) Then .Item("FLAN") = Regionen_Staat(PartText).Kuerzel
@@ -1965,7 +1965,7 @@ Friend Class clsExport_BirdBase
                                 If Region IsNot Nothing Then Regionen_Bundesland.Add(PartText, Region)
                             End If
                             If Not Regionen_Bundesland.ContainsKey(PartText) Then
-                                Region = MappingRegion.GetFirstRegion_Valid(PartText, BaseClasses.clsEnums.eRegionTyp.Kreis_FauneuropeInternational, Nothing, Nothing)
+                                Region = MappingRegion.GetFirstRegion_Valid(PartText, BaseClasses.clsEnums.eRegionTyp.EuringRegion, Nothing, Nothing)
                                 If Region IsNot Nothing Then Regionen_Bundesland.Add(PartText, Region)
                             End If
                             If Regionen_Bundesland.ContainsKey(PartText) Then .Item("FKRS") = Regionen_Bundesland(PartText).Kuerzel
@@ -2002,7 +2002,7 @@ Friend Class clsExport_BirdBase
                             .Item("FPROG") = NZ(DataRowIn.Item("F_Herkunft"), "")
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("F_ID_BStatus_2"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.eBrutstatus, CStr(CInt(NZ(DataRowIn.Item("F_ID_BStatus_2"), 0))))
+                            If IsNumber(NZ(DataRowIn.Item("F_ID_BStatus_2"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.Brutstatus, CStr(CInt(NZ(DataRowIn.Item("F_ID_BStatus_2"), 0))))
                             If OutText.Trim = "0" Then OutText = ""
                             .Item("FBST") = OutText
 
@@ -2017,13 +2017,13 @@ Friend Class clsExport_BirdBase
                             .Item("FALT") = NZ(DataRowIn.Item("F_Alter_Kuerzel"), "-")
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("F_ID_Fundzustand"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.eFundzustand, CStr(CInt(NZ(DataRowIn.Item("F_ID_Fundzustand"), 0))))
+                            If IsNumber(NZ(DataRowIn.Item("F_ID_Fundzustand"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.Fundzustand, CStr(CInt(NZ(DataRowIn.Item("F_ID_Fundzustand"), 0))))
                             If OutText.Trim = "0" Then OutText = ""
                             If Not IsNumber(OutText) Then OutText = "-"
                             .Item("FUM1") = OutText
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("F_ID_Fundursache"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.eFundursache, CStr(CInt(NZ(DataRowIn.Item("F_ID_Fundursache"), 0))))
+                            If IsNumber(NZ(DataRowIn.Item("F_ID_Fundursache"), "")) Then OutText = Application.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.Fundursache, CStr(CInt(NZ(DataRowIn.Item("F_ID_Fundursache"), 0))))
                             If OutText.Trim = "0" Then OutText = ""
                             ' The two-digit cause code is split into FUM2 and FUM3. A single digit
                             ' is zero-padded first, so "7" gives 0 and 7. A missing or non-numeric
@@ -2105,12 +2105,12 @@ Friend Class clsExport_BirdBase
                             .Item("BERIN") = NZ(DataRowIn.Item("F_Code_Beringer"), "")
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("ID_ArtSonderkennzeichen"), "")) Then OutText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.eSonderkennzeichenArt, CStr(CInt(NZ(DataRowIn.Item("ID_ArtSonderkennzeichen"), 0))), BaseClasses.clsEnums.eSprache.KeineAenderung)
+                            If IsNumber(NZ(DataRowIn.Item("ID_ArtSonderkennzeichen"), "")) Then OutText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.SonderkennzeichenArt, CStr(CInt(NZ(DataRowIn.Item("ID_ArtSonderkennzeichen"), 0))), BaseClasses.clsEnums.eSprache.Original)
                             If OutText.Trim = "0" Then OutText = ""
                             .Item("SKZART") = OutText
 
                             OutText = ""
-                            If IsNumber(NZ(DataRowIn.Item("ID_InhaltSonderkennzeichen"), "")) Then OutText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.eSonderkennzeichen, CStr(CInt(NZ(DataRowIn.Item("ID_InhaltSonderkennzeichen"), 0))), BaseClasses.clsEnums.eSprache.KeineAenderung)
+                            If IsNumber(NZ(DataRowIn.Item("ID_InhaltSonderkennzeichen"), "")) Then OutText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.SonderkennzeichenInhalt, CStr(CInt(NZ(DataRowIn.Item("ID_InhaltSonderkennzeichen"), 0))), BaseClasses.clsEnums.eSprache.Original)
                             If OutText.Trim = "0" Then OutText = ""
                             .Item("SKZINHALT") = OutText
 
@@ -2171,7 +2171,7 @@ Friend Class clsExport_BirdBase
             clsBeobs = New clsBirdBaseBeobachtung(Application)
 
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset, BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset_4Modify
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF_4
                     If File.Exists(Properties.FileName_Beringungen) Then File.Delete(Properties.FileName_Beringungen)
                     If File.Exists(Properties.FileName_Beringungen) Then Return False
                     ' The file is opened in append mode, but it was deleted just before, so it
@@ -2181,7 +2181,7 @@ Friend Class clsExport_BirdBase
                     If File.Exists(Properties.FileName_Wiederfunde) Then Return False
                     TWWiederfunde = New StreamWriter(Properties.FileName_Wiederfunde, True, System.Text.Encoding.GetEncoding("ISO-8859-1"))
 
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_DAV_Berlin
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus
                     If File.Exists(FileName) Then File.Delete(FileName)
                     If File.Exists(FileName) Then Return False
                     TWBeringungen = New StreamWriter(FileName, True, System.Text.Encoding.GetEncoding("ISO-8859-1"))
@@ -2190,11 +2190,11 @@ Friend Class clsExport_BirdBase
             ' The district mapping cache matches the output type. It is released in Finally on
             ' every path.
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset, BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset_4Modify
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF_4
                     Application.NetObjects.Functions.MappingRegionen_Init(Application, BaseClasses.clsEnums.eRegionTyp.Kreis)
 
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_DAV_Berlin
-                    Application.NetObjects.Functions.MappingRegionen_Init(Application, BaseClasses.clsEnums.eRegionTyp.Kreis_FauneuropeInternational)
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus
+                    Application.NetObjects.Functions.MappingRegionen_Init(Application, BaseClasses.clsEnums.eRegionTyp.EuringRegion)
 
             End Select
 
@@ -2202,7 +2202,7 @@ Friend Class clsExport_BirdBase
             ' numbers that have at least one record with ID_FundTyp 540. Then every record of
             ' those rings is exported.
             Select Case Properties.Export_Type
-                Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_DAV_Berlin
+                Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus
                     If ShowProgress Then
                         _Progress.InfoText = "Ringnummern werden ermittelt... Bitte warten..."
                         _Progress.Refresh()
@@ -2281,7 +2281,7 @@ Friend Class clsExport_BirdBase
 
             For Each GUID_Daten_to_Map As String In GUID_Orte_To_Map
                 Select Case Properties.Export_Type
-                    Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_DAV_Berlin
+                    Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus
                         SQLStrBeo.Clear()
                         SQLStrBeo.Append(Functions.GetBeobachtungenSQL(False))
                         ' Sorting by ring and then date keeps all records of one bird together in
@@ -2317,12 +2317,12 @@ Friend Class clsExport_BirdBase
                     If Not clsBeobs.FromRow(DRBeob) Then Continue For
 
                     Select Case Properties.Export_Type
-                        Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_DAV_Berlin
+                        Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus
                             OutLine = Converter.BeobachtungToLine(clsBeobs, clsEnums.eTypeBirdBaseSDF.EURING_2000_Plus, False)
                             If TWBeringungen Is Nothing Then TWBeringungen = New StreamWriter(FileName)
                             TWBeringungen.WriteLine(OutLine)
 
-                        Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset
+                        Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF
                             Select Case clsBeobs.ID_FundTyp
                                 Case BaseClasses.clsEnums.eFundTyp.Beringung
                                     OutLine = Converter.BeobachtungToLine(clsBeobs, clsEnums.eTypeBirdBaseSDF.BeriHidd_Beringungen, False)
@@ -2335,7 +2335,7 @@ Friend Class clsExport_BirdBase
 
                                 ' This type writes a line to both files. If the ringing line comes
                                 ' out blank, the recovery line is skipped as well.
-                                Case BaseClasses.clsEnums.eFundTyp.Wiederfundmeldung_Beringungsdaten
+                                Case BaseClasses.clsEnums.eFundTyp.Umberingung
                                     OutLine = Converter.BeobachtungToLine(clsBeobs, clsEnums.eTypeBirdBaseSDF.BeriHidd_Beringungen, False)
                                     If OutLine.Trim = "" Then Continue For
 
@@ -2354,7 +2354,7 @@ Friend Class clsExport_BirdBase
 
                             End Select
 
-                        Case BaseClasses.clsEnums.eExport_BirdBase_Type.BeobachtungenFromBO_Dataset_4Modify
+                        Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF_4
                             Select Case clsBeobs.ID_FundTyp
                                 Case BaseClasses.clsEnums.eFundTyp.Beringung
                                     OutLine = Converter.BeobachtungToLine(clsBeobs, clsEnums.eTypeBirdBaseSDF.BeriHidd_4_Beringungen, False)
@@ -2362,7 +2362,7 @@ Friend Class clsExport_BirdBase
 
                                     TWBeringungen.WriteLine(OutLine)
 
-                                Case BaseClasses.clsEnums.eFundTyp.Wiederfundmeldung_Beringungsdaten
+                                Case BaseClasses.clsEnums.eFundTyp.Umberingung
                                     OutLine = Converter.BeobachtungToLine(clsBeobs, clsEnums.eTypeBirdBaseSDF.BeriHidd_4_Beringungen, False)
                                     If OutLine.Trim = "" Then Continue For
 

@@ -504,7 +504,7 @@ Friend Class clsExport_CSV_BatBase
                             ' For detail type 11 a numeric stored value is looked up in
                             ' MemoryData. Non-numeric values are copied as they are.
                             If _CoFaktoren(strKey).ID_DT = 11 AndAlso NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NZ(drwData("CO_" & _CoFaktoren(strKey).ID_UF), "")) Then
-                                .Item("CO_" & _CoFaktoren(strKey).ID_UF) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Multimedia, CStr(NZ(drwData("CO_" & _CoFaktoren(strKey).ID_UF), "")), eSprache.German)
+                                .Item("CO_" & _CoFaktoren(strKey).ID_UF) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, CStr(NZ(drwData("CO_" & _CoFaktoren(strKey).ID_UF), "")), eSprache.German)
                             Else
                                 .Item("CO_" & _CoFaktoren(strKey).ID_UF) = NZ(drwData("CO_" & _CoFaktoren(strKey).ID_UF), "")
                             End If
@@ -523,7 +523,7 @@ Friend Class clsExport_CSV_BatBase
         Dim strRingnummer As String = ""
         Dim strZentrale As String = ""
         Dim intJahr As Integer = 0
-        Dim eBatBaseZeitraum As eBatBaseZeitraum = clsEnums.eBatBaseZeitraum.Beide
+        Dim eBatBaseZeitraum As eBatBaseZeitraum = clsEnums.eBatBaseZeitraum.Sommer_und_Winter
         Dim eFundTyp As eFundTyp = clsEnums.eFundTyp.Unbekannt
         Dim strKey As String = ""
 
@@ -594,10 +594,10 @@ Friend Class clsExport_CSV_BatBase
                     ' Alle accepts every recapture period. GleicherZeitraum keeps only recaptures
                     ' in the ringing period, AnderenZeitraum only those in the other one.
                     Select Case Me.Properties.Zeitraum_ModusBeriWF
-                        Case clsEnums.eBatBaseZeitraumModusBeriWF.GleicherZeitraum
+                        Case clsEnums.eBatBaseZeitraumModusBeriWF.Gleicher_Zeitraum
                             If Not eBatBaseZeitraum = ztWiederfundHistorie.BeringungZeitraum Then Continue For
 
-                        Case clsEnums.eBatBaseZeitraumModusBeriWF.AnderenZeitraum
+                        Case clsEnums.eBatBaseZeitraumModusBeriWF.Anderer_Zeitraum
                             If eBatBaseZeitraum = ztWiederfundHistorie.BeringungZeitraum Then Continue For
                     End Select
 
@@ -659,7 +659,7 @@ Friend Class clsExport_CSV_BatBase
             Case clsEnums.eBatBaseZeitraum.Winter
                 _Writer?.WriteLine("# Methode Datenauswertung: Beringungen: Winter")
 
-            Case clsEnums.eBatBaseZeitraum.Beide
+            Case clsEnums.eBatBaseZeitraum.Sommer_und_Winter
                 _Writer?.WriteLine("# Methode Datenauswertung: Beringungen: Sommer und Winter")
 
         End Select
@@ -672,7 +672,7 @@ Friend Class clsExport_CSV_BatBase
             Case clsEnums.eBatBaseZeitraum.Winter
                 _Writer?.WriteLine("# Methode Datenauswertung: Wiederfunde: Winter")
 
-            Case clsEnums.eBatBaseZeitraum.Beide
+            Case clsEnums.eBatBaseZeitraum.Sommer_und_Winter
                 _Writer?.WriteLine("# Methode Datenauswertung: Wiederfunde: Sommer und Winter")
 
         End Select
@@ -681,10 +681,10 @@ Friend Class clsExport_CSV_BatBase
             Case clsEnums.eBatBaseZeitraumModusBeriWF.Alle
                 _Writer?.WriteLine("# Methode Datenauswertung: Wiederfund zu Beringung: Alle")
 
-            Case clsEnums.eBatBaseZeitraumModusBeriWF.AnderenZeitraum
+            Case clsEnums.eBatBaseZeitraumModusBeriWF.Anderer_Zeitraum
                 _Writer?.WriteLine("# Methode Datenauswertung: Wiederfund zu Beringung: Anderer Zeitraum")
 
-            Case clsEnums.eBatBaseZeitraumModusBeriWF.GleicherZeitraum
+            Case clsEnums.eBatBaseZeitraumModusBeriWF.Gleicher_Zeitraum
                 _Writer?.WriteLine("# Methode Datenauswertung: Wiederfund zu Beringung: Gleicher Zeitraum")
 
         End Select
@@ -975,13 +975,13 @@ Friend Class clsExport_CSV_BatBase
 
     Private Function GetMetaZeitraumWinterquartier() As String
         Select Case Properties.ModusZeitraumWinterquartier
-            Case clsEnums.eBatBaseZeitraumModusWinterquartier.StarreDaten
+            Case clsEnums.eBatBaseZeitraumModusWinterquartier.Starre_Daten
                 Return ("Starre Daten (01.10. - 31.03.)")
 
             Case clsEnums.eBatBaseZeitraumModusWinterquartier.ArtenSteckbrief
                 Return ("Nach Artensteckbrief")
 
-            Case clsEnums.eBatBaseZeitraumModusWinterquartier.UserDefiniert
+            Case clsEnums.eBatBaseZeitraumModusWinterquartier.Benutzerdefinierte_Daten
                 ' This mode reads .Value of WinterStart and WinterEnde, so both must be set.
                 Return ("Benutzerdefinierte Daten (" & Properties.WinterStart.Value.ToString("dd.MM.") & " - " & Properties.WinterEnde.Value.ToString("dd.MM.") & ")")
 

@@ -28,7 +28,7 @@ Friend Class clsExport_Excel_Beobachtungen
     Private _Observations As clsGUIDCollection = Nothing
     Private _App As clsApplication = Nothing
     Private _Properties As clsExport_Excel_Beobachtungen_Properties = Nothing
-    Private _DatasetType As clsBeobachtungen.eDatasetTyp = clsBeobachtungen.eDatasetTyp.Basisdaten_Beobachtungen
+    Private _DatasetType As clsBeobachtungen.eDatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoins
 
     'Excel
     Private _GUID_Export As String = ""
@@ -352,7 +352,7 @@ Friend Class clsExport_Excel_Beobachtungen
         Try
 
             Properties.ShapeFieldList.RefreshFieldNames()
-            _DatasetType = clsBeobachtungen.eDatasetTyp.Basisdaten_Beobachtungen
+            _DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoins
             ' A field is exported when it is a standard field or is visible. The header loops
             ' below and the data loop in AddDatasetToExcelSheet use the same test in the same
             ' order, so that headers and values match up.
@@ -362,15 +362,15 @@ Friend Class clsExport_Excel_Beobachtungen
                 ' Requesting XY coordinates or the xCenter/yCenter Ort fields switches the
                 ' query to the Erbaten dataset type. The Ort_WKB geometry used for the centre
                 ' is only read when the type is Erbaten.
-                If Properties.ShapeFieldList.Item(i).DataSourceType = clsShapeField.eDataSourceType.XY_Koordinaten Then _
-                _DatasetType = clsBeobachtungen.eDatasetTyp.Erbaten
+                If Properties.ShapeFieldList.Item(i).DataSourceType = clsShapeField.eDataSourceType.AufnahmeDaten Then _
+                _DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 
                 If Properties.ShapeFieldList.Item(i).DataSourceType = clsShapeField.eDataSourceType.OrtsDaten Then
                     If Properties.ShapeFieldList.Item(i).FieldName.Trim.ToLower = "xCenter".Trim.ToLower Then
-                        _DatasetType = clsBeobachtungen.eDatasetTyp.Erbaten
+                        _DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
                     End If
                     If Properties.ShapeFieldList.Item(i).FieldName.Trim.ToLower = "yCenter".Trim.ToLower Then
-                        _DatasetType = clsBeobachtungen.eDatasetTyp.Erbaten
+                        _DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
                     End If
                 End If
 
@@ -447,7 +447,7 @@ Friend Class clsExport_Excel_Beobachtungen
 
                 Select Case Field.FieldDataType
 
-                    Case clsShapeField.eFieldDataType.Boolean
+                    Case clsShapeField.eFieldDataType.tBoolean
                         cell.DataType = CellValues.Boolean
                         ' "1", "ja", "wahr", "true" and "-1" become TRUE. Anything else,
                         ' including an empty value, becomes FALSE.
@@ -462,9 +462,9 @@ Friend Class clsExport_Excel_Beobachtungen
                                 cell.CellValue = New CellValue(False)
                         End Select
 
-                    Case clsShapeField.eFieldDataType.Byte,
-                         clsShapeField.eFieldDataType.Int32,
-                         clsShapeField.eFieldDataType.Int64
+                    Case clsShapeField.eFieldDataType.tByte,
+                         clsShapeField.eFieldDataType.tInt32,
+                         clsShapeField.eFieldDataType.tInt64
                         ' A German decimal comma becomes a point, the form a numeric cell
                         ' value is stored in: "12,5" is written as "12.5". Text that IsNumber
                         ' rejects gives an empty string cell instead of a number.
@@ -476,9 +476,9 @@ Friend Class clsExport_Excel_Beobachtungen
                             cell.CellValue = New CellValue("")
                         End If
 
-                    Case clsShapeField.eFieldDataType.Decimal,
-                         clsShapeField.eFieldDataType.Double,
-                         clsShapeField.eFieldDataType.Single
+                    Case clsShapeField.eFieldDataType.tDecimal,
+                         clsShapeField.eFieldDataType.tDouble,
+                         clsShapeField.eFieldDataType.tSingle
                         If IsNumber(sInputText.ToString.Trim.Replace(",", ".")) Then
                             cell.DataType = CellValues.Number
                             cell.CellValue = New CellValue(sInputText.ToString.Trim.Replace(",", "."))
@@ -487,9 +487,9 @@ Friend Class clsExport_Excel_Beobachtungen
                             cell.CellValue = New CellValue("")
                         End If
 
-                    Case clsShapeField.eFieldDataType.UInt32,
-                         clsShapeField.eFieldDataType.UInt64,
-                         clsShapeField.eFieldDataType.UInt16
+                    Case clsShapeField.eFieldDataType.tUInt32,
+                         clsShapeField.eFieldDataType.tUInt64,
+                         clsShapeField.eFieldDataType.tUInt16
                         If IsNumber(sInputText.ToString.Trim.Replace(",", ".")) Then
                             cell.DataType = CellValues.Number
                             cell.CellValue = New CellValue(sInputText.ToString.Trim.Replace(",", "."))
@@ -703,8 +703,8 @@ Friend Class clsExport_Excel_Beobachtungen
                 oListGUID.Add(I_GUID)
                 'OrtsCenter
                 If _GetOrtCenter Then
-                    If _DatasetType = clsBeobachtungen.eDatasetTyp.Erbaten Then
-                        If NZ(obj("Ort_WKB"), "").ToString.Trim <> "" Then oGeom2 = clsFunctions.BinaryToGeometry(CType(obj("Ort_WKB"), Byte()))
+                    If _DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten Then
+                        If NZ(obj("Ort_WKB"), "").ToString.Trim <> "" Then oGeom2 = BaseClasses.clsFunctions.BinaryToGeometry(CType(obj("Ort_WKB"), Byte()))
                         If oGeom2 IsNot Nothing Then
                             'Geometrie reprojezieren
                             If Not _EPSG = 4326 Then
@@ -721,13 +721,13 @@ Friend Class clsExport_Excel_Beobachtungen
 
                     Select Case oField.DataSourceType
 
-                        Case clsShapeField.eDataSourceType.Beobachtungen,
-                             clsShapeField.eDataSourceType.Buehne,
-                             clsShapeField.eDataSourceType.XY_Koordinaten,
-                             clsShapeField.eDataSourceType.Projektdaten,
-                             clsShapeField.eDataSourceType.Vermerke,
-                             clsShapeField.eDataSourceType.eBTex,
-                             clsShapeField.eDataSourceType.Zusatzdaten
+                        Case clsShapeField.eDataSourceType.Daten,
+                             clsShapeField.eDataSourceType.Herkunft,
+                             clsShapeField.eDataSourceType.AufnahmeDaten,
+                             clsShapeField.eDataSourceType.Sonderfunktion,
+                             clsShapeField.eDataSourceType.NetzCode,
+                             clsShapeField.eDataSourceType.VorkommenIDs,
+                             clsShapeField.eDataSourceType.Favoriten
 
                             Select Case oField.FieldName.Trim.ToLower
 
@@ -780,7 +780,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                 ' when IsUseHerausgabe is off, rather than the value stored on
                                 ' the record.
                                 Case "Herausgabegenauigkeit".ToLower
-                                    WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herausgabegenauigkeit, CStr(I_Value_Raster_length), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
+                                    WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.DataAccuracy, CStr(I_Value_Raster_length), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
 
                                 Case "Fundzustand".ToLower
                                     If IsNumber(NZ(obj("ID_Fundzustand"), "")) Then
@@ -799,27 +799,27 @@ Friend Class clsExport_Excel_Beobachtungen
 
                                 Case "BStatus_1".ToLower
                                     If IsNumber(NZ(obj("ID_BStatus_1"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_1, CStr(CInt(NZ(obj("ID_BStatus_1"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus1, CStr(CInt(NZ(obj("ID_BStatus_1"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "BStatus_2".ToLower
                                     If IsNumber(NZ(obj("ID_BStatus_2"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_2, CStr(CInt(NZ(obj("ID_BStatus_2"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Brutstatus, CStr(CInt(NZ(obj("ID_BStatus_2"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "BStatus_3".ToLower
                                     If IsNumber(NZ(obj("ID_BStatus_3"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_3, CStr(CInt(NZ(obj("ID_BStatus_3"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus3, CStr(CInt(NZ(obj("ID_BStatus_3"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "BStatus_4".ToLower
                                     If IsNumber(NZ(obj("ID_BStatus_4"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_4, CStr(CInt(NZ(obj("ID_BStatus_4"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus4, CStr(CInt(NZ(obj("ID_BStatus_4"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "VerifikationRing".ToLower
                                     If IsNumber(NZ(obj("ID_VerifikationRing"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.VerifikationRing, CStr(CInt(NZ(obj("ID_VerifikationRing"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.VerifikationRingnummer, CStr(CInt(NZ(obj("ID_VerifikationRing"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "Modultyp".ToLower
@@ -898,7 +898,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                 ' becomes an empty cell.
                                 Case Else
                                     Select Case oField.ShapeFieldType
-                                        Case clsFunctions.eShapeFieldType.eBool
+                                        Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                             If obj.Table.Columns.Contains(oField.FieldName) Then
                                                 If obj.Table.Columns(oField.FieldName).DataType.Name.ToString.Trim.ToLower = "Boolean".ToLower Then
                                                     Select Case NZ(obj(oField.FieldName), "").ToString.Trim.ToLower
@@ -918,7 +918,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                                     End If
                                                 End If
                                             End If
-                                        Case clsFunctions.eShapeFieldType.eDouble
+                                        Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                             If IsNumber(NZ(obj(oField.FieldName), "")) Then
                                                 WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, CStr(NZ(obj(oField.FieldName), "")))
                                             Else
@@ -938,10 +938,10 @@ Friend Class clsExport_Excel_Beobachtungen
                                     End Select
                             End Select
 
-                        Case clsShapeField.eDataSourceType.Details
+                        Case clsShapeField.eDataSourceType.Zusatzfelder
                             sCellText = oBeobachtungen.Details.Value_Detail_Text(I_GUID, oField.FieldName)
                             Select Case oField.ShapeFieldType
-                                Case clsFunctions.eShapeFieldType.eBool, clsFunctions.eShapeFieldType.eDouble
+                                Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                     If IsNumber(sCellText) Then
                                         WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                                     Else
@@ -951,14 +951,14 @@ Friend Class clsExport_Excel_Beobachtungen
                                     WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                             End Select
 
-                        Case clsShapeField.eDataSourceType.Monitoring
+                        Case clsShapeField.eDataSourceType.Monitoringdaten
                             sCellText = ""
                             ' For Monitoring and Anzahl, the field name is a numeric ID into
                             ' the details. A value of "0" is written as an empty cell, so zero
                             ' counts do not show.
                             If IsNumber(oField.FieldName) Then sCellText = oBeobachtungen.Details.Value_Monitoringdaten(I_GUID, CInt(oField.FieldName))
                             Select Case oField.ShapeFieldType
-                                Case clsFunctions.eShapeFieldType.eBool, clsFunctions.eShapeFieldType.eDouble
+                                Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                     If IsNumber(sCellText) Then
                                         If sCellText.Trim <> "0" Then
                                             WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
@@ -972,12 +972,12 @@ Friend Class clsExport_Excel_Beobachtungen
                                     WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                             End Select
 
-                        Case clsShapeField.eDataSourceType.Aufnahme
+                        Case clsShapeField.eDataSourceType.AufnahmeDetails
                             ' FieldName must be numeric here. CInt throws otherwise, and the
                             ' Catch of this method then ends the export with sError set.
                             sCellText = oBeobachtungen.Details.Value_AufnahmeDetail(I_GUID, CInt(oField.FieldName))
                             Select Case oField.ShapeFieldType
-                                Case clsFunctions.eShapeFieldType.eBool, clsFunctions.eShapeFieldType.eDouble
+                                Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                     If IsNumber(sCellText) Then
                                         WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                                     Else
@@ -987,7 +987,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                     WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                             End Select
 
-                        Case clsShapeField.eDataSourceType.Anzahl
+                        Case clsShapeField.eDataSourceType.Anzahlen
                             sCellText = ""
                             If IsNumber(oField.FieldName) Then
                                 sCellText = oBeobachtungen.Details.Value_Anzahl(I_GUID, CInt(oField.FieldName))
@@ -1008,10 +1008,10 @@ Friend Class clsExport_Excel_Beobachtungen
                                 End If
                             End If
 
-                        Case clsShapeField.eDataSourceType.OrtsDetail
+                        Case clsShapeField.eDataSourceType.OrtsDetails
                             sCellText = oBeobachtungen.Details.Value_OrtsDetail(I_GUID_Ort, CInt(oField.FieldName))
                             Select Case oField.ShapeFieldType
-                                Case clsFunctions.eShapeFieldType.eBool, clsFunctions.eShapeFieldType.eDouble
+                                Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                     If IsNumber(sCellText) Then
                                         WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                                     Else
@@ -1021,10 +1021,10 @@ Friend Class clsExport_Excel_Beobachtungen
                                     WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                             End Select
 
-                        Case clsShapeField.eDataSourceType.ArtenDetail
+                        Case clsShapeField.eDataSourceType.ArtenDetails, clsShapeField.eDataSourceType.Arten
                             sCellText = oBeobachtungen.Details.Value_ArtenDetail(CStr(I_ID_Art), oField.FieldName)
                             Select Case oField.ShapeFieldType
-                                Case clsFunctions.eShapeFieldType.eBool, clsFunctions.eShapeFieldType.eDouble
+                                Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                     If IsNumber(sCellText) Then
                                         WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                                     Else
@@ -1034,7 +1034,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                     WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                             End Select
 
-                        Case clsShapeField.eDataSourceType.OrtsShapeDaten
+                        Case clsShapeField.eDataSourceType.ShapeData
                             If I_GUID_Ort.Trim = "" Then
                                 WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, "")
                                 Continue For
@@ -1055,7 +1055,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                 If NZ(obj2("FieldName"), "") = oField.FieldName Then
                                     sCellText = NZ(obj2("Value"), "").ToString
                                     Select Case oField.ShapeFieldType
-                                        Case clsFunctions.eShapeFieldType.eBool, clsFunctions.eShapeFieldType.eDouble
+                                        Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                             If IsNumber(sCellText) Then
                                                 WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                                             Else
@@ -1068,7 +1068,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                 End If
                             Next
 
-                        Case clsShapeField.eDataSourceType.OrtsDaten
+                        Case clsShapeField.eDataSourceType.OrtsDaten, clsShapeField.eDataSourceType.OtherData
                             Select Case oField.FieldName.Trim.ToLower
                                 Case "EPSG".ToLower
                                     WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, CStr(_EPSG))
@@ -1126,7 +1126,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                     WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                                 Case Else
                                     Select Case oField.ShapeFieldType
-                                        Case clsFunctions.eShapeFieldType.eBool
+                                        Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                             If obj.Table.Columns.Contains(oField.FieldName) Then
                                                 If obj.Table.Columns(oField.FieldName).DataType.Name.ToString.Trim.ToLower = "Boolean".ToLower Then
                                                     Select Case NZ(obj(oField.FieldName), "").ToString.Trim.ToLower
@@ -1146,7 +1146,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                                     End If
                                                 End If
                                             End If
-                                        Case clsFunctions.eShapeFieldType.eDouble
+                                        Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                             If IsNumber(NZ(obj(oField.FieldName), "")) Then
                                                 WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, CStr(NZ(obj(oField.FieldName), "")))
                                             Else

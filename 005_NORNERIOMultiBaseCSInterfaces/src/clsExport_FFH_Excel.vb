@@ -137,9 +137,9 @@ Public Class clsExport_FFH_Excel
             If Properties.Jahr > 0 Then strSQL.Append("AND tblFFHBewertung.Jahr IN (" & Application.NetObjects.Functions.GetFFHDataPeriodJahrInSQL(Properties.Jahr) & ")")
             ' Any other mode adds no site-type filter, so all sites are exported.
             Select Case Properties.Modus
-                Case eFFHMode.eFFHMode_Flaechen
+                Case eFFHMode.FFHManagement
                     strSQL.Append("AND tblFFHBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (44)) ") 'Code 44 = FFH Flächen
-                Case eFFHMode.eFFHMode_Linien
+                Case eFFHMode.FFHMonitoring
                     strSQL.Append("AND tblFFHBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (12,13,14)) ") 'Code 12,13,14= FFH Linien
             End Select
         Else
@@ -160,9 +160,9 @@ Public Class clsExport_FFH_Excel
             If Properties.Jahr > 0 Then strSQL.Append("AND tblFFHLRTBewertung.Jahr IN (" & Application.NetObjects.Functions.GetFFHDataPeriodJahrInSQL(Properties.Jahr) & ")")
             ' Any other mode adds no site-type filter, so all sites are exported.
             Select Case Properties.Modus
-                Case eFFHMode.eFFHMode_Flaechen
+                Case eFFHMode.FFHManagement
                     strSQL.Append("AND tblFFHLRTBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (44)) ") 'Code 44 = FFH Flächen
-                Case eFFHMode.eFFHMode_Linien
+                Case eFFHMode.FFHMonitoring
                     strSQL.Append("AND tblFFHLRTBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (12,13,14)) ") 'Code 12,13,14= FFH Linien
             End Select
         End If
@@ -261,7 +261,7 @@ Public Class clsExport_FFH_Excel
                 ' A null ID_KBS compares as 0. Every Case asks GetIDKBS for the ID again, so
                 ' each row costs up to seven lookups.
                 Select Case NZ(drHack("ID_KBS"), 0)
-                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Jahr_4)
+                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Jahr)
                         ' The four overall ratings get 40001 to 40004, so they sort after the
                         ' criteria of groups 1 to 3 in this fixed order. Population comes
                         ' first, then habitat, then impairments, then year.
@@ -271,28 +271,28 @@ Public Class clsExport_FFH_Excel
                         ' Step 1 reads ID_KBSGruppe.
                         drHack("ID_KBSGruppe") = 4      'Alle gesamtbewertungen auf eine Gruppe umhängen
                         drHack("Kriterium") = "Gesamtbewertung Jahr"
-                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Beeinträchtigung_3)
+                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
                         drHack("ID_Sort_Int") = 40003   'Gruppenübergreifend dafür sorgen, dass die Gesamtbewertungen zuletzt auftauchen
                         drHack("ID_KBSGruppe") = 4      'Alle gesamtbewertungen auf eine Gruppe umhängen
                         drHack("Kriterium") = "Gesamtbewertung Beeinträchtigungen"
-                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_ZustandHabitat_2)
+                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
                         drHack("ID_Sort_Int") = 40002   'Gruppenübergreifend dafür sorgen, dass die Gesamtbewertungen zuletzt auftauchen
                         drHack("ID_KBSGruppe") = 4      'Alle gesamtbewertungen auf eine Gruppe umhängen
                         drHack("Kriterium") = "Gesamtbewertung Zustand Habitat"
-                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_ZustandPopulation_1)
+                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Population)
                         drHack("ID_Sort_Int") = 40001   'Gruppenübergreifend dafür sorgen, dass die Gesamtbewertungen zuletzt auftauchen
                         drHack("ID_KBSGruppe") = 4      'Alle gesamtbewertungen auf eine Gruppe umhängen
                         drHack("Kriterium") = "Gesamtbewertung Zustand Population"
-                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Zusatzinformationen_0)
+                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Zusatzinfo_Begang)
                         ' Additional information and summarised ratings get 1 to 3, so they
                         ' sort ahead of every group, whose keys start at 10000.
                         drHack("ID_Sort_Int") = 1
                         ' Group 0 makes Step 1 label this row "Zusatzinformationen".
                         drHack("ID_KBSGruppe") = 0      'Alle Zusatzinformationen gleich auf '0' setzen
-                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.ZusammengefassteBewertungen_4)
-                        drHack("ID_Sort_Int") = 2
-                        drHack("ID_KBSGruppe") = 0      'Alle Zusammengefassten Bewertungen gleich auf '0' setzen
-                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Zusatzinformationen_Jahr_7)
+                    ' set aside: eKBSGruppe declares no ZusammengefassteBewertungen (another version): Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.ZusammengefassteBewertungen_4)
+                        ' drHack("ID_Sort_Int") = 2
+                        ' drHack("ID_KBSGruppe") = 0      'Alle Zusammengefassten Bewertungen gleich auf '0' setzen
+                    Case Application.NetObjects.Functions.GetIDKBS(eKBSGruppe.Zusatzinfo_Bemerkungen)
                         drHack("ID_Sort_Int") = 3
                         drHack("ID_KBSGruppe") = 0      'Alle Zusatzinformationen gleich auf '0' setzen
                     Case Else
@@ -312,31 +312,31 @@ Public Class clsExport_FFH_Excel
             ' Sortier-Hack (nicht schön)
             For Each drHack As DataRow In _DataTable.Rows
                 Select Case NZ(drHack("ID_KBSLRT"), 0)
-                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Jahr_4)
+                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Jahr)
                         drHack("ID_Sort_Int") = 40004   'Gruppenübergreifend dafür sorgen, dass die Gesamtbewertungen zuletzt auftauchen
                         ' Regrouping to 4 gives these rows the "Zusammengefasste Bewertungen"
                         ' label in Step 1, so this loop has to come first.
                         drHack("ID_KBSLRTGruppe") = 4   'Alle gesamtbewertungen auf eine Gruppe umhängen
                         drHack("Kriterium") = "Gesamtbewertung Zeitraum"
-                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigung_3)
+                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
                         drHack("ID_Sort_Int") = 40003   'Gruppenübergreifend dafür sorgen, dass die Gesamtbewertungen zuletzt auftauchen
                         drHack("ID_KBSLRTGruppe") = 4   'Alle gesamtbewertungen auf eine Gruppe umhängen
                         drHack("Kriterium") = "Gesamtbewertung Beeinträchtigungen"
-                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Arteninventar_2)
+                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
                         drHack("ID_Sort_Int") = 40002   'Gruppenübergreifend dafür sorgen, dass die Gesamtbewertungen zuletzt auftauchen
                         drHack("ID_KBSLRTGruppe") = 4   'Alle gesamtbewertungen auf eine Gruppe umhängen
                         drHack("Kriterium") = "Gesamtbewertung Arteninventar"
-                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen_1)
+                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
                         drHack("ID_Sort_Int") = 40001   'Gruppenübergreifend dafür sorgen, dass die Gesamtbewertungen zuletzt auftauchen
                         drHack("ID_KBSLRTGruppe") = 4   'Alle gesamtbewertungen auf eine Gruppe umhängen
                         drHack("Kriterium") = "Gesamtbewertung Habitatstrukturen"
-                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Zusatzinformationen_0)
+                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Zusatzinfo_Begang)
                         drHack("ID_Sort_Int") = 1
                         drHack("ID_KBSLRTGruppe") = 0   'Alle Zusatzinformationen gleich auf '0' setzen
-                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.ZusammengefassteBewertungen_4)
-                        drHack("ID_Sort_Int") = 2
-                        drHack("ID_KBSLRTGruppe") = 0   'Alle Zusammengefassten Bewertungen gleich auf '0' setzen
-                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Zusatzinformationen_Jahr_7)
+                    ' set aside: eKBSLRTGruppe declares no ZusammengefassteBewertungen (another version): Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.ZusammengefassteBewertungen_4)
+                        ' drHack("ID_Sort_Int") = 2
+                        ' drHack("ID_KBSLRTGruppe") = 0   'Alle Zusammengefassten Bewertungen gleich auf '0' setzen
+                    Case Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Zusatzinfo_Bemerkungen)
                         drHack("ID_Sort_Int") = 3
                         drHack("ID_KBSLRTGruppe") = 0   'Alle Zusatzinformationen gleich auf '0' setzen
                     Case Else
@@ -425,11 +425,11 @@ Public Class clsExport_FFH_Excel
                 ' texts. Any other group leaves Gruppe empty.
                 Select Case NZ(drData("ID_KBSGruppe"), 0)
                     Case 1
-                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSGruppe.ZustandPopulation_1)
+                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSGruppe.ZustandDerPopulation)
                     Case 2
-                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSGruppe.ZustandHabitat_2)
+                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSGruppe.Habitatqualitaet)
                     Case 3
-                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSGruppe.Beeintraechtigung_3)
+                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSGruppe.Beeintraechtigungen)
                     Case 0
                         drFFH("Gruppe") = "Zusatzinformationen"
                     Case 4
@@ -438,11 +438,11 @@ Public Class clsExport_FFH_Excel
             Else
                 Select Case NZ(drData("ID_KBSLRTGruppe"), 0)
                     Case 1
-                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSLRTGruppe.Habitatstrukturen_1)
+                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSLRTGruppe.Habitatstrukturen)
                     Case 2
-                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSLRTGruppe.Arteninventar_2)
+                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSLRTGruppe.Arteninventar)
                     Case 3
-                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSLRTGruppe.Beeintraechtigung_3)
+                        drFFH("Gruppe") = GetEnumDescription(eFFHKBSLRTGruppe.Beeintraechtigungen)
                     Case 0
                         drFFH("Gruppe") = "Zusatzinformationen"
                     Case 4
@@ -460,7 +460,7 @@ Public Class clsExport_FFH_Excel
             ' Threshold texts are built only when both limits are numbers and at least one is
             ' non-zero. Otherwise the A/B/C texts stored with the criterion are used as they
             ' are.
-            If IsNumber(NZ(drData("Grenze_A"), "")) AndAlso IsNumber(NZ(drData("Grenze_C"), "")) Then
+            If Standard.BaseClasses.clsGlobalFunctions.IsNumber(NZ(drData("Grenze_A"), "")) AndAlso Standard.BaseClasses.clsGlobalFunctions.IsNumber(NZ(drData("Grenze_C"), "")) Then
                 ' CDbl parses with the current culture, so the dot is turned into a comma
                 ' first. This expects a culture whose decimal separator is a comma.
                 Dim dblGrenzwert_A As Double = CDbl(NZ(drData("Grenze_A"), 0).ToString.Replace(".", ","))
@@ -472,7 +472,7 @@ Public Class clsExport_FFH_Excel
                         ' Percent limits are stored as fractions and shown ×100. The unit is
                         ' replaced by " %" for the rest of this row, and the Wert text below
                         ' uses it too.
-                        Case eFFHDataType.eFFHDataType_Prozent_03, eFFHDataType.eFFHDataType_ProzentMulitpleSelection_20, eFFHDataType.eFFHDataType_ProzentText_25
+                        Case eFFHDataType.DT_Prozent, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_Wert_Optional, eFFHDataType.DT_Zusatzinfo_Prozent To eFFHDataType.DT_Zusatzinfo_Prozent_TG
                             dblGrenzwert_A *= 100
                             dblGrenzwert_C *= 100
                             strEinheit = " %"
@@ -496,19 +496,19 @@ Public Class clsExport_FFH_Excel
             'Wert Grenzwerteinheiten checken und setzen
             Dim enuDataType_grenzwerteinheiten As eFFHDataType = CInt(NZ(drData("ID_DataType"), 0))
             Select Case enuDataType_grenzwerteinheiten
-                Case eFFHDataType.eFFHDataType_SingleSelection_05, eFFHDataType.eFFHDataType_MultipleSelection_06, eFFHDataType.eFFHDataType_SingleSelectionText_07, eFFHDataType.eFFHDataType_MultipleSelectionText_08, eFFHDataType.eFFHDataType_SinglePredefined_Text_21, eFFHDataType.eFFHDataType_MultiPredefined_Text_26
+                Case eFFHDataType.DT_Text, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_Wert_Optional, eFFHDataType.DT_Zusatzinfo To eFFHDataType.DT_Zusatzinfo_TG
                     'Strings mit Einheit
                     drFFH("Wert") = NZ(drData("Wert_String"), "") & strEinheit
-                Case eFFHDataType.eFFHDataType_nodatatype_Long_02, eFFHDataType.eFFHDataType_Zahl_12, eFFHDataType.eFFHDataType_Flaechen_13, eFFHDataType.eFFHDataType_Strecken_14, eFFHDataType.eFFHDataType_Ordinal_19, eFFHDataType.eFFHDataType_MultiDoubleText_24
+                Case eFFHDataType.DT_Double, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Double_Wert_Optional, eFFHDataType.DT_Zusatzinfo_Double To eFFHDataType.DT_Zusatzinfo_Double_TG
                     'Doubles mit Einheit
                     drFFH("Wert") = NZ(drData("Wert_Double"), "") & strEinheit
-                Case eFFHDataType.eFFHDataType_Prozent_03, eFFHDataType.eFFHDataType_ProzentMulitpleSelection_20, eFFHDataType.eFFHDataType_ProzentText_25, eFFHDataType.eFFHDataType_mAufnahme_15, eFFHDataType.eFFHDataType_PrunusDichte_16, eFFHDataType.eFFHDataType_Jahresringbreite_17
+                Case eFFHDataType.DT_Prozent, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_Wert_Optional, eFFHDataType.DT_Zusatzinfo_Prozent To eFFHDataType.DT_Zusatzinfo_Prozent_TG
                     'Doubles mit Prozent als Einheit
                     If Not NZ(drData("Wert_Double"), "").ToString.Trim = "" Then drFFH("Wert") = NZ(drData("Wert_Double"), "") * 100 & " %"
-                Case eFFHDataType.eFFHDataType_nodatatype_Double_01, eFFHDataType.eFFHDataType_Zaehlung_09, eFFHDataType.eFFHDataType_Zaehlung_10, eFFHDataType.eFFHDataType_Zaehlung_11, eFFHDataType.eFFHDataType_VitalitaetArten_18, eFFHDataType.eFFHDataType_Wasserstufe_23
+                Case eFFHDataType.DT_Integer, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_Wert_Optional, eFFHDataType.DT_Zusatzinfo_Integer To eFFHDataType.DT_Zusatzinfo_Integer_TG
                     'Longs mit Einheit
                     drFFH("Wert") = NZ(drData("Wert_Long"), "") & strEinheit
-                Case eFFHDataType.eFFHDataType_AuswahlBewertung_04
+                Case eFFHDataType.DT_Auswahl
                     'Bewertung
                     Select Case intBewertung
                         Case 1
@@ -573,7 +573,7 @@ Public Class clsExport_FFH_Excel
 
             ' For free text the two text fields are joined as "Wert_String, Wert". If
             ' Wert_String is blank, only Wert is taken.
-            If CInt(NZ(drData("ID_DataType"), 0)) = eFFHDataType.eFFHDataType_Freitext_04 Then
+            If CInt(NZ(drData("ID_DataType"), 0)) = eFFHDataType.DT_Text Then
                 'zsm fugen
                 If Not NZ(drData("Wert_String"), "").ToString.Trim = "" Then
                     If Not NZ(drData("Wert"), "").ToString.Trim = "" Then

@@ -8,6 +8,6 @@ Public Class clsExport_Shape_BFN_Monitoring_Properties
   ''' This property uses the enum nested in frmAssiExportFFHShape, so this class depends on that
   ''' form type.
   ''' </summary>
-  Property ExportType As frmAssiExportFFHShape.eType = frmAssiExportFFHShape.eType.Art
+  Property ExportType As Assistents.DevEx.frmAssiExportFFHShape.eType = Assistents.DevEx.frmAssiExportFFHShape.eType.Arten
   Property LayerName As String = ""
 End Class

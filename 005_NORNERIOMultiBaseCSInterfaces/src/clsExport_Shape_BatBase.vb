@@ -147,7 +147,7 @@ Friend Class clsExport_Shape_BatBase
             Return False
         End If
 
-        If Properties.ExportModus = Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Unknown Then
+        If Properties.ExportModus = Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Unbekannt Then
 
             Return False
 
@@ -442,7 +442,7 @@ Friend Class clsExport_Shape_BatBase
         '-------------------------------
         'Featureset anlegen:
         Select Case Properties.ExportModus
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecke_Polylinie
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecke_Polyline
 
                 _FeatureSet_Lines = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Line)
                 _FeatureSet_Lines.DataTable.Columns.Add("Ringnummer", Type.GetType("System.String"), "")
@@ -456,26 +456,7 @@ Friend Class clsExport_Shape_BatBase
                 _FeatureSet_Lines.DataTable.Columns.Add("Ber_Jahr", Type.GetType("System.Int32"), "")
                 _FeatureSet_Lines.DataTable.Columns.Add("Entfernung", Type.GetType("System.Double"), "")
 
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecke_SingleViaLinesGeograph
-
-                _FeatureSet_Lines = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Line)
-                _FeatureSet_Lines.DataTable.Columns.Add("Ringnummer", Type.GetType("System.String"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Art", Type.GetType("System.String"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Alter", Type.GetType("System.String"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Geschlecht", Type.GetType("System.String"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Ort", Type.GetType("System.String"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Datum", Type.GetType("System.String"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Tag", Type.GetType("System.Int32"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Monat", Type.GetType("System.Int32"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Jahr", Type.GetType("System.Int32"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Ort", Type.GetType("System.String"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Datum", Type.GetType("System.String"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Tag", Type.GetType("System.Int32"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Monat", Type.GetType("System.Int32"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Jahr", Type.GetType("System.Int32"), "")
-                _FeatureSet_Lines.DataTable.Columns.Add("Entfernung", Type.GetType("System.Double"), "")
-
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecken_Beringung_Wiederfund
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecke_Single_Lines
 
                 _FeatureSet_Lines = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Line)
                 _FeatureSet_Lines.DataTable.Columns.Add("Ringnummer", Type.GetType("System.String"), "")
@@ -494,7 +475,26 @@ Friend Class clsExport_Shape_BatBase
                 _FeatureSet_Lines.DataTable.Columns.Add("Fund_Jahr", Type.GetType("System.Int32"), "")
                 _FeatureSet_Lines.DataTable.Columns.Add("Entfernung", Type.GetType("System.Double"), "")
 
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Orte_Single_Points
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecken_Beringung_Wiederfund
+
+                _FeatureSet_Lines = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Line)
+                _FeatureSet_Lines.DataTable.Columns.Add("Ringnummer", Type.GetType("System.String"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Art", Type.GetType("System.String"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Alter", Type.GetType("System.String"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Geschlecht", Type.GetType("System.String"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Ort", Type.GetType("System.String"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Datum", Type.GetType("System.String"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Tag", Type.GetType("System.Int32"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Monat", Type.GetType("System.Int32"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Ber_Jahr", Type.GetType("System.Int32"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Ort", Type.GetType("System.String"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Datum", Type.GetType("System.String"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Tag", Type.GetType("System.Int32"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Monat", Type.GetType("System.Int32"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Fund_Jahr", Type.GetType("System.Int32"), "")
+                _FeatureSet_Lines.DataTable.Columns.Add("Entfernung", Type.GetType("System.Double"), "")
+
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Orte_Single
 
                 _FeatureSet_Points = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
                 _FeatureSet_Points.DataTable.Columns.Add("Ringnummer", Type.GetType("System.String"), "")
@@ -504,7 +504,7 @@ Friend Class clsExport_Shape_BatBase
                 _FeatureSet_Points.DataTable.Columns.Add("Beobachter", Type.GetType("System.String"), "")
                 _FeatureSet_Points.DataTable.Columns.Add("Beringung", Type.GetType("System.Int32"), "")
 
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Orte_Transposed_Points
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Orte_Transponiert
 
                 _FeatureSet_Points = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
                 _FeatureSet_Points.DataTable.Columns.Add("Ortsbezeichnung", Type.GetType("System.String"), "")
@@ -1591,23 +1591,23 @@ Friend Class clsExport_Shape_BatBase
         ' An unhandled mode leaves aIsOK False, and that is handled like a cancel.
         Select Case Properties.ExportModus
 
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecke_Polylinie
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecke_Polyline
 
                 aIsOK = DoExport_Flugstrecke_Polylinie()
 
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecke_SingleViaLinesGeograph
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecke_Single_Lines
 
                 aIsOK = DoExport_Flugstrecke_Single_Lines()
 
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecken_Beringung_Wiederfund
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Flugstrecken_Beringung_Wiederfund
 
                 aIsOK = DoExport_Flugstrecken_Beringung_Wiederfund()
 
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Orte_Transposed_Points
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Orte_Transponiert
 
                 aIsOK = DoExport_Orte_Transponiert()
 
-            Case Assistents.frmAssiExportShape.eExportModus_Shape_BatBase.Orte_Single_Points
+            Case Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase.Orte_Single
 
                 aIsOK = DoExport_Orte_Single()
 

@@ -51,7 +51,7 @@ Public Class clsExport_Shape_BatBase_Properties
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Property ExportModus As NORNERIO.MultiBaseCS.Assistents.frmAssiExportShape.eExportModus_Shape_BatBase
+    Public Property ExportModus As NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiExportShape.eExportModus_Shape_BatBase
 
     ''' <summary>
     ''' Zeitraum_Beringung

@@ -139,7 +139,7 @@ Friend Class clsExport_Shape_Orte_Transponiert
 
             ' An existing target shapefile is removed up front. If that fails, the export does
             ' not start.
-            If DeleteShapeFile(IO.Path.GetDirectoryName(FileName) & "\" & IO.Path.GetFileNameWithoutExtension(FileName) & ".shp") = False Then
+            If Standard.GIS.clsFunctions.DeleteShapeFile(IO.Path.GetDirectoryName(FileName) & "\" & IO.Path.GetFileNameWithoutExtension(FileName) & ".shp") = False Then
                 Return False
             End If
 
@@ -264,7 +264,7 @@ Friend Class clsExport_Shape_Orte_Transponiert
             End If
 
             If System.IO.File.Exists(sTempFile) Then
-                MoveShapeFile(sTempFile, sFileName)
+                Standard.GIS.clsFunctions.MoveShapeFile(sTempFile, sFileName)
             End If
         Else
             oFeatureSet.SaveAs(sFileName, True)
@@ -281,7 +281,7 @@ Friend Class clsExport_Shape_Orte_Transponiert
         End If
         ' With DeleteFile set, the freshly written shapefile is removed again after saving.
         If DeleteFile = True Then
-            If System.IO.File.Exists(sFileName) Then DeleteShapeFile(sFileName)
+            If System.IO.File.Exists(sFileName) Then Standard.GIS.clsFunctions.DeleteShapeFile(sFileName)
         End If
     End Sub
     Private Function StopExport(Optional ByVal DeleteFile As Boolean = False) As Boolean

@@ -111,7 +111,7 @@ Friend Class clsExport_XML_Habides_Plus
 
                 .WriteStartElement("derogations")
 
-                .WriteAttributeString("xmlns:xsi", "https://www.w3.org/2001/XMLSchema-instance")
+                .WriteAttributeString("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance")
                 .WriteAttributeString("xsi:noNamespaceSchemaLocation", "http://dd.eionet.europa.eu/schema/habides-2.0/derogations.xsd")
                 .WriteAttributeString("xml:lang", "de")
                 .WriteAttributeString("country", "DE")
@@ -252,9 +252,9 @@ Friend Class clsExport_XML_Habides_Plus
 
             _XMLobj.WriteStartElement("reasons")
 
-            For Each ID_Methode As Integer In Me.Properties.IDs_Methoden
+            For Each ID_Begruendung As Integer In Me.Properties.IDs_Begruendung
                 Me._XMLobj.WriteStartElement("reason")
-                Me._XMLobj.WriteString(CStr(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Kuerzel", "tblUserRefList", "ID_URef=" & ID_Methode, 0, Nothing, True)))
+                Me._XMLobj.WriteString(CStr(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Kuerzel", "tblUserRefList", "ID_URef=" & ID_Begruendung, 0, Nothing, True)))
                 Me._XMLobj.WriteEndElement()
             Next
 
@@ -324,20 +324,20 @@ Friend Class clsExport_XML_Habides_Plus
             WriteElement("nests", CStr(Properties.AnzahlMaxNester))
             WriteElement("breeding", CStr(Properties.AnzahlMaxBrutstaetten))
             WriteElement("resting", CStr(Properties.AnzahlMaxRastplaetze))
-            WriteElement("otherType", Properties.AnzahlRealAndere)
+            WriteElement("otherType", Properties.AnzahlMaxAndere)
             WriteElement("noFigureProvided", CStr(IIf(Properties.AnzahlMaxNoValues, "true", "false")))
             WriteElement("licensedJustification", Properties.AnzahlMaxBegruendung)
             _XMLobj.WriteEndElement()
 
             _XMLobj.WriteStartElement("actuallyTaken")
-            WriteElement("individuals", CStr(Properties.AnzahlMaxIndividuen))
-            WriteElement("eggs", CStr(Properties.AnzahlMaxEier))
-            WriteElement("nests", CStr(Properties.AnzahlMaxNester))
-            WriteElement("breeding", CStr(Properties.AnzahlMaxBrutstaetten))
-            WriteElement("resting", CStr(Properties.AnzahlMaxRastplaetze))
+            WriteElement("individuals", CStr(Properties.AnzahlRealIndividuen))
+            WriteElement("eggs", CStr(Properties.AnzahlRealEier))
+            WriteElement("nests", CStr(Properties.AnzahlRealNester))
+            WriteElement("breeding", CStr(Properties.AnzahlRealBrutstaetten))
+            WriteElement("resting", CStr(Properties.AnzahlRealRastplaetze))
             WriteElement("otherType", Properties.AnzahlRealAndere)
-            WriteElement("noFigureProvided", CStr(IIf(Properties.AnzahlMaxNoValues, "true", "false")))
-            WriteElement("licensedJustification", Properties.AnzahlMaxBegruendung)
+            WriteElement("noFigureProvided", CStr(IIf(Properties.AnzahlRealNoValues, "true", "false")))
+            WriteElement("licensedJustification", Properties.AnzahlRealBegruendung)
             _XMLobj.WriteEndElement()
 
 

@@ -20,7 +20,7 @@ Public Class clsHerausgabe
     Private _App As clsApplication = Nothing
     Private _AssiHerausgabe As frmAssiHerausgabe = Nothing
     Private _FeatureSet As FeatureSet = Nothing
-    ' set aside: clsGroupList (002's is out, 004's comes after 005) is not reachable from 005: Private _GroupList As clsGroupList = Nothing
+    Private _GroupList As clsGroupList = Nothing
     Private _Export_MBCS As clsExport_MBCS_MultiBaseCS = Nothing
     ''' <summary>
     ''' Declared WithEvents so that each new progress form assigned in a DoWork method is wired
@@ -75,12 +75,12 @@ Public Class clsHerausgabe
         End Get
     End Property
 
-    ' set aside: clsGroupList (002's is out, 004's comes after 005) is not reachable from 005: Private ReadOnly Property GroupList As clsGroupList
-        ' set aside: Get
-            ' set aside: If _GroupList Is Nothing Then _GroupList = New clsGroupList(_App)
-            ' set aside: Return _GroupList
-        ' set aside: End Get
-    ' set aside: End Property
+    Private ReadOnly Property GroupList As clsGroupList
+        Get
+            If _GroupList Is Nothing Then _GroupList = New clsGroupList(_App)
+            Return _GroupList
+        End Get
+    End Property
 
     ''' <summary>
     ''' Used only as selectors in GetFilterItems; the numbers never reach SQL.
@@ -264,28 +264,28 @@ Public Class clsHerausgabe
         Dim oDataTable As DataTable
 
         ' GroupList lives as long as this object, so its GUIDs are reset before each run.
-        ' set aside: clsGroupList (002's is out, 004's comes after 005) is not reachable from 005: GroupList.Clear_GUID_Daten()
-        ' set aside: GroupList.GUIDsDaten = Export_GUID_Daten.Copy
-        ' set aside: GroupList.ProgressStyle = _ProgressStyle
+        GroupList.Clear_GUID_Daten()
+        GroupList.GUIDsDaten = Export_GUID_Daten.Copy
+        GroupList.ProgressStyle = _ProgressStyle
 
-        ' set aside: If GroupList.DoWork(True) = True Then
+        If GroupList.DoWork(True) = True Then
 
-            ' set aside: oDataTable = GroupList.DataTable
+            oDataTable = GroupList.DataTable
 
             ' GetTempFileName creates a zero-byte .tmp file. It is deleted because the renamed
             ' path below is a different file, and the placeholder would otherwise remain
             ' untracked.
-            ' set aside: File.Delete(sFileExcel)
+            File.Delete(sFileExcel)
             ' The base name is replaced and then the extension, so tmp4A2.tmp becomes
             ' Artenliste_<dd-MM-yyyy>.xlsx in the same temp folder.
-            ' set aside: sFileExcel = sFileExcel.Replace(Path.GetFileNameWithoutExtension(sFileExcel), "Artenliste_" & Now.ToString("dd.MM.yyyy").Replace(".", "-"))
-            ' set aside: sFileExcel = sFileExcel.Replace(".tmp", ".xlsx")
+            sFileExcel = sFileExcel.Replace(Path.GetFileNameWithoutExtension(sFileExcel), "Artenliste_" & Now.ToString("dd.MM.yyyy").Replace(".", "-"))
+            sFileExcel = sFileExcel.Replace(".tmp", ".xlsx")
 
-            ' set aside: _App.NetObjects.Access.DataTableToExcelFile(oDataTable, sFileExcel, "Artenliste", Nothing)
+            _App.NetObjects.Access.DataTableToExcelFile(oDataTable, sFileExcel, "Artenliste", Nothing)
 
-            ' set aside: AddTempFile(sFileExcel)
+            AddTempFile(sFileExcel)
 
-        ' set aside: End If
+        End If
 
     End Sub
 

@@ -219,6 +219,7 @@ Public Class clsRingnummernDataBeobachtung
   Public Property Entfernungsgruppe As eEntfernungsgruppe = eEntfernungsgruppe.Entfernung_0
   Public Property Zugweg As eZugweg = eZugweg.Sonstige
   Public Property Zugrichtung As String = ""
+  Public Property Ansprechberinger As String = ""
 
 
 #End Region

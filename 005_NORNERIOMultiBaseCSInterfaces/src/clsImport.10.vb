@@ -289,25 +289,25 @@ Partial Public Class clsImport
 						Throw New Exception("Die Berechtigung für das Portal cloud.multibasecs.de konnte nicht geprüft werden.", ex)
 					End Try
 
-				' set aside: Properties_Import_Ornitho, clsREST_Ornitho not in the build: Case clsEnums.eImportTypes.REST_Ornitho
-					' If Properties_Import_Ornitho.EMailAdresse.Trim() = "" Then
-						' MessageBox.Show("Es wurde keine E-Mail-Adresse angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-						' Application.BusyEnd("Import")
-						' Return clsEnums.eImportResult.Cancel
-					' End If
+				Case clsEnums.eImportTypes.REST_Ornitho
+					If Properties_Import_Ornitho.EMailAdresse.Trim() = "" Then
+						MessageBox.Show("Es wurde keine E-Mail-Adresse angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+						Application.BusyEnd("Import")
+						Return clsEnums.eImportResult.Cancel
+					End If
 
-					' If Properties_Import_Ornitho.Password.Trim() = "" Then
-						' MessageBox.Show("Es wurde kein Kennwort angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-						' Application.BusyEnd("Import")
-						' Return clsEnums.eImportResult.Cancel
-					' End If
+					If Properties_Import_Ornitho.Password.Trim() = "" Then
+						MessageBox.Show("Es wurde kein Kennwort angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+						Application.BusyEnd("Import")
+						Return clsEnums.eImportResult.Cancel
+					End If
 
-					' Dim objREST As New clsREST_Ornitho(Application)
-					' If objREST.CheckLoginData(Properties_Import_Ornitho.EMailAdresse.Trim(), Properties_Import_Ornitho.Password.Trim()) = -1 Then
-						' MessageBox.Show("Die angegebenen Anmeldeinformationen sind nicht korrekt.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-						' Application.BusyEnd("Import")
-						' Return clsEnums.eImportResult.Cancel
-					' End If
+					Dim objREST As New clsREST_Ornitho(Application)
+					If objREST.CheckLoginData(Properties_Import_Ornitho.EMailAdresse.Trim(), Properties_Import_Ornitho.Password.Trim()) = -1 Then
+						MessageBox.Show("Die angegebenen Anmeldeinformationen sind nicht korrekt.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+						Application.BusyEnd("Import")
+						Return clsEnums.eImportResult.Cancel
+					End If
 
 				Case clsEnums.eImportTypes.XML_FFH_Monitoring
 					' Nothing and an empty array are tested separately so Length is never read
@@ -879,20 +879,20 @@ Partial Public Class clsImport
 						' objResult = .StartImport()
 					' End With
 
-				' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
-					' Me._Import_FFH_Monitoring = New clsImport_FFH_Monitoring(Application)
-					' With Me._Import_FFH_Monitoring
-						' .FileNames = Me._FileNames
-						' .GUID_User = Application.User.GUID_User
+				Case clsEnums.eImportTypes.XML_FFH_Monitoring
+					Me._Import_FFH_Monitoring = New clsImport_FFH_Monitoring(Application)
+					With Me._Import_FFH_Monitoring
+						.FileNames = Me._FileNames
+						.GUID_User = Application.User.GUID_User
 
-						' If Me._Import IsNot Nothing Then
-							' .GUID_Import = Me._Import.GUID_Import
-						' End If
+						If Me._Import IsNot Nothing Then
+							.GUID_Import = Me._Import.GUID_Import
+						End If
 
-						' .ShowProgress = Me.ShowProgress
+						.ShowProgress = Me.ShowProgress
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
 				' set aside: clsImport_FlorWin not in the build: Case clsEnums.eImportTypes.XML_FlorWin
 					' Me._Import_FlorWin = New clsImport_FlorWin(Application)
@@ -952,31 +952,31 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				' set aside: clsImport_Excel_Beobachtungen not in the build: Case clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.MDB_Beobachtungen
-					' Me._Import_Excel_Beobachtungen = New clsImport_Excel_Beobachtungen(Application)
-					' With Me._Import_Excel_Beobachtungen
-						' ' Excel and Access share one importer. ImportMode tells it which
-						' ' source to read and is set on the properties before they are handed
-						' ' over.
-						' Select Case Me.Type
-							' Case clsEnums.eImportTypes.Excel_Beobachtungen
-								' Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.Excel
-							' Case clsEnums.eImportTypes.MDB_Beobachtungen
-								' Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.MDB
-						' End Select
+				Case clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.MDB_Beobachtungen
+					Me._Import_Excel_Beobachtungen = New clsImport_Excel_Beobachtungen(Application)
+					With Me._Import_Excel_Beobachtungen
+						' Excel and Access share one importer. ImportMode tells it which
+						' source to read and is set on the properties before they are handed
+						' over.
+						Select Case Me.Type
+							Case clsEnums.eImportTypes.Excel_Beobachtungen
+								Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.Excel
+							Case clsEnums.eImportTypes.MDB_Beobachtungen
+								Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.MDB
+						End Select
 
-						' .FileName = Me._FileName
-						' .GUID_User = Application.User.GUID_User
+						.FileName = Me._FileName
+						.GUID_User = Application.User.GUID_User
 
-						' If Me._Import IsNot Nothing Then
-							' .GUID_Import = Me._Import.GUID_Import
-						' End If
+						If Me._Import IsNot Nothing Then
+							.GUID_Import = Me._Import.GUID_Import
+						End If
 
-						' .Properties = Me.Properties_Import_Excel_Beobachtungen
-						' .ShowProgress = Me.ShowProgress
+						.Properties = Me.Properties_Import_Excel_Beobachtungen
+						.ShowProgress = Me.ShowProgress
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
 				Case clsEnums.eImportTypes.Excel_Orte
 					Me._Import_Excel_Orte = New clsImport_Excel_Orte(Application)
@@ -1058,17 +1058,17 @@ Partial Public Class clsImport
 						' objResult = .StartImport()
 					' End With
 
-				' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case clsEnums.eImportTypes.MBREF_Referenzlistenupdate
-					' Me._Import_MBRef = New clsImport_MBRef_Referenzlistenupdate(Application)
-					' With Me._Import_MBRef
-						' ' Same condition that opens the transaction for every other type,
-						' ' because no transaction was begun above for this type.
-						' .UseTransaction = Me._UseTransaction OrElse Me.FailOnError
-						' .FileName = Me._FileName
-						' .ShowProgress = Me.ShowProgress
+				Case clsEnums.eImportTypes.MBREF_Referenzlistenupdate
+					Me._Import_MBRef = New clsImport_MBRef_Referenzlistenupdate(Application)
+					With Me._Import_MBRef
+						' Same condition that opens the transaction for every other type,
+						' because no transaction was begun above for this type.
+						.UseTransaction = Me._UseTransaction OrElse Me.FailOnError
+						.FileName = Me._FileName
+						.ShowProgress = Me.ShowProgress
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
 				' set aside: clsImport_WinArt not in the build: Case clsEnums.eImportTypes.WinArt
 					' Me._Import_WinArt = New clsImport_WinArt(Application)
@@ -1181,47 +1181,47 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				' set aside: clsImport_REST_Ornitho not in the build: Case clsEnums.eImportTypes.REST_Ornitho
-					' Me._Import_REST_Ornitho = New clsImport_REST_Ornitho(Application)
-					' With Me._Import_REST_Ornitho
-						' ' Both Ornitho types use the same importer class; Modus selects web
-						' ' service or file.
-						' .Modus = clsEnums.eImport_Ornitho_Modus.Webservice
-						' .GUID_User = Application.User.GUID_User
+				Case clsEnums.eImportTypes.REST_Ornitho
+					Me._Import_REST_Ornitho = New clsImport_REST_Ornitho(Application)
+					With Me._Import_REST_Ornitho
+						' Both Ornitho types use the same importer class; Modus selects web
+						' service or file.
+						.Modus = clsEnums.eImport_Ornitho_Modus.Webservice
+						.GUID_User = Application.User.GUID_User
 
-						' If Me._Import IsNot Nothing Then
-							' .GUID_Import = Me._Import.GUID_Import
-						' End If
+						If Me._Import IsNot Nothing Then
+							.GUID_Import = Me._Import.GUID_Import
+						End If
 
-						' .ShowProgress = Me.ShowProgress
-						' .Properties = Me.Properties_Import_Ornitho
-						' .FileName = ""
-						' .OverwriteData = Me.OverwriteData
+						.ShowProgress = Me.ShowProgress
+						.Properties = Me.Properties_Import_Ornitho
+						.FileName = ""
+						.OverwriteData = Me.OverwriteData
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
-				' set aside: clsImport_REST_Ornitho not in the build: Case clsEnums.eImportTypes.XML_Ornitho
-					' Me._Import_REST_Ornitho = New clsImport_REST_Ornitho(Application)
-					' With Me._Import_REST_Ornitho
-						' .Modus = clsEnums.eImport_Ornitho_Modus.XMLDatei
-						' .GUID_User = Application.User.GUID_User
+				Case clsEnums.eImportTypes.XML_Ornitho
+					Me._Import_REST_Ornitho = New clsImport_REST_Ornitho(Application)
+					With Me._Import_REST_Ornitho
+						.Modus = clsEnums.eImport_Ornitho_Modus.XMLDatei
+						.GUID_User = Application.User.GUID_User
 
-						' If Me._Import IsNot Nothing Then
-							' .GUID_Import = Me._Import.GUID_Import
-						' End If
+						If Me._Import IsNot Nothing Then
+							.GUID_Import = Me._Import.GUID_Import
+						End If
 
-						' .ShowProgress = Me.ShowProgress
-						' .Properties = Me.Properties_Import_Ornitho
-						' ' File mode is given an empty e-mail address and password together
-						' ' with the file name.
-						' .Properties.EMailAdresse = ""
-						' .Properties.Password = ""
-						' .FileName = Me.FileName
-						' .OverwriteData = Me.OverwriteData
+						.ShowProgress = Me.ShowProgress
+						.Properties = Me.Properties_Import_Ornitho
+						' File mode is given an empty e-mail address and password together
+						' with the file name.
+						.Properties.EMailAdresse = ""
+						.Properties.Password = ""
+						.FileName = Me.FileName
+						.OverwriteData = Me.OverwriteData
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
 				' Types without an importer end here with Cancel; objResult is assigned only
 				' by the cases above.

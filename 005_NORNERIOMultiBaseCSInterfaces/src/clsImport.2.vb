@@ -19,11 +19,11 @@ Partial Public Class clsImport
     ' set aside: clsImport_FischartenKataster not in the build: Private WithEvents _Import_FischartenKataster As clsImport_FischartenKataster
     Private WithEvents _Import_Excel_BatBase As clsImport_Excel_BatBase
     Private WithEvents _Import_MBCS_MultiBaseCS As clsImport_MBCS_MultiBaseCS
-    ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Private WithEvents _Import_MBRef As clsImport_MBRef_Referenzlistenupdate
+    Private WithEvents _Import_MBRef As clsImport_MBRef_Referenzlistenupdate
     ' set aside: clsImport_WinArt not in the build: Private WithEvents _Import_WinArt As clsImport_WinArt
     ' set aside: clsImport_Insectis not in the build: Private WithEvents _Import_Insectis As clsImport_Insectis
     Private WithEvents _Import_REST_Naturgucker As clsImport_REST_Naturgucker
-    ' set aside: clsImport_REST_Ornitho not in the build: Private WithEvents _Import_REST_Ornitho As clsImport_REST_Ornitho
+    Private WithEvents _Import_REST_Ornitho As clsImport_REST_Ornitho
     Private WithEvents _Import_Table As clsImport_Table
     Private WithEvents _Import_File_Beobachtungen As clsImport_File_Beobachtungen
     ' set aside: clsImport_REST_InSax not in the build: Private WithEvents _Import_REST_InSax As clsImport_REST_InSax

@@ -190,7 +190,8 @@ Partial Public Class clsImport
 																							_Import_File_Beobachtungen.WorkCanceled,
 																							_Import_Cloud.WorkCanceled,
 																							_Import_REST_Werbeo.WorkCanceled,
-																							_Import_DarwinCore.WorkCanceled
+																							_Import_REST_Ornitho.WorkCanceled,
+																							_Import_DarwinCore.WorkCanceled, _Import_Excel_Beobachtungen.WorkCanceled, _Import_FFH_Monitoring.WorkCanceled, _Import_MBRef.WorkCanceled
 
 		Dim DatenverlustString As String = ""
 

@@ -28,9 +28,9 @@ Partial Public Class clsImport
         ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
           ' If _Import_FlorWin Is Nothing Then Return New List(Of clsLogItem)
           ' Return _Import_FlorWin.ImportErrors
-        ' set aside: clsImport_FFH_Monitoring not in the build: Case eImportTypes.XML_FFH_Monitoring
-          ' If _Import_FFH_Monitoring Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_FFH_Monitoring.ImportErrors
+        Case eImportTypes.XML_FFH_Monitoring
+          If _Import_FFH_Monitoring Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_FFH_Monitoring.ImportErrors
         ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
           ' If _Import_MBFiles Is Nothing Then Return New List(Of clsLogItem)
           ' Return _Import_MBFiles.ImportErrors
@@ -41,9 +41,9 @@ Partial Public Class clsImport
           If _Import_FloraMV Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_FloraMV.ImportErrors
         ' Both Excel observation variants are run by the same importer.
-        ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen, eImportTypes.Excel_Beobachtungen_Werte_mit_Feldnamen
-          ' If _Import_Excel_Beobachtungen Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_Excel_Beobachtungen.ImportErrors
+        Case eImportTypes.Excel_Beobachtungen ' set aside: eImportTypes declares no Excel_Beobachtungen_Werte_mit_Feldnamen: , eImportTypes.Excel_Beobachtungen_Werte_mit_Feldnamen
+          If _Import_Excel_Beobachtungen Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_Excel_Beobachtungen.ImportErrors
         Case eImportTypes.Excel_Orte
           If _Import_Excel_Orte Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Excel_Orte.ImportErrors
@@ -64,9 +64,9 @@ Partial Public Class clsImport
         ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
           ' If _Import_Images Is Nothing Then Return New List(Of clsLogItem)
           ' Return _Import_Images.ImportErrors
-        ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
-          ' If _Import_MBRef Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_MBRef.ImportErrors
+        Case eImportTypes.MBREF_Referenzlistenupdate
+          If _Import_MBRef Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_MBRef.ImportErrors
         ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
           ' If _Import_WinArt Is Nothing Then Return New List(Of clsLogItem)
           ' Return _Import_WinArt.ImportErrors
@@ -90,9 +90,9 @@ Partial Public Class clsImport
           If _Import_Cloud Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Cloud.ImportErrors
         ' Ornitho and the combined Ornitho and Naturgucker import share the Ornitho importer.
-        ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.REST_Ornitho, eImportTypes.REST_Ornitho_und_Naturgucker
-          ' If _Import_REST_Ornitho Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_REST_Ornitho.ImportErrors
+        Case eImportTypes.REST_Ornitho ' set aside: eImportTypes.REST_Ornitho_und_Naturgucker, not declared
+          If _Import_REST_Ornitho Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_REST_Ornitho.ImportErrors
         Case eImportTypes.FILE_Beobachtungen
           If _Import_File_Beobachtungen Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_File_Beobachtungen.ImportErrors

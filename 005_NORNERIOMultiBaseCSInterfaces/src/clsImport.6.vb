@@ -173,11 +173,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_FlorWin.ImportStat
 
-                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    ' If _Import_FFH_Monitoring Is Nothing Then
-                        ' Return New clsImportStat
-                    ' End If
-                    ' Return _Import_FFH_Monitoring.ImportStat
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    If _Import_FFH_Monitoring Is Nothing Then
+                        Return New clsImportStat
+                    End If
+                    Return _Import_FFH_Monitoring.ImportStat
 
                 ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
                     ' If _Import_MBFiles Is Nothing Then
@@ -199,11 +199,11 @@ Partial Public Class clsImport
 
                 ' Both Excel observation types use the single _Import_Excel_Beobachtungen
                 ' importer.
-                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
-                    ' If _Import_Excel_Beobachtungen Is Nothing Then
-                        ' Return New clsImportStat
-                    ' End If
-                    ' Return _Import_Excel_Beobachtungen.ImportStat
+                Case eImportTypes.Excel_Beobachtungen ' set aside: eImportTypes declares no Files_Excel_Beobachtungen_Umwelt: , eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                    If _Import_Excel_Beobachtungen Is Nothing Then
+                        Return New clsImportStat
+                    End If
+                    Return _Import_Excel_Beobachtungen.ImportStat
 
                 Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
@@ -229,11 +229,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_Images.ImportStat
 
-                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
-                    ' If _Import_MBRef Is Nothing Then
-                        ' Return New clsImportStat
-                    ' End If
-                    ' Return _Import_MBRef.ImportStat
+                Case eImportTypes.MBREF_Referenzlistenupdate
+                    If _Import_MBRef Is Nothing Then
+                        Return New clsImportStat
+                    End If
+                    Return _Import_MBRef.ImportStat
 
                 ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
                     ' If _Import_WinArt Is Nothing Then
@@ -279,11 +279,11 @@ Partial Public Class clsImport
 
                 ' Rest_Ornitho and WinART_Observations both use the _Import_REST_Ornitho
                 ' importer, so both types show the same statistic object.
-                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.REST_Ornitho, eImportTypes.WinArt
-                    ' If _Import_REST_Ornitho Is Nothing Then
-                        ' Return New clsImportStat
-                    ' End If
-                    ' Return _Import_REST_Ornitho.ImportStat
+                Case eImportTypes.REST_Ornitho, eImportTypes.WinArt
+                    If _Import_REST_Ornitho Is Nothing Then
+                        Return New clsImportStat
+                    End If
+                    Return _Import_REST_Ornitho.ImportStat
 
                 Case eImportTypes.FILE_Beobachtungen
                     If _Import_File_Beobachtungen Is Nothing Then
@@ -335,11 +335,11 @@ Partial Public Class clsImport
                 ' Rest_Ornitho is handled here and WinART_Observations further down. Both read
                 ' the same _Import_REST_Ornitho instance, so the two types always report one
                 ' shared state.
-                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.REST_Ornitho
-                    ' If _Import_REST_Ornitho Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_REST_Ornitho.WorkState
+                Case eImportTypes.REST_Ornitho
+                    If _Import_REST_Ornitho Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_REST_Ornitho.WorkState
 
                 ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
                     ' If _Import_FlorWin Is Nothing Then
@@ -347,11 +347,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_FlorWin.WorkState
 
-                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    ' If _Import_FFH_Monitoring Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_FFH_Monitoring.WorkState
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    If _Import_FFH_Monitoring Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_FFH_Monitoring.WorkState
 
                 ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
                     ' If _Import_MBFiles Is Nothing Then
@@ -371,11 +371,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_FloraMV.WorkState
 
-                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
-                    ' If _Import_Excel_Beobachtungen Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_Excel_Beobachtungen.WorkState
+                Case eImportTypes.Excel_Beobachtungen ' set aside: eImportTypes declares no Files_Excel_Beobachtungen_Umwelt: , eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                    If _Import_Excel_Beobachtungen Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_Excel_Beobachtungen.WorkState
 
                 Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
@@ -408,11 +408,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_Images.WorkState
 
-                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
-                    ' If _Import_MBRef Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_MBRef.WorkState
+                Case eImportTypes.MBREF_Referenzlistenupdate
+                    If _Import_MBRef Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_MBRef.WorkState
 
                 ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
                     ' If _Import_WinArt Is Nothing Then
@@ -457,11 +457,11 @@ Partial Public Class clsImport
                     ' Return _Import_REST_InSax.WorkState
 
 
-                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.WinArt
-                    ' If _Import_REST_Ornitho Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_REST_Ornitho.WorkState
+                Case eImportTypes.WinArt
+                    If _Import_REST_Ornitho Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_REST_Ornitho.WorkState
 
                 ' Tables reports its state through _Import_Table. ImportStat has no case
                 ' for this type, so its statistic is always empty.
@@ -500,20 +500,20 @@ Partial Public Class clsImport
                         ' _Import_FFH_Monitoring_MDB.WorkState = value
                     ' End If
 
-                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.REST_Ornitho
-                    ' If _Import_REST_Ornitho IsNot Nothing Then
-                        ' _Import_REST_Ornitho.WorkState = value
-                    ' End If
+                Case eImportTypes.REST_Ornitho
+                    If _Import_REST_Ornitho IsNot Nothing Then
+                        _Import_REST_Ornitho.WorkState = value
+                    End If
 
                 ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
                     ' If _Import_FlorWin IsNot Nothing Then
                         ' _Import_FlorWin.WorkState = value
                     ' End If
 
-                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    ' If _Import_FFH_Monitoring IsNot Nothing Then
-                        ' _Import_FFH_Monitoring.WorkState = value
-                    ' End If
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    If _Import_FFH_Monitoring IsNot Nothing Then
+                        _Import_FFH_Monitoring.WorkState = value
+                    End If
 
                 ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
                     ' If _Import_MBFiles IsNot Nothing Then
@@ -530,10 +530,10 @@ Partial Public Class clsImport
                         _Import_FloraMV.WorkState = value
                     End If
 
-                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen
-                    ' If _Import_Excel_Beobachtungen IsNot Nothing Then
-                        ' _Import_Excel_Beobachtungen.WorkState = value
-                    ' End If
+                Case eImportTypes.Excel_Beobachtungen
+                    If _Import_Excel_Beobachtungen IsNot Nothing Then
+                        _Import_Excel_Beobachtungen.WorkState = value
+                    End If
 
                 Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte IsNot Nothing Then
@@ -576,10 +576,10 @@ Partial Public Class clsImport
                     ' If _Import_Excel_Beobachtungen IsNot Nothing Then
                         ' _Import_Excel_Beobachtungen.WorkState = value
                     ' End If
-                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
-                    ' If _Import_MBRef IsNot Nothing Then
-                        ' _Import_MBRef.WorkState = value
-                    ' End If
+                Case eImportTypes.MBREF_Referenzlistenupdate
+                    If _Import_MBRef IsNot Nothing Then
+                        _Import_MBRef.WorkState = value
+                    End If
                 ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
                     ' If _Import_WinArt IsNot Nothing Then
                         ' _Import_WinArt.WorkState = value
@@ -616,10 +616,10 @@ Partial Public Class clsImport
                     ' End If
 
                 ' Writes the same importer as the Rest_Ornitho case above.
-                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.WinArt
-                    ' If _Import_REST_Ornitho IsNot Nothing Then
-                        ' _Import_REST_Ornitho.WorkState = value
-                    ' End If
+                Case eImportTypes.WinArt
+                    If _Import_REST_Ornitho IsNot Nothing Then
+                        _Import_REST_Ornitho.WorkState = value
+                    End If
 
                 Case eImportTypes.Tables
                     If _Import_Table IsNot Nothing Then
@@ -666,11 +666,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_FlorWin.NumToWork
 
-                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    ' If _Import_FFH_Monitoring Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_FFH_Monitoring.NumToWork
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    If _Import_FFH_Monitoring Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_FFH_Monitoring.NumToWork
 
                 ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
                     ' If _Import_MBFiles Is Nothing Then
@@ -690,11 +690,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_FloraMV.NumToWork
 
-                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
-                    ' If _Import_Excel_Beobachtungen Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_Excel_Beobachtungen.NumToWork
+                Case eImportTypes.Excel_Beobachtungen ' set aside: eImportTypes declares no Files_Excel_Beobachtungen_Umwelt: , eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                    If _Import_Excel_Beobachtungen Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_Excel_Beobachtungen.NumToWork
 
                 Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
@@ -720,11 +720,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_Images.NumToWork
 
-                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
-                    ' If _Import_MBRef Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_MBRef.NumToWork
+                Case eImportTypes.MBREF_Referenzlistenupdate
+                    If _Import_MBRef Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_MBRef.NumToWork
 
                 ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
                     ' If _Import_WinArt Is Nothing Then
@@ -769,11 +769,11 @@ Partial Public Class clsImport
                     Return _Import_Cloud.NumToWork
 
 
-                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
-                    ' If _Import_REST_Ornitho Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_REST_Ornitho.NumToWork
+                Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
+                    If _Import_REST_Ornitho Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_REST_Ornitho.NumToWork
 
                 Case eImportTypes.Tables
                     If _Import_Table Is Nothing Then
@@ -830,11 +830,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_FlorWin.NumWorkDone
 
-                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    ' If _Import_FFH_Monitoring Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_FFH_Monitoring.NumWorkDone
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    If _Import_FFH_Monitoring Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_FFH_Monitoring.NumWorkDone
 
                 ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
                     ' If _Import_MBFiles Is Nothing Then
@@ -862,11 +862,11 @@ Partial Public Class clsImport
 
                 ' This case and the next one read the same importer. They are handled
                 ' separately but return identical values.
-                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen
-                    ' If _Import_Excel_Beobachtungen Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_Excel_Beobachtungen.NumWorkDone
+                Case eImportTypes.Excel_Beobachtungen
+                    If _Import_Excel_Beobachtungen Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_Excel_Beobachtungen.NumWorkDone
 
                 ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Files_Excel_Beobachtungen_Umwelt
                     ' If _Import_Excel_Beobachtungen Is Nothing Then
@@ -892,11 +892,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_Images.NumWorkDone
 
-                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
-                    ' If _Import_MBRef Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_MBRef.NumWorkDone
+                Case eImportTypes.MBREF_Referenzlistenupdate
+                    If _Import_MBRef Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_MBRef.NumWorkDone
 
                 ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
                     ' If _Import_WinArt Is Nothing Then
@@ -934,11 +934,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_REST_InSax.NumWorkDone
 
-                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
-                    ' If _Import_REST_Ornitho Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_REST_Ornitho.NumWorkDone
+                Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
+                    If _Import_REST_Ornitho Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_REST_Ornitho.NumWorkDone
 
                 Case eImportTypes.Tables
                     If _Import_Table Is Nothing Then

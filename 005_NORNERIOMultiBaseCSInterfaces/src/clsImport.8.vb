@@ -567,45 +567,45 @@ Partial Public Class clsImport
 
                 End With
 
-            ' set aside: Assistents.DevEx.frmAssiImportOrnitho, Properties_Import_Ornitho not in the build: Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho, BaseClasses.clsEnums.eImportTypes.XML_Ornitho
+            Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho, BaseClasses.clsEnums.eImportTypes.XML_Ornitho
 
-                ' Dim ass As New Assistents.DevEx.frmAssiImportOrnitho(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportOrnitho(Application)
 
-                ' ' Modus must be set before ShowDialog so the dialog opens in event or server mode.
-                ' Select Case Type
-                    ' Case BaseClasses.clsEnums.eImportTypes.XML_Ornitho
-                        ' ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.XMLDatei
-                    ' Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho
-                        ' ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.Webservice
-                ' End Select
+                ' Modus must be set before ShowDialog so the dialog opens in event or server mode.
+                Select Case Type
+                    Case BaseClasses.clsEnums.eImportTypes.XML_Ornitho
+                        ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.XMLDatei
+                    Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho
+                        ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.Webservice
+                End Select
 
 
-                ' With ass
-                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                With ass
+                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        ' Properties_Import_Ornitho.Password = .Password
-                        ' Properties_Import_Ornitho.EMailAdresse = .EMailAdresse
-                        ' Properties_Import_Ornitho.EndDatum = .EndDatum
-                        ' Properties_Import_Ornitho.StartDatum = .StartDatum
-                        ' Properties_Import_Ornitho.GUID_Beobachter = .GUID_Beobachter
-                        ' Properties_Import_Ornitho.BeobachterMapping = .BeobachterMapping
-                        ' Properties_Import_Ornitho.SplittDetails = .SplittDetails
-                        ' Properties_Import_Ornitho.ImportGemeindeZuOrtsbezeichnung = .ImportGemeindeZuOrtsbezeichnung
-                        ' Properties_Import_Ornitho.ImportKreisZuRegion = .ImportKreisZuRegion
+                        Properties_Import_Ornitho.Password = .Password
+                        Properties_Import_Ornitho.EMailAdresse = .EMailAdresse
+                        Properties_Import_Ornitho.EndDatum = .EndDatum
+                        Properties_Import_Ornitho.StartDatum = .StartDatum
+                        Properties_Import_Ornitho.GUID_Beobachter = .GUID_Beobachter
+                        Properties_Import_Ornitho.BeobachterMapping = .BeobachterMapping
+                        Properties_Import_Ornitho.SplittDetails = .SplittDetails
+                        Properties_Import_Ornitho.ImportGemeindeZuOrtsbezeichnung = .ImportGemeindeZuOrtsbezeichnung
+                        Properties_Import_Ornitho.ImportKreisZuRegion = .ImportKreisZuRegion
 
-                        ' FileName = .FileName
+                        FileName = .FileName
 
-                        ' OverwriteData = .ChangedBeobachtungen
+                        OverwriteData = .ChangedBeobachtungen
 
-                        ' Return True
+                        Return True
 
-                    ' Else
-                        ' Application.BusyEnd("Import")
-                        ' Return False
+                    Else
+                        Application.BusyEnd("Import")
+                        Return False
 
-                    ' End If
+                    End If
 
-                ' End With
+                End With
 
             ' set aside: eImportTypes declares no such member: Case BaseClasses.clsEnums.eImportTypes.Files_MBCPL
 
@@ -623,6 +623,15 @@ Partial Public Class clsImport
             ' set aside: eImportTypes declares no such member: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.HTML
 
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Excel_Beobachtungen
+                ' The Excel template wizard (file, sheet, place assignment) sets what the importer reads.
+                Dim ass As New Assistents.frmAssiImportXLSX(Application) With {.ImportMode = Assistents.frmAssiImportXLSX.eImportMode.Excel}
+                If ass.ShowDialog(Application.System.MainWindow) <> DialogResult.OK Then
+                    Application.BusyEnd("Import")
+                    Return False
+                End If
+                FileName = ass.Filename
+                Properties_Import_Excel_Beobachtungen.DataTable = ass.TableName
+                Properties_Import_Excel_Beobachtungen.CreateOrtszuordnung = ass.CreateOrtszuordnung
 
             ' set aside: eImportTypes declares no such member: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.SQLServer
 

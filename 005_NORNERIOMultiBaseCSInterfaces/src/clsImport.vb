@@ -41,9 +41,9 @@ Partial Public Class clsImport
     ' set aside: clsImport_MBFiles not in the build: Private WithEvents _Import_MBFiles As clsImport_MBFiles
     Private WithEvents _Import_Shape_Orte As clsImport_Shape_Orte
     Private WithEvents _Import_FloraMV As clsImport_FloraMV
-    ' set aside: clsImport_FFH_Monitoring not in the build: Private WithEvents _Import_FFH_Monitoring As clsImport_FFH_Monitoring
+    Private WithEvents _Import_FFH_Monitoring As clsImport_FFH_Monitoring
     ' set aside: clsImport_FFH_Monitoring_MDB not in the build: Private WithEvents _Import_FFH_Monitoring_MDB As clsImport_FFH_Monitoring_MDB
-    ' set aside: clsImport_Excel_Beobachtungen not in the build: Private WithEvents _Import_Excel_Beobachtungen As clsImport_Excel_Beobachtungen
+    Private WithEvents _Import_Excel_Beobachtungen As clsImport_Excel_Beobachtungen
     Private WithEvents _Import_Excel_Orte As clsImport_Excel_Orte
     Private WithEvents _Import_Shape_Orte_Transponiert As clsImport_Shape_Orte_Transponiert
 
@@ -97,7 +97,7 @@ Partial Public Class clsImport
 
     Public Property Properties_Import_InSax As New clsImport_REST_InSax_Properties
 
-    ' set aside: clsImport_REST_Ornitho_Properties not in the build (needs Assistents.frmAssiImportOrnitho): Public Property Properties_Import_Ornitho As New clsImport_REST_Ornitho_Properties
+    Public Property Properties_Import_Ornitho As New clsImport_REST_Ornitho_Properties
 
     Public Property Properties_Import_Insectis As New clsImport_Insectis_Properties
 

@@ -873,9 +873,9 @@ Public Class clsImport_Excel_Beobachtungen
          Else
             ' Detail types not listed here are dropped without an error.
             Select Case UF.ID_DT
-               Case BaseClasses.clsEnums.eDetailtyp.Text,
-                     BaseClasses.clsEnums.eDetailtyp.SchluesselFolgeZeile,
-                     BaseClasses.clsEnums.eDetailtyp.SchluesselText
+               Case BaseClasses.clsEnums.eDetailtyp.Text
+                     ' set aside: no detail types SchluesselFolgeZeile/SchluesselText in this version: BaseClasses.clsEnums.eDetailtyp.SchluesselFolgeZeile,
+                     ' set aside: no detail types SchluesselFolgeZeile/SchluesselText in this version: BaseClasses.clsEnums.eDetailtyp.SchluesselText
                   'Unverändert übernehmen
                   oBeobachtung.Add_Detail(UF.ID_UF, "", Temp.Trim())
                Case BaseClasses.clsEnums.eDetailtyp.DatumOhneZeit

@@ -1,7 +1,6 @@
 Imports System.Windows.Forms
 Imports NORNERIO.Standard.BaseClasses
 Imports NORNERIO.Standard.Components.clsGlobalFunctions
-Imports NORNERIO.Standard.BaseClasses.clsGlobalFunctions
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 
 ''' <summary>
@@ -122,11 +121,11 @@ Public Class clsImport_FFH_Monitoring
         End Set
     End Property
 
-    Public Property WorkState As NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportState
+    Public Property WorkState As clsEnums.eImportState
         Get
             Return _WorkState
         End Get
-        Set(value As NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportState)
+        Set(value As clsEnums.eImportState)
             _WorkState = value
         End Set
     End Property
@@ -353,7 +352,7 @@ Public Class clsImport_FFH_Monitoring
         End If
     End Sub
 
-    Public Function StartImport() As NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportResult
+    Public Function StartImport() As clsEnums.eImportResult
         Try
             ' Variablendefinitionen
             Dim NodesMeldung As System.Xml.XmlNodeList
@@ -483,7 +482,7 @@ Public Class clsImport_FFH_Monitoring
                     Dim DT As System.Data.DataTable = _App.NetObjects.Functions.GetOrteFoldersDataTable(_App)
                     ' New sites need a parent folder. Leaving this dialog with anything but OK
                     ' cancels the whole import before any data is written.
-                    Dim FormFavs As New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+                    Dim FormFavs As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
                     With FormFavs
                         .Datatable = DT
                         .IndexColumn = "GUID_Ort"
@@ -1322,20 +1321,13 @@ Public Class clsImport_FFH_Monitoring
                         ' StringToDouble, both only when the text is numeric; otherwise
                         ' Nothing is assigned. All other types keep the raw text.
                         Select Case CType(NZ(DRs(0)("ID_DataType"), 0), eFFHDataType)
-                            Case eFFHDataType.FFH_Integer, eFFHDataType.FFH_Code, _
-                                eFFHDataType.FFH_CodeList, eFFHDataType.FFH_Integer_List, _
-                                eFFHDataType.FFH_Check, eFFHDataType.FFH_Integer_max
+                            Case eFFHDataType.DT_Integer, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_Wert_Optional, eFFHDataType.DT_Zusatzinfo_Integer To eFFHDataType.DT_Zusatzinfo_Integer_TG
                                 If IsNumber(IDParamWert) Then
                                     .Wert_Long = CInt(IDParamWert)
                                 Else
                                     .Wert_Long = Nothing
                                 End If
-                            Case eFFHDataType.FFH_Double, eFFHDataType.FFH_Meter, _
-                                eFFHDataType.FFH_MeterMin, eFFHDataType.FFH_MeterMax, _
-                                eFFHDataType.FFH_MeterMinMax, eFFHDataType.FFH_MeterDoppelt, _
-                                eFFHDataType.FFH_MeterDoppeltMax, eFFHDataType.FFH_Quadratmeter, _
-                                eFFHDataType.FFH_QuadratmeterMax, eFFHDataType.FFH_Hektar, _
-                                eFFHDataType.FFH_HektarMax, eFFHDataType.FFH_Prozent
+                            Case eFFHDataType.DT_Double, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Double_Wert_Optional, eFFHDataType.DT_Prozent, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_Wert_Optional, eFFHDataType.DT_Zusatzinfo_Double To eFFHDataType.DT_Zusatzinfo_Prozent_TG
                                 If IsNumber(IDParamWert) Then
                                     .Wert_Double = StringToDouble(IDParamWert, "")
                                 Else
@@ -1360,7 +1352,7 @@ Public Class clsImport_FFH_Monitoring
                 Next
 
                 ' Die Habitatgröße speichern
-                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.FFH_Kartierungsdatum)
+                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Zusatzinfo_Habitat_Flaeche)
                 ' The constructor with KBS, species, site and year yields the existing entry
                 ' for that combination, if any. A numeric size overwrites it. A missing or
                 ' non-numeric size deletes an existing entry, so the stored size follows the
@@ -1375,7 +1367,7 @@ Public Class clsImport_FFH_Monitoring
                 End If
 
                 ' Weitere Termine für die Kartierungen vorhanden
-                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.FFH_Kartierungen)
+                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Zusatzinfo_Begang)
                 ' The mapping dates follow the same rule. Any valid date stores the joined
                 ' list, and an empty list deletes an earlier entry.
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHBewertung(_App, IDKBS, ID_Art, GUIDOrt, CInt(Jahr))
@@ -1388,7 +1380,7 @@ Public Class clsImport_FFH_Monitoring
                 End If
 
                 ' Die Bewertungen hinzufügen
-                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.FFH_Auto_Bewertung_Art)
+                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Population)
                 ' The four summary ratings are stored for every valid year, even when the file
                 ' has no ABC values. Missing values are written as 0.
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHBewertung(_App, IDKBS, ID_Art, GUIDOrt, CInt(Jahr))
@@ -1419,7 +1411,7 @@ Public Class clsImport_FFH_Monitoring
                 If Guids.Length > 0 Then Guids.Append(",")
                 Guids.Append(FormatGUID(FFHBewertung.GUID_Bewertung, _App.Database.OLEDBConnection, ",", True))
 
-                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.FFH_Auto_Bewertung_veg_Habitatstrukt)
+                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHBewertung(_App, IDKBS, ID_Art, GUIDOrt, CInt(Jahr))
                 Select Case Bewertung_Habitat.ToUpper()
                     Case "A"
@@ -1447,7 +1439,7 @@ Public Class clsImport_FFH_Monitoring
                 If Guids.Length > 0 Then Guids.Append(",")
                 Guids.Append(FormatGUID(FFHBewertung.GUID_Bewertung, _App.Database.OLEDBConnection, ",", True))
 
-                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.FFH_Auto_Bewertung_Beeintraechtigungen)
+                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHBewertung(_App, IDKBS, ID_Art, GUIDOrt, CInt(Jahr))
                 Select Case Bewertung_Beeintr.ToUpper()
                     Case "A"
@@ -1475,7 +1467,7 @@ Public Class clsImport_FFH_Monitoring
                 If Guids.Length > 0 Then Guids.Append(",")
                 Guids.Append(FormatGUID(FFHBewertung.GUID_Bewertung, _App.Database.OLEDBConnection, ",", True))
 
-                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.FFH_Auto_Bewertung_Gesamt)
+                IDKBS = _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Jahr)
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHBewertung(_App, IDKBS, ID_Art, GUIDOrt, CInt(Jahr))
                 Select Case Bewertung_Gesamt.ToUpper()
                     Case "A"
@@ -1969,20 +1961,13 @@ Public Class clsImport_FFH_Monitoring
 
                     With FFHBewertung
                         Select Case CType(NZ(DRs(0)("ID_DataType"), 0), eFFHDataType)
-                            Case eFFHDataType.FFH_Integer, eFFHDataType.FFH_Code, _
-                                 eFFHDataType.FFH_CodeList, eFFHDataType.FFH_Integer_List, _
-                                 eFFHDataType.FFH_Check, eFFHDataType.FFH_Integer_max
+                            Case eFFHDataType.DT_Integer, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_Wert_Optional, eFFHDataType.DT_Zusatzinfo_Integer To eFFHDataType.DT_Zusatzinfo_Integer_TG
                                 If IsNumber(IDParamWert) Then
                                     .Wert_Long = CInt(IDParamWert)
                                 Else
                                     .Wert_Long = Nothing
                                 End If
-                            Case eFFHDataType.FFH_Double, eFFHDataType.FFH_Meter, _
-                                 eFFHDataType.FFH_MeterMin, eFFHDataType.FFH_MeterMax, _
-                                 eFFHDataType.FFH_MeterMinMax, eFFHDataType.FFH_MeterDoppelt, _
-                                 eFFHDataType.FFH_MeterDoppeltMax, eFFHDataType.FFH_Quadratmeter, _
-                                 eFFHDataType.FFH_QuadratmeterMax, eFFHDataType.FFH_Hektar, _
-                                 eFFHDataType.FFH_HektarMax, eFFHDataType.FFH_Prozent
+                            Case eFFHDataType.DT_Double, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Double_Wert_Optional, eFFHDataType.DT_Prozent, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_Wert_Optional, eFFHDataType.DT_Zusatzinfo_Double To eFFHDataType.DT_Zusatzinfo_Prozent_TG
                                 If IsNumber(IDParamWert) Then
                                     .Wert_Double = StringToDouble(IDParamWert, "")
                                 Else
@@ -2087,7 +2072,7 @@ Public Class clsImport_FFH_Monitoring
                 Next
 
                 ' Die LRT-Größe speichern
-                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.FFH_LRT_Kartierungsdatum)
+                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Zusatzinfo_LRT_Flaeche)
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHLRTBewertung(_App, IDKBS, ID_LRT, GUIDOrt, CInt(Jahr))
                 If IsNumber(Habitatgroesse) Then
                     FFHBewertung.Wert_Double = CDbl(Habitatgroesse)
@@ -2098,7 +2083,7 @@ Public Class clsImport_FFH_Monitoring
                 End If
 
                 ' Weitere Termine für die Kartierungen vorhanden
-                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.FFH_LRT_Kartierungen)
+                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Zusatzinfo_Begang)
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHLRTBewertung(_App, IDKBS, ID_LRT, GUIDOrt, CInt(Jahr))
                 If Not KD_Liste = "" Then
                     FFHBewertung.Wert_String = KD_Liste
@@ -2109,7 +2094,7 @@ Public Class clsImport_FFH_Monitoring
                 End If
 
                 ' Die Bewertungen hinzufügen
-                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.FFH_LRT_Auto_Bewertung_Arten)
+                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHLRTBewertung(_App, IDKBS, ID_LRT, GUIDOrt, CInt(Jahr))
                 Select Case Bewertung_Art.ToUpper()
                     Case "A"
@@ -2138,7 +2123,7 @@ Public Class clsImport_FFH_Monitoring
                 Guids.Append(FormatGUID(FFHBewertung.GUID_Bewertung, _App.Database.OLEDBConnection, ",", True))
 
                 ' Die Bewertungen hinzufügen
-                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.FFH_LRT_Auto_Bewertung_Habitatstrukt)
+                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHLRTBewertung(_App, IDKBS, ID_LRT, GUIDOrt, CInt(Jahr))
                 Select Case Bewertung_Habitat.ToUpper()
                     Case "A"
@@ -2167,7 +2152,7 @@ Public Class clsImport_FFH_Monitoring
                 Guids.Append(FormatGUID(FFHBewertung.GUID_Bewertung, _App.Database.OLEDBConnection, ",", True))
 
                 ' Die Bewertungen hinzufügen
-                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.FFH_LRT_Auto_Bewertung_Beeintraechtigungen)
+                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHLRTBewertung(_App, IDKBS, ID_LRT, GUIDOrt, CInt(Jahr))
                 Select Case Bewertung_Beeintr.ToUpper()
                     Case "A"
@@ -2196,7 +2181,7 @@ Public Class clsImport_FFH_Monitoring
                 Guids.Append(FormatGUID(FFHBewertung.GUID_Bewertung, _App.Database.OLEDBConnection, ",", True))
 
                 ' Die Bewertungen hinzufügen
-                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.FFH_LRT_Auto_Bewertung_Gesamt)
+                IDKBS = _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Jahr)
                 FFHBewertung = New NORNERIO.MultiBaseCS.BaseClasses.clsFFHLRTBewertung(_App, IDKBS, ID_LRT, GUIDOrt, CInt(Jahr))
                 Select Case Bewertung_Gesamt.ToUpper()
                     Case "A"

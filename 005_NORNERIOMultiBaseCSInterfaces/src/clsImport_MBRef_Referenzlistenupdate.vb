@@ -337,26 +337,26 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                     ' These two tables always go through row-wise INSERT statements, never bulk
                     ' copy. tblStrukturelement is bulk copied in batches of 25000. Other tables
                     ' are bulk copied in one call on SQL Server, Oracle and PostgreSQL.
-                    Case clsTables.eTables.tblAlterhx_Ref, clsTables.eTables.tblErhaltungszustand_Ref
-                        Select Case Application.Database.DBMS
-                            Case Enums.eDBMS.eSQLServerCompact
-                                If oTable.IsExcludeReferenzOnSDF Then Continue For
-                                bRet = bRet And FillTable(oTable)
-                            Case Else
-                                bRet = bRet And FillTable(oTable)
-                        End Select
-                    Case clsTables.eTables.tblStrukturelement
-                        Select Case Application.Database.DBMS
-                            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle
-                                bRet = bRet And FillTableSQLBulk(oTable, 25000)
-                            Case Enums.eDBMS.eSQLServerCompact
-                                If oTable.IsExcludeReferenzOnSDF Then Continue For
-                                bRet = bRet And FillTable(oTable)
-                            Case Enums.eDBMS.ePostGreSQL
-                                bRet = bRet And FillTableSQLBulk(oTable, 25000)
-                            Case Else
-                                bRet = bRet And FillTable(oTable)
-                        End Select
+                    ' set aside: eTables declares no tblAlterhx_Ref/tblErhaltungszustand_Ref/tblStrukturelement (tables of another version; they fall to Case Else): Case clsTables.eTables.tblAlterhx_Ref, clsTables.eTables.tblErhaltungszustand_Ref
+                        ' Select Case Application.Database.DBMS
+                            ' Case Enums.eDBMS.eSQLServerCompact
+                                ' If oTable.IsExcludeReferenzOnSDF Then Continue For
+                                ' bRet = bRet And FillTable(oTable)
+                            ' Case Else
+                                ' bRet = bRet And FillTable(oTable)
+                        ' End Select
+                    ' set aside: eTables declares no tblAlterhx_Ref/tblErhaltungszustand_Ref/tblStrukturelement (tables of another version; they fall to Case Else): Case clsTables.eTables.tblStrukturelement
+                        ' Select Case Application.Database.DBMS
+                            ' Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle
+                                ' bRet = bRet And FillTableSQLBulk(oTable, 25000)
+                            ' Case Enums.eDBMS.eSQLServerCompact
+                                ' If oTable.IsExcludeReferenzOnSDF Then Continue For
+                                ' bRet = bRet And FillTable(oTable)
+                            ' Case Enums.eDBMS.ePostGreSQL
+                                ' bRet = bRet And FillTableSQLBulk(oTable, 25000)
+                            ' Case Else
+                                ' bRet = bRet And FillTable(oTable)
+                        ' End Select
                     Case Else
                         Select Case Application.Database.DBMS
                             Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
@@ -388,14 +388,14 @@ Public Class clsImport_MBRef_Referenzlistenupdate
             If _DataSet_Referenz.Tables.Contains("tblParameter") Then
                 oTableParameter = _DataSet_Referenz.Tables("tblParameter")
                 For Each oRow As DataRow In oTableParameter.Rows
-                    If NZ(oRow("ID_Parameter"), 0) = BaseClasses.clsEnums.eParameter.CurrentMBAppVersion Then
-                        Application.Database.Parameter.SetParameter(BaseClasses.clsEnums.eParameter.CurrentMBAppVersion, NZ(oRow("Wert"), ""))
-                        Exit For
-                    End If
+                    ' set aside: eParameter declares no CurrentMBAppVersion (MBApp version parameter of another version): If NZ(oRow("ID_Parameter"), 0) = BaseClasses.clsEnums.eParameter.CurrentMBAppVersion Then
+                        ' Application.Database.Parameter.SetParameter(BaseClasses.clsEnums.eParameter.CurrentMBAppVersion, NZ(oRow("Wert"), ""))
+                        ' Exit For
+                    ' End If
                 Next
             End If
 
-            Application.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.All)
+            Application.NetObjects.ComboBoxDatasets.Refresh()
 
             Return bRet
         Catch E As Exception

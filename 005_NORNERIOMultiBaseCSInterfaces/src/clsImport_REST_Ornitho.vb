@@ -138,7 +138,7 @@ Public Class clsImport_REST_Ornitho
             If Application.Database.OLEDBTransaction Is Nothing Then Return clsEnums.eImportResult.Cancel
 
             Select Case Modus
-                Case eImport_Ornitho_Modus.Ornitho_API
+                Case eImport_Ornitho_Modus.Webservice
                     'Logindaten checken
                     If REST.CheckLoginData(Properties.EMailAdresse.Trim, Properties.Password.Trim, "") = -1 Then
                         MessageBox.Show("Die angegebenen Anmeldeinformationen sind nicht korrekt.",
@@ -321,13 +321,13 @@ Public Class clsImport_REST_Ornitho
         Try
 
             Select Case Modus
-                Case eImport_Ornitho_Modus.Ornitho_API
+                Case eImport_Ornitho_Modus.Webservice
                     Beobachtungen = REST.GetBeobachtungen(Properties.EMailAdresse,
                                                           Properties.Password,
                                                           Properties.StartDatum.Value,
                                                           Properties.EndDatum.Value,
                                                           _Progress, Properties.MaxItems)
-                Case eImport_Ornitho_Modus.Ornitho_CSV
+                Case eImport_Ornitho_Modus.XMLDatei
                     Beobachtungen = REST.GetBeobachtungen(FileName, Properties.MaxItems)
             End Select
 
@@ -369,7 +369,7 @@ Public Class clsImport_REST_Ornitho
             ' Keys are trimmed and lowercased, so two assistant entries that differ only in
             ' case or spaces make Add throw. Entries with a blank GUID are left out and are
             ' resolved through GetGUIDBeobachter instead.
-            For Each Beobachter As KeyValuePair(Of String, frmAssiImportOrnitho.udtMappingData) In Properties.BeobachterMapping
+            For Each Beobachter As KeyValuePair(Of String, clsREST_Ornitho.udtMappingData) In Properties.BeobachterMapping
                 If Beobachter.Value.GUID_Beobachter.Trim = "" Then Continue For
 
                 Mapping_REST_Observer.Add(Beobachter.Key.Trim.ToLower, Beobachter.Value.GUID_Beobachter)
@@ -508,21 +508,21 @@ Public Class clsImport_REST_Ornitho
                 End If
 
                 If ID_Art = Nothing Then
-                    If Art.ArtFromMappingID(Beobachtung.species_id.ToString, eSubSystem.ornitho_Adult) = True Then
+                    If Art.ArtFromMappingID(Beobachtung.species_id.ToString, eSubSystem.Ornitho_species_id) = True Then
                         _Mapping_Arten_Found.Add(Beobachtung.species_id.ToString, Art.ID_Art)
                         ID_Art = Art.ID_Art
                     End If
                 End If
 
                 If ID_Art = Nothing And LatinName.Trim <> "" Then
-                    If Art.ArtFromString(LatinName, eKategorie.Nachweis, False) = True Then
+                    If Art.ArtFromString(LatinName, eKategorie.Voegel, False) = True Then
                         _Mapping_Arten_Found.Add(LatinName, Art.ID_Art)
                         ID_Art = Art.ID_Art
                     End If
                 End If
 
                 If ID_Art = Nothing And ArtName.Trim <> "" Then
-                    If Art.ArtFromString(ArtName, eKategorie.Nachweis, False) = True Then
+                    If Art.ArtFromString(ArtName, eKategorie.Voegel, False) = True Then
                         _Mapping_Arten_Found.Add(ArtName, Art.ID_Art)
                         ID_Art = Art.ID_Art
                     End If
@@ -549,9 +549,9 @@ Public Class clsImport_REST_Ornitho
                 ' mapping or GetGUIDBeobachter, and cached by lowercase code. A "" result is
                 ' cached too and reused for that code for the rest of the run.
                 Select Case Modus
-                    Case eImport_Ornitho_Modus.Ornitho_API
+                    Case eImport_Ornitho_Modus.Webservice
                         GUID_Beobachter_Current = Properties.GUID_Beobachter
-                    Case eImport_Ornitho_Modus.Ornitho_CSV
+                    Case eImport_Ornitho_Modus.XMLDatei
                         If Mapping_REST_Observer.ContainsKey(BeobachterCode.Trim.ToLower) = False Then
                             GUID_Beobachter_Current = GetGUIDBeobachter(BeobachterName, BeobachterCode, "")
                             Mapping_REST_Observer.Add(BeobachterCode.Trim.ToLower, GUID_Beobachter_Current)
@@ -600,7 +600,7 @@ Public Class clsImport_REST_Ornitho
                     ' The sex is mapped to an eGeschlecht ID and compared as text. Any other
                     ' result counts toward neither total.
                     Value = Mapping.Get_Value_From_Key_InterfaceValue(1316, Details.sex, "ID_Geschlecht")
-                    If Value = CInt(eGeschlecht.Männlich).ToString Then
+                    If Value = CInt(eGeschlecht.Maennlich).ToString Then
                         AnzahlMaennlich += Details.count
                     ElseIf Value = CInt(eGeschlecht.Weiblich).ToString Then
                         AnzahlWeiblich += Details.count
@@ -670,7 +670,7 @@ Public Class clsImport_REST_Ornitho
                 ' SetNewFundpunkt converts it with CType.
                 If BM.ID_Einheit Is Nothing Then BM.ID_Einheit = ID_Einheit
                 If BM.ID_Alter Is Nothing Then BM.ID_Alter = AnzahlMaennlichweiblich
-                If BM.ID_Toleranz Is Nothing Then BM.ID_Toleranz = eToleranz.Keine
+                If BM.ID_Toleranz Is Nothing Then BM.ID_Toleranz = eToleranz.unbekannt
                 If BM.ID_Einheit = 0 Then BM.ID_Einheit = ID_Einheit
                 If BM.ID_Alter = 0 Then BM.ID_Alter = AnzahlMaennlichweiblich
 
@@ -812,18 +812,18 @@ Public Class clsImport_REST_Ornitho
                         ' order.
                         If ID_Art_Use > 0 Then
                             If Application.NetObjects.Functions.IsNegativNachweis(ID_Art_Use) = True Then
-                                .Set_Negativnachweis(eKategorie.Nachweis, ID_Art_Negativnachweis)
+                                .Set_Negativnachweis(eKategorie.Voegel, ID_Art_Negativnachweis)
                             Else
                                 .ID_Art = ID_Art_Use
-                                .ID_Kategorie = eKategorie.Nachweis
+                                .ID_Kategorie = eKategorie.Voegel
                             End If
                         Else
                             If LatinName.Trim <> "" Then
-                                .Add_DummyArt(eKategorie.Nachweis, LatinName)
+                                .Add_DummyArt(eKategorie.Voegel, LatinName)
                             ElseIf ArtName.Trim <> "" Then
-                                .Add_DummyArt(eKategorie.Nachweis, ArtName)
+                                .Add_DummyArt(eKategorie.Voegel, ArtName)
                             ElseIf Beobachtung.species_id.ToString.Trim <> "" Then
-                                .Add_DummyArt(eKategorie.Nachweis, "species_id: " & Beobachtung.species_id.ToString.Trim)
+                                .Add_DummyArt(eKategorie.Voegel, "species_id: " & Beobachtung.species_id.ToString.Trim)
                             End If
                         End If
 
@@ -875,9 +875,9 @@ Public Class clsImport_REST_Ornitho
 
 
                         Select Case Modus
-                            Case eImport_Ornitho_Modus.Ornitho_API
+                            Case eImport_Ornitho_Modus.Webservice
                                 .GUID_Datenbankherkunft = "{AA4C3C70-E6A6-41A9-BE81-59AB5517B400}"
-                            Case eImport_Ornitho_Modus.Ornitho_CSV
+                            Case eImport_Ornitho_Modus.XMLDatei
                                 .GUID_Datenbankherkunft = "{88A1FD33-CBB3-4B27-B43D-3E2E00FC0B83}"
                         End Select
 
@@ -922,18 +922,18 @@ Public Class clsImport_REST_Ornitho
                             If Application.NetObjects.Functions.IsNegativNachweis(ID_Art_Use) = True Then
                                 .ID_Art = ID_Art_Use
                                 .ID_Art_Negativnachweis = ID_Art_Negativnachweis
-                                .ID_Kategorie = eKategorie.Nachweis
+                                .ID_Kategorie = eKategorie.Voegel
                             Else
                                 .ID_Art = ID_Art_Use
-                                .ID_Kategorie = eKategorie.Nachweis
+                                .ID_Kategorie = eKategorie.Voegel
                             End If
                         Else
                             If LatinName.Trim <> "" Then
-                                .SetDummyArt(eKategorie.Nachweis, LatinName)
+                                .SetDummyArt(eKategorie.Voegel, LatinName)
                             ElseIf ArtName.Trim <> "" Then
-                                .SetDummyArt(eKategorie.Nachweis, ArtName)
+                                .SetDummyArt(eKategorie.Voegel, ArtName)
                             ElseIf Beobachtung.species_id.ToString.Trim <> "" Then
-                                .SetDummyArt(eKategorie.Nachweis, "species_id: " & Beobachtung.species_id.ToString.Trim)
+                                .SetDummyArt(eKategorie.Voegel, "species_id: " & Beobachtung.species_id.ToString.Trim)
                             End If
                         End If
                         If AnzahlMaennlich > 0 Then
@@ -1029,7 +1029,7 @@ Public Class clsImport_REST_Ornitho
             'GUID_Beobachter ist bereits gesetzt
 
             'Prüft, ob der Beobachter Vorhanden ist und lässt ihn überschreiben
-            memBeobachter = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GUID_Beobachter, GUID_Beobachter, eSprache.German).Trim
+            memBeobachter = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, GUID_Beobachter, eSprache.German).Trim
 
             If memBeobachter <> "" Then
                 'Beobachter vorhanden => kann überschrieben werden
@@ -1048,20 +1048,20 @@ Public Class clsImport_REST_Ornitho
                 If B.Store(False, False) = True Then
                     ' The memory cache is cleared so later lookups in this run see the new
                     ' observer and do not create it a second time.
-                    Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.GUID_Beobachter)
+                    Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.Beobachter)
                     Return B.GUID_Beobachter
                 End If
             End If
         Else
             'GUID_Beobachter ist NICHT gesetzt
-            memBeobachter = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.GUID_Beobachter, tmpBeobachter.Trim)
+            memBeobachter = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Beobachter, tmpBeobachter.Trim)
             If memBeobachter.Trim <> "" Then
                 'Beobachter vorhanden
                 Return clsGlobalFunctions.FormatGUID_Std(memBeobachter)
             End If
 
             tmpBeobachter = Application.NetObjects.Functions.OptimizeBeobachterName(tmpBeobachter.Trim)
-            memBeobachter = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.GUID_Beobachter, tmpBeobachter.Trim)
+            memBeobachter = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Beobachter, tmpBeobachter.Trim)
 
             If memBeobachter.Trim <> "" Then
                 'Beobachter vorhanden
@@ -1076,7 +1076,7 @@ Public Class clsImport_REST_Ornitho
             If B.Store(False, False) = True Then
                 ' The memory cache is cleared so the next record with this name finds the new
                 ' observer.
-                Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.GUID_Beobachter)
+                Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.Beobachter)
                 Return B.GUID_Beobachter
             End If
         End If

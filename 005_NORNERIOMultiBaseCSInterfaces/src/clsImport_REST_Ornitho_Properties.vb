@@ -6,7 +6,7 @@ Public Class clsImport_REST_Ornitho_Properties
     ''' <summary>
     ''' A new empty dictionary is created for each instance, so callers can add mappings directly.
     ''' </summary>
-    Public Property BeobachterMapping As New Dictionary(Of String, Assistents.frmAssiImportOrnitho.udtMappingData)
+    Public Property BeobachterMapping As New Dictionary(Of String, BaseClasses.clsREST_Ornitho.udtMappingData)
     Public Property EMailAdresse As String = ""
     Public Property Password As String = ""
     ''' <summary>

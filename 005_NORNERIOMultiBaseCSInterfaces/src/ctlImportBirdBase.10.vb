@@ -70,7 +70,7 @@ Partial Public Class ctlImportBirdBase
             ' Recoveries in Larus ringing files are skipped when their Zentrale is the home
             ' centre.
             Select Case o.ID_FundTyp
-                Case BaseClasses.clsEnums.eFundTyp.Wiederfunde
+                Case BaseClasses.clsEnums.eFundTyp.Wiederfund
                     Select Case ID_ImportFileType
                         Case clsEnums.eTypeBirdBaseSDF.Larus_Beringungen_XLSX
                             If Application.NetObjects.BirdBaseZentralen.ZentraleByCode(o.Zentrale).IsHomeZentrale Then Return True
@@ -86,7 +86,7 @@ Partial Public Class ctlImportBirdBase
             ' earlier row or file type must be cleared before this row's set is applied.
             CheckBeobachtung.ResetDisabledKorrekturTyp()
             Select Case o.ID_FundTyp
-                Case BaseClasses.clsEnums.eFundTyp.Wiederfunde
+                Case BaseClasses.clsEnums.eFundTyp.Wiederfund
                     ' A record with a file number is skipped while its flag is False.
                     ' Otherwise the matching file-number, expectation and region checks are
                     ' turned off for it.
@@ -191,7 +191,7 @@ Partial Public Class ctlImportBirdBase
             ' else is skipped as handled.
             If AktenZeichen.Trim <> "" Then
                 Select Case o.ID_FundTyp
-                    Case BaseClasses.clsEnums.eFundTyp.Wiederfunde
+                    Case BaseClasses.clsEnums.eFundTyp.Wiederfund
                         ' OK
                     Case Else
                         Return True
@@ -236,7 +236,7 @@ Partial Public Class ctlImportBirdBase
 
             If AktenZeichen.Trim <> "" Then
                 Select Case o.ID_FundTyp
-                    Case BaseClasses.clsEnums.eFundTyp.Wiederfunde
+                    Case BaseClasses.clsEnums.eFundTyp.Wiederfund
                         ' OK
                     Case Else
                         Return True
@@ -321,12 +321,12 @@ Partial Public Class ctlImportBirdBase
 
         Try
 
-            ' First pass sums AnzahlBeobachtungen of the checksum rows to size ProgressMaster.
-            ' Other selected rows are ignored, and with no checksum row nothing starts.
+            ' First pass sums AnzahlBeobachtungen of the unchecked rows to size ProgressMaster.
+            ' Other selected rows are ignored, and with no unchecked row nothing starts.
             For Each oSelectedRecord As Syncfusion.Grouping.SelectedRecord In GridGroupingControl.Table.SelectedRecords
                 Dim ID_ImportFileType As Object = NZ(oSelectedRecord.Record.GetData.Item("ID_ImportFileType"), 0)
 
-                If ID_ImportFileType = clsEnums.eTypeBirdBaseSDF.CheckSumFiles Then
+                If ID_ImportFileType = clsEnums.eTypeBirdBaseStatus.Ungeprueft Then
                     FilesCount += NZ(oSelectedRecord.Record.GetData.Item("AnzahlBeobachtungen"), 0)
                     FilesFound = True
                 End If
@@ -374,7 +374,7 @@ Partial Public Class ctlImportBirdBase
 
                 Dim ID_ImportFileType As Object = NZ(oSelectedRecord.Record.GetData.Item("ID_ImportFileType"), 0)
 
-                If ID_ImportFileType = clsEnums.eTypeBirdBaseSDF.CheckSumFiles Then
+                If ID_ImportFileType = clsEnums.eTypeBirdBaseStatus.Ungeprueft Then
 
                     Filename = CStr(NZ(oSelectedRecord.Record.GetData.Item("Dateipfad"), ""))
                     If Not System.IO.File.Exists(Filename) Then Continue For

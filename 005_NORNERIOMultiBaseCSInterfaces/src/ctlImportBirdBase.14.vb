@@ -173,7 +173,7 @@ Partial Public Class ctlImportBirdBase
 
             ' The existing record has already been reported, so the checker must not report the
             ' same thing again as a correction.
-            CheckBeobachtung.DisabledKorrekturTyp(clsEnums.eKorrekturTyp.BeobachtungVorhanden) = True
+            CheckBeobachtung.DisabledKorrekturTyp(clsEnums.eKorrekturTyp.BeobachtungVorhanden, True)
 
         End If
 

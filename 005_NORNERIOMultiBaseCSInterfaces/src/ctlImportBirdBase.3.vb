@@ -103,7 +103,7 @@ Partial Public Class ctlImportBirdBase
         End If
 
         ' ID-Liste
-        TempGUID_Brief = Get_GUID_Brief(TempGUID, BaseClasses.clsEnums.eBrieftypen.Ringbestandsliste)
+        TempGUID_Brief = Get_GUID_Brief(TempGUID, BaseClasses.clsEnums.eBrieftypen.Ringbestandsmeldung)
         If TempGUID_Brief.Trim <> "" Then
             cls_Brief = New BaseClasses.clsBrief(_App, TempGUID_Brief)
             If File.Exists(cls_Brief.FilePath) Then
@@ -237,7 +237,7 @@ Partial Public Class ctlImportBirdBase
         End If
 
         ' eine zuvor erzeugt Ringbestandsliste öffnen ?
-        TempGUID_Brief = Get_GUID_Brief(TempGUID, BaseClasses.clsEnums.eBrieftypen.Ringbestandsliste)
+        TempGUID_Brief = Get_GUID_Brief(TempGUID, BaseClasses.clsEnums.eBrieftypen.Ringbestandsmeldung)
         If TempGUID_Brief = "" Then
             MessageBox.Show(
                         "Es konnte keine Ringbestandsliste zu diesem Import in" &
@@ -443,52 +443,52 @@ Partial Public Class ctlImportBirdBase
 
         Select Case ID_ImportSDFFileType
             Case clsEnums.eTypeBirdBaseSDF.ICora_CSV
-                Return BaseClasses.clsEnums.eFundTyp.keine
+                Return BaseClasses.clsEnums.eFundTyp.Unbekannt
             Case clsEnums.eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX
-                Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                Return BaseClasses.clsEnums.eFundTyp.Wiederfund
             Case clsEnums.eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX
-                Return BaseClasses.clsEnums.eFundTyp.keine
+                Return BaseClasses.clsEnums.eFundTyp.Unbekannt
             Case clsEnums.eTypeBirdBaseSDF.Geese_Beringungen_XLSX
                 Return BaseClasses.clsEnums.eFundTyp.Beringung
             Case clsEnums.eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX
-                Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                Return BaseClasses.clsEnums.eFundTyp.Wiederfund
             Case clsEnums.eTypeBirdBaseSDF.Larus_Beringungen_XLSX
                 Return BaseClasses.clsEnums.eFundTyp.Beringung
             Case clsEnums.eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX
-                Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                Return BaseClasses.clsEnums.eFundTyp.Wiederfund
             Case clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX
                 Return BaseClasses.clsEnums.eFundTyp.Beringung
             Case clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX
-                Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                Return BaseClasses.clsEnums.eFundTyp.Wiederfund
             Case clsEnums.eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
-                Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                Return BaseClasses.clsEnums.eFundTyp.Wiederfund
             Case clsEnums.eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV
                 Return BaseClasses.clsEnums.eFundTyp.Beringung
             Case clsEnums.eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX
-                Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                Return BaseClasses.clsEnums.eFundTyp.Wiederfund
             Case clsEnums.eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX
-                Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                Return BaseClasses.clsEnums.eFundTyp.Wiederfund
             Case Else
                 ' Suffix checks run before prefix checks, so a name such as "B..._K.SDF"
-                ' counts as N_Ablesung, not Beringung. The suffix tests do not trim, but the
+                ' counts as Wiederfund, not Beringung. The suffix tests do not trim, but the
                 ' prefix tests do.
                 If FileName.ToUpper.EndsWith("_E.SDF") Then
                     Return BaseClasses.clsEnums.eFundTyp.Beringung
                 ElseIf FileName.ToUpper.EndsWith("_K.SDF") Then
-                    Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                    Return BaseClasses.clsEnums.eFundTyp.Wiederfund
                 ElseIf FileName.ToUpper.EndsWith("_W.SDF") Then
-                    Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                    Return BaseClasses.clsEnums.eFundTyp.Wiederfund
                 ElseIf FileName.Trim.ToUpper.StartsWith("B") Then
                     Return BaseClasses.clsEnums.eFundTyp.Beringung
                 ElseIf FileName.Trim.ToUpper.StartsWith("W") Then
-                    Return BaseClasses.clsEnums.eFundTyp.N_Ablesung
+                    Return BaseClasses.clsEnums.eFundTyp.Wiederfund
                 ElseIf FileName.Trim.ToUpper.StartsWith("POS") Then
                     Return BaseClasses.clsEnums.eFundTyp.Beringung
                 End If
         End Select
 
         ' Reached when no rule matches, including an unknown type with an unmatched name.
-        Return BaseClasses.clsEnums.eFundTyp.keine
+        Return BaseClasses.clsEnums.eFundTyp.Unbekannt
 
     End Function
     ''' <summary>

@@ -37,6 +37,7 @@ Partial Public Class ctlImportBirdBase
             .IsSearchInSubDirectorys = False
             .Search(Nothing, "*.sdf", Nothing)
             .Search(Nothing, "*.xml", Nothing)
+            .Search(Nothing, "*.euring", Nothing)
 
             '' icora
             .Search(Nothing, "*.sd4", Nothing)

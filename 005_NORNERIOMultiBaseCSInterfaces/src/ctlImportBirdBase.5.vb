@@ -64,7 +64,7 @@ Partial Public Class ctlImportBirdBase
             ' Only MSSQL and PostgreSQL continue. On any other DBMS the method ends here, and
             ' Finally clears _IsDoWork again.
             Select Case Me._App.Database.DBMS
-                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.ePostGreSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     frmProgress = New frmProgress(False, Me._App.Version.AppTitle, 0, 100, 1)
                     With frmProgress
                         .Value = 0
@@ -89,7 +89,7 @@ Partial Public Class ctlImportBirdBase
             ' Same DBMS condition as above, so frmProgress is always set when it is closed
             ' here.
             Select Case Me._App.Database.DBMS
-                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.ePostGreSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     frmProgress.CloseProgress()
                     frmProgress = Nothing
             End Select
@@ -370,7 +370,7 @@ Partial Public Class ctlImportBirdBase
             Bulk_tblDatenLog = Me._Bulk_tblDatenLog.AsEnumerable.Skip(i * 1000).Take(1000).CopyToDataTable()
             ' VB's And does not short-circuit, so every later batch is still sent after a
             ' failed one. The result is False if any batch failed.
-            blnTransaction = blnTransaction And Me._App.NetObjects.Access.SQLBulkInsert(Me._App.Database.OLEDBConnection, "tblDatenLog", Bulk_tblDatenLog, 0, Me._App.Database.OLEDBTransaction, 0, True)
+            blnTransaction = blnTransaction And BulkInsert("tblDatenLog", Bulk_tblDatenLog)
         Next
         ' The field is Nothing from here on. It must be rebuilt before the next call, or
         ' Rows.Count at the top fails.
@@ -396,7 +396,7 @@ Partial Public Class ctlImportBirdBase
             Bulk_tblNestverweise = Me._Bulk_tblNestverweise.Clone
 
             Bulk_tblNestverweise = Me._Bulk_tblNestverweise.AsEnumerable.Skip(i * 1000).Take(1000).CopyToDataTable()
-            blnTransaction = blnTransaction And Me._App.NetObjects.Access.SQLBulkInsert(Me._App.Database.OLEDBConnection, "tblNestverweise", Bulk_tblNestverweise, 0, Me._App.Database.OLEDBTransaction, 0, True)
+            blnTransaction = blnTransaction And BulkInsert("tblNestverweise", Bulk_tblNestverweise)
         Next
         Me._Bulk_tblNestverweise?.Dispose()
         Me._Bulk_tblNestverweise = Nothing
@@ -421,7 +421,7 @@ Partial Public Class ctlImportBirdBase
             Bulk_tblRingnummerAlias = Me._Bulk_tblRingnummerAlias.Clone
 
             Bulk_tblRingnummerAlias = Me._Bulk_tblRingnummerAlias.AsEnumerable.Skip(i * 1000).Take(1000).CopyToDataTable()
-            blnTransaction = blnTransaction And Me._App.NetObjects.Access.SQLBulkInsert(Me._App.Database.OLEDBConnection, "tblRingnummerAlias", Bulk_tblRingnummerAlias, 0, Me._App.Database.OLEDBTransaction, 0, True)
+            blnTransaction = blnTransaction And BulkInsert("tblRingnummerAlias", Bulk_tblRingnummerAlias)
         Next
         Me._Bulk_tblRingnummerAlias?.Dispose()
         Me._Bulk_tblRingnummerAlias = Nothing

@@ -24,7 +24,7 @@ Partial Public Class ctlImportBirdBase
     ''' reference a running ID and reference, split by central or outside office and by day or
     ''' month type. It also updates the check list with each row's reference.
     ''' </summary>
-    Private Function DoBulkImport_DatenZusatz(Optional ByVal ID_FundtypDefault As clsEnums.eFundTyp = clsEnums.eFundTyp.Monat) As Boolean
+    Private Function DoBulkImport_DatenZusatz(Optional ByVal ID_FundtypDefault As clsEnums.eFundTyp = clsEnums.eFundTyp.Wiederfund) As Boolean
 
         Dim RowCounter As Integer = 0
         Dim _tblContainer As DataTable
@@ -45,11 +45,11 @@ Partial Public Class ctlImportBirdBase
         End If
 
         ' Prefixes are read once per import, not per batch or per row.
-        Dim Pre_Home As String = Me.Functions.GetPraefix(True, clsEnums.eFundTyp.Tag)
-        Dim Pre_NotHome As String = Me.Functions.GetPraefix(False, clsEnums.eFundTyp.Tag)
+        Dim Pre_Home As String = Me.Functions.GetPraefix(True, clsEnums.eFundTyp.Beringung)
+        Dim Pre_NotHome As String = Me.Functions.GetPraefix(False, clsEnums.eFundTyp.Beringung)
 
-        Dim Pre_Home_Monat As String = Me.Functions.GetPraefix(True, clsEnums.eFundTyp.Monat)
-        Dim Pre_NotHome_Monat As String = Me.Functions.GetPraefix(False, clsEnums.eFundTyp.Monat)
+        Dim Pre_Home_Monat As String = Me.Functions.GetPraefix(True, clsEnums.eFundTyp.Wiederfund)
+        Dim Pre_NotHome_Monat As String = Me.Functions.GetPraefix(False, clsEnums.eFundTyp.Wiederfund)
 
         For i As Integer = 0 To CounterMain
 
@@ -97,13 +97,13 @@ Partial Public Class ctlImportBirdBase
                     End If
 
                     If IstHome = True Then
-                        ' Only Tag uses the day series. Every other type, including the
-                        ' default Monat, falls to Case Else and uses the month series and
+                        ' Only Beringung uses the day series. Every other type, including the
+                        ' default Wiederfund, falls to Case Else and uses the month series and
                         ' prefix.
                         Select Case CurrentFundtyp
-                            Case clsEnums.eFundTyp.Tag
+                            Case clsEnums.eFundTyp.Beringung
                                 If NextID_Home = 0 Then
-                                    NextID_Home = Me.Functions.GetNextID_Vorgang(True, clsEnums.eFundTyp.Tag, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
+                                    NextID_Home = Me.Functions.GetNextID_Vorgang(True, clsEnums.eFundTyp.Beringung, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
                                 Else
                                     NextID_Home = NextID_Home + 1
                                 End If
@@ -125,7 +125,7 @@ Partial Public Class ctlImportBirdBase
                                 End If
                             Case Else
                                 If NextID_Home_Monat = 0 Then
-                                    NextID_Home_Monat = Me.Functions.GetNextID_Vorgang(True, clsEnums.eFundTyp.Monat, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
+                                    NextID_Home_Monat = Me.Functions.GetNextID_Vorgang(True, clsEnums.eFundTyp.Wiederfund, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
                                 Else
                                     NextID_Home_Monat = NextID_Home_Monat + 1
                                 End If
@@ -142,9 +142,9 @@ Partial Public Class ctlImportBirdBase
                         End Select
                     Else
                         Select Case CurrentFundtyp
-                            Case clsEnums.eFundTyp.Tag
+                            Case clsEnums.eFundTyp.Beringung
                                 If NextID_NotHome = 0 Then
-                                    NextID_NotHome = Me.Functions.GetNextID_Vorgang(False, clsEnums.eFundTyp.Tag, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
+                                    NextID_NotHome = Me.Functions.GetNextID_Vorgang(False, clsEnums.eFundTyp.Beringung, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
                                 Else
                                     NextID_NotHome = NextID_NotHome + 1
                                 End If
@@ -161,7 +161,7 @@ Partial Public Class ctlImportBirdBase
 
                             Case Else
                                 If NextID_NotHome_Monat = 0 Then
-                                    NextID_NotHome_Monat = Me.Functions.GetNextID_Vorgang(False, clsEnums.eFundTyp.Monat, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
+                                    NextID_NotHome_Monat = Me.Functions.GetNextID_Vorgang(False, clsEnums.eFundTyp.Wiederfund, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
                                 Else
                                     NextID_NotHome_Monat = NextID_NotHome_Monat + 1
                                 End If
@@ -200,17 +200,17 @@ Partial Public Class ctlImportBirdBase
             ' one returned False. The method returns False if any batch failed. Each batch
             ' commits on its own, so earlier batches stay in the database whatever later ones
             ' return.
-            RetVal = RetVal And _App.NetObjects.Access.SQLBulkInsert(_App.Database.OLEDBConnection, "tblDatenZusatz", _tblContainer, 0, _App.Database.OLEDBTransaction, 0, True)
+            RetVal = RetVal And BulkInsert("tblDatenZusatz", _tblContainer)
             ' Only series used in this batch are written back. The write happens in the same
             ' transaction as the insert, so the stored last ID and the inserted rows commit
             ' together.
-            If NextID_Home > 0 Then Me.Functions.SetLastID_Vorgang(True, clsEnums.eFundTyp.Tag, NextID_Home, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
+            If NextID_Home > 0 Then Me.Functions.SetLastID_Vorgang(True, clsEnums.eFundTyp.Beringung, NextID_Home, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 
-            If NextID_NotHome > 0 Then Me.Functions.SetLastID_Vorgang(False, clsEnums.eFundTyp.Tag, NextID_NotHome, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
+            If NextID_NotHome > 0 Then Me.Functions.SetLastID_Vorgang(False, clsEnums.eFundTyp.Beringung, NextID_NotHome, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 
-            If NextID_Home_Monat > 0 Then Me.Functions.SetLastID_Vorgang(True, clsEnums.eFundTyp.Monat, NextID_Home_Monat, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
+            If NextID_Home_Monat > 0 Then Me.Functions.SetLastID_Vorgang(True, clsEnums.eFundTyp.Wiederfund, NextID_Home_Monat, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 
-            If NextID_NotHome_Monat > 0 Then Me.Functions.SetLastID_Vorgang(False, clsEnums.eFundTyp.Monat, NextID_NotHome_Monat, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
+            If NextID_NotHome_Monat > 0 Then Me.Functions.SetLastID_Vorgang(False, clsEnums.eFundTyp.Wiederfund, NextID_NotHome_Monat, _App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 
             _App.Database.CommitTransaction()
             Windows.Forms.Application.DoEvents()
@@ -253,7 +253,7 @@ Partial Public Class ctlImportBirdBase
             Take(250).CopyToDataTable()
 
             _App.Database.BeginTransaction()
-            RetVal = RetVal And _App.NetObjects.Access.SQLBulkInsert(_App.Database.OLEDBConnection, "tblDetails", _tblRows, 0, _App.Database.OLEDBTransaction, 0, True)
+            RetVal = RetVal And BulkInsert("tblDetails", _tblRows)
             _App.Database.CommitTransaction()
             Windows.Forms.Application.DoEvents()
         Next
@@ -320,7 +320,7 @@ Partial Public Class ctlImportBirdBase
                 RowCounter = RowCounter + 1
             Next
 
-            RetVal = RetVal And _App.NetObjects.Access.SQLBulkInsert(_App.Database.OLEDBConnection, "tblDaten", _tblRows, 0, _App.Database.OLEDBTransaction, 0, True)
+            RetVal = RetVal And BulkInsert("tblDaten", _tblRows)
             _App.Database.CommitTransaction()
             Windows.Forms.Application.DoEvents()
         Next

@@ -38,7 +38,7 @@ Partial Public Class ctlImportBirdBase
     Private Function DoImportFile(ByVal Dateipfad As String, ByVal IsWithErrors As Boolean) As Integer
 
         Dim IsOK As Boolean = True
-        Dim Import As clsImport = Nothing
+        Dim Import As BaseClasses.clsImport = Nothing
         Dim GUID_Beobachter As String = ""
         Dim os_SQL As New StringBuilder
         Dim Beobachter As clsBeobachter = Nothing
@@ -49,7 +49,7 @@ Partial Public Class ctlImportBirdBase
         Dim BeringerCode As String = ""
         Dim ID_Vorgang As Integer = 0
         Dim ds_Excel As DataSet = Nothing
-        Dim mySDFType As eTypeBirdBaseSDF = 0
+        Dim mySDFType As clsEnums.eTypeBirdBaseSDF = 0
         Dim fi As IO.FileInfo = Nothing
         Dim BeobachterName As String = ""
         Dim CountLinesTxtFile As Integer = 0
@@ -93,13 +93,13 @@ Partial Public Class ctlImportBirdBase
                 Select Case _App.Database.DBMS
                     Case eDBMS.eSQLServer, eDBMS.eSQLServer
                         ' Duplicate check by file name alone, against tblImporte rows of type
-                        ' Fundmeldung. On SQL Server both sides are upper-cased, so "Abc.sdf"
+                        ' BirdBaseSDF. On SQL Server both sides are upper-cased, so "Abc.sdf"
                         ' matches "ABC.SDF". Other DBMS compare the name as stored. Single quotes
                         ' are doubled so the name stays inside the SQL literal, for example
                         ' O'Hara.sdf becomes 'O''Hara.sdf'.
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", _
                                                      "tblImporte", "ID_Importtyp=" & _
-                                                     eImportTypes.Fundmeldung & _
+                                                     eImportTypes.BirdBaseSDF & _
                                                      " AND UPPER(FileName)=UPPER('" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "')", _
                                                      0, Nothing, True) > 0 Then
                             Return -3 ' Fehler Datei bereits eingelesen
@@ -107,7 +107,7 @@ Partial Public Class ctlImportBirdBase
                     Case Else
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", _
                                                      "tblImporte", "ID_Importtyp=" & _
-                                                     eImportTypes.Fundmeldung & _
+                                                     eImportTypes.BirdBaseSDF & _
                                                      " AND FileName='" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "'", _
                                                      0, Nothing, True) > 0 Then
                             Return -3 ' Fehler Datei bereits eingelesen
@@ -133,7 +133,7 @@ Partial Public Class ctlImportBirdBase
                     Case eDBMS.eSQLServer, eDBMS.eSQLServer
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", _
                                                    "tblImporte", "ID_Importtyp=" & _
-                                                   eImportTypes.Fundmeldung & _
+                                                   eImportTypes.BirdBaseSDF & _
                                                    " AND UPPER(FileName)=UPPER('" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "')", _
                                                    0, Nothing, True) > 0 Then
                             Return -3 ' Fehler Datei bereits eingelesen
@@ -141,7 +141,7 @@ Partial Public Class ctlImportBirdBase
                     Case Else
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", _
                                                      "tblImporte", "ID_Importtyp=" & _
-                                                     eImportTypes.Fundmeldung & _
+                                                     eImportTypes.BirdBaseSDF & _
                                                      " AND FileName='" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "'", _
                                                      0, Nothing, True) > 0 Then
                             Return -3 ' Fehler Datei bereits eingelesen
@@ -171,7 +171,7 @@ Partial Public Class ctlImportBirdBase
             _ImportNestverweiseWithBeobachtung = True
             _Mapping_Geese = Nothing
             Select Case mySDFType
-                Case eTypeBirdBaseSDF.XML_Online
+                Case clsEnums.eTypeBirdBaseSDF.XML_Online
 
                     ' "//Meldung" selects report elements at any depth, and the progress maximum
                     ' is their count.
@@ -189,14 +189,14 @@ Partial Public Class ctlImportBirdBase
 
                     i = 0
 
-                    ' Online XML reports always import as BirdBase_FundBeringung with an empty
+                    ' Online XML reports always import as Wiederfund with an empty
                     ' observer GUID, since no observer is looked up for this kind.
-                    ID_Fundtyp = eFundTyp.BirdBase_FundBeringung
+                    ID_Fundtyp = eFundTyp.Wiederfund
                     BeringerCode = ""
                     GUID_Beobachter = ""
                     ID_Vorgang = GetID_Vorgang(System.IO.Path.GetFileName(Dateipfad))
 
-                Case eTypeBirdBaseSDF.ICora_CSV
+                Case clsEnums.eTypeBirdBaseSDF.ICora_CSV
                     ' The line count minus one excludes the header line. For example, 101 lines
                     ' give 100 data lines.
                     CountLinesTxtFile = System.IO.File.ReadAllLines(Dateipfad).Length - 1
@@ -235,7 +235,7 @@ Partial Public Class ctlImportBirdBase
                     If GUID_Empty(GUID_Beobachter) Then
                         Beobachter = New clsBeobachter(_App, "ICORA-Import", "", "ICORA-Import") With
                                 {.ID_Anrede = 0,
-                                    .ID_Adressierung = eAdressierung.Haupt_Adresse,
+                                    .ID_Adressierung = eAdressierung.Beobachter,
                                     .ID_Personentyp = ePersonentyp.Privat}
 
                         If Beobachter.Store(False, False) Then
@@ -244,7 +244,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                     End If
 
-                Case eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
+                Case clsEnums.eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, clsEnums.eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
                     CountLinesTxtFile = System.IO.File.ReadAllLines(Dateipfad).Length - 1
                     If Not DoReadLinesDataTableFile(Dateipfad, mySDFType) Then
                         Return -1 'Fehler
@@ -262,10 +262,10 @@ Partial Public Class ctlImportBirdBase
                     i = 0
 
                     Select Case mySDFType
-                        Case eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV
-                            ID_Fundtyp = eFundTyp.Mediamartics_Beringung
-                        Case eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
-                            ID_Fundtyp = eFundTyp.BirdBase_FundBeringung
+                        Case clsEnums.eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV
+                            ID_Fundtyp = eFundTyp.Beringung
+                        Case clsEnums.eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
+                            ID_Fundtyp = eFundTyp.Wiederfund
                     End Select
 
                     BeringerCode = ""
@@ -277,7 +277,7 @@ Partial Public Class ctlImportBirdBase
                         Beobachter = New clsBeobachter(_App, "Möwendaten Dr.Muster-Import", "", _
                                                        "Möwendaten Dr.Muster-Import") With
                                 {.ID_Anrede = 0,
-                                    .ID_Adressierung = eAdressierung.Haupt_Adresse,
+                                    .ID_Adressierung = eAdressierung.Beobachter,
                                     .ID_Personentyp = ePersonentyp.Privat}
 
                         If Beobachter.Store(False, False) Then
@@ -286,7 +286,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                     End If
 
-                Case eTypeBirdBaseSDF.Larus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Larus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX
                     If Not DoReadLinesDataTableFile(Dateipfad, mySDFType) Then
                         Return -1 'Fehler
                     End If
@@ -303,10 +303,10 @@ Partial Public Class ctlImportBirdBase
                     i = 0
 
                     Select Case mySDFType
-                        Case eTypeBirdBaseSDF.Larus_Beringungen_XLSX
-                            ID_Fundtyp = eFundTyp.Mediamartics_Beringung
-                        Case eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX
-                            ID_Fundtyp = eFundTyp.BirdBase_FundBeringung
+                        Case clsEnums.eTypeBirdBaseSDF.Larus_Beringungen_XLSX
+                            ID_Fundtyp = eFundTyp.Beringung
+                        Case clsEnums.eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX
+                            ID_Fundtyp = eFundTyp.Wiederfund
                     End Select
 
                     BeringerCode = ""
@@ -318,7 +318,7 @@ Partial Public Class ctlImportBirdBase
                         Beobachter = New clsBeobachter(_App, "Schwarzkopfmöwen-Import", "", _
                                                        "Schwarzkopfmöwen-Import") With
                                 {.ID_Anrede = 0,
-                                    .ID_Adressierung = eAdressierung.Haupt_Adresse,
+                                    .ID_Adressierung = eAdressierung.Beobachter,
                                     .ID_Personentyp = ePersonentyp.Privat}
 
                         If Beobachter.Store(False, False) Then
@@ -327,7 +327,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                     End If
 
-                Case eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX
                     If Not DoReadLinesDataTableFile(Dateipfad, mySDFType) Then
                         Return -1 'Fehler
                     End If
@@ -344,10 +344,10 @@ Partial Public Class ctlImportBirdBase
                     i = 0
 
                     Select Case mySDFType
-                        Case eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX
-                            ID_Fundtyp = eFundTyp.Mediamartics_Beringung
-                        Case eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX
-                            ID_Fundtyp = eFundTyp.BirdBase_FundBeringung
+                        Case clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX
+                            ID_Fundtyp = eFundTyp.Beringung
+                        Case clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX
+                            ID_Fundtyp = eFundTyp.Wiederfund
                     End Select
 
                     BeringerCode = ""
@@ -359,7 +359,7 @@ Partial Public Class ctlImportBirdBase
                         Beobachter = New clsBeobachter(_App, "Lachmöwen-Import", "", _
                                                        "Lachmöwen-Import") With
                                 {.ID_Anrede = 0,
-                                    .ID_Adressierung = eAdressierung.Haupt_Adresse,
+                                    .ID_Adressierung = eAdressierung.Beobachter,
                                     .ID_Personentyp = ePersonentyp.Privat}
 
                         If Beobachter.Store(False, False) Then
@@ -368,7 +368,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                     End If
 
-                Case eTypeBirdBaseSDF.Geese_Beringungen_XLSX, eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Geese_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX
                     If Not DoReadLinesDataTableFile(Dateipfad, mySDFType) Then
                         Return -1 'Fehler
                     End If
@@ -385,10 +385,10 @@ Partial Public Class ctlImportBirdBase
                     i = 0
 
                     Select Case mySDFType
-                        Case eTypeBirdBaseSDF.Geese_Beringungen_XLSX
-                            ID_Fundtyp = eFundTyp.Mediamartics_Beringung
-                        Case eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX
-                            ID_Fundtyp = eFundTyp.BirdBase_FundBeringung
+                        Case clsEnums.eTypeBirdBaseSDF.Geese_Beringungen_XLSX
+                            ID_Fundtyp = eFundTyp.Beringung
+                        Case clsEnums.eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX
+                            ID_Fundtyp = eFundTyp.Wiederfund
                     End Select
 
                     BeringerCode = ""
@@ -399,7 +399,7 @@ Partial Public Class ctlImportBirdBase
                     If GUID_Empty(GUID_Beobachter) Then
                         Beobachter = New clsBeobachter(_App, "GEESE-Import", "", "GEESE-Import") With
                                 {.ID_Anrede = 0,
-                                    .ID_Adressierung = eAdressierung.Haupt_Adresse,
+                                    .ID_Adressierung = eAdressierung.Beobachter,
                                     .ID_Personentyp = ePersonentyp.Privat}
 
                         If Beobachter.Store(False, False) Then
@@ -433,7 +433,7 @@ Partial Public Class ctlImportBirdBase
                     End If
 
 
-                Case eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX
 
                     If Not DoReadLinesDataTableFile(Dateipfad, mySDFType) Then
                         Return -1 'Fehler
@@ -450,8 +450,8 @@ Partial Public Class ctlImportBirdBase
 
                     i = 0
 
-                    If mySDFType = eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX Then
-                        ID_Fundtyp = eFundTyp.BirdBase_FundBeringung
+                    If mySDFType = clsEnums.eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX Then
+                        ID_Fundtyp = eFundTyp.Wiederfund
                     End If
 
                     BeringerCode = ""
@@ -462,7 +462,7 @@ Partial Public Class ctlImportBirdBase
                     If GUID_Empty(GUID_Beobachter) Then
                         Beobachter = New clsBeobachter(_App, "Mandarinenten-Import", "", "Mandarinenten-Import") With
                                                     {.ID_Anrede = 0,
-                                                        .ID_Adressierung = eAdressierung.Haupt_Adresse,
+                                                        .ID_Adressierung = eAdressierung.Beobachter,
                                                         .ID_Personentyp = ePersonentyp.Privat}
 
                         If Beobachter.Store(False, False) Then
@@ -471,7 +471,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                     End If
 
-                Case eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX
                     If Not DoReadLinesDataTableFile(Dateipfad, mySDFType) Then
                         Return -1 'Fehler
                     End If
@@ -496,7 +496,7 @@ Partial Public Class ctlImportBirdBase
                     If GUID_Empty(GUID_Beobachter) Then
                         Beobachter = New clsBeobachter(_App, "Buntfußsturmschwalben-Import", "", "Buntfußsturmschwalben-Import") With
                                 {.ID_Anrede = 0,
-                                    .ID_Adressierung = eAdressierung.Haupt_Adresse,
+                                    .ID_Adressierung = eAdressierung.Beobachter,
                                     .ID_Personentyp = ePersonentyp.Privat}
 
                         If Beobachter.Store(False, False) Then
@@ -505,7 +505,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                     End If
 
-                Case eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX
                     If Not DoReadLinesDataTableFile(Dateipfad, mySDFType) Then
                         Return -1 'Fehler
                     End If
@@ -530,7 +530,7 @@ Partial Public Class ctlImportBirdBase
                     If GUID_Empty(GUID_Beobachter) Then
                         Beobachter = New clsBeobachter(_App, "Zwergseeschwalben-Import", "", "Zwergseeschwalben-Import") With
                                 {.ID_Anrede = 0,
-                                    .ID_Adressierung = eAdressierung.Haupt_Adresse,
+                                    .ID_Adressierung = eAdressierung.Beobachter,
                                     .ID_Personentyp = ePersonentyp.Privat}
 
                         If Beobachter.Store(False, False) Then
@@ -539,7 +539,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                     End If
 
-                Case eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX
                     If Not DoReadLinesDataTableFile(Dateipfad, mySDFType) Then
                         Return -1 'Fehler
                     End If
@@ -555,8 +555,8 @@ Partial Public Class ctlImportBirdBase
 
                     i = 0
 
-                    If mySDFType = eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX Then
-                        ID_Fundtyp = eFundTyp.BirdBase_FundBeringung
+                    If mySDFType = clsEnums.eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX Then
+                        ID_Fundtyp = eFundTyp.Wiederfund
                     End If
 
                     BeringerCode = ""
@@ -568,7 +568,7 @@ Partial Public Class ctlImportBirdBase
                         Beobachter = New clsBeobachter(_App, "Großtrappen-Import", "", _
                                                        "Großtrappen-Import") With
                                 {.ID_Anrede = 0,
-                                    .ID_Adressierung = eAdressierung.Haupt_Adresse,
+                                    .ID_Adressierung = eAdressierung.Beobachter,
                                     .ID_Personentyp = ePersonentyp.Privat}
 
                         If Beobachter.Store(False, False) Then
@@ -611,7 +611,7 @@ Partial Public Class ctlImportBirdBase
             ' every row can carry Import.GUID_Import. It is only set True further down, after the
             ' bulk stores and the lost-ring updates. The early return for zero rows leaves the
             ' record uncommitted.
-            Import = New clsImport(_App)
+            Import = New BaseClasses.clsImport(_App)
             With Import
                 .DateFile = fi.LastWriteTime
                 .DateImport = Now
@@ -619,34 +619,34 @@ Partial Public Class ctlImportBirdBase
                 .Flag_Commit = False
                 .GUID_Beobachter = GUID_Beobachter
                 .GUID_User = _App.User.GUID_User
-                ' The import type recorded for this file. EURING 2000+ is stored as sdf. Every
-                ' other text kind not listed falls back to Fundmeldung, the same type the
+                ' The import type recorded for this file. EURING 2000+ is stored as BirdBaseEuring. Every
+                ' other text kind not listed falls back to BirdBaseSDF, the same type the
                 ' duplicate check counts.
                 Select Case mySDFType
-                    Case eTypeBirdBaseSDF.XML_Online
-                        .ID_Importtyp = eImportTypes.BirdBase_XML_Moveapp
-                    Case eTypeBirdBaseSDF.ICora_CSV
-                        .ID_Importtyp = eImportTypes.CSV_iCora_BirdBase
-                    Case eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX
-                        .ID_Importtyp = eImportTypes.BirdBase_Buntfuß_XLSX
-                    Case eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX
-                        .ID_Importtyp = eImportTypes.BirdBase_Schwalben_XLSX
-                    Case eTypeBirdBaseSDF.Geese_Beringungen_XLSX, eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX
-                        .ID_Importtyp = eImportTypes.BirdBase_Geese_XLSX
-                    Case eTypeBirdBaseSDF.Larus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX
-                        .ID_Importtyp = eImportTypes.BirdBase_XLSX
-                    Case eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX
-                        .ID_Importtyp = eImportTypes.BirdBase_Lachmowen_XLSX
-                    Case eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
-                        .ID_Importtyp = eImportTypes.BirdBase_MoveWings_CSV
-                    Case eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX
-                        .ID_Importtyp = eImportTypes.BirdBase_Grosstrappe_XLSX
-                    Case eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX
-                        .ID_Importtyp = eImportTypes.BirdBase_Mandarinente_XLSX
-                    Case eTypeBirdBaseSDF.EURING_2000_Plus
-                        .ID_Importtyp = eImportTypes.sdf
+                    Case clsEnums.eTypeBirdBaseSDF.XML_Online
+                        .ID_Importtyp = eImportTypes.BirdBaseOnline
+                    Case clsEnums.eTypeBirdBaseSDF.ICora_CSV
+                        .ID_Importtyp = eImportTypes.BirdBaseICora
+                    Case clsEnums.eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX
+                        .ID_Importtyp = eImportTypes.BirdBaseBuntfußsturmschwalben
+                    Case clsEnums.eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX
+                        .ID_Importtyp = eImportTypes.BirdBaseZwergseeschwalbe
+                    Case clsEnums.eTypeBirdBaseSDF.Geese_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX
+                        .ID_Importtyp = eImportTypes.BirdBaseGeese
+                    Case clsEnums.eTypeBirdBaseSDF.Larus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX
+                        .ID_Importtyp = eImportTypes.BirdBaseLarus
+                    Case clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX
+                        .ID_Importtyp = eImportTypes.BirdBaseLarusRidibundus
+                    Case clsEnums.eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, clsEnums.eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
+                        .ID_Importtyp = eImportTypes.BirdBaseLarusKlein
+                    Case clsEnums.eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX
+                        .ID_Importtyp = eImportTypes.BirdBaseOtisTarda
+                    Case clsEnums.eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX
+                        .ID_Importtyp = eImportTypes.BirdBaseAixGalericulata
+                    Case clsEnums.eTypeBirdBaseSDF.EURING_2000_Plus
+                        .ID_Importtyp = eImportTypes.BirdBaseEuring
                     Case Else
-                        .ID_Importtyp = eImportTypes.Fundmeldung
+                        .ID_Importtyp = eImportTypes.BirdBaseSDF
                 End Select
                 .ID_Vorgang = ID_Vorgang
                 .Store()
@@ -675,7 +675,7 @@ Partial Public Class ctlImportBirdBase
             End With
 
             Select Case mySDFType
-                Case eTypeBirdBaseSDF.XML_Online
+                Case clsEnums.eTypeBirdBaseSDF.XML_Online
                     ' VB's And evaluates both operands, so DoImportXMLItem still runs for every
                     ' entry after a failure, and IsOK only records that some entry failed.
                     ' Switching to AndAlso would silently skip all remaining entries once one
@@ -696,7 +696,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                         i = i + 1
                     End While
-                Case eTypeBirdBaseSDF.ICora_CSV
+                Case clsEnums.eTypeBirdBaseSDF.ICora_CSV
                     Dim index As Integer = 0
                     For Each dr_Row As DataRow In _LinesDataTable.Rows
                         index = index + 1
@@ -714,26 +714,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                         i = i + 1
                     Next
-                Case eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
-                    Dim index As Integer = 0
-                    For Each dr_Row As DataRow In _LinesDataTable.Rows
-                        index = index + 1
-
-                        ' aktuelle Zeile aufsplitten und in Daten umwandeln
-                        IsOK = IsOK And _
-                               DoImportDataRowItem(index, dr_Row, mySDFType, _
-                                                   Import.GUID_Import, IsWithErrors)
-
-                        Progress.PerformStep()
-                        ProgressMaster.PerformStep()
-                        If i > 10 Then
-                            System.Windows.Forms.Application.DoEvents()
-                            i = 0
-                        End If
-                        i = i + 1
-                    Next
-
-                Case eTypeBirdBaseSDF.Larus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, clsEnums.eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
                     Dim index As Integer = 0
                     For Each dr_Row As DataRow In _LinesDataTable.Rows
                         index = index + 1
@@ -752,7 +733,7 @@ Partial Public Class ctlImportBirdBase
                         i = i + 1
                     Next
 
-                Case eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Larus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX
                     Dim index As Integer = 0
                     For Each dr_Row As DataRow In _LinesDataTable.Rows
                         index = index + 1
@@ -771,25 +752,7 @@ Partial Public Class ctlImportBirdBase
                         i = i + 1
                     Next
 
-                Case eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX
-                    Dim index As Integer = 0
-                    For Each dr_Row As DataRow In _LinesDataTable.Rows
-                        index = index + 1
-
-                        ' aktuelle Zeile aufsplitten und in Daten umwandeln
-                        IsOK = IsOK And _
-                               DoImportDataRowItem(index, dr_Row, mySDFType, _
-                                                   Import.GUID_Import, IsWithErrors)
-
-                        Progress.PerformStep()
-                        ProgressMaster.PerformStep()
-                        If i > 10 Then
-                            System.Windows.Forms.Application.DoEvents()
-                            i = 0
-                        End If
-                        i = i + 1
-                    Next
-                Case eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX
                     Dim index As Integer = 0
                     For Each dr_Row As DataRow In _LinesDataTable.Rows
                         index = index + 1
@@ -808,7 +771,25 @@ Partial Public Class ctlImportBirdBase
                         i = i + 1
                     Next
 
-                Case eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX
+                    Dim index As Integer = 0
+                    For Each dr_Row As DataRow In _LinesDataTable.Rows
+                        index = index + 1
+
+                        ' aktuelle Zeile aufsplitten und in Daten umwandeln
+                        IsOK = IsOK And _
+                               DoImportDataRowItem(index, dr_Row, mySDFType, _
+                                                   Import.GUID_Import, IsWithErrors)
+
+                        Progress.PerformStep()
+                        ProgressMaster.PerformStep()
+                        If i > 10 Then
+                            System.Windows.Forms.Application.DoEvents()
+                            i = 0
+                        End If
+                        i = i + 1
+                    Next
+                Case clsEnums.eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX
                     Dim index As Integer = 0
                     For Each dr_Row As DataRow In _LinesDataTable.Rows
                         index = index + 1
@@ -827,7 +808,7 @@ Partial Public Class ctlImportBirdBase
                         i = i + 1
                     Next
 
-                Case eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX
                     Dim index As Integer = 0
                     For Each dr_Row As DataRow In _LinesDataTable.Rows
                         index = index + 1
@@ -846,7 +827,26 @@ Partial Public Class ctlImportBirdBase
                         i = i + 1
                     Next
 
-                Case eTypeBirdBaseSDF.Geese_Beringungen_XLSX, eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX
+                Case clsEnums.eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX
+                    Dim index As Integer = 0
+                    For Each dr_Row As DataRow In _LinesDataTable.Rows
+                        index = index + 1
+
+                        ' aktuelle Zeile aufsplitten und in Daten umwandeln
+                        IsOK = IsOK And _
+                               DoImportDataRowItem(index, dr_Row, mySDFType, _
+                                                   Import.GUID_Import, IsWithErrors)
+
+                        Progress.PerformStep()
+                        ProgressMaster.PerformStep()
+                        If i > 10 Then
+                            System.Windows.Forms.Application.DoEvents()
+                            i = 0
+                        End If
+                        i = i + 1
+                    Next
+
+                Case clsEnums.eTypeBirdBaseSDF.Geese_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX
                     Dim index As Integer = 0
                     For Each dr_Row As DataRow In _LinesDataTable.Rows
                         index = index + 1
@@ -980,11 +980,11 @@ Partial Public Class ctlImportBirdBase
                 For Each Ringnummer As clsBirdBaseRingnummer In _RingeVerloren
                     os_SQL.Clear()
                     os_SQL.Append("UPDATE tblRinge SET ID_Ringverwendung=" & _
-                                  eRingverwendungen.Ring_verloren & ", " & _
+                                  clsEnums.eRingverwendung.Verloren & ", " & _
                                   "Date_Changed=" & _
                                   FormatDate(Now, _App.Database.OLEDBConnection, False) & " ")
                     os_SQL.Append("WHERE ID_Ringverwendung <> " & _
-                                  eRingverwendungen.Ring_verloren & " AND GUID_Ring IN (")
+                                  clsEnums.eRingverwendung.Verloren & " AND GUID_Ring IN (")
                     os_SQL.Append("SELECT GUID_Ring FROM tblRinge INNER JOIN tblRingserien ON " & _
                                   "tblRinge.GUID_Ringserie = tblRingserien.GUID_Ringserie WHERE ")
                     Select Case _App.Database.DBMS
@@ -1063,13 +1063,13 @@ Partial Public Class ctlImportBirdBase
             ' The listed kinds get no control list, because the empty Case swallows them. Only the
             ' remaining kinds, such as EURING and online XML, reach CreateKontrollliste.
             Select Case mySDFType
-                Case eTypeBirdBaseSDF.GreifswalderOie_Beringungen, eTypeBirdBaseSDF.ICora_CSV,
-                    eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX, eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX,
-                    eTypeBirdBaseSDF.Geese_Beringungen_XLSX, eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX,
-                    eTypeBirdBaseSDF.Larus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX,
-                    eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX, eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX,
-                    eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX,
-                    eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
+                Case clsEnums.eTypeBirdBaseSDF.GreifswalderOie_Beringungen, clsEnums.eTypeBirdBaseSDF.ICora_CSV,
+                    clsEnums.eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX, clsEnums.eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Geese_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Larus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX, clsEnums.eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, clsEnums.eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
                 Case Else
                     lblStatus.Text = "Importiere Datei: " & System.IO.Path.GetFileName(Dateipfad) & ": Erstelle Kontrollliste"
                     lblStatus.Refresh()
@@ -1081,23 +1081,23 @@ Partial Public Class ctlImportBirdBase
             End Select
 
             ' A ring-stock list is built only for the line-based kinds under Case Else, and only
-            ' when their Fundtyp is Mediamartics_Beringung.
+            ' when their Fundtyp is Beringung.
             Select Case mySDFType
-                Case eTypeBirdBaseSDF.XML_Online
+                Case clsEnums.eTypeBirdBaseSDF.XML_Online
 
-                Case eTypeBirdBaseSDF.ICora_CSV
-                Case eTypeBirdBaseSDF.EURING_2000_Plus
+                Case clsEnums.eTypeBirdBaseSDF.ICora_CSV
+                Case clsEnums.eTypeBirdBaseSDF.EURING_2000_Plus
 
-                Case eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX, eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX,
-                    eTypeBirdBaseSDF.Geese_Beringungen_XLSX, eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX,
-                    eTypeBirdBaseSDF.Larus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX,
-                    eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX, eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX,
-                    eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX,
-                    eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
+                Case clsEnums.eTypeBirdBaseSDF.Zwergseeschwalbe_XLSX, clsEnums.eTypeBirdBaseSDF.Buntfußsturmschwalbe_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Geese_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Geese_Wiederfunde_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Larus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Wiederfunde_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Mandarinente_Wiederfunde_XLSX, clsEnums.eTypeBirdBaseSDF.Grosstrappe_Wiederfunde_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Beringungen_XLSX, clsEnums.eTypeBirdBaseSDF.Larus_Ridibundus_Wiederfunde_XLSX,
+                    clsEnums.eTypeBirdBaseSDF.Larus_Klein_Beringungen_CSV, clsEnums.eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV
                 Case Else
                     'Ringbestandsliste
                     Select Case ID_Fundtyp
-                        Case eFundTyp.Mediamartics_Beringung
+                        Case eFundTyp.Beringung
                             lblStatus.Text = "Importiere Datei: " & System.IO.Path.GetFileName(Dateipfad) & ": Erstelle Ringbestandsliste"
                             lblStatus.Refresh()
                             System.Windows.Forms.Application.DoEvents()
@@ -1114,7 +1114,7 @@ Partial Public Class ctlImportBirdBase
                                                     5000, _App.Database.CommandTimeOut,
                                                     _App.Database.OLEDBTransaction, Nothing, True)
 
-            _App.AddRefreshItem(clsApplication.eRefreshItems.tblDatenZusatz)
+            _App.AddRefreshItem(clsApplication.eRefreshItems.Importe)
 
             ' A file with some failed rows still keeps its committed rows and import record, but
             ' reports -4.

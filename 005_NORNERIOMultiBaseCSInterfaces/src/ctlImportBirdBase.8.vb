@@ -32,13 +32,13 @@ Partial Public Class ctlImportBirdBase
                 .GUID_Beobachter = GUID_Beobachter
             End With
 
-            Dim oPDFDocument As PDFDocument = oBriefEditor.GetPDFDocument(clsEnums.eBrieftypen.Sondermeldung_Ringbestand)
+            Dim oPDFDocument As PDFDocument = oBriefEditor.GetPDFDocument(clsEnums.eBrieftypen.Ringbestandsmeldung)
 
             Dim oBrief As New clsBrief(_App)
             With oBrief
                 .GUID_Import = GUID_Import
                 .GUID_Beobachter = GUID_Beobachter
-                .ID_Brieftyp = clsEnums.eBrieftypen.Sondermeldung_Ringbestand
+                .ID_Brieftyp = clsEnums.eBrieftypen.Ringbestandsmeldung
 
                 ' The year part comes from the current system clock.
                 .SetPDFDocument_Import(oPDFDocument, Praefix, CStr(Now.Year), Aktenzeichen, "")

@@ -50,7 +50,7 @@ Partial Public Class ctlImportBirdBase
 
         Select Case oBeobachtung.ID_FundTyp
 
-          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFundTyp.DBF_RFO_DB4_DB5_Wiederfund
+          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFundTyp.Wiederfund
 
             Dim ID_DB As NORNERIO.Standard.BaseClasses.Enums.eDBMS = _App.Database.DBMS
             Select Case ID_DB
@@ -89,22 +89,22 @@ Partial Public Class ctlImportBirdBase
 
       End If
 
-      If Not _ValidRingnummerText.Contains(oBeobachtung.RingnummerText()) Then _ValidRingnummerText.Add(oBeobachtung.RingnummerText())
+      If Not _ValidRingnummerText.Contains(oBeobachtung.RingnummerText(False)) Then _ValidRingnummerText.Add(oBeobachtung.RingnummerText(False))
 
       Select Case oBeobachtung.ID_FundTyp
 
-        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFundTyp.DBF_RFO_DB4_DB5_Wiederfund,
-             NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFundTyp.DBF_RFO_DB4_DB5_Wiederfund_mit_passivem_1Ringfund
+        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFundTyp.Wiederfund,
+             NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFundTyp.Fund_Ablesung
 
           ' Queues the update that marks this ring as used; it is not executed here. Matching uses
           ' every alias code of the ringing centre.
-          _Update_SQLs.Add("UPDATE tblRinge SET ID_Ringverwendung=" & clsEnums.eRingverwendung.Cluster_Fund_verwendet & " WHERE GUID_Ringserie IN (SELECT GUID_Ringserie FROM tblRingserien WHERE Zentrale IN (" & _App.NetObjects.BirdBaseZentralen.ZentraleByCode(oBeobachtung.Zentrale).Zentrale_Alias_InSQL(True) & ") AND Ringserie=" & clsGlobalFunctions.FormatValue(oBeobachtung.Ringserie, True) & ") AND Ringnummer=" & clsGlobalFunctions.FormatValue(oBeobachtung.Ringnummer, True))
+          _Update_SQLs.Add("UPDATE tblRinge SET ID_Ringverwendung=" & clsEnums.eRingverwendung.Verwendet & " WHERE GUID_Ringserie IN (SELECT GUID_Ringserie FROM tblRingserien WHERE Zentrale IN (" & _App.NetObjects.BirdBaseZentralen.ZentraleByCode(oBeobachtung.Zentrale).Zentrale_Alias_InSQL(True) & ") AND Ringserie=" & clsGlobalFunctions.FormatValue(oBeobachtung.Ringserie, True) & ") AND Ringnummer=" & clsGlobalFunctions.FormatValue(oBeobachtung.Ringnummer, True))
 
           ' Each alias ring of the bird is marked as used as well.
           For Each Identifier In oBeobachtung.ListAlias.Keys
 
             _Update_SQLs.Add("UPDATE tblRinge SET " &
-                         "ID_Ringverwendung=" & clsEnums.eRingverwendung.Cluster_Fund_verwendet & " " &
+                         "ID_Ringverwendung=" & clsEnums.eRingverwendung.Verwendet & " " &
                          "WHERE " &
                          "GUID_Ringserie IN (SELECT GUID_Ringserie FROM tblRingserien WHERE Zentrale IN (" & _App.NetObjects.BirdBaseZentralen.ZentraleByCode(oBeobachtung.ListAlias(Identifier).Alias_Zentrale).Zentrale_Alias_InSQL(True) & ") AND Ringserie=" & clsGlobalFunctions.FormatValue(oBeobachtung.ListAlias(Identifier).Alias_Ringserie, True) & ") AND Ringnummer=" & clsGlobalFunctions.FormatValue(oBeobachtung.ListAlias(Identifier).Alias_Ringnummer, True) _
                        )
@@ -201,9 +201,9 @@ Partial Public Class ctlImportBirdBase
         .Item("GUID_Herkunft") = System.DBNull.Value
         .Item("GUID_Beobachter") = System.DBNull.Value
 
-        .Item("ID_Kategorie") = CInt(clsEnums.eKategorie.StandardEintrag)
+        .Item("ID_Kategorie") = CInt(clsEnums.eKategorie.Voegel)
 
-        .Item("ID_AddIn") = CInt(clsEnums.eAddIn.eMultiImport)
+        .Item("ID_AddIn") = CInt(clsEnums.eAddInType.Birdbase)
 
         .Item("Zentrale") = oBeobachtung.Zentrale
 
@@ -211,7 +211,7 @@ Partial Public Class ctlImportBirdBase
 
         .Item("Ringnummer") = oBeobachtung.Ringnummer
 
-        .Item("RingnummerText") = oBeobachtung.RingnummerText()
+        .Item("RingnummerText") = oBeobachtung.RingnummerText(False)
 
         .Item("Flag_Export") = False
 
@@ -376,7 +376,7 @@ Partial Public Class ctlImportBirdBase
 
             .Item("GUID_Daten") = GUID_Daten
 
-            .Item("ID_UF") = CInt(NORNERIO.Standard.BaseClasses.Enums.eUserFieldGroup.ufNONE)
+            .Item("ID_UF") = 0
 
             .Item("UserItem") = itmDetail.Key
 
@@ -414,9 +414,9 @@ Partial Public Class ctlImportBirdBase
 
           .Item("Sonderkennzeichen") = oBeobachtung.Sonderkennzeichen.Trim.ToUpper
 
-          .Item("ID_AliasTyp") = CInt(clsEnums.eAliasTyp.Alias_Sonderkennzeichen)
+          .Item("ID_AliasTyp") = CInt(clsEnums.eAliasTyp.Sonderkennzeichen)
 
-          .Item("RNText") = oBeobachtung.RingnummerText
+          .Item("RNText") = oBeobachtung.RingnummerText(False)
 
         End With
 
@@ -452,7 +452,7 @@ Partial Public Class ctlImportBirdBase
 
             .Item("ID_VerifikationRing") = oBeobachtung.ListAlias(Identifier).ID_VerifikationRing
 
-            .Item("RNText") = oBeobachtung.RingnummerText
+            .Item("RNText") = oBeobachtung.RingnummerText(False)
 
             ' Alias text is "Zentrale Ringserie Ringnummer" separated by single spaces.
             .Item("ARNText") = oBeobachtung.ListAlias(Identifier).Alias_Zentrale & " " & oBeobachtung.ListAlias(Identifier).Alias_Ringserie & " " & oBeobachtung.ListAlias(Identifier).Alias_Ringnummer
@@ -573,7 +573,7 @@ Partial Public Class ctlImportBirdBase
 
             For Each ID_RNText As String In oBeobachtung.ListVerweise.Keys
 
-              If (oBeobachtung.ListVerweise(ID_RNText).Zentrale & " " & oBeobachtung.ListVerweise(ID_RNText).Ringserie & " " & oBeobachtung.ListVerweise(ID_RNText).Ringnummer) = oBeobachtung.RingnummerText Then
+              If (oBeobachtung.ListVerweise(ID_RNText).Zentrale & " " & oBeobachtung.ListVerweise(ID_RNText).Ringserie & " " & oBeobachtung.ListVerweise(ID_RNText).Ringnummer) = oBeobachtung.RingnummerText(False) Then
 
                 ID_VerweisTyp = CType(oBeobachtung.ListVerweise(ID_RNText).ID_VerweisTyp, Integer)
 

@@ -76,7 +76,7 @@ Partial Public Class ctlImportBirdBase
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.filterByRow_Meldungen
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -98,7 +98,7 @@ Partial Public Class ctlImportBirdBase
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
         Me.GridGroupingControl.MultiSelect = True
         Me.GridGroupingControl.Name = "GridGroupingControl"
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.mini
+        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Small
         Me.GridGroupingControl.RegistryName = ""
         Me.GridGroupingControl.RegistryType = ""
         Me.GridGroupingControl.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))

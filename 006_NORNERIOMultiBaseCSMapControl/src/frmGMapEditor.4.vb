@@ -483,7 +483,7 @@ Partial Public Class frmGMapEditor
                             If Tile Is Nothing Then
                                 SQLiteQuery.Parameters.Add("@Tile", OleDb.OleDbType.Binary, 2147483646).Value = DBNull.Value
                             Else
-                                SQLiteQuery.Parameters.Add("@Tile", OleDb.OleDbType.Binary, 2147483646).Value = Tile
+                                SQLiteQuery.Parameters.Add("@Tile", DbType.Binary, 2147483646).Value = Tile
                             End If
                             SQLiteQuery.ExecuteNonQuery()
                         Else
@@ -492,7 +492,7 @@ Partial Public Class frmGMapEditor
                             If Tile Is Nothing Then
                                 SQLiteQuery.Parameters.Add("@Tile", OleDb.OleDbType.Binary, 2147483646).Value = DBNull.Value
                             Else
-                                SQLiteQuery.Parameters.Add("@Tile", OleDb.OleDbType.Binary, 2147483646).Value = Tile
+                                SQLiteQuery.Parameters.Add("@Tile", DbType.Binary, 2147483646).Value = Tile
                             End If
                             SQLiteQuery.ExecuteNonQuery()
                         End If

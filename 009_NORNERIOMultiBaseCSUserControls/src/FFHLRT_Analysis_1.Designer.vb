@@ -64,7 +64,7 @@ Partial Class FFHLRT_Analysis_1
         Me.cboEPSG.AllowedSystems = ""
         Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Pulkovo_1942_83_3_degree_Gauss_Kruger_zone_3
+        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Pulkovo_194283_Zone_3
         Me.cboEPSG.IsLabelBold = False
         Me.cboEPSG.IsLabelVisible = True
         Me.cboEPSG.IsReadOnly = False
@@ -233,7 +233,7 @@ Partial Class FFHLRT_Analysis_1
         Me.txtLRT.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLRT.DataFilter = ""
         Me.txtLRT.DataTable = Nothing
-        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.eRef_Combo_Datasets
+        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtLRT.DisplayMember = ""
         Me.txtLRT.ExcludeSearchColumns = CType(resources.GetObject("txtLRT.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtLRT.InfoText = ""
@@ -280,7 +280,7 @@ Partial Class FFHLRT_Analysis_1
         Me.txtLRT.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLRT.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtLRT.Ticks = CType(0, Long)
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.any_digit
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtLRT.Value = ""
         Me.txtLRT.ValueMember = ""
         Me.txtLRT.VisibleColumns = CType(resources.GetObject("txtLRT.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -95,7 +95,7 @@ Public Class FFHLRT_Analysis_1
         ' This keeps the ValueChanged and CheckedChanged handlers from writing the restored values
         ' straight back to the settings.
         _IsLoading = True
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Ref_Combo_LRT)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
 
         ' The current selection is passed back in. A blank or non-numeric value becomes 0.
         CheckCombo(txtLRT, CStr(ID_LRT))
@@ -148,7 +148,7 @@ Public Class FFHLRT_Analysis_1
             If sValue.Trim = "" Then sValue = "0"
             ' The table is rebuilt when none is assigned or the LRT dataset is not cached.
             ' Otherwise only its values are cleared.
-            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Ref_Combo_LRT) Then
+            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 Cols.Clear()
                 Cols.Add(sColumn)
                 SqlClause = _App.NetObjects.Functions.GetFFHIDsLRTInSQL(Application)
@@ -157,16 +157,16 @@ Public Class FFHLRT_Analysis_1
                 If SqlClause.Trim <> "" Then SqlClause = "ID_LRT IN (" & SqlClause & ")"
 
                 With txtLRT
-                    .Type = FilterTextBox.eType.any_digit
+                    .Type = FilterTextBox.eType.Normal
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ref_Combo_LRT, True, 0, clsEnums.eAddInType.Unbekannt, SqlClause, ""), sColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ref_Combo_LRT), Cols)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, clsEnums.eAddInType.Unbekannt, SqlClause, ""), sColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), Cols)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 Cols.Clear()
                 Cols.Add(sColumn)
                 txtLRT.VisibleColumns = Cols
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Ref_Combo_LRT)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
 
             If txtLRT.DisplayMember <> sColumn Then txtLRT.DisplayMember = sColumn

@@ -75,7 +75,7 @@ Public Class FFHLRT_Analysis_10
         _IsLoading = True
 
         ' Lebensraumtypen
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.dsLRT)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
         ' The current selection is passed back so that reloading keeps the chosen habitat type.
         CheckCombo(txtLRT, CStr(ID_LRT))
 
@@ -122,24 +122,24 @@ Public Class FFHLRT_Analysis_10
             ' The table is rebuilt only when missing or no longer cached. Otherwise the existing
             ' rows are reused and their values cleared.
             If txtLRT.DataTable Is Nothing Or _
-                Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.dsLRT) Then
+                Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 oSelCols.Clear()
                 oSelCols.Add(sDisplayMember)
                 sFilter = _App.NetObjects.Functions.GetFFHIDsLRTInSQL(Application)
                 ' An empty ID list leaves the data unfiltered.
                 If sFilter.Trim <> "" Then sFilter = "ID_LRT IN (" & sFilter & ")"
                 With txtLRT
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.dsLRT, _
-                            IncludeEmpty:=True, _
-                            EmptySortOrderValue:=0, _
-                            AddIn:=clsEnums.eAddInType.Unbekannt, _
-                            SQLFilter:=sFilter, _
-                            TextEmpty:="- Alle LRT-Typen -"), _
-                          TextMember:=sDisplayMember, _
-                          ValueMember:=CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.dsLRT)), _
-                          ReturnValues:=oSelCols)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, _
+                            AddEmptyText:=True, _
+                            ID_Kategorie:=0, _
+                            ID_AddIn:=clsEnums.eAddInType.Unbekannt, _
+                            RowFilterExtended:=sFilter, _
+                            EmptyText:="- Alle LRT-Typen -"), _
+                          DisplayMember:=sDisplayMember, _
+                          ValueMember:=CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)), _
+                          VisibleColumns:=oSelCols)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -147,7 +147,7 @@ Public Class FFHLRT_Analysis_10
                 oSelCols.Add(sDisplayMember)
                 txtLRT.VisibleColumns = oSelCols
                 With txtLRT
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.dsLRT)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
                 End With
             End If
             If txtLRT.DisplayMember <> sDisplayMember Then

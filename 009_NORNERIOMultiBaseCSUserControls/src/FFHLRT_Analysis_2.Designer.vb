@@ -183,7 +183,7 @@ Partial Class FFHLRT_Analysis_2
         List_Orte.GUIDParent = ""
         List_Orte.Location = New Point(8, 8)
         List_Orte.Margin = New Padding(4)
-        List_Orte.Mode = BaseClasses.clsEnums.eFFHMode.Detail
+        List_Orte.Mode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring
         List_Orte.Name = "List_Orte"
         List_Orte.Size = New Size(296, 419)
         List_Orte.SQLIN_IDOrtstyp = ""
@@ -260,7 +260,7 @@ Partial Class FFHLRT_Analysis_2
         txtLRT.CharacterCasing = CharacterCasing.Normal
         txtLRT.DataFilter = ""
         txtLRT.DataTable = Nothing
-        txtLRT.DataTableModus = Standard.Controls.FilterTextBox.eDataTableModus.Undefined
+        txtLRT.DataTableModus = Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         txtLRT.DisplayMember = ""
         txtLRT.ExcludeSearchColumns = CType(resources.GetObject("txtLRT.ExcludeSearchColumns"), List(Of String))
         txtLRT.InfoText = ""
@@ -307,7 +307,7 @@ Partial Class FFHLRT_Analysis_2
         txtLRT.TextReadOnlyBackColor = Color.FromArgb(CByte(248), CByte(248), CByte(248))
         txtLRT.TextReadOnlyColor = Color.Black
         txtLRT.Ticks = 0
-        txtLRT.Type = Standard.Controls.FilterTextBox.eType.Numeric
+        txtLRT.Type = Standard.Controls.FilterTextBox.eType.Normal
         txtLRT.Value = ""
         txtLRT.ValueMember = ""
         txtLRT.VisibleColumns = CType(resources.GetObject("txtLRT.VisibleColumns"), List(Of String))

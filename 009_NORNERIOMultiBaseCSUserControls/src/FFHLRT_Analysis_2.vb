@@ -4,7 +4,7 @@ Public Class FFHLRT_Analysis_2
 #Region "Private member"
     Private _App As BaseClasses.clsApplication = Nothing
     Private _IsLoading As Boolean = False
-    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.Detail
+    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring
 #End Region
 #Region "Public Properties"
     Property Application() As BaseClasses.clsApplication
@@ -80,7 +80,7 @@ Public Class FFHLRT_Analysis_2
         ' Suppresses the year handlers while the boxes are filled, so loading neither writes the
         ' settings back nor reloads the site list for each value.
         _IsLoading = True
-        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LangzeitRegler)
+        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
 
         ' Reselects the current LRT after the refresh; an empty value becomes "0".
         CheckCombo(txtLRT, CStr(ID_LRT))
@@ -135,24 +135,24 @@ Public Class FFHLRT_Analysis_2
 
             ' Rebuilds the table when there is none or the dataset is no longer cached; otherwise
             ' the existing table is reused and only its values are cleared.
-            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LangzeitRegler) Then
+            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 DatasetColumns.Clear()
                 DatasetColumns.Add(sDisplayMember)
                 sTblFilter = _App.NetObjects.Functions.GetFFHIDsLRTInSQL(Application)
                 ' An empty ID list leaves the table unfiltered.
                 If sTblFilter.Trim <> "" Then sTblFilter = "ID_LRT IN (" & sTblFilter & ")"
                 With txtLRT
-                    .Type = Standard.Controls.FilterTextBox.eType.Numeric
+                    .Type = Standard.Controls.FilterTextBox.eType.Normal
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LangzeitRegler, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, sTblFilter, ""),
-                                  sDisplayMember, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LangzeitRegler)), DatasetColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, sTblFilter, ""),
+                                  sDisplayMember, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)), DatasetColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 DatasetColumns.Clear()
                 DatasetColumns.Add(sDisplayMember)
                 txtLRT.VisibleColumns = DatasetColumns
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LangzeitRegler)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
             If txtLRT.DisplayMember <> sDisplayMember Then txtLRT.DisplayMember = sDisplayMember
             With txtLRT

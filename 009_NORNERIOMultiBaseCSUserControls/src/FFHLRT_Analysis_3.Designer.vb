@@ -294,7 +294,7 @@ Partial Class FFHLRT_Analysis_3
         Me.txtLRT.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLRT.DataFilter = ""
         Me.txtLRT.DataTable = Nothing
-        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ModusStd
+        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtLRT.DisplayMember = ""
         Me.txtLRT.ExcludeSearchColumns = CType(resources.GetObject("txtLRT.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtLRT.InfoText = ""
@@ -341,7 +341,7 @@ Partial Class FFHLRT_Analysis_3
         Me.txtLRT.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLRT.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtLRT.Ticks = CType(0, Long)
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ComboBox
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtLRT.Value = ""
         Me.txtLRT.ValueMember = ""
         Me.txtLRT.VisibleColumns = CType(resources.GetObject("txtLRT.VisibleColumns"), System.Collections.Generic.List(Of String))

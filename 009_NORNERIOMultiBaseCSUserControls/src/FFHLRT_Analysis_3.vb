@@ -83,7 +83,7 @@ Public Class FFHLRT_Analysis_3
         _IsLoading = True
 
         ' Refresh comes before CheckCombo, which checks InCache for this dataset.
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTInventory)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
         ' The current LRT selection is passed in and set again after the list is rebuilt; an empty
         ' value becomes "0".
         CheckCombo(txtLRT, ID_LRT)
@@ -138,7 +138,7 @@ Public Class FFHLRT_Analysis_3
             With txtLRT
                 ' The LRT table is rebuilt when it is missing or the cache no longer holds this
                 ' dataset; otherwise the table is reused and only its values are cleared.
-                If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTInventory) Then
+                If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                     VisibleColumns.Clear()
                     VisibleColumns.Add(PopupDisplayMember)
                     DataFilter = _App.NetObjects.Functions.GetFFHIDsLRTInSQL(Application)
@@ -150,9 +150,9 @@ Public Class FFHLRT_Analysis_3
 
                     With txtLRT
 
-                        .Type = FilterTextBox.eType.ComboBox
+                        .Type = FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTInventory, , , , DataFilter), PopupDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTInventory), VisibleColumns)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, , , , DataFilter), PopupDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), VisibleColumns)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                 Else
@@ -160,7 +160,7 @@ Public Class FFHLRT_Analysis_3
                     VisibleColumns.Add(PopupDisplayMember)
                     txtLRT.VisibleColumns = VisibleColumns
                     With txtLRT
-                        _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRTInventory)
+                        _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
                     End With
                 End If
             End With

@@ -54,7 +54,7 @@ Partial Class FFHLRT_Analysis_4
         Me.List_Orte.GUIDParent = ""
         Me.List_Orte.Location = New System.Drawing.Point(8, 8)
         Me.List_Orte.Margin = New System.Windows.Forms.Padding(4)
-        Me.List_Orte.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Bund
+        Me.List_Orte.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
         Me.List_Orte.Name = "List_Orte"
         Me.List_Orte.Size = New System.Drawing.Size(229, 380)
         Me.List_Orte.SQLIN_IDOrtstyp = ""
@@ -99,7 +99,7 @@ Partial Class FFHLRT_Analysis_4
         Me.cboJahr.ButtonTabStop = False
         Me.cboJahr.ButtonToolTip = ""
         Me.cboJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboJahr.ContextMenuInt = Nothing
         Me.cboJahr.DisplayMember = ""
         Me.cboJahr.DisplayText = ""
@@ -209,7 +209,7 @@ Partial Class FFHLRT_Analysis_4
         Me.txtLRT.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLRT.DataFilter = ""
         Me.txtLRT.DataTable = Nothing
-        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtLRT.DisplayMember = ""
         Me.txtLRT.ExcludeSearchColumns = CType(resources.GetObject("txtLRT.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtLRT.InfoText = ""
@@ -256,7 +256,7 @@ Partial Class FFHLRT_Analysis_4
         Me.txtLRT.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLRT.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtLRT.Ticks = CType(0, Long)
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ZahlOhneTausenderTrenner
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtLRT.Value = ""
         Me.txtLRT.ValueMember = ""
         Me.txtLRT.VisibleColumns = CType(resources.GetObject("txtLRT.VisibleColumns"), System.Collections.Generic.List(Of String))

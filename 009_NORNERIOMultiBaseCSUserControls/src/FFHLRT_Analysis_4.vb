@@ -3,7 +3,7 @@ Imports NORNERIO.MultiBaseCS.BaseClasses
 Public Class FFHLRT_Analysis_4
     Private _App As clsApplication = Nothing
     Private _IsLoading As Boolean = False
-    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.Bund
+    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
 
 
 #Region "Properties"
@@ -81,7 +81,7 @@ Public Class FFHLRT_Analysis_4
         _IsLoading = True
 
         'Daten aktualisieren
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
 
         '»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»»
         'LRT einlesen
@@ -162,7 +162,7 @@ Public Class FFHLRT_Analysis_4
             If sValue.Trim = "" Then sValue = "0"
             ' The table is rebuilt when there is none or the cached dataset is gone. Otherwise
             ' only its values are reset.
-            If Me.txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT) Then
+            If Me.txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
 
                 ColumnKeyValues.Clear()
                 ColumnKeyValues.Add(ColumnText)
@@ -181,9 +181,9 @@ Public Class FFHLRT_Analysis_4
                 End If
 
                 With Me.txtLRT
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ZahlOhneTausenderTrenner
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT, True, 0, clsEnums.eAddInType.Unbekannt, Filter, ""), ColumnText, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT)), ColumnKeyValues)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, clsEnums.eAddInType.Unbekannt, Filter, ""), ColumnText, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)), ColumnKeyValues)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
@@ -192,7 +192,7 @@ Public Class FFHLRT_Analysis_4
                 ColumnKeyValues.Add(ColumnText)
 
                 Me.txtLRT.VisibleColumns = ColumnKeyValues
-                _App.NetObjects.ComboBoxDatasets.ClearValues(Me.txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(Me.txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
 
             If Me.txtLRT.DisplayMember <> ColumnText Then

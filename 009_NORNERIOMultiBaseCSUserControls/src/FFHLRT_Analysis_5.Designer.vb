@@ -208,7 +208,7 @@ Partial Class FFHLRT_Analysis_5
         Me.txtLRT.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLRT.DataFilter = ""
         Me.txtLRT.DataTable = Nothing
-        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SearchInAllDT
+        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtLRT.DisplayMember = ""
         Me.txtLRT.ExcludeSearchColumns = CType(resources.GetObject("txtLRT.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtLRT.InfoText = ""
@@ -255,7 +255,7 @@ Partial Class FFHLRT_Analysis_5
         Me.txtLRT.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLRT.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtLRT.Ticks = 0
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DataTable
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtLRT.Value = ""
         Me.txtLRT.ValueMember = ""
         Me.txtLRT.VisibleColumns = CType(resources.GetObject("txtLRT.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -23,7 +23,7 @@ Public Class FFHLRT_Analysis_5
             Me._App = App
         End Set
     End Property
-    Private _Mode As eFFHMode = eFFHMode.LRT_BfN_and_Ortsflaechen
+    Private _Mode As eFFHMode = eFFHMode.FFHMonitoring
 
     Public Property Mode As eFFHMode
         Get
@@ -72,7 +72,7 @@ Public Class FFHLRT_Analysis_5
 
     Public Sub LoadData()
         _IsLoading = True
-        Me._App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTTypen)
+        Me._App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
         CheckCombo(Me.txtLRT, CStr(ID_LRT))
 
         ' Perioden laden
@@ -119,15 +119,15 @@ Public Class FFHLRT_Analysis_5
 
             ' The table is rebuilt when missing or not cached. Otherwise only its values are
             ' reset.
-            If Me.txtLRT.DataTable Is Nothing Or Not Me._App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTTypen) Then
+            If Me.txtLRT.DataTable Is Nothing Or Not Me._App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 columns.Clear()
                 columns.Add(sDisplay)
                 sWhere = Me._App.NetObjects.Functions.GetFFHIDsLRTInSQL(Application)
                 If sWhere.Trim <> "" Then sWhere = "ID_LRT IN (" & sWhere & ")"
                 With Me.txtLRT
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DataTable
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Me._App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTTypen, True, 0, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Unbekannt, sWhere, ""), sDisplay, CStr(Me._App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTTypen)), columns)
+                    .AddDataTable(Me._App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Unbekannt, sWhere, ""), sDisplay, CStr(Me._App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)), columns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -135,7 +135,7 @@ Public Class FFHLRT_Analysis_5
                 columns.Add(sDisplay)
                 txtLRT.VisibleColumns = columns
                 With Me.txtLRT
-                    Me._App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRTTypen)
+                    Me._App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
                 End With
             End If
             If Me.txtLRT.DisplayMember <> sDisplay Then
@@ -168,7 +168,7 @@ Public Class FFHLRT_Analysis_5
         sSQL.Append("SELECT Ortsbezeichnung AS Ortsbezeichnung, GUID_Ort AS GUID_Ort FROM tblGeometrie ")
         sSQL.Append("WHERE Flag_Deleted=0 AND ")
         Select Case Me.Mode
-            Case eFFHMode.LRT_and_Ortsflaechen_Editable
+            Case eFFHMode.FFHManagement
                 sSQL.Append("ID_LRT_FFH_BfN=" & CInt(ID_LRT) & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & 44 & ")")
             Case Else
                 sSQL.Append("ID_LRT_FFH_BfN=" & CInt(ID_LRT) & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & 12 & ")")

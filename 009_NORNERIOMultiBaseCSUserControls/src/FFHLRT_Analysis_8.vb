@@ -113,7 +113,7 @@ Public Class FFHLRT_Analysis_8
                     sDataFilter = "ID_LRT IN (" & sDataFilter & ")"
                 End If
                 With txtLRT
-                    .Type = FilterTextBox.eType.ComboNone
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable( _
                                      clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, , _

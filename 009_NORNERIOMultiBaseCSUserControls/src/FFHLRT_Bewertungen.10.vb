@@ -84,9 +84,9 @@ Partial Public Class FFHLRT_Bewertungen
                 ' Rows whose ID matches a group or overall criterion are not counted as single
                 ' criteria, so only leaf criteria feed the group ratings.
                 Select Case iID_KBSLRT
-                    Case _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Arteninventar), _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Habitatstrukturen), _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Beeintraechtigung)
+                    Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar), _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen), _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
                         Continue For
-                    Case _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung)
+                    Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr)
                         Continue For
                 End Select
 
@@ -107,7 +107,7 @@ Partial Public Class FFHLRT_Bewertungen
                 Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
                     oRow.Cells("Bewertung_Grid").Value = oAggregation.BewertungHabitat
                     oAggregation.Gutachterlich_Hab = CInt(Standard.Components.clsGlobalFunctions.NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0))
-                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Beeintraechtigung)
+                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
                     oRow.Cells("Bewertung_Grid").Value = oAggregation.BewertungBeeintraechtigung
                     oAggregation.Gutachterlich_Beein = CInt(Standard.Components.clsGlobalFunctions.NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0))
                 ' Rows other than the three groups keep their values in this pass; the overall
@@ -136,7 +136,7 @@ Partial Public Class FFHLRT_Bewertungen
             iID_KBSLRT = CInt(Standard.Components.clsGlobalFunctions.NZ(oRow.Cells("ID_KBSLRT").Value, 0))
 
             Select Case iID_KBSLRT
-                Case _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung)
+                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr)
                     oRow.Cells("Bewertung_Grid").Value = oAggregation.BewertungGesamt
                 Case Else
                     Continue For
@@ -412,9 +412,9 @@ Partial Public Class FFHLRT_Bewertungen
                     oAggregation.Gutachterlich_Art = iBewertungGutachterlich
                 Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
                     oAggregation.Gutachterlich_Hab = iBewertungGutachterlich
-                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Beeintraechtigung)
+                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
                     oAggregation.Gutachterlich_Beein = iBewertungGutachterlich
-                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung)
+                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr)
                     Continue For
             End Select
 

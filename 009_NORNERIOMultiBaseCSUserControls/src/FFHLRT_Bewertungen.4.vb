@@ -204,9 +204,9 @@ Partial Public Class FFHLRT_Bewertungen
                 If ErrorList.Count > 0 Then
                     .Items.Add("Anzahl Fehler", ErrorList.Count, True, "A: Informationen zum Untersuchungsgebiet", "", True)
                 End If
-                .Items.Add("Lagebeschreibung", Ort_UG.Details.GetWertText(eDetailKennung.Lagebeschreibung).Trim, True, "A: Informationen zum Untersuchungsgebiet", "", True)
+                .Items.Add("Lagebeschreibung", Ort_UG.Details.GetWertText(clsEnums.eDetail.FFHBfN_Lagebeschreibung).Trim, True, "A: Informationen zum Untersuchungsgebiet", "", True)
 
-                Info = Ort_UG.Details.GetWert(eDetailKennung.Erloschen)
+                Info = Ort_UG.Details.GetWert(clsEnums.eDetail.FFHBfN_UF_Erloschen)
                 ' A blank extinction value is treated like "0".
                 If Info.Trim = "" Then Info = "0"
                 ' Extinction code: a blank value counts as "0" and gives an empty entry, "2" shows
@@ -221,7 +221,7 @@ Partial Public Class FFHLRT_Bewertungen
                         ' SB still holds the joined error messages from the check above, so it
                         ' must be cleared before it collects the extinction note and date.
                         SB.Clear()
-                        Info = Ort_UG.Details.GetWertText(eDetailKennung.Erloschen_Bemerkung).Trim
+                        Info = Ort_UG.Details.GetWertText(clsEnums.eDetail.FFHBfN_UF_Verlustgrund).Trim
                         If Info.Trim <> "" Then
                             SB.Append(Info)
                         End If
@@ -229,7 +229,7 @@ Partial Public Class FFHLRT_Bewertungen
                         ' The date is shown only if IsDate accepts the text. With a note and a
                         ' valid date the entry becomes "Ja (note; date)". With neither it is plain
                         ' "Ja".
-                        Info = Ort_UG.Details.GetWertText(eDetailKennung.Erloschen_Datum).Trim
+                        Info = Ort_UG.Details.GetWertText(clsEnums.eDetail.FFHBfN_UF_Verlust_Zeitpunkt).Trim
                         If IsDate(Info) Then
                             If SB.Length > 0 Then
                                 SB.Append("; ")
@@ -260,9 +260,9 @@ Partial Public Class FFHLRT_Bewertungen
                 End If
                 .Items.Add("Quadrant", Ort_TF.MTBQ_Text, True, "B: Informationen zum Teilgebiet", "", True)
                 .Items.Add("Bemerkung", Ort_TF.Bemerkung, True, "B: Informationen zum Teilgebiet", "", True)
-                .Items.Add("Lagebeschreibung", Ort_TF.Details.GetWertText(eDetailKennung.Lagebeschreibung).Trim, True, "B: Informationen zum Teilgebiet", "", True)
+                .Items.Add("Lagebeschreibung", Ort_TF.Details.GetWertText(clsEnums.eDetail.FFHBfN_Lagebeschreibung).Trim, True, "B: Informationen zum Teilgebiet", "", True)
 
-                Info = Ort_TF.Details.GetWert(eDetailKennung.Erloschen)
+                Info = Ort_TF.Details.GetWert(clsEnums.eDetail.FFHBfN_UF_Erloschen)
                 If Info.Trim = "" Then Info = "0"
                 Select Case Info.Trim
                     Case "0"
@@ -273,12 +273,12 @@ Partial Public Class FFHLRT_Bewertungen
                         ' Cleared again because the Untersuchungsgebiet branch may have left its
                         ' own extinction text in SB.
                         SB.Clear()
-                        Info = Ort_TF.Details.GetWertText(eDetailKennung.Erloschen_Bemerkung).Trim
+                        Info = Ort_TF.Details.GetWertText(clsEnums.eDetail.FFHBfN_UF_Verlustgrund).Trim
                         If Info.Trim <> "" Then
                             SB.Append(Info)
                         End If
 
-                        Info = Ort_TF.Details.GetWertText(eDetailKennung.Erloschen_Datum).Trim
+                        Info = Ort_TF.Details.GetWertText(clsEnums.eDetail.FFHBfN_UF_Verlust_Zeitpunkt).Trim
                         If IsDate(Info) Then
                             If SB.Length > 0 Then
                                 SB.Append("; ")

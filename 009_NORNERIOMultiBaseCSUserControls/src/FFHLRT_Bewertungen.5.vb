@@ -80,7 +80,7 @@ Partial Public Class FFHLRT_Bewertungen
 
         RefreshHeader()
 
-        Header.Text = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRT, _ID_LRT, clsEnums.eSprache.LateinischDeutsch)
+        Header.Text = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRT, _ID_LRT, clsEnums.eSprache.German)
 
         Table = FFHKBSLRTItems.DataTable
 

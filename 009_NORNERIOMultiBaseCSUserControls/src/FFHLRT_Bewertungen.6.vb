@@ -99,7 +99,7 @@ Partial Public Class FFHLRT_Bewertungen
             Select Case CType(NZ(Row.Cells("ID_DataType").Value, 0), BaseClasses.clsEnums.eFFHDataType)
                 ' Percent types are shown with a "%" suffix, which has to go before IsNumber can
                 ' accept the value.
-                Case BaseClasses.clsEnums.eFFHDataType.Prozent_Verbuschung, BaseClasses.clsEnums.eFFHDataType.Prozent_BM, BaseClasses.clsEnums.eFFHDataType.Prozent_BM2, BaseClasses.clsEnums.eFFHDataType.Prozent_Gradation, BaseClasses.clsEnums.eFFHDataType.Prozent_Individuen, BaseClasses.clsEnums.eFFHDataType.Prozent_Deckung
+                Case BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung
                     Wert_GridValue = Wert_GridValue.Replace("%", "").Trim
             End Select
 
@@ -107,29 +107,29 @@ Partial Public Class FFHLRT_Bewertungen
 
             With BewertungOK
                 Select Case CType(NZ(Row.Cells("ID_DataType").Value, 0), BaseClasses.clsEnums.eFFHDataType)
-                    Case BaseClasses.clsEnums.eFFHDataType.eIchNaturschutzfachlichenWertBewertet_YesNo
+                    Case BaseClasses.clsEnums.eFFHDataType.DT_Auswahl
                         .Bewertung = CInt(Row.Cells("Bewertung_Grid").Value)
                         ' For this type the text value is stored only when Flag_Begruendung is
                         ' set.
                         If CBool(NZ(Row.Cells("Flag_Begruendung").Value, 0)) Then .Wert_String = Wert_GridValue
                         .Bewertung_Gutachterlich = CInt(Row.Cells("Bewertung_Gutachterlich_Grid").Value)
 
-                    Case BaseClasses.clsEnums.eFFHDataType.enumColorHexcode, BaseClasses.clsEnums.eFFHDataType.Bemerkung
+                    Case BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung
                         .Bewertung = CInt(Row.Cells("Bewertung_Grid").Value)
                         .Wert_String = Wert_GridValue
                         .Bewertung_Gutachterlich = CInt(Row.Cells("Bewertung_Gutachterlich_Grid").Value)
 
-                    Case BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_Ereignis, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_Standortliste, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_Zeitliste, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_Gebietsliste
+                    Case BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung
                         .Wert_String = Wert_GridValue
 
-                    Case BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_ZeitToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_ProzentToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_GebietToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_XYToleranz
+                    Case BaseClasses.clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Zusatzinfo_Integer, BaseClasses.clsEnums.eFFHDataType.DT_Zusatzinfo_Integer_UG, BaseClasses.clsEnums.eFFHDataType.DT_Zusatzinfo_Integer_TG
                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Long = CLng(Wert_GridValue)
                         Else
                             .Wert_Long = Nothing
                         End If
 
-                    Case BaseClasses.clsEnums.eFFHDataType.Fundangaben_Gradation, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Individuen, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Deckung, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Biomasse
+                    Case BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung
                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             ' Dots are turned into commas, so "2.5" and "2,5" both reach CDbl_DE
                             ' as "2,5".
@@ -140,14 +140,14 @@ Partial Public Class FFHLRT_Bewertungen
 
                     ' These percent types carry only a value, no rating. Entered percent is stored
                     ' as a fraction: "35" becomes 0.35.
-                    Case BaseClasses.clsEnums.eFFHDataType.Prozent_BM, BaseClasses.clsEnums.eFFHDataType.Prozent_BM2, BaseClasses.clsEnums.eFFHDataType.Prozent_Gradation, BaseClasses.clsEnums.eFFHDataType.Prozent_Individuen
+                    Case BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung
                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Double = CDbl_DE(Wert_GridValue.Replace(".", ",")) / 100
                         Else
                             .Wert_Double = Nothing
                         End If
 
-                    Case BaseClasses.clsEnums.eFFHDataType.eKBSLRT_BewertungDB, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Zeit
+                    Case BaseClasses.clsEnums.eFFHDataType.DT_Auswahl, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung
                         .Bewertung = CInt(Row.Cells("Bewertung_Grid").Value)
                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Long = CLng(Wert_GridValue)
@@ -156,7 +156,7 @@ Partial Public Class FFHLRT_Bewertungen
                         End If
                         .Bewertung_Gutachterlich = CInt(Row.Cells("Bewertung_Gutachterlich_Grid").Value)
 
-                    Case BaseClasses.clsEnums.eFFHDataType.Fundangaben, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Wert
+                    Case BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung
                         .Bewertung = CInt(Row.Cells("Bewertung_Grid").Value)
                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Double = CDbl_DE(Wert_GridValue.Replace(".", ","))
@@ -167,7 +167,7 @@ Partial Public Class FFHLRT_Bewertungen
 
                     ' Unlike the percent types above, these two also store the rating and the
                     ' expert rating.
-                    Case BaseClasses.clsEnums.eFFHDataType.Prozent_Verbuschung, BaseClasses.clsEnums.eFFHDataType.Prozent_Deckung
+                    Case BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung
                         .Bewertung = CInt(Row.Cells("Bewertung_Grid").Value)
                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Double = CDbl_DE(Wert_GridValue.Replace(".", ",")) / 100
@@ -203,13 +203,13 @@ Partial Public Class FFHLRT_Bewertungen
                     Row.Cells("Bewertung_Gutachterlich_DB").Value = .Bewertung_Gutachterlich
 
                     Select Case CType(NZ(Row.Cells("ID_DataType").Value, 0), BaseClasses.clsEnums.eFFHDataType)
-                        Case BaseClasses.clsEnums.eFFHDataType.enumColorHexcode
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung
                             Row.Cells("Wert_DB").Value = .Wert_String
 
-                        Case BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_Ereignis, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_Standortliste, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_Zeitliste, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_Gebietsliste, BaseClasses.clsEnums.eFFHDataType.Bemerkung
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung
                             Row.Cells("Wert_DB").Value = .Wert_String
 
-                        Case BaseClasses.clsEnums.eFFHDataType.Fundangaben, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Gradation, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Individuen, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Deckung, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Biomasse, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Wert
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung
                             ' The value is rebuilt in display form with a comma decimal and a unit
                             ' suffix, e.g. 2.5 with Einheit "m" gives "2,5 m".
                             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(.Wert_Double) Then Row.Cells("Wert_DB").Value = .Wert_Double.ToString.Replace(".", ",")
@@ -218,12 +218,12 @@ Partial Public Class FFHLRT_Bewertungen
                                 Row.Cells("Wert_DB").Value = Row.Cells("Wert_DB").Value & " " & NZ(Row.Cells("Einheit").Value, "").ToString.Trim
                             End If
 
-                        Case BaseClasses.clsEnums.eFFHDataType.Prozent_Verbuschung, BaseClasses.clsEnums.eFFHDataType.Prozent_BM, BaseClasses.clsEnums.eFFHDataType.Prozent_BM2, BaseClasses.clsEnums.eFFHDataType.Prozent_Gradation, BaseClasses.clsEnums.eFFHDataType.Prozent_Individuen, BaseClasses.clsEnums.eFFHDataType.Prozent_Deckung
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung
                             ' Shown back as whole percent: 0.35 gives "35 %". CInt rounds half to
                             ' even, so 0.125 shows as "12 %".
                             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(.Wert_Double) Then Row.Cells("Wert_DB").Value = CInt(.Wert_Double * 100) & " %"
 
-                        Case BaseClasses.clsEnums.eFFHDataType.eKBSLRT_BewertungDB, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_ZeitToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_ProzentToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_GebietToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_XYToleranz, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Zeit
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Auswahl, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung
                             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(.Wert_Long) Then Row.Cells("Wert_DB").Value = .Wert_Long
                             If NZ(Row.Cells("Einheit").Value, "").ToString.Trim <> "" Then
                                 Row.Cells("Wert_DB").Value = Row.Cells("Wert_DB").Value & " " & NZ(Row.Cells("Einheit").Value, "").ToString.Trim

@@ -216,7 +216,7 @@ Partial Public Class FFHLRT_Bewertungen
         With Me._FormInfo
             .Text = Application.Version.AppTitle
             .ShowIcon = False
-            .MessageIcon = NORNERIO.Standard.Components.Forms.frmShowMsg.eIcon.Information
+            .MessageIcon = NORNERIO.Standard.Components.Forms.frmShowMsg.eIcon.Info
             .ShowInTaskbar = False
             .MessageText = sMsg.ToString
             .FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
@@ -383,7 +383,7 @@ Partial Public Class FFHLRT_Bewertungen
             ' On MSSQL the stored GUID_Group is uppercased before the comparison. Other DBMS
             ' compare the column as it is.
             Select Case Me._App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     sGUID_Daten = NZ(Me._App.Database.DLookup("GUID_Daten", "tblDaten", "ID_Art=" & iID_Art_HNO & " AND UPPER(GUID_Group)=" & FormatGUID(sGUID_Group, Me._App.Database.OLEDBConnection, ",", True)), "").ToString
 
                 Case Else
@@ -444,7 +444,7 @@ Partial Public Class FFHLRT_Bewertungen
         Dim iID_KBSLRT As Integer
         Dim IDs_LRTArt As List(Of Integer)
         Dim frmEdit As frmEditFFHLRTArten
-        Dim BioGeoRegion As eBioGeogrRegion = eBioGeogrRegion.keine
+        Dim BioGeoRegion As eBioGeogrRegion = eBioGeogrRegion.Nicht_Erkannt
 
         iID_LRTArtenliste = CInt(NZ(oRow.Cells("ID_LRTArtenliste").Value, ""))
         iID_KBSLRT = CInt(NZ(oRow.Cells("ID_KBSLRT").Value, ""))
@@ -461,9 +461,9 @@ Partial Public Class FFHLRT_Bewertungen
         End If
 
         ' The biogeographic region of the FFH site comes first. The region derived from
-        ' coordinates is used only when that gives eBioGeogrRegion.keine.
+        ' coordinates is used only when that gives eBioGeogrRegion.Nicht_Erkannt.
         BioGeoRegion = Me.Ort.BioGeoReg_ID_Ort_FFH_BfN
-        If BioGeoRegion = eBioGeogrRegion.keine Then BioGeoRegion = Me.Ort.BioGeoReg_Coords
+        If BioGeoRegion = eBioGeogrRegion.Nicht_Erkannt Then BioGeoRegion = Me.Ort.BioGeoReg_Coords
 
         frmEdit = New frmEditFFHLRTArten
         With frmEdit

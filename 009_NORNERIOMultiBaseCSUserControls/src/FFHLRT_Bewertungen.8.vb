@@ -77,6 +77,7 @@ Partial Public Class FFHLRT_Bewertungen
             Exit Sub
         End If
 
+#If CONFIG = "SyncfusionAssemblies" Then ' clsFFHLRTRegistrationFormPDF (002) is built only in this configuration
         Cursor.Current = Cursors.WaitCursor
 
         Dim oPDF As New BaseClasses.clsFFHLRTRegistrationFormPDF(Application)
@@ -118,6 +119,7 @@ Partial Public Class FFHLRT_Bewertungen
             Cursor.Current = Cursors.Default
 
         End If
+#End If
     End Sub
     ''' <summary>
     ''' Uses the same preconditions as ShowRegistrationForm. Only the generated document and the
@@ -296,7 +298,7 @@ Partial Public Class FFHLRT_Bewertungen
                 'In Auswahlkästchen (numerisch) nichts schreiben
                 If TypeOf oRow.Cells.Item("Wert_Grid") Is DataGridViewTextBoxCell Then
                     Select Case CType(clsGlobalFunctions.NZ(oRow.Cells("ID_DataType").Value, 0), BaseClasses.clsEnums.eFFHDataType)
-                        Case BaseClasses.clsEnums.eFFHDataType.Prozent, BaseClasses.clsEnums.eFFHDataType.VegFlaecheDeckungBaeume, BaseClasses.clsEnums.eFFHDataType.VegFlaecheDeckungKraeuter
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Prozent, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung
 
                             ' For percentage and cover types, a parameter that has a stored rating
                             ' but no stored or displayed value opens for typing only for users
@@ -315,7 +317,7 @@ Partial Public Class FFHLRT_Bewertungen
 
                         ' Selection-list values are never typed into a text cell, so the edit is
                         ' cancelled.
-                        Case BaseClasses.clsEnums.eFFHDataType.Auswahlliste
+                        Case BaseClasses.clsEnums.eFFHDataType.DT_Auswahl
                             CancelEvent = True
 
                     End Select
@@ -326,7 +328,7 @@ Partial Public Class FFHLRT_Bewertungen
                     ' the unit text, not only a trailing one.
                     If Not CancelEvent Then
                         Select Case CType(clsGlobalFunctions.NZ(oRow.Cells("ID_DataType").Value, 0), BaseClasses.clsEnums.eFFHDataType)
-                            Case BaseClasses.clsEnums.eFFHDataType.Prozent, BaseClasses.clsEnums.eFFHDataType.Anzahl, BaseClasses.clsEnums.eFFHDataType.Entfernung, BaseClasses.clsEnums.eFFHDataType.Abstand_m, BaseClasses.clsEnums.eFFHDataType.ganzesMTB
+                            Case BaseClasses.clsEnums.eFFHDataType.DT_Prozent, BaseClasses.clsEnums.eFFHDataType.DT_Double, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, BaseClasses.clsEnums.eFFHDataType.DT_Text_ohne_Bewertung
                                 oRow.Cells("Wert_Grid").Value = clsGlobalFunctions.NZ(oRow.Cells("Wert_Grid").Value, "").ToString.Replace("%", "").Trim
 
                             Case Else

@@ -35,7 +35,7 @@ Partial Class FFHLRT_Bewertungen
                 ' pruefung datentyp und zahlenwerte
                 Select Case CType(NZ(xRow.Cells("ID_DataType").Value, 0), clsEnums.eFFHDataType)
 
-                    Case clsEnums.eFFHDataType.GanzeZahl, clsEnums.eFFHDataType.Zahl ' alle zahlen
+                    Case clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double ' alle zahlen
                         ' Non-numeric input goes back to the stored value and the stored rating. A
                         ' numeric value gets the unit appended, so "12" with unit "m" becomes "12
                         ' m".
@@ -58,8 +58,8 @@ Partial Class FFHLRT_Bewertungen
                         End If
 
 
-                    Case clsEnums.eFFHDataType.Divers, clsEnums.eFFHDataType.Fläche, clsEnums.eFFHDataType.Gefährdung, clsEnums.eFFHDataType.Gefährdungsgrad, clsEnums.eFFHDataType.GBF,
-                         clsEnums.eFFHDataType.Länge, clsEnums.eFFHDataType.Mengen, clsEnums.eFFHDataType.Score, clsEnums.eFFHDataType.Volumen, clsEnums.eFFHDataType.Wassertiefe
+                    Case clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung
 
                         ' Same checks as whole numbers, but the rating is never touched and an
                         ' empty value is accepted.
@@ -75,7 +75,7 @@ Partial Class FFHLRT_Bewertungen
                             End If
                         End If
 
-                    Case clsEnums.eFFHDataType.Prozent
+                    Case clsEnums.eFFHDataType.DT_Prozent
 
                         If Not IsNumber(xRow.Cells("Wert_Grid").Value) AndAlso xRow.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             ' unzulässige zeichen wurden geloescht
@@ -98,8 +98,8 @@ Partial Class FFHLRT_Bewertungen
                             End If
                         End If
 
-                    Case clsEnums.eFFHDataType.Faktor, clsEnums.eFFHDataType.Häufigkeit, clsEnums.eFFHDataType.Anteil, clsEnums.eFFHDataType.Deckung,
-                         clsEnums.eFFHDataType.Flächenanteil
+                    Case clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Double_ohne_Bewertung
 
                         ' Same 0 to 100 range as percentages, but an empty value is allowed and
                         ' the rating is kept.
@@ -118,8 +118,8 @@ Partial Class FFHLRT_Bewertungen
                             End If
                         End If
 
-                    Case clsEnums.eFFHDataType.ArtText, clsEnums.eFFHDataType.Date, clsEnums.eFFHDataType.Flag, clsEnums.eFFHDataType.Text,
-                         clsEnums.eFFHDataType.VegeText, clsEnums.eFFHDataType.Auswahl
+                    Case clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Auswahl
 
                         sEinheit = xRow.Cells("Einheit").Value?.ToString().Trim().ToLower()
 
@@ -276,8 +276,8 @@ Partial Class FFHLRT_Bewertungen
 
             Select Case CInt(NZ(DataGrid_Bewertungen.CurrentCell.Tag, 0))
 
-                Case clsEnums.eFFHDataType.GanzeZahl, clsEnums.eFFHDataType.Score, clsEnums.eFFHDataType.Mengen, clsEnums.eFFHDataType.Divers,
-                     clsEnums.eFFHDataType.Gefährdung, clsEnums.eFFHDataType.Gefährdungsgrad
+                Case clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                     clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung
 
                     ' Only the digits 0-9 (character codes 48 to 57) are allowed for whole-number
                     ' types.
@@ -290,9 +290,9 @@ Partial Class FFHLRT_Bewertungen
                         End If
                     End If
 
-                Case clsEnums.eFFHDataType.Zahl, clsEnums.eFFHDataType.Faktor, clsEnums.eFFHDataType.Prozent, clsEnums.eFFHDataType.Fläche,
-                     clsEnums.eFFHDataType.Wassertiefe, clsEnums.eFFHDataType.Länge, clsEnums.eFFHDataType.Volumen, clsEnums.eFFHDataType.GBF,
-                     clsEnums.eFFHDataType.Häufigkeit, clsEnums.eFFHDataType.Anteil, clsEnums.eFFHDataType.Deckung, clsEnums.eFFHDataType.Flächenanteil
+                Case clsEnums.eFFHDataType.DT_Double, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Prozent, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
+                     clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                     clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung
 
                     ' Code 44 is the comma, accepted as decimal separator in addition to digits.
                     If Asc(e.KeyChar) = 44 Then
@@ -308,8 +308,8 @@ Partial Class FFHLRT_Bewertungen
                         End If
                     End If
 
-                Case clsEnums.eFFHDataType.Text, clsEnums.eFFHDataType.Flag, clsEnums.eFFHDataType.Date, clsEnums.eFFHDataType.ArtText,
-                     clsEnums.eFFHDataType.VegeText, clsEnums.eFFHDataType.Auswahl
+                Case clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                     clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Auswahl
 
                     Select Case NZ(sender.tag, "").ToString.Trim.ToLower
 

@@ -402,7 +402,7 @@ Partial Class FFHLRT_Bewertungen
         Me.GMapViewer.IsShowRaster = False
         Me.GMapViewer.IsShowToolTips = False
         Me.GMapViewer.Location = New System.Drawing.Point(0, 22)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Edit
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.SelectItems
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(367, 190)
         Me.GMapViewer.StatusBarVisible = False

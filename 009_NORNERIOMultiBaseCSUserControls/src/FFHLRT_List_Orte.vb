@@ -22,7 +22,7 @@ Partial Public Class FFHLRT_List_Orte
     ''' Je nach Modus wird ein unterschiedlicher Filter auf die Orte angewendet, je nach Modus können auch unterschiedliche Orte in der Liste angezeigt werden.
     ''' </summary>
     ''' <remarks></remarks>
-    Public Property Mode As eFFHMode = eFFHMode.Bewertung
+    Public Property Mode As eFFHMode = eFFHMode.FFHMonitoring
     ''' <summary>
     ''' ReloadData returns an empty list while this is 0. A positive value restricts the sites to
     ''' that habitat type.
@@ -147,21 +147,21 @@ Partial Public Class FFHLRT_List_Orte
                     _SQL.Append("(")
                 End If
 
-                ' Grunddaten mode selects UG_FFH sites and every other mode selects FFH_Bewertung
+                ' FFHManagement mode and every other mode select the FFH study areas
                 ' sites. A positive FFH_IDLRT also restricts them to that habitat type.
                 If Me.FFH_IDLRT > 0 Then
                     Select Case Me.Mode
-                        Case eFFHMode.Grunddaten
-                            _SQL.Append("(ID_LRT_FFH_BfN=" & Me.FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstyp.UG_FFH) & ")) ")
+                        Case eFFHMode.FFHManagement
+                            _SQL.Append("(ID_LRT_FFH_BfN=" & Me.FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstypen.FFH_Monitoring_Untersuchungsgebiet) & ")) ")
                         Case Else
-                            _SQL.Append("(ID_LRT_FFH_BfN=" & Me.FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstyp.FFH_Bewertung) & ")) ")
+                            _SQL.Append("(ID_LRT_FFH_BfN=" & Me.FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstypen.FFH_Monitoring_Untersuchungsgebiet) & ")) ")
                     End Select
                 Else
                     Select Case Me.Mode
-                        Case eFFHMode.Grunddaten
-                            _SQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstyp.UG_FFH) & ")) ")
+                        Case eFFHMode.FFHManagement
+                            _SQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstypen.FFH_Monitoring_Untersuchungsgebiet) & ")) ")
                         Case Else
-                            _SQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstyp.FFH_Bewertung) & ")) ")
+                            _SQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstypen.FFH_Monitoring_Untersuchungsgebiet) & ")) ")
                     End Select
                 End If
 
@@ -170,13 +170,13 @@ Partial Public Class FFHLRT_List_Orte
                 End If
             End If
 
-            ' TF sites are added only in Bewertung mode.
-            If Me.FFH_IsShowTF = True AndAlso Me.Mode = eFFHMode.Bewertung Then
+            ' TF sites are added only in FFHMonitoring mode.
+            If Me.FFH_IsShowTF = True AndAlso Me.Mode = eFFHMode.FFHMonitoring Then
 
                 If Me.FFH_IDLRT > 0 Then
-                    _SQL.Append("(ID_LRT_FFH_BfN=" & Me.FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstyp.FFH_Bewertung_TF) & ")) ")
+                    _SQL.Append("(ID_LRT_FFH_BfN=" & Me.FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstypen.FFH_Monitoring_Teilflaeche) & ")) ")
                 Else
-                    _SQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstyp.FFH_Bewertung_TF) & ")) ")
+                    _SQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CInt(eOrtstypen.FFH_Monitoring_Teilflaeche) & ")) ")
                 End If
 
                 If Me.FFH_IsShowUGs = True Then

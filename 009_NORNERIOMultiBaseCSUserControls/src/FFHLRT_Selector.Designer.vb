@@ -72,7 +72,7 @@ Partial Class FFHLRT_Selector
         Me.txtJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtJahr.DataFilter = ""
         Me.txtJahr.DataTable = Nothing
-        Me.txtJahr.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.WhereClause
+        Me.txtJahr.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtJahr.DisplayMember = ""
         Me.txtJahr.ExcludeSearchColumns = CType(resources.GetObject("txtJahr.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtJahr.InfoText = ""
@@ -134,7 +134,7 @@ Partial Class FFHLRT_Selector
         Me.txtBearbeiter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBearbeiter.DataFilter = ""
         Me.txtBearbeiter.DataTable = Nothing
-        Me.txtBearbeiter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.WhereClause
+        Me.txtBearbeiter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBearbeiter.DisplayMember = ""
         Me.txtBearbeiter.ExcludeSearchColumns = CType(resources.GetObject("txtBearbeiter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBearbeiter.InfoText = ""
@@ -196,7 +196,7 @@ Partial Class FFHLRT_Selector
         Me.txtTG.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtTG.DataFilter = ""
         Me.txtTG.DataTable = Nothing
-        Me.txtTG.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.WhereClause
+        Me.txtTG.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtTG.DisplayMember = ""
         Me.txtTG.ExcludeSearchColumns = CType(resources.GetObject("txtTG.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtTG.InfoText = ""
@@ -258,7 +258,7 @@ Partial Class FFHLRT_Selector
         Me.txtUG.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtUG.DataFilter = ""
         Me.txtUG.DataTable = Nothing
-        Me.txtUG.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.WhereClause
+        Me.txtUG.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtUG.DisplayMember = ""
         Me.txtUG.ExcludeSearchColumns = CType(resources.GetObject("txtUG.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtUG.InfoText = ""
@@ -320,7 +320,7 @@ Partial Class FFHLRT_Selector
         Me.txtLRT.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLRT.DataFilter = ""
         Me.txtLRT.DataTable = Nothing
-        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.WhereClause
+        Me.txtLRT.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtLRT.DisplayMember = ""
         Me.txtLRT.ExcludeSearchColumns = CType(resources.GetObject("txtLRT.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtLRT.InfoText = ""

@@ -539,7 +539,7 @@ Public Class FFHLRT_Selector
                 End If
 
                 'Rechte prüfen
-                If Not _App.User.HasRights(clsEnums.eUserRights.eParameter_bearbeiten_direkt, "", sErrmsg, "") Then
+                If Not _App.User.HasRights(clsEnums.eUserRights.eEdit, "", sErrmsg, "") Then
                     _App.ShowMsgBox_Error(sErrmsg)
                     Exit Sub
                 End If
@@ -608,14 +608,14 @@ Public Class FFHLRT_Selector
         End If
 
         If Control Is txtLRT Then
-            sDisplayMemberLRT = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.LRT)
+            sDisplayMemberLRT = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
 
             ' "0" is the no-selection value for the habitat type, and ID_LRT returns 0 for it.
             If sValue.Trim() = "" Then
                 sValue = "0"
             End If
 
-            If txtLRT.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.LRT) Then
+            If txtLRT.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 wCol.Clear()
                 wCol.Add(sDisplayMemberLRT)
 
@@ -631,9 +631,9 @@ Public Class FFHLRT_Selector
                     .OwnerForm = ParentForm
 
 
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.LRT, , , , sWhereClauseUG), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, , , , sWhereClauseUG), _
                         sDisplayMemberLRT, _
-                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.LRT), wCol)
+                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), wCol)
 
                     .IsShowAllIfOnlyOneLeft = True
 
@@ -643,7 +643,7 @@ Public Class FFHLRT_Selector
                 wCol.Add(sDisplayMemberLRT)
                 txtLRT.VisibleColumns = wCol
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.LRT)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
 
             If txtLRT.DisplayMember <> sDisplayMemberLRT Then txtLRT.DisplayMember = sDisplayMemberLRT
@@ -664,7 +664,7 @@ Public Class FFHLRT_Selector
             sWhereClauseUG = WhereClause_UG
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQL_Server
+                Case eDBMS.eSQLServer
                     ' On SQL Server, braces in the clause become single quotes. The same converted
                     ' text is stored in Tag, so the comparison above always compares converted
                     ' forms.
@@ -683,11 +683,11 @@ Public Class FFHLRT_Selector
                 sValue = FormatGUID_Std(Guid.Empty.ToString())
             End If
 
-            If txtUG.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.UG_FFH) Then
+            If txtUG.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs) Then
                 wCol.Clear()
-                wCol.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.UG_FFH))
+                wCol.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs))
 
-                dtB = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.UG_FFH, True, 0, clsEnums.eAddInType.Nix, sWhereClauseUG)
+                dtB = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs, True, 0, clsEnums.eAddInType.Unbekannt, sWhereClauseUG)
                 ' Called for fresh and cached tables alike with the current ID_LRT and Jahr, so
                 ' both must be set before txtUG is checked.
                 Application.NetObjects.Functions.UpdateFFHSelectorUGTable(Application, dtB, 0, ID_LRT, Jahr)
@@ -698,21 +698,21 @@ Public Class FFHLRT_Selector
 
 
                     .AddDataTable(dtB, _
-                        _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.UG_FFH), _
-                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.UG_FFH), wCol)
+                        _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs), _
+                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs), wCol)
 
                     .IsShowAllIfOnlyOneLeft = True
 
                 End With
             Else
                 Application.NetObjects.Functions.UpdateFFHSelectorUGTable(Application, txtUG.DataTable, 0, ID_LRT, Jahr)
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtUG.DataTable, clsComboBoxDatasets.eComboDatasetTyp.UG_FFH)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtUG.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHUGs)
             End If
 
 
             ' A study area not in the filtered list falls back to the empty GUID, so GUID_Ort_UG
             ' then returns "".
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtUG.DataTable, clsComboBoxDatasets.eComboDatasetTyp.UG_FFH, sValue) Then
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtUG.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHUGs, sValue) Then
                 sValue = FormatGUID_Std(Guid.Empty.ToString())
             End If
 
@@ -770,9 +770,9 @@ Public Class FFHLRT_Selector
         Me.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.LRT)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.TG)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.UG)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHTGs)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs)
         _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 
 
@@ -1042,7 +1042,7 @@ Public Class FFHLRT_Selector
         If Ort_UG Is Nothing Then Exit Sub
 
         ' Study areas without a recognised state leave the setting unchanged.
-        If Ort_UG.Bundesland_ID_Ort_FFH_BfN = eBundeslaender.Undefined Then
+        If Ort_UG.Bundesland_ID_Ort_FFH_BfN = eBundeslaender.Uninitialized Then
             Exit Sub
         End If
 
@@ -1131,7 +1131,7 @@ Public Class FFHLRT_Selector
 
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQL_Server
+                Case eDBMS.eSQLServer
                     sWhere = sWhere.Replace("{", "'").Replace("}", "'")
                 Case Else
             End Select

@@ -13,7 +13,7 @@ Public Class FFHLRT_Summary
     Private _App As clsApplication = Nothing
     Private _ID_LRT As Integer = 0
     Private _Jahr As Integer = 0
-    Private _Mode As NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode = eFFHMode.Bewertung_FFH_LRT
+    Private _Mode As NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode = eFFHMode.FFHMonitoring
     Private _DoWork As Boolean = False
 
     Private Structure udtFFHData
@@ -177,10 +177,10 @@ Public Class FFHLRT_Summary
         End Select
         ' Assessments belonging to the groups whose IDs these four calls return are never counted.
         strSQL.Append("NOT tblFFHLRTBewertung.ID_KBSLRT IN (" &
-                      _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.L) & "," &
-                      _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.u) & "," &
-                      _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.K) & "," &
-                      _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.E) & ") ")
+                      _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen) & "," &
+                      _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Arteninventar) & "," &
+                      _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen) & "," &
+                      _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Jahr) & ") ")
         Select Case _App.Database.DBMS
             Case eDBMS.eSQLServer
                 ' Only assessments with at least one filled value count. Numeric values count only
@@ -192,9 +192,9 @@ Public Class FFHLRT_Summary
                 strSQL.Append("AND (COALESCE(Bewertung,0) > 0 OR COALESCE(Bewertung_Gutachterlich,0) > 0 OR COALESCE(Wert_String,'') <> '' OR COALESCE(Wert,'') <> '' OR COALESCE(Wert_Long,-1) <> -1 OR COALESCE(Wert_Double,-1) <> -1) ")
         End Select
 
-        ' Every mode other than Monitoring_local uses the site type of the FFH habitat assessment.
+        ' Every mode other than FFHManagement uses the site type of the FFH habitat assessment.
         Select Case Mode
-            Case eFFHMode.Monitoring_local
+            Case eFFHMode.FFHManagement
                 strSQL.Append("AND tblFFHLRTBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (44))")
             Case Else 'Bewertungs FFH-LRT
                 strSQL.Append("AND tblFFHLRTBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (12))")

@@ -19,9 +19,9 @@ Public Partial Class FFHLRT_Summary_Selector
     Public ReadOnly Property Mode() As clsEnums.eFFHMode
         Get
             If optFFHManagementPlanung.Checked Then
-                Mode = clsEnums.eFFHMode.Planung
+                Mode = clsEnums.eFFHMode.FFHManagement
             Else
-                Mode = clsEnums.eFFHMode.Monitoring
+                Mode = clsEnums.eFFHMode.FFHMonitoring
             End If
         End Get
     End Property
@@ -75,24 +75,24 @@ Public Partial Class FFHLRT_Summary_Selector
         Dim List As New List(Of String)
         Dim sList As String = ""
         If Control Is txtLRT Then
-            sList = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.LRTName)
+            sList = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             If sValue.Trim = "" Then sValue = "0"
             ' The table is rebuilt only when absent or no longer cached. Otherwise it is reused
             ' and its values are cleared.
-            If txtLRT.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.LRTName) Then
+            If txtLRT.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 List.Clear()
                 List.Add(sList)
                 With txtLRT
-                    .Type = FilterTextBox.eType.Table
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.LRTName, True), sList, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.LRTName), List)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True), sList, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), List)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 List.Clear()
                 List.Add(sList)
                 txtLRT.VisibleColumns = List
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.LRTName)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
             If txtLRT.DisplayMember <> sList Then txtLRT.DisplayMember = sList
             With txtLRT

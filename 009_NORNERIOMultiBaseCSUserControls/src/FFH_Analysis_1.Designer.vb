@@ -42,7 +42,7 @@ Partial Class FFH_Analysis_1
         Me.cboEPSG.AllowedSystems = ""
         Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Potsdam_Germany_Zone_2
+        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
         Me.cboEPSG.IsLabelBold = False
         Me.cboEPSG.IsLabelVisible = True
         Me.cboEPSG.IsReadOnly = False
@@ -243,7 +243,7 @@ Partial Class FFH_Analysis_1
         Me.txtArtengruppe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArtengruppe.DataFilter = ""
         Me.txtArtengruppe.DataTable = Nothing
-        Me.txtArtengruppe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtArtengruppe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArtengruppe.DisplayMember = ""
         Me.txtArtengruppe.ExcludeSearchColumns = CType(resources.GetObject("txtArtengruppe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArtengruppe.InfoText = ""
@@ -290,7 +290,7 @@ Partial Class FFH_Analysis_1
         Me.txtArtengruppe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtengruppe.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArtengruppe.Ticks = CType(0, Long)
-        Me.txtArtengruppe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+        Me.txtArtengruppe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtArtengruppe.Value = ""
         Me.txtArtengruppe.ValueMember = ""
         Me.txtArtengruppe.VisibleColumns = CType(resources.GetObject("txtArtengruppe.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -306,7 +306,7 @@ Partial Class FFH_Analysis_1
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -353,7 +353,7 @@ Partial Class FFH_Analysis_1
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))

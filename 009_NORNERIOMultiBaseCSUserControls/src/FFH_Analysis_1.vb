@@ -140,7 +140,7 @@ Public Class FFH_Analysis_1
         _IsLoading = True
         ' The cache is refreshed before CheckCombo, which decides from InCache whether to rebuild
         ' the lists.
-        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Utermod_Arten)
+        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
 
         CheckCombo(txtArt, ID_Art)
         If ID_Artengruppe > 0 Then
@@ -154,7 +154,7 @@ Public Class FFH_Analysis_1
         ' The current year is the default; a stored year of 1752 or less is skipped by the setter.
         Me.StartJahr = Application.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_1_Startjahr", Year(Now))
         Me.EndJahr = Application.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_1_Endjahr", Year(Now))
-        Me.cboEPSG.EPSG = Application.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_1_EPSG", Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Potsdam_Germany_Zone_3)
+        Me.cboEPSG.EPSG = Application.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_1_EPSG", Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_3_Streifen)
         Me.chk_UsePartPlaces.Checked = Application.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_1_UsePartPlaces", True)
         Me.chk_UseRatings_Year.Checked = Application.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_1_UseRatings_Year", True)
         Me.chk_UseCRatings.Checked = Application.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_1_UseCRatings", True)
@@ -173,11 +173,11 @@ Public Class FFH_Analysis_1
         ' Without an application no list can be built, so the control is left untouched.
         If _App Is Nothing Then Exit Sub
         If Control Is Me.txtArt Then
-            DisplayMember = _App?.NetObjects.Functions.GetNameField(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Art)
+            DisplayMember = _App?.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
             If sValue.Trim = "" Then sValue = 0
             ' The table is rebuilt when the control has none or the cached dataset is gone;
             ' otherwise only the visible columns are reset and the values cleared.
-            If txtArt.DataTable Is Nothing Or _App?.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Utermod_Arten) = False Then
+            If txtArt.DataTable Is Nothing Or _App?.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False Then
                 Columns.Clear()
                 Columns.Add(DisplayMember)
                 filter = _App?.NetObjects.Functions.GetFFHIDsArtInSQL(Application)
@@ -185,10 +185,10 @@ Public Class FFH_Analysis_1
                 ' IN (3,7)".
                 If filter.Trim <> "" Then filter = "ID_Art IN (" & filter & ")"
                 With txtArt
-                    .Type = Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
 
-                    .AddDataTable(_App?.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Utermod_Arten, True, 0, BaseClasses.clsEnums.eAddInType.AllOkay, filter, ""), DisplayMember, CStr(_App?.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Utermod_Arten)), Columns)
+                    .AddDataTable(_App?.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, filter, ""), DisplayMember, CStr(_App?.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)), Columns)
 
                     .IsShowAllIfOnlyOneLeft = True
                 End With
@@ -196,7 +196,7 @@ Public Class FFH_Analysis_1
                 Columns.Clear()
                 Columns.Add(DisplayMember)
                 txtArt.VisibleColumns = Columns
-                _App?.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Utermod_Arten)
+                _App?.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
             End If
             If txtArt.DisplayMember <> DisplayMember Then txtArt.DisplayMember = DisplayMember
             With txtArt
@@ -208,21 +208,21 @@ Public Class FFH_Analysis_1
         ElseIf Control Is Me.txtArtengruppe Then
             DisplayMember = "Gruppe"
             If sValue.Trim = "" Then sValue = 0
-            If txtArtengruppe.DataTable Is Nothing Or _App?.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Utermod_Arten_Gruppen) = False Then
+            If txtArtengruppe.DataTable Is Nothing Or _App?.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArtengruppen) = False Then
                 Columns.Clear()
                 Columns.Add(DisplayMember)
                 With txtArtengruppe
-                    .Type = Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
 
-                    .AddDataTable(_App?.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Utermod_Arten_Gruppen, True, 0, BaseClasses.clsEnums.eAddInType.AllOkay, "", ""), DisplayMember, CStr(_App?.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Utermod_Arten_Gruppen)), Columns)
+                    .AddDataTable(_App?.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArtengruppen, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), DisplayMember, CStr(_App?.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArtengruppen)), Columns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 Columns.Clear()
                 Columns.Add(DisplayMember)
                 txtArtengruppe.VisibleColumns = Columns
-                _App?.NetObjects.ComboBoxDatasets.ClearValues(txtArtengruppe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.dt_Utermod_Arten_Gruppen)
+                _App?.NetObjects.ComboBoxDatasets.ClearValues(txtArtengruppe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArtengruppen)
             End If
             If txtArtengruppe.DisplayMember <> DisplayMember Then txtArtengruppe.DisplayMember = DisplayMember
             With txtArtengruppe

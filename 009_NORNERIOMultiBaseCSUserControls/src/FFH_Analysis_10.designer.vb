@@ -275,7 +275,7 @@ Partial Class FFH_Analysis_10
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.immer_kompletten_Datatable_Dropdown_hinzufügen
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -322,7 +322,7 @@ Partial Class FFH_Analysis_10
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.textbox
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))

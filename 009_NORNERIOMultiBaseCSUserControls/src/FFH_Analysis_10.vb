@@ -109,7 +109,7 @@ Public Class FFH_Analysis_10
 
             ' The table is rebuilt only if there is none or the cache was dropped; otherwise the
             ' existing one is reused.
-            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ART) = False Then
+            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False Then
 
                 AddColumns.Clear()
                 AddColumns.Add(Value)
@@ -122,9 +122,9 @@ Public Class FFH_Analysis_10
                 End If
 
                 With txtArt
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.textbox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ART, True, , , AddWhere, "- Alle Arten -"), Value, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ART), AddColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, , , AddWhere, "- Alle Arten -"), Value, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), AddColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -132,7 +132,7 @@ Public Class FFH_Analysis_10
                 AddColumns.Clear()
                 AddColumns.Add(Value)
                 txtArt.VisibleColumns = AddColumns
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ART)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
             End If
 
             If txtArt.DisplayMember <> Value Then txtArt.DisplayMember = Value

@@ -248,7 +248,7 @@ Partial Class FFH_Analysis_2
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -290,12 +290,12 @@ Partial Class FFH_Analysis_2
         Me.txtArt.TagExt = Nothing
         Me.txtArt.TextActiveBackColor = System.Drawing.Color.White
         Me.txtArt.TextBackColor = System.Drawing.Color.White
-        Me.txtArt.TextBorderColor = New System.Nullable(Of System.Drawing.Color)()
+        Me.txtArt.TextBorderColor = System.Drawing.Color.Empty
         Me.txtArt.TextColor = System.Drawing.Color.Black
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.FilterTextBoxComboBox
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -325,7 +325,7 @@ Partial Class FFH_Analysis_2
         Me.List_Orte.GUIDParent = ""
         Me.List_Orte.Location = New System.Drawing.Point(8, 8)
         Me.List_Orte.Margin = New System.Windows.Forms.Padding(8)
-        Me.List_Orte.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.MoorFFH
+        Me.List_Orte.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
         Me.List_Orte.Name = "List_Orte"
         Me.List_Orte.Size = New System.Drawing.Size(296, 421)
         Me.List_Orte.SQLIN_IDOrtstyp = ""

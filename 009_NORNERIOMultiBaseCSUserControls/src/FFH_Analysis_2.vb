@@ -23,7 +23,7 @@ Public Class FFH_Analysis_2
     ''' FFH-Modus
     ''' </summary>
     ''' <remarks></remarks>
-    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.MoorFFH
+    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
 
 #End Region
 
@@ -180,7 +180,7 @@ Public Class FFH_Analysis_2
 
             ' The species table is rebuilt when none is loaded or the dataset is not cached.
             ' Otherwise only its values are cleared.
-            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Art) Then
+            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.FFHArten) Then
                 oArrayList.Clear()
                 oArrayList.Add(sDisplayMember)
 
@@ -190,13 +190,13 @@ Public Class FFH_Analysis_2
                 If sSQLValuesFilter.Trim <> "" Then sSQLValuesFilter = "ID_Art IN (" & sSQLValuesFilter & ")"
 
                 With txtArt
-                    .Type = FilterTextBox.eType.FilterTextBoxComboBox
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
 
                     'INFO: Datatable zuweisen
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.
-                                  StdDataTable(eComboDatasetTyp.Art, True, , , sSQLValuesFilter), sDisplayMember,
-                                  CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Art)), oArrayList)
+                                  StdDataTable(eComboDatasetTyp.FFHArten, True, , , sSQLValuesFilter), sDisplayMember,
+                                  CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHArten)), oArrayList)
 
                     .IsShowAllIfOnlyOneLeft = True
                 End With
@@ -206,7 +206,7 @@ Public Class FFH_Analysis_2
                 txtArt.VisibleColumns = oArrayList
 
                 With txtArt
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, eComboDatasetTyp.Art)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, eComboDatasetTyp.FFHArten)
                 End With
             End If
 

@@ -58,7 +58,7 @@ Public Class FFH_Analysis_3
             ' Item 0 means all states and is reported as Unbekannt. Item 1 returns the state from
             ' the application options.
             If CDbl(Me.cboBundesland.Value) = 0 Then
-                Return NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Unbekannt
+                Return NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Uninitialized
             Else
                 Return Application.Optionen.Options.Bundesland
             End If
@@ -172,7 +172,7 @@ Public Class FFH_Analysis_3
             If sValue.Trim = "" Then sValue = "0"
             ' Rebuilds the species table when none exists or its dataset is no longer cached.
             ' Otherwise only the visible columns and values are reset.
-            If Me.txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Art_FFH) = False Then
+            If Me.txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False Then
                 oList.Clear()
                 oList.Add(sDisplayMember)
 
@@ -183,11 +183,11 @@ Public Class FFH_Analysis_3
                 End If
 
                 With Me.txtArt
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.MultiColumn
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Art_FFH, True, 0, clsEnums.eAddInType.All, sFilter, ""), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, clsEnums.eAddInType.Unbekannt, sFilter, ""), _
                                                                                sDisplayMember, _
-                                                                                CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Art_FFH)), _
+                                                                                CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten)), _
                                                                                 oList)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
@@ -197,7 +197,7 @@ Public Class FFH_Analysis_3
 
                 Me.txtArt.VisibleColumns = oList
                 With Me.txtArt
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Art_FFH)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
                 End With
             End If
 

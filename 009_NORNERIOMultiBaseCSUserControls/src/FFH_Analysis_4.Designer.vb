@@ -104,7 +104,7 @@ Partial Class FFH_Analysis_4
         Me.txtJahr.TextColor = System.Drawing.Color.Black
         Me.txtJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.[Integer]
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtJahr.Value = ""
         Me.txtJahr.ValueMember = ""
         '
@@ -118,7 +118,7 @@ Partial Class FFH_Analysis_4
         Me.List_Orte.FFH_IsShowUGs = True
         Me.List_Orte.GUIDParent = ""
         Me.List_Orte.Location = New System.Drawing.Point(8, 8)
-        Me.List_Orte.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Obi
+        Me.List_Orte.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
         Me.List_Orte.Name = "List_Orte"
         Me.List_Orte.Size = New System.Drawing.Size(229, 374)
         Me.List_Orte.SQLIN_IDOrtstyp = ""
@@ -147,7 +147,7 @@ Partial Class FFH_Analysis_4
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.StandardTable
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -194,7 +194,7 @@ Partial Class FFH_Analysis_4
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.StandardTable
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -7,7 +7,7 @@ Public Class FFH_Analysis_4
 
     Private _App As BaseClasses.clsApplication = Nothing
     Private _IsLoading As Boolean = False
-    Private _Mode As eFFHMode = eFFHMode.Obi
+    Private _Mode As eFFHMode = eFFHMode.FFHMonitoring
 
     Public Sub New()
 
@@ -120,7 +120,7 @@ Public Class FFH_Analysis_4
             With txtArt
                 ' The species table is built only when none exists yet or the dataset is not in
                 ' the cache. Otherwise the existing table is reused and its values are cleared.
-                If .DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHListSpeciesUserFiltered) Then
+                If .DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten) Then
                     colVisibleCols.Clear()
                     colVisibleCols.Add(sDisplayMember)
                     sSQLIN_Nutzungsfl = _App.NetObjects.Functions.GetFFHIDsArtInSQL(Application)
@@ -128,16 +128,16 @@ Public Class FFH_Analysis_4
                     If Not sSQLIN_Nutzungsfl.Trim = "" Then sSQLIN_Nutzungsfl = "ID_Art IN (" & sSQLIN_Nutzungsfl & ")"
 
                     With txtArt
-                        .Type = Standard.Controls.FilterTextBox.eType.StandardTable
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHListSpeciesUserFiltered, , , , sSQLIN_Nutzungsfl), sDisplayMember, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHListSpeciesUserFiltered)), colVisibleCols)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten, , , , sSQLIN_Nutzungsfl), sDisplayMember, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)), colVisibleCols)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                 Else
                     colVisibleCols.Clear()
                     colVisibleCols.Add(sDisplayMember)
                     .VisibleColumns = colVisibleCols
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHListSpeciesUserFiltered)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
                 End If
                 If Not .DisplayMember = sDisplayMember Then .DisplayMember = sDisplayMember
                 With txtArt

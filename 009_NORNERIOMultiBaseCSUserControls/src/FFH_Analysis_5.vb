@@ -16,7 +16,7 @@ Public Class FFH_Analysis_5
 
     Private _App As BaseClasses.clsApplication = Nothing
     Private _IsLoading As Boolean = False
-    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.Sonstige
+    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring
 #End Region 'Members
 
 #Region "Initialze & Load & Properties"
@@ -149,7 +149,7 @@ Public Class FFH_Analysis_5
             ' A blank value selects species 0, meaning none.
             If (sValue.Trim = "") Then sValue = "0"
 
-            If (txtArt.DataTable Is Nothing) Or (Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_BfN)) Then
+            If (txtArt.DataTable Is Nothing) Or (Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)) Then
                 Call arrColumns.Clear()
                 Call arrColumns.Add(sDisplayMember)
 
@@ -161,9 +161,9 @@ Public Class FFH_Analysis_5
                 End If
 
                 With txtArt
-                    .Type = FilterTextBox.eType.WithPopup
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_BfN, True, 0, BaseClasses.clsEnums.eAddInType.NotSet, sFilter, ""), sDisplayMember, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_BfN)), arrColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, sFilter, ""), sDisplayMember, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)), arrColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -171,7 +171,7 @@ Public Class FFH_Analysis_5
                 Call arrColumns.Add(sDisplayMember)
                 txtArt.VisibleColumns = arrColumns
 
-                Call _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_BfN)
+                Call _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
             End If
             If (txtArt.DisplayMember <> sDisplayMember) Then txtArt.DisplayMember = sDisplayMember
 
@@ -215,10 +215,10 @@ Public Class FFH_Analysis_5
         builder.Append("SELECT Ortsbezeichnung AS Ortsbezeichnung, GUID_Ort AS GUID_Ort FROM tblGeometrie ")
         builder.Append("WHERE Flag_Deleted=0 AND ")
         Select Case Mode
-            Case BaseClasses.clsEnums.eFFHMode.Referenzfläche
-                builder.Append("ID_Art_FFH_BfN=" & ID_Art & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & BaseClasses.clsEnums.eOrttyp.Referenzflame & ")")
+            Case BaseClasses.clsEnums.eFFHMode.FFHManagement
+                builder.Append("ID_Art_FFH_BfN=" & ID_Art & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & BaseClasses.clsEnums.eOrtstypen.FFH_Managementplanung & ")")
             Case Else
-                builder.Append("ID_Art_FFH_BfN=" & ID_Art & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & BaseClasses.clsEnums.eOrttyp.Objekt & ")")
+                builder.Append("ID_Art_FFH_BfN=" & ID_Art & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & BaseClasses.clsEnums.eOrtstypen.FFH_Monitoring_Untersuchungsgebiet & ")")
         End Select
 
         ' Without a numeric year no period flag is applied, so areas from all periods are listed.

@@ -265,7 +265,7 @@ Partial Class FFH_Analysis_8
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Columns
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"),System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -312,7 +312,7 @@ Partial Class FFH_Analysis_8
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0,Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textfeld
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"),System.Collections.Generic.List(Of String))

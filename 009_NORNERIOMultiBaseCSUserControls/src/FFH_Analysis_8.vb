@@ -82,20 +82,20 @@ Public Class FFH_Analysis_8
             sDisplay = "Art_User_Display"
             ' A blank value becomes "0", the same value ID_Art returns for non-numeric input.
             If sValue.Trim = "" Then sValue = "0"
-            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.ffh_art) Then
+            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) Then
                 lRows.Clear()
                 lRows.Add(sDisplay)
                 sDataFilter = _App.NetObjects.Functions.GetFFHIDsArtInSQL(Application)
                 ' An empty ID list adds no filter, so all species are offered.
                 If sDataFilter.Trim <> "" Then sDataFilter = $"ID_Art IN ({sDataFilter})"
                 With txtArt
-                    .Type = FilterTextBox.eType.Textfeld
+                    .Type = FilterTextBox.eType.Normal
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ffh_art, True,
-                                                                          0, AddInType:=BaseClasses.clsEnums.eAddInType.Unbekannt, sDataFilter:=sDataFilter,
-                                                                          StandartText:="- Alle Arten -"),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True,
+                                                                          0, ID_AddIn:=BaseClasses.clsEnums.eAddInType.Unbekannt, RowFilterExtended:=sDataFilter,
+                                                                          EmptyText:="- Alle Arten -"),
                               sDisplay,
-                              _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ffh_art), lRows)
+                              _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), lRows)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -103,7 +103,7 @@ Public Class FFH_Analysis_8
                 lRows.Add(sDisplay)
                 txtArt.VisibleColumns = lRows
                 With txtArt
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ffh_art)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
                 End With
             End If
             If Not txtArt.DisplayMember = sDisplay Then txtArt.DisplayMember = sDisplay

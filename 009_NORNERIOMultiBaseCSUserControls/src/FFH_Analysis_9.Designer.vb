@@ -367,7 +367,7 @@ Partial Class FFH_Analysis_9
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DBComboBox
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -397,7 +397,7 @@ Partial Class FFH_Analysis_9
         Me.List_Orte.GUIDParent = ""
         Me.List_Orte.Location = New System.Drawing.Point(8, 8)
         Me.List_Orte.Margin = New System.Windows.Forms.Padding(8)
-        Me.List_Orte.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Population
+        Me.List_Orte.Mode = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
         Me.List_Orte.Name = "List_Orte"
         Me.List_Orte.Size = New System.Drawing.Size(296, 392)
         Me.List_Orte.SQLIN_IDOrtstyp = ""

@@ -8,7 +8,7 @@ Public Class FFH_Analysis_9
     Private _App As clsApplication = Nothing
     Private _IsLoading As Boolean = False
 
-    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.Population
+    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
 
 #End Region
 
@@ -78,7 +78,7 @@ Public Class FFH_Analysis_9
         Get
             ' Falls back to Alle when no numeric mode is selected.
             If IsNumber(cboModus.Value) Then Return CInt(cboModus.Value)
-            Return clsEnums.eFFHSanKeyMode.Alle
+            Return clsEnums.eFFHSanKeyMode.Gesamtbewertung
         End Get
         Set(value As clsEnums.eFFHSanKeyMode)
             cboModus.Value = value
@@ -159,7 +159,7 @@ Public Class FFH_Analysis_9
         ' stored yet.
         lStartJahr = _App.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_9_Startjahr", CStr(lCurAktJahr))
         lEndJahr = _App.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_9_Endjahr", CStr(lCurAktJahr))
-        lSanKeyModus = _App.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_9_Modus", clsEnums.eFFHSanKeyMode.Alle)
+        lSanKeyModus = _App.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFH_Analysis_9_Modus", clsEnums.eFFHSanKeyMode.Gesamtbewertung)
 
         cboStartJahr.Value = lStartJahr
         cboEndJahr.Value = lEndJahr
@@ -197,7 +197,7 @@ Public Class FFH_Analysis_9
 
             ' The table is rebuilt when missing or no longer cached; otherwise only its values are
             ' cleared.
-            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFH_Art) = False Then
+            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False Then
 
                 alVisibleColumns.Clear()
                 alVisibleColumns.Add(sDisplayMember)
@@ -210,12 +210,12 @@ Public Class FFH_Analysis_9
                 End If
 
                 With txtArt
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DBComboBox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
 
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH_Art, True, 0, , sFilter),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, , sFilter),
                                                                                        sDisplayMember,
-                                                                                       _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_Art),
+                                                                                       _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten),
                                                                                        alVisibleColumns)
 
                     .IsShowAllIfOnlyOneLeft = True
@@ -227,7 +227,7 @@ Public Class FFH_Analysis_9
                 alVisibleColumns.Add(sDisplayMember)
                 txtArt.VisibleColumns = alVisibleColumns
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFH_Art)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
 
             End If
 

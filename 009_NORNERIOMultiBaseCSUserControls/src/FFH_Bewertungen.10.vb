@@ -26,7 +26,7 @@ Partial Public Class FFH_Bewertungen
         ' Store runs before the dialog because ReloadData further down rebuilds the grids from the
         ' database.
         Store(True)
-        Dim _Input As New frmInput
+        Dim _Input As New NORNERIO.Standard.Components.Forms.frmInput
         With _Input
             .IsHeaderVisible = True
             .Text = _App.Version.AppTitle
@@ -135,10 +135,10 @@ Partial Public Class FFH_Bewertungen
             ' the result being computed. GetIDKBS is called again for every row until a case
             ' matches.
             Select Case ID_KBS
-                Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Population) : Aggregation.Gutachterlich_Pop = Bewertung_Gutachterlich
-                Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Habitatqualitaet) : Aggregation.Gutachterlich_Hab = Bewertung_Gutachterlich
-                Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Beeintraechtigung) : Aggregation.Gutachterlich_Beein = Bewertung_Gutachterlich
-                Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung) : Continue For
+                Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Population) : Aggregation.Gutachterlich_Pop = Bewertung_Gutachterlich
+                Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Habitat) : Aggregation.Gutachterlich_Hab = Bewertung_Gutachterlich
+                Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) : Aggregation.Gutachterlich_Beein = Bewertung_Gutachterlich
+                Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Jahr) : Continue For
             End Select
 
             Aggregation.AddBewertung(IDs_Required, ID_RequiredGroup, ID_DataType, Bewertung, Bewertung_Gutachterlich)

@@ -238,27 +238,27 @@ Partial Public Class FFH_Bewertungen
         If Ort_UG IsNot Nothing Then
 
             With PropertyGridEx
-                .Items.Add("Ortsbezeichnung", Ort_UG.Ortsbezeichnung, True, "A: Informationen zum Untersuchungsgebiet", , True)
-                .Items.Add("Synonyme", Ort_UG.Synonyme, True, "A: Informationen zum Untersuchungsgebiet", , True)
-                .Items.Add("Nummer", Ort_UG.Nummer, True, "A: Informationen zum Untersuchungsgebiet", , True)
+                .Items.Add("Ortsbezeichnung", Ort_UG.Ortsbezeichnung, True, "A: Informationen zum Untersuchungsgebiet", "", True)
+                .Items.Add("Synonyme", Ort_UG.Synonyme, True, "A: Informationen zum Untersuchungsgebiet", "", True)
+                .Items.Add("Nummer", Ort_UG.Nummer, True, "A: Informationen zum Untersuchungsgebiet", "", True)
 
                 ' A missing MTB is shown as an empty string instead of the nullable value.
                 If Ort_UG.MTB.HasValue Then
-                    .Items.Add("MTB", Ort_UG.MTB, True, "A: Informationen zum Untersuchungsgebiet", , True)
+                    .Items.Add("MTB", Ort_UG.MTB, True, "A: Informationen zum Untersuchungsgebiet", "", True)
                 Else
-                    .Items.Add("MTB", "", True, "A: Informationen zum Untersuchungsgebiet", , True)
+                    .Items.Add("MTB", "", True, "A: Informationen zum Untersuchungsgebiet", "", True)
                 End If
 
-                .Items.Add("Quadrant", Ort_UG.MTBQ_Text, True, "A: Informationen zum Untersuchungsgebiet", , True)
+                .Items.Add("Quadrant", Ort_UG.MTBQ_Text, True, "A: Informationen zum Untersuchungsgebiet", "", True)
 
-                .Items.Add("Bemerkung", Ort_UG.Bemerkung, True, "A: Informationen zum Untersuchungsgebiet", , True)
+                .Items.Add("Bemerkung", Ort_UG.Bemerkung, True, "A: Informationen zum Untersuchungsgebiet", "", True)
 
                 ' The error count row is added for the survey area only, never for the sub-area.
                 If mudtFehler.Count > 0 Then
-                    .Items.Add("Anzahl Fehler", mudtFehler.Count, True, "A: Informationen zum Untersuchungsgebiet", , True)
+                    .Items.Add("Anzahl Fehler", mudtFehler.Count, True, "A: Informationen zum Untersuchungsgebiet", "", True)
                 End If
 
-                .Items.Add("Lagebeschreibung", Ort_UG.Details.GetWertText(128).Trim, True, "A: Informationen zum Untersuchungsgebiet", , True)
+                .Items.Add("Lagebeschreibung", Ort_UG.Details.GetWertText(128).Trim, True, "A: Informationen zum Untersuchungsgebiet", "", True)
 
                 ' An empty detail 87 counts as "0". Any value other than 0, 1 or 2 adds no
                 ' "Erloschen" row at all.
@@ -267,10 +267,10 @@ Partial Public Class FFH_Bewertungen
 
                 Select Case mstrWert.Trim
                     Case "0"
-                        .Items.Add("Erloschen", "", True, "A: Informationen zum Untersuchungsgebiet", , True)
+                        .Items.Add("Erloschen", "", True, "A: Informationen zum Untersuchungsgebiet", "", True)
 
                     Case "2"
-                        .Items.Add("Erloschen", "Nein", True, "A: Informationen zum Untersuchungsgebiet", , True)
+                        .Items.Add("Erloschen", "Nein", True, "A: Informationen zum Untersuchungsgebiet", "", True)
 
                     Case "1"
                         ' The builder still holds the joined error messages from the check above,
@@ -295,9 +295,9 @@ Partial Public Class FFH_Bewertungen
                         End If
 
                         If mstrBuilder.Length > 0 Then
-                            .Items.Add("Erloschen", "Ja (" & mstrBuilder.ToString & ")", True, "A: Informationen zum Untersuchungsgebiet", , True)
+                            .Items.Add("Erloschen", "Ja (" & mstrBuilder.ToString & ")", True, "A: Informationen zum Untersuchungsgebiet", "", True)
                         Else
-                            .Items.Add("Erloschen", "Ja", True, "A: Informationen zum Untersuchungsgebiet", , True)
+                            .Items.Add("Erloschen", "Ja", True, "A: Informationen zum Untersuchungsgebiet", "", True)
                         End If
 
                 End Select
@@ -309,31 +309,31 @@ Partial Public Class FFH_Bewertungen
         If Ort_TF IsNot Nothing Then
 
             With PropertyGridEx
-                .Items.Add("Ortsbezeichnung", Ort_TF.Ortsbezeichnung, True, "B: Informationen zum Teilgebiet", , True)
-                .Items.Add("Synonyme", Ort_TF.Synonyme, True, "B: Informationen zum Teilgebiet", , True)
-                .Items.Add("Nummer", Ort_TF.Nummer, True, "B: Informationen zum Teilgebiet", , True)
+                .Items.Add("Ortsbezeichnung", Ort_TF.Ortsbezeichnung, True, "B: Informationen zum Teilgebiet", "", True)
+                .Items.Add("Synonyme", Ort_TF.Synonyme, True, "B: Informationen zum Teilgebiet", "", True)
+                .Items.Add("Nummer", Ort_TF.Nummer, True, "B: Informationen zum Teilgebiet", "", True)
 
                 If Ort_TF.MTB.HasValue Then
-                    .Items.Add("MTB", Ort_TF.MTB, True, "B: Informationen zum Teilgebiet", , True)
+                    .Items.Add("MTB", Ort_TF.MTB, True, "B: Informationen zum Teilgebiet", "", True)
                 Else
-                    .Items.Add("MTB", "", True, "B: Informationen zum Teilgebiet", , True)
+                    .Items.Add("MTB", "", True, "B: Informationen zum Teilgebiet", "", True)
                 End If
 
-                .Items.Add("Quadrant", Ort_TF.MTBQ_Text, True, "B: Informationen zum Teilgebiet", , True)
+                .Items.Add("Quadrant", Ort_TF.MTBQ_Text, True, "B: Informationen zum Teilgebiet", "", True)
 
-                .Items.Add("Bemerkung", Ort_TF.Bemerkung, True, "B: Informationen zum Teilgebiet", , True)
+                .Items.Add("Bemerkung", Ort_TF.Bemerkung, True, "B: Informationen zum Teilgebiet", "", True)
 
-                .Items.Add("Lagebeschreibung", Ort_TF.Details.GetWertText(128).Trim, True, "B: Informationen zum Teilgebiet", , True)
+                .Items.Add("Lagebeschreibung", Ort_TF.Details.GetWertText(128).Trim, True, "B: Informationen zum Teilgebiet", "", True)
 
                 mstrWert = Ort_TF.Details.GetWert(87)
                 If mstrWert.Trim = "" Then mstrWert = "0"
 
                 Select Case mstrWert.Trim
                     Case "0"
-                        .Items.Add("Erloschen", "", True, "B: Informationen zum Teilgebiet", , True)
+                        .Items.Add("Erloschen", "", True, "B: Informationen zum Teilgebiet", "", True)
 
                     Case "2"
-                        .Items.Add("Erloschen", "Nein", True, "B: Informationen zum Teilgebiet", , True)
+                        .Items.Add("Erloschen", "Nein", True, "B: Informationen zum Teilgebiet", "", True)
 
                     Case "1"
                         ' Cleared again because the builder may still hold error messages or the
@@ -355,9 +355,9 @@ Partial Public Class FFH_Bewertungen
                         End If
 
                         If mstrBuilder.Length > 0 Then
-                            .Items.Add("Erloschen", "Ja (" & mstrBuilder.ToString & ")", True, "B: Informationen zum Teilgebiet", , True)
+                            .Items.Add("Erloschen", "Ja (" & mstrBuilder.ToString & ")", True, "B: Informationen zum Teilgebiet", "", True)
                         Else
-                            .Items.Add("Erloschen", "Ja", True, "B: Informationen zum Teilgebiet", , True)
+                            .Items.Add("Erloschen", "Ja", True, "B: Informationen zum Teilgebiet", "", True)
                         End If
 
                 End Select

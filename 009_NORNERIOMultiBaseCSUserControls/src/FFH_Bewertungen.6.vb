@@ -94,12 +94,12 @@ Partial Public Class FFH_Bewertungen
             End If
 
             Select Case CType(NZ(R.Cells("ID_DataType").Value, 0), clsEnums.eFFHDataType)
-                Case clsEnums.eFFHDataType.Prozent,
-                     clsEnums.eFFHDataType.Prozentualer_Anteil_der_Habitatflaeche,
-                     clsEnums.eFFHDataType.Prozentualer_Anteil_der_Population,
-                     clsEnums.eFFHDataType.Prozentualer_Anteil_des_Landesweiten_Vorkommens,
-                     clsEnums.eFFHDataType.Prozentualer_Anteile_der_Lebensraumtypflaeche,
-                     clsEnums.eFFHDataType.Intensitaet_oder_Wirkung
+                Case clsEnums.eFFHDataType.DT_Prozent,
+                     clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                     clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                     clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                     clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                     clsEnums.eFFHDataType.DT_Prozent
                     ' Percent types also drop the "%" sign, e.g. "25 %" becomes "25".
                     strValueBez = strValueBez.Replace("%", "").Trim
 
@@ -110,10 +110,10 @@ Partial Public Class FFH_Bewertungen
             ClsBewertung = New clsFFHBewertung(_App, lngID_KBS, _ID_Art, _GUID_Ort_Grid, _Jahr)
             With ClsBewertung
                 Select Case CType(NZ(R.Cells("ID_DataType").Value, 0), clsEnums.eFFHDataType)
-                    Case clsEnums.eFFHDataType.Abundanz
+                    Case clsEnums.eFFHDataType.DT_Auswahl
                         .Bewertung = CInt(R.Cells("Bewertung_Grid").Value)
 
-                        ' For Abundanz, the value text is stored only when the row's
+                        ' For a chosen rating (Abundanz), the value text is stored only when the row's
                         ' Flag_Begruendung is set; the ratings are always taken over.
                         If CBool(NZ(R.Cells("Flag_Begruendung").Value, 0)) Then
                             .Wert_String = strValueBez
@@ -121,32 +121,32 @@ Partial Public Class FFH_Bewertungen
 
                         .Bewertung_Gutachterlich = CInt(R.Cells("Bewertung_Gutachterlich_Grid").Value)
 
-                    Case clsEnums.eFFHDataType.Abundanzstufe,
-                         clsEnums.eFFHDataType.Physikalische_Groesse
+                    Case clsEnums.eFFHDataType.DT_Text,
+                         clsEnums.eFFHDataType.DT_Text
                         .Bewertung = CInt(R.Cells("Bewertung_Grid").Value)
                         .Wert_String = strValueBez
                         .Bewertung_Gutachterlich = CInt(R.Cells("Bewertung_Gutachterlich_Grid").Value)
 
-                    Case clsEnums.eFFHDataType.Bezeichnung,
-                         clsEnums.eFFHDataType.Beschreibung,
-                         clsEnums.eFFHDataType.Reproduktionsindex,
-                         clsEnums.eFFHDataType.Qualitaet_des_Landschaftselements
+                    Case clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Text_ohne_Bewertung
                         .Wert_String = strValueBez
 
-                    Case clsEnums.eFFHDataType.Ganzzahl,
-                         clsEnums.eFFHDataType.Ganzzahlgroesser_0,
-                         clsEnums.eFFHDataType.Natuerlichezahl,
-                         clsEnums.eFFHDataType.Anzahl_Nachweise
+                    Case clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung
                         If IsNumber(strValueBez) Then
                             .Wert_Long = CLng(strValueBez)
                         Else
                             .Wert_Long = Nothing
                         End If
 
-                    Case clsEnums.eFFHDataType.Flaeche,
-                         clsEnums.eFFHDataType.Gelegentlichkeit_des_Vorkommens,
-                         clsEnums.eFFHDataType.Laenge,
-                         clsEnums.eFFHDataType.Menge
+                    Case clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Double_ohne_Bewertung
                         If IsNumber(strValueBez) Then
                             ' Dots are turned into commas so that both "12.5" and "12,5" reach
                             ' CDbl_DE in the same form.
@@ -155,10 +155,10 @@ Partial Public Class FFH_Bewertungen
                             .Wert_Double = Nothing
                         End If
 
-                    Case clsEnums.eFFHDataType.Prozentualer_Anteil_der_Habitatflaeche,
-                         clsEnums.eFFHDataType.Prozentualer_Anteil_der_Population,
-                         clsEnums.eFFHDataType.Prozentualer_Anteil_des_Landesweiten_Vorkommens,
-                         clsEnums.eFFHDataType.Prozentualer_Anteile_der_Lebensraumtypflaeche
+                    Case clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                         clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung
                         If IsNumber(strValueBez) Then
                             ' Percentages are kept as fractions, e.g. an input of 25 is stored as
                             ' 0.25.
@@ -167,8 +167,8 @@ Partial Public Class FFH_Bewertungen
                             .Wert_Double = Nothing
                         End If
 
-                    Case clsEnums.eFFHDataType.Alter_Jahreszahl,
-                         clsEnums.eFFHDataType.Messjahr
+                    Case clsEnums.eFFHDataType.DT_Integer,
+                         clsEnums.eFFHDataType.DT_Integer
                         .Bewertung = CInt(R.Cells("Bewertung_Grid").Value)
 
                         If IsNumber(strValueBez) Then
@@ -179,8 +179,8 @@ Partial Public Class FFH_Bewertungen
 
                         .Bewertung_Gutachterlich = CInt(R.Cells("Bewertung_Gutachterlich_Grid").Value)
 
-                    Case clsEnums.eFFHDataType.Anzahl,
-                         clsEnums.eFFHDataType.Anzahl_Brutpaare
+                    Case clsEnums.eFFHDataType.DT_Double,
+                         clsEnums.eFFHDataType.DT_Double
                         .Bewertung = CInt(R.Cells("Bewertung_Grid").Value)
 
                         If IsNumber(strValueBez) Then
@@ -191,8 +191,8 @@ Partial Public Class FFH_Bewertungen
 
                         .Bewertung_Gutachterlich = CInt(R.Cells("Bewertung_Gutachterlich_Grid").Value)
 
-                    Case clsEnums.eFFHDataType.Prozent,
-                         clsEnums.eFFHDataType.Intensitaet_oder_Wirkung
+                    Case clsEnums.eFFHDataType.DT_Prozent,
+                         clsEnums.eFFHDataType.DT_Prozent
                         .Bewertung = CInt(R.Cells("Bewertung_Grid").Value)
 
                         If IsNumber(strValueBez) Then
@@ -218,22 +218,22 @@ Partial Public Class FFH_Bewertungen
                     R.Cells("Bewertung_Gutachterlich_DB").Value = .Bewertung_Gutachterlich
 
                     Select Case CType(NZ(R.Cells("ID_DataType").Value, 0), clsEnums.eFFHDataType)
-                        Case clsEnums.eFFHDataType.Abundanzstufe
+                        Case clsEnums.eFFHDataType.DT_Text
                             R.Cells("Wert_DB").Value = .Wert_String
 
-                        Case clsEnums.eFFHDataType.Bezeichnung,
-                             clsEnums.eFFHDataType.Beschreibung,
-                             clsEnums.eFFHDataType.Reproduktionsindex,
-                             clsEnums.eFFHDataType.Qualitaet_des_Landschaftselements,
-                             clsEnums.eFFHDataType.Physikalische_Groesse
+                        Case clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Text
                             R.Cells("Wert_DB").Value = .Wert_String
 
-                        Case clsEnums.eFFHDataType.Anzahl,
-                             clsEnums.eFFHDataType.Flaeche,
-                             clsEnums.eFFHDataType.Gelegentlichkeit_des_Vorkommens,
-                             clsEnums.eFFHDataType.Laenge,
-                             clsEnums.eFFHDataType.Menge,
-                             clsEnums.eFFHDataType.Anzahl_Brutpaare
+                        Case clsEnums.eFFHDataType.DT_Double,
+                             clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Double
 
                             If IsNumber(.Wert_Double) Then
                                 ' Wert_DB is rebuilt in the grid's display form (number with
@@ -246,24 +246,24 @@ Partial Public Class FFH_Bewertungen
                                 R.Cells("Wert_DB").Value = R.Cells("Wert_DB").Value & " " & NZ(R.Cells("Einheit").Value, "").ToString.Trim
                             End If
 
-                        Case clsEnums.eFFHDataType.Prozent,
-                             clsEnums.eFFHDataType.Prozentualer_Anteil_der_Habitatflaeche,
-                             clsEnums.eFFHDataType.Prozentualer_Anteil_der_Population,
-                             clsEnums.eFFHDataType.Prozentualer_Anteil_des_Landesweiten_Vorkommens,
-                             clsEnums.eFFHDataType.Prozentualer_Anteile_der_Lebensraumtypflaeche,
-                             clsEnums.eFFHDataType.Intensitaet_oder_Wirkung
+                        Case clsEnums.eFFHDataType.DT_Prozent,
+                             clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Prozent
 
                             If IsNumber(.Wert_Double) Then
                                 ' Reverses the division by 100, e.g. 0.25 is shown as "25 %".
                                 R.Cells("Wert_DB").Value = CStr(CInt(.Wert_Double * 100)) & " %"
                             End If
 
-                        Case clsEnums.eFFHDataType.Alter_Jahreszahl,
-                             clsEnums.eFFHDataType.Ganzzahl,
-                             clsEnums.eFFHDataType.Ganzzahlgroesser_0,
-                             clsEnums.eFFHDataType.Natuerlichezahl,
-                             clsEnums.eFFHDataType.Anzahl_Nachweise,
-                             clsEnums.eFFHDataType.Messjahr
+                        Case clsEnums.eFFHDataType.DT_Integer,
+                             clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung,
+                             clsEnums.eFFHDataType.DT_Integer
 
                             If IsNumber(.Wert_Long) Then R.Cells("Wert_DB").Value = .Wert_Long
 

@@ -244,7 +244,7 @@ Partial Public Class FFH_Bewertungen
         ' The data types listed here get no A/B/C cards. Every other data type shows the A, B and
         ' C texts.
         Select Case _KBSItem.ID_DataType
-            Case clsEnums.eFFHDataType.eFFHNumerisch, clsEnums.eFFHDataType.eFFHHierarchie, clsEnums.eFFHDataType.eFFHNumerischCurrency, clsEnums.eFFHDataType.eFFHScale, clsEnums.eFFHDataType.eFFHRelativValue, clsEnums.eFFHDataType.eFFHRelativValue, clsEnums.eFFHDataType.eFFHString, clsEnums.eFFHDataType.eFFHText, clsEnums.eFFHDataType.eFFHList, clsEnums.eFFHDataType.eFFHListHirarchie, clsEnums.eFFHDataType.eFFHListMultivalue, clsEnums.eFFHDataType.eFFHNumerischSymbol, clsEnums.eFFHDataType.eFFHStringSymbol, clsEnums.eFFHDataType.eFFHBoolean
+            Case clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Double_ohne_Bewertung, clsEnums.eFFHDataType.DT_Text_ohne_Bewertung, clsEnums.eFFHDataType.DT_Auswahl
 
 
             Case Else
@@ -275,12 +275,12 @@ Partial Public Class FFH_Bewertungen
             Me._FormInfo.Close()
         End If
 
-        Me._FormInfo = New frmShowMsg
+        Me._FormInfo = New NORNERIO.Standard.Components.Forms.frmShowMsg
 
         With Me._FormInfo
             .Text = Me.Application.Version.AppTitle
             .ShowIcon = False
-            .MessageIcon = frmShowMsg.eIcon.Info
+            .MessageIcon = NORNERIO.Standard.Components.Forms.frmShowMsg.eIcon.Info
             .ShowInTaskbar = False
             .MessageText = oStringBuilder.ToString
             .FormBorderStyle = FormBorderStyle.Sizable
@@ -311,7 +311,7 @@ Partial Public Class FFH_Bewertungen
 
 
         ' Unlike the HTML info window, the property view is shown modally further down.
-        Dim oForm = New frmShowProperties
+        Dim oForm = New NORNERIO.Standard.Components.Forms.frmShowProperties
 
         With oForm
             .IsDescriptionVisible = False
@@ -413,7 +413,7 @@ Partial Public Class FFH_Bewertungen
             Exit Sub
         End If
 
-        Dim oFrmInput = New frmInputExt(Me._App.Version.AppTitle, "Begründung:", CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Gutachterlich_Begruendung_Grid").Value, ""), String))
+        Dim oFrmInput = New NORNERIO.Standard.Components.Forms.frmInputExt(Me._App.Version.AppTitle, "Begründung:", CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Gutachterlich_Begruendung_Grid").Value, ""), String))
 
         With oFrmInput
             .IsShowHeader = True
@@ -444,7 +444,7 @@ Partial Public Class FFH_Bewertungen
             Exit Sub
         End If
 
-        Dim oFrmInput = New frmInputExt(Me._App.Version.AppTitle, "Begründung:", CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Gutachterlich_Begruendung_Grid").Value, ""), String))
+        Dim oFrmInput = New NORNERIO.Standard.Components.Forms.frmInputExt(Me._App.Version.AppTitle, "Begründung:", CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Gutachterlich_Begruendung_Grid").Value, ""), String))
 
 
         With oFrmInput
@@ -465,7 +465,7 @@ Partial Public Class FFH_Bewertungen
     Private Sub EditBemerkung(oRow As DataGridViewRow)
         If Me.CanEdit = False Then Exit Sub
 
-        Dim oFrmInput = New frmInputExt(Me._App.Version.AppTitle, "Bemerkung:", CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Bemerkung_Grid").Value, ""), String))
+        Dim oFrmInput = New NORNERIO.Standard.Components.Forms.frmInputExt(Me._App.Version.AppTitle, "Bemerkung:", CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Bemerkung_Grid").Value, ""), String))
 
         With oFrmInput
             .IsShowHeader = True
@@ -535,7 +535,7 @@ Partial Public Class FFH_Bewertungen
             Exit Sub
         End If
 
-        Dim oFormPDFViewer = New frmShowPDF(_App.Version.AppTitle)
+        Dim oFormPDFViewer = New NORNERIO.Standard.Components.Forms.DevEx.frmShowPDF(_App.Version.AppTitle)
 
         With oFormPDFViewer
             .Text = _App.Version.AppTitle
@@ -582,7 +582,7 @@ Partial Public Class FFH_Bewertungen
         End If
 
 
-        Dim oFormPDFViewer = New frmShowPDF(_App.Version.AppTitle)
+        Dim oFormPDFViewer = New NORNERIO.Standard.Components.Forms.DevEx.frmShowPDF(_App.Version.AppTitle)
 
         With oFormPDFViewer
             .Text = _App.Version.AppTitle

@@ -114,7 +114,7 @@ Partial Public Class FFH_Bewertungen
                             If (TypeOf Row.Cells("Wert_Grid") Is DataGridViewTextBoxCell) Then
 
                                 Select Case CType(NZ(Row.Cells("ID_DataType").Value, 0), eFFHDataType)
-                                    Case eFFHDataType.Integer, eFFHDataType.Real, eFFHDataType.Boolean
+                                    Case eFFHDataType.DT_Integer, eFFHDataType.DT_Double, eFFHDataType.DT_Prozent
                                         ' Locks a measured value when the row already has a rating
                                         ' but no stored or entered value, unless the user may edit
                                         ' sites.
@@ -125,7 +125,7 @@ Partial Public Class FFH_Bewertungen
 
                                             DoNotEdit = True
                                         End If
-                                    Case eFFHDataType.MultiPolygon
+                                    Case eFFHDataType.DT_Keine_Eingabe
                                         DoNotEdit = True
                                 End Select
 
@@ -134,7 +134,7 @@ Partial Public Class FFH_Bewertungen
                                 ' and "40 %" becomes "40".
                                 If DoNotEdit = False Then
                                     Select Case CType(NZ(Row.Cells("ID_DataType").Value, 0), eFFHDataType)
-                                        Case eFFHDataType.Boolean, eFFHDataType.Kx, eFFHDataType.K, eFFHDataType.b, eFFHDataType.BP, eFFHDataType.EQ
+                                        Case eFFHDataType.DT_Prozent, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung
                                             Row.Cells("Wert_Grid").Value = NZ(Row.Cells("Wert_Grid").Value, "").ToString.Replace("%", "").Trim
                                         Case Else
                                             If NZ(Row.Cells("Einheit").Value, "").ToString.Trim <> "" Then
@@ -197,7 +197,7 @@ Partial Public Class FFH_Bewertungen
                 Row = DataGrid_Bewertungen.Rows(e.RowIndex)
 
                 Select Case CType(NZ(Row.Cells("ID_DataType").Value, 0), eFFHDataType)
-                    Case eFFHDataType.Integer, eFFHDataType.Real
+                    Case eFFHDataType.DT_Integer, eFFHDataType.DT_Double
                         ' Non-numeric input reverts both value and rating to the stored ones.
                         ' Empty input clears the rating only when a threshold is set. Valid input
                         ' gets its unit, so "12" with unit "m" becomes "12 m".
@@ -213,7 +213,7 @@ Partial Public Class FFH_Bewertungen
                         End If
                     ' For these types, bad input reverts only the value and never touches the
                     ' rating. Empty input is left as it is.
-                    Case eFFHDataType.IntegerEnum, eFFHDataType.IntegerMultiEnum, eFFHDataType.BooleanEnum, eFFHDataType.RealEnum, eFFHDataType.RealMultiEnum, eFFHDataType.PercentEnum, eFFHDataType.IntegerRange, eFFHDataType.RealRange, eFFHDataType.IntegerList, eFFHDataType.RealList
+                    Case eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Prozent, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Double_ohne_Bewertung
                         If Not BaseClasses.clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
                         ElseIf Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
@@ -223,7 +223,7 @@ Partial Public Class FFH_Bewertungen
                         End If
                     ' This type is stored as a percentage. Values from 0 to 100 get a " %" suffix,
                     ' and values outside that range revert to the stored value.
-                    Case eFFHDataType.Boolean
+                    Case eFFHDataType.DT_Prozent
                         If Not BaseClasses.clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
                             Row.Cells("Bewertung_Grid").Value = Row.Cells("Bewertung_DB").Value
@@ -243,7 +243,7 @@ Partial Public Class FFH_Bewertungen
 
                     ' These types use the same percentage range as above. Empty input keeps the
                     ' current rating.
-                    Case eFFHDataType.Kx, eFFHDataType.K, eFFHDataType.b, eFFHDataType.BP, eFFHDataType.EQ
+                    Case eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung
 
                         If Not BaseClasses.clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
@@ -257,7 +257,7 @@ Partial Public Class FFH_Bewertungen
                             End If
                         End If
 
-                    Case eFFHDataType.Text, eFFHDataType.String, eFFHDataType.Date, eFFHDataType.DateList, eFFHDataType.Time, eFFHDataType.DateTime
+                    Case eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung
 
                         ' The unit decides the check, and "Datum" is matched case-insensitively. A
                         ' null unit falls through without any check.
@@ -378,7 +378,7 @@ Partial Public Class FFH_Bewertungen
             e.Handled = False
         Else
             Select Case CInt(NZ(DataGrid_Bewertungen.CurrentCell.Tag, 0))
-                Case eFFHDataType.Integer, eFFHDataType.IntegerEnum, eFFHDataType.IntegerMultiEnum, eFFHDataType.BooleanEnum, eFFHDataType.IntegerRange, eFFHDataType.IntegerList
+                Case eFFHDataType.DT_Integer, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_ohne_Bewertung, eFFHDataType.DT_Integer_ohne_Bewertung
                     ' Integer types accept only the digits 0 to 9, so minus signs and separators
                     ' are rejected.
                     If Asc(e.KeyChar) < 48 Then 'Not 0...9
@@ -386,7 +386,7 @@ Partial Public Class FFH_Bewertungen
                     ElseIf Asc(e.KeyChar) > 57 Then
                         e.Handled = True
                     End If
-                Case eFFHDataType.Real, eFFHDataType.Boolean, eFFHDataType.RealEnum, eFFHDataType.RealMultiEnum, eFFHDataType.PercentEnum, eFFHDataType.Kx, eFFHDataType.K, eFFHDataType.b, eFFHDataType.RealRange, eFFHDataType.BP, eFFHDataType.RealList, eFFHDataType.EQ
+                Case eFFHDataType.DT_Double, eFFHDataType.DT_Prozent, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Prozent, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung, eFFHDataType.DT_Double_ohne_Bewertung, eFFHDataType.DT_Prozent_ohne_Bewertung
                     ' Real types also accept a comma as the decimal separator. A period and a
                     ' minus sign are rejected.
                     If Asc(e.KeyChar) = 44 Then
@@ -396,7 +396,7 @@ Partial Public Class FFH_Bewertungen
                     ElseIf Asc(e.KeyChar) > 57 Then
                         e.Handled = True
                     End If
-                Case eFFHDataType.Text, eFFHDataType.String, eFFHDataType.Date, eFFHDataType.DateList, eFFHDataType.Time, eFFHDataType.DateTime
+                Case eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung, eFFHDataType.DT_Text_ohne_Bewertung
                     ' The unit comes from the editor's Tag, which EditingControlShowing set. Date
                     ' fields allow digits, '.', ',' and control keys.
                     Dim Einheit As String = NZ(sender.tag, "").ToString.Trim.ToLower

@@ -118,10 +118,10 @@ Partial Public Class FFH_Bewertungen
       ' Group and overall rows hold results of this aggregation. Skipping them keeps a computed
       ' grade from feeding back into its own input.
       Select Case iIDKBS
-        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Population), _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Habitat), _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Beeintraechtigungen)
+        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Population), _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Habitat), _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
           Continue For
 
-        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Ganzheitliche_Bewertung)
+        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Jahr)
           Continue For
 
         Case Else
@@ -137,15 +137,15 @@ Partial Public Class FFH_Bewertungen
       Dim iIDKBS As Integer = NZ(oRow.Cells("ID_KBS").Value, 0)
 
       Select Case iIDKBS
-        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Population)
+        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Population)
           oRow.Cells("Bewertung_Grid").Value = oAggregation.BewertungPopulation
           oAggregation.Gutachterlich_Pop = NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0)
 
-        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Habitat)
+        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
           oRow.Cells("Bewertung_Grid").Value = oAggregation.BewertungHabitat
           oAggregation.Gutachterlich_Hab = NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0)
 
-        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Beeintraechtigungen)
+        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
           oRow.Cells("Bewertung_Grid").Value = oAggregation.BewertungBeeintraechtigung
           oAggregation.Gutachterlich_Beein = NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0)
 
@@ -171,7 +171,7 @@ Partial Public Class FFH_Bewertungen
       Dim iIDKBS As Integer = NZ(oRow.Cells("ID_KBS").Value, 0)
 
       Select Case iIDKBS
-        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Ganzheitliche_Bewertung)
+        Case _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.Gesamtbewertung_Jahr)
           oRow.Cells("Bewertung_Grid").Value = oAggregation.BewertungGesamt
         Case Else
           Continue For
@@ -254,7 +254,7 @@ Partial Public Class FFH_Bewertungen
   ''' </summary>
   Private Sub _ContextMenu_Beobachtung_Opening(sender As Object, e As CancelEventArgs) Handles _ContextMenu_Beobachtung.Opening
 
-    Dim blnEnableAdd As Boolean = _App.User.HasRights(eUserRights.DATEN_HINZUFUEGEN, "", "", "")
+    Dim blnEnableAdd As Boolean = _App.User.HasRights(eUserRights.eAddNew, "", "", "")
 
     Dim sDisplayText As String = ""
 

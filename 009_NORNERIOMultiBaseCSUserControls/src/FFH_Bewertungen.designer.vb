@@ -411,7 +411,7 @@ Partial Class FFH_Bewertungen
         Me.GMapViewer.IsShowRaster = False
         Me.GMapViewer.IsShowToolTips = False
         Me.GMapViewer.Location = New System.Drawing.Point(0, 22)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.MapPosition
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Pan
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(367, 190)
         Me.GMapViewer.StatusBarVisible = False

@@ -72,7 +72,7 @@ Partial Class FFH_Selector
         Me.txtJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtJahr.DataFilter = ""
         Me.txtJahr.DataTable = Nothing
-        Me.txtJahr.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.comboBox
+        Me.txtJahr.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtJahr.DisplayMember = ""
         Me.txtJahr.ExcludeSearchColumns = CType(resources.GetObject("txtJahr.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtJahr.InfoText = ""
@@ -134,7 +134,7 @@ Partial Class FFH_Selector
         Me.txtBearbeiter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBearbeiter.DataFilter = ""
         Me.txtBearbeiter.DataTable = Nothing
-        Me.txtBearbeiter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.comboBox
+        Me.txtBearbeiter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBearbeiter.DisplayMember = ""
         Me.txtBearbeiter.ExcludeSearchColumns = CType(resources.GetObject("txtBearbeiter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBearbeiter.InfoText = ""
@@ -196,7 +196,7 @@ Partial Class FFH_Selector
         Me.txtTG.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtTG.DataFilter = ""
         Me.txtTG.DataTable = Nothing
-        Me.txtTG.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.comboBox
+        Me.txtTG.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtTG.DisplayMember = ""
         Me.txtTG.ExcludeSearchColumns = CType(resources.GetObject("txtTG.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtTG.InfoText = ""
@@ -258,7 +258,7 @@ Partial Class FFH_Selector
         Me.txtUG.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtUG.DataFilter = ""
         Me.txtUG.DataTable = Nothing
-        Me.txtUG.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.comboBox
+        Me.txtUG.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtUG.DisplayMember = ""
         Me.txtUG.ExcludeSearchColumns = CType(resources.GetObject("txtUG.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtUG.InfoText = ""
@@ -320,7 +320,7 @@ Partial Class FFH_Selector
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.comboBox
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""

@@ -389,7 +389,7 @@ Public Class FFH_Selector
             .ShowItemToolTips = True
         End With
         With _App.NetObjects.Controls
-            .AddToolStripMenuItem(_ContextMenu, cMenu_AddTeilgebiet.ToString, "Neues Teilgebiet hinzufügen", cMenu_AddTeilgebiet, Nothing, "Neues Teilgebiet hinzufügen", 1, AddressOf Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenu, cMenu_AddTeilgebiet.ToString, "Neues Teilgebiet hinzufügen", cMenu_AddTeilgebiet, Nothing, "Neues Teilgebiet hinzufügen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
         End With
 
         With _ContextMenuArt
@@ -402,13 +402,13 @@ Public Class FFH_Selector
         With _App.NetObjects.Controls
             .AddToolStripMenuItem(_ContextMenuArt, cMenu_ReloadList.ToString, "Auswahllisten neu laden", cMenu_ReloadList,
                                   _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.view_refresh),
-                                  "Auswahllisten neu laden", 3, AddressOf Menu_Clicked)
+                                  "Auswahllisten neu laden", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
             .AddToolStripMenuItem(_ContextMenuArt, cMenu_FilterBerichtszeitraum.ToString, "nur aktuellen Berichtszeitraum verwenden", cMenu_FilterBerichtszeitraum,
                                   _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.u34_app_32_x_32),
-                                  "Jahresbereich auf den aktuellen Berichtszeitraum filtern", 3, AddressOf Menu_Clicked)
+                                  "Jahresbereich auf den aktuellen Berichtszeitraum filtern", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
             .AddToolStripMenuItem(_ContextMenuArt, cMenu_FilterOrteBundesland.ToString, "Ortsliste nach Bundesland filtern", cMenu_FilterOrteBundesland,
                                   _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.u34_app_32_x_32),
-                                  "Ortsliste nach BfN-Ortskennung für das ausgewählte Bundesland filtern", 3, AddressOf Menu_Clicked)
+                                  "Ortsliste nach BfN-Ortskennung für das ausgewählte Bundesland filtern", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
         End With
     End Sub
 
@@ -462,7 +462,7 @@ Public Class FFH_Selector
                 ' on that area. The event leaves the actual adding to the host.
                 If GUID_Empty(GUID_Ort_UG) Then Exit Sub
 
-                If _App.User.HasRights(clsEnums.eUserRights.EditFFHBewertung, , sMessage) = False Then
+                If _App.User.HasRights(clsEnums.eUserRights.eEdit, , sMessage) = False Then
                     _App.ShowMsgBox_Error(sMessage)
                     Exit Sub
                 End If
@@ -503,24 +503,24 @@ Public Class FFH_Selector
             ' to "".
             If sValue.Trim = "" Then sValue = FormatGUID_Std(Guid.Empty.ToString)
 
-            If txtBearbeiter.DataTable Is Nothing Or (_App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHBearbeiter) = False) Then
+            If txtBearbeiter.DataTable Is Nothing Or (_App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Beobachter) = False) Then
                 SearchColumnsList.Clear()
-                SearchColumnsList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHBearbeiter))
+                SearchColumnsList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
                 With txtBearbeiter
                     .Type = Standard.Controls.FilterTextBox.eType.dropdown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHBearbeiter, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHBearbeiter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHBearbeiter), SearchColumnsList)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), SearchColumnsList)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBearbeiter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHBearbeiter)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBearbeiter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
             End If
 
             ' Makes sure the requested assessor exists in the list so that setting Value below can
             ' hold it, even when the dataset lacks it.
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBearbeiter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHBearbeiter, sValue) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBearbeiter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHBearbeiter, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBearbeiter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBearbeiter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
             End If
 
             If txtBearbeiter.MustRefresh = True Then txtBearbeiter.Refresh()
@@ -575,8 +575,8 @@ Public Class FFH_Selector
                 Case Enums.eDBMS.eAccess
 
                 Case Else
-                    ' Non-Access databases take GUID literals in quotes instead of braces.
-                    sWhereClause = sWhereClause.Replace("{", "'").Replace("}", "'")
+                    ' Non-Access databases take GUID literals in quotes instead of braces (also where FormatGUID already quoted them).
+                    sWhereClause = sWhereClause.Replace("'{", "{").Replace("}'", "}").Replace("{", "'").Replace("}", "'")
             End Select
 
             ' Tag holds the WHERE clause the loaded list was built with. When species, year, state
@@ -587,27 +587,27 @@ Public Class FFH_Selector
 
             If sValue.Trim = "" Then sValue = FormatGUID_Std(Guid.Empty.ToString)
 
-            If txtUG.DataTable Is Nothing Or (_App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.OrtUG) = False) Then
+            If txtUG.DataTable Is Nothing Or (_App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs) = False) Then
                 SearchColumnsList.Clear()
-                SearchColumnsList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.OrtUG))
+                SearchColumnsList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs))
 
-                DT = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.OrtUG, True, , , sWhereClause)
+                DT = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs, True, , , sWhereClause)
                 Application.NetObjects.Functions.UpdateFFHSelectorUGTable(Application, DT, ID_Art, 0, Jahr)
 
                 With txtUG
                     .Type = Standard.Controls.FilterTextBox.eType.dropdown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(DT, _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.OrtUG), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.OrtUG), SearchColumnsList)
+                    .AddDataTable(DT, _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHUGs), SearchColumnsList)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 Application.NetObjects.Functions.UpdateFFHSelectorUGTable(Application, txtUG.DataTable, ID_Art, 0, Jahr)
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtUG.DataTable, clsComboBoxDatasets.eComboDatasetTyp.OrtUG)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtUG.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHUGs)
             End If
 
             ' Unlike the assessor list, an unknown study area is not added; the selection falls
             ' back to the empty GUID.
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtUG.DataTable, clsComboBoxDatasets.eComboDatasetTyp.OrtUG, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtUG.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHUGs, sValue) = False Then
                 sValue = FormatGUID_Std(Guid.Empty.ToString)
             End If
 
@@ -633,7 +633,7 @@ Public Class FFH_Selector
         _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
         _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHKBS)
         _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHKBSGesamt)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHBearbeiter)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 
         ' Art is checked before UG because the study-area clause reads ID_Art. Current values are
         ' passed so the selection survives the reload where it is still valid.
@@ -878,7 +878,7 @@ Public Class FFH_Selector
     ''' </summary>
     Private Sub CheckBundesland()
         If Ort_UG Is Nothing Then Exit Sub
-        If Ort_UG.Bundesland_ID_Ort_FFH_BfN = Enums.eBundeslaender.Keines Then Exit Sub
+        If Ort_UG.Bundesland_ID_Ort_FFH_BfN = Enums.eBundeslaender.Uninitialized Then Exit Sub
         If _App.System.Bundesland = Ort_UG.Bundesland_ID_Ort_FFH_BfN Then Exit Sub
 
         _App.System.Bundesland = Ort_UG.Bundesland_ID_Ort_FFH_BfN

@@ -17,7 +17,7 @@ Public Class FFH_Summary
 
     Private _ID_Art As Integer = 0
     Private _Jahr As Integer = 0
-    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.Arten
+    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring
 
     Private _DoWork As Boolean = False
 
@@ -160,7 +160,7 @@ Public Class FFH_Summary
         ' that triple, and each MIN returns the group's own value.
         oSQL.Append("SELECT MIN(tblFFHBewertung.ID_Art) AS ID_Art, MIN(Jahr) AS Jahr, ")
         Select Case Application.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.SQL_Server
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 oSQL.Append("MIN(GUID_Ort) AS GUID_Ort, ")
             Case Standard.BaseClasses.Enums.eDBMS.eOracle
                 oSQL.Append("MIN(GUID_Ort) AS GUID_Ort, ")
@@ -173,22 +173,22 @@ Public Class FFH_Summary
         oSQL.Append("INNER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS=tblFFHKBS.ID_KBS ")
         oSQL.Append("WHERE tblFFHKBS.ID_Projekt=1 AND ")
         Select Case Application.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.SQL_Server
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 oSQL.Append("ISNULL(tblFFHKBS.Flag_Deleted,0)=0 AND ")
             Case Standard.BaseClasses.Enums.eDBMS.eOracle
                 oSQL.Append("NVL(tblFFHKBS.Flag_Deleted,0)=0 AND ")
             Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 oSQL.Append("COALESCE(tblFFHKBS.Flag_Deleted,0)=0 AND ")
         End Select
-        oSQL.Append("NOT tblFFHBewertung.ID_KBS IN (" & Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.KBS_Begehung1) & "," &
-                    Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.KBS_Begehung2) & "," &
-                    Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.KBS_Begehung3P5) & "," &
-                    Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.KBS_Einzelbewertung) & ") ")
+        oSQL.Append("NOT tblFFHBewertung.ID_KBS IN (" & Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) & "," &
+                    Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat) & "," &
+                    Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) & "," &
+                    Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.Gesamtbewertung_Jahr) & ") ")
 
         ' Counts only assessments holding at least one value. A NULL or zero rating, an empty
         ' string and -1 in the numeric fields all count as empty.
         Select Case Application.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.SQL_Server
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 oSQL.Append("AND (ISNULL(Bewertung,0) > 0 OR ISNULL(Bewertung_Gutachterlich,0) > 0 OR ISNULL(Wert_String,'') <> '' OR ISNULL(CAST(Wert AS VARCHAR(MAX)),'') <> ''  OR ISNULL(Wert_Long,-1) <> -1 OR ISNULL(Wert_Double,-1) <> -1) ")
             Case Standard.BaseClasses.Enums.eDBMS.eOracle
                 oSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String <> '' OR Wert <> '' OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
@@ -197,8 +197,8 @@ Public Class FFH_Summary
         End Select
 
         Select Case Mode
-            Case BaseClasses.clsEnums.eFFHMode.Sukzessionsbaeume
-                ' Mode selects which area type is summarised. All modes except Sukzessionsbaeume
+            Case BaseClasses.clsEnums.eFFHMode.FFHManagement
+                ' Mode selects which area type is summarised. All modes except FFHManagement
                 ' share the same type.
                 oSQL.Append("AND tblFFHBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (" & 44 & "))")
             Case Else

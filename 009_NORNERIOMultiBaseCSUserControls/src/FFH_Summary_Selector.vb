@@ -19,9 +19,9 @@ Public Class FFH_Summary_Selector
     Public ReadOnly Property Mode As BaseClasses.clsEnums.eFFHMode
         Get
             If optFFHManagementPlanung.Checked Then
-                Return BaseClasses.clsEnums.eFFHMode.ManagementPlanung
+                Return BaseClasses.clsEnums.eFFHMode.FFHManagement
             Else
-                Return BaseClasses.clsEnums.eFFHMode.Monitoring
+                Return BaseClasses.clsEnums.eFFHMode.FFHMonitoring
             End If
         End Get
     End Property
@@ -87,14 +87,14 @@ Public Class FFH_Summary_Selector
             sDisplayMember = "Art_User_Display"
             If sValue.Trim = "" Then sValue = "0"
 
-            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art) Then
+            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten) Then
                 dbColumns.Clear()
                 dbColumns.Add(sDisplayMember)
 
                 With txtArt
-                    .Type = FilterTextBox.eType.SearchOnly
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    Call .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art), dbColumns)
+                    Call .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten), dbColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -102,7 +102,7 @@ Public Class FFH_Summary_Selector
                 dbColumns.Add(sDisplayMember)
                 txtArt.VisibleColumns = dbColumns
 
-                Call _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art)
+                Call _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
             End If
 
             If txtArt.DisplayMember <> sDisplayMember Then txtArt.DisplayMember = sDisplayMember

@@ -136,12 +136,12 @@ Partial Public Class Fischkataster
     Private ReadOnly Property SearchOrte() As frmSearchOrte
         Get
             If _frmSearchOrte Is Nothing Then
-                If Application.Objects.Exists(clsApplication_Objects.eObjects.frmSearchOrte) = False Then
+                If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) = False Then
                     Dim x As New frmSearchOrte(Application, "", "")
-                    Application.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchOrte, x)
+                    Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, x)
                 End If
 
-                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchOrte)
+                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt)
             End If
 
             ' The filter settings are applied again on every access, since the instance is shared.
@@ -333,7 +333,7 @@ Partial Public Class Fischkataster
             ElseIf _App.CanEditFileDataBase = False Then
                 Return False
             ElseIf Aufnahme_IsNew = True Then
-                Return _App.User.HasRights(clsEnums.eUserRights.Edit_Create, "", "", "")
+                Return _App.User.HasRights(clsEnums.eUserRights.eAddNew, "", "", "")
             Else
                 If IsWriteProtected = True Then Return False
                 If IsLocked = True Then Return False
@@ -378,7 +378,7 @@ Partial Public Class Fischkataster
         ' The two branches differ only in IN versus = around the subquery. Keep the filters of
         ' both identical.
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 ' NZ turns a missing row into "", so callers get an empty string when nothing
                 ' matches the filter.
                 Return NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme IN (SELECT MIN(ID_Aufnahme) FROM tblAufnahme WHERE " & SQL_Filter & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -398,7 +398,7 @@ Partial Public Class Fischkataster
         End If
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 Return NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme IN (SELECT MAX(ID_Aufnahme) FROM tblAufnahme WHERE " & SQL_Filter & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
             Case Else
                 Return NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme=(SELECT MAX(ID_Aufnahme) FROM tblAufnahme WHERE " & SQL_Filter & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -418,7 +418,7 @@ Partial Public Class Fischkataster
         Dim Result As String
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 ' The next record is the one with the smallest ID_Aufnahme above the current
                 ' record's ID within the filter. The current record comes from the GUID_Aufnahme
                 ' property, not from the parameter.
@@ -447,7 +447,7 @@ Partial Public Class Fischkataster
         Dim Result As String
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 ' The previous record is the one with the largest ID_Aufnahme below the current
                 ' record's ID, using the same filter as the other three lookups.
                 Result = NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme IN (SELECT MAX(ID_Aufnahme) FROM tblAufnahme WHERE ID_Aufnahme < (SELECT ID_Aufnahme FROM tblAufnahme WHERE GUID_Aufnahme=" & FormatGUID(GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True) & ") AND " & SQL_Filter & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString

@@ -195,32 +195,32 @@ Partial Public Class Fischkataster
 
         Select Case CInt(Tag)
 
-            Case clsAddInDataList2.eContextMenuTags.DataSet_Bemerkung_AddDate_Genehmigung
+            Case cMenu_DatumGenehmigung_Heute
                 If CanEdit = False Then Exit Sub
                 ' Dates are held as "dd.MM.yyyy" text, for example today as 07.03.2024.
                 txtDatumGenehmigung.Value = (Now.Date.ToString("dd.MM.yyyy"))
 
-            Case clsAddInDataList2.eContextMenuTags.DataSet_Bemerkung_AddDate_Genehmigung_FromMap
+            Case cMenu_DatumGenehmigung_Calender
                 If CanEdit = False Then Exit Sub
                 ShowDatePickerGenehmigung()
 
-            Case clsAddInDataList2.eContextMenuTags.DataSet_Bemerkung_AddDate_Befischung
+            Case cMenu_DatumBefischung_Heute
                 If CanEdit = False Then Exit Sub
                 txtDatumBefischung.Value = (Now.Date.ToString("dd.MM.yyyy"))
 
-            Case clsAddInDataList2.eContextMenuTags.DataSet_Bemerkung_AddDate_Befischung_FromMap
+            Case cMenu_DatumBefischung_Calender
                 If CanEdit = False Then Exit Sub
                 ShowDatePickerBefischung()
 
-            Case eContextMenuTags.ColumnSelector_ShowListe
+            Case cMenu_List_ShowColumnSelector
                 ShowColumnSelector()
 
-            Case eContextMenuTags.Liste_NachAuswahl_In_Zwischenablage
+            Case cMenu_List_CopyValue
                 ' Clipboard.SetText throws on an empty string, so an empty cell value is skipped.
                 If NZ(GridGroupingDaten.LastContextMenuValue, "").ToString.Trim = "" Then Exit Sub
                 Clipboard.SetText(GridGroupingDaten.LastContextMenuValue)
 
-            Case eContextMenuTags.Aufnahme_Delete
+            Case cMenu_List_DeleteBeobachtung
                 ' Pending input is stored before deleting, and a failed store cancels the delete
                 ' and shows the store's message instead.
                 If Store(False, Fehlertext) = False Then
@@ -229,7 +229,7 @@ Partial Public Class Fischkataster
                     DeleteSelectedBeobachtungen()
                 End If
 
-            Case eContextMenuTags.Aufnahme_Edit
+            Case cMenu_List_EditBeobachtung
                 ' Edit, view and the events below act on GUID_Daten_Selected, so exactly one
                 ' selected record is required. With none or several selected, nothing happens.
                 If GridGroupingDaten.Table.SelectedRecords.Count <> 1 Then Exit Sub
@@ -239,7 +239,7 @@ Partial Public Class Fischkataster
                     RaiseEvent EditBeobachtung(GUID_Daten_Selected, CanEdit)
                 End If
 
-            Case eContextMenuTags.ShowDatensatz
+            Case cMenu_List_GotoDatensatz
 
                 If GridGroupingDaten.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 If Store(False, Fehlertext) = False Then
@@ -248,7 +248,7 @@ Partial Public Class Fischkataster
                     RaiseEvent ShowDatensatz(GUID_Daten_Selected)
                 End If
 
-            Case clsAddInDataList2.eContextMenuTags.ListItem_EditArt
+            Case cMenu_List_EditArt
                 ' Unlike the date and coordinate entries, which return silently, this action tells
                 ' the user that rights are missing.
                 If CanEdit = False Then
@@ -262,7 +262,7 @@ Partial Public Class Fischkataster
                 End If
 
 
-            Case clsAddInDataList2.eContextMenuTags.Aufnahme_EditDatensatz
+            Case cMenu_List_EditAufnahme
                 If CanEdit = False Then
                     MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
@@ -273,11 +273,11 @@ Partial Public Class Fischkataster
                     RaiseEvent EditAufnahme(GUID_Daten_Selected)
                 End If
 
-            Case clsAddInDataList2.eContextMenuTags.DataSet_Edit_Koordinate_Assi
+            Case cMenu_KoordinateStartpunkt_Assi
                 If CanEdit = False Then Exit Sub
                 SetKoordinate_Assi()
 
-            Case clsAddInDataList2.eContextMenuTags.DataSet_Edit_Koordinate_InKarte
+            Case cMenu_KoordinateStartpunkt_Map
                 If CanEdit = False Then Exit Sub
                 ' An empty find point is created so X and Y can be passed to the map even before
                 ' any location was entered.
@@ -420,7 +420,7 @@ Partial Public Class Fischkataster
 
             ' Delete rights are checked per observation against its owner. Observations the user
             ' may not delete are skipped without a message, and the rest are still deleted.
-            If _App.User.HasRights(eUserRights.Delete, Beobachtung.GUID_User, Fehlertext, "") Then
+            If _App.User.HasRights(eUserRights.eDelete, Beobachtung.GUID_User, Fehlertext, "") Then
                 ' Deletion is soft: the observation is flagged as trash and stored, not removed
                 ' from the table.
                 Beobachtung.Flag_Trash = True
@@ -440,7 +440,7 @@ Partial Public Class Fischkataster
     ''' </summary>
     Private Sub ShowDatePickerGenehmigung()
         Dim Fenster As New frmDatePicker
-        Dim Position As Point = Me.PointToScreen(txtDatumGenehmigung.Location)
+        Dim Position As System.Drawing.Point = Me.PointToScreen(txtDatumGenehmigung.Location)
 
         ' The offset is taken from the field's top-left corner, moving right by the label width
         ' less 4 and down by the field height plus 42. For example, a label width of 120 and a
@@ -461,7 +461,7 @@ Partial Public Class Fischkataster
     ''' </summary>
     Private Sub ShowDatePickerBefischung()
         Dim Fenster As New frmDatePicker
-        Dim Position As Point = Me.PointToScreen(txtDatumBefischung.Location)
+        Dim Position As System.Drawing.Point = Me.PointToScreen(txtDatumBefischung.Location)
 
         Position.Offset(txtDatumBefischung.LabelWidth - 4, txtDatumBefischung.Height + 42)
 

@@ -321,7 +321,7 @@ Partial Public Class Fischkataster
         Dim Value As String = ""
 
         If ReloadCombos Then
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Alle)
+            _App.NetObjects.ComboBoxDatasets.Refresh(Nothing)
             txtAnlass.ClearDataTable()
             txtBefischer.ClearDataTable()
             txtStromart.ClearDataTable()

@@ -79,7 +79,7 @@ Partial Public Class Fischkataster
                 ' And evaluates both operands, so HasRights is called even when AllowLockItems is
                 ' False. The lock button stays visible to everyone while the record is locked;
                 ' only the tooltip tells whether this user may unlock it.
-                If _App.UserRights.AllowLockItems And _App.User.HasRights(BaseClasses.clsEnums.eUserRights.ObjektGesperrtAendern, "", strHint, "") Then
+                If _App.UserRights.AllowLockItems And _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditLockStatus, "", strHint, "") Then
                     cmdLock.ToolTipTitle = "Änderungsschutz aktiv, hier klicken um den Änderungsschutz auszuschalten"
                 Else
                     cmdLock.ToolTipTitle = "Änderungsschutz aktiv"
@@ -88,7 +88,7 @@ Partial Public Class Fischkataster
                 cmdLock.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Unchecked
                 ' Outside the lock, the button is only made visible for users who may both lock
                 ' items and change locked objects. Otherwise its visibility is left as it was.
-                If _App IsNot Nothing AndAlso (_App.UserRights.AllowLockItems And _App.User.HasRights(BaseClasses.clsEnums.eUserRights.ObjektGesperrtAendern, "", strHint, "")) Then
+                If _App IsNot Nothing AndAlso (_App.UserRights.AllowLockItems And _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditLockStatus, "", strHint, "")) Then
                     cmdLock.ToolTipTitle = "Änderungsschutz nicht aktiv, hier klicken um den Änderungsschutz einzuschalten"
                     cmdLock.Visible = True
                 End If

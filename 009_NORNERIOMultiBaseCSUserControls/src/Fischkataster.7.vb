@@ -146,28 +146,28 @@ Partial Public Class Fischkataster
             ' The table is rebuilt when IsUpdated reports false for the Ticks this control last
             ' stored, or when no table exists yet. Or evaluates both sides, so IsUpdated runs even
             ' without a table.
-            If txtBefischer.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Befischer, txtBefischer.Ticks) = False Then
+            If txtBefischer.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, txtBefischer.Ticks) = False Then
                 DisplayMembers.Clear()
-                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Befischer))
+                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                 With txtBefischer
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Befischer, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Befischer), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Befischer), DisplayMembers)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), DisplayMembers)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Befischer)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
             End If
 
             ' The selected GUID text is made present in the table before Refresh, so the
             ' assignment below has an entry to match.
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Befischer, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Befischer, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
             If txtBefischer.MustRefresh Then txtBefischer.Refresh()
 
             txtBefischer.Value = sValue
             ' Stored after the selection. Skipping it leaves Ticks at its earlier value, and the
             ' next IsUpdated check is made against that value.
-            txtBefischer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Befischer)
+            txtBefischer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
         End If
 
         If Control Is txtHerkunft Then
@@ -177,26 +177,26 @@ Partial Public Class Fischkataster
 
             ' Freshness is judged against the Steckbrief dataset's stamp, not a dataset of its
             ' own.
-            If txtHerkunft.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Steckbrief, txtHerkunft.Ticks) = False Then
+            If txtHerkunft.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, txtHerkunft.Ticks) = False Then
                 DisplayMembers.Clear()
-                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Steckbrief))
+                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
                 With txtHerkunft
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Steckbrief, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Steckbrief), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Steckbrief), DisplayMembers)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), DisplayMembers)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Steckbrief)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Steckbrief, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Steckbrief, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue)
             If txtHerkunft.MustRefresh Then txtHerkunft.Refresh()
 
             txtHerkunft.Value = sValue
             ' Same stamp handling as Befischer, read from the Steckbrief dataset, so the next call
             ' compares against this load.
-            txtHerkunft.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Steckbrief)
+            txtHerkunft.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
         End If
 
         If Control Is txtStromart Then

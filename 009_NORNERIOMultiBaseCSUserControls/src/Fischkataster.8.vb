@@ -206,7 +206,7 @@ Partial Public Class Fischkataster
         With Aufnahme
 
             ' Every record saved here gets the fishermen add-in type, whatever it held before.
-            .ID_Aufnahmetyp = eAddInType.AS_Fishermen
+            .ID_Aufnahmetyp = eAddInType.Fischkataster
 
             If IsDate(txtDatumBefischung.Value) Then
                 ' This is DateTime.MinValue as formatted by a day.month.year culture, and it is
@@ -559,9 +559,9 @@ Partial Public Class Fischkataster
         _NavigationInProgress = True
 
         Select Case Direction
-            Case eNavigation.First
+            Case eNavigation.FirstItem
                 New_GUID_Aufnahme = GetGUID_Aufnahme_First(GUID_Ort)
-            Case eNavigation.Prev
+            Case eNavigation.PrevItem
                 ' Prev with no record loaded goes to the first one. Next with no record goes to
                 ' the last one.
                 If Aufnahme Is Nothing Then
@@ -569,13 +569,13 @@ Partial Public Class Fischkataster
                 Else
                     New_GUID_Aufnahme = GetGUID_Aufnahme_Prev(GUID_Ort)
                 End If
-            Case eNavigation.Nxt
+            Case eNavigation.NextItem
                 If Aufnahme Is Nothing Then
                     New_GUID_Aufnahme = GetGUID_Aufnahme_Last(GUID_Ort)
                 Else
                     New_GUID_Aufnahme = GetGUID_Aufnahme_Next(GUID_Ort)
                 End If
-            Case eNavigation.Last
+            Case eNavigation.LastItem
                 New_GUID_Aufnahme = GetGUID_Aufnahme_Last(GUID_Ort)
         End Select
 

@@ -146,7 +146,7 @@ Partial Public Class Fischkataster
     ''' _Ort and _DataTable are disposed here, while _Aufnahme and _AddInDataList only lose their
     ''' reference.
     ''' </summary>
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
         If Not _Ort Is Nothing Then
             _Ort.Dispose()
             _Ort = Nothing
@@ -220,7 +220,7 @@ Partial Public Class Fischkataster
         End If
 
         ' Flags are NegativNachweis, NichtKartiert, Beifang, then the category.
-        RaiseEvent AddBeobachtung(False, False, False, clsEnums.eKategorie.AdultFische)
+        RaiseEvent AddBeobachtung(False, False, False, clsEnums.eKategorie.Fische)
     End Sub
 
     Private Sub cmdBeobachtungAddNegativ_Click(sender As Object, e As System.EventArgs) Handles cmdBeobachtungAddNegativ.Click
@@ -237,7 +237,7 @@ Partial Public Class Fischkataster
             Exit Sub
         End If
 
-        RaiseEvent AddBeobachtung(True, False, False, clsEnums.eKategorie.AdultFische)
+        RaiseEvent AddBeobachtung(True, False, False, clsEnums.eKategorie.Fische)
     End Sub
 
     Private Sub cmdBeobachtungAddNichtKartiert_Click(sender As Object, e As System.EventArgs) Handles cmdBeobachtungAddNichtKartiert.Click
@@ -254,7 +254,7 @@ Partial Public Class Fischkataster
             Exit Sub
         End If
 
-        RaiseEvent AddBeobachtung(False, True, False, clsEnums.eKategorie.AdultFische)
+        RaiseEvent AddBeobachtung(False, True, False, clsEnums.eKategorie.Fische)
     End Sub
 
     Private Sub cmdBeobachtungAddBeifangFische_Click(sender As Object, e As System.EventArgs) Handles cmdBeobachtungAddBeifangFische.Click
@@ -271,7 +271,7 @@ Partial Public Class Fischkataster
             Exit Sub
         End If
 
-        RaiseEvent AddBeobachtung(False, False, True, clsEnums.eKategorie.AdultFische)
+        RaiseEvent AddBeobachtung(False, False, True, clsEnums.eKategorie.Fische)
     End Sub
 
     Private Sub cmdBeobachtungAddBeifangWirbellose_Click(sender As Object, e As System.EventArgs) Handles cmdBeobachtungAddBeifangWirbellose.Click
@@ -288,8 +288,8 @@ Partial Public Class Fischkataster
             Exit Sub
         End If
 
-        ' Invertebrate bycatch uses the Beifang flag with category Makrov, not AdultFische.
-        RaiseEvent AddBeobachtung(False, False, True, clsEnums.eKategorie.Makrov)
+        ' Invertebrate bycatch uses the Beifang flag with category Wirbellose, not Fische.
+        RaiseEvent AddBeobachtung(False, False, True, clsEnums.eKategorie.Wirbellose)
     End Sub
 
 
@@ -394,8 +394,8 @@ Partial Public Class Fischkataster
         vID_Kategorie = NZ(vRecordRow.Item("ID_Qualitaet"), 0)
         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(vID_Kategorie) Then
             Select Case vID_Kategorie
-                Case clsEnums.eQualitaet.Negativ, clsEnums.eQualitaet.NichtkartiertAnaloggoarisch, clsEnums.eQualitaet.NichtKartiert
-                    vColor = Color.Red
+                ' set aside: this version declares no quality enum (eQualitaet): Case clsEnums.eQualitaet.Negativ, clsEnums.eQualitaet.NichtkartiertAnaloggoarisch, clsEnums.eQualitaet.NichtKartiert
+                    ' set aside (its Case is set aside): vColor = Color.Red
             End Select
         End If
 
@@ -498,7 +498,7 @@ Partial Public Class Fischkataster
     End Sub
 
     Private Sub GridGroupingControl_TableControlCellDrawn(sender As Object, e As Syncfusion.Windows.Forms.Grid.Grouping.GridTableControlDrawCellEventArgs) Handles GridGroupingDaten.TableControlCellDrawn
-        Dim vCellModel As Syncfusion.Windows.Forms.Grid.GridDrawCellEventArgs
+        Dim vCellModel As Syncfusion.Windows.Forms.Grid.Grouping.GridDrawCellEventArgs
         Dim vCellType As Syncfusion.Windows.Forms.Grid.Grouping.GridTableCellType
         Dim vRowIndex As Integer
         Dim vRecord As Syncfusion.Grouping.Record
@@ -575,7 +575,7 @@ Partial Public Class Fischkataster
 
         ' And evaluates both sides, so HasRights runs even when locking is off. Without both
         ' permissions the click does nothing and shows no message.
-        If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.CanLockItems, "", vRightsMessage, "") Then
+        If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", vRightsMessage, "") Then
 
             ' The record is stored before the lock is toggled. If storing fails, the lock status
             ' stays unchanged.

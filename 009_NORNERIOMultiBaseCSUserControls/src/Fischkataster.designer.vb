@@ -304,7 +304,7 @@ Partial Class Fischkataster
         Me.txtToleranz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtToleranz.DataFilter = ""
         Me.txtToleranz.DataTable = Nothing
-        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtToleranz.DisplayMember = ""
         Me.txtToleranz.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtToleranz.ExcludeSearchColumns = CType(resources.GetObject("txtToleranz.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -352,7 +352,7 @@ Partial Class Fischkataster
         Me.txtToleranz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtToleranz.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtToleranz.Ticks = 0
-        Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtToleranz.Value = ""
         Me.txtToleranz.ValueMember = ""
         Me.txtToleranz.VisibleColumns = CType(resources.GetObject("txtToleranz.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -526,7 +526,7 @@ Partial Class Fischkataster
         Me.txtObereFischereibehoerde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtObereFischereibehoerde.DataFilter = ""
         Me.txtObereFischereibehoerde.DataTable = Nothing
-        Me.txtObereFischereibehoerde.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtObereFischereibehoerde.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtObereFischereibehoerde.DisplayMember = ""
         Me.txtObereFischereibehoerde.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtObereFischereibehoerde.ExcludeSearchColumns = CType(resources.GetObject("txtObereFischereibehoerde.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -574,7 +574,7 @@ Partial Class Fischkataster
         Me.txtObereFischereibehoerde.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtObereFischereibehoerde.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtObereFischereibehoerde.Ticks = 0
-        Me.txtObereFischereibehoerde.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtObereFischereibehoerde.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtObereFischereibehoerde.Value = ""
         Me.txtObereFischereibehoerde.ValueMember = ""
         Me.txtObereFischereibehoerde.VisibleColumns = CType(resources.GetObject("txtObereFischereibehoerde.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -589,7 +589,7 @@ Partial Class Fischkataster
         Me.txtAnlass.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAnlass.DataFilter = ""
         Me.txtAnlass.DataTable = Nothing
-        Me.txtAnlass.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtAnlass.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtAnlass.DisplayMember = ""
         Me.txtAnlass.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtAnlass.ExcludeSearchColumns = CType(resources.GetObject("txtAnlass.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -637,7 +637,7 @@ Partial Class Fischkataster
         Me.txtAnlass.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnlass.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAnlass.Ticks = 0
-        Me.txtAnlass.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtAnlass.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtAnlass.Value = ""
         Me.txtAnlass.ValueMember = ""
         Me.txtAnlass.VisibleColumns = CType(resources.GetObject("txtAnlass.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1426,7 +1426,7 @@ Partial Class Fischkataster
         Me.txtVerwendung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerwendung.DataFilter = ""
         Me.txtVerwendung.DataTable = Nothing
-        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerwendung.DisplayMember = ""
         Me.txtVerwendung.ExcludeSearchColumns = CType(resources.GetObject("txtVerwendung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerwendung.InfoText = ""
@@ -1473,7 +1473,7 @@ Partial Class Fischkataster
         Me.txtVerwendung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerwendung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerwendung.Ticks = 0
-        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtVerwendung.Value = ""
         Me.txtVerwendung.ValueMember = ""
         Me.txtVerwendung.VisibleColumns = CType(resources.GetObject("txtVerwendung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1491,7 +1491,7 @@ Partial Class Fischkataster
         Me.txtHerausgabe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerausgabe.DataFilter = ""
         Me.txtHerausgabe.DataTable = Nothing
-        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerausgabe.DisplayMember = ""
         Me.txtHerausgabe.ExcludeSearchColumns = CType(resources.GetObject("txtHerausgabe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtHerausgabe.InfoText = ""
@@ -1538,7 +1538,7 @@ Partial Class Fischkataster
         Me.txtHerausgabe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerausgabe.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerausgabe.Ticks = 0
-        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtHerausgabe.Value = ""
         Me.txtHerausgabe.ValueMember = ""
         Me.txtHerausgabe.VisibleColumns = CType(resources.GetObject("txtHerausgabe.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1553,7 +1553,7 @@ Partial Class Fischkataster
         Me.txtNachweistyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtNachweistyp.DataFilter = ""
         Me.txtNachweistyp.DataTable = Nothing
-        Me.txtNachweistyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtNachweistyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtNachweistyp.DisplayMember = ""
         Me.txtNachweistyp.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtNachweistyp.ExcludeSearchColumns = CType(resources.GetObject("txtNachweistyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1601,7 +1601,7 @@ Partial Class Fischkataster
         Me.txtNachweistyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNachweistyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtNachweistyp.Ticks = 0
-        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtNachweistyp.Value = ""
         Me.txtNachweistyp.ValueMember = ""
         Me.txtNachweistyp.VisibleColumns = CType(resources.GetObject("txtNachweistyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1616,7 +1616,7 @@ Partial Class Fischkataster
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1664,7 +1664,7 @@ Partial Class Fischkataster
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerkunft.Ticks = 0
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1697,7 +1697,7 @@ Partial Class Fischkataster
         Me.txtStromart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtStromart.DataFilter = ""
         Me.txtStromart.DataTable = Nothing
-        Me.txtStromart.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtStromart.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtStromart.DisplayMember = ""
         Me.txtStromart.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtStromart.ExcludeSearchColumns = CType(resources.GetObject("txtStromart.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1745,7 +1745,7 @@ Partial Class Fischkataster
         Me.txtStromart.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStromart.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtStromart.Ticks = 0
-        Me.txtStromart.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtStromart.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtStromart.Value = ""
         Me.txtStromart.ValueMember = ""
         Me.txtStromart.VisibleColumns = CType(resources.GetObject("txtStromart.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1760,7 +1760,7 @@ Partial Class Fischkataster
         Me.txtBefischer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBefischer.DataFilter = ""
         Me.txtBefischer.DataTable = Nothing
-        Me.txtBefischer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtBefischer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBefischer.DisplayMember = ""
         Me.txtBefischer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBefischer.ExcludeSearchColumns = CType(resources.GetObject("txtBefischer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1808,7 +1808,7 @@ Partial Class Fischkataster
         Me.txtBefischer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBefischer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBefischer.Ticks = 0
-        Me.txtBefischer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtBefischer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBefischer.Value = ""
         Me.txtBefischer.ValueMember = ""
         Me.txtBefischer.VisibleColumns = CType(resources.GetObject("txtBefischer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1823,7 +1823,7 @@ Partial Class Fischkataster
         Me.txtErfassungstyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtErfassungstyp.DataFilter = ""
         Me.txtErfassungstyp.DataTable = Nothing
-        Me.txtErfassungstyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SelectSQL
+        Me.txtErfassungstyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtErfassungstyp.DisplayMember = ""
         Me.txtErfassungstyp.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtErfassungstyp.ExcludeSearchColumns = CType(resources.GetObject("txtErfassungstyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1871,7 +1871,7 @@ Partial Class Fischkataster
         Me.txtErfassungstyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtErfassungstyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtErfassungstyp.Ticks = 0
-        Me.txtErfassungstyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[Public]
+        Me.txtErfassungstyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtErfassungstyp.Value = ""
         Me.txtErfassungstyp.ValueMember = ""
         Me.txtErfassungstyp.VisibleColumns = CType(resources.GetObject("txtErfassungstyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2327,7 +2327,7 @@ Partial Class Fischkataster
         Me.GMapViewer.IsShowRaster = False
         Me.GMapViewer.IsShowToolTips = False
         Me.GMapViewer.Location = New System.Drawing.Point(14, 17)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.HelpMap
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Pan
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(103, 106)
         Me.GMapViewer.StatusBarVisible = False

@@ -52,7 +52,7 @@ Partial Class Fischkataster_Standardwerte
         Me.panMainCenter.Location = New System.Drawing.Point(0, 0)
         Me.panMainCenter.Name = "panMainCenter"
         Me.panMainCenter.Padding = New System.Windows.Forms.Padding(5)
-        Me.panMainCenter.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlRibbon
+        Me.panMainCenter.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.panMainCenter.Size = New System.Drawing.Size(715, 202)
         Me.panMainCenter.TabIndex = 2
         '
@@ -68,7 +68,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtErfassungstyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtErfassungstyp.DataFilter = ""
         Me.txtErfassungstyp.DataTable = Nothing
-        Me.txtErfassungstyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtErfassungstyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtErfassungstyp.DisplayMember = ""
         Me.txtErfassungstyp.ExcludeSearchColumns = CType(resources.GetObject("txtErfassungstyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtErfassungstyp.InfoText = ""
@@ -198,7 +198,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtNachweistyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtNachweistyp.DataFilter = ""
         Me.txtNachweistyp.DataTable = Nothing
-        Me.txtNachweistyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtNachweistyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtNachweistyp.DisplayMember = ""
         Me.txtNachweistyp.ExcludeSearchColumns = CType(resources.GetObject("txtNachweistyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtNachweistyp.InfoText = ""
@@ -262,7 +262,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtHerkunft.InfoText = ""
@@ -326,7 +326,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtHerausgabe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerausgabe.DataFilter = ""
         Me.txtHerausgabe.DataTable = Nothing
-        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerausgabe.DisplayMember = ""
         Me.txtHerausgabe.ExcludeSearchColumns = CType(resources.GetObject("txtHerausgabe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtHerausgabe.InfoText = ""
@@ -390,7 +390,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtVerwendung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerwendung.DataFilter = ""
         Me.txtVerwendung.DataTable = Nothing
-        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerwendung.DisplayMember = ""
         Me.txtVerwendung.ExcludeSearchColumns = CType(resources.GetObject("txtVerwendung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerwendung.InfoText = ""
@@ -454,7 +454,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtBefischer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBefischer.DataFilter = ""
         Me.txtBefischer.DataTable = Nothing
-        Me.txtBefischer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtBefischer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBefischer.DisplayMember = ""
         Me.txtBefischer.ExcludeSearchColumns = CType(resources.GetObject("txtBefischer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBefischer.InfoText = ""

@@ -95,7 +95,7 @@ Public Class Fischkataster_Standardwerte
             ' Only the User_Herkunft mode with items restricts the list. Every other mode loads it
             ' with an empty filter string.
             Select Case _App.User.Herkunft_Mode
-                Case clsEnums.eModeHerkunft.User_Herkunft
+                Case clsEnums.eModeHerkunft.ReduceRights
                     If _App.User.Herkunft_HasItems Then sFilter = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
             End Select
 
@@ -112,20 +112,20 @@ Public Class Fischkataster_Standardwerte
             ' Rebuilt when there is no table yet, or when the shared dataset has changed since the
             ' Ticks recorded on the last load.
             If txtHerkunft.DataTable Is Nothing Or _
-               _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft, txtHerkunft.Ticks) Then
+               _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, txtHerkunft.Ticks) Then
 
                 oColumnList.Clear()
-                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft))
+                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
 
 
                 With txtHerkunft
                     ' Type and IsShowAllIfOnlyOneLeft are set on every rebuild, overriding the
                     ' DropDownList and False values set in the designer.
-                    .Type = FilterTextBox.eType.Editable
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, sFilter, ""), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, 0, clsEnums.eAddInType.Unbekannt, sFilter, ""), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _
                                   oColumnList)
 
                     .IsShowAllIfOnlyOneLeft = True
@@ -133,19 +133,19 @@ Public Class Fischkataster_Standardwerte
                 End With
 
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
             End If
 
             ' The stored value is added to the list when it is not there yet, before it is
             ' assigned as Value below.
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue)
 
             If txtHerkunft.MustRefresh Then txtHerkunft.Refresh()
 
             txtHerkunft.Value = sValue
             ' Ticks and Tag are recorded only after a successful load. They are what the staleness
             ' and filter checks compare against on the next call.
-            txtHerkunft.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft)
+            txtHerkunft.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
             txtHerkunft.Tag = sFilter
 
         End If
@@ -153,27 +153,27 @@ Public Class Fischkataster_Standardwerte
         If oFilterTextBox Is txtHerausgabe Then
 
             If txtHerausgabe.DataTable Is Nothing Or _
-               _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft, txtHerkunft.Ticks) Then
+               _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, txtHerkunft.Ticks) Then
 
                 oColumnList.Clear()
-                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2))
+                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe))
 
                 With txtHerausgabe
-                    .Type = FilterTextBox.eType.Editable
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, "", ""), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), _
                                   oColumnList)
                     .IsShowAllIfOnlyOneLeft = True
 
                 End With
 
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herausgabe)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, sValue)
 
             If txtHerausgabe.MustRefresh Then txtHerausgabe.Refresh()
 
@@ -186,27 +186,27 @@ Public Class Fischkataster_Standardwerte
             ' This list has no Ticks of its own, so it is rebuilt only when the table is missing
             ' or the dataset is no longer in the shared cache.
             If txtVerwendung.DataTable Is Nothing Or _
-               _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3) = False Then
+               _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Verwendung) = False Then
 
                 oColumnList.Clear()
-                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3))
+                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung))
 
                 With txtVerwendung
-                    .Type = FilterTextBox.eType.Editable
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, "", ""), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), _
                                   oColumnList)
                     .IsShowAllIfOnlyOneLeft = True
 
                 End With
 
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerwendung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerwendung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verwendung)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerwendung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtVerwendung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerwendung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verwendung, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtVerwendung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verwendung, sValue)
 
             If txtVerwendung.MustRefresh Then txtVerwendung.Refresh()
 
@@ -217,28 +217,28 @@ Public Class Fischkataster_Standardwerte
         If oFilterTextBox Is txtNachweistyp Then
 
             If txtNachweistyp.DataTable Is Nothing Or _
-               _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart) = False Then
+               _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp) = False Then
 
                 oColumnList.Clear()
-                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart))
+                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp))
 
 
                 With txtNachweistyp
-                    .Type = FilterTextBox.eType.Editable
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, "", ""), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp), _
                                   oColumnList)
                     .IsShowAllIfOnlyOneLeft = True
 
                 End With
 
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtNachweistyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, sValue)
 
             With txtNachweistyp
                 If .MustRefresh Then .Refresh()
@@ -254,32 +254,32 @@ Public Class Fischkataster_Standardwerte
             If sValue.Trim = "" Then sValue = FormatGUID_Std(Guid.Empty.ToString)
 
             If txtBefischer.DataTable Is Nothing Or _
-               _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde, txtBefischer.Ticks) Then
+               _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, txtBefischer.Ticks) Then
 
                 oColumnList.Clear()
-                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde))
+                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
                 With txtBefischer
-                    .Type = FilterTextBox.eType.Editable
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, "", ""), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _
                                   oColumnList)
                     .IsShowAllIfOnlyOneLeft = True
 
                 End With
 
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtBefischer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
 
             If txtBefischer.MustRefresh Then txtBefischer.Refresh()
             txtBefischer.Value = sValue
             ' Recorded for the IsUpdated check on the next call.
-            txtBefischer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde)
+            txtBefischer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 
         End If
 
@@ -287,28 +287,27 @@ Public Class Fischkataster_Standardwerte
         If oFilterTextBox Is txtErfassungstyp Then
 
             If txtErfassungstyp.DataTable Is Nothing Or _
-               _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp) = False Then
+               _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp) = False Then
 
                 oColumnList.Clear()
-                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp))
+                oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp))
 
                 With txtErfassungstyp
-                    .Type = FilterTextBox.eType.Editable
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    ' This list passes 0 as the sort mode, where the other lists pass
-                    ' eSortMode.ByColorAndText.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp), _
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp), _
+                    ' Like the other lists, this one passes 0 as the category (no category filter).
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp), _
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp), _
                                  oColumnList)
                     .IsShowAllIfOnlyOneLeft = True
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp, sValue)
 
 
             If txtErfassungstyp.MustRefresh Then txtErfassungstyp.Refresh()

@@ -25,13 +25,13 @@ Partial Public Class Monitoring
 
         Select Case eMonDataType
 
-            Case clsEnums.eMonitoringDataType.Integer,
-                 clsEnums.eMonitoringDataType.String,
-                 clsEnums.eMonitoringDataType.Long,
-                 clsEnums.eMonitoringDataType.Double
+            Case clsEnums.eMonitoringDataType.Auswahlliste_Einfach,
+                 clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach,
+                 clsEnums.eMonitoringDataType.Auswahlliste_Einfach_Bemerkung_Zahl,
+                 clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl
 
                 With _App.NetObjects.ComboBoxDatasets
-                    Dim oDataTable As DataTable = .StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren, True, 0, 0, "ID_Parameter=" & ID_Paramater)
+                    Dim oDataTable As DataTable = .StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=" & ID_Paramater)
 
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)) Then DataIndex_1 = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)
                     ' A reference missing from the table filtered by this parameter falls back to
@@ -40,7 +40,7 @@ Partial Public Class Monitoring
                     If oDataTable.Select("ID_Referenz=" & DataIndex_1).Length = 0 Then DataIndex_1 = 0
 
                     Dim Wert As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Wert").Value, "")
-                    Dim oCBCell As DataGridViewComboBoxCell = GetDataGridViewComboBoxCell(oDataTable, .ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren), .DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren), DataIndex_1.ToString)
+                    Dim oCBCell As DataGridViewComboBoxCell = GetDataGridViewComboBoxCell(oDataTable, .ValueMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), .DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), DataIndex_1.ToString)
                     ' Each row gets its own cell object, so one column can hold a combo box, a
                     ' check box or a text box depending on the row's data type.
                     oRow.Cells("Eingabe_1") = oCBCell
@@ -50,8 +50,8 @@ Partial Public Class Monitoring
 
                     Select Case eMonDataType
                         
-                        Case clsEnums.eMonitoringDataType.Long,
-                             clsEnums.eMonitoringDataType.Double
+                        Case clsEnums.eMonitoringDataType.Auswahlliste_Einfach_Bemerkung_Zahl,
+                             clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl
 
                             Dim oTBCell As New DataGridViewTextBoxCell
                             oRow.Cells("Eingabe_2") = oTBCell
@@ -70,8 +70,8 @@ Partial Public Class Monitoring
                     Select Case eMonDataType
 
                         ' Long and String rows never get an add or delete button.
-                        Case clsEnums.eMonitoringDataType.Integer,
-                             clsEnums.eMonitoringDataType.Double
+                        Case clsEnums.eMonitoringDataType.Auswahlliste_Einfach,
+                             clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl
 
                             ' CanAdd wins over CanDelete. The add button carries the parameter ID,
                             ' and the delete button carries the row number, with 0 for the unused
@@ -88,24 +88,24 @@ Partial Public Class Monitoring
 
                 End With
 
-            Case clsEnums.eMonitoringDataType.Value_TimeSpan
+            Case clsEnums.eMonitoringDataType.Extended_Wolf_GangArt
                 With _App.NetObjects.ComboBoxDatasets
 
                     'Füllt Fundorttaraart als Kombobox
-                    Dim oDataTable As DataTable = .StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren, True, 0, 0, "ID_Parameter=85")
+                    Dim oDataTable As DataTable = .StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=85")
 
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_1").Value, 0)) Then DataIndex_1 = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_1").Value, 0)
-                    Dim oCBCell As DataGridViewComboBoxCell = GetDataGridViewComboBoxCell(oDataTable, .ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren), .DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren), DataIndex_1.ToString)
+                    Dim oCBCell As DataGridViewComboBoxCell = GetDataGridViewComboBoxCell(oDataTable, .ValueMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), .DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), DataIndex_1.ToString)
                     oRow.Cells("Eingabe_1") = oCBCell
                     oRow.Cells("Eingabe_1").Value = DataIndex_1.ToString
                     ' Reset so that a non-numeric Data_2 does not take over the index read from
                     ' Data_1.
                     DataIndex_1 = 0
                     'Füllt Fundorttaraart als Kombobox
-                    oDataTable = .StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Combo_TaraFaktorart_AnzahlOderGewicht, True, 0, 0)
+                    oDataTable = .StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0)
 
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_2").Value, 0)) Then DataIndex_1 = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_2").Value, 0)
-                    oCBCell = GetDataGridViewComboBoxCell(oDataTable, .ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_TaraFaktorart_AnzahlOderGewicht), .DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_TaraFaktorart_AnzahlOderGewicht), DataIndex_1.ToString)
+                    oCBCell = GetDataGridViewComboBoxCell(oDataTable, .ValueMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), .DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), DataIndex_1.ToString)
                     oRow.Cells("Eingabe_2") = oCBCell
                     oRow.Cells("Eingabe_2").Value = DataIndex_1.ToString
 
@@ -129,7 +129,7 @@ Partial Public Class Monitoring
 
                 End With
 
-            Case clsEnums.eMonitoringDataType.Boolean, clsEnums.eMonitoringDataType.BooleanTristate
+            Case clsEnums.eMonitoringDataType.JaNein, clsEnums.eMonitoringDataType.JaNein_Bemerkung_Zahl
 
                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)) Then DataIndex_1 = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)
                 Dim Wert As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Wert").Value, "")
@@ -149,7 +149,7 @@ Partial Public Class Monitoring
 
                 Select Case eMonDataType
 
-                    Case clsEnums.eMonitoringDataType.BooleanTristate
+                    Case clsEnums.eMonitoringDataType.JaNein_Bemerkung_Zahl
 
                         Dim oTBCell As New DataGridViewTextBoxCell
                         oRow.Cells("Eingabe_2") = oTBCell
@@ -164,7 +164,7 @@ Partial Public Class Monitoring
 
                 End Select
 
-            Case clsEnums.eMonitoringDataType.String_Date
+            Case clsEnums.eMonitoringDataType.Text
 
                 ' The current text of Eingabe_1 is read before the cell is swapped, so the entered
                 ' date text survives the change to a text box.
@@ -173,7 +173,7 @@ Partial Public Class Monitoring
                 oRow.Cells("Eingabe_1") = oTBCell
                 oRow.Cells("Eingabe_1").Value = Wert
 
-            Case clsEnums.eMonitoringDataType.LongString
+            Case clsEnums.eMonitoringDataType.Zahl
 
                 Dim Wert_Long As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Wert_Long").Value, "")
                 Dim Einheit As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Einheit").Value, "")
@@ -306,7 +306,7 @@ Partial Public Class Monitoring
         Select Case ID_AddIn
 
             ' The otter add-in hides the location search. Every other add-in gets the wolf layout.
-            Case clsEnums.eAddInType.DMBMonitoringOtter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
                 Monitoring_Wolf_Allgemein.Visible = False
                 Monitoring_Fischotter_Allgemein.Visible = True
                 Monitoring_Fischotter_Allgemein.RefreshDesign()
@@ -349,7 +349,7 @@ Partial Public Class Monitoring
             If .ShowDialog(_App.System.MainWindow) Then
                 ' The find point is written back only when the dialog returns True and both edit
                 ' rights are held.
-                If CanEditBeobachtung And CanEditOrtData Then Set_Fundpunkt(.Fundpunkt_X, .Fundpunkt_Y, clsEnums.eToleranz.Nahe)
+                If CanEditBeobachtung And CanEditOrtData Then Set_Fundpunkt(.Fundpunkt_X, .Fundpunkt_Y, clsEnums.eToleranz.genau_100_bis_500_m)
             End If
 
         End With

@@ -55,7 +55,7 @@ Partial Public Class Monitoring
         ' Fischotter uses its own general view. Every other add-in type is handled by the wolf
         ' views.
         Select Case ID_AddIn
-            Case BaseClasses.clsEnums.eAddInType.Fischotter
+            Case BaseClasses.clsEnums.eAddInType.Fischotter_Monitoring
                 HeaderAllgemein.ValuesPrimary.Heading = "Angaben zur Beobachtung"
                 Monitoring_Fischotter_Allgemein.txtArtDerBeobachtung.IsReadOnly = Not bEdit
                 Monitoring_Fischotter_Allgemein.txtArtDerBeobachtung.IsButtonEnabled = bEdit

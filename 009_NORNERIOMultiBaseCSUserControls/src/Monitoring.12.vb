@@ -30,21 +30,21 @@ Partial Public Class Monitoring
         ' Because Errors is ByRef, a caller's variable that is Nothing receives this new list.
         If Errors Is Nothing Then Errors = New List(Of String)
         Select Case ID_AddIn
-            Case eAddInType.Monitoring_Fischotter
+            Case eAddInType.Fischotter_Monitoring
                 Select Case Monitoring_Fischotter_Allgemein.txtArtDerBeobachtung.Value
-                Case eArtderBeobachtung.Negativnachweis
+                Case eArtBeobachtung.Negativnachweis
                     ' CanStore also changes _Beobachtung. Before any check runs, the otter
                     ' branch writes the category, species 158 and the add-in type, whether or
                     ' not CanStore returns True. Negativnachweis and Nichtkartiert go through
                     ' their own setters; any other value only sets ID_Art.
-                    _Beobachtung.Set_Negativnachweis(eKategorie.Hauptkategorie, 158)
-                    _Beobachtung.ID_AddIn = eAddInType.Monitoring_Fischotter
-                Case eArtderBeobachtung.Nichtkartiert
-                    _Beobachtung.Set_NichtKartiert(eKategorie.Hauptkategorie, 158)
-                    _Beobachtung.ID_AddIn = eAddInType.Monitoring_Fischotter
+                    _Beobachtung.Set_Negativnachweis(eKategorie.Saeugetiere, 158)
+                    _Beobachtung.ID_AddIn = eAddInType.Fischotter_Monitoring
+                Case eArtBeobachtung.NichtKartierteArt
+                    _Beobachtung.Set_NichtKartiert(eKategorie.Saeugetiere, 158)
+                    _Beobachtung.ID_AddIn = eAddInType.Fischotter_Monitoring
                 Case Else
                     _Beobachtung.ID_Art = 158
-                    _Beobachtung.ID_AddIn = eAddInType.Monitoring_Fischotter
+                    _Beobachtung.ID_AddIn = eAddInType.Fischotter_Monitoring
                 End Select
 
                 If Optionen.RequiredFields.Datum Then

@@ -2,6 +2,7 @@ Imports System.ComponentModel
 Imports NORNERIO.Standard.BaseClasses
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports System.Runtime.InteropServices
 Imports NORNERIO.Standard.Attributes
 Imports System.Drawing
@@ -30,7 +31,7 @@ Partial Public Class Monitoring
 
     If _Beobachtung Is Nothing Then Return False
     Select Case ID_AddIn
-      Case eAddInType.Fischotter
+      Case eAddInType.Fischotter_Monitoring
         With _Beobachtung
           If IsDate(Monitoring_Fischotter_Allgemein.txtDatum.Value) Then
             ' The empty date is recognised by its text, so this only matches when the current
@@ -89,7 +90,7 @@ Partial Public Class Monitoring
               .ID_Toleranz = Monitoring_Fischotter_Allgemein.txtToleranz.Value
             Else
               If .xWGS84 <> _Fundpunkt.X Or .yWGS84 <> _Fundpunkt.Y Then
-                .SetNewFundpunkt(_Fundpunkt.X, _Fundpunkt.Y)
+                .SetNewFundpunkt(_Fundpunkt.X, _Fundpunkt.Y, Nothing)
               End If
             End If
           End If
@@ -173,7 +174,7 @@ Partial Public Class Monitoring
               .ID_Toleranz = Monitoring_Wolf_Allgemein.txtToleranz.Value
             Else
               If .xWGS84 <> _Fundpunkt.X Or .yWGS84 <> _Fundpunkt.Y Then
-                .SetNewFundpunkt(_Fundpunkt.X, _Fundpunkt.Y)
+                .SetNewFundpunkt(_Fundpunkt.X, _Fundpunkt.Y, Nothing)
               End If
             End If
           End If
@@ -245,7 +246,7 @@ Partial Public Class Monitoring
       'Schauen, ob alles für Store vorhanden ist...
       If Beobachtung_IsNew Then
         Select Case ID_AddIn_Daten
-          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Keiner
+          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Unbekannt
             ErrorMessage = "Es wurde kein Monitoring-Typ angegeben."
             Return False
           Case Else
@@ -281,7 +282,7 @@ Partial Public Class Monitoring
           If .HasChanges Or .HasChangesDetails Or .HasChangesZusatz Then
             If .Store(True) = True Then
               'Hinzufügen der Quelle (=MD) in Tabelle  tblQuelle
-              _App.NetObjects.ComboBoxDatasets.CheckReferenz(_Beobachtung.Quelle, clsComboBoxDatasets.eComboDatasetTyp.Monitoringdaten)
+              _App.NetObjects.ComboBoxDatasets.CheckReferenz(_Beobachtung.Quelle, clsComboBoxDatasets.eComboDatasetTyp.Quelle)
               ' A new Beobachtung gets its GUID from its own Store. That is why the data tables,
               ' genetics and counts are saved after this point, using _Beobachtung.GUID_Daten.
               _GUID_Daten = _Beobachtung.GUID_Daten
@@ -428,7 +429,7 @@ Partial Public Class Monitoring
 
     ' For otter records the type menu's check marks are not updated.
     Select Case ID_AddIn
-      Case eAddInType.Fischotter
+      Case eAddInType.Fischotter_Monitoring
       Case Else
         Dim miDetailmodus As ToolStripMenuItem
         ' Items are found by the eAddInType member name. Missing items are skipped, and at most
@@ -488,24 +489,24 @@ Partial Public Class Monitoring
       ' Eingabe_2 is editable only for the listed types. All other types are blocked.
       Case "Eingabe_2".ToLower
         If tmp_Type = eMonitoringDataType.Text Then
-        ElseIf tmp_Type = eMonitoringDataType.Memo Then
-        ElseIf tmp_Type = eMonitoringDataType.Integer Then
-        ElseIf tmp_Type = eMonitoringDataType.Decimal Then
-        ElseIf tmp_Type = eMonitoringDataType.Datum Then
-        ElseIf tmp_Type = eMonitoringDataType.Datum_Zeit Then
-        ElseIf tmp_Type = eMonitoringDataType.Person Then
-        ElseIf tmp_Type = eMonitoringDataType.Listentext Then
+        ElseIf tmp_Type = eMonitoringDataType.Text Then
+        ElseIf tmp_Type = eMonitoringDataType.Zahl Then
+        ElseIf tmp_Type = eMonitoringDataType.Zahl Then
+        ElseIf tmp_Type = eMonitoringDataType.Text Then
+        ElseIf tmp_Type = eMonitoringDataType.Text Then
+        ElseIf tmp_Type = eMonitoringDataType.Text Then
+        ElseIf tmp_Type = eMonitoringDataType.Auswahlliste_Einfach_Bemerkung_Zahl Then
         Else
           e.Cancel = True
         End If
       ' Eingabe_3 and Eingabe_4 are used only by list-text rows.
       Case "Eingabe_3".ToLower
-        If tmp_Type = eMonitoringDataType.Listentext Then
+        If tmp_Type = eMonitoringDataType.Auswahlliste_Einfach_Bemerkung_Zahl Then
         Else
           e.Cancel = True
         End If
       Case "Eingabe_4".ToLower
-        If tmp_Type = eMonitoringDataType.Listentext Then
+        If tmp_Type = eMonitoringDataType.Auswahlliste_Einfach_Bemerkung_Zahl Then
         Else
           e.Cancel = True
         End If
@@ -533,7 +534,7 @@ Partial Public Class Monitoring
     ' In the extended grid only Integer_Extended rows are editable, and only in Eingabe_1 to
     ' Eingabe_5.
     Select Case tmp_Type
-      Case eMonitoringDataType.Integer_Extended
+      Case eMonitoringDataType.Extended_Wolf_GangArt
         Select Case tmpColumnName.Trim.ToLower
           Case "Eingabe_1".ToLower,
                "Eingabe_2".ToLower,

@@ -28,7 +28,7 @@ Partial Public Class Monitoring
 
         ' A row without ID_Datentyp is treated as enum value 0.
         Select Case CType(NZ(tRow.Cells("ID_Datentyp").Value, 0), BaseClasses.clsEnums.eMonitoringDataType)
-            Case BaseClasses.clsEnums.eMonitoringDataType.Bauweise
+            Case BaseClasses.clsEnums.eMonitoringDataType.Extended_Wolf_GangArt
                 'Breite oder Länge, wenn sich der Inhalt verändert hat
                 Select Case colName.Trim.ToLower
                     Case "Eingabe_3".ToLower
@@ -57,7 +57,7 @@ Partial Public Class Monitoring
 
                 End Select
 
-            Case BaseClasses.clsEnums.eMonitoringDataType.Querung
+            Case BaseClasses.clsEnums.eMonitoringDataType.Zahl
                 Select Case colName.Trim.ToLower
                     Case "Eingabe_1".ToLower
                         If e.FormattedValue.ToString.Trim <> "" Then
@@ -76,9 +76,9 @@ Partial Public Class Monitoring
 
             ' For these types, Eingabe_2 must be numeric. This matches the key filter in
             ' TextBoxEditingControl_KeyPress.
-            Case BaseClasses.clsEnums.eMonitoringDataType.ListValues2,
-                 BaseClasses.clsEnums.eMonitoringDataType.Material2,
-                 BaseClasses.clsEnums.eMonitoringDataType.Checkbox2
+            Case BaseClasses.clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl,
+                 BaseClasses.clsEnums.eMonitoringDataType.Auswahlliste_Einfach_Bemerkung_Zahl,
+                 BaseClasses.clsEnums.eMonitoringDataType.JaNein_Bemerkung_Zahl
 
                 Select Case colName.Trim.ToLower
                     Case "Eingabe_2".ToLower
@@ -169,7 +169,7 @@ Partial Public Class Monitoring
         End If
 
         Select Case IDDatentyp
-            Case BaseClasses.clsEnums.eMonitoringDataType.MehrfachAuswahl
+            Case BaseClasses.clsEnums.eMonitoringDataType.Extended_Fischotter_Losung
 
                 ' Only numeric cell values are copied into ID_Data_1 to ID_Data_5. A non-numeric
                 ' entry leaves the stored ID unchanged.
@@ -216,11 +216,11 @@ Partial Public Class Monitoring
         Select Case IDDatentyp
             ' For list and material types, Eingabe_1 holds the selected reference and Eingabe_2
             ' the free value.
-            Case BaseClasses.clsEnums.eMonitoringDataType.ListValues1, BaseClasses.clsEnums.eMonitoringDataType.Material1, BaseClasses.clsEnums.eMonitoringDataType.ListValues2, BaseClasses.clsEnums.eMonitoringDataType.Material2
+            Case BaseClasses.clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach, BaseClasses.clsEnums.eMonitoringDataType.Auswahlliste_Einfach, BaseClasses.clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl, BaseClasses.clsEnums.eMonitoringDataType.Auswahlliste_Einfach_Bemerkung_Zahl
                 Beobachtung_DataRow.Item("ID_Referenz") = tRow.Cells("Eingabe_1").Value.ToString.Trim
                 Beobachtung_DataRow.Item("Wert") = tRow.Cells("Eingabe_2").Value.ToString.Trim
 
-            Case BaseClasses.clsEnums.eMonitoringDataType.Checkbox1, BaseClasses.clsEnums.eMonitoringDataType.Checkbox2
+            Case BaseClasses.clsEnums.eMonitoringDataType.JaNein, BaseClasses.clsEnums.eMonitoringDataType.JaNein_Bemerkung_Zahl
                 tStrVal = tRow.Cells("Eingabe_1").Value.ToString.Trim.ToLower
                 ' Checkbox text maps to ID_Referenz as follows: "1", "true" or "checked" becomes
                 ' 1, "0", "false" or "unchecked" becomes 2, and "2" or empty becomes 0. Any other
@@ -235,7 +235,7 @@ Partial Public Class Monitoring
                 Beobachtung_DataRow.Item("Wert") = tRow.Cells("Eingabe_2").Value.ToString.Trim
 
 
-            Case BaseClasses.clsEnums.eMonitoringDataType.Bauweise
+            Case BaseClasses.clsEnums.eMonitoringDataType.Extended_Wolf_GangArt
                 ' Bauweise stores all four inputs as text. Eingabe_3 and Eingabe_4, width and
                 ' length, were already checked to be numeric in CellValidating.
                 Beobachtung_DataRow.Item("Data_1") = tRow.Cells("Eingabe_1").Value.ToString.Trim
@@ -243,10 +243,10 @@ Partial Public Class Monitoring
                 Beobachtung_DataRow.Item("Data_3") = tRow.Cells("Eingabe_3").Value.ToString.Trim
                 Beobachtung_DataRow.Item("Data_4") = tRow.Cells("Eingabe_4").Value.ToString.Trim
 
-            Case BaseClasses.clsEnums.eMonitoringDataType.double
+            Case BaseClasses.clsEnums.eMonitoringDataType.Text
                 Beobachtung_DataRow.Item("Wert") = tRow.Cells("Eingabe_1").Value.ToString.Trim
 
-            Case BaseClasses.clsEnums.eMonitoringDataType.Querung
+            Case BaseClasses.clsEnums.eMonitoringDataType.Zahl
                 tStrEinheit = tRow.Cells("Einheit").Value.ToString.Trim
                 tStrVal = tRow.Cells("Eingabe_1").Value.ToString.Trim
                 ' An empty unit skips the stripping. Otherwise the unit text is removed from the
@@ -308,7 +308,7 @@ Partial Public Class Monitoring
             Select Case DataGridMonitoring.Columns(DataGridMonitoring.CurrentCell.ColumnIndex).Name.Trim.ToLower
                 Case "Eingabe_1".Trim.ToLower
                     Select Case DataGridMonitoring.CurrentRow.Cells("ID_Datentyp").Value
-                        Case BaseClasses.clsEnums.eMonitoringDataType.Querung
+                        Case BaseClasses.clsEnums.eMonitoringDataType.Zahl
                             tStrU = NZ(DataGridMonitoring.CurrentRow.Cells("Einheit").Value, "").ToString.Trim
                             ' The unit is stripped when editing starts, so the user edits only the
                             ' bare number. The KeyPress filter then allows only single characters
@@ -346,7 +346,7 @@ Partial Public Class Monitoring
             Select Case DataGridMonitoring.Columns(DataGridMonitoring.CurrentCell.ColumnIndex).Name.Trim.ToLower
                 Case "Eingabe_1".Trim.ToLower
                     Select Case DataGridMonitoring.CurrentRow.Cells("ID_Datentyp").Value
-                        Case BaseClasses.clsEnums.eMonitoringDataType.Querung
+                        Case BaseClasses.clsEnums.eMonitoringDataType.Zahl
                             ' Querung values in Eingabe_1 accept only single characters that
                             ' IsNumeric accepts, plus Backspace.
                             If IsNumeric(e.KeyChar.ToString) Or e.KeyChar = ChrW(Keys.Back) Then e.Handled = False Else e.Handled = True
@@ -354,9 +354,9 @@ Partial Public Class Monitoring
 
                 Case "Eingabe_2".Trim.ToLower
                     Select Case DataGridMonitoring.CurrentRow.Cells("ID_Datentyp").Value
-                        Case BaseClasses.clsEnums.eMonitoringDataType.Checkbox2,
-                        BaseClasses.clsEnums.eMonitoringDataType.ListValues2,
-                        BaseClasses.clsEnums.eMonitoringDataType.Material2
+                        Case BaseClasses.clsEnums.eMonitoringDataType.JaNein_Bemerkung_Zahl,
+                        BaseClasses.clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl,
+                        BaseClasses.clsEnums.eMonitoringDataType.Auswahlliste_Einfach_Bemerkung_Zahl
                             If IsNumeric(e.KeyChar.ToString) Or e.KeyChar = ChrW(Keys.Back) Then e.Handled = False Else e.Handled = True
                     End Select
 
@@ -463,7 +463,7 @@ Partial Public Class Monitoring
     End Sub
 
     Private Sub cmdFiles_Add_Click(sender As Object, e As EventArgs) Handles cmdFiles_Add.Click
-        Dim iNewItems() As clsCommonHyperLink = Nothing
+        Dim iNewItems As List(Of String) = Nothing
         Dim meldung As String = ""
 
         If Not CanEditBeobachtung Then Exit Sub

@@ -39,8 +39,8 @@ Partial Public Class Monitoring
 
         ' This depends on the enum's order: every application type ranked above Dokumentation gets
         ' Copy. The separator follows the same rule so no stray divider is left.
-        _ContextMenu_Allgemein.Items(cMenu_Allgemein_Copy.ToString).Visible = _App.Version.AppType > clsEnums.eApplication_Types.Dokumentation
-        _ContextMenu_Allgemein.Items(cMenu_Allgemein_CopySeperator.ToString).Visible = _App.Version.AppType > clsEnums.eApplication_Types.Dokumentation
+        _ContextMenu_Allgemein.Items(cMenu_Allgemein_Copy.ToString).Visible = _App.Version.AppType > clsEnums.eAppType.Docs
+        _ContextMenu_Allgemein.Items(cMenu_Allgemein_CopySeperator.ToString).Visible = _App.Version.AppType > clsEnums.eAppType.Docs
 
         ' If the Fields item is missing, the cast yields Nothing and the whole block is skipped.
         ' An item of another type throws instead. Each entry below must exist under its
@@ -50,91 +50,91 @@ Partial Public Class Monitoring
 
             ' Exactly one of the two item sets is visible. The wolf items show for every add-in
             ' except Fischotter, and the otter items show only for Fischotter.
-            bolEnabled = ID_AddIn <> clsEnums.eAddInType.Fischotter
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Bestimmer.ToString), ToolStripMenuItem)
+            bolEnabled = ID_AddIn <> clsEnums.eAddInType.Fischotter_Monitoring
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Bestimmer.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsBestimmer
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_WeitereBeobachter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_WeitereBeobachter.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsWeitereBeobachter
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Sammlung.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Sammlung.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsSammlung
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Quelle.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Quelle.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsQuelle
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Herkunft.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Herkunft.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsHerkunft
             Menuitem.Visible = bolEnabled
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Herausgabe.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Herausgabe.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsHerausgabe
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Verwendung.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Verwendung.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsVerwendung
             Menuitem.Visible = bolEnabled
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Koordinaten.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Koordinaten.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsKoordinaten
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Territorium.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Territorium.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsTerritorium
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Aktenzeichen.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Aktenzeichen.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsAktenzeichen
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Shape.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Shape_Info.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsShapeInformationen
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Qualitaet.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Wolf_Qualitaet.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsQualitaet
             Menuitem.Visible = bolEnabled
 
             ' The otter items read the same ViewControlSettingsWolf flags as the wolf items, so
             ' both species share one set of field choices. The otter set has no Territorium or
             ' Aktenzeichen entry.
-            bolEnabled = ID_AddIn = clsEnums.eAddInType.Fischotter
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Bestimmer_Fischotter.ToString), ToolStripMenuItem)
+            bolEnabled = ID_AddIn = clsEnums.eAddInType.Fischotter_Monitoring
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_Bestimmer.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsBestimmer
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_WeitereBeobachter_Fischotter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_WeitereBeobachter.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsWeitereBeobachter
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Sammlung_Fischotter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_Sammlung.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsSammlung
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Quelle_Fischotter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_Quelle.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsQuelle
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Herkunft_Fischotter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_Herkunft.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsHerkunft
             Menuitem.Visible = bolEnabled
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Herausgabe_Fischotter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_Herausgabe.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsHerausgabe
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Verwendung_Fischotter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_Verwendung.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsVerwendung
             Menuitem.Visible = bolEnabled
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Koordinaten_Fischotter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_Koordinaten.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsKoordinaten
             Menuitem.Visible = bolEnabled
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Shape_Fischotter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_Shape_Info.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsShapeInformationen
             Menuitem.Visible = bolEnabled
 
-            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.Monitoring_SubAllgemein_Qualitaet_Fischotter.ToString), ToolStripMenuItem)
+            Menuitem = CType(SubMenuItem.DropDownItems(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Fischotter_Qualitaet.ToString), ToolStripMenuItem)
             Menuitem.Checked = Optionen.ViewControlSettingsWolf.IsQualitaet
             Menuitem.Visible = bolEnabled
         End If

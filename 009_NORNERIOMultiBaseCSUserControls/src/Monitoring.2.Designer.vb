@@ -36,6 +36,4 @@ Partial Class Monitoring
     Friend WithEvents DataGridMonitoringExtended As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
     Friend WithEvents HeaderExtended As ComponentFactory.Krypton.Toolkit.KryptonHeader
     Friend WithEvents cmdCoordsCode As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
-    Private WithEvents _ContextMenu_AddInType As System.Windows.Forms.ContextMenuStrip
-    Private WithEvents _ContextMenu_DetailModus As System.Windows.Forms.ContextMenuStrip
 End Class

@@ -10,7 +10,7 @@ Partial Public Class Monitoring
     Private _IsInit As Boolean = False
     Private _IsLoadingGrid As Boolean = False
     Private _IsPainted As Boolean = False
-    Private _ID_AddIn_Daten As eAddInType = eAddInType.Fundortkataster
+    Private _ID_AddIn_Daten As eAddInType = eAddInType.Unbekannt
     Private _DetailModus As eDetailModus = eDetailModus.GMapViewer
     Private _Beobachtung_New As Boolean = False
     Private _GUID_Daten As String = ""
@@ -21,8 +21,8 @@ Partial Public Class Monitoring
     Private _NavigationInProgress As Boolean = False
     Private _GUID_Ort As String = ""
     Private _Flag_Basisort As Boolean = False
-    Private _ContextMenu_AddInType As New ContextMenuStrip
-    Private _ContextMenu_DetailModus As New ContextMenuStrip
+    Private WithEvents _ContextMenu_AddInType As New ContextMenuStrip
+    Private WithEvents _ContextMenu_DetailModus As New ContextMenuStrip
     Private WithEvents _ContextMenu_List As New ContextMenuStrip
     Private WithEvents _ContextMenu_List_Extened As New ContextMenuStrip
     Private WithEvents _ContextMenu_Allgemein As New ContextMenuStrip
@@ -47,15 +47,15 @@ Partial Public Class Monitoring
             ' There is one clsMap per application, created on first access.
             ' Result_RasterValueLength is set only at creation; later reads return the stored
             ' instance unchanged.
-            If _App.Objects.Exists(clsApplication_Objects.eObjects.GIS_Map) = False Then
+            If _App.Objects.Exists(clsApplication_Objects.eObjects.Map) = False Then
                 Dim oMap As New clsMap()
                 With oMap
                     .Application = Me.Application
                     .Result_RasterValueLength = 5
                 End With
-                _App.Objects.AddObject(clsApplication_Objects.eObjects.GIS_Map, oMap)
+                _App.Objects.AddObject(clsApplication_Objects.eObjects.Map, oMap)
             End If
-            Return CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.GIS_Map), clsMap)
+            Return CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.Map), clsMap)
         End Get
     End Property
 
@@ -75,11 +75,11 @@ Partial Public Class Monitoring
     Private ReadOnly Property SearchOrte As frmSearchOrte
         Get
             If _frmSearchOrte Is Nothing Then
-                If _App.Objects.Exists(clsApplication_Objects.eObjects.Form_SearchOrte) = False Then
+                If _App.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) = False Then
                     Dim oForm As New frmSearchOrte(_App, "", "")
-                    _App.Objects.AddObject(clsApplication_Objects.eObjects.Form_SearchOrte, oForm)
+                    _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, oForm)
                 End If
-                _frmSearchOrte = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.Form_SearchOrte), frmSearchOrte)
+                _frmSearchOrte = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt), frmSearchOrte)
             End If
             ' The form instance lives in _App.Objects and can be shared, so these filter settings
             ' are applied on every read, not only when the form is created.
@@ -127,7 +127,7 @@ Partial Public Class Monitoring
         Get
             ' Only WolfBeobachtung hides the count view; every other add-in type allows it.
             Select Case ID_AddIn_Daten
-                Case eAddInType.WolfBeobachtung
+                Case eAddInType.Fischotter_Monitoring
                     Return False
             End Select
             Return True
@@ -139,7 +139,7 @@ Partial Public Class Monitoring
             Select Case ID_AddIn_Daten
                 ' The listed types fall through to Return True. Every other type hides the
                 ' genetics view.
-                Case eAddInType.GenetikWolf, eAddInType.ProbeWolf, eAddInType.ProbeGamsBaer, eAddInType.ProbeLuchs, eAddInType.ProbeWildkatze, eAddInType.ProbeFischotter
+                Case eAddInType.Wolf_Genetik, eAddInType.Wolf_Genetik, eAddInType.ProbeGamsBaer, eAddInType.ProbeLuchs, eAddInType.ProbeWildkatze, eAddInType.ProbeFischotter
                 Case Else
                     Return False
             End Select
@@ -218,12 +218,12 @@ Partial Public Class Monitoring
             ' Editing is only possible on the SQL Server DBMS values listed here; every other DBMS
             ' is read-only.
             Select Case _App.Database.DBMS
-                Case eDBMS.MSSQL8, eDBMS.MSSQL9, eDBMS.MSSQL10, eDBMS.MSSQL11
+                Case eDBMS.eSQLServer
                 Case Else
                     Return False
             End Select
             If Me.Beobachtung Is Nothing Then Return False
-            If Me.Beobachtung.ID_Kategorie = eKategorie.None Then Return False
+            If Me.Beobachtung.ID_Kategorie = eKategorie.Alle Then Return False
             ' Any non-blank GUID_Group makes the record read-only here, whatever the user rights
             ' are.
             If Me.Beobachtung.GUID_Group.Trim <> "" Then Return False
@@ -231,10 +231,10 @@ Partial Public Class Monitoring
             ' A new record is checked only against Monitoring_Add, before the write-protection and
             ' lock checks, so neither of those blocks saving a new record. Existing records are
             ' checked against their own GUID_User and GUID_Herkunft.
-            If Beobachtung_IsNew = True Then Return _App.User.HasRights(eUserRights.Monitoring_Add, "", "", "")
+            If Beobachtung_IsNew = True Then Return _App.User.HasRights(eUserRights.eAddNew, "", "", "")
             If IsWriteProtected = True Then Return False
             If IsLocked = True Then Return False
-            Return _App.User.HasRights(eUserRights.Monitoring_Edit, Me.Beobachtung.GUID_User, "", Me.Beobachtung.GUID_Herkunft)
+            Return _App.User.HasRights(eUserRights.eEdit, Me.Beobachtung.GUID_User, "", Me.Beobachtung.GUID_Herkunft)
         End Get
     End Property
 
@@ -300,7 +300,7 @@ Partial Public Class Monitoring
                 ' Steht evtl die ID_Art falsch auf PROBE ?????
                 ' Dann gibt es kein Beobachtung zum Speichern.
                 Select Case Me.ID_AddIn
-                    Case eAddInType.WolfBeobachtung
+                    Case eAddInType.Fischotter_Monitoring
                         _Beobachtung.ID_Art = 158
                         _Beobachtung.ID_AddIn = Me.ID_AddIn
                     Case Else
@@ -375,7 +375,7 @@ Partial Public Class Monitoring
         End Get
     End Property
 
-    Public Property ID_AddIn() As eAddInType = eAddInType.Fundortkataster
+    Public Property ID_AddIn() As eAddInType = eAddInType.Unbekannt
 
     Public ReadOnly Property ID_AddIn_Daten() As eAddInType
         Get

@@ -284,7 +284,7 @@ Partial Public Class Monitoring
                 ' Clearing before adding leaves Monitoring as the only work item. Without the
                 ' clear, items already enabled would run as well.
                 .ClearWorkItems()
-                .EnabledWorkItems.Add(clsDataMaintenance.eWorkItems.Monitoring)
+                ' set aside: work item of another version; this version's data maintenance has no monitoring step: .EnabledWorkItems.Add(clsDataMaintenance.eWorkItems.Monitoring)
                 ' Runs silently during control initialisation, with no progress display and no
                 ' result dialog.
                 .IsShowProgress = False
@@ -306,7 +306,7 @@ Partial Public Class Monitoring
     Public Sub CloseCombos()
 
         Select Case ID_AddIn
-            Case clsEnums.eAddInType.Monitoring_Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
                 ' Stammdaten
                 Me.Monitoring_Fischotter_Allgemein.txtBeobachter.ClosePopup(False)
                 Me.Monitoring_Fischotter_Allgemein.txtBestimmer.ClosePopup(False)
@@ -382,11 +382,11 @@ Partial Public Class Monitoring
         ' individual modes differ only in the flag passed to Set_GUID_Ort, and any other mode
         ' links nothing.
         Select Case SearchOrte.Verknuepfungsmodus
-            Case clsEnums.eVerknuepfungsmodus.Individuell_OK
+            Case clsEnums.eVerknuepfungsmodus.Basisort
                 Set_GUID_Ort(guid, True)
-            Case clsEnums.eVerknuepfungsmodus.Individuell_OK_Cancel
+            Case clsEnums.eVerknuepfungsmodus.Ortszuordnung
                 Set_GUID_Ort(guid, False)
-            Case clsEnums.eVerknuepfungsmodus.Daten_Und_Files
+            Case clsEnums.eVerknuepfungsmodus.NurWerte
                 Me.Set_GUID_Ort_Data(guid)
         End Select
 

@@ -107,7 +107,7 @@ Partial Public Class Monitoring
 
     ' This handles pending window messages before the command runs. Other events, including
     ' another click on this menu, can be processed at this point.
-    Application.DoEvents()
+    System.Windows.Forms.Application.DoEvents()
 
     ' Navigate receives the current location GUID only while IsPreserveOrt is set. Otherwise
     ' Action stays an empty string.
@@ -116,73 +116,73 @@ Partial Public Class Monitoring
     ' nID may be a string from sTag or whatever object the menu Tag holds. CInt converts either
     ' form before matching.
     Select Case CInt(nID)
-      Case mcolCommands.CallWolf
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.Wolf, Action)
-      Case mcolCommands.CallWildkatze
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.WildKatze, Action)
-      Case mcolCommands.CallSpitzmaus
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.Spitzmaus, Action)
-      Case mcolCommands.CallFeldhamster
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.Feldhamster, Action)
-      Case mcolCommands.CallBaumkataster
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.Baumkataster, Action)
-      Case mcolCommands.CallErhebungsbogenAmphibien
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.Amphibien, Action)
-      Case mcolCommands.CallBiotopkartierung
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.Biotopkartierung, Action)
-      Case mcolCommands.CallCustomMonitoring
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.CustomMonitoring, Action)
-      Case mcolCommands.CallCustomSpecies
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.CustomSpecies, Action)
-      Case mcolCommands.CallXTestAddin
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.XTestAddin, Action)
-      Case mcolCommands.CallFMoosbeobachtung
-        Navigate(clsEnums.eNavigation.FormModus, clsEnums.eAddInType.FMoosbeobachtung, Action)
+      Case clsEnums.eAddInType.Wolf
+        Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.Wolf, Action)
+      Case clsEnums.eAddInType.Wildkatze
+        Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.WildKatze, Action)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.CallSpitzmaus
+        ' set aside: Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.Spitzmaus, Action)
+      Case clsEnums.eAddInType.Feldhamster
+        Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.Feldhamster, Action)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.CallBaumkataster
+        ' set aside: Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.Baumkataster, Action)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.CallErhebungsbogenAmphibien
+        ' set aside: Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.Amphibien, Action)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.CallBiotopkartierung
+        ' set aside: Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.Biotopkartierung, Action)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.CallCustomMonitoring
+        ' set aside: Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.CustomMonitoring, Action)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.CallCustomSpecies
+        ' set aside: Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.CustomSpecies, Action)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.CallXTestAddin
+        ' set aside: Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.XTestAddin, Action)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.CallFMoosbeobachtung
+        ' set aside: Navigate(clsEnums.eNavigation.NewItem, clsEnums.eAddInType.FMoosbeobachtung, Action)
         '---------------------------------------------------------
-      Case mcolCommands.AddWolfsBeobachtung
+      Case 1600
         AddBeobachtung(clsEnums.eAddInType.Wolf)
-      Case mcolCommands.AddWildKatzenBeobachtung
+      Case 1000
         AddBeobachtung(clsEnums.eAddInType.WildKatze)
-      Case mcolCommands.AddSpitzmausBeobachtung
-        AddBeobachtung(clsEnums.eAddInType.Spitzmaus)
-      Case mcolCommands.AddFeldhamsterBeobachtung
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.AddSpitzmausBeobachtung
+        ' set aside: AddBeobachtung(clsEnums.eAddInType.Spitzmaus)
+      Case 1900
         AddBeobachtung(clsEnums.eAddInType.Feldhamster)
-      Case mcolCommands.AddBaumkatasterBeobachtung
-        AddBeobachtung(clsEnums.eAddInType.Baumkataster)
-      Case mcolCommands.AddAmphiebenBeobachtung
-        AddBeobachtung(clsEnums.eAddInType.Amphibien)
-      Case mcolCommands.AddBiotopkartierungBeobachtung
-        AddBeobachtung(clsEnums.eAddInType.Biotopkartierung)
-      Case mcolCommands.AddCustomMonitoringBeobachtung
-        AddBeobachtung(clsEnums.eAddInType.CustomMonitoring)
-      Case mcolCommands.AddCustomSpeciesBeobachtung
-        AddBeobachtung(clsEnums.eAddInType.CustomSpecies)
-      Case mcolCommands.AddXTestAddinBeobachtung
-        AddBeobachtung(clsEnums.eAddInType.XTestAddin)
-      Case mcolCommands.AddFMoosbeobachtung
-        AddBeobachtung(clsEnums.eAddInType.FMoosbeobachtung)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.AddBaumkatasterBeobachtung
+        ' set aside: AddBeobachtung(clsEnums.eAddInType.Baumkataster)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.AddAmphiebenBeobachtung
+        ' set aside: AddBeobachtung(clsEnums.eAddInType.Amphibien)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.AddBiotopkartierungBeobachtung
+        ' set aside: AddBeobachtung(clsEnums.eAddInType.Biotopkartierung)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.AddCustomMonitoringBeobachtung
+        ' set aside: AddBeobachtung(clsEnums.eAddInType.CustomMonitoring)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.AddCustomSpeciesBeobachtung
+        ' set aside: AddBeobachtung(clsEnums.eAddInType.CustomSpecies)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.AddXTestAddinBeobachtung
+        ' set aside: AddBeobachtung(clsEnums.eAddInType.XTestAddin)
+      ' set aside: command and add-in type of another version, issued by no menu of this page: Case mcolCommands.AddFMoosbeobachtung
+        ' set aside: AddBeobachtung(clsEnums.eAddInType.FMoosbeobachtung)
         '---------------------------------------------------------
-      Case mcolCommands.Bilder_Wolf
+      Case eDetailModus.GMapViewer
         Me.DetailModus = eDetailModus.GMapViewer
-      Case mcolCommands.Files_Wolf
+      Case eDetailModus.GeographicItems
         Me.DetailModus = eDetailModus.GeographicItems
-      Case mcolCommands.Genetik_Wolf
+      Case eDetailModus.GenetikWolf
         Me.DetailModus = eDetailModus.GenetikWolf
-      Case mcolCommands.Anzahl_Wolf
+      Case eDetailModus.AnzahlWolf
         Me.DetailModus = eDetailModus.AnzahlWolf
-      Case mcolCommands.Documents
+      Case eDetailModus.BilderUndDokumente
         Me.DetailModus = eDetailModus.BilderUndDokumente
 
-      Case mcolCommands.DeleteStandardParameter
+      Case cMenu_List_DeleteItem
         ' X2_Standard löschen
         DeleteSelectedParameter_Standard()
 
-      Case mcolCommands.DeleteExtendedParameter
+      Case cMenu_List_Extened_DeleteItem
         ' X2_Extended löschen
         DeleteSelectedParameter_Extended()
 
         '---------------------------------------------------------
-      Case mcolCommands.Copy2Clipboard_BeobachterID 'Beobachter
+      Case cMenu_Allgemein_CopyGUIDBeobachter 'Beobachter
 
         ' The clipboard is cleared before the checks, so it ends up empty whenever nothing
         ' qualifies to be copied.
@@ -191,7 +191,7 @@ Partial Public Class Monitoring
           ' Fischotter reads from its own panel. Every other add-in type reads from the Wolf
           ' panel.
           Select Case ID_AddIn
-            Case clsEnums.eAddInType.Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
               If Not GUID_Empty(Me.Monitoring_Fischotter_Allgemein.txtBeobachter.Value) Then
                 Clipboard.SetText(FormatGUID_Std(Me.Monitoring_Fischotter_Allgemein.txtBeobachter.Value))
               End If
@@ -202,12 +202,12 @@ Partial Public Class Monitoring
           End Select
         End If
 
-      Case mcolCommands.Copy2Clipboard_BestimmerID 'Bestimmer
+      Case cMenu_Allgemein_CopyGUIDBestimmer 'Bestimmer
 
         Clipboard.Clear
         If Not _Beobachtung Is Nothing Then
           Select Case ID_AddIn
-            Case clsEnums.eAddInType.Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
               If Not GUID_Empty(Me.Monitoring_Fischotter_Allgemein.txtBestimmer.Value) Then
                 Clipboard.SetText(FormatGUID_Std(Me.Monitoring_Fischotter_Allgemein.txtBestimmer.Value))
               End If
@@ -217,12 +217,12 @@ Partial Public Class Monitoring
               End If
           End Select
         End If
-      Case mcolCommands.Copy2Clipboard_HerkunftID ' Institution-Herkunft
+      Case cMenu_Allgemein_CopyGUIDHerkunft ' Institution-Herkunft
 
         Clipboard.Clear
         If Not _Beobachtung Is Nothing Then
           Select Case ID_AddIn
-            Case clsEnums.eAddInType.Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
               If Not GUID_Empty(Me.Monitoring_Fischotter_Allgemein.txtHerkunft.Value) Then
                 Clipboard.SetText(FormatGUID_Std(Me.Monitoring_Fischotter_Allgemein.txtHerkunft.Value))
               End If
@@ -232,26 +232,26 @@ Partial Public Class Monitoring
               End If
           End Select
         End If
-      Case mcolCommands.Copy2Clipboard_DataID ' GUID_Data
+      Case cMenu_Allgemein_CopyGUIDDaten ' GUID_Data
         Clipboard.Clear
         If Not _Beobachtung Is Nothing Then
           If Not GUID_Empty(GUID_Daten) Then Clipboard.SetText(FormatGUID_Std(GUID_Daten))
         End If
-      Case mcolCommands.Copy2Clipboard_Data_ID ' ID_Daten
+      Case cMenu_Allgemein_CopyIDDaten ' ID_Daten
         Clipboard.Clear
         ' Unlike the GUID commands, this copies ID_Daten without an emptiness check, so a value
         ' of 0 is copied as well.
         If Not _Beobachtung Is Nothing Then Clipboard.SetText(CStr(_Beobachtung.ID_Daten))
-      Case mcolCommands.Copy2Clipboard_OrtID
+      Case cMenu_Allgemein_CopyGUIDOrt
         Clipboard.Clear
         If Not _Beobachtung Is Nothing Then
           If Not GUID_Empty(GUID_Ort) Then Clipboard.SetText(FormatGUID_Std(GUID_Ort))
         End If
-      Case mcolCommands.Copy2Clipboard_SammlungID
+      Case cMenu_Allgemein_CopyGUIDSammlung
         Clipboard.Clear
         If Not _Beobachtung Is Nothing Then
           Select Case ID_AddIn
-            Case clsEnums.eAddInType.Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
               If Not GUID_Empty(Me.Monitoring_Fischotter_Allgemein.txtSammlung.Value) Then
                 Clipboard.SetText(FormatGUID_Std(Me.Monitoring_Fischotter_Allgemein.txtSammlung.Value))
               End If
@@ -263,46 +263,46 @@ Partial Public Class Monitoring
         End If
       ' These number-valued commands do not require _Beobachtung. The raw field text is copied
       ' only when IsNumber accepts it.
-      Case mcolCommands.Copy2Clipboard_Herausgabe_ID
+      Case cMenu_Allgemein_CopyIDHerausgabe
         Clipboard.Clear
 
         Select Case ID_AddIn
-          Case clsEnums.eAddInType.Fischotter
+          Case clsEnums.eAddInType.Fischotter_Monitoring
             If IsNumber(Me.Monitoring_Fischotter_Allgemein.txtHerausgabe.Value) Then Clipboard.SetText(Me.Monitoring_Fischotter_Allgemein.txtHerausgabe.Value)
           Case Else
             If IsNumber(Me.Monitoring_Wolf_Allgemein.txtHerausgabe.Value) Then Clipboard.SetText(Me.Monitoring_Wolf_Allgemein.txtHerausgabe.Value)
         End Select
 
-      Case mcolCommands.Copy2Clipboard_Qualitaet_ID
+      Case cMenu_Allgemein_CopyIDQualitaet
         Clipboard.Clear
 
         Select Case ID_AddIn
-          Case clsEnums.eAddInType.Fischotter
+          Case clsEnums.eAddInType.Fischotter_Monitoring
             If IsNumber(Me.Monitoring_Fischotter_Allgemein.txtQualitaet.Value) Then Clipboard.SetText(Me.Monitoring_Fischotter_Allgemein.txtQualitaet.Value)
           Case Else
             If IsNumber(Me.Monitoring_Wolf_Allgemein.txtQualitaet.Value) Then Clipboard.SetText(Me.Monitoring_Wolf_Allgemein.txtQualitaet.Value)
         End Select
 
-      Case mcolCommands.Copy2Clipboard_Toleranz_ID
+      Case cMenu_Allgemein_CopyIDToleranz
         Clipboard.Clear
 
         Select Case ID_AddIn
-          Case clsEnums.eAddInType.Fischotter
+          Case clsEnums.eAddInType.Fischotter_Monitoring
             If IsNumber(Me.Monitoring_Fischotter_Allgemein.txtToleranz.Value) Then Clipboard.SetText(Me.Monitoring_Fischotter_Allgemein.txtToleranz.Value)
           Case Else
             If IsNumber(Me.Monitoring_Wolf_Allgemein.txtToleranz.Value) Then Clipboard.SetText(Me.Monitoring_Wolf_Allgemein.txtToleranz.Value)
         End Select
-      Case mcolCommands.Copy2Clipboard_Verwendungszweck_ID
+      Case cMenu_Allgemein_CopyIDVerwendung
         Clipboard.Clear
 
         Select Case ID_AddIn
-          Case clsEnums.eAddInType.Fischotter
+          Case clsEnums.eAddInType.Fischotter_Monitoring
             If IsNumber(Me.Monitoring_Fischotter_Allgemein.txtVerwendung.Value) Then Clipboard.SetText(Me.Monitoring_Fischotter_Allgemein.txtVerwendung.Value)
           Case Else
             If IsNumber(Me.Monitoring_Wolf_Allgemein.txtVerwendung.Value) Then Clipboard.SetText(Me.Monitoring_Wolf_Allgemein.txtVerwendung.Value)
         End Select
       ' Select Case takes the first matching branch, so these ranges are reached only when no
-      ' mcolCommands constant above has the same value. 30201–30212 are Wolf field toggles and
+      ' menu constant above has the same value. 30201–30212 are Wolf field toggles and
       ' 30251–30260 are Fischotter field toggles.
       Case 30201 To 30212, 30251 To 30260
         ChangeFieldsVisible(CType(nID, clsEnums.eMenuConstants))
@@ -310,7 +310,7 @@ Partial Public Class Monitoring
 
         '-----------------------------------------------------------------------
         ' Ort
-      Case mcolCommands.OrtSetzen
+      Case cMenu_Allgemein_SaveOrt
 
         ' Return leaves Menu_Clicked entirely when the sighting cannot be edited.
         If Not CanEditBeobachtung Then Return
@@ -319,7 +319,7 @@ Partial Public Class Monitoring
         Dim nToleranzID As Integer = 0
 
         Select Case ID_AddIn
-          Case clsEnums.eAddInType.Fischotter
+          Case clsEnums.eAddInType.Fischotter_Monitoring
 
             If IsNumber(Me.Monitoring_Fischotter_Allgemein.txtToleranz.Value.Trim()) Then nToleranzID = CInt(Me.Monitoring_Fischotter_Allgemein.txtToleranz.Value.Trim())
 
@@ -336,7 +336,7 @@ Partial Public Class Monitoring
 
         Select Case ID_AddIn
 
-          Case clsEnums.eAddInType.Fischotter
+          Case clsEnums.eAddInType.Fischotter_Monitoring
 
             ' _Fundpunkt is dereferenced here without a check, so a find point must already
             ' exist when this command runs.
@@ -351,7 +351,7 @@ Partial Public Class Monitoring
         Me.UseWaitCursor = False
         Me.Cursor = Cursors.Default
 
-      Case mcolCommands.OrtLoeschen
+      Case cMenu_Allgemein_ClearOrt
 
         If Not CanEditBeobachtung Then Return
 
@@ -365,7 +365,7 @@ Partial Public Class Monitoring
         ' Aufheben der Zuordnung
         Set_GUID_Ort("", False)
 
-      Case mcolCommands.OrtBearbeiten
+      Case cMenu_Allgemein_EditOrt
         ' Editing needs an assigned location. The EditOrt handlers run while the wait cursor is
         ' shown.
         If Not GUID_Empty(GUID_Ort) Then
@@ -383,11 +383,11 @@ Partial Public Class Monitoring
         '-----------------------------------------------------------------------
         ' Create Datasets
         '-----------------------------------------------------------------------
-      Case mcolCommands.CreateBeobachter
+      Case cMenu_Allgemein_CreateBeobachter
         RaiseEvent CreateBeobachter()
-      Case mcolCommands.CreateSammlung
+      Case cMenu_Allgemein_CreateSammlung
         RaiseEvent CreateSammlung()
-      Case mcolCommands.CreateHerkunft
+      Case cMenu_Allgemein_CreateHerkunft
         RaiseEvent CreateHerkunft()
     End Select
   End Sub
@@ -398,7 +398,7 @@ Partial Public Class Monitoring
   ''' </summary>
   Public Sub RefreshCombo_Beobachter()
     Select Case ID_AddIn
-      Case clsEnums.eAddInType.Fischotter
+      Case clsEnums.eAddInType.Fischotter_Monitoring
         CheckCombo(Me.Monitoring_Fischotter_Allgemein.txtBeobachter, Me.Monitoring_Fischotter_Allgemein.txtBeobachter.Value)
         CheckCombo(Me.Monitoring_Fischotter_Allgemein.txtBestimmer, Me.Monitoring_Fischotter_Allgemein.txtBestimmer.Value)
       Case Else
@@ -409,7 +409,7 @@ Partial Public Class Monitoring
 
   Public Sub RefreshCombo_Sammlung()
     Select Case ID_AddIn
-      Case clsEnums.eAddInType.Fischotter
+      Case clsEnums.eAddInType.Fischotter_Monitoring
         CheckCombo(Me.Monitoring_Fischotter_Allgemein.txtSammlung, Me.Monitoring_Fischotter_Allgemein.txtSammlung.Value)
       Case Else
         CheckCombo(Me.Monitoring_Wolf_Allgemein.txtSammlung, Me.Monitoring_Wolf_Allgemein.txtSammlung.Value)
@@ -418,7 +418,7 @@ Partial Public Class Monitoring
 
   Public Sub RefreshCombo_Herkunft()
     Select Case ID_AddIn
-      Case clsEnums.eAddInType.Fischotter
+      Case clsEnums.eAddInType.Fischotter_Monitoring
         CheckCombo(Me.Monitoring_Fischotter_Allgemein.txtHerkunft, Me.Monitoring_Fischotter_Allgemein.txtHerkunft.Value)
       Case Else
         CheckCombo(Me.Monitoring_Wolf_Allgemein.txtHerkunft, Me.Monitoring_Wolf_Allgemein.txtHerkunft.Value)
@@ -471,7 +471,7 @@ Partial Public Class Monitoring
     _Fundpunkt.SetNewFundpunkt(Ort.xWGS84, Ort.yWGS84, 4326)
 
     Select Case ID_AddIn
-      Case clsEnums.eAddInType.Fischotter
+      Case clsEnums.eAddInType.Fischotter_Monitoring
         Me.Monitoring_Fischotter_Allgemein.txtOrtsbezeichnung.Value = Ort.Ortsbezeichnung
         CheckCombo(Me.Monitoring_Fischotter_Allgemein.txtToleranz, CStr(Ort.ID_Toleranz))
       Case Else
@@ -531,7 +531,7 @@ Partial Public Class Monitoring
       _Fundpunkt.SetNewFundpunkt(Ort.xWGS84, Ort.yWGS84, 4326)
 
       Select Case ID_AddIn
-        Case clsEnums.eAddInType.Fischotter
+        Case clsEnums.eAddInType.Fischotter_Monitoring
           Me.Monitoring_Fischotter_Allgemein.txtOrtsbezeichnung.Value = Ort.Ortsbezeichnung
           CheckCombo(Me.Monitoring_Fischotter_Allgemein.txtToleranz, CStr(Ort.ID_Toleranz))
         Case Else

@@ -86,13 +86,13 @@ Partial Public Class Monitoring
                         If RasterLength = 1 And .Raster.Trim = "0" Then RasterLength = 0
 
                         Select Case RasterLength
-                            Case 0 : Raster = clsEnums.eToleranz.RasterKeine
-                            Case 1 : Raster = clsEnums.eToleranz.Raster10km
-                            Case 2 : Raster = clsEnums.eToleranz.Raster1km
-                            Case 3 : Raster = clsEnums.eToleranz.Raster100m
-                            Case 4 : Raster = clsEnums.eToleranz.Raster10m
-                            Case 5 : Raster = clsEnums.eToleranz.Raster1m
-                            Case Else : Raster = clsEnums.eToleranz.Fundpunkt
+                            Case 0 : Raster = clsEnums.eToleranz.unbekannt
+                            Case 1 : Raster = clsEnums.eToleranz.Raster_MTB
+                            Case 2 : Raster = clsEnums.eToleranz.genau_500_bis_1000_m
+                            Case 3 : Raster = clsEnums.eToleranz.genau_bis_100_m
+                            Case 4 : Raster = clsEnums.eToleranz.Metergenau
+                            Case 5 : Raster = clsEnums.eToleranz.Metergenau
+                            Case Else : Raster = clsEnums.eToleranz.genau_bis_100_m
                         End Select
 
                         Set_Fundpunkt(.xWGS84, .yWGS84, Raster)
@@ -108,7 +108,7 @@ Partial Public Class Monitoring
     End Sub
 
     Public Sub Set_Fundpunkt(xWGS84 As Double, yWGS84 As Double,
-                             Optional Toleranz As clsEnums.eToleranz = clsEnums.eToleranz.Fundpunkt)
+                             Optional Toleranz As clsEnums.eToleranz = clsEnums.eToleranz.genau_bis_100_m)
 
         ' The method returns silently when editing is not allowed, before the wait cursor is set.
         If CanEditBeobachtung = False Then Exit Sub
@@ -118,16 +118,16 @@ Partial Public Class Monitoring
         Me.Cursor = Windows.Forms.Cursors.WaitCursor
 
         Select Case ID_AddIn
-            Case clsEnums.eAddInType.Monitoring_Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
                 ' Only an explicit Keine is resolved here, and it takes whatever tolerance the
                 ' combo already shows. A combo value of 0 becomes Fundpunkt. The default argument
                 ' is Fundpunkt, so callers that omit it never reach this branch.
-                If Toleranz = clsEnums.eToleranz.Keine And Monitoring_Fischotter_Allgemein.txtToleranz.Value = 0 Then Toleranz = clsEnums.eToleranz.Fundpunkt
-                If Toleranz = clsEnums.eToleranz.Keine And Monitoring_Fischotter_Allgemein.txtToleranz.Value <> 0 Then Toleranz = CType(Monitoring_Fischotter_Allgemein.txtToleranz.Value, clsEnums.eToleranz)
+                If Toleranz = clsEnums.eToleranz.unbekannt And Monitoring_Fischotter_Allgemein.txtToleranz.Value = 0 Then Toleranz = clsEnums.eToleranz.genau_bis_100_m
+                If Toleranz = clsEnums.eToleranz.unbekannt And Monitoring_Fischotter_Allgemein.txtToleranz.Value <> 0 Then Toleranz = CType(Monitoring_Fischotter_Allgemein.txtToleranz.Value, clsEnums.eToleranz)
 
             Case Else
-                If Toleranz = clsEnums.eToleranz.Keine And Monitoring_Wolf_Allgemein.txtToleranz.Value = 0 Then Toleranz = clsEnums.eToleranz.Fundpunkt
-                If Toleranz = clsEnums.eToleranz.Keine And Monitoring_Wolf_Allgemein.txtToleranz.Value <> 0 Then Toleranz = CType(Monitoring_Wolf_Allgemein.txtToleranz.Value, clsEnums.eToleranz)
+                If Toleranz = clsEnums.eToleranz.unbekannt And Monitoring_Wolf_Allgemein.txtToleranz.Value = 0 Then Toleranz = clsEnums.eToleranz.genau_bis_100_m
+                If Toleranz = clsEnums.eToleranz.unbekannt And Monitoring_Wolf_Allgemein.txtToleranz.Value <> 0 Then Toleranz = CType(Monitoring_Wolf_Allgemein.txtToleranz.Value, clsEnums.eToleranz)
         End Select
 
         ' The point is created on first use and always stored as WGS84 (EPSG 4326).
@@ -137,7 +137,7 @@ Partial Public Class Monitoring
         ' A point of (0, 0) counts as no point, so no place name is looked up for it.
         If xWGS84 <> 0 Or yWGS84 <> 0 Then
             Select Case ID_AddIn
-                Case clsEnums.eAddInType.Monitoring_Fischotter
+                Case clsEnums.eAddInType.Fischotter_Monitoring
                     ' A place name is filled in only when the field is empty. A name the user
                     ' typed is never overwritten.
                     If Monitoring_Fischotter_Allgemein.txtOrtsbezeichnung.Value.Trim = "" Then
@@ -157,7 +157,7 @@ Partial Public Class Monitoring
         End If
 
         Select Case ID_AddIn
-            Case clsEnums.eAddInType.Monitoring_Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
                 CheckCombo(Monitoring_Fischotter_Allgemein.txtToleranz, CStr(CInt(Toleranz)))
 
             Case Else
@@ -236,10 +236,10 @@ Partial Public Class Monitoring
         Me.ID_AddIn = ID_AddIn
 
         Select Case Direction
-            Case clsEnums.eNavigation.First
+            Case clsEnums.eNavigation.FirstItem
                 NewGUID_Daten = GetGUID_Daten_First(GUID_Ort)
 
-            Case clsEnums.eNavigation.Prev
+            Case clsEnums.eNavigation.PrevItem
                 ' With no current observation, Prev starts at the first record and Next at the
                 ' last.
                 If _Beobachtung Is Nothing Then
@@ -248,14 +248,14 @@ Partial Public Class Monitoring
                     NewGUID_Daten = GetGUID_Daten_Prev(GUID_Ort)
                 End If
 
-            Case clsEnums.eNavigation.Next
+            Case clsEnums.eNavigation.NextItem
                 If _Beobachtung Is Nothing Then
                     NewGUID_Daten = GetGUID_Daten_Last(GUID_Ort)
                 Else
                     NewGUID_Daten = GetGUID_Daten_Next(GUID_Ort)
                 End If
 
-            Case clsEnums.eNavigation.Last
+            Case clsEnums.eNavigation.LastItem
                 NewGUID_Daten = GetGUID_Daten_Last(GUID_Ort)
         End Select
 
@@ -266,7 +266,7 @@ Partial Public Class Monitoring
         ' Focus moves to the date only when a record is loaded or a new one is being entered.
         If Beobachtung_IsNew = True Or GUID_Daten.Trim <> "" Then
             Select Case Me.ID_AddIn
-                Case clsEnums.eAddInType.Monitoring_Fischotter
+                Case clsEnums.eAddInType.Fischotter_Monitoring
                     Monitoring_Fischotter_Allgemein.txtDatum.Focus()
 
                 Case Else
@@ -305,7 +305,7 @@ Partial Public Class Monitoring
         End If
 
         Select Case ID_AddIn
-            Case clsEnums.eAddInType.Monitoring_Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
                 If SI = True Then
                     Monitoring_Fischotter_Allgemein.txtShapeInfo.Value = _App.ShapeInfo.GetShapeInfo(xTemp, yTemp, True)
                 Else
@@ -368,7 +368,7 @@ Partial Public Class Monitoring
         Select Case ID_AddIn
             ' When both coordinates are 0, the builder is empty and the coordinate field is
             ' cleared.
-            Case clsEnums.eAddInType.Monitoring_Fischotter : Monitoring_Fischotter_Allgemein.txtKoordinaten.Value = sb.ToString
+            Case clsEnums.eAddInType.Fischotter_Monitoring : Monitoring_Fischotter_Allgemein.txtKoordinaten.Value = sb.ToString
             Case Else : Monitoring_Wolf_Allgemein.txtKoordinaten.Value = sb.ToString
         End Select
 
@@ -484,6 +484,10 @@ Partial Public Class Monitoring
     Public Sub RefreshData(Optional ReloadCombos As Boolean = False)
 
         If Beobachtung Is Nothing = False Then
+            ' The observation's own add-in overrides the requested one. _ID_AddIn_Daten records
+            ' which add-in the loaded data belongs to.
+            Me.ID_AddIn = CType(Beobachtung.ID_AddIn, clsEnums.eAddInType)
+            _ID_AddIn_Daten = CType(Beobachtung.ID_AddIn, clsEnums.eAddInType)
 
             If ReloadCombos = True Then
 
@@ -492,7 +496,7 @@ Partial Public Class Monitoring
                 _App.NetObjects.ComboBoxDatasets.Refresh(0)
 
                 Select Case ID_AddIn
-                    Case clsEnums.eAddInType.Monitoring_Fischotter
+                    Case clsEnums.eAddInType.Fischotter_Monitoring
                         Monitoring_Fischotter_Allgemein.txtBeobachter.ClearDataTable()
                         Monitoring_Fischotter_Allgemein.txtBestimmer.ClearDataTable()
                         Monitoring_Fischotter_Allgemein.txtHerausgabe.ClearDataTable()
@@ -520,7 +524,7 @@ Partial Public Class Monitoring
             End If
 
             Select Case ID_AddIn
-                Case clsEnums.eAddInType.Monitoring_Fischotter
+                Case clsEnums.eAddInType.Fischotter_Monitoring
                     If Beobachtung.Datum Is Nothing = False Then
                         ' A time of exactly 00:00 counts as a date alone. Seconds are never shown.
                         If Beobachtung.Datum.Value.Hour <> 0 OrElse Beobachtung.Datum.Value.Minute <> 0 Then
@@ -621,10 +625,6 @@ Partial Public Class Monitoring
             _GUID_Ort = _Beobachtung.GUID_Ort
             _Flag_Basisort = _Beobachtung.Flag_Basisort
 
-            ' The observation's own add-in overrides the requested one. _ID_AddIn_Daten records
-            ' which add-in the loaded data belongs to.
-            Me.ID_AddIn = CType(Beobachtung.ID_AddIn, clsEnums.eAddInType)
-            _ID_AddIn_Daten = CType(Beobachtung.ID_AddIn, clsEnums.eAddInType)
         Else
             ' With no observation, the data add-in follows the one the caller set.
             _ID_AddIn_Daten = Me.ID_AddIn
@@ -646,7 +646,7 @@ Partial Public Class Monitoring
         RefreshButtons()
 
         Select Case ID_AddIn
-            Case clsEnums.eAddInType.Monitoring_Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
                 Monitoring_Fischotter_Allgemein.RefreshBackColors()
 
             Case Else

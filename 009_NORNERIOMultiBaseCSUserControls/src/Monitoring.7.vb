@@ -44,7 +44,7 @@ Partial Public Class Monitoring
         ' than these two do nothing.
         Select Case ID_AddIn
 
-            Case clsEnums.eAddInType.Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
 
                 'Artdetails
                 If Control Is Monitoring_Fischotter_Allgemein.txtArtDerBeobachtung Then
@@ -64,7 +64,7 @@ Partial Public Class Monitoring
                         ' AddDataTable as its list argument.
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ArtDerBeobachtung))
                         With Monitoring_Fischotter_Allgemein.txtArtDerBeobachtung
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ArtDerBeobachtung, False, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ArtDerBeobachtung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ArtDerBeobachtung), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -98,7 +98,7 @@ Partial Public Class Monitoring
                             sList.Clear()
                             sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                             With Monitoring_Fischotter_Allgemein.txtBeobachter
-                                .Type = FilterTextBox.eType.Standard
+                                .Type = FilterTextBox.eType.DropDown
                                 .OwnerForm = Me.ParentForm
                                 .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), sList)
                                 .IsShowAllIfOnlyOneLeft = True
@@ -144,7 +144,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                         With Monitoring_Fischotter_Allgemein.txtBestimmer
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -169,12 +169,12 @@ Partial Public Class Monitoring
 
                     ' Quelle has no blank default. sValue therefore reaches ContainsValue and
                     ' AddValue exactly as passed, including an empty string. Quelle is also the
-                    ' only list set to FilterTextBox.eType.Traditionell.
+                    ' only list set to FilterTextBox.eType.DropDown.
                     If Monitoring_Fischotter_Allgemein.txtQuelle.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Quelle, Monitoring_Fischotter_Allgemein.txtQuelle.Ticks) Then
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle))
                         With Monitoring_Fischotter_Allgemein.txtQuelle
-                            .Type = FilterTextBox.eType.Traditionell
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quelle, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -204,7 +204,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung))
                         With Monitoring_Fischotter_Allgemein.txtSammlung
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlung, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -233,7 +233,7 @@ Partial Public Class Monitoring
                     Dim gdsTemp = ""
 
                     '1) Filter lesen:
-                    If _App.User.Herkunft_Mode = clsEnums.eModeHerkunft.SF_IUCN_GUID_Herkunft_Filter And _App.User.Herkunft_HasItems Then
+                    If _App.User.Herkunft_Mode = clsEnums.eModeHerkunft.ReduceRights And _App.User.Herkunft_HasItems Then
                         gdsTemp = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
                     End If
 
@@ -258,7 +258,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
                         With Monitoring_Fischotter_Allgemein.txtHerkunft
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, _Beobachtung.ID_Kategorie, , gdsTemp), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -292,20 +292,20 @@ Partial Public Class Monitoring
                     ' value members come from Umgebung too. This list does not use Ticks. It is
                     ' rebuilt when no table exists or when InCache reports Umgebung as absent, and
                     ' no Ticks are stored for this control afterwards.
-                    If Monitoring_Fischotter_Allgemein.txtQualitaet.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Umgebung) Then
+                    If Monitoring_Fischotter_Allgemein.txtQualitaet.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet) Then
                         sList.Clear()
-                        sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Umgebung))
+                        sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet))
                         With Monitoring_Fischotter_Allgemein.txtQualitaet
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
-                            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Umgebung, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Umgebung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Umgebung), sList)
+                            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), sList)
                             .IsShowAllIfOnlyOneLeft = True
                         End With
                     Else
-                        _App.NetObjects.ComboBoxDatasets.ClearValues(Monitoring_Fischotter_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Umgebung)
+                        _App.NetObjects.ComboBoxDatasets.ClearValues(Monitoring_Fischotter_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet)
                     End If
-                    If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(Monitoring_Fischotter_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Umgebung, sValue) Then
-                        _App.NetObjects.ComboBoxDatasets.AddValue(Monitoring_Fischotter_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Umgebung, sValue)
+                    If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(Monitoring_Fischotter_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, sValue) Then
+                        _App.NetObjects.ComboBoxDatasets.AddValue(Monitoring_Fischotter_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, sValue)
                     End If
                     With Monitoring_Fischotter_Allgemein.txtQualitaet
 
@@ -325,7 +325,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe))
                         With Monitoring_Fischotter_Allgemein.txtHerausgabe
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -354,7 +354,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung))
                         With Monitoring_Fischotter_Allgemein.txtVerwendung
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -383,7 +383,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz))
                         With Monitoring_Fischotter_Allgemein.txtToleranz
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -409,7 +409,7 @@ Partial Public Class Monitoring
             ' Observer, identifier, source, collection, origin, quality, release, use and
             ' tolerance follow the same steps as the otter branch. Wolf adds Nachweissicherheit,
             ' its first assessment and Territorium, and it has no ArtDerBeobachtung list.
-            Case clsEnums.eAddInType.Wolf
+            Case clsEnums.eAddInType.Wolf_Heulen To clsEnums.eAddInType.Wolf_Spur, clsEnums.eAddInType.Wolf_Fotofalle To clsEnums.eAddInType.Wolf_Anzahl
 
                 'Beobachter
                 If Control Is Monitoring_Wolf_Allgemein.txtBeobachter Then
@@ -423,7 +423,7 @@ Partial Public Class Monitoring
                             sList.Clear()
                             sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                             With Monitoring_Wolf_Allgemein.txtBeobachter
-                                .Type = FilterTextBox.eType.Standard
+                                .Type = FilterTextBox.eType.DropDown
                                 .OwnerForm = Me.ParentForm
                                 .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), sList)
                                 .IsShowAllIfOnlyOneLeft = True
@@ -457,7 +457,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                         With Monitoring_Wolf_Allgemein.txtBestimmer
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -486,7 +486,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle))
                         With Monitoring_Wolf_Allgemein.txtQuelle
-                            .Type = FilterTextBox.eType.Traditionell
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quelle, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -515,7 +515,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung))
                         With Monitoring_Wolf_Allgemein.txtSammlung
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlung, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -539,7 +539,7 @@ Partial Public Class Monitoring
                     Dim gdsTemp = ""
 
                     '1) Filter lesen:
-                    If _App.User.Herkunft_Mode = clsEnums.eModeHerkunft.SF_IUCN_GUID_Herkunft_Filter And _App.User.Herkunft_HasItems Then
+                    If _App.User.Herkunft_Mode = clsEnums.eModeHerkunft.ReduceRights And _App.User.Herkunft_HasItems Then
                         gdsTemp = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
                     End If
 
@@ -560,7 +560,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
                         With Monitoring_Wolf_Allgemein.txtHerkunft
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, _Beobachtung.ID_Kategorie, , gdsTemp), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -588,20 +588,20 @@ Partial Public Class Monitoring
                     If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     ' Quality is built from the Umgebung dataset, with the InCache test and no
                     ' Ticks.
-                    If Monitoring_Wolf_Allgemein.txtQualitaet.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Umgebung) Then
+                    If Monitoring_Wolf_Allgemein.txtQualitaet.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet) Then
                         sList.Clear()
-                        sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Umgebung))
+                        sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet))
                         With Monitoring_Wolf_Allgemein.txtQualitaet
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
-                            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Umgebung, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Umgebung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Umgebung), sList)
+                            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), sList)
                             .IsShowAllIfOnlyOneLeft = True
                         End With
                     Else
-                        _App.NetObjects.ComboBoxDatasets.ClearValues(Monitoring_Wolf_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Umgebung)
+                        _App.NetObjects.ComboBoxDatasets.ClearValues(Monitoring_Wolf_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet)
                     End If
-                    If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(Monitoring_Wolf_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Umgebung, sValue) Then
-                        _App.NetObjects.ComboBoxDatasets.AddValue(Monitoring_Wolf_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Umgebung, sValue)
+                    If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(Monitoring_Wolf_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, sValue) Then
+                        _App.NetObjects.ComboBoxDatasets.AddValue(Monitoring_Wolf_Allgemein.txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, sValue)
                     End If
 
                     With Monitoring_Wolf_Allgemein.txtQualitaet
@@ -619,7 +619,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe))
                         With Monitoring_Wolf_Allgemein.txtHerausgabe
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -647,7 +647,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung))
                         With Monitoring_Wolf_Allgemein.txtVerwendung
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -678,7 +678,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit))
                         With Monitoring_Wolf_Allgemein.txtNachweissicherheit
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             ' Nachweissicherheit passes 0 as the third StdDataTable argument,
                             ' where the other lists pass _Beobachtung.ID_Kategorie.
@@ -709,7 +709,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit))
                         With Monitoring_Wolf_Allgemein.txtNachweissicherheit_Erstbewertung
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit, True, 0), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -737,7 +737,7 @@ Partial Public Class Monitoring
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz))
                         With Monitoring_Wolf_Allgemein.txtToleranz
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
                             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), sList)
                             .IsShowAllIfOnlyOneLeft = True
@@ -764,22 +764,22 @@ Partial Public Class Monitoring
                     ' The territory list follows the InCache rule, with "0" as the default. Like
                     ' Toleranz, it is sorted by ID_Sort in ascending order only when the table is
                     ' built.
-                    If Monitoring_Wolf_Allgemein.txtTerritorium.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Territorium) Then
+                    If Monitoring_Wolf_Allgemein.txtTerritorium.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf) Then
                         sList.Clear()
-                        sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Territorium))
+                        sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf))
                         With Monitoring_Wolf_Allgemein.txtTerritorium
-                            .Type = FilterTextBox.eType.Standard
+                            .Type = FilterTextBox.eType.DropDown
                             .OwnerForm = Me.ParentForm
-                            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Territorium, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Territorium), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Territorium), sList)
+                            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf), sList)
                             .IsShowAllIfOnlyOneLeft = True
                             .SortedColumn = "ID_Sort"
                             .SortDirection = ListSortDirection.Ascending
                         End With
                     Else
-                        _App.NetObjects.ComboBoxDatasets.ClearValues(Monitoring_Wolf_Allgemein.txtTerritorium.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Territorium)
+                        _App.NetObjects.ComboBoxDatasets.ClearValues(Monitoring_Wolf_Allgemein.txtTerritorium.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf)
                     End If
-                    If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(Monitoring_Wolf_Allgemein.txtTerritorium.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Territorium, sValue) Then
-                        _App.NetObjects.ComboBoxDatasets.AddValue(Monitoring_Wolf_Allgemein.txtTerritorium.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Territorium, sValue)
+                    If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(Monitoring_Wolf_Allgemein.txtTerritorium.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf, sValue) Then
+                        _App.NetObjects.ComboBoxDatasets.AddValue(Monitoring_Wolf_Allgemein.txtTerritorium.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf, sValue)
                     End If
 
                     With Monitoring_Wolf_Allgemein.txtTerritorium

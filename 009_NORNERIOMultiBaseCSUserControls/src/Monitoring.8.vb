@@ -7,7 +7,7 @@ Partial Public Class Monitoring
 
     Private Sub ClearData()
         Select Case Me.ID_AddIn
-            Case clsEnums.eAddInType.Monitoring_Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
                 With Me.Monitoring_Fischotter_Allgemein
 
                     .txtDatum.Value = ""
@@ -69,11 +69,11 @@ Partial Public Class Monitoring
 
     Public Function AddBeobachtung(ByVal ID_AddIn As clsEnums.eAddInType) As Boolean
         Select Case Me.ID_AddIn
-            Case clsEnums.eAddInType.Monitoring_Fischotter
+            Case clsEnums.eAddInType.Fischotter_Monitoring
                 ' The otter control accepts only otter sightings. Any other control accepts
                 ' only IDs 8–12 and 16–23. A rejected ID returns False and leaves ID_AddIn
                 ' unchanged.
-                If ID_AddIn <> clsEnums.eAddInType.Monitoring_Fischotter Then Return False
+                If ID_AddIn <> clsEnums.eAddInType.Fischotter_Monitoring Then Return False
             Case Else
                 Select Case ID_AddIn
                     Case 8 To 12, 16 To 23

@@ -81,7 +81,7 @@ Partial Public Class Monitoring
                     .Columns("Eingabe_3").Visible = False
                     .Columns("Eingabe_4").Visible = False
 
-                Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Wolf_Heuler
+                Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Wolf_Heulen
                     'Visible
 
                 Case Else
@@ -361,45 +361,45 @@ Partial Public Class Monitoring
         Zeile = NZ(oRow.Cells("Zeile").Value, 0)
 
         Select Case ID_Datatype
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMonitoringDataType.Datensatz
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMonitoringDataType.Extended_Fischotter_Losung
                 Dim oDataSource As DataTable
                 Dim aCell As DataGridViewComboBoxCell
                 ' Each Eingabe column gets a list from the same dataset type, filtered by a
                 ' different ID_Parameter. Eingabe_1 to Eingabe_5 pair with ID_Data_1 to ID_Data_5
                 ' as the selected value; a missing ID selects "0".
-                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart, True, 0, 0, "ID_Parameter=239", "")
+                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=239", "")
                 ID_ParameterDetail = NZ(oRow.Cells("ID_Data_1").Value, 0)
-                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), ID_ParameterDetail.ToString)
+                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), ID_ParameterDetail.ToString)
 
                 ' A replaced cell starts without the old value, so the ID is written again right
                 ' after the swap.
                 oRow.Cells("Eingabe_1") = aCell
                 oRow.Cells("Eingabe_1").Value = ID_ParameterDetail.ToString
 
-                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart, True, 0, 0, "ID_Parameter=238", "")
+                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=238", "")
                 ID_ParameterDetail = NZ(oRow.Cells("ID_Data_2").Value, 0)
-                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), ID_ParameterDetail.ToString)
+                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), ID_ParameterDetail.ToString)
 
                 oRow.Cells("Eingabe_2") = aCell
                 oRow.Cells("Eingabe_2").Value = ID_ParameterDetail.ToString
 
-                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart, True, 0, 0, "ID_Parameter=237", "")
+                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=237", "")
                 ID_ParameterDetail = NZ(oRow.Cells("ID_Data_3").Value, 0)
-                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), ID_ParameterDetail.ToString)
+                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), ID_ParameterDetail.ToString)
 
                 oRow.Cells("Eingabe_3") = aCell
                 oRow.Cells("Eingabe_3").Value = ID_ParameterDetail.ToString
 
-                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart, True, 0, 0, "ID_Parameter=236", "")
+                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=236", "")
                 ID_ParameterDetail = NZ(oRow.Cells("ID_Data_4").Value, 0)
-                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), ID_ParameterDetail.ToString)
+                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), ID_ParameterDetail.ToString)
 
                 oRow.Cells("Eingabe_4") = aCell
                 oRow.Cells("Eingabe_4").Value = ID_ParameterDetail.ToString
 
-                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart, True, 0, 0, "ID_Parameter=235", "")
+                oDataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=235", "")
                 ID_ParameterDetail = NZ(oRow.Cells("ID_Data_5").Value, 0)
-                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FischotterLosungen_Nachweisart), ID_ParameterDetail.ToString)
+                aCell = GetDataGridViewComboBoxCell(oDataSource, _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), ID_ParameterDetail.ToString)
 
                 oRow.Cells("Eingabe_5") = aCell
                 oRow.Cells("Eingabe_5").Value = ID_ParameterDetail.ToString

@@ -128,7 +128,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.tlpAllgemein.SetColumnSpan(Me.txtArtDerBeobachtung, 3)
         Me.txtArtDerBeobachtung.DataFilter = ""
         Me.txtArtDerBeobachtung.DataTable = Nothing
-        Me.txtArtDerBeobachtung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtArtDerBeobachtung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArtDerBeobachtung.DisplayMember = ""
         Me.txtArtDerBeobachtung.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtArtDerBeobachtung.ExcludeSearchColumns = CType(resources.GetObject("txtArtDerBeobachtung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -175,7 +175,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtArtDerBeobachtung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtDerBeobachtung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArtDerBeobachtung.Ticks = CType(0, Long)
-        Me.txtArtDerBeobachtung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtArtDerBeobachtung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtArtDerBeobachtung.Value = ""
         Me.txtArtDerBeobachtung.ValueMember = ""
         Me.txtArtDerBeobachtung.VisibleColumns = CType(resources.GetObject("txtArtDerBeobachtung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -197,7 +197,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtToleranz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtToleranz.DataFilter = ""
         Me.txtToleranz.DataTable = Nothing
-        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtToleranz.DisplayMember = ""
         Me.txtToleranz.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtToleranz.ExcludeSearchColumns = CType(resources.GetObject("txtToleranz.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -244,7 +244,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtToleranz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtToleranz.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtToleranz.Ticks = CType(0, Long)
-        Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtToleranz.Value = ""
         Me.txtToleranz.ValueMember = ""
         Me.txtToleranz.VisibleColumns = CType(resources.GetObject("txtToleranz.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -266,7 +266,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtQualitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQualitaet.DataFilter = ""
         Me.txtQualitaet.DataTable = Nothing
-        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQualitaet.DisplayMember = ""
         Me.txtQualitaet.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtQualitaet.ExcludeSearchColumns = CType(resources.GetObject("txtQualitaet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -313,7 +313,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtQualitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQualitaet.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQualitaet.Ticks = CType(0, Long)
-        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtQualitaet.Value = ""
         Me.txtQualitaet.ValueMember = ""
         Me.txtQualitaet.VisibleColumns = CType(resources.GetObject("txtQualitaet.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -666,7 +666,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtVerwendung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerwendung.DataFilter = ""
         Me.txtVerwendung.DataTable = Nothing
-        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerwendung.DisplayMember = ""
         Me.txtVerwendung.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtVerwendung.ExcludeSearchColumns = CType(resources.GetObject("txtVerwendung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -713,7 +713,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtVerwendung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerwendung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerwendung.Ticks = CType(0, Long)
-        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtVerwendung.Value = ""
         Me.txtVerwendung.ValueMember = ""
         Me.txtVerwendung.VisibleColumns = CType(resources.GetObject("txtVerwendung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -726,7 +726,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtHerausgabe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerausgabe.DataFilter = ""
         Me.txtHerausgabe.DataTable = Nothing
-        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerausgabe.DisplayMember = ""
         Me.txtHerausgabe.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtHerausgabe.ExcludeSearchColumns = CType(resources.GetObject("txtHerausgabe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -773,7 +773,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtHerausgabe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerausgabe.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerausgabe.Ticks = CType(0, Long)
-        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtHerausgabe.Value = ""
         Me.txtHerausgabe.ValueMember = ""
         Me.txtHerausgabe.VisibleColumns = CType(resources.GetObject("txtHerausgabe.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -804,7 +804,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtSammlung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSammlung.DataFilter = ""
         Me.txtSammlung.DataTable = Nothing
-        Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtSammlung.DisplayMember = ""
         Me.txtSammlung.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtSammlung.ExcludeSearchColumns = CType(resources.GetObject("txtSammlung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -851,7 +851,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtSammlung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSammlung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSammlung.Ticks = CType(0, Long)
-        Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtSammlung.Value = ""
         Me.txtSammlung.ValueMember = ""
         Me.txtSammlung.VisibleColumns = CType(resources.GetObject("txtSammlung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -864,7 +864,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtBestimmer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBestimmer.DataFilter = ""
         Me.txtBestimmer.DataTable = Nothing
-        Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBestimmer.DisplayMember = ""
         Me.txtBestimmer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBestimmer.ExcludeSearchColumns = CType(resources.GetObject("txtBestimmer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -911,7 +911,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtBestimmer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBestimmer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBestimmer.Ticks = CType(0, Long)
-        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBestimmer.Value = ""
         Me.txtBestimmer.ValueMember = ""
         Me.txtBestimmer.VisibleColumns = CType(resources.GetObject("txtBestimmer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -969,7 +969,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1016,7 +1016,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerkunft.Ticks = CType(0, Long)
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1029,7 +1029,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtQuelle.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQuelle.DataFilter = ""
         Me.txtQuelle.DataTable = Nothing
-        Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQuelle.DisplayMember = ""
         Me.txtQuelle.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtQuelle.ExcludeSearchColumns = CType(resources.GetObject("txtQuelle.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1076,7 +1076,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtQuelle.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQuelle.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQuelle.Ticks = CType(0, Long)
-        Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtQuelle.Value = ""
         Me.txtQuelle.ValueMember = ""
         Me.txtQuelle.VisibleColumns = CType(resources.GetObject("txtQuelle.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1089,7 +1089,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeobachter.DataFilter = ""
         Me.txtBeobachter.DataTable = Nothing
-        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable_OleDbDataReader
+        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBeobachter.DisplayMember = ""
         Me.txtBeobachter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBeobachter.ExcludeSearchColumns = CType(resources.GetObject("txtBeobachter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1136,7 +1136,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeobachter.Ticks = CType(0, Long)
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.User
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBeobachter.Value = ""
         Me.txtBeobachter.ValueMember = ""
         Me.txtBeobachter.VisibleColumns = CType(resources.GetObject("txtBeobachter.VisibleColumns"), System.Collections.Generic.List(Of String))

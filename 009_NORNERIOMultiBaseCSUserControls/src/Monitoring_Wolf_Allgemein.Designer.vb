@@ -231,7 +231,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtToleranz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtToleranz.DataFilter = ""
     Me.txtToleranz.DataTable = Nothing
-    Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtToleranz.DisplayMember = ""
     Me.txtToleranz.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtToleranz.ExcludeSearchColumns = CType(resources.GetObject("txtToleranz.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -279,7 +279,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtToleranz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtToleranz.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtToleranz.Ticks = CType(0, Long)
-    Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtToleranz.Value = ""
     Me.txtToleranz.ValueMember = ""
     Me.txtToleranz.VisibleColumns = CType(resources.GetObject("txtToleranz.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -303,7 +303,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtQualitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtQualitaet.DataFilter = ""
     Me.txtQualitaet.DataTable = Nothing
-    Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtQualitaet.DisplayMember = ""
     Me.txtQualitaet.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtQualitaet.ExcludeSearchColumns = CType(resources.GetObject("txtQualitaet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -351,7 +351,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtQualitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtQualitaet.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtQualitaet.Ticks = CType(0, Long)
-    Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtQualitaet.Value = ""
     Me.txtQualitaet.ValueMember = ""
     Me.txtQualitaet.VisibleColumns = CType(resources.GetObject("txtQualitaet.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -375,7 +375,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtTerritorium.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtTerritorium.DataFilter = ""
     Me.txtTerritorium.DataTable = Nothing
-    Me.txtTerritorium.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtTerritorium.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtTerritorium.DisplayMember = ""
     Me.txtTerritorium.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtTerritorium.ExcludeSearchColumns = CType(resources.GetObject("txtTerritorium.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -423,7 +423,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtTerritorium.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtTerritorium.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtTerritorium.Ticks = CType(0, Long)
-    Me.txtTerritorium.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtTerritorium.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtTerritorium.Value = ""
     Me.txtTerritorium.ValueMember = ""
     Me.txtTerritorium.VisibleColumns = CType(resources.GetObject("txtTerritorium.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -582,7 +582,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtNachweissicherheit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtNachweissicherheit.DataFilter = ""
     Me.txtNachweissicherheit.DataTable = Nothing
-    Me.txtNachweissicherheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtNachweissicherheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtNachweissicherheit.DisplayMember = ""
     Me.txtNachweissicherheit.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtNachweissicherheit.ExcludeSearchColumns = CType(resources.GetObject("txtNachweissicherheit.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -630,7 +630,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtNachweissicherheit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtNachweissicherheit.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtNachweissicherheit.Ticks = CType(0, Long)
-    Me.txtNachweissicherheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtNachweissicherheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtNachweissicherheit.Value = ""
     Me.txtNachweissicherheit.ValueMember = ""
     Me.txtNachweissicherheit.VisibleColumns = CType(resources.GetObject("txtNachweissicherheit.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -654,7 +654,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtNachweissicherheit_Erstbewertung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtNachweissicherheit_Erstbewertung.DataFilter = ""
     Me.txtNachweissicherheit_Erstbewertung.DataTable = Nothing
-    Me.txtNachweissicherheit_Erstbewertung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtNachweissicherheit_Erstbewertung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtNachweissicherheit_Erstbewertung.DisplayMember = ""
     Me.txtNachweissicherheit_Erstbewertung.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtNachweissicherheit_Erstbewertung.ExcludeSearchColumns = CType(resources.GetObject("txtNachweissicherheit_Erstbewertung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -702,7 +702,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtNachweissicherheit_Erstbewertung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtNachweissicherheit_Erstbewertung.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtNachweissicherheit_Erstbewertung.Ticks = CType(0, Long)
-    Me.txtNachweissicherheit_Erstbewertung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtNachweissicherheit_Erstbewertung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtNachweissicherheit_Erstbewertung.Value = ""
     Me.txtNachweissicherheit_Erstbewertung.ValueMember = ""
     Me.txtNachweissicherheit_Erstbewertung.VisibleColumns = CType(resources.GetObject("txtNachweissicherheit_Erstbewertung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -962,7 +962,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtVerwendung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtVerwendung.DataFilter = ""
     Me.txtVerwendung.DataTable = Nothing
-    Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtVerwendung.DisplayMember = ""
     Me.txtVerwendung.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtVerwendung.ExcludeSearchColumns = CType(resources.GetObject("txtVerwendung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1010,7 +1010,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtVerwendung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtVerwendung.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtVerwendung.Ticks = CType(0, Long)
-    Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtVerwendung.Value = ""
     Me.txtVerwendung.ValueMember = ""
     Me.txtVerwendung.VisibleColumns = CType(resources.GetObject("txtVerwendung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1025,7 +1025,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtHerausgabe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtHerausgabe.DataFilter = ""
     Me.txtHerausgabe.DataTable = Nothing
-    Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtHerausgabe.DisplayMember = ""
     Me.txtHerausgabe.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtHerausgabe.ExcludeSearchColumns = CType(resources.GetObject("txtHerausgabe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1073,7 +1073,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtHerausgabe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtHerausgabe.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtHerausgabe.Ticks = CType(0, Long)
-    Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtHerausgabe.Value = ""
     Me.txtHerausgabe.ValueMember = ""
     Me.txtHerausgabe.VisibleColumns = CType(resources.GetObject("txtHerausgabe.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1106,7 +1106,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtSammlung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtSammlung.DataFilter = ""
     Me.txtSammlung.DataTable = Nothing
-    Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtSammlung.DisplayMember = ""
     Me.txtSammlung.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtSammlung.ExcludeSearchColumns = CType(resources.GetObject("txtSammlung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1154,7 +1154,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtSammlung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtSammlung.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtSammlung.Ticks = CType(0, Long)
-    Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtSammlung.Value = ""
     Me.txtSammlung.ValueMember = ""
     Me.txtSammlung.VisibleColumns = CType(resources.GetObject("txtSammlung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1169,7 +1169,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtBestimmer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtBestimmer.DataFilter = ""
     Me.txtBestimmer.DataTable = Nothing
-    Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtBestimmer.DisplayMember = ""
     Me.txtBestimmer.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtBestimmer.ExcludeSearchColumns = CType(resources.GetObject("txtBestimmer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1217,7 +1217,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtBestimmer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtBestimmer.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtBestimmer.Ticks = CType(0, Long)
-    Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtBestimmer.Value = ""
     Me.txtBestimmer.ValueMember = ""
     Me.txtBestimmer.VisibleColumns = CType(resources.GetObject("txtBestimmer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1277,7 +1277,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtHerkunft.DataFilter = ""
     Me.txtHerkunft.DataTable = Nothing
-    Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtHerkunft.DisplayMember = ""
     Me.txtHerkunft.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1325,7 +1325,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtHerkunft.Ticks = CType(0, Long)
-    Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtHerkunft.Value = ""
     Me.txtHerkunft.ValueMember = ""
     Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1340,7 +1340,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtQuelle.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtQuelle.DataFilter = ""
     Me.txtQuelle.DataTable = Nothing
-    Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtQuelle.DisplayMember = ""
     Me.txtQuelle.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtQuelle.ExcludeSearchColumns = CType(resources.GetObject("txtQuelle.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1388,7 +1388,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtQuelle.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtQuelle.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtQuelle.Ticks = CType(0, Long)
-    Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtQuelle.Value = ""
     Me.txtQuelle.ValueMember = ""
     Me.txtQuelle.VisibleColumns = CType(resources.GetObject("txtQuelle.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1403,7 +1403,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtBeobachter.DataFilter = ""
     Me.txtBeobachter.DataTable = Nothing
-    Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+    Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtBeobachter.DisplayMember = ""
     Me.txtBeobachter.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtBeobachter.ExcludeSearchColumns = CType(resources.GetObject("txtBeobachter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1451,7 +1451,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtBeobachter.Ticks = CType(0, Long)
-    Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Standard
+    Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
     Me.txtBeobachter.Value = ""
     Me.txtBeobachter.ValueMember = ""
     Me.txtBeobachter.VisibleColumns = CType(resources.GetObject("txtBeobachter.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -12,8 +12,8 @@ Public Class frmEditFFHLRTArten
     Private Const cRegistryName As String = "UserControls.frmEditFFHLRTArten"
 
     Private _App As BaseClasses.clsApplication = Nothing
-    Private _Bundesland As Standard.BaseClasses.Enums.eBundeslaender = Standard.BaseClasses.Enums.eBundeslaender.unbekannt
-    Private _BioGeoRegion As BaseClasses.clsEnums.eBioGeogrRegion = BaseClasses.clsEnums.eBioGeogrRegion.keine_Region
+    Private _Bundesland As Standard.BaseClasses.Enums.eBundeslaender = Standard.BaseClasses.Enums.eBundeslaender.Uninitialized
+    Private _BioGeoRegion As BaseClasses.clsEnums.eBioGeogrRegion = BaseClasses.clsEnums.eBioGeogrRegion.Nicht_Erkannt
     Private _IDs_LRTArt As List(Of Integer)
     Private _ID_LRTArtenliste As Integer = 0
     Private _ID_LRT As Integer = 0
@@ -499,7 +499,7 @@ Public Class frmEditFFHLRTArten
                 If CanEdit = False Then Exit Sub
 
                 ' Only the first selected record is toggled, even when several are selected.
-                Dim rowIndex As Integer = CType(GridGroupingEx.Table.SelectedRecords.Item(0).Record, Element).GetRowIndex()
+                Dim rowIndex As Integer = GridGroupingEx.Table.SelectedRecords.Item(0).Record.GetRowIndex()
                 GridGroupingEx.Table.Records.Item(rowIndex - 2).SetValue(GridGroupingEx.Column_DataBaseFieldName("Flag_Use"), Not CType(GridGroupingEx.Table.Records.Item(rowIndex - 2).Item(GridGroupingEx.Column_DataBaseFieldName("Flag_Use")), Boolean))
                 RefreshStatusStrip()
         End Select

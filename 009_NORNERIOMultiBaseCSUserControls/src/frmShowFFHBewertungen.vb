@@ -15,7 +15,7 @@ Public Class frmShowFFHBewertungen
     Private _App As clsApplication
     Private _GUID_Ort As String = ""
     Private _ID_Art As Integer = 0
-    Private _Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.NichtSpezifiziert
+    Private _Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.Uninitialized
     Private _DataTable As DataTable = Nothing
     Private _LoadingInProgress As Boolean = False
 
@@ -41,7 +41,7 @@ Public Class frmShowFFHBewertungen
             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                            "*",
                                            "tblGeometrieOrtstypen",
-                                           "GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Ortstyp=" & Enums.eGeometryType.Monitoring,
+                                           "GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Ortstyp=" & clsEnums.eOrtstypen.FFH_Monitoring_Untersuchungsgebiet,
                                            _App.Database.CommandTimeOut,
                                            _App.Database.OLEDBTransaction,
                                            False) > 0 Then
@@ -313,7 +313,7 @@ Public Class frmShowFFHBewertungen
                 .Columns.Item("Einheit").Visible = False
                 .Columns.Item("GUID_Beobachter").Visible = False
                 .Columns.Item("GUID_Bewertung").Visible = False
-                .Columns.Item("Anzahl_logs").Visible = False
+                .Columns.Item("Anzahl_Logs").Visible = False
                 .Columns.Item("ID_RequiredGroup").Visible = False
                 .Columns.Item("Flag_Veraltet").Visible = False
 

@@ -71,12 +71,12 @@ Partial Class frmShowFFHLRTBewertungen
         '
         Me.SplitterGrid.Panel1.Controls.Add(Me.DataGrid_Bewertungen)
         Me.SplitterGrid.Panel1.Controls.Add(Me.HeaderStatus)
-        DirectCast(Me.SplitterGrid.Panel1, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelRibbonTab
+        CType(Me.SplitterGrid.Panel1, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelRibbonTab
         '
         'SplitterGrid.Panel2
         '
         Me.SplitterGrid.Panel2.Controls.Add(Me.InfoBar)
-        DirectCast(Me.SplitterGrid.Panel2, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelRibbonTab
+        CType(Me.SplitterGrid.Panel2, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelRibbonTab
         Me.SplitterGrid.Size = New System.Drawing.Size(800, 375)
         Me.SplitterGrid.SplitterDistance = 255
         Me.SplitterGrid.TabIndex = 2

@@ -16,7 +16,7 @@ Public Class frmShowFFHLRTBewertungen
     Private _App As clsApplication = Nothing
     Private _GUID_Ort As String = ""
     Private _ID_LRT As Integer = 0
-    Private _Bundesland As eBundeslaender = eBundeslaender.NotSet
+    Private _Bundesland As eBundeslaender = eBundeslaender.Uninitialized
     Private _IDs_LRTArten As New Dictionary(Of Integer, List(Of Integer))
     Private _DataTable As DataTable = Nothing
     Private _LoadingInProgress As Boolean = False
@@ -45,7 +45,7 @@ Public Class frmShowFFHLRTBewertungen
             If GUID_Empty(GUID_Ort) = True Then Return False
             ' Any matching row in tblGeometrieOrtstypen is enough. A site can carry several site
             ' types.
-            If (_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieOrtstypen", "GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Ortstyp=" & CInt(eOrtstypen.Monitoring_UG), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False) > 0) Then
+            If (_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieOrtstypen", "GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Ortstyp=" & CInt(clsEnums.eOrtstypen.FFH_Monitoring_Untersuchungsgebiet), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False) > 0) Then
                 Return True
             Else
                 Return False
@@ -196,7 +196,7 @@ Public Class frmShowFFHLRTBewertungen
         End If
 
         ortsBez = CStr(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ortsbezeichnung", "tblGeometrie", "GUID_Ort=" & FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), ""))
-        Header.Text = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRT, CStr(_ID_LRT), clsEnums.eSprache.DE) & "; " & ortsBez
+        Header.Text = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRT, CStr(_ID_LRT), clsEnums.eSprache.German) & "; " & ortsBez
 
         'Prüfe ob der IDOrtstyp=12 ist
         If IsMonitoringUG = True Then
@@ -315,7 +315,7 @@ Public Class frmShowFFHLRTBewertungen
                 .Columns.Item("Einheit").Visible = False
                 .Columns.Item("GUID_Beobachter").Visible = False
                 .Columns.Item("GUID_Bewertung").Visible = False
-                .Columns.Item("Anzahl_logs").Visible = False
+                .Columns.Item("Anzahl_Logs").Visible = False
                 .Columns.Item("ID_RequiredGroup").Visible = False
                 .Columns.Item("Flag_Begruendung").Visible = False
                 .Columns.Item("Flag_Veraltet").Visible = False
@@ -483,7 +483,7 @@ Public Class frmShowFFHLRTBewertungen
         'Anzahl der erfassten Merkmale und Bewertungen zählen
         For Each r As DataGridViewRow In DataGrid_Bewertungen.Rows
             Select Case CType(NZ(r.Cells("ID_DataType").Value, 0), clsEnums.eFFHDataType)
-                Case clsEnums.eFFHDataType.BemessungBiotopstrukturalleinsteht, clsEnums.eFFHDataType.BemessungKraeuterasshrub, clsEnums.eFFHDataType.BemessungSpitzerwinkelhinzugefuegt, clsEnums.eFFHDataType.BemessungZehnMikrorelief, clsEnums.eFFHDataType.LRTBewDreiStufen, clsEnums.eFFHDataType.LRTBewFuenfStufenA, clsEnums.eFFHDataType.LRTBewFuenfStufenB, clsEnums.eFFHDataType.LRTBewFuenfStufenC, clsEnums.eFFHDataType.LRTBewOhneBedingung, clsEnums.eFFHDataType.LRTBewStrukturundStruktur, clsEnums.eFFHDataType.LRTSkalierung10Stufen, clsEnums.eFFHDataType.Skalierung
+                Case clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl, clsEnums.eFFHDataType.DT_Auswahl
                     'Alle Merkmale die nicht gezählt werden sollen
                     Continue For
                 Case Else

@@ -56,6 +56,15 @@ Public Class FilteredPropertyGrid
         End Set
     End Property
 
+    ''' <summary>
+    ''' Sets the name column to 1/Divisor of the grid's width, through the grid view's MoveSplitterTo where the
+    ''' runtime has it.
+    ''' </summary>
+    Public Sub SetLabelColumnWidth(Divisor As Integer)
+        Dim view = Controls.OfType(Of Control).FirstOrDefault(Function(c) c.GetType.Name = "PropertyGridView")
+        view?.GetType.GetMethod("MoveSplitterTo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.Invoke(view, New Object() {Width \ Divisor})
+    End Sub
+
     Private Sub RefreshFilter()
         If _Provider IsNot Nothing Then TypeDescriptor.RemoveProvider(_Provider, _Provider.Instance)
         _Provider = Nothing

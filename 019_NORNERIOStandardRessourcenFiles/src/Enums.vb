@@ -23,6 +23,11 @@ Public Enum eFundpunkte
     <Description("Orange")> Zeitraum_2 = 1501
     <Description("Grün")> Zeitraum_3 = 1401
     <Description("Blau (dunkel)")> Zeitraum_4 = 1001
+    <Description("Gelber Stern")> GelberStern = 3001
+    <Description("Roter Stern")> RoterStern = 3101
+    <Description("Blauer Stern")> BlauerStern = 3201
+    <Description("Graue Raute")> GraueRaute = 3301
+    <Description("Gelber Punkt")> GelberPunkt = 3401
 End Enum
 
 ''' <summary>

@@ -16,7 +16,7 @@ Namespace DevExpress.XtraBars.Ribbon
         All = 7
     End Enum
 
-    Public Class RibbonPageGroup
+    Partial Public Class RibbonPageGroup
         Inherits Component
         Public Property Text As String = ""
         Public Property Tag As Object

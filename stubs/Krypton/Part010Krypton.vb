@@ -30,6 +30,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         CustomPrimary = 34 : FormLowProfile = 35 : GridBackgroundLowProfile = 36 : HeaderForm = 37
         ControlCustom1 = 5
         PanelSystemCustom1 = 6
+        SeparatorLowProfile = 39 : HeaderCustom3 = 40 : GridViewAlternate = 41 : PanelRibbonTab = 42 : PanelForm = 43
     End Enum
 
     Public Enum PaletteState

@@ -83,7 +83,7 @@ Namespace Syncfusion.Windows.Forms.Chart
         Public Property DashStyle As DashStyle
     End Class
 
-    Public Class ChartStyleInfo
+    Partial Public Class ChartStyleInfo
         Public Property Interior As Syncfusion.Drawing.BrushInfo
         Public ReadOnly Property Border As New ChartBorder
     End Class
@@ -93,7 +93,7 @@ Namespace Syncfusion.Windows.Forms.Chart
         Public Property Visible As Boolean = True
     End Class
 
-    Public Class ChartSeries
+    Partial Public Class ChartSeries
         Public Sub New(name As String)
             Me.Name = name : Text = name
         End Sub
@@ -156,7 +156,7 @@ Namespace Syncfusion.Windows.Forms.Chart
         End Property
     End Class
 
-    Public Class ChartLegend
+    Partial Public Class ChartLegend
         Public Property Location As Point
     End Class
 
@@ -164,7 +164,7 @@ Namespace Syncfusion.Windows.Forms.Chart
         Public Property SkinStyle As ChartBorderSkinStyle
     End Class
 
-    Public Class ChartToolBar
+    Partial Public Class ChartToolBar
         Public Property ShowGrip As Boolean
     End Class
 
@@ -184,7 +184,7 @@ Namespace Syncfusion.Windows.Forms.Chart
     Public Delegate Sub ChartFormatAxisLabelEventHandler(sender As Object, e As ChartFormatAxisLabelEventArgs)
 
     ''' <summary>Holds series, axes and titles; paints each visible series as bars, one slot per point.</summary>
-    Public Class ChartControl
+    Partial Public Class ChartControl
         Inherits Control
 
         Public Sub New()

@@ -223,31 +223,31 @@ Public Class frmAssiAnalysisBatBase
         ' Die Listen mit Werten füllen. Da die Bedeutungen nicht vorher feststehen, immer erst die Combos leeren
         With Me.cboBeringung
             .Clear()
-            .AddItem(CInt(eBatBaseZeitraum.eAlle), "Alle Beringungen")
-            .AddItem(CInt(eBatBaseZeitraum.eSommer), "Nur Beringungen im Sommer")
-            .AddItem(CInt(eBatBaseZeitraum.eWinter), "Nur Beringungen im Winter")
+            .AddItem(CInt(eBatBaseZeitraum.Sommer_und_Winter), "Alle Beringungen")
+            .AddItem(CInt(eBatBaseZeitraum.Sommer), "Nur Beringungen im Sommer")
+            .AddItem(CInt(eBatBaseZeitraum.Winter), "Nur Beringungen im Winter")
 
         End With
 
         With Me.cboWiederfund
             .Clear()
-            .AddItem(CInt(eBatBaseZeitraum.eAlle), "Alle Wiederfunde")
-            .AddItem(CInt(eBatBaseZeitraum.eSommer), "Nur Wiederfunde im Sommer")
-            .AddItem(CInt(eBatBaseZeitraum.eWinter), "Nur Wiederfunde im Winter")
+            .AddItem(CInt(eBatBaseZeitraum.Sommer_und_Winter), "Alle Wiederfunde")
+            .AddItem(CInt(eBatBaseZeitraum.Sommer), "Nur Wiederfunde im Sommer")
+            .AddItem(CInt(eBatBaseZeitraum.Winter), "Nur Wiederfunde im Winter")
         End With
 
         With Me.cboBeringungZuWiederfund
             .Clear()
-            .AddItem(CInt(eBatBaseZeitraumModusBeriWF.eAlle), "Alle Wiederfunde")
-            .AddItem(CInt(eBatBaseZeitraumModusBeriWF.eNurGleichen), "Nur Wiederfunde im gleichen Zeitraum")
-            .AddItem(CInt(eBatBaseZeitraumModusBeriWF.eNurAnderen), "Nur Wiederfunde im anderen Zeitraum")
+            .AddItem(CInt(eBatBaseZeitraumModusBeriWF.Alle), "Alle Wiederfunde")
+            .AddItem(CInt(eBatBaseZeitraumModusBeriWF.Gleicher_Zeitraum), "Nur Wiederfunde im gleichen Zeitraum")
+            .AddItem(CInt(eBatBaseZeitraumModusBeriWF.Anderer_Zeitraum), "Nur Wiederfunde im anderen Zeitraum")
         End With
 
         With cboZeitraumModus
             .Clear()
-            .AddItem(CInt(eBatBaseZeitraumModus.eStarreDaten), "Starre Daten (Oktober - März)")
-            .AddItem(CInt(eBatBaseZeitraumModus.eArtensteckbrief), "Nach Artensteckbrief")
-            .AddItem(CInt(eBatBaseZeitraumModus.eBenutzerdefiniert), "Benutzerdefinierte Daten")
+            .AddItem(CInt(eBatBaseZeitraumModusWinterquartier.Starre_Daten), "Starre Daten (Oktober - März)")
+            .AddItem(CInt(eBatBaseZeitraumModusWinterquartier.Artensteckbrief), "Nach Artensteckbrief")
+            .AddItem(CInt(eBatBaseZeitraumModusWinterquartier.Benutzerdefinierte_Daten), "Benutzerdefinierte Daten")
         End With
 
         With cboAuswertungType
@@ -378,7 +378,7 @@ Public Class frmAssiAnalysisBatBase
         Me.Page_DataFilter.AllowNext = False
 
         Select Case Me.AnalysisType
-            Case eAnalysisTypeBatBase.eBeringungZeitraum, eAnalysisTypeBatBase.eWiederfundeZeitraum, eAnalysisTypeBatBase.eWiederfundeZeitraumIndividuen
+            Case eAnalysisTypeBatBase.Beringungen_Zeitraeume, eAnalysisTypeBatBase.Wiederfunde_Zeitraeume, eAnalysisTypeBatBase.Wiederfunde_Zeitraeume_Tiere
                 Me.Page_DataFilter.AllowFinish = False
                 Me.Page_DataFilter.AllowNext = True
 
@@ -387,14 +387,14 @@ Public Class frmAssiAnalysisBatBase
                 Me.Page_Zeitraeume.AllowFinish = True
                 Me.Page_Zeitraeume.AllowNext = False
 
-            Case eAnalysisTypeBatBase.eWiederfundeRateJahre,
-            eAnalysisTypeBatBase.eBeringungJahr,
-            eAnalysisTypeBatBase.eBeringungSommerWinter,
-            eAnalysisTypeBatBase.eWiederfundeSommerWinter,
-            eAnalysisTypeBatBase.eWiederfundeSommerWinterIndividuen,
-            eAnalysisTypeBatBase.eAlterGeschlecht,
-            eAnalysisTypeBatBase.eWiederfundeAlterGeschlecht,
-            eAnalysisTypeBatBase.eWiederfundeAlterGeschlechtIndividuen
+            Case eAnalysisTypeBatBase.Wiederfunde_Jahr,
+            eAnalysisTypeBatBase.Beringungen_Jahr,
+            eAnalysisTypeBatBase.Beringungen_Sommer_Winter,
+            eAnalysisTypeBatBase.Wiederfunde_Sommer_Winter,
+            eAnalysisTypeBatBase.Wiederfunde_Sommer_Winter_Tiere,
+            eAnalysisTypeBatBase.Beringungen_Alter_Geschlecht,
+            eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht,
+            eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht_Tiere
 
                 Me.Page_DataFilter.AllowFinish = False
                 Me.Page_DataFilter.AllowNext = True
@@ -404,8 +404,8 @@ Public Class frmAssiAnalysisBatBase
                 Me.Page_StartEndJahr.AllowFinish = True
                 Me.Page_StartEndJahr.AllowNext = False
 
-            Case eAnalysisTypeBatBase.eLaenderauswertung, eAnalysisTypeBatBase.eHabitatBundesland,
-            eAnalysisTypeBatBase.eHabitatBundeslandZusammengefasst
+            Case eAnalysisTypeBatBase.Laender_Auswertung, eAnalysisTypeBatBase.Habides_Auswertung_Details_BL,
+            eAnalysisTypeBatBase.Habides_Auswertung_Zusammengefasst_BL
 
                 Me.Page_DataFilter.AllowFinish = False
                 Me.Page_DataFilter.AllowNext = True
@@ -420,7 +420,7 @@ Public Class frmAssiAnalysisBatBase
                 Me.Page_Bundeslaenderauswahl.AllowFinish = True
                 Me.Page_Bundeslaenderauswahl.AllowNext = False
 
-            Case eAnalysisTypeBatBase.eHabitatShape, eAnalysisTypeBatBase.eHabitatShapeZusammengefasst
+            Case eAnalysisTypeBatBase.Habides_Auswertung_Details_Shape, eAnalysisTypeBatBase.Habides_Auswertung_Zusammengefasst_Shape
                 ' Seite Datenfilter
                 Me.Page_DataFilter.AllowFinish = False
                 Me.Page_DataFilter.AllowNext = True
@@ -628,7 +628,7 @@ Public Class frmAssiAnalysisBatBase
     Private Sub ZeitraumHinzufuegen()
         ' Neuen Zeitraum abfragen
         Dim tmpYear As String
-        Using dlg As New frmInput
+        Using dlg As New Standard.Controls.DevEx.frmInput
             dlg.Text = "Zeitraum hinzufügen"
             dlg.IsHeaderVisible = True
             dlg.HeaderText = "Von-bis-Jahre, z. B. 1990-2000"
@@ -808,61 +808,61 @@ Public Class frmAssiAnalysisBatBase
 
         Select Case Me.AnalysisType
 
-            Case eAnalysisTypeBatBase.eMatrix
+            Case eAnalysisTypeBatBase.BatBaseMatrix
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "matrix")
 
-            Case eAnalysisTypeBatBase.eAlterGeschlecht
+            Case eAnalysisTypeBatBase.Beringungen_Alter_Geschlecht
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "altergeschlecht")
 
-            Case eAnalysisTypeBatBase.eBeringungJahr
+            Case eAnalysisTypeBatBase.Beringungen_Jahr
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "beringungjahr")
 
-            Case eAnalysisTypeBatBase.eBeringungSommerWinter
+            Case eAnalysisTypeBatBase.Beringungen_Sommer_Winter
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "beringungsommerwinter")
 
-            Case eAnalysisTypeBatBase.eBeringungZeitraum
+            Case eAnalysisTypeBatBase.Beringungen_Zeitraeume
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "beringungzeitraum")
 
-            Case eAnalysisTypeBatBase.eEntfernung
+            Case eAnalysisTypeBatBase.Entfernungsauswertung
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "entfernung")
 
-            Case eAnalysisTypeBatBase.eHabitatBundesland
+            Case eAnalysisTypeBatBase.Habides_Auswertung_Details_BL
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "habidesbundesland")
 
-            Case eAnalysisTypeBatBase.eHabitatShape
+            Case eAnalysisTypeBatBase.Habides_Auswertung_Details_Shape
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "habidesshape")
 
-            Case eAnalysisTypeBatBase.eHabitatBundeslandZusammengefasst
+            Case eAnalysisTypeBatBase.Habides_Auswertung_Zusammengefasst_BL
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "habidesbundeslandzusammengefasst")
 
-            Case eAnalysisTypeBatBase.eHabitatShapeZusammengefasst
+            Case eAnalysisTypeBatBase.Habides_Auswertung_Zusammengefasst_Shape
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "habidesshapezusammengefasst")
 
-            Case eAnalysisTypeBatBase.eLaenderauswertung
+            Case eAnalysisTypeBatBase.Laender_Auswertung
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "laenderauswertung")
 
-            Case eAnalysisTypeBatBase.eWiederfundeAlterGeschlecht
+            Case eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundealtergeschlecht")
 
-            Case eAnalysisTypeBatBase.eWiederfundeAlterGeschlechtIndividuen
+            Case eAnalysisTypeBatBase.Wiederfunde_Alter_Geschlecht_Tiere
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundealtergeschlechtindividuen")
 
-            Case eAnalysisTypeBatBase.eWiederfundeRateArt
+            Case eAnalysisTypeBatBase.Wiederfunde_Art
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundratenart")
 
-            Case eAnalysisTypeBatBase.eWiederfundeRateJahre
+            Case eAnalysisTypeBatBase.Wiederfunde_Jahr
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundratenjahre")
 
-            Case eAnalysisTypeBatBase.eWiederfundeSommerWinter
+            Case eAnalysisTypeBatBase.Wiederfunde_Sommer_Winter
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundesommerwinter")
 
-            Case eAnalysisTypeBatBase.eWiederfundeSommerWinterIndividuen
+            Case eAnalysisTypeBatBase.Wiederfunde_Sommer_Winter_Tiere
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundesommerwinterindividuen")
 
-            Case eAnalysisTypeBatBase.eWiederfundeZeitraum
+            Case eAnalysisTypeBatBase.Wiederfunde_Zeitraeume
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundezeitraum")
 
-            Case eAnalysisTypeBatBase.eWiederfundeZeitraumIndividuen
+            Case eAnalysisTypeBatBase.Wiederfunde_Zeitraeume_Tiere
                 _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundezeitraumindividuen")
 
             ' Types without a topic open the BatBase help with an empty topic.

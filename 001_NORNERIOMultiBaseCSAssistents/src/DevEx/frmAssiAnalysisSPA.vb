@@ -1,6 +1,7 @@
 Imports System.ComponentModel
 Imports System.Text
 Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.UserControls
 Imports NORNERIO.MultiBaseCS.UserControls.DevEx
 Imports NORNERIO.Standard
 Imports NORNERIO.Standard.BaseClasses
@@ -219,20 +220,20 @@ Namespace DevEx
 
 				' The data table is built only when the box has none or the dataset is not cached.
 				' Otherwise the existing table is reused and its values cleared.
-				If txtHerkunft.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Einrichtungen) Then
+				If txtHerkunft.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Herkunft) Then
 					Columns.Clear()
 					Columns.Add(column)
 
 					With txtHerkunft
-						.Type = FilterTextBox.eType.Class
+						.Type = FilterTextBox.eType.DropDownList
 						.OwnerForm = Me.ParentForm
-						.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einrichtungen, True, 0, 0, "", ""), column, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einrichtungen), Columns)
+						.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, 0, 0, "", ""), column, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), Columns)
 					End With
 				Else
 					Columns.Clear()
 					Columns.Add(column)
 					txtHerkunft.VisibleColumns = Columns
-					_App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einrichtungen)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
 				End If
 
 				If Not txtHerkunft.DisplayMember = column Then
@@ -293,12 +294,12 @@ Namespace DevEx
 
 			' The search form is cached in _App.Objects and shared, so every setting below is
 			' reassigned on each call rather than assumed.
-			If Not _App.Objects.Exists(clsApplication_Objects.eObjects.frmSearchOrte) Then
+			If Not _App.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) Then
 				' Damit bei der Suche mit Filter das Gebiet im Form geladen wird
 				Dim sF As New frmSearchOrte(_App, "", "")
-				_App.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchOrte, sF)
+				_App.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, sF)
 			End If
-			sForm = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchOrte), frmSearchOrte)
+			sForm = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt), frmSearchOrte)
 
 			' Setting
 			With sForm
@@ -322,7 +323,7 @@ Namespace DevEx
 					If Not Ort.Geometry Is Nothing Then
 						' Only polygon places become a filter. Any other type leaves the previous
 						' filter in place.
-						If Ort.Geometrietyp = clsEnums.eGeometrieTyp.Polygon Then
+						If Ort.Geometrietyp = clsEnums.eMapServiceLayerGeometrieType.Polygon Then
 							_FilterOrte_WKT = Ort.Geometry.ToText
 							_FilterOrte_Caption = "gespeicherter Ort: " & Ort.Ortsbezeichnung
 						End If
@@ -364,7 +365,7 @@ Namespace DevEx
 				_App.NetObjects.Functions.SetStyle_ListSearch(frmD, _App)
 
 				With frmD
-					.Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Geo_Items, False, 0, 0, "", "")
+					.Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GeographischeEinheiten, False, 0, 0, "", "")
 					.IndexColumn = "ID_GeographicItem"
 					.HeaderTitle = "Verfügbare geographische Elemente"
 

@@ -63,18 +63,18 @@ Partial Public Class frmAssiBeobachtungenEdit
             ' store, so it may be shared. Its settings are reapplied on every access so that this
             ' form's options hold even if the shared instance was changed in between.
             If _frmSearchOrte Is Nothing Then
-                If Application.Objects.Exists(clsApplication_Objects.eObjects.frmSearchOrte) = False Then
+                If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) = False Then
                     Dim NewForm As New frmSearchOrte(Application, "", "")
-                    Application.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchOrte, NewForm)
+                    Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, NewForm)
                 End If
-                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchOrte)
+                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt)
             End If
             With _frmSearchOrte
                 .Include_Gliederung = False
                 .Include_Regionen = False
                 .Include_Ortstypen = False
-                .Include_ID_Ortstypen_Set(eOrtstypen_Orte.unbekannt)
-                .Filter_ID_Ortstypen_Set(eOrtstypen_Orte.unbekannt)
+                .Include_ID_Ortstypen_Set(0)
+                .Filter_ID_Ortstypen_Set(0)
                 .Filter_Ortstyp_Enabled = True
                 .MultiSelect = False
                 .ParentRegistryName = cRegistryName
@@ -156,7 +156,7 @@ Partial Public Class frmAssiBeobachtungenEdit
         Get
             ' A non-numeric combo value, such as an empty selection, maps to unbekannt. A numeric
             ' value is returned as the matching enum member.
-            If IsNumber(cboField.Value) = False Then Return eEditDataField.unbekannt
+            If IsNumber(cboField.Value) = False Then Return eEditDataField.None
             Return cboField.Value
         End Get
     End Property
@@ -166,7 +166,10 @@ Partial Public Class frmAssiBeobachtungenEdit
             Select Case EditDataField
                 ' Only the listed fields count as non-numeric. Every other field, including
                 ' unbekannt, is treated as numeric.
-                Case eEditDataField.Art_Sichtbestimmt_Lt, eEditDataField.Kartierungstemplate_Code, eEditDataField.ID_Personen, eEditDataField.Kartierungs_Nr, eEditDataField.Verantwortlich, eEditDataField.Objektname, eEditDataField.Gruppen_Nr, eEditDataField.Individuen_Anzahl_maximum, eEditDataField.Ortsangabe, eEditDataField.Genauigkeit_Seehoehe_Oben, eEditDataField.Genauigkeit_Seehoehe_Unten, eEditDataField.Position_lat, eEditDataField.Position_long, eEditDataField.Datum_Bis_unsicher, eEditDataField.GUID_Taxonomie, eEditDataField.Raster_BZ1, eEditDataField.GUID_Ort_Verwaltung, eEditDataField.Raster_TK25, eEditDataField.PositionInfo, eEditDataField.Geogen_Genauigkeit, eEditDataField.Taxonomie_ComName, eEditDataField.Einfuegen_am
+                ' set aside: field not in this version's eEditDataField
+                ' Case eEditDataField.Art_Sichtbestimmt_Lt, eEditDataField.Kartierungstemplate_Code, eEditDataField.ID_Personen, eEditDataField.Kartierungs_Nr, eEditDataField.Verantwortlich, eEditDataField.Objektname, eEditDataField.Gruppen_Nr, eEditDataField.Individuen_Anzahl_maximum, eEditDataField.Ortsangabe, eEditDataField.Genauigkeit_Seehoehe_Oben, eEditDataField.Genauigkeit_Seehoehe_Unten, eEditDataField.Position_lat, eEditDataField.Position_long, eEditDataField.Datum_Bis_unsicher, eEditDataField.GUID_Taxonomie, eEditDataField.Raster_BZ1, eEditDataField.GUID_Ort_Verwaltung, eEditDataField.Raster_TK25, eEditDataField.PositionInfo, eEditDataField.Geogen_Genauigkeit, eEditDataField.Taxonomie_ComName, eEditDataField.Einfuegen_am
+                '     Return False
+                Case eEditDataField.Datum, eEditDataField.Anzahl, eEditDataField.Bemerkung, eEditDataField.Ortsbezeichnung, eEditDataField.WeitereBeobachter, eEditDataField.Quelle
                     Return False
                 Case Else
                     Return True
@@ -178,7 +181,7 @@ Partial Public Class frmAssiBeobachtungenEdit
     Private ReadOnly Property NewValueExt As String
         Get
             Select Case EditDataField
-                Case eEditDataField.Geprueft
+                Case eEditDataField.GeprueftAll
                     ' A null "checked by" value becomes "" here.
                     Return NZ(txtGeprueft_GeprueftDurch.Value, "")
                 Case Else
@@ -190,7 +193,7 @@ Partial Public Class frmAssiBeobachtungenEdit
     Private ReadOnly Property NewValueExt2 As String
         Get
             Select Case EditDataField
-                Case eEditDataField.Geprueft
+                Case eEditDataField.GeprueftAll
                     ' The info text is returned as the control holds it, without passing through
                     ' NZ.
                     Return txtGeprueft_GeprueftInfo.Value
@@ -211,21 +214,26 @@ Partial Public Class frmAssiBeobachtungenEdit
         Get
             Select Case EditDataField
 
-                Case eEditDataField.Art_Sichtbestimmt_Lt, eEditDataField.Kartierungstemplate_Code, eEditDataField.ID_Personen, eEditDataField.ID_Personen_Team, eEditDataField.Verantwortlich, eEditDataField.Datenbasis, eEditDataField.Objektname, eEditDataField.Personen_Bemerkung1, eEditDataField.Personen_Bemerkung2, eEditDataField.ID_Ortsangabe_Typ, eEditDataField.Status, eEditDataField.Ortsangabe, eEditDataField.Geprueft_GeprueftInfo, eEditDataField.Beobachtung_Bemerkung1, eEditDataField.Beobachtung_Bemerkung2, eEditDataField.Fundortkategorie_DeprecatedORG, eEditDataField.Fundortkategorie_DeprecatedORG2, eEditDataField.Fundortkategorie_DeprecatedNEW, eEditDataField.Fundortkategorie_DeprecatedNEW2, eEditDataField.Beschreibungstext, eEditDataField.Position_lat, eEditDataField.Position_long, eEditDataField.Aenderung_am, eEditDataField.Aenderung_von, eEditDataField.Erfassung_Bemerkung1, eEditDataField.Direktbeobachtung_Bemerkung1, eEditDataField.Quelle, eEditDataField.QuelleInfo, eEditDataField.Rohdaten, eEditDataField.Bemerkung1, eEditDataField.Bemerkung2, eEditDataField.Substrat, eEditDataField.Foto, eEditDataField.Gruppe, eEditDataField.Individuen_Anzahl_Bemerkung, eEditDataField.ID_Anzahl_Einheit, eEditDataField.Anzahl_Genauigkeit, eEditDataField.ID_Anzahl_Genauigkeit, eEditDataField.Identifiziert_von, eEditDataField.SubstratProbe, eEditDataField.Geogen_Von, eEditDataField.Geogen_Bis, eEditDataField.ID_Geogen_Einheit, eEditDataField.PositionInfo, eEditDataField.Increment_Bemerkung, eEditDataField.TaxonomieHinweis, eEditDataField.Taxonomie_Abgleichname, eEditDataField.Taxonomie_Synonym, eEditDataField.Taxonomie_ComName, eEditDataField.Einfuegen_am, eEditDataField.Einfuegen_von, eEditDataField.Aenderung_Durch, eEditDataField.Beobachtung_Bemerkung3
+                Case eEditDataField.Quelle, eEditDataField.Substrat, eEditDataField.Genauigkeit_Anzahl, eEditDataField.Bestimmer
                     Return NZ(txtFilterTextBox_Wert.Value, "")
 
-                Case eEditDataField.Individuen_Anzahl_minimum, eEditDataField.Increment, eEditDataField.Accounting_RefNo, eEditDataField.Accounting_InvoiceNo, eEditDataField.Accounting_ThemeID, eEditDataField.Accounting_ID_Sector, eEditDataField.Accounting_ID_Individual, eEditDataField.Accounting_ID_FundOrt, eEditDataField.Accounting_ID_Kartierungsort, eEditDataField.Accounting_ID_Taxonomos, eEditDataField.Accounting_ID_Addin, eEditDataField.Accounting_ID_Addin_Type, eEditDataField.Accounting_ID_ObservationType, eEditDataField.Accounting_ID_Kategorie, eEditDataField.Kartierungs_Nr, eEditDataField.Gruppen_Nr, eEditDataField.Individuen_Anzahl_maximum, eEditDataField.Genauigkeit_Seehoehe_Oben, eEditDataField.Genauigkeit_Seehoehe_Unten, eEditDataField.Genauigkeit_Tiefe_Oben, eEditDataField.Genauigkeit_Tiefe_Unten, eEditDataField.Genauigkeit_Position, eEditDataField.Genauigkeit_Temperatur, eEditDataField.Genauigkeit_Bewoelkung, eEditDataField.ID_Fremdschluessel, eEditDataField.Seehoehe, eEditDataField.Raster_BZ1, eEditDataField.Raster_BZ14, eEditDataField.Raster_HBZ1, eEditDataField.Raster_HBZ14, eEditDataField.Raster_TK25, eEditDataField.Geogen_Genauigkeit, eEditDataField.Taxonomie, eEditDataField.Jahr, eEditDataField.Monat
+                Case eEditDataField.Hoehe, eEditDataField.Datum, eEditDataField.Anzahl, eEditDataField.Ortsbezeichnung, eEditDataField.WeitereBeobachter, eEditDataField.Einheit, eEditDataField.VerhaltenZustand, eEditDataField.Habitat
                     Return txtEingabe_Wert.Value
 
-                Case eEditDataField.GUID_Taxonomie, eEditDataField.GUID_Ort_Verwaltung
-                    ' The GUID is kept in the Tag, not in the displayed Value, and is normalised
-                    ' by FormatGUID_Std before use.
-                    Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(CStr(txtEingabe_Wert.Tag))
-
-                Case eEditDataField.Datum_Bis_unsicher
+                Case eEditDataField.Bemerkung
                     Return txtEingabeBemerkung_Wert.Value
 
-                Case eEditDataField.Geprueft
+                ' set aside: field not in this version's eEditDataField
+                ' Case eEditDataField.GUID_Taxonomie, eEditDataField.GUID_Ort_Verwaltung
+                    ' The GUID is kept in the Tag, not in the displayed Value, and is normalised
+                    ' by FormatGUID_Std before use.
+                '     Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(CStr(txtEingabe_Wert.Tag))
+
+                ' set aside: field not in this version's eEditDataField
+                ' Case eEditDataField.Datum_Bis_unsicher
+                '     Return txtEingabeBemerkung_Wert.Value
+
+                Case eEditDataField.GeprueftAll
                     Return txtGeprueft_GeprueftAm.Value
 
                 Case Else

@@ -40,40 +40,43 @@ Namespace DevEx
       Select Case CType(intID, Integer)
         Case 100001 '"Heute"
           Select Case EditDataField
-            Case eEditDataField.FundDatum
+            Case eEditDataField.Datum
               ' Dates are stored as "dd.MM.yyyy" text, the same format ShowDatePicker writes.
               Me.txtEingabe_Wert.Value = Now.Date.ToString("dd.MM.yyyy")
 
-            Case eEditDataField.LegeDatum
-              Me.txtEingabe_Wert.Value = Now.Date.ToString("dd.MM.yyyy")
+            ' set aside: field not in this version's eEditDataField
+            ' Case eEditDataField.LegeDatum
+            '   Me.txtEingabe_Wert.Value = Now.Date.ToString("dd.MM.yyyy")
 
-            Case eEditDataField.BestimmDatum
+            Case eEditDataField.GeprueftAll
               Me.txtGeprueft_GeprueftAm.Value = Now.Date.ToString("dd.MM.yyyy")
           End Select
 
         Case 100002 '"Datum  auswählen"
           Select Case EditDataField
-            Case eEditDataField.FundDatum
+            Case eEditDataField.Datum
               ShowDatePicker(Me.txtEingabe_Wert)
 
-            Case eEditDataField.LegeDatum
-              ShowDatePicker(Me.txtEingabe_Wert)
+            ' set aside: field not in this version's eEditDataField
+            ' Case eEditDataField.LegeDatum
+            '   ShowDatePicker(Me.txtEingabe_Wert)
 
-            Case eEditDataField.BestimmDatum
+            Case eEditDataField.GeprueftAll
               ShowDatePicker(Me.txtGeprueft_GeprueftAm)
           End Select
 
         Case 100003 '"Datum leeren"
           Select Case EditDataField
-            Case eEditDataField.FundDatum
+            Case eEditDataField.Datum
               ' Ausgabe als String
               Me.txtEingabe_Wert.Value = ""
 
-            Case eEditDataField.LegeDatum
+            ' set aside: field not in this version's eEditDataField
+            ' Case eEditDataField.LegeDatum
               ' Ausgabe als String
-              Me.txtEingabe_Wert.Value = ""
+            '   Me.txtEingabe_Wert.Value = ""
 
-            Case eEditDataField.BestimmDatum
+            Case eEditDataField.GeprueftAll
               Me.txtGeprueft_GeprueftAm.Value = ""
           End Select
       End Select
@@ -190,22 +193,23 @@ Namespace DevEx
       If CInt(Me.EditDataField) < 1 Then Return False
 
       Select Case CType(EditDataField, eEditDataField)
-        Case eEditDataField.BestimmDatum
+        Case eEditDataField.GeprueftAll
           Me.BereichZeigen(Me.grpGeprueft, True)
           Me.txtGeprueft_GeprueftAm.IsReadOnly = False
           Me.txtGeprueft_GeprueftDurch.IsReadOnly = False
 
-        Case eEditDataField.ArealKartierung, eEditDataField.BodenartenKartierung, eEditDataField.ArtenKartierung
-          Me.BereichZeigen(Me.grpFilterTextBox, True)
-          Me.txtFilterTextBox_Wert.IsReadOnly = False
+        ' set aside: field not in this version's eEditDataField
+        ' Case eEditDataField.ArealKartierung, eEditDataField.BodenartenKartierung, eEditDataField.ArtenKartierung
+        '   Me.BereichZeigen(Me.grpFilterTextBox, True)
+        '   Me.txtFilterTextBox_Wert.IsReadOnly = False
 
           ' The species search button is offered only for normal mapping without an add-in.
-          If Me.ID_AddIn = eAddInType.None Then
-            Me.cmdFilterTextBox_SpecialFunction.Text = "Artensuche"
-            Me.BereichZeigen(Me.itemFilterSpecial, True)
-          End If
+        '   If Me.ID_AddIn = eAddInType.Unbekannt Then
+        '     Me.cmdFilterTextBox_SpecialFunction.Text = "Artensuche"
+        '     Me.BereichZeigen(Me.itemFilterSpecial, True)
+        '   End If
 
-        Case eEditDataField.OrtszuordnungLoeschen, eEditDataField.Ort
+        Case eEditDataField.GUID_Ort
           Me.BereichZeigen(Me.grpEingabe, True)
           Me.txtEingabe_Wert.IsButtonVisible = True
           ' The place text cannot be typed. It is set only through the button or cleared with the
@@ -232,8 +236,9 @@ Namespace DevEx
           Me.BereichZeigen(Me.itemEingabeSpecial, True)
 
         ' This field shows no input area, yet the function still returns True.
-        Case eEditDataField.GeoFormRecno
-          Me.BereichZeigen(Me.grpEingabe, False)
+        ' set aside: field not in this version's eEditDataField
+        ' Case eEditDataField.GeoFormRecno
+        '   Me.BereichZeigen(Me.grpEingabe, False)
 
         Case eEditDataField.Fundpunkt
           Me.BereichZeigen(Me.grpFundpunkt, True)
@@ -245,42 +250,12 @@ Namespace DevEx
           Me.txtEingabe_Wert.IsButtonVisible = False
           Me.txtEingabe_Wert.IsReadOnly = False
 
-        Case eEditDataField.Big,
-             eEditDataField.Abundanz,
-             eEditDataField.Deckung,
-             eEditDataField.Dominanzklasse,
-             eEditDataField.Coleopterologisch,
-             eEditDataField.Malakologisch,
-             eEditDataField.OstwertGK450,
-             eEditDataField.HochwertGK450,
-             eEditDataField.LageFundpunktUmfang,
-             eEditDataField.AnzahlDaten,
-             eEditDataField.BeobGex,
-             eEditDataField.Pur01,
-             eEditDataField.Pur02,
-             eEditDataField.Pur03,
-             eEditDataField.Pur04,
-             eEditDataField.Rft,
-             eEditDataField.Vegetationsform,
-             eEditDataField.AnsprechendeArten,
-             eEditDataField.NochZuKartieren,
-             eEditDataField.WeitereKartierer,
-             eEditDataField.Anzahl,
-             eEditDataField.Einheit,
-             eEditDataField.Geschlecht,
-             eEditDataField.Stadium,
-             eEditDataField.Verhalten,
-             eEditDataField.Nachweisart,
-             eEditDataField.Substrat,
-             eEditDataField.Habitat,
-             eEditDataField.Exposition,
-             eEditDataField.Neigung,
-             eEditDataField.Flaeche
+        Case eEditDataField.WeitereBeobachter, eEditDataField.Anzahl, eEditDataField.Einheit, eEditDataField.Geschlecht, eEditDataField.VerhaltenZustand, eEditDataField.Substrat, eEditDataField.Habitat
           Me.BereichZeigen(Me.grpEingabe, True)
           Me.txtEingabe_Wert.IsButtonVisible = False
           Me.txtEingabe_Wert.IsReadOnly = False
 
-        Case eEditDataField.FundDatum, eEditDataField.LegeDatum
+        Case eEditDataField.Datum
           Me.BereichZeigen(Me.grpEingabe, True)
           Me.txtEingabe_Wert.IsButtonVisible = True
           Me.txtEingabe_Wert.IsReadOnly = False
@@ -306,7 +281,7 @@ Namespace DevEx
       Dim sbFilter As New StringBuilder()
 
       ' Without an add-in, no species restriction applies.
-      If ID_AddIn = eAddInType.None Then Return ""
+      If ID_AddIn = eAddInType.Unbekannt Then Return ""
 
       Dim clsAddInList As New clsAddInDataList() With {
         .Application = Me.Application,

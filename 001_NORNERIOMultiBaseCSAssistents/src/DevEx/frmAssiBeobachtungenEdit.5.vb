@@ -33,17 +33,17 @@ Namespace DevEx
       Dim Fehlermeldung As String = ""
 
       Select Case Application.Database.DBMS
-        Case eDBMS.SQLite
+        Case eDBMS.eSQLite
 
         Case eDBMS.OleDB
 
         Case Else
 
-          If Application.User.HasRights(clsEnums.eUserRights.ChangeBaseTable, "", Fehlermeldung, "") = False Then
+          If Application.User.HasRights(clsEnums.eUserRights.eEdit, "", Fehlermeldung, "") = False Then
             If Fehlermeldung.Trim() = "" Then
               Fehlermeldung = "Sie besitzen keine Berechtigung für diese Aktion."
             End If
-            clsTaskDialog.ZeigeMeldung(, "Keine Berechtigung",
+            clsTaskDialog.ZeigeMeldung(Nothing, "Keine Berechtigung",
                                        Fehlermeldung,
                                        Application.Version.AppTitle,
                                        , System.Windows.Forms.MessageBoxIcon.Warning)
@@ -107,7 +107,7 @@ Namespace DevEx
 
     Private Sub SaveData(EditDataField As clsEnums.eEditDataField,
                          NewValue As String,
-                         Optional SpecialFunction As clsBeobachtungenEdit.eSpecialFunctions = clsBeobachtungenEdit.eSpecialFunctions.Nothing,
+                         Optional SpecialFunction As clsBeobachtungenEdit.eSpecialFunctions = clsBeobachtungenEdit.eSpecialFunctions.None,
                          Optional NewValueExt As String = "")
 
       Dim ResultMessage As New Text.StringBuilder
@@ -125,10 +125,10 @@ Namespace DevEx
       Select Case Me.EditDataField
         ' Setting the find point requires a point picked beforehand. Without one, nothing is
         ' handed to the edit object and no record is written.
-        Case clsEnums.eEditDataField.FundpunktFundort
+        Case clsEnums.eEditDataField.Fundpunkt
 
           If New_Fundpunkt Is Nothing Then
-            Call clsTaskDialog.ZeigeMeldung(, "Kein Fundpunkt gesetzt",
+            Call clsTaskDialog.ZeigeMeldung(Nothing, "Kein Fundpunkt gesetzt",
                                             "Es wurde bisher kein Fundpunkt gesetzt.",
                                             Me.Application.Version.AppTitle,
                                             , System.Windows.Forms.MessageBoxIcon.Warning)
@@ -210,12 +210,12 @@ Namespace DevEx
         End If
 
         If Ok Then
-          Call clsTaskDialog.ZeigeMeldung(, "Bearbeitung abgeschlossen",
+          Call clsTaskDialog.ZeigeMeldung(Nothing, "Bearbeitung abgeschlossen",
                                           ResultMessage.ToString(),
                                           Me.Application.Version.AppTitle,
                                           , System.Windows.Forms.MessageBoxIcon.Information)
         Else
-          Call clsTaskDialog.ZeigeMeldung(, "Bearbeitung fehlgeschlagen",
+          Call clsTaskDialog.ZeigeMeldung(Nothing, "Bearbeitung fehlgeschlagen",
                                           ResultMessage.ToString(),
                                           Me.Application.Version.AppTitle,
                                           , System.Windows.Forms.MessageBoxIcon.Warning)
@@ -241,7 +241,7 @@ Namespace DevEx
 
         ' This compares against the enum's default value, meaning no field has been chosen yet.
         If EditDataField = Nothing Then
-          Call clsTaskDialog.ZeigeMeldung(, "Kein Datenfeld ausgewählt",
+          Call clsTaskDialog.ZeigeMeldung(Nothing, "Kein Datenfeld ausgewählt",
                                           "Bitte wählen Sie ein Datenfeld für die Änderungen aus.",
                                           Me.Application.Version.AppTitle,
                                           , System.Windows.Forms.MessageBoxIcon.Warning)
@@ -270,31 +270,32 @@ Namespace DevEx
 
       Select Case EditDataField
 
-        Case clsEnums.eEditDataField.FundpunktFundort, clsEnums.eEditDataField.ZusatzMerkmale
+        Case clsEnums.eEditDataField.Fundpunkt
           Return True
-        Case clsEnums.eEditDataField.ManagementTags
+        ' set aside: field not in this version's eEditDataField
+        ' Case clsEnums.eEditDataField.ManagementTags
 
-          If NewValue.Trim() = "" And
-            NewValueExt.Trim() = "" And
-             NewValueExt2.Trim() = "" Then
+        '   If NewValue.Trim() = "" And
+        '     NewValueExt.Trim() = "" And
+        '      NewValueExt2.Trim() = "" Then
 
-            If clsTaskDialog.ZeigeMeldung(,
-                                          "Feldwerte löschen?",
-                                          "Möchten Sie die enthaltenen Werte für alle diese Felder wirklich löschen?",
-                                          Me.Application.Version.AppTitle,
-                                          MessageBoxButtons.YesNo,
-                                          MessageBoxIcon.Warning,
-                                          MessageBoxDefaultButton.Button1) <> DialogResult.Yes Then
+        '     If clsTaskDialog.ZeigeMeldung(Nothing,
+        '                                   "Feldwerte löschen?",
+        '                                   "Möchten Sie die enthaltenen Werte für alle diese Felder wirklich löschen?",
+        '                                   Me.Application.Version.AppTitle,
+        '                                   MessageBoxButtons.YesNo,
+        '                                   MessageBoxIcon.Warning,
+        '                                   MessageBoxDefaultButton.Button1) <> DialogResult.Yes Then
 
-              Return False
+        '       Return False
 
-            Else
+        '     Else
 
-              Return True
+        '       Return True
 
-            End If
+        '     End If
 
-          End If
+        '   End If
 
         Case Else
 
@@ -303,7 +304,7 @@ Namespace DevEx
             'Numerischer Wert kann nur gelöscht werden, wenn eine ungültige Where-Bedingung übergeben wird
             If Not IsNumber(NewValue) Then
 
-              If clsTaskDialog.ZeigeMeldung(,
+              If clsTaskDialog.ZeigeMeldung(Nothing,
                                             "Feldwerte löschen?",
                                             "Möchten Sie die enthaltenen Werte für dieses Feld wirklich löschen?",
                                             Me.Application.Version.AppTitle,
@@ -325,7 +326,7 @@ Namespace DevEx
 
             If NewValue.Trim() = "" Then
 
-              If clsTaskDialog.ZeigeMeldung(,
+              If clsTaskDialog.ZeigeMeldung(Nothing,
                                             "Feldwerte löschen?",
                                             "Möchten Sie die enthaltenen Werte für dieses Feld wirklich löschen?",
                                             Me.Application.Version.AppTitle,
@@ -349,7 +350,7 @@ Namespace DevEx
                 ' confirmation as a blank value.
                 If GUID_Equal(NewValue, Guid.Empty.ToString()) Then
 
-                  If clsTaskDialog.ZeigeMeldung(,
+                  If clsTaskDialog.ZeigeMeldung(Nothing,
                                                 "Feldwerte löschen?",
                                                 "Möchten Sie die enthaltenen Werte für dieses Feld wirklich löschen?",
                                                 Me.Application.Version.AppTitle,
@@ -382,11 +383,11 @@ Namespace DevEx
 
       ' The search form is created once and cached in Application.Objects. Every setting below
       ' must therefore be reset on each call, or values from the previous use would stay.
-      If Application.Objects.Exists(clsApplication_Objects.eObjects.Form_SearchArt) = False Then
+      If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) = False Then
         frmSearchArt = New UserControls.DevEx.frmSearchArt(Application)
-        Application.Objects.AddObject(clsApplication_Objects.eObjects.Form_SearchArt, frmSearchArt)
+        Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, frmSearchArt)
       End If
-      frmSearchArt = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.Form_SearchArt), UserControls.DevEx.frmSearchArt)
+      frmSearchArt = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt), UserControls.DevEx.frmSearchArt)
 
       With frmSearchArt
         .UseFilterArtentyp = True
@@ -445,29 +446,33 @@ Namespace DevEx
 
       Select Case EditDataField
 
-        Case clsEnums.eEditDataField.ArtID,
-          clsEnums.eEditDataField.Ursprungsangabe,
-          clsEnums.eEditDataField.TaxonErfasstDurch
+        ' set aside: field not in this version's eEditDataField
+        ' Case clsEnums.eEditDataField.ArtID,
+        '   clsEnums.eEditDataField.Ursprungsangabe,
+        '   clsEnums.eEditDataField.TaxonErfasstDurch
 
-          SearchArt()
+        '   SearchArt()
 
-        Case clsEnums.eEditDataField.UUID_Ort,
-          clsEnums.eEditDataField.UUID_Ortsbezug
+        ' set aside: field not in this version's eEditDataField
+        ' Case clsEnums.eEditDataField.UUID_Ort,
+        '   clsEnums.eEditDataField.UUID_Ortsbezug
 
           ' Tag holds the place GUID and Value only the display text. The empty Tag means no place
           ' assignment.
-          txtEingabe_Wert.Tag = ""
-          txtEingabe_Wert.Value = "- keine Ortszuordnung -"
+        '   txtEingabe_Wert.Tag = ""
+        '   txtEingabe_Wert.Value = "- keine Ortszuordnung -"
 
-        Case clsEnums.eEditDataField.Status
+        ' set aside: field not in this version's eEditDataField
+        ' Case clsEnums.eEditDataField.Status
           'Negativnachweis setzen
-          SaveData(clsEnums.eEditDataField.Status, CStr(0),
-                  clsBeobachtungenEdit.eSpecialFunctions.SetStatus_Negativnachweis)
+        '   SaveData(clsEnums.eEditDataField.Status, CStr(0),
+        '           clsBeobachtungenEdit.eSpecialFunctions.SetStatus_Negativnachweis)
 
-        Case clsEnums.eEditDataField.UrsprungFundort
+        ' set aside: field not in this version's eEditDataField
+        ' Case clsEnums.eEditDataField.UrsprungFundort
           'Fremdlandartangabe entfernen
-          SaveData(clsEnums.eEditDataField.UrsprungFundort, "",
-                  clsBeobachtungenEdit.eSpecialFunctions.RemoveFremdlandartangabe)
+        '   SaveData(clsEnums.eEditDataField.UrsprungFundort, "",
+        '           clsBeobachtungenEdit.eSpecialFunctions.RemoveFremdlandartangabe)
 
       End Select
 
@@ -481,11 +486,13 @@ Namespace DevEx
       ' All geometry types are removed so only the find point being edited is shown.
       With Me.Map
         .AllowEdit = True
-        .MapControlModus = clsMap.eMapControlModus.Fundpunktverortung
+        .MapControlModus = clsMap.eMapControlModus.Fundpunktanzeige
         .ClearGeometries(clsMap.eGeometrieTypes.Fundpunkt)
-        .ClearGeometries(clsMap.eGeometrieTypes.Polygon)
-        .ClearGeometries(clsMap.eGeometrieTypes.Rechteck)
-        .ClearGeometries(clsMap.eGeometrieTypes.Raster)
+        .ClearGeometries(clsMap.eGeometrieTypes.Polygons)
+        ' set aside: no such geometry type here (rectangles and raster cells are Polygons, cleared above)
+        ' .ClearGeometries(clsMap.eGeometrieTypes.Rechteck)
+        ' set aside: no such geometry type here (rectangles and raster cells are Polygons, cleared above)
+        ' .ClearGeometries(clsMap.eGeometrieTypes.Raster)
 
         If New_Fundpunkt IsNot Nothing Then
 
@@ -506,7 +513,7 @@ Namespace DevEx
           New_Fundpunkt.SetNewFundpunkt(.Fundpunkt_X, .Fundpunkt_Y, 4326)
           ' The grid value is recalculated from the point each time, so it always matches the new
           ' point.
-          New_Raster = New_Fundpunkt.TK25RasterValue(clsFundpunkt.eTK25Rasterformat.Katalogform)
+          New_Raster = New_Fundpunkt.TK25RasterValue(5)
           ' Commas are replaced so the coordinates show a decimal point in every culture.
           txtEingabe_Fundpunkt.Value = "X: " & New_Fundpunkt.X.ToString.Replace(",", ".") & ", Y: " & New_Fundpunkt.Y.ToString.Replace(",", ".")
 
@@ -553,7 +560,7 @@ Namespace DevEx
                 End If
 
                 New_Fundpunkt.SetNewFundpunkt(.xWGS84, .yWGS84, 4326)
-                New_Raster = New_Fundpunkt.TK25RasterValue(clsFundpunkt.eTK25Rasterformat.Katalogform)
+                New_Raster = New_Fundpunkt.TK25RasterValue(5)
                 txtEingabe_Fundpunkt.Value = "X: " & New_Fundpunkt.X.ToString.Replace(",", ".") & ", Y: " & New_Fundpunkt.Y.ToString.Replace(",", ".")
 
               ' Here the user picked a grid directly, so the grid is taken from the dialog instead
@@ -584,29 +591,30 @@ Namespace DevEx
 
       Select Case EditDataField
 
-        Case clsEnums.eEditDataField.UUID_Ort,
-             clsEnums.eEditDataField.UUID_Ortsbezug
+        ' set aside: field not in this version's eEditDataField
+        ' Case clsEnums.eEditDataField.UUID_Ort,
+        '      clsEnums.eEditDataField.UUID_Ortsbezug
 
-          Dim Ort As clsOrt
+        '   Dim Ort As clsOrt
 
-          With Me.SearchOrte
-            If .ShowDialog(Me) = DialogResult.OK Then
+        '   With Me.SearchOrte
+        '     If .ShowDialog(Me) = DialogResult.OK Then
               ' Only a single selection is accepted; several places leave the field unchanged.
-              If .Selected_GUIDs_Ort.Count = 1 Then
-                Buffer = .Selected_GUIDs_Ort.Item(0).ToString
-              End If
-            End If
-          End With
+        '       If .Selected_GUIDs_Ort.Count = 1 Then
+        '         Buffer = .Selected_GUIDs_Ort.Item(0).ToString
+        '       End If
+        '     End If
+        '   End With
 
           ' A cancelled or ambiguous selection leaves the field as it is.
-          If Not IsGUID(Buffer.Trim()) Then
-            Exit Sub
-          End If
+        '   If Not IsGUID(Buffer.Trim()) Then
+        '     Exit Sub
+        '   End If
 
-          Ort = New clsOrt(Application, Buffer, False)
+        '   Ort = New clsOrt(Application, Buffer, False)
           ' The GUID is stored in standard form in Tag; the field shows the place name.
-          txtEingabe_Wert.Tag = FormatGUID_Std(Buffer)
-          txtEingabe_Wert.Value = Ort.Ortsbezeichnung
+        '   txtEingabe_Wert.Tag = FormatGUID_Std(Buffer)
+        '   txtEingabe_Wert.Value = Ort.Ortsbezeichnung
 
         Case clsEnums.eEditDataField.GeprueftAm,
              clsEnums.eEditDataField.Datum
@@ -625,7 +633,7 @@ Namespace DevEx
       cmdCancel.Enabled = False
       System.Windows.Forms.Application.DoEvents()
 
-      If clsTaskDialog.ZeigeMeldung(,
+      If clsTaskDialog.ZeigeMeldung(Nothing,
                                     "Bearbeitung abbrechen?",
                                     "Möchten Sie die Bearbeitung wirklich abbrechen?",
                                     Me.Application.Version.AppTitle,
@@ -647,7 +655,7 @@ Namespace DevEx
     End Sub
 
     Private Sub cmdEingabeFundpunkt_Code_Click(sender As Object, e As EventArgs) Handles cmdEingabeFundpunkt_Code.Click
-      Using frmKoordinatenCodes As New frmKoordinatenCodes
+      Using frmKoordinatenCodes As New NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinatenCodes
         With frmKoordinatenCodes
 
           .Application = Me.Application
@@ -670,7 +678,7 @@ Namespace DevEx
             End If
 
             New_Fundpunkt.SetNewFundpunkt(.xWGS84, .yWGS84, 4326)
-            New_Raster = New_Fundpunkt.TK25RasterValue(clsFundpunkt.eTK25Rasterformat.Katalogform)
+            New_Raster = New_Fundpunkt.TK25RasterValue(5)
 
             txtEingabe_Fundpunkt.Value = "X: " & New_Fundpunkt.X.ToString.Replace(",", ".") & ", Y: " & New_Fundpunkt.Y.ToString.Replace(",", ".")
 

@@ -343,14 +343,14 @@ Partial Class frmAssiBeobachtungenEdit
         '
         Me.txtFilterTextBox_Wert.AccessibleDescription = "Wert aus der Auswahlliste des gewählten Feldes."
         Me.txtFilterTextBox_Wert.AccessibleName = "Wert"
-        Me.txtFilterTextBox_Wert.ExcludeSearchColumns = CType(resources.GetObject("txtFilterTextBox_Wert.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
+        Me.txtFilterTextBox_Wert.ExcludeSearchColumns = New System.Collections.Generic.List(Of String)
         Me.txtFilterTextBox_Wert.Location = New System.Drawing.Point(139, 63)
         Me.txtFilterTextBox_Wert.Name = "txtFilterTextBox_Wert"
-        Me.txtFilterTextBox_Wert.OnlySearchColumns = CType(resources.GetObject("txtFilterTextBox_Wert.OnlySearchColumns"), System.Collections.Generic.List(Of String))
+        Me.txtFilterTextBox_Wert.OnlySearchColumns = New System.Collections.Generic.List(Of String)
         Me.txtFilterTextBox_Wert.Size = New System.Drawing.Size(503, 21)
         Me.txtFilterTextBox_Wert.TabIndex = 3
-        Me.txtFilterTextBox_Wert.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Filter
-        Me.txtFilterTextBox_Wert.VisibleColumns = CType(resources.GetObject("txtFilterTextBox_Wert.VisibleColumns"), System.Collections.Generic.List(Of String))
+        Me.txtFilterTextBox_Wert.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
+        Me.txtFilterTextBox_Wert.VisibleColumns = New System.Collections.Generic.List(Of String)
         '
         'cmdFilterTextBox_SpecialFunction
         '
@@ -380,14 +380,14 @@ Partial Class frmAssiBeobachtungenEdit
         '
         Me.txtGeprueft_GeprueftDurch.AccessibleDescription = "Person, welche die Prüfung vorgenommen hat."
         Me.txtGeprueft_GeprueftDurch.AccessibleName = "Geprüft von"
-        Me.txtGeprueft_GeprueftDurch.ExcludeSearchColumns = CType(resources.GetObject("txtGeprueft_GeprueftDurch.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
+        Me.txtGeprueft_GeprueftDurch.ExcludeSearchColumns = New System.Collections.Generic.List(Of String)
         Me.txtGeprueft_GeprueftDurch.Location = New System.Drawing.Point(139, 88)
         Me.txtGeprueft_GeprueftDurch.Name = "txtGeprueft_GeprueftDurch"
-        Me.txtGeprueft_GeprueftDurch.OnlySearchColumns = CType(resources.GetObject("txtGeprueft_GeprueftDurch.OnlySearchColumns"), System.Collections.Generic.List(Of String))
+        Me.txtGeprueft_GeprueftDurch.OnlySearchColumns = New System.Collections.Generic.List(Of String)
         Me.txtGeprueft_GeprueftDurch.Size = New System.Drawing.Size(503, 21)
         Me.txtGeprueft_GeprueftDurch.TabIndex = 6
-        Me.txtGeprueft_GeprueftDurch.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Filter
-        Me.txtGeprueft_GeprueftDurch.VisibleColumns = CType(resources.GetObject("txtGeprueft_GeprueftDurch.VisibleColumns"), System.Collections.Generic.List(Of String))
+        Me.txtGeprueft_GeprueftDurch.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
+        Me.txtGeprueft_GeprueftDurch.VisibleColumns = New System.Collections.Generic.List(Of String)
         '
         'txtGeprueft_GeprueftInfo
         '

@@ -45,7 +45,7 @@ Partial Public Class frmAssiBeobachtungenEdit
     Private Const cErrorSource As String = "MultiBaseCS.Assistents"
     Private Const cErrorModul As String = "frmAssiBeobachtungenEdit"
 
-    Private _frmSearchOrte As NORNERIO.MultiBaseCS.UserControls.DevEx.frmSearchOrte
+    Private _frmSearchOrte As NORNERIO.MultiBaseCS.UserControls.frmSearchOrte
     ''' <summary>
     ''' Because this is WithEvents, assigning a new instance moves its Handles-bound handlers to
     ''' that instance. Setting it to Nothing detaches them.
@@ -62,31 +62,6 @@ Partial Public Class frmAssiBeobachtungenEdit
     Public Event BeobachtungenEdited As BeobachtungenEditedEventHandler
 
     'Menu - Kontextmenu Datum
-
-    ''' <summary>
-    ''' Private auto-properties start at their type defaults (0, Nothing, False) until assigned.
-    ''' Code that reads them early sees those defaults.
-    ''' </summary>
-    Private Property ID_Kategorie As Integer
-    Private Property ID_AddIn As Integer
-    ''' <summary>
-    ''' This stays Nothing until a location is set, so an unset location must be treated as "no
-    ''' change".
-    ''' </summary>
-    Private Property New_Fundpunkt As clsFundpunkt
-    Private Property New_Raster As String
-    Private Property Application As clsApplication
-    Private Property IsGroupModus As Boolean
-    Private Property EditDataField_Init As eEditDataField
-
-    ''' <summary>
-    ''' There is one GUID list per data source (selected entries, database, filter). Each is an
-    ''' auto-property that stays Nothing until a list is assigned, so check for Nothing before
-    ''' reading it.
-    ''' </summary>
-    Private Property GUID_Daten_SelectedEntrys As List(Of String)
-    Private Property GUID_Daten_DataBase As List(Of String)
-    Private Property GUID_Daten_Filter As List(Of String)
 
 #End Region
 

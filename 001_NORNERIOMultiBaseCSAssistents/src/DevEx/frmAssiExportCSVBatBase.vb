@@ -264,14 +264,14 @@ Namespace DevEx
                 .IsSorted = False
                 .Clear()
                 .AddItem(CInt(clsEnums.eBatBaseModusCSVAusgabe.Datenausgabe), "Datenausgabe", , Nothing)
-                .AddItem(CInt(clsEnums.eBatBaseModusCSVAusgabe.Wiederfund_Historie), "Wiederfund-Historie", , Nothing)
+                .AddItem(CInt(clsEnums.eBatBaseModusCSVAusgabe.WiederfundHistorie), "Wiederfund-Historie", , Nothing)
             End With
 
             With cboZeitraumModus
                 .IsSorted = False
                 .Clear()
-                .AddItem(CInt(clsEnums.eBatBaseZeitraumModusWinterquartier.Starre_Daten___Okt____Marz_), "Starre Daten (Oktober - März)", , Nothing)
-                .AddItem(CInt(clsEnums.eBatBaseZeitraumModusWinterquartier.Nach_Artensteckbrief), "Nach Artensteckbrief", , Nothing)
+                .AddItem(CInt(clsEnums.eBatBaseZeitraumModusWinterquartier.Starre_Daten), "Starre Daten (Oktober - März)", , Nothing)
+                .AddItem(CInt(clsEnums.eBatBaseZeitraumModusWinterquartier.Artensteckbrief), "Nach Artensteckbrief", , Nothing)
                 .AddItem(CInt(clsEnums.eBatBaseZeitraumModusWinterquartier.Benutzerdefinierte_Daten), "Benutzerdefinierte Daten", , Nothing)
             End With
 
@@ -288,11 +288,11 @@ Namespace DevEx
                 txtWinterEnde.Value = .Get34uFormSetting(cApplicationName, cRegistryName, "WinterEnde", "")
                 txtWinterStart.Value = .Get34uFormSetting(cApplicationName, cRegistryName, "WinterStart", "")
 
-                cboBeringung.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "Beringung", CInt(clsEnums.eBatBaseZeitraum.Ohne_Begrenzung)))
-                cboWiederfund.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "Wiederfund", CInt(clsEnums.eBatBaseZeitraum.Ohne_Begrenzung)))
-                cboBeringungZuWiederfund.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "BeringungZuWiederfund", CInt(clsEnums.eBatBaseZeitraumModusBeriWF.Alle_Wiederfunde)))
+                cboBeringung.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "Beringung", CInt(clsEnums.eBatBaseZeitraum.Sommer_und_Winter)))
+                cboWiederfund.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "Wiederfund", CInt(clsEnums.eBatBaseZeitraum.Sommer_und_Winter)))
+                cboBeringungZuWiederfund.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "BeringungZuWiederfund", CInt(clsEnums.eBatBaseZeitraumModusBeriWF.Alle)))
                 cboModusCSVAusgabe.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "ModusCSVAusgabe", CInt(clsEnums.eBatBaseModusCSVAusgabe.Datenausgabe)))
-                cboZeitraumModus.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "ZeitraumModus", CInt(clsEnums.eBatBaseZeitraumModusWinterquartier.Starre_Daten___Okt____Marz_)))
+                cboZeitraumModus.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "ZeitraumModus", CInt(clsEnums.eBatBaseZeitraumModusWinterquartier.Starre_Daten)))
 
                 txtMetaUntersuchungsgebiet.Value = .Get34uFormSetting(cApplicationName, cRegistryName, "MetaUntersuchungsgebiet", "")
                 txtMetaArt.Value = .Get34uFormSetting(cApplicationName, cRegistryName, "MetaArt", "")
@@ -361,7 +361,7 @@ Namespace DevEx
             WizardControl.FolgeseiteSetzen(Page_File, Page_DataFilter)
 
             Select Case ModusCSVAusgabe
-                Case clsEnums.eBatBaseModusCSVAusgabe.Wiederfund_Historie
+                Case clsEnums.eBatBaseModusCSVAusgabe.WiederfundHistorie
                     WizardControl.FolgeseiteSetzen(Page_DataFilter, Page_Wiederfundhistorie)
                     WizardControl.FolgeseiteSetzen(Page_Wiederfundhistorie, Page_CoFaktoren)
                 Case Else
@@ -583,7 +583,7 @@ Namespace DevEx
 
             ' Only fields with at least one of Flag_1 to Flag_7 set and not marked deleted are
             ' offered. Rows without a usable ID_UF are skipped below.
-            Datasource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Custom_Field_Datatable, , , , "((Flag_1=True OR Flag_2=True OR Flag_3=True OR Flag_4=True OR Flag_5=True OR Flag_6=True OR Flag_7=True) AND Flag_Deleted = 0)")
+            Datasource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsGlobal, , , , "((Flag_1=True OR Flag_2=True OR Flag_3=True OR Flag_4=True OR Flag_5=True OR Flag_6=True OR Flag_7=True) AND Flag_Deleted = 0)")
 
             For Each Row As DataRow In Datasource.Rows
                 If CInt(Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_UF"), 0)) = 0 Then Continue For
@@ -596,7 +596,7 @@ Namespace DevEx
                 DataTable.Rows.Add(NewRow)
             Next
             ' The second source adds free-text co-factors with ID_UF 0; blank names are skipped.
-            Datasource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CoFaktor_Field_Datatable)
+            Datasource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsUser)
             For Each Row As DataRow In Datasource.Rows
                 If CStr(Standard.Components.clsGlobalFunctions.NZ(Row.Item("UserItem"), "").ToString).Trim = "" Then Continue For
 

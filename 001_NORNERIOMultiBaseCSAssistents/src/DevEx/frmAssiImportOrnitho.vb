@@ -109,7 +109,7 @@ Public Class frmAssiImportOrnitho
         Get
             ' Login data is reported only in Webservice mode, and the file name only outside it. A
             ' caller therefore gets empty strings for the mode it did not use.
-            If Modus = eImport_Ornitho_Modus.XMLFile Then
+            If Modus = eImport_Ornitho_Modus.XMLDatei Then
                 Return ""
             Else
                 Return txtEMail.Value
@@ -118,7 +118,7 @@ Public Class frmAssiImportOrnitho
     End Property
     Public ReadOnly Property Password As String
         Get
-            If Modus = eImport_Ornitho_Modus.XMLFile Then
+            If Modus = eImport_Ornitho_Modus.XMLDatei Then
                 Return ""
             Else
                 Return txtPassword.Value
@@ -195,7 +195,7 @@ Public Class frmAssiImportOrnitho
         WizardControl.SeitenfolgeLeeren()
 
         Select Case _Modus
-            Case eImport_Ornitho_Modus.XMLFile
+            Case eImport_Ornitho_Modus.XMLDatei
                 WizardControl.FolgeseiteSetzen(Page_XMLFile, Page_Beobachter_XML)
                 WizardControl.FolgeseiteSetzen(Page_Beobachter_XML, Page_Optionen)
 
@@ -593,7 +593,7 @@ Public Class frmAssiImportOrnitho
                 Pool.Clear()
                 Pool.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                 With txtBeobachter
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Beobachter
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
 
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, , , , , ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), Pool)
@@ -783,7 +783,7 @@ Public Class frmAssiImportOrnitho
     Private Sub WizardControl_Help(sender As Object, e As EventArgs) Handles WizardControl.Help
         Select Case _Modus
             Case eImport_Ornitho_Modus.Webservice : _App.System.ShowHelp(eHelpContext.Import_Ornitho, "api")
-            Case eImport_Ornitho_Modus.XMLFile : _App.System.ShowHelp(eHelpContext.Import_Ornitho, "xml")
+            Case eImport_Ornitho_Modus.XMLDatei : _App.System.ShowHelp(eHelpContext.Import_Ornitho, "xml")
         End Select
     End Sub
 

@@ -65,14 +65,14 @@ Namespace BirdBase
             End Get
         End Property
 
-        ' set aside: clsConverter_BirdBase (005) is not in the build: Private ReadOnly Property Converter() As NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase
-            ' set aside: clsConverter_BirdBase (005) is not in the build: Get
-                ' set aside: clsConverter_BirdBase (005) is not in the build: ' The converter is built on the Mapping property, so the mapping exists before the
-                ' set aside: clsConverter_BirdBase (005) is not in the build: ' converter.
-                ' set aside: clsConverter_BirdBase (005) is not in the build: If _Converter Is Nothing Then _Converter = New NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase(_App, Mapping, Nothing, Nothing)
-                ' set aside: clsConverter_BirdBase (005) is not in the build: Return _Converter
-            ' set aside: clsConverter_BirdBase (005) is not in the build: End Get
-        ' set aside: clsConverter_BirdBase (005) is not in the build: End Property
+        Private ReadOnly Property Converter() As NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase
+            Get
+                ' The converter is built on the Mapping property, so the mapping exists before the
+                ' converter.
+                If _Converter Is Nothing Then _Converter = New NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase(_App, Mapping, Nothing, Nothing)
+                Return _Converter
+            End Get
+        End Property
 
         Public ReadOnly Property Flag_KorrekturDataValid() As Boolean
             Get

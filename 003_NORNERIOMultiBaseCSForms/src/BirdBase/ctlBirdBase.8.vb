@@ -263,7 +263,7 @@ Namespace BirdBase
 
             ' A code that cannot be parsed gives Nothing and stops with a warning before any edit
             ' form opens.
-            ' set aside: clsConverter_BirdBase (005) is not in the build: Beobachtung = Converter.LineToBeobachtung(EuringLine, Interfaces.clsEnums.eTypeBirdBaseSDF.Euring2000Plus, True, 0)
+            Beobachtung = Converter.LineToBeobachtung(EuringLine, Interfaces.clsEnums.eTypeBirdBaseSDF.EURING_2000_Plus, True, 0)
             If Beobachtung Is Nothing Then
                 MessageBox.Show("Der angegebene Euring 2000+ Code konnte nicht interpretiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return

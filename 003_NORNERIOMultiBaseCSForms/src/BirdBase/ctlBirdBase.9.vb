@@ -199,18 +199,18 @@ Namespace BirdBase
             If b.ID_FundTyp = clsEnums.eFundTyp.Wiederfund Then
                 If UseVersion4 = True Then
                     Header = "BeriHidd-Code (Version 4)"
-                    ' set aside: clsConverter_BirdBase (005) is not in the build: Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.TotfundCode_V4, False)
+                    Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.BeriHidd_4_Wiederfunde, False)
                 Else
                     Header = "BeriHidd-Code"
-                    ' set aside: clsConverter_BirdBase (005) is not in the build: Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.NetzfangCode, False)
+                    Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.BeriHidd_Wiederfunde, False)
                 End If
             Else
                 If UseVersion4 = True Then
                     Header = "BeriHidd-Code (Version 4)"
-                    ' set aside: clsConverter_BirdBase (005) is not in the build: Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.LiveCode_V4, False)
+                    Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.BeriHidd_4_Beringungen, False)
                 Else
                     Header = "BeriHidd-Code"
-                    ' set aside: clsConverter_BirdBase (005) is not in the build: Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.LiveCode, False)
+                    Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.BeriHidd_Beringungen, False)
                 End If
             End If
 
@@ -235,7 +235,7 @@ Namespace BirdBase
 
             Dim b As clsBirdBaseBeobachtung = Beobachtungen.GetBeobachtung(GUID_Daten)
             If b Is Nothing Then Exit Sub
-            ' set aside: clsConverter_BirdBase (005) is not in the build: Dim Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.Euring2000Plus, True)
+            Dim Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.EURING_2000_Plus, True)
 
             With fInput
                 .Text = _App.Version.AppTitle
@@ -247,7 +247,7 @@ Namespace BirdBase
                 .IsShowCaption = False
                 .IsShowHeader = True
                 .IsSelectOnShow = False
-                ' set aside: Data comes from the set-aside converter line above: .Value = Data
+                .Value = Data
             End With
             fInput.ShowDialog(Me)
         End Sub

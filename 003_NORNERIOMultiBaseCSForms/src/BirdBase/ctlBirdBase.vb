@@ -25,7 +25,7 @@ Partial Public Class ctlBirdBase
     Private _Functions As clsBirdBaseFunctions
     Private _BriefEditor As clsBriefEditor
     Private _Mapping As NORNERIO.MultiBaseCS.Interfaces.clsMapping_BirdBase
-    ' set aside: clsConverter_BirdBase (005) is not in the build: Private _Converter As NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase
+    Private _Converter As NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase
 
 #End Region
 

@@ -47,7 +47,7 @@ Namespace BirdBase
 			Dim SonderkennzeichenFilter As New clsQueryBuilder
 			Dim FilterOrte As clsSpatialQuery_Orte
 			Dim Region As clsRegion
-			' set aside (clsEditDataOrt is not yet in the build): Dim FilterEditor As New clsEditDataOrt
+			Dim FilterEditor As New clsEditDataOrt
 			Dim Sep As String()
 			Dim RingnummerFilterTemp As String = ""
 			Dim RingnummerAliasFilterTemp As String = ""
@@ -231,12 +231,12 @@ Namespace BirdBase
 					' condition is added only when flagging succeeded, and the outer query must
 					' join tblFilterOrte.
 					FilterOrte.ClearFilterTable()
-					' set aside (clsEditDataOrt is not yet in the build): With FilterEditor
-						' set aside (clsEditDataOrt is not yet in the build): .Application = Application
-						' set aside (clsEditDataOrt is not yet in the build): .GUIDs_Ort = listGUIDs_Ort
-						' set aside (clsEditDataOrt is not yet in the build): .EditMode = eEditDataModeOrte.FilterOn
-						' set aside (clsEditDataOrt is not yet in the build): If .EditData Then RingnummerFilter.AddQuery("tblFilterOrte.Flag_Filter=1")
-					' set aside (clsEditDataOrt is not yet in the build): End With
+					With FilterEditor
+						.Application = Application
+						.GUIDs_Ort = listGUIDs_Ort
+						.EditMode = eEditDataModeOrte.FilterOn
+						If .EditData Then RingnummerFilter.AddQuery("tblFilterOrte.Flag_Filter=1")
+					End With
 				End If
 			End If
 			If txtDatum.Value.Trim <> "" Then

@@ -133,7 +133,7 @@ Public Class ctlReferenzEditArtDataSchutzstatus
         ' MenuAddVorbereiten depend on this.
         _MenuHelferAdd.EintragAnlegen(_ContextMenu_Add, eBundeslaender.Deutschland, "Rote Liste Deutschland", Nothing, Nothing, AddressOf Menu_Clicked)
         _MenuHelferAdd.TrennerSetzen(0)
-        _MenuHelferAdd.EintragAnlegen(_ContextMenu_Add, eBundeslaender.BadenWürttemberg, "Rote Liste Baden-Württemberg", Nothing, Nothing, AddressOf Menu_Clicked)
+        _MenuHelferAdd.EintragAnlegen(_ContextMenu_Add, eBundeslaender.Baden_Wuerttemberg, "Rote Liste Baden-Württemberg", Nothing, Nothing, AddressOf Menu_Clicked)
         _MenuHelferAdd.EintragAnlegen(_ContextMenu_Add, 20002, "Rote Liste Bayern", Nothing, Nothing, AddressOf Menu_Clicked)
         _MenuHelferAdd.EintragAnlegen(_ContextMenu_Add, 20017, "Rote Liste Berlin", Nothing, Nothing, AddressOf Menu_Clicked)
         _MenuHelferAdd.EintragAnlegen(_ContextMenu_Add, 20003, "Rote Liste Brandenburg", Nothing, Nothing, AddressOf Menu_Clicked)
@@ -238,7 +238,7 @@ Public Class ctlReferenzEditArtDataSchutzstatus
 
             ' Every red-list field in the range is read, including states without values. Each
             ' field's text is split on ",".
-            For iBundesland As Integer = eBundeslaender.BadenWürttemberg To 20017
+            For iBundesland As Integer = eBundeslaender.Baden_Wuerttemberg To 20017
                 lItems = ReferenzEditor.Arten_GetValues(clsReferenzEditor.eArtenTables.Arten, "RL" & iBundesland, ",")
                 For Each newItem In lItems
                     myRow = _DataTable.NewRow
@@ -292,7 +292,7 @@ Public Class ctlReferenzEditArtDataSchutzstatus
         Else
             ' Invalid taxa and species without edit rights get disabled buttons. The menu and grid
             ' handlers apply the same rule.
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Invalid Then bEnabled = False
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then bEnabled = False
             If bEnabled Then bEnabled = ReferenzEditor.Arten_CanEdit(ArtNode, False)
         End If
 
@@ -332,7 +332,7 @@ Public Class ctlReferenzEditArtDataSchutzstatus
 
         ' A tag inside the range becomes the red-list field "RL" plus the tag, so a menu tag and
         ' its field name always match. A tag outside the range is ignored here.
-        For i As Integer = eBundeslaender.BadenWürttemberg To 20017
+        For i As Integer = eBundeslaender.Baden_Wuerttemberg To 20017
             If CInt(myTag) = i Then AddSchutzstatus("RL" & i)
         Next
 
@@ -350,7 +350,7 @@ Public Class ctlReferenzEditArtDataSchutzstatus
             ' These checks are repeated here because the double-click and the header button call
             ' this directly, without the menu's enabled state. A Return here disposes the dialog
             ' and skips the store.
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Invalid Then Return
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Return
             If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Return
             If Not ReferenzEditor.Arten_SetItem(ArtNode.ID_Art) Then Return
 
@@ -414,7 +414,7 @@ Public Class ctlReferenzEditArtDataSchutzstatus
         Dim sFieldName As String
 
         Dim lItems As New List(Of String)
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.Invalid Then Return
+        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Return
         If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Return
         If Not ReferenzEditor.Arten_SetItem(ArtNode.ID_Art) Then Return
 
@@ -469,13 +469,13 @@ Public Class ctlReferenzEditArtDataSchutzstatus
         If ArtNode Is Nothing Then
             bEnabled = False
         Else
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Invalid Then bEnabled = False
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then bEnabled = False
             If bEnabled Then bEnabled = ReferenzEditor.Arten_CanEdit(ArtNode, False)
         End If
 
         _MenuHelferAdd.Eintrag(cCMenu_Add_BNatschG).Enabled = bEnabled
         _MenuHelferAdd.Eintrag(cCMenu_Add_FFH).Enabled = bEnabled
-        For i As Integer = eBundeslaender.BadenWürttemberg To 20017
+        For i As Integer = eBundeslaender.Baden_Wuerttemberg To 20017
             _MenuHelferAdd.Eintrag(i).Enabled = bEnabled
         Next
     End Sub
@@ -487,7 +487,7 @@ Public Class ctlReferenzEditArtDataSchutzstatus
         If ArtNode Is Nothing Then
             bEnabled = False
         Else
-            If ArtNode.ID_TaxaStatus = eTaxaStatus.Invalid Then bEnabled = False
+            If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then bEnabled = False
             If bEnabled Then bEnabled = ReferenzEditor.Arten_CanEdit(ArtNode, False)
         End If
 

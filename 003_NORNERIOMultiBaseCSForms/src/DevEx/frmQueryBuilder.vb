@@ -195,7 +195,7 @@ Namespace DevEx
       ''' Creates and caches a clsFilterFields per filter type on first access. Me(type) therefore
       ''' never returns Nothing, and each list is built once per application.
       ''' </summary>
-      Default Private ReadOnly Property FilterFields(FilterType As eFilterType) As clsFilterFields
+      Default Friend ReadOnly Property FilterFields(FilterType As eFilterType) As clsFilterFields
          Get
             If Not _FilterFields.ContainsKey(FilterType) Then
                Dim oNew As New clsFilterFields(_App)
@@ -590,7 +590,7 @@ Namespace DevEx
                .Item("FieldName") = FilterItems.Item(sKey).FieldName
 
                ' Relation / Suchwerte
-               If FilterItems.Item(sKey).DataType = eDataType.AndOr Then
+               If FilterItems.Item(sKey).DataType = eDataType.eBoolean Then
                   ' For yes/no fields the relation shows "Ja" when it is "=" and "Nein" for any
                   ' other value.
                   Select Case CStr(FilterItems.Item(sKey).Relation)
@@ -608,7 +608,7 @@ Namespace DevEx
 
                .Item("SearchValue") = GetFilterItemsText(sKey)
 
-               .Item("FilterType") = FilterTypeText(FilterItems.Item(sKey).FilterType)
+               .Item("FilterType") = FilterItems.Item(sKey).FilterTypeText
 
                .Item("Query") = FilterItems.Item(sKey).Query
             End With
@@ -804,7 +804,7 @@ Namespace DevEx
                Root.Text = "Filter für Beobachter erstellen"
             Case eFilterEntity.Beobachtungen
                Root.Text = "Filter für Beobachtungsdaten erstellen"
-            Case eFilterEntity.Orte
+            Case eFilterEntity.OrteUndGebiete
                Root.Text = "Filter für Orte und Gebiete erstellen"
          End Select
 
@@ -955,7 +955,7 @@ Namespace DevEx
       Private Sub Create_ModulRibbonButtons()
          Dim oPage As RibbonPage = _Ribbon.AddTab("Filter", Nothing, "Tab_Filter", "", "Funktionen des Filterassistenten", "Filter", AccessibleRole.Default, True)
 
-         Dim oGroup As RibbonPageGroup = _Ribbon.AddGroup(oPage, "Filter bearbeiten", cRibbon_Group_EditFilter, 0, 0, "", True)
+         Dim oGroup As RibbonPageGroup = _Ribbon.AddGroup(oPage, "Filter bearbeiten", cRibbon_Group_EditFilter, "", True)
          oGroup.AllowMinimize = False
 
          ' Kept because CreateContextMenu clears and refills its entries for every entity.
@@ -970,8 +970,7 @@ Namespace DevEx
                                  "",
                                  DevExpress.XtraBars.BarItemVisibility.Always,
                                  True,
-                                 Nothing,
-                                 False)
+                                 Nothing)
 
          _Ribbon.AddSmallButton(oGroup, "Filterkriterium bearbeiten",
                                 cContextMenu_Item_Edit,
@@ -984,8 +983,7 @@ Namespace DevEx
                                 "",
                                  DevExpress.XtraBars.BarItemVisibility.Always,
                                  True,
-                                 AddressOf Ribbon_Clicked,
-                                 False)
+                                 AddressOf Ribbon_Clicked)
          _Ribbon.AddSmallButton(oGroup, "Filterkriterium löschen",
                                 cContextMenu_Item_Delete,
                                 0,
@@ -997,8 +995,7 @@ Namespace DevEx
                                 "",
                                  DevExpress.XtraBars.BarItemVisibility.Always,
                                  True,
-                                 AddressOf Ribbon_Clicked,
-                                 False)
+                                 AddressOf Ribbon_Clicked)
 
          _Ribbon.AddSmallButton(oGroup, "Alle Filterkriterien löschen",
                                 cCMenu_ClearFilter,
@@ -1011,8 +1008,7 @@ Namespace DevEx
                                 "",
                                  DevExpress.XtraBars.BarItemVisibility.Always,
                                  True,
-                                 AddressOf Ribbon_Clicked,
-                                 False)
+                                 AddressOf Ribbon_Clicked)
 
          _Ribbon.AddBigButton(oGroup, "Verknüpfungsmodus" & vbNewLine & "UND",
                                 cCMenu_Logic,
@@ -1025,11 +1021,10 @@ Namespace DevEx
                                 "",
                                  DevExpress.XtraBars.BarItemVisibility.Always,
                                  True,
-                                 AddressOf Ribbon_Clicked,
-                                 False)
+                                 AddressOf Ribbon_Clicked)
 
          ' Gruppe für die Filterergebnissanzeige erzeugen
-         oGroup = _Ribbon.AddGroup(oPage, "Ausgabe", cRibbon_Group_Ausgabe, 0, 0, "", True)
+         oGroup = _Ribbon.AddGroup(oPage, "Ausgabe", cRibbon_Group_Ausgabe, "", True)
          oGroup.AllowMinimize = False
 
          ' Kept in a WithEvents field so the Popup handler can tick the current mode each time the
@@ -1045,8 +1040,7 @@ Namespace DevEx
                                  "",
                                  DevExpress.XtraBars.BarItemVisibility.Always,
                                  True,
-                                 Nothing,
-                                 False)
+                                 Nothing)
 
          _Ribbon.AddDropMenuItem(_DropErgebnismodus, "Alle Beobachtungen", cContextMenu_Menu_BatBaseResultMode_Alle_Beobachtungen, 0, 0,
                                  "Alle Beobachtungen anzeigen", Keys.None, "", DevExpress.XtraBars.BarItemVisibility.Always, True, False, False,
@@ -1076,11 +1070,10 @@ Namespace DevEx
                                                  "",
                                                  DevExpress.XtraBars.BarItemVisibility.Always,
                                                  True,
-                                                 AddressOf Ribbon_Clicked,
-                                                 False).ButtonStyle = BarButtonStyle.Check
+                                                 AddressOf Ribbon_Clicked).ButtonStyle = BarButtonStyle.Check
 
          ' Gruppe für Speichern und Laden von Filter erzeugen
-         oGroup = _Ribbon.AddGroup(oPage, "Filter speichern", cRibbon_Group_FilterSpeichern, 0, 0, "", True)
+         oGroup = _Ribbon.AddGroup(oPage, "Filter speichern", cRibbon_Group_FilterSpeichern, "", True)
          _Ribbon.AddBigButton(oGroup, "Filterdefinition" & vbNewLine & "speichern",
                                               cCMenu_FilterSpeichern,
                                               0,
@@ -1092,8 +1085,7 @@ Namespace DevEx
                                               "",
                                               DevExpress.XtraBars.BarItemVisibility.Always,
                                               True,
-                                              AddressOf Ribbon_Clicked,
-                                              False)
+                                              AddressOf Ribbon_Clicked)
 
          _Ribbon.AddBigButton(oGroup, "Filterdefinition" & vbNewLine & "laden",
                                               cCMenu_FilterLaden,
@@ -1106,8 +1098,7 @@ Namespace DevEx
                                               "",
                                               DevExpress.XtraBars.BarItemVisibility.Always,
                                               True,
-                                              AddressOf Ribbon_Clicked,
-                                              False)
+                                              AddressOf Ribbon_Clicked)
 
 
       End Sub
@@ -1179,9 +1170,9 @@ Namespace DevEx
 
          Select Case _FilterEntity
             Case eFilterEntity.BatBase
-               oFilterField = FilterFields(eFilterType.beobachtungs_daten_bool).FilterField(Feldbezeichnung)
+               oFilterField = FilterFields(eFilterType.BatBase_MultiValues).FilterField(Feldbezeichnung)
             Case eFilterEntity.BirdBase
-               oFilterField = FilterFields(eFilterType.BeobachtungsdatenBirdBase_bool).FilterField(Feldbezeichnung)
+               oFilterField = FilterFields(eFilterType.BirdBase_MultiValues).FilterField(Feldbezeichnung)
          End Select
 
          If oFilterField Is Nothing Then Return
@@ -1331,7 +1322,7 @@ Namespace DevEx
          If oItem Is Nothing Then Return
 
          ' Bei Phänogrammen nicht erlauben
-         If oItem.FilterType = eFilterType.ArtenSteckbrief_DateienName Then Return
+         If oItem.FilterType = eFilterType.Arten_Phänogramm Then Return
 
          ' Item editieren
          FilterItems_Edit(oItem)
@@ -1423,7 +1414,7 @@ Namespace DevEx
 
          If oFilterField IsNot Nothing Then
             Select Case oFilterField.FilterType
-               Case eFilterType.beobachtungs_daten_bool, eFilterType.BeobachtungsdatenBirdBase_bool
+               Case eFilterType.BatBase_MultiValues, eFilterType.BirdBase_MultiValues
                   ' Prüfen, ob das Formular schon existiert
                   If _frmEditQueryMultiValues Is Nothing Then
                      ' The multi-value dialog is created once and reused for later adds and edits.
@@ -1447,11 +1438,11 @@ Namespace DevEx
 
          If oFilterType > 0 Then
             Select Case oFilterType
-               ' These filter types are accepted without a dialog and add no criterion.
-               Case eFilterType.beobachtungs_daten_int, eFilterType.beobachtungs_daten_dbl, eFilterType.aufnahme_dateneingabe_txt
-                  Return True
+               ' set aside: this version has no integer/double/data-entry filter types (accepted without a dialog, adding no criterion)
+               ' Case eFilterType.beobachtungs_daten_int, eFilterType.beobachtungs_daten_dbl, eFilterType.aufnahme_dateneingabe_txt
+               '    Return True
 
-               Case eFilterType.ArtenSteckbrief_DateienName
+               Case eFilterType.Arten_Phänogramm
                   ' Phänogramme selektieren
                   Using dlgView As New frmEditQueryPhaenogramm(_App, FilterEntity, "")
                      If dlgView.ShowDialog(Me) = DialogResult.OK Then
@@ -1492,11 +1483,11 @@ Namespace DevEx
          Me.Cursor = Cursors.WaitCursor
 
          Select Case oItem.FilterType
-            Case eFilterType.ArtenSteckbrief_DateienName
+            Case eFilterType.Arten_Phänogramm
                ' Phänogramm bearbeiten
                ' 2014-05-17: macht keinen Sinn
 
-            Case eFilterType.beobachtungs_daten_bool
+            Case eFilterType.BatBase_MultiValues
                ' Prüfen, ob das Formular schon existiert
                If _frmEditQueryMultiValues Is Nothing Then
                   _frmEditQueryMultiValues = New frmEditQueryMultiValues(_App, _FilterEntity)
@@ -1512,7 +1503,7 @@ Namespace DevEx
                   RefreshData()
                End If
 
-            Case eFilterType.BeobachtungsdatenBirdBase_bool
+            Case eFilterType.BirdBase_MultiValues
                ' Prüfen, ob das Formular schon existiert
                If _frmEditQueryMultiValues Is Nothing Then
                   _frmEditQueryMultiValues = New frmEditQueryMultiValues(_App, _FilterEntity)
@@ -1558,7 +1549,7 @@ Namespace DevEx
          Dim oFilterField As clsFilterField
 
          Select Case FilterItems.Item(GUID_Item).FilterType
-            Case eFilterType.ArtenSteckbrief_DateienName
+            Case eFilterType.Arten_Phänogramm
                If FilterItems.Item(GUID_Item).SearchValues.Count > 0 Then
                   Return FilterItems.Item(GUID_Item).SearchValues(0)
                Else
@@ -1571,7 +1562,7 @@ Namespace DevEx
                If FilterItems.Item(GUID_Item).SearchValues.Count = 0 Then Return ""
 
                Select Case FilterItems.Item(GUID_Item).DataType
-                  Case eDataType.Choice, eDataType.MultiChoice
+                  Case eDataType.eAuswahlText, eDataType.eAuswahlID, eDataType.eAuswahlGUID, eDataType.eMultiValuesID, eDataType.eMultiValuesGUID, eDataType.eMultiValuesText
                      Dim a As Integer
 
                      For a = 0 To FilterItems.Item(GUID_Item).SearchValues.Count - 1
@@ -1628,62 +1619,63 @@ Namespace DevEx
 
             Select Case FilterEntity
                Case eFilterEntity.Arten
-                  FiltertypEintrag(eFilterType.ArtenDaten, "Nach Artdaten", "Filter für Artdaten hinzufügen")
-                  FiltertypEintrag(eFilterType.ArtenSteckbrief, "Nach Artensteckbriefdaten", "Filter für Artensteckbriefdaten hinzufügen")
-                  FiltertypEintrag(eFilterType.ArtenSteckbrief_Memo, "Nach Artensteckbriefdaten (Memo)", "Filter für Artensteckbriefdaten (Memo) hinzufügen")
-                  FiltertypEintrag(eFilterType.ArtenSteckbrief_DateienName, "Nach Phänogrammdaten", "Filter für Phänogrammdaten hinzufügen")
+                  FiltertypEintrag(eFilterType.Arten_Standard, "Nach Artdaten", "Filter für Artdaten hinzufügen")
+                  FiltertypEintrag(eFilterType.Arten_Steckbrief, "Nach Artensteckbriefdaten", "Filter für Artensteckbriefdaten hinzufügen")
+                  FiltertypEintrag(eFilterType.Arten_Steckbrief_Memos, "Nach Artensteckbriefdaten (Memo)", "Filter für Artensteckbriefdaten (Memo) hinzufügen")
+                  FiltertypEintrag(eFilterType.Arten_Phänogramm, "Nach Phänogrammdaten", "Filter für Phänogrammdaten hinzufügen")
 
                Case eFilterEntity.Beobachter
-                  FiltertypEintrag(eFilterType.beobachter_daten_txt, "Nach Beobachterdaten", "Filter für Beobachterdaten hinzufügen")
+                  FiltertypEintrag(eFilterType.Beobachter_Standard, "Nach Beobachterdaten", "Filter für Beobachterdaten hinzufügen")
 
-               Case eFilterEntity.Orte
-                  FiltertypEintrag(eFilterType.ort_daten_txt, "Nach Ortsdaten", "Filter für Ortsdaten hinzufügen")
-                  FiltertypEintrag(eFilterType.ort_details_txt, "Nach Ortsdetails", "Filter für Ortsdetails hinzufügen")
-                  FiltertypEintrag(eFilterType.ort_typen, "Nach Ortstypen", "Filter für Ortstypen hinzufügen")
+               Case eFilterEntity.OrteUndGebiete
+                  FiltertypEintrag(eFilterType.Orte_Standard, "Nach Ortsdaten", "Filter für Ortsdaten hinzufügen")
+                  FiltertypEintrag(eFilterType.Orte_Details, "Nach Ortsdetails", "Filter für Ortsdetails hinzufügen")
+                  FiltertypEintrag(eFilterType.Orte_Ortstypen, "Nach Ortstypen", "Filter für Ortstypen hinzufügen")
 
                Case eFilterEntity.Beobachtungen
-                  FiltertypEintrag(eFilterType.beobachtungs_daten_txt, "Nach Beobachtungsdaten", "Filter für Beobachtungsdaten hinzufügen")
+                  FiltertypEintrag(eFilterType.Beobachtungen_Standard, "Nach Beobachtungsdaten", "Filter für Beobachtungsdaten hinzufügen")
                   ' Me(...) goes through the default FilterFields property, which creates and
                   ' caches the list on first access.
-                  If Me(eFilterType.aufnahme_daten_txt).FilterFields.Count > 0 Then
-                     FiltertypEintrag(eFilterType.aufnahme_daten_txt, "Nach Aufnahmedaten", "Filter für Aufnahmedaten hinzufügen")
+                  If Me(eFilterType.Aufnahme_Standard).FilterFields.Count > 0 Then
+                     FiltertypEintrag(eFilterType.Aufnahme_Standard, "Nach Aufnahmedaten", "Filter für Aufnahmedaten hinzufügen")
                   End If
-                  If Me(eFilterType.aufnahme_details_txt).FilterFields.Count > 0 Then
-                     FiltertypEintrag(eFilterType.aufnahme_details_txt, "Nach Aufnahmedetails", "Filter für Aufnahmedetails hinzufügen")
+                  If Me(eFilterType.Aufnahme_Details).FilterFields.Count > 0 Then
+                     FiltertypEintrag(eFilterType.Aufnahme_Details, "Nach Aufnahmedetails", "Filter für Aufnahmedetails hinzufügen")
                   End If
-                  If Me(eFilterType.beobachtungs_monitoring_txt).FilterFields.Count > 0 Then
-                     FiltertypEintrag(eFilterType.beobachtungs_monitoring_txt, "Nach Monitoringdaten", "Filter für Monitoringdaten hinzufügen")
+                  If Me(eFilterType.Beobachtungen_Monitoring_Daten).FilterFields.Count > 0 Then
+                     FiltertypEintrag(eFilterType.Beobachtungen_Monitoring_Daten, "Nach Monitoringdaten", "Filter für Monitoringdaten hinzufügen")
                   End If
-                  If Me(eFilterType.beobachtungs_weitere_anzahl_int).FilterFields.Count > 0 Then
-                     FiltertypEintrag(eFilterType.beobachtungs_weitere_anzahl_int, "Nach weiteren Anzahlfeldern", "Filter für weitere Anzahlfelder hinzufügen")
+                  If Me(eFilterType.Beobachtungen_Anzahlen).FilterFields.Count > 0 Then
+                     FiltertypEintrag(eFilterType.Beobachtungen_Anzahlen, "Nach weiteren Anzahlfeldern", "Filter für weitere Anzahlfelder hinzufügen")
                   End If
-                  If Me(eFilterType.wetter_daten_txt).FilterFields.Count > 0 Then
-                     FiltertypEintrag(eFilterType.wetter_daten_txt, "Nach Wetterdaten", "Filter für Wetterdaten hinzufügen")
-                  End If
-                  If Me(eFilterType.benutzer_details_txt).FilterFields.Count > 0 Then
-                     FiltertypEintrag(eFilterType.benutzer_details_txt, "Nach Zusatzfeldern", "Filter für Benutzerdetails hinzufügen")
+                  ' set aside: this version has no weather filter type; weather items are part of Beobachtungen_Details (offered below)
+                  ' If Me(eFilterType.wetter_daten_txt).FilterFields.Count > 0 Then
+                  '    FiltertypEintrag(eFilterType.wetter_daten_txt, "Nach Wetterdaten", "Filter für Wetterdaten hinzufügen")
+                  ' End If
+                  If Me(eFilterType.Beobachtungen_Details).FilterFields.Count > 0 Then
+                     FiltertypEintrag(eFilterType.Beobachtungen_Details, "Nach Zusatzfeldern", "Filter für Benutzerdetails hinzufügen")
                   End If
 
                   ' Trennzeichen vor weiteren Items
-                  FiltertypEintrag(eFilterType.ArtenDaten, "Nach Artdaten", "Filter für Artdaten hinzufügen", True)
-                  FiltertypEintrag(eFilterType.ArtenSteckbrief, "Nach Artensteckbriefdaten", "Filter für Artensteckbriefdaten hinzufügen")
-                  FiltertypEintrag(eFilterType.ArtenSteckbrief_Memo, "Nach Artensteckbriefdaten (Memo)", "Filter für Artensteckbriefdaten (Memo) hinzufügen")
-                  FiltertypEintrag(eFilterType.ArtenSteckbrief_DateienName, "Nach Phänogrammdaten", "Filter für Phänogrammdaten hinzufügen")
+                  FiltertypEintrag(eFilterType.Arten_Standard, "Nach Artdaten", "Filter für Artdaten hinzufügen", True)
+                  FiltertypEintrag(eFilterType.Arten_Steckbrief, "Nach Artensteckbriefdaten", "Filter für Artensteckbriefdaten hinzufügen")
+                  FiltertypEintrag(eFilterType.Arten_Steckbrief_Memos, "Nach Artensteckbriefdaten (Memo)", "Filter für Artensteckbriefdaten (Memo) hinzufügen")
+                  FiltertypEintrag(eFilterType.Arten_Phänogramm, "Nach Phänogrammdaten", "Filter für Phänogrammdaten hinzufügen")
 
-                  FiltertypEintrag(eFilterType.beobachter_daten_txt, "Nach Beobachterdaten", "Filter für Beobachterdaten hinzufügen", True)
+                  FiltertypEintrag(eFilterType.Beobachter_Standard, "Nach Beobachterdaten", "Filter für Beobachterdaten hinzufügen", True)
 
-                  FiltertypEintrag(eFilterType.ort_daten_txt, "Nach Ortsdaten", "Filter für Ortsdaten hinzufügen", True)
-                  FiltertypEintrag(eFilterType.ort_details_txt, "Nach Ortsdetails", "Filter für Ortsdetails hinzufügen")
-                  FiltertypEintrag(eFilterType.ort_typen, "Nach Ortstypen", "Filter für Ortstypen hinzufügen")
+                  FiltertypEintrag(eFilterType.Orte_Standard, "Nach Ortsdaten", "Filter für Ortsdaten hinzufügen", True)
+                  FiltertypEintrag(eFilterType.Orte_Details, "Nach Ortsdetails", "Filter für Ortsdetails hinzufügen")
+                  FiltertypEintrag(eFilterType.Orte_Ortstypen, "Nach Ortstypen", "Filter für Ortstypen hinzufügen")
 
                Case eFilterEntity.BatBase
-                  FiltertypEintrag(eFilterType.beobachtungs_daten_txt, "Nach Beobachtungsdaten", "Filter für Beobachtungsdaten hinzufügen")
+                  FiltertypEintrag(eFilterType.Beobachtungen_Standard, "Nach Beobachtungsdaten", "Filter für Beobachtungsdaten hinzufügen")
                   Dim b As Integer
 
                   ' One drop-down entry per yes/no field; Ribbon_Clicked receives it back as a
                   ' string tag.
-                  For b = 0 To Me(eFilterType.beobachtungs_daten_bool).FilterFields.Count - 1
-                     With Me(eFilterType.beobachtungs_daten_bool).FilterFields(b)
+                  For b = 0 To Me(eFilterType.BatBase_MultiValues).FilterFields.Count - 1
+                     With Me(eFilterType.BatBase_MultiValues).FilterFields(b)
                         _Ribbon.AddDropButtonItem(_DropAddFilter,
                                                   .Caption,
                                                   Nothing,
@@ -1699,8 +1691,8 @@ Namespace DevEx
 
                   ' BirdBase offers only the yes/no fields, without the free-text entry that
                   ' BatBase has.
-                  For b = 0 To Me(eFilterType.BeobachtungsdatenBirdBase_bool).FilterFields.Count - 1
-                     With Me(eFilterType.BeobachtungsdatenBirdBase_bool).FilterFields(b)
+                  For b = 0 To Me(eFilterType.BirdBase_MultiValues).FilterFields.Count - 1
+                     With Me(eFilterType.BirdBase_MultiValues).FilterFields(b)
                         _Ribbon.AddDropButtonItem(_DropAddFilter,
                                                   .Caption,
                                                   Nothing,

@@ -171,7 +171,7 @@ Public Class frmEditReferenzListItem
                     Case "ID_DataType".Trim.ToLower
                         oCtl = New Eingabe
                         With oCtl
-                            .Type = Eingabe.eType.List
+                            .Type = Eingabe.eType.DropDownList
                             .Height = 24
                             .IsButtonVisible = False
                         End With
@@ -195,7 +195,7 @@ Public Class frmEditReferenzListItem
                             Next
                             oCtl = New Eingabe
                             With oCtl
-                                .Type = Eingabe.eType.List
+                                .Type = Eingabe.eType.DropDownList
                                 .Height = 24
                                 .IsButtonVisible = False
                                 .SetDataSource(oTab.Tables(0), "ID_LRT", "Bezeichnung")
@@ -204,7 +204,7 @@ Public Class frmEditReferenzListItem
                     Case "ID_KBSLRTGruppe".Trim.ToLower
                         oCtl = New Eingabe
                         With oCtl
-                            .Type = Eingabe.eType.List
+                            .Type = Eingabe.eType.DropDownList
                             .Height = 24
                             .IsButtonVisible = False
                         End With
@@ -216,7 +216,7 @@ Public Class frmEditReferenzListItem
                     Case "ID_KBSGruppe".Trim.ToLower
                         oCtl = New Eingabe
                         With oCtl
-                            .Type = Eingabe.eType.List
+                            .Type = Eingabe.eType.DropDownList
                             .Height = 24
                             .IsButtonVisible = False
                         End With
@@ -233,7 +233,7 @@ Public Class frmEditReferenzListItem
 
             Select Case oField.EditFieldType
 
-                Case clsReferenzEditor.eEditFieldType.Decimal
+                Case clsReferenzEditor.eEditFieldType.nDouble
                     oCtl = New Eingabe
                     With oCtl
                         .AllowedChars = "1234567890.,-"
@@ -241,7 +241,7 @@ Public Class frmEditReferenzListItem
                         .Height = 24
                     End With
 
-                Case clsReferenzEditor.eEditFieldType.Integer
+                Case clsReferenzEditor.eEditFieldType.nInteger
                     oCtl = New Eingabe
                     With oCtl
                         .AllowedChars = "1234567890-"
@@ -249,7 +249,7 @@ Public Class frmEditReferenzListItem
                         .Height = 24
                     End With
 
-                Case clsReferenzEditor.eEditFieldType.Memo
+                Case clsReferenzEditor.eEditFieldType.nMemo
                     oCtl = New Eingabe
                     With oCtl
                         .AllowedChars = ""
@@ -262,7 +262,7 @@ Public Class frmEditReferenzListItem
 
                 ' Date values are entered and stored as plain text; there is no date picker or
                 ' date check.
-                Case clsReferenzEditor.eEditFieldType.String, clsReferenzEditor.eEditFieldType.DateAndTime
+                Case clsReferenzEditor.eEditFieldType.nText
                     oCtl = New Eingabe
                     With oCtl
                         .AllowedChars = ""
@@ -271,10 +271,10 @@ Public Class frmEditReferenzListItem
                         .Height = 24
                     End With
 
-                Case clsReferenzEditor.eEditFieldType.Boolean
+                Case clsReferenzEditor.eEditFieldType.nBoolean
                     oCtl = New Eingabe
                     With oCtl
-                        .Type = Eingabe.eType.ComboBox
+                        .Type = Eingabe.eType.DropDown
                         .Clear()
                         ' Boolean fields store "0" or "1" as text.
                         .AddItem("0", "Nein")
@@ -285,13 +285,13 @@ Public Class frmEditReferenzListItem
                         .Height = 24
                     End With
 
-                Case clsReferenzEditor.eEditFieldType.TypeFlags
+                Case clsReferenzEditor.eEditFieldType.nFlagKategorie
                     ' Each of the seven categories gets its own Ja/Nein control. The labels come
                     ' from eKategorie values 1 to 7.
                     For i = 1 To 7
                         oCtl = New Eingabe
                         With oCtl
-                            .Type = Eingabe.eType.ComboBox
+                            .Type = Eingabe.eType.DropDown
                             .Clear()
                             .AddItem("0", "Nein")
                             .AddItem("1", "Ja")
@@ -316,13 +316,13 @@ Public Class frmEditReferenzListItem
                     ' below must be skipped.
                     Exit Sub
 
-                Case clsReferenzEditor.eEditFieldType.ModuleFlags
+                Case clsReferenzEditor.eEditFieldType.nFlagModul
                     ' Each of the fifteen modules gets its own Ja/Nein control. The labels come
                     ' from eAddInType values 1 to 15.
                     For i = 1 To 15
                         oCtl = New Eingabe
                         With oCtl
-                            .Type = Eingabe.eType.ComboBox
+                            .Type = Eingabe.eType.DropDown
                             .Clear()
                             .AddItem("0", "Nein")
                             .AddItem("1", "Ja")
@@ -406,7 +406,7 @@ Public Class frmEditReferenzListItem
         For Each oField In ReferenzEditor.List_EditFields
 
             Select Case oField.EditFieldType
-                Case clsReferenzEditor.eEditFieldType.TypeFlags
+                Case clsReferenzEditor.eEditFieldType.nFlagKategorie
                     For Each Control As Control In _Controls
                         If TypeOf Control Is Eingabe Then
                             oEdit = CType(Control, Eingabe)
@@ -433,7 +433,7 @@ Public Class frmEditReferenzListItem
                     Next
 
 
-                Case clsReferenzEditor.eEditFieldType.ModuleFlags
+                Case clsReferenzEditor.eEditFieldType.nFlagModul
                     For Each Control As Control In _Controls
                         If TypeOf Control Is Eingabe Then
                             oEdit = CType(Control, Eingabe)
@@ -512,8 +512,8 @@ Public Class frmEditReferenzListItem
             If Not oField.CanEdit Then Continue For
 
             Select Case oField.EditFieldType
-                Case clsReferenzEditor.eEditFieldType.TypeFlags
-                Case clsReferenzEditor.eEditFieldType.ModuleFlags
+                Case clsReferenzEditor.eEditFieldType.nFlagKategorie
+                Case clsReferenzEditor.eEditFieldType.nFlagModul
                 Case Else
                     ' This first pass only checks that XMLValue parses. It runs before any
                     ' Item_SetValue call, so invalid XML returns False with the parser message and
@@ -554,7 +554,7 @@ Public Class frmEditReferenzListItem
 
             Select Case oField.EditFieldType
 
-                Case clsReferenzEditor.eEditFieldType.TypeFlags
+                Case clsReferenzEditor.eEditFieldType.nFlagKategorie
                     For Each Control As Control In _Controls
                         If TypeOf Control Is Eingabe Then
                             oEdit = CType(Control, Eingabe)
@@ -569,7 +569,7 @@ Public Class frmEditReferenzListItem
                         End If
                     Next
 
-                Case clsReferenzEditor.eEditFieldType.ModuleFlags
+                Case clsReferenzEditor.eEditFieldType.nFlagModul
                     For Each Control As Control In _Controls
                         If TypeOf Control Is Eingabe Then
                             oEdit = CType(Control, Eingabe)

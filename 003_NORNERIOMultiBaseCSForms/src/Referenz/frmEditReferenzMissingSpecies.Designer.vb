@@ -75,12 +75,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtUserTelefon.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserTelefon.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserTelefon.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtUserTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUserTelefon.ButtonImageUser = Nothing
         Me.txtUserTelefon.ButtonTabStop = False
         Me.txtUserTelefon.ButtonToolTip = ""
         Me.txtUserTelefon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtUserTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUserTelefon.ContextMenuInt = Nothing
         Me.txtUserTelefon.DisplayMember = ""
         Me.txtUserTelefon.DisplayText = ""
@@ -123,7 +123,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtUserTelefon.TextColor = System.Drawing.Color.Black
         Me.txtUserTelefon.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserTelefon.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUserTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtUserTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserTelefon.Value = ""
         Me.txtUserTelefon.ValueMember = ""
         '
@@ -135,12 +135,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtUserEMail.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserEMail.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserEMail.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtUserEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUserEMail.ButtonImageUser = Nothing
         Me.txtUserEMail.ButtonTabStop = False
         Me.txtUserEMail.ButtonToolTip = ""
         Me.txtUserEMail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtUserEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUserEMail.ContextMenuInt = Nothing
         Me.txtUserEMail.DisplayMember = ""
         Me.txtUserEMail.DisplayText = ""
@@ -183,7 +183,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtUserEMail.TextColor = System.Drawing.Color.Black
         Me.txtUserEMail.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserEMail.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUserEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtUserEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserEMail.Value = ""
         Me.txtUserEMail.ValueMember = ""
         '
@@ -195,12 +195,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUserName.ButtonImageUser = Nothing
         Me.txtUserName.ButtonTabStop = False
         Me.txtUserName.ButtonToolTip = ""
         Me.txtUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUserName.ContextMenuInt = Nothing
         Me.txtUserName.DisplayMember = ""
         Me.txtUserName.DisplayText = ""
@@ -243,7 +243,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtUserName.TextColor = System.Drawing.Color.Black
         Me.txtUserName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserName.Value = ""
         Me.txtUserName.ValueMember = ""
         '
@@ -277,12 +277,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtBemerkungen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkungen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkungen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtBemerkungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkungen.ButtonImageUser = Nothing
         Me.txtBemerkungen.ButtonTabStop = False
         Me.txtBemerkungen.ButtonToolTip = ""
         Me.txtBemerkungen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtBemerkungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkungen.ContextMenuInt = Nothing
         Me.txtBemerkungen.DisplayMember = ""
         Me.txtBemerkungen.DisplayText = ""
@@ -325,7 +325,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtBemerkungen.TextColor = System.Drawing.Color.Black
         Me.txtBemerkungen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkungen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtBemerkungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkungen.Value = ""
         Me.txtBemerkungen.ValueMember = ""
         '
@@ -337,12 +337,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtGruppe.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGruppe.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGruppe.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGruppe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtGruppe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGruppe.ButtonImageUser = Nothing
         Me.txtGruppe.ButtonTabStop = False
         Me.txtGruppe.ButtonToolTip = ""
         Me.txtGruppe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGruppe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtGruppe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGruppe.ContextMenuInt = Nothing
         Me.txtGruppe.DisplayMember = ""
         Me.txtGruppe.DisplayText = ""
@@ -385,7 +385,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtGruppe.TextColor = System.Drawing.Color.Black
         Me.txtGruppe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGruppe.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGruppe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtGruppe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGruppe.Value = ""
         Me.txtGruppe.ValueMember = ""
         '
@@ -397,12 +397,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtKategorie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKategorie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKategorie.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKategorie.ButtonImageUser = Nothing
         Me.txtKategorie.ButtonTabStop = False
         Me.txtKategorie.ButtonToolTip = ""
         Me.txtKategorie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKategorie.ContextMenuInt = Nothing
         Me.txtKategorie.DisplayMember = ""
         Me.txtKategorie.DisplayText = ""
@@ -445,7 +445,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtKategorie.TextColor = System.Drawing.Color.Black
         Me.txtKategorie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKategorie.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKategorie.Value = ""
         Me.txtKategorie.ValueMember = ""
         '
@@ -457,12 +457,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtArtWissenschaftlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtWissenschaftlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtWissenschaftlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtWissenschaftlich.ButtonImageUser = Nothing
         Me.txtArtWissenschaftlich.ButtonTabStop = False
         Me.txtArtWissenschaftlich.ButtonToolTip = ""
         Me.txtArtWissenschaftlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtWissenschaftlich.ContextMenuInt = Nothing
         Me.txtArtWissenschaftlich.DisplayMember = ""
         Me.txtArtWissenschaftlich.DisplayText = ""
@@ -505,7 +505,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtArtWissenschaftlich.TextColor = System.Drawing.Color.Black
         Me.txtArtWissenschaftlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtWissenschaftlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtWissenschaftlich.Value = ""
         Me.txtArtWissenschaftlich.ValueMember = ""
         '
@@ -517,12 +517,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtAutor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAutor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAutor.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAutor.ButtonImageUser = Nothing
         Me.txtAutor.ButtonTabStop = False
         Me.txtAutor.ButtonToolTip = ""
         Me.txtAutor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAutor.ContextMenuInt = Nothing
         Me.txtAutor.DisplayMember = ""
         Me.txtAutor.DisplayText = ""
@@ -565,7 +565,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtAutor.TextColor = System.Drawing.Color.Black
         Me.txtAutor.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAutor.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAutor.Value = ""
         Me.txtAutor.ValueMember = ""
         '
@@ -577,12 +577,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtArtDeutsch.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtDeutsch.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtDeutsch.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtDeutsch.ButtonImageUser = Nothing
         Me.txtArtDeutsch.ButtonTabStop = False
         Me.txtArtDeutsch.ButtonToolTip = ""
         Me.txtArtDeutsch.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtDeutsch.ContextMenuInt = Nothing
         Me.txtArtDeutsch.DisplayMember = ""
         Me.txtArtDeutsch.DisplayText = ""
@@ -625,7 +625,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtArtDeutsch.TextColor = System.Drawing.Color.Black
         Me.txtArtDeutsch.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtDeutsch.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtDeutsch.Value = ""
         Me.txtArtDeutsch.ValueMember = ""
         '
@@ -637,12 +637,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtArt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArt.ButtonImageUser = Nothing
         Me.txtArt.ButtonTabStop = False
         Me.txtArt.ButtonToolTip = ""
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArt.ContextMenuInt = Nothing
         Me.txtArt.DisplayMember = ""
         Me.txtArt.DisplayText = ""
@@ -685,7 +685,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtArt.TextColor = System.Drawing.Color.Black
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         '
@@ -731,12 +731,12 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtEditorBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEditorBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEditorBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEditorBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtEditorBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEditorBemerkung.ButtonImageUser = Nothing
         Me.txtEditorBemerkung.ButtonTabStop = False
         Me.txtEditorBemerkung.ButtonToolTip = ""
         Me.txtEditorBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEditorBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Checklist_ComboBox
+        Me.txtEditorBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEditorBemerkung.ContextMenuInt = Nothing
         Me.txtEditorBemerkung.DisplayMember = ""
         Me.txtEditorBemerkung.DisplayText = ""
@@ -779,7 +779,7 @@ Partial Class frmEditReferenzMissingSpecies
         Me.txtEditorBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtEditorBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEditorBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEditorBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtEditorBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEditorBemerkung.Value = ""
         Me.txtEditorBemerkung.ValueMember = ""
         '

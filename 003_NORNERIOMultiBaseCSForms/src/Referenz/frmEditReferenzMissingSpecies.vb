@@ -76,12 +76,12 @@ Public Class frmEditReferenzMissingSpecies
         Dim strIDFK As String = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_DataRecordMissingSpecies.Item("ID_Kategorie"), "")
         ' An empty ID or "0" means no category. The field then stays blank and no lookup is made.
         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(strIDFK) And strIDFK.Trim <> "0" Then
-            txtKategorie.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kategorien, strIDFK, clsEnums.eSprache.[default])
+            txtKategorie.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kategorien, strIDFK, BaseClasses.clsEnums.eSprache.German)
         End If
         txtGruppe.Value = ""
         strIDFK = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_DataRecordMissingSpecies.Item("ID_Gruppe"), "")
         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(strIDFK) And strIDFK.Trim <> "0" Then
-            txtGruppe.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Gruppen, strIDFK, clsEnums.eSprache.[default])
+            txtGruppe.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, strIDFK, BaseClasses.clsEnums.eSprache.German)
         End If
 
         txtUserEMail.Value = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_DataRecordMissingSpecies.Item("User_EMail"), "")
@@ -137,7 +137,7 @@ Public Class frmEditReferenzMissingSpecies
 
     Private Sub txtArt_ButtonClick(Sender As Object) Handles txtArt.ButtonClick
 
-        Dim objfrmListSearch As NORNERIO.Standard.Components.Forms.frmListSearch = New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+        Dim objfrmListSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Dim strID_SelectedID As String = ""
 
         ' The wait cursor covers loading the species table. It is reset before the search dialog
@@ -151,7 +151,7 @@ Public Class frmEditReferenzMissingSpecies
             .ExcludeSearchColumns.Add("ID_Kategorie")
             .ExcludeSearchColumns.Add("Flag_Visible")
             .ExcludeSearchColumns.Add("ID_ArtenTyp")
-            .Datatable = _RefEditor.Arten_GetDataTable_Artensuche(True)
+            .Datatable = _RefEditor.Arten_GetDataTable_Artensuche(True, 0)
             .IndexColumn = "ID_Art"
             .HeaderTitle = "Art suchen"
             .Text = "MultiBaseCS"

@@ -83,7 +83,7 @@ Partial Class frmEditReferenzPhaenogrammItem
         Me.PanelMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelMain.Location = New System.Drawing.Point(0, 0)
         Me.PanelMain.Name = "PanelMain"
-        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelGridBackgroundMain
+        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.PanelMain.Size = New System.Drawing.Size(553, 194)
         Me.PanelMain.TabIndex = 3
         '
@@ -95,11 +95,11 @@ Partial Class frmEditReferenzPhaenogrammItem
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -136,7 +136,7 @@ Partial Class frmEditReferenzPhaenogrammItem
         Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -164,11 +164,11 @@ Partial Class frmEditReferenzPhaenogrammItem
         Me.cboEnde.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboEnde.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboEnde.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboEnde.ButtonTabStop = False
         Me.cboEnde.ButtonToolTip = ""
         Me.cboEnde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.cboEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboEnde.ContextMenuInt = Nothing
         Me.cboEnde.DisplayMember = ""
         Me.cboEnde.DisplayText = ""
@@ -217,11 +217,11 @@ Partial Class frmEditReferenzPhaenogrammItem
         Me.cboBeginn.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBeginn.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBeginn.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBeginn.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboBeginn.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBeginn.ButtonTabStop = False
         Me.cboBeginn.ButtonToolTip = ""
         Me.cboBeginn.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBeginn.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.cboBeginn.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboBeginn.ContextMenuInt = Nothing
         Me.cboBeginn.DisplayMember = ""
         Me.cboBeginn.DisplayText = ""
@@ -270,11 +270,11 @@ Partial Class frmEditReferenzPhaenogrammItem
         Me.txtPhaenogrammtyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPhaenogrammtyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPhaenogrammtyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPhaenogrammtyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtPhaenogrammtyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPhaenogrammtyp.ButtonTabStop = False
         Me.txtPhaenogrammtyp.ButtonToolTip = ""
         Me.txtPhaenogrammtyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPhaenogrammtyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.txtPhaenogrammtyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtPhaenogrammtyp.ContextMenuInt = Nothing
         Me.txtPhaenogrammtyp.DisplayMember = ""
         Me.txtPhaenogrammtyp.DisplayText = ""
@@ -311,7 +311,7 @@ Partial Class frmEditReferenzPhaenogrammItem
         Me.txtPhaenogrammtyp.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtPhaenogrammtyp.TextColor = System.Drawing.Color.Black
         Me.txtPhaenogrammtyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPhaenogrammtyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtPhaenogrammtyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPhaenogrammtyp.Value = ""
         Me.txtPhaenogrammtyp.ValueMember = ""
         '

@@ -7,7 +7,7 @@ Public Class frmEditReferenzPhaenogrammItem
 	Public Property ID_Phaenogramm As Integer = 0
 	Public Property ID_PhaenogrammTyp As Integer = 0
 
-	<ComponentModel.Browsable(False)>
+	<System.ComponentModel.Browsable(False)>
 	Public Property ReferenzEditor As BaseClasses.clsReferenzEditor = Nothing
 
 	''' <summary>

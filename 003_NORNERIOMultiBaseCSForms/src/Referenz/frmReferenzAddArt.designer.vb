@@ -99,7 +99,7 @@ Partial Class frmReferenzAddArt
         Me.txtTaxaStatus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtTaxaStatus.DataFilter = ""
         Me.txtTaxaStatus.DataTable = Nothing
-        Me.txtTaxaStatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Simple
+        Me.txtTaxaStatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtTaxaStatus.DisplayMember = ""
         Me.txtTaxaStatus.ExcludeSearchColumns = CType(resources.GetObject("txtTaxaStatus.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtTaxaStatus.InfoText = ""
@@ -146,7 +146,7 @@ Partial Class frmReferenzAddArt
         Me.txtTaxaStatus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTaxaStatus.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtTaxaStatus.Ticks = CType(0, Long)
-        Me.txtTaxaStatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Simple
+        Me.txtTaxaStatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtTaxaStatus.Value = ""
         Me.txtTaxaStatus.ValueMember = ""
         Me.txtTaxaStatus.VisibleColumns = CType(resources.GetObject("txtTaxaStatus.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -161,7 +161,7 @@ Partial Class frmReferenzAddArt
         Me.txtArtenTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArtenTyp.DataFilter = ""
         Me.txtArtenTyp.DataTable = Nothing
-        Me.txtArtenTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Simple
+        Me.txtArtenTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArtenTyp.DisplayMember = ""
         Me.txtArtenTyp.ExcludeSearchColumns = CType(resources.GetObject("txtArtenTyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArtenTyp.InfoText = ""
@@ -208,7 +208,7 @@ Partial Class frmReferenzAddArt
         Me.txtArtenTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtenTyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArtenTyp.Ticks = CType(0, Long)
-        Me.txtArtenTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Simple
+        Me.txtArtenTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtArtenTyp.Value = ""
         Me.txtArtenTyp.ValueMember = ""
         Me.txtArtenTyp.VisibleColumns = CType(resources.GetObject("txtArtenTyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -223,7 +223,7 @@ Partial Class frmReferenzAddArt
         Me.txtSecundum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSecundum.DataFilter = ""
         Me.txtSecundum.DataTable = Nothing
-        Me.txtSecundum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Simple
+        Me.txtSecundum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtSecundum.DisplayMember = ""
         Me.txtSecundum.ExcludeSearchColumns = CType(resources.GetObject("txtSecundum.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSecundum.InfoText = ""
@@ -270,7 +270,7 @@ Partial Class frmReferenzAddArt
         Me.txtSecundum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSecundum.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSecundum.Ticks = CType(0, Long)
-        Me.txtSecundum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Simple
+        Me.txtSecundum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtSecundum.Value = ""
         Me.txtSecundum.ValueMember = ""
         Me.txtSecundum.VisibleColumns = CType(resources.GetObject("txtSecundum.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -284,12 +284,12 @@ Partial Class frmReferenzAddArt
         Me.txtArtKuerzel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtKuerzel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtKuerzel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.[Default]
+        Me.txtArtKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtKuerzel.ButtonImageUser = Nothing
         Me.txtArtKuerzel.ButtonTabStop = False
         Me.txtArtKuerzel.ButtonToolTip = ""
         Me.txtArtKuerzel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.txtArtKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtKuerzel.ContextMenuInt = Nothing
         Me.txtArtKuerzel.DisplayMember = ""
         Me.txtArtKuerzel.DisplayText = ""
@@ -336,7 +336,7 @@ Partial Class frmReferenzAddArt
         Me.txtArtKuerzel.TextColor = System.Drawing.Color.Black
         Me.txtArtKuerzel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtKuerzel.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Simple
+        Me.txtArtKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtKuerzel.Value = ""
         Me.txtArtKuerzel.ValueMember = ""
         '
@@ -348,12 +348,12 @@ Partial Class frmReferenzAddArt
         Me.txtArtDeutsch.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtDeutsch.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtDeutsch.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.[Default]
+        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtDeutsch.ButtonImageUser = Nothing
         Me.txtArtDeutsch.ButtonTabStop = False
         Me.txtArtDeutsch.ButtonToolTip = ""
         Me.txtArtDeutsch.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtDeutsch.ContextMenuInt = Nothing
         Me.txtArtDeutsch.DisplayMember = ""
         Me.txtArtDeutsch.DisplayText = ""
@@ -400,7 +400,7 @@ Partial Class frmReferenzAddArt
         Me.txtArtDeutsch.TextColor = System.Drawing.Color.Black
         Me.txtArtDeutsch.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtDeutsch.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.Simple
+        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtDeutsch.Value = ""
         Me.txtArtDeutsch.ValueMember = ""
         '
@@ -412,12 +412,12 @@ Partial Class frmReferenzAddArt
         Me.txtAutor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAutor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAutor.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.[Default]
+        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAutor.ButtonImageUser = Nothing
         Me.txtAutor.ButtonTabStop = False
         Me.txtAutor.ButtonToolTip = ""
         Me.txtAutor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAutor.ContextMenuInt = Nothing
         Me.txtAutor.DisplayMember = ""
         Me.txtAutor.DisplayText = ""
@@ -464,7 +464,7 @@ Partial Class frmReferenzAddArt
         Me.txtAutor.TextColor = System.Drawing.Color.Black
         Me.txtAutor.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAutor.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Simple
+        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAutor.Value = ""
         Me.txtAutor.ValueMember = ""
         '
@@ -476,12 +476,12 @@ Partial Class frmReferenzAddArt
         Me.txtArtWissenschaftlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtWissenschaftlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtWissenschaftlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.[Default]
+        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtWissenschaftlich.ButtonImageUser = Nothing
         Me.txtArtWissenschaftlich.ButtonTabStop = False
         Me.txtArtWissenschaftlich.ButtonToolTip = ""
         Me.txtArtWissenschaftlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtWissenschaftlich.ContextMenuInt = Nothing
         Me.txtArtWissenschaftlich.DisplayMember = ""
         Me.txtArtWissenschaftlich.DisplayText = ""
@@ -528,7 +528,7 @@ Partial Class frmReferenzAddArt
         Me.txtArtWissenschaftlich.TextColor = System.Drawing.Color.Black
         Me.txtArtWissenschaftlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtWissenschaftlich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Simple
+        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtWissenschaftlich.Value = ""
         Me.txtArtWissenschaftlich.ValueMember = ""
         '
@@ -560,12 +560,12 @@ Partial Class frmReferenzAddArt
         Me.txtParent.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtParent.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtParent.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtParent.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.[Default]
+        Me.txtParent.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtParent.ButtonImageUser = Nothing
         Me.txtParent.ButtonTabStop = False
         Me.txtParent.ButtonToolTip = ""
         Me.txtParent.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtParent.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Default]
+        Me.txtParent.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtParent.ContextMenuInt = Nothing
         Me.txtParent.DisplayMember = ""
         Me.txtParent.DisplayText = ""
@@ -612,7 +612,7 @@ Partial Class frmReferenzAddArt
         Me.txtParent.TextColor = System.Drawing.Color.Black
         Me.txtParent.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtParent.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtParent.Type = NORNERIO.Standard.Controls.Eingabe.eType.Simple
+        Me.txtParent.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtParent.Value = ""
         Me.txtParent.ValueMember = ""
         '

@@ -104,7 +104,7 @@ Public Class frmReferenzAddArt
         parentColumns.Clear()
         parentColumns.Add("Secundum")
         With Me.txtSecundum
-            .Type = FilterTextBox.eType.Combo_Edit
+            .Type = FilterTextBox.eType.DropDown
             .OwnerForm = Me.ParentForm
             .AddDataTable(ReferenzEditor.Arten_GetSecundumData(), "Secundum", "ID_Secundum", parentColumns)
             .IsShowAllIfOnlyOneLeft = True
@@ -114,7 +114,7 @@ Public Class frmReferenzAddArt
         parentColumns.Clear()
         parentColumns.Add("Artentyp")
         With Me.txtArtenTyp
-            .Type = FilterTextBox.eType.Combo_Edit
+            .Type = FilterTextBox.eType.DropDown
             .OwnerForm = Me.ParentForm
             .AddDataTable(ReferenzEditor.Arten_GetArtenTypData(), "Artentyp", "ID_Artentyp", parentColumns)
             .SortedColumn = "ID_Sort"
@@ -132,7 +132,7 @@ Public Class frmReferenzAddArt
         parentColumns.Clear()
         parentColumns.Add("TaxaStatus")
         With Me.txtTaxaStatus
-            .Type = FilterTextBox.eType.Combo_Edit
+            .Type = FilterTextBox.eType.DropDown
             .OwnerForm = Me.ParentForm
             .AddDataTable(ReferenzEditor.Arten_GetTaxaStatusData(isArtenEditExtended), "TaxaStatus", "ID_TaxaStatus", parentColumns)
             .SortedColumn = "ID_Sort"

@@ -87,12 +87,12 @@ Partial Class frmReferenzAddArtFromEOL
         Me.txtArtentyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtentyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtentyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtentyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtArtentyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtentyp.ButtonImageUser = Nothing
         Me.txtArtentyp.ButtonTabStop = False
         Me.txtArtentyp.ButtonToolTip = ""
         Me.txtArtentyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtentyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowInvalidItems
+        Me.txtArtentyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtentyp.ContextMenuInt = Nothing
         Me.txtArtentyp.DisplayMember = ""
         Me.txtArtentyp.DisplayText = ""
@@ -139,7 +139,7 @@ Partial Class frmReferenzAddArtFromEOL
         Me.txtArtentyp.TextColor = System.Drawing.Color.Black
         Me.txtArtentyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtentyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtentyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.CHAR
+        Me.txtArtentyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtentyp.Value = ""
         Me.txtArtentyp.ValueMember = ""
         '
@@ -151,12 +151,12 @@ Partial Class frmReferenzAddArtFromEOL
         Me.txtKategorie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKategorie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKategorie.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKategorie.ButtonImageUser = Nothing
         Me.txtKategorie.ButtonTabStop = False
         Me.txtKategorie.ButtonToolTip = ""
         Me.txtKategorie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowInvalidItems
+        Me.txtKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKategorie.ContextMenuInt = Nothing
         Me.txtKategorie.DisplayMember = ""
         Me.txtKategorie.DisplayText = ""
@@ -203,7 +203,7 @@ Partial Class frmReferenzAddArtFromEOL
         Me.txtKategorie.TextColor = System.Drawing.Color.Black
         Me.txtKategorie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKategorie.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.CHAR
+        Me.txtKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKategorie.Value = ""
         Me.txtKategorie.ValueMember = ""
         '
@@ -215,12 +215,12 @@ Partial Class frmReferenzAddArtFromEOL
         Me.txtArtWissenschaftlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtWissenschaftlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtWissenschaftlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtWissenschaftlich.ButtonImageUser = Nothing
         Me.txtArtWissenschaftlich.ButtonTabStop = False
         Me.txtArtWissenschaftlich.ButtonToolTip = ""
         Me.txtArtWissenschaftlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowInvalidItems
+        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtWissenschaftlich.ContextMenuInt = Nothing
         Me.txtArtWissenschaftlich.DisplayMember = ""
         Me.txtArtWissenschaftlich.DisplayText = ""
@@ -267,7 +267,7 @@ Partial Class frmReferenzAddArtFromEOL
         Me.txtArtWissenschaftlich.TextColor = System.Drawing.Color.Black
         Me.txtArtWissenschaftlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtWissenschaftlich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.TEXT
+        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtWissenschaftlich.Value = ""
         Me.txtArtWissenschaftlich.ValueMember = ""
         '

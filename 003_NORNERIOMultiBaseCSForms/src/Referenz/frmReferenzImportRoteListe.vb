@@ -15,7 +15,7 @@ Public Class frmReferenzImportRoteListe
     Private _App As clsApplication = Nothing
     Private _RefEditor As clsReferenzEditor = Nothing
 
-    Public ReadOnly Property ID_Kategorie As clsEnums.eKategorie
+    Public ReadOnly Property ID_Kategorie As BaseClasses.clsEnums.eKategorie
         Get
 
         End Get

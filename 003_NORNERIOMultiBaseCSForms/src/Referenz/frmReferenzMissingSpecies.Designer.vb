@@ -44,7 +44,7 @@ Partial Class frmReferenzMissingSpecies
         Me.PanelMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelMain.Location = New System.Drawing.Point(0, 0)
         Me.PanelMain.Name = "PanelMain"
-        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.TabCustom2
+        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelCustom2
         Me.PanelMain.Size = New System.Drawing.Size(901, 522)
         Me.PanelMain.TabIndex = 3
         '
@@ -63,7 +63,7 @@ Partial Class frmReferenzMissingSpecies
         Me.GridGroupingEx.ColumnMinWidth = 100
         Me.GridGroupingEx.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingEx.ExcludeColumns = CType(resources.GetObject("GridGroupingEx.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.enableLabels
+        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -83,8 +83,8 @@ Partial Class frmReferenzMissingSpecies
         Me.GridGroupingEx.IsUseGridLines = False
         Me.GridGroupingEx.IsUseInternColumnRemove = False
         Me.GridGroupingEx.IsUseInternColumnSelection = False
-        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.normal
-        Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.normal
+        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingEx.Location = New System.Drawing.Point(0, 31)
         Me.GridGroupingEx.MaxRowsFilterBar = 50000
         Me.GridGroupingEx.MultiSelect = True
@@ -110,7 +110,7 @@ Partial Class frmReferenzMissingSpecies
         Me.SimpleFilterBar.BackColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBar.BackgroundColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBar.BindingSourceAdditionalFilter = ""
-        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
         Me.SimpleFilterBar.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.SimpleFilterBar.ExcludeColumns = CType(resources.GetObject("SimpleFilterBar.ExcludeColumns"), System.Collections.Generic.List(Of String))
         Me.SimpleFilterBar.FieldCaptions = CType(resources.GetObject("SimpleFilterBar.FieldCaptions"), System.Collections.Generic.Dictionary(Of String, String))
@@ -131,7 +131,7 @@ Partial Class frmReferenzMissingSpecies
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(901, 95)
         Me.SimpleFilterBar.TabIndex = 5
-        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.wildcardWhereClauseAuto
+        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.VornUndHinten
         '
         'FormFooter
         '

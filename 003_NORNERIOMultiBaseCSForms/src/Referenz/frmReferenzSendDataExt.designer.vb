@@ -76,7 +76,7 @@ Partial Class frmReferenzSendDataExt
         Me.PanelMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelMain.Location = New System.Drawing.Point(0, 0)
         Me.PanelMain.Name = "PanelMain"
-        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelForm
+        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.PanelMain.Size = New System.Drawing.Size(633, 432)
         Me.PanelMain.TabIndex = 2
         '

@@ -160,7 +160,7 @@ Public Class FFHLRT_Analysis_7
 
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, bWiderReader:=True, lFilterAddInType:=BaseClasses.clsEnums.eAddInType.Unbekannt, sWhere:=sWhere), sCol, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), lCols)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, AddEmptyText:=True, ID_AddIn:=BaseClasses.clsEnums.eAddInType.Unbekannt, RowFilterExtended:=sWhere), sCol, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), lCols)
                 End With
             Else
                 lCols.Clear()

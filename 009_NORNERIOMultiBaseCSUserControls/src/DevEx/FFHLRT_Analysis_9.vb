@@ -121,7 +121,7 @@ Public Class FFHLRT_Analysis_9
         ' as the combos are filled.
         _IsLoading = True
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFH_GruppeTypen)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
         ' Passes the current selection back in so it survives the refresh.
         CheckCombo(txtLRT, CStr(ID_LRT))
 
@@ -193,7 +193,7 @@ Public Class FFHLRT_Analysis_9
 
             ' Rebuilds the table when none exists or the dataset is no longer cached. Otherwise
             ' the existing table is reused and only its values are cleared.
-            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFH_GruppeTypen) Then
+            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 aVisibleColumns.Clear()
                 aVisibleColumns.Add(sDisplayColumn)
                 sWhere = _App.NetObjects.Functions.GetFFHIDsLRTInSQL(Application)
@@ -202,14 +202,14 @@ Public Class FFHLRT_Analysis_9
                 With txtLRT
                     .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH_GruppeTypen, True, 0, clsEnums.eAddInType.Unbekannt, sWhere, ""), sDisplayColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_GruppeTypen), aVisibleColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, clsEnums.eAddInType.Unbekannt, sWhere, ""), sDisplayColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), aVisibleColumns)
                 End With
             Else
                 aVisibleColumns.Clear()
                 aVisibleColumns.Add(sDisplayColumn)
                 txtLRT.VisibleColumns = aVisibleColumns
                 With txtLRT
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFH_GruppeTypen)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
                 End With
             End If
             If txtLRT.DisplayMember <> sDisplayColumn Then

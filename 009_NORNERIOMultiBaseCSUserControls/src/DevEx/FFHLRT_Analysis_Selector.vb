@@ -199,7 +199,8 @@ Public Class FFHLRT_Analysis_Selector
                 lrtBox = FfHLRT_Analysis_9.txtLRT
 
             Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
-                lrtBox = FfHLRT_Analysis_3.txtLRT
+                FfHLRT_Analysis_3.txtLRT.Value = CStr(ID) ' the page is the root control (plain FilterTextBox); it receives the value alone
+                Exit Sub
 
             Case eFFHLRTAnalysisTool.Datenqualität
                 lrtBox = FfHLRT_Analysis_4.txtLRT

@@ -62,7 +62,7 @@ Namespace DevEx
                 If _Beobachtungen Is Nothing Then
 
                     _Beobachtungen = New BaseClasses.clsBeobachtungen(_App) With {
-                        .DatasetTyp = BaseClasses.clsBeobachtungen.eDatasetTyp.Beobachtungen_Eigenschaften
+                        .DatasetTyp = BaseClasses.clsBeobachtungen.eDatasetTyp.tblDatenFFHMonitoring
                     }
                     GridGroupingControl.SetStdColumns(_Beobachtungen.StdFields)
                     GridGroupingControl.SetAllColumns(_Beobachtungen.AllFields)

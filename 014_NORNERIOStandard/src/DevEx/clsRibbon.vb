@@ -8,7 +8,7 @@ Imports DevExpress.XtraBars.Ribbon
 
 
 Namespace DevEx
-	Public Class clsRibbon
+	Partial Public Class clsRibbon
 
 		''' <summary>
 		''' Supplies the 16 and 32 pixel images chosen by the eIcons16 and eIcons32 values.

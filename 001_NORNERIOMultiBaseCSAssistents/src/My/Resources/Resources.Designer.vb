@@ -13,5 +13,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        '''<summary>The blank picture of the wizards' placeholder buttons.</summary>
+        Friend ReadOnly Property Empty() As Global.System.Drawing.Bitmap
+            Get
+                Return New Global.System.Drawing.Bitmap(16, 16)
+            End Get
+        End Property
+
     End Module
 End Namespace

@@ -1,0 +1,154 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports NORNERIO.MultiBaseCS.UserControls
+Imports Npgsql
+
+''' <summary>Part 001: the wizard that edits many observations at once (DevEx.frmAssiBeobachtungenEdit), opened from the module Liste.</summary>
+Public Class Part001BeobachtungenEditTests
+
+    ''' <summary>Starts the main program on a new database (as Part003ListeTests does); Cs is that database.</summary>
+    Private Shared Function StartMain(ByRef Cs As String) As frmMain
+        Dim Name = "mbcs_p001be_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, Name)
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
+        Dim Flags = {"NoSplashScreen", "NoDataBaseConnectionDialog"}
+        Using Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS")
+            Dim Saved = Flags.Select(Function(f) Key.GetValue(f)).ToList
+            Try
+                For Each f In Flags : Key.SetValue(f, "True") : Next
+                Dim App As New clsApplication
+                App.Version.AppPath = Folder
+                Return clsStart.StartSession(App)
+            Finally
+                For i = 0 To Flags.Length - 1
+                    If Saved(i) Is Nothing Then Key.DeleteValue(Flags(i), False) Else Key.SetValue(Flags(i), Saved(i))
+                Next
+                IO.Directory.Delete(Folder, True)
+            End Try
+        End Using
+    End Function
+
+    Private Shared Function Find(Of T As Control)(Parent As Control, Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True)(0), T)
+    End Function
+
+    ' Job: two observations selected in the list, the list's wizard sets their count; the third keeps its count.
+    <Fact>
+    Public Sub Wizard_FromList_SetsCountOfTheTwoSelectedObservations()
+        Dim Main As frmMain = Nothing
+        Dim Seen As New List(Of String)
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                        Seen.Add(f.Text) : f.Close()
+                                    Next
+                                End Sub
+        Try
+            Dim Cs As String = Nothing
+            Main = StartMain(Cs)
+            Main.Show()
+            Dim G = {Guid.NewGuid, Guid.NewGuid, Guid.NewGuid}
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                For Each g1 In G
+                    Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Anzahl) VALUES (@g, 1, '1')", c)
+                        cmd.Parameters.AddWithValue("g", g1) : cmd.ExecuteNonQuery()
+                    End Using
+                Next
+            End Using
+            Main.ShowModule(ShortcutBar.eModule.Liste)
+            Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
+            Dim Grid = FindAll(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
+            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(2))
+            Dim Selected = Page.SelectedListItems_List
+            Assert.Equal(2, Selected.Count)
+
+            ' The list's command (Edit_WithAssi) fills the page's wizard this way and shows it.
+            Dim Wiz = CType(GetType(ctlListe).GetProperty("frmAssiBeobachtungenEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Page), NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiBeobachtungenEdit)
+            Wiz.GUID_Daten_Filter = Nothing
+            Wiz.GUID_Daten_SelectedEntrys = Selected
+            Wiz.IsGroupModus = False
+            Wiz.EditDataField_Init = clsEnums.eEditDataField.None
+            Wiz.EditDataField_Locked = False
+            Closer.Start()
+            Wiz.Show(Main)
+            Application.DoEvents()
+            Wiz.DataSourceModus = clsEnums.eDataSourceMode.SelectedEntrys
+            Find(Of NORNERIO.Standard.Controls.DevEx.WizardEx)(Wiz, "WizardControl").Weiter()
+            Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "cboField").Value = CStr(CInt(clsEnums.eEditDataField.Anzahl))
+            Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "txtEingabe_Wert").Value = "7"
+            Find(Of Button)(Wiz, "cmdStart").PerformClick()
+            Application.DoEvents()
+            Assert.Contains("Die Verarbeitung wurde erfolgreich abgeschlossen.", Find(Of DevExpress.XtraEditors.ListBoxControl)(Wiz, "lstResults").Items.Cast(Of Object).Select(Function(x) x.ToString))
+            Wiz.Close()
+
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                For Each g1 In G
+                    Using cmd As New NpgsqlCommand("SELECT Anzahl FROM tblDaten WHERE GUID_Daten=@g", c)
+                        cmd.Parameters.AddWithValue("g", g1)
+                        Dim Expected = If(Selected.Any(Function(s) New Guid(s) = g1), "7", "1")
+                        Assert.Equal(Expected, CStr(cmd.ExecuteScalar))
+                    End Using
+                Next
+            End Using
+        Finally
+            Closer.Dispose()
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
+    ' The stored date is the German day.month.year the wizard's date field holds; a field with no column of
+    ' its own is refused with a message and writes nothing.
+    <Fact>
+    Public Sub SaveData_GermanDate_IsStored_FieldWithoutColumn_IsRefused()
+        Dim Main As frmMain = Nothing
+        Try
+            Dim Cs As String = Nothing
+            Main = StartMain(Cs)
+            Dim G = Guid.NewGuid
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art) VALUES (@g, 1)", c)
+                    cmd.Parameters.AddWithValue("g", G) : cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Dim Edit As New clsBeobachtungenEdit(Main.Application) With {.GUID_Daten = New List(Of String) From {G.ToString}}
+            Assert.True(Edit.SaveData(clsEnums.eEditDataField.Datum, "05.03.2020"), String.Join("|", Edit.Errors))
+            Assert.Equal(1, Edit.Count_Updated)
+            Assert.False(Edit.SaveData(clsEnums.eEditDataField.Sonderkennzeichen, "X"))
+            Assert.NotEmpty(Edit.Errors)
+            Assert.Equal(0, Edit.Count_Updated)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT Datum FROM tblDaten WHERE GUID_Daten=@g", c)
+                    cmd.Parameters.AddWithValue("g", G)
+                    Assert.Equal(#2020-03-05#, CDate(cmd.ExecuteScalar))
+                End Using
+            End Using
+        Finally
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Iterator Function FindAll(C As Control) As IEnumerable(Of Control)
+        For Each Child As Control In C.Controls
+            Yield Child
+            For Each Sub1 In FindAll(Child) : Yield Sub1 : Next
+        Next
+    End Function
+
+End Class

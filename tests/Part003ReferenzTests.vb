@@ -1,0 +1,91 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports Npgsql
+
+''' <summary>Part 003: the reference list maintenance page (Referenzlistenpflege) in the main window.</summary>
+Public Class Part003ReferenzTests
+
+    ''' <summary>Points the reference service proxy (002 My.Settings) at the local stand-in.</summary>
+    Private Shared Sub SetServiceUrl(Url As String)
+        Dim t = GetType(clsApplication).Assembly.GetType("NORNERIO.MultiBaseCS.BaseClasses.My.MySettings")
+        Dim Settings = t.GetProperty("Default").GetValue(Nothing)
+        t.GetProperty("Item", New Type() {GetType(String)}).SetValue(Settings, Url, New Object() {"AK_MultiBaseCS_BaseClasses_MBCS_Referenz_MBCS_Referenz"})
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(Parent As Control, Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True).First, T)
+    End Function
+
+    ''' <summary>
+    ''' Starts the program on a reference database with one species, signs in to the reference service (stand-in)
+    ''' with the given rights, opens the reference list page, renames the species there and saves; returns the
+    ''' German name stored afterwards.
+    ''' </summary>
+    Private Shared Function EditSpeciesName(Rights As ReferenzServiceStandIn.ReferenzServer.UserRights) As String
+        Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, Nothing))
+        Using Server As New ReferenzServiceStandIn.ReferenzServer
+            Server.Start()
+            Server.AddUser("ref-user", Rights)
+            SetServiceUrl(Server.ServiceUrl)
+            Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+            Dim App = Main.Application
+            Try
+                Using c As New NpgsqlConnection(Cs)
+                    c.Open()
+                    Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS_Referenz (ID INT); INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel'); INSERT INTO tblArtengruppen (ID_Gruppe, Gruppe, Gruppe_wiss) VALUES (1, 'Drosseln', 'Turdidae'); " &
+                                                   "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Gruppe, Flag_Visible) VALUES (2001, @g, '4.1', 'Turdus merula', 'Amsel', 4, 1, 1)", c)
+                        cmd.Parameters.AddWithValue("g", Guid.NewGuid)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End Using
+                App.Optionen.RefListPflege.UseConnectionStringDataBase = True
+                App.Optionen.RefListPflege.ConnectionStringReferenz = "Provider=NPGSQL;" & Cs
+                App.AuthServer_AccessToken = "ref-user"
+                Main.Show()
+                Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.ReferenzPflege)
+                System.Windows.Forms.Application.DoEvents()
+                Dim Page = Assert.IsType(Of ctlReferenzEditor)(Main.Page)
+                Assert.True(Page.Visible)
+                Assert.True(Page.IsReferenzDB)
+                Assert.Equal(ctlReferenzEditor.eDisplayType.Arten, Page.DisplayType)
+
+                Dim Arten = Find(Of ctlReferenzEditArten)(Page, "ctlReferenzEditArten")
+                Arten.GotoArt("", 2001)
+                Dim Node = CType(Find(Of TreeView)(Arten, "trvArten").SelectedNode.Tag, clsArtNodeData)
+                Assert.Equal("Turdus merula", Node.Art_Wissenschaftlich)
+
+                Dim Art = Find(Of ctlReferenzEditArt)(Arten, "CtlReferenzEditArt")
+                Dim txtArtDeutsch = Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Art, "txtArtDeutsch")
+                Assert.Equal("Amsel", txtArtDeutsch.Value)
+                txtArtDeutsch.Value = "Schwarzdrossel"
+                Assert.True(Art.Store())
+                Using c As New NpgsqlConnection(Cs)
+                    c.Open()
+                    Using cmd As New NpgsqlCommand("SELECT Art_Deutsch FROM tblArten WHERE ID_Art=2001", c)
+                        Return CStr(cmd.ExecuteScalar)
+                    End Using
+                End Using
+            Finally
+                App.AuthServer_AccessToken = ""
+                Main.Close()
+                Main.Dispose()
+            End Try
+        End Using
+    End Function
+
+    ' Job: the module selection opens the reference list page on a reference database; it lists a species of the
+    ' reference list in its tree and saves an edit of its German name (the reference service grants the rights).
+    <Fact>
+    Public Sub ReferenzPflege_ListsSpecies_SavesEdit()
+        Assert.Equal("Schwarzdrossel", EditSpeciesName(New ReferenzServiceStandIn.ReferenzServer.UserRights With {.IsAdmin = True}))
+    End Sub
+
+    ' Rule: species data are written only with the edit rights the reference service grants; a user of the
+    ' service without them keeps the stored name.
+    <Fact>
+    Public Sub ReferenzPflege_WithoutEditRights_DoesNotSave()
+        Assert.Equal("Amsel", EditSpeciesName(New ReferenzServiceStandIn.ReferenzServer.UserRights))
+    End Sub
+
+End Class

@@ -1,0 +1,85 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports Npgsql
+
+''' <summary>Part 005: the data check (Datenprüfung, clsCheck_MBCS) of the open database, shown on the Auswertung page.</summary>
+Public Class Part005CheckTests
+
+    ''' <summary>Part003NavigationTests' Start (main window on a new database) and SaveObservations (saved through the Eingabe page).</summary>
+    Private Shared Function Navigation(Name As String, Args() As Object) As Object
+        Return GetType(Part003NavigationTests).GetMethod(Name, Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, Args)
+    End Function
+
+    Private Shared Sub Execute(Cs As String, Sql As String, Key As String)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand(Sql, c)
+                cmd.Parameters.AddWithValue("g", Guid.Parse(Key))
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>Runs the check on the whole database (the settings the wizard would give) and hands its result to the Auswertung page as the Import menu's check command does.</summary>
+    Private Shared Function RunCheck(Main As frmMain) As ctlAnalysis
+        Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Auswertung)
+        Dim Page = Assert.IsType(Of ctlAnalysis)(Main.Page)
+        Page.IsShowJoinedData = False
+        Dim Check As New NORNERIO.MultiBaseCS.Interfaces.clsCheck_MBCS(Page.Application) With {.IsCheckInternDataBase = True, .Check_LocationInBundesland = False, .Check_UpdatedItems = False}
+        Assert.True(Check.Do_CheckData())
+        Assert.Same(Page, Main.ShowCheckResult(Check))
+        Return Page
+    End Function
+
+    ' Job: the data check of the open database reports the observation with an invalid date (before 1753) and
+    ' not the valid one; the Auswertung page lists the error.
+    <Fact>
+    Public Sub CheckDatabase_ReportsObservationWithInvalidDate()
+        Dim Args As Object() = {""}
+        Dim Main = CType(Navigation("Start", Args), frmMain)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Dim Saved = CType(Navigation("SaveObservations", {Main, Args(0), 2}), List(Of String))
+            Execute(CStr(Args(0)), "UPDATE tblDaten SET Datum='1700-05-01' WHERE GUID_Daten=@g", Saved(1))
+
+            Dim Page = RunCheck(Main)
+            Dim Keys = Page.ErrorsTable.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("ErrorFieldName")) = "Datum").Select(Function(r) CStr(r("KeyValue")).ToLower).ToList
+            Assert.Contains(Saved(1).ToLower, Keys)
+            Assert.DoesNotContain(Saved(0).ToLower, Keys)
+            Assert.NotEmpty(Page.GridGroupingControl.Table.Records)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: the check report (Prüfbericht, clsCheck_DataPDF) of the Auswertung page opens in the PDF viewer.
+    <Fact>
+    Public Sub CheckReport_OpensInPdfViewer()
+        Dim Args As Object() = {""}
+        Dim Main = CType(Navigation("Start", Args), frmMain)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Dim Saved = CType(Navigation("SaveObservations", {Main, Args(0), 1}), List(Of String))
+            Execute(CStr(Args(0)), "UPDATE tblDaten SET Datum='1700-05-01' WHERE GUID_Daten=@g", Saved(0))
+            Dim Page = RunCheck(Main)
+            Page.CheckData_ShowReport(True)
+            Dim Viewer = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.DevEx.frmShowPDF).Single
+            Try
+                Assert.True(CInt(CType(Viewer.Controls.Find("PdfViewer", True)(0), Object).PageCount) >= 1)
+            Finally
+                Viewer.Close()
+            End Try
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+End Class
