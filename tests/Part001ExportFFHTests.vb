@@ -51,13 +51,17 @@ Public Class Part001ExportFFHTests
             Assert.Equal(Sachsen, f.Bundesland)
             Assert.Equal(clsEnums.eBioGeogrRegion.Kontinental, f.BioReg)
             Assert.NotEqual(0, f.Jahr)
-            Dim Run = Sub(Handler As String, e As Object) f.GetType.GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, e})
+            ' the first page's check lists the study area on the next page
+            Dim W = CType(C("WizardControl"), Syncfusion.Windows.Forms.Tools.WizardControl)
+            W.GoNext()
+            Assert.Equal("Page_Untersuchungsgebiete", W.SelectedPage.Name)
+            Assert.Equal(UG, Guid.Parse(f.UGs.GUIDs.Single))
             CallByName(C("txtFileName"), "Value", CallType.Let, FileName)
-            Run("WizardControlPage3_FinishClick", EventArgs.Empty)
+            W.DoFinish()
             Assert.Equal(DialogResult.OK, f.DialogResult)
             ' as clsExport hands the wizard's answers on after ShowDialog
             Exp.FileName = f.Filename
-            Exp.Places.Add(UG.ToString) ' the areas page (RefreshUGs) is not driven here, see report
+            For Each g In f.UGs.GUIDs : Exp.Places.Add(g) : Next
             With Exp.Properties_Export_XML_Monitoring_Art
                 .ID_Art = f.ID_Art : .Jahr = f.Jahr : .BioReg = f.BioReg : .Bundesland = f.Bundesland : .Personenkennzeichen = f.Personenkennzeichen
             End With

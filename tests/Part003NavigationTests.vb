@@ -170,4 +170,61 @@ Public Class Part003NavigationTests
         End Try
     End Sub
 
+    ' Job: the Export menu hands the whole database's observations to the engine the wizard was finished for.
+    <Fact>
+    Public Sub ExportMenu_WholeDatabase_ExportsItsObservations()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "menu_" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Dim Finish As New Timer With {.Interval = 200}
+        AddHandler Finish.Tick, Sub()
+                                    Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                    If f Is Nothing Then Exit Sub
+                                    CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
+                                    f.DialogResult = DialogResult.OK
+                                End Sub
+        Try
+            Main.Show()
+            SaveObservations(Main, Cs, 2)
+            Finish.Start()
+            Dim Menu = Main.MainMenuStrip.Items.Cast(Of ToolStripMenuItem).First(Function(m) m.Text = "Export")
+            Menu.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(m) m.Name = clsEnums.eMenuConstants.cMenu_Export_XLSX.ToString).PerformClick()
+            Finish.Stop()
+            Using Doc = DocumentFormat.OpenXml.Packaging.SpreadsheetDocument.Open(File, False)
+                Assert.Equal(3, Doc.WorkbookPart.WorksheetParts.First.Worksheet.Descendants(Of DocumentFormat.OpenXml.Spreadsheet.Row).Count)
+            End Using
+        Finally
+            Finish.Stop()
+            Main.Dispose()
+            IO.File.Delete(File)
+        End Try
+    End Sub
+
+    ' Job: a Stammdaten link of the navigator (Beobachter) switches the master data page already shown to that table.
+    <Fact>
+    Public Sub ShortcutBar_StammdatenLink_ShowsItsTable()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Try
+            Main.Show()
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@b, 7, 'Erika Muster', 0, 1)", c)
+                    cmd.Parameters.AddWithValue("b", Guid.NewGuid) : cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Stammdaten)
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Dim Link As New ToolStripMenuItem With {.Tag = CInt(clsEnums.eMenuConstants.cMenu_Stammdaten_Beobachter)}
+            CallPrivate(Main.Navigator, "Menu_Clicked", Link, EventArgs.Empty)
+            Assert.Same(Page, Main.Page)
+            Assert.Equal(clsEnums.eMasterData.Beobachter, Page.Type)
+            Assert.Equal("tblBeobachter", Page.DataTableName)
+            Assert.Equal("Erika Muster", Page.Values("Beobachter/Bestimmer/Behörde"))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

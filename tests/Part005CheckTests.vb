@@ -20,15 +20,24 @@ Public Class Part005CheckTests
         End Using
     End Sub
 
-    ''' <summary>Runs the check on the whole database (the settings the wizard would give) and hands its result to the Auswertung page as the Import menu's check command does.</summary>
+    ''' <summary>Import menu > Datenprüfung as a user runs it: the wizard is finished (location check off: no state
+    ''' outline in a test), the check runs and the Auswertung page shows its result.</summary>
     Private Shared Function RunCheck(Main As frmMain) As ctlAnalysis
         Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Auswertung)
-        Dim Page = Assert.IsType(Of ctlAnalysis)(Main.Page)
-        Page.IsShowJoinedData = False
-        Dim Check As New NORNERIO.MultiBaseCS.Interfaces.clsCheck_MBCS(Page.Application) With {.IsCheckInternDataBase = True, .Check_LocationInBundesland = False, .Check_UpdatedItems = False}
-        Assert.True(Check.Do_CheckData())
-        Assert.Same(Page, Main.ShowCheckResult(Check))
-        Return Page
+        Assert.IsType(Of ctlAnalysis)(Main.Page).IsShowJoinedData = False
+        Using Answer As New Timer With {.Interval = 200}
+            AddHandler Answer.Tick, Sub()
+                                        Dim f = Application.OpenForms.OfType(Of NORNERIO.MultiBaseCS.Assistents.frmAssiCheckMBCS).FirstOrDefault(Function(x) x.Visible)
+                                        If f Is Nothing Then Exit Sub
+                                        Answer.Stop()
+                                        CallByName(f.Controls.Find("chkCheckLocationInBundesland", True)(0), "Checked", CallType.Let, False)
+                                        CType(f.Controls.Find("WizardControl", True)(0), Syncfusion.Windows.Forms.Tools.WizardControl).DoFinish()
+                                    End Sub
+            Answer.Start()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Import_CheckDataBase)
+        End Using
+        Assert.False(Application.OpenForms.OfType(Of NORNERIO.MultiBaseCS.Assistents.frmAssiCheckMBCS).Any(Function(x) x.Visible))
+        Return Assert.IsType(Of ctlAnalysis)(Main.Page)
     End Function
 
     ' Job: the data check of the open database reports the observation with an invalid date (before 1753) and

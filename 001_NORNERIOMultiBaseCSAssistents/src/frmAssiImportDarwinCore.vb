@@ -79,9 +79,9 @@ Public Class frmAssiImportDarwinCore
 			' The target list is created on first access and kept for the lifetime of the form.
 			If _ImportTargetFields Is Nothing Then
 				_ImportTargetFields = New clsImportTargetFields(Application)  'Import-Zielfelder
-				_ImportTargetFields.AddTargetField(New clsImportTargetField("Ortsbezeichnung", clsEnums.eImportTargetFieldType.Text))
-				_ImportTargetFields.AddTargetField(New clsImportTargetField("xWGS84", clsEnums.eImportTargetFieldType.Koordinate))
-				_ImportTargetFields.AddTargetField(New clsImportTargetField("yWGS84", clsEnums.eImportTargetFieldType.Koordinate))
+				_ImportTargetFields.AddTargetField(New clsImportTargetField("Ortsbezeichnung", clsEnums.eImportTargetFieldType.Data_String))
+				_ImportTargetFields.AddTargetField(New clsImportTargetField("xWGS84", clsEnums.eImportTargetFieldType.Data_Double))
+				_ImportTargetFields.AddTargetField(New clsImportTargetField("yWGS84", clsEnums.eImportTargetFieldType.Data_Double))
 			End If
 			Return _ImportTargetFields
 		End Get
@@ -103,7 +103,8 @@ Public Class frmAssiImportDarwinCore
 	End Property
 	Public ReadOnly Property Datatable_MultiMedia() As System.Data.DataTable
 		Get
-			Return Me._Datatable_MultiMedia
+			' An archive without a multimedia file hands on an empty table, which the importer skips.
+			Return If(Me._Datatable_MultiMedia, New DataTable)
 		End Get
 	End Property
 #End Region
@@ -119,11 +120,11 @@ Public Class frmAssiImportDarwinCore
 			If _SearchArt Is Nothing Then
 				' The search form is shared through Application.Objects. The settings below are
 				' applied when this form first uses it and override those left by a previous user.
-				If Not Application.Objects.Exists(clsApplication_Objects.eObjects.frmSearchArt) Then
+				If Not Application.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) Then
 					_SearchArt = New UserControls.frmSearchArt(Application)
-					Application.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchArt, _SearchArt)
+					Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, _SearchArt)
 				End If
-				_SearchArt = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchArt), UserControls.frmSearchArt)
+				_SearchArt = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt), UserControls.frmSearchArt)
 				With _SearchArt
 					.UseFilterArtentyp = False
 					.CanSearchChilds = False
@@ -134,7 +135,7 @@ Public Class frmAssiImportDarwinCore
 					.Root_SystemCode = ""
 					.Root_Gruppe = 0
 					.MultiSelect = False
-					.Kategorie_Init = clsEnums.eKategorie.Biotop
+					' set aside: eKategorie declares no Biotop: .Kategorie_Init = clsEnums.eKategorie.Biotop
 					.RefreshForm()
 				End With
 			End If
@@ -838,10 +839,10 @@ Public Class frmAssiImportDarwinCore
 			Select Case ImportTargetField.Value.FieldType
 				' Only these four target types take part in value mapping, and all others are
 				' mapped as plain values elsewhere.
-				Case clsEnums.eImportTargetFieldType.ComboDataset
-				Case clsEnums.eImportTargetFieldType.oFeld
-				Case clsEnums.eImportTargetFieldType.oArt
-				Case clsEnums.eImportTargetFieldType.CheckBox
+				Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
+				Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
+				Case clsEnums.eImportTargetFieldType.Extended_Art
+				Case clsEnums.eImportTargetFieldType.Data_Boolean
 				Case Else 'alle anderen Typen auslassen
 					Continue For
 			End Select
@@ -940,10 +941,10 @@ Public Class frmAssiImportDarwinCore
 		For Each ImportTargetField As KeyValuePair(Of String, clsImportTargetField) In Me.ImportTargetFields.List
 			'Feldtyp prüfen
 			Select Case ImportTargetField.Value.FieldType
-				Case clsEnums.eImportTargetFieldType.ComboDataset
-				Case clsEnums.eImportTargetFieldType.oFeld
-				Case clsEnums.eImportTargetFieldType.oArt
-				Case clsEnums.eImportTargetFieldType.CheckBox
+				Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
+				Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
+				Case clsEnums.eImportTargetFieldType.Extended_Art
+				Case clsEnums.eImportTargetFieldType.Data_Boolean
 				Case Else 'alle anderen Typen auslassen
 					Continue For
 			End Select
@@ -968,16 +969,16 @@ Public Class frmAssiImportDarwinCore
 
 			'Feldtyp prüfen
 			Select Case ImportTargetField.Value.FieldType
-				Case clsEnums.eImportTargetFieldType.ComboDataset
-				Case clsEnums.eImportTargetFieldType.oFeld
-				Case clsEnums.eImportTargetFieldType.oArt
-				Case clsEnums.eImportTargetFieldType.CheckBox
+				Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
+				Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
+				Case clsEnums.eImportTargetFieldType.Extended_Art
+				Case clsEnums.eImportTargetFieldType.Data_Boolean
 				Case Else 'alle anderen Typen auslassen
 					Continue For
 			End Select
 
 			Select Case ImportTargetField.Value.FieldType
-				Case clsEnums.eImportTargetFieldType.oArt
+				Case clsEnums.eImportTargetFieldType.Extended_Art
 					' Only species lookups can be cancelled. The other types finish without a
 					' cancel button.
 					frm.AllowCancel = True
@@ -988,16 +989,16 @@ Public Class frmAssiImportDarwinCore
 			If Not Me._DistinctValues.ContainsKey(ImportTargetField.Key) Then Continue For 'keine Werte
 			oImportTargetField = Me.ImportTargetFields.ImportTargetField(ImportTargetField.Key)
 			Select Case ImportTargetField.Value.FieldType
-				Case clsEnums.eImportTargetFieldType.ComboDataset
-					oDatatable = Me._App.NetObjects.ComboBoxDatasets.StdDataTable(oImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.None, "", "")
+				Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
+					oDatatable = Me._App.NetObjects.ComboBoxDatasets.StdDataTable(oImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
 					If oDatatable Is Nothing Then Continue For
 
-				Case clsEnums.eImportTargetFieldType.oFeld
+				Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 					oDetailField = New clsDetailField(Me._App, oImportTargetField.ID_UF)
 					oDatatable = oDetailField.RefListDataset(True).Tables(0)
 					If oDatatable Is Nothing Then Continue For
-				Case clsEnums.eImportTargetFieldType.oArt
-				Case clsEnums.eImportTargetFieldType.CheckBox
+				Case clsEnums.eImportTargetFieldType.Extended_Art
+				Case clsEnums.eImportTargetFieldType.Data_Boolean
 			End Select
 			'Liste hinzufügen
 			Me.cboValueMapping.AddItem(ImportTargetField.Key, oImportTargetField.Caption, "", Nothing)
@@ -1009,9 +1010,9 @@ Public Class frmAssiImportDarwinCore
 
 				'Schon zugeordnet? >Nächster Wert
 				If Me.ValueMapping.ContainsKey(ImportTargetField.Key & "|" & sKey.Trim.ToUpper) Then Continue For
-				frm.AddLogText("Ermittle Mapping: " & ImportTargetField.Value.Caption & ": " & sKey.Trim, NORNERIO.Standard.Components.Forms.frmProgress.LogType.Info)
+				frm.AddLogText("Ermittle Mapping: " & ImportTargetField.Value.Caption & ": " & sKey.Trim, NORNERIO.Standard.Components.Forms.frmProgress.LogType.eInfo)
 				'Abbruch-Button betätigt?
-				If ImportTargetField.Value.FieldType = clsEnums.eImportTargetFieldType.oArt Then
+				If ImportTargetField.Value.FieldType = clsEnums.eImportTargetFieldType.Extended_Art Then
 					' Cancelling is offered only while species values are resolved. A confirmed
 					' cancel leaves only the current target's loop, so later targets are still
 					' processed.
@@ -1028,7 +1029,7 @@ Public Class frmAssiImportDarwinCore
 				sValue = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "Assistents.frmAssiImportDarwinCore_ValueMapping", ImportTargetField.Key & "|" & sKey.Trim.ToUpper, "").Trim.ToUpper
 				If sValue.Trim <> "" Then
 					Select Case ImportTargetField.Value.FieldType
-						Case clsEnums.eImportTargetFieldType.CheckBox
+						Case clsEnums.eImportTargetFieldType.Data_Boolean
 							' A saved checkbox mapping of "1" gives 1, and any other saved value
 							' gives 0.
 							Select Case sValue.Trim
@@ -1039,7 +1040,7 @@ Public Class frmAssiImportDarwinCore
 									Me.ValueMapping.Add(ImportTargetField.Key & "|" & sKey.Trim.ToUpper, "0")
 									Continue For
 							End Select
-						Case clsEnums.eImportTargetFieldType.oArt
+						Case clsEnums.eImportTargetFieldType.Extended_Art
 							If Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue.Trim) Then
 								' A saved species ID is used only if GetValidID_Art returns a
 								' positive ID for it.
@@ -1049,7 +1050,7 @@ Public Class frmAssiImportDarwinCore
 									Continue For
 								End If
 							End If
-						Case clsEnums.eImportTargetFieldType.ComboDataset
+						Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
 							If Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue.Trim) Then
 								' A saved combo value is used only if it still exists in the
 								' current reference dataset.
@@ -1058,7 +1059,7 @@ Public Class frmAssiImportDarwinCore
 									Continue For
 								End If
 							End If
-						Case clsEnums.eImportTargetFieldType.oFeld
+						Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 							If Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue.Trim) Then
 								bFound = False
 								' A saved detail field ID is used only if it is found in the ID
@@ -1078,7 +1079,7 @@ Public Class frmAssiImportDarwinCore
 				End If
 
 				Select Case ImportTargetField.Value.FieldType
-					Case clsEnums.eImportTargetFieldType.CheckBox
+					Case clsEnums.eImportTargetFieldType.Data_Boolean
 						If Not Me.ValueMapping.ContainsKey(ImportTargetField.Key & "|" & sKey.Trim.ToUpper) Then
 							Select Case sKey.Trim.ToLower
 								' Automatic checkbox mapping accepts "1", "ja", "wahr", "true" and
@@ -1091,7 +1092,7 @@ Public Class frmAssiImportDarwinCore
 							End Select
 						End If
 
-					Case clsEnums.eImportTargetFieldType.ComboDataset
+					Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
 						'Datensätze überprüfen
 						oList_Values = _App.NetObjects.Functions.GetValue(oDatatable, CStr(oImportTargetField.ComboDatasetTyp), sKey, Nothing, Nothing)
 						' A combo value is mapped only when exactly one reference entry matches.
@@ -1100,7 +1101,7 @@ Public Class frmAssiImportDarwinCore
 							Me.ValueMapping.Add(ImportTargetField.Key & "|" & sKey.Trim.ToUpper, oList_Values(0))
 						End If
 
-					Case clsEnums.eImportTargetFieldType.oFeld
+					Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 						oList_Values = New List(Of String)
 						If Standard.BaseClasses.clsGlobalFunctions.IsNumber(sKey.Trim) Then
 							' A numeric source value may match either the display text or the ID.
@@ -1121,7 +1122,7 @@ Public Class frmAssiImportDarwinCore
 							Me.ValueMapping.Add(ImportTargetField.Key & "|" & sKey.Trim.ToUpper, oList_Values(0))
 						End If
 
-					Case clsEnums.eImportTargetFieldType.oArt
+					Case clsEnums.eImportTargetFieldType.Extended_Art
 						If Standard.BaseClasses.clsGlobalFunctions.IsNumber(sKey.Trim) Then
 							iArtID = _App.NetObjects.Functions.GetValidID_Art(_App, CInt(sKey.Trim))
 							If iArtID > 0 Then
@@ -1133,7 +1134,7 @@ Public Class frmAssiImportDarwinCore
 							If oArt Is Nothing Then
 								oArt = New clsArt(_App)
 							End If
-							If oArt.ArtFromString(sKey.Trim, clsEnums.eKategorie.None, False) Then
+							If oArt.ArtFromString(sKey.Trim, clsEnums.eKategorie.Alle, False) Then
 								Me.ValueMapping.Add(ImportTargetField.Key & "|" & sKey.Trim.ToUpper, CStr(oArt.ID_Art))
 							End If
 						End If
@@ -1180,22 +1181,22 @@ Public Class frmAssiImportDarwinCore
 		oImportTargetField = Me.ImportTargetFields.ImportTargetField(cboValueMapping.Value)
 		'Feldtyp prüfen und bearbeiten
 		Select Case oImportTargetField.FieldType
-			Case clsEnums.eImportTargetFieldType.CheckBox '               CheckBox
-				' Checkbox rows offer the entries of the Projekt_Photo_Sichtbarkeit dataset as
+			Case clsEnums.eImportTargetFieldType.Data_Boolean '               CheckBox
+				' Checkbox rows offer the entries of the JaNein dataset as
 				' their choices.
-				oDatatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Projekt_Photo_Sichtbarkeit, False, 0, clsEnums.eAddInType.None, "", "")
-				sDisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Projekt_Photo_Sichtbarkeit)
-				sValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Projekt_Photo_Sichtbarkeit)
-			Case clsEnums.eImportTargetFieldType.ComboDataset
-				oDatatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(oImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.None, "", "")
+				oDatatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNein, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+				sDisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein)
+				sValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein)
+			Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
+				oDatatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(oImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
 				sDisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(oImportTargetField.ComboDatasetTyp)
 				sValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(oImportTargetField.ComboDatasetTyp)
-			Case clsEnums.eImportTargetFieldType.oFeld
+			Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 				oDetailField = New clsDetailField(Me._App, oImportTargetField.ID_UF)
 				oDatatable = oDetailField.RefListDataset(False).Tables(0)
 				sDisplayMember = "Wert"
 				sValueMember = "ID"
-			Case clsEnums.eImportTargetFieldType.oArt '                Art
+			Case clsEnums.eImportTargetFieldType.Extended_Art '                Art
 				oDatatable = Nothing
 				sDisplayMember = ""
 				sValueMember = ""
@@ -1267,7 +1268,7 @@ Public Class frmAssiImportDarwinCore
 		If Me.ValueMapping.ContainsKey(sKey) Then sWert = Me.ValueMapping(sKey)
 
 		Select Case FieldType
-			Case clsEnums.eImportTargetFieldType.CheckBox, clsEnums.eImportTargetFieldType.ComboDataset, clsEnums.eImportTargetFieldType.oFeld 'ComboBox
+			Case clsEnums.eImportTargetFieldType.Data_Boolean, clsEnums.eImportTargetFieldType.Data_With_Reference_ID, clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID 'ComboBox
 				' Each combo-type row gets its own combo box cell. Its value is the mapped ID, or
 				' "-" for unmapped, and the ID column stays 0 unless the mapping is numeric.
 				oRow.Cells("Mapping") = GetDataGridViewComboBoxCell_ValueMapping(oDataTable, sDisplayMember, sValueMember)
@@ -1280,7 +1281,7 @@ Public Class frmAssiImportDarwinCore
 
 			' Species rows keep their text cell and show the species display text for a numeric
 			' mapping, or "-" otherwise.
-			Case clsEnums.eImportTargetFieldType.oArt '                 Art
+			Case clsEnums.eImportTargetFieldType.Extended_Art '                 Art
 				oRow.Cells("ID").Value = 0
 				oRow.Cells("Mapping").Value = "-"
 				If Standard.BaseClasses.clsGlobalFunctions.IsNumber(sWert) Then
@@ -1375,11 +1376,11 @@ Public Class frmAssiImportDarwinCore
 			oXMLFile.WriteStartElement("ValueMappings")
 
 			Select Case oImportTargetField.FieldType
-				Case clsEnums.eImportTargetFieldType.ComboDataset
-					oDatatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(oImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.None, "", "")
+				Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
+					oDatatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(oImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
 					sDisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(oImportTargetField.ComboDatasetTyp)
 					sValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(oImportTargetField.ComboDatasetTyp)
-				Case clsEnums.eImportTargetFieldType.oFeld
+				Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 					oDetailField = New clsDetailField(_App, oImportTargetField.ID_UF)
 					oDatatable = oDetailField.RefListDataset(False).Tables(0)
 					sDisplayMember = "Wert"
@@ -1395,7 +1396,7 @@ Public Class frmAssiImportDarwinCore
 				If sMapping.Trim = "" Then Continue For
 				'Zuordnung gefunden, Anzeigetext ermitteln
 				Select Case oImportTargetField.FieldType
-					Case clsEnums.eImportTargetFieldType.ComboDataset, clsEnums.eImportTargetFieldType.oFeld
+					Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID, clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 						If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(sMapping) Then Continue For
 						' Only numeric mappings that still resolve to a reference row are written,
 						' and the caption is for information only. Checkbox mappings skip this
@@ -1403,7 +1404,7 @@ Public Class frmAssiImportDarwinCore
 						oFoundRows = oDatatable.Select(sValueMember & "=" & sMapping)
 						If oFoundRows.Count = 0 Then Continue For
 						sCaption = CStr(clsGlobalFunctions.NZ(oFoundRows(0).Item(sDisplayMember), ""))
-					Case clsEnums.eImportTargetFieldType.oArt
+					Case clsEnums.eImportTargetFieldType.Extended_Art
 						If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(sMapping) Then Continue For
 						sCaption = _App.NetObjects.ArtData.ArtData(CInt(sMapping)).DisplayText
 				End Select
@@ -1538,11 +1539,11 @@ Public Class frmAssiImportDarwinCore
 			If _DistinctValues(oImportTargetField.Key).Values.Count = 0 Then Continue For
 
 			Select Case oImportTargetField.FieldType
-				Case clsEnums.eImportTargetFieldType.ComboDataset
-					oDatatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(oImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.None, "", "")
+				Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
+					oDatatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(oImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
 					sDisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(oImportTargetField.ComboDatasetTyp)
 					sValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(oImportTargetField.ComboDatasetTyp)
-				Case clsEnums.eImportTargetFieldType.oFeld
+				Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 					oDetailfield = New clsDetailField(_App, oImportTargetField.ID_UF)
 					oDatatable = oDetailfield.RefListDataset(False).Tables(0)
 					sDisplayMember = "Wert"
@@ -1564,14 +1565,14 @@ Public Class frmAssiImportDarwinCore
 					oDatatable_Missing.Rows.Add(oRow)
 				Else
 					Select Case oImportTargetField.FieldType
-						Case clsEnums.eImportTargetFieldType.ComboDataset, clsEnums.eImportTargetFieldType.oFeld
+						Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID, clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 							If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(sMapping) Then Continue For
 							oFoundRows = oDatatable.Select(sValueMember & "=" & sMapping)
 							' Mappings whose ID no longer resolves appear in neither the success
 							' sheet nor the missing sheet.
 							If oFoundRows.Count = 0 Then Continue For
 							sCaption = CStr(clsGlobalFunctions.NZ(oFoundRows(0).Item(sDisplayMember), ""))
-						Case clsEnums.eImportTargetFieldType.oArt
+						Case clsEnums.eImportTargetFieldType.Extended_Art
 							If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(sMapping) Then Continue For
 							sCaption = _App.NetObjects.ArtData.ArtData(CInt(sMapping)).DisplayText
 					End Select
@@ -1690,7 +1691,7 @@ Public Class frmAssiImportDarwinCore
 			' Cell 0 holds the full key "TARGET|VALUE", so it is used directly as the ValueMapping
 			' key.
 			Me.ValueMapping.Add(sSourceText.Trim.ToUpper, CStr(iArtID))
-			RefreshRowStyle_ValueMapping(oRow, clsEnums.eImportTargetFieldType.oArt, Nothing, "", "")
+			RefreshRowStyle_ValueMapping(oRow, clsEnums.eImportTargetFieldType.Extended_Art, Nothing, "", "")
 		End If
 
 	End Sub

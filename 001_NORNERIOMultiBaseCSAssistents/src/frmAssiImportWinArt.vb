@@ -1,6 +1,6 @@
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 
-Public Class frmAssiImportWinArt
+Partial Public Class frmAssiImportWinArt
     '
     Private Const cRegistryName As String = "Assistents.frmAssiImportWinArt"
     '
@@ -17,7 +17,7 @@ Public Class frmAssiImportWinArt
                     Continue For
                 End If
                 '
-                If DirectCast(oItem.Tag, NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile).DataType = NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtUnknown Then
+                If DirectCast(oItem.Tag, NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile).DataType = NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.NoData Then
                     Continue For
                 End If
                 '
@@ -37,7 +37,7 @@ Public Class frmAssiImportWinArt
                     Continue For
                 End If
                 '
-                If DirectCast(oItem.Tag, NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile).DataType = NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtUnknown Then
+                If DirectCast(oItem.Tag, NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile).DataType = NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.NoData Then
                     Continue For
                 End If
                 '
@@ -48,7 +48,7 @@ Public Class frmAssiImportWinArt
         End Get
     End Property
     '
-    Default Public ReadOnly Property DataFilesCount(ByVal DataType As NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType) As Integer
+    Public ReadOnly Property DataFilesCount(ByVal DataType As NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType) As Integer
         Get
             Dim lAnz As Integer = 0
             '
@@ -109,7 +109,7 @@ Public Class frmAssiImportWinArt
     Public ReadOnly Property ID_Kategorie As NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKategorie
         Get
             ' Value is converted to the enum on return. The 0 set in InitForm is the value
-            ' BeforeFinish tests against eKategorie.Unbekannt.
+            ' BeforeFinish tests against eKategorie.Alle.
             Return txtKategorie.Value
         End Get
     End Property
@@ -159,7 +159,7 @@ Public Class frmAssiImportWinArt
         lstFiles.Items.Add(oItem)
         '
         Select Case oFile.DataType
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtObservations
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.Beobachtungen
                 ' An observation file overwrites whatever category the user picked with the
                 ' category it carries. Because only one observation file is admitted, this happens
                 ' again only after that file is removed and another is added.
@@ -228,25 +228,25 @@ Public Class frmAssiImportWinArt
         '
         With txtKategorie
             Call .Clear()
-            Call .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.WinArtKategorie, True, 0, eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.WinArtKategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.WinArtKategorie))
+            Call .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Kategorie, True, 0, eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Kategorie))
             .Value = 0
             '
             .Refresh()
         End With
         '
-        If txtHerkunft.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Mitarbeiter) Then
+        If txtHerkunft.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft) Then
             Dim columnsToSearch = New List(Of String)()
             columnsToSearch.Clear()
-            columnsToSearch.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Mitarbeiter))
+            columnsToSearch.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
             With txtHerkunft
                 .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Dropdown
                 .OwnerForm = Me.ParentForm
-                Call .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Mitarbeiter, True, 0, eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Mitarbeiter), _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Mitarbeiter), columnsToSearch)
+                Call .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, 0, eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft), columnsToSearch)
                 .IsShowAllIfOnlyOneLeft = True
             End With
         Else
             With txtHerkunft
-                _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Mitarbeiter)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
             End With
         End If
         If txtHerkunft.MustRefresh Then
@@ -329,7 +329,7 @@ Public Class frmAssiImportWinArt
                 '
                 oFileWinArt = New NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile(_App, sFile)
                 '
-                If oFileWinArt.DataType <> NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtUnknown AndAlso DataFilesCount(oFileWinArt.DataType) > 0 Then
+                If oFileWinArt.DataType <> NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.NoData AndAlso DataFilesCount(oFileWinArt.DataType) > 0 Then
                     Continue For
                 End If
                 '
@@ -355,15 +355,15 @@ Public Class frmAssiImportWinArt
             oItem.ShortText = DirectCast(oItem.Tag, NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile).Caption
             '
             Select Case DirectCast(oItem.Tag, NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile).DataType
-                Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtMitarbeiter
+                Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.Adressen
                     oItem.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.winArt_Mitarbeiter)
-                Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtObservations
+                Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.Beobachtungen
                     oItem.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.winArt_Beobachtungen)
-                Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtSpinnenWinArt2000
-                    oItem.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.winArt_SpinnenWinArt)
-                Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtNode
-                    oItem.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.winArt_Node)
-                Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtUnknown
+                ' set aside: clsWinArtFile.eDataType declares no dtSpinnenWinArt2000: Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtSpinnenWinArt2000
+                    ' oItem.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.winArt_SpinnenWinArt)
+                ' set aside: clsWinArtFile.eDataType declares no dtNode: Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtNode
+                    ' oItem.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.winArt_Node)
+                Case NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.NoData
                     oItem.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.winArt_Unknown)
             End Select
         Next
@@ -373,13 +373,13 @@ Public Class frmAssiImportWinArt
     '
     Private Sub WizardControl_BeforeFinish(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles WizardControl.BeforeFinish
         ' Finish repeats the observation-file check from BeforeNext. It also rejects
-        ' eKategorie.Unbekannt, because InitForm leaves the category at 0 until an observation
+        ' eKategorie.Alle (0), because InitForm leaves the category at 0 until an observation
         ' file or the user sets one.
-        If DataFilesCount(NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtObservations) = 0 Then
+        If DataFilesCount(NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.Beobachtungen) = 0 Then
             MessageBox.Show("Es wurde bisher keine importierbare WinArt-Datendatei angegeben." & vbNewLine & vbNewLine & "Bitte geben Sie mindestens eine WinArt-Datendatei mit Beobachtungsdaten an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             e.Cancel = True
             '
-        ElseIf Me.ID_Kategorie = eKategorie.Unbekannt Then
+        ElseIf Me.ID_Kategorie = eKategorie.Alle Then
             MessageBox.Show("Es wurde bisher keine Kategorie angegeben." & vbNewLine & vbNewLine & "Bitte geben Sie eine Kategorie für die zu importierenden Beobachtungsdaten an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             e.Cancel = True
         Else
@@ -422,7 +422,7 @@ Public Class frmAssiImportWinArt
             ' Only the file page is validated on Next. The properties page has nothing checked
             ' until Finish.
             Case PageFiles.Name
-                If DataFilesCount(NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.dtObservations) = 0 Then
+                If DataFilesCount(NORNERIO.MultiBaseCS.BaseClasses.clsWinArtFile.eDataType.Beobachtungen) = 0 Then
                     MessageBox.Show("Es wurde bisher keine importierbare WinArt-Datendatei angegeben." & vbNewLine & vbNewLine & "Bitte geben Sie mindestens eine WinArt-Datendatei mit Beobachtungsdaten an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     e.Cancel = True
                 End If

@@ -795,6 +795,7 @@ Partial Public Class clsEnums
         Beeintraechtigungen = 5
     End Enum
     Enum eFFHMode
+        Alle = 0
         FFHMonitoring = 1
         FFHManagement = 2
         N2000_SPA = 3

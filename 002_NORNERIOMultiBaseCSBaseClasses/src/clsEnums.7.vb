@@ -1816,13 +1816,6 @@ Partial Public Class clsEnums
         cmd_Page_Eingabe_NewLand = 29011
         cmd_Page_Gruppenansicht_Link_Neue_Gruppe = 29012
         cmd_Page_Recherche_Link_Report = 29013
-        Gruppenansicht_Amphibien = 29014
-        Gruppenansicht_Fische = 29015
-        Gruppenansicht_Saugetiere = 29016
-        Gruppenansicht_Vogel = 29017
-        Gruppenansicht_Wirbellose = 29018
-        Gruppenansicht_Pflanzen = 29019
-        Gruppenansicht_Pilze = 29020
     End Enum
 
 

@@ -49,7 +49,7 @@ Partial Public Class clsFile
         Dim ds As DataSet = _App.Database.GetDataset("SELECT GUID_File, FileName, FileExtension, FileSize, Bemerkung, Copyright, Autor FROM tblFiles WHERE GUID_File=" & clsGlobalFunctions.FormatGUID(GUID_File, _App.Database.OLEDBConnection, ",", True))
         If ds.Tables(0).Rows.Count = 0 Then Return
         With ds.Tables(0).Rows(0)
-            _GUID_File = clsGlobalFunctions.NZ(.Item("GUID_File"), "").ToString
+            _GUID_File = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(.Item("GUID_File"), "").ToString)
             _FileName = clsGlobalFunctions.NZ(.Item("FileName"), "").ToString
             _FileExtension = clsGlobalFunctions.NZ(.Item("FileExtension"), "").ToString
             _FileSize = CInt(clsGlobalFunctions.NZ(.Item("FileSize"), 0))

@@ -160,7 +160,8 @@ Public Class clsPDFMaps
         ' legend below all branch on that result; Automatic would otherwise fall into the
         ' landscape Case Else. The 48 held in MapImage_Height reaches
         ' GetImage_Biberrevierkarte as the icon size for point symbols, not as a map height.
-        oImage = GetImage_Biberrevierkarte(GUID_Ort, MapImage_Height)
+        Hinderungsgrund = "" : FehlendeKacheln = 0
+        Try : oImage = GetImage_Biberrevierkarte(GUID_Ort, MapImage_Height) : Catch ex As Exception : Hinderungsgrund = ex.Message : Return Nothing : End Try
         If oImage Is Nothing Then Return Nothing
 
         Select Case PaperOrientation
@@ -198,9 +199,9 @@ Public Class clsPDFMaps
         ort = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ortsbezeichnung", "tblGeometrie", "GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
         nummer = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Nummer", "tblGeometrie", "GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
         If nummer.Trim <> "" Then
-            oDoc.AddText("Biberrevier: " & ort & " (Revier-Nummer: " & nummer & ")", oFont.FontBold, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Left)
+            oDoc.AddTextAligned("Biberrevier: " & ort & " (Revier-Nummer: " & nummer & ")", oFont.FontBold, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Left)
         Else
-            oDoc.AddText("Biberrevier: " & ort, oFont.FontBold, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Left)
+            oDoc.AddTextAligned("Biberrevier: " & ort, oFont.FontBold, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Left)
         End If
 
         Select Case Biberrevierkarte_DatumType
@@ -209,12 +210,12 @@ Public Class clsPDFMaps
                 ' Empty text means no inspection is recorded, and the header says so instead
                 ' of leaving the date blank.
                 If begang.Trim <> "" Then
-                    oDoc.AddText("Druckdatum: " & Now.Date.ToString("dd.MM.yyyy") & ", Letzter Begang: " & begang, oFont.FontRegular, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Right)
+                    oDoc.AddTextAligned("Druckdatum: " & Now.Date.ToString("dd.MM.yyyy") & ", Letzter Begang: " & begang, oFont.FontRegular, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Right)
                 Else
-                    oDoc.AddText("Druckdatum: " & Now.Date.ToString("dd.MM.yyyy") & ", bisher kein Begang erfasst", oFont.FontRegular, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Right)
+                    oDoc.AddTextAligned("Druckdatum: " & Now.Date.ToString("dd.MM.yyyy") & ", bisher kein Begang erfasst", oFont.FontRegular, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Right)
                 End If
             Case eBiberrevierkarte_DatumType.HistorischeKarte
-                oDoc.AddText("Stand: " & Biberrevierkarte_Datum.Value.ToString("dd.MM.yyyy"), oFont.FontRegular, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Right)
+                oDoc.AddTextAligned("Stand: " & Biberrevierkarte_Datum.Value.ToString("dd.MM.yyyy"), oFont.FontRegular, oFont.FontColor, 0, 0, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.Right)
         End Select
 
         ' The widths and heights in cm must match the pixel sizes chosen in
@@ -1490,10 +1491,10 @@ Public Class clsPDFMaps
             ' When the scientific and German names differ only in case or surrounding blanks,
             ' only the scientific name is shown.
             If oOrt.ID_Art_FFH_BfN > 0 Then
-                If _App.NetObjects.ArtData.GetArtData(oOrt.ID_Art_FFH_BfN).Art_Wissenschaftlich.Trim.ToLower <> _App.NetObjects.ArtData.GetArtData(oOrt.ID_Art_FFH_BfN).Art_Deutsch.Trim.ToLower Then
-                    art_text = _App.NetObjects.ArtData.GetArtData(oOrt.ID_Art_FFH_BfN).Art_Wissenschaftlich.Trim & " / " & _App.NetObjects.ArtData.GetArtData(oOrt.ID_Art_FFH_BfN).Art_Deutsch.Trim
+                If _App.NetObjects.ArtData.ArtData(oOrt.ID_Art_FFH_BfN).Art_Wissenschaftlich.Trim.ToLower <> _App.NetObjects.ArtData.ArtData(oOrt.ID_Art_FFH_BfN).Art_Deutsch.Trim.ToLower Then
+                    art_text = _App.NetObjects.ArtData.ArtData(oOrt.ID_Art_FFH_BfN).Art_Wissenschaftlich.Trim & " / " & _App.NetObjects.ArtData.ArtData(oOrt.ID_Art_FFH_BfN).Art_Deutsch.Trim
                 Else
-                    art_text = _App.NetObjects.ArtData.GetArtData(oOrt.ID_Art_FFH_BfN).Art_Wissenschaftlich.Trim
+                    art_text = _App.NetObjects.ArtData.ArtData(oOrt.ID_Art_FFH_BfN).Art_Wissenschaftlich.Trim
                 End If
             End If
 
@@ -1553,7 +1554,8 @@ Public Class clsPDFMaps
         ' 1.569), so the map is scaled without visible distortion.
         IPhoto_Width = 3189
         MapImage_Height = 2031
-        oImage = GetImage_Monitoring_UG(GUID_Ort, IPhoto_Width, MapImage_Height)
+        Hinderungsgrund = "" : FehlendeKacheln = 0
+        Try : oImage = GetImage_Monitoring_UG(GUID_Ort, IPhoto_Width, MapImage_Height) : Catch ex As Exception : Hinderungsgrund = ex.Message : Return Nothing : End Try
 
         ' This map is always A4 landscape. PaperSize and PaperOrientation are not used here.
         If Not (oImage Is Nothing) Then
@@ -1580,7 +1582,7 @@ Public Class clsPDFMaps
 
 
             oFont.FontSize = 8
-            oDoc.AddText(Monitoring_UG_Text_Page_Footer, oFont.FontRegular, Color.Black, 0, 3, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.None)
+            oDoc.AddTextAligned(Monitoring_UG_Text_Page_Footer, oFont.FontRegular, Color.Black, 0, 3, NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument.eTextAlignment.None)
 
             Return oDoc
         Else
@@ -1608,14 +1610,14 @@ Public Class clsPDFMaps
                 mapCache = Standard.GIS.clsFunctions.GetGMapServerCache(GMapServer_ConnectionString, CacheOK)
                 If mapCache Is Nothing Then mapCache = Standard.GIS.clsFunctions.GetGMapFileCache(Application.Parameter.WebTileFileCache.Value)
                 If oGeoRefImage.FromWebTileServer(oExt.MinX, oExt.MinY, oExt.MaxX, oExt.MaxY, 4326, Width, Height, MapImageProviderGUID, Me.Application.Version.AppType, mapCache, True, Me.Application.Database.OLEDBConnection, Me.Application.System.WMTSDataFolder, Me.Application.System.WMSDataFolder, Me.Application.System.MapTilesDataFolder) = False Then
-                    Return Nothing
+                    FehlendeKacheln += 1 : Return Nothing
                 End If
 
             Case clsEnums.eMapImageModus.WMS
                 ' The layer group is the user-entered name if given, else the name derived
                 ' from MapImageWMSServiceGroup.
                 If oGeoRefImage.FromWMSServices(oExt.MinX, oExt.MinY, oExt.MaxX, oExt.MaxY, 4326, Width, Height, WMSServices, MapImageWMSServiceGroupInt, New NORNERIO.Standard.GIS.clsBundesland(_App.System.Bundesland)) = False Then
-                    Return Nothing
+                    FehlendeKacheln += 1 : Return Nothing
                 End If
             Case Else
                 Return Nothing

@@ -48,7 +48,7 @@ Public Class clsREST_Artenfinder
 	''' Callers treat "" as a failed login.
 	''' </summary>
 	Public Function CheckLoginData(LoginName$, PasswordSHA1$) As String
-		Dim strURL$ = String.Format("https://artenfinder.net/api/v2/login?loginname={0}&password={1}", LoginName, PasswordSHA1)
+		Dim strURL$ = String.Format(My.Settings.ArtenfinderURL & "login?loginname={0}&password={1}", LoginName, PasswordSHA1)
 		Dim dt As DataTable
 
 		dt = Application.NetObjects.RESTFunctions.GetResponse_JSON(strURL)
@@ -65,7 +65,7 @@ Public Class clsREST_Artenfinder
 	Private Function GetBeobachtungen_URL(Bundesland As Standard.BaseClasses.Enums.eBundeslaender, StartDatum As DateTime?, EndDatum As DateTime?, Artentyp As Integer) As String
 		Dim strURL As New Text.StringBuilder
 
-		strURL.Append("https://artenfinder.net/api/v2/sichtbeobachtungen?format=json&limit=100")
+		strURL.Append(My.Settings.ArtenfinderURL & "sichtbeobachtungen?format=json&limit=100")
 
 		strURL.Append("&bereich=oeffentlich")
 		strURL.Append("&status=freigegeben")
@@ -95,7 +95,7 @@ Public Class clsREST_Artenfinder
 	''' </summary>
 	Private Function GetQS_URL(uid As Integer) As String
 		Dim strURL As New Text.StringBuilder
-		strURL.Append("https://artenfinder.rlp.de/api/v2/qs?format=json&limit=1000")
+		strURL.Append(My.Settings.ArtenfinderURL & "qs?format=json&limit=1000")
 		If uid > 0 Then strURL.Append("&uid=" & (uid))
 
 		Return strURL.ToString
@@ -405,7 +405,7 @@ Public Class clsREST_Artenfinder
 		Headers.Add("X-Auth-User", LoginName)
 		Headers.Add("X-Auth-Token", Token)
 
-		strURL = String.Format("https://artenfinder.rlp.de/api/v2/sichtbeobachtungen/{0}?format=xml", oBeobachtung.id)
+		strURL = String.Format(My.Settings.ArtenfinderURL & "sichtbeobachtungen/{0}?format=xml", oBeobachtung.id)
 		xmlDoc = Application.NetObjects.RESTFunctions.GetResponse_XML(strURL, "GET", "", 60000, "application/xml", Headers)
 		If xmlDoc Is Nothing Then Exit Sub
 
@@ -535,7 +535,7 @@ Public Class clsREST_Artenfinder
 		Dim dt As DataTable
 
 		If uid = 0 Then Return ""
-		strURL = String.Format("https://artenfinder.net/api/v2/nutzer/{0}", uid)
+		strURL = String.Format(My.Settings.ArtenfinderURL & "nutzer/{0}", uid)
 
 		Try
 			dt = Application.NetObjects.RESTFunctions.GetResponse_JSON(strURL)
@@ -560,7 +560,7 @@ Public Class clsREST_Artenfinder
 
 		If Art_Wissenschaftlich.Trim = "" Then Return ""
 
-		strURL = $"https://artenfinder.net/api/v2/arten?name_regexp_ci={Art_Wissenschaftlich}&limit=1"
+		strURL = $"{My.Settings.ArtenfinderURL}arten?name_regexp_ci={Art_Wissenschaftlich}&limit=1"
 
 		dt = Application.NetObjects.RESTFunctions.GetResponse_JSON(strURL, , , , 60000, , , True)
 		If dt Is Nothing Then Return ""

@@ -20,7 +20,7 @@ Public Class clsREST_Batlas
     ''' </summary>
     Private _AccessTokenLifetime As Integer = 180
 
-    Private Const cBasisURL As String = "https://batlas.info/api/"
+    Private ReadOnly cBasisURL As String = My.Settings.BatlasURL
     Public ReadOnly Property Access_Token As String
         Get
             Return _Access_Token

@@ -37,7 +37,7 @@ Public Class clsRasterData
 	Public Property IsUseHerausgabe As Boolean = True
 
 	Public Property Genauigkeit As clsEnums.eToleranz = clsEnums.eToleranz.Raster_MTB
-	Public ReadOnly Property RasterType As clsFunctions.eRasterType = clsFunctions.eRasterType.TK25
+	Public ReadOnly Property RasterType As NORNERIO.Standard.GIS.clsFunctions.eRasterType = NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_TK_25
 	''' <summary>
 	''' This maps the accuracy to the subdivision depth passed to the GIS functions. 0 means the
 	''' whole cell is used; for example, Raster_Quadrant gives depth 1.
@@ -95,9 +95,9 @@ Public Class clsRasterData
 	Private ReadOnly Property RasterFeaturesPROJ4 As String
 		Get
 			Select Case RasterType
-				Case clsFunctions.eRasterType.LAEA1
+				Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_1
 					Return clsCoordinateSystems.Proj4_LAEA
-				Case clsFunctions.eRasterType.LAEA10
+				Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_10
 					Return clsCoordinateSystems.Proj4_LAEA
 				Case Else
 					Return clsCoordinateSystems.Proj4_TK25
@@ -107,7 +107,7 @@ Public Class clsRasterData
 #End Region
 
 #Region "Constructor"
-	Sub New(Application As clsApplication, RasterType As clsFunctions.eRasterType)
+	Sub New(Application As clsApplication, RasterType As NORNERIO.Standard.GIS.clsFunctions.eRasterType)
 		Me.Application = Application
 		' A read-only auto property can only be set through its backing field.
 		_RasterType = RasterType
@@ -166,9 +166,9 @@ Public Class clsRasterData
 		End If
 
 		Select Case RasterType
-			Case clsFunctions.eRasterType.LAEA1
+			Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_1
 				RasterItems = Application.NetObjects.GISFunctions.GetLAEA1Items(Application.System.Bundesland)
-			Case clsFunctions.eRasterType.LAEA10
+			Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_10
 				RasterItems = Application.NetObjects.GISFunctions.GetLAEA10Items(Application.System.Bundesland)
 			Case Else
 				RasterItems = Application.NetObjects.GISFunctions.GetTK25Items(Application.System.Bundesland)
@@ -181,8 +181,8 @@ Public Class clsRasterData
 			System.Windows.Forms.Application.DoEvents()
 		End If
 
-		GeometryBundeslandPROJ4String = clsFunctions.GeometryToString(Application.NetObjects.Bundesland.Geometry)
-		GeometryBundesland = clsFunctions.StringToGeometry(GeometryBundeslandPROJ4String)
+		GeometryBundeslandPROJ4String = NORNERIO.Standard.GIS.clsFunctions.GeometryToString(Application.NetObjects.Bundesland.Geometry)
+		GeometryBundesland = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(GeometryBundeslandPROJ4String)
 
 		' The state's geometry is projected into the raster's coordinate system when the two
 		' differ, so that the intersection tests compare like coordinates.
@@ -280,8 +280,8 @@ Public Class clsRasterData
 			System.Windows.Forms.Application.DoEvents()
 		End If
 
-		GeometryBundeslandPROJ4String = clsFunctions.GeometryToString(Application.NetObjects.Bundesland.Geometry)
-		GeometryBundesland = clsFunctions.StringToGeometry(GeometryBundeslandPROJ4String)
+		GeometryBundeslandPROJ4String = NORNERIO.Standard.GIS.clsFunctions.GeometryToString(Application.NetObjects.Bundesland.Geometry)
+		GeometryBundesland = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(GeometryBundeslandPROJ4String)
 
 		Application.NetObjects.CoordSys.FromPROJ4String(Application.NetObjects.Bundesland.GeometryPROJ4)
 		If Not Application.NetObjects.CoordSys.IsEqual(RasterFeaturesPROJ4) Then
@@ -362,11 +362,11 @@ Public Class clsRasterData
 						If IsUseVerwendung Then
 							' The usage is resolved in this order: the record's own value,
 							' then the species default for the federal state, then
-							' BlattspezifischeVerwendung.
+							' OhneEinschraenkung.
 							If IDVerwendung = 0 Then IDVerwendung = Application.NetObjects.ArtData.ArtDataVerwendung(IDArt).Get_ID_Verwendung(Application.System.Bundesland)
-							If IDVerwendung = 0 Then IDVerwendung = clsEnums.eVerwendung.BlattspezifischeVerwendung
+							If IDVerwendung = 0 Then IDVerwendung = clsEnums.eVerwendung.OhneEinschraenkung
 							If IsExportBehoerdenintern Then
-								If IDVerwendung <> clsEnums.eVerwendung.Internverwendung Then
+								If IDVerwendung <> clsEnums.eVerwendung.KeineHerausgabe Then
 								Else
 									PerformProgressStep(True)
 									Continue For
@@ -374,7 +374,7 @@ Public Class clsRasterData
 							Else
 								' In a public export, records for internal use or marked not
 								' to be shown are never placed in a cell.
-								If IDVerwendung = clsEnums.eVerwendung.Internverwendung OrElse IDVerwendung = clsEnums.eVerwendung.nichtDarstellen Then
+								If IDVerwendung = clsEnums.eVerwendung.KeineHerausgabe OrElse IDVerwendung = clsEnums.eVerwendung.NurBehoerdenintern Then
 									PerformProgressStep(True)
 									Continue For
 								End If
@@ -394,9 +394,9 @@ Public Class clsRasterData
 						End If
 
 						Select Case RasterType
-							Case clsFunctions.eRasterType.LAEA1
+							Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_1
 								oRasterItem = Application.NetObjects.GISFunctions.GetLAEA1Item(xWGS84, yWGS84, cPROJ4WGS84)
-							Case clsFunctions.eRasterType.LAEA10
+							Case NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_10
 								oRasterItem = Application.NetObjects.GISFunctions.GetLAEA10Item(xWGS84, yWGS84, cPROJ4WGS84)
 							Case Else
 								oRasterItem = Application.NetObjects.GISFunctions.GetTK25Item(xWGS84, yWGS84, cPROJ4WGS84)

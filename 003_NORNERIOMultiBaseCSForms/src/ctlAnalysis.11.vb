@@ -46,26 +46,26 @@ Partial Public Class ctlAnalysis
         Dim Sum_NichtBewertet As Integer = 0
         Dim Sum_Falsch As Integer = 0
 
-        ' With no selected GUIDs, only GridDataSource mode may go on, and it then counts all
+        ' With no selected GUIDs, only DataBase mode may go on, and it then counts all
         ' records. Every other mode stops here with an error.
         If _GUIDs.Count = 0 Then
-            If _DataSourceMode <> clsEnums.eDataSourceMode.GridDataSource Then
+            If _DataSourceMode <> clsEnums.eDataSourceMode.DataBase Then
                 SetError("Es sind keine Daten für die Auswertung vorhanden.")
                 Return False
             End If
         End If
 
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringWolfIndividuum)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringWolfLoSa)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringLuchsSpuren)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringLuchsNachweis)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringGaemsenBeobachung)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringReproduktionGaemsen)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringReproduktionAmphibienNeunaugen)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringReproduktionAmphibien)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringReproduktionNeunaugen)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringZuwanderungAmphibienNeunaugen)
-        ID_AddIns.Add(clsEnums.eAddInType.MonitoringBiotopverbundAmphibien)
+        ID_AddIns.Add(clsEnums.eAddInType.Wolf)
+        ID_AddIns.Add(clsEnums.eAddInType.Wolf_Losung)
+        ID_AddIns.Add(clsEnums.eAddInType.Luchs)
+        ID_AddIns.Add(clsEnums.eAddInType.ProbeLuchs)
+        ID_AddIns.Add(clsEnums.eAddInType.ProbeGamsBaer)
+        ' set aside: no chamois reproduction add-in type in this version: ID_AddIns.Add(clsEnums.eAddInType.MonitoringReproduktionGaemsen)
+        ' set aside: no combined amphibian/lamprey add-in type in this version: ID_AddIns.Add(clsEnums.eAddInType.MonitoringReproduktionAmphibienNeunaugen)
+        ID_AddIns.Add(clsEnums.eAddInType.Molch)
+        ID_AddIns.Add(clsEnums.eAddInType.Quappen)
+        ' set aside: no amphibian/lamprey migration add-in type in this version: ID_AddIns.Add(clsEnums.eAddInType.MonitoringZuwanderungAmphibienNeunaugen)
+        ' set aside: no amphibian habitat-network add-in type in this version: ID_AddIns.Add(clsEnums.eAddInType.MonitoringBiotopverbundAmphibien)
 
         ' Joins the add-in enum values into a comma list for the SQL IN clause.
         SqlBuilder.Clear()
@@ -180,13 +180,13 @@ Partial Public Class ctlAnalysis
                             End Select
 
                             Select Case ID_Nachweissicherheit
-                                Case clsEnums.eDaseinCodeType.Beprobt, clsEnums.eDaseinCodeType.GeplanteSammlung, clsEnums.eDaseinCodeType.IndirektNachgewiesen
+                                Case clsEnums.eNachweissicherheit.C1, clsEnums.eNachweissicherheit.C1A, clsEnums.eNachweissicherheit.C1B
                                     AaData.C1 += 1
-                                Case clsEnums.eDaseinCodeType.directOccurrenceprefindingOfIndividuals, clsEnums.eDaseinCodeType.DirektNachgewiesen, clsEnums.eDaseinCodeType.WahrscheinlichOperationell
+                                Case clsEnums.eNachweissicherheit.C2, clsEnums.eNachweissicherheit.C2A, clsEnums.eNachweissicherheit.C2B
                                     AaData.C2 += 1
-                                Case clsEnums.eDaseinCodeType.Veraltet, clsEnums.eDaseinCodeType.verifizeirterAtlas, clsEnums.eDaseinCodeType.Vermutet, clsEnums.eDaseinCodeType.Wahrscheinlich
+                                Case clsEnums.eNachweissicherheit.C3, clsEnums.eNachweissicherheit.C3A, clsEnums.eNachweissicherheit.C3B, clsEnums.eNachweissicherheit.C3C
                                     AaData.C3 += 1
-                                Case clsEnums.eDaseinCodeType.falsch
+                                Case clsEnums.eNachweissicherheit.Falsch
                                     AaData.Falsch += 1
                                 ' Any other certainty code counts as NichtBewertet. This includes
                                 ' 0, which NZ returns for NULL.
@@ -276,13 +276,13 @@ Weiter1:
                     End Select
 
                     Select Case ID_Nachweissicherheit
-                        Case clsEnums.eDaseinCodeType.Beprobt, clsEnums.eDaseinCodeType.GeplanteSammlung, clsEnums.eDaseinCodeType.IndirektNachgewiesen
+                        Case clsEnums.eNachweissicherheit.C1, clsEnums.eNachweissicherheit.C1A, clsEnums.eNachweissicherheit.C1B
                             AaData.C1 += 1
-                        Case clsEnums.eDaseinCodeType.directOccurrenceprefindingOfIndividuals, clsEnums.eDaseinCodeType.DirektNachgewiesen, clsEnums.eDaseinCodeType.WahrscheinlichOperationell
+                        Case clsEnums.eNachweissicherheit.C2, clsEnums.eNachweissicherheit.C2A, clsEnums.eNachweissicherheit.C2B
                             AaData.C2 += 1
-                        Case clsEnums.eDaseinCodeType.Veraltet, clsEnums.eDaseinCodeType.verifizeirterAtlas, clsEnums.eDaseinCodeType.Vermutet, clsEnums.eDaseinCodeType.Wahrscheinlich
+                        Case clsEnums.eNachweissicherheit.C3, clsEnums.eNachweissicherheit.C3A, clsEnums.eNachweissicherheit.C3B, clsEnums.eNachweissicherheit.C3C
                             AaData.C3 += 1
-                        Case clsEnums.eDaseinCodeType.falsch
+                        Case clsEnums.eNachweissicherheit.Falsch
                             AaData.Falsch += 1
                         Case Else
                             AaData.NichtBewertet += 1
@@ -324,7 +324,7 @@ Weiter2:
             ' Summe is the sum of the five class columns. For example, C1 2, C2 1, C3 0,
             ' NichtBewertet 4 and Falsch 1 give 8.
             With OutDR
-                !Nachweisart = clsEnums.GetEnumDescription(ID_AddIn).ToString.Replace("Monitoring Wolf:", "").Trim
+                !Nachweisart = clsEnums.GetEnumDescription(CType(ID_AddIn, clsEnums.eAddInType)).ToString.Replace("Monitoring Wolf:", "").Trim
                 !C1 = WolfData(ID_AddIn).C1
                 !C2 = WolfData(ID_AddIn).C2
                 !C3 = WolfData(ID_AddIn).C3

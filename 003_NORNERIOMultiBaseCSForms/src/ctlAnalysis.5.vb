@@ -535,7 +535,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.WolfNachweisarten
 
-                ' set aside: ctlAnalysis.11 is not in the build: Ergebnis = Analysis_Wolf_Nachweisarten()
+                Ergebnis = Analysis_Wolf_Nachweisarten()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True

@@ -2723,14 +2723,13 @@ Public Class ctlOrteUndGebiete
     End Sub
 
     Private Sub Gebiete_Tree_ExportWorkMapsFFH(ByVal GUIDs_Ort As List(Of String)) Handles Gebiete_Tree.ExportWorkMapsFFH
-        ' set aside: frmCreateFFHMonitoringMap is not in the build
-'        Dim Formular As frmCreateFFHMonitoringMap
-'
-'        Formular = New frmCreateFFHMonitoringMap(_App)
-'        For Each GUID_Ort As String In GUIDs_Ort
-'            Formular.GUID_Ort_Add(GUID_Ort)
-'        Next
-'        Formular.ShowDialog()
+        Dim Formular As DevEx.frmCreateFFHMonitoringMap
+
+        Formular = New DevEx.frmCreateFFHMonitoringMap(_App)
+        For Each GUID_Ort As String In GUIDs_Ort
+            Formular.GUID_Ort_Add(GUID_Ort)
+        Next
+        Formular.ShowDialog()
     End Sub
 
     Private Sub Gebiete_Tree_RefreshButtons() Handles Gebiete_Tree.RefreshButtons

@@ -12,7 +12,12 @@ Partial Public Class frmMain
         {eMenuConstants.cMenu_Import_XLSX_VorlageBeobachtungen, eImportTypes.Excel_Beobachtungen},
         {eMenuConstants.cMenu_Import_Cloud, eImportTypes.MBCS_Cloud},
         {eMenuConstants.cMenu_Import_REST_Werbeo, eImportTypes.REST_Werbeo},
-        {eMenuConstants.cMenu_Import_REST_Ornitho, eImportTypes.REST_Ornitho}}
+        {eMenuConstants.cMenu_Import_REST_Ornitho, eImportTypes.REST_Ornitho},
+        {eMenuConstants.cMenu_Import_REST_Naturgucker, eImportTypes.REST_Naturgucker},
+        {eMenuConstants.cMenu_Import_REST_Artenfinder, eImportTypes.REST_Artenfinder},
+        {eMenuConstants.cMenu_Import_REST_InSax, eImportTypes.REST_InSax},
+        {eMenuConstants.cMenu_Import_WinArt, eImportTypes.WinArt},
+        {eMenuConstants.cMenu_Import_DarwinCore, eImportTypes.DarwinCore}}
 
     Private Shared ReadOnly _ExportMenu As New Dictionary(Of eMenuConstants, eExportTypes) From {
         {eMenuConstants.cMenu_Export_MBCE, eExportTypes.MBCS_MultiBaseCS},
@@ -41,16 +46,37 @@ Partial Public Class frmMain
         {eMenuConstants.cMenu_Export_Shape_FFH_Monitoring_LRT, eExportTypes.Shape_BFN_Monitoring_LRT},
         {eMenuConstants.cMenu_Export_FFH_Excel_Arten, eExportTypes.Excel_FFH_Bewertungen_Arten},
         {eMenuConstants.cMenu_Export_FFH_Excel_LRT, eExportTypes.Excel_FFH_Bewertungen_LRT},
-        {eMenuConstants.cMenu_Export_XML_Habides_Plus, eExportTypes.XML_Habides_Plus}}
+        {eMenuConstants.cMenu_Export_XML_Habides_Plus, eExportTypes.XML_Habides_Plus},
+        {eMenuConstants.cMenu_Export_FFH_PDF_Arten, eExportTypes.PDF_FFH_Arten},
+        {eMenuConstants.cMenu_Export_FFH_PDF_LRT, eExportTypes.PDF_FFH_LRT},
+        {eMenuConstants.cMenu_Export_Shape_RasterShapeFile, eExportTypes.Shape_Raster},
+        {eMenuConstants.cMenu_Export_Shape_Verbreitungsgebiet, eExportTypes.Shape_Verbreitungsgebiet},
+        {eMenuConstants.cMenu_Export_KML, eExportTypes.XML_Beobachtungen},
+        {eMenuConstants.cMenu_Export_GML, eExportTypes.XML_Beobachtungen},
+        {eMenuConstants.cMenu_Export_GPX, eExportTypes.XML_Beobachtungen},
+        {eMenuConstants.cMenu_Export_XML_XML, eExportTypes.XML_Beobachtungen},
+        {eMenuConstants.cMenu_Export_REST_Batlas, eExportTypes.REST_Batlas}}
+
+    ''' <summary>The XML export's file kind, which its wizard reads from the settings.</summary>
+    Private Shared ReadOnly _ExportXMLType As New Dictionary(Of eMenuConstants, eExport_XML_Beobachtungen_Type) From {
+        {eMenuConstants.cMenu_Export_KML, eExport_XML_Beobachtungen_Type.KML},
+        {eMenuConstants.cMenu_Export_GML, eExport_XML_Beobachtungen_Type.GML},
+        {eMenuConstants.cMenu_Export_GPX, eExport_XML_Beobachtungen_Type.GPX},
+        {eMenuConstants.cMenu_Export_XML_XML, eExport_XML_Beobachtungen_Type.XML}}
 
     Private Sub InitImportExport()
         Dim ImportMenu As New ToolStripMenuItem("Import")
         AddMenu(eMenuConstants.cMenu_Import_MBCE, "MultiBaseCS-Datei", ImportMenu)
         AddMenu(eMenuConstants.cMenu_Import_File_Beobachtungen, "Universalimport, Beobachtungen", ImportMenu)
         AddMenu(eMenuConstants.cMenu_Import_XLSX_VorlageBeobachtungen, "Excel-Importvorlage, Beobachtungen", ImportMenu)
+        AddMenu(eMenuConstants.cMenu_Import_WinArt, "WinArt", ImportMenu)
+        AddMenu(eMenuConstants.cMenu_Import_DarwinCore, "Darwin Core-Archiv", ImportMenu)
         AddMenu(eMenuConstants.cMenu_Import_Cloud, "MultiBaseCS-Cloud", ImportMenu)
         AddMenu(eMenuConstants.cMenu_Import_REST_Werbeo, "Webservice, Werbeo", ImportMenu)
         AddMenu(eMenuConstants.cMenu_Import_REST_Ornitho, "Webservice, Ornitho", ImportMenu)
+        AddMenu(eMenuConstants.cMenu_Import_REST_Naturgucker, "Webservice, naturgucker.de", ImportMenu)
+        AddMenu(eMenuConstants.cMenu_Import_REST_Artenfinder, "Webservice, Artenfinder", ImportMenu)
+        AddMenu(eMenuConstants.cMenu_Import_REST_InSax, "Webservice, Insekten-Portale (InSax)", ImportMenu)
         AddMenu(eMenuConstants.cMenu_Import_CheckDataBase, "Datenprüfung", ImportMenu)
         _Menu.Items.Add(ImportMenu)
 
@@ -60,6 +86,12 @@ Partial Public Class frmMain
         AddMenu(eMenuConstants.cMenu_Export_GeoPackage, "GeoPackage", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_XLSX, "Excel-Datei", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Shape_TransponierteListe, "Shape-Datei, transponierte Liste", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_Shape_RasterShapeFile, "Shape-Datei, Raster", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_Shape_Verbreitungsgebiet, "Shape-Datei, Verbreitungsgebiet", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_KML, "KML-Datei", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_GML, "GML-Datei", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_GPX, "GPX-Datei", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_XML_XML, "XML-Datei", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_DarwinCore, "Darwin Core-Archiv", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Wolf_CSV, "CSV-Datei, Wolf", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Cloud, "MultiBaseCS-Cloud", ExportMenu)
@@ -68,6 +100,7 @@ Partial Public Class frmMain
         AddMenu(eMenuConstants.cMenu_Export_REST_Werbeo, "Webservice, Werbeo", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_REST_Coleoweb, "Webservice, Coleoweb", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_REST_Ornitho, "Webservice, Ornitho", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_REST_Batlas, "Webservice, Batlas", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_BatBase_CSV, "BatBase, CSV-Datei", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_BatBase_ShapeFile, "BatBase, Shape-Datei", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_SDF, "BirdBase, SDF-Datei", ExportMenu)
@@ -81,6 +114,8 @@ Partial Public Class frmMain
         AddMenu(eMenuConstants.cMenu_Export_Shape_FFH_Monitoring_LRT, "FFH-Monitoring, Shape LRT", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_FFH_Excel_Arten, "FFH-Bewertungen, Excel Arten", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_FFH_Excel_LRT, "FFH-Bewertungen, Excel LRT", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_FFH_PDF_Arten, "FFH-PDF-Dateien Arten", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_FFH_PDF_LRT, "FFH-PDF-Dateien LRT", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_XML_Habides_Plus, "Habides+ (XML)", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Herausgabeassistent, "Herausgabeassistent", ExportMenu)
         _Menu.Items.Add(ExportMenu)
@@ -116,7 +151,13 @@ Partial Public Class frmMain
         End If
         If Not _ExportMenu.ContainsKey(MenuItem) Then Exit Sub
         Dim Export As New Interfaces.clsExport With {.Application = _App, .Type = _ExportMenu(MenuItem)}
-        If Export.ShowAssistent() Then Export.StartExport()
+        If _ExportXMLType.ContainsKey(MenuItem) Then Export.Properties_Export_XML_Beobachtungen.Export_Type = _ExportXMLType(MenuItem)
+        If Not Export.ShowAssistent() Then Exit Sub
+        ' The engines export the observations the host hands on: for the whole database, all of them.
+        If Export.DataSourceMode = eDataSourceMode.DataBase Then
+            Export.Observations.AddDataTable(_App.Database.GetDataset("SELECT GUID_Daten FROM tblDaten").Tables(0), "GUID_Daten")
+        End If
+        Export.StartExport()
     End Sub
 
 End Class

@@ -145,7 +145,7 @@ Public Class clsConvert_MBCX
 			' The import writes into the new database, while the reference file name comes from
 			' the running application.
 			.Application = xApp
-			.Type = eImportTypes.RefXFile
+			.Type = eImportTypes.MBREF_Referenzlistenupdate
 			.FileName = _App.System.LocalRefXFileName
 			.ShowImportResultMsgBox = False
 

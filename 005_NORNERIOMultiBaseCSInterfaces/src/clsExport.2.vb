@@ -26,7 +26,7 @@ Partial Public Class clsExport
     Private WithEvents _Export_Mark_BatBase As clsExport_Mark_BatBase
     Private WithEvents _Export_CSV_BatBase As clsExport_CSV_BatBase
     Private WithEvents _Export_Shape_Verbreitungsgebiet As clsExport_Shape_Verbreitungsgebiet
-    ' set aside: clsExport_XML_Beobachtungen not in the build: Private WithEvents _Export_XML_Beobachtungen As clsExport_XML_Beobachtungen
+    Private WithEvents _Export_XML_Beobachtungen As clsExport_XML_Beobachtungen
     Private WithEvents _Export_MBCS_MultiBaseCS As clsExport_MBCS_MultiBaseCS
     Private WithEvents _Export_XML_Habides_Plus As clsExport_XML_Habides_Plus
     Private WithEvents _Export_Excel_Beobachtungen As clsExport_Excel_Beobachtungen

@@ -12,12 +12,12 @@ Partial Public Class clsExport
 
 
     ' Die Klassen für die Exports zu verschiedenen Zielen
-    ' set aside: clsExport_REST_Batlas not in the build: Private WithEvents _Export_REST_Batlas As clsExport_REST_Batlas
+    Private WithEvents _Export_REST_Batlas As clsExport_REST_Batlas
 
     Private WithEvents _Export_BFN_Monitoring_Shape As clsExport_BFN_Monitoring_Shape
     Private WithEvents _Export_FFH_Excel As clsExport_FFH_Excel
     Private WithEvents _Export_DarwinCore As clsExport_DarwinCore
-    ' set aside: clsExport_FFH_PDF not in the build: Private WithEvents _Export_FFH_PDF As clsExport_FFH_PDF
+    Private WithEvents _Export_FFH_PDF As clsExport_FFH_PDF
 
 
     ' Event für das Anzeigen einer Progress/WaitBar
@@ -46,7 +46,7 @@ Partial Public Class clsExport
                 _Export_Cloud.WorkDone, _
                 _Export_CSV_KBS.WorkDone, _
                 _Export_CSV_Wolf.WorkDone, _
-                _Export_MDB_Bundeslandvorkommen.WorkDone
+                _Export_MDB_Bundeslandvorkommen.WorkDone, _Export_XML_Beobachtungen.WorkDone, _Export_MBFiles.WorkDone, _Export_REST_Batlas.WorkDone
 
         ' Antwort is only set when a TaskDialog is shown. Otherwise it keeps its default of 0
         ' when compared against the Ok button.
@@ -274,7 +274,7 @@ Partial Public Class clsExport
                     _Export_Cloud.WorkCanceled,
                     _Export_CSV_KBS.WorkCanceled,
                     _Export_CSV_Wolf.WorkCanceled,
-                    _Export_MDB_Bundeslandvorkommen.WorkCanceled
+                    _Export_MDB_Bundeslandvorkommen.WorkCanceled, _Export_XML_Beobachtungen.WorkCanceled, _Export_MBFiles.WorkCanceled, _Export_REST_Batlas.WorkCanceled
 
         ' Endzeit vermerken
         _Time_Ende = Now

@@ -72,9 +72,9 @@ Partial Public Class clsExport
                     If _Export_REST_Werbeo Is Nothing Then Return New List(Of clsLogItem)
                     Return _Export_REST_Werbeo.ExportErrors
 
-                ' set aside: clsExport_REST_Batlas not in the build: Case clsEnums.eExportTypes.REST_Batlas
-                    ' If _Export_REST_Batlas Is Nothing Then Return New List(Of clsLogItem)
-                    ' Return _Export_REST_Batlas.ExportErrors
+                Case clsEnums.eExportTypes.REST_Batlas
+                    If _Export_REST_Batlas Is Nothing Then Return New List(Of clsLogItem)
+                    Return _Export_REST_Batlas.ExportErrors
 
                 Case Else
                     Return New List(Of clsLogItem)

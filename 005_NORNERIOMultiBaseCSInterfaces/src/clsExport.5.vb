@@ -263,22 +263,22 @@ Partial Public Class clsExport
                         .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Werbeo.NumToWork - _Export_REST_Werbeo.NumWorkDone)
                     End With
 
-                ' set aside: clsExport_REST_Batlas not in the build: Case clsEnums.eExportTypes.REST_Batlas
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "zu verarbeitende Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumToWork)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "exportierte Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumWorkDone)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "übersprunge Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumToWork - _Export_REST_Batlas.NumWorkDone)
-                    ' End With
+                Case clsEnums.eExportTypes.REST_Batlas
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "zu verarbeitende Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumToWork)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "exportierte Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumWorkDone)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "übersprunge Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumToWork - _Export_REST_Batlas.NumWorkDone)
+                    End With
 
                 Case clsEnums.eExportTypes.REST_Coleoweb
                     dr = dt.Rows.Add()

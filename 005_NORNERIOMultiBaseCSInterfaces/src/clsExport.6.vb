@@ -33,10 +33,10 @@ Partial Public Class clsExport
 				' between them keeps the state that was set under the other type.
 				Case eExportTypes.Excel_FFH_Bewertungen_Arten, eExportTypes.Excel_FFH_Bewertungen_LRT
 					If _Export_FFH_Excel Is Nothing Then Return eExportState.NoWork Else Return _Export_FFH_Excel.WorkState
-				' FFH_BerichtPDF and FFH_Protokoll likewise share _Export_FFH_PDF, so their
+				' PDF_FFH_Arten and PDF_FFH_LRT likewise share _Export_FFH_PDF, so their
 				' state is one value.
-				' set aside: clsExport_FFH_PDF not in the build: Case eExportTypes.FFH_BerichtPDF, eExportTypes.FFH_Protokoll
-					' If _Export_FFH_PDF Is Nothing Then Return eExportState.NoWork Else Return _Export_FFH_PDF.WorkState
+				Case eExportTypes.PDF_FFH_Arten, eExportTypes.PDF_FFH_LRT
+					If _Export_FFH_PDF Is Nothing Then Return eExportState.NoWork Else Return _Export_FFH_PDF.WorkState
 				Case eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
 					If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing Then Return eExportState.NoWork Else Return _Export_BFN_Monitoring_Arten_Verbreitung.WorkState
 				Case eExportTypes.CSV_Wolf
@@ -45,8 +45,8 @@ Partial Public Class clsExport
 					' If _Export_CSV_KBS Is Nothing Then Return eExportState.NoWork Else Return _Export_CSV_KBS.WorkState
 				Case eExportTypes.XML_FlorWin
 					If _Export_FlorWin Is Nothing Then Return eExportState.NoWork Else Return _Export_FlorWin.WorkState
-				' set aside: clsExport_MBFiles not in the build: Case eExportTypes.MBFiles
-					' If _Export_MBFiles Is Nothing Then Return eExportState.NoWork Else Return _Export_MBFiles.WorkState
+				Case eExportTypes.MBFiles
+					If _Export_MBFiles Is Nothing Then Return eExportState.NoWork Else Return _Export_MBFiles.WorkState
 				Case eExportTypes.Shape_Beobachtungen
 					If _Export_Shape_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Beobachtungen.WorkState
 				' The EPSG25833 variant reads the same _Export_Shape_Beobachtungen instance as
@@ -54,12 +54,12 @@ Partial Public Class clsExport
 				' time. The same holds for the two Shape_Orte types further down.
 				' set aside: eExportTypes declares no Shape_Beobachtungen_EPSG25833 (format of another version): Case eExportTypes.Shape_Beobachtungen_EPSG25833
 					' If _Export_Shape_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Beobachtungen.WorkState
-				' set aside: clsExport_Shape_Orte not in the build: Case eExportTypes.Shape_Orte
+				Case eExportTypes.Shape_Orte
+					If _Export_Shape_Orte Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Orte.WorkState
+				' set aside: eExportTypes declares no Shape_Orte_EPSG25833 (format of another version): Case eExportTypes.Shape_Orte_EPSG25833
 					' If _Export_Shape_Orte Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Orte.WorkState
-				' set aside: clsExport_Shape_Orte not in the build: Case eExportTypes.Shape_Orte_EPSG25833
-					' If _Export_Shape_Orte Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Orte.WorkState
-				' set aside: clsExport_Shape_Raster not in the build: Case eExportTypes.Shape_Raster
-					' If _Export_Shape_Raster Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Raster.WorkState
+				Case eExportTypes.Shape_Raster
+					If _Export_Shape_Raster Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Raster.WorkState
 				Case eExportTypes.XML_FloraMV
 					If _Export_FloraMV Is Nothing Then Return eExportState.NoWork Else Return _Export_FloraMV.WorkState
 				Case eExportTypes.Shape_Orte_Transponiert
@@ -80,8 +80,8 @@ Partial Public Class clsExport
 					If _Export_Mark_BatBase Is Nothing Then Return eExportState.NoWork Else Return _Export_Mark_BatBase.WorkState
 				Case eExportTypes.CSV_BatBase
 					If _Export_CSV_BatBase Is Nothing Then Return eExportState.NoWork Else Return _Export_CSV_BatBase.WorkState
-				' set aside: clsExport_XML_Beobachtungen not in the build: Case eExportTypes.XML_Beobachtungen
-					' If _Export_XML_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_XML_Beobachtungen.WorkState
+				Case eExportTypes.XML_Beobachtungen
+					If _Export_XML_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_XML_Beobachtungen.WorkState
 				Case eExportTypes.MBCS_MultiBaseCS
 					If _Export_MBCS_MultiBaseCS Is Nothing Then Return eExportState.NoWork Else Return _Export_MBCS_MultiBaseCS.WorkState
 				' MBCS_MultiBaseCS, MBCS_Transfer, MBCS2_Transfer and NAS_MBCS_Sox all read
@@ -111,8 +111,8 @@ Partial Public Class clsExport
 					If _Export_REST_InSax Is Nothing Then Return eExportState.NoWork Else Return _Export_REST_InSax.WorkState
 				Case eExportTypes.REST_Werbeo
 					If _Export_REST_Werbeo Is Nothing Then Return eExportState.NoWork Else Return _Export_REST_Werbeo.WorkState
-				' set aside: clsExport_REST_Batlas not in the build: Case eExportTypes.REST_Batlas
-					' If _Export_REST_Batlas Is Nothing Then Return eExportState.NoWork Else Return _Export_REST_Batlas.WorkState
+				Case eExportTypes.REST_Batlas
+					If _Export_REST_Batlas Is Nothing Then Return eExportState.NoWork Else Return _Export_REST_Batlas.WorkState
 				' set aside: eExportTypes declares no REST_Insectis (format of another version): Case eExportTypes.REST_Insectis
 					' ' The field for this REST type is _Export_Insectis, without the REST_
 					' ' prefix the other REST fields carry. Keep this name in sync across all
@@ -150,10 +150,10 @@ Partial Public Class clsExport
 					If _Export_FFH_Excel IsNot Nothing Then _Export_FFH_Excel.WorkState = value
 				Case eExportTypes.Excel_FFH_Bewertungen_LRT
 					If _Export_FFH_Excel IsNot Nothing Then _Export_FFH_Excel.WorkState = value
-				' set aside: clsExport_FFH_PDF not in the build: Case eExportTypes.FFH_BerichtPDF
-					' If _Export_FFH_PDF IsNot Nothing Then _Export_FFH_PDF.WorkState = value
-				' set aside: clsExport_FFH_PDF not in the build: Case eExportTypes.FFH_Protokoll
-					' If _Export_FFH_PDF IsNot Nothing Then _Export_FFH_PDF.WorkState = value
+				Case eExportTypes.PDF_FFH_Arten
+					If _Export_FFH_PDF IsNot Nothing Then _Export_FFH_PDF.WorkState = value
+				Case eExportTypes.PDF_FFH_LRT
+					If _Export_FFH_PDF IsNot Nothing Then _Export_FFH_PDF.WorkState = value
 				Case eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
 					If _Export_BFN_Monitoring_Arten_Verbreitung IsNot Nothing Then _Export_BFN_Monitoring_Arten_Verbreitung.WorkState = value
 				Case eExportTypes.CSV_Wolf
@@ -164,18 +164,18 @@ Partial Public Class clsExport
 					' If _Export_CSV_KBS IsNot Nothing Then _Export_CSV_KBS.WorkState = value
 				Case eExportTypes.XML_FlorWin
 					If _Export_FlorWin IsNot Nothing Then _Export_FlorWin.WorkState = value
-				' set aside: clsExport_MBFiles not in the build: Case eExportTypes.MBFiles
-					' If _Export_MBFiles IsNot Nothing Then _Export_MBFiles.WorkState = value
+				Case eExportTypes.MBFiles
+					If _Export_MBFiles IsNot Nothing Then _Export_MBFiles.WorkState = value
 				Case eExportTypes.Shape_Beobachtungen
 					If _Export_Shape_Beobachtungen IsNot Nothing Then _Export_Shape_Beobachtungen.WorkState = value
 				' set aside: eExportTypes declares no Shape_Beobachtungen_EPSG25833 (format of another version): Case eExportTypes.Shape_Beobachtungen_EPSG25833
 					' If _Export_Shape_Beobachtungen IsNot Nothing Then _Export_Shape_Beobachtungen.WorkState = value
-				' set aside: clsExport_Shape_Orte not in the build: Case eExportTypes.Shape_Orte
+				Case eExportTypes.Shape_Orte
+					If _Export_Shape_Orte IsNot Nothing Then _Export_Shape_Orte.WorkState = value
+				' set aside: eExportTypes declares no Shape_Orte_EPSG25833 (format of another version): Case eExportTypes.Shape_Orte_EPSG25833
 					' If _Export_Shape_Orte IsNot Nothing Then _Export_Shape_Orte.WorkState = value
-				' set aside: clsExport_Shape_Orte not in the build: Case eExportTypes.Shape_Orte_EPSG25833
-					' If _Export_Shape_Orte IsNot Nothing Then _Export_Shape_Orte.WorkState = value
-				' set aside: clsExport_Shape_Raster not in the build: Case eExportTypes.Shape_Raster
-					' If _Export_Shape_Raster IsNot Nothing Then _Export_Shape_Raster.WorkState = value
+				Case eExportTypes.Shape_Raster
+					If _Export_Shape_Raster IsNot Nothing Then _Export_Shape_Raster.WorkState = value
 				Case eExportTypes.XML_FloraMV
 					If _Export_FloraMV IsNot Nothing Then _Export_FloraMV.WorkState = value
 				Case eExportTypes.Shape_Orte_Transponiert
@@ -196,8 +196,8 @@ Partial Public Class clsExport
 					If _Export_CSV_BatBase IsNot Nothing Then _Export_CSV_BatBase.WorkState = value
 				Case eExportTypes.Shape_Verbreitungsgebiet
 					If _Export_Shape_Verbreitungsgebiet IsNot Nothing Then _Export_Shape_Verbreitungsgebiet.WorkState = value
-				' set aside: clsExport_XML_Beobachtungen not in the build: Case eExportTypes.XML_Beobachtungen
-					' If _Export_XML_Beobachtungen IsNot Nothing Then _Export_XML_Beobachtungen.WorkState = value
+				Case eExportTypes.XML_Beobachtungen
+					If _Export_XML_Beobachtungen IsNot Nothing Then _Export_XML_Beobachtungen.WorkState = value
 				' The four MBCS types write one shared field. Setting any of them changes the
 				' state that all four report.
 				Case eExportTypes.MBCS_MultiBaseCS
@@ -236,8 +236,8 @@ Partial Public Class clsExport
 					If _Export_Cloud IsNot Nothing Then _Export_Cloud.WorkState = value
 				Case eExportTypes.REST_Werbeo
 					If _Export_REST_Werbeo IsNot Nothing Then _Export_REST_Werbeo.WorkState = value
-				' set aside: clsExport_REST_Batlas not in the build: Case eExportTypes.REST_Batlas
-					' If _Export_REST_Batlas IsNot Nothing Then _Export_REST_Batlas.WorkState = value
+				Case eExportTypes.REST_Batlas
+					If _Export_REST_Batlas IsNot Nothing Then _Export_REST_Batlas.WorkState = value
 				Case eExportTypes.Shape_BFN_Monitoring_Arten
 					If _Export_BFN_Monitoring_Shape IsNot Nothing Then _Export_BFN_Monitoring_Shape.WorkState = value
 				Case eExportTypes.Shape_BFN_Monitoring_LRT
@@ -261,8 +261,8 @@ Partial Public Class clsExport
 					If _Export_DarwinCore Is Nothing Then Return 0 Else Return _Export_DarwinCore.NumToWork
 				Case eExportTypes.Excel_FFH_Bewertungen_Arten, eExportTypes.Excel_FFH_Bewertungen_LRT
 					If _Export_FFH_Excel Is Nothing Then Return 0 Else Return _Export_FFH_Excel.NumToWork
-				' set aside: clsExport_FFH_PDF not in the build: Case eExportTypes.FFH_BerichtPDF, eExportTypes.FFH_Protokoll
-					' If _Export_FFH_PDF Is Nothing Then Return 0 Else Return _Export_FFH_PDF.NumToWork
+				Case eExportTypes.PDF_FFH_Arten, eExportTypes.PDF_FFH_LRT
+					If _Export_FFH_PDF Is Nothing Then Return 0 Else Return _Export_FFH_PDF.NumToWork
 				Case eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
 					If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Arten_Verbreitung.NumToWork
 				Case eExportTypes.CSV_Wolf
@@ -271,18 +271,18 @@ Partial Public Class clsExport
 					' If _Export_CSV_KBS Is Nothing Then Return 0 Else Return _Export_CSV_KBS.NumToWork
 				Case eExportTypes.XML_FlorWin
 					If _Export_FlorWin Is Nothing Then Return 0 Else Return _Export_FlorWin.NumToWork
-				' set aside: clsExport_MBFiles not in the build: Case eExportTypes.MBFiles
-					' If _Export_MBFiles Is Nothing Then Return 0 Else Return _Export_MBFiles.NumToWork
+				Case eExportTypes.MBFiles
+					If _Export_MBFiles Is Nothing Then Return 0 Else Return _Export_MBFiles.NumToWork
 				Case eExportTypes.Shape_Beobachtungen
 					If _Export_Shape_Beobachtungen Is Nothing Then Return 0 Else Return _Export_Shape_Beobachtungen.NumToWork
 				' set aside: eExportTypes declares no Shape_Beobachtungen_EPSG25833 (format of another version): Case eExportTypes.Shape_Beobachtungen_EPSG25833
 					' If _Export_Shape_Beobachtungen Is Nothing Then Return 0 Else Return _Export_Shape_Beobachtungen.NumToWork
-				' set aside: clsExport_Shape_Orte not in the build: Case eExportTypes.Shape_Orte
+				Case eExportTypes.Shape_Orte
+					If _Export_Shape_Orte Is Nothing Then Return 0 Else Return _Export_Shape_Orte.NumToWork
+				' set aside: eExportTypes declares no Shape_Orte_EPSG25833 (format of another version): Case eExportTypes.Shape_Orte_EPSG25833
 					' If _Export_Shape_Orte Is Nothing Then Return 0 Else Return _Export_Shape_Orte.NumToWork
-				' set aside: clsExport_Shape_Orte not in the build: Case eExportTypes.Shape_Orte_EPSG25833
-					' If _Export_Shape_Orte Is Nothing Then Return 0 Else Return _Export_Shape_Orte.NumToWork
-				' set aside: clsExport_Shape_Raster not in the build: Case eExportTypes.Shape_Raster
-					' If _Export_Shape_Raster Is Nothing Then Return 0 Else Return _Export_Shape_Raster.NumToWork
+				Case eExportTypes.Shape_Raster
+					If _Export_Shape_Raster Is Nothing Then Return 0 Else Return _Export_Shape_Raster.NumToWork
 				Case eExportTypes.XML_FloraMV
 					If _Export_FloraMV Is Nothing Then Return 0 Else Return _Export_FloraMV.NumToWork
 				Case eExportTypes.Shape_Orte_Transponiert
@@ -303,8 +303,8 @@ Partial Public Class clsExport
 					If _Export_CSV_BatBase Is Nothing Then Return 0 Else Return _Export_CSV_BatBase.NumToWork
 				Case eExportTypes.Shape_Verbreitungsgebiet
 					If _Export_Shape_Verbreitungsgebiet Is Nothing Then Return 0 Else Return _Export_Shape_Verbreitungsgebiet.NumToWork
-				' set aside: clsExport_XML_Beobachtungen not in the build: Case eExportTypes.XML_Beobachtungen
-					' If _Export_XML_Beobachtungen Is Nothing Then Return 0 Else Return _Export_XML_Beobachtungen.NumToWork
+				Case eExportTypes.XML_Beobachtungen
+					If _Export_XML_Beobachtungen Is Nothing Then Return 0 Else Return _Export_XML_Beobachtungen.NumToWork
 				Case eExportTypes.MBCS_MultiBaseCS
 					' For all four MBCS types the count is 0 whether or not
 					' _Export_MBCS_MultiBaseCS exists. Their exporter's own NumToWork is never
@@ -338,8 +338,8 @@ Partial Public Class clsExport
 					If _Export_REST_InSax Is Nothing Then Return 0 Else Return _Export_REST_InSax.NumToWork
 				Case eExportTypes.REST_Werbeo
 					If _Export_REST_Werbeo Is Nothing Then Return 0 Else Return _Export_REST_Werbeo.NumToWork
-				' set aside: clsExport_REST_Batlas not in the build: Case eExportTypes.REST_Batlas
-					' If _Export_REST_Batlas Is Nothing Then Return 0 Else Return _Export_REST_Batlas.NumToWork
+				Case eExportTypes.REST_Batlas
+					If _Export_REST_Batlas Is Nothing Then Return 0 Else Return _Export_REST_Batlas.NumToWork
 				Case eExportTypes.MBCS_Cloud
 					If _Export_Cloud Is Nothing Then Return 0 Else Return _Export_Cloud.NumToWork
 				' set aside: eExportTypes declares no REST_Insectis (format of another version): Case eExportTypes.REST_Insectis

@@ -30,10 +30,10 @@ Partial Public Class clsExport
                     If _Export_FFH_Excel Is Nothing = True Then Return 0
                     Return _Export_FFH_Excel.NumWorkDone
 
-                ' The Sachsen variant reads the same FFH PDF object as the plain variant.
-                ' set aside: clsExport_FFH_PDF not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_FFH_PDF, clsEnums.eExportTypes.BFN_Monitoring_FFH_PDF_Sachsen
-                    ' If _Export_FFH_PDF Is Nothing = True Then Return 0
-                    ' Return _Export_FFH_PDF.NumWorkDone
+                ' The LRT variant reads the same FFH PDF object as the species variant.
+                Case clsEnums.eExportTypes.PDF_FFH_Arten, clsEnums.eExportTypes.PDF_FFH_LRT
+                    If _Export_FFH_PDF Is Nothing = True Then Return 0
+                    Return _Export_FFH_PDF.NumWorkDone
 
                 Case clsEnums.eExportTypes.DarwinCore
                     If _Export_DarwinCore Is Nothing = True Then Return 0
@@ -57,9 +57,9 @@ Partial Public Class clsExport
                     If _Export_FlorWin Is Nothing = True Then Return 0
                     Return _Export_FlorWin.NumWorkDone
 
-                ' set aside: clsExport_MBFiles not in the build: Case clsEnums.eExportTypes.MBFiles
-                    ' If _Export_MBFiles Is Nothing = True Then Return 0
-                    ' Return _Export_MBFiles.NumWorkDone
+                Case clsEnums.eExportTypes.MBFiles
+                    If _Export_MBFiles Is Nothing = True Then Return 0
+                    Return _Export_MBFiles.NumWorkDone
 
                 Case clsEnums.eExportTypes.Shape_Beobachtungen
                     If _Export_Shape_Beobachtungen Is Nothing = True Then Return 0
@@ -71,18 +71,18 @@ Partial Public Class clsExport
                     ' If _Export_Shape_Beobachtungen Is Nothing = True Then Return 0
                     ' Return _Export_Shape_Beobachtungen.NumWorkDone
 
-                ' set aside: clsExport_Shape_Orte not in the build: Case clsEnums.eExportTypes.Shape_Orte
-                    ' If _Export_Shape_Orte Is Nothing = True Then Return 0
-                    ' Return _Export_Shape_Orte.NumWorkDone
+                Case clsEnums.eExportTypes.Shape_Orte
+                    If _Export_Shape_Orte Is Nothing = True Then Return 0
+                    Return _Export_Shape_Orte.NumWorkDone
 
                 ' The Bewertung variant reads the same location shape exporter as Shape_Orte.
-                ' set aside: clsExport_Shape_Orte not in the build: Case clsEnums.eExportTypes.Shape_Orte_Bewertung
+                ' set aside: eExportTypes declares no Shape_Orte_Bewertung (format of another version): Case clsEnums.eExportTypes.Shape_Orte_Bewertung
                     ' If _Export_Shape_Orte Is Nothing = True Then Return 0
                     ' Return _Export_Shape_Orte.NumWorkDone
 
-                ' set aside: clsExport_Shape_Raster not in the build: Case clsEnums.eExportTypes.Shape_Raster
-                    ' If _Export_Shape_Raster Is Nothing = True Then Return 0
-                    ' Return _Export_Shape_Raster.NumWorkDone
+                Case clsEnums.eExportTypes.Shape_Raster
+                    If _Export_Shape_Raster Is Nothing = True Then Return 0
+                    Return _Export_Shape_Raster.NumWorkDone
 
                 Case clsEnums.eExportTypes.XML_FloraMV
                     If _Export_FloraMV Is Nothing = True Then Return 0
@@ -124,9 +124,9 @@ Partial Public Class clsExport
                     If _Export_Shape_Verbreitungsgebiet Is Nothing = True Then Return 0
                     Return _Export_Shape_Verbreitungsgebiet.NumWorkDone
 
-                ' set aside: clsExport_XML_Beobachtungen not in the build: Case clsEnums.eExportTypes.XML_Beobachtungen
-                    ' If _Export_XML_Beobachtungen Is Nothing = True Then Return 0
-                    ' Return _Export_XML_Beobachtungen.NumWorkDone
+                Case clsEnums.eExportTypes.XML_Beobachtungen
+                    If _Export_XML_Beobachtungen Is Nothing = True Then Return 0
+                    Return _Export_XML_Beobachtungen.NumWorkDone
 
                 Case clsEnums.eExportTypes.MBCS_MultiBaseCS
                     If _Export_MBCS_MultiBaseCS Is Nothing = True Then Return 0
@@ -184,9 +184,9 @@ Partial Public Class clsExport
                     If _Export_REST_Werbeo Is Nothing = True Then Return 0
                     Return _Export_REST_Werbeo.NumWorkDone
 
-                ' set aside: clsExport_REST_Batlas not in the build: Case clsEnums.eExportTypes.REST_Batlas
-                    ' If _Export_REST_Batlas Is Nothing = True Then Return 0
-                    ' Return _Export_REST_Batlas.NumWorkDone
+                Case clsEnums.eExportTypes.REST_Batlas
+                    If _Export_REST_Batlas Is Nothing = True Then Return 0
+                    Return _Export_REST_Batlas.NumWorkDone
 
                 Case clsEnums.eExportTypes.MBCS_Cloud
                     If _Export_Cloud Is Nothing = True Then Return 0
@@ -566,14 +566,14 @@ Partial Public Class clsExport
         End Set
     End Property
 
-    ' set aside: clsExport_Shape_Raster_Properties not in the build: Public Property Properties_Export_Shape_Raster() As clsExport_Shape_Raster_Properties
-        ' Get
-            ' Return _Properties_Export_Shape_Raster
-        ' End Get
-        ' Set(ByVal value As clsExport_Shape_Raster_Properties)
-            ' _Properties_Export_Shape_Raster = value
-        ' End Set
-    ' End Property
+    Public Property Properties_Export_Shape_Raster() As clsExport_Shape_Raster_Properties
+        Get
+            Return _Properties_Export_Shape_Raster
+        End Get
+        Set(ByVal value As clsExport_Shape_Raster_Properties)
+            _Properties_Export_Shape_Raster = value
+        End Set
+    End Property
 
     Public Property Properties_Export_XML_Beobachtungen() As clsExport_XML_Beobachtungen_Properties
         Get

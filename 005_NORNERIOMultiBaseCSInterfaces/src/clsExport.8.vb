@@ -257,54 +257,54 @@ Partial Public Class clsExport
 
                 Return False
 
-            ' set aside: frmAssiExportFFHPDF not in the build: Case clsEnums.eExportTypes.PDF_FFH_Arten
+            Case clsEnums.eExportTypes.PDF_FFH_Arten
 
-                ' Dim f As New Assistents.DevEx.frmAssiExportFFHPDF(_App)
-                ' With f
-                    ' .ExportType = clsEnums.eFFHExportType.Arten
+                Dim f As New Assistents.DevEx.frmAssiExportFFHPDF(_App)
+                With f
+                    .ExportType = clsEnums.eFFHExportType.Arten
 
-                    ' If .ShowDialog = DialogResult.OK Then
+                    If .ShowDialog = DialogResult.OK Then
 
-                        ' ' The type is fixed by the branch both when configuring the wizard and
-                        ' ' when storing the result, so the same dialog serves species and
-                        ' ' habitat types.
-                        ' _Properties_Export_FFH_PDF.ExportType = clsEnums.eFFHExportType.Arten
-                        ' _Properties_Export_FFH_PDF.ExportPDFType = .ExportPDFType
-                        ' _Properties_Export_FFH_PDF.ExportModus = .ExportModus
-                        ' _Properties_Export_FFH_PDF.Jahr = .Jahr
-                        ' _Properties_Export_FFH_PDF.ID_Art = .ID_Art
-                        ' _Properties_Export_FFH_PDF.FolderPath = .FolderPath
-                        ' _Properties_Export_FFH_PDF.Bundesland = .Bundesland
+                        ' The type is fixed by the branch both when configuring the wizard and
+                        ' when storing the result, so the same dialog serves species and
+                        ' habitat types.
+                        _Properties_Export_FFH_PDF.ExportType = clsEnums.eFFHExportType.Arten
+                        _Properties_Export_FFH_PDF.ExportPDFType = .ExportPDFType
+                        _Properties_Export_FFH_PDF.ExportModus = .ExportModus
+                        _Properties_Export_FFH_PDF.Jahr = .Jahr
+                        _Properties_Export_FFH_PDF.ID_Art = .ID_Art
+                        _Properties_Export_FFH_PDF.FolderPath = .FolderPath
+                        _Properties_Export_FFH_PDF.Bundesland = .Bundesland
 
-                        ' Return True
+                        Return True
 
-                    ' End If
-                ' End With
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
-            ' set aside: frmAssiExportFFHPDF not in the build: Case clsEnums.eExportTypes.PDF_FFH_LRT
+            Case clsEnums.eExportTypes.PDF_FFH_LRT
 
-                ' Dim f As New Assistents.DevEx.frmAssiExportFFHPDF(_App)
-                ' With f
-                    ' .ExportType = clsEnums.eFFHExportType.LRT
+                Dim f As New Assistents.DevEx.frmAssiExportFFHPDF(_App)
+                With f
+                    .ExportType = clsEnums.eFFHExportType.LRT
 
-                    ' If .ShowDialog = DialogResult.OK Then
+                    If .ShowDialog = DialogResult.OK Then
 
-                        ' _Properties_Export_FFH_PDF.ExportType = clsEnums.eFFHExportType.LRT
-                        ' _Properties_Export_FFH_PDF.ExportPDFType = .ExportPDFType
-                        ' _Properties_Export_FFH_PDF.ExportModus = .ExportModus
-                        ' _Properties_Export_FFH_PDF.Jahr = .Jahr
-                        ' _Properties_Export_FFH_PDF.ID_LRT = .ID_LRT
-                        ' _Properties_Export_FFH_PDF.FolderPath = .FolderPath
-                        ' _Properties_Export_FFH_PDF.Bundesland = .Bundesland
+                        _Properties_Export_FFH_PDF.ExportType = clsEnums.eFFHExportType.LRT
+                        _Properties_Export_FFH_PDF.ExportPDFType = .ExportPDFType
+                        _Properties_Export_FFH_PDF.ExportModus = .ExportModus
+                        _Properties_Export_FFH_PDF.Jahr = .Jahr
+                        _Properties_Export_FFH_PDF.ID_LRT = .ID_LRT
+                        _Properties_Export_FFH_PDF.FolderPath = .FolderPath
+                        _Properties_Export_FFH_PDF.Bundesland = .Bundesland
 
-                        ' Return True
+                        Return True
 
-                    ' End If
-                ' End With
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
             Case clsEnums.eExportTypes.Excel_FFH_Bewertungen_Arten
 
@@ -504,7 +504,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.MDB_Beobachtungen
+            ' set aside: clsExport_MDB_Beobachtungen not in the build (another product's data model): Case clsEnums.eExportTypes.MDB_Beobachtungen
 
                 ' ' These are the same flags as the shape observation list. The list is rebuilt
                 ' ' and replaced before the dialog opens, even if the user then cancels.
@@ -543,70 +543,70 @@ Partial Public Class clsExport
 
                 ' Return False
 
-            ' set aside: clsExport_Shape_Raster_Properties, frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Shape_Raster
+            Case clsEnums.eExportTypes.Shape_Raster
 
-                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
-                ' With f
-                    ' .Type = frmAssiExportShape.eExportAssiType.Shape_Raster
+                Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
+                With f
+                    .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.Shape_Raster
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _Properties_Export_Shape_Raster.Genauigkeit = .RasterGenauigkeit
-                        ' _Properties_Export_Shape_Raster.IsUseHerausgabe = .IsUseHerausgabe
-                        ' _Properties_Export_Shape_Raster.IsUseVerwendung = .IsUseVerwendung
-                        ' _Properties_Export_Shape_Raster.IsExportBehoerdenintern = .IsExportBehoerdenintern
-                        ' _Properties_Export_Shape_Raster.RasterType = .Raster
-                        ' _Properties_Export_Shape_Raster.FehlendeGenauigkeit = .RasterFehlendeGenauigkeit
-                        ' _Properties_Export_Shape_Raster.RasterModus = .RasterModus
-                        ' _FileName = .ShapeFile
-                        ' _EPSG = .EPSG
-                        ' _DataSourceMode = .DataSourceModus
-                        ' Return True
-                    ' End If
-                ' End With
+                    If .ShowDialog = DialogResult.OK Then
+                        _Properties_Export_Shape_Raster.Genauigkeit = .RasterGenauigkeit
+                        _Properties_Export_Shape_Raster.IsUseHerausgabe = .IsUseHerausgabe
+                        _Properties_Export_Shape_Raster.IsUseVerwendung = .IsUseVerwendung
+                        _Properties_Export_Shape_Raster.IsExportBehoerdenintern = .IsExportBehoerdenintern
+                        _Properties_Export_Shape_Raster.RasterType = .Raster
+                        _Properties_Export_Shape_Raster.FehlendeGenauigkeit = .RasterFehlendeGenauigkeit
+                        _Properties_Export_Shape_Raster.RasterModus = .RasterModus
+                        _FileName = .ShapeFile
+                        _EPSG = .EPSG
+                        _DataSourceMode = .DataSourceModus
+                        Return True
+                    End If
+                End With
 
-                ' Return False
+                Return False
 
-            ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Shape_Orte, clsEnums.eExportTypes.GeoPackage_Orte
+            Case clsEnums.eExportTypes.Shape_Orte, clsEnums.eExportTypes.GeoPackage_Orte
 
-                ' ' Place lists take only place details, shape data and details; the
-                ' ' observation-specific flags are not set here.
-                ' _Properties_Export_Shape_Orte.ShapeFieldList = New clsShapeFieldList(_App)
-                ' With _Properties_Export_Shape_Orte.ShapeFieldList
-                    ' .FieldListType = clsShapeFieldList.eFieldListType.Orte
-                    ' .IsInsertOrtsDetails = True
-                    ' .IsInsertShapeData = True
-                    ' .IsInsertDetails = True
-                    ' .UseForAllGUIDs = True
-                    ' .Init()
-                ' End With
+                ' Place lists take only place details, shape data and details; the
+                ' observation-specific flags are not set here.
+                _Properties_Export_Shape_Orte.ShapeFieldList = New clsShapeFieldList(_App)
+                With _Properties_Export_Shape_Orte.ShapeFieldList
+                    .FieldListType = clsShapeFieldList.eFieldListType.Orte
+                    .IsInsertOrtsDetails = True
+                    .IsInsertShapeData = True
+                    .IsInsertDetails = True
+                    .UseForAllGUIDs = True
+                    .Init()
+                End With
 
-                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
-                ' With f
+                Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
+                With f
 
-                    ' 'NEU: Raumbeo
-                    ' Select Case _Type
-                        ' Case clsEnums.eExportTypes.GeoPackage_Orte
-                            ' .Type = frmAssiExportShape.eExportAssiType.Shape_RaumBeo_Orte
-                        ' Case Else
-                            ' .Type = frmAssiExportShape.eExportAssiType.Shape_Orte
-                    ' End Select
+                    'NEU: Raumbeo
+                    Select Case _Type
+                        Case clsEnums.eExportTypes.GeoPackage_Orte
+                            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.GeoPackage_Orte
+                        Case Else
+                            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.Shape_Orte
+                    End Select
 
 
-                    ' .ShapeFieldList = _Properties_Export_Shape_Orte.ShapeFieldList
+                    .ShapeFieldList = _Properties_Export_Shape_Orte.ShapeFieldList
 
-                    ' ' There is no Return inside the OK branch, so a confirmed dialog falls
-                    ' ' through to the Return True at the end of the method.
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _FileName = .ShapeFile
-                        ' _EPSG = .EPSG
-                        ' _DataSourceMode = .DataSourceModus
-                        ' _Properties_Export_Shape_Orte.ShapeFieldList = .ShapeFieldList
-                        ' _Properties_Export_Shape_Orte.IsUseVerwendung = .IsUseVerwendung
-                        ' _Properties_Export_Shape_Orte.Geopackage_LayerName = .Layername
-                    ' Else
-                        ' Return False
-                    ' End If
-                ' End With
+                    ' There is no Return inside the OK branch, so a confirmed dialog falls
+                    ' through to the Return True at the end of the method.
+                    If .ShowDialog = DialogResult.OK Then
+                        _FileName = .ShapeFile
+                        _EPSG = .EPSG
+                        _DataSourceMode = .DataSourceModus
+                        _Properties_Export_Shape_Orte.ShapeFieldList = .ShapeFieldList
+                        _Properties_Export_Shape_Orte.IsUseVerwendung = .IsUseVerwendung
+                        _Properties_Export_Shape_Orte.Geopackage_LayerName = .Layername
+                    Else
+                        Return False
+                    End If
+                End With
 
 
             Case clsEnums.eExportTypes.Shape_Orte_Transponiert
@@ -715,92 +715,92 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Shape_Verbreitungsgebiet
+            Case clsEnums.eExportTypes.Shape_Verbreitungsgebiet
 
-                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
-                ' With f
-                    ' .Type = frmAssiExportShape.eExportAssiType.Shape_Verbreitungsgebiet
+                Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
+                With f
+                    .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.Shape_Verbreitungsgebiet
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _FileName = .ShapeFile
-                        ' _EPSG = .EPSG
-                        ' _DataSourceMode = .DataSourceModus
-                        ' _Properties_Export_Shape_Verbreitungsgebiet.Puffer = .Puffer
-                    ' Else
-                        ' Return False
-                    ' End If
-                ' End With
+                    If .ShowDialog = DialogResult.OK Then
+                        _FileName = .ShapeFile
+                        _EPSG = .EPSG
+                        _DataSourceMode = .DataSourceModus
+                        _Properties_Export_Shape_Verbreitungsgebiet.Puffer = .Puffer
+                    Else
+                        Return False
+                    End If
+                End With
 
-            ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.XML_Beobachtungen
+            Case clsEnums.eExportTypes.XML_Beobachtungen
 
-                ' ' The field list depends on Export_Type, which must already be set on the
-                ' ' settings before this call. Std, KBS and RaumBeo get a list without place
-                ' ' details, shape data, details or counts, while StdImport gets the fuller
-                ' ' import list. For any other value the previous list is kept.
-                ' Select Case _Properties_Export_XML_Beobachtungen.Export_Type
+                ' The field list depends on Export_Type, which must already be set on the
+                ' settings before this call. KML, GML and GPX get a list without place
+                ' details, shape data, details or counts, while XML gets the fuller
+                ' list. For any other value the previous list is kept.
+                Select Case _Properties_Export_XML_Beobachtungen.Export_Type
 
-                    ' Case clsEnums.eExport_XML_Beobachtungen_Type.Std, clsEnums.eExport_XML_Beobachtungen_Type.KBS, clsEnums.eExport_XML_Beobachtungen_Type.RaumBeo
+                    Case clsEnums.eExport_XML_Beobachtungen_Type.KML, clsEnums.eExport_XML_Beobachtungen_Type.GML, clsEnums.eExport_XML_Beobachtungen_Type.GPX
 
-                        ' _Properties_Export_XML_Beobachtungen.ShapeFieldList = New clsShapeFieldList(_App)
-                        ' With _Properties_Export_XML_Beobachtungen.ShapeFieldList
-                            ' .FieldListType = clsShapeFieldList.eFieldListType.XMLBeobachtungen_mitGUIDs
-                            ' .IsInsertOrtsDetails = False
-                            ' .IsInsertShapeData = False
-                            ' .IsInsertDetails = False
-                            ' .IsInsertAnzahlen = False
-                            ' .UseForAllGUIDs = True
-                            ' .Init()
-                        ' End With
+                        _Properties_Export_XML_Beobachtungen.ShapeFieldList = New clsShapeFieldList(_App)
+                        With _Properties_Export_XML_Beobachtungen.ShapeFieldList
+                            .FieldListType = clsShapeFieldList.eFieldListType.KML_GML_GPX
+                            .IsInsertOrtsDetails = False
+                            .IsInsertShapeData = False
+                            .IsInsertDetails = False
+                            .IsInsertAnzahlen = False
+                            .UseForAllGUIDs = True
+                            .Init()
+                        End With
 
-                    ' Case clsEnums.eExport_XML_Beobachtungen_Type.StdImport
+                    Case clsEnums.eExport_XML_Beobachtungen_Type.XML
 
-                        ' _Properties_Export_XML_Beobachtungen.ShapeFieldList = New clsShapeFieldList(_App)
-                        ' With _Properties_Export_XML_Beobachtungen.ShapeFieldList
-                            ' .FieldListType = clsShapeFieldList.eFieldListType.XMLImportBeobachtungen_mitGUIDs
-                            ' .IsInsertOrtsDetails = True
-                            ' .IsInsertShapeData = False
-                            ' .IsInsertDetails = True
-                            ' .IsInsertAnzahlen = True
-                            ' .IsInsertAufnahmeDaten = True
-                            ' .IsInsertAufnahmeDetails = True
-                            ' .UseForAllGUIDs = True
-                            ' .Init()
-                        ' End With
+                        _Properties_Export_XML_Beobachtungen.ShapeFieldList = New clsShapeFieldList(_App)
+                        With _Properties_Export_XML_Beobachtungen.ShapeFieldList
+                            .FieldListType = clsShapeFieldList.eFieldListType.XML
+                            .IsInsertOrtsDetails = True
+                            .IsInsertShapeData = False
+                            .IsInsertDetails = True
+                            .IsInsertAnzahlen = True
+                            .IsInsertAufnahmeDaten = True
+                            .IsInsertAufnahmeDetails = True
+                            .UseForAllGUIDs = True
+                            .Init()
+                        End With
 
-                ' End Select
-
-
-                ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
-                ' With f
-
-                    ' ' For an Export_Type not listed here, no mode is assigned to the wizard.
-                    ' Select Case _Properties_Export_XML_Beobachtungen.Export_Type
-                        ' Case clsEnums.eExport_XML_Beobachtungen_Type.Std
-                            ' .Type = frmAssiExportShape.eExportAssiType.XML_Beobachtungen
-                        ' Case clsEnums.eExport_XML_Beobachtungen_Type.KBS
-                            ' .Type = frmAssiExportShape.eExportAssiType.XML_Beobachtungen_KBS
-                        ' Case clsEnums.eExport_XML_Beobachtungen_Type.RaumBeo
-                            ' .Type = frmAssiExportShape.eExportAssiType.XML_Beobachtungen_RaumBeo
-                        ' Case clsEnums.eExport_XML_Beobachtungen_Type.StdImport
-                            ' .Type = frmAssiExportShape.eExportAssiType.XML_Beobachtungen_Import
-                    ' End Select
+                End Select
 
 
-                    ' .ShapeFieldList = _Properties_Export_XML_Beobachtungen.ShapeFieldList
+                Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
+                With f
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' _Properties_Export_XML_Beobachtungen.ShapeFieldList = .ShapeFieldList
-                        ' _Properties_Export_XML_Beobachtungen.IsUseHerausgabe = .IsUseHerausgabe
-                        ' _Properties_Export_XML_Beobachtungen.IsUseVerwendung = .IsUseVerwendung
-                        ' _Properties_Export_XML_Beobachtungen.IsExportBehoerdenintern = .IsExportBehoerdenintern
-                        ' _FileName = .ShapeFile
-                        ' _EPSG = .EPSG
-                        ' _DataSourceMode = .DataSourceModus
-                        ' Return True
-                    ' End If
-                ' End With
+                    ' For an Export_Type not listed here, no mode is assigned to the wizard.
+                    Select Case _Properties_Export_XML_Beobachtungen.Export_Type
+                        Case clsEnums.eExport_XML_Beobachtungen_Type.KML
+                            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.XML_Beobachtungen_KML
+                        Case clsEnums.eExport_XML_Beobachtungen_Type.GML
+                            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.XML_Beobachtungen_GML
+                        Case clsEnums.eExport_XML_Beobachtungen_Type.GPX
+                            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.XML_Beobachtungen_GPX
+                        Case clsEnums.eExport_XML_Beobachtungen_Type.XML
+                            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.XML_Beobachtungen_XML
+                    End Select
 
-                ' Return False
+
+                    .ShapeFieldList = _Properties_Export_XML_Beobachtungen.ShapeFieldList
+
+                    If .ShowDialog = DialogResult.OK Then
+                        _Properties_Export_XML_Beobachtungen.ShapeFieldList = .ShapeFieldList
+                        _Properties_Export_XML_Beobachtungen.IsUseHerausgabe = .IsUseHerausgabe
+                        _Properties_Export_XML_Beobachtungen.IsUseVerwendung = .IsUseVerwendung
+                        _Properties_Export_XML_Beobachtungen.IsExportBehoerdenintern = .IsExportBehoerdenintern
+                        _FileName = .ShapeFile
+                        _EPSG = .EPSG
+                        _DataSourceMode = .DataSourceModus
+                        Return True
+                    End If
+                End With
+
+                Return False
 
             Case clsEnums.eExportTypes.XML_Habides_Plus
 
@@ -1013,7 +1013,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.exp_Shape_FFH_Area
+            ' set aside: eExportTypes declares no exp_Shape_FFH_Area and eExportAssiType no Shape_FFH_Area; no exporter for it exists (format of another version): Case clsEnums.eExportTypes.exp_Shape_FFH_Area
                 ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                 ' With f
                     ' .Type = frmAssiExportShape.eExportAssiType.Shape_FFH_Area
@@ -1026,7 +1026,7 @@ Partial Public Class clsExport
                     ' End If
                 ' End With
 
-            ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.exp_Shape_Verbreitungshinweise
+            ' set aside: eExportTypes declares no exp_Shape_Verbreitungshinweise and eExportAssiType no Shape_Verbreitungshinweise; no exporter for it exists (format of another version): Case clsEnums.eExportTypes.exp_Shape_Verbreitungshinweise
 
                 ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
                 ' With f
@@ -1065,39 +1065,39 @@ Partial Public Class clsExport
 
             ' The wizard depends on the ExportType already set on the MBFiles settings.
             ' Observations use the shape wizard, and places and areas use the MBFiles wizard.
-            ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.MBFiles
-                ' Select Case Properties_Export_MBFiles.ExportType
-                    ' Case clsExport_MBFiles_Properties.eExportType.Beobachtungen
+            Case clsEnums.eExportTypes.MBFiles
+                Select Case Properties_Export_MBFiles.ExportType
+                    Case clsExport_MBFiles_Properties.eExportType.Beobachtungen
 
-                        ' Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
-                        ' With f
-                            ' .Type = frmAssiExportShape.eExportAssiType.MBFiles_Beob
+                        Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
+                        With f
+                            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.PictureDocuments
 
-                            ' If .ShowDialog = DialogResult.OK Then
-                                ' _FileName = .ShapeFile
-                                ' _DataSourceMode = .DataSourceModus
-                            ' Else
-                                ' Return False
-                            ' End If
-                        ' End With
+                            If .ShowDialog = DialogResult.OK Then
+                                _FileName = .ShapeFile
+                                _DataSourceMode = .DataSourceModus
+                            Else
+                                Return False
+                            End If
+                        End With
 
-                    ' Case clsExport_MBFiles_Properties.eExportType.OrteUndGebiete
+                    Case clsExport_MBFiles_Properties.eExportType.OrteUndGebiete
 
-                        ' Dim f As New frmAssiExportMBFiles(_App)
-                        ' With f
+                        Dim f As New frmAssiExportMBFiles(_App)
+                        With f
 
-                            ' If .ShowDialog = DialogResult.OK Then
-                                ' _FileName = .Filename
-                                ' ' The timeline and journal options are stored only for the
-                                ' ' places and areas export.
-                                ' Properties_Export_MBFiles.UseTimeLine = .UseTimeLineItems
-                                ' Properties_Export_MBFiles.UseJournal = .UseJournalItems
+                            If .ShowDialog = DialogResult.OK Then
+                                _FileName = .Filename
+                                ' The timeline and journal options are stored only for the
+                                ' places and areas export.
+                                Properties_Export_MBFiles.UseTimeLine = .UseTimeLineItems
+                                Properties_Export_MBFiles.UseJournal = .UseJournalItems
 
-                            ' Else
-                                ' Return False
-                            ' End If
-                        ' End With
-                ' End Select
+                            Else
+                                Return False
+                            End If
+                        End With
+                End Select
 
             Case clsEnums.eExportTypes.MBCS_Cloud
 

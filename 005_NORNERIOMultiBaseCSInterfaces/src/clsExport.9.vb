@@ -769,33 +769,33 @@ Partial Public Class clsExport
 					End With
 				' Both PDF types create the same exporter with the same properties. The export
 				' type itself is not passed on.
-				' set aside: clsExport_FFH_PDF not in the build: Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF
-					' _Export_FFH_PDF = New clsExport_FFH_PDF(_App)
+				Case BaseClasses.clsEnums.eExportTypes.PDF_FFH_Arten
+					_Export_FFH_PDF = New clsExport_FFH_PDF(_App)
 
-					' With _Export_FFH_PDF
-						' .Properties = _Properties_Export_FFH_PDF
+					With _Export_FFH_PDF
+						.Properties = _Properties_Export_FFH_PDF
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 
-				' set aside: clsExport_FFH_PDF not in the build: Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF_LRT
-					' _Export_FFH_PDF = New clsExport_FFH_PDF(_App)
+				Case BaseClasses.clsEnums.eExportTypes.PDF_FFH_LRT
+					_Export_FFH_PDF = New clsExport_FFH_PDF(_App)
 
-					' With _Export_FFH_PDF
-						' .Properties = _Properties_Export_FFH_PDF
+					With _Export_FFH_PDF
+						.Properties = _Properties_Export_FFH_PDF
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 
 				Case BaseClasses.clsEnums.eExportTypes.CSV_Wolf
 					_Export_CSV_Wolf = New clsExport_CSV_Wolf(_App)
@@ -840,23 +840,23 @@ Partial Public Class clsExport
 							' Return .DoExport
 						' End If
 					' End With
-				' set aside: clsExport_XML_Beobachtungen not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Beobachtung
-					' _Export_XML_Beobachtungen = New clsExport_XML_Beobachtungen(_App)
-					' With _Export_XML_Beobachtungen
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_XML_Beobachtungen
-						' .Observations = _Observations
-						' .EPSG = _EPSG
-						' .GUID_Export = _Export.GUID_Export
-						' .ShowProgress = _ShowProgress
+				Case BaseClasses.clsEnums.eExportTypes.XML_Beobachtungen
+					_Export_XML_Beobachtungen = New clsExport_XML_Beobachtungen(_App)
+					With _Export_XML_Beobachtungen
+						.FileName = _FileName
+						.Properties = _Properties_Export_XML_Beobachtungen
+						.Observations = _Observations
+						.EPSG = _EPSG
+						.GUID_Export = _Export.GUID_Export
+						.ShowProgress = _ShowProgress
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 				Case BaseClasses.clsEnums.eExportTypes.XML_Habides_Plus
 					' Unlike every other exporter here, the Habides-Plus exporter is created
 					' only once and reused on later calls.
@@ -1033,22 +1033,22 @@ Partial Public Class clsExport
 						End If
 					End With
 
-				' set aside: clsExport_MBFiles not in the build: Case BaseClasses.clsEnums.eExportTypes.klsDocuments
-					' _Export_MBFiles = New clsExport_MBFiles(_App)
-					' With _Export_MBFiles
-						' .GUID_Parents = _GUID_Parents
-						' .FileName = _FileName
-						' .ShowProgress = _ShowProgress
-						' .Properties = _Properties_Export_MBFiles
+				Case BaseClasses.clsEnums.eExportTypes.MBFiles
+					_Export_MBFiles = New clsExport_MBFiles(_App)
+					With _Export_MBFiles
+						.GUID_Parents = _GUID_Parents
+						.FileName = _FileName
+						.ShowProgress = _ShowProgress
+						.Properties = _Properties_Export_MBFiles
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
 
-					' End With
+					End With
 
 				Case BaseClasses.clsEnums.eExportTypes.Excel_Beobachtungen
 					_Export_Excel_Beobachtungen = New clsExport_Excel_Beobachtungen(_App)
@@ -1122,40 +1122,40 @@ Partial Public Class clsExport
 						End If
 					End With
 				' The Geopackage and the older shape export of places share one exporter.
-				' set aside: clsExport_Shape_Orte not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete,
-					 ' BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete_alt
-					' _Export_Shape_Orte = New clsExport_Shape_Orte(_App)
-					' With _Export_Shape_Orte
-						' .Places = _Places
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_Shape_Orte
-						' .EPSG = _EPSG
-						' .ShowProgress = _ShowProgress
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Orte,
+					 BaseClasses.clsEnums.eExportTypes.GeoPackage_Orte
+					_Export_Shape_Orte = New clsExport_Shape_Orte(_App)
+					With _Export_Shape_Orte
+						.Places = _Places
+						.FileName = _FileName
+						.Properties = _Properties_Export_Shape_Orte
+						.EPSG = _EPSG
+						.ShowProgress = _ShowProgress
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 
-				' set aside: clsExport_Shape_Raster, clsExport_Shape_Raster_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_Raster
-					' _Export_Shape_Raster = New clsExport_Shape_Raster(_App)
-					' With _Export_Shape_Raster
-						' .Observations = _Observations
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_Shape_Raster
-						' .EPSG = _EPSG
-						' .ShowProgress = _ShowProgress
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Raster
+					_Export_Shape_Raster = New clsExport_Shape_Raster(_App)
+					With _Export_Shape_Raster
+						.Observations = _Observations
+						.FileName = _FileName
+						.Properties = _Properties_Export_Shape_Raster
+						.EPSG = _EPSG
+						.ShowProgress = _ShowProgress
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
+					End With
 				Case BaseClasses.clsEnums.eExportTypes.Shape_Orte_Transponiert
 					_Export_Shape_Orte_Transponiert = New clsExport_Shape_Orte_Transponiert(_App)
 					With _Export_Shape_Orte_Transponiert
@@ -1319,22 +1319,22 @@ Partial Public Class clsExport
 						End If
 
 					End With
-				' set aside: clsExport_REST_Batlas not in the build: Case BaseClasses.clsEnums.eExportTypes.REST_Batlas
-					' _Export_REST_Batlas = New clsExport_REST_Batlas(_App)
-					' With _Export_REST_Batlas
-						' .Observations = _Observations
-						' .GUID_Export = _Export.GUID_Export
-						' .ShowProgress = _ShowProgress
-						' .Properties = _Properties_Export_REST_Batlas
+				Case BaseClasses.clsEnums.eExportTypes.REST_Batlas
+					_Export_REST_Batlas = New clsExport_REST_Batlas(_App)
+					With _Export_REST_Batlas
+						.Observations = _Observations
+						.GUID_Export = _Export.GUID_Export
+						.ShowProgress = _ShowProgress
+						.Properties = _Properties_Export_REST_Batlas
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport
-						' End If
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport
+						End If
 
-					' End With
+					End With
 				Case BaseClasses.clsEnums.eExportTypes.REST_Ornitho
 					_Export_REST_Ornitho = New clsExport_REST_Ornitho(_App)
 					With _Export_REST_Ornitho

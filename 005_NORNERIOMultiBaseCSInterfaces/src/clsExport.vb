@@ -52,7 +52,7 @@ Partial Public Class clsExport
     ''' </summary>
     Private _Properties_Export_Shape_Orte As clsExport_Shape_Orte_Properties = New clsExport_Shape_Orte_Properties
     Private _Properties_Export_Shape_Beobachtungen As clsExport_Shape_Beobachtungen_Properties = New clsExport_Shape_Beobachtungen_Properties
-    ' set aside: clsExport_Shape_Raster_Properties not in the build: Private _Properties_Export_Shape_Raster As clsExport_Shape_Raster_Properties = New clsExport_Shape_Raster_Properties
+    Private _Properties_Export_Shape_Raster As clsExport_Shape_Raster_Properties = New clsExport_Shape_Raster_Properties
     Private _Properties_Export_Shape_Orte_Transponiert As clsExport_Shape_Orte_Transponiert_Properties = New clsExport_Shape_Orte_Transponiert_Properties
     Private _Properties_Export_XML_Monitoring_Art As clsExport_XML_BFN_Monitoring_Art_Properties = New clsExport_XML_BFN_Monitoring_Art_Properties
     Private _Properties_Export_XML_Monitoring_LRT As clsExport_XML_BFN_Monitoring_LRT_Properties = New clsExport_XML_BFN_Monitoring_LRT_Properties
@@ -98,10 +98,10 @@ Partial Public Class clsExport
     ''' reachable from elsewhere in the assembly, not just from this class.
     ''' </summary>
     Private WithEvents _Export_FlorWin As clsExport_FlorWin
-    ' set aside: clsExport_MBFiles not in the build: Private WithEvents _Export_MBFiles As clsExport_MBFiles
+    Private WithEvents _Export_MBFiles As clsExport_MBFiles
     Private WithEvents _Export_Shape_Beobachtungen As clsExport_Shape_Beobachtungen
-    ' set aside: clsExport_Shape_Orte not in the build: Private WithEvents _Export_Shape_Orte As clsExport_Shape_Orte
-    ' set aside: clsExport_Shape_Raster not in the build: Private WithEvents _Export_Shape_Raster As clsExport_Shape_Raster
+    Private WithEvents _Export_Shape_Orte As clsExport_Shape_Orte
+    Private WithEvents _Export_Shape_Raster As clsExport_Shape_Raster
     Private WithEvents _Export_FloraMV As clsExport_FloraMV
     Private WithEvents _Export_Shape_Orte_Transponiert As clsExport_Shape_Orte_Transponiert
 

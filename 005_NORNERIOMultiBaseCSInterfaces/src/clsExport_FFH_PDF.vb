@@ -144,12 +144,12 @@ Public Class clsExport_FFH_PDF
 
     Select Case Properties.ExportType
 
-      Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.Spezies
+      Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.Arten
 
         Select Case Properties.ExportPDFType
 
-          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Erhebungsbogen
-            sbSQL.Append("SELECT DISTINCT(tblGeometrie.GUID_Ort) AS GUID_Ort, tblGeometrie.Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS ID_Ort_FFH_BfN, Nummer AS Nummer, Synonyme AS Synonyme, 0 AS ID_LRT, ID_Art AS ID_Art ")
+          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Erfassungsbogen
+            sbSQL.Append("SELECT DISTINCT(tblGeometrie.GUID_Ort) AS GUID_Ort, tblGeometrie.Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS ID_Ort_FFH_BfN, Nummer AS Nummer, Synonyme AS Synonyme, 0 AS ID_LRT, ID_Art_FFH_BfN AS ID_Art ")
             sbSQL.Append("FROM tblGeometrie ")
             sbSQL.Append("WHERE ")
             ' An ID_Art of 0 or less selects every site that has any FFH species ID.
@@ -162,15 +162,15 @@ Public Class clsExport_FFH_PDF
             ' is built from the period number.
             sbSQL.Append("AND tblGeometrie.Flag_FFHZeitraum_" & Application.NetObjects.Functions.GetFFHDataPeriodNumber(Properties.Jahr) & "=1 ")
             Select Case Properties.ExportModus
-              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Untersuchung
+              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHManagement
                 ' Only these two modes restrict the site types. Any other mode adds no site type
                 ' filter.
                 sbSQL.Append("AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (44)) ")
-              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Monitoring
+              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
                 sbSQL.Append("AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (12,13,14)) ")
             End Select
 
-          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Data
+          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Zusammenfassung
             sbSQL.Append("SELECT DISTINCT(tblGeometrie.GUID_Ort) AS GUID_Ort, tblGeometrie.Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS ID_Ort_FFH_BfN, Nummer AS Nummer, Synonyme AS Synonyme, 0 AS ID_LRT, ID_Art AS ID_Art ")
             sbSQL.Append("FROM tblFFHBewertung ")
             sbSQL.Append("INNER JOIN tblGeometrie ON tblFFHBewertung.GUID_Ort = tblGeometrie.GUID_Ort ")
@@ -184,20 +184,20 @@ Public Class clsExport_FFH_PDF
             ' carrying the period flag.
             sbSQL.Append("AND tblFFHBewertung.Jahr IN (" & Application.NetObjects.Functions.GetFFHDataPeriodJahrInSQL(Properties.Jahr) & ") ")
             Select Case Properties.ExportModus
-              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Untersuchung
+              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHManagement
                 sbSQL.Append("AND tblFFHBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (44)) ")
-              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Monitoring
+              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
                 sbSQL.Append("AND tblFFHBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (12,13,14)) ")
             End Select
 
         End Select
 
-      Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.Lebensraumtyp
+      Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.LRT
 
         Select Case Properties.ExportPDFType
 
-          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Erhebungsbogen
-            sbSQL.Append("SELECT DISTINCT(tblGeometrie.GUID_Ort) AS GUID_Ort, tblGeometrie.Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS ID_Ort_FFH_BfN, Nummer AS Nummer, Synonyme AS Synonyme, ID_LRT AS ID_LRT, 0 AS ID_Art ")
+          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Erfassungsbogen
+            sbSQL.Append("SELECT DISTINCT(tblGeometrie.GUID_Ort) AS GUID_Ort, tblGeometrie.Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS ID_Ort_FFH_BfN, Nummer AS Nummer, Synonyme AS Synonyme, ID_LRT_FFH_BfN AS ID_LRT, 0 AS ID_Art ")
             sbSQL.Append("FROM tblGeometrie ")
             sbSQL.Append("WHERE ")
             If Properties.ID_LRT > 0 Then
@@ -207,13 +207,13 @@ Public Class clsExport_FFH_PDF
             End If
             sbSQL.Append("AND tblGeometrie.Flag_FFHZeitraum_" & Application.NetObjects.Functions.GetFFHDataPeriodNumber(Properties.Jahr) & "=1 ")
             Select Case Properties.ExportModus
-              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Untersuchung
+              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHManagement
                 sbSQL.Append("AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (44)) ")
-              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Monitoring
+              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
                 sbSQL.Append("AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (12,13,14)) ")
             End Select
 
-          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Data
+          Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Zusammenfassung
             sbSQL.Append("SELECT DISTINCT(tblGeometrie.GUID_Ort) AS GUID_Ort, tblGeometrie.Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS ID_Ort_FFH_BfN, Nummer AS Nummer, Synonyme AS Synonyme, ID_LRT AS ID_LRT, 0 AS ID_Art ")
             sbSQL.Append("FROM tblFFHLRTBewertung ")
             sbSQL.Append("INNER JOIN tblGeometrie ON tblFFHLRTBewertung.GUID_Ort = tblGeometrie.GUID_Ort ")
@@ -225,9 +225,9 @@ Public Class clsExport_FFH_PDF
             End If
             sbSQL.Append("AND tblFFHLRTBewertung.Jahr IN (" & Application.NetObjects.Functions.GetFFHDataPeriodJahrInSQL(Properties.Jahr) & ") ")
             Select Case Properties.ExportModus
-              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Untersuchung
+              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHManagement
                 sbSQL.Append("AND tblFFHLRTBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (44)) ")
-              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.Monitoring
+              Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
                 sbSQL.Append("AND tblFFHLRTBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (12,13,14)) ")
             End Select
 
@@ -320,7 +320,9 @@ Public Class clsExport_FFH_PDF
     Dim clsPDFDocER As clsFFHRegistrationFormPDF = Nothing
     Dim clsPDFDocSum As clsFFHSummaryPDF = Nothing
 
+#If CONFIG = "SyncfusionAssemblies" Then ' clsFFHLRTRegistrationFormPDF (002) is built only in this configuration
     Dim clsPDFDocLRTER As clsFFHLRTRegistrationFormPDF = Nothing
+#End If
     Dim clsPDFDocLRTSum As clsFFHLRTSummaryPDF = Nothing
 
     Dim pdfDoc As Syncfusion.Pdf.PdfDocument
@@ -363,7 +365,7 @@ Public Class clsExport_FFH_PDF
 
       Select Case Properties.ExportType
 
-        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.Spezies
+        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.Arten
           sbFilename.Clear()
           ' File name: the FFH code, or, if there is none, the species code and site name,
           ' followed by the period years. With period years 2013 and 2018 and code C, a survey
@@ -379,14 +381,14 @@ Public Class clsExport_FFH_PDF
 
           strObjectFilename = sbFilename.ToString
 
-        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.Lebensraumtyp
+        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.LRT
           sbFilename.Clear()
           If x.Value.ID_Ort_FFH_BFN.Trim <> "" Then
             sbFilename.Append(x.Value.ID_Ort_FFH_BFN.Trim & "_")
           Else
             ' Without an FFH code, the habitat type's code from memory data takes the place of the
             ' species code.
-            sbFilename.Append(Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FFH_LRT, CStr(x.Value.ID_LRT), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Code) & "_")
+            sbFilename.Append(Application.NetObjects.Functions.GetFFHBFNLRTCode(Application, x.Value.ID_LRT) & "_")
             sbFilename.Append(x.Value.Ortsbezeichnung & "_")
           End If
           sbFilename.Append(Application.NetObjects.Functions.GetFFHDataPeriodStartJahr(Properties.Jahr) & "-")
@@ -398,11 +400,11 @@ Public Class clsExport_FFH_PDF
 
       Select Case Properties.ExportType
 
-        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.Spezies
+        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.Arten
 
           Select Case Properties.ExportPDFType
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Erhebungsbogen
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Erfassungsbogen
 
               clsPDFDocER = New clsFFHRegistrationFormPDF(Application)
               With clsPDFDocER
@@ -426,7 +428,7 @@ Public Class clsExport_FFH_PDF
               pdfDoc = Nothing
               clsPDFDocER = Nothing
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Data
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Zusammenfassung
 
               clsPDFDocSum = New clsFFHSummaryPDF
               With clsPDFDocSum
@@ -449,11 +451,12 @@ Public Class clsExport_FFH_PDF
 
           End Select
 
-        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.Lebensraumtyp
+        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportType.LRT
 
           Select Case Properties.ExportPDFType
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Erhebungsbogen
+#If CONFIG = "SyncfusionAssemblies" Then
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Erfassungsbogen
 
               clsPDFDocLRTER = New clsFFHLRTRegistrationFormPDF(Application)
               With clsPDFDocLRTER
@@ -476,7 +479,8 @@ Public Class clsExport_FFH_PDF
               pdfDoc = Nothing
               clsPDFDocER = Nothing
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Data
+#End If
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHExportPDFType.Zusammenfassung
 
               clsPDFDocLRTSum = New clsFFHLRTSummaryPDF
               With clsPDFDocLRTSum

@@ -139,7 +139,7 @@ Friend Class clsExport_MBFiles
 
                 ' Empty cases: only the chosen records' own files are exported; geometries are
                 ' added only for places and areas.
-                Case clsExport_MBFiles_Properties.eExportType.Alle
+                Case clsExport_MBFiles_Properties.eExportType.Beobachtungen
                 Case clsExport_MBFiles_Properties.eExportType.OrteUndGebiete
 
                     If Properties.UseTimeLine Then
@@ -174,9 +174,9 @@ Friend Class clsExport_MBFiles
 
                     End If
 
-                Case clsExport_MBFiles_Properties.eExportType.StandardText
-                Case clsExport_MBFiles_Properties.eExportType.Vorlagen
-                Case clsExport_MBFiles_Properties.eExportType.locDaten
+                ' set aside: eExportType declares no StandardText, Vorlagen, locDaten (another version): Case clsExport_MBFiles_Properties.eExportType.StandardText
+                ' Case clsExport_MBFiles_Properties.eExportType.Vorlagen
+                ' Case clsExport_MBFiles_Properties.eExportType.locDaten
 
             End Select
 
@@ -276,9 +276,9 @@ Friend Class clsExport_MBFiles
 
             End If
 
-            ' The target format is always Xml, whatever Properties.ExportType says; False
+            ' All files (images and documents) are always packed, whatever Properties.ExportType says; False
             ' leads to deleting the partial file.
-            If _Files.FilesToMBFiles(_FileName, clsFiles.eExportType.Xml, _Progress) = False Then
+            If _Files.FilesToMBFiles(_FileName, clsFiles.eExportType.All, _Progress) = False Then
 
                 StopExport(True)
 

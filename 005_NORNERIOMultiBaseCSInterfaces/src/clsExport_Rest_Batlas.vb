@@ -170,13 +170,13 @@ Public Class clsExport_REST_Batlas
 
     ' Each setting is a comma-separated ID list. Non-numeric entries and duplicates are dropped,
     ' e.g. "3,x,3,7" gives {3,7}. An empty setting leaves the list empty.
-    Txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Setting,
-                                              1665,
-                                              BaseClasses.clsEnums.eSprache.DE_Deutsch)
+    ' set aside: eMemoryDataType declares no Setting (another version), so the list stays empty: Txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Setting,
+                                              ' 1665,
+                                              ' BaseClasses.clsEnums.eSprache.DE_Deutsch)
 
     If Not Txt.Trim = "" Then
       Texts = Txt.Split(",")
-      For Each Text In Texts
+      For Each Text As String In Texts
         If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Text) Then Continue For
         ' The string is converted to Integer implicitly. The IsNumber check above is what keeps
         ' that conversion from throwing.
@@ -186,13 +186,13 @@ Public Class clsExport_REST_Batlas
       Next
     End If
 
-    Txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Setting,
-                                              1667,
-                                              BaseClasses.clsEnums.eSprache.DE_Deutsch)
+    ' set aside: eMemoryDataType declares no Setting (another version), so the list stays empty: Txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Setting,
+                                              ' 1667,
+                                              ' BaseClasses.clsEnums.eSprache.DE_Deutsch)
 
     If Not Txt.Trim = "" Then
       Texts = Txt.Split(",")
-      For Each Text In Texts
+      For Each Text As String In Texts
         If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Text) Then Continue For
         If Not _IDs_Quartiertyp_Valid.Contains(Text) Then
           _IDs_Quartiertyp_Valid.Add(Text)
@@ -200,13 +200,13 @@ Public Class clsExport_REST_Batlas
       Next
     End If
 
-    Txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Setting,
-                                              1666,
-                                              BaseClasses.clsEnums.eSprache.DE_Deutsch)
+    ' set aside: eMemoryDataType declares no Setting (another version), so the list stays empty: Txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Setting,
+                                              ' 1666,
+                                              ' BaseClasses.clsEnums.eSprache.DE_Deutsch)
 
     If Not Txt.Trim = "" Then
       Texts = Txt.Split(",")
-      For Each Text In Texts
+      For Each Text As String In Texts
         If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Text) Then Continue For
         If Not _IDs_Ortstyp_Valid.Contains(Text) Then
           _IDs_Ortstyp_Valid.Add(Text)
@@ -432,7 +432,7 @@ Public Class clsExport_REST_Batlas
 
       REST_Arr.Clear()
 
-      For Each Err In Errors
+      For Each Err As clsLogItem In Errors
         _ExportErrors.Add(Err)
       Next
 
@@ -685,7 +685,7 @@ Public Class clsExport_REST_Batlas
       ' The region lookup only runs when both coordinates exist. Results below 20001 are logged as
       ' lying outside Germany.
       If xWGS84_Ort.HasValue AndAlso yWGS84_Ort.HasValue AndAlso
-         _App.NetObjects.Bundesland.BundeslandFromWGS84Point(New Coordinate(xWGS84_Ort.Value, yWGS84_Ort.Value)) < 20001 Then
+         _App.NetObjects.Bundesland.BundeslandFromPoint(New Coordinate(xWGS84_Ort.Value, yWGS84_Ort.Value), "+proj=longlat +ellps=WGS84 +datum=WGS84 +no_defs ") < 20001 Then
 
         _ExportErrors.Add(New clsLogItem(clsGlobalFunctions.FormatGUID_Std(NZ(oRow("GUID_Daten"), "").ToString),
                                          "",
@@ -768,7 +768,7 @@ Public Class clsExport_REST_Batlas
       .species = UL_Art
       .count = NZ(oRow("Anzahl_Min"), 0)
       .datum = Date_Obs
-      .obs_type = clsREST_Batlas_Beobachtung.eBatlas_ObsType.field
+      ' set aside: eBatlas_ObsType declares no field (another version); obs_type stays unset and is left out: .obs_type = clsREST_Batlas_Beobachtung.eBatlas_ObsType.field
       ' Value cannot throw here: a missing coordinate either sets HasError directly or sits behind
       ' an empty GUID_Ort that already set it, and any error returns Nothing above.
       .site_coordx = xWGS84_Ort.Value
@@ -816,10 +816,10 @@ Public Class clsExport_REST_Batlas
       End If
       ' Any other sex value leaves individual_sex unset.
       Select Case NZ(oRow("ID_Geschlecht"), 0)
-        Case BaseClasses.clsEnums.eGeschlecht.Mann
-          .individual_sex = clsREST_Batlas_Beobachtung.eBatlas_Sex.m
-        Case BaseClasses.clsEnums.eGeschlecht.Frau
-          .individual_sex = clsREST_Batlas_Beobachtung.eBatlas_Sex.f
+        Case BaseClasses.clsEnums.eGeschlecht.Maennlich
+          .individual_sex = clsREST_Batlas_Beobachtung.eBatlas_Sex.Male
+        Case BaseClasses.clsEnums.eGeschlecht.Weiblich
+          .individual_sex = clsREST_Batlas_Beobachtung.eBatlas_Sex.Female
       End Select
     End With
 

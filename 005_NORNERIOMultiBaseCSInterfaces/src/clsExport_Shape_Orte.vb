@@ -1,5 +1,4 @@
 Imports NORNERIO.Standard.Components.clsGlobalFunctions
-Imports NORNERIO.Standard.BaseClasses.clsGlobalFunctions
 Imports System.Text
 Imports DotSpatial.Data
 Imports System.IO
@@ -118,7 +117,7 @@ Friend Class clsExport_Shape_Orte
     ''' WithEvents is needed so that CancelClicked reaches the handler below.
     ''' </summary>
     Private WithEvents _Progress As frmProgress = Nothing
-    Private _DatasetType As clsOrte.eDatasetTyp = clsOrte.eDatasetTyp.NullDataset
+    Private _DatasetType As clsOrte.eDatasetTyp = clsOrte.eDatasetTyp.tblOrte
 
     Private _NumToWork As Integer = 0
     Private _NumWorkDone As Integer = 0
@@ -159,9 +158,9 @@ Friend Class clsExport_Shape_Orte
                 ' single-file export does not leave stale _LIN, _PKT or _PLY files beside it.
                 ' A failed delete aborts the start. The plain target name is overwritten later
                 ' by SaveAs.
-                If Not clsFunctions.DeleteShapeFile(Path.GetDirectoryName(FileName) & "\" & Path.GetFileNameWithoutExtension(FileName) & "_LIN.shp") Then Return False
-                If Not clsFunctions.DeleteShapeFile(Path.GetDirectoryName(FileName) & "\" & Path.GetFileNameWithoutExtension(FileName) & "_PKT.shp") Then Return False
-                If Not clsFunctions.DeleteShapeFile(Path.GetDirectoryName(FileName) & "\" & Path.GetFileNameWithoutExtension(FileName) & "_PLY.shp") Then Return False
+                If Not Standard.GIS.clsFunctions.DeleteShapeFile(Path.GetDirectoryName(FileName) & "\" & Path.GetFileNameWithoutExtension(FileName) & "_LIN.shp") Then Return False
+                If Not Standard.GIS.clsFunctions.DeleteShapeFile(Path.GetDirectoryName(FileName) & "\" & Path.GetFileNameWithoutExtension(FileName) & "_PKT.shp") Then Return False
+                If Not Standard.GIS.clsFunctions.DeleteShapeFile(Path.GetDirectoryName(FileName) & "\" & Path.GetFileNameWithoutExtension(FileName) & "_PLY.shp") Then Return False
 
         End Select
 
@@ -276,7 +275,7 @@ Friend Class clsExport_Shape_Orte
                 oCoordinaten.WritePRJFile(sFileName)
             End If
 
-            If File.Exists(sTempFileName) Then clsFunctions.MoveShapeFile(sTempFileName, sFileName)
+            If File.Exists(sTempFileName) Then Standard.GIS.clsFunctions.MoveShapeFile(sTempFileName, sFileName)
         Else
 
             oFeatureSet.SaveAs(sFileName, True)
@@ -298,7 +297,7 @@ Friend Class clsExport_Shape_Orte
         End If
 
         If DeleteFile Then
-            If File.Exists(sFileName) Then clsFunctions.DeleteShapeFile(sFileName)
+            If File.Exists(sFileName) Then Standard.GIS.clsFunctions.DeleteShapeFile(sFileName)
         End If
 
     End Sub
@@ -397,23 +396,23 @@ Friend Class clsExport_Shape_Orte
 
         Properties.ShapeFieldList.RefreshFieldNames()
         For lCount As Integer = 0 To Properties.ShapeFieldList.Count - 1
-            If Properties.ShapeFieldList(lCount).IsStandardField Or Properties.ShapeFieldList(lCount).IsVisible Then
+            If Properties.ShapeFieldList.Item(lCount).IsStandardField Or Properties.ShapeFieldList.Item(lCount).IsVisible Then
                 Select Case Path.GetExtension(FileName).Trim.ToLower
                     Case ".gpkg"
-                        _FeatureSet_Points.DataTable.Columns.Add(Properties.ShapeFieldList(lCount).DataTableColumn("", Nothing))
-                        _FeatureSet_Lines.DataTable.Columns.Add(Properties.ShapeFieldList(lCount).DataTableColumn("", Nothing))
-                        _FeatureSet_Polygons.DataTable.Columns.Add(Properties.ShapeFieldList(lCount).DataTableColumn("", Nothing))
+                        _FeatureSet_Points.DataTable.Columns.Add(Properties.ShapeFieldList.Item(lCount).DataTableColumn("", Nothing))
+                        _FeatureSet_Lines.DataTable.Columns.Add(Properties.ShapeFieldList.Item(lCount).DataTableColumn("", Nothing))
+                        _FeatureSet_Polygons.DataTable.Columns.Add(Properties.ShapeFieldList.Item(lCount).DataTableColumn("", Nothing))
 
                     Case Else
-                        _FeatureSet_Points.DataTable.Columns.Add(Properties.ShapeFieldList(lCount).ShapeField("", Nothing))
-                        _FeatureSet_Lines.DataTable.Columns.Add(Properties.ShapeFieldList(lCount).ShapeField("", Nothing))
-                        _FeatureSet_Polygons.DataTable.Columns.Add(Properties.ShapeFieldList(lCount).ShapeField("", Nothing))
+                        _FeatureSet_Points.DataTable.Columns.Add(Properties.ShapeFieldList.Item(lCount).ShapeField("", Nothing))
+                        _FeatureSet_Lines.DataTable.Columns.Add(Properties.ShapeFieldList.Item(lCount).ShapeField("", Nothing))
+                        _FeatureSet_Polygons.DataTable.Columns.Add(Properties.ShapeFieldList.Item(lCount).ShapeField("", Nothing))
 
                 End Select
             End If
         Next
 
-        _DatasetType = clsOrte.eDatasetTyp.NullDataset
+        _DatasetType = clsOrte.eDatasetTyp.tblOrte
 
         Return True
 
@@ -479,7 +478,7 @@ Friend Class clsExport_Shape_Orte
                     ' the row is skipped.
                     If NZ(oRow.Item("WKB"), "").ToString.Trim <> "" Then
                         ' Geometrie aus binärem Feld auslesen
-                        oGeometry = clsFunctions.BinaryToGeometry(oRow.Item("WKB"))
+                        oGeometry = BaseClasses.clsFunctions.BinaryToGeometry(oRow.Item("WKB"))
                     End If
 
                     ' Geometrie noch nicht ausgelesen?
@@ -516,16 +515,16 @@ Friend Class clsExport_Shape_Orte
                     ' nothing is computed.
                     If ReadAreaAndLength = False Then
 
-                        If Properties.ShapeFieldList.GetFieldIndex("Area", clsShapeField.eDataSourceType.StandardFieldValue) > -1 Then
-                            If Properties.ShapeFieldList(Properties.ShapeFieldList.GetFieldIndex("Area", clsShapeField.eDataSourceType.StandardFieldValue)).IsVisible = True Then
+                        If Properties.ShapeFieldList.GetFieldIndex("Area", clsShapeField.eDataSourceType.OrtsDaten) > -1 Then
+                            If Properties.ShapeFieldList.Item(Properties.ShapeFieldList.GetFieldIndex("Area", clsShapeField.eDataSourceType.OrtsDaten)).IsVisible = True Then
                                 ReadAreaAndLength = True
                             End If
                         End If
 
                         If ReadAreaAndLength = False Then
 
-                            If Properties.ShapeFieldList.GetFieldIndex("Length", clsShapeField.eDataSourceType.StandardFieldValue) > -1 Then
-                                If Properties.ShapeFieldList(Properties.ShapeFieldList.GetFieldIndex("Length", clsShapeField.eDataSourceType.StandardFieldValue)).IsVisible = True Then
+                            If Properties.ShapeFieldList.GetFieldIndex("Length", clsShapeField.eDataSourceType.OrtsDaten) > -1 Then
+                                If Properties.ShapeFieldList.Item(Properties.ShapeFieldList.GetFieldIndex("Length", clsShapeField.eDataSourceType.OrtsDaten)).IsVisible = True Then
                                     ReadAreaAndLength = True
                                 End If
                             End If
@@ -576,7 +575,7 @@ Friend Class clsExport_Shape_Orte
                     End Select
 
                     For fc As Integer = 0 To Properties.ShapeFieldList.Count - 1 ' Feldinhalt(e) aufteilen
-                        oShpField = Properties.ShapeFieldList(fc)
+                        oShpField = Properties.ShapeFieldList.Item(fc)
 
                         ' The column name must match the one AddFieldsToFeatureSet used for
                         ' this format, otherwise the Contains checks below skip the field.
@@ -589,7 +588,7 @@ Friend Class clsExport_Shape_Orte
 
                         Select Case oShpField.DataSourceType
 
-                            Case clsShapeField.eDataSourceType.StandardFieldValue
+                            Case clsShapeField.eDataSourceType.OrtsDaten
 
                                 If oShpField.IsVisible = False And oShpField.IsStandardField = False Then Continue For
                                 If oFeature.DataRow.Table.Columns.Contains(GeoFieldName) = False Then Continue For
@@ -613,7 +612,7 @@ Friend Class clsExport_Shape_Orte
 
                                                 oFundpunkt.SetNewFundpunkt(CDbl_DE(NZ(oRow.Item("xWGS84").ToString, 0)), CDbl_DE(NZ(oRow.Item("yWGS84").ToString, 0)), 4326)
 
-                                                Select Case Properties.ShapeFieldList(fc).FieldName
+                                                Select Case Properties.ShapeFieldList.Item(fc).FieldName
                                                     Case "MTB"
                                                         oFeature.DataRow(GeoFieldName) = NZ(oFundpunkt.TK25Raster, DBNull.Value)
                                                     Case "MTBQ"
@@ -640,7 +639,7 @@ Friend Class clsExport_Shape_Orte
 
                                             Select Case oShpField.ShapeFieldType
 
-                                                Case clsFunctions.eShapeFieldType.Boolean_Type
+                                                Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
 
                                                     ' For a Boolean source column, "1", "ja", "true" and
                                                     ' "wahr" map to 1, and everything else, including
@@ -663,7 +662,7 @@ Friend Class clsExport_Shape_Orte
                                                         End If
                                                     End If
 
-                                                Case clsFunctions.eShapeFieldType.Double_Type
+                                                Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
 
 
                                                     Select Case oShpField.FieldName.Trim.ToLower
@@ -740,7 +739,7 @@ Friend Class clsExport_Shape_Orte
                                         End If
                                 End Select
 
-                            Case clsShapeField.eDataSourceType.OrtTextValue
+                            Case clsShapeField.eDataSourceType.OrtsDetails
 
                                 ' Daten aus Datenbank
                                 If lGUID_Datenfeld.Trim = "" Then Continue For
@@ -752,11 +751,11 @@ Friend Class clsExport_Shape_Orte
 
                                 If sTemp.Trim <> "" Then
                                     Select Case oShpField.ShapeFieldType
-                                        Case clsFunctions.eShapeFieldType.Boolean_Type
+                                        Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                             If IsNumber(sTemp) Then
                                                 oFeature.DataRow(GeoFieldName) = CInt(sTemp)
                                             End If
-                                        Case clsFunctions.eShapeFieldType.Double_Type
+                                        Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                             If IsNumber(sTemp) Then
                                                 ' Dots are turned into commas before CDbl_DE, so
                                                 ' "12.5" and "12,5" are handed over in the same
@@ -769,7 +768,7 @@ Friend Class clsExport_Shape_Orte
                                     End Select
                                 End If
 
-                            Case clsShapeField.eDataSourceType.OrtsDetailValue
+                            Case clsShapeField.eDataSourceType.ShapeData
 
                                 If oShpField.IsVisible = False Then Continue For
                                 If oFeature.DataRow.Table.Columns.Contains(GeoFieldName) = False Then Continue For
@@ -790,12 +789,12 @@ Friend Class clsExport_Shape_Orte
 
                                         ' Inhalt auswerten
                                         Select Case oShpField.ShapeFieldType
-                                            Case clsFunctions.eShapeFieldType.Boolean_Type
+                                            Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                                 If IsNumber(sTemp) Then
                                                     oFeature.DataRow(GeoFieldName) = CInt(sTemp)
                                                 End If
 
-                                            Case clsFunctions.eShapeFieldType.Double_Type
+                                            Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                                 If IsNumber(sTemp) Then
                                                     oFeature.DataRow(GeoFieldName) = CDbl_DE(sTemp.Replace(".", ","))
                                                 End If
@@ -811,7 +810,7 @@ Friend Class clsExport_Shape_Orte
                                     End If
                                 Next
 
-                            Case clsShapeField.eDataSourceType.OptionValue
+                            Case clsShapeField.eDataSourceType.OtherData
 
                                 If oShpField.IsVisible = False And oShpField.IsStandardField = False Then Continue For
                                 If oFeature.DataRow.Table.Columns.Contains(GeoFieldName) = False Then Continue For
@@ -929,7 +928,7 @@ Friend Class clsExport_Shape_Orte
                     oOrte.WhereClause = "tblGeometrie.GUID_Ort IN (" & s.ToString & ")"
                 End If
 
-                ' This is always NullDataset here, because AddFieldsToFeatureSet resets it.
+                ' This is always tblOrte here, because AddFieldsToFeatureSet resets it.
                 oOrte.DatasetTyp = _DatasetType
 
                 AddDatasetToFeatureSet(oOrte)

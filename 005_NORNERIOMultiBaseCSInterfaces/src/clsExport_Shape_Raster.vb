@@ -5,7 +5,7 @@ Option Infer Off
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.Standard.BaseClasses.clsConstants
 Imports NORNERIO.MultiBaseCS.Enums
-Imports NORNERIO.MultiBaseCS.Assistents
+Imports NORNERIO.MultiBaseCS.Assistents.DevEx
 
 
 ''' <summary>
@@ -177,7 +177,7 @@ Friend Class clsExport_Shape_Raster
                 .Genauigkeit = Properties.Genauigkeit
                 ' These two modes also skip empty cells in DoExport_Intern.
                 Select Case Properties.RasterModus
-                    Case frmAssiExportShape.eRasterModus.RasterArtenChildOnly, frmAssiExportShape.eRasterModus.RasterPunktTeiltFunde
+                    Case frmAssiExportShape.eRasterModus.PolygonWithoutEmptyItems, frmAssiExportShape.eRasterModus.PointWithoutEmptyItems
                         .FillAllRasters = False
                     Case Else
                         .FillAllRasters = True
@@ -304,7 +304,7 @@ Friend Class clsExport_Shape_Raster
         Try
 
             Select Case Properties.RasterModus
-                Case frmAssiExportShape.eRasterModus.Raster, frmAssiExportShape.eRasterModus.RasterArtenChildOnly
+                Case frmAssiExportShape.eRasterModus.PolygonWithEmptyItems, frmAssiExportShape.eRasterModus.PolygonWithoutEmptyItems
                     _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterID", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
                     _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterName", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
                     _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterWert", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
@@ -448,7 +448,7 @@ Friend Class clsExport_Shape_Raster
                 Select Case Properties.RasterModus
                     ' These two modes leave FillAllRasters off in StartExport, and cells with
                     ' no observations and no negative records are left out of the file.
-                    Case frmAssiExportShape.eRasterModus.RasterArtenChildOnly, frmAssiExportShape.eRasterModus.RasterPunktTeiltFunde
+                    Case frmAssiExportShape.eRasterModus.PolygonWithoutEmptyItems, frmAssiExportShape.eRasterModus.PointWithoutEmptyItems
                         If (RasterItem.Anzahl_Beobachtungen + RasterItem.Anzahl_Negativnachweise) = 0 Then
                             Continue For
                         End If
@@ -457,7 +457,7 @@ Friend Class clsExport_Shape_Raster
                 Select Case Properties.RasterModus
                     ' Raster modes write cell polygons. All other modes write one point per
                     ' cell.
-                    Case frmAssiExportShape.eRasterModus.Raster, frmAssiExportShape.eRasterModus.RasterArtenChildOnly
+                    Case frmAssiExportShape.eRasterModus.PolygonWithEmptyItems, frmAssiExportShape.eRasterModus.PolygonWithoutEmptyItems
                         Polygon = RasterItem.Geometry
                         If CoordSystemsDiffer = True Then
                             ' A cell that fails to reproject is dropped without a feature or a

@@ -1,10 +1,10 @@
-Imports NORNERIO.MultiBaseCS.Assistents.frmAssiExportShape
+Imports NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiExportShape
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 
 ''' <summary>
-''' Settings for the raster shape export. RasterType defaults to Raster50 and Genauigkeit to
+''' Settings for the raster shape export. RasterType defaults to Germany_TK_25 and Genauigkeit to
 ''' Arten_Raster_50. The two are set independently, so nothing here keeps them matched. RasterModus
-''' defaults to Art_Total and FehlendeGenauigkeit to FeldnotizenVerwenden. IsUseVerwendung and
+''' defaults to PointWithEmptyItems and FehlendeGenauigkeit to UseToleranzFromBeobachtung. IsUseVerwendung and
 ''' IsUseHerausgabe default to True, and IsExportBehoerdenintern to False.
 ''' </summary>
 Public Class clsExport_Shape_Raster_Properties
@@ -39,7 +39,7 @@ Public Class clsExport_Shape_Raster_Properties
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Property RasterType As NORNERIO.Standard.GIS.clsFunctions.eRasterType = NORNERIO.Standard.GIS.clsFunctions.eRasterType.Raster50
+    Public Property RasterType As NORNERIO.Standard.GIS.clsFunctions.eRasterType = NORNERIO.Standard.GIS.clsFunctions.eRasterType.Germany_TK_25
 
     ''' <summary>
     ''' Genauigkeit
@@ -55,7 +55,7 @@ Public Class clsExport_Shape_Raster_Properties
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Property FehlendeGenauigkeit As eRasterFehlendeGenauigkeit = eRasterFehlendeGenauigkeit.FeldnotizenVerwenden
+    Public Property FehlendeGenauigkeit As eRasterFehlendeGenauigkeit = eRasterFehlendeGenauigkeit.UseToleranzFromBeobachtung
 
     ''' <summary>
     ''' RasterModus
@@ -63,7 +63,7 @@ Public Class clsExport_Shape_Raster_Properties
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Property RasterModus As NORNERIO.MultiBaseCS.Assistents.frmAssiExportShape.eRasterModus = eRasterModus.Art_Total
+    Public Property RasterModus As NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiExportShape.eRasterModus = eRasterModus.PointWithEmptyItems
 
 
 End Class

@@ -5,6 +5,7 @@ Imports NORNERIO.Standard.Components.Forms
 Imports NORNERIO.Standard.BaseClasses
 Imports NORNERIO.Standard.GIS
 Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.MultiBaseCS.Assistents
 Imports Microsoft.VisualBasic.FileIO
 Imports NetTopologySuite.Geometries
@@ -37,7 +38,7 @@ Friend Class clsExport_XML_Beobachtungen
     ''' Applies to XML and GML. StartExport forces 4326 for KML and GPX.
     ''' </summary>
     Private _EPSG As Integer = 4326
-    Private _DatasetType As clsBeobachtungen.eDatasetTyp = clsBeobachtungen.eDatasetTyp.AllDataset
+    Private _DatasetType As clsBeobachtungen.eDatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 
     Private _GUID_Export As String = ""
 
@@ -219,7 +220,7 @@ Friend Class clsExport_XML_Beobachtungen
                         .WriteAttributeString("xsi:schemaLocation", "https://static.species-app.example/schema/XML/v1.1/schema.xsd")
                     End With
 
-                Case eExport_XML_Beobachtungen_Type.GML_2
+                Case eExport_XML_Beobachtungen_Type.GML
 
                     With _XMLobj
                         .WriteStartElement("ogr:FeatureCollection")
@@ -309,7 +310,7 @@ Friend Class clsExport_XML_Beobachtungen
 
             Select Case _Properties.Export_Type
 
-                Case eExport_XML_Beobachtungen_Type.GML_2,
+                Case eExport_XML_Beobachtungen_Type.GML,
                      eExport_XML_Beobachtungen_Type.GPX
 
                     If _ShowProgress Then
@@ -378,7 +379,7 @@ Friend Class clsExport_XML_Beobachtungen
                     ' GPX requires metadata ahead of any wpt.
                     Select Case _Properties.Export_Type
 
-                        Case eExport_XML_Beobachtungen_Type.GML_2
+                        Case eExport_XML_Beobachtungen_Type.GML
 
                             With _XMLobj
                                 .WriteStartElement("gml:boundedBy")
@@ -397,12 +398,11 @@ Friend Class clsExport_XML_Beobachtungen
                             With _XMLobj
                                 .WriteStartElement("metadata")
                                 .WriteStartElement("bounds")
-                                ' min/max lon are taken from Y and lat from X, matching the wpt
-                                ' attributes written per record.
-                                .WriteAttributeString("minlon", dblMinY.ToString.Replace(",", "."))
-                                .WriteAttributeString("minlat", dblMinX.ToString.Replace(",", "."))
-                                .WriteAttributeString("maxlon", dblMaxY.ToString.Replace(",", "."))
-                                .WriteAttributeString("maxlat", dblMaxX.ToString.Replace(",", "."))
+                                ' lon is X and lat is Y, as in the wpt attributes written per record.
+                                .WriteAttributeString("minlon", dblMinX.ToString.Replace(",", "."))
+                                .WriteAttributeString("minlat", dblMinY.ToString.Replace(",", "."))
+                                .WriteAttributeString("maxlon", dblMaxX.ToString.Replace(",", "."))
+                                .WriteAttributeString("maxlat", dblMaxY.ToString.Replace(",", "."))
                                 .WriteEndElement()
                                 .WriteStartElement("link")
                                 .WriteAttributeString("href", "https://www.species-app.example")
@@ -514,7 +514,7 @@ Friend Class clsExport_XML_Beobachtungen
             _WorkState = eExportState.InProgress
 
             Dim oBeobachtungen As New clsBeobachtungen(_App)
-            _DatasetType = clsBeobachtungen.eDatasetTyp.AllDataset
+            _DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 
             For intLoopCount = 0 To _Observations.Count - 1
 
@@ -847,7 +847,7 @@ Friend Class clsExport_XML_Beobachtungen
                         strStyleUrl = "#K" & intIDKategorie
                         strKoordinaten = dblXWGS84.ToString.Replace(",", ".") & "," & dblYWGS84.ToString.Replace(",", ".")
 
-                    Case eExport_XML_Beobachtungen_Type.GML_2
+                    Case eExport_XML_Beobachtungen_Type.GML
 
                         With _XMLobj
                             .WriteStartElement("gml:featureMember")
@@ -866,25 +866,24 @@ Friend Class clsExport_XML_Beobachtungen
                             .WriteEndElement()
                         End With
 
-                    ' The GPX waypoint pairs lat with X and lon with Y. The metadata bounds in
-                    ' StartExport use the same pairing, so change both together.
+                    ' The GPX waypoint takes lon from X and lat from Y, like the metadata bounds in StartExport.
                     Case eExport_XML_Beobachtungen_Type.GPX
 
                         With _XMLobj
                             .WriteStartElement("wpt")
-                            .WriteAttributeString("lon", dblYWGS84.ToString.Replace(",", "."))
-                            .WriteAttributeString("lat", dblXWGS84.ToString.Replace(",", "."))
+                            .WriteAttributeString("lon", dblXWGS84.ToString.Replace(",", "."))
+                            .WriteAttributeString("lat", dblYWGS84.ToString.Replace(",", "."))
                         End With
 
                 End Select
 
                 For intLoopCount = 0 To Properties.ShapeFieldList.Count - 1
 
-                    oShapeField = Properties.ShapeFieldList(intLoopCount)
+                    oShapeField = Properties.ShapeFieldList.Item(intLoopCount)
 
                     Select Case oShapeField.DataSourceType
 
-                        Case clsShapeField.eDataSourceType.Dataset, clsShapeField.eDataSourceType.Ort, clsShapeField.eDataSourceType.Flaeche, clsShapeField.eDataSourceType.ExcelField
+                        Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.Herkunft, clsShapeField.eDataSourceType.AufnahmeDaten, clsShapeField.eDataSourceType.Sonderfunktion, clsShapeField.eDataSourceType.NetzCode, clsShapeField.eDataSourceType.VorkommenIDs, clsShapeField.eDataSourceType.Favoriten
 
                             ' Hidden fields are still exported when they are standard fields.
                             If Not oShapeField.IsVisible And Not oShapeField.IsStandardField Then
@@ -915,7 +914,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                 oFundpunkt.SetNewFundpunkt(CDbl_DE(NZ(oDataRow.Item("xWGS84").ToString, 0)), CDbl_DE(NZ(oDataRow.Item("yWGS84").ToString, 0)), 4326)
                                             End If
 
-                                            Select Case Properties.ShapeFieldList(intLoopCount).FieldName.Trim.ToLower
+                                            Select Case Properties.ShapeFieldList.Item(intLoopCount).FieldName.Trim.ToLower
 
                                                 Case "MTB".ToLower
 
@@ -924,7 +923,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                         AddToKMLDescription(oShapeField.ExcelFieldName, NZ(oFundpunkt.TK25Raster, ""), oKMLDescription)
                                                     End If
 
-                                                    If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                    If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                         WriteElement("myns:" & oShapeField.ExcelFieldName, NZ(oFundpunkt.TK25Raster, ""))
                                                     End If
@@ -946,7 +945,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                         AddToKMLDescription(oShapeField.ExcelFieldName, NZ(oFundpunkt.TK25Quadrant, ""), oKMLDescription)
                                                     End If
 
-                                                    If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                    If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                         WriteElement("myns:" & oShapeField.ExcelFieldName, NZ(oFundpunkt.TK25Quadrant, ""))
                                                     End If
@@ -970,7 +969,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                 AddToKMLDescription(oShapeField.ExcelFieldName, NZ(oDataRow.Item(oShapeField.FieldName), ""), oKMLDescription)
                                             End If
 
-                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                 WriteElement("myns:" & oShapeField.ExcelFieldName, NZ(oDataRow.Item(oShapeField.FieldName), ""))
                                             End If
@@ -985,6 +984,26 @@ Friend Class clsExport_XML_Beobachtungen
                                                 WriteElement(oShapeField.ExcelFieldName, NZ(oDataRow.Item(oShapeField.FieldName), ""))
                                             End If
 
+                                        End If
+
+                                    Case "LAEACellName".ToLower, "LAEA1CellName".ToLower
+
+                                        ' The cell names are not columns of the query; they come from the cell codes, as in
+                                        ' the Excel export.
+                                        strFieldData = ""
+                                        If IsNumber(NZ(oDataRow.Item(oShapeField.FieldName.Replace("Name", "Code")), "")) Then
+                                            If oShapeField.FieldName.ToLower = "laeacellname" Then
+                                                strFieldData = _App.NetObjects.GISFunctions.GetLAEA10CellName(CInt(oDataRow.Item("LAEACellCode")))
+                                            Else
+                                                strFieldData = _App.NetObjects.GISFunctions.GetLAEA1CellName(CInt(oDataRow.Item("LAEA1CellCode")))
+                                            End If
+                                        End If
+                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
+                                            AddToKMLDescription(oShapeField.ExcelFieldName, strFieldData, oKMLDescription)
+                                        ElseIf _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
+                                            WriteElement("myns:" & oShapeField.ExcelFieldName, strFieldData)
+                                        Else
+                                            WriteElement(oShapeField.ExcelFieldName, strFieldData)
                                         End If
 
                                     Case "Ortsbezeichnung".ToLower,
@@ -1004,7 +1023,7 @@ Friend Class clsExport_XML_Beobachtungen
                                             AddToKMLDescription(oShapeField.ExcelFieldName, strFieldData, oKMLDescription)
                                         End If
 
-                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                             WriteElement("myns:" & oShapeField.ExcelFieldName, strFieldData)
                                         End If
@@ -1024,14 +1043,14 @@ Friend Class clsExport_XML_Beobachtungen
                                         ' The exported precision is the one actually applied
                                         ' (intGenauigkeit). It stays 1 whenever release rules are
                                         ' off, whatever the record stores.
-                                        strFieldData = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herausgabegenauigkeit, intGenauigkeit, eSprache.German)
+                                        strFieldData = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herausgabe, intGenauigkeit, eSprache.German)
 
                                         If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
 
                                             AddToKMLDescription(oShapeField.ExcelFieldName, strFieldData, oKMLDescription)
                                         End If
 
-                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                             WriteElement("myns:" & oShapeField.ExcelFieldName, strFieldData)
                                         End If
@@ -1050,14 +1069,14 @@ Friend Class clsExport_XML_Beobachtungen
 
                                         Select Case NZ(oDataRow.Item("ID_Geschlecht"), 0)
 
-                                            Case (eGeschlecht.männlich)
+                                            Case (eGeschlecht.Maennlich)
 
                                                 If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
 
                                                     AddToKMLDescription(oShapeField.ExcelFieldName, "männlich", oKMLDescription)
                                                 End If
 
-                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                     WriteElement("myns:" & oShapeField.ExcelFieldName, "männlich")
                                                 End If
@@ -1072,14 +1091,14 @@ Friend Class clsExport_XML_Beobachtungen
                                                     WriteElement(oShapeField.ExcelFieldName, "männlich")
                                                 End If
 
-                                            Case (eGeschlecht.weiblich)
+                                            Case (eGeschlecht.Weiblich)
 
                                                 If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
 
                                                     AddToKMLDescription(oShapeField.ExcelFieldName, "weiblich", oKMLDescription)
                                                 End If
 
-                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                     WriteElement("myns:" & oShapeField.ExcelFieldName, "weiblich")
                                                 End If
@@ -1094,14 +1113,14 @@ Friend Class clsExport_XML_Beobachtungen
                                                     WriteElement(oShapeField.ExcelFieldName, "weiblich")
                                                 End If
 
-                                            Case (eGeschlecht.keins)
+                                            Case (eGeschlecht.Unbekannt)
 
                                                 If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
 
                                                     AddToKMLDescription(oShapeField.ExcelFieldName, "unbekannt", oKMLDescription)
                                                 End If
 
-                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                     WriteElement("myns:" & oShapeField.ExcelFieldName, "unbekannt")
                                                 End If
@@ -1126,7 +1145,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                     AddToKMLDescription(oShapeField.ExcelFieldName, "", oKMLDescription)
                                                 End If
 
-                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                     WriteElement("myns:" & oShapeField.ExcelFieldName, "")
                                                 End If
@@ -1149,22 +1168,22 @@ Friend Class clsExport_XML_Beobachtungen
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
 
-                                                AddToKMLDescription(oShapeField.ExcelFieldName, CType(NZ(oDataRow.Item("ID_AddIn"), 0), eAddInType).GetEnumDescription, oKMLDescription)
+                                                AddToKMLDescription(oShapeField.ExcelFieldName, GetEnumDescription(CType(NZ(oDataRow.Item("ID_AddIn"), 0), eAddInType)), oKMLDescription)
                                             End If
 
-                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
-                                                WriteElement("myns:" & oShapeField.ExcelFieldName, CType(NZ(oDataRow.Item("ID_AddIn"), 0), eAddInType).GetEnumDescription)
+                                                WriteElement("myns:" & oShapeField.ExcelFieldName, GetEnumDescription(CType(NZ(oDataRow.Item("ID_AddIn"), 0), eAddInType)))
                                             End If
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GPX Then
 
-                                                WriteElement(oShapeField.ExcelFieldName, CType(NZ(oDataRow.Item("ID_AddIn"), 0), eAddInType).GetEnumDescription)
+                                                WriteElement(oShapeField.ExcelFieldName, GetEnumDescription(CType(NZ(oDataRow.Item("ID_AddIn"), 0), eAddInType)))
                                             End If
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.XML Then
 
-                                                WriteElement(oShapeField.ExcelFieldName, CType(NZ(oDataRow.Item("ID_AddIn"), 0), eAddInType).GetEnumDescription)
+                                                WriteElement(oShapeField.ExcelFieldName, GetEnumDescription(CType(NZ(oDataRow.Item("ID_AddIn"), 0), eAddInType)))
                                             End If
 
                                         End If
@@ -1183,7 +1202,7 @@ Friend Class clsExport_XML_Beobachtungen
                                             AddToKMLDescription(oShapeField.ExcelFieldName, strFieldData, oKMLDescription)
                                         End If
 
-                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                             WriteElement("myns:" & oShapeField.ExcelFieldName, strFieldData)
                                         End If
@@ -1212,7 +1231,7 @@ Friend Class clsExport_XML_Beobachtungen
                                             AddToKMLDescription(oShapeField.ExcelFieldName, strFieldData, oKMLDescription)
                                         End If
 
-                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                             WriteElement("myns:" & oShapeField.ExcelFieldName, strFieldData)
                                         End If
@@ -1241,7 +1260,7 @@ Friend Class clsExport_XML_Beobachtungen
                                             AddToKMLDescription(oShapeField.ExcelFieldName, strFieldData, oKMLDescription)
                                         End If
 
-                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                             WriteElement("myns:" & oShapeField.ExcelFieldName, strFieldData)
                                         End If
@@ -1270,7 +1289,7 @@ Friend Class clsExport_XML_Beobachtungen
                                             AddToKMLDescription(oShapeField.ExcelFieldName, strFieldData, oKMLDescription)
                                         End If
 
-                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                             WriteElement("myns:" & oShapeField.ExcelFieldName, strFieldData)
                                         End If
@@ -1314,7 +1333,7 @@ Friend Class clsExport_XML_Beobachtungen
                                             AddToKMLDescription(oShapeField.ExcelFieldName, strFieldData, oKMLDescription)
                                         End If
 
-                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                             WriteElement("myns:" & oShapeField.ExcelFieldName, strFieldData)
                                         End If
@@ -1338,7 +1357,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                 AddToKMLDescription(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.German), oKMLDescription)
                                             End If
 
-                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                 WriteElement("myns:" & oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.German))
                                             End If
@@ -1363,7 +1382,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                 AddToKMLDescription(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.German), oKMLDescription)
                                             End If
 
-                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                 WriteElement("myns:" & oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.German))
                                             End If
@@ -1382,9 +1401,9 @@ Friend Class clsExport_XML_Beobachtungen
 
                                     Case Else
 
-                                        Select Case oShapeField.ShapeFieldType
+                                        Select Case oShapeField.FieldDataType
 
-                                            Case clsFunctions.eShapeFieldType.etBoolean
+                                            Case clsShapeField.eFieldDataType.tBoolean
 
                                                 ' Only real Boolean columns are mapped to 1/0. "1",
                                                 ' "ja", "true" and "wahr" count as true, and
@@ -1402,7 +1421,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                             AddToKMLDescription(oShapeField.ExcelFieldName, "0", oKMLDescription)
                                                         End If
 
-                                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                             WriteElement("myns:" & oShapeField.ExcelFieldName, "0")
                                                         End If
@@ -1423,7 +1442,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                             AddToKMLDescription(oShapeField.ExcelFieldName, "1", oKMLDescription)
                                                         End If
 
-                                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                             WriteElement("myns:" & oShapeField.ExcelFieldName, "1")
                                                         End If
@@ -1448,7 +1467,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                             AddToKMLDescription(oShapeField.ExcelFieldName, NZ(oDataRow.Item(oShapeField.FieldName), ""), oKMLDescription)
                                                         End If
 
-                                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                             WriteElement("myns:" & oShapeField.ExcelFieldName, NZ(oDataRow.Item(oShapeField.FieldName), ""))
                                                         End If
@@ -1467,7 +1486,7 @@ Friend Class clsExport_XML_Beobachtungen
 
                                                 End If
 
-                                            Case clsFunctions.eShapeFieldType.etDouble
+                                            Case clsShapeField.eFieldDataType.tDouble
 
                                                 If IsNumber(NZ(oDataRow.Item(oShapeField.FieldName), "")) Then
 
@@ -1476,7 +1495,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                         AddToKMLDescription(oShapeField.ExcelFieldName, NZ(oDataRow.Item(oShapeField.FieldName), ""), oKMLDescription)
                                                     End If
 
-                                                    If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                    If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                         WriteElement("myns:" & oShapeField.ExcelFieldName, NZ(oDataRow.Item(oShapeField.FieldName), ""))
                                                     End If
@@ -1500,7 +1519,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                     AddToKMLDescription(oShapeField.ExcelFieldName, NZ(oDataRow.Item(oShapeField.FieldName).ToString, ""), oKMLDescription)
                                                 End If
 
-                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                                If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                     WriteElement("myns:" & oShapeField.ExcelFieldName, NZ(oDataRow.Item(oShapeField.FieldName).ToString, ""))
                                                 End If
@@ -1519,7 +1538,7 @@ Friend Class clsExport_XML_Beobachtungen
                                 End Select
                             End If
 
-                        Case clsShapeField.eDataSourceType.Details
+                        Case clsShapeField.eDataSourceType.Zusatzfelder
 
                             ' Detail values are only exported for visible fields. Standard fields
                             ' get no exception here, unlike the dataset fields.
@@ -1531,14 +1550,14 @@ Friend Class clsExport_XML_Beobachtungen
                                 strFieldData = oBeobachtungen.Details.Value_Detail_Text(strGUIDDaten, oShapeField.FieldName)
                                 If strFieldData.Trim <> "" Then
 
-                                    Select Case oShapeField.ShapeFieldType
+                                    Select Case oShapeField.FieldDataType
 
-                                        Case clsFunctions.eShapeFieldType.etBoolean
+                                        Case clsShapeField.eFieldDataType.tBoolean
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
                                                 AddToKMLDescription(oShapeField.ExcelFieldName, CInt(strFieldData), oKMLDescription)
                                             End If
 
-                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
                                                 WriteElement("myns:" & oShapeField.ExcelFieldName, CInt(strFieldData))
                                             End If
 
@@ -1550,7 +1569,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                 WriteElement(oShapeField.ExcelFieldName, CInt(strFieldData))
                                             End If
 
-                                        Case clsFunctions.eShapeFieldType.etDouble
+                                        Case clsShapeField.eFieldDataType.tDouble
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
 
@@ -1560,7 +1579,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                 AddToKMLDescription(oShapeField.ExcelFieldName, CDbl_DE(strFieldData.Replace(".", ",")), oKMLDescription)
                                             End If
 
-                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                 WriteElement("myns:" & oShapeField.ExcelFieldName, CDbl_DE(strFieldData.Replace(".", ",")))
                                             End If
@@ -1582,7 +1601,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                 AddToKMLDescription(oShapeField.ExcelFieldName, NZ(strFieldData, ""), oKMLDescription)
                                             End If
 
-                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                 WriteElement("myns:" & oShapeField.ExcelFieldName, NZ(strFieldData, ""))
                                             End If
@@ -1601,7 +1620,7 @@ Friend Class clsExport_XML_Beobachtungen
                                 End If
                             End If
 
-                        Case clsShapeField.eDataSourceType.Others
+                        Case clsShapeField.eDataSourceType.OrtsDaten, clsShapeField.eDataSourceType.OtherData
 
                             If Not oShapeField.IsVisible And Not oShapeField.IsStandardField Then
 
@@ -1617,7 +1636,7 @@ Friend Class clsExport_XML_Beobachtungen
                                             AddToKMLDescription(oShapeField.ExcelFieldName, _EPSG, oKMLDescription)
                                         End If
 
-                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                        If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                             WriteElement("myns:" & oShapeField.ExcelFieldName, _EPSG)
                                         End If
@@ -1645,7 +1664,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                 AddToKMLDescription(oShapeField.ExcelFieldName, CDbl_DE(NZ(dblXWGS84, "")).ToString.Replace(",", "."), oKMLDescription)
                                             End If
 
-                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                 WriteElement("myns:" & oShapeField.ExcelFieldName, CDbl_DE(NZ(dblXWGS84, "")).ToString.Replace(",", "."))
                                             End If
@@ -1671,7 +1690,7 @@ Friend Class clsExport_XML_Beobachtungen
                                                 AddToKMLDescription(oShapeField.ExcelFieldName, CDbl_DE(NZ(dblYWGS84, "")).ToString.Replace(",", "."), oKMLDescription)
                                             End If
 
-                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
+                                            If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML Then
 
                                                 WriteElement("myns:" & oShapeField.ExcelFieldName, CDbl_DE(NZ(dblYWGS84, "")).ToString.Replace(",", "."))
                                             End If
@@ -1724,7 +1743,7 @@ Friend Class clsExport_XML_Beobachtungen
                             .WriteEndElement()
                         End With
 
-                    Case eExport_XML_Beobachtungen_Type.GML_2
+                    Case eExport_XML_Beobachtungen_Type.GML
 
                         With _XMLobj
 

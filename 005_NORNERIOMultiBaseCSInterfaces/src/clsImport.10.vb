@@ -894,21 +894,21 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				' set aside: clsImport_FlorWin not in the build: Case clsEnums.eImportTypes.XML_FlorWin
-					' Me._Import_FlorWin = New clsImport_FlorWin(Application)
-					' With Me._Import_FlorWin
-						' .FileName = Me._FileName
-						' .OverwriteData = Me.OverwriteData
-						' .GUID_User = Application.User.GUID_User
+				Case clsEnums.eImportTypes.XML_FlorWin
+					Me._Import_FlorWin = New clsImport_FlorWin(Application)
+					With Me._Import_FlorWin
+						.FileName = Me._FileName
+						.OverwriteData = Me.OverwriteData
+						.GUID_User = Application.User.GUID_User
 
-						' If Me._Import IsNot Nothing Then
-							' .GUID_Import = Me._Import.GUID_Import
-						' End If
+						If Me._Import IsNot Nothing Then
+							.GUID_Import = Me._Import.GUID_Import
+						End If
 
-						' .ShowProgress = Me.ShowProgress
+						.ShowProgress = Me.ShowProgress
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
 				' set aside: clsImport_MBFiles not in the build: Case clsEnums.eImportTypes.MBFiles
 					' Me._Import_MBFiles = New clsImport_MBFiles(Application)
@@ -1070,20 +1070,20 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				' set aside: clsImport_WinArt not in the build: Case clsEnums.eImportTypes.WinArt
-					' Me._Import_WinArt = New clsImport_WinArt(Application)
-					' With Me._Import_WinArt
-						' .GUID_User = Application.User.GUID_User
+				Case clsEnums.eImportTypes.WinArt
+					Me._Import_WinArt = New clsImport_WinArt(Application)
+					With Me._Import_WinArt
+						.GUID_User = Application.User.GUID_User
 
-						' If Me._Import IsNot Nothing Then
-							' .GUID_Import = Me._Import.GUID_Import
-						' End If
+						If Me._Import IsNot Nothing Then
+							.GUID_Import = Me._Import.GUID_Import
+						End If
 
-						' .ShowProgress = Me.ShowProgress
-						' .Properties = Me.Properties_Import_WinArt
+						.ShowProgress = Me.ShowProgress
+						.Properties = Me.Properties_Import_WinArt
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
 				' set aside: clsImport_Insectis not in the build: Case clsEnums.eImportTypes.Insectis
 					' Me._Import_Insectis = New clsImport_Insectis(Application)
@@ -1117,21 +1117,21 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				' set aside: clsImport_REST_Artenfinder not in the build: Case clsEnums.eImportTypes.REST_Artenfinder
-					' Me._Import_REST_Artenfinder = New clsImport_REST_Artenfinder(Application)
-					' With Me._Import_REST_Artenfinder
-						' .GUID_User = Application.User.GUID_User
+				Case clsEnums.eImportTypes.REST_Artenfinder
+					Me._Import_REST_Artenfinder = New clsImport_REST_Artenfinder(Application)
+					With Me._Import_REST_Artenfinder
+						.GUID_User = Application.User.GUID_User
 
-						' If Me._Import IsNot Nothing Then
-							' .GUID_Import = Me._Import.GUID_Import
-						' End If
+						If Me._Import IsNot Nothing Then
+							.GUID_Import = Me._Import.GUID_Import
+						End If
 
-						' .ShowProgress = Me.ShowProgress
-						' .Properties = Me.Properties_Import_Artenfinder
-						' .OverwriteData = Me.OverwriteData
+						.ShowProgress = Me.ShowProgress
+						.Properties = Me.Properties_Import_Artenfinder
+						.OverwriteData = Me.OverwriteData
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
 				Case clsEnums.eImportTypes.REST_Werbeo
 					Me._Import_REST_Werbeo = New clsImport_REST_Werbeo(Application)
@@ -1149,21 +1149,21 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				' set aside: clsImport_REST_InSax not in the build: Case clsEnums.eImportTypes.REST_InSax
-					' Me._Import_REST_InSax = New clsImport_REST_InSax(Application)
-					' With Me._Import_REST_InSax
-						' .GUID_User = Application.User.GUID_User
+				Case clsEnums.eImportTypes.REST_InSax
+					Me._Import_REST_InSax = New clsImport_REST_InSax(Application)
+					With Me._Import_REST_InSax
+						.GUID_User = Application.User.GUID_User
 
-						' If Me._Import IsNot Nothing Then
-							' .GUID_Import = Me._Import.GUID_Import
-						' End If
+						If Me._Import IsNot Nothing Then
+							.GUID_Import = Me._Import.GUID_Import
+						End If
 
-						' .ShowProgress = Me.ShowProgress
-						' .Properties = Me.Properties_Import_InSax
-						' .OverwriteData = Me.OverwriteData
+						.ShowProgress = Me.ShowProgress
+						.Properties = Me.Properties_Import_InSax
+						.OverwriteData = Me.OverwriteData
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
 				Case clsEnums.eImportTypes.MBCS_Cloud
 					Me._Import_Cloud = New clsImport_Cloud(Application)
@@ -1253,13 +1253,13 @@ Partial Public Class clsImport
 				Me._Import_REST_Naturgucker.CloseProgress()
 			End If
 
-			' set aside: clsImport_REST_Artenfinder not in the build: If Me._Import_REST_Artenfinder IsNot Nothing Then
-				' Me._Import_REST_Artenfinder.CloseProgress()
-			' End If
+			If Me._Import_REST_Artenfinder IsNot Nothing Then
+				Me._Import_REST_Artenfinder.CloseProgress()
+			End If
 
-			' set aside: clsImport_REST_InSax not in the build: If Me._Import_REST_InSax IsNot Nothing Then
-				' Me._Import_REST_InSax.CloseProgress()
-			' End If
+			If Me._Import_REST_InSax IsNot Nothing Then
+				Me._Import_REST_InSax.CloseProgress()
+			End If
 
 			' Every failure reaches the caller as this exception, with the original exception
 			' as InnerException.

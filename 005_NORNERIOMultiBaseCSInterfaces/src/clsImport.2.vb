@@ -20,16 +20,16 @@ Partial Public Class clsImport
     Private WithEvents _Import_Excel_BatBase As clsImport_Excel_BatBase
     Private WithEvents _Import_MBCS_MultiBaseCS As clsImport_MBCS_MultiBaseCS
     Private WithEvents _Import_MBRef As clsImport_MBRef_Referenzlistenupdate
-    ' set aside: clsImport_WinArt not in the build: Private WithEvents _Import_WinArt As clsImport_WinArt
+    Private WithEvents _Import_WinArt As clsImport_WinArt
     ' set aside: clsImport_Insectis not in the build: Private WithEvents _Import_Insectis As clsImport_Insectis
     Private WithEvents _Import_REST_Naturgucker As clsImport_REST_Naturgucker
     Private WithEvents _Import_REST_Ornitho As clsImport_REST_Ornitho
     Private WithEvents _Import_Table As clsImport_Table
     Private WithEvents _Import_File_Beobachtungen As clsImport_File_Beobachtungen
-    ' set aside: clsImport_REST_InSax not in the build: Private WithEvents _Import_REST_InSax As clsImport_REST_InSax
+    Private WithEvents _Import_REST_InSax As clsImport_REST_InSax
     Private WithEvents _Import_Cloud As clsImport_Cloud
     Private WithEvents _Import_REST_Werbeo As clsImport_REST_Werbeo
-    ' set aside: clsImport_REST_Artenfinder not in the build: Private WithEvents _Import_REST_Artenfinder As clsImport_REST_Artenfinder
+    Private WithEvents _Import_REST_Artenfinder As clsImport_REST_Artenfinder
     ' set aside: clsImport_Biofliege not in the build: Private WithEvents _Import_Biofliege As clsImport_Biofliege
     Private WithEvents _Import_DarwinCore As clsImport_DarwinCore
     Private WithEvents _Assi_ImportMBCS As Assistents.DevEx.frmAssiImportMBCS
@@ -41,14 +41,14 @@ Partial Public Class clsImport
     ''' Only these six importers have their close signal relayed. Keep this list equal to the one on
     ''' Handle_ShowWaitBar, or a wait bar shown for an importer may never be closed.
     ''' </summary>
-    Private Sub Handle_CloseWaitBar() Handles _Import_REST_Naturgucker.CloseWaitBar, _Import_Cloud.CloseWaitBar, _Import_REST_Werbeo.CloseWaitBar
+    Private Sub Handle_CloseWaitBar() Handles _Import_REST_Naturgucker.CloseWaitBar, _Import_Cloud.CloseWaitBar, _Import_REST_Werbeo.CloseWaitBar, _Import_REST_InSax.CloseWaitBar, _Import_REST_Artenfinder.CloseWaitBar
         RaiseEvent CloseWaitBar()
     End Sub
 
     ''' <summary>
     ''' The importer's text reaches the user interface unchanged.
     ''' </summary>
-    Private Sub Handle_ShowWaitBar(ByVal sText As String) Handles _Import_REST_Naturgucker.ShowWaitBar, _Import_Cloud.ShowWaitBar, _Import_REST_Werbeo.ShowWaitBar
+    Private Sub Handle_ShowWaitBar(ByVal sText As String) Handles _Import_REST_Naturgucker.ShowWaitBar, _Import_Cloud.ShowWaitBar, _Import_REST_Werbeo.ShowWaitBar, _Import_REST_InSax.ShowWaitBar, _Import_REST_Artenfinder.ShowWaitBar
         RaiseEvent ShowWaitBar(sText)
     End Sub
 

@@ -25,9 +25,9 @@ Partial Public Class clsImport
         ' set aside: clsImport_FFH_Monitoring_MDB not in the build: Case eImportTypes.FFH_Monitoring_MDB
           ' If _Import_FFH_Monitoring_MDB Is Nothing Then Return New List(Of clsLogItem)
           ' Return _Import_FFH_Monitoring_MDB.ImportErrors
-        ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
-          ' If _Import_FlorWin Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_FlorWin.ImportErrors
+        Case eImportTypes.XML_FlorWin
+          If _Import_FlorWin Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_FlorWin.ImportErrors
         Case eImportTypes.XML_FFH_Monitoring
           If _Import_FFH_Monitoring Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_FFH_Monitoring.ImportErrors
@@ -67,24 +67,24 @@ Partial Public Class clsImport
         Case eImportTypes.MBREF_Referenzlistenupdate
           If _Import_MBRef Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_MBRef.ImportErrors
-        ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
-          ' If _Import_WinArt Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_WinArt.ImportErrors
+        Case eImportTypes.WinArt
+          If _Import_WinArt Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_WinArt.ImportErrors
         ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
           ' If _Import_Insectis Is Nothing Then Return New List(Of clsLogItem)
           ' Return _Import_Insectis.ImportErrors
         Case eImportTypes.REST_Naturgucker
           If _Import_REST_Naturgucker Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_REST_Naturgucker.ImportErrors
-        ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
-          ' If _Import_REST_Artenfinder Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_REST_Artenfinder.ImportErrors
+        Case eImportTypes.REST_Artenfinder
+          If _Import_REST_Artenfinder Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_REST_Artenfinder.ImportErrors
         Case eImportTypes.REST_Werbeo
           If _Import_REST_Werbeo Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_REST_Werbeo.ImportErrors
-        ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
-          ' If _Import_REST_InSax Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_REST_InSax.ImportErrors
+        Case eImportTypes.REST_InSax
+          If _Import_REST_InSax Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_REST_InSax.ImportErrors
         ' Cloud errors come from the cloud importer.
         Case eImportTypes.MBCS_Cloud
           If _Import_Cloud Is Nothing Then Return New List(Of clsLogItem)

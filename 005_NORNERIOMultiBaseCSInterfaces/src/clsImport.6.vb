@@ -167,11 +167,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_FFH_Monitoring_MDB.ImportStat
 
-                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
-                    ' If _Import_FlorWin Is Nothing Then
-                        ' Return New clsImportStat
-                    ' End If
-                    ' Return _Import_FlorWin.ImportStat
+                Case eImportTypes.XML_FlorWin
+                    If _Import_FlorWin Is Nothing Then
+                        Return New clsImportStat
+                    End If
+                    Return _Import_FlorWin.ImportStat
 
                 Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring Is Nothing Then
@@ -235,11 +235,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_MBRef.ImportStat
 
-                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
-                    ' If _Import_WinArt Is Nothing Then
-                        ' Return New clsImportStat
-                    ' End If
-                    ' Return _Import_WinArt.ImportStat
+                Case eImportTypes.WinArt
+                    If _Import_WinArt Is Nothing Then
+                        Return New clsImportStat
+                    End If
+                    Return _Import_WinArt.ImportStat
 
                 ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
                     ' If _Import_Insectis Is Nothing Then
@@ -253,11 +253,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Naturgucker.ImportStat
 
-                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
-                    ' If _Import_REST_Artenfinder Is Nothing Then
-                        ' Return New clsImportStat
-                    ' End If
-                    ' Return _Import_REST_Artenfinder.ImportStat
+                Case eImportTypes.REST_Artenfinder
+                    If _Import_REST_Artenfinder Is Nothing Then
+                        Return New clsImportStat
+                    End If
+                    Return _Import_REST_Artenfinder.ImportStat
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
@@ -265,11 +265,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Werbeo.ImportStat
 
-                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
-                    ' If _Import_REST_InSax Is Nothing Then
-                        ' Return New clsImportStat
-                    ' End If
-                    ' Return _Import_REST_InSax.ImportStat
+                Case eImportTypes.REST_InSax
+                    If _Import_REST_InSax Is Nothing Then
+                        Return New clsImportStat
+                    End If
+                    Return _Import_REST_InSax.ImportStat
 
                 Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud Is Nothing Then
@@ -341,11 +341,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Ornitho.WorkState
 
-                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
-                    ' If _Import_FlorWin Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_FlorWin.WorkState
+                Case eImportTypes.XML_FlorWin
+                    If _Import_FlorWin Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_FlorWin.WorkState
 
                 Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring Is Nothing Then
@@ -414,11 +414,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_MBRef.WorkState
 
-                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
-                    ' If _Import_WinArt Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_WinArt.WorkState
+                Case eImportTypes.WinArt
+                    If _Import_WinArt Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_WinArt.WorkState
 
                 ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
                     ' If _Import_Insectis Is Nothing Then
@@ -438,11 +438,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Naturgucker.WorkState
 
-                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
-                    ' If _Import_REST_Artenfinder Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_REST_Artenfinder.WorkState
+                Case eImportTypes.REST_Artenfinder
+                    If _Import_REST_Artenfinder Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_REST_Artenfinder.WorkState
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
@@ -450,11 +450,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Werbeo.WorkState
 
-                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
-                    ' If _Import_REST_InSax Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_REST_InSax.WorkState
+                Case eImportTypes.REST_InSax
+                    If _Import_REST_InSax Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_REST_InSax.WorkState
 
 
                 Case eImportTypes.WinArt
@@ -505,10 +505,10 @@ Partial Public Class clsImport
                         _Import_REST_Ornitho.WorkState = value
                     End If
 
-                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
-                    ' If _Import_FlorWin IsNot Nothing Then
-                        ' _Import_FlorWin.WorkState = value
-                    ' End If
+                Case eImportTypes.XML_FlorWin
+                    If _Import_FlorWin IsNot Nothing Then
+                        _Import_FlorWin.WorkState = value
+                    End If
 
                 Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring IsNot Nothing Then
@@ -580,10 +580,10 @@ Partial Public Class clsImport
                     If _Import_MBRef IsNot Nothing Then
                         _Import_MBRef.WorkState = value
                     End If
-                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
-                    ' If _Import_WinArt IsNot Nothing Then
-                        ' _Import_WinArt.WorkState = value
-                    ' End If
+                Case eImportTypes.WinArt
+                    If _Import_WinArt IsNot Nothing Then
+                        _Import_WinArt.WorkState = value
+                    End If
 
                 ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
                     ' If _Import_Insectis IsNot Nothing Then
@@ -600,20 +600,20 @@ Partial Public Class clsImport
                         _Import_REST_Naturgucker.WorkState = value
                     End If
 
-                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
-                    ' If _Import_REST_Artenfinder IsNot Nothing Then
-                        ' _Import_REST_Artenfinder.WorkState = value
-                    ' End If
+                Case eImportTypes.REST_Artenfinder
+                    If _Import_REST_Artenfinder IsNot Nothing Then
+                        _Import_REST_Artenfinder.WorkState = value
+                    End If
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo IsNot Nothing Then
                         _Import_REST_Werbeo.WorkState = value
                     End If
 
-                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
-                    ' If _Import_REST_InSax IsNot Nothing Then
-                        ' _Import_REST_InSax.WorkState = value
-                    ' End If
+                Case eImportTypes.REST_InSax
+                    If _Import_REST_InSax IsNot Nothing Then
+                        _Import_REST_InSax.WorkState = value
+                    End If
 
                 ' Writes the same importer as the Rest_Ornitho case above.
                 Case eImportTypes.WinArt
@@ -660,11 +660,11 @@ Partial Public Class clsImport
                     ' End If
                     ' Return _Import_FFH_Monitoring_MDB.NumToWork
 
-                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
-                    ' If _Import_FlorWin Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_FlorWin.NumToWork
+                Case eImportTypes.XML_FlorWin
+                    If _Import_FlorWin Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_FlorWin.NumToWork
 
                 Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring Is Nothing Then
@@ -726,11 +726,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_MBRef.NumToWork
 
-                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
-                    ' If _Import_WinArt Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_WinArt.NumToWork
+                Case eImportTypes.WinArt
+                    If _Import_WinArt Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_WinArt.NumToWork
 
                 ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
                     ' If _Import_Insectis Is Nothing Then
@@ -744,11 +744,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Naturgucker.NumToWork
 
-                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
-                    ' If _Import_REST_Artenfinder Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_REST_Artenfinder.NumToWork
+                Case eImportTypes.REST_Artenfinder
+                    If _Import_REST_Artenfinder Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_REST_Artenfinder.NumToWork
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
@@ -756,11 +756,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Werbeo.NumToWork
 
-                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
-                    ' If _Import_REST_InSax Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_REST_InSax.NumToWork
+                Case eImportTypes.REST_InSax
+                    If _Import_REST_InSax Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_REST_InSax.NumToWork
 
                 Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud Is Nothing Then
@@ -824,11 +824,11 @@ Partial Public Class clsImport
                     ' Return _Import_FFH_Monitoring_MDB.NumWorkDone
 
 
-                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
-                    ' If _Import_FlorWin Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_FlorWin.NumWorkDone
+                Case eImportTypes.XML_FlorWin
+                    If _Import_FlorWin Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_FlorWin.NumWorkDone
 
                 Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring Is Nothing Then
@@ -898,11 +898,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_MBRef.NumWorkDone
 
-                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
-                    ' If _Import_WinArt Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_WinArt.NumWorkDone
+                Case eImportTypes.WinArt
+                    If _Import_WinArt Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_WinArt.NumWorkDone
 
                 ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
                     ' If _Import_Insectis Is Nothing Then
@@ -916,11 +916,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Naturgucker.NumWorkDone
 
-                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
-                    ' If _Import_REST_Artenfinder Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_REST_Artenfinder.NumWorkDone
+                Case eImportTypes.REST_Artenfinder
+                    If _Import_REST_Artenfinder Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_REST_Artenfinder.NumWorkDone
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
@@ -928,11 +928,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Werbeo.NumWorkDone
 
-                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
-                    ' If _Import_REST_InSax Is Nothing Then
-                        ' Return 0
-                    ' End If
-                    ' Return _Import_REST_InSax.NumWorkDone
+                Case eImportTypes.REST_InSax
+                    If _Import_REST_InSax Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_REST_InSax.NumWorkDone
 
                 Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
                     If _Import_REST_Ornitho Is Nothing Then

@@ -26,31 +26,31 @@ Partial Public Class clsImport
                 Application.BusyEnd("Import")
                 Return False
 
-            ' set aside: Assistents.frmAssiImportDarwinCore not in the build: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.DarwinCore
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.DarwinCore
 
-                ' Dim ass As New Assistents.frmAssiImportDarwinCore(Application)
-                ' With ass
-                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                Dim ass As New Assistents.frmAssiImportDarwinCore(Application)
+                With ass
+                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        ' Properties_Import_DarwinCore.Datatable_MultiMedia = .Datatable_MultiMedia
-                        ' Properties_Import_DarwinCore.DataTable_Occurrence = .DataTable_Occurrence
-                        ' Properties_Import_DarwinCore.FieldMapping = .FieldMapping
-                        ' Properties_Import_DarwinCore.ValueMapping = .ValueMapping
-                        ' Properties_Import_DarwinCore.FieldName_Art = .FieldName_Art
-                        ' Properties_Import_DarwinCore.FieldName_ID = .Datatable_Occurrence_IDFieldName
-                        ' Properties_Import_DarwinCore.UserFields = .UserFields
+                        Properties_Import_DarwinCore.Datatable_MultiMedia = .Datatable_MultiMedia
+                        Properties_Import_DarwinCore.DataTable_Occurrence = .DataTable_Occurrence
+                        Properties_Import_DarwinCore.FieldMapping = .FieldMapping
+                        Properties_Import_DarwinCore.ValueMapping = .ValueMapping
+                        Properties_Import_DarwinCore.FieldName_Art = .FieldName_Art
+                        Properties_Import_DarwinCore.FieldName_ID = .Datatable_Occurrence_IDFieldName
+                        Properties_Import_DarwinCore.UserFields = .UserFields
 
-                        ' FileName = .FileName
+                        FileName = .FileName
 
-                        ' Return True
+                        Return True
 
-                    ' Else
-                        ' Application.BusyEnd("Import")
-                        ' Return False
+                    Else
+                        Application.BusyEnd("Import")
+                        Return False
 
-                    ' End If
+                    End If
 
-                ' End With
+                End With
 
 
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Biofliege
@@ -328,26 +328,26 @@ Partial Public Class clsImport
                 End With
 
 
-            ' set aside: Assistents.frmAssiImportWinArt not in the build: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.WinArt
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.WinArt
 
-                ' Dim ass As New Assistents.frmAssiImportWinArt(Application)
-                ' With ass
-                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                Dim ass As New Assistents.frmAssiImportWinArt(Application)
+                With ass
+                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        ' Properties_Import_WinArt.Files = .Files
-                        ' Properties_Import_WinArt.ID_Kategorie = .ID_Kategorie
-                        ' Properties_Import_WinArt.GUID_Herkunft = .GUID_Herkunft
-                        ' Properties_Import_WinArt.Herkunft = .Herkunft_Text
-                        ' Properties_Import_WinArt.ImportMode = .ImportMode
-                        ' Return True
+                        Properties_Import_WinArt.Files = .Files
+                        Properties_Import_WinArt.ID_Kategorie = .ID_Kategorie
+                        Properties_Import_WinArt.GUID_Herkunft = .GUID_Herkunft
+                        Properties_Import_WinArt.Herkunft = .Herkunft_Text
+                        Properties_Import_WinArt.ImportMode = .ImportMode
+                        Return True
 
-                    ' Else
-                        ' Application.BusyEnd("Import")
-                        ' Return False
+                    Else
+                        Application.BusyEnd("Import")
+                        Return False
 
-                    ' End If
+                    End If
 
-                ' End With
+                End With
 
 
             Case BaseClasses.clsEnums.eImportTypes.Insectis
@@ -413,36 +413,36 @@ Partial Public Class clsImport
 
                 End With
 
-            ' set aside: Assistents.DevEx.frmAssiImportNaturgucker not in the build: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.REST_Naturgucker
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.REST_Naturgucker
 
-                ' Dim ass As New Assistents.DevEx.frmAssiImportNaturgucker(Application)
-                ' With ass
-                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                Dim ass As New Assistents.DevEx.frmAssiImportNaturgucker(Application)
+                With ass
+                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        ' Properties_Import_Naturgucker.PasswordMD5 = .PasswordMD5
-                        ' Properties_Import_Naturgucker.EMailAdresse = .EMailAdresse
-                        ' Properties_Import_Naturgucker.EndDatum = .EndDatum
-                        ' Properties_Import_Naturgucker.StartDatum = .StartDatum
-                        ' Properties_Import_Naturgucker.GUID_Beobachter = .GUID_Beobachter
-                        ' Properties_Import_Naturgucker.GUID_Herkunft = .GUID_Herkunft
-                        ' Properties_Import_Naturgucker.OnlyArten = .OnlyArten
-                        ' Properties_Import_Naturgucker.OnlyProtectedArten = .OnlyProtectedArten
-                        ' Properties_Import_Naturgucker.OnlyWithCoords = .OnlyWithCoords
-                        ' Properties_Import_Naturgucker.OnlyUserData = .OnlyEigeneDaten
+                        Properties_Import_Naturgucker.PasswordMD5 = .PasswordMD5
+                        Properties_Import_Naturgucker.EMailAdresse = .EMailAdresse
+                        Properties_Import_Naturgucker.EndDatum = .EndDatum
+                        Properties_Import_Naturgucker.StartDatum = .StartDatum
+                        Properties_Import_Naturgucker.GUID_Beobachter = .GUID_Beobachter
+                        Properties_Import_Naturgucker.GUID_Herkunft = .GUID_Herkunft
+                        Properties_Import_Naturgucker.OnlyArten = .OnlyArten
+                        Properties_Import_Naturgucker.OnlyProtectedArten = .OnlyProtectedArten
+                        Properties_Import_Naturgucker.OnlyWithCoords = .OnlyWithCoords
+                        Properties_Import_Naturgucker.OnlyUserData = .OnlyEigeneDaten
 
-                        ' ' OverwriteData follows the dialog's ChangedBeobachtungen flag, as in the
-                        ' ' Artenfinder, Werbeo, InSax and Ornitho cases.
-                        ' OverwriteData = .ChangedBeobachtungen
+                        ' OverwriteData follows the dialog's ChangedBeobachtungen flag, as in the
+                        ' Artenfinder, Werbeo, InSax and Ornitho cases.
+                        OverwriteData = .ChangedBeobachtungen
 
-                        ' Return True
+                        Return True
 
-                    ' Else
-                        ' Application.BusyEnd("Import")
-                        ' Return False
+                    Else
+                        Application.BusyEnd("Import")
+                        Return False
 
-                    ' End If
+                    End If
 
-                ' End With
+                End With
 
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.REST_Artenfinder
 

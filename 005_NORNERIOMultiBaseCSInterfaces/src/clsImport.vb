@@ -37,7 +37,7 @@ Partial Public Class clsImport
     ''' clauses. Each field stays Nothing until an importer is assigned.
     ''' </summary>
     ' set aside: clsImport_Images not in the build: Private WithEvents _Import_Images As clsImport_Images
-    ' set aside: clsImport_FlorWin not in the build: Private WithEvents _Import_FlorWin As clsImport_FlorWin
+    Private WithEvents _Import_FlorWin As clsImport_FlorWin
     ' set aside: clsImport_MBFiles not in the build: Private WithEvents _Import_MBFiles As clsImport_MBFiles
     Private WithEvents _Import_Shape_Orte As clsImport_Shape_Orte
     Private WithEvents _Import_FloraMV As clsImport_FloraMV

@@ -291,20 +291,20 @@ Public Class clsImport_FlorWin
             If (_Mapping_Arten.ContainsKey(sArtWissenschaftlich.Trim.ToLower)) Then Return _Mapping_Arten.Item(sArtWissenschaftlich.Trim.ToLower)
             If (_Mapping_Arten.ContainsKey(sArtDeutsch.Trim.ToLower)) Then Return _Mapping_Arten.Item(sArtDeutsch.Trim.ToLower)
             '-----------------------------------------------------------------------------------
-            If (Art.ArtFromString(sArtDeutsch, BaseClasses.clsEnums.eKategorie.TaxonDeutsch, False) = True) Then
+            If (Art.ArtFromString(sArtDeutsch, BaseClasses.clsEnums.eKategorie.Pflanzen, False) = True) Then
                 If (_Mapping_Arten.ContainsKey(sArtDeutsch.Trim.ToLower) = False) Then _Mapping_Arten.Add(sArtDeutsch.Trim.ToLower, Art.ID_Art)
                 Return Art.ID_Art
             End If
-            If (Art.ArtFromString(sArtDeutsch, BaseClasses.clsEnums.eKategorie.TaxonDeutschFund, False) = True) Then
+            If (Art.ArtFromString(sArtDeutsch, BaseClasses.clsEnums.eKategorie.Pilze, False) = True) Then
                 If (_Mapping_Arten.ContainsKey(sArtDeutsch.Trim.ToLower) = False) Then _Mapping_Arten.Add(sArtDeutsch.Trim.ToLower, Art.ID_Art)
                 Return Art.ID_Art
             End If
             '-----------------------------------------------------------------------------------
-            If (Art.ArtFromString(sArtWissenschaftlich, BaseClasses.clsEnums.eKategorie.TaxonDeutsch, False) = True) Then
+            If (Art.ArtFromString(sArtWissenschaftlich, BaseClasses.clsEnums.eKategorie.Pflanzen, False) = True) Then
                 If (_Mapping_Arten.ContainsKey(sArtWissenschaftlich.Trim.ToLower) = False) Then _Mapping_Arten.Add(sArtWissenschaftlich.Trim.ToLower, Art.ID_Art)
                 Return Art.ID_Art
             End If
-            If (Art.ArtFromString(sArtWissenschaftlich, BaseClasses.clsEnums.eKategorie.TaxonDeutschFund, False) = True) Then
+            If (Art.ArtFromString(sArtWissenschaftlich, BaseClasses.clsEnums.eKategorie.Pilze, False) = True) Then
                 If (_Mapping_Arten.ContainsKey(sArtWissenschaftlich.Trim.ToLower) = False) Then _Mapping_Arten.Add(sArtWissenschaftlich.Trim.ToLower, Art.ID_Art)
                 Return Art.ID_Art
             End If
@@ -386,14 +386,14 @@ Public Class clsImport_FlorWin
             End If
 
             ' The raster length sets the precision; for example "243" has length 3 and gives
-            ' TK25_Q4. An empty raster, or one longer than 5 characters, gives Undefiniert.
+            ' Raster_16tel_Quadrant. An empty raster, or one longer than 5 characters, gives unbekannt.
             Select Case Data.Raster.Length
-                Case 1 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.TK25_Q6
-                Case 2 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.TK25_Q5
-                Case 3 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.TK25_Q4
-                Case 4 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.TK25_Q3_RasterA_D_ID
-                Case 5 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.TK25_Q2
-                Case Else : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.Undefiniert
+                Case 1 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.Raster_Quadrant
+                Case 2 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.Raster_4tel_Quadrant
+                Case 3 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.Raster_16tel_Quadrant
+                Case 4 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.genau_500_bis_1000_m
+                Case 5 : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.genau_100_bis_500_m
+                Case Else : Data.ID_Toleranz = BaseClasses.clsEnums.eToleranz.unbekannt
             End Select
             _Mapping_Raster.Add(Key, Data)
             Return Data
@@ -596,25 +596,23 @@ Public Class clsImport_FlorWin
                 End If
                 _GUID_Daten_Import.Add(GUID_Daten)
 
-                ' Records already present in the database are always skipped. Records with one of
-                ' the two edited states are reloaded and overwritten only when OverwriteData is
-                ' set. Records with the imported state go through the bulk importer. Any other
-                ' status leaves both objects Nothing, so every field block below does nothing, yet
-                ' the record is still counted as worked.
+                ' Records in the trash or deleted are always skipped. Records in the table are
+                ' reloaded and overwritten only when OverwriteData is set. New records go through
+                ' the bulk importer.
                 Dim Status As BaseClasses.clsEnums.eDataStatus = _App.NetObjects.Functions.GetStatus_Daten(GUID_Daten, _App)
                 Select Case Status
-                    Case BaseClasses.clsEnums.eDataStatus.Daten_Enthalten
+                    Case BaseClasses.clsEnums.eDataStatus.InTrash, BaseClasses.clsEnums.eDataStatus.Deleted
                         _ImportState.WorkStep(False, False)
                         If (_Progress Is Nothing = False) Then _Progress.Value = _ImportState.NumDone
                         Continue While
-                    Case BaseClasses.clsEnums.eDataStatus.Daten_Ber_gel, BaseClasses.clsEnums.eDataStatus.Daten_Best_gel
+                    Case BaseClasses.clsEnums.eDataStatus.InTable
                         If (_OverwriteData = False) Then
                             _ImportState.WorkStep(False, False)
                             If (_Progress Is Nothing = False) Then _Progress.Value = _ImportState.NumDone
                             Continue While
                         End If
                         _Beobachtung = New clsBeobachtung(_App, GUID_Daten)
-                    Case BaseClasses.clsEnums.eDataStatus.Daten_Importiert
+                    Case BaseClasses.clsEnums.eDataStatus.NotInDataBase
                         _MultiImport_Beobachtung = New clsMultiImport_Beobachtung(_App, GUID_Daten)
                 End Select
 
@@ -679,9 +677,9 @@ Public Class clsImport_FlorWin
                         sMerkmal_neu &= sArt_Deutsch.Trim
                     End If
                     If (_MultiImport_Beobachtung Is Nothing = False) Then
-                        _MultiImport_Beobachtung.SetDummyArt(BaseClasses.clsEnums.eKategorie.TaxonDeutsch, sMerkmal_neu)
+                        _MultiImport_Beobachtung.SetDummyArt(BaseClasses.clsEnums.eKategorie.Pflanzen, sMerkmal_neu)
                     ElseIf (_Beobachtung Is Nothing = False) Then
-                        _Beobachtung.Add_DummyArt(BaseClasses.clsEnums.eKategorie.TaxonDeutsch, sMerkmal_neu)
+                        _Beobachtung.Add_DummyArt(BaseClasses.clsEnums.eKategorie.Pflanzen, sMerkmal_neu)
                     End If
                     '-----------------------------------------------------------
                     If (_MultiImport_Beobachtung Is Nothing = False) Then
@@ -778,11 +776,11 @@ Public Class clsImport_FlorWin
 #Region "Revisor"
                 If (_XmlNI.Current.SelectSingleNode(_NameSpace & "Revisor", _NameMrg) Is Nothing = False) Then
                     Dim sRevisor As String = _XmlNI.Current.SelectSingleNode(_NameSpace & "Revisor", _NameMrg).InnerXml.Trim
-                    ' Revisor, Wirt and Erfasser become named details: Detail_1 on the bulk path,
+                    ' Revisor, Wirt and Erfasser become named details: ID_UF 0 on the bulk path,
                     ' a user detail on the other. Empty values are skipped.
                     If (sRevisor <> "") Then
                         If (_MultiImport_Beobachtung Is Nothing = False) Then
-                            _MultiImport_Beobachtung.Add_Detail(BaseClasses.clsEnums.eManuelleDatenfelder.Detail_1, "Revisor", sRevisor)
+                            _MultiImport_Beobachtung.Add_Detail(0, "Revisor", sRevisor)
                         ElseIf (_Beobachtung Is Nothing = False) Then
                             _Beobachtung.Add_UserDetail("Revisor", sRevisor)
                         End If
@@ -930,7 +928,7 @@ Public Class clsImport_FlorWin
                     Dim strWirt As String = _XmlNI.Current.SelectSingleNode(_NameSpace & "Wirt", _NameMrg).InnerXml.Trim
                     If (strWirt <> "") Then
                         If (_MultiImport_Beobachtung Is Nothing = False) Then
-                            _MultiImport_Beobachtung.Add_Detail(BaseClasses.clsEnums.eManuelleDatenfelder.Detail_1, "Wirt", strWirt)
+                            _MultiImport_Beobachtung.Add_Detail(0, "Wirt", strWirt)
                         ElseIf (_Beobachtung Is Nothing = False) Then
                             _Beobachtung.Add_UserDetail("Wirt", strWirt)
                         End If
@@ -953,7 +951,7 @@ Public Class clsImport_FlorWin
                     Dim sErfasser As String = _XmlNI.Current.SelectSingleNode(_NameSpace & "Erfasser", _NameMrg).InnerXml.Trim
                     If (sErfasser <> "") Then
                         If (_MultiImport_Beobachtung Is Nothing = False) Then
-                            _MultiImport_Beobachtung.Add_Detail(BaseClasses.clsEnums.eManuelleDatenfelder.Detail_1, "Erfasser", sErfasser)
+                            _MultiImport_Beobachtung.Add_Detail(0, "Erfasser", sErfasser)
                         ElseIf (_Beobachtung Is Nothing = False) Then
                             _Beobachtung.Add_UserDetail("Erfasser", sErfasser)
                         End If

@@ -287,7 +287,7 @@ Public Class clsImport_REST_Artenfinder
 		If Not _Mapping_Beobachter_Founded.ContainsKey(BeobachterName.Trim.ToLower) Then
 			NewBeobachtername = Application.NetObjects.Functions.OptimizeBeobachterName(BeobachterName)
 			Select Case Application.Database.DBMS
-				Case eDBMS.eAccess, eDBMS.eSQLServer
+				Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
 					' Access and SQL Server compare upper-cased values. Other DBMS compare the
 					' text as given. Single quotes are doubled to keep the SQL literal intact.
 					GUID_Beobachter = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "RTRIM(LTRIM(UPPER(Beobachter))) LIKE UPPER('" & NewBeobachtername.Trim.Replace("'", "''") & "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
@@ -458,7 +458,7 @@ Public Class clsImport_REST_Artenfinder
 
 			If GUID_Empty(GUID_Daten) Then
 				ImportStat.AddInformation("Beobachtung besitzt keine gültige GUID")
-				ImportStat.WorkStep()
+				ImportStat.WorkStep(False)
 				If Not _Progress Is Nothing Then
 					_Progress.Value = ImportStat.NumDone
 					System.Windows.Forms.Application.DoEvents()
@@ -470,7 +470,7 @@ Public Class clsImport_REST_Artenfinder
 			' occurrence.
 			If BeobachtungenGUIDS.Contains(GUID_Daten) Then
 				ImportStat.AddInformation("Beobachtung bereits verarbeitet: GUID_Daten: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Daten))
-				ImportStat.WorkStep()
+				ImportStat.WorkStep(False)
 				If Not _Progress Is Nothing Then
 					_Progress.Value = ImportStat.NumDone
 					System.Windows.Forms.Application.DoEvents()
@@ -482,7 +482,7 @@ Public Class clsImport_REST_Artenfinder
 
 			If IsDeletedBeobachtung(GUID_Daten) Then
 				ImportStat.AddInformation("Beobachtung bereits gelöscht: GUID_Daten: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Daten))
-				ImportStat.WorkStep()
+				ImportStat.WorkStep(False)
 				If Not _Progress Is Nothing Then
 					_Progress.Value = ImportStat.NumDone
 					System.Windows.Forms.Application.DoEvents()
@@ -498,7 +498,7 @@ Public Class clsImport_REST_Artenfinder
 				If OverwriteData Then
 					If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblLockStatus", "ID_Locktype > 0 AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL) AND GUID_Item=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) > 0 Then
 						ImportStat.AddInformation("Beobachtung im Änderungsschutz: GUID_Daten: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Daten))
-						ImportStat.WorkStep()
+						ImportStat.WorkStep(False)
 						If Not _Progress Is Nothing Then
 							_Progress.Value = ImportStat.NumDone
 							System.Windows.Forms.Application.DoEvents()
@@ -509,7 +509,7 @@ Public Class clsImport_REST_Artenfinder
 					End If
 				Else
 					ImportStat.AddInformation("Beobachtung bereits vorhanden: GUID_Daten: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Daten))
-					ImportStat.WorkStep()
+					ImportStat.WorkStep(False)
 					If Not _Progress Is Nothing Then
 						_Progress.Value = ImportStat.NumDone
 						System.Windows.Forms.Application.DoEvents()
@@ -625,7 +625,7 @@ Public Class clsImport_REST_Artenfinder
 			End If
 
 			If Not AllowImport Then
-				ImportStat.WorkStep()
+				ImportStat.WorkStep(False)
 				If Not _Progress Is Nothing Then
 					_Progress.Value = ImportStat.NumDone
 					System.Windows.Forms.Application.DoEvents()
@@ -710,7 +710,7 @@ Public Class clsImport_REST_Artenfinder
 					.GUID_GeprueftVon = GetGUID_Beobachter(Experte_Name)
 					.GUID_Herkunft = Properties.GUID_Herkunft
 					.RefID = Beobachtung.id
-					.SetNewFundpunkt(Beobachtung.lon, Beobachtung.lat, 25832, clsEnums.eToleranz.getToleranzFlaeche)
+					.SetNewFundpunkt(Beobachtung.lon, Beobachtung.lat, 25832, clsEnums.eToleranz.Gefunden)
 					If Beobachtung.is_rasterized Then .ID_Herausgabegenauigkeit = 4
 					If Not Beobachtung.is_rasterized Then .ID_Herausgabegenauigkeit = 1
 					.Ortsbezeichnung = Ortsbezeichnung
@@ -759,7 +759,7 @@ Public Class clsImport_REST_Artenfinder
 							System.Windows.Forms.Application.DoEvents()
 						End If
 					Else
-						ImportStat.WorkStep()
+						ImportStat.WorkStep(False)
 						If Not _Progress Is Nothing Then
 							_Progress.Value = ImportStat.NumDone
 							System.Windows.Forms.Application.DoEvents()
@@ -781,7 +781,7 @@ Public Class clsImport_REST_Artenfinder
 					.GUID_GeprueftVon = GetGUID_Beobachter(Experte_Name)
 					.GUID_Herkunft = Properties.GUID_Herkunft
 					.RefID = Beobachtung.id
-					.SetNewFundpunkt(Beobachtung.lon, Beobachtung.lat, 25832, clsEnums.eToleranz.getToleranzFlaeche)
+					.SetNewFundpunkt(Beobachtung.lon, Beobachtung.lat, 25832, clsEnums.eToleranz.Gefunden)
 					If Beobachtung.is_rasterized Then .ID_Herausgabegenauigkeit = 4
 					If Not Beobachtung.is_rasterized Then .ID_Herausgabegenauigkeit = 1
 					.Ortsbezeichnung = Ortsbezeichnung
@@ -836,7 +836,7 @@ Public Class clsImport_REST_Artenfinder
 							System.Windows.Forms.Application.DoEvents()
 						End If
 					Else
-						ImportStat.WorkStep()
+						ImportStat.WorkStep(False)
 						If Not _Progress Is Nothing Then
 							_Progress.Value = ImportStat.NumDone
 							System.Windows.Forms.Application.DoEvents()

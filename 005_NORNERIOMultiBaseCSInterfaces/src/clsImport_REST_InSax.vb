@@ -116,10 +116,6 @@ Public Class clsImport_REST_InSax
           Return eImportResult.Cancel
       End If
 
-      If (Application.Database.OLEDBTransaction Is Nothing) Then
-          Return eImportResult.Cancel
-      End If
-
       SessionToken = REST.CheckLoginData(Properties.ClientID, Properties.EMailAdresse, Properties.Password)
       If (SessionToken.Trim = "") Then
           MessageBox.Show("Es sind keine gültigen Zugangsdaten festgelegt.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -263,7 +259,7 @@ Public Class clsImport_REST_InSax
       Dim Funddatum2 As Date?
       Dim Monat As Integer = 0
       Dim Jahr As Integer = 0
-      Dim ID_GenauigkeitDatum As eGenauigkeit_Datum = eGenauigkeit_Datum.Gemeldet
+      Dim ID_GenauigkeitDatum As eGenauigkeit_Datum = eGenauigkeit_Datum.GenauesDatum
 
       Dim Data As String = ""
       Dim ID As Integer = 0
@@ -289,7 +285,7 @@ Public Class clsImport_REST_InSax
         GUID_Beobachtung = ""
         GUID_Beobachtung = NZ(Row("GUID_Daten"), "").ToString
 
-        If (Not GUID_Beobachtung.Trim.IsGUID) Then
+        If (Not IsGUID(GUID_Beobachtung.Trim)) Then
           GUID_Beobachtung = Guid.NewGuid.ToString
         Else
           If (_List_GUID_DatenImport.Contains(GUID_Beobachtung.FormatGUID_Std) = True) Then
@@ -387,7 +383,7 @@ Public Class clsImport_REST_InSax
 
               Funddatum1 = Nothing
               Funddatum2 = Nothing
-              ID_GenauigkeitDatum = eGenauigkeit_Datum.gemeldetMitJahr
+              ID_GenauigkeitDatum = eGenauigkeit_Datum.Jahresgenau
             Else
               If ((Funddatum1.Value.Month = Funddatum2.Value.Month) AndAlso (Funddatum1.Value.Day <> Funddatum2.Value.Day)) Then
                 Jahr = Funddatum1.Value.Year
@@ -396,13 +392,13 @@ Public Class clsImport_REST_InSax
                   If (sBeobachterAnzahl.Length > 0) Then sBeobachterAnzahl.Append(vbCrLf)
                   sBeobachterAnzahl.Append("Datum bis: " & Funddatum2.Value.ToString("dd.MM.yyyy"))
                 End If
-                ID_GenauigkeitDatum = eGenauigkeit_Datum.gemeldetMitMonat
+                ID_GenauigkeitDatum = eGenauigkeit_Datum.Monatsgenau
               End If
             End If
           Else
             Monat = Funddatum1.Value.Month
             Jahr = Funddatum1.Value.Year
-            ID_GenauigkeitDatum = eGenauigkeit_Datum.Gemeldet
+            ID_GenauigkeitDatum = eGenauigkeit_Datum.GenauesDatum
           End If
         End If
 
@@ -419,10 +415,10 @@ Public Class clsImport_REST_InSax
 
           .GUID_Datenbankherkunft = "{22B7BAC3-05AF-4D1A-BE80-D16BA691CA1F}"
 
-          .ID_Kategorie = eKategorie.Fundmeldung
+          .ID_Kategorie = eKategorie.Wirbellose
 
           If (ID_Art = 0) Then
-            .SetDummyArt(eKategorie.Fundmeldung, Art_Wissenschaftlich)
+            .SetDummyArt(eKategorie.Wirbellose, Art_Wissenschaftlich)
           Else
             .ID_Art = ID_Art
           End If
@@ -510,7 +506,7 @@ Public Class clsImport_REST_InSax
             .ID_Qualitaet = CInt(NZ(Row("ID_Qualitaet"), ""))
           Else
             Data = CStr(NZ(Row("Qualitaet"), ""))
-            ID = Application.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.Qualitäten, Data.Trim)
+            ID = Application.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.Qualitaet, Data.Trim)
             If (ID > 0) Then
               .ID_Qualitaet = ID
             End If
@@ -579,10 +575,10 @@ Public Class clsImport_REST_InSax
           With Beobachtung
             .Flag_LastImport = True
 
-            .ID_Kategorie = eKategorie.Fundmeldung
+            .ID_Kategorie = eKategorie.Wirbellose
 
             If (ID_Art = 0) Then
-              .Add_DummyArt(eKategorie.Fundmeldung, Art_Wissenschaftlich)
+              .Add_DummyArt(eKategorie.Wirbellose, Art_Wissenschaftlich)
             Else
               .ID_Art = ID_Art
             End If
@@ -668,7 +664,7 @@ Public Class clsImport_REST_InSax
     Dim avalue As String
     Dim sValue As String
 
-    If (GUID_Sammlung.IsGUID = False) AndAlso (Sammlung.Trim = "") Then Return ""
+    If (IsGUID(GUID_Sammlung) = False) AndAlso (Sammlung.Trim = "") Then Return ""
 
     GUID_Sammlung = GUID_Sammlung.FormatGUID_Std
     If (_Mapping_Sammlung_Founded.ContainsKey(GUID_Sammlung) = True) Then
@@ -679,7 +675,7 @@ Public Class clsImport_REST_InSax
       Return _Mapping_Sammlung_Founded(Sammlung.Trim.ToUpper)
     End If
 
-    If (GUID_Sammlung.IsGUID = True) Then
+    If (IsGUID(GUID_Sammlung) = True) Then
       avalue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Sammlung, GUID_Sammlung, eSprache.German)
       If (avalue.Trim = "") Then
         If (Sammlung.Trim = "") Then
@@ -709,7 +705,7 @@ Public Class clsImport_REST_InSax
     End If
 
     avalue = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Sammlung, Sammlung.Trim)
-    If (avalue.IsGUID = True) Then
+    If (IsGUID(avalue) = True) Then
       sValue = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Replace", "tblSammlung", "Flag_Deleted=1 AND GUID_Sammlung=" & avalue.Trim.FormatGUID(Application.Database.OLEDBConnection, ",", True), cCommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
       If (NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(sValue) = False) Then
         _Mapping_Sammlung_Founded.Add(Sammlung.Trim.ToUpper, sValue.FormatGUID_Std)
@@ -734,7 +730,7 @@ Public Class clsImport_REST_InSax
     Dim avalue As String = ""
     Dim sValue As String = ""
 
-    If (GUID_Herkunft.IsGUID = False) AndAlso (Herkunft.Trim = "") Then Return ""
+    If (IsGUID(GUID_Herkunft) = False) AndAlso (Herkunft.Trim = "") Then Return ""
     GUID_Herkunft = GUID_Herkunft.FormatGUID_Std
     If (_Mapping_Herkunft_Founded.ContainsKey(GUID_Herkunft) = True) Then
       Return _Mapping_Herkunft_Founded(GUID_Herkunft)
@@ -744,7 +740,7 @@ Public Class clsImport_REST_InSax
       Return _Mapping_Herkunft_Founded(Herkunft.Trim.ToUpper)
     End If
 
-    If (GUID_Herkunft.IsGUID = True) Then
+    If (IsGUID(GUID_Herkunft) = True) Then
       avalue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herkunft, GUID_Herkunft, eSprache.German)
       If (avalue.Trim = "") Then
         If (Herkunft.Trim = "") Then
@@ -775,7 +771,7 @@ Public Class clsImport_REST_InSax
     End If
 
     avalue = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Herkunft, Herkunft.Trim)
-    If (avalue.IsGUID = True) Then
+    If (IsGUID(avalue) = True) Then
       sValue = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Replace", "tblHerkunft", "Flag_Deleted=1 AND GUID_Herkunft=" & avalue.Trim.FormatGUID(Application.Database.OLEDBConnection, ",", True), cCommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
       If (NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(sValue) = False) Then
         _Mapping_Herkunft_Founded.Add(Herkunft.Trim.ToUpper, sValue.FormatGUID_Std)
@@ -800,7 +796,7 @@ Public Class clsImport_REST_InSax
     Dim avalue As String = ""
     Dim sValue As String = ""
 
-    If (GUID_Beobachter.IsGUID = False) AndAlso (Beobachter.Trim = "") Then Return ""
+    If (IsGUID(GUID_Beobachter) = False) AndAlso (Beobachter.Trim = "") Then Return ""
 
     GUID_Beobachter = GUID_Beobachter.FormatGUID_Std
     Beobachter = Application.NetObjects.Functions.OptimizeBeobachterName(Beobachter.Trim)
@@ -811,7 +807,7 @@ Public Class clsImport_REST_InSax
       Return _Mapping_Beobachter_Founded(Beobachter.Trim.ToUpper)
     End If
 
-    If (GUID_Beobachter.IsGUID = True) Then
+    If (IsGUID(GUID_Beobachter) = True) Then
       avalue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, GUID_Beobachter, eSprache.German)
       If (avalue.Trim = "") Then
         If (Beobachter.Trim = "") Then
@@ -843,7 +839,7 @@ Public Class clsImport_REST_InSax
     '--- Mapping nicht vorhanden ---
     '--- Suche in tblMemoryData ---
     avalue = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Beobachter, Beobachter.Trim)
-    If (avalue.IsGUID = True) Then
+    If (IsGUID(avalue) = True) Then
       sValue = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Replace", "tblBeobachter", "Flag_Deleted=1 AND GUID_Beobachter=" & avalue.Trim.FormatGUID(Application.Database.OLEDBConnection, ",", True), cCommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
       If (NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(sValue) = False) Then
         _Mapping_Beobachter_Founded.Add(Beobachter.Trim.ToUpper, sValue.FormatGUID_Std)

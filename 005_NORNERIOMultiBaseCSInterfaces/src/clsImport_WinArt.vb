@@ -183,7 +183,7 @@ Public Class clsImport_WinArt
         NumRows = 0
         For Each FileEnumerator As clsWinArtFile In _Properties.Files
             Select Case FileEnumerator.DataType
-                Case clsWinArtFile.eDataType.Beobachtung
+                Case clsWinArtFile.eDataType.Beobachtungen
                     NumRows += FileEnumerator.RecordCount
 
                 Case Else
@@ -196,7 +196,7 @@ Public Class clsImport_WinArt
             Return clsEnums.eImportResult.Cancel
         End If
 
-        _DataTable = DataTable(clsWinArtFile.eDataType.Beobachtung)
+        _DataTable = DataTable(clsWinArtFile.eDataType.Beobachtungen)
         If _DataTable Is Nothing Then
             MessageBox.Show("Es ist ein Fehler aufgetreten:" & vbNewLine & vbNewLine & "Die Daten konnte nicht eingelesen werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return clsEnums.eImportResult.Cancel
@@ -856,7 +856,7 @@ Public Class clsImport_WinArt
         If BeobachterName.Trim = "" Then Return ""
 
         If _Mapping_Beobachter_Founded.ContainsKey(BeobachterName.Trim.ToLower) = False Then
-            DataTable = Me.DataTable(clsWinArtFile.eDataType.Beobachter)
+            DataTable = Me.DataTable(clsWinArtFile.eDataType.Adressen)
             If DataTable Is Nothing = False Then
                 DataRows = DataTable.Select("NAMECODE LIKE '" & BeobachterName.Replace("'", "''") & "'")
                 If DataRows.Length > 0 Then

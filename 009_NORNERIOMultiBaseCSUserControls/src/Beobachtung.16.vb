@@ -675,6 +675,11 @@ txtHoehe.ValueChanged
         Call RefreshMap(False)
     End Sub
 
+    ''' <summary>The delayed map refresh ends with the control: a tick after it would refresh a disposed map.</summary>
+    Private Sub Beobachtung_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        _TimerMap.Dispose()
+    End Sub
+
 #End Region
 
 #Region "Navigation"

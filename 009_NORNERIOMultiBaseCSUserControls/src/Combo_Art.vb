@@ -67,7 +67,7 @@ Partial Public Class Combo_Art
 
 
     Private _IsLoading As Boolean = False
-    Private _ArtDisplayModus As eArtDisplayModus = eArtDisplayModus.ABGleich
+    Private _ArtDisplayModus As eArtDisplayModus = eArtDisplayModus.Art_Wissenschaftlich_Autor
     Private _Dataset As DataSet = Nothing
 
     Sub New()
@@ -114,11 +114,11 @@ Partial Public Class Combo_Art
         End If
 
         Select Case Application.Optionen.Options.ArtDisplayModus
-            Case eArtDisplayModus.ABGleich
+            Case eArtDisplayModus.Art_Wissenschaftlich_Autor
 
                 Select Case Application.Database.DBMS
-                    Case eDBMS.SQLClient, eDBMS.MysqlClient
-                        ' The name and author concatenation uses || for these DBMS values and +
+                    Case eDBMS.ePostGreSQL, eDBMS.eOracle, eDBMS.eSQLite
+                        ' The name and author concatenation uses || for the DBMS whose SQL joins text with || and +
                         ' for all others.
                         SQLStr.Append("SELECT ID_Art AS ID_Art, Art_Wissenschaftlich || ' ' || Autor AS Art_Wissenschaftlich, Art_User AS Art_User FROM tblArten ")
                     Case Else
@@ -126,16 +126,16 @@ Partial Public Class Combo_Art
                 End Select
 
 
-            Case eArtDisplayModus.Wissenschaftlich
+            Case eArtDisplayModus.Art_Wissenschaftlich
                 SQLStr.Append("SELECT ID_Art AS ID_Art, Art_Wissenschaftlich AS Art_Wissenschaftlich, Art_User AS Art_User FROM tblArten ")
 
-            Case eArtDisplayModus.Deutsch_Wissenschaftlich_Autor_Subgenus
+            Case eArtDisplayModus.Art_Subgenus_Autor
                 SQLStr.Append("SELECT ID_Art AS ID_Art, Art_Subgenus AS Art_Subgenus, Art_Wissenschaftlich AS Art_Wissenschaftlich, Art_User AS Art_User, Autor AS Autor FROM tblArten ")
 
-            Case eArtDisplayModus.Deutsch_Wissenschaftlich_Subgenus
+            Case eArtDisplayModus.Art_Subgenus
                 SQLStr.Append("SELECT ID_Art AS ID_Art, Art_Wissenschaftlich AS Art_Wissenschaftlich, Art_User AS Art_User, Art_Subgenus AS Art_Subgenus FROM tblArten ")
 
-            Case eArtDisplayModus.Deutsch
+            Case eArtDisplayModus.Art_Deutsch
                 SQLStr.Append("SELECT ID_Art AS ID_Art, Art_Deutsch AS Art_Deutsch, Art_User AS Art_User FROM tblArten ")
 
         End Select
@@ -183,17 +183,17 @@ Partial Public Class Combo_Art
                 lvi.Text = NZ(dbRow("Art_User"), "").ToString.Trim
             Else
                 Select Case Application.Optionen.Options.ArtDisplayModus
-                    Case eArtDisplayModus.Deutsch
+                    Case eArtDisplayModus.Art_Deutsch
                         lvi.Text = NZ(dbRow("Art_Deutsch"), "").ToString.Trim
-                    Case eArtDisplayModus.Wissenschaftlich, eArtDisplayModus.ABGleich
+                    Case eArtDisplayModus.Art_Wissenschaftlich, eArtDisplayModus.Art_Wissenschaftlich_Autor
                         lvi.Text = NZ(dbRow("Art_Wissenschaftlich"), "").ToString.Trim
-                    Case eArtDisplayModus.Deutsch_Wissenschaftlich_Subgenus
+                    Case eArtDisplayModus.Art_Subgenus
                         If NZ(dbRow("Art_Subgenus"), "").ToString.Trim <> "" Then
                             lvi.Text = NZ(dbRow("Art_Subgenus"), "").ToString.Trim
                         Else
                             lvi.Text = NZ(dbRow("Art_Wissenschaftlich"), "").ToString.Trim
                         End If
-                    Case eArtDisplayModus.Deutsch_Wissenschaftlich_Autor_Subgenus
+                    Case eArtDisplayModus.Art_Subgenus_Autor
                         If NZ(dbRow("Art_Subgenus"), "").ToString.Trim <> "" Then
                             ' The outer Trim drops the trailing space when Autor is empty, e.g.
                             ' "Name" & " " & "" gives "Name".

@@ -376,25 +376,25 @@ Partial Public Class ShortcutBar
 
             ' Group-view entries start a search in the chosen category instead of raising
             ' EingabeAddNew.
-            Case eMenuConstants.Gruppenansicht_Amphibien
+            Case eMenuConstants.cMenu_Eingabe_Amphibien_Weitere_Gruppen
                 Eingabe_SearchArtengruppe(eKategorie.Amphibien_Reptilien)
 
-            Case eMenuConstants.Gruppenansicht_Fische
+            Case eMenuConstants.cMenu_Eingabe_Fische_Weitere_Gruppen
                 Eingabe_SearchArtengruppe(eKategorie.Fische)
 
-            Case eMenuConstants.Gruppenansicht_Saugetiere
+            Case eMenuConstants.cMenu_Eingabe_Saeugetiere_Weitere_Gruppen
                 Eingabe_SearchArtengruppe(eKategorie.Saeugetiere)
 
-            Case eMenuConstants.Gruppenansicht_Vogel
+            Case eMenuConstants.cMenu_Eingabe_Voegel_Weitere_Gruppen
                 Eingabe_SearchArtengruppe(eKategorie.Voegel)
 
-            Case eMenuConstants.Gruppenansicht_Pflanzen
+            Case eMenuConstants.cMenu_Eingabe_Pflanzen_Weitere_Gruppen
                 Eingabe_SearchArtengruppe(eKategorie.Pflanzen)
 
-            Case eMenuConstants.Gruppenansicht_Pilze
+            Case eMenuConstants.cMenu_Eingabe_Pilze_Weitere_Gruppen
                 Eingabe_SearchArtengruppe(eKategorie.Pilze)
 
-            Case eMenuConstants.Gruppenansicht_Wirbellose
+            Case eMenuConstants.cMenu_Eingabe_Wirbellose_Weitere_Gruppen
                 Eingabe_SearchArtengruppe(eKategorie.Wirbellose)
 
             ' These three actions pass the original sender and arguments to

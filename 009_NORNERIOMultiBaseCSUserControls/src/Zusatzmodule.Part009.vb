@@ -353,6 +353,19 @@ Partial Public Class Zusatzmodule
         Menu_Clicked(Nothing, EventArgs.Empty, CStr(cMenu_BeobachtungGroupBasis_AddNew_Biber))
     End Sub
 
+    ''' <summary>Opens a beaver-territory item (menu or double-click) in DevEx.frmEditBiberrevierItem; the list is refilled after OK.</summary>
+    Private Sub Zusatzmodule_Biberrevieritems_EditItem(GUID_Ort As String) Handles Zusatzmodule_Biberrevieritems.EditItem
+        Dim ErrMsg = ""
+        Dim O As New clsOrt(_App, GUID_Ort, False)
+        If Not IsWriteProtected AndAlso Not O.CanEdit(ErrMsg) Then
+            _App.ShowMsgBox_Error("Bearbeitung nicht möglich", ErrMsg)
+            Exit Sub
+        End If
+        Using frmEdit As New DevEx.frmEditBiberrevierItem(_App, O, IsWriteProtected)
+            If frmEdit.ShowDialog(Me) = DialogResult.OK Then Zusatzmodule_Biberrevieritems.FillGrid(True)
+        End Using
+    End Sub
+
     Private Sub Zusatzmodule_Daten_Gewoelle_SearchOrt() Handles Zusatzmodule_Daten_Gewoelle.SearchOrt
         RaiseEvent SearchOrt()
     End Sub

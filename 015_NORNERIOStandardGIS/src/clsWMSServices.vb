@@ -201,7 +201,7 @@ Partial Public Class clsWMSServices
                 End Function
         Dim s As New clsWMSService With {
             .GUID_WMS = T("GUID_WMS"), .Titel = T("Titel"), .BasisURL = T("BasisURL"), .Layer = T("Layer"),
-            .Styles = T("Styles"), .Format = T("Format"), .SRS = T("SRS"), .Group = T("Group"),
+            .Styles = T("Styles"), .Format = T("Format"), .SRS = T("SRS"), .Group = T("Gruppe"),
             .Copyright = T("Copyright"), .InfoText = T("InfoText"), .Username = T("Username"), .Password = T("Password"),
             .MergeLayers = T("MergeLayers"), .ScaleHint_Min = D("ScaleHint_Min"), .ScaleHint_Max = D("ScaleHint_Max"),
             .LayerType = CType(CInt(D("ID_LayerType")), clsWMSService.eLayerType),

@@ -14,7 +14,7 @@ Imports System.Web.Script.Serialization
 
 Namespace InsectPortalsServiceStandIn
 
-    Public Class InsectPortalsServer
+    Partial Public Class InsectPortalsServer
         Implements IDisposable
 
         Private ReadOnly _Http As New HttpListener
@@ -99,6 +99,8 @@ Namespace InsectPortalsServiceStandIn
                         _AuthCodes(code) = CStr(d("clientid")).ToUpper
                     End If
                     Return _Json.Serialize({New Dictionary(Of String, Object) From {{"AuthCode", code}}})
+                Case "prepareexportdata", "exportdata"
+                    Return InSaxExport(path, body, status)
                 Case "import"
                     Dim parts = FormParts(contentType, body)
                     Dim client As String = Nothing

@@ -246,7 +246,8 @@ Namespace Syncfusion.Windows.Forms.Tools
                 For Each p As WizardControlPage In _pages
                     p.Owner = Me
                 Next
-                If _selected Is Nothing AndAlso _pages.Length > 0 Then SelectedWizardPage = _pages(0) Else RefreshPage()
+                ' The wizard starts on its first page; the SelectedWizardPage the designer wrote just before is only its view state.
+                If _pages.Length > 0 Then SelectedWizardPage = _pages(0) Else RefreshPage()
             End Set
         End Property
 

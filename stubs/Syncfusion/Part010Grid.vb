@@ -799,7 +799,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             MyBase.OnCellFormatting(e)
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim alt = e.RowIndex Mod 2 = 1
-            Dim st As New GridStyleInfo
+            Dim st As New GridStyleInfo With {.CellValue = e.Value}
             Dim basis = If(alt, _Grid.Appearance.AlternateRecordFieldCell, _Grid.Appearance.RecordFieldCell)
             If basis.Interior IsNot Nothing Then st.BackColor = basis.Interior.BackColor
             st.TextColor = _Grid.Appearance.AnyRecordFieldCell.TextColor

@@ -1079,7 +1079,7 @@ Namespace Syncfusion.Pdf.Grid
         Public Property Font As PdfFont
         Public Property TextBrush As PdfBrush
         Public Property CellSpacing As Single = 0
-        Public Property CellPadding As PdfPaddings
+        Public Property CellPadding As New PdfPaddings
     End Class
 
     Public Class PdfBorders

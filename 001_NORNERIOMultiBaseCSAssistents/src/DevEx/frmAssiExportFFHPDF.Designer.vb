@@ -49,12 +49,12 @@ Partial Class frmAssiExportFFHPDF
         Me.Page_Main.SuspendLayout()
         CType(Me.lcMain, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.lcMain.SuspendLayout()
-        CType(Me.txtAusgabePfad.Prop, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.cboJahr.Prop, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.txtArt.Prop, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.txtLRT.Prop, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.cboExportMode.Prop, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.cboExportDocumentType.Prop, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAusgabePfad, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cboJahr, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtArt, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtLRT, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cboExportMode, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cboExportDocumentType, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.rootMain, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.grpMain, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.itemAusgabePfad, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -155,7 +155,7 @@ Partial Class frmAssiExportFFHPDF
         Me.txtArt.SelectOnFocus = True
         Me.txtArt.Size = New System.Drawing.Size(366, 21)
         Me.txtArt.TabIndex = 3
-        Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtLRT
         '
@@ -167,7 +167,7 @@ Partial Class frmAssiExportFFHPDF
         Me.txtLRT.SelectOnFocus = True
         Me.txtLRT.Size = New System.Drawing.Size(366, 21)
         Me.txtLRT.TabIndex = 4
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'cboExportMode
         '
@@ -313,12 +313,12 @@ Partial Class frmAssiExportFFHPDF
         Me.Page_Main.ResumeLayout(False)
         CType(Me.lcMain, System.ComponentModel.ISupportInitialize).EndInit()
         Me.lcMain.ResumeLayout(False)
-        CType(Me.txtAusgabePfad.Prop, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.cboJahr.Prop, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.txtArt.Prop, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.txtLRT.Prop, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.cboExportMode.Prop, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.cboExportDocumentType.Prop, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAusgabePfad, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cboJahr, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtArt, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtLRT, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cboExportMode, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cboExportDocumentType, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.rootMain, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.grpMain, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.itemAusgabePfad, System.ComponentModel.ISupportInitialize).EndInit()

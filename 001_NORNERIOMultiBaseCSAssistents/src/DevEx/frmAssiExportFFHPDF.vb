@@ -23,7 +23,7 @@ Public Class frmAssiExportFFHPDF
         Get
             ' A non-numeric selection is reported as Bundesnoof, which BeforeFinish treats as
             ' nothing selected.
-            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboBundesland.Bundesland) Then Return eBundeslaender.Bundesnoof
+            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboBundesland.Bundesland) Then Return eBundeslaender.Uninitialized
             Return cboBundesland.Bundesland
         End Get
     End Property
@@ -64,7 +64,7 @@ Public Class frmAssiExportFFHPDF
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboExportMode.Value) Then
                 Return CType(CType(cboExportMode.Value, Integer), eFFHMode)
             End If
-            Return eFFHMode.Monitoring
+            Return eFFHMode.FFHMonitoring
         End Get
     End Property
     Public ReadOnly Property ExportPDFType As eFFHExportPDFType
@@ -72,7 +72,7 @@ Public Class frmAssiExportFFHPDF
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboExportDocumentType.Value) Then
                 Return CType(CType(cboExportDocumentType.Value, Integer), eFFHExportPDFType)
             End If
-            Return eFFHExportPDFType.SurveyReport
+            Return eFFHExportPDFType.Zusammenfassung
         End Get
     End Property
     Public ReadOnly Property FolderPath As String
@@ -96,7 +96,7 @@ Public Class frmAssiExportFFHPDF
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboExportMode.Value) Then
                 Return CType(CType(cboExportMode.Value, Integer), eFFHMode)
             End If
-            Return eFFHMode.Monitoring
+            Return eFFHMode.FFHMonitoring
         End Get
     End Property
 
@@ -120,17 +120,17 @@ Public Class frmAssiExportFFHPDF
 
         With cboExportMode
             .Clear()
-            .AddItem(CInt(eFFHMode.All), "Alle Daten")
-            .AddItem(CInt(eFFHMode.Monitoring), "Nur FFH-Monitoring")
-            .AddItem(CInt(eFFHMode.Management), "Nur FFH-Managementplanung")
+            .AddItem(CInt(eFFHMode.Alle), "Alle Daten")
+            .AddItem(CInt(eFFHMode.FFHMonitoring), "Nur FFH-Monitoring")
+            .AddItem(CInt(eFFHMode.FFHManagement), "Nur FFH-Managementplanung")
         End With
 
         With cboExportDocumentType
             .Clear()
-            .AddItem(CInt(eFFHExportPDFType.SuveyMask), "Erfassungsbogen")
-            .AddItem(CInt(eFFHExportPDFType.SurveyReport), "Zusammenfassung")
+            .AddItem(CInt(eFFHExportPDFType.Erfassungsbogen), "Erfassungsbogen")
+            .AddItem(CInt(eFFHExportPDFType.Zusammenfassung), "Zusammenfassung")
             ' Preselects the summary. RefreshDesign overwrites it with the saved value.
-            .Value = CStr(CInt(eFFHExportPDFType.SurveyReport))
+            .Value = CStr(CInt(eFFHExportPDFType.Zusammenfassung))
         End With
 
         With cboBundesland
@@ -199,7 +199,7 @@ Public Class frmAssiExportFFHPDF
         End Select
 
         ' No stored state falls back to the application's own Bundesland.
-        If cboBundesland.Bundesland = eBundeslaender.Bundesnoof Then
+        If cboBundesland.Bundesland = eBundeslaender.Uninitialized Then
             cboBundesland.Bundesland = _App.System.Bundesland
         End If
     End Sub
@@ -231,20 +231,20 @@ Public Class frmAssiExportFFHPDF
 
             ' The data table is built on first use or when the shared cache no longer holds it.
             ' Otherwise the existing table is reused and its values are reset.
-            If txtArt.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art_Into_BeobachtungTable) Then
+            If txtArt.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten) Then
                 _VisibleColumns.Clear()
                 _VisibleColumns.Add(_DisplayMember)
 
                 With txtArt
-                    .Type = FilterTextBox.eType.Combobox_Tree_MultiColumn
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = MyBase.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art_Into_BeobachtungTable, True, 0, BaseClasses.clsEnums.eAddInType.Two, , "- Alle Arten -"), _DisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art_Into_BeobachtungTable), _VisibleColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, , "- Alle Arten -"), _DisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten), _VisibleColumns)
                 End With
             Else
                 _VisibleColumns.Clear()
                 _VisibleColumns.Add(_DisplayMember)
                 txtArt.VisibleColumns = _VisibleColumns
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable(), BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art_Into_BeobachtungTable)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable(), BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
             End If
 
             ' Assigned only on change, so an unchanged control is not rebound.
@@ -260,17 +260,17 @@ Public Class frmAssiExportFFHPDF
         If Control Is txtLRT Then
             If sValue.Trim = "" Then sValue = "0"
 
-            If txtLRT.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LRT_Combo) Then
+            If txtLRT.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 _VisibleColumns.Clear()
-                _VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LRT_Combo))
+                _VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT))
 
                 With txtLRT
-                    .Type = FilterTextBox.eType.Combobox_Tree_MultiColumn
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = MyBase.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LRT_Combo, True, 0, BaseClasses.clsEnums.eAddInType.Two, , "- Alle LRT-Typen -"), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LRT_Combo), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LRT_Combo), _VisibleColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, , "- Alle LRT-Typen -"), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), _VisibleColumns)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable(), BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LRT_Combo)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable(), BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
 
             With txtLRT
@@ -340,7 +340,7 @@ Public Class frmAssiExportFFHPDF
                 e.Cancel = True
                 Exit Sub
             End If
-            If Me.Bundesland = eBundeslaender.Bundesnoof Then
+            If Me.Bundesland = eBundeslaender.Uninitialized Then
                 clsTaskDialog.ZeigeMeldung(Nothing,
                                            "Kein Bundesland ausgewählt",
                                            "Bitte wählen Sie ein Bundesland für den Export aus.",

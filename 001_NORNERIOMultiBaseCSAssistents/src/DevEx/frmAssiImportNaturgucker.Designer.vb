@@ -393,7 +393,7 @@ Partial Class frmAssiImportNaturgucker
         Me.txtBeobachter.SelectOnFocus = True
         Me.txtBeobachter.Size = New System.Drawing.Size(396, 21)
         Me.txtBeobachter.TabIndex = 0
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.eBeobachter
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtHerkunft
         '
@@ -405,7 +405,7 @@ Partial Class frmAssiImportNaturgucker
         Me.txtHerkunft.SelectOnFocus = True
         Me.txtHerkunft.Size = New System.Drawing.Size(396, 21)
         Me.txtHerkunft.TabIndex = 1
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.eHerkunft
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'chkChangedBeobachtungen
         '

@@ -142,62 +142,62 @@ Public Class frmAssiImportNaturgucker
       ' Or evaluates both operands, so IsUpdated is called even when no DataTable is loaded yet.
       ' The list is rebuilt on first use or when the dataset changed since the stored Ticks;
       ' otherwise the existing table is kept and only its values are cleared.
-      If txtBeobachter.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter, txtBeobachter.Ticks) Then
+      If txtBeobachter.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter, txtBeobachter.Ticks) Then
         lDisplayMembers.Clear()
-        lDisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter))
+        lDisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
         With txtBeobachter
           ' Overrides the type set in the designer before the table is attached.
-          .Type = FilterTextBox.eType.eFilter
+          .Type = FilterTextBox.eType.DropDownList
           .OwnerForm = ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter, True, 0, BaseClasses.clsEnums.eAddInType.eAllAddIns, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter), lDisplayMembers)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter), lDisplayMembers)
         End With
       Else
         With txtBeobachter
-          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
         End With
       End If
-      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter, sValue) Then
+      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) Then
         With txtBeobachter
-          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter, sValue)
+          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
         End With
       End If
       ' AddValue may leave the table without the saved GUID, for example when the record no longer
       ' exists. The empty GUID is then selected, which BeforeFinish rejects for the observer.
-      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter, sValue) Then
+      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) Then
         sValue = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
       End If
       If txtBeobachter.MustRefresh Then txtBeobachter.Refresh()
       txtBeobachter.Value = sValue
       ' Remembering the dataset Ticks lets the next CheckCombo call detect whether the list must
       ' be rebuilt.
-      txtBeobachter.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eBeobachter)
+      txtBeobachter.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
     End If
     If Control Is txtHerkunft Then
       If sValue.Trim = "" Then sValue = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
-      If txtHerkunft.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft, txtHerkunft.Ticks) Then
+      If txtHerkunft.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, txtHerkunft.Ticks) Then
         lDisplayMembers.Clear()
-        lDisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft))
+        lDisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
         With txtHerkunft
-          .Type = FilterTextBox.eType.eFilter
+          .Type = FilterTextBox.eType.DropDownList
           .OwnerForm = ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft, True, 0, BaseClasses.clsEnums.eAddInType.eAllAddIns, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft), lDisplayMembers)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft), lDisplayMembers)
         End With
       Else
         With txtHerkunft
-          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
         End With
       End If
-      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft, sValue) Then
+      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue) Then
         With txtHerkunft
-          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft, sValue)
+          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue)
         End With
       End If
-      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft, sValue) Then
+      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue) Then
         sValue = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
       End If
       If txtHerkunft.MustRefresh Then txtHerkunft.Refresh()
       txtHerkunft.Value = sValue
-      txtHerkunft.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eHerkunft)
+      txtHerkunft.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
     End If
   End Sub
 

@@ -617,7 +617,7 @@ Namespace BirdBase
             System.Windows.Forms.Application.DoEvents()
         End Sub
         Public Sub ShowPDF_Briefdruck(GUID_Daten As String)
-            ' set aside: frmCreateBrief is not in the build: Dim frmAddBrief As frmCreateBrief
+            Dim frmAddBrief As frmCreateBrief
             Dim ErrorInfo As String = ""
 
             ErrorInfo = "10"
@@ -633,12 +633,12 @@ Namespace BirdBase
             End If
 
             ErrorInfo = "30"
-            ' set aside: frmCreateBrief is not in the build: frmAddBrief = New frmCreateBrief(_App)
-            ' set aside: frmCreateBrief is not in the build: With frmAddBrief
-                ' set aside: frmCreateBrief is not in the build: .Beobachtungen = Beobachtungen
-                ' set aside: frmCreateBrief is not in the build: .GUID_Daten = GUID_Daten
-            ' set aside: frmCreateBrief is not in the build: End With
-            ' set aside: frmCreateBrief is not in the build: frmAddBrief.ShowDialog(Me)
+            frmAddBrief = New frmCreateBrief(_App)
+            With frmAddBrief
+                .Beobachtungen = Beobachtungen
+                .GUID_Daten = GUID_Daten
+            End With
+            frmAddBrief.ShowDialog(Me)
 
             ErrorInfo = "40"
             ' The grid is reloaded whatever the dialog result, so a letter that was stored shows

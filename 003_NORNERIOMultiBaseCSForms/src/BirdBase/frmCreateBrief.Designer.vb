@@ -196,11 +196,11 @@ Partial Class frmCreateBrief
         Me.txtStatus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStatus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStatus.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStatus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pen
+        ' set aside: Eingabe.eButtonImage has no Pen: Me.txtStatus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pen
         Me.txtStatus.ButtonTabStop = False
         Me.txtStatus.ButtonToolTip = ""
         Me.txtStatus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStatus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.txtStatus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStatus.ContextMenuInt = Nothing
         Me.txtStatus.DisplayMember = ""
         Me.txtStatus.DisplayText = ""
@@ -244,7 +244,7 @@ Partial Class frmCreateBrief
         Me.txtStatus.TextColor = System.Drawing.Color.Black
         Me.txtStatus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStatus.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtStatus.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtStatus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStatus.Value = ""
         Me.txtStatus.ValueMember = ""
         '
@@ -320,11 +320,11 @@ Partial Class frmCreateBrief
         Me.txtHinweis.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtHinweis.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtHinweis.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtHinweis.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pen
+        ' set aside: Eingabe.eButtonImage has no Pen: Me.txtHinweis.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pen
         Me.txtHinweis.ButtonTabStop = False
         Me.txtHinweis.ButtonToolTip = ""
         Me.txtHinweis.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtHinweis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.txtHinweis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtHinweis.ContextMenuInt = Nothing
         Me.txtHinweis.DisplayMember = ""
         Me.txtHinweis.DisplayText = ""
@@ -366,7 +366,7 @@ Partial Class frmCreateBrief
         Me.txtHinweis.TextColor = System.Drawing.Color.Black
         Me.txtHinweis.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHinweis.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtHinweis.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtHinweis.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtHinweis.Value = ""
         Me.txtHinweis.ValueMember = ""
         '
@@ -379,7 +379,7 @@ Partial Class frmCreateBrief
         Me.txtAdressat.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAdressat.DataFilter = ""
         Me.txtAdressat.DataTable = Nothing
-        Me.txtAdressat.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Other
+        ' set aside: FilterTextBox.eDataTableModus has no Other: Me.txtAdressat.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Other
         Me.txtAdressat.DisplayMember = ""
         Me.txtAdressat.ExcludeSearchColumns = CType(resources.GetObject("txtAdressat.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAdressat.InfoText = ""
@@ -425,7 +425,7 @@ Partial Class frmCreateBrief
         Me.txtAdressat.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAdressat.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAdressat.Ticks = CType(0, Long)
-        Me.txtAdressat.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DefaultText
+        Me.txtAdressat.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtAdressat.Value = ""
         Me.txtAdressat.ValueMember = ""
         Me.txtAdressat.VisibleColumns = CType(resources.GetObject("txtAdressat.VisibleColumns"), System.Collections.Generic.List(Of String))

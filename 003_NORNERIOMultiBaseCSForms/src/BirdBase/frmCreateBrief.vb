@@ -215,7 +215,7 @@ Public Class frmCreateBrief
             .RestoreFormStatus(Me, _App.Version.AppTitle, cRegistryName, 900, 600, -1, -1, FormStartPosition.CenterScreen, FormWindowState.Normal)
         End With
 
-        cmdPrint.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.e8002_print_64)
+        cmdPrint.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.printer)
 
         With ButtonLeiste
             ' The tag of each button is the eType value that ButtonLeiste_ButtonItemClick reads
@@ -350,7 +350,7 @@ Public Class frmCreateBrief
                             ' For a ringing centre the EURING code is forced on and its checkbox
                             ' locked. RefreshButtons reads AddEuringCodeEnabled to disable it.
                             Select Case Personentyp
-                                Case clsEnums.ePersonentyp.Beringungszentrale
+                                Case clsEnums.ePersonentyp.BirdBase_Zentrale
                                     BriefUpdate.AddEuringCode = True
                                     BriefUpdate.AddEuringCodeEnabled = False
 
@@ -479,7 +479,7 @@ Public Class frmCreateBrief
                 lstBriefeChecked.Visible = True
                 lstBriefe.Visible = False
 
-                cmdPrint.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.e8002_print_64)
+                cmdPrint.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.printer)
                 KryptonSplitContainer.Panel2Collapsed = False
                 ToolTip.SetToolTip(cmdPrint, "markierte Dokumente erstellen")
 
@@ -488,7 +488,7 @@ Public Class frmCreateBrief
                 lstBriefeChecked.Visible = False
                 lstBriefe.Visible = True
 
-                cmdPrint.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.e8001_image_64)
+                cmdPrint.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.document_view)
                 KryptonSplitContainer.Panel2Collapsed = True
                 ToolTip.SetToolTip(cmdPrint, "ausgewähltes Dokument anzeigen")
 
@@ -496,7 +496,7 @@ Public Class frmCreateBrief
                 lstBriefeChecked.Visible = False
                 lstBriefe.Visible = True
 
-                cmdPrint.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.e8002_print_64)
+                cmdPrint.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.printer)
                 KryptonSplitContainer.Panel2Collapsed = False
                 ToolTip.SetToolTip(cmdPrint, "ausgewähltes Dokument erstellen")
 
@@ -512,25 +512,25 @@ Public Class frmCreateBrief
                 Dim GUID_Beobachter As String = ""
 
                 ' In free mode the letter type decides where the addressee comes from. For a
-                ' ringing confirmation it is the ringer of the ringing, when there is one. For
-                ' OrtsfundZuBeringung and Fragebogen it is the centre of the ring number, taken
-                ' from the centre list. NachWiederfundFragen3 uses the centre list with no preset.
+                ' ringer letter (Beringerbrief) it is the ringer of the ringing, when there is one. For
+                ' FundmeldungNotHomeZentraleByRing and AnforderungZentrale it is the centre of the ring number, taken
+                ' from the centre list. FundmeldungNotHomeZentraleByLocation uses the centre list with no preset.
                 ' Any other type uses the observer of the current record.
                 Select Case GetID_Brieftyp()
-                    Case clsEnums.eBrieftypen.Beringungsbestätigung
+                    Case clsEnums.eBrieftypen.Beringerbrief
                         If Beobachtungen.HasBeringung Then
                             GUID_Beobachter = Beobachtungen.Beringung_GUID_Beobachter
                         End If
 
                         CheckCombo_Beobachter(False, GUID_Beobachter)
 
-                    Case clsEnums.eBrieftypen.OrtsfundZuBeringung,
-                         clsEnums.eBrieftypen.Fragebogen
+                    Case clsEnums.eBrieftypen.FundmeldungNotHomeZentraleByRing,
+                         clsEnums.eBrieftypen.AnforderungZentrale
                         GUID_Beobachter = _App.NetObjects.BirdBaseZentralen.ZentraleByCode(Beobachtungen.Ringnummer.Zentrale).GUID_Zentrale
 
                         CheckCombo_Beobachter(True, GUID_Beobachter)
 
-                    Case clsEnums.eBrieftypen.NachWiederfundFragen3
+                    Case clsEnums.eBrieftypen.FundmeldungNotHomeZentraleByLocation
                         GUID_Beobachter = ""
 
                         CheckCombo_Beobachter(True, GUID_Beobachter)
@@ -667,23 +667,23 @@ Public Class frmCreateBrief
 
         'Brieftyp
         If s.Length > 0 Then s.Append(vbCrLf)
-        s.Append(_App.NetObjects.MemoryData.GetDescription(clsMemoryData.eMemoryDataType.Aktivitäten, CInt(id_brieftyp)))
+        s.Append(_App.NetObjects.MemoryData.GetDescription(clsMemoryData.eMemoryDataType.UserRefList, CInt(id_brieftyp)))
 
 
         oBeobachter = GetAdressat()
         If oBeobachter IsNot Nothing Then
             'Text Anrede dazufügen
             Select Case oBeobachter.ID_Personentyp
-                Case clsEnums.ePersonentyp.Beringungszentrale
+                Case clsEnums.ePersonentyp.BirdBase_Zentrale
                     If s.Length > 0 Then s.Append(vbCrLf)
                     s.Append("Adressat: " & oBeobachter.Beobachter & " (Beringungszentrale)")
 
-                Case clsEnums.ePersonentyp.Behörde
+                Case clsEnums.ePersonentyp.Behoerde
                     If s.Length > 0 Then s.Append(vbCrLf)
                     s.Append("Adressat: " & oBeobachter.Beobachter & " (Behörde)")
 
-                Case clsEnums.ePersonentyp.IntBeringer,
-                     clsEnums.ePersonentyp.IntBeobachter
+                Case clsEnums.ePersonentyp.BirdBase_Beringer,
+                     clsEnums.ePersonentyp.BirdBase_Finder
                     If s.Length > 0 Then s.Append(vbCrLf)
 
                     ' The salutation is built as Anrede, Vorname, Nachname, each part only if not
@@ -694,9 +694,9 @@ Public Class frmCreateBrief
                     If StatusBrief.Trim = "" Then StatusBrief = "- keine Anrede vorhanden -"
 
                     Select Case oBeobachter.ID_Personentyp
-                        Case clsEnums.ePersonentyp.IntBeringer
+                        Case clsEnums.ePersonentyp.BirdBase_Beringer
                             s.Append("Adressat: " & StatusBrief & " (Beringer)")
-                        Case clsEnums.ePersonentyp.IntBeobachter
+                        Case clsEnums.ePersonentyp.BirdBase_Finder
                             s.Append("Adressat: " & StatusBrief)
                     End Select
 
@@ -707,7 +707,7 @@ Public Class frmCreateBrief
                     ' Due letters addressed to a ringing centre draw on the centre list, and all
                     ' others on the observer list.
                     Select Case oBeobachter.ID_Personentyp
-                        Case clsEnums.ePersonentyp.Beringungszentrale
+                        Case clsEnums.ePersonentyp.BirdBase_Zentrale
                             CheckCombo_Beobachter(True, oBeobachter.GUID_Beobachter)
 
                         Case Else
@@ -719,7 +719,7 @@ Public Class frmCreateBrief
                     txtAdressat.Refresh()
             End Select
 
-            StatusBrief = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Aktivitäten, oBeobachter.ID_Aktivitaet, clsEnums.eSprache.Deutsch)
+            StatusBrief = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, oBeobachter.ID_Aktivitaet, clsEnums.eSprache.German)
             If StatusBrief.Trim <> "" Then
                 If s.Length > 0 Then s.Append(vbCrLf)
                 s.Append("Aktivität des Adressat: " & StatusBrief)
@@ -763,7 +763,7 @@ Public Class frmCreateBrief
         End If
 
         If UseZentralen Then
-            ComboTyp = clsComboBoxDatasets.eComboDatasetTyp.BirdbaseZentralen
+            ComboTyp = clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen
         Else
             ComboTyp = clsComboBoxDatasets.eComboDatasetTyp.Beobachter
         End If
@@ -785,9 +785,9 @@ Public Class frmCreateBrief
             datafilter.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(ComboTyp))
 
             With txtAdressat
-                .Type = Standard.Controls.FilterTextBox.eType.Selector
+                .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                 .OwnerForm = MyBase.ParentForm
-                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(ComboTyp, True, 0, clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(ComboTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(ComboTyp), datafilter)
+                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(ComboTyp, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(ComboTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(ComboTyp), datafilter)
                 .IsShowAllIfOnlyOneLeft = True
             End With
         Else
@@ -1320,20 +1320,20 @@ Public Class frmCreateBrief
         If clsGlobalFunctions.GUID_Equal(Beobachtungen.Beringung_GUID_Daten, GUID_Daten) Then
             Beobachtung = Beobachtungen.GetBeobachtung(GUID_Daten)
             If Beobachtung IsNot Nothing Then
-                euring_beringung = Converter.BeobachtungToLine(Beobachtung, Interfaces.clsEnums.eTypeBirdBaseSDF.Wiederfund, False)
+                euring_beringung = Converter.BeobachtungToLine(Beobachtung, Interfaces.clsEnums.eTypeBirdBaseSDF.EURING_2000_Plus, False)
             End If
 
             euring_wiederfund = ""
         Else
             Beobachtung = Beobachtungen.GetBeobachtung(Beobachtungen.Beringung_GUID_Daten)
             If Beobachtung IsNot Nothing Then
-                euring_beringung = Converter.BeobachtungToLine(Beobachtung, Interfaces.clsEnums.eTypeBirdBaseSDF.Wiederfund, False)
+                euring_beringung = Converter.BeobachtungToLine(Beobachtung, Interfaces.clsEnums.eTypeBirdBaseSDF.EURING_2000_Plus, False)
             End If
 
 
             Beobachtung = Beobachtungen.GetBeobachtung(GUID_Daten)
             If Beobachtung IsNot Nothing Then
-                euring_wiederfund = Converter.BeobachtungToLine(Beobachtung, Interfaces.clsEnums.eTypeBirdBaseSDF.Wiederfund, False)
+                euring_wiederfund = Converter.BeobachtungToLine(Beobachtung, Interfaces.clsEnums.eTypeBirdBaseSDF.EURING_2000_Plus, False)
             End If
 
         End If

@@ -85,11 +85,11 @@ Partial Class frmCreateRingliste
         Me.txtBeobachter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeobachter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeobachter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
+        ' set aside: Eingabe.eButtonImage has no Lupe: Me.txtBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
         Me.txtBeobachter.ButtonTabStop = False
         Me.txtBeobachter.ButtonToolTip = ""
         Me.txtBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBeobachter.ContextMenuInt = Nothing
         Me.txtBeobachter.DisplayMember = ""
         Me.txtBeobachter.DisplayText = ""
@@ -123,7 +123,7 @@ Partial Class frmCreateRingliste
         Me.txtBeobachter.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBeobachter.TextColor = System.Drawing.Color.Black
         Me.txtBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeobachter.Value = ""
         Me.txtBeobachter.ValueMember = ""
         '

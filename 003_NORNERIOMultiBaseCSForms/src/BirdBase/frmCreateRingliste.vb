@@ -146,11 +146,11 @@ Public Class frmCreateRingliste
 
         Dim strEmail As String = Beobachter.eMail
         Dim strBeobachterName As String = Beobachter.Beobachter_Name
-        Dim objText As New clsTextbaustein(_App, clsEnums.eBrieftypen.Eingang, "Betreff")
+        Dim objText As New clsTextbaustein(_App, clsEnums.eBrieftypen.EMailRingbestand, "Betreff")
 
         strSubject = objText.Content(Beobachter.ID_Sprache)
 
-        objText = New clsTextbaustein(_App, clsEnums.eBrieftypen.Eingang, "Inhalt")
+        objText = New clsTextbaustein(_App, clsEnums.eBrieftypen.EMailRingbestand, "Inhalt")
         ' Subject and body come from text templates in the ringer's language.
         strBody = objText.Content(Beobachter.ID_Sprache)
         Dim strDate As String = Microsoft.VisualBasic.DateAndTime.Now.ToString("dd.MM.yyyy")

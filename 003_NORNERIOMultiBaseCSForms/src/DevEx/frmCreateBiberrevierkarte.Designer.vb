@@ -160,7 +160,7 @@ Partial Class frmCreateBiberrevierkarte
     Me.cboMapMode.SelectOnFocus = True
     Me.cboMapMode.Size = New System.Drawing.Size(365, 22)
     Me.cboMapMode.TabIndex = 0
-    Me.cboMapMode.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Integer
+    Me.cboMapMode.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboMapMode.Value = ""
     '
     'cboMapType
@@ -173,7 +173,7 @@ Partial Class frmCreateBiberrevierkarte
     Me.cboMapType.SelectOnFocus = True
     Me.cboMapType.Size = New System.Drawing.Size(365, 22)
     Me.cboMapType.TabIndex = 1
-    Me.cboMapType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Integer
+    Me.cboMapType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboMapType.Value = ""
     '
     'cboPaperSize
@@ -186,7 +186,7 @@ Partial Class frmCreateBiberrevierkarte
     Me.cboPaperSize.SelectOnFocus = True
     Me.cboPaperSize.Size = New System.Drawing.Size(365, 22)
     Me.cboPaperSize.TabIndex = 2
-    Me.cboPaperSize.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Integer
+    Me.cboPaperSize.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboPaperSize.Value = ""
     '
     'cboPaperOrientation
@@ -199,7 +199,7 @@ Partial Class frmCreateBiberrevierkarte
     Me.cboPaperOrientation.SelectOnFocus = True
     Me.cboPaperOrientation.Size = New System.Drawing.Size(365, 22)
     Me.cboPaperOrientation.TabIndex = 3
-    Me.cboPaperOrientation.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Integer
+    Me.cboPaperOrientation.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboPaperOrientation.Value = ""
     '
     'cboDatumTyp
@@ -212,7 +212,7 @@ Partial Class frmCreateBiberrevierkarte
     Me.cboDatumTyp.SelectOnFocus = True
     Me.cboDatumTyp.Size = New System.Drawing.Size(365, 22)
     Me.cboDatumTyp.TabIndex = 4
-    Me.cboDatumTyp.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Integer
+    Me.cboDatumTyp.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboDatumTyp.Value = ""
     '
     'txtDatumHistory
@@ -354,7 +354,7 @@ Partial Class frmCreateBiberrevierkarte
     Me.cboBuffer.SelectOnFocus = True
     Me.cboBuffer.Size = New System.Drawing.Size(157, 22)
     Me.cboBuffer.TabIndex = 17
-    Me.cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Numeric
+    Me.cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
     Me.cboBuffer.Value = ""
     '
     'chkUseMassstabsleiste

@@ -53,7 +53,7 @@ Public Class frmCreateBiberrevierkarte
   Private ReadOnly Property Maps As GIS.clsWebTileDienste
     Get
       ' Fetched on first use and cached for the lifetime of the dialog.
-      If _MapView Is Nothing Then _MapView = _App.NetObjects.GetWMTSProvider
+      If _MapView Is Nothing Then _MapView = _App.NetObjects.GetWebTileDienste()
 
       Return _MapView
     End Get
@@ -182,9 +182,9 @@ Public Class frmCreateBiberrevierkarte
     _IsLoading = True
 
     Me.cboMapMode.Clear()
-    Me.cboMapMode.AddItem(CInt(clsEnums.eMapImageModus.Provider), "WebTile-Karten", "", Nothing)
-    Me.cboMapMode.AddItem(CInt(clsEnums.eMapImageModus.WMSServices), "WMS-Dienste", "", Nothing)
-    Me.cboMapMode.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "MapMode", CStr(CInt(clsEnums.eMapImageModus.Provider)))
+    Me.cboMapMode.AddItem(CInt(clsEnums.eMapImageModus.WebTileServer), "WebTile-Karten", "", Nothing)
+    Me.cboMapMode.AddItem(CInt(clsEnums.eMapImageModus.WMS), "WMS-Dienste", "", Nothing)
+    Me.cboMapMode.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "MapMode", CStr(CInt(clsEnums.eMapImageModus.WebTileServer)))
 
     ' The map list must be filled for the current mode before the saved map is assigned, because
     ' RefreshMapTypes clears the list and selects the first entry, which would overwrite any
@@ -246,20 +246,20 @@ Public Class frmCreateBiberrevierkarte
 
     Select Case CInt(cboMapMode.Value)
 
-      Case clsEnums.eMapImageModus.Provider ' Provider
+      Case clsEnums.eMapImageModus.WebTileServer ' Provider
         For Each Gruppe As KeyValuePair(Of String, String) In Maps.GruppenSortiert(Nothing)
           For Each WebTile As KeyValuePair(Of String, Standard.WebTile.Provider.WebTileProvider) In Maps.DiensteSortiert(Gruppe.Key, Nothing)
             cboMapType.AddItem(WebTile.Value.Kennung.ToString, WebTile.Key, "", Nothing)
           Next
         Next
 
-      Case clsEnums.eMapImageModus.WMSServices ' WMS-Dienste
+      Case clsEnums.eMapImageModus.WMS ' WMS-Dienste
         Dim listGroups As New SortedList
 
-        ' Groups is indexed from 1. SortedList orders the names alphabetically and throws
+        ' Groups is indexed from 0. SortedList orders the names alphabetically and throws
         ' ArgumentException if a group name occurs twice.
         With WMSServices.Groups
-          For i As Integer = 1 To .Count
+          For i As Integer = 0 To .Count - 1
             listGroups.Add(.Item(i), .Item(i))
           Next
         End With
@@ -276,7 +276,7 @@ Public Class frmCreateBiberrevierkarte
   End Sub
 
   Private Sub CreateBiberrevierkarte()
-    Dim objPdf As PDF.Engine.PdfLegacyDocument
+    Dim objPdf As PDF.SyncfusionPDF.PDFDocument
     Dim oPDFMaps As clsPDFMaps
     Dim MapMode As String = ""
     Dim Datum As Date? = Nothing
@@ -298,17 +298,17 @@ Public Class frmCreateBiberrevierkarte
     If MapMode = "" Then Exit Sub
     Select Case oPDFMaps.MapModus
 
-      Case clsEnums.eMapImageModus.Provider
+      Case clsEnums.eMapImageModus.WebTileServer
         oPDFMaps.MapImageProviderGUID = CStr(cboMapType.Value).Trim
 
-      Case clsEnums.eMapImageModus.WMSServices
+      Case clsEnums.eMapImageModus.WMS
         ' Names are compared case-insensitively. Only these two names map to built-in groups; any
         ' other name is passed through as a user group.
         Select Case cboMapType.Value.Trim.ToLower
           Case "Luftbild".ToLower
             oPDFMaps.MapImageWMSServiceGroup = clsEnums.eMapImageWMSServiceGroup.Luftbild
           Case "Topographische Karte".ToLower
-            oPDFMaps.MapImageWMSServiceGroup = clsEnums.eMapImageWMSServiceGroup.Topo
+            oPDFMaps.MapImageWMSServiceGroup = clsEnums.eMapImageWMSServiceGroup.TopographischeKarte
           Case Else
             oPDFMaps.MapImageWMSServiceGroupUser = CStr(cboMapType.Value).Trim
         End Select
@@ -389,7 +389,7 @@ Public Class frmCreateBiberrevierkarte
         .Icon = _App.NetObjects.RessourcenFiles.GetIcon(Standard.RessourcenFiles.eIcons16.Kartenansicht)
         .ShowIcon = True
         .Show(Me)
-        .LoadDocument(objPdf.ToStream)
+        .LoadDocument(objPdf.PDFDocumentStream)
       End With
     End If
 

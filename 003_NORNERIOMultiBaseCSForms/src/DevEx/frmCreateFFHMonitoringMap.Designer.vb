@@ -85,7 +85,7 @@ Partial Class frmCreateFFHMonitoringMap
     Me.cboMapMode.SelectOnFocus = True
     Me.cboMapMode.Size = New System.Drawing.Size(365, 22)
     Me.cboMapMode.TabIndex = 0
-    Me.cboMapMode.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ListeFix
+    Me.cboMapMode.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboMapMode.Value = ""
     '
     'itemMapMode
@@ -106,7 +106,7 @@ Partial Class frmCreateFFHMonitoringMap
     Me.cboMapType.SelectOnFocus = True
     Me.cboMapType.Size = New System.Drawing.Size(365, 22)
     Me.cboMapType.TabIndex = 1
-    Me.cboMapType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ListeFix
+    Me.cboMapType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboMapType.Value = ""
     '
     'itemMapType

@@ -152,7 +152,7 @@ Public Class frmCreateFFHMonitoringMap
     Cancel = False
 
     sFileName = txtDestinationPath.Value
-    DialogType = Standard.Controls.DevEx.Eingabe.eDialogType.Ordner
+    DialogType = Standard.Controls.DevEx.Eingabe.eDialogType.FolderBrowserDialog
     Title = "Ausgabeverzeichnis auswählen..."
 
   End Sub
@@ -191,7 +191,7 @@ Public Class frmCreateFFHMonitoringMap
   Private Sub FormFooter_HelpButtonClick() Handles FormFooter.HelpButtonClick
 
     ' Hilfe anzeigen
-    _App.System.ShowHelp(clsEnums.eHelpContext.AppCreateFFHMonitoringMap, "")
+    _App.System.ShowHelp(clsEnums.eHelpContext.FFH_Monitoring_Allgemein, "")
 
   End Sub
 
@@ -216,7 +216,7 @@ Public Class frmCreateFFHMonitoringMap
     If Application Is Nothing Then Exit Sub
 
     ' This must be set before RefreshMapTypes, because the WebTile branch reads from _MapView.
-    _MapView = _App.NetObjects.GetWMTSProvider()
+    _MapView = _App.NetObjects.GetWebTileDienste()
 
 
     ' Laden läuft...
@@ -224,14 +224,14 @@ Public Class frmCreateFFHMonitoringMap
 
     ' > Kartentyp
     cboMapMode.Clear()
-    cboMapMode.AddItem(CInt(eMapImageModus.WebTileMaps), "WebTile-Karten", "", Nothing)
-    cboMapMode.AddItem(CInt(eMapImageModus.WMSService), "WMS-Dienste", "", Nothing)
+    cboMapMode.AddItem(CInt(eMapImageModus.WebTileServer), "WebTile-Karten", "", Nothing)
+    cboMapMode.AddItem(CInt(eMapImageModus.WMS), "WMS-Dienste", "", Nothing)
 
     ' Voreinstellung für die Kartenart
-    cboMapMode.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "MapMode", eMapImageModus.WebTileMaps)
+    cboMapMode.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "MapMode", eMapImageModus.WebTileServer)
     ' If no setting has been saved, the WebTile mode is used so that RefreshMapTypes gets a value
     ' CInt can convert.
-    If cboMapMode.Value = "" Then cboMapMode.Value = eMapImageModus.WebTileMaps
+    If cboMapMode.Value = "" Then cboMapMode.Value = eMapImageModus.WebTileServer
 
     ' Kartenarten füllen
     RefreshMapTypes()
@@ -268,7 +268,7 @@ Public Class frmCreateFFHMonitoringMap
     ' The item values are the enum numbers added in InitData, so CInt turns them back into
     ' eMapImageModus.
     Select Case CInt(cboMapMode.Value)
-      Case eMapImageModus.WebTileMaps
+      Case eMapImageModus.WebTileServer
         For Each KatGruppe In _MapView.GruppenSortiert(Nothing)
           For Each Dienst In _MapView.DiensteSortiert(KatGruppe.Key, Nothing)
             ' For web tiles the stored value is the provider's Kennung. CreateMaps passes it on as
@@ -277,12 +277,12 @@ Public Class frmCreateFFHMonitoringMap
           Next
         Next
 
-      Case eMapImageModus.WMSService
+      Case eMapImageModus.WMS
         Dim List As New SortedList
 
         With WMSServices.Groups
-          ' The groups collection is indexed from 1 to Count.
-          For i = 1 To .Count
+          ' The groups list is indexed from 0.
+          For i = 0 To .Count - 1
             List.Add(.Item(i), .Item(i))
           Next i
         End With
@@ -302,7 +302,7 @@ Public Class frmCreateFFHMonitoringMap
 
   Private Sub CreateMaps()
 
-    Dim Document As PdfLegacyDocument
+    Dim Document As NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument
     Dim Maps As clsPDFMaps
     Dim ProgressInfo As IProgressTask
 
@@ -368,14 +368,14 @@ Public Class frmCreateFFHMonitoringMap
 
       ' Je nach Art verschiedene Einstellungen...
       Select Case .MapModus
-        Case eMapImageModus.WebTileMaps
+        Case eMapImageModus.WebTileServer
           .MapImageProviderGUID = cboMapType.Value.Trim
-        Case eMapImageModus.WMSService
+        Case eMapImageModus.WMS
           Select Case cboMapType.Value.Trim.ToLower
             ' The comparison is case-insensitive. These two names map to fixed groups, and any
             ' other name is passed on as a user group.
             Case "Luftbild".ToLower : .MapImageWMSServiceGroup = eMapImageWMSServiceGroup.Luftbild
-            Case "Topographische Karte".ToLower : .MapImageWMSServiceGroup = eMapImageWMSServiceGroup.TopoMaps
+            Case "Topographische Karte".ToLower : .MapImageWMSServiceGroup = eMapImageWMSServiceGroup.TopographischeKarte
             Case Else : .MapImageWMSServiceGroupUser = cboMapType.Value.Trim
           End Select
       End Select
@@ -472,7 +472,7 @@ Public Class frmCreateFFHMonitoringMap
             ' used instead.
             If FileName.Length > 120 Then FileName = FileName.Substring(0, 120).Trim
             If FileName = "" Then FileName = GUID_Ort
-            Document.Save(ZielPath & FileName & ".pdf")
+            Document.PDFDocument.Save(ZielPath & FileName & ".pdf")
             CountSaved = CountSaved + 1
 
           Catch ex As IO.IOException
@@ -485,7 +485,7 @@ Public Class frmCreateFFHMonitoringMap
 
         Finally
           ' PDF immer schließen
-          Document.Dispose()
+          Document.PDFDocumentIntern.Close(True)
         End Try
 
       ElseIf Maps.FehlendeKacheln > 0 Then

@@ -122,7 +122,7 @@ Partial Class frmCreateQuartierbogen
         cboMapMode.SelectOnFocus = True
         cboMapMode.Size = New Size(365, 22)
         cboMapMode.TabIndex = 0
-        cboMapMode.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        cboMapMode.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboMapMode.Value = ""
         ' 
         ' itemMapMode
@@ -143,7 +143,7 @@ Partial Class frmCreateQuartierbogen
         cboMapType.SelectOnFocus = True
         cboMapType.Size = New Size(365, 22)
         cboMapType.TabIndex = 1
-        cboMapType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        cboMapType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboMapType.Value = ""
         ' 
         ' itemMapType
@@ -183,7 +183,7 @@ Partial Class frmCreateQuartierbogen
         cboBuffer.SelectOnFocus = True
         cboBuffer.Size = New Size(365, 22)
         cboBuffer.TabIndex = 3
-        cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.AuswahlUndEingabe
+        cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         cboBuffer.Value = ""
         ' 
         ' itemBuffer
@@ -266,7 +266,7 @@ Partial Class frmCreateQuartierbogen
         cboArtname.SelectOnFocus = True
         cboArtname.Size = New Size(365, 22)
         cboArtname.TabIndex = 7
-        cboArtname.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        cboArtname.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboArtname.Value = ""
         ' 
         ' itemArtname
@@ -287,7 +287,7 @@ Partial Class frmCreateQuartierbogen
         cboSortierung.SelectOnFocus = True
         cboSortierung.Size = New Size(365, 22)
         cboSortierung.TabIndex = 8
-        cboSortierung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        cboSortierung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboSortierung.Value = ""
         ' 
         ' itemSortierung

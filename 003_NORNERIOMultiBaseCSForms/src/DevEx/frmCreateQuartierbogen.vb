@@ -50,7 +50,7 @@ Public Class frmCreateQuartierbogen
     Get
       ' This needs Application to be set, because unlike WMSServices there is no check for a
       ' missing _App.
-      If _MapView Is Nothing Then _MapView = _App.NetObjects.GetWMTSProvider()
+      If _MapView Is Nothing Then _MapView = _App.NetObjects.GetWebTileDienste()
       Return _MapView
     End Get
   End Property
@@ -132,9 +132,9 @@ Public Class frmCreateQuartierbogen
     ' the list is built once, by the explicit RefreshMapTypes call.
     _IsLoading = True
     cboMapMode.Clear()
-    cboMapMode.AddItem(clsEnums.eMapImageModus.WMTS, "WebTile-Karten", "", Nothing)
-    cboMapMode.AddItem(clsEnums.eMapImageModus.WMS, "WMS-Dienste", "", Nothing)
-    cboMapMode.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "MapMode", CStr(clsEnums.eMapImageModus.WMTS))
+    cboMapMode.AddItem(CInt(clsEnums.eMapImageModus.WebTileServer), "WebTile-Karten", "", Nothing)
+    cboMapMode.AddItem(CInt(clsEnums.eMapImageModus.WMS), "WMS-Dienste", "", Nothing)
+    cboMapMode.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "MapMode", CStr(clsEnums.eMapImageModus.WebTileServer))
     RefreshMapTypes()
     ' The saved map type can only be restored after RefreshMapTypes has filled the list, and it
     ' must come after that call because RefreshMapTypes ends by selecting the first entry.
@@ -159,8 +159,8 @@ Public Class frmCreateQuartierbogen
     chkPrintOnlyArtenImQuartier.Checked = CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "PrintOnlyArtenImQuartier", "0"))
     txtPrintJahresbereich.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Jahresbereich", "")
     cboArtname.Clear()
-    cboArtname.AddItem(clsEnums.eArtDisplayModus.NameDeutsch, "Deutsche Artbezeichnung", "", Nothing)
-    cboArtname.AddItem(clsEnums.eArtDisplayModus.NameWissenschaftlich, "Wissenschaftliche Artbezeichnung", "", Nothing)
+    cboArtname.AddItem(CInt(clsEnums.eArtDisplayModus.Art_Deutsch), "Deutsche Artbezeichnung", "", Nothing)
+    cboArtname.AddItem(CInt(clsEnums.eArtDisplayModus.Art_Wissenschaftlich), "Wissenschaftliche Artbezeichnung", "", Nothing)
     ' Passing the value through CInt turns it into plain integer text that matches the item keys;
     ' non-numeric text throws.
     cboArtname.Value = CStr(CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Artname", "1")))
@@ -186,7 +186,7 @@ Public Class frmCreateQuartierbogen
     ' The mode is stored as the enum's integer in text form; CInt throws if the saved registry
     ' value is not numeric.
     Select Case CType(CInt(cboMapMode.Value), clsEnums.eMapImageModus)
-      Case clsEnums.eMapImageModus.WMTS
+      Case clsEnums.eMapImageModus.WebTileServer
         For Each gruppe As KeyValuePair(Of String, String) In Maps.GruppenSortiert(Nothing)
           For Each Dienst As KeyValuePair(Of String, NORNERIO.Standard.WebTile.Provider.WebTileProvider) In Maps.DiensteSortiert(gruppe.Key, Nothing)
             cboMapType.AddItem(Dienst.Value.Kennung.ToString, Dienst.Key, "", Nothing)
@@ -195,11 +195,10 @@ Public Class frmCreateQuartierbogen
 
       Case clsEnums.eMapImageModus.WMS
         ' SortedList orders the WMS groups by name, and its keys must be unique, so two groups
-        ' with the same name throw an ArgumentException. The Groups collection is 1-based, hence 1
-        ' To Count.
+        ' with the same name throw an ArgumentException. The Groups list is 0-based.
         Dim SortedGroups As New SortedList()
         With WMSServices.Groups
-          For i As Integer = 1 To .Count
+          For i As Integer = 0 To .Count - 1
             SortedGroups.Add(.Item(i), .Item(i))
           Next
         End With
@@ -240,7 +239,7 @@ Public Class frmCreateQuartierbogen
     End With
 
     Select Case Document.MapModus
-      Case clsEnums.eMapImageModus.WMTS
+      Case clsEnums.eMapImageModus.WebTileServer
         Document.MapImageProviderGUID = cboMapType.Value.Trim()
       Case clsEnums.eMapImageModus.WMS
         ' Group names are compared in lower case. Only these two names map to built-in groups; any
@@ -250,13 +249,13 @@ Public Class frmCreateQuartierbogen
           Case "Luftbild".ToLower
             Document.MapImageWMSServiceGroup = clsEnums.eMapImageWMSServiceGroup.Luftbild
           Case "Topographische Karte".ToLower
-            Document.MapImageWMSServiceGroup = clsEnums.eMapImageWMSServiceGroup.Topographie
+            Document.MapImageWMSServiceGroup = clsEnums.eMapImageWMSServiceGroup.TopographischeKarte
           Case Else
             Document.MapImageWMSServiceGroupUser = cboMapType.Value.Trim
         End Select
     End Select
 
-    Dim MemoryStream As MemoryStream = Document.GetPDFDocumentEx()
+    Dim MemoryStream As Syncfusion.Pdf.PdfDocument = Document.GetPDFDocumentEx()
     If MemoryStream Is Nothing Then
       Cursor.Current = Cursors.Default
       Call clsTaskDialog.ZeigeMeldung(Nothing, "Zusammenfassung nicht erstellt", "Die Zusammenfassung konnte nicht erstellt werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)

@@ -71,7 +71,7 @@ Public Class frmFFHAuswertung
     End Sub
 
     Private Sub WizardControl_HelpClick(sender As Object, e As WizardButtonClickEventArgs) Handles WizardControl.HelpClick
-        _App?.System.ShowHelp(clsEnums.eHelpContext.FFHAuswertung, "")
+        _App?.System.ShowHelp(clsEnums.eHelpContext.FFH_Monitoring_Auswertungen, "")
     End Sub
 
     Private Sub frmFFHAuswertung_Load(sender As Object, e As EventArgs) Handles Me.Load

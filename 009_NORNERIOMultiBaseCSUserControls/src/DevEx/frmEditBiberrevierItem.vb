@@ -116,24 +116,24 @@ Public Class frmEditBiberrevierItem
         ClearData()
 
         Filter.Clear()
-        Filter.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Status))
+        Filter.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus))
         With txtOrtsstatus
             .IsSorted = True
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Status),
-                          _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Status),
-                          _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Status),
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus),
+                          _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus),
+                          _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Ortsstatus),
                           Filter)
             .Refresh()
         End With
 
         Filter.Clear()
-        Filter.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biberrevierdetail))
+        Filter.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail))
         With txtBiberrevierdetail
             .IsSorted = True
             .ClearDataTable()
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Biberrevierdetail),
-                          _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biberrevierdetail),
-                          _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Biberrevierdetail),
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail),
+                          _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail),
+                          _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Biberrevierdetail),
                           Filter)
             .Refresh()
         End With
@@ -245,7 +245,7 @@ Public Class frmEditBiberrevierItem
         End With
 
         ' If storing fails, False keeps the dialog open with the entered values.
-        If Ort.Store(False) Then
+        If Ort.Store() Then
             Return True
         Else
             Application.ShowMsgBox_Error("Daten nicht gespeichert", "Die Daten konnten nicht gespeichert werden.")
