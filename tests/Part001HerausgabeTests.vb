@@ -84,4 +84,32 @@ Public Class Part001HerausgabeTests
         IO.File.Delete(Zip)
     End Sub
 
+    ' Job: the wizard's "Filtergeometrie hinzufügen" takes the polygon drawn on the map (009 clsMap, digitizing) as filter.
+    <Fact>
+    Public Sub SetSpatialQuery_DrawnPolygon_BecomesFilterGeometry()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        App.Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.WebTileServer
+        App.Optionen.LocalizationSettings.IsConfirmCoordinate = False
+        Dim Wizard As New frmAssiHerausgabe(App)
+        Dim Draw As New Timer With {.Interval = 300}
+        AddHandler Draw.Tick, Sub()
+                                  Dim Map = Application.OpenForms.OfType(Of NORNERIO.MultiBaseCS.UserControls.frmMapGMap).FirstOrDefault(Function(m) m.Visible)
+                                  If Map Is Nothing Then Exit Sub
+                                  Draw.Stop()
+                                  Map.SetUserGeometrys(New List(Of NetTopologySuite.Geometries.Geometry) From {New NetTopologySuite.IO.WKTReader().Read("POLYGON ((10 52, 11 52, 11 53, 10 52))")})
+                                  Map.GetType.GetMethod("Apply_Geometry", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Map, Nothing)
+                              End Sub
+        Try
+            Wizard.Show()
+            Draw.Start()
+            Wizard.GetType.GetMethod("cmdSetSpatialQuery_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Wizard, {Nothing, EventArgs.Empty})
+            Assert.Equal(1, Wizard.FilterGeometries.Count)
+            Assert.StartsWith("POLYGON", Find(Of Control)(Wizard, "txtSpatialQuery").Text)
+        Finally
+            Draw.Stop()
+            Wizard.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -31,6 +31,14 @@ Partial Public Class frmAssiHerausgabe
         txtSpatialQuery.Text = String.Join(vbCrLf, _Geometries.Select(Function(g) g.AsText()))
     End Sub
 
+    ''' <summary>Adds the polygons the user draws on the map to the filter geometries.</summary>
+    Private Sub cmdSetSpatialQuery_Click(sender As Object, e As EventArgs) Handles cmdSetSpatialQuery.Click
+        Dim SelectMap As New UserControls.clsMap With {.Application = _App, .MapControlModus = UserControls.clsMap.eMapControlModus.Digitalisierung, .AllowUserDrawPolygons = True}
+        If Not SelectMap.ShowDialog(Me) Then Exit Sub
+        _Geometries.AddRange(SelectMap.UserGeometries)
+        txtSpatialQuery.Text = String.Join(vbCrLf, _Geometries.Select(Function(g) g.AsText()))
+    End Sub
+
     ''' <summary>Finishing the wizard keeps the entries for the next run and confirms the dialog.</summary>
     Private Sub Wizzard_Finish(sender As Object, e As EventArgs) Handles Wizzard.Finish
         SaveUserData()
