@@ -93,7 +93,15 @@ Public Class Part003ExportMapTests
                                 End Sub
         Try
             Closer.Start()
-            Page.CreateMap(IsForBeobachtungen)
+            ' Mono's PictureBox loads the wizard's template preview through one WebClient, which the wizard's start sets
+            ' twice; when the first load is still running, Mono throws where .NET cancels it. Such a start is retried.
+            For Attempt = 1 To 3
+                Try
+                    Page.CreateMap(IsForBeobachtungen)
+                    Exit For
+                Catch ex As NotSupportedException When Attempt < 3
+                End Try
+            Next
         Finally
             Closer.Dispose()
         End Try
