@@ -38,7 +38,7 @@ Public Class Part001ShapeExportTests
         Dim App = NewSession(Cs)
         App.TestLauf = True
         App.System.MainWindow = New Form
-        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eExportTypes.Shape_Beobachtungen, .ShowProgress = False, .EPSG = 4326}
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eExportTypes.Shape_Beobachtungen, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
         For Each p In {(13.4, 52.5), (12.1, 51.3)}
             Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1)}
             Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))

@@ -180,6 +180,7 @@ Public Class Part003NavigationTests
         AddHandler Finish.Tick, Sub()
                                     Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
                                     If f Is Nothing Then Exit Sub
+                                    If f.Controls.Find("txtShapeFile", True).Length = 0 Then f.Close() : Exit Sub   ' "Der Export wurde abgeschlossen."
                                     CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
                                     f.DialogResult = DialogResult.OK
                                 End Sub

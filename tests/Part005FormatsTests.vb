@@ -46,7 +46,7 @@ Public Class Part005FormatsTests
     Public Sub ExcelExport_TwoObservations_BecomeSheetRows()
         Dim Cs As String = ""
         Dim App = NewSession(Cs)
-        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Excel_Beobachtungen, .ShowProgress = False, .EPSG = 4326}
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Excel_Beobachtungen, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
         AddObservations(App, Exp)
         Dim List As New clsShapeFieldList(App) With {.FieldListType = clsShapeFieldList.eFieldListType.Excel, .UseForAllGUIDs = True}
         List.Init()
@@ -54,6 +54,10 @@ Public Class Part005FormatsTests
         Exp.FileName = IO.Path.Combine(IO.Path.GetTempPath(), "beob_" & Guid.NewGuid.ToString("N") & ".xlsx")
         Dim sError As String = ""
         Assert.True(Exp.StartExport(sError), sError)
+        Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("SELECT Flag_Commit FROM tblExporte", c)
+            c.Open()
+            Assert.True(Convert.ToBoolean(cmd.ExecuteScalar)) ' the dispatcher's WorkDone commits the export record
+        End Using
         Using Doc = DocumentFormat.OpenXml.Packaging.SpreadsheetDocument.Open(Exp.FileName, False)
             Dim Sheet = Doc.WorkbookPart.WorksheetParts.First.Worksheet
             Dim Rows = Sheet.Descendants(Of DocumentFormat.OpenXml.Spreadsheet.Row).ToList
@@ -77,7 +81,7 @@ Public Class Part005FormatsTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE") ' the program's locale
         Dim Cs As String = ""
         Dim App = NewSession(Cs)
-        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Excel_Beobachtungen, .ShowProgress = False, .EPSG = 4326}
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Excel_Beobachtungen, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
         AddObservations(App, Exp)
         Using c As New NpgsqlConnection(Cs)
             c.Open()
@@ -114,7 +118,7 @@ Public Class Part005FormatsTests
     Public Sub ShapeTransponiert_Observations_BecomePoints()
         Dim Cs As String = ""
         Dim App = NewSession(Cs)
-        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Shape_Orte_Transponiert, .ShowProgress = False, .EPSG = 4326}
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Shape_Orte_Transponiert, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
         AddObservations(App, Exp)
         Dim O As New clsOrt(App, "", False) With {.Ortsbezeichnung = "Teich"}
         O.SetNewGeometry(New NetTopologySuite.IO.WKTReader().Read("POLYGON((10 50, 10.01 50, 10.01 50.01, 10 50.01, 10 50))"), 4326)

@@ -54,7 +54,7 @@ Public Class Part005ShapeExportTests
         Dim Cs As String = ""
         Dim App = NewSession(Cs)
         Dim F As New NetTopologySuite.Geometries.GeometryFactory
-        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Shape_Orte, .ShowProgress = False, .EPSG = 4326}
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Shape_Orte, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
         Exp.AddPlace(AddPlace(Cs, "Teich", 5, F.CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4, 52.5))))
         Exp.AddPlace(AddPlace(Cs, "Wald", 1, F.CreatePolygon({New NetTopologySuite.Geometries.Coordinate(12, 51), New NetTopologySuite.Geometries.Coordinate(12.1, 51), New NetTopologySuite.Geometries.Coordinate(12.1, 51.1), New NetTopologySuite.Geometries.Coordinate(12, 51)})))
         Exp.Properties_Export_Shape_Orte.ShapeFieldList = OrteFieldList(App)
@@ -80,7 +80,7 @@ Public Class Part005ShapeExportTests
         Dim Cs As String = ""
         Dim App = NewSession(Cs)
         Dim F As New NetTopologySuite.Geometries.GeometryFactory
-        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.GeoPackage_Orte, .ShowProgress = False, .EPSG = 4326}
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.GeoPackage_Orte, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
         Exp.AddPlace(AddPlace(Cs, "Teich", 5, F.CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4, 52.5))))
         Exp.Properties_Export_Shape_Orte.ShapeFieldList = OrteFieldList(App)
         Exp.Properties_Export_Shape_Orte.Geopackage_LayerName = "Orte"
@@ -117,7 +117,7 @@ Public Class Part005ShapeExportTests
                 cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.ExecuteNonQuery()
             End Using
         End Using
-        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Shape_Raster, .ShowProgress = False, .EPSG = 4326}
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Shape_Raster, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
         For Each p In {(12.1, 54.09), (11.41, 53.63)}
             Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1)}
             Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))

@@ -27,26 +27,44 @@ Partial Public Class clsExport
 
     ' Eventbehandlung um das Ereignis, wenn der Export abgeschlossen ist
     Private Sub _Export_WorkDone() Handles _
+                _Export_BFN_Monitoring_Arten.WorkDone, _
+                _Export_BFN_Monitoring_Arten_Bulk.WorkDone, _
+                _Export_BFN_Monitoring_Arten_Verbreitung.WorkDone, _
+                _Export_BFN_Monitoring_LRT.WorkDone, _
+                _Export_BFN_Monitoring_LRT_Bulk.WorkDone, _
+                _Export_BFN_Monitoring_Shape.WorkDone, _
+                _Export_BirdBase.WorkDone, _
                 _Export_DarwinCore.WorkDone, _
+                _Export_Excel_Beobachtungen.WorkDone, _
+                _Export_FFH_Excel.WorkDone, _
+                _Export_FFH_PDF.WorkDone, _
                 _Export_FloraMV.WorkDone, _
                 _Export_FlorWin.WorkDone, _
                 _Export_Insectis.WorkDone, _
                 _Export_Mark_BatBase.WorkDone, _
-                _Export_CSV_BatBase.WorkDone, _
-                _Export_BirdBase.WorkDone, _
                 _Export_MBCS_MultiBaseCS.WorkDone, _
+                _Export_MBFiles.WorkDone, _
                 _Export_MDB_BatBase.WorkDone, _
+                _Export_REST_Batlas.WorkDone, _
                 _Export_REST_Coleoweb.WorkDone, _
                 _Export_REST_InSax.WorkDone, _
                 _Export_REST_Naturgucker.WorkDone, _
-                _Export_REST_Werbeo.WorkDone, _
                 _Export_REST_Ornitho.WorkDone, _
+                _Export_REST_Werbeo.WorkDone, _
+                _Export_Shape_BatBase.WorkDone, _
+                _Export_Shape_Beobachtungen.WorkDone, _
+                _Export_Shape_Orte.WorkDone, _
+                _Export_Shape_Orte_Transponiert.WorkDone, _
+                _Export_Shape_Raster.WorkDone, _
                 _Export_Shape_Verbreitungsgebiet.WorkDone, _
                 _Export_Table.WorkDone, _
                 _Export_Cloud.WorkDone, _
+                _Export_XML_Beobachtungen.WorkDone, _
+                _Export_XML_Habides_Plus.WorkDone, _
+                _Export_CSV_BatBase.WorkDone, _
                 _Export_CSV_KBS.WorkDone, _
                 _Export_CSV_Wolf.WorkDone, _
-                _Export_MDB_Bundeslandvorkommen.WorkDone, _Export_XML_Beobachtungen.WorkDone, _Export_MBFiles.WorkDone, _Export_REST_Batlas.WorkDone
+                _Export_MDB_Bundeslandvorkommen.WorkDone
 
         ' Antwort is only set when a TaskDialog is shown. Otherwise it keeps its default of 0
         ' when compared against the Ok button.
@@ -254,27 +272,44 @@ Partial Public Class clsExport
     ''' record is stored on this path.
     ''' </summary>
     Private Sub _Export_WorkCanceled() Handles _
+                    _Export_BFN_Monitoring_Arten.WorkCanceled,
+                    _Export_BFN_Monitoring_Arten_Bulk.WorkCanceled,
+                    _Export_BFN_Monitoring_Arten_Verbreitung.WorkCanceled,
+                    _Export_BFN_Monitoring_LRT.WorkCanceled,
+                    _Export_BFN_Monitoring_LRT_Bulk.WorkCanceled,
+                    _Export_BFN_Monitoring_Shape.WorkCanceled,
+                    _Export_BirdBase.WorkCanceled,
                     _Export_DarwinCore.WorkCanceled,
+                    _Export_Excel_Beobachtungen.WorkCanceled,
+                    _Export_FFH_Excel.WorkCanceled,
+                    _Export_FFH_PDF.WorkCanceled,
                     _Export_FloraMV.WorkCanceled,
                     _Export_FlorWin.WorkCanceled,
                     _Export_Insectis.WorkCanceled,
                     _Export_Mark_BatBase.WorkCanceled,
-                    _Export_CSV_BatBase.WorkCanceled,
-                    _Export_Shape_BatBase.WorkCanceled,
-                    _Export_BirdBase.WorkCanceled,
                     _Export_MBCS_MultiBaseCS.WorkCanceled,
+                    _Export_MBFiles.WorkCanceled,
                     _Export_MDB_BatBase.WorkCanceled,
+                    _Export_REST_Batlas.WorkCanceled,
                     _Export_REST_Coleoweb.WorkCanceled,
                     _Export_REST_InSax.WorkCanceled,
                     _Export_REST_Naturgucker.WorkCanceled,
-                    _Export_REST_Werbeo.WorkCanceled,
                     _Export_REST_Ornitho.WorkCanceled,
+                    _Export_REST_Werbeo.WorkCanceled,
+                    _Export_Shape_BatBase.WorkCanceled,
+                    _Export_Shape_Beobachtungen.WorkCanceled,
+                    _Export_Shape_Orte.WorkCanceled,
+                    _Export_Shape_Orte_Transponiert.WorkCanceled,
+                    _Export_Shape_Raster.WorkCanceled,
                     _Export_Shape_Verbreitungsgebiet.WorkCanceled,
                     _Export_Table.WorkCanceled,
                     _Export_Cloud.WorkCanceled,
+                    _Export_XML_Beobachtungen.WorkCanceled,
+                    _Export_XML_Habides_Plus.WorkCanceled,
+                    _Export_CSV_BatBase.WorkCanceled,
                     _Export_CSV_KBS.WorkCanceled,
                     _Export_CSV_Wolf.WorkCanceled,
-                    _Export_MDB_Bundeslandvorkommen.WorkCanceled, _Export_XML_Beobachtungen.WorkCanceled, _Export_MBFiles.WorkCanceled, _Export_REST_Batlas.WorkCanceled
+                    _Export_MDB_Bundeslandvorkommen.WorkCanceled
 
         ' Endzeit vermerken
         _Time_Ende = Now
