@@ -94,7 +94,7 @@ Public Class Part001HerausgabeTests
         Dim Wizard As New frmAssiHerausgabe(App)
         Dim Draw As New Timer With {.Interval = 300}
         AddHandler Draw.Tick, Sub()
-                                  Dim Map = Application.OpenForms.OfType(Of NORNERIO.MultiBaseCS.UserControls.frmMapGMap).FirstOrDefault(Function(m) m.Visible)
+                                  Dim Map = Application.OpenForms.OfType(Of NORNERIO.MultiBaseCS.UserControls.frmMapGMap).FirstOrDefault(Function(m) m.Visible AndAlso m.Modal) ' the map the button opened
                                   If Map Is Nothing Then Exit Sub
                                   Draw.Stop()
                                   Map.SetUserGeometrys(New List(Of NetTopologySuite.Geometries.Geometry) From {New NetTopologySuite.IO.WKTReader().Read("POLYGON ((10 52, 11 52, 11 53, 10 52))")})

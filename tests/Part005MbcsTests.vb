@@ -122,6 +122,27 @@ Public Class Part005MbcsTests
         IO.File.Delete(FileName)
     End Sub
 
+    ' Job: Import menu > MultiBaseCS-Datei: the import dispatcher brings the exchange file's observation into the
+    ' database and ends the import when the engine reports it done (the session is no longer busy).
+    <Fact>
+    Public Sub MbcsFileImport_ThroughDispatcher_BringsObservationAndEnds()
+        Dim CsA As String = "", CsB As String = ""
+        Dim AppA = NewSession(CsA)
+        Dim B = AddObservation(AppA, CsA, "Amsel am Zaun")
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "p005_" & Guid.NewGuid.ToString("N") & ".mbce")
+        Dim Export As New clsExport_MBCS_MultiBaseCS(AppA) With {.FileName = FileName, .ShowProgress = False, .Properties = New clsExport_MBCS_MultiBaseCS_Properties}
+        Export.GUIDs_Daten.Add(B.GUID_Daten)
+        Assert.True(Export.StartExport() AndAlso Export.DoExport())
+        Dim AppB = NewSession(CsB)
+        AddSpecies(CsB)
+        Dim Import As New NORNERIO.MultiBaseCS.Interfaces.clsImport With {.Application = AppB, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.MBCS_File, .ShowProgress = False, .ShowImportResultMsgBox = False, .FileName = FileName}
+        Assert.True(Import.SetImportDataBase()) ' as ShowAssistent opens the file
+        Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+        Assert.Equal("Amsel am Zaun", CStr(AppB.Database.DLookup("Bemerkung", "tblDaten", "")))
+        Assert.False(AppB.IsBusy)
+        IO.File.Delete(FileName)
+    End Sub
+
     ' Job: an observation goes to the naturgucker portal (local stand-in) and comes back from it into another database.
     <Fact>
     Public Sub NaturguckerExport_ThenImport_BringsObservationIntoOtherDatabase()

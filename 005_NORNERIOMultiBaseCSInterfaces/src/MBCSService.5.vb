@@ -369,53 +369,53 @@ Partial Public Class MBCSService
 						_WorkerItem.DateStarted = Now
 						_WorkerItem.Store()
 
-					' set aside: clsExport_Shape_Beobachtungen_Properties not in the build: Case eWorkerItemType.Export_Shape_Beobachtungen
-						' AddLog("Export gestartet: Shape-Datei (Beobachtungen): Dateiname: " & _WorkerItem.FileName, True)
+					Case eWorkerItemType.Export_Shape_Beobachtungen
+						AddLog("Export gestartet: Shape-Datei (Beobachtungen): Dateiname: " & _WorkerItem.FileName, True)
 
-						' _Export = New clsExport
-						' With _Export
-							' .Type = eExportTypes.Shape_Beobachtungen
-							' .ShowProgress = False
-							' .Application = oServiceItem.Application
-							' .FileName = _WorkerItem.FileName
-							' .IsShowExportLogsForm = False
-							' .IsShowExportResultMsgBox = False
-						' End With
+						_Export = New clsExport
+						With _Export
+							.Type = eExportTypes.Shape_Beobachtungen
+							.ShowProgress = False
+							.Application = oServiceItem.Application
+							.FileName = _WorkerItem.FileName
+							.IsShowExportLogsForm = False
+							.IsShowExportResultMsgBox = False
+						End With
 
-						' If _WorkerItem.GetGUIDs(eTables.tblDaten).Count > 0 Then _Export.Observations.GUIDs = _WorkerItem.GetGUIDs(eTables.tblDaten)
-						' If _WorkerItem.GetIDs(eTables.tblDaten).Count > 0 Then _Export.Observations_IDs = _WorkerItem.GetIDs(eTables.tblDaten)
+						If _WorkerItem.GetGUIDs(eTables.tblDaten).Count > 0 Then _Export.Observations.GUIDs = _WorkerItem.GetGUIDs(eTables.tblDaten)
+						If _WorkerItem.GetIDs(eTables.tblDaten).Count > 0 Then _Export.Observations_IDs = _WorkerItem.GetIDs(eTables.tblDaten)
 
-						' _Export.EPSG = _WorkerItem.GetPropertyItem_Integer("EPSG", 0)
-						' With _Export.Properties_Export_Shape_Beobachtungen
-							' .IsUseVerwendung = _WorkerItem.GetPropertyItem_Boolean("IsUseVerwendung")
-							' .IsExportBehoerdenintern = _WorkerItem.GetPropertyItem_Boolean("IsExportBehoerdenintern")
-							' .IsUseHerausgabe = _WorkerItem.GetPropertyItem_Boolean("IsUseHerausgabe")
+						_Export.EPSG = _WorkerItem.GetPropertyItem_Integer("EPSG", 0)
+						With _Export.Properties_Export_Shape_Beobachtungen
+							.IsUseVerwendung = _WorkerItem.GetPropertyItem_Boolean("IsUseVerwendung")
+							.IsExportBehoerdenintern = _WorkerItem.GetPropertyItem_Boolean("IsExportBehoerdenintern")
+							.IsUseHerausgabe = _WorkerItem.GetPropertyItem_Boolean("IsUseHerausgabe")
 
-							' .FehlendeGenauigkeit = _WorkerItem.GetPropertyItem_Integer("FehlendeGenauigkeit", 0)
-							' .Genauigkeit = _WorkerItem.GetPropertyItem_Integer("Genauigkeit", 0)
-							' .Geopackage_LayerName = _WorkerItem.GetPropertyItem_String("Geopackage_LayerName", "")
-						' End With
+							.FehlendeGenauigkeit = _WorkerItem.GetPropertyItem_Integer("FehlendeGenauigkeit", 0)
+							.Genauigkeit = _WorkerItem.GetPropertyItem_Integer("Genauigkeit", 0)
+							.Geopackage_LayerName = _WorkerItem.GetPropertyItem_String("Geopackage_LayerName", "")
+						End With
 
-						' sShapeFieldList = _WorkerItem.GetPropertyItem_String("ShapeFieldList", "")
+						sShapeFieldList = _WorkerItem.GetPropertyItem_String("ShapeFieldList", "")
 
-						' _Export.Properties_Export_Shape_Beobachtungen.ShapeFieldList = New NORNERIO.MultiBaseCS.BaseClasses.clsShapeFieldList(_WorkerItem.Application)
-						' _Export.Properties_Export_Shape_Beobachtungen.ShapeFieldList.FromText(sShapeFieldList)
+						_Export.Properties_Export_Shape_Beobachtungen.ShapeFieldList = New NORNERIO.MultiBaseCS.BaseClasses.clsShapeFieldList(_WorkerItem.Application)
+						_Export.Properties_Export_Shape_Beobachtungen.ShapeFieldList.FromText(sShapeFieldList)
 
-						' ' Same rule as for Excel: no fields means Error, and _Export is
-						' ' cleared so nothing runs.
-						' If _Export.Properties_Export_Shape_Beobachtungen.ShapeFieldList.Count = 0 Then
-							' _WorkerItem.ID_Status = eWorkerItemStatus.HasError
-							' _WorkerItem.AddLogErrorItem("Es sind keine Exportfelder definiert")
-							' _WorkerItem.Store()
-							' _Export.Dispose()
-							' _Export = Nothing
-							' AddLog("Export abgebrochen (Exportfehler aufgetreten)", True)
-							' Continue For
-						' End If
+						' Same rule as for Excel: no fields means Error, and _Export is
+						' cleared so nothing runs.
+						If _Export.Properties_Export_Shape_Beobachtungen.ShapeFieldList.Count = 0 Then
+							_WorkerItem.ID_Status = eWorkerItemStatus.HasError
+							_WorkerItem.AddLogErrorItem("Es sind keine Exportfelder definiert")
+							_WorkerItem.Store()
+							_Export.Dispose()
+							_Export = Nothing
+							AddLog("Export abgebrochen (Exportfehler aufgetreten)", True)
+							Continue For
+						End If
 
-						' _WorkerItem.ID_Status = eWorkerItemStatus.InWork
-						' _WorkerItem.DateStarted = Now
-						' _WorkerItem.Store()
+						_WorkerItem.ID_Status = eWorkerItemStatus.InWork
+						_WorkerItem.DateStarted = Now
+						_WorkerItem.Store()
 
 				End Select
 

@@ -41,14 +41,14 @@ Partial Public Class clsImport
     ''' Only these six importers have their close signal relayed. Keep this list equal to the one on
     ''' Handle_ShowWaitBar, or a wait bar shown for an importer may never be closed.
     ''' </summary>
-    Private Sub Handle_CloseWaitBar() Handles _Import_REST_Naturgucker.CloseWaitBar, _Import_Cloud.CloseWaitBar, _Import_REST_Werbeo.CloseWaitBar, _Import_REST_InSax.CloseWaitBar, _Import_REST_Artenfinder.CloseWaitBar
+    Private Sub Handle_CloseWaitBar() Handles _Import_MBRef.CloseWaitBar, _Import_REST_Naturgucker.CloseWaitBar, _Import_Cloud.CloseWaitBar, _Import_REST_Werbeo.CloseWaitBar, _Import_REST_InSax.CloseWaitBar, _Import_REST_Artenfinder.CloseWaitBar
         RaiseEvent CloseWaitBar()
     End Sub
 
     ''' <summary>
     ''' The importer's text reaches the user interface unchanged.
     ''' </summary>
-    Private Sub Handle_ShowWaitBar(ByVal sText As String) Handles _Import_REST_Naturgucker.ShowWaitBar, _Import_Cloud.ShowWaitBar, _Import_REST_Werbeo.ShowWaitBar, _Import_REST_InSax.ShowWaitBar, _Import_REST_Artenfinder.ShowWaitBar
+    Private Sub Handle_ShowWaitBar(ByVal sText As String) Handles _Import_MBRef.ShowWaitBar, _Import_REST_Naturgucker.ShowWaitBar, _Import_Cloud.ShowWaitBar, _Import_REST_Werbeo.ShowWaitBar, _Import_REST_InSax.ShowWaitBar, _Import_REST_Artenfinder.ShowWaitBar
         RaiseEvent ShowWaitBar(sText)
     End Sub
 

@@ -28,7 +28,7 @@ Partial Public Class clsImport
     ''' <summary>
     ''' Arbeitsschritte bei der Beendigung des Imports.
     ''' </summary>
-    Private Sub _Import_WorkDone() Handles _Import_FloraMV.WorkDone, _Import_Shape_Orte.WorkDone, _Import_Excel_Orte.WorkDone, _Import_Shape_Orte_Transponiert.WorkDone, _Import_Excel_BatBase.WorkDone, _Import_REST_Naturgucker.WorkDone, _Import_Table.WorkDone, _Import_File_Beobachtungen.WorkDone, _Import_Cloud.WorkDone, _Import_REST_Werbeo.WorkDone, _Import_REST_Ornitho.WorkDone, _Import_DarwinCore.WorkDone, _Import_Excel_Beobachtungen.WorkDone, _Import_FFH_Monitoring.WorkDone, _Import_MBRef.WorkDone, _Import_REST_Artenfinder.WorkDone, _Import_REST_InSax.WorkDone, _Import_FlorWin.WorkDone, _Import_WinArt.WorkDone
+    Private Sub _Import_WorkDone() Handles _Import_FloraMV.WorkDone, _Import_Shape_Orte.WorkDone, _Import_Excel_Orte.WorkDone, _Import_Shape_Orte_Transponiert.WorkDone, _Import_Excel_BatBase.WorkDone, _Import_REST_Naturgucker.WorkDone, _Import_Table.WorkDone, _Import_File_Beobachtungen.WorkDone, _Import_Cloud.WorkDone, _Import_REST_Werbeo.WorkDone, _Import_REST_Ornitho.WorkDone, _Import_DarwinCore.WorkDone, _Import_Excel_Beobachtungen.WorkDone, _Import_FFH_Monitoring.WorkDone, _Import_MBRef.WorkDone, _Import_REST_Artenfinder.WorkDone, _Import_REST_InSax.WorkDone, _Import_FlorWin.WorkDone, _Import_WinArt.WorkDone, _Import_MBCS_MultiBaseCS.WorkDone
 
         Dim _Zeit As Integer
         Dim _Zeit_Text As String = ""

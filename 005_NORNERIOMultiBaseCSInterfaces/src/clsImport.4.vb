@@ -191,7 +191,7 @@ Partial Public Class clsImport
 																							_Import_Cloud.WorkCanceled,
 																							_Import_REST_Werbeo.WorkCanceled,
 																							_Import_REST_Ornitho.WorkCanceled,
-																							_Import_DarwinCore.WorkCanceled, _Import_Excel_Beobachtungen.WorkCanceled, _Import_FFH_Monitoring.WorkCanceled, _Import_MBRef.WorkCanceled, _Import_REST_Artenfinder.WorkCanceled, _Import_REST_InSax.WorkCanceled, _Import_FlorWin.WorkCanceled, _Import_WinArt.WorkCanceled
+																							_Import_DarwinCore.WorkCanceled, _Import_Excel_Beobachtungen.WorkCanceled, _Import_FFH_Monitoring.WorkCanceled, _Import_MBRef.WorkCanceled, _Import_REST_Artenfinder.WorkCanceled, _Import_REST_InSax.WorkCanceled, _Import_FlorWin.WorkCanceled, _Import_WinArt.WorkCanceled, _Import_MBCS_MultiBaseCS.WorkCanceled
 
 		Dim DatenverlustString As String = ""
 
