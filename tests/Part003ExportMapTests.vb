@@ -56,8 +56,9 @@ Public Class Part003ExportMapTests
         IO.File.WriteAllText(IO.Path.Combine(Folder, "base.pgw"), "0.01" & vbLf & "0" & vbLf & "0" & vbLf & "-0.01" & vbLf & "10" & vbLf & "51" & vbLf)
         IO.File.WriteAllText(IO.Path.Combine(Folder, "base.prj"), "")
         Dim Xml = IO.Path.Combine(Folder, "vorlage.xml")
+        ' The base map is named as this system writes paths: GDI+ (libgdiplus) opens it itself and takes no "\".
         IO.File.WriteAllText(Xml, "<ExportMap><Titel>Testkarte</Titel><Darstellung>1</Darstellung><Bundesland>0</Bundesland>" &
-            "<Grundkarte><Dateiname>" & Base & "</Dateiname><EPSG>4326</EPSG></Grundkarte>" &
+            "<Grundkarte><Dateiname>" & Base.Replace("\", "/") & "</Dateiname><EPSG>4326</EPSG></Grundkarte>" &
             "<Layer><Layer_1><Bezeichnung>Art 1</Bezeichnung><Sichtbar>True</Sichtbar><Filter>tblDaten.ID_Art=1</Filter>" &
             "<Icon><Farbe R=""255"" G=""0"" B=""0"" /><Groesse>8</Groesse></Icon></Layer_1></Layer></ExportMap>")
         App.NetObjects.Registry.Save34uFormSetting(App.Version.AppTitle, "Assistents.frmAssiExportMap", "LastMapType", "1")
