@@ -7,7 +7,7 @@ Imports Npgsql
 Public Class Part003NavigationTests
 
     ''' <summary>Starts the program on a new PostgreSQL database as an administrator sets it up (see Part003Tests).</summary>
-    Private Shared Function Start(Optional ByRef Cs As String = Nothing) As frmMain
+    Friend Shared Function Start(Optional ByRef Cs As String = Nothing) As frmMain
         Dim Name = "mbcs_p003n_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
@@ -43,7 +43,7 @@ Public Class Part003NavigationTests
     End Sub
 
     ''' <summary>Saves new observations (Laubfrosch, Erika Muster, 01.05.2024, Teich am Wald) through the Eingabe page; returns their GUIDs.</summary>
-    Private Shared Function SaveObservations(Main As frmMain, Cs As String, Count As Integer) As List(Of String)
+    Friend Shared Function SaveObservations(Main As frmMain, Cs As String, Count As Integer) As List(Of String)
         Dim Observer = Guid.NewGuid, Place = Guid.NewGuid
         Using c As New NpgsqlConnection(Cs)
             c.Open()

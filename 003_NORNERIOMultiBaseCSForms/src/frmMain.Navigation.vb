@@ -15,6 +15,7 @@ Partial Public Class frmMain
 
     ''' <summary>Joins the navigation events of a page just created to their targets.</summary>
     Private Sub WirePage(Page As Control)
+        WireRibbon(Page)
         If TypeOf Page Is ctlEingabe Then
             Dim Eingabe = CType(Page, ctlEingabe)
             AddHandler Eingabe.RefreshStatusBar, AddressOf RefreshStatusBar

@@ -6,7 +6,7 @@ Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 ''' navigator on the left and the page of the selected module in the rest.
 ''' </summary>
 Partial Public Class frmMain
-    Inherits Form
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
 
     Private WithEvents _App As clsApplication
     Private ReadOnly _Menu As New MenuStrip
@@ -59,6 +59,7 @@ Partial Public Class frmMain
         _StatusStrip.Items.AddRange(New ToolStripItem() {_lblDataBase, _lblUser, _lblLicense, _lblStatus})
         Controls.Add(_pnlModule)
         Controls.Add(_StatusStrip)
+        InitRibbon()
         Controls.Add(_Menu)
         MainMenuStrip = _Menu
 
@@ -151,6 +152,7 @@ Partial Public Class frmMain
             _pnlModule.Controls.Add(_Page)
         End If
         _pnlModule.ResumeLayout(True)
+        RefreshRibbon()
     End Sub
 
     Public Sub RefreshStatusBar()

@@ -1,0 +1,60 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
+Imports NORNERIO.MultiBaseCS.Forms
+Imports NORNERIO.MultiBaseCS.UserControls
+Imports Npgsql
+
+''' <summary>Part 003: the main window's ribbon, one tab per module page, whose commands run the page's jobs.</summary>
+Public Class Part003RibbonTests
+
+    Private Shared Function Scalar(Cs As String, Sql As String, ParamArray Values() As Object) As Object
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand(Sql, c)
+                For i = 0 To Values.Length - 1 : cmd.Parameters.AddWithValue("p" & i, Values(i)) : Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>The ribbon button of a command on the tab shown.</summary>
+    Friend Shared Function RibbonItem(Main As frmMain, Command As eMenuConstants) As DevExpress.XtraBars.BarItem
+        Dim Tab = Main.Ribbon.Pages.Single(Function(p) p.Visible)
+        Return Main.Ribbon.Items.Cast(Of DevExpress.XtraBars.BarItem).First(Function(i) i.Id = Command AndAlso
+                   Tab.Groups.Any(Function(g) g.ItemLinks.Any(Function(l) l.Item Is i OrElse (TypeOf l.Item Is DevExpress.XtraBars.BarSubItem AndAlso CType(l.Item, DevExpress.XtraBars.BarSubItem).ItemLinks.Any(Function(s) s.Item Is i)))))
+    End Function
+
+    ' Job: the Eingabe tab's new (Amphibien) and save commands store the entered observation; undo/delete follow its state.
+    <Fact>
+    Public Sub Eingabe_NewAndSaveCommands_StoreObservation()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Assert.IsAssignableFrom(Of DevExpress.XtraBars.Ribbon.RibbonForm)(Main)
+            Part003NavigationTests.SaveObservations(Main, Cs, 1)
+            Dim Page = Assert.IsType(Of ctlEingabe)(Main.Page)
+            Assert.Equal("Eingabe", Main.Ribbon.Pages.Single(Function(p) p.Visible).Text)
+
+            RibbonItem(Main, eMenuConstants.cMenu_Eingabe_Amphibien).PerformClick()
+            Assert.Equal("", Page.GUID_Daten.Trim)
+            Dim B = CType(Page.Controls.Find("Beobachtung", True)(0), Beobachtung)
+            CType(B.Controls.Find("txtArt", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = "1001"
+            CType(B.Controls.Find("txtBeobachter", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = Scalar(Cs, "SELECT GUID_Beobachter::text FROM tblBeobachter LIMIT 1").ToString
+            CType(B.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "02.05.2024"
+            Page.Set_GUID_Ort(Scalar(Cs, "SELECT GUID_Ort::text FROM tblGeometrie LIMIT 1").ToString)
+            Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Eingabe_SaveData))
+
+            Assert.NotEqual("", Page.GUID_Daten.Trim)
+            Assert.Equal(2L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblDaten")))
+            Assert.True(RibbonItem(Main, eMenuConstants.cMenu_Eingabe_Delete).Enabled)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+End Class
