@@ -240,7 +240,9 @@ Partial Public Class Beobachtungen_List
 					GUIDCol.Add(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString)
 				Next
 				ResetCloudDownload(GUIDCol)
-			Case 200024		'Setzen-Taxon
+			Case eMenu.cCMenu_List_EditData		'Beobachtungen bearbeiten: the wizard over the selected rows
+				RaiseEvent EditItems(SelectedListItems_List, clsEnums.eEditDataMode.Edit_WithAssi, "", clsEnums.eEditDataField.None, False)
+			Case 200098		'Setzen-Taxon (200024 is the menu's "Beobachtungen bearbeiten", eMenu.cCMenu_List_EditData)
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)

@@ -1,0 +1,175 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
+Imports NORNERIO.MultiBaseCS.Forms
+Imports NORNERIO.MultiBaseCS.UserControls
+Imports Npgsql
+
+''' <summary>Part 003: the main window's Liste tab (ctlListe): filter panel, SQL filter bar and bulk-edit wizard reached by its commands.</summary>
+Public Class Part003RibbonListeTests
+
+    ''' <summary>The page's form settings (side panel, SQL filter bar, filter panel values) the commands store per user.</summary>
+    Private Shared ReadOnly SettingKeys As String() = {"Forms.ctlListe", "Forms.ctlListeFilter", "UserControls.Beobachtungen_List"}
+
+    Private Shared Function SaveSettings(Main As frmMain) As Dictionary(Of String, Dictionary(Of String, Object))
+        Dim Result As New Dictionary(Of String, Dictionary(Of String, Object))
+        For Each Name In SettingKeys
+            Dim Values As New Dictionary(Of String, Object)
+            Using Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(SettingsPath(Main, Name))
+                If Key IsNot Nothing Then
+                    For Each v In Key.GetValueNames : Values(v) = Key.GetValue(v) : Next
+                End If
+            End Using
+            Result(Name) = Values
+        Next
+        Return Result
+    End Function
+
+    Private Shared Sub RestoreSettings(Main As frmMain, Saved As Dictionary(Of String, Dictionary(Of String, Object)))
+        For Each Entry In Saved
+            Using Key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(SettingsPath(Main, Entry.Key))
+                For Each v In Key.GetValueNames
+                    If Not Entry.Value.ContainsKey(v) Then Key.DeleteValue(v, False)
+                Next
+                For Each v In Entry.Value : Key.SetValue(v.Key, v.Value) : Next
+            End Using
+        Next
+    End Sub
+
+    Private Shared Function SettingsPath(Main As frmMain, Name As String) As String
+        Return "Software\melrevik GmbH\" & Main.Application.Version.AppTitle & "\FormSettings\" & Name
+    End Function
+
+    ''' <summary>Main window on a new database with observations of the given species, Liste page shown with all of them.</summary>
+    Private Shared Function OpenListe(Main As frmMain, Cs As String, ParamArray Arten() As Integer) As ctlListe
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each Art In Arten
+                Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art) VALUES (@g, @a)", c)
+                    cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.Parameters.AddWithValue("a", Art) : cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
+        Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+        Assert.Equal("Liste", Main.Ribbon.Pages.Single(Function(p) p.Visible).Text)
+        Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
+        Assert.Equal(Arten.Length, Page.NumRows)
+        Return Page
+    End Function
+
+    ''' <summary>A menu of the list (a WithEvents member: a non-public property).</summary>
+    Private Shared Function ListMenu(List As Beobachtungen_List, Name As String) As ContextMenuStrip
+        Return CType(GetType(Beobachtungen_List).GetProperty(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(List), ContextMenuStrip)
+    End Function
+
+    Private Shared Iterator Function FindAll(C As Control) As IEnumerable(Of Control)
+        For Each Child As Control In C.Controls
+            Yield Child
+            For Each Sub1 In FindAll(Child) : Yield Sub1 : Next
+        Next
+    End Function
+
+    ''' <summary>A timer that closes every modal dialog shown and notes its type.</summary>
+    Private Shared Function Closer(Seen As List(Of String)) As Timer
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                   Seen.Add(f.GetType.Name) : f.Close()
+                               Next
+                           End Sub
+        Return T
+    End Function
+
+    ' Job: the Liste tab's "Filterbereich" command shows the filter panel; a species condition set there narrows the list.
+    <Fact>
+    Public Sub FilterPanelCommand_ShowsPanel_FilterNarrowsList()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Saved = SaveSettings(Main)
+        Try
+            Main.Show()
+            Dim Page = OpenListe(Main, Cs, 1, 1, 2)
+            Page.DetailMode = ctlListe.eDetailMode.None
+            Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Liste_Filter_Form))
+            Dim Panel = FindAll(Page).OfType(Of ctlListeFilter).Single
+            Assert.True(Panel.Visible)
+            Assert.True(CType(Part003RibbonTests.RibbonItem(Main, eMenuConstants.cMenu_Liste_Filter_Form), DevExpress.XtraBars.BarButtonItem).Down)
+
+            ' The species search puts the finished condition into the field's Tag.
+            Panel.Controls.Find("txtArt", True)(0).Tag = "tblDaten.ID_Art=2"
+            CType(Panel.Controls.Find("cmdSetFilter2", True)(0), Button).PerformClick()
+            Assert.Equal(1, Page.NumRows)
+            Assert.Equal(clsBeobachtungenList.eFilterModus.FilterForm, Page.FilterModus)
+
+            Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Liste_Filter_entfernen))
+            Assert.Equal(3, Page.NumRows)
+        Finally
+            RestoreSettings(Main, Saved)
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: "Beobachtungen bearbeiten" (the tab's command and the list's menu entry, id 200024) opens the bulk-edit
+    ' wizard for the two observations selected.
+    <Fact>
+    Public Sub EditCommands_TwoSelected_OpenBulkEditWizard()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Seen As New List(Of String)
+        Dim T = Closer(Seen)
+        Try
+            Main.Show()
+            Dim Page = OpenListe(Main, Cs, 1, 1, 2)
+            Dim Grid = FindAll(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
+            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(2))
+            Assert.Equal(2, Page.NumSelected)
+            T.Start()
+
+            Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Liste_EintragBearbeiten))
+            Assert.Equal({"frmAssiBeobachtungenEdit"}, Seen)
+
+            Dim List = FindAll(Page).OfType(Of Beobachtungen_List).First
+            Dim Menu = ListMenu(List, "_ContextMenu")
+            Dim Item = Menu.Items.Find("cCMenu_List_EditData", False).Single
+            Assert.Equal("Beobachtungen bearbeiten", Item.Text)
+            Item.PerformClick()
+            Assert.Equal({"frmAssiBeobachtungenEdit", "frmAssiBeobachtungenEdit"}, Seen)
+        Finally
+            T.Dispose()
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: the tab's "Filter SQL" command shows the SQL filter bar; its menu's "Prompt für KI erstellen" opens the KI prompt.
+    <Fact>
+    Public Sub SqlFilterCommand_ShowsBar_WhoseMenuOpensKIPrompt()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Saved = SaveSettings(Main)
+        Dim Seen As New List(Of String)
+        Dim T = Closer(Seen)
+        Try
+            Main.Show()
+            Dim Page = OpenListe(Main, Cs, 1)
+            Page.IsShowSQLFilter = False
+            Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Liste_Filter_SQL))
+            Assert.True(Page.IsShowSQLFilter)
+            Dim Bar = FindAll(Page).OfType(Of NORNERIO.Standard.Controls.FilterBar).Single
+            Assert.True(Bar.Visible)
+
+            Dim List = FindAll(Page).OfType(Of Beobachtungen_List).First
+            Dim Menu = ListMenu(List, "_ContextMenuFilterBar")
+            T.Start()
+            Menu.Items.Find("cCMenu_FilterBar_KIPrompt", False).Single.PerformClick()
+            Assert.Equal({"frmPromptInput"}, Seen)
+        Finally
+            T.Dispose()
+            RestoreSettings(Main, Saved)
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+End Class
