@@ -172,4 +172,32 @@ Public Class Part003RibbonListeTests
         End Try
     End Sub
 
+    ' Job: the list menu's "Zum Etikettendruck hinzufügen" (the page's AddToEtikettendruck) shows the Etiketten page with a
+    ' label of the selected observation.
+    <Fact>
+    Public Sub AddToEtikettendruck_ShowsEtikettenWithTheLabel()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Part003NavigationTests.SaveObservations(Main, Cs, 1)
+            Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
+            Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
+            Dim Grid = FindAll(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
+            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(1))
+            ListMenu(FindAll(Page).OfType(Of Beobachtungen_List).First, "_ContextMenu").Items.Find("cCMenu_List_AddToEtiketten", False).Single.PerformClick()
+
+            Dim Etiketten = Assert.IsType(Of ctlEtiketten)(Main.Page)
+            Dim Labels = FindAll(Etiketten).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
+            Assert.Equal("Hyla", Labels.Table.Records(0).GetValue("Zeile 1").ToString)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -20,6 +20,8 @@ Partial Public Class frmMain
             Cmd(eMenuConstants.cRibbon_Group_Liste_Tools, eMenuConstants.cMenu_Liste_Spaltenbreiten_anpassen, Sub() Page.SetColumnWidthsResizeToFit(300, False), Caption:="Spaltenbreiten anpassen"),
             Cmd(eMenuConstants.cRibbon_Group_Liste_Filteransicht, eMenuConstants.cMenu_Liste_Filter_Form, Sub() Page.DetailMode = If(Page.DetailMode = ctlListe.eDetailMode.ListeFilter, ctlListe.eDetailMode.None, ctlListe.eDetailMode.ListeFilter),
                 Checked:=Function() Page.DetailMode = ctlListe.eDetailMode.ListeFilter, Caption:="Filterbereich"),
+            Cmd(eMenuConstants.cRibbon_Group_Liste_Filteransicht, eMenuConstants.cMenu_Liste_BirdBaseFilter, Sub() Page.DetailMode = If(Page.DetailMode = ctlListe.eDetailMode.BirdBaseFilter, ctlListe.eDetailMode.None, ctlListe.eDetailMode.BirdBaseFilter),
+                Function() _App.Version.AppEdition = eAppEdition.BirdBase, Function() Page.DetailMode = ctlListe.eDetailMode.BirdBaseFilter),
             Cmd(eMenuConstants.cRibbon_Group_Liste_Filteransicht, eMenuConstants.cMenu_Liste_Filter_SQL, Sub() Page.IsShowSQLFilter = Not Page.IsShowSQLFilter, Checked:=Function() Page.IsShowSQLFilter),
             Cmd(eMenuConstants.cRibbon_Group_Liste_Filteransicht, eMenuConstants.cMenu_Liste_Filterzeile, Sub() Page.CanShowFilterBar = Not Page.CanShowFilterBar, Checked:=Function() Page.CanShowFilterBar),
             Cmd(eMenuConstants.cRibbon_Group_Liste_Filteransicht, eMenuConstants.cMenu_Liste_Filterzeile_Loeschen, Sub() Page.ClearFilterBarFilters(), Function() Page.HasFilterBarValues),
