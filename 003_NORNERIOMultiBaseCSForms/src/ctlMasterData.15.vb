@@ -116,7 +116,7 @@ Partial Public Class ctlMasterData
         RaiseEvent FilterChanged()
     End Sub
 
-    Private Sub SetVisibleStatusSelected(NewVisibleStatus As Boolean)
+    Friend Sub SetVisibleStatusSelected(NewVisibleStatus As Boolean)
         If GridGroupingEx.Table.SelectedRecords.Count = 0 OrElse Not Data.HasVisibleFlag Then Exit Sub
         If Data.SetVisibleStatus(SelectedValuesKeyValueInSQL(True), NewVisibleStatus) Then
             RefreshGrid(True, True)

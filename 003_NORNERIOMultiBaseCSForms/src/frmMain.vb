@@ -53,6 +53,9 @@ Partial Public Class frmMain
         AddMenu(eMenuConstants.cMenu_Extras_EditIniFile, "INI-Datei bearbeiten")
         _AppMenu.DropDownItems.Add(New ToolStripSeparator)
         AddMenu(eMenuConstants.cMenu_AppMenu_Hilfe, "Hilfe")
+        AddMenu(eMenuConstants.cMenu_Hilfe_Fehlerprotokoll, "Fehlerprotokoll")
+        AddMenu(eMenuConstants.cMenu_Hilfe_Aktionsprotokoll, "Aktionsprotokoll")
+        AddMenu(eMenuConstants.cMenu_Hilfe_CreateMissingSpecies, "Fehlende Art anlegen")
         AddMenu(eMenuConstants.cMenu_AppMenu_Beenden, "Beenden")
         _Menu.Items.Add(_AppMenu)
 
@@ -126,6 +129,15 @@ Partial Public Class frmMain
 
             Case eMenuConstants.cMenu_AppMenu_Hilfe
                 _App.System.ShowHelp(eHelpContext.Allgemeines_Hilfe)
+
+            Case eMenuConstants.cMenu_Hilfe_Fehlerprotokoll, eMenuConstants.cMenu_Hilfe_Aktionsprotokoll
+                ' The logs are master data lists (tblErrorLog, tblLog) of the Stammdaten page.
+                CType(Navigate(UserControls.ShortcutBar.eModule.Stammdaten), ctlMasterData).SetType(If(MenuItem = eMenuConstants.cMenu_Hilfe_Fehlerprotokoll, eMasterData.ErrorLog, eMasterData.ActionLog))
+
+            Case eMenuConstants.cMenu_Hilfe_CreateMissingSpecies
+                Using frm As New DevEx.frmCreateMissingSpecies With {.Application = _App}
+                    frm.ShowDialog(Me)
+                End Using
 
             Case eMenuConstants.cMenu_AppMenu_Beenden
                 Close()
