@@ -229,4 +229,22 @@ Public Class Part003RibbonMasterTests
         End Try
     End Sub
 
+    ' Job: the app menu's Hilfe entries Fehlerprotokoll and Aktionsprotokoll show the error and action log lists of the Stammdaten page.
+    <Fact>
+    Public Sub AppMenu_Protokolle_ShowLogListsInStammdaten()
+        Dim Main = Part003NavigationTests.Start()
+        Try
+            Main.Show()
+            Main.Menu_Clicked(eMenuConstants.cMenu_Hilfe_Fehlerprotokoll)
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Assert.Equal(eMasterData.ErrorLog, Page.Type)
+            Main.Menu_Clicked(eMenuConstants.cMenu_Hilfe_Aktionsprotokoll)
+            Assert.Equal(eMasterData.ActionLog, Page.Type)
+            Assert.True(Page.IsFieldInDataset("Aktion"))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -1,6 +1,4 @@
-Imports NORNERIO.MultiBaseCS.UserControls
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
-Imports NORNERIO.MultiBaseCS.BaseClasses.clsBeobachtungenList
 
 ''' <summary>The Stammdaten tab: new, edit, delete, show and hide entries, columns, filters, exports, the XML hand-over,
 ''' BirdBase/BatBase rings, literature, map and the species search by group of ctlMasterData.</summary>
@@ -61,10 +59,6 @@ Partial Public Class frmMain
         AddHandler Page.ItemAdded, AddressOf RefreshRibbon
         AddHandler Page.ItemChanged, Sub(GUIDItem, IDItem) RefreshRibbon()
         AddHandler Page.ItemDeleted, Sub(GUIDItem, IDItem) RefreshRibbon()
-        ' A stored SQL statement of the observations (its table type 1, tblDaten) filters the Liste page.
-        AddHandler Page.ExecuteSQLStatement, Sub(SQLStatement, ID_TableType)
-                                                 If ID_TableType = eUserSQLTableType.tblDaten Then CType(Navigate(ShortcutBar.eModule.Liste), ctlListe).SetFilter(eFilterModus.BenutzerSQL, SQLStatement)
-                                             End Sub
     End Sub
 
 End Class
