@@ -657,7 +657,7 @@ Public Class ctlFischkataster
 #End Region
 
 #Region "ControlEvents"
-    Private Sub ctlFischkataster_IsWriteProtectedChanged() Handles Me.IsWriteProtectedChanged
+    Private Sub ctlFischkataster_IsWriteProtectedChanged() Handles Fischkataster.IsWriteProtectedChanged
         RaiseEvent IsWriteProtectedChanged()
     End Sub
     ''' <summary>
