@@ -50,7 +50,8 @@ Public Class Part003RibbonSpecialTests
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
-                                   Seen.Add(f.GetType.Name & ": " & f.Text) : f.Close()
+                                   Dim Msg = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                   Seen.Add(f.GetType.Name & ": " & f.Text & If(Msg Is Nothing, "", " " & CStr(Msg.GetValue(f)))) : f.Close()
                                Next
                            End Sub
         Return t
@@ -126,29 +127,29 @@ Public Class Part003RibbonSpecialTests
                 Main.Show()
                 Dim Ringer = Guid.NewGuid, Ort = Guid.NewGuid
                 Execute(Cs, "INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@p0, 'Beringer', 0, 1);" &
-                            "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@p1, 1, 'Stollen', 0, 0, 0, 1, 8.5, 52.1)", Ringer, Ort)
+                            "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@p1, 1, 'Stollen', 0, 0, 0, 1)", Ringer, Ort)
                 Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_BatBase)
                 Dim Page = Assert.IsType(Of BatBase.ctlBatBase)(Main.Page)
                 Assert.Equal("BatBase", Main.Ribbon.Pages.Single(Function(p) p.Visible).Text)
                 t.Start()
 
-                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_NeueBeringung))
+                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_NeueBeringung), "NeueBeringung")
                 Assert.True(Page.Beringung_IsNew)
                 CType(Page.Controls.Find("txtRingnummer", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "H777"
                 CType(Page.Controls.Find("txtBeringer", True)(0), Object).Value = Ringer.ToString
                 CType(Page.Controls.Find("txtOrt", True)(0), Object).Value = Ort.ToString
                 Page.Controls.Find("txtBeringungsdatum", True)(0).Text = "01.05.2024"
                 CType(Page.Controls.Find("txtArt", True)(0), Object).Value = "1"
-                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_SaveData))
+                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_SaveData), "SaveData")
                 Assert.Empty(Seen)
-                Assert.False(Page.Beringung_IsNew, "stored")
+                Assert.False(Page.Beringung_IsNew)
                 Assert.Equal(1L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblDaten WHERE Ringnummer='H777' AND ID_FundTyp=540 AND GUID_Ort=@p0", Ort)))
 
-                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_NeueBeringung))
-                Assert.True(Page.Beringung_IsNew)
+                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_NeueBeringung), "NeueBeringung")
+                Assert.True(Page.Beringung_IsNew, String.Join("; ", Seen))
                 CType(Page.Controls.Find("txtRingnummer", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "H778"
-                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_Cancel))
-                Assert.False(Page.Beringung_IsNew, "cancelled")
+                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_Cancel), "Cancel")
+                Assert.False(Page.Beringung_IsNew)
                 Assert.Equal("H777", Page.Ringnummer)
                 Assert.Equal(0L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblDaten WHERE Ringnummer='H778'")))
                 Assert.Empty(Seen)
@@ -171,7 +172,7 @@ Public Class Part003RibbonSpecialTests
             Dim Fischer = Guid.NewGuid, Bach = Guid.NewGuid, Aufnahme = Guid.NewGuid
             Execute(Cs, "INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@p0, 'Befischer', 0, 1);" &
                         "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@p1, 1, 'Mühlenbach', 0, 0, 0, 1, 8.5, 52.1);" &
-                        "INSERT INTO tblAufnahme (GUID_Aufnahme, ID_Aufnahmetyp, GUID_Ort, GUID_Beobachter, Datum, Abschnitt) VALUES (@p2, 24, @p1, @p0, '2024-05-01', 'Abschnitt 7')", Fischer, Bach, Aufnahme)
+                        "INSERT INTO tblAufnahme (ID_Aufnahme, GUID_Aufnahme, ID_Aufnahmetyp, GUID_Ort, GUID_Beobachter, Datum, Abschnitt) VALUES (1, @p2, 24, @p1, @p0, '2024-05-01', 'Abschnitt 7')", Fischer, Bach, Aufnahme)
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Fischkataster)
             Dim Page = Assert.IsType(Of ctlFischkataster)(Main.Page)
             Assert.Equal("Fischkataster", Main.Ribbon.Pages.Single(Function(p) p.Visible).Text)

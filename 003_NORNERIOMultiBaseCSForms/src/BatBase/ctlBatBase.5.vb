@@ -580,6 +580,9 @@ Partial Public Class ctlBatBase
 
         ' ResetData comes before the grid refill so that the grid shows the stored values.
         If ReloadData Then
+            ' A new ringing was entered while the collection held no ring number yet; it is loaded for the ring just stored,
+            ' or the reload would bring back an empty ringing and a later store would add the ringing a second time.
+            If _Beringungen.Ringnummer.Trim = "" Then _Beringungen.Load_Ringnummer(txtRingnummer.Value)
             _Beringungen.ResetData()
 
             ReloadData_Zusatz()
