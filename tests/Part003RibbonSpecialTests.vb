@@ -114,7 +114,7 @@ Public Class Part003RibbonSpecialTests
     End Sub
 
     ' Job: on the BatBase tab, "new ringing" opens a blank ringing; "store" stores the ringing entered (ring number,
-    ' ringer, place, date, species); a second new ringing, "cancel"led, stores nothing and the stored one is shown again.
+    ' ringer, place with its coordinates, date, species); a second new ringing, "cancel"led, stores nothing and the stored one is shown again.
     <Fact>
     Public Sub BatBase_NewRinging_StoreAndCancelCommands()
         Dim Cs As String = ""
@@ -127,7 +127,7 @@ Public Class Part003RibbonSpecialTests
                 Main.Show()
                 Dim Ringer = Guid.NewGuid, Ort = Guid.NewGuid
                 Execute(Cs, "INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@p0, 'Beringer', 0, 1);" &
-                            "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@p1, 1, 'Stollen', 0, 0, 0, 1)", Ringer, Ort)
+                            "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@p1, 1, 'Stollen', 0, 0, 0, 1, 8.5, 52.1)", Ringer, Ort)
                 Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_BatBase)
                 Dim Page = Assert.IsType(Of BatBase.ctlBatBase)(Main.Page)
                 Assert.Equal("BatBase", Main.Ribbon.Pages.Single(Function(p) p.Visible).Text)
@@ -143,7 +143,8 @@ Public Class Part003RibbonSpecialTests
                 Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_SaveData), "SaveData")
                 Assert.Empty(Seen)
                 Assert.False(Page.Beringung_IsNew)
-                Assert.Equal(1L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblDaten WHERE Ringnummer='H777' AND ID_FundTyp=540 AND GUID_Ort=@p0", Ort)))
+                ' The place's coordinates are stored as numbers also under a German culture ("8,5").
+                Assert.Equal(1L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblDaten WHERE Ringnummer='H777' AND ID_FundTyp=540 AND GUID_Ort=@p0 AND xWGS84=8.5", Ort)))
 
                 Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_BatBase_NeueBeringung), "NeueBeringung")
                 Assert.True(Page.Beringung_IsNew, String.Join("; ", Seen))
