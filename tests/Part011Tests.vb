@@ -35,10 +35,10 @@ Public Class Part011Tests
     End Sub
 
     <Fact>
-    Public Sub OutOfRangeValuesGiveNothing()
+    Public Sub OutOfRangeValuesGiveABlankPicture()
         Using res As New clsRessources
-            Assert.Null(res.GetImage(CType(-1, eIcons)))
-            Assert.Null(res.GetIcon(CType(500, eIcons)))
+            Assert.Equal(New Size(16, 16), res.GetImage(CType(-1, eIcons)).Size)
+            Assert.Equal(New Size(16, 16), res.GetIcon(CType(500, eIcons)).Size)
             Assert.Null(res.GetArray(CType(500, eGMP16Icons), ImageFormat.Png))
         End Using
     End Sub

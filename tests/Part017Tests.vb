@@ -20,10 +20,10 @@ Public Class Part017Tests
     End Sub
 
     <Fact>
-    Public Sub OutOfRangeValuesGiveNothing()
+    Public Sub OutOfRangeValuesGiveABlankPicture()
         Using res As New clsRessources
-            Assert.Null(res.GetImage(CType(48, eIconsShadow)))
-            Assert.Null(res.GetIcon(CType(-1, eIcons)))
+            Assert.Equal(res.GetImageList(eImageListType.imlIconsShadow).ImageSize, res.GetImage(CType(48, eIconsShadow)).Size)
+            Assert.Equal(New Size(32, 32), res.GetIcon(CType(-1, eIcons)).Size)
         End Using
     End Sub
 

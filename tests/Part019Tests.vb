@@ -21,14 +21,14 @@ Public Class Part019Tests
     End Sub
 
     <Fact>
-    Public Sub UnknownIdGivesNothingOrTheFallback()
+    Public Sub UnknownIdGivesABlankPictureOrTheFallback()
         Dim res As New clsRessourcen
-        Assert.Null(res.GetImage(CType(1, eIcons16)))
-        Assert.Null(res.GetArray(CType(1, eIcons16), ImageFormat.Png))
+        Assert.Equal(New Size(16, 16), res.GetImage(CType(1, eIcons16)).Size)
+        Assert.Equal(New Size(16, 16), res.GetIcon(eIcons16.Punkte_Spot).ToBitmap().Size)
         ' an unknown extension falls back to the NewDocument picture
         Assert.Equal(res.GetArray(eIcons16.NewDocument, ImageFormat.Png), res.GetMimeArray("nosuchext", ImageFormat.Png))
-        ' the resize overload has no guard for a missing resource
-        Assert.ThrowsAny(Of Exception)(Function() res.GetImage(CType(1, eIcons16), 20, 20))
+        ' the resize overload sizes the blank picture of a missing resource
+        Assert.Equal(New Size(20, 20), res.GetImage(CType(1, eIcons16), 20, 20).Size)
     End Sub
 
     <Fact>

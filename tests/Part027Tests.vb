@@ -254,4 +254,46 @@ Public Class Part027Tests
         End Using
     End Sub
 
+    ' Job (issue 28): choose the licence database by a mouse click on the ribbon's button. The ribbon is rebuilt while
+    ' that button has the focus; the manager goes on painting (the rebuild used to leave Mono's tab control without
+    ' pages, whose painting then threw and ended the program).
+    <Fact>
+    Public Sub ChooseLicenceDatabaseByMouse_RibbonKeepsPainting()
+        RecreateLicDb()
+        Dim errors As New List(Of Exception)
+        Dim onError As New Threading.ThreadExceptionEventHandler(Sub(s, e) errors.Add(e.Exception))
+        AddHandler Application.ThreadException, onError
+        Try
+            Using frm As New MultiBaseCS_Lizenzmanager.frmMain
+                frm.Show()
+                Application.DoEvents()
+                Dim drawn = AllControls(frm).OfType(Of System.Windows.Forms.Button)().First(Function(b) IsNumeric(b.Tag) AndAlso CInt(b.Tag) = clsEnums.eMenuConstants.cMenu_SelectDataBaseConnection)
+                drawn.Focus()
+                Using a As New Answers(Sub(f)
+                                           CType(f, NORNERIO.Standard.Components.Forms.frmConnectionString).SetConnectionString(LicDbConnection())
+                                           ClickOK(f)
+                                       End Sub)
+                    Part028StandInTests.MouseClick(drawn)
+                    Assert.Equal(0, a.Left)
+                End Using
+                For i = 1 To 20
+                    frm.Refresh()
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(25)
+                Next
+                Assert.Empty(errors)
+                Assert.Contains("nicht die erforderliche Datenbankstruktur", Status(frm))
+                Assert.True(Button(frm, clsEnums.eMenuConstants.cMenu_CheckDataBase).Enabled)
+            End Using
+        Finally
+            RemoveHandler Application.ThreadException, onError
+            ' The manager stores its choice through reg.exe (started in the background): wait for it, then take it out again.
+            Dim t0 = DateTime.Now
+            While Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MultiBaseCS")?.GetValue("LicenseConnectionString_400") Is Nothing AndAlso (DateTime.Now - t0).TotalSeconds < 10
+                Threading.Thread.Sleep(100)
+            End While
+            Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS") : k.DeleteValue("LicenseConnectionString_400", False) : End Using
+        End Try
+    End Sub
+
 End Class

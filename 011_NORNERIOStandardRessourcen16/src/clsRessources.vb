@@ -1244,39 +1244,39 @@ Imports System.Windows.Forms
     End Function
     Public Function GetImage(ByVal nIcon As eMultiBaseCSIcons) As Image
         ' The enum value is used directly as the list position. Values at or past the list's count
-        ' return Nothing instead of throwing.
+        ' (no picture) give a blank picture of the list's size instead of throwing.
         If nIcon > -1 And nIcon < imlMultiBaseCSIcons.Images.Count Then
             Return imlMultiBaseCSIcons.Images(nIcon)
         Else
-            Return Nothing
+            Return Blank(imlMultiBaseCSIcons)
         End If
     End Function
     Public Function GetImage(ByVal nIcon As eGMP16Icons) As Image
         If nIcon > -1 And nIcon < imlGMP16.Images.Count Then
             Return imlGMP16.Images(nIcon)
         Else
-            Return Nothing
+            Return Blank(imlGMP16)
         End If
     End Function
     Public Function GetImage(ByVal nIcon As eIcons) As Image
         If nIcon > -1 And nIcon < imlIcons.Images.Count Then
             Return imlIcons.Images(nIcon)
         Else
-            Return Nothing
+            Return Blank(imlIcons)
         End If
     End Function
     Public Function GetImage(ByVal nIcon As eMimeTypesIcons) As Image
         If nIcon > -1 And nIcon < imlMimeTypes16.Images.Count Then
             Return imlMimeTypes16.Images(nIcon)
         Else
-            Return Nothing
+            Return Blank(imlMimeTypes16)
         End If
     End Function
     Public Function GetImage(ByVal nIcon As eNavigationIcons) As Image
         If nIcon > -1 And nIcon < imlNavigation.Images.Count Then
             Return imlNavigation.Images(nIcon)
         Else
-            Return Nothing
+            Return Blank(imlNavigation)
         End If
     End Function
     ''' <summary>
@@ -1321,6 +1321,10 @@ Imports System.Windows.Forms
     ''' Shared, so it can be called without an instance. The icon is built from an HICON taken from
     ''' a temporary bitmap, and the bitmap can be disposed once the handle exists.
     ''' </summary>
+    ''' <summary>The blank picture of a list's size, for a lookup that has no picture (never Nothing).</summary>
+    Private Shared Function Blank(ByVal List As ImageList) As Image
+        Return New Bitmap(List.ImageSize.Width, List.ImageSize.Height)
+    End Function
     Public Shared Function ImageToIcon(ByVal SourceImage As Image) As Icon
         Dim objBitmap As New Bitmap(SourceImage)
         ImageToIcon = Icon.FromHandle(objBitmap.GetHicon)
@@ -1362,7 +1366,7 @@ Imports System.Windows.Forms
 
             Return ImageToIcon(imgPicture)
         Else
-            Return Nothing
+            Return ImageToIcon(Blank(imlIcons))
         End If
     End Function
     Public Function GetIcon(ByVal nIcon As eGMP16Icons) As Icon
@@ -1371,7 +1375,7 @@ Imports System.Windows.Forms
 
             Return ImageToIcon(imgPicture)
         Else
-            Return Nothing
+            Return ImageToIcon(Blank(imlGMP16))
         End If
     End Function
     Public Function GetIcon(ByVal nIcon As eMimeTypesIcons) As Icon
@@ -1380,7 +1384,7 @@ Imports System.Windows.Forms
 
             Return ImageToIcon(imgPicture)
         Else
-            Return Nothing
+            Return ImageToIcon(Blank(imlMimeTypes16))
         End If
     End Function
     Public Function GetIcon(ByVal nIcon As eMultiBaseCSIcons) As Icon
@@ -1389,7 +1393,7 @@ Imports System.Windows.Forms
 
             Return ImageToIcon(imgPicture)
         Else
-            Return Nothing
+            Return ImageToIcon(Blank(imlMultiBaseCSIcons))
         End If
     End Function
     Public Function GetIcon(ByVal nIcon As eNavigationIcons) As Icon
@@ -1398,7 +1402,7 @@ Imports System.Windows.Forms
 
             Return ImageToIcon(imgPicture)
         Else
-            Return Nothing
+            Return ImageToIcon(Blank(imlNavigation))
         End If
     End Function
 
@@ -1609,11 +1613,11 @@ Imports System.Windows.Forms
         Dim imgPicture As Integer = GetMimeIndex(sExt)
 
         ' The enum value must still lie inside the list, so an enum entry with no picture behind
-        ' it gives Nothing.
+        ' it gives a blank picture of the list's size.
         If imgPicture > -1 And imgPicture < imlMimeTypes16.Images.Count Then
             Return imlMimeTypes16.Images(imgPicture)
         Else
-            Return Nothing
+            Return Blank(imlMimeTypes16)
         End If
     End Function
     Public Function GetMimeIcon(ByVal sExt As String) As Icon
@@ -1624,7 +1628,7 @@ Imports System.Windows.Forms
 
             Return ImageToIcon(imgPicture)
         Else
-            Return Nothing
+            Return ImageToIcon(Blank(imlMimeTypes16))
         End If
     End Function
     Public Function GetMimeImageArray(ByVal sExt As String) As Byte()

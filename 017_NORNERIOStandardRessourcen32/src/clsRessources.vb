@@ -419,14 +419,14 @@ Public Class clsRessources
     Public Function GetImage(ByVal nIcon As eIcons) As System.Drawing.Image
 
         ' The enum value is used directly as the index into imlIcons32, so enum members must keep
-        ' the order set in InitializeComponent. Anything outside 0 to Count-1 gives Nothing
-        ' instead of an exception.
+        ' the order set in InitializeComponent. Anything outside 0 to Count-1 (no picture) gives a
+        ' blank picture of the list's size instead of an exception.
         If nIcon > -1 And nIcon < Me.imlIcons32.Images.Count Then
             GetImage = Me.imlIcons32.Images(nIcon)
             Exit Function
         End If
 
-        GetImage = Nothing
+        GetImage = New System.Drawing.Bitmap(Me.imlIcons32.ImageSize.Width, Me.imlIcons32.ImageSize.Height)
 
     End Function
 
@@ -437,7 +437,7 @@ Public Class clsRessources
             Exit Function
         End If
 
-        GetImage = Nothing
+        GetImage = New System.Drawing.Bitmap(Me.imlGMP32.ImageSize.Width, Me.imlGMP32.ImageSize.Height)
 
     End Function
 
@@ -448,7 +448,7 @@ Public Class clsRessources
             Exit Function
         End If
 
-        GetImage = Nothing
+        GetImage = New System.Drawing.Bitmap(Me.imlIcons32Shadow.ImageSize.Width, Me.imlIcons32Shadow.ImageSize.Height)
 
     End Function
 
@@ -493,7 +493,7 @@ Public Class clsRessources
             Return ImageToIcon(Me.imlIcons32.Images(nIcon))
         End If
 
-        GetIcon = Nothing
+        GetIcon = ImageToIcon(New System.Drawing.Bitmap(Me.imlIcons32.ImageSize.Width, Me.imlIcons32.ImageSize.Height))
 
     End Function
 
@@ -503,7 +503,7 @@ Public Class clsRessources
             Return ImageToIcon(Me.imlGMP32.Images(nIcon))
         End If
 
-        GetIcon = Nothing
+        GetIcon = ImageToIcon(New System.Drawing.Bitmap(Me.imlGMP32.ImageSize.Width, Me.imlGMP32.ImageSize.Height))
 
     End Function
 
@@ -513,7 +513,7 @@ Public Class clsRessources
             Return ImageToIcon(Me.imlIcons32Shadow.Images(nIcon))
         End If
 
-        GetIcon = Nothing
+        GetIcon = ImageToIcon(New System.Drawing.Bitmap(Me.imlIcons32Shadow.ImageSize.Width, Me.imlIcons32Shadow.ImageSize.Height))
 
     End Function
 

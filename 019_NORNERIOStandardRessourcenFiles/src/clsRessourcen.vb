@@ -7,8 +7,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Loads the built-in pictures from the assembly resources by name or numeric id and converts them
-''' between Image, Icon, encoded bytes, greyscale and resized copies. Lookup failures return Nothing
-''' instead of throwing.
+''' between Image, Icon, encoded bytes, greyscale and resized copies. A numeric id without a picture
+''' gives a blank picture of its size; other lookup failures return Nothing instead of throwing.
 ''' </summary>
 Public Class clsRessourcen
 
@@ -238,14 +238,14 @@ Public Class clsRessourcen
     ''' <param name="nIcon">ID des Bildes</param>
     ''' <returns>Image</returns>
     ''' <remarks></remarks>
-    Private Function GetRessourceImage(ByVal nIcon As Int32) As Image
+    Private Function GetRessourceImage(ByVal nIcon As Int32, Optional ByVal Groesse As Integer = 16) As Image
         Dim obj1 As Object = Nothing
         Try
             ' Numeric resources are stored under "_" plus the id, for example 1153 becomes
-            ' "_1153".
+            ' "_1153". An id without a picture gives a blank picture of the asked size.
             obj1 = GetRessourceObject("_" & nIcon.ToString)
             If IsNothing(obj1) Then
-                Return Nothing
+                Return New Bitmap(Groesse, Groesse)
             End If
             ' The resource may be stored as a bitmap or as an icon. Icons are converted, and any
             ' other object type yields Nothing.
@@ -291,12 +291,12 @@ Public Class clsRessourcen
     ''' <param name="nIcon">ID des Icons</param>
     ''' <returns>Icon</returns>
     ''' <remarks></remarks>
-    Private Function GetRessourceIcon(ByVal nIcon As Int32) As Icon
+    Private Function GetRessourceIcon(ByVal nIcon As Int32, Optional ByVal Groesse As Integer = 16) As Icon
         Dim obj1 As Object = Nothing
         Try
             obj1 = GetRessourceObject("_" & nIcon.ToString)
             If IsNothing(obj1) Then
-                Return Nothing
+                Return ImageToIcon(New Bitmap(Groesse, Groesse))
             End If
             ' The icon is checked first here so a stored icon is returned unconverted. Images go
             ' through ImageToIcon.
@@ -357,7 +357,7 @@ Public Class clsRessourcen
                 nIconID += 50
             End If
             nIconID += nIconSize
-            Return GetRessourceImage(nIconID)
+            Return GetRessourceImage(nIconID, Pixel(nIconSize))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -380,7 +380,7 @@ Public Class clsRessourcen
                 nIconID += 50
             End If
             nIconID += nIconSize
-            Return GetRessourceIcon(nIconID)
+            Return GetRessourceIcon(nIconID, Pixel(nIconSize))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -395,7 +395,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetArray(ByVal nIcon As eFundpunkte, ByVal nIconSize As eFundpunkteSize, ByVal MitVerlauf As Boolean, ByVal Type As ImageFormat) As Byte()
-        ' Encodes the marker in the requested format. An unknown id returns Nothing. An exception
+        ' Encodes the marker in the requested format (an unknown id as the blank picture). An exception
         ' from Save, for example for a Nothing format, is not caught here.
         Dim img1 As Image = GetImage(nIcon, nIconSize, MitVerlauf)
         If img1 Is Nothing Then
@@ -409,6 +409,12 @@ Public Class clsRessourcen
         Return ret
     End Function
 #End Region
+
+    ''' <summary>The pixel size of a find-point size (8 to 36), for the blank picture of a missing one.</summary>
+    Private Shared Function Pixel(ByVal nIconSize As eFundpunkteSize) As Integer
+        Dim px As Integer() = {8, 10, 12, 14, 16, 18, 20, 24, 28, 32, 36}
+        Return If(nIconSize >= 0 AndAlso nIconSize < px.Length, px(nIconSize), 16)
+    End Function
 
 #Region "Ressource - Tortenicons"
     ''' <summary>
@@ -427,7 +433,7 @@ Public Class clsRessourcen
             nIconID = nIconFarbe
             nIconID += nIconSize * 6
             nIconID += nIcon
-            Return GetRessourceImage(nIconID)
+            Return GetRessourceImage(nIconID, Pixel(nIconSize))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -447,7 +453,7 @@ Public Class clsRessourcen
             nIconID = nIconFarbe
             nIconID += nIconSize * 6
             nIconID += nIcon
-            Return GetRessourceIcon(nIconID)
+            Return GetRessourceIcon(nIconID, Pixel(nIconSize))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -462,7 +468,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetArray(ByVal nIcon As eTortendiagramm, ByVal nIconSize As eFundpunkteSize, ByVal nIconFarbe As eTortendiagrammColor, ByVal Type As ImageFormat) As Byte()
-        ' An unknown combination returns Nothing. Encoding errors propagate to the caller.
+        ' An unknown combination gives the blank picture. Encoding errors propagate to the caller.
         Dim img1 As Image = GetImage(nIcon, nIconSize, nIconFarbe)
         If img1 Is Nothing Then
             Return Nothing
@@ -560,8 +566,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetArray(ByVal nIcon As eIcons16, ByVal Type As ImageFormat) As Byte()
-        ' The image is returned as encoded bytes. Nothing is returned when the resource is
-        ' missing.
+        ' The image is returned as encoded bytes (a missing picture as the blank one's bytes).
         Dim img1 As Image = GetImage(nIcon)
         If img1 Is Nothing Then
             Return Nothing
@@ -582,7 +587,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetImage(ByVal nIcon As eIcons32) As Image
-        Return GetRessourceImage(nIcon)
+        Return GetRessourceImage(nIcon, 32)
     End Function
     ''' <summary>
     ''' Gibt die angeforderte Grafik als Icon zurück
@@ -592,7 +597,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetIcon(ByVal nIcon As eIcons32) As Icon
-        Return GetRessourceIcon(nIcon)
+        Return GetRessourceIcon(nIcon, 32)
     End Function
     ''' <summary>
     ''' Gibt die angeforderte Grafik als Array zurück
@@ -603,8 +608,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetArray(ByVal nIcon As eIcons32, ByVal Type As ImageFormat) As Byte()
-        ' The image is returned as encoded bytes. Nothing is returned when the resource is
-        ' missing.
+        ' The image is returned as encoded bytes (a missing picture as the blank one's bytes).
         Dim img1 As Image = GetImage(nIcon)
         If img1 Is Nothing Then
             Return Nothing
@@ -625,7 +629,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetImage(ByVal nIcon As eIcons64) As Image
-        Return GetRessourceImage(nIcon)
+        Return GetRessourceImage(nIcon, 64)
     End Function
     ''' <summary>
     ''' Gibt die angeforderte Grafik als Icon zurück
@@ -635,7 +639,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetIcon(ByVal nIcon As eIcons64) As Icon
-        Return GetRessourceIcon(nIcon)
+        Return GetRessourceIcon(nIcon, 64)
     End Function
     ''' <summary>
     ''' Gibt die angeforderte Grafik als Array zurück
@@ -646,8 +650,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetArray(ByVal nIcon As eIcons64, ByVal Type As ImageFormat) As Byte()
-        ' The image is returned as encoded bytes. Nothing is returned when the resource is
-        ' missing.
+        ' The image is returned as encoded bytes (a missing picture as the blank one's bytes).
         Dim img1 As Image = GetImage(nIcon)
         If img1 Is Nothing Then
             Return Nothing
@@ -793,7 +796,7 @@ Public Class clsRessourcen
     Public Function GetImage(ByVal nIcon As eIcons16, _
         ByVal Width As Integer, ByVal Height As Integer) As Image
         ' The picture is scaled with the aspect ratio kept, not stretched. A missing resource
-        ' passes Nothing to ResizeImage, which then throws.
+        ' is scaled as its blank picture.
         Return ResizeImage(GetImage(nIcon), Width, Height)
     End Function
     ''' <summary>
@@ -850,7 +853,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetImage(ByVal nIcon As eIcons19) As Image
-        Return GetRessourceImage(nIcon)
+        Return GetRessourceImage(nIcon, 19)
     End Function
     ''' <summary>
     ''' Gibt die angeforderte Grafik als Icon zurück
@@ -859,7 +862,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetIcon(ByVal nIcon As eIcons19) As Icon
-        Return GetRessourceIcon(nIcon)
+        Return GetRessourceIcon(nIcon, 19)
     End Function
     ''' <summary>
     ''' Gibt die angeforderte Grafik als Array zurück
@@ -869,8 +872,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetArray(ByVal nIcon As eIcons19, ByVal Type As ImageFormat) As Byte()
-        ' The image is returned as encoded bytes. Nothing is returned when the resource is
-        ' missing.
+        ' The image is returned as encoded bytes (a missing picture as the blank one's bytes).
         Dim img1 As Image = GetImage(nIcon)
         If img1 Is Nothing Then
             Return Nothing
@@ -912,8 +914,7 @@ Public Class clsRessourcen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetArray(ByVal nIcon As eIcons, ByVal Type As ImageFormat) As Byte()
-        ' The image is returned as encoded bytes. Nothing is returned when the resource is
-        ' missing.
+        ' The image is returned as encoded bytes (a missing picture as the blank one's bytes).
         Dim img1 As Image = GetImage(nIcon)
         If img1 Is Nothing Then
             Return Nothing

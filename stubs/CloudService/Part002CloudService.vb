@@ -215,7 +215,7 @@ Namespace CloudServiceStandIn
     End Class
 
     Public Module Program
-        ''' <summary>CloudServiceStandIn.exe [port [user:password:cloud-id:cloud-name ...]] - serves until Enter is pressed
+        ''' <summary>CloudServiceStandIn.exe [port [user:password:cloud-id:cloud-name ...]] - serves until Enter, or for good when the input has ended (started in the background)
         ''' (default port 8091, the one in 002's settings).</summary>
         Public Sub Main(args As String())
             Using srv As New CloudServer(If(args.Length > 0, CInt(args(0)), 8091))
@@ -225,7 +225,7 @@ Namespace CloudServiceStandIn
                 Next
                 srv.Start()
                 Console.WriteLine("Cloud service stand-in on http://localhost:" & srv.Port & "/MBCS_Cloud.asmx")
-                Console.ReadLine()
+                If Console.In.ReadLine() Is Nothing Then Threading.Thread.Sleep(Threading.Timeout.Infinite)
             End Using
         End Sub
     End Module

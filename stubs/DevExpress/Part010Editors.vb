@@ -156,10 +156,48 @@ Namespace DevExpress.XtraEditors.Controls
         Public Sub New(kind As ButtonPredefines)
             Me.Kind = kind
         End Sub
-        Public Property Kind As ButtonPredefines = ButtonPredefines.Ellipsis
-        Public Property Visible As Boolean = True
-        Public Property Enabled As Boolean = True
-        Public Property Caption As String = ""
+        Private _Kind As ButtonPredefines = ButtonPredefines.Ellipsis
+        Private _Visible As Boolean = True
+        Private _Enabled As Boolean = True
+        Private _Caption As String = ""
+        ''' <summary>The collection holding the button; told of each change so that the editor redraws it.</summary>
+        Friend Owner As EditorButtonCollection
+        Public Property Kind As ButtonPredefines
+            Get
+                Return _Kind
+            End Get
+            Set(value As ButtonPredefines)
+                _Kind = value
+                If Owner IsNot Nothing Then Owner.OnButtonChanged()
+            End Set
+        End Property
+        Public Property Visible As Boolean
+            Get
+                Return _Visible
+            End Get
+            Set(value As Boolean)
+                _Visible = value
+                If Owner IsNot Nothing Then Owner.OnButtonChanged()
+            End Set
+        End Property
+        Public Property Enabled As Boolean
+            Get
+                Return _Enabled
+            End Get
+            Set(value As Boolean)
+                _Enabled = value
+                If Owner IsNot Nothing Then Owner.OnButtonChanged()
+            End Set
+        End Property
+        Public Property Caption As String
+            Get
+                Return _Caption
+            End Get
+            Set(value As String)
+                _Caption = value
+                If Owner IsNot Nothing Then Owner.OnButtonChanged()
+            End Set
+        End Property
         Public Property ToolTip As String = ""
         Public Property Tag As Object
         Public ReadOnly Property ImageOptions As New DevExpress.Utils.ImageOptions
@@ -168,18 +206,29 @@ Namespace DevExpress.XtraEditors.Controls
 
     Partial Public Class EditorButtonCollection
         Inherits System.Collections.ObjectModel.Collection(Of EditorButton)
+        ''' <summary>Raised when a button is added, removed or changed.</summary>
+        Friend Event Changed As EventHandler
         Protected Overrides Sub InsertItem(index As Integer, item As EditorButton)
             MyBase.InsertItem(index, item)
+            item.Owner = Me
             Renumber()
         End Sub
         Protected Overrides Sub RemoveItem(index As Integer)
             MyBase.RemoveItem(index)
             Renumber()
         End Sub
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            Renumber()
+        End Sub
         Private Sub Renumber()
             For i As Integer = 0 To Count - 1
                 Me(i).Index = i
             Next
+            OnButtonChanged()
+        End Sub
+        Friend Sub OnButtonChanged()
+            RaiseEvent Changed(Me, EventArgs.Empty)
         End Sub
         Public Sub AddRange(buttons As EditorButton())
             For Each b In buttons
@@ -620,8 +669,63 @@ Namespace DevExpress.XtraEditors
         End Sub
         Protected Sub New(inner As Control, properties As Repository.RepositoryItemButtonEdit)
             MyBase.New(inner, properties)
+            AddHandler properties.Buttons.Changed, Sub(o, e) SyncButtons()
             properties.Buttons.Add(New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Ellipsis))
         End Sub
+        ' The drawn buttons: one WinForms Button per editor button, docked right of the text in
+        ' the collection's order; a mouse press raises ButtonPressed, the click ButtonClick.
+        Private ReadOnly _Drawn As New Dictionary(Of DevExpress.XtraEditors.Controls.EditorButton, Button)
+        ''' <summary>Whether an editor button is drawn: the visible ones, except a drop-down arrow that the hosted ComboBox draws itself.</summary>
+        Protected Overridable Function ShowsButton(b As DevExpress.XtraEditors.Controls.EditorButton) As Boolean
+            Return b.Visible AndAlso Not (b.Kind = DevExpress.XtraEditors.Controls.ButtonPredefines.Combo AndAlso TypeOf Inner Is ComboBox)
+        End Function
+        Private Sub SyncButtons()
+            Dim list = Properties.Buttons
+            For Each old In _Drawn.Keys.Where(Function(k) Not list.Contains(k)).ToList()
+                Controls.Remove(_Drawn(old))
+                _Drawn(old).Dispose()
+                _Drawn.Remove(old)
+            Next
+            For i As Integer = 0 To list.Count - 1
+                Dim eb = list(i)
+                Dim btn As Button = Nothing
+                If Not _Drawn.TryGetValue(eb, btn) Then
+                    btn = New EditorButtonControl With {.Dock = DockStyle.Right, .TabStop = False}
+                    AddHandler btn.MouseDown, Sub(o, e)
+                                                  If e.Button = MouseButtons.Left AndAlso eb.Enabled Then RaiseEvent ButtonPressed(Me, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(eb))
+                                              End Sub
+                    AddHandler btn.Click, Sub(o, e)
+                                              If eb.Enabled Then RaiseEvent ButtonClick(Me, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(eb))
+                                          End Sub
+                    _Drawn(eb) = btn
+                    Controls.Add(btn)
+                End If
+                Controls.SetChildIndex(btn, i + 1)
+                btn.Enabled = eb.Enabled
+                btn.Image = If(eb.Kind = DevExpress.XtraEditors.Controls.ButtonPredefines.Glyph, If(eb.ImageOptions.Image, eb.Image), Nothing)
+                btn.Text = If(Not String.IsNullOrEmpty(eb.Caption), eb.Caption, If(btn.Image IsNot Nothing, "", ButtonGlyph(eb.Kind)))
+                btn.Width = Math.Max(Height + 2, TextRenderer.MeasureText(btn.Text, btn.Font).Width + 8)
+                btn.Visible = ShowsButton(eb)
+            Next
+        End Sub
+        Private Shared Function ButtonGlyph(kind As DevExpress.XtraEditors.Controls.ButtonPredefines) As String
+            Select Case kind
+                Case DevExpress.XtraEditors.Controls.ButtonPredefines.Ellipsis : Return "..."
+                Case DevExpress.XtraEditors.Controls.ButtonPredefines.Delete, DevExpress.XtraEditors.Controls.ButtonPredefines.Close, DevExpress.XtraEditors.Controls.ButtonPredefines.Clear : Return "×"
+                Case DevExpress.XtraEditors.Controls.ButtonPredefines.Combo, DevExpress.XtraEditors.Controls.ButtonPredefines.DropDown, DevExpress.XtraEditors.Controls.ButtonPredefines.Down, DevExpress.XtraEditors.Controls.ButtonPredefines.SpinDown : Return "▼"
+                Case DevExpress.XtraEditors.Controls.ButtonPredefines.Up, DevExpress.XtraEditors.Controls.ButtonPredefines.SpinUp : Return "▲"
+                Case DevExpress.XtraEditors.Controls.ButtonPredefines.Plus : Return "+"
+                Case DevExpress.XtraEditors.Controls.ButtonPredefines.Minus : Return "-"
+                Case Else : Return ""
+            End Select
+        End Function
+        ''' <summary>An editor button does not take the focus from the text.</summary>
+        Private Class EditorButtonControl
+            Inherits Button
+            Public Sub New()
+                SetStyle(ControlStyles.Selectable, False)
+            End Sub
+        End Class
         Public Shadows ReadOnly Property Properties As Repository.RepositoryItemButtonEdit
             Get
                 Return CType(PropertiesBase(), Repository.RepositoryItemButtonEdit)
@@ -656,6 +760,10 @@ Namespace DevExpress.XtraEditors
             MyBase.New(New TextBox, New Repository.RepositoryItemDateEdit)
             Properties.Buttons(0).Kind = DevExpress.XtraEditors.Controls.ButtonPredefines.Combo
         End Sub
+        ''' <summary>The date is typed: no calendar drops down here, so the drop-down arrow is not drawn.</summary>
+        Protected Overrides Function ShowsButton(b As DevExpress.XtraEditors.Controls.EditorButton) As Boolean
+            Return MyBase.ShowsButton(b) AndAlso b.Kind <> DevExpress.XtraEditors.Controls.ButtonPredefines.Combo
+        End Function
         Public Shadows ReadOnly Property Properties As Repository.RepositoryItemDateEdit
             Get
                 Return CType(PropertiesBase(), Repository.RepositoryItemDateEdit)

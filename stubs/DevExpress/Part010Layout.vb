@@ -477,6 +477,14 @@ Namespace DevExpress.XtraLayout
 
         ''' <summary>Places the group's items inside the given area (group coordinates scaled by the area's growth).</summary>
         Private Sub Arrange(group As LayoutControlGroup, area As Rectangle)
+            Dim row = SingleRow(group)
+            If row IsNot Nothing AndAlso row.Count > 1 Then
+                For Each it In group.Items.Where(Function(i) Not i.Visible)
+                    Place(it, Rectangle.Empty)
+                Next
+                ArrangeRow(group, row, area)
+                Return
+            End If
             Dim off = ContentOffset(group)
             Dim ext = Extent(group)
             Dim designed = If(group.Size.IsEmpty, area.Size, group.Size)
@@ -488,6 +496,81 @@ Namespace DevExpress.XtraLayout
                 Dim fixedHeight = it.SizeConstraintsType = SizeConstraintsType.Custom AndAlso it.MaxSize.Height > 0
                 If it.Location.Y + it.Size.Height >= ext.Height AndAlso Not fixedHeight Then r.Height = Math.Max(1, r.Height + dh)
                 Place(it, r)
+            Next
+        End Sub
+
+        ''' <summary>The visible items of a group that lies in one row (all at the same top), else Nothing.</summary>
+        Private Shared Function SingleRow(group As LayoutControlGroup) As List(Of BaseLayoutItem)
+            Dim vis = group.Items.Where(Function(i) i.Visible).OrderBy(Function(i) i.Location.X).ToList()
+            If vis.Count = 0 OrElse vis.Any(Function(i) i.Location.Y <> vis(0).Location.Y) Then Return Nothing
+            Return vis
+        End Function
+
+        ''' <summary>Takes the free width of a row: free space, or an item whose custom size sets no upper width.</summary>
+        Private Shared Function Stretches(it As BaseLayoutItem) As Boolean
+            Return TypeOf it Is EmptySpaceItem OrElse (it.SizeConstraintsType = SizeConstraintsType.Custom AndAlso it.MaxSize.Width = 0)
+        End Function
+
+        ''' <summary>An item's width and height as its control (or sub-group) asks for them, within its custom limits.</summary>
+        Private Function ItemPreferredSize(it As BaseLayoutItem) As Size
+            Dim w = it.Size.Width, h = it.Size.Height
+            Dim g = TryCast(it, LayoutControlGroup)
+            Dim ci = TryCast(it, LayoutControlItem)
+            If g IsNot Nothing Then
+                Dim p = GroupPreferredSize(g)
+                If Not p.IsEmpty Then w = p.Width : h = p.Height
+            ElseIf ci IsNot Nothing AndAlso ci.Control IsNot Nothing Then
+                Dim c = ci.Control
+                Dim cw = Math.Max(c.MinimumSize.Width, If(TypeOf c Is DevExpress.XtraEditors.SimpleButton AndAlso CType(c, DevExpress.XtraEditors.SimpleButton).AutoWidthInLayoutControl, c.PreferredSize.Width, it.Size.Width - it.Padding.Width))
+                Dim ch = Math.Max(c.MinimumSize.Height, c.PreferredSize.Height)
+                If TypeOf c Is DevExpress.XtraEditors.LabelControl Then ch = Font.Height
+                w = cw + it.Padding.Width
+                h = ch + it.Padding.Height
+                If it.TextVisible AndAlso it.Text <> "" Then
+                    If it.TextLocation = DevExpress.Utils.Locations.Top Then h += Font.Height + 2 Else w += TextRenderer.MeasureText(it.Text, Font).Width + it.TextToControlDistance
+                End If
+            ElseIf TypeOf it Is EmptySpaceItem Then
+                w = 0 : h = 0
+            End If
+            If it.SizeConstraintsType = SizeConstraintsType.Custom Then
+                If it.MinSize.Width > 0 Then w = Math.Max(w, it.MinSize.Width)
+                If it.MaxSize.Width > 0 Then w = Math.Min(w, it.MaxSize.Width)
+            End If
+            Return New Size(w, h)
+        End Function
+
+        ''' <summary>A one-row group's size: the items side by side, as high as the highest; Empty for other groups.</summary>
+        Private Function GroupPreferredSize(group As LayoutControlGroup) As Size
+            Dim row = SingleRow(group)
+            If row Is Nothing Then Return Size.Empty
+            Dim sizes = row.Select(Function(i) ItemPreferredSize(i)).ToList()
+            Dim pad = group.Padding
+            Dim cap = If(group.ShowsCaption, Font.Height + 4, 0)
+            Return New Size(sizes.Sum(Function(s) s.Width) + pad.Width, sizes.Max(Function(s) s.Height) + pad.Height + cap)
+        End Function
+
+        ''' <summary>A layout whose root is one row asks for the size of its items side by side (a dialog footer); others keep the panel's.</summary>
+        Public Overrides Function GetPreferredSize(proposedSize As Size) As Size
+            Dim p = If(_Root Is Nothing, Size.Empty, GroupPreferredSize(_Root))
+            If p.IsEmpty Then Return MyBase.GetPreferredSize(proposedSize)
+            Return p
+        End Function
+
+        ''' <summary>Places a one-row group's visible items side by side; hidden ones leave no gap, the free width goes to the stretching items (else to the last).</summary>
+        Private Sub ArrangeRow(group As LayoutControlGroup, row As List(Of BaseLayoutItem), area As Rectangle)
+            Dim pad = group.Padding
+            Dim cap = If(group.ShowsCaption, Font.Height + 4, 0)
+            Dim inner As New Rectangle(area.X + pad.Left, area.Y + pad.Top + cap, Math.Max(1, area.Width - pad.Width), Math.Max(1, area.Height - pad.Height - cap))
+            Dim widths = row.Select(Function(i) ItemPreferredSize(i).Width).ToList()
+            Dim free = inner.Width - widths.Sum()
+            Dim stretch = row.Where(Function(i) Stretches(i)).ToList()
+            If stretch.Count = 0 Then stretch.Add(row(row.Count - 1))
+            Dim x = inner.X
+            For k As Integer = 0 To row.Count - 1
+                Dim w = widths(k)
+                If free > 0 AndAlso stretch.Contains(row(k)) Then w += free \ stretch.Count
+                Place(row(k), New Rectangle(x, inner.Y, Math.Max(1, w), inner.Height))
+                x += w
             Next
         End Sub
 

@@ -71,6 +71,11 @@ Namespace DevExpress.XtraEditors
             MyBase.New(New TextBox, New Repository.RepositoryItemSpinEdit)
         End Sub
 
+        ''' <summary>The number is typed: the spin buttons are not drawn.</summary>
+        Protected Overrides Function ShowsButton(b As DevExpress.XtraEditors.Controls.EditorButton) As Boolean
+            Return False
+        End Function
+
         Public Shadows ReadOnly Property Properties As Repository.RepositoryItemSpinEdit
             Get
                 Return CType(PropertiesBase(), Repository.RepositoryItemSpinEdit)

@@ -150,9 +150,16 @@ Namespace DevExpress.XtraBars.Ribbon
         Public Sub Aktualisieren()
             Dim visible = Pages.Where(Function(p) p.Visible).Select(Function(p) p.TabPage).ToList()
             If Not visible.SequenceEqual(TabPages.Cast(Of TabPage)()) Then
-                TabPages.Clear()
-                For Each tp In visible
-                    TabPages.Add(tp)
+                ' New pages are put in before the others leave (no TabPages.Clear): Mono's tab painting
+                ' fails (ArgumentOutOfRangeException) when it paints the control while it has no pages.
+                For i As Integer = 0 To visible.Count - 1
+                    Dim at = TabPages.IndexOf(visible(i))
+                    If at = i Then Continue For
+                    If at >= 0 Then TabPages.Remove(visible(i))
+                    TabPages.Insert(Math.Min(i, TabPages.Count), visible(i))
+                Next
+                For Each tp In TabPages.Cast(Of TabPage)().Where(Function(x) Not visible.Contains(x)).ToList()
+                    TabPages.Remove(tp)
                 Next
             End If
             For Each page In Pages

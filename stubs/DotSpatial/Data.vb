@@ -465,12 +465,26 @@ Namespace DotSpatial.Data
         Public Sub SaveAs(fileName As String, overwrite As Boolean) Implements IFeatureSet.SaveAs
             If File.Exists(fileName) AndAlso Not overwrite Then Throw New IOException("File exists: " & fileName)
             Dim list As New List(Of NetTopologySuite.Features.IFeature)
+            ' A dBASE field name holds at most 10 characters: longer names are cut, and a cut name
+            ' that is taken already ends in _1, _2, ... (as shapefile writers do).
+            Dim fieldNames As New Dictionary(Of DataColumn, String)
+            Dim used As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+            For Each c As DataColumn In DataTable.Columns
+                Dim n = If(c.ColumnName.Length > 10, c.ColumnName.Substring(0, 10), c.ColumnName)
+                Dim k = 1
+                While Not used.Add(n)
+                    Dim suffix = "_" & k
+                    n = c.ColumnName.Substring(0, Math.Min(c.ColumnName.Length, 10 - suffix.Length)) & suffix
+                    k += 1
+                End While
+                fieldNames(c) = n
+            Next
             For Each f In _features
                 Dim attrs As New NetTopologySuite.Features.AttributesTable()
                 For Each c As DataColumn In DataTable.Columns
                     Dim v = If(f.DataRow Is Nothing, Nothing, f.DataRow(c))
                     If v Is DBNull.Value Then v = If(c.DataType Is GetType(String), CObj(""), Activator.CreateInstance(c.DataType))
-                    attrs.Add(c.ColumnName, v)
+                    attrs.Add(fieldNames(c), v)
                 Next
                 list.Add(New NetTopologySuite.Features.Feature(f.Geometry, attrs))
             Next

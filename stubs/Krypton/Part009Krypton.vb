@@ -19,7 +19,8 @@ Namespace ComponentFactory.Krypton.Toolkit
         Protected Overrides Sub OnClick(e As EventArgs)
             Dim onArrow As Boolean = Not Splitter OrElse (_LastX >= 0 AndAlso _LastX >= Width - cArrowWidth)
             _LastX = -1
-            If onArrow AndAlso ContextMenuStrip IsNot Nothing Then
+            ' The drop part raises DropDown also without a ContextMenuStrip: callers show their own menu in the handler.
+            If onArrow Then
                 PerformDropDown()
             Else
                 MyBase.OnClick(e)

@@ -493,8 +493,28 @@ Namespace ComponentFactory.Krypton.Toolkit
         Public Property ToolTipTitle As String = ""
         Public Property ToolTipBody As String = ""
         Public Property Image As Image
-        Public Property Visible As Boolean = True
-        Public Property Enabled As ButtonEnabled = ButtonEnabled.True
+        Private _Visible As Boolean = True
+        Private _Enabled As ButtonEnabled = ButtonEnabled.True
+        ''' <summary>Raised when Visible or Enabled changes, so that a drawn header button follows.</summary>
+        Friend Event StateChanged As EventHandler
+        Public Property Visible As Boolean
+            Get
+                Return _Visible
+            End Get
+            Set(value As Boolean)
+                _Visible = value
+                RaiseEvent StateChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
+        Public Property Enabled As ButtonEnabled
+            Get
+                Return _Enabled
+            End Get
+            Set(value As ButtonEnabled)
+                _Enabled = value
+                RaiseEvent StateChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
         Public Property Checked As ButtonEnabled = ButtonEnabled.False
         Public Property Style As PaletteButtonSpecStyle
         Public Property Type As PaletteButtonSpecStyle = PaletteButtonSpecStyle.Generic

@@ -385,17 +385,19 @@ Namespace ComponentFactory.Krypton.Ribbon
             _Pending = False
             If IsDisposed Then Exit Sub
             SuspendLayout()
-            Dim oldPages As New List(Of TabPage)
-            For Each p As TabPage In TabPages
-                oldPages.Add(p)
-            Next
-            TabPages.Clear()
-            For Each p As TabPage In oldPages
-                p.Dispose()
-            Next
+            ' A tab's page is kept and only its content built anew: Mono's tab painting fails
+            ' (ArgumentOutOfRangeException) when it paints the control while it has no pages.
+            Dim pages As New List(Of TabPage)
             For Each oTab As KryptonRibbonTab In RibbonTabs
                 If Not oTab.Visible Then Continue For
-                Dim page As New TabPage(oTab.Text) With {.Tag = oTab}
+                Dim page As TabPage = TabPages.Cast(Of TabPage)().FirstOrDefault(Function(p) p.Tag Is oTab)
+                If page Is Nothing Then page = New TabPage With {.Tag = oTab}
+                page.Text = oTab.Text
+                Dim oldContent = page.Controls.Cast(Of Control)().ToList()
+                page.Controls.Clear()
+                For Each c In oldContent
+                    c.Dispose()
+                Next
                 Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = False, .AutoScroll = True}
                 For Each oGroup As KryptonRibbonGroup In oTab.Groups
                     If Not oGroup.Visible Then Continue For
@@ -416,10 +418,25 @@ Namespace ComponentFactory.Krypton.Ribbon
                     flow.Controls.Add(box)
                 Next
                 page.Controls.Add(flow)
-                TabPages.Add(page)
+                pages.Add(page)
             Next
+            PutPages(Me, pages)
             SelectPage()
             ResumeLayout(True)
+        End Sub
+
+        ''' <summary>Makes the tab control show these pages in this order: new ones are put in before the others leave, so it never stands without pages.</summary>
+        Friend Shared Sub PutPages(tabs As TabControl, pages As List(Of TabPage))
+            For i As Integer = 0 To pages.Count - 1
+                Dim at = tabs.TabPages.IndexOf(pages(i))
+                If at = i Then Continue For
+                If at >= 0 Then tabs.TabPages.Remove(pages(i))
+                tabs.TabPages.Insert(Math.Min(i, tabs.TabPages.Count), pages(i))
+            Next
+            For Each p In tabs.TabPages.Cast(Of TabPage)().Where(Function(x) Not pages.Contains(x)).ToList()
+                tabs.TabPages.Remove(p)
+                If TypeOf p.Tag Is KryptonRibbonTab Then p.Dispose()
+            Next
         End Sub
 
         Private Function CreateItemControl(oItem As KryptonRibbonGroupItem, bLarge As Boolean) As Control

@@ -90,6 +90,11 @@ Namespace ComponentFactory.Krypton.Toolkit
                 oButton.FlatAppearance.BorderSize = 0
                 If AllowButtonSpecToolTips Then _SpecTips.SetToolTip(oButton, oSpec.ToolTipBody)
                 AddHandler oButton.Click, Sub() If oSpecRef.Enabled <> ButtonEnabled.False Then oSpecRef.PerformClick()
+                ' The drawn button follows later changes of the spec's Visible and Enabled.
+                AddHandler oSpec.StateChanged, Sub()
+                                                   oButton.Visible = oSpecRef.Visible
+                                                   oButton.Enabled = oSpecRef.Enabled <> ButtonEnabled.False
+                                               End Sub
                 _HeaderPrimary.Controls.Add(oButton)
             Next
         End Sub

@@ -136,13 +136,13 @@ Namespace LicenseServiceStandIn
     End Class
 
     Public Module Program
-        ''' <summary>LicenseServiceStandIn.exe [port] - serves until Enter is pressed (default port 8089, the one in 014's settings).</summary>
+        ''' <summary>LicenseServiceStandIn.exe [port] - serves until Enter, or for good when the input has ended (started in the background; default port 8089, the one in 014's settings).</summary>
         Public Sub Main(args As String())
             Dim port As Integer = If(args.Length > 0, CInt(args(0)), 8089)
             Using srv As New LicenseServer(port)
                 srv.Start()
                 Console.WriteLine("Licence service stand-in (always refuses) on " & srv.ServiceUrl)
-                Console.ReadLine()
+                If Console.In.ReadLine() Is Nothing Then Threading.Thread.Sleep(Threading.Timeout.Infinite)
             End Using
         End Sub
     End Module
