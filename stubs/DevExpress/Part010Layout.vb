@@ -521,9 +521,12 @@ Namespace DevExpress.XtraLayout
                 If Not p.IsEmpty Then w = p.Width : h = p.Height
             ElseIf ci IsNot Nothing AndAlso ci.Control IsNot Nothing Then
                 Dim c = ci.Control
-                Dim cw = Math.Max(c.MinimumSize.Width, If(TypeOf c Is DevExpress.XtraEditors.SimpleButton AndAlso CType(c, DevExpress.XtraEditors.SimpleButton).AutoWidthInLayoutControl, c.PreferredSize.Width, it.Size.Width - it.Padding.Width))
-                Dim ch = Math.Max(c.MinimumSize.Height, c.PreferredSize.Height)
-                If TypeOf c Is DevExpress.XtraEditors.LabelControl Then ch = Font.Height
+                ' Measured from the caption and font, not from PreferredSize: Mono gives a button its current size
+                ' there, so a stretched item would never shrink again.
+                Dim text = TextRenderer.MeasureText(If(c.Text, ""), c.Font)
+                Dim auto = TypeOf c Is DevExpress.XtraEditors.SimpleButton AndAlso CType(c, DevExpress.XtraEditors.SimpleButton).AutoWidthInLayoutControl
+                Dim cw = Math.Max(c.MinimumSize.Width, If(auto, text.Width + 16, it.Size.Width - it.Padding.Width))
+                Dim ch = Math.Max(c.MinimumSize.Height, If(TypeOf c Is ButtonBase, text.Height + 10, If(TypeOf c Is TextBoxBase OrElse TypeOf c Is ComboBox, c.GetPreferredSize(Size.Empty).Height, c.Font.Height + 8)))
                 w = cw + it.Padding.Width
                 h = ch + it.Padding.Height
                 If it.TextVisible AndAlso it.Text <> "" Then
