@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>
 ''' Issue 28: stand-in faults that stopped jobs done by hand (the tests before pressed buttons in code): the DevExpress
