@@ -785,12 +785,13 @@ Public Class clsApplication_Database
                 RaiseEvent DataBase_Changed()
             End If
         Catch ex As Exception
-            ' ErrorMsg is set on every exception. ShowError does not apply here, and the exception
-            ' is rethrown only when ThrowError is True.
+            ' ErrorMsg is set on every exception. The exception is rethrown only when ThrowError is
+            ' True; otherwise ShowError shows why the connection failed.
             ErrorMsg = ex.Message
             If ThrowError Then
                 Throw New Exception("Die Verbindung mit der MultiBaseCS Datenbank konnte nicht hergestellt werden.", ex)
             End If
+            If ShowError Then MessageBox.Show(ErrorMsg, "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub

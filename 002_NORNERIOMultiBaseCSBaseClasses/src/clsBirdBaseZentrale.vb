@@ -334,7 +334,7 @@ Public Class clsBirdBaseZentrale
 
     ' DLookup yields one matching GUID_Ring. NZ turns a missing or null result into "", which
     ' the caller takes as "no such ring".
-    Dim retValue As String = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ring", "tblRinge INNER JOIN tblRingserien ON tblRinge.GUID_Ringserie=tblRingserien.GUID_Ringserie", sql.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBConnection, True), "").ToString
+    Dim retValue As String = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ring", "tblRinge INNER JOIN tblRingserien ON tblRinge.GUID_Ringserie=tblRingserien.GUID_Ringserie", sql.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
     If retValue.Trim = "" Then Return ""
     Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(retValue, _App.Database.OLEDBConnection, ",", True)
   End Function
@@ -353,7 +353,7 @@ Public Class clsBirdBaseZentrale
         sql.Append("Zentrale IN (" & Zentrale_Alias_InSQL(True) & ") AND Ringserie LIKE '" & SqlText(Ringserie.Trim.ToUpper) & "' AND Ringnummer LIKE '" & SqlText(Ringnummer.Trim) & "'")
     End Select
 
-    Dim retValue As String = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ring", "tblRinge INNER JOIN tblRingserien ON tblRinge.GUID_Ringserie=tblRingserien.GUID_Ringserie", sql.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBConnection, True), "").ToString
+    Dim retValue As String = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ring", "tblRinge INNER JOIN tblRingserien ON tblRinge.GUID_Ringserie=tblRingserien.GUID_Ringserie", sql.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
     If retValue.Trim = "" Then Return ""
     Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(retValue, _App.Database.OLEDBConnection, ",", True)
   End Function
@@ -372,7 +372,7 @@ Public Class clsBirdBaseZentrale
         sql.Append("Zentrale IN (" & Zentrale_Alias_InSQL(True) & ") AND Ringserie LIKE '" & SqlText(Ringserie.Trim.ToUpper) & "'")
     End Select
 
-    Dim retValue As String = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ringserie", "tblRingserien", sql.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBConnection, True), "").ToString
+    Dim retValue As String = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ringserie", "tblRingserien", sql.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
     If retValue.Trim = "" Then Return ""
     Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(retValue, _App.Database.OLEDBConnection, ",", True)
   End Function
@@ -384,7 +384,7 @@ Public Class clsBirdBaseZentrale
     ' This query has no per-DBMS branch, so the centre match uses the column's own case
     ' comparison on every system.
     sql.Append("Zentrale IN (" & Zentrale_Alias_InSQL(True) & ") AND GUID_Ringserie=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True))
-    Return NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ringserie", "tblRingserien", sql.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBConnection, True), "").ToString.Trim.ToUpper
+    Return NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ringserie", "tblRingserien", sql.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString.Trim.ToUpper
   End Function
 #End Region
 

@@ -102,12 +102,12 @@ Partial Public Class clsFunctions
                     RegionImListe = New udtRegionsdatenSimple
 
                     If IncludeRegionsbezeichnung = True Then
-                        RegionImListe.Region = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "Region", "tblRegionen", "GUID_Region=" & FormatGUID(GUID_Region, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBConnection, True), "").ToString
+                        RegionImListe.Region = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "Region", "tblRegionen", "GUID_Region=" & FormatGUID(GUID_Region, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                     End If
 
                     If IncludeRegiontyp = True Then
                         ' A missing region type becomes 0.
-                        RegionImListe.ID_Regiontyp = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Regiontyp", "tblRegionen", "GUID_Region=" & FormatGUID(GUID_Region, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBConnection, True), 0)
+                        RegionImListe.ID_Regiontyp = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Regiontyp", "tblRegionen", "GUID_Region=" & FormatGUID(GUID_Region, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0)
                     End If
 
                     RegionImListe.GUID_Region = GUID_Region
@@ -147,11 +147,11 @@ Partial Public Class clsFunctions
                     RegionImListe = New udtRegionsdatenSimple
 
                     If IncludeRegionsbezeichnung = True Then
-                        RegionImListe.Region = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "Region", "tblRegionen", "GUID_Region=" & FormatGUID(GUID_Parent, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBConnection, True), "").ToString
+                        RegionImListe.Region = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "Region", "tblRegionen", "GUID_Region=" & FormatGUID(GUID_Parent, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                     End If
 
                     If IncludeRegiontyp = True Then
-                        RegionImListe.ID_Regiontyp = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Regiontyp", "tblRegionen", "GUID_Region=" & FormatGUID(GUID_Parent, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBConnection, True), 0)
+                        RegionImListe.ID_Regiontyp = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Regiontyp", "tblRegionen", "GUID_Region=" & FormatGUID(GUID_Parent, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0)
                     End If
 
                     RegionImListe.GUID_Region = GUID_Parent

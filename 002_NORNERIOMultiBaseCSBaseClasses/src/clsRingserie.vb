@@ -349,7 +349,7 @@ Public Class clsRingserie
         ' Deletion is refused while any ring, sighting or alias (in either direction) still refers
         ' to this series.
         If Not CanDelete() Then Return False
-        Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblRingserien WHERE GUID_Ringserie=" & FormatGUID(_GUID_Ringserie, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBConnection, True)
+        Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblRingserien WHERE GUID_Ringserie=" & FormatGUID(_GUID_Ringserie, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
         Return True
     End Function
     ''' <summary>

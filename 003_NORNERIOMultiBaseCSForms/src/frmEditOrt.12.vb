@@ -192,7 +192,7 @@ Partial Public Class frmEditOrt
 
         If Ort Is Nothing Then Exit Sub
 
-        Dim frmKoordinaten As New frmKoordinaten
+        Dim frmKoordinaten As New UserControls.DevEx.frmKoordinaten
 
         With frmKoordinaten
             .Application = _App
@@ -211,14 +211,13 @@ Partial Public Class frmEditOrt
             If .ShowDialog() = DialogResult.OK Then
 
                 Select Case .Result
-                    Case frmKoordinaten.Result_frmAssiKoordinaten.SetGauss_Krueger,
-                         frmKoordinaten.Result_frmAssiKoordinaten.SetMTB,
-                         frmKoordinaten.Result_frmAssiKoordinaten.SetUTM
+                    Case frmKoordinaten.Result_frmAssiKoordinaten.Koordinaten,
+                         frmKoordinaten.Result_frmAssiKoordinaten.GeoGrKoordinaten
 
                         SetNewFundpunkt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.genau_bis_100_m, 5, False)
                         RefreshGeometryData()
 
-                    Case frmKoordinaten.Result_frmAssiKoordinaten.SetRaster
+                    Case frmKoordinaten.Result_frmAssiKoordinaten.Raster
 
                         Dim Toleranz As BaseClasses.clsEnums.eToleranz
                         Dim iLength As Integer = 0

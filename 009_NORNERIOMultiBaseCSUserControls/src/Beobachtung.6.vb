@@ -12,7 +12,7 @@ Partial Public Class Beobachtung
         Dim Raster_neu As String
         Dim x_Neu = 0
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        Dim FRMAssistent = New frmKoordinaten With {.Application = _App, .xWGS84 = _Fundpunkt.X, .yWGS84 = _Fundpunkt.Y}
+        Dim FRMAssistent = New DevEx.frmKoordinaten With {.Application = _App, .xWGS84 = _Fundpunkt.X, .yWGS84 = _Fundpunkt.Y}
         ' Maps the current tolerance to the raster depth the assistant starts from. 9 and 8 give
         ' no raster, 7 and 6 give depth 1, 3 gives depth 4, and any other value gives depth 5.
         Select Case CInt(txtToleranz.Value)
@@ -35,11 +35,11 @@ Partial Public Class Beobachtung
         If FRMAssistent.ShowDialog = DialogResult.OK Then
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
             Select Case FRMAssistent.Result
-                Case frmKoordinaten.Result_frmAssiKoordinaten.Neu, frmKoordinaten.Result_frmAssiKoordinaten.Verschieben
+                Case DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Koordinaten, DevEx.frmKoordinaten.Result_frmAssiKoordinaten.GeoGrKoordinaten
                     ' A new or moved point always gets tolerance Hundert with depth 5, whatever
                     ' the tolerance was before.
                     Set_Fundpunkt(FRMAssistent.xWGS84, FRMAssistent.yWGS84, clsEnums.eToleranz.genau_bis_100_m, 5)
-                Case frmKoordinaten.Result_frmAssiKoordinaten.Raster
+                Case DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Raster
                     x_Neu = FRMAssistent.Raster.Length
                     ' A raster of just "0" counts as no raster (depth 0). Otherwise the depth is
                     ' the string length, e.g. a 3-character raster gives Einhundert and anything

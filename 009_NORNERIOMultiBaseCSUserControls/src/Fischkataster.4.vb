@@ -297,7 +297,7 @@ Partial Public Class Fischkataster
         ' Opens the coordinate dialog preset with the current WGS84 point. Its result is applied
         ' only when the dialog returns OK and Result is 1 to 3; other results leave the point
         ' unchanged.
-        Dim Fenster As New frmKoordinaten
+        Dim Fenster As New DevEx.frmKoordinaten
 
         If CanEdit = False Then
             Exit Sub

@@ -15,7 +15,7 @@ Partial Public Class Gruppenbeobachtung
 
     Public Sub ShowRasterAssistent()
 
-        Dim newfrmRaster As New frmKoordinaten
+        Dim newfrmRaster As New DevEx.frmKoordinaten
         Dim auswahl_raster As Integer = 0
         Dim GLToleranz As clsEnums.eToleranz
         Dim RasterOp As Integer
@@ -57,12 +57,12 @@ Partial Public Class Gruppenbeobachtung
             If .ShowDialog = DialogResult.OK Then
 
                 Select Case .Result
-                    Case frmKoordinaten.Result_frmAssiKoordinaten.Koordinaten_Eingabe, frmKoordinaten.Result_frmAssiKoordinaten.Karten_Auswahl
+                    Case DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Koordinaten, DevEx.frmKoordinaten.Result_frmAssiKoordinaten.GeoGrKoordinaten
                         ' Typed coordinates and a point picked on the map carry no grid
                         ' square, so they are always stored as Ungenau with RasterOp 5.
                         Set_Fundpunkt(.xWGS84, .yWGS84, clsEnums.eToleranz.Ungenau, 5)
 
-                    Case frmKoordinaten.Result_frmAssiKoordinaten.Raster
+                    Case DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Raster
 
                         ' The chosen grid square's length gives its depth: one to five
                         ' characters map to the tolerance levels below and more than five to

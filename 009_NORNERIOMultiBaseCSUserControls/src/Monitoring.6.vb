@@ -53,7 +53,7 @@ Partial Public Class Monitoring
     ''' </summary>
     Public Sub ShowRasterAssistent()
 
-        Dim f As New frmKoordinaten
+        Dim f As New DevEx.frmKoordinaten
         Dim Raster As clsEnums.eToleranz
         Dim RasterLength As Integer = 0
 
@@ -72,11 +72,11 @@ Partial Public Class Monitoring
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 Select Case .Result
 
-                    Case frmKoordinaten.Result_frmAssiKoordinaten.Fundpunkt,
-                         frmKoordinaten.Result_frmAssiKoordinaten.GPS
+                    Case DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Koordinaten,
+                         DevEx.frmKoordinaten.Result_frmAssiKoordinaten.GeoGrKoordinaten
                         Set_Fundpunkt(.xWGS84, .yWGS84)
 
-                    Case frmKoordinaten.Result_frmAssiKoordinaten.Raster
+                    Case DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Raster
 
                         ' The cell size follows from the length of the grid code: 1 character is
                         ' 10 km, 2 is 1 km and so on down to 5 for 1 m. A code of "34" therefore

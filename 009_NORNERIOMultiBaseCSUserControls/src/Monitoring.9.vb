@@ -49,6 +49,13 @@ Partial Public Class Monitoring
                 _GUID_MonitoringDaten_Deleted.Clear()
             End If
 
+            ' An unknown monitoring type builds no table (clsMonitoringDaten): the grids stay empty.
+            If _DataTable Is Nothing Then
+                .ResumeLayout()
+                _IsLoadingGrid = False
+                Exit Sub
+            End If
+
             .DataSource = _DataTable
 
             ' Columns are looked up by name, so every name used here must exist in the bound table

@@ -169,7 +169,7 @@ Public Class frmKoordinate
 
         ' The assistant is disposed when the Using block ends, so its coordinates must be read
         ' inside the block.
-        Using myKoord As New frmKoordinaten
+        Using myKoord As New DevEx.frmKoordinaten
             With myKoord
                 .Application = _App
 

@@ -1674,7 +1674,8 @@ Partial Public Class FilterTextBoxStyle
         DropDown = 1
         DropDownList = 2
         Entry = 3
-        Normal = 4
+        ' The callers' plain list field: it takes a picked row as DropDown does.
+        Normal = DropDown
         NotSortableFilterListWithTextField = DropDownList
     End Enum
 End Class

@@ -46,6 +46,7 @@ Namespace DevExpress.XtraEditors.Controls
     Public Enum CheckStyles
         Standard
         Radio
+        [Default] = Standard
     End Enum
 End Namespace
 

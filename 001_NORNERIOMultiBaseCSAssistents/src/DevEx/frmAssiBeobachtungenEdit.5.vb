@@ -552,7 +552,7 @@ Namespace DevEx
 
             Select Case .Result
 
-              Case frmKoordinaten.Result_frmAssiKoordinaten.Koordinaten, frmKoordinaten.Result_frmAssiKoordinaten.Beide
+              Case frmKoordinaten.Result_frmAssiKoordinaten.Koordinaten, frmKoordinaten.Result_frmAssiKoordinaten.GeoGrKoordinaten
                 'Koordinaten übernehmen
 
                 If New_Fundpunkt Is Nothing Then

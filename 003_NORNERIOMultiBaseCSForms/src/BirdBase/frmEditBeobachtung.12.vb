@@ -79,7 +79,7 @@ Partial Public Class frmEditBeobachtung
 
     Public Sub ShowRasterAssistent()
 
-        Dim Form As New MultiBaseCS.UserControls.frmKoordinaten
+        Dim Form As New MultiBaseCS.UserControls.DevEx.frmKoordinaten
         Dim Toleranz As BaseClasses.clsEnums.eToleranz
         Dim GradGen As Integer = 0
         Dim Grad_X As Integer = 0
@@ -100,13 +100,13 @@ Partial Public Class frmEditBeobachtung
             End If
 
             errStep = "30"
-            ' set aside (frmKoordinaten has no SelectPage in this version): .SelectPage(1)
+            .SelectPage(1)
 
             errStep = "40"
             If .ShowDialog = DialogResult.OK Then
                 Select Case .Result
-                    Case MultiBaseCS.UserControls.frmKoordinaten.Result_frmAssiKoordinaten.Position_App,
-                         MultiBaseCS.UserControls.frmKoordinaten.Result_frmAssiKoordinaten.Position_Commufy
+                    Case MultiBaseCS.UserControls.DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Koordinaten,
+                         MultiBaseCS.UserControls.DevEx.frmKoordinaten.Result_frmAssiKoordinaten.GeoGrKoordinaten
                         ' Only the whole-degree parts are extracted. If both are zero, the
                         ' position is given Ort tolerance instead of Point.
                         _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(.xWGS84, 0, 0, Grad_X, 0D)
@@ -116,7 +116,7 @@ Partial Public Class frmEditBeobachtung
                         Else
                             SetKoordsInt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.genau_500_bis_1000_m)
                         End If
-                    Case MultiBaseCS.UserControls.frmKoordinaten.Result_frmAssiKoordinaten.Koord_Raster
+                    Case MultiBaseCS.UserControls.DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Raster
                         ' The tolerance follows the length of the raster string, and a lone "0"
                         ' counts as length 0. For example, "12" gives Min_50, "123" gives Ort, and
                         ' six or more characters give Point.

@@ -276,7 +276,7 @@ Public Class frmEditReferenzort
 
 
 	Public Sub ShowRasterAssistent()
-		Dim frm As New frmKoordinaten
+		Dim frm As New UserControls.DevEx.frmKoordinaten
 		Dim eToleranz As BaseClasses.clsEnums.eToleranz
 		Dim i As Integer = 0
 
@@ -288,11 +288,11 @@ Public Class frmEditReferenzort
 			If (.ShowDialog() = Windows.Forms.DialogResult.OK) Then
 				Select Case .Result
 					' Both result codes take the entered coordinates the same way.
-					Case UserControls.frmKoordinaten.Result_frmAssiKoordinaten.Druch_Button_OK, UserControls.frmKoordinaten.Result_frmAssiKoordinaten.Druch_Button_LeerFeld
+					Case UserControls.DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Koordinaten, UserControls.DevEx.frmKoordinaten.Result_frmAssiKoordinaten.GeoGrKoordinaten
 						SetKoordsInt(.xWGS84, .yWGS84)
 
 						ReloadDataOrt()
-					Case UserControls.frmKoordinaten.Result_frmAssiKoordinaten.Druch_Button_Karte
+					Case UserControls.DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Raster
 						i = .Raster.Length
 						If i = 1 And (.Raster.Trim = "0") Then i = 0
 

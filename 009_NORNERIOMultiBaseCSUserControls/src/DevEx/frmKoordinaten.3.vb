@@ -209,7 +209,7 @@ Partial Public Class frmKoordinaten
 	''' Switches to 4326 and decimal degrees first, so the written texts match the active notation.
 	''' </summary>
 	Private Sub UebernehmeGeoKoordinaten(ByVal X As Double, ByVal Y As Double)
-		cboEPSG2.EPSG = clsCoordinateSystems.eKnownEPSGSystems.gc4326
+		cboEPSG2.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
 		cboEingabeTyp.Value = CStr(1)
 		txtBreite.Text = DezimalgradFuerMaske(Y, 3)
 		txtLaenge.Text = DezimalgradFuerMaske(X, 4)
@@ -289,7 +289,7 @@ Partial Public Class frmKoordinaten
 
 					Case CStr(2)
 						If coord.X <> 0 Or coord.Y <> 0 Then
-							clsFunctions.Dezimalgrad2Grad(coord.Y, grad, minute, sekunde, dsekunde)
+							NORNERIO.Standard.GIS.clsFunctions.Dezimalgrad2Grad(coord.Y, grad, minute, sekunde, dsekunde)
 
 							Dim dMinuten As Double
 							' Folds seconds and their sixtieths back into decimal minutes. For
@@ -305,7 +305,7 @@ Partial Public Class frmKoordinaten
 							sTextWGS84x = GetText(CStr(grad), 3) & " ° " & sAddMin.Replace(".", " . ")
 							txtBreite.Text = sTextWGS84x
 
-							clsFunctions.Dezimalgrad2Grad(coord.X, grad, minute, sekunde, dsekunde)
+							NORNERIO.Standard.GIS.clsFunctions.Dezimalgrad2Grad(coord.X, grad, minute, sekunde, dsekunde)
 
 							dMinuten = minute + sekunde / 60 + dsekunde / 3600
 							If dMinuten < 10 Then
@@ -323,7 +323,7 @@ Partial Public Class frmKoordinaten
 
 					Case CStr(3)
 						If coord.X <> 0 Or coord.Y <> 0 Then
-							clsFunctions.Dezimalgrad2Grad(coord.Y, grad, minute, sekunde, dsekunde)
+							NORNERIO.Standard.GIS.clsFunctions.Dezimalgrad2Grad(coord.Y, grad, minute, sekunde, dsekunde)
 
 							sTextWGS84y = GetText(CStr(grad), 3)
 							sTextWGS84y = sTextWGS84y & " ° " & GetText(CStr(minute), 2) & " ' " & GetText(CStr(sekunde), 2) & " . "
@@ -334,7 +334,7 @@ Partial Public Class frmKoordinaten
 							sTextWGS84y = sTextWGS84y & sAddMin
 							txtBreite.Text = sTextWGS84y
 
-							clsFunctions.Dezimalgrad2Grad(coord.X, grad, minute, sekunde, dsekunde)
+							NORNERIO.Standard.GIS.clsFunctions.Dezimalgrad2Grad(coord.X, grad, minute, sekunde, dsekunde)
 
 							sTextWGS84x = GetText(CStr(grad), 4)
 							sTextWGS84x = sTextWGS84x & " ° " & GetText(CStr(minute), 2) & " ' " & GetText(CStr(sekunde), 2) & " . "
@@ -349,7 +349,7 @@ Partial Public Class frmKoordinaten
 
 					Case CStr(4)
 						If coord.X <> 0 Or coord.Y <> 0 Then
-							clsFunctions.Dezimalgrad2Grad(coord.Y, grad, minute, sekunde, dsekunde)
+							NORNERIO.Standard.GIS.clsFunctions.Dezimalgrad2Grad(coord.Y, grad, minute, sekunde, dsekunde)
 							' In this notation the sub-second part is rounded into the seconds:
 							' above 29 (of 60) adds one second. Carries then run into minutes and
 							' degrees. For example, 10° 59' 59'' with 30 becomes 11° 00' 00''. For
@@ -372,7 +372,7 @@ Partial Public Class frmKoordinaten
 							sTextWGS84y = sTextWGS84y & " ° " & GetText(CStr(minute), 2) & " ' " & GetText(CStr(sekunde), 2) & " ''"
 							txtBreite.Text = sTextWGS84y
 
-							clsFunctions.Dezimalgrad2Grad(coord.X, grad, minute, sekunde, dsekunde)
+							NORNERIO.Standard.GIS.clsFunctions.Dezimalgrad2Grad(coord.X, grad, minute, sekunde, dsekunde)
 							If dsekunde > 29 Then sekunde += 1
 							If sekunde > 59 Then
 								sekunde = 0

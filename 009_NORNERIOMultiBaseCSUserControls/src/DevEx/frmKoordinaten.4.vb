@@ -326,7 +326,7 @@ Partial Public Class frmKoordinaten
         End If
 
         If Not lStandort Is Nothing Then
-          Fundpunkt.SetNewFundpunkt(lStandort.X, lStandort.Y, clsCoordinateSystems.EPSG_WGS84_GeogrDeg)
+          Fundpunkt.SetNewFundpunkt(lStandort.X, lStandort.Y, clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84)
           If Fundpunkt.HasCoordinates Then
             xWGS84 = Fundpunkt.X
             yWGS84 = Fundpunkt.Y
@@ -473,7 +473,7 @@ Partial Public Class frmKoordinaten
     lText = My.Computer.Clipboard.GetText
     ' If the clipboard text cannot be read as decimal degrees, nothing happens and no message is
     ' shown.
-    If clsFunctions.String2Dezimalgrad(lText, lX, lY) Then
+    If NORNERIO.Standard.GIS.clsFunctions.String2Dezimalgrad(lText, lX, lY) Then
       UebernehmeGeoKoordinaten(lX, lY)
     End If
   End Sub
@@ -532,7 +532,7 @@ Partial Public Class frmKoordinaten
   Private Sub WizardControl_Help(sender As Object, e As EventArgs) Handles WizardControl.Help
     ' Help is shown only when _App is set.
     If Not _App Is Nothing Then
-      _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.MbKoordinate_Assistent, "")
+      _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Eingabe_Assistent_Fundpunktverortung, "")
     End If
   End Sub
 

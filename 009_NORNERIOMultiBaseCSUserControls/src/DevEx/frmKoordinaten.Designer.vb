@@ -235,7 +235,7 @@ Partial Class frmKoordinaten
         cboEPSG1.AccessibleDescription = "Referenzsystem der eingegebenen Koordinaten."
         cboEPSG1.AccessibleName = "Referenzsystem"
         cboEPSG1.AllowedSystems = ""
-        cboEPSG1.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.eInvalid
+        cboEPSG1.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
         cboEPSG1.Location = New Point(124, 12)
         cboEPSG1.Name = "cboEPSG1"
         cboEPSG1.NotAllowedSystems = ""
@@ -348,7 +348,7 @@ Partial Class frmKoordinaten
         cboEPSG2.AccessibleDescription = "Bezugssystem der geographischen Koordinaten."
         cboEPSG2.AccessibleName = "Referenzsystem"
         cboEPSG2.AllowedSystems = ""
-        cboEPSG2.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.eInvalid
+        cboEPSG2.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
         cboEPSG2.Location = New Point(124, 12)
         cboEPSG2.Name = "cboEPSG2"
         cboEPSG2.NotAllowedSystems = ""
@@ -519,7 +519,7 @@ Partial Class frmKoordinaten
         txtTK25MTB.AccessibleDescription = "Nummer des Messtischblatts, vierstellig."
         txtTK25MTB.AccessibleName = "Messtischblatt"
         txtTK25MTB.AllowedChars = "1234567890"
-        txtTK25MTB.ButtonImage = NORNERIO.Standard.Controls.DevEx.Eingabe.eButtonImage.None
+        txtTK25MTB.ButtonImage = NORNERIO.Standard.Controls.DevEx.Eingabe.eButtonImage.Standard
         txtTK25MTB.Location = New Point(124, 12)
         txtTK25MTB.MaxLength = 4
         txtTK25MTB.Name = "txtTK25MTB"
@@ -828,7 +828,7 @@ Partial Class frmKoordinaten
         txtLAEAValue.AccessibleDescription = "Bezeichnung der LAEA-Rasterzelle, achtstellig."
         txtLAEAValue.AccessibleName = "LAEA Raster"
         txtLAEAValue.AllowedChars = ""
-        txtLAEAValue.ButtonImage = NORNERIO.Standard.Controls.DevEx.Eingabe.eButtonImage.None
+        txtLAEAValue.ButtonImage = NORNERIO.Standard.Controls.DevEx.Eingabe.eButtonImage.Standard
         txtLAEAValue.Location = New Point(124, 12)
         txtLAEAValue.MaxLength = 0
         txtLAEAValue.Name = "txtLAEAValue"

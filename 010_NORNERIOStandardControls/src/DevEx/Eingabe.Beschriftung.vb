@@ -235,7 +235,7 @@ Namespace DevEx
             End Set
         End Property
 
-        ''' <summary>Die Einheit steht im Feld hinter dem Wert (siehe Einheit); Sichtbarkeit und Breite werden gemerkt.</summary>
+        ''' <summary>Die Einheit steht im Feld hinter dem Wert (siehe Einheit), nur wenn sie sichtbar ist; die Breite wird gemerkt.</summary>
         <DefaultValue(False)>
         Public Property IsEinheitVisible As Boolean
             Get
@@ -243,6 +243,7 @@ Namespace DevEx
             End Get
             Set(value As Boolean)
                 _IsEinheitVisible = value
+                RefreshDesign()
             End Set
         End Property
 

@@ -2255,9 +2255,9 @@ Public Class Eingabe
     ''' Prüft, ob die Einheit im Feld angezeigt wird
     ''' </summary>
     Private Function EinheitAktiv() As Boolean
-        ' The unit is only shown in a single-line Textbox. Multi-line, password, file, date and
-        ' list fields ignore Einheit.
-        Return _Type = eType.Textbox AndAlso Not IsMultiLine AndAlso _Einheit <> ""
+        ' The unit is only shown in a single-line Textbox, and only while IsEinheitVisible is on.
+        ' Multi-line, password, file, date and list fields ignore Einheit.
+        Return _Type = eType.Textbox AndAlso Not IsMultiLine AndAlso _Einheit <> "" AndAlso IsEinheitVisible
     End Function
 
     Private Function IstInBearbeitung() As Boolean

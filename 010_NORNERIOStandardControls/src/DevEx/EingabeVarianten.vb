@@ -67,6 +67,24 @@ Namespace DevEx
                 Type = If(value, eType.DropDown, eType.DropDownList)
             End Set
         End Property
+
+        Private _IsReadOnlyList As Boolean
+        Private _TypeBeforeReadOnly As eType = eType.DropDown
+
+        ''' <summary>
+        ''' Schreibgeschützt heißt bei der Auswahlliste: kein Tippen, die Liste bleibt wählbar (DropDownList).
+        ''' </summary>
+        Public Shadows Property IsReadOnly As Boolean
+            Get
+                Return _IsReadOnlyList
+            End Get
+            Set(value As Boolean)
+                If _IsReadOnlyList = value Then Exit Property
+                _IsReadOnlyList = value
+                If value Then _TypeBeforeReadOnly = Type
+                Type = If(value, eType.DropDownList, _TypeBeforeReadOnly)
+            End Set
+        End Property
     End Class
 
     ''' <summary>

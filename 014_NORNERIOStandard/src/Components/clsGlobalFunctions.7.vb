@@ -30,6 +30,8 @@ Partial Public Class clsGlobalFunctions
             Const [lib] As String = "comctl32.dll"
             Const proc As String = "TaskDialogIndirect"
 
+            ' Without Windows (Mono) there is no comctl32 to ask: the TaskDialog library draws its own dialog.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Return True
             Dim Library As IntPtr = LoadLibrary([lib])
 
             ' If comctl32 cannot be loaded at all, the task dialog counts as unavailable.
