@@ -538,7 +538,10 @@ Partial Public Class clsOrt
     ''' Hierfür wurde diese Funktion implementiert.</remarks>
     Public Function GUID_Ort_Delete() As Boolean
         ' An empty string stands for NULL, since GUID_Ort cannot be set to Nothing. Both
-        ' change flags are raised so the record and its geometry count as changed.
+        ' change flags are raised so the record and its geometry count as changed. The place
+        ' types are read while the GUID still names the original, so the copy stores them too.
+        If _Mapping_Ortstypen Is Nothing Then FillMappingOrtstypen()
+        _HasChangesMappingOrtsTypen = True
         _GUID_Ort = ""
         _HasChanges = True
         _HasChangesGeometry = True

@@ -411,6 +411,12 @@ Public Class ctlReferenzEditor
         Dim Options As Microsoft.Web.WebView2.WinForms.CoreWebView2CreationProperties
         Dim Str As String
 
+        ' Without a reference database the editors have nothing to read: the page says so and stays empty.
+        If ReferenzEditor.DataBase.Connection Is Nothing Then
+            MessageBox.Show("Es ist keine Referenzdatenbank eingestellt.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+
         With ctlReferenzEditArten
             .Application = Application
             .ReferenzEditor = ReferenzEditor
@@ -454,11 +460,6 @@ Public Class ctlReferenzEditor
             ' up the same URL again and assigns it once more.
             DisplayType = eDisplayType.Browser
         Else
-            ' Without a reference database the species editor has nothing to read: the page says so and stays empty.
-            If ReferenzEditor.DataBase.Connection Is Nothing Then
-                MessageBox.Show("Es ist keine Referenzdatenbank eingestellt.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
-            End If
             DisplayType = eDisplayType.Arten
         End If
 

@@ -277,9 +277,10 @@ Partial Public Class frmEditOrt
         _GUID_Ort_Copy = Ort.GUID_Ort
 
         ' The GUID and owner are cleared before RefreshButtons and the title update, so both
-        ' already treat the form as a new site.
+        ' already treat the form as a new site. The owner is cleared on the field: read through
+        ' Ort, the cleared GUID would no longer match and the place would be loaded anew.
         Ort.GUID_Ort_Delete()
-        Ort.ID_Owner = 0
+        _Ort.ID_Owner = 0
         _GUID_Ort = ""
 
         RefreshButtons()
