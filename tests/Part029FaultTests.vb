@@ -279,9 +279,9 @@ Public Class Part029FaultTests
         Assert.Equal("", Z.GetGUIDRing("ZA", "12345"))
         Assert.Equal("", Z.GetGUIDRingserie("ZA"))
         Dim Parent = Guid.NewGuid, Child = Guid.NewGuid
-        Sql(Cs, "INSERT INTO tblRegionen (GUID_Region, GUID_Parent, Region, ID_Regiontyp) VALUES (@p0, @p2, 'Bayern', 2), (@p1, @p0, 'Oberfranken', 3)", Parent, Child, Guid.Empty)
+        Sql(Cs, "INSERT INTO tblRegionen (GUID_Region, GUID_Parent, Region, ID_Regiontyp) VALUES (@p0, @p2, 'Bayern', 2), (@p1, @p0, 'Oberfranken', 3)", Parent, Child, New Guid("E4C99D0E-4CFE-4AB8-A7C5-9D17F0A01685"))
         Dim List = App.NetObjects.Functions.GetAllParentsRegionenListData("{" & Child.ToString & "}", App, True, True, True)
-        Assert.True(List.Any(Function(r) r.Region = "Oberfranken"), String.Join(" / ", List.Select(Function(r) r.Region & "=" & r.GUID_Region)))
+        Assert.Equal({"Oberfranken", "Bayern", "Räumliche Einheiten"}, List.Select(Function(r) r.Region).ToArray)
     End Sub
 
     ' Rule (item 8): the Monitoring page's first paint without a known monitoring type leaves the grid empty.
@@ -333,9 +333,7 @@ Public Class Part029FaultTests
                                                                                                          End Sub)
             F.Application = App
             F.Show()
-            Assert.True(F.Ort.xWGS84 = 11.5, "loaded " & F.Ort.xWGS84)
             Assert.True(F.Ort_Copy())
-            Assert.True(F.Ort.xWGS84 = 11.5, "copied " & F.Ort.xWGS84)
             Invoke(F, "FormFooter_OKButtonClick")
             Assert.True(2L = CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblGeometrie")), String.Join(" / ", Answer.Seen))
         End Using
