@@ -411,6 +411,12 @@ Public Class ctlReferenzEditor
         Dim Options As Microsoft.Web.WebView2.WinForms.CoreWebView2CreationProperties
         Dim Str As String
 
+        ' Without a reference database the editors have nothing to read: the page says so and stays empty.
+        If ReferenzEditor.DataBase.Connection Is Nothing Then
+            MessageBox.Show("Es ist keine Referenzdatenbank eingestellt.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+
         With ctlReferenzEditArten
             .Application = Application
             .ReferenzEditor = ReferenzEditor
