@@ -1317,14 +1317,17 @@ Imports System.Windows.Forms
         End Select
     End Function
 
+    ''' <summary>The blank picture of a list's size, for a lookup that has no picture (never Nothing). A new bitmap has no
+    ''' resolution under Mono, so it takes the screen's, as a loaded picture has (callers copy it with SetResolution).</summary>
+    Private Shared Function Blank(ByVal List As ImageList) As Image
+        Dim Picture As New Bitmap(List.ImageSize.Width, List.ImageSize.Height)
+        Picture.SetResolution(96, 96)
+        Return Picture
+    End Function
     ''' <summary>
     ''' Shared, so it can be called without an instance. The icon is built from an HICON taken from
     ''' a temporary bitmap, and the bitmap can be disposed once the handle exists.
     ''' </summary>
-    ''' <summary>The blank picture of a list's size, for a lookup that has no picture (never Nothing).</summary>
-    Private Shared Function Blank(ByVal List As ImageList) As Image
-        Return New Bitmap(List.ImageSize.Width, List.ImageSize.Height)
-    End Function
     Public Shared Function ImageToIcon(ByVal SourceImage As Image) As Icon
         Dim objBitmap As New Bitmap(SourceImage)
         ImageToIcon = Icon.FromHandle(objBitmap.GetHicon)

@@ -426,7 +426,7 @@ Public Class clsRessources
             Exit Function
         End If
 
-        GetImage = New System.Drawing.Bitmap(Me.imlIcons32.ImageSize.Width, Me.imlIcons32.ImageSize.Height)
+        GetImage = Blank(Me.imlIcons32.ImageSize.Width, Me.imlIcons32.ImageSize.Height)
 
     End Function
 
@@ -437,7 +437,7 @@ Public Class clsRessources
             Exit Function
         End If
 
-        GetImage = New System.Drawing.Bitmap(Me.imlGMP32.ImageSize.Width, Me.imlGMP32.ImageSize.Height)
+        GetImage = Blank(Me.imlGMP32.ImageSize.Width, Me.imlGMP32.ImageSize.Height)
 
     End Function
 
@@ -448,7 +448,7 @@ Public Class clsRessources
             Exit Function
         End If
 
-        GetImage = New System.Drawing.Bitmap(Me.imlIcons32Shadow.ImageSize.Width, Me.imlIcons32Shadow.ImageSize.Height)
+        GetImage = Blank(Me.imlIcons32Shadow.ImageSize.Width, Me.imlIcons32Shadow.ImageSize.Height)
 
     End Function
 
@@ -493,7 +493,7 @@ Public Class clsRessources
             Return ImageToIcon(Me.imlIcons32.Images(nIcon))
         End If
 
-        GetIcon = ImageToIcon(New System.Drawing.Bitmap(Me.imlIcons32.ImageSize.Width, Me.imlIcons32.ImageSize.Height))
+        GetIcon = ImageToIcon(Blank(Me.imlIcons32.ImageSize.Width, Me.imlIcons32.ImageSize.Height))
 
     End Function
 
@@ -503,7 +503,7 @@ Public Class clsRessources
             Return ImageToIcon(Me.imlGMP32.Images(nIcon))
         End If
 
-        GetIcon = ImageToIcon(New System.Drawing.Bitmap(Me.imlGMP32.ImageSize.Width, Me.imlGMP32.ImageSize.Height))
+        GetIcon = ImageToIcon(Blank(Me.imlGMP32.ImageSize.Width, Me.imlGMP32.ImageSize.Height))
 
     End Function
 
@@ -513,8 +513,16 @@ Public Class clsRessources
             Return ImageToIcon(Me.imlIcons32Shadow.Images(nIcon))
         End If
 
-        GetIcon = ImageToIcon(New System.Drawing.Bitmap(Me.imlIcons32Shadow.ImageSize.Width, Me.imlIcons32Shadow.ImageSize.Height))
+        GetIcon = ImageToIcon(Blank(Me.imlIcons32Shadow.ImageSize.Width, Me.imlIcons32Shadow.ImageSize.Height))
 
+    End Function
+
+    ''' <summary>The blank picture of a size, for a lookup that has no picture (never Nothing). A new bitmap has no
+    ''' resolution under Mono, so it takes the screen's, as a loaded picture has (callers copy it with SetResolution).</summary>
+    Private Shared Function Blank(ByVal Width As Integer, ByVal Height As Integer) As System.Drawing.Image
+        Dim Picture As New System.Drawing.Bitmap(Width, Height)
+        Picture.SetResolution(96, 96)
+        Return Picture
     End Function
 
 End Class

@@ -245,7 +245,7 @@ Public Class clsRessourcen
             ' "_1153". An id without a picture gives a blank picture of the asked size.
             obj1 = GetRessourceObject("_" & nIcon.ToString)
             If IsNothing(obj1) Then
-                Return New Bitmap(Groesse, Groesse)
+                Return Blank(Groesse, Groesse)
             End If
             ' The resource may be stored as a bitmap or as an icon. Icons are converted, and any
             ' other object type yields Nothing.
@@ -296,7 +296,7 @@ Public Class clsRessourcen
         Try
             obj1 = GetRessourceObject("_" & nIcon.ToString)
             If IsNothing(obj1) Then
-                Return ImageToIcon(New Bitmap(Groesse, Groesse))
+                Return ImageToIcon(Blank(Groesse, Groesse))
             End If
             ' The icon is checked first here so a stored icon is returned unconverted. Images go
             ' through ImageToIcon.
@@ -1086,5 +1086,13 @@ Public Class clsRessourcen
         Return i
     End Function
 #End Region
+
+    ''' <summary>The blank picture of a size, for a lookup that has no picture (never Nothing). A new bitmap has no
+    ''' resolution under Mono, so it takes the screen's, as a loaded picture has (callers copy it with SetResolution).</summary>
+    Private Shared Function Blank(ByVal Width As Integer, ByVal Height As Integer) As System.Drawing.Image
+        Dim Picture As New System.Drawing.Bitmap(Width, Height)
+        Picture.SetResolution(96, 96)
+        Return Picture
+    End Function
 
 End Class
