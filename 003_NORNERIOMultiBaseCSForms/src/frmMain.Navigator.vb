@@ -132,4 +132,30 @@ Partial Public Class frmMain
         CType(Navigate(ShortcutBar.eModule.Erweiterungen), ctlZusatzmodule).AddInType = AddIn
     End Sub
 
+    ''' <summary>"Beobachtungen in Karte anzeigen": the observations of the Liste page's current filter, or its selected ones,
+    ''' as a layer of the chosen map (Karte, WebTile-Karte) or into the Kartenexport.</summary>
+    Private Sub _ShortcutBar_ShowInMap(ExportModus As eDataSourceMode, ZielModul As ShortcutBar.eModule, LayerName As String, Color As NORNERIO.Standard.RessourcenFiles.eFundpunkte, GisColor As Color, nSize As Integer) Handles _ShortcutBar.ShowInMap
+        Dim Liste As Control = Nothing
+        If Not _Pages.TryGetValue(ShortcutBar.eModule.Liste, Liste) Then Exit Sub
+        Dim Data = If(ExportModus = eDataSourceMode.SelectedEntrys, CType(Liste, ctlListe).SelectedListItems, CType(Liste, ctlListe).FilterItems)
+        Select Case ZielModul
+            Case ShortcutBar.eModule.Karte
+                Dim Map = CType(Navigate(ZielModul), GMapMap)
+                Map.Add_Beobachtungen(LayerName, Data)
+                Map.LayerProperties(LayerName).IconFundpunkt = Color
+                Map.RefreshMap(True, False, False)
+            Case ShortcutBar.eModule.WebTileKarte
+                Dim Map = CType(Navigate(ZielModul), MapView)
+                Map.Add_Beobachtungen(LayerName, Data)
+                Map.LayerProperties(LayerName).IconFundpunkt = Color
+                Map.RefreshMap(True, False, False)
+            Case ShortcutBar.eModule.ExportMap
+                CType(Navigate(ZielModul), ctlExportMap).Add_Beobachtungen(Data)
+        End Select
+    End Sub
+
+    Private Sub _ShortcutBar_Layer_SelectedLayerChanged() Handles _ShortcutBar.Layer_SelectedLayerChanged
+        RefreshRibbon()
+    End Sub
+
 End Class

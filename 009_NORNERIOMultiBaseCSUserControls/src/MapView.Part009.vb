@@ -9,7 +9,7 @@ Partial Public Class MapView
     ''' "Geodaten hinzufügen": the user picks shape files, GeoPackages, GPX and KML files, which are added as map layers
     ''' the way dropped files are. True when at least one was added.
     ''' </summary>
-    Private Function Add_Geodaten() As Boolean
+    Public Function Add_Geodaten() As Boolean
         Dim Added As Boolean = False
         Using dlg As New OpenFileDialog With {.Filter = cGeodatenFilter, .Multiselect = True, .CheckFileExists = True, .Title = "Geodaten hinzufügen"}
             If dlg.ShowDialog(Me) <> DialogResult.OK Then Return False
