@@ -84,6 +84,8 @@ Partial Public Class ShortcutBar
         _ShortcutBarButtons.AutoSize = False
         _ShortcutBarButtons.Margin = New System.Windows.Forms.Padding(0, 33, 0, 0)
         _ShortcutBarButtons.Dock = System.Windows.Forms.DockStyle.Fill
+        ' The pages are built after Application was set, so the new panel gets it here (its menus need it).
+        _ShortcutBarButtons.Application = _App
 
         TableLayout.Controls.Add(_ShortcutBarButtons)
 
@@ -99,6 +101,7 @@ Partial Public Class ShortcutBar
         MapLayer.Margin = New System.Windows.Forms.Padding(0, 0, 0, 0)
         MapLayer.Dock = System.Windows.Forms.DockStyle.Fill
         MapLayer.BorderStyle = System.Windows.Forms.BorderStyle.None
+        MapLayer.Application = _App
 
         TableLayout.Controls.Add(MapLayer)
 
