@@ -225,7 +225,9 @@ Public Class Part003RibbonMapsTests
     Public Sub Orte_ShowInOverviewMap_AddsPlaceLayer()
         Dim Cs As String = ""
         Dim Main = Part003NavigationTests.Start(Cs)
-        Execute(Cs, "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@p0, 'Teich am Wald', 0, 0, 0, 1, 13.4, 52.5)", Guid.NewGuid)
+        Dim Poly = New NetTopologySuite.Geometries.GeometryFactory().CreatePolygon({New NetTopologySuite.Geometries.Coordinate(13.4, 52.5), New NetTopologySuite.Geometries.Coordinate(13.41, 52.5), New NetTopologySuite.Geometries.Coordinate(13.41, 52.51), New NetTopologySuite.Geometries.Coordinate(13.4, 52.5)})
+        Execute(Cs, "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, Flag_Visible, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84, WKB) VALUES (@p0, 'Teich am Wald', 0, 1, 0, 0, 3, 13.405, 52.505, @p1)",
+                Guid.NewGuid, New NetTopologySuite.IO.WKBWriter().Write(Poly))
         Try
             Main.Show()
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_OrteGebiete)
