@@ -239,6 +239,7 @@ Public Class Part003RibbonMapsTests
             Grid.Table.Records(0).SetSelected(True)
             Dim Item = Grid.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "In Übersichtskarte zeigen")
             Item.PerformClick()
+            For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next   ' as on screen: the new map page loads and paints
             Dim Map = Assert.IsType(Of GMapMap)(Main.Page)
             Assert.Equal(1, Map.MapLayers.Count)
             Assert.Equal("Teich am Wald", Map.MapLayers.Layer(0).Caption)
