@@ -68,6 +68,44 @@ Public Class Part028StandInTests
         File.Delete(sFile)
     End Sub
 
+    ' Job: pick the Excel template by hand (Import menu, Excel template import): the file field's "..." button lies inside
+    ' the wizard that shows it, and a click there opens the file dialog.
+    <Fact>
+    Public Sub ExcelTemplateImport_FileButtonInsideTheWizardOpensTheFileDialog()
+        Dim Main = Part003NavigationTests.Start()
+        Dim fileDialog As String = Nothing, clicked, inside As Boolean
+        Dim Answer As New Timer With {.Interval = 300}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                    If f Is Nothing Then Return
+                                    If f.GetType.Name = "frmAssiImportXLSX" Then
+                                        If clicked Then f.AutoValidate = AutoValidate.Disable : f.Close() : Return
+                                        clicked = True
+                                        Answer.Stop()
+                                        Dim field = f.Controls.Find("txtFileName", True).Single()
+                                        Dim drawn = AllControls(field).OfType(Of Button)().Single(Function(b) b.Visible)
+                                        Dim shown = f.RectangleToScreen(f.ClientRectangle)
+                                        inside = shown.Contains(drawn.RectangleToScreen(drawn.ClientRectangle))
+                                        Answer.Start()
+                                        If inside Then f.BeginInvoke(Sub() MouseClick(drawn))
+                                    Else
+                                        fileDialog = f.Text
+                                        f.Close()
+                                    End If
+                                End Sub
+        Try
+            Main.Show()
+            Answer.Start()
+            Dim Menu = Main.MainMenuStrip.Items.Cast(Of ToolStripMenuItem).First(Function(m) m.Text = "Import")
+            Menu.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(m) m.Name = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMenuConstants.cMenu_Import_XLSX_VorlageBeobachtungen.ToString).PerformClick()
+            Assert.True(inside)
+            Assert.Equal("Microsoft Excel-Datei importieren", fileDialog)
+        Finally
+            Answer.Stop()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job: a dialog's footer shows OK and Abbrechen as buttons with room for their captions, side by side.
     <Fact>
     Public Sub DevExFormFooter_ButtonsHaveSizeAndCaptions()

@@ -24,6 +24,17 @@ Namespace ComponentFactory.Krypton.Toolkit
             Controls.Add(Panel)
             Controls.Add(_HeaderSecondary)
             Controls.Add(_HeaderPrimary)
+            _LaidOutSize = Size
+        End Sub
+
+        Private _LaidOutSize As Size
+
+        ''' <summary>The content Panel grows and shrinks with the group at once, also while the designer code holds the
+        ''' layout (Krypton lays out its panel itself), so fields anchored in it keep their designed distance to its edges.</summary>
+        Protected Overrides Sub OnSizeChanged(e As EventArgs)
+            Panel.Size = New Size(Math.Max(0, Panel.Width + Width - _LaidOutSize.Width), Math.Max(0, Panel.Height + Height - _LaidOutSize.Height))
+            _LaidOutSize = Size
+            MyBase.OnSizeChanged(e)
         End Sub
 
         Public Property HeaderVisiblePrimary As Boolean
