@@ -74,4 +74,24 @@ Public Class Part003BatBasePageTests
         End Try
     End Sub
 
+    ' Job: the navigator's "Aktionen Beringung" button of BatBase opens the page's ringing menu (its tag was a member
+    ' that the navigator's drop-down handler does not know).
+    <Fact>
+    Public Sub AktionenBeringung_OpensTheMenuOfThePage()
+        Dim Main = Start()
+        Try
+            Main.Show()
+            Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.BatBase)
+            Dim Found = Main.Navigator.Controls.Find("cmd_Page_BatBase_" & CInt(clsEnums.eMenuConstants.cMenu_BatBase_AktionenBeringung), True)
+            Assert.Equal(1, Found.Length)
+            CType(Found(0), ComponentFactory.Krypton.Toolkit.KryptonDropButton).PerformDropDown()
+            Dim Menu = CType(GetType(BatBase.ctlBatBase).GetProperty("_ContextMenu_Beringung", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Main.Page), ContextMenuStrip)
+            Assert.True(Menu.Visible)
+            Menu.Close()
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

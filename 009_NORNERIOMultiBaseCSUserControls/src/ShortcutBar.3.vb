@@ -855,11 +855,11 @@ Partial Public Class ShortcutBar
                 oToolTip.SetToolTip(oButton, "Erstellt zur aktuellen Beringung einen neuen Wiederfund.")
 
                 ' No menu is attached to either action drop button in this method.
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_BatBase_" & CInt(eMenuConstants.BatBase_Ring_MnuAktion).ToString, "Aktionen Beringung", Nothing, eMenuConstants.BatBase_Ring_MnuAktion, False)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_BatBase_" & CInt(eMenuConstants.cMenu_BatBase_AktionenBeringung).ToString, "Aktionen Beringung", Nothing, eMenuConstants.cMenu_BatBase_AktionenBeringung, False)
                 oToolTip.SetToolTip(oButtonDropdown, "Zeigt das Kontextmenü für Aktionen zur Beringung an.")
                 oButtonDropdown.TabStop = False
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_BatBase_" & CInt(eMenuConstants.BatBase_Refound_MnuAktion).ToString, "Aktionen Wiederfund", Nothing, eMenuConstants.BatBase_Refound_MnuAktion, False)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_BatBase_" & CInt(eMenuConstants.cMenu_BatBase_AktionenWiederfund).ToString, "Aktionen Wiederfund", Nothing, eMenuConstants.cMenu_BatBase_AktionenWiederfund, False)
                 oToolTip.SetToolTip(oButtonDropdown, "Zeigt das Kontextmenü für Aktionen zum ausgewählten Wiederfund an.")
                 oButtonDropdown.TabStop = False
 
