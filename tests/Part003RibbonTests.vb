@@ -57,4 +57,25 @@ Public Class Part003RibbonTests
         End Try
     End Sub
 
+    ' Job: switching to another module shows that page's tab with its commands (Mono showed a tab put in before the
+    ' old one left blank).
+    <Fact>
+    Public Sub SwitchingModules_ShowsTheTabOfThePage()
+        Dim Main = Part003NavigationTests.Start()
+        Try
+            Main.Show()
+            ' The ribbon lays its tabs out when the program idles (no message loop runs here).
+            Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Eingabe)
+            Main.Ribbon.Aktualisieren()
+            Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Regionen)
+            Main.Ribbon.Aktualisieren()
+            Assert.Equal("Regionen", Main.Ribbon.SelectedTab.Text)
+            Assert.True(Main.Ribbon.SelectedTab.Visible)
+            Assert.Equal(1, Main.Ribbon.TabPages.Count)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -146,18 +146,17 @@ Namespace DevExpress.XtraBars.Ribbon
             Aktualisieren()
         End Sub
 
-        ''' <summary>Shows one tab per visible page, in page order, and lays each page out.</summary>
+        ''' <summary>Shows one tab per visible page (a page shown again goes to the end) and lays each page out.</summary>
         Public Sub Aktualisieren()
             Dim visible = Pages.Where(Function(p) p.Visible).Select(Function(p) p.TabPage).ToList()
             If Not visible.SequenceEqual(TabPages.Cast(Of TabPage)()) Then
                 ' New pages are put in before the others leave (no TabPages.Clear): Mono's tab painting
-                ' fails (ArgumentOutOfRangeException) when it paints the control while it has no pages.
-                For i As Integer = 0 To visible.Count - 1
-                    Dim at = TabPages.IndexOf(visible(i))
-                    If at = i Then Continue For
-                    If at >= 0 Then TabPages.Remove(visible(i))
-                    TabPages.Insert(Math.Min(i, TabPages.Count), visible(i))
+                ' fails (ArgumentOutOfRangeException) when it paints the control while it has no pages. A
+                ' shown page is selected before the old one leaves, else Mono shows the new page blank.
+                For Each tp In visible.Where(Function(x) Not TabPages.Contains(x)).ToList()
+                    TabPages.Add(tp)
                 Next
+                If visible.Count > 0 AndAlso Not visible.Contains(SelectedTab) Then SelectedTab = visible(0)
                 For Each tp In TabPages.Cast(Of TabPage)().Where(Function(x) Not visible.Contains(x)).ToList()
                     TabPages.Remove(tp)
                 Next
