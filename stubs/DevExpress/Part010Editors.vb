@@ -698,8 +698,9 @@ Namespace DevExpress.XtraEditors
                                               If eb.Enabled Then RaiseEvent ButtonClick(Me, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(eb))
                                           End Sub
                     _Drawn(eb) = btn
-                    Controls.Add(btn)
                 End If
+                ' A button is put (back) in when it is new or the editor's controls were taken out.
+                If btn.Parent IsNot Me Then Controls.Add(btn)
                 Controls.SetChildIndex(btn, i + 1)
                 btn.Enabled = eb.Enabled
                 btn.Image = If(eb.Kind = DevExpress.XtraEditors.Controls.ButtonPredefines.Glyph, If(eb.ImageOptions.Image, eb.Image), Nothing)
