@@ -454,6 +454,8 @@ Partial Public Class Map_Control
 
             End Select
 
+            ' The layer gets the legend menu (attribute table, labels) that a project's layers get.
+            If oLayer IsNot Nothing Then Check_ContextMenu(oLayer)
             _LoadingInProgress = False
             If DoRefreshMap = True Then RefreshMap()
             ' An empty string means nothing was added or an error occurred; the Finally block also

@@ -624,6 +624,9 @@ Partial Public Class Map_Control
     Private Sub ShowMeasure(ByVal oGeometry As Geometry)
         Me.Map_Measure.SetMeasureGeometry(oGeometry, Me.ProjectionIsMetrisch)
         Me.Map_Measure.Visible = True
+        ' The measure panel is the upper half of the legend's lower split, which starts collapsed.
+        Me.SplitterLegende.Panel2Collapsed = False
+        Me.SplitterIdentify.Panel1Collapsed = False
     End Sub
 
     Private Function GetEmptyImage(ByVal Extent As Extent, ByVal PROJ4 As String) As clsGeoRefImage

@@ -22,6 +22,7 @@ Partial Public Class Map_Control
         If oLayer.ContextMenuItems Is Nothing Then oLayer.ContextMenuItems = New List(Of SymbologyMenuItem)
         If oLayer.ContextMenuItems.Any(Function(m) m.Name = "Beschriftung ein") Then Return
         If TypeOf oLayer Is FeatureLayer Then
+            oLayer.ContextMenuItems.Add(New SymbologyMenuItem("Attributtabelle", Sub() ShowDataTable(SelectedLayerKey)))
             oLayer.ContextMenuItems.Add(New SymbologyMenuItem("Beschriftung ein", AddressOf Handler_SelectedLayer_Beschriftung_Ein))
             oLayer.ContextMenuItems.Add(New SymbologyMenuItem("Beschriftung aus", AddressOf Handler_SelectedLayer_Beschriftung_Aus))
             oLayer.ContextMenuItems.Add(New SymbologyMenuItem("Darstellung laden", AddressOf Handler_SelectedLayer_Darstellung_Load))
@@ -98,6 +99,33 @@ Partial Public Class Map_Control
             Case eMapModus.CutSelectedFeatures : SelectionClipFeatures(oGeometry)
         End Select
         Map.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' Selecting, identifying and zooming with the mouse: the rectangle dragged on the map (a click counts
+    ''' as a few pixels round its point) goes to the layer chosen in the legend. A right click in pan mode
+    ''' opens the map's context menu.
+    ''' </summary>
+    Private Sub Map_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Map.MouseDown
+        If e.Button = MouseButtons.Left Then _MapMouseDownPoint = e.Location
+    End Sub
+
+    Private Sub Map_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Map.MouseUp
+        If e.Button = MouseButtons.Right AndAlso MapModus = eMapModus.Pan Then _ContextMenu.Show(Map, e.Location)
+        If _MapUserDrawing Then Map.Invalidate()
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        Dim oRect = System.Drawing.Rectangle.FromLTRB(Math.Min(_MapMouseDownPoint.X, e.X) - 3, Math.Min(_MapMouseDownPoint.Y, e.Y) - 3, Math.Max(_MapMouseDownPoint.X, e.X) + 3, Math.Max(_MapMouseDownPoint.Y, e.Y) + 3)
+        Select Case MapModus
+            Case eMapModus.SelectFeatures : Selection(SelectedLayerKey, Map.PixelToProj(oRect), (ModifierKeys And Keys.Control) = Keys.Control, (ModifierKeys And Keys.Shift) = Keys.Shift)
+            Case eMapModus.Identify : ShowIdentify(SelectedLayerKey, Map.PixelToProj(oRect))
+            Case eMapModus.ZoomIn : Map.ViewExtents = Map.PixelToProj(If(oRect.Width > 10 AndAlso oRect.Height > 10, oRect, New System.Drawing.Rectangle(e.X - Map.Width \ 4, e.Y - Map.Height \ 4, Map.Width \ 2, Map.Height \ 2)))
+            Case eMapModus.ZoomOut : Map.ViewExtents = Map.PixelToProj(New System.Drawing.Rectangle(e.X - Map.Width, e.Y - Map.Height, Map.Width * 2, Map.Height * 2))
+        End Select
+    End Sub
+
+    ''' <summary>The line or polygon being clicked for measuring, drawing or cutting.</summary>
+    Private Sub Map_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Map.Paint
+        If _MapUserDrawing AndAlso _MapUserPoints.Count > 1 Then e.Graphics.DrawLines(Pens.Red, _MapUserPoints.ToArray())
     End Sub
 
     Private Sub _ContextMenu_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles _ContextMenu.Opening

@@ -89,14 +89,24 @@ Namespace DotSpatial.Controls
         End Sub
 
         Private Sub RefreshItems(sender As Object, e As EventArgs)
+            _NameClicked = False
             Items.Clear()
             If _Map Is Nothing Then Return
             For Each l In _Map.Layers
                 Items.Add(l.LegendText, l.IsVisible)
             Next
+            Invalidate()
+        End Sub
+
+        ' A click on a layer's name only chooses the layer; its check box shows or hides it.
+        Private _NameClicked As Boolean
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            _NameClicked = e.X > ItemHeight
+            MyBase.OnMouseDown(e)
         End Sub
 
         Protected Overrides Sub OnItemCheck(ice As ItemCheckEventArgs)
+            If _NameClicked Then ice.NewValue = ice.CurrentValue : _NameClicked = False
             MyBase.OnItemCheck(ice)
             If _Map IsNot Nothing AndAlso ice.Index < _Map.Layers.Count Then _Map.Layers(ice.Index).IsVisible = (ice.NewValue = CheckState.Checked)
         End Sub
@@ -110,6 +120,14 @@ Namespace DotSpatial.Controls
             MyBase.OnMouseUp(e)
             Dim i = IndexFromPoint(e.Location)
             If i >= 0 Then RaiseEvent CheckBoxMouseUp(Me, New ItemMouseEventArgs(e, Items(i)))
+            ' A right click chooses the layer and opens its context menu items.
+            If e.Button <> MouseButtons.Right OrElse i < 0 OrElse _Map Is Nothing OrElse i >= _Map.Layers.Count Then Return
+            SelectedIndex = i
+            Dim menu As New ContextMenuStrip()
+            For Each m In If(_Map.Layers(i).ContextMenuItems, New List(Of SymbologyMenuItem))
+                menu.Items.Add(m.Name, m.Image, m.ClickHandler)
+            Next
+            If menu.Items.Count > 0 Then menu.Show(Me, e.Location)
         End Sub
     End Class
 

@@ -591,8 +591,11 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             Dim c = Item(name)
             If c IsNot Nothing Then MyBase.Remove(c)
         End Sub
+        ''' <summary>Back to every column of the table (the callers then take out the ones they hide).</summary>
         Public Sub Reset()
-            Clear()
+            If Owner Is Nothing Then Clear() : Return
+            SetAll(Owner.Columns.Select(Function(c) c.Name))
+            RaiseEvent Changed(Me, EventArgs.Empty)
         End Sub
         Friend Owner As GridTableDescriptor
         Protected Overrides Sub SetItem(index As Integer, item As GridVisibleColumnDescriptor)
