@@ -22,7 +22,6 @@ Partial Public Class Map_Control
         If oLayer.ContextMenuItems Is Nothing Then oLayer.ContextMenuItems = New List(Of SymbologyMenuItem)
         If oLayer.ContextMenuItems.Any(Function(m) m.Name = "Beschriftung ein") Then Return
         If TypeOf oLayer Is FeatureLayer Then
-            oLayer.ContextMenuItems.Add(New SymbologyMenuItem("Attributtabelle", Sub() ShowDataTable(SelectedLayerKey)))
             oLayer.ContextMenuItems.Add(New SymbologyMenuItem("Beschriftung ein", AddressOf Handler_SelectedLayer_Beschriftung_Ein))
             oLayer.ContextMenuItems.Add(New SymbologyMenuItem("Beschriftung aus", AddressOf Handler_SelectedLayer_Beschriftung_Aus))
             oLayer.ContextMenuItems.Add(New SymbologyMenuItem("Darstellung laden", AddressOf Handler_SelectedLayer_Darstellung_Load))
