@@ -340,4 +340,52 @@ Public Class Part029FaultTests
         Assert.Equal(11.5, CDbl(Scalar(Cs, "SELECT xWGS84 FROM tblGeometrie WHERE GUID_Ort<>@p0", Ort)))
         Assert.Equal(3, CInt(Scalar(Cs, "SELECT o.ID_Ortstyp FROM tblGeometrieOrtstypen o JOIN tblGeometrie g ON g.GUID_Ort=o.GUID_Ort WHERE g.GUID_Ort<>@p0", Ort)))
     End Sub
+
+    ' Job: a new place (Orte tab, "Neuer Ort") stored with "Übernehmen" and then "OK" is stored once; OK updates it and asks
+    ' no duplicate-name question.
+    <Fact>
+    Public Sub Orte_NewPlace_ApplyThenOK_StoresOnce()
+        Dim Cs = NewDatabase()
+        Dim Main = StartMain(Cs)
+        Try
+            Main.Show()
+            Main.Application.User.UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_OrteGebiete)
+            Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Orte_DisplayType_Tree)
+            Using Answer As New Dialogs(Sub(f)
+                                            If TypeOf f IsNot frmEditOrt Then f.Close() : Return
+                                            Find(Of NORNERIO.Standard.Controls.Eingabe)(f, "txtOrtsbezeichnung").Value = "Teich am Wald"
+                                            Invoke(f, "FormFooter_ApplyButtonClick")
+                                            Invoke(f, "FormFooter_OKButtonClick")
+                                            f.Close()
+                                        End Sub)
+                Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Orte_NeuerOrt))
+                Assert.True(1L = CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblGeometrie")), String.Join(" / ", Answer.Seen))
+                Assert.Single(Answer.Seen)
+            End Using
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: the Orte page's list shows the places with their columns (the place name among them), not rows without columns.
+    <Fact>
+    Public Sub Orte_List_ShowsColumns()
+        Dim Cs = NewDatabase()
+        Dim Main = StartMain(Cs)
+        Try
+            Sql(Cs, "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, GUID_Parent) VALUES (@p0, 1, 'Teich Nord', 0, 0, 0, 1, '0d2ca10c-6ea3-4ae6-8206-83d153a03d1c')", Guid.NewGuid)
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_OrteGebiete)
+            Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Orte_DisplayType_Tree)
+            Application.DoEvents()
+            Dim Grid As DataGridView = Find(Of NORNERIO.Standard.Controls.GridGroupingEx)(Find(Of Control)(Main, "Gebiete_Tree"), "GridGroupingControl").TableControl
+            Assert.True(Grid.Rows.Count > 0)
+            Assert.Contains("Ortsbezeichnung", Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Name))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
 End Class

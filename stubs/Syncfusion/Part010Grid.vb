@@ -591,8 +591,10 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             Dim c = Item(name)
             If c IsNot Nothing Then MyBase.Remove(c)
         End Sub
+        ''' <summary>Back to the default state: every column of the table, in its order (an untouched VisibleColumns holds them all).</summary>
         Public Sub Reset()
-            Clear()
+            SetAll(Owner.Columns.Select(Function(c) c.Name))
+            RaiseEvent Changed(Me, EventArgs.Empty)
         End Sub
         Friend Owner As GridTableDescriptor
         Protected Overrides Sub SetItem(index As Integer, item As GridVisibleColumnDescriptor)
