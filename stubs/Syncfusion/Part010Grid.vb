@@ -591,7 +591,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             Dim c = Item(name)
             If c IsNot Nothing Then MyBase.Remove(c)
         End Sub
-        ''' <summary>Back to every column of the table (the callers then take out the ones they hide).</summary>
+        ''' <summary>Back to the default state: every column of the table, in its order (an untouched VisibleColumns holds them all).</summary>
         Public Sub Reset()
             If Owner Is Nothing Then Clear() : Return
             SetAll(Owner.Columns.Select(Function(c) c.Name))
