@@ -191,7 +191,8 @@ Public Class Part029FaultTests
     Public Sub EntryPage_SpeciesPickedFromList_IsTaken()
         Dim Cs As String = ""
         Dim App = NewSession(Cs)
-        Sql(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (1001, @p0, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1)", Guid.NewGuid)
+        ' A species as the program lists it: taxon type 140 lies within the default Erfassungstiefe (120-140).
+        Sql(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_ArtenTyp) VALUES (1001, @p0, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1, 140)", Guid.NewGuid)
         Using Host As New Form, B As New Beobachtung With {.Dock = DockStyle.Fill}
             Host.Controls.Add(B)
             B.Application = App
@@ -203,14 +204,39 @@ Public Class Part029FaultTests
             Invoke(txtArt, "OpenPopup", True)
             Application.DoEvents()
             Dim Grid = CType(Member(txtArt, "_DataGridView"), DataGridView)
-            Assert.NotEqual(0, Grid.Rows.Count)
-            Dim Row = Grid.Rows(0)
+            Dim Row = Grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(txtArt.ValueMember).Value) = "1001")
             Row.Selected = True
-            Dim Picked = CStr(Row.Cells(txtArt.ValueMember).Value)
             Invoke(txtArt, "_DataGridView_CellDoubleClick", Grid, New DataGridViewCellEventArgs(0, Row.Index))
-            Assert.NotEqual("", Picked)
-            Assert.Equal(Picked, txtArt.Value)
+            Assert.Equal("1001", txtArt.Value)
         End Using
+    End Sub
+
+    ' Job (item 4): the BatBase page's bat species list, built while the page was hidden, opens with the names only
+    ' (Mono built the grid's columns anew at its first show: every column showed, blank and narrow).
+    <Fact>
+    Public Sub BatBase_SpeciesList_ShowsTheNames()
+        Dim Cs = NewDatabase()
+        Dim Main = StartMain(Cs)
+        Try
+            Sql(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_ArtenTyp) VALUES (1002, @p0, 'Myotis myotis', 'Mausohr', 3, 140)", Guid.NewGuid)
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_BatBase)
+            Dim Page = CType(Main.Page, BatBase.ctlBatBase)
+            Page.Beringung_Add()
+            Dim txtArt = Find(Of NORNERIO.Standard.Controls.FilterTextBox)(Page, "txtArt")
+            CType(Member(txtArt, "btnEingabe"), Button).PerformClick()
+            Application.DoEvents()
+            Dim Grid = CType(Member(txtArt, "_DataGridView"), DataGridView)
+            Dim Shown = Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).ToList
+            Assert.Equal({"Art_User_Display"}, Shown.Select(Function(c) c.Name))
+            Assert.True(Shown(0).Width > Grid.Width \ 2)
+            Assert.Equal(New Point(1, 1), Grid.Location)
+            Assert.Contains(Grid.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Art_User_Display").Value) = "Myotis myotis")
+            txtArt.ClosePopup()
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
     End Sub
 
     ' Job (item 5): a connection that fails (wrong password) tells the user why, as the start's connection step asks.

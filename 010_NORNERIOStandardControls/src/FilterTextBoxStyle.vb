@@ -1215,6 +1215,11 @@ Partial Public Class FilterTextBoxStyle
                 .ShowCellToolTips = True
                 .HideOuterBorders = False
             End With
+            ' Mono builds a bound grid's columns anew, all visible, when its handle is made (a list built
+            ' while its page was hidden showed every column, blank and narrow): the handle is made and the
+            ' columns hidden first, so the size below fills the columns shown.
+            _DataGridView.CreateControl()
+            SetDataGridStyle()
             SetPopUpSize()
             SetDataGridStyle()
             ' The coordinates are relative to this control. The panel docks at 0,0, so the text
@@ -1373,6 +1378,9 @@ Partial Public Class FilterTextBoxStyle
                 ' Two pixels smaller than the popup so a one-pixel edge of the black popup
                 ' background stays visible around the grid.
                 .Size = New Size(_Popup.Width - 2, _Popup.Height - 2)
+                ' Mono centres the grid in its host item, which keeps its first size: the rows lay below
+                ' the list's edge (only its first row showed). The grid sits at the one-pixel edge.
+                .Location = New Point(1, 1)
             End With
 
         Catch ex As Exception
