@@ -46,7 +46,7 @@ Public Class clsCloudService
         Get
             If IsCheckWebConnection Then
                 If Not _HasCheckedWebConnection Then
-                    If NORNERIO.Standard.Components.clsGlobalFunctions.CheckWebConnection(Proxy, "https://www.google.de") = False Then
+                    If NORNERIO.Standard.Components.clsGlobalFunctions.CheckWebConnection(Proxy, My.MySettings.Default.WebConnectionCheckURL) = False Then
                         _HasWebConnection = False
                     Else
                         _HasWebConnection = True

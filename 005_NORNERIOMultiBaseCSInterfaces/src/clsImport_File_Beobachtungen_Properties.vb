@@ -15,7 +15,7 @@ Public Class clsImport_File_Beobachtungen_Properties
     ''' Both data sources start as Nothing, so readers must handle an unset source.
     ''' </summary>
     Public Property Import_DataTable As DataTable = Nothing
-    Public Property Import_Features As DotSpatial.Data.IFeatureList = Nothing
+    Public Property Import_Features As IEnumerable(Of DotSpatial.Data.IFeature) = Nothing ' the DevEx wizard hands its List(Of Vektorobjekt), the root one an IFeatureList
     Public Property FieldName_Biotop As String = ""
     Public Property FieldName_GUID_Ort As String = ""
     Public Property FieldName_Hoehe As String = ""

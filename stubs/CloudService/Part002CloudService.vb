@@ -104,6 +104,8 @@ Namespace CloudServiceStandIn
             Dim path = ctx.Request.Url.AbsolutePath
             If path.StartsWith("/auth/") Then
                 AnswerAuth(ctx, path.Substring(path.LastIndexOf("/"c) + 1), HttpUtility.ParseQueryString(body))
+            ElseIf ctx.Request.HttpMethod = "GET" Then ' an .asmx answers a GET with its service page (the program's connection check asks for it)
+                Send(ctx, 200, "text/html; charset=utf-8", "<html><body>MBCS_Cloud</body></html>")
             Else
                 AnswerSoap(ctx, body)
             End If

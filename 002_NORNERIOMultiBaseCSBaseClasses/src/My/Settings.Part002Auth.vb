@@ -9,5 +9,13 @@ Namespace My
                 Return CType(Me("AuthServerURL"), String)
             End Get
         End Property
+        ''' <summary>Address the cloud service checks for a web connection before its requests (the cloud stand-in on this machine).</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8091/MBCS_Cloud.asmx")>
+        Public ReadOnly Property WebConnectionCheckURL() As String
+            Get
+                Return CType(Me("WebConnectionCheckURL"), String)
+            End Get
+        End Property
     End Class
 End Namespace
