@@ -141,6 +141,8 @@ Partial Public Class frmMain
         Analysis.ErrorsTableJoined = Check.ErrorsTableJoined
         Analysis.CheckData = Check.CheckData
         Analysis.DoShowTable(eAnalysisType.CheckDatabase_Intern)
+        ' The tab's check commands (details, report, correction list) follow the result just handed over.
+        RefreshRibbon()
         Return Analysis
     End Function
 

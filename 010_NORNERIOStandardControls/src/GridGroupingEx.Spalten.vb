@@ -56,11 +56,12 @@ Partial Public Class GridGroupingEx
     End Function
 
     ''' <summary>
-    ''' Shows the stored columns, else the standard columns, else all; always-visible columns are
-    ''' added and excluded ones left out. Returns False when a wanted column is not in the table.
+    ''' Shows the stored columns (only with IsSetVisibleColumns), else the standard columns, else all;
+    ''' always-visible columns are added and excluded ones left out. Returns False when a wanted
+    ''' column is not in the table.
     ''' </summary>
     Private Function ApplyVisibleColumnsToGrid() As Boolean
-        Dim Gespeichert = ColumnsSetting("Columns")
+        Dim Gespeichert = If(Me.IsSetVisibleColumns, ColumnsSetting("Columns"), "")
         Dim Namen As New List(Of String)
         If Gespeichert.Trim <> "" Then
             Namen.AddRange(Gespeichert.Split("|"c))
