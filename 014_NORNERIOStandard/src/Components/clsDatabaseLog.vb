@@ -204,12 +204,12 @@ Public Class clsDatabaseLog
         ' A new entry takes the highest existing ID plus one, e.g. max 41 gives 42. This number is
         ' only used for the existence check below.
         If mIDLog = 0 Then mIDLog = CInt(ac.DMax(mConnection, "ID_Log", mLogTableName)) + 1
-        ' An unset date is written as the current time. Both dates are formatted with the current
-        ' culture.
+        ' An unset date is written as the current time. Both dates are written as the connection's
+        ' DBMS reads them (FormatDate), not in the current culture, which PostgreSQL misreads.
         If mDate = DateTime.MinValue Then
-            tempDate = "'" & Now.ToString & "'"
+            tempDate = clsGlobalFunctions.FormatDate(Now, mConnection, True)
         Else
-            tempDate = "'" & mDate.ToString & "'"
+            tempDate = clsGlobalFunctions.FormatDate(mDate, mConnection, True)
         End If
         ' An existing ID is updated, otherwise a row is inserted. ID_Log is left out of the INSERT
         ' because the identity column assigns it. Single quotes in text are doubled so values stay
