@@ -239,6 +239,25 @@ Public Class Part029FaultTests
         End Try
     End Sub
 
+    ' Job: the BatBase page's species field is wide enough to read and enter a species once the page is shown (Mono kept the
+    ' field's designed width while the page grew with the font, so on a narrower page its text part shrank to nothing).
+    <Fact>
+    Public Sub BatBase_SpeciesField_HasAUsableWidth()
+        Dim Cs = NewDatabase()
+        Dim Main = StartMain(Cs)
+        Try
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_BatBase)
+            Application.DoEvents()
+            Dim txtArt = Find(Of NORNERIO.Standard.Controls.FilterTextBox)(Main.Page, "txtArt")
+            Assert.True(CType(Member(txtArt, "txtEingabe"), Control).Width >= 40)
+            Assert.True(txtArt.Parent.ClientSize.Width - txtArt.Right < 30)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job (item 5): a connection that fails (wrong password) tells the user why, as the start's connection step asks.
     <Fact>
     Public Sub Connect_WrongPassword_ShowsWhy()

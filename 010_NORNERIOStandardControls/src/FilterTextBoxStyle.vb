@@ -668,6 +668,14 @@ Partial Public Class FilterTextBoxStyle
         End Try
     End Function
     ''' <summary>
+    ''' Scales the size with the location when the parent scales, as Windows does: Mono moves a user control
+    ''' in an autoscaling parent but keeps its width, so a field anchored left and right lost that growth
+    ''' to its right distance and was squeezed on narrower pages (BatBase, BirdBase ringing form).
+    ''' </summary>
+    Protected Overrides Sub ScaleControl(factor As SizeF, specified As BoundsSpecified)
+        MyBase.ScaleControl(factor, specified Or BoundsSpecified.Size)
+    End Sub
+    ''' <summary>
     ''' RefreshDesign changes these sizes itself, which would raise the same events again. The flag
     ''' stops that recursion.
     ''' </summary>
