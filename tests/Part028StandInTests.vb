@@ -154,6 +154,61 @@ Public Class Part028StandInTests
         Assert.Equal(1, clicks)
     End Sub
 
+    ' Job: add a place type in the place dialog (page "Ortstypen"): the page header's add button is on screen, and a
+    ' mouse click on it opens the type list whose choice is stored.
+    <Fact>
+    Public Sub PlaceDialog_OrtstypenHeaderButtonAddsAType()
+        Dim Name = "mbcs_p028h_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New Npgsql.NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New Npgsql.NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Dim Ort = Guid.NewGuid
+        Dim Sql = Function(Text As String) As Object
+                      Using c As New Npgsql.NpgsqlConnection(Cs)
+                          c.Open()
+                          Using cmd As New Npgsql.NpgsqlCommand(Text, c)
+                              cmd.Parameters.AddWithValue("o", Ort)
+                              Return cmd.ExecuteScalar()
+                          End Using
+                      End Using
+                  End Function
+        Sql("CREATE TABLE MultiBaseCS (ID INT)")
+        Dim App As New NORNERIO.MultiBaseCS.BaseClasses.clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Sql("INSERT INTO tblOrtstyp (ID_Ortstyp, Ortstyp, Flag_Visible) VALUES (3, 'Wiese', 1);" &
+            "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Teich', 0, 0, 0, 1)")
+        Dim listed As Boolean
+        Using F As New NORNERIO.MultiBaseCS.Forms.frmEditOrt(App, Ort.ToString), t As New Timer With {.Interval = 200}
+            F.Application = App
+            F.Show()
+            Dim Pages = CType(F.Controls.Find("lstBereich", True)(0), ListBox)
+            Pages.SelectedItem = Pages.Items.Cast(Of ComponentFactory.Krypton.Toolkit.KryptonListItem).First(Function(i) i.ShortText.StartsWith("Ortstypen"))
+            Application.DoEvents()
+            Dim drawn = AllControls(F.Controls.Find("HeaderOrtstypen", True)(0)).OfType(Of Button)().First()
+            Assert.True(drawn.Visible AndAlso drawn.Enabled AndAlso drawn.Width > 0 AndAlso drawn.Height > 0)
+            Assert.True(F.RectangleToScreen(F.ClientRectangle).Contains(drawn.RectangleToScreen(drawn.ClientRectangle)))
+            AddHandler t.Tick, Sub()
+                                   Dim L = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.DevEx.frmListSearch).FirstOrDefault(Function(x) x.Visible)
+                                   If L Is Nothing Then Return
+                                   t.Stop()
+                                   listed = True
+                                   Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+                                   Dim View As Object = L.GetType.GetProperty("DataGridView", flags).GetValue(L)
+                                   View.SelectRow(0)
+                                   L.GetType.GetMethod("OKButtonClick", flags).Invoke(L, Nothing)
+                                   If L.Visible Then L.Close()
+                               End Sub
+            t.Start()
+            MouseClick(drawn)
+        End Using
+        Assert.True(listed)
+        Assert.Equal(3L, CLng(Sql("SELECT ID_Ortstyp FROM tblGeometrieOrtstypen WHERE GUID_Ort=@o")))
+    End Sub
+
     ' Job: the licence-server and cloud-service stand-ins started in the background (stdin at its end) keep serving.
     <Theory>
     <InlineData("LicenseServiceStandIn.exe", 18189, "/")>

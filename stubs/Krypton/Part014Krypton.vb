@@ -95,19 +95,38 @@ Namespace ComponentFactory.Krypton.Toolkit
             MyBase.OnCreateControl()
             If _SpecsShown Then Return
             _SpecsShown = True
-            For Each oSpec As ButtonSpecAny In ButtonSpecs
+            ButtonSpecs.ShowOn(_HeaderPrimary, If(AllowButtonSpecToolTips, _SpecTips, Nothing))
+        End Sub
+    End Class
+
+    ''' <summary>Each spec becomes a small button on the right of a header (a header group's primary header, a KryptonHeader) that performs the spec's Click.</summary>
+    Partial Public Class ButtonSpecCollection
+        Friend Sub ShowOn(host As Control, tips As ToolTip)
+            For Each oSpec As ButtonSpecAny In Me
                 Dim oSpecRef As ButtonSpecAny = oSpec
                 Dim oButton As New Button With {.Dock = DockStyle.Right, .Width = 24, .FlatStyle = FlatStyle.Flat, .Image = oSpec.Image, .Text = If(oSpec.Image Is Nothing, oSpec.Text, ""), .Visible = oSpec.Visible, .Enabled = oSpec.Enabled <> ButtonEnabled.False}
-                oButton.FlatAppearance.BorderSize = 0
-                If AllowButtonSpecToolTips Then _SpecTips.SetToolTip(oButton, oSpec.ToolTipBody)
+                ' Kept with its thin flat border (the pictures are blank placeholders); the tooltip falls back on the title.
+                If tips IsNot Nothing Then tips.SetToolTip(oButton, If(oSpec.ToolTipBody <> "", oSpec.ToolTipBody, oSpec.ToolTipTitle))
                 AddHandler oButton.Click, Sub() If oSpecRef.Enabled <> ButtonEnabled.False Then oSpecRef.PerformClick()
                 ' The drawn button follows later changes of the spec's Visible and Enabled.
                 AddHandler oSpec.StateChanged, Sub()
                                                    oButton.Visible = oSpecRef.Visible
                                                    oButton.Enabled = oSpecRef.Enabled <> ButtonEnabled.False
                                                End Sub
-                _HeaderPrimary.Controls.Add(oButton)
+                host.Controls.Add(oButton)
             Next
+        End Sub
+    End Class
+
+    Partial Public Class KryptonHeader
+        Private ReadOnly _SpecTips As New ToolTip
+        Private _SpecsShown As Boolean
+
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            If _SpecsShown Then Return
+            _SpecsShown = True
+            ButtonSpecs.ShowOn(Me, If(AllowButtonSpecToolTips, _SpecTips, Nothing))
         End Sub
     End Class
 
