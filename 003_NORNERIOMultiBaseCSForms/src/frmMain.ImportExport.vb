@@ -129,6 +129,12 @@ Partial Public Class frmMain
         End If
         If Not _ImportMenu.ContainsKey(MenuItem) Then Exit Sub
         Dim Import As New Interfaces.clsImport With {.Application = _App, .Type = _ImportMenu(MenuItem)}
+        If MenuItem = eMenuConstants.cMenu_Import_MBCE Then
+            ' The MBCS file import opens the file it is handed (ShowAssistent): the user picks it first.
+            Dim Files = _App.ShowOpenFileDialog("MultiBaseCS-Datei importieren", "frmMain", "LastImportMBCSFile", "MultiBaseCS-Dateien (*.mbce; *.xml)|*.mbce;*.xml", 1, False)
+            If Files.Count = 0 Then Exit Sub
+            Import.FileName = Files(0)
+        End If
         If Import.ShowAssistent() Then Import.StartImport()
         RefreshStatusBar()
     End Sub

@@ -277,7 +277,8 @@ Partial Public Class clsImport
 
                         Properties_Import_MBCS_MultiBaseCS.CheckTargetDBEmpty = .CheckTargetDBEmpty
 
-                        ' set aside: Assistents.DevEx.frmAssiImportMBCS has no NoChangedGUIDHerkunft: Properties_Import_MBCS_MultiBaseCS.NoChangedGUIDHerkunft = .NoChangedGUIDHerkunft
+                        ' The DevEx wizard asks the opposite ("Geänderte Herkunftszuordnung übernehmen"), so its answer is negated.
+                        Properties_Import_MBCS_MultiBaseCS.NoChangedGUIDHerkunft = Not .ChangedGUIDHerkunft
                         Properties_Import_MBCS_MultiBaseCS.UsedAtlas = .UsedAtlas
                         Properties_Import_MBCS_MultiBaseCS.UsedBeobachter = .UsedBeobachter
                         Properties_Import_MBCS_MultiBaseCS.UsedHerkunft = .UsedHerkunft

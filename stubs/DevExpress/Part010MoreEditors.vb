@@ -173,6 +173,12 @@ Namespace DevExpress.XtraEditors
             Properties.OwnerControl = _Box
             Controls.Add(_Box)
             AddHandler _Box.CheckedChanged, Sub(o, e)
+                                                ' A radio-style box (RadioGroupIndex above -1) clears the others of its group beside it.
+                                                If _Box.Checked AndAlso Properties.RadioGroupIndex > -1 AndAlso Parent IsNot Nothing Then
+                                                    For Each Other In Parent.Controls.OfType(Of CheckEdit)().Where(Function(c) c IsNot Me AndAlso c.Properties.RadioGroupIndex = Properties.RadioGroupIndex)
+                                                        Other.Checked = False
+                                                    Next
+                                                End If
                                                 RaiseEvent CheckedChanged(Me, e)
                                                 RaiseEvent EditValueChanged(Me, e)
                                             End Sub

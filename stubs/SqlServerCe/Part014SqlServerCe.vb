@@ -340,11 +340,14 @@ Namespace System.Data.SqlServerCe
             Next
             Return c
         End Function
-        ''' <summary>SQL Server Compact dialect the callers send that SQLite lacks: TOP (n), INFORMATION_SCHEMA.TABLES and uniqueidentifier literals.</summary>
+        ''' <summary>SQL Server Compact dialect the callers send that SQLite lacks: TOP (n), INFORMATION_SCHEMA.TABLES, .COLUMNS and .INDEXES, YEAR(x) and uniqueidentifier literals.</summary>
         Friend Shared Function Translate(sql As String) As String
             Dim s As String = Text.RegularExpressions.Regex.Replace(If(sql, "").Trim().TrimEnd(";"c), "INFORMATION_SCHEMA\.TABLES", "(SELECT name AS TABLE_NAME, 'TABLE' AS TABLE_TYPE FROM sqlite_master WHERE type='table')", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            s = Text.RegularExpressions.Regex.Replace(s, "INFORMATION_SCHEMA\.COLUMNS", "(SELECT t.name COLLATE NOCASE AS TABLE_NAME, c.name COLLATE NOCASE AS COLUMN_NAME, c.type AS DATA_TYPE, c.dflt_value AS COLUMN_DEFAULT FROM sqlite_master t, pragma_table_info(t.name) c WHERE t.type='table')", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            s = Text.RegularExpressions.Regex.Replace(s, "INFORMATION_SCHEMA\.INDEXES", "(SELECT t.name COLLATE NOCASE AS TABLE_NAME, l.name COLLATE NOCASE AS INDEX_NAME, i.name COLLATE NOCASE AS COLUMN_NAME, CASE l.origin WHEN 'pk' THEN 1 ELSE 0 END AS PRIMARY_KEY, l.""unique"" AS ""UNIQUE"" FROM sqlite_master t, pragma_index_list(t.name) l, pragma_index_info(l.name) i WHERE t.type='table')", Text.RegularExpressions.RegexOptions.IgnoreCase)
             Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(s, "^SELECT\s+TOP\s*\(?\s*(\d+)\s*\)?\s+", Text.RegularExpressions.RegexOptions.IgnoreCase)
             If m.Success Then s = "SELECT " & s.Substring(m.Length) & " LIMIT " & m.Groups(1).Value
+            s = Text.RegularExpressions.Regex.Replace(s, "\bYEAR\s*\(([^()]*)\)", "CAST(strftime('%Y', $1) AS INTEGER)", Text.RegularExpressions.RegexOptions.IgnoreCase)
             Return GuidLiterals(s)
         End Function
         Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader

@@ -189,13 +189,13 @@ Partial Public Class frmAssiExportMBCS
     Me.txtStorageEMail.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "StorageEMail", "")
     Me.txtStorageUserName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "StorageUserName", "")
 
-    ' The default file name is the Documents folder plus yyyy-MM-dd_MBCS_Export.mbs, with month
-    ' and day zero-padded. A trailing backslash is added only when the folder path lacks one.
+    ' The default file name is the Documents folder plus yyyy-MM-dd_MBCS_Export.mbce, with month
+    ' and day zero-padded. A trailing path separator is added only when the folder path lacks one.
     If txtFileName.Value.Trim = "" Then
       ' _Temp_FFH_Jahr_von is reused here as a scratch path string.
       _Temp_FFH_Jahr_von = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-      If Not _Temp_FFH_Jahr_von.EndsWith("\") Then _Temp_FFH_Jahr_von = _Temp_FFH_Jahr_von & "\"
-      _Temp_FFH_Jahr_von = _Temp_FFH_Jahr_von & Now.Year & "-" & Now.Month.ToString("00") & "-" & Now.Day.ToString("00") & "_MBCS_Export.mbs"
+      If Not _Temp_FFH_Jahr_von.EndsWith(IO.Path.DirectorySeparatorChar) Then _Temp_FFH_Jahr_von = _Temp_FFH_Jahr_von & IO.Path.DirectorySeparatorChar
+      _Temp_FFH_Jahr_von = _Temp_FFH_Jahr_von & Now.Year & "-" & Now.Month.ToString("00") & "-" & Now.Day.ToString("00") & "_MBCS_Export.mbce"
       txtFileName.Value = _Temp_FFH_Jahr_von
     End If
 
@@ -207,11 +207,11 @@ Partial Public Class frmAssiExportMBCS
       txtDocuments_FilesOnline.Value = _Temp_FFH_Jahr_von
     End If
 
-    ' A stored name ending in .mbce or .mbcex is switched to .mbs before the format is chosen.
+    ' A stored name ending in .mbcex is switched to .mbce before the format is chosen.
     ' This keeps the option buttons from meeting an extension they do not cover.
     If txtFileName.Value.ToLower.EndsWith(".mbce") = True OrElse
        txtFileName.Value.ToLower.EndsWith(".mbcex") = True Then
-      txtFileName.Value = IO.Path.ChangeExtension(txtFileName.Value, ".mbs")
+      txtFileName.Value = IO.Path.ChangeExtension(txtFileName.Value, ".mbce")
     End If
 
     ' The format follows the extension, compared case-insensitively. Anything other than .xml

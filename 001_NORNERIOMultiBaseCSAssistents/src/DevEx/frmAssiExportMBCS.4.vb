@@ -214,7 +214,7 @@ Partial Public Class frmAssiExportMBCS
                     clsTaskDialog.ZeigeMeldung(Nothing, "Ungültige Ausgabedatei", "Bitte geben Sie eine gültige Ausgabedatei an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     e.Cancel = True
                     Exit Sub
-                ElseIf Not {".mbs", ".xml"}.Contains(Path.GetExtension(txtFileName.Value).Trim.ToLower) Then
+                ElseIf Not {".mbce", ".xml"}.Contains(Path.GetExtension(txtFileName.Value).Trim.ToLower) Then
                     clsTaskDialog.ZeigeMeldung(Nothing, "Ungültige Ausgabedatei", "Bitte geben Sie eine gültige Ausgabedatei an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     e.Cancel = True
                     Exit Sub

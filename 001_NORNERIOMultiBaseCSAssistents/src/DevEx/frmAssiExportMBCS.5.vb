@@ -51,7 +51,7 @@ Partial Public Class frmAssiExportMBCS
 
     ''' <summary>
     ''' Fills the ByRef settings for the save dialog. An empty field proposes
-    ''' "&lt;yyyy-MM-dd&gt;_MBCS_Export.mbs" in My Documents, and the filter follows the selected
+    ''' "&lt;yyyy-MM-dd&gt;_MBCS_Export.mbce" in My Documents, and the filter follows the selected
     ''' format.
     ''' </summary>
     Private Sub txtFileName_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String, ByRef OverwritePromt As Boolean) Handles txtFileName.FileDialog
@@ -60,15 +60,15 @@ Partial Public Class frmAssiExportMBCS
         If sFileName.Trim = "" Then
             sFileName = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
             ' Makes sure a separator sits between the folder and the file name.
-            If Not sFileName.EndsWith("\") Then sFileName &= "\"
-            sFileName &= Now.ToString("yyyy-MM-dd") & "_MBCS_Export.mbs"
+            If Not sFileName.EndsWith(System.IO.Path.DirectorySeparatorChar) Then sFileName &= System.IO.Path.DirectorySeparatorChar
+            sFileName &= Now.ToString("yyyy-MM-dd") & "_MBCS_Export.mbce"
         End If
         DialogType = Eingabe.eDialogType.SaveFileDialog
         Title = "MultiBaseCS-Datenbank exportieren"
         If optXML.Checked Then
             FileFilter = "Extensible Markup Language-Datei (*.xml)|*.xml"
         Else
-            FileFilter = "MultiBaseCS Austauschformat (*.mbs)|*.mbs"
+            FileFilter = "MultiBaseCS Datenbank (*.mbce)|*.mbce"
         End If
         If sFileName.Trim <> "" Then FilterIndex = 1
     End Sub
@@ -86,24 +86,24 @@ Partial Public Class frmAssiExportMBCS
 
     ''' <summary>
     ''' When the format changes, the extension of an entered file name is replaced to match it while
-    ''' the folder and base name are kept, e.g. "C:\Daten\export.mbs" becomes "C:\Daten\export.xml".
+    ''' the folder and base name are kept, e.g. "C:\Daten\export.mbce" becomes "C:\Daten\export.xml".
     ''' An empty name is left alone.
     ''' </summary>
     Private Sub optFormatVersion4_CheckedChanged(sender As Object, e As EventArgs) Handles optMBS.CheckedChanged, optXML.CheckedChanged
         If txtFileName.Value.Trim() = "" Then Exit Sub
         Dim stemp As String = System.IO.Path.GetDirectoryName(txtFileName.Value)
-        If Not stemp.EndsWith("\") Then stemp = stemp & "\"
+        If Not stemp.EndsWith(System.IO.Path.DirectorySeparatorChar) Then stemp = stemp & System.IO.Path.DirectorySeparatorChar
         stemp = stemp & System.IO.Path.GetFileNameWithoutExtension(txtFileName.Value)
         If optXML.Checked Then
             txtFileName.Value = stemp & ".xml"
         Else
-            txtFileName.Value = stemp & ".mbs"
+            txtFileName.Value = stemp & ".mbce"
         End If
         chkExportDocuments_Files.Visible = True
     End Sub
 
     ''' <summary>
-    ''' An extension is added only when the name has none, e.g. "Daten" becomes "Daten.mbs" with MBS
+    ''' An extension is added only when the name has none, e.g. "Daten" becomes "Daten.mbce" with MBS
     ''' selected. A name with any other extension, such as "Daten.txt", is kept as typed.
     ''' </summary>
     Private Sub txtFileName_Leave(sender As Object, e As EventArgs) Handles txtFileName.Leave
@@ -113,7 +113,7 @@ Partial Public Class frmAssiExportMBCS
             If optXML.Checked Then
                 txtFileName.Value = sFilename & ".xml"
             Else
-                txtFileName.Value = sFilename & ".mbs"
+                txtFileName.Value = sFilename & ".mbce"
             End If
         End If
     End Sub

@@ -500,12 +500,12 @@ Partial Class frmAssiExportMBCS
         'optMBS
         '
         Me.optMBS.AccessibleDescription = "Schreibt eine Datei im MultiBaseCS Austauschformat."
-        Me.optMBS.AccessibleName = "MultiBaseCS Austauschformat (*.mbs)"
+        Me.optMBS.AccessibleName = "MultiBaseCS Datenbank (*.mbce)"
         Me.optMBS.AccessibleRole = System.Windows.Forms.AccessibleRole.RadioButton
         Me.optMBS.EditValue = True
         Me.optMBS.Location = New System.Drawing.Point(26, 63)
         Me.optMBS.Name = "optMBS"
-        Me.optMBS.Properties.Caption = "MultiBaseCS Austauschformat (*.m&bs)"
+        Me.optMBS.Properties.Caption = "MultiBaseCS Datenbank (*.mb&ce)"
         Me.optMBS.Properties.CheckStyle = DevExpress.XtraEditors.Controls.CheckStyles.Radio
         Me.optMBS.Properties.RadioGroupIndex = 2
         Me.optMBS.Size = New System.Drawing.Size(616, 20)

@@ -321,7 +321,7 @@ Partial Public Class frmAssiImportMBCS
             .AddPropertyItem("ImportDeleted", CStr(IIf(ImportDeleted, "1", "0")))
             .AddPropertyItem("SetFlagSyncToTrue", CStr(IIf(SetFlagSyncToTrue, "1", "0")))
             .AddPropertyItem("CheckTargetDBEmpty", CStr(IIf(CheckTargetDBEmpty, "1", "0")))
-            .AddPropertyItem("ChangedGUIDHerkunft", CStr(IIf(ChangedGUIDHerkunft, "1", "0")))
+            .AddPropertyItem("NoChangedGUIDHerkunft", CStr(IIf(ChangedGUIDHerkunft, "0", "1")))
 
             .AddPropertyItem("UsedAtlas", CStr(IIf(UsedAtlas, "1", "0")))
             .AddPropertyItem("UsedBeobachter", CStr(IIf(UsedBeobachter, "1", "0")))

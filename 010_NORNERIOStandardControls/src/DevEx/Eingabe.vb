@@ -2968,8 +2968,8 @@ Public Class Eingabe
 
                 If Verzeichnis.Trim() <> "" Then
 
-                    ' Existenzcheck
-                    If Not File.Exists(Verzeichnis) Then
+                    ' Existenzcheck (a field whose host asks for a save dialog takes a new file)
+                    If Not File.Exists(Verzeichnis) AndAlso Not IsNewFileToSave(Verzeichnis) Then
                         clsTaskDialog.ZeigeMeldung(Nothing, "Ungültige Datei", "Bitte geben Sie eine gültige Datei an.", "Datei öffnen", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                         e.Cancel = True
                         Exit Sub
