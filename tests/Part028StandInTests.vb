@@ -19,7 +19,7 @@ Public Class Part028StandInTests
     ''' meanwhile, as a click by hand does.</summary>
     Friend Shared Sub MouseClick(c As Control)
         Dim p = c.PointToScreen(New Point(c.Width \ 2, c.Height \ 2))
-        Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove --sync " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
+        Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
             While Not x.HasExited
                 Application.DoEvents()
                 Threading.Thread.Sleep(20)
@@ -54,8 +54,8 @@ Public Class Part028StandInTests
             Using t As New Timer With {.Interval = 200}
                 AddHandler t.Tick, Sub()
                                        Dim dlg = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                       If dlg Is Nothing OrElse answered Then Return
-                                       answered = True
+                                       If dlg Is Nothing Then Return
+                                       answered = True ' again while the dialog stays open: Mono may ignore an answer given while it still lists the folder
                                        AllControls(dlg).OfType(Of ComboBox)().First(Function(c) c.TabIndex = 1 AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = sFile
                                        CType(dlg.AcceptButton, Button).PerformClick()
                                    End Sub
