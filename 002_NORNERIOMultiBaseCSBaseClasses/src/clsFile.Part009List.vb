@@ -234,7 +234,13 @@ Partial Public Class clsFile
     ''' <summary>Opens the stored file with the program the system assigns to its type.</summary>
     Public Sub Open()
         If Not FileExistsIntern Then Exit Sub
-        System.Diagnostics.Process.Start(FilePathIntern)
+        ' Mono's shell start of a document fails ("Access denied", also with xdg-open installed): under Mono the file is
+        ' handed to xdg-open (Debian's xdg-utils), which opens it with the program assigned to its type or says why not.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("xdg-open", """" & FilePathIntern & """") With {.UseShellExecute = False})
+        Else
+            System.Diagnostics.Process.Start(FilePathIntern)
+        End If
     End Sub
 
     Public Function SaveAs(ByVal TargetPath As String, Optional ByVal Overwrite As Boolean = True) As Boolean

@@ -1,6 +1,7 @@
 ' Stand-in for the maker's cloud service (MBCS_Cloud.asmx) and the sign-in server it relies on, written from this
 ' repository's callers (002 clsCloudService, clsAuthService): accounts and clouds given at start, tokens, computers.
-' The data operations (upload, download, delete) are not served: they answer with a SOAP fault.
+' The data operations (upload, download, delete) are not served: they answer with a SOAP fault. GetClouds lists the
+' signed-in account's clouds.
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -190,6 +191,26 @@ Namespace CloudServiceStandIn
                     result = If(Member(Token, ID_Cloud) Is Nothing, "", SecurityElement(_CloudNames(CInt(Val(ID_Cloud)))))
                 Case "CanUploadData", "CanDownloadData", "CanSyncUser"
                     result = If(Member(Token, ID_Cloud) Is Nothing, "false", "true")
+                Case "GetClouds"
+                    ' the clouds of the signed-in account (ID_Cloud, Bezeichnung), as the DataSet the service returns
+                    Dim a = TokenAccount(Token)
+                    If a Is Nothing Then
+                        Send(ctx, 401, "text/plain", "")
+                        Return
+                    End If
+                    Using ds As New DataSet("NewDataSet")
+                        Dim t = ds.Tables.Add("Table")
+                        t.Columns.Add("ID_Cloud", GetType(Integer))
+                        t.Columns.Add("Bezeichnung", GetType(String))
+                        For Each id In a.Clouds.Distinct()
+                            t.Rows.Add(id, _CloudNames(id))
+                        Next
+                        ds.AcceptChanges()
+                        Dim Schema As New StringWriter, Data As New StringWriter
+                        ds.WriteXmlSchema(Schema)
+                        ds.WriteXml(Data, XmlWriteMode.DiffGram)
+                        result = Text.RegularExpressions.Regex.Replace(Schema.ToString(), "^\s*<\?xml[^>]*\?>", "") & Data.ToString().Replace("<NewDataSet>", "<NewDataSet xmlns="""">") ' out of the answer's namespace, as the schema has it
+                    End Using
                 Case "CloudLimitReached"
                     result = "false" ' nothing is stored here, so no storage limit is reached
                 Case Else

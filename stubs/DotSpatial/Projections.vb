@@ -475,6 +475,7 @@ Namespace DotSpatial.Projections
                 Case "lcc" : className = "lambert_conformal_conic_2sp"
                 Case "cass" : className = "cassini_soldner"
                 Case "merc" : className = If(IsPseudoMercator, "pseudo-mercator", "mercator_1sp")
+                Case "cea" : className = CylindricalEqualArea.ClassName_
                 Case Else : Throw New NotSupportedException("Projection not supported: " & Proj4Name)
             End Select
             pars.Add(New ProjectionParameter("latitude_of_origin", If(LatitudeOfOrigin, 0)))
@@ -482,13 +483,81 @@ Namespace DotSpatial.Projections
             pars.Add(New ProjectionParameter("scale_factor", ScaleFactor))
             pars.Add(New ProjectionParameter("false_easting", If(FalseEasting, 0) * Unit.Meters))
             pars.Add(New ProjectionParameter("false_northing", If(FalseNorthing, 0) * Unit.Meters))
+            If Proj4Name = "cea" Then pars.Add(New ProjectionParameter("standard_parallel_1", If(lat_ts, If(StandardParallel1, 0))))
             If Proj4Name = "lcc" Then
                 pars.Add(New ProjectionParameter("standard_parallel_1", If(StandardParallel1, If(LatitudeOfOrigin, 0))))
                 pars.Add(New ProjectionParameter("standard_parallel_2", If(StandardParallel2, If(StandardParallel1, If(LatitudeOfOrigin, 0)))))
             End If
+            If Proj4Name = "cea" Then CylindricalEqualArea.EnsureRegistered()
             Dim proj = f.CreateProjection(className, className, pars)
             Dim unitM = New ProjNet.CoordinateSystems.LinearUnit(Unit.Meters, Unit.Name, "", 0, "", "", "")
             Return f.CreateProjectedCoordinateSystem("PCS", gcs, proj, unitM, New AxisInfo("East", AxisOrientationEnum.East), New AxisInfo("North", AxisOrientationEnum.North))
+        End Function
+    End Class
+
+    ''' <summary>Cylindrical equal area on the ellipsoid (proj "cea", e.g. EPSG 6933, EASE-Grid 2.0), which ProjNET
+    ''' lacks: its formulas, registered with ProjNET as a projection, so datum shifts and units go on through ProjNET.
+    ''' The standard parallel (lat_ts) is "standard_parallel_1".</summary>
+    Friend Class CylindricalEqualArea
+        Inherits ProjNet.CoordinateSystems.Projections.MapProjection
+        Friend Const ClassName_ As String = "cylindrical_equal_area"
+        Private Shared ReadOnly Registered As Boolean = Register()
+        Private ReadOnly _Pars As List(Of ProjectionParameter)
+        Private ReadOnly _k0 As Double
+        Private ReadOnly _qp As Double
+
+        Private Shared Function Register() As Boolean
+            ProjNet.CoordinateSystems.Projections.ProjectionsRegistry.Register(ClassName_, GetType(CylindricalEqualArea))
+            Return True
+        End Function
+
+        ''' <summary>Makes sure ProjNET knows the projection before a system with it is built.</summary>
+        Friend Shared Sub EnsureRegistered()
+            If Not Registered Then Register()
+        End Sub
+
+        Public Sub New(parameters As IEnumerable(Of ProjectionParameter))
+            Me.New(parameters, Nothing)
+        End Sub
+
+        Public Sub New(parameters As IEnumerable(Of ProjectionParameter), inverse As CylindricalEqualArea)
+            MyBase.New(parameters, inverse)
+            _Pars = parameters.ToList()
+            Dim ts = _Pars.FirstOrDefault(Function(p) String.Equals(p.Name, "standard_parallel_1", StringComparison.OrdinalIgnoreCase))
+            Dim phiTs = If(ts Is Nothing, 0.0, ts.Value * Math.PI / 180.0)
+            _k0 = Math.Cos(phiTs) / Math.Sqrt(1 - _es * Math.Sin(phiTs) ^ 2)
+            _qp = Q(1.0)
+        End Sub
+
+        ''' <summary>q of the authalic latitude for sin(phi) (2 sin(phi) on the sphere).</summary>
+        Private Function Q(sinPhi As Double) As Double
+            If _es < 0.0000000001 Then Return 2 * sinPhi
+            Dim es = _es, e = Math.Sqrt(_es)
+            Return (1 - es) * (sinPhi / (1 - es * sinPhi * sinPhi) - 1 / (2 * e) * Math.Log((1 - e * sinPhi) / (1 + e * sinPhi)))
+        End Function
+
+        Protected Overrides Sub RadiansToMeters(ByRef lon As Double, ByRef lat As Double)
+            Dim dl = lon - central_meridian
+            While dl > Math.PI : dl -= 2 * Math.PI : End While
+            While dl < -Math.PI : dl += 2 * Math.PI : End While
+            Dim x = _semiMajor * _k0 * dl
+            Dim y = _semiMajor * Q(Math.Sin(lat)) / (2 * _k0)
+            lon = x : lat = y
+        End Sub
+
+        Protected Overrides Sub MetersToRadians(ByRef x As Double, ByRef y As Double)
+            Dim s = Math.Max(-1.0, Math.Min(1.0, 2 * y * _k0 / (_semiMajor * _qp)))
+            Dim beta = Math.Asin(s)
+            Dim es = _es
+            Dim phi = beta + (es / 3 + 31 * es * es / 180 + 517 * es ^ 3 / 5040) * Math.Sin(2 * beta) +
+                (23 * es * es / 360 + 251 * es ^ 3 / 3780) * Math.Sin(4 * beta) + (761 * es ^ 3 / 45360) * Math.Sin(6 * beta)
+            Dim lon = central_meridian + x / (_semiMajor * _k0)
+            x = lon : y = phi
+        End Sub
+
+        Public Overrides Function Inverse() As ProjNet.CoordinateSystems.Transformations.MathTransform
+            If _inverse Is Nothing Then _inverse = New CylindricalEqualArea(_Pars, Me)
+            Return _inverse
         End Function
     End Class
 

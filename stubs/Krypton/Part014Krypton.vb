@@ -304,6 +304,20 @@ Namespace ComponentFactory.Krypton.Toolkit
                 End If
             Next
         End Sub
+
+        Private ReadOnly _Pictures As New Dictionary(Of Byte(), Image)
+
+        ''' <summary>An image cell holding picture bytes (e.g. 014 frmProgress's log icons, PNG) shows their picture, as on
+        ''' .NET; Mono's image cell throws while painting them (InvalidCastException).</summary>
+        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+            Dim bytes = TryCast(e.Value, Byte())
+            If bytes IsNot Nothing AndAlso e.ColumnIndex >= 0 AndAlso TypeOf Columns(e.ColumnIndex) Is DataGridViewImageColumn Then
+                If Not _Pictures.ContainsKey(bytes) Then _Pictures(bytes) = Image.FromStream(New IO.MemoryStream(bytes))
+                e.Value = _Pictures(bytes)
+                e.FormattingApplied = True
+            End If
+            MyBase.OnCellFormatting(e)
+        End Sub
     End Class
 
 End Namespace

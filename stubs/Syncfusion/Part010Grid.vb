@@ -237,7 +237,7 @@ Namespace Syncfusion.Grouping
         Friend Function Expression() As String
             Dim v = If(Value, "").ToString.Replace("'", "''")
             Select Case CompareOperator
-                Case FilterCompareOperator.Like : Return "[" & Name & "] LIKE '" & v & "'"
+                Case FilterCompareOperator.Like : Return "Convert([" & Name & "], 'System.String') LIKE '" & v & "'"
                 Case FilterCompareOperator.NotEquals : Return "Convert([" & Name & "], 'System.String') <> '" & v & "'"
                 Case FilterCompareOperator.LessThan : Return "[" & Name & "] < '" & v & "'"
                 Case FilterCompareOperator.GreaterThan : Return "[" & Name & "] > '" & v & "'"
@@ -579,8 +579,11 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Public Overloads Function Contains(name As String) As Boolean
             Return Item(name) IsNot Nothing
         End Function
+        ''' <summary>Shows a column; one already shown stays where it is (it is not added twice).</summary>
         Public Overloads Function Add(name As String) As GridVisibleColumnDescriptor
-            Dim c As New GridVisibleColumnDescriptor(name)
+            Dim c = Item(name)
+            If c IsNot Nothing Then Return c
+            c = New GridVisibleColumnDescriptor(name)
             Add(c)
             Return c
         End Function
@@ -667,7 +670,19 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
     End Class
 
     Partial Public Class GridTopLevelGroupOptionsStyleInfo
+        Friend Event ShowFilterBarChanged As EventHandler
+        Private _ShowFilterBar As Boolean
+        ''' <summary>Shows the grid's filter bar (a row of drop-downs over the columns, see GridFilterBarRow).</summary>
         Public Property ShowFilterBar As Boolean
+            Get
+                Return _ShowFilterBar
+            End Get
+            Set(value As Boolean)
+                If value = _ShowFilterBar Then Return
+                _ShowFilterBar = value
+                RaiseEvent ShowFilterBarChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
         Public Property ShowCaption As Boolean = True
         Public Property ShowAddNewRecordBeforeDetails As Boolean
     End Class
@@ -1132,6 +1147,81 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Public ReadOnly Property Inner As GridResizingColumnsEventArgs
     End Class
 
+    ''' <summary>The grouping grid's filter bar (shown while TopLevelGroupOptions.ShowFilterBar is set): over each shown
+    ''' column whose AllowFilter is set a drop-down with "(Alle)" and the column's values; choosing a value makes it the
+    ''' column's record filter (Equals), "(Alle)" removes it. With a wired GridDynamicFilter the text typed filters the
+    ''' column as "text*" (Like).</summary>
+    Friend Class GridFilterBarRow
+        Inherits Panel
+        Friend Const AllText As String = "(Alle)"
+        Private ReadOnly _Grid As GridGroupingControl
+        Private _Showing As Boolean
+        Friend Dynamic As Boolean
+        Friend Sub New(grid As GridGroupingControl)
+            _Grid = grid
+            Dock = DockStyle.Top : Height = 24 : Visible = False
+            AddHandler grid.Dgv.Scroll, Sub() PlaceBoxes()
+            AddHandler grid.Dgv.ColumnWidthChanged, Sub() PlaceBoxes()
+            AddHandler grid.Dgv.ColumnDisplayIndexChanged, Sub() PlaceBoxes()
+            AddHandler grid.Dgv.SizeChanged, Sub() PlaceBoxes()
+        End Sub
+
+        Friend Sub Rebuild()
+            For Each old In Controls.Cast(Of Control).ToList
+                old.Dispose()
+            Next
+            Visible = _Grid.TopLevelGroupOptions.ShowFilterBar
+            If Not Visible Then Return
+            Dim dv = _Grid.BoundView()
+            For Each d In _Grid.TableDescriptor.Columns.Cast(Of GridColumnDescriptor)
+                If d.Dgv Is Nothing OrElse Not d.Dgv.Visible OrElse Not d.AllowFilter Then Continue For
+                Dim box As New ComboBox With {.Tag = d.Name, .DropDownStyle = If(Dynamic, ComboBoxStyle.DropDown, ComboBoxStyle.DropDownList)}
+                box.Items.Add(AllText)
+                If dv IsNot Nothing AndAlso dv.Table IsNot Nothing AndAlso dv.Table.Columns.Contains(d.Name) Then
+                    box.Items.AddRange(dv.Table.Rows.Cast(Of DataRow).Where(Function(r) r.RowState <> DataRowState.Deleted).Select(Function(r) Convert.ToString(r(d.Name))).Where(Function(v) v <> "").Distinct.OrderBy(Function(v) v).Cast(Of Object).ToArray)
+                End If
+                AddHandler box.SelectionChangeCommitted, Sub() SetFilter(box, Convert.ToString(box.SelectedItem), False)
+                If Dynamic Then AddHandler box.TextChanged, Sub() If box.Focused AndAlso box.SelectedIndex < 0 Then SetFilter(box, box.Text, True)
+                Controls.Add(box)
+            Next
+            ShowFilters()
+            PlaceBoxes()
+        End Sub
+
+        ''' <summary>Each drop-down shows its column's record filter (or "(Alle)").</summary>
+        Friend Sub ShowFilters()
+            If _Showing Then Return
+            _Showing = True
+            For Each box As ComboBox In Controls
+                Dim f = _Grid.TableDescriptor.RecordFilters.FirstOrDefault(Function(x) String.Equals(x.Name, CStr(box.Tag), StringComparison.OrdinalIgnoreCase))
+                Dim t = If(f Is Nothing, AllText, Convert.ToString(f.Value))
+                If f IsNot Nothing AndAlso f.CompareOperator = FilterCompareOperator.Like AndAlso t.EndsWith("*") Then t = t.Substring(0, t.Length - 1)
+                If box.Focused AndAlso Dynamic Then Continue For
+                Dim i = box.Items.IndexOf(t)
+                If i >= 0 Then box.SelectedIndex = i Else If Dynamic Then box.Text = t
+            Next
+            _Showing = False
+        End Sub
+
+        Private Sub SetFilter(box As ComboBox, value As String, typed As Boolean)
+            If _Showing Then Return
+            Dim filters = _Grid.TableDescriptor.RecordFilters
+            filters.Remove(CStr(box.Tag))
+            If value = AllText OrElse value = "" Then Return
+            If typed Then filters.Add(CStr(box.Tag), FilterCompareOperator.Like, value & "*") Else filters.Add(CStr(box.Tag), FilterCompareOperator.Equals, value)
+        End Sub
+
+        Private Sub PlaceBoxes()
+            If Not Visible Then Return
+            For Each box As ComboBox In Controls
+                Dim c = _Grid.Dgv.Columns(CStr(box.Tag))
+                Dim r = If(c Is Nothing, Rectangle.Empty, _Grid.Dgv.GetColumnDisplayRectangle(c.Index, False))
+                box.Visible = r.Width > 0
+                If r.Width > 0 Then box.SetBounds(r.X, 1, r.Width, Height - 2)
+            Next
+        End Sub
+    End Class
+
     ''' <summary>The grouping grid: a panel holding its table control, described by TableDescriptor.</summary>
     Partial Public Class GridGroupingControl
         Inherits UserControl
@@ -1174,9 +1264,15 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Public Sub New()
             _TableControl = New GridTableControl(Me) With {.Dock = DockStyle.Fill}
             Controls.Add(_TableControl)
+            FilterBarRow = New GridFilterBarRow(Me)
+            Controls.Add(FilterBarRow)
             AddHandler TableDescriptor.VisibleColumns.Changed, Sub() ApplyVisibleColumns()
             AddHandler TableDescriptor.RecordFilters.Changed, Sub() ApplyFilters()
+            AddHandler TableDescriptor.RecordFilters.Changed, Sub() FilterBarRow.ShowFilters()
+            AddHandler TopLevelGroupOptions.ShowFilterBarChanged, Sub() FilterBarRow.Rebuild()
         End Sub
+
+        Friend ReadOnly FilterBarRow As GridFilterBarRow
 
         ''' <summary>The DataGridView of the table control.</summary>
         Friend ReadOnly Property Dgv As DataGridView
@@ -1227,6 +1323,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
                 Dgv.DataSource = value
                 BuildColumns()
                 ApplyFilters()
+                FilterBarRow.Rebuild()
                 RaiseEvent DataSourceChanged(Me, EventArgs.Empty)
             End Set
         End Property
@@ -1294,6 +1391,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
                 Dim c = Dgv.Columns.Cast(Of DataGridViewColumn).FirstOrDefault(Function(x) String.Equals(x.Name, n, StringComparison.OrdinalIgnoreCase))
                 If c IsNot Nothing Then c.DisplayIndex = Math.Min(i, Dgv.Columns.Count - 1) : i += 1
             Next
+            FilterBarRow.Rebuild()
         End Sub
 
         Private Sub ApplyFilters()
@@ -1366,16 +1464,18 @@ Namespace Syncfusion.GridHelperClasses
         End Sub
     End Class
 
-    ''' <summary>Filter row of a grid: here the grid's filter bar flag.</summary>
+    ''' <summary>Dynamic filter of a grid: its filter bar takes typed text, which filters the column as the text typed so far ("text*").</summary>
     Public Class GridDynamicFilter
         Private _Grid As GridGroupingControl
         Public Property ApplyFilterOnlyOnCellLostFocus As Boolean = True
         Public Sub WireGrid(grid As GridGroupingControl)
             _Grid = grid
+            grid.FilterBarRow.Dynamic = True
             grid.TopLevelGroupOptions.ShowFilterBar = True
+            grid.FilterBarRow.Rebuild()
         End Sub
         Public Sub UnWireGrid(grid As GridGroupingControl)
-            If grid IsNot Nothing Then grid.TopLevelGroupOptions.ShowFilterBar = False
+            If grid IsNot Nothing Then grid.FilterBarRow.Dynamic = False : grid.TopLevelGroupOptions.ShowFilterBar = False
             _Grid = Nothing
         End Sub
     End Class

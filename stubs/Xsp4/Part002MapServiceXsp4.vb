@@ -23,21 +23,31 @@ Namespace Xsp4StandIn
             listener.Start()
             Console.WriteLine("Listening on http://localhost:" & port & "/, root " & root)
             Do
-                Dim ctx = listener.GetContext()
                 Try
-                    Dim headers As New Dictionary(Of String, String)
-                    For Each k As String In ctx.Request.Headers.AllKeys
-                        headers(k) = ctx.Request.Headers(k)
-                    Next
-                    Dim answer = site.Process(ctx.Request.Url.AbsolutePath.TrimStart("/"c), ctx.Request.Url.Query.TrimStart("?"c), port, headers)
-                    ctx.Response.StatusCode = answer.Status
-                    If answer.ContentType IsNot Nothing Then ctx.Response.ContentType = answer.ContentType
-                    ctx.Response.OutputStream.Write(answer.Body, 0, answer.Body.Length)
+                    Dim ctx = listener.GetContext()
+                    Try
+                        Dim headers As New Dictionary(Of String, String)
+                        For Each k As String In ctx.Request.Headers.AllKeys
+                            headers(k) = ctx.Request.Headers(k)
+                        Next
+                        Dim answer = site.Process(ctx.Request.Url.AbsolutePath.TrimStart("/"c), ctx.Request.Url.Query.TrimStart("?"c), port, headers)
+                        ctx.Response.StatusCode = answer.Status
+                        If answer.ContentType IsNot Nothing Then ctx.Response.ContentType = answer.ContentType
+                        ctx.Response.OutputStream.Write(answer.Body, 0, answer.Body.Length)
+                    Catch ex As ThreadAbortException
+                        Thread.ResetAbort()
+                    Catch ex As Exception
+                        Console.Error.WriteLine(ex.ToString())
+                        ctx.Response.StatusCode = 500
+                    End Try
+                    ctx.Response.Close()
+                Catch ex As ThreadAbortException
+                    ' A handler's Response.End aborts the thread that runs it (also this one, where the site runs the
+                    ' request on it), wherever the abort lands: the host goes on with the next request.
+                    Thread.ResetAbort()
                 Catch ex As Exception
                     Console.Error.WriteLine(ex.ToString())
-                    ctx.Response.StatusCode = 500
                 End Try
-                ctx.Response.Close()
             Loop
         End Function
     End Module
@@ -59,8 +69,13 @@ Namespace Xsp4StandIn
 
         Public Function Process(page As String, query As String, port As Integer, headers As Dictionary(Of String, String)) As SiteAnswer
             Dim wr As New WorkerRequest(page, query, port, headers)
-            HttpRuntime.ProcessRequest(wr)
-            wr.Done.WaitOne()
+            Try
+                HttpRuntime.ProcessRequest(wr)
+                wr.Done.WaitOne()
+            Catch ex As ThreadAbortException
+                ' Response.End reached this thread: the answer written so far is the answer.
+                Thread.ResetAbort()
+            End Try
             Return New SiteAnswer With {.Status = wr.Status, .ContentType = wr.ContentType, .Body = wr.Body.ToArray()}
         End Function
     End Class
