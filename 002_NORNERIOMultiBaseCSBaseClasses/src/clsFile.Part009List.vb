@@ -235,9 +235,10 @@ Partial Public Class clsFile
     Public Sub Open()
         If Not FileExistsIntern Then Exit Sub
         ' Mono's shell start of a document fails ("Access denied", also with xdg-open installed): under Mono the file is
-        ' handed to xdg-open (Debian's xdg-utils), which opens it with the program assigned to its type or says why not.
+        ' handed to xdg-open (Debian's xdg-utils) by its path with / (as MONO_IOMAP stores it), which opens it with the
+        ' program assigned to its type or says why not.
         If Type.GetType("Mono.Runtime") IsNot Nothing Then
-            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("xdg-open", """" & FilePathIntern & """") With {.UseShellExecute = False})
+            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("xdg-open", """" & FilePathIntern.Replace("\"c, "/"c) & """") With {.UseShellExecute = False})
         Else
             System.Diagnostics.Process.Start(FilePathIntern)
         End If
