@@ -40,9 +40,111 @@ Partial Public Class clsBeobachtungenEdit
                     RaiseEvent Progress_PerformProgressStep()
                 Next
                 Return Count_Error = 0
+            Case clsEnums.eEditDataField.Export, clsEnums.eEditDataField.Filter, clsEnums.eEditDataField.Synchronisation
+                ' Switches: "1" sets the flag, any other value clears it. Synchronisation is the cloud
+                ' flag Flag_Service, switched off only on records not yet uploaded.
+                Dim Flag As String = NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(NewValue.Trim = "1", Application.Database.OLEDBConnection)
+                Select Case Field
+                    Case clsEnums.eEditDataField.Export : Return UpdateDaten("Flag_Export=" & Flag, "")
+                    Case clsEnums.eEditDataField.Filter : Return UpdateDaten("Flag_Filter=" & Flag, "")
+                    Case Else : Return UpdateDaten("Flag_Service=" & Flag, If(NewValue.Trim = "1", "", " AND Date_Service_Upload IS NULL"))
+                End Select
+            Case clsEnums.eEditDataField.OrtszuordnungFest, clsEnums.eEditDataField.OrtszuordnungBasisort
+                ' The place NewValue (empty: the assignment is cleared); Flag_Basisort follows the field.
+                RemoveAddInData(Field)
+                Dim Basisort As String = NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(Field = clsEnums.eEditDataField.OrtszuordnungBasisort AndAlso Not clsGlobalFunctions.GUID_Empty(NewValue), Application.Database.OLEDBConnection)
+                If clsGlobalFunctions.GUID_Empty(NewValue) Then Return UpdateDaten("GUID_Ort={0}, Flag_Basisort=" & Basisort, "", DBNull.Value)
+                Return UpdateDaten("GUID_Ort={0}, Flag_Basisort=" & Basisort, "", New Guid(clsGlobalFunctions.FormatGUID_Std(NewValue)))
+            Case clsEnums.eEditDataField.Gruppenbeobachtung_Gruppe
+                ' One group for all records; they must agree in the group's base information.
+                Dim GUID_Group As String = ""
+                Dim NotEqual As List(Of String) = CheckBeobachtungenForGroup(GUID_Group)
+                If NotEqual.Count > 0 Then
+                    Errors.Add("Die Beobachtungen unterscheiden sich in: " & String.Join(", ", NotEqual))
+                    Return False
+                End If
+                If clsGlobalFunctions.GUID_Empty(GUID_Group) Then GUID_Group = Guid.NewGuid.ToString
+                Return UpdateDaten("GUID_Group={0}", "", New Guid(clsGlobalFunctions.FormatGUID_Std(GUID_Group)))
+            Case clsEnums.eEditDataField.Gruppenbeobachtung_Einzelbeobachtungen
+                Return UpdateDaten("GUID_Group={0}", "", DBNull.Value)
+            Case clsEnums.eEditDataField.DataValid, clsEnums.eEditDataField.KorrekturDataValid, clsEnums.eEditDataField.DruckstatusValid, clsEnums.eEditDataField.DataValidAll
+                Dim bAll As Boolean = Field = clsEnums.eEditDataField.DataValidAll
+                Count_Updated = Application.NetObjects.Functions.Reset_FlagValid(Application, "", GUID_Daten, "", "", "", "",
+                                                                                 bAll OrElse Field = clsEnums.eEditDataField.DataValid,
+                                                                                 bAll OrElse Field = clsEnums.eEditDataField.KorrekturDataValid,
+                                                                                 bAll OrElse Field = clsEnums.eEditDataField.DruckstatusValid, True)
+                Return True
+            Case clsEnums.eEditDataField.Beobachtungstyp_Positiv, clsEnums.eEditDataField.Beobachtungstyp_Negativ, clsEnums.eEditDataField.Beobachtungstyp_NichtKartiert
+                Return SaveBeobachtungstyp(Field)
             Case Else
                 Return SaveDataFields(Field, NewValue, SpecialFunction, NewValueExt, NewValueExt2)
         End Select
+    End Function
+
+    ''' <summary>
+    ''' Runs "UPDATE tblDaten SET SetSQL" (its places {0}, {1}, ... take Values) plus Where on the records
+    ''' of GUID_Daten in batches; Count_Updated counts the rows written.
+    ''' </summary>
+    Private Function UpdateDaten(ByVal SetSQL As String, ByVal Where As String, ByVal ParamArray Values As Object()) As Boolean
+        Dim DateChanged As String = FormatDate(Now, Application.Database.OLEDBConnection, True).Replace("{", "{{").Replace("}", "}}")
+        RaiseEvent Progress_SetProgressData("Beobachtungen werden bearbeitet ...", GUID_Daten.Count)
+        For i As Integer = 0 To GUID_Daten.Count - 1 Step 500
+            If SaveDataCancelRequested Then Return False
+            DoEvents()
+            Dim Batch As List(Of String) = GUID_Daten.Skip(i).Take(500).ToList
+            Dim GUIDs As String = String.Join(",", Batch.Select(Function(g) FormatGUID(g, Application.Database.OLEDBConnection))).Replace("{", "{{").Replace("}", "}}")
+            Try
+                Count_Updated += ExecuteParam(Application, "UPDATE tblDaten SET " & SetSQL & ", Date_Changed=" & DateChanged & " WHERE GUID_Daten IN (" & GUIDs & ")" & Where, Values)
+            Catch ex As Exception
+                Errors.Add(ex.Message)
+                Count_Error += Batch.Count
+            End Try
+            For Each g As String In Batch
+                RaiseEvent Progress_PerformProgressStep()
+            Next
+        Next
+        Return Count_Error = 0
+    End Function
+
+    ''' <summary>
+    ''' Converts the records of GUID_Daten into observations, negative records or not mapped species, as
+    ''' clsBeobachtung.Set_Negativnachweis/Set_NichtKartiert do: the species moves between ID_Art and
+    ''' ID_Art_Negativnachweis/ID_Art_NichtKartiert, ID_Art takes the category's placeholder.
+    ''' </summary>
+    Private Function SaveBeobachtungstyp(ByVal Field As clsEnums.eEditDataField) As Boolean
+        Dim Fn As clsFunctions = Application.NetObjects.Functions
+        Dim DateChanged As String = FormatDate(Now, Application.Database.OLEDBConnection, True).Replace("{", "{{").Replace("}", "}}")
+        RaiseEvent Progress_SetProgressData("Beobachtungen werden bearbeitet ...", GUID_Daten.Count)
+        For i As Integer = 0 To GUID_Daten.Count - 1 Step 500
+            If SaveDataCancelRequested Then Return False
+            Dim GUIDs As String = String.Join(",", GUID_Daten.Skip(i).Take(500).Select(Function(g) FormatGUID(g, Application.Database.OLEDBConnection)))
+            Dim Ds As DataSet = Application.Database.GetDataset("SELECT GUID_Daten, ID_Kategorie, ID_Art, ID_Art_Negativnachweis, ID_Art_NichtKartiert FROM tblDaten WHERE GUID_Daten IN (" & GUIDs & ")")
+            If Ds Is Nothing Then Continue For
+            For Each rw As DataRow In Ds.Tables(0).Rows
+                DoEvents()
+                Dim ID_Art As Integer = CInt(clsGlobalFunctions.NZ(rw("ID_Art"), 0))
+                Dim Art As Integer = ID_Art
+                If Fn.IsNegativNachweis(ID_Art) Then Art = CInt(clsGlobalFunctions.NZ(rw("ID_Art_Negativnachweis"), 0))
+                If Fn.IsNichtKartiert(ID_Art) Then Art = CInt(clsGlobalFunctions.NZ(rw("ID_Art_NichtKartiert"), 0))
+                Dim Kategorie As Integer = CInt(clsGlobalFunctions.NZ(rw("ID_Kategorie"), 0))
+                Dim NewArt() As Integer = {Art, 0, 0}
+                If Field = clsEnums.eEditDataField.Beobachtungstyp_Negativ Then NewArt = {Fn.Get_ID_Art_NegativNachweis(Kategorie), Art, 0}
+                If Field = clsEnums.eEditDataField.Beobachtungstyp_NichtKartiert Then NewArt = {Fn.Get_ID_Art_NichtKartiert(Kategorie), 0, Art}
+                ' Without a species or a category's placeholder the record stays as it is.
+                If Art = 0 OrElse NewArt(0) = 0 Then
+                    Count_Excluded += 1
+                    Continue For
+                End If
+                Try
+                    Count_Updated += ExecuteParam(Application, "UPDATE tblDaten SET ID_Art={0}, ID_Art_Negativnachweis={1}, ID_Art_NichtKartiert={2}, Date_Changed=" & DateChanged & " WHERE GUID_Daten={3}", NewArt(0), NewArt(1), NewArt(2), New Guid(clsGlobalFunctions.FormatGUID_Std(rw("GUID_Daten").ToString)))
+                Catch ex As Exception
+                    Count_Error += 1
+                    Errors.Add(ex.Message)
+                End Try
+                RaiseEvent Progress_PerformProgressStep()
+            Next
+        Next
+        Return Count_Error = 0
     End Function
 
     ''' <summary>Runs SQL whose places {0}, {1}, ... become command parameters in the provider's syntax.</summary>

@@ -17,7 +17,7 @@ Partial Public Class clsFunctions
         If DataValid Then oSet.Add("Flag_DataValid={0}")
         If KorrekturDataValid Then oSet.Add("Flag_KorrekturDataValid={0}")
         If DruckstatusValid Then oSet.Add("Flag_DruckstatusValid={0}")
-        Dim oValues As New List(Of Object) From {False}
+        Dim oValues As New List(Of Object) From {0}
         Dim oWhere As New List(Of String)
         If Not GUID_Empty(GUID_Daten) Then oWhere.Add("GUID_Daten=" & SqlLit(FormatGUID(GUID_Daten, oCnn, ",", True)))
         If GUIDs IsNot Nothing Then

@@ -707,7 +707,7 @@ Public Class ctlListe
                 ' Anzeige Treffer und Filter aktialisieren
                 Call RefreshList(True)
 
-            Case clsEnums.eEditDataMode.Edit_StammdatenKomplett
+            Case clsEnums.eEditDataMode.Edit_StammdatenKomplett, clsEnums.eEditDataMode.Details
                 With frmEditDetails
                     ' Vorherige GUID_Daten löschen
                     .Clear_GUID_Daten()
@@ -718,7 +718,7 @@ Public Class ctlListe
                     .ShowDialog()
                 End With
 
-            Case clsEnums.eEditDataMode.Edit_Ortanzahl
+            Case clsEnums.eEditDataMode.Edit_Ortanzahl, clsEnums.eEditDataMode.Anzahlen
                 With frmEditAnzahl
                     ' Vorherige GUID_Daten löschen
                     .Clear_GUID_Daten()
@@ -960,6 +960,74 @@ Public Class ctlListe
                             Call RefreshList(True)
                         End If
                     End With
+                End With
+
+            Case clsEnums.eEditDataMode.Bemerkung
+                ' Der Wert kommt vom Benutzer: Assistent mit vorbelegtem Feld
+                With frmAssiBeobachtungenEdit
+                    If Beobachtungen_List.FilterModus <> clsBeobachtungenList.eFilterModus.KeinFilter Then
+                        .GUID_Daten_Filter = Beobachtungen_List.FilterItems_List
+                    Else
+                        .GUID_Daten_Filter = Nothing
+                    End If
+
+                    .GUID_Daten_SelectedEntrys = GUIDs_Daten
+
+                    .IsGroupModus = False
+
+                    .EditDataField_Init = InitDataField
+                    .EditDataField_Locked = DisableFieldSelection
+
+                    .ShowDialog(_App.System.MainWindow)
+                End With
+
+            Case clsEnums.eEditDataMode.OrtszuordnungFest, clsEnums.eEditDataMode.OrtszuordnungBasisort
+                With SearchOrte
+                    If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                        If .Selected_GUIDs_Ort.Count = 1 Then
+                            _IDOrte = .Selected_GUIDs_Ort(0).ToString
+                        End If
+                    End If
+                End With
+                If NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(_IDOrte.Trim) = False Then Exit Sub
+
+                BeobEdit = New clsBeobachtungenEdit(_App)
+                BeobEdit.GUID_Daten = GUIDs_Daten
+                If BeobEdit.SaveData(InitDataField, NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(_IDOrte), clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
+                    Call ShowBeobachtungenEditErrorMsg("Die Bearbeitung war nicht erfolgreich.", BeobEdit.Errors)
+                End If
+
+                ' Anzeige Treffer und Filter aktualisieren
+                Call RefreshList(True)
+
+            Case clsEnums.eEditDataMode.Exportmarkierung, clsEnums.eEditDataMode.Filtermarkierung, clsEnums.eEditDataMode.SynchronisationOn, clsEnums.eEditDataMode.SynchronisationOff,
+                 clsEnums.eEditDataMode.Beobachtungstyp_Positiv, clsEnums.eEditDataMode.Beobachtungstyp_Negativ, clsEnums.eEditDataMode.Beobachtungstyp_NichtKartiert,
+                 clsEnums.eEditDataMode.DataValid, clsEnums.eEditDataMode.KorrekturDataValid, clsEnums.eEditDataMode.DruckstatusValid, clsEnums.eEditDataMode.AllValid,
+                 clsEnums.eEditDataMode.Gruppenbeobachtung_Gruppe, clsEnums.eEditDataMode.Gruppenbeobachtung_Einzelbeobachtungen, clsEnums.eEditDataMode.OrtszuordnungLoeschen
+                ' Schalter: das Feld des Eintrags bekommt den Wert des Eintrags
+                BeobEdit = New clsBeobachtungenEdit(_App)
+                BeobEdit.GUID_Daten = GUIDs_Daten
+                If BeobEdit.SaveData(InitDataField, NewValue, clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
+                    Call ShowBeobachtungenEditErrorMsg("Die Bearbeitung war nicht erfolgreich.", BeobEdit.Errors)
+                End If
+
+                ' Anzeige Treffer und Filter aktualisieren
+                Call RefreshList(True)
+
+            Case clsEnums.eEditDataMode.OrteSpeichern
+                Dim DataFunctions As New clsDataFunctions
+                With DataFunctions
+                    .Application = _App
+
+                    .UseTransaction = True
+                    .WorkMode = clsDataFunctions.eWorkMode.Convert_Single_Places_To_Geometries
+
+                    .GUID_Daten = GUIDs_Daten
+
+                    If .DoWork = True Then
+                        ' Anzeige Treffer und Filter aktualisieren
+                        Call RefreshList(True)
+                    End If
                 End With
 
             Case clsEnums.eEditDataMode.LockStatus

@@ -103,46 +103,46 @@ Partial Public Class Beobachtungen_List
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
 				AddToEtiketten(GUIDCol)
-			Case 200073		'Setzen Sichtbar
+			Case 200073		'In Gruppenbeobachtung konvertieren
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeAddToEtiketten, "", Nothing, False)
-			Case 200074		'Setzen In-Sichtbar
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Gruppenbeobachtung_Gruppe, "", clsEnums.eEditDataField.Gruppenbeobachtung_Gruppe, False)
+			Case 200074		'In Einzelbeobachtungen konvertieren
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeRemoveFromEtiketten, "", Nothing, False)
-			Case 200058		'Setzen-Quellenangabe aus Literatur
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Gruppenbeobachtung_Einzelbeobachtungen, "", clsEnums.eEditDataField.Gruppenbeobachtung_Einzelbeobachtungen, False)
+			Case 200058		'In Beobachtung konvertieren
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetQuellenAngabeAusLiteratur, "", Nothing, False)
-			Case 200059		'Setzen-Quellenangabe
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Beobachtungstyp_Positiv, "", clsEnums.eEditDataField.Beobachtungstyp_Positiv, False)
+			Case 200059		'In Negativnachweis konvertieren
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetQuellenAngabe, "", Nothing, False)
-			Case 200060		'Löschen-Quellenangabe
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Beobachtungstyp_Negativ, "", clsEnums.eEditDataField.Beobachtungstyp_Negativ, False)
+			Case 200060		'In nicht kartierte Art konvertieren
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeDeleteQuellenAngabe, "", Nothing, False)
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Beobachtungstyp_NichtKartiert, "", clsEnums.eEditDataField.Beobachtungstyp_NichtKartiert, False)
 			Case 200080		'Duplikate entfernen
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
@@ -208,22 +208,22 @@ Partial Public Class Beobachtungen_List
 			Case 200089		'Gruppierung zuklappen
 				GridGroupingControl.ShowGroupDropArea = False
 				GridGroupingControl.Table.CollapseAllGroups()
-			Case 200052		'Setzen-Literaturstelle
+			Case 200052		'Für Synchronisation markieren
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetLiteraturStelle, "", Nothing, False)
-			Case 200063		'Löschen-Literaturstelle
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.SynchronisationOn, "1", clsEnums.eEditDataField.Synchronisation, False)
+			Case 200063		'Nicht für Synchronisation markieren
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeDeleteLietraturStelle, "", Nothing, False)
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.SynchronisationOff, "0", clsEnums.eEditDataField.Synchronisation, False)
 			Case 200053		'Revalidate Cloud Upload
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
@@ -264,14 +264,14 @@ Partial Public Class Beobachtungen_List
 				End If
 				Dim GUID As String = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Daten").ToString)
 				If CanEdit(GUID, True) Then RaiseEvent EditBirdBaseItem(GUID)
-			Case 200025		'Setzen-SKU
+			Case 200025		'Zusatzfelder bearbeiten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetSKU, "", Nothing, False)
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Details, "", clsEnums.eEditDataField.None, False)
 			Case 200082		'Setzen-Karte KorrekturElemente
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
@@ -299,64 +299,64 @@ Partial Public Class Beobachtungen_List
 				' Here CanEdit only decides a flag that is passed on; the view is opened even when
 				' editing is not allowed.
 				RaiseEvent ShowLiteraturBeobachtung(GUID, CanEdit(GUID, False))
-			Case 200078		'Euring-CodeChange
+			Case 200078		'weitere Anzahlfelder bearbeiten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetEuringCodeChange, "", Nothing, False)
-			Case 200029		'Setzen-GefährdungsKategorie
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Anzahlen, "", clsEnums.eEditDataField.None, False)
+			Case 200029		'Bemerkung bearbeiten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				' The only threat category edit that names a target field and passes True; the
-				' other category modes pass Nothing and False.
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetGefährdungskategorie, "", clsEnums.eEditDataField.txtGefährdungskategorie, True)
-			Case 200048		'Setzen-LandesGefährdungsKategorie
+				' A value the user gives: the page opens the bulk-edit wizard preset to Bemerkung, the
+				' field locked (True).
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Bemerkung, "", clsEnums.eEditDataField.Bemerkung, True)
+			Case 200048		'Zu gespeicherten Orten konvertieren
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetGefährdungskategorieLand, "", Nothing, False)
-			Case 200049		'Setzen-EuropaGefährdungsKategorie
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.OrteSpeichern, "", clsEnums.eEditDataField.None, False)
+			Case 200049		'Ortszuordnung löschen
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetGefährdungskategorieEU, "", Nothing, False)
-			Case 200047		'Setzen-bundesGefährdungsKategorie
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.OrtszuordnungLoeschen, "", clsEnums.eEditDataField.OrtszuordnungFest, False)
+			Case 200047		'Neue Ortszuordnung setzen
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetGefährdungskategorieBuND, "", Nothing, False)
-			Case 200077		'Setzen-IUCNGefährdungsKategorie
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.OrtszuordnungFest, "", clsEnums.eEditDataField.OrtszuordnungFest, True)
+			Case 200077		'Neuen Basisort setzen
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetIUCNRL, "", Nothing, False)
-			Case 200050		'Eintragen-Geslecht
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.OrtszuordnungBasisort, "", clsEnums.eEditDataField.OrtszuordnungBasisort, True)
+			Case 200050		'Basisorte bearbeiten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetGeschlecht, "", Nothing, False)
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.BirdBaseReferenzort, "", clsEnums.eEditDataField.None, False)
 			Case 200090		'Edit Ort
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Ort") Then Return
@@ -455,57 +455,57 @@ Partial Public Class Beobachtungen_List
 				If _App.NetObjects.ListOfItems.ListItems("OrteUndGebiete").Count = 0 Then Return
 				RaiseEvent ShowInGmapMap("OrteUndGebiete")
 
-			Case 200032		'Setzen-beansprucht
+			Case 200032		'Änderungsschutz einschalten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				' Claimed and unclaimed use the same mode and differ only in the value "1" or "0".
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetBeansprucht, "1", Nothing, False)
-			Case 200033		'Setzen-unbeansprucht
+				' On and off use the same mode and differ only in the value "1" or "0".
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.LockStatus, "1", clsEnums.eEditDataField.None, False)
+			Case 200033		'Änderungsschutz ausschalten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetBeansprucht, "0", Nothing, False)
-			Case 200065		'Setzen-OGR besetzt
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.LockStatus, "0", clsEnums.eEditDataField.None, False)
+			Case 200065		'Flugstreckenberechnung zurücksetzen
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetOGRbesetzt, "0", Nothing, False)
-			Case 200068		'Setzen-Review-Status
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.DataValid, "0", clsEnums.eEditDataField.DataValid, False)
+			Case 200068		'Alles zurücksetzen
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetReviewStatus, "0", Nothing, False)
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.AllValid, "0", clsEnums.eEditDataField.DataValidAll, False)
 			Case 200069		'Erstelle Kombinationen/buchbare Mengen etc
 				DoWork_UpdateZusatzData()
-			Case 200067		'Korrekturstop
+			Case 200067		'Druckstatus zurücksetzen
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetKorrektukStop, "0", Nothing, False)
-			Case 200066		'Freigabe setzen
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.DruckstatusValid, "0", clsEnums.eEditDataField.DruckstatusValid, False)
+			Case 200066		'Fehlerprüfung zurücksetzen
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetApproved, "0", Nothing, False)
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.KorrekturDataValid, "0", clsEnums.eEditDataField.KorrekturDataValid, False)
 			Case 200044		'Bilder als Anhang hinzufügen
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
@@ -522,40 +522,40 @@ Partial Public Class Beobachtungen_List
 					AktIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
 				FilesSelect(AktIDCol)
-			Case 200035		'Setzen-Status "Als Beweis einreichen"
+			Case 200035		'Filtermarkierung einschalten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				' Both checklist statuses use one mode; the value "1" or "0" selects the status.
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetStatusChecklist, "1", Nothing, False)
-			Case 200036		'Setzen-Status "Als Beweis gesichtet"
+				' On and off use one mode; the value "1" or "0" selects the marking.
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Filtermarkierung, "1", clsEnums.eEditDataField.Filter, False)
+			Case 200036		'Filtermarkierung ausschalten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetStatusChecklist, "0", Nothing, False)
-			Case 200038		'Setzen-Status "Zur Aufzeichnung im Feld"
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Filtermarkierung, "0", clsEnums.eEditDataField.Filter, False)
+			Case 200038		'Exportmarkierung einschalten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				' Both field list statuses use one mode; the value "1" or "0" selects the status.
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetStatusFeldliste, "1", Nothing, False)
-			Case 200039		'Setzen-Status "Abgehakt"
+				' On and off use one mode; the value "1" or "0" selects the marking.
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Exportmarkierung, "1", clsEnums.eEditDataField.Export, False)
+			Case 200039		'Exportmarkierung ausschalten
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim GUIDCol As New List(Of String)
 				For i As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 					GUIDCol.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Daten").ToString))
 				Next
-				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.oeSetStatusFeldliste, "0", Nothing, False)
+				RaiseEvent EditItems(GUIDCol, clsEnums.eEditDataMode.Exportmarkierung, "0", clsEnums.eEditDataField.Export, False)
 			Case 200007		'zu Lesezeichen hinzufügen 
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
