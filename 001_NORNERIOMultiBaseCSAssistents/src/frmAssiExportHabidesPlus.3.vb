@@ -349,6 +349,11 @@ Partial Public Class frmAssiExportHabidesPlus
         SaveToRegistry()
     End Sub
 
+    Private Sub WizardControl_Finish(sender As Object, e As System.EventArgs) Handles WizardControl.Finish
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
 #End Region
 
 #End Region

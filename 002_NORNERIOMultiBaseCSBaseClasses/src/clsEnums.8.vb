@@ -407,7 +407,7 @@ Partial Public Class clsEnums
         ohneUnterpunkte = 13
         Gefunden = 14
         Metergenau = 15
-        Genau = 16
+        Genau = 1
         GrobeFeinkoordinaten = 17
         Top50 = 18
         bis_25_km = 19

@@ -161,9 +161,13 @@ Partial Public Class frmMain
         Dim Export As New Interfaces.clsExport With {.Application = _App, .Type = _ExportMenu(MenuItem)}
         If _ExportXMLType.ContainsKey(MenuItem) Then Export.Properties_Export_XML_Beobachtungen.Export_Type = _ExportXMLType(MenuItem)
         If Not Export.ShowAssistent() Then Exit Sub
-        ' The engines export the observations the host hands on: for the whole database, all of them.
+        ' The engines export the observations the host hands on: for the whole database, all of them; for the active
+        ' filter, those of the Liste page's filter.
+        Dim Liste As Control = Nothing
         If Export.DataSourceMode = eDataSourceMode.DataBase Then
             Export.Observations.AddDataTable(_App.Database.GetDataset("SELECT GUID_Daten FROM tblDaten").Tables(0), "GUID_Daten")
+        ElseIf Export.DataSourceMode = eDataSourceMode.ActiveFilter AndAlso _Pages.TryGetValue(UserControls.ShortcutBar.eModule.Liste, Liste) Then
+            For Each GUID_Daten In CType(Liste, ctlListe).FilterItems_List : Export.Observations.Add(GUID_Daten) : Next
         End If
         Export.StartExport()
     End Sub

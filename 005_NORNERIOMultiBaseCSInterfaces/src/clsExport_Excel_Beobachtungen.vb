@@ -722,6 +722,7 @@ Friend Class clsExport_Excel_Beobachtungen
                     Select Case oField.DataSourceType
 
                         Case clsShapeField.eDataSourceType.Daten,
+                             clsShapeField.eDataSourceType.Arten,
                              clsShapeField.eDataSourceType.Herkunft,
                              clsShapeField.eDataSourceType.AufnahmeDaten,
                              clsShapeField.eDataSourceType.Sonderfunktion,
@@ -1021,7 +1022,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                     WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
                             End Select
 
-                        Case clsShapeField.eDataSourceType.ArtenDetails, clsShapeField.eDataSourceType.Arten
+                        Case clsShapeField.eDataSourceType.ArtenDetails
                             sCellText = oBeobachtungen.Details.Value_ArtenDetail(CStr(I_ID_Art), oField.FieldName)
                             Select Case oField.ShapeFieldType
                                 Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, Standard.GIS.clsFunctions.eShapeFieldType.DoubleField

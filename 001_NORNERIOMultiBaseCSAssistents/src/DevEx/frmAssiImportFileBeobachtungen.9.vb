@@ -139,5 +139,106 @@ Partial Public Class frmAssiImportFileBeobachtungen
         WertzuordnungSetzen(AusgewaehlteZeilen(), CStr(ID_DummyArt))
     End Sub
 
+    ' The field mapping grid, as the first commit's left-out Import_Func_Namensliste.DevEx.vb fills it: one row per
+    ' source column that IsMappingField accepts, its Mapping cell a choice of the target fields; FieldMapping stays the
+    ' source of truth, the grid shows it and an edit writes back into it.
+    Private Const cAuswahl_FieldMapping As String = "FieldMapping"
+
+    Public Sub RefreshTable_FieldMapping()
+        _DataTable_FieldMapping?.Dispose()
+        _DataTable_FieldMapping = New DataTable
+        _DataTable_FieldMapping.Columns.Add("Key", Type.GetType("System.String"))
+        _DataTable_FieldMapping.Columns.Add("Caption", Type.GetType("System.String"))
+        _DataTable_FieldMapping.Columns.Add("Mapping", Type.GetType("System.String"))
+        _DataTable_FieldMapping.Columns.Add("Beispielwerte", Type.GetType("System.String"))
+
+        For Each Key In _AllFields.Keys
+            If IsMappingField(Key) = False Then Continue For
+            Dim row As DataRow = _DataTable_FieldMapping.NewRow()
+            row.Item("Key") = Key
+            row.Item("Caption") = _AllFields.Item(Key)
+            row.Item("Mapping") = ""
+            row.Item("Beispielwerte") = Beispielwerte(Key)
+            _DataTable_FieldMapping.Rows.Add(row)
+        Next
+
+        With DataGrid_FieldMapping
+            .BeginUpdate()
+            .EditorenLeeren()
+            .AuswahllisteAnlegen(cAuswahl_FieldMapping, Zielfeldliste(), "Anzeige", "Wert", "", Nothing)
+            .SpalteEditor("Mapping") = cAuswahl_FieldMapping
+            .IsCanEditCell = True
+            .IsReadOnly = False
+            .ListItemSize = Application.Optionen.ViewSettings.ListItemSize
+            .ListItemFont = Application.Optionen.ViewSettings.ListItemFont
+            .SetDataSource(_DataTable_FieldMapping, False, False)
+            .SpalteSichtbar("Key") = False
+            .SpalteSichtbar("Beispielwerte") = False
+            .SpalteUeberschrift("Caption") = "Quelldatei"
+            .SpalteUeberschrift("Mapping") = "MultiBaseCS"
+            .SpalteFuellgewicht("Caption") = 50
+            .SpalteFuellgewicht("Mapping") = 50
+            .SpalteSortierenErlaubt("Caption") = False
+            .SpalteSortierenErlaubt("Mapping") = False
+            .AlleSpaltenSperren()
+            .SpalteBearbeitbar("Mapping") = True
+            .EndUpdate(True)
+        End With
+
+        ' ID_Toleranz and Toleranz are shown as "-" even when mapped (the choice list leaves ID_Toleranz out).
+        For i = 0 To DataGrid_FieldMapping.AnzahlZeilen - 1
+            Dim sKey As String = CStr(NZ.NZ(DataGrid_FieldMapping.Wert(i, "Key"), "")).Trim.ToUpper
+            Dim sFieldName As String = If(FieldMapping.ContainsKey(sKey), FieldMapping(sKey).Key, "-")
+            If sFieldName.Trim.ToLower = "id_toleranz" OrElse sFieldName.Trim.ToLower = "toleranz" Then sFieldName = "-"
+            DataGrid_FieldMapping.Wert(i, "Mapping") = sFieldName
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Choice list for the field grid; "-" is "do not import". User and detail fields are shown framed by dashes.
+    ''' </summary>
+    Private Function Zielfeldliste() As DataTable
+        Dim tabl As New DataTable("Zielfelder")
+        tabl.Columns.Add("Anzeige", GetType(String))
+        tabl.Columns.Add("Wert", GetType(String))
+        tabl.Rows.Add("- nicht importieren -", "-")
+        For Each keyvalue In ImportTargetFields.List
+            If keyvalue.Key = "ID_Toleranz".ToUpper Then Continue For
+            Select Case keyvalue.Value.FieldType
+                Case eImportTargetFieldType.Zusatz_UserField To eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
+                    tabl.Rows.Add("- " & keyvalue.Value.Caption & " -", keyvalue.Value.Key.Trim.ToUpper)
+                Case Else
+                    tabl.Rows.Add(keyvalue.Value.Caption, keyvalue.Value.Key.Trim.ToUpper)
+            End Select
+        Next
+        tabl.DefaultView.Sort = "Anzeige ASC"
+        Return tabl.DefaultView.ToTable
+    End Function
+
+    ''' <summary>
+    ''' The old entry is always removed first, so choosing "-" or an unknown field leaves the column unmapped. A user
+    ''' field gets a copy that carries the source column's caption.
+    ''' </summary>
+    Private Sub DataGrid_FieldMapping_ZelleBearbeitet(e As NORNERIO.Standard.Controls.DevEx.ZelleBearbeitetEventArgs) Handles DataGrid_FieldMapping.ZelleBearbeitet
+        If e.Spaltenname.Trim.ToLower <> "mapping" Then Exit Sub
+        Dim keyFeldName As String = CStr(NZ.NZ(DataGrid_FieldMapping.Wert(e.Zeilennummer, "Key"), "")).Trim.ToUpper
+        Dim sFeldName As String = CStr(NZ.NZ(DataGrid_FieldMapping.Wert(e.Zeilennummer, "Mapping"), ""))
+        If FieldMapping.ContainsKey(keyFeldName) Then FieldMapping.Remove(keyFeldName)
+        If sFeldName.Trim = "-" Then Exit Sub
+        Dim ImportTargetField = ImportTargetFields.ImportTargetField(sFeldName.Trim)
+        If ImportTargetField Is Nothing Then Exit Sub
+        If ImportTargetField.FieldType = eImportTargetFieldType.Zusatz_UserField Then
+            ImportTargetField = ImportTargetField.Copy
+            ImportTargetField.CaptionImportFile = CStr(NZ.NZ(DataGrid_FieldMapping.Wert(e.Zeilennummer, "Caption"), ""))
+        End If
+        FieldMapping.Add(keyFeldName, ImportTargetField)
+    End Sub
+
+    Private Sub DataGrid_FieldMapping_Paint(sender As Object, e As PaintEventArgs) Handles DataGrid_FieldMapping.Paint
+        If _DataGrid_FieldMapping_Painted = True Then Exit Sub
+        _DataGrid_FieldMapping_Painted = True
+        RefreshTable_FieldMapping()
+    End Sub
+
 End Class
 End Namespace

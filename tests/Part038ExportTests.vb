@@ -1,0 +1,187 @@
+Imports System.Reflection
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
+Imports NORNERIO.MultiBaseCS.Forms
+Imports Npgsql
+
+''' <summary>Issue 38, items 6-10: the Shape/Excel/Habides+/Darwin Core exports of the main window's Export menu and the
+''' universal file import's field mapping.</summary>
+Public Class Part038ExportTests
+
+    Private Shared Sub Execute(Cs As String, Sql As String, ParamArray Values() As Object)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand(Sql, c)
+                For i = 0 To Values.Length - 1 : cmd.Parameters.AddWithValue("p" & i, Values(i)) : Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>The program with one observation saved through the Eingabe page (Laubfrosch, Hyla arborea (Laurenti,
+    ''' 1768)) at 13.4/52.5.</summary>
+    Private Shared Function StartWithObservation(ByRef Cs As String) As frmMain
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Main.Show()
+        Part003NavigationTests.SaveObservations(Main, Cs, 1)
+        Execute(Cs, "UPDATE tblDaten SET xWGS84 = 13.4, yWGS84 = 52.5; UPDATE tblArten SET Autor = '(Laurenti, 1768)' WHERE ID_Art = 1001")
+        Return Main
+    End Function
+
+    ''' <summary>Clicks an item of the main menu while a timer answers each modal window once: a wizard goes to OnWizard,
+    ''' any other window (the closing message) is closed.</summary>
+    Private Shared Sub ClickMenu(Main As frmMain, Menu As String, Item As eMenuConstants, OnWizard As Action(Of Form))
+        Dim Done As New HashSet(Of Form)
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not Done.Contains(x))
+                                    If f Is Nothing Then Exit Sub
+                                    Done.Add(f)
+                                    If f.Controls.Find("WizardControl", True).Length > 0 Then OnWizard(f) Else f.Close()
+                                End Sub
+        Try
+            Answer.Start()
+            Main.MainMenuStrip.Items.Cast(Of ToolStripMenuItem).First(Function(m) m.Text = Menu).DropDownItems.OfType(Of ToolStripMenuItem).First(Function(m) m.Name = Item.ToString).PerformClick()
+        Finally
+            Answer.Dispose()
+        End Try
+    End Sub
+
+    ' Job (item 6): Export > Shape with the wizard's default precision ("genaue Koordinaten") keeps the observation at
+    ' its own coordinates (it was put on its TK25 sheet's centre).
+    <Fact>
+    Public Sub ShapeExport_DefaultPrecision_KeepsExactPoint()
+        Dim Cs As String = ""
+        Dim Main = StartWithObservation(Cs)
+        Dim Dir = IO.Path.Combine(IO.Path.GetTempPath(), "p038s_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Dir)
+        Dim File = IO.Path.Combine(Dir, "beob.shp")
+        Try
+            ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_Shape_ShapeFile, Sub(f)
+                                                                                          CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
+                                                                                          f.DialogResult = DialogResult.OK
+                                                                                      End Sub)
+            Dim Shape = DotSpatial.Data.FeatureSet.Open(File)
+            Assert.Equal((13.4, 52.5), (Math.Round(Shape.Features.Single.Geometry.Coordinate.X, 5), Math.Round(Shape.Features.Single.Geometry.Coordinate.Y, 5)))
+        Finally
+            Main.Dispose()
+            IO.Directory.Delete(Dir, True)
+        End Try
+    End Sub
+
+    ' Job (item 7): Export > Excel writes the species' German and scientific names and author (the cells stayed empty).
+    <Fact>
+    Public Sub ExcelExport_WritesSpeciesNamesAndAuthor()
+        Dim Cs As String = ""
+        Dim Main = StartWithObservation(Cs)
+        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "p038x_" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Try
+            ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_XLSX, Sub(f)
+                                                                                CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
+                                                                                f.DialogResult = DialogResult.OK
+                                                                            End Sub)
+            Using Doc = DocumentFormat.OpenXml.Packaging.SpreadsheetDocument.Open(File, False)
+                Dim Text = Doc.WorkbookPart.WorksheetParts.First.Worksheet.InnerText & Doc.WorkbookPart.SharedStringTablePart?.SharedStringTable.InnerText
+                Assert.Contains("Laubfrosch", Text)
+                Assert.Contains("Hyla arborea", Text)
+                Assert.Contains("(Laurenti, 1768)", Text)
+            End Using
+        Finally
+            Main.Dispose()
+            IO.File.Delete(File)
+        End Try
+    End Sub
+
+    ' Job (item 8): Export > Habides+: Fertigstellen on the last page closes the wizard with OK, so the file is written.
+    <Fact>
+    Public Sub HabidesPlus_Finish_WritesFile()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (3001, @p0, '3.0.0.3001', 'Lutra lutra', 'Fischotter', 3)", Guid.NewGuid)
+        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "p038h_" & Guid.NewGuid.ToString("N") & ".xml")
+        Try
+            Main.Show()
+            ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_XML_Habides_Plus, Sub(f)
+                                                                                            CObj(f).IDs_Art = New List(Of Integer) From {3001}
+                                                                                            CType(f.Controls.Find("txtFileName", True)(0), Object).Value = File
+                                                                                            Dim W = CType(f.Controls.Find("WizardControl", True)(0), Syncfusion.Windows.Forms.Tools.WizardControl)
+                                                                                            For i = 1 To W.WizardPages.Length - 1 : W.NextButton.PerformClick() : Next
+                                                                                            W.FinishButton.PerformClick()
+                                                                                            If f.Visible Then f.Close()
+                                                                                        End Sub)
+            Assert.Equal("Lutra lutra", XDocument.Load(File).Root.Element("derogation").Element("species").Value)
+        Finally
+            Main.Dispose()
+            IO.File.Delete(File)
+        End Try
+    End Sub
+
+    ' Job (item 9): the universal file import shows the file's columns with their mapped target field on the
+    ' Feldzuordnung page, and a changed mapping reaches the wizard's field mapping.
+    <Fact>
+    Public Sub FileImport_FieldMappingGrid_ShowsAndChangesMapping()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Table As New DataTable("Beobachtungen")
+        For Each Col In {"Art", "Datum", "Bemerkung"} : Table.Columns.Add(Col) : Next
+        Table.Rows.Add("Hyla arborea", "2024-05-01", "Teich")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p038i_" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
+        Try
+            Using Frm As New NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportFileBeobachtungen(Main.Application)
+                Frm.Show()
+                GetType(NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportFileBeobachtungen).GetMethod("RefreshTables", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Frm, {Datei})
+                Dim W = CType(Frm.Controls.Find("WizardControl", True)(0), NORNERIO.Standard.Controls.DevEx.WizardEx)
+                For i = 1 To 3 : W.Weiter() : Next
+                Assert.Equal("Page_FieldMapping", W.SelectedPage.Name)
+                For i = 1 To 5 : System.Windows.Forms.Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+                Dim Grid = CType(Frm.Controls.Find("DataGrid_FieldMapping", True)(0), Control)
+                Dim View = Part003NavigationTests_Descendants(Grid).OfType(Of DataGridView).First
+                Dim Rows = View.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells("Caption").Value), Function(r) r)
+                Assert.Equal({"Art", "Bemerkung", "Datum"}, Rows.Keys.OrderBy(Function(k) k).ToArray)
+                Assert.Equal(Frm.FieldMapping("BEMERKUNG").Key.ToUpper, CStr(Rows("Bemerkung").Cells("Mapping").Value).ToUpper)
+                Rows("Bemerkung").Cells("Mapping").Value = "-"
+                Assert.False(Frm.FieldMapping.ContainsKey("BEMERKUNG"))
+            End Using
+        Finally
+            Main.Dispose()
+            IO.File.Delete(Datei)
+        End Try
+    End Sub
+
+    Private Shared Function Part003NavigationTests_Descendants(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Part003NavigationTests_Descendants(x)))
+    End Function
+
+    ' Job (item 10): Export > Darwin Core with "Aktueller Filter" exports the observations the Liste page's filter shows
+    ' (it said there was no data).
+    <Fact>
+    Public Sub DarwinCore_ActiveFilter_ExportsListObservations()
+        Dim Cs As String = ""
+        Dim Main = StartWithObservation(Cs)
+        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "p038d_" & Guid.NewGuid.ToString("N"), "dwc.zip")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(File))
+        Try
+            Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
+            Dim Liste = Assert.IsType(Of ctlListe)(Main.Page)
+            Assert.Single(Liste.FilterItems_List)
+            ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_DarwinCore, Sub(f)
+                                                                                      CType(f.Controls.Find("optFilter", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
+                                                                                      CType(f.Controls.Find("optDataBase", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = False
+                                                                                      CType(f.Controls.Find("txtExportPath", True)(0), Object).Value = File
+                                                                                      f.DialogResult = DialogResult.OK
+                                                                                  End Sub)
+            Using Zip = IO.Compression.ZipFile.OpenRead(File)
+                Using R As New IO.StreamReader(Zip.GetEntry("occurrence.txt").Open())
+                    Dim Lines = R.ReadToEnd.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                    Assert.Equal(2, Lines.Length)
+                    Assert.Contains("Hyla arborea", Lines(1))
+                End Using
+            End Using
+        Finally
+            Main.Dispose()
+            IO.Directory.Delete(IO.Path.GetDirectoryName(File), True)
+        End Try
+    End Sub
+
+End Class
