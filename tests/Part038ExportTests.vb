@@ -56,6 +56,10 @@ Public Class Part038ExportTests
         Dim Dir = IO.Path.Combine(IO.Path.GetTempPath(), "p038s_" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(Dir)
         Dim File = IO.Path.Combine(Dir, "beob.shp")
+        ' The wizard's default precision counts only while no finished wizard saved another one.
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
+        Dim Saved = Registry.Get34uFormSetting(Title, "Assistents.frmAssiShapeExport", "RasterGenauigkeitBeobachtungen", "")
+        Registry.Delete34uFormSetting(Title, "Assistents.frmAssiShapeExport", "RasterGenauigkeitBeobachtungen")
         Try
             ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_Shape_ShapeFile, Sub(f)
                                                                                           CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
@@ -64,6 +68,7 @@ Public Class Part038ExportTests
             Dim Shape = DotSpatial.Data.FeatureSet.Open(File)
             Assert.Equal((13.4, 52.5), (Math.Round(Shape.Features.Single.Geometry.Coordinate.X, 5), Math.Round(Shape.Features.Single.Geometry.Coordinate.Y, 5)))
         Finally
+            If Saved <> "" Then Registry.Save34uFormSetting(Title, "Assistents.frmAssiShapeExport", "RasterGenauigkeitBeobachtungen", Saved)
             Main.Dispose()
             IO.Directory.Delete(Dir, True)
         End Try
@@ -99,6 +104,9 @@ Public Class Part038ExportTests
         Dim Main = Part003NavigationTests.Start(Cs)
         Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (3001, @p0, '3.0.0.3001', 'Lutra lutra', 'Fischotter', 3)", Guid.NewGuid)
         Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "p038h_" & Guid.NewGuid.ToString("N") & ".xml")
+        ' The wizard saves its fields on each step; they are put back afterwards.
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Form = "Assistents.frmAssiExportHabidesPlus"
+        Dim Saved = Registry.Get34uFormSettingKeys(Title, Form).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Form, k, ""))
         Try
             Main.Show()
             ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_XML_Habides_Plus, Sub(f)
@@ -111,6 +119,9 @@ Public Class Part038ExportTests
                                                                                         End Sub)
             Assert.Equal("Lutra lutra", XDocument.Load(File).Root.Element("derogation").Element("species").Value)
         Finally
+            For Each Key In Registry.Get34uFormSettingKeys(Title, Form)
+                If Saved.ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Form, Key, Saved(Key)) Else Registry.Delete34uFormSetting(Title, Form, Key)
+            Next
             Main.Dispose()
             IO.File.Delete(File)
         End Try
