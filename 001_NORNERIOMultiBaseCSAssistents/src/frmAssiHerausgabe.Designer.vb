@@ -407,7 +407,7 @@ Partial Class frmAssiHerausgabe
         Me.cboModus.TextColor = System.Drawing.Color.Black
         Me.cboModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.cboModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboModus.Value = ""
         Me.cboModus.ValueMember = ""
         '
@@ -524,7 +524,7 @@ Partial Class frmAssiHerausgabe
         Me.cboMTBQ.TextColor = System.Drawing.Color.Black
         Me.cboMTBQ.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboMTBQ.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboMTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.cboMTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboMTBQ.Value = ""
         Me.cboMTBQ.ValueMember = ""
         '
@@ -1046,7 +1046,7 @@ Partial Class frmAssiHerausgabe
         Me.cboShapeField.TextColor = System.Drawing.Color.Black
         Me.cboShapeField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboShapeField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboShapeField.Value = ""
         Me.cboShapeField.ValueMember = ""
         '
@@ -1105,7 +1105,7 @@ Partial Class frmAssiHerausgabe
         Me.cboShapeValue.TextColor = System.Drawing.Color.Black
         Me.cboShapeValue.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboShapeValue.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.cboShapeValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboShapeValue.Value = ""
         Me.cboShapeValue.ValueMember = ""
         '
@@ -1307,7 +1307,7 @@ Partial Class frmAssiHerausgabe
         Me.cboBuffer.TextColor = System.Drawing.Color.Black
         Me.cboBuffer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBuffer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.cboBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboBuffer.Value = ""
         Me.cboBuffer.ValueMember = ""
         '
@@ -1562,7 +1562,7 @@ Partial Class frmAssiHerausgabe
         Me.cboArtenModus.TextColor = System.Drawing.Color.Black
         Me.cboArtenModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboArtenModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboArtenModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.cboArtenModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboArtenModus.Value = ""
         Me.cboArtenModus.ValueMember = ""
         '
@@ -1942,7 +1942,7 @@ Partial Class frmAssiHerausgabe
         Me.cboMinTolerance.TextColor = System.Drawing.Color.Black
         Me.cboMinTolerance.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboMinTolerance.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboMinTolerance.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.cboMinTolerance.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboMinTolerance.Value = ""
         Me.cboMinTolerance.ValueMember = ""
         '

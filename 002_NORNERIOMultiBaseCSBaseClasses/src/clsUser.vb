@@ -72,10 +72,10 @@ Public Class clsUser
         _App = App
     End Sub
 
-    ''' <summary>Loads the user with this GUID; an empty GUID gives a new, unsaved user.</summary>
+    ''' <summary>Loads the user with this GUID; an empty or unknown GUID gives a new, unsaved user (an unknown one keeps its GUID, as the user form expects).</summary>
     Public Sub New(App As clsApplication, GUID_User As String)
         _App = App
-        If Not clsGlobalFunctions.GUID_Empty(GUID_User) Then Load("GUID_User=" & clsGlobalFunctions.FormatGUID(GUID_User, Connection, ",", True))
+        If Not clsGlobalFunctions.GUID_Empty(GUID_User) AndAlso Not Load("GUID_User=" & clsGlobalFunctions.FormatGUID(GUID_User, Connection, ",", True)) Then Me.GUID_User = clsGlobalFunctions.FormatGUID_Std(GUID_User)
     End Sub
 #End Region
 
@@ -318,10 +318,10 @@ Public Class clsUser
         ErrorText = ""
         If Connection Is Nothing Then ErrorText = "Keine Datenbankverbindung." : Return False
         Try
-            Dim IsNew As Boolean = clsGlobalFunctions.GUID_Empty(GUID_User)
+            Dim IsNew As Boolean = clsGlobalFunctions.GUID_Empty(GUID_User) OrElse ID_User = 0
             Dim Q = _App.NetObjects.Query
             If IsNew Then
-                GUID_User = clsGlobalFunctions.FormatGUID_Std(Guid.NewGuid.ToString)
+                If clsGlobalFunctions.GUID_Empty(GUID_User) Then GUID_User = clsGlobalFunctions.FormatGUID_Std(Guid.NewGuid.ToString)
                 ID_User = CInt(clsGlobalFunctions.NZ(_App.NetObjects.Access.DMax(Connection, "ID_User", "tblUser", "", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)) + 1
                 Q.InitQuery("INSERT INTO tblUser (GUID_User,ID_User,UserName,Login,Abteilung,eMail,Telefon,DomainUserHash,UserPasswordHash,UserSQL,Date_Create,Date_Insert,Date_Changed) VALUES (" &
                             clsGlobalFunctions.FormatGUID(GUID_User, Connection, ",", True) & "," & ID_User & "," &

@@ -1072,7 +1072,7 @@ Public Class EingabeStyle
                         If lv Is Nothing Then
                             Continue For
                         End If
-                        If lv.Tag.ToString.Trim.ToLower.Replace("{", "").Replace("}", "") = _Value.Trim.ToLower.Replace("{", "").Replace("}", "") Then
+                        If TagText(lv.Tag).Trim.ToLower.Replace("{", "").Replace("}", "") = _Value.Trim.ToLower.Replace("{", "").Replace("}", "") Then
                             _DisplayText = lv.Text
                             iFound = x
                             Exit For
@@ -1406,10 +1406,10 @@ Public Class EingabeStyle
                                     Dim itm As System.Windows.Forms.ListViewItem
                                     itm = TryCast(Me.cboEingabe.SelectedItem, System.Windows.Forms.ListViewItem)
                                     If Not itm Is Nothing Then
-                                        If Not Me._ValueBack.Trim = itm.Tag.ToString.Trim Then
+                                        If Not Me._ValueBack.Trim = TagText(itm.Tag).Trim Then
                                             _LastValue = _Value
 
-                                            _Value = itm.Tag.ToString()
+                                            _Value = TagText(itm.Tag)
                                             _ValueBack = _Value.Trim
                                             RaiseEvent ValueChanged(Me)
                                             Exit Select
@@ -1646,6 +1646,13 @@ Public Class EingabeStyle
     End Sub
 
     ''' <summary>
+    ''' Wert eines Eintrags als Text: ein Enum-Wert gibt seine Zahl (CStr), nicht seinen Namen
+    ''' </summary>
+    Private Shared Function TagText(Tag As Object) As String
+        Return If(TypeOf Tag Is [Enum], CStr(Tag), Tag.ToString())
+    End Function
+
+    ''' <summary>
     ''' Commits the current selection or the typed text into _Value and _DisplayText. Nothing is
     ''' committed while the list is open, so moving through the open list is not yet a choice.
     ''' DropDownClosed, Enter and Validating commit afterwards.
@@ -1656,7 +1663,7 @@ Public Class EingabeStyle
             If Me.cboEingabe.DataSource Is Nothing Then
                 If Not Me.cboEingabe.SelectedItem Is Nothing Then
                     Dim itm As System.Windows.Forms.ListViewItem = TryCast(Me.cboEingabe.SelectedItem, System.Windows.Forms.ListViewItem)
-                    _Value = itm.Tag.ToString()
+                    _Value = TagText(itm.Tag)
                     _DisplayText = itm.Text
                 Else
                     ' Unlisted typed text becomes a new ListViewItem with equal text and value, so

@@ -312,7 +312,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.cboField.Name = "cboField"
         Me.cboField.Size = New System.Drawing.Size(503, 21)
         Me.cboField.TabIndex = 0
-        Me.cboField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+        Me.cboField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboField.Value = ""
         '
         'txtEingabe_Wert

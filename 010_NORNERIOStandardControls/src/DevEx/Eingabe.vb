@@ -1698,7 +1698,7 @@ Public Class Eingabe
         For i As Integer = 0 To _Combo.Properties.Items.Count - 1
             Dim oItem As ListItem = TryCast(_Combo.Properties.Items(i), ListItem)
             If oItem IsNot Nothing Then
-                Return (oItem.Tag)?.ToString() & ""
+                Return TagText(oItem.Tag)
             End If
         Next
 
@@ -1718,7 +1718,7 @@ Public Class Eingabe
 
         ' Takes the first entry in insertion order, not the sorted display order. A Nothing tag
         ' becomes an empty value through the setter.
-        Value = _Items(0).Tag?.ToString()
+        Value = TagText(_Items(0).Tag)
     End Sub
 
     ''' <summary>
@@ -1731,7 +1731,7 @@ Public Class Eingabe
         For Each oItem As ListItem In _Items
             ' Items without a Tag compare as "". ValueExists("") is therefore True as soon as one
             ' such item exists.
-            Dim TagValue As String = (oItem.Tag)?.ToString() & ""
+            Dim TagValue As String = TagText(oItem.Tag)
             If NormalizeGuid(TagValue) = NormalizeGuid(CheckValue) Then
                 Return True
             End If
@@ -1780,7 +1780,7 @@ Public Class Eingabe
                 Continue For
             End If
 
-            Dim TagValue As String = (li.Tag)?.ToString() & ""
+            Dim TagValue As String = TagText(li.Tag)
 
             If FirstTagValue Is Nothing Then
                 FirstTagValue = TagValue
@@ -2517,6 +2517,13 @@ Public Class Eingabe
     End Sub
 
     ''' <summary>
+    ''' Wert eines Eintrags als Text: ein Enum-Wert gibt seine Zahl (CStr), nicht seinen Namen
+    ''' </summary>
+    Private Shared Function TagText(Tag As Object) As String
+        Return If(TypeOf Tag Is [Enum], CStr(Tag), Tag?.ToString()) & ""
+    End Function
+
+    ''' <summary>
     ''' Texte für Vergleiche normalisieren
     ''' </summary>
     Private Shared Function NormalizeGuid(s As String) As String
@@ -2744,7 +2751,7 @@ Public Class Eingabe
         Dim MItem As ListItem = TryCast(_Combo.SelectedItem, ListItem)
 
         If MItem IsNot Nothing Then
-            _Value = (MItem.Tag)?.ToString() & ""
+            _Value = TagText(MItem.Tag)
             _DisplayText = MItem.ShortText
         Else
             ' Hier ist der Text vom Control aktuell

@@ -1,0 +1,101 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports Npgsql
+
+''' <summary>Issues 36, 37, 39: list fields (010 Eingabe) filled with entries, and the DevExpress editors the forms use.</summary>
+Public Class Part036EingabeTests
+
+    Private Shared Function NewSession() As clsApplication
+        Dim Name = "mbcs_e036_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.Equal("", ErrorMsg)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Return App
+    End Function
+
+    Private Shared Function Field(Owner As Object, Name As String) As Object
+        Return Owner.GetType.GetProperty(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Owner)
+    End Function
+
+    ''' <summary>Picks the entry with this text in an Eingabe's list, as a click in its drop-down does.</summary>
+    Private Shared Sub Pick(Eingabe As Control, Text As String)
+        Dim Combo = Eingabe.Controls.OfType(Of DevExpress.XtraEditors.ComboBoxEdit)().Single()
+        Combo.SelectedIndex = Combo.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList().IndexOf(Text)
+    End Sub
+
+    ' Job (issue 36): a user group chosen in the user form is stored as its number.
+    <Fact>
+    Public Sub EditUser_ChosenGroup_IsStoredAsItsNumber()
+        Dim App = NewSession()
+        App.User.CreateAdmin(False)
+        Using frm As New NORNERIO.MultiBaseCS.Forms.frmEditUser
+            frm.Application = App
+            frm.GUID_User = ""
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Field(frm, "txtUserName").Value = "Erika Muster"
+            Field(frm, "txtLogin").Value = "erika"
+            Field(frm, "txtKennwort1").Value = "geheim"
+            Field(frm, "txtKennwort2").Value = "geheim"
+            Pick(Field(frm, "cboUserGroup"), "Administrator")
+            Pick(Field(frm, "cboUserGroup"), "Erfasser")
+            Assert.Equal("Erfasser", Field(frm, "cboUserGroup").DisplayText)
+            frm.GetType.GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
+        End Using
+        Using cmd As New NpgsqlCommand("SELECT UserGroup FROM tblUser WHERE Login='erika'", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            Assert.Equal("2", Text.Encoding.Default.GetString(CType(cmd.ExecuteScalar, Byte())))
+        End Using
+    End Sub
+
+    ' Job (issue 36): a proxy mode chosen on the proxy page (010 ProxySettings) is stored and read back.
+    <Fact>
+    Public Sub ProxyPage_ChosenMode_IsReadBack()
+        Dim App As New clsApplication
+        App.Proxy.LoadData()
+        Dim Before = App.Proxy.ProxyModus
+        Try
+            Using Page As New ctlProxy(App)
+                Page.LoadData()
+                Dim Setting = CType(Page.Controls.Find("ctlProxySetting", True).Single(), NORNERIO.Standard.Controls.ProxySettings)
+                Pick(Setting.Controls.Find("cboModus", True).Single(), "Benutzer Proxyserver ohne Authentifizierung")
+                Assert.True(Setting.Controls.Find("txtAdresse", True).Single().Enabled)
+                Page.Store()
+            End Using
+            Dim NextStart As New clsApplication
+            NextStart.Proxy.LoadData()
+            Assert.Equal(CInt(NORNERIO.Standard.Controls.ProxySettings.eProxyType.eUserProxyAnonym), NextStart.Proxy.ProxyModus)
+        Finally
+            App.Proxy.ProxyModus = Before
+            App.Proxy.Store()
+        End Try
+    End Sub
+
+    ' Job (issue 39.5): the release wizard's mode is a list: it shows its placeholder entry, and the mode picked from it
+    ' is the wizard's mode.
+    <Fact>
+    Public Sub Herausgabe_Mode_IsPickedFromItsList()
+        Dim App = NewSession()
+        App.TestLauf = True
+        App.System.MainWindow = New Form
+        Using frm As New NORNERIO.MultiBaseCS.Assistents.frmAssiHerausgabe(App) With {.AllowExportMBCX = True}
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim Modus = CType(frm.Controls.Find("cboModus", True).Single(), NORNERIO.Standard.Controls.Eingabe)
+            Assert.True(Modus.Controls.OfType(Of DevExpress.XtraEditors.ComboBoxEdit)().Single().Visible)
+            Assert.Equal("- Bitte Modus auswählen -", Modus.DisplayText)
+            Pick(Modus, frm.GetCaption_Modus_Herausgabe(NORNERIO.MultiBaseCS.Assistents.frmAssiHerausgabe.eModus_Herausgabe.Punktgenau_MTB))
+            Assert.Equal(CStr(CInt(NORNERIO.MultiBaseCS.Assistents.frmAssiHerausgabe.eModus_Herausgabe.Punktgenau_MTB)), Modus.Value)
+        End Using
+    End Sub
+
+End Class
