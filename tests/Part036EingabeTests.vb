@@ -98,4 +98,55 @@ Public Class Part036EingabeTests
         End Using
     End Sub
 
+    ' Job (issue 37.3): a date field (010 Eingabe, type Datum, as the entry page's date) does not take an impossible
+    ' date: on leaving it the last valid date comes back.
+    <Fact>
+    Public Sub DateField_ImpossibleDate_KeepsTheLastValidOne()
+        Using frm As New Form, Datum As New NORNERIO.Standard.Controls.Eingabe With {.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum}
+            frm.Controls.Add(Datum)
+            frm.Show()
+            Datum.Value = "15.03.2026"
+            Dim Editor = Datum.Controls.OfType(Of DevExpress.XtraEditors.DateEdit)().Single()
+            Editor.Text = "31.02.2026"
+            frm.ValidateChildren()
+            Assert.Equal("15.03.2026", Datum.Value)
+        End Using
+    End Sub
+
+    ' Job (issue 37.4): the INI editor's "Datenbankverbindungen" header button is drawn and a mouse click on it opens
+    ' the connection dialog (003 DevEx frmEditIniFile, grpDatenbanken_CustomButtonClick).
+    <Fact>
+    Public Sub EditIniFile_HeaderButtonClick_OpensConnectionDialog()
+        Dim Seen As String = Nothing
+        Using frm As New NORNERIO.MultiBaseCS.Forms.DevEx.frmEditIniFile(New clsApplication), T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                   If f Is Nothing Then Return
+                                   Seen = f.GetType.Name
+                                   f.Close()
+                               End Sub
+            T.Start()
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim Layout = frm.Controls.OfType(Of DevExpress.XtraLayout.LayoutControl)().First()
+            Layout.Refresh()
+            ' Where the layout control drew the group's buttons.
+            Dim Drawn = CType(GetType(DevExpress.XtraLayout.LayoutControl).GetField("_HeaderButtons", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Layout), IEnumerable).Cast(Of Object)()
+            Dim Add = Drawn.First(Function(h) CStr(h.Item3.Tag) = "DatenbankHinzufuegen")
+            Dim r As Rectangle = Add.Item1
+            Dim p = Layout.PointToScreen(New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+            Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
+                While Not x.HasExited
+                    System.Windows.Forms.Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                End While
+            End Using
+            For i = 1 To 20
+                System.Windows.Forms.Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Next
+        End Using
+        Assert.Equal("frmEditIniFileConnectionItem", Seen)
+    End Sub
+
 End Class

@@ -787,12 +787,20 @@ Namespace DevExpress.XtraEditors
                 If value Is Nothing OrElse value Is DBNull.Value Then
                     Text = ""
                 ElseIf TypeOf value Is Date Then
+                    _LastValid = value
                     Text = CDate(value).ToString(Format())
                 Else
                     Text = Convert.ToString(value)
                 End If
             End Set
         End Property
+        Private _LastValid As Object
+        ''' <summary>As the real editor: text that is no date is not taken on leaving; the last valid date comes back.</summary>
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            If Text.Trim <> "" AndAlso EditValue Is Nothing Then EditValue = _LastValid
+            _LastValid = EditValue
+            MyBase.OnValidating(e)
+        End Sub
         Public Property DateTime As Date
             Get
                 Dim v = EditValue

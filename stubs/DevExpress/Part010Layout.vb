@@ -606,8 +606,18 @@ Namespace DevExpress.XtraLayout
             ci.Control.Visible = True
         End Sub
 
+        ''' <summary>Where the groups' header buttons were drawn last; a click there is the button's click.</summary>
+        Private ReadOnly _HeaderButtons As New List(Of Tuple(Of Rectangle, LayoutControlGroup, DevExpress.XtraEditors.ButtonPanel.IBaseButton))
+
+        Protected Overrides Sub OnMouseClick(e As MouseEventArgs)
+            MyBase.OnMouseClick(e)
+            Dim hit = _HeaderButtons.FirstOrDefault(Function(h) h.Item1.Contains(e.Location))
+            If hit IsNot Nothing AndAlso e.Button = MouseButtons.Left Then hit.Item2.PerformButtonClick(hit.Item3) : Invalidate()
+        End Sub
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
+            _HeaderButtons.Clear()
             If _Root Is Nothing Then Return
             PaintGroup(e.Graphics, _Root, New Rectangle(Point.Empty, ClientSize))
         End Sub
@@ -616,6 +626,31 @@ Namespace DevExpress.XtraLayout
             If group.ShowsCaption Then
                 TextRenderer.DrawText(gr, group.Text, New Font(Font, FontStyle.Bold), New Point(area.X + 4, area.Y + 2), ForeColor)
                 gr.DrawRectangle(SystemPens.ControlDark, area.X, area.Y, Math.Max(1, area.Width - 1), Math.Max(1, area.Height - 1))
+                ' Header buttons follow the caption (AfterText) or sit at the caption line's right end.
+                Dim Knoepfe = group.CustomHeaderButtons.Where(Function(k) k.Visible).ToList()
+                Dim Breite = Function(b As DevExpress.XtraEditors.ButtonPanel.IBaseButton) As Integer
+                                 Dim gb = TryCast(b, DevExpress.XtraEditors.ButtonsPanelControl.GroupBoxButton)
+                                 Dim im = If(gb IsNot Nothing AndAlso gb.UseImage, gb.ImageOptions.Image, Nothing)
+                                 Return If(gb IsNot Nothing AndAlso gb.Width > 0, gb.Width, If(im IsNot Nothing, Math.Min(im.Width, Font.Height + 2) + 6, TextRenderer.MeasureText(b.Caption, Font).Width + 8))
+                             End Function
+                Dim x = If(group.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.AfterText,
+                           area.X + 8 + TextRenderer.MeasureText(group.Text, New Font(Font, FontStyle.Bold)).Width,
+                           area.Right - 4 - Knoepfe.Sum(Function(k) Breite(k) + 2))
+                For Each b In Knoepfe
+                    Dim gb = TryCast(b, DevExpress.XtraEditors.ButtonsPanelControl.GroupBoxButton)
+                    Dim img = If(gb IsNot Nothing AndAlso gb.UseImage, gb.ImageOptions.Image, Nothing)
+                    Dim r As New Rectangle(x, area.Y + 1, Breite(b), Font.Height + 2)
+                    x = r.Right + 2
+                    If b.Checked Then gr.FillRectangle(SystemBrushes.ControlLight, r)
+                    If img IsNot Nothing Then
+                        Dim h = Math.Min(img.Height, r.Height - 2)
+                        gr.DrawImage(img, r.X + (r.Width - h) \ 2, r.Y + 1, h, h)
+                    Else
+                        TextRenderer.DrawText(gr, b.Caption, Font, r, If(b.Enabled, ForeColor, SystemColors.GrayText))
+                    End If
+                    gr.DrawRectangle(SystemPens.ControlDark, r)
+                    _HeaderButtons.Add(Tuple.Create(r, group, b))
+                Next
             End If
             Dim off = ContentOffset(group)
             For Each it In group.Items
