@@ -18,6 +18,17 @@ Partial Public Class ctlAnalysis
 
 #Region "private Methods"
 
+    ''' <summary>
+    ''' The observations an analysis runs over: with "Gesamte Datenbank" all of tblDaten, otherwise
+    ''' those handed to the page (the list's).
+    ''' </summary>
+    Private Function GUIDsOfDataSource() As clsGUIDCollection
+        If _DataSourceMode <> clsEnums.eDataSourceMode.DataBase Then Return _GUIDs
+        Dim GUIDs As New clsGUIDCollection(_App)
+        GUIDs.AddDataTable(_App.Database.GetDataset("SELECT GUID_Daten FROM tblDaten").Tables(0), "GUID_Daten")
+        Return GUIDs
+    End Function
+
     Private Function Analysis_RangeList() As Boolean
         Dim table As DataTable = Nothing
 
@@ -127,7 +138,7 @@ Partial Public Class ctlAnalysis
 
         With analysis
             .Application = _App
-            .GUIDsDaten = _GUIDs
+            .GUIDsDaten = GUIDsOfDataSource()
             .JoinSynonyme = _JoinSynonyme
         End With
 

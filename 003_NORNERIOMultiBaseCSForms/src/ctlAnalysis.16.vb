@@ -23,11 +23,11 @@ Partial Public Class ctlAnalysis
     Inherits UserControl
 
     ''' <summary>
-    ''' Counts, for every entry with counted observations in _GUIDs, how many TK25 sheets and
+    ''' Counts, for every entry with counted observations in GUIDsOfDataSource, how many TK25 sheets and
     ''' quadrants of the chosen federal state it occupies. It counts overall, per period, since
     ''' each period, up to each period, and separately for rows without a period. With more than
     ''' one entry the result is a table with one row per entry; with one entry or none it is a
-    ''' three-column summary. Returns False without touching the grid when _GUIDs is empty, when
+    ''' three-column summary. Returns False without touching the grid when these are none, when
     ''' no start year is above 0, or when the user cancels; otherwise it fills the grid and
     ''' returns True. As a side effect the four _StartZeitraum fields are rewritten in ascending
     ''' order.
@@ -109,10 +109,11 @@ Partial Public Class ctlAnalysis
         Dim dctGefundeneMTBQ_zeitraum_bis_3_1 As New Dictionary(Of Integer, List(Of Integer))
         Dim dctGefundeneMTB_zeitraum_bis_4_1 As New Dictionary(Of Integer, List(Of Integer))
         Dim dctGefundeneMTBQ_zeitraum_bis_4_1 As New Dictionary(Of Integer, List(Of Integer))
+        Dim GUIDs As clsGUIDCollection = GUIDsOfDataSource()
 
         ' Without GUIDs there is nothing to query; this returns before the start years or the
         ' progress window are touched.
-        If _GUIDs.Count = 0 Then
+        If GUIDs.Count = 0 Then
             SetError("Es sind keine Daten für die Auswertung vorhanden.")
             Return False
         End If
@@ -317,7 +318,7 @@ Partial Public Class ctlAnalysis
             If Not _Progress Is Nothing Then
                 With _Progress
                     .MinValue = 0
-                    .MaxValue = _GUIDs.Count
+                    .MaxValue = GUIDs.Count
                     .Value = 0
                     .Increment = 1
                     .InfoText = "Daten werden verarbeitet... Bitte warten..."
@@ -329,7 +330,7 @@ Partial Public Class ctlAnalysis
         ' The GUIDs are collected into comma-separated IN lists and queried in batches. The
         ' rows of each batch are processed right after its query, so all counts build up batch
         ' by batch.
-        For i As Integer = 0 To _GUIDs.Count - 1
+        For i As Integer = 0 To GUIDs.Count - 1
 
             ' Cancellation is checked once per GUID, with the same cleanup as in the sheet
             ' loop.
@@ -345,15 +346,15 @@ Partial Public Class ctlAnalysis
             ' The first GUID of a batch gets no leading comma; sbGUIDs is empty again after
             ' every query.
             If sbGUIDs.ToString = "" Then
-                sbGUIDs.Append(FormatGUID(_GUIDs(i), _App.Database.OLEDBConnection, ",", True))
+                sbGUIDs.Append(FormatGUID(GUIDs(i), _App.Database.OLEDBConnection, ",", True))
             Else
-                sbGUIDs.Append("," & FormatGUID(_GUIDs(i), _App.Database.OLEDBConnection, ",", True))
+                sbGUIDs.Append("," & FormatGUID(GUIDs(i), _App.Database.OLEDBConnection, ",", True))
             End If
 
             ' A batch is sent once its text is longer than cDBQueryLength, or at the last GUID
             ' so the remainder is not left out. The length check comes after appending, so a
             ' batch can exceed cDBQueryLength by one formatted GUID.
-            If sbGUIDs.ToString.Length > cDBQueryLength OrElse i = _GUIDs.Count - 1 Then
+            If sbGUIDs.ToString.Length > cDBQueryLength OrElse i = GUIDs.Count - 1 Then
 
                 ' The INNER JOIN drops observations whose ID_Art has no tblArten row. The LEFT
                 ' OUTER JOIN keeps entries without a parent, and their parent columns come

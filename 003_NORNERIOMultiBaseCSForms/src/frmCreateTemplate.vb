@@ -215,7 +215,11 @@ Public Class frmCreateTemplate
 
         '----------------------------------------------------------------------------------------------------
         Dim GeoRefImage As New Standard.GIS.clsGeoRefImage(txtImageFile.Value.Trim, 5000, False)
-        GeoRefImage.Save(_App.System.TemplateDataFolder & "\" & sFolderName & "\" & System.IO.Path.GetFileName(txtImageFile.Value.Trim), True, True)
+        ' GDI+ writes the picture under the path as given, so the path takes this system's separator.
+        If GeoRefImage.Save((_App.System.TemplateDataFolder & "\" & sFolderName & "\" & System.IO.Path.GetFileName(txtImageFile.Value.Trim)).Replace("\"c, IO.Path.DirectorySeparatorChar), True, True) = False Then
+            MessageBox.Show("Die Hintergrundkarte konnte nicht in der Kartenvorlage gespeichert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End If
 
         '----------------------------------------------------------------------------------------------------
         Dim clsExportMapProperties As New BaseClasses.clsExportMapProperties(Application)

@@ -60,10 +60,11 @@ Partial Public Class frmGMapEditor
             End If
 
             If Application.Parameter.WebTileFileCache.Value.Trim <> "" Then
-                ' The setting is joined to "TileDBv5\en\Data.gmdb" with no separator, so it must
-                ' end in a backslash: "C:\Cache\" gives "C:\Cache\TileDBv5\en\Data.gmdb". The same
-                ' path is shown in FillPropertys and must stay in step.
-                _SQLiteConnection = _App.NetObjects.Access.ConnectDatabase(Application.Parameter.WebTileFileCache.Value & "TileDBv5\en\Data.gmdb", "", True, False)
+                ' The setting is a folder written without a closing separator (its default and the
+                ' folder choice), so the cache file "TileDBv5\en\Data.gmdb" is joined with one:
+                ' "C:\Cache" gives "C:\Cache\TileDBv5\en\Data.gmdb". The same path is shown in
+                ' FillPropertys and must stay in step.
+                _SQLiteConnection = _App.NetObjects.Access.ConnectDatabase(IO.Path.Combine(Application.Parameter.WebTileFileCache.Value, "TileDBv5", "en", "Data.gmdb"), "", True, False)
                 ' A Nothing result leaves the form with no local source, and no exception is
                 ' raised.
                 If _SQLiteConnection IsNot Nothing Then _SQLiteConnection.Open()
@@ -164,7 +165,7 @@ Partial Public Class frmGMapEditor
                 rSourceConnection = _OLEDBConnectionGMAP
 
             ElseIf _SQLiteConnection IsNot Nothing Then
-                _PropertyItems.Add(New clsPropertyGridItem("Allgemeine Daten", "Datenbank", Application.Parameter.WebTileFileCache.Value & "TileDBv5\en\Data.gmdb", GetType(System.String), True, True, "Pfad zur Cache-Datenbank für WebTileServer-Kartenkacheln"))
+                _PropertyItems.Add(New clsPropertyGridItem("Allgemeine Daten", "Datenbank", IO.Path.Combine(Application.Parameter.WebTileFileCache.Value, "TileDBv5", "en", "Data.gmdb"), GetType(System.String), True, True, "Pfad zur Cache-Datenbank für WebTileServer-Kartenkacheln"))
                 rTableName = "Tiles"
                 rDateField = "CacheTime"
                 rSourceConnection = _SQLiteConnection

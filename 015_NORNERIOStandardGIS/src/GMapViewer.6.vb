@@ -75,6 +75,56 @@ Partial Public Class GMapViewer
         End Select
     End Sub
 
+    Private Sub GMapControl_MouseUp(sender As Object, e As MouseEventArgs) Handles GMapControl.MouseUp
+        ' As MapViewer.MapControl_MouseUp: only a left release acts. Identify searches from the
+        ' press (start pixel (0,0) = none, the released point alone) to the release.
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        _IsMouseDown = False
+
+        Select Case _MapFunction
+            Case eMapFunction.IdentifyItems
+                Dim oFrom As New PointLatLng
+                If _MapUserStartPoint.X > 0 OrElse _MapUserStartPoint.Y > 0 Then oFrom = GMapControl.FromLocalToLatLng(_MapUserStartPoint.X, _MapUserStartPoint.Y)
+                DoIdentifyItems(oFrom, GMapControl.FromLocalToLatLng(e.X, e.Y), New GPoint(e.X, e.Y))
+                _MapUserStartPoint = New Point()
+                _MapUserRect = Rectangle.Empty
+            Case eMapFunction.IdentifyItemsWMS
+                DoIdentifyItemsWMS(New GPoint(e.X, e.Y))
+        End Select
+    End Sub
+
+    Private Sub GMapControl_Paint(sender As Object, e As PaintEventArgs) Handles GMapControl.Paint
+        ' The grid over the map, as MapViewer.MapControl_Paint draws it: the cells in view (cells
+        ' off the view are dropped by IsRasterValid), borders from 20 px cell width, numbers from 80 px.
+        If Not IsShowRaster Then Exit Sub
+        Dim oArea As RectLatLng = GMapControl.ViewArea
+        Dim Rasterliste As List(Of clsRasterItem)
+        Select Case RasterType
+            Case clsFunctions.eRasterType.Germany_ETRS_LAEA_1
+                Rasterliste = Func.GetLAEA1Items(oArea.Left, oArea.Bottom, oArea.Right, oArea.Top, clsCoordinateSystems.Proj4_WGS84)
+            Case clsFunctions.eRasterType.Germany_ETRS_LAEA_10
+                Rasterliste = Func.GetLAEA10Items(oArea.Left, oArea.Bottom, oArea.Right, oArea.Top, clsCoordinateSystems.Proj4_WGS84)
+            Case Else
+                Rasterliste = Func.GetTK25Items(oArea.Left, oArea.Bottom, oArea.Right, oArea.Top, clsCoordinateSystems.Proj4_WGS84)
+        End Select
+
+        Dim oFormat As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+        Using oPen As New Pen(Color.Red, 2), oFont As New Font("Segoe UI", 12.0F, FontStyle.Bold)
+            For Each oItem As clsRasterItem In Rasterliste
+                Dim oPolygon = oItem.GetPolygon(clsCoordinateSystems.Proj4_WGS84)
+                If Not IsRasterValid(oPolygon) Then Continue For
+                Dim aPoints = oPolygon.Coordinates.Select(Function(c)
+                                                              Dim p = GMapControl.FromLatLngToLocal(New PointLatLng(c.Y, c.X))
+                                                              Return New Point(CInt(p.X), CInt(p.Y))
+                                                          End Function).ToArray()
+                Dim iWidth As Integer = aPoints.Max(Function(p) p.X) - aPoints.Min(Function(p) p.X)
+                If iWidth > 20 Then e.Graphics.DrawPolygon(oPen, aPoints)
+                Dim oMitte = GMapControl.FromLatLngToLocal(New PointLatLng(oPolygon.EnvelopeInternal.Centre.Y, oPolygon.EnvelopeInternal.Centre.X))
+                If iWidth > 80 Then e.Graphics.DrawString(oItem.Value, oFont, Brushes.Red, oMitte.X, oMitte.Y, oFormat)
+            Next
+        End Using
+    End Sub
+
     Private Sub GMapControl_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles GMapControl.MouseDoubleClick
         ' A double click ends the measurement and drops its points.
         If _MapFunction = eMapFunction.Messure Then

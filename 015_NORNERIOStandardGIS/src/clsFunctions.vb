@@ -234,12 +234,16 @@ Partial Public Class clsFunctions
     End Function
 
     Public Function WKTToGeometry(ByVal WKT As String) As NetTopologySuite.Geometries.Geometry
-        ' Blank or whitespace-only text returns Nothing. A parse error from the reader is not
-        ' caught here.
+        ' Blank or whitespace-only text returns Nothing, and so does text the reader cannot read
+        ' as a geometry.
         If WKT.Trim = "" Then Return Nothing
         Dim oReader As New WKTReader
         Dim oGeo As NetTopologySuite.Geometries.Geometry
-        oGeo = oReader.Read(WKT)
+        Try
+            oGeo = oReader.Read(WKT)
+        Catch ex As Exception
+            Return Nothing
+        End Try
         Return oGeo
     End Function
 

@@ -1353,8 +1353,9 @@ Public Class clsGeoRefImage
 				End Using
 			Else
 				'übergeordnetes Koordinatensystem abspeichern, auch wenn nicht bekannt
+				' (without any system, e.g. a picture with a world file only, the file stays empty)
 				Using oStream As New IO.StreamWriter(sFName)
-					oStream.WriteLine(ProjectionInfo.ToEsriString())
+					oStream.WriteLine(ProjectionInfo?.ToEsriString())
 				End Using
 			End If
 			If IO.File.Exists(sFName) = False Then bOK = False

@@ -357,8 +357,8 @@ Namespace GMap.NET.WindowsForms
             Return bmp
         End Function
 
+        ''' <summary>Draws the overlays, then raises Paint, so the host's own drawing lies over the map.</summary>
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            MyBase.OnPaint(e)
             e.Graphics.Clear(EmptyTileColor)
             For Each o In Overlays.Where(Function(x) x.IsVisibile)
                 If PolygonsEnabled Then
@@ -381,6 +381,7 @@ Namespace GMap.NET.WindowsForms
                     Next
                 End If
             Next
+            MyBase.OnPaint(e)
         End Sub
 
         Private Function ToPoint(p As PointLatLng) As Point
