@@ -136,7 +136,13 @@ Public Class Part038MapsTests
     <Fact>
     Public Sub Auswertung_GesamteDatenbank_FindsTheObservations()
         Dim Main As frmMain = Nothing, Cs As String = Nothing
+        ' A refusal is a message box: closed, so the test fails instead of waiting.
+        Dim Closer As New Timer With {.Interval = 500}
+        AddHandler Closer.Tick, Sub()
+                                    For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox)).ToList() : m.Close() : Next
+                                End Sub
         Try
+            Closer.Start()
             Main = Part003NavigationTests.Start(Cs)
             Main.Show()
             Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (1001, @p0, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1);" &
@@ -156,6 +162,7 @@ Public Class Part038MapsTests
             Assert.True(Page.DoAnalysis(eAnalysisType.Rasterfrequenz, 0), Page.LastErrorMsg)
             Assert.Equal("Rasterfrequenz", Page.Title)
         Finally
+            Closer.Dispose()
             Main?.Close() : Main?.Dispose()
         End Try
     End Sub
