@@ -15,12 +15,48 @@ Namespace System.Data.SqlServerCe
     End Enum
 
     Partial Public Class SqlCeConnection
-        ''' <summary>The schema collections (Tables, Columns, ...) of the SQLite file.</summary>
+        ''' <summary>The schema collections of the file: Tables, Views and Columns read from the SQLite catalogue as SQL Server
+        ''' Compact lists them (restrictions: catalog, schema, table, then column or table type, names without regard to case);
+        ''' other collections from SQLite.</summary>
         Public Overrides Function GetSchema(collectionName As String) As DataTable
-            Return Inner.GetSchema(collectionName)
+            Return GetSchema(collectionName, Nothing)
         End Function
         Public Overrides Function GetSchema(collectionName As String, restrictionValues As String()) As DataTable
-            Return Inner.GetSchema(collectionName, restrictionValues)
+            If State <> ConnectionState.Open Then Throw New InvalidOperationException("The connection is not open.")
+            Dim sql As String
+            Select Case If(collectionName, "").ToUpperInvariant()
+                Case "TABLES"
+                    sql = "SELECT NULL AS TABLE_CATALOG, NULL AS TABLE_SCHEMA, name AS TABLE_NAME, 'TABLE' AS TABLE_TYPE FROM sqlite_master WHERE type='table' AND name NOT LIKE 'sqlite!_%' ESCAPE '!'" &
+                          " AND (@t IS NULL OR name=@t COLLATE NOCASE) AND (@x IS NULL OR @x='TABLE' COLLATE NOCASE) ORDER BY name"
+                Case "VIEWS"
+                    sql = "SELECT NULL AS TABLE_CATALOG, NULL AS TABLE_SCHEMA, name AS TABLE_NAME, sql AS VIEW_DEFINITION FROM sqlite_master WHERE type='view' AND (@t IS NULL OR name=@t COLLATE NOCASE) ORDER BY name"
+                Case "COLUMNS"
+                    sql = "SELECT NULL AS TABLE_CATALOG, NULL AS TABLE_SCHEMA, t.name AS TABLE_NAME, c.name AS COLUMN_NAME, c.cid + 1 AS ORDINAL_POSITION, c.dflt_value AS COLUMN_DEFAULT," &
+                          " CASE WHEN c.""notnull"" = 0 AND c.pk = 0 THEN 'YES' ELSE 'NO' END AS IS_NULLABLE, c.type AS DATA_TYPE, NULL AS CHARACTER_MAXIMUM_LENGTH" &
+                          " FROM sqlite_master t, pragma_table_info(t.name) c WHERE t.type='table' AND t.name NOT LIKE 'sqlite!_%' ESCAPE '!'" &
+                          " AND (@t IS NULL OR t.name=@t COLLATE NOCASE) AND (@x IS NULL OR c.name=@x COLLATE NOCASE) ORDER BY t.name, c.cid"
+                Case Else
+                    Return Inner.GetSchema(collectionName, restrictionValues)
+            End Select
+            Dim r As String() = If(restrictionValues, New String() {})
+            Dim dt As New DataTable(collectionName)
+            Using c As New Global.System.Data.SQLite.SQLiteCommand(sql, Inner)
+                c.Parameters.AddWithValue("@t", If(r.Length > 2 AndAlso r(2) IsNot Nothing, CObj(r(2)), DBNull.Value))
+                c.Parameters.AddWithValue("@x", If(r.Length > 3 AndAlso r(3) IsNot Nothing, CObj(r(3)), DBNull.Value))
+                Using a As New Global.System.Data.SQLite.SQLiteDataAdapter(c)
+                    a.Fill(dt)
+                End Using
+            End Using
+            If dt.Columns.Contains("DATA_TYPE") Then
+                ' The declared type as SQL Server Compact names it: "nvarchar(255)" is nvarchar of at most 255 characters.
+                dt.Columns("CHARACTER_MAXIMUM_LENGTH").ReadOnly = False
+                For Each row As DataRow In dt.Rows
+                    Dim m = Text.RegularExpressions.Regex.Match(Convert.ToString(row("DATA_TYPE")), "^\s*(\w*)\s*(?:\(\s*(\d+))?")
+                    row("DATA_TYPE") = m.Groups(1).Value.ToLowerInvariant()
+                    If m.Groups(2).Success AndAlso m.Groups(1).Value.ToLowerInvariant().Contains("char") Then row("CHARACTER_MAXIMUM_LENGTH") = CInt(m.Groups(2).Value)
+                Next
+            End If
+            Return dt
         End Function
     End Class
 

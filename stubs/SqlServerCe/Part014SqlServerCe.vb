@@ -72,7 +72,8 @@ Namespace System.Data.SqlServerCe
         Public Overrides Sub Open()
             If State = ConnectionState.Open Then Return
             If Not IO.File.Exists(DataSource) Then Throw New SqlCeException("The database file cannot be found. [ Data Source = " & DataSource & " ]")
-            Inner = New Global.System.Data.SQLite.SQLiteConnection("Data Source=" & DataSource & ";DateTimeFormat=InvariantCulture")
+            ' SQL Server Compact commits deferred by default (written out at its flush interval), so SQLite is not made to wait for the disk on each commit.
+            Inner = New Global.System.Data.SQLite.SQLiteConnection("Data Source=" & DataSource & ";DateTimeFormat=InvariantCulture;Synchronous=Off")
             Inner.Open()
         End Sub
         Protected Overrides Sub Dispose(disposing As Boolean)
