@@ -13,9 +13,20 @@ Public Class clsStart
     Public Shared Sub Main()
         System.Windows.Forms.Application.EnableVisualStyles()
         System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(False)
+        AddHandler System.Windows.Forms.Application.ThreadException, AddressOf ShowThreadException
 
         Dim Main As frmMain = StartSession(New clsApplication)
         If Main IsNot Nothing Then System.Windows.Forms.Application.Run(Main)
+    End Sub
+
+    ''' <summary>The dialog .NET shows for a fault in an event handler (Mono would end the message loop): Continue goes on, Quit ends the program.</summary>
+    Private Shared Sub ShowThreadException(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        Using dlg As New ThreadExceptionDialog(e.Exception)
+            If dlg.ShowDialog() = DialogResult.Abort Then
+                System.Windows.Forms.Application.Exit()
+                Environment.Exit(0)
+            End If
+        End Using
     End Sub
 
     ''' <summary>Runs the session start; returns the main window (not yet shown), or Nothing when the user cancels.</summary>
@@ -65,7 +76,7 @@ Public Class clsStart
 
     ''' <summary>
     ''' Chooses and opens the project database, creates or converts its tables when the table version asks for it
-    ''' and logs the user in when user management is on. False when the user cancels or the database can't be used.
+    ''' and logs the user in when user management is on (else the session runs as the database's admin account). False when the user cancels or the database can't be used.
     ''' </summary>
     Public Shared Function ConnectDataBase(App As clsApplication, Owner As IWin32Window) As Boolean
         Dim ErrorMsg As String = ""
@@ -113,6 +124,8 @@ Public Class clsStart
                 frm.Application = App
                 If frm.ShowDialog(Owner) <> DialogResult.OK Then Return False
             End Using
+        Else
+            App.User.LoadAdmin()
         End If
 
         Return True
