@@ -80,4 +80,60 @@ Public Class Part039ReferenzTests
         End Try
     End Sub
 
+    ' Job (issue 39.1): the species route of a new database. With the reference service granting the rights, the project
+    ' database chosen as reference database in Optionen counts at once (no restart), and EintragNeu adds two taxa under
+    ' the group of the new list selected in the tree (a group without species yet).
+    <Fact>
+    Public Sub SpeciesRoute_OptionsThenEintragNeu_AddsTaxaToNewList()
+        Dim Cs = NewDatabase()
+        Using Server As New ReferenzServiceStandIn.ReferenzServer
+            Server.Start()
+            Server.AddUser("ref-admin", New ReferenzServiceStandIn.ReferenzServer.UserRights With {.IsAdmin = True})
+            SetServiceUrl(Server.ServiceUrl)
+            Dim Main = Start(Cs)
+            Dim App = Main.Application
+            Try
+                Exec(Cs, "CREATE TABLE MultiBaseCS_Referenz (ID INT); INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel'); INSERT INTO tblArtengruppen (ID_Gruppe, ID_Kategorie, Gruppe, Gruppe_wiss) VALUES (1, 4, 'Drosseln', 'Turdidae'); INSERT INTO tblArtenTyp (ID_ArtenTyp, ID_Sort, Artentyp) VALUES (140, 140, 'Art')")
+                App.AuthServer_AccessToken = "ref-admin"
+                Main.Show()
+                ' Optionen > Referenzlistenpflege: the project database (the dialog stores its own copy of the options, then OK).
+                Using Steps As New Answers(Sub(f)
+                                               Dim o As New clsRefListPflege(App) With {.UseConnectionStringDataBase = True, .ConnectionStringReferenz = "Provider=NPGSQL;" & Cs}
+                                               o.Store()
+                                               f.DialogResult = DialogResult.OK
+                                           End Sub)
+                    Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Optionen)
+                End Using
+                Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.ReferenzPflege)
+                System.Windows.Forms.Application.DoEvents()
+                Dim Page = Assert.IsType(Of ctlReferenzEditor)(Main.Page)
+                Assert.True(Page.IsReferenzDB)
+
+                Dim Arten = Find(Of ctlReferenzEditArten)(Page, "ctlReferenzEditArten")
+                Dim Tree = Find(Of TreeView)(Arten, "trvArten")
+                ' EintragNeu (ribbon) under the group "Drosseln" of the new list, answered in the add dialog.
+                Dim Kategorie = Assert.Single(Tree.Nodes.Cast(Of TreeNode))
+                Kategorie.Expand()
+                Assert.True(Kategorie.Nodes.Count > 0, "no group: " & Kategorie.Text)
+                Tree.SelectedNode = Assert.Single(Kategorie.Nodes.Cast(Of TreeNode))
+                For Each Name In {"Turdus merula", "Turdus philomelos"}
+                    Using Steps As New Answers(Sub(f)
+                                                   Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(f, "txtArtWissenschaftlich").Value = Name
+                                                   Find(Of Control)(f, "txtArtenTyp").GetType.GetProperty("Value").SetValue(Find(Of Control)(f, "txtArtenTyp"), "140")
+                                                   f.GetType.GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                                               End Sub)
+                        Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Stammdaten_EintragNeu))
+                        Assert.StartsWith("frmReferenzAddArt", Assert.Single(Steps.Seen))
+                    End Using
+                Next
+                Assert.Equal(2L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblArten WHERE ID_Gruppe=1 AND Art_Wissenschaftlich LIKE 'Turdus %'")))
+
+            Finally
+                App.AuthServer_AccessToken = ""
+                Main.Close()
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -2228,7 +2228,9 @@ Public Class ctlReferenzEditArten
          .ID_Artentyp_Init = ID_Artentyp
          If Not .ShowDialog() = System.Windows.Forms.DialogResult.OK Then Return 0
       End With
-      UpdateNodeChilds(trvArten.SelectedNode)
+      ' A collapsed parent is opened (BeforeExpand loads its children, the new one too); reloading the children of a
+      ' collapsed node only had the selection of the new node expand it again and drop the node just selected.
+      If trvArten.SelectedNode.IsExpanded Then UpdateNodeChilds(trvArten.SelectedNode) Else trvArten.SelectedNode.Expand()
       Return frm.ID_Art_New
    End Function
 

@@ -119,8 +119,16 @@ Partial Public Class frmMain
             Case eMenuConstants.cMenu_AppMenu_Optionen
                 Using frm As New BaseClasses.frmOptions
                     frm.Application = _App
-                    frm.ShowDialog(Me)
+                    If frm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
                 End Using
+                ' The dialog saved its own copy of the options: the session and the reference page read them anew.
+                _App.ResetOptionen()
+                If _Pages.ContainsKey(UserControls.ShortcutBar.eModule.ReferenzPflege) Then
+                    With CType(_Pages(UserControls.ShortcutBar.eModule.ReferenzPflege), ctlReferenzEditor)
+                        .ResetOptionen()
+                        .Init()
+                    End With
+                End If
 
             Case eMenuConstants.cMenu_Extras_EditIniFile
                 Using frm As New DevEx.frmEditIniFile(_App)

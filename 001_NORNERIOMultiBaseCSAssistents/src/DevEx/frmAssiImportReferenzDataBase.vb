@@ -105,7 +105,7 @@ Public Class frmAssiImportReferenzDataBase
                 ' Only fully ticked items count.
                 If lstFields.Items(I).CheckState <> CheckState.Checked Then Continue For
 
-                lFields.Add(CStr(lstFields.Items(I).Value))
+                lFields.Add(CStr(lstFields.Items(I).Value).Trim.ToUpper)
             Next
 
             ImportFields = lFields
@@ -285,7 +285,7 @@ Public Class frmAssiImportReferenzDataBase
                 If sBez.StartsWith("BL200") And NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sBez.Substring(2)) Then sBez = "Bundeslandvorkommen: " & NORNERIO.Standard.Components.clsGlobalFunctions.GetBundeslandName(CType(CInt(sBez.Substring(2)), NORNERIO.Standard.BaseClasses.Enums.eBundeslaender))
 
                 ' The item value is the column name exactly as it appears in the file, untrimmed.
-                ' ImportFields returns these values.
+                ' ImportFields returns these values trimmed and in upper case, as the import looks for them.
                 lstItem = New DevExpress.XtraEditors.Controls.CheckedListBoxItem(dc.ColumnName)
                 lstItem.Description = sBez
                 lstFields.Items.Add(lstItem)

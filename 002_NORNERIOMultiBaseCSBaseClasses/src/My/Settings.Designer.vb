@@ -67,7 +67,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://service.example/MBCS_Referenz/v3/MBCS_Referenz.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8098/MBCS_Referenz.asmx")>  _
         Public ReadOnly Property AK_MultiBaseCS_BaseClasses_MBCS_Referenz_MBCS_Referenz() As String
             Get
                 Return CType(Me("AK_MultiBaseCS_BaseClasses_MBCS_Referenz_MBCS_Referenz"),String)
