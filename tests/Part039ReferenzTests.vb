@@ -1,0 +1,139 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports Npgsql
+
+''' <summary>Issue 39 item 1 (species route of a new database), issue 37 item 9 (reference service stand-in), issue 35 item 1 (session user without user management).</summary>
+Public Class Part039ReferenzTests
+
+    Private Shared ReadOnly Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+
+    Private Shared Function NewDatabase() As String
+        Return CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, Nothing))
+    End Function
+
+    Private Shared Function Start(Cs As String) As frmMain
+        Return CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+    End Function
+
+    Private Shared Sub Exec(Cs As String, Sql As String)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand(Sql, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(Cs As String, Sql As String) As Object
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand(Sql, c) : Return cmd.ExecuteScalar : End Using
+        End Using
+    End Function
+
+    ''' <summary>Answers the modal dialogs that open while an action runs, one step per dialog (others are closed).</summary>
+    Private Class Answers
+        Implements IDisposable
+        Private ReadOnly _Timer As New Timer With {.Interval = 200}
+        Private ReadOnly _Steps As New Queue(Of Action(Of Form))
+        Private ReadOnly _Done As New HashSet(Of Form)
+        Public ReadOnly Seen As New List(Of String)
+        Public Sub New(ParamArray Steps() As Action(Of Form))
+            For Each s In Steps : _Steps.Enqueue(s) : Next
+            AddHandler _Timer.Tick, Sub()
+                                        Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not _Done.Contains(x))
+                                        If f Is Nothing Then Return
+                                        _Done.Add(f)
+                                        Seen.Add(f.GetType.Name & ": " & f.Text)
+                                        If _Steps.Count = 0 Then f.Close() Else _Steps.Dequeue()(f)
+                                    End Sub
+            _Timer.Start()
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Timer.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>Points the reference service proxy (002 My.Settings) at the given address.</summary>
+    Private Shared Sub SetServiceUrl(Url As String)
+        Dim t = GetType(clsApplication).Assembly.GetType("NORNERIO.MultiBaseCS.BaseClasses.My.MySettings")
+        Dim Settings = t.GetProperty("Default").GetValue(Nothing)
+        t.GetProperty("Item", New Type() {GetType(String)}).SetValue(Settings, Url, New Object() {"AK_MultiBaseCS_BaseClasses_MBCS_Referenz_MBCS_Referenz"})
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(Parent As Control, Name As String) As T
+        Return CType(Parent.Controls.Find(Name, True).First, T)
+    End Function
+
+    ' Job (issue 35.1): with user management off (a new database), the start makes the database's admin account the
+    ' session user, so the rights checks of Stammdaten deletes (Admin group) and Korrektureintrag pass.
+    <Fact>
+    Public Sub Start_WithoutUserManagement_SessionUserIsAdmin()
+        Dim Main = Start(NewDatabase())
+        Try
+            Dim App = Main.Application
+            Assert.False(CBool(App.UseLogin))
+            Assert.Equal(clsEnums.eUserGroup.Admin_3, App.User.UserGroup)
+            Assert.NotEqual("", If(App.User.GUID_User, "").Trim)
+            Assert.True(App.User.EditKorrekturItems)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 39.1): the species route of a new database. With the reference service granting the rights, the project
+    ' database chosen as reference database in Optionen counts at once (no restart), and EintragNeu adds two taxa under
+    ' the group of the new list selected in the tree (a group without species yet).
+    <Fact>
+    Public Sub SpeciesRoute_OptionsThenEintragNeu_AddsTaxaToNewList()
+        Dim Cs = NewDatabase()
+        Using Server As New ReferenzServiceStandIn.ReferenzServer
+            Server.Start()
+            Server.AddUser("ref-admin", New ReferenzServiceStandIn.ReferenzServer.UserRights With {.IsAdmin = True})
+            SetServiceUrl(Server.ServiceUrl)
+            Dim Main = Start(Cs)
+            Dim App = Main.Application
+            Try
+                Exec(Cs, "CREATE TABLE MultiBaseCS_Referenz (ID INT); INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel'); INSERT INTO tblArtengruppen (ID_Gruppe, ID_Kategorie, Gruppe, Gruppe_wiss) VALUES (1, 4, 'Drosseln', 'Turdidae'); INSERT INTO tblArtenTyp (ID_ArtenTyp, ID_Sort, Artentyp) VALUES (140, 140, 'Art')")
+                App.AuthServer_AccessToken = "ref-admin"
+                Main.Show()
+                ' Optionen > Referenzlistenpflege: the project database (the dialog stores its own copy of the options, then OK).
+                Using Steps As New Answers(Sub(f)
+                                               Dim o As New clsRefListPflege(App) With {.UseConnectionStringDataBase = True, .ConnectionStringReferenz = "Provider=NPGSQL;" & Cs}
+                                               o.Store()
+                                               f.DialogResult = DialogResult.OK
+                                           End Sub)
+                    Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Optionen)
+                End Using
+                Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.ReferenzPflege)
+                System.Windows.Forms.Application.DoEvents()
+                Dim Page = Assert.IsType(Of ctlReferenzEditor)(Main.Page)
+                Assert.True(Page.IsReferenzDB)
+
+                Dim Arten = Find(Of ctlReferenzEditArten)(Page, "ctlReferenzEditArten")
+                Dim Tree = Find(Of TreeView)(Arten, "trvArten")
+                ' EintragNeu (ribbon) under the group "Drosseln" of the new list, answered in the add dialog.
+                Dim Kategorie = Assert.Single(Tree.Nodes.Cast(Of TreeNode))
+                Kategorie.Expand()
+                Assert.True(Kategorie.Nodes.Count > 0, "no group: " & Kategorie.Text)
+                Tree.SelectedNode = Assert.Single(Kategorie.Nodes.Cast(Of TreeNode))
+                For Each Name In {"Turdus merula", "Turdus philomelos"}
+                    Using Steps As New Answers(Sub(f)
+                                                   Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(f, "txtArtWissenschaftlich").Value = Name
+                                                   Find(Of Control)(f, "txtArtenTyp").GetType.GetProperty("Value").SetValue(Find(Of Control)(f, "txtArtenTyp"), "140")
+                                                   f.GetType.GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                                               End Sub)
+                        Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Stammdaten_EintragNeu))
+                        Assert.StartsWith("frmReferenzAddArt", Assert.Single(Steps.Seen))
+                    End Using
+                Next
+                Assert.Equal(2L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblArten WHERE ID_Gruppe=1 AND Art_Wissenschaftlich LIKE 'Turdus %'")))
+
+            Finally
+                App.AuthServer_AccessToken = ""
+                Main.Close()
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
+End Class
