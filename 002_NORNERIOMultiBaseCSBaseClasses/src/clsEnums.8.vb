@@ -273,7 +273,7 @@ Partial Public Class clsEnums
     <Description("Gemeinde")> Gemeinde = 6
     <Description("Gemarkung")> Gemarkung = 7
     <Description("EURING-Region")> EuringRegion = 8
-        Region = 9
+        <Description("Region (Kreisschlüssel)")> Region = 9
         EURing_SF = 10
   End Enum
   Public Enum eRelation

@@ -53,7 +53,7 @@ Partial Public Class clsGlobalFunctions
             Q.InitQuery("UPDATE tblDeletedRecords SET Ref_ID=" & P & "Ref_ID,Flag_InService=" & P & "Flag_InService,Delete_Date=" & P & "Delete_Date WHERE ID_DR=" & ID_DR)
         End If
         Q.AddParameterWithValue("Ref_ID", Ref_ID)
-        Q.AddParameterWithValue("Flag_InService", False)
+        Q.AddParameterWithValue("Flag_InService", 0)
         Q.AddParameterWithValue("Delete_Date", Now)
         Return Q.ExecuteNonQuery() > 0
     End Function

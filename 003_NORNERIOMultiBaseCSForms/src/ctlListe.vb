@@ -1491,7 +1491,7 @@ Public Class ctlListe
         If GUIDs_Daten.Count = 1 Then
             Dim IDAddIn As String = NZ(Beobachtungen_List.SelectedValue("ID_AddIn"), "")
 
-            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(IDAddIn.Trim) Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(IDAddIn.Trim) AndAlso CInt(IDAddIn.Trim) > 0 Then
                 RaiseEvent ShowAddIn(GUIDs_Daten(0), CInt(IDAddIn.Trim))
             Else
                 Dim GUID_Group As String

@@ -151,6 +151,7 @@ Partial Public Class Beobachtung
             MessageBox.Show("Die Beobachtung kann nicht gelöscht werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
+        If Not MessageBox.Show("Möchten Sie diese Beobachtung wirklich löschen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then Exit Sub
         _Beobachtung.Flag_Trash = True
         If _Beobachtung.Store(True) Then
             Navigate(clsEnums.eNavigation.NextItem, ExcludeAddIn)

@@ -511,6 +511,18 @@ Namespace Syncfusion.Windows.Forms.Edit
             _Tip.Show(String.Join(Environment.NewLine, u.List.Select(Function(p) p.Key & If(p.Value = "", "", " - " & p.Value))), Me, GetPositionFromCharIndex(SelectionStart) + New Size(0, Font.Height), 5000)
         End Sub
 
+        ''' <summary>A click gives the editor the keyboard focus, as the editor does. Mono sets none on a click when the
+        ''' editor is already its container's active control (so after a message box, typed keys reached no control).</summary>
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            If Not Focused Then
+                Dim Caret = SelectionStart
+                Focus()
+                ' The first focus selects the whole text (TextBoxBase); the click keeps the caret where it put it.
+                Me.Select(Caret, 0)
+            End If
+            MyBase.OnMouseDown(e)
+        End Sub
+
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             If e.KeyCode = Keys.Space AndAlso e.Control Then
                 e.Handled = True

@@ -56,19 +56,19 @@ Public Class frmEditKorrekturElemente
       Exit Sub
     Else
       DisplayMember.Clear()
-      DisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus))
+      DisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus))
 
       With txtStatus
         .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         .OwnerForm = Me.ParentForm
-        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus,
+        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus,
                                                                 False,
                                                                 0,
                                                                 clsEnums.eAddInType.Unbekannt,
                                                                 "",
                                                                 ""),
-                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus),
-                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus), DisplayMember)
+                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus),
+                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus), DisplayMember)
         .Value = ""
         .Refresh()
       End With

@@ -1,0 +1,241 @@
+Imports System.Reflection
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports NORNERIO.MultiBaseCS.UserControls
+Imports Npgsql
+
+''' <summary>Issue 39 (faults seen by hand, round 2): deletes on PostgreSQL, the place search, the list's edit command,
+''' the correction statuses, the list's SQL filter editor and the entry page's delete question.</summary>
+Public Class Part039FaultTests
+
+    ''' <summary>Answers the modal windows that open while it runs (Answer gets each one); notes their titles and texts.</summary>
+    Private Class Dialogs
+        Implements IDisposable
+        Private ReadOnly _Timer As New Timer With {.Interval = 200}
+        Private ReadOnly _Done As New HashSet(Of Form)
+        Public ReadOnly Seen As New List(Of String)
+        Public Sub New(Answer As Action(Of Form))
+            AddHandler _Timer.Tick, Sub()
+                                        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not _Done.Contains(x))
+                                        If f Is Nothing Then Return
+                                        _Done.Add(f)
+                                        Seen.Add(f.Text & " | " & AllText(f))
+                                        f.BeginInvoke(Sub()
+                                                          Application.DoEvents()
+                                                          Answer(f)
+                                                      End Sub)
+                                    End Sub
+            _Timer.Start()
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Timer.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function AllText(c As Control) As String
+        Return String.Join(" | ", c.Controls.Cast(Of Control).Select(Function(x) x.Text & " " & AllText(x)))
+    End Function
+
+    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    ''' <summary>Clicks the button of a message box or dialog whose text (without the accelerator) is one of Names.</summary>
+    Private Shared Sub Click(f As Form, ParamArray Names() As String)
+        Dim b = AllControls(f).OfType(Of Button).FirstOrDefault(Function(x) Names.Contains(x.Text.Replace("&", "")))
+        If b Is Nothing Then f.Close() Else b.PerformClick()
+    End Sub
+
+    ''' <summary>Handles the window messages for a while (timers, BeginInvoke).</summary>
+    Private Shared Sub Pump(Milliseconds As Integer)
+        Dim Until = Now.AddMilliseconds(Milliseconds)
+        Do While Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>Runs xdotool with the arguments (X server's mouse and keyboard, as a user's hand) and handles the window messages meanwhile.</summary>
+    Private Shared Sub XDo(Args As String)
+        Using x = Process.Start(New ProcessStartInfo("xdotool", Args) With {.UseShellExecute = False})
+            While Not x.HasExited
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+        End Using
+        Pump(300)
+    End Sub
+
+    Private Shared Sub MouseClick(c As Control)
+        Dim p = c.PointToScreen(New Point(c.Width \ 2, c.Height \ 2))
+        XDo("mousemove " & p.X & " " & p.Y & " click 1")
+    End Sub
+
+    Private Shared Function NewDatabase(Prefix As String) As String
+        Dim Name = Prefix & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Return Cs
+    End Function
+
+    ''' <summary>A session on a new database with its tables (as the program's start makes them).</summary>
+    Private Shared Function NewSession(ByRef Cs As String) As clsApplication
+        Cs = NewDatabase("mbcs_p039s_")
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Return App
+    End Function
+
+    ''' <summary>Starts the program as the README says (admin INI, no splash, no connection dialog) on a new database.</summary>
+    Private Shared Function StartMain(ByRef Cs As String) As frmMain
+        Cs = NewDatabase("mbcs_p039_")
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_p039m_" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
+        Dim Flags = {"NoSplashScreen", "NoDataBaseConnectionDialog"}
+        Using Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS")
+            Dim Saved = Flags.Select(Function(f) Key.GetValue(f)).ToList
+            Try
+                For Each f In Flags : Key.SetValue(f, "True") : Next
+                Dim App As New clsApplication
+                App.Version.AppPath = Folder
+                Return clsStart.StartSession(App)
+            Finally
+                For i = 0 To Flags.Length - 1
+                    If Saved(i) Is Nothing Then Key.DeleteValue(Flags(i), False) Else Key.SetValue(Flags(i), Saved(i))
+                Next
+                IO.Directory.Delete(Folder, True)
+            End Try
+        End Using
+    End Function
+
+    Private Shared Sub Sql(Cs As String, Text As String, ParamArray Values() As Object)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand(Text, c)
+                For i = 0 To Values.Length - 1 : cmd.Parameters.AddWithValue("p" & i, Values(i)) : Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(Cs As String, Text As String, ParamArray Values() As Object) As Object
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand(Text, c)
+                For i = 0 To Values.Length - 1 : cmd.Parameters.AddWithValue("p" & i, Values(i)) : Next
+                Return cmd.ExecuteScalar
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>The Liste page of a main window on a new database with one observation (ID_AddIn 0, as clsBeobachtung stores it).</summary>
+    Private Shared Function OpenListe(ByRef Main As frmMain, ByRef Cs As String, Daten As Guid, Optional Table As String = "tblDaten") As ctlListe
+        Main = StartMain(Cs)
+        Main.Show()
+        Sql(Cs, "INSERT INTO " & Table & " (GUID_Daten, ID_Art, Datum, ID_AddIn) VALUES (@p0, 1, '2024-04-12', 0)", Daten)
+        Main.ShowModule(ShortcutBar.eModule.Liste)
+        Return Assert.IsType(Of ctlListe)(Main.Page)
+    End Function
+
+    Private Shared Function Grid(Page As ctlListe) As NORNERIO.Standard.Controls.GridGroupingEx
+        Return CType(Page.Controls.Find("Beobachtungen_List", True)(0).Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+    End Function
+
+    ' Job (item 2): Liste, Papierkorb, an observation deleted for good on PostgreSQL: it is gone and recorded in
+    ' tblDeletedRecords as not yet sent (Flag_InService 0, a smallint).
+    <Fact>
+    Public Sub Papierkorb_DeleteForGood_RecordsDeletedGUID()
+        Dim Main As frmMain = Nothing, Cs As String = Nothing, Daten = Guid.NewGuid
+        Dim Page = OpenListe(Main, Cs, Daten, "tblTrash")
+        Try
+            Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.Papierkorb, "", NoMessage:=True))
+            Dim L = CType(Page.Controls.Find("Beobachtungen_List", True)(0), Beobachtungen_List)
+            Assert.Equal(1, Grid(Page).Table.Records.Count)
+            Grid(Page).Table.Records(0).SetSelected(True)
+            Using D As New Dialogs(Sub(f) Click(f, "Ja", "Yes", "OK"))
+                L.DeleteSelected()
+                Pump(500)
+            End Using
+            Assert.Equal(0L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblTrash")))
+            Assert.Equal(0, CInt(Scalar(Cs, "SELECT Flag_InService FROM tblDeletedRecords WHERE GUID_DR=@p0", Daten)))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (item 4): Liste, EintragBearbeiten on one plain observation (ID_AddIn 0) opens the Eingabe page with it.
+    <Fact>
+    Public Sub Liste_EditItem_PlainObservation_OpensEingabe()
+        Dim Main As frmMain = Nothing, Cs As String = Nothing, Daten = Guid.NewGuid
+        Dim Page = OpenListe(Main, Cs, Daten)
+        Try
+            Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
+            Grid(Page).Table.Records(0).SetSelected(True)
+            Page.EditItems()
+            Dim Eingabe = Assert.IsType(Of ctlEingabe)(Main.Page)
+            Assert.True(NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Equal(Daten.ToString, Eingabe.GUID_Daten))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (item 7): Liste, Filter SQL after a message (a filter without hits): a click into the editor and typed text
+    ' reach the SQL filter editor.
+    <Fact>
+    Public Sub Liste_FilterSQL_TypedTextReachesEditor()
+        Dim Main As frmMain = Nothing, Cs As String = Nothing
+        Dim Page = OpenListe(Main, Cs, Guid.NewGuid)
+        Try
+            Page.IsShowSQLFilter = True
+            Using D As New Dialogs(Sub(f) Click(f, "OK"))
+                Page.SetFilter(clsBeobachtungenList.eFilterModus.BenutzerSQL, "tblDaten.ID_Art=78")
+                Pump(500)
+            End Using
+            Dim Ed = AllControls(Page).OfType(Of Syncfusion.Windows.Forms.Edit.EditControl).First
+            MouseClick(Ed)
+            XDo("type --delay 50 ID_Art")
+            Assert.EndsWith("ID_Art", Ed.Text)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (item 8): Eingabe, Delete asks "... wirklich löschen?"; "Nein" keeps the observation out of the recycle bin.
+    <Fact>
+    Public Sub Eingabe_Delete_AsksFirst()
+        Dim Cs As String = Nothing
+        Dim Main = StartMain(Cs)
+        Dim Daten = Guid.NewGuid
+        Try
+            Main.Show()
+            Sql(Cs, "INSERT INTO tblDaten (GUID_Daten, ID_Art, Datum, ID_AddIn) VALUES (@p0, 1, '2024-04-12', 0)", Daten)
+            Main.ShowModule(ShortcutBar.eModule.Eingabe)
+            Dim Page = Assert.IsType(Of ctlEingabe)(Main.Page)
+            Page.GUID_Daten = Daten.ToString
+            Using D As New Dialogs(Sub(f) Click(f, "Nein", "No"))
+                Page.Beobachtung_Delete()
+                Pump(300)
+                Assert.Single(D.Seen)
+            End Using
+            Assert.Equal(0L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblTrash")))
+            Assert.Equal(1L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblDaten")))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+End Class
