@@ -882,7 +882,8 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
 
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             _Grid.RaiseMouseDown(New GridTableControlMouseEventArgs(Me, e))
-            MyBase.OnMouseDown(e)
+            ' A right click leaves the selection to the grid's handlers (Mono's DataGridView would select the row).
+            If e.Button <> MouseButtons.Right Then MyBase.OnMouseDown(e)
         End Sub
 
         Protected Overrides Sub OnColumnWidthChanged(e As DataGridViewColumnEventArgs)
