@@ -159,6 +159,27 @@ Public Class Part040ListeMenuTests
         End Try
     End Sub
 
+    ' A right click on one of two selected observations keeps both selected, so the menu acts on both.
+    <Fact>
+    Public Sub RightClickOnSelectedRow_KeepsTheMultiSelection()
+        Dim Main As frmMain = Nothing
+        Try
+            Dim Cs As String = Nothing, Selected As List(Of String) = Nothing
+            Dim L = OpenListe(Main, Cs, Selected)
+            Dim Grid = FindAll(L).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
+            Dim Dgv = CType(CObj(Grid.TableControl), DataGridView)
+            Dim Row = Dgv.SelectedRows.Cast(Of DataGridViewRow).Max(Function(r) r.Index)
+            Dim Cell = Dgv.GetCellDisplayRectangle(Dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index, Row, False)
+            Dim OnMouseDown = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            OnMouseDown.Invoke(Dgv, {New MouseEventArgs(MouseButtons.Right, 1, Cell.X + 5, Cell.Y + 5, 0)})
+            Dim Page = CType(Main.Page, ctlListe)
+            Assert.Equal(Selected.OrderBy(Function(x) x), Page.SelectedListItems_List.OrderBy(Function(x) x))
+        Finally
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
     Private Shared Function Find(Of T As Control)(Parent As Control, Name As String) As T
         Return CType(Parent.Controls.Find(Name, True)(0), T)
     End Function
