@@ -149,4 +149,32 @@ Public Class Part036EingabeTests
         Assert.Equal("frmEditIniFileConnectionItem", Seen)
     End Sub
 
+    ' Job (issue 37.2): the Koordinaten-Assistent's latitude (009 DevEx frmKoordinaten, "Grad, Minute, Sekunde") typed
+    ' with Space/comma as the user jumps over the mask's literals (txtBreite_KeyDown), trailing ones included, is taken.
+    <Fact>
+    Public Sub Koordinaten_LatitudeTypedWithTrailingSeparators_IsTaken()
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Using frm As New NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten With {.Application = New clsApplication}
+                frm.Show()
+                Field(frm, "cboEingabeTyp").Value = "4"
+                Dim Breite = CType(frm.GetType.GetField("_txtBreite", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), DevExpress.XtraEditors.TextEdit)
+                Dim Box = Breite.Controls.OfType(Of TextBox)().Single()
+                For Each c In "52 31 12 , "
+                    Dim Down As New KeyEventArgs(If(c = " "c, Keys.Space, If(c = ","c, Keys.Oemcomma, Keys.D0 + AscW(c) - 48)))
+                    GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Box, {Down})
+                    If Down.SuppressKeyPress Then Continue For
+                    Dim Press As New KeyPressEventArgs(c)
+                    GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Box, {Press})
+                    If Not Press.Handled Then Box.SelectedText = c
+                Next
+                Assert.Equal("52_ ° 31 ' 12 ''", Breite.Text)
+                Assert.InRange(CDbl(Field(frm, "Breite")), 52.5199, 52.5201)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
 End Class

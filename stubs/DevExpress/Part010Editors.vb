@@ -99,8 +99,28 @@ Namespace DevExpress.XtraEditors.Mask
     End Enum
 
     Partial Public Class MaskProperties
-        Public Property MaskType As MaskType = MaskType.None
-        Public Property EditMask As String = ""
+        Private _MaskType As MaskType = MaskType.None
+        Private _EditMask As String = ""
+        ''' <summary>Raised when the mask changes, so the editor shows its text in the new mask.</summary>
+        Public Event Changed As EventHandler
+        Public Property MaskType As MaskType
+            Get
+                Return _MaskType
+            End Get
+            Set(value As MaskType)
+                _MaskType = value
+                RaiseEvent Changed(Me, EventArgs.Empty)
+            End Set
+        End Property
+        Public Property EditMask As String
+            Get
+                Return _EditMask
+            End Get
+            Set(value As String)
+                _EditMask = value
+                RaiseEvent Changed(Me, EventArgs.Empty)
+            End Set
+        End Property
         Public Property UseMaskAsDisplayFormat As Boolean
     End Class
 
@@ -658,6 +678,117 @@ Namespace DevExpress.XtraEditors
         End Sub
         Protected Sub New(inner As Control, properties As Repository.RepositoryItemTextEdit)
             MyBase.New(inner, properties)
+            AddHandler properties.Mask.Changed, Sub(o, e) If SimpleMask() <> "" Then Text = Text
+        End Sub
+
+        ' Simple masks (MaskType.Simple), as the real editor shows them: the mask's literals stand in
+        ' place, '0' (digit), '9' (digit or space) and '#' (digit, space, + or -) are placeholders shown
+        ' as "_" until typed; "." stands for the culture's decimal separator, "\" makes the next a literal.
+        Private Function SimpleMask() As String
+            If Properties.Mask.MaskType <> DevExpress.XtraEditors.Mask.MaskType.Simple Then Return ""
+            Return Properties.Mask.EditMask
+        End Function
+        Private Function MaskSlots() As List(Of KeyValuePair(Of Boolean, Char))
+            Dim Slots As New List(Of KeyValuePair(Of Boolean, Char))
+            Dim M = SimpleMask()
+            Dim i = 0
+            While i < M.Length
+                Dim c = M(i)
+                If c = "\"c AndAlso i + 1 < M.Length Then
+                    i += 1 : Slots.Add(New KeyValuePair(Of Boolean, Char)(False, M(i)))
+                ElseIf c = "0"c OrElse c = "9"c OrElse c = "#"c Then
+                    Slots.Add(New KeyValuePair(Of Boolean, Char)(True, c))
+                ElseIf c = "."c Then
+                    Slots.Add(New KeyValuePair(Of Boolean, Char)(False, Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator(0)))
+                Else
+                    Slots.Add(New KeyValuePair(Of Boolean, Char)(False, c))
+                End If
+                i += 1
+            End While
+            Return Slots
+        End Function
+        Private Shared Function Accepts(Kind As Char, c As Char) As Boolean
+            If Char.IsDigit(c) Then Return True
+            If Kind = "9"c Then Return c = " "c
+            If Kind = "#"c Then Return c = " "c OrElse c = "+"c OrElse c = "-"c
+            Return False
+        End Function
+        ''' <summary>Puts one typed character into the masked text at Pos: into the placeholder there, or past the literal it names; gives the position after it, or -1 where the mask does not take it.</summary>
+        Private Shared Function PutChar(Slots As List(Of KeyValuePair(Of Boolean, Char)), Shown As Char(), Pos As Integer, c As Char) As Integer
+            Dim IsSep = Function(l As Char) (l = "."c OrElse l = ","c) AndAlso (c = "."c OrElse c = ","c)
+            While Pos < Slots.Count
+                If Not Slots(Pos).Key Then
+                    If Slots(Pos).Value = c OrElse IsSep(Slots(Pos).Value) Then Return Pos + 1
+                    Pos += 1
+                ElseIf Accepts(Slots(Pos).Value, c) OrElse c = "_"c Then
+                    Shown(Pos) = c
+                    Return Pos + 1
+                Else
+                    For j = Pos + 1 To Slots.Count - 1
+                        If Not Slots(j).Key AndAlso (Slots(j).Value = c OrElse IsSep(Slots(j).Value)) Then Return j + 1
+                    Next
+                    Return -1
+                End If
+            End While
+            Return -1
+        End Function
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(value As String)
+                If SimpleMask() = "" Then MyBase.Text = value : Return
+                Dim Slots = MaskSlots()
+                Dim Shown = Slots.Select(Function(sl) If(sl.Key, "_"c, sl.Value)).ToArray()
+                Dim Pos = 0
+                For Each c In If(value, "")
+                    Dim N = PutChar(Slots, Shown, Pos, c)
+                    If N > -1 Then Pos = N
+                Next
+                MyBase.Text = New String(Shown)
+            End Set
+        End Property
+        ''' <summary>A typed character fills the placeholder at the caret (literals are passed over); Backspace clears the one before it.</summary>
+        Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
+            MyBase.OnKeyPress(e)
+            If e.Handled OrElse SimpleMask() = "" OrElse Properties.ReadOnly Then Return
+            If Char.IsControl(e.KeyChar) AndAlso e.KeyChar <> ChrW(8) Then Return
+            e.Handled = True
+            TypeIn(e.KeyChar)
+        End Sub
+        Private Sub TypeIn(KeyChar As Char)
+            Dim Slots = MaskSlots()
+            Dim Shown = MyBase.Text.PadRight(Slots.Count, "_"c).Substring(0, Slots.Count).ToCharArray()
+            Dim Pos = Math.Min(SelectionStart, Slots.Count)
+            For i = Pos To Math.Min(Pos + SelectionLength, Slots.Count) - 1
+                If Slots(i).Key Then Shown(i) = "_"c
+            Next
+            If KeyChar = ChrW(8) Then
+                If SelectionLength = 0 Then
+                    Do
+                        Pos -= 1
+                    Loop While Pos >= 0 AndAlso Not Slots(Pos).Key
+                    If Pos < 0 Then Return
+                    Shown(Pos) = "_"c
+                End If
+            Else
+                Dim N = PutChar(Slots, Shown, Pos, KeyChar)
+                If N = -1 Then Return
+                Pos = N
+            End If
+            MyBase.Text = New String(Shown)
+            SelectionStart = Pos
+            SelectionLength = 0
+        End Sub
+        ''' <summary>Delete clears the placeholder at the caret and keeps the literals.</summary>
+        Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            MyBase.OnKeyDown(e)
+            If e.Handled OrElse e.KeyCode <> Keys.Delete OrElse SimpleMask() = "" OrElse Properties.ReadOnly Then Return
+            e.Handled = True
+            Dim Pos = SelectionStart
+            If SelectionLength = 0 Then SelectionLength = 1
+            TypeIn(ChrW(8))
+            SelectionStart = Pos
         End Sub
     End Class
 
