@@ -155,11 +155,14 @@ Public Class Part036EingabeTests
     Public Sub Koordinaten_LatitudeTypedWithTrailingSeparators_IsTaken()
         Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        ' The form keeps the chosen input mode in the registry; the test puts the earlier one back.
+        Dim App As New clsApplication
+        Dim Mode = App.NetObjects.Registry.Get34uFormSetting("MultiBaseCS", "UserControls.frmKoordinaten", "EingabeTyp", "1")
         Try
-            Using frm As New NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten With {.Application = New clsApplication}
+            Using frm As New NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten With {.Application = App}
                 frm.Show()
                 Field(frm, "cboEingabeTyp").Value = "4"
-                Dim Breite = CType(frm.GetType.GetField("_txtBreite", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), DevExpress.XtraEditors.TextEdit)
+                Dim Breite = CType(Field(frm, "txtBreite"), DevExpress.XtraEditors.TextEdit)
                 Dim Box = Breite.Controls.OfType(Of TextBox)().Single()
                 For Each c In "52 31 12 , "
                     Dim Down As New KeyEventArgs(If(c = " "c, Keys.Space, If(c = ","c, Keys.Oemcomma, Keys.D0 + AscW(c) - 48)))
@@ -173,6 +176,7 @@ Public Class Part036EingabeTests
                 Assert.InRange(CDbl(Field(frm, "Breite")), 52.5199, 52.5201)
             End Using
         Finally
+            App.NetObjects.Registry.Save34uFormSetting("MultiBaseCS", "UserControls.frmKoordinaten", "EingabeTyp", Mode)
             Threading.Thread.CurrentThread.CurrentCulture = Culture
         End Try
     End Sub
