@@ -88,7 +88,10 @@ Public Class Part001BeobachtungenEditTests
             Find(Of NORNERIO.Standard.Controls.DevEx.WizardEx)(Wiz, "WizardControl").Weiter()
             Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "cboField").Value = CStr(CInt(clsEnums.eEditDataField.Anzahl))
             Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "txtEingabe_Wert").Value = "7"
-            Find(Of Button)(Wiz, "cmdStart").PerformClick()
+            Dim Start = Find(Of Button)(Wiz, "cmdStart")
+            ' The button is drawn inside its layout (rows of the hidden field groups close up).
+            Assert.True(Start.Visible AndAlso Start.Parent.ClientRectangle.Contains(Start.Bounds), Start.Bounds.ToString)
+            Start.PerformClick()
             Application.DoEvents()
             Assert.Contains("Die Verarbeitung wurde erfolgreich abgeschlossen.", Find(Of DevExpress.XtraEditors.ListBoxControl)(Wiz, "lstResults").Items.Cast(Of Object).Select(Function(x) x.ToString))
             Wiz.Close()

@@ -490,8 +490,11 @@ Namespace DevExpress.XtraLayout
             Dim designed = If(group.Size.IsEmpty, area.Size, group.Size)
             Dim dw = area.Width - designed.Width
             Dim dh = area.Height - designed.Height
+            ' Rows that only hidden items fill close up, as in the real layout (e.g. the fields of one kind in 001 frmAssiBeobachtungenEdit).
+            Dim vis = group.Items.Where(Function(i) i.Visible).ToList()
+            Dim Closed = Function(y As Integer) Enumerable.Range(0, Math.Max(0, y)).Count(Function(v) Not vis.Any(Function(i) v >= i.Location.Y AndAlso v < i.Location.Y + i.Size.Height))
             For Each it In group.Items
-                Dim r As New Rectangle(area.X + off.X + it.Location.X, area.Y + off.Y + it.Location.Y, it.Size.Width, it.Size.Height)
+                Dim r As New Rectangle(area.X + off.X + it.Location.X, area.Y + off.Y + it.Location.Y - Closed(it.Location.Y), it.Size.Width, it.Size.Height)
                 If it.Location.X + it.Size.Width >= ext.Width Then r.Width = Math.Max(1, r.Width + dw)
                 Dim fixedHeight = it.SizeConstraintsType = SizeConstraintsType.Custom AndAlso it.MaxSize.Height > 0
                 If it.Location.Y + it.Size.Height >= ext.Height AndAlso Not fixedHeight Then r.Height = Math.Max(1, r.Height + dh)
