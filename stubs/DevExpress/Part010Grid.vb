@@ -801,6 +801,7 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Const InvalidRowHandle As Integer = Integer.MinValue
         Private _Columns As GridColumnCollection
         Private _Updates As Integer
+        Private _Removing As Boolean ' a column is being taken out: the editor the DataGridView commits then is no user edit
         Private _LastRow As Integer = InvalidRowHandle
         Private _LastCol As GridColumn
         Private _FilterString As String = ""
@@ -917,7 +918,9 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Sub
 
         Friend Sub ColumnRemoved(c As GridColumn)
+            _Removing = True
             If c.Dgv IsNot Nothing AndAlso _Grid IsNot Nothing AndAlso _Grid.Columns.Contains(c.Dgv) Then _Grid.Columns.Remove(c.Dgv)
+            _Removing = False
             c.Dgv = Nothing
             c.View = Nothing
         End Sub
@@ -1262,7 +1265,7 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Sub
 
         Private Sub Grid_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
-            If e.RowIndex < 0 Then Return
+            If e.RowIndex < 0 OrElse _Removing Then Return
             RaiseEvent CellValueChanged(Me, New CellValueChangedEventArgs(e.RowIndex, ColumnOf(e.ColumnIndex), GetRowCellValue(e.RowIndex, ColumnOf(e.ColumnIndex))))
         End Sub
 
