@@ -185,7 +185,7 @@ Public Class Part003Tests
                 Dim OK = CType(Field(Field(frm, "FormFooter"), "AcceptButton"), IButtonControl)
                 OK.PerformClick()
                 Assert.Single(Steps.Seen)
-                Assert.Equal("", App.User.Login.Trim)
+                Assert.NotEqual(DialogResult.OK, frm.DialogResult) ' refused (the session already runs as the admin account without user management)
                 Assert.True(frm.Visible)
                 Field(frm, "txtPassword").Value = "admin"
                 OK.PerformClick()

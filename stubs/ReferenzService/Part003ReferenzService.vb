@@ -255,8 +255,11 @@ Namespace ReferenzServiceStandIn
             End SyncLock
             dt.AcceptChanges()
             Dim sb As New StringBuilder
-            Using w = XmlWriter.Create(sb, New XmlWriterSettings With {.OmitXmlDeclaration = True, .ConformanceLevel = ConformanceLevel.Fragment})
+            ' one writer each: the schema writer starts a document, which a fragment writer refuses
+            Using w = XmlWriter.Create(sb, New XmlWriterSettings With {.OmitXmlDeclaration = True})
                 dt.WriteXmlSchema(w)
+            End Using
+            Using w = XmlWriter.Create(sb, New XmlWriterSettings With {.OmitXmlDeclaration = True})
                 dt.WriteXml(w, XmlWriteMode.DiffGram)
             End Using
             Return sb.ToString
