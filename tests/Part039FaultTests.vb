@@ -238,4 +238,31 @@ Public Class Part039FaultTests
         End Try
     End Sub
 
+    ' Job (item 3): Orte, Suchen: part of a place name typed with the default Suchfeld lists only the matching place;
+    ' choosing another Suchfeld filters the list again.
+    <Fact>
+    Public Sub SearchOrte_TypedText_ListsMatchingPlaces()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        For Each n In {"Teich am Wald", "Wiese"}
+            Sql(Cs, "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Bemerkung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@p0, @p1, 'Wiese', 0, 0, 0, 1)", Guid.NewGuid, n)
+        Next
+        Using F As New frmSearchOrte(App, "", "")
+            F.Show()
+            Pump(300)
+            Dim Grid = CType(F.GetType.GetProperty("GridGroupingControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F), NORNERIO.Standard.Controls.GridGroupingEx)
+            Dim Suchfeld = CType(F.Controls.Find("cboSuchfeld", True)(0), ComboBox)
+            Assert.Equal(2, Grid.Table.Records.Count)
+            F.Controls.Find("txtQuery", True)(0).Text = "teich"
+            Pump(800)
+            Assert.Equal(1, Grid.Table.Records.Count)
+            Suchfeld.SelectedItem = "Bemerkung"
+            Pump(100)
+            Assert.Equal(0, Grid.Table.Records.Count)
+            Suchfeld.SelectedItem = "- Alle Felder -"
+            Pump(100)
+            Assert.Equal(1, Grid.Table.Records.Count)
+        End Using
+    End Sub
+
 End Class

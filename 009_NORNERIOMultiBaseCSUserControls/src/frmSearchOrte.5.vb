@@ -20,6 +20,8 @@ Partial Public Class frmSearchOrte
         ' The chosen search field is read before the items are cleared. It is then matched
         ' case-insensitively against the rebuilt headers so the same field is selected again.
         Dim strSelectedColumn As String = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(cboSuchfeld.SelectedItem, "").ToString.Trim
+        ' With no field chosen yet the search runs on Ortsbezeichnung (as in the DevEx copy).
+        If strSelectedColumn = "" Then strSelectedColumn = "Ortsbezeichnung"
 
         Dim ID_Ortstyp As Integer = Filter_ID_Ortstyp
         Dim Filter_ID_Ortstyp_Force As Boolean = False

@@ -435,6 +435,11 @@ Namespace ComponentFactory.Krypton.Toolkit
                 Return Me
             End Get
         End Property
+        ' A picked entry changes the text: TextChanged, as the Windows combo raises it (Mono's list-only combo raises none).
+        Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+            MyBase.OnSelectedIndexChanged(e)
+            If DropDownStyle = ComboBoxStyle.DropDownList Then OnTextChanged(EventArgs.Empty)
+        End Sub
     End Class
 
     Partial Public Class KryptonListBox
