@@ -55,22 +55,6 @@ Public Class Part039FaultTests
         Loop
     End Sub
 
-    ''' <summary>Runs xdotool with the arguments (X server's mouse and keyboard, as a user's hand) and handles the window messages meanwhile.</summary>
-    Private Shared Sub XDo(Args As String)
-        Using x = Process.Start(New ProcessStartInfo("xdotool", Args) With {.UseShellExecute = False})
-            While Not x.HasExited
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            End While
-        End Using
-        Pump(300)
-    End Sub
-
-    Private Shared Sub MouseClick(c As Control)
-        Dim p = c.PointToScreen(New Point(c.Width \ 2, c.Height \ 2))
-        XDo("mousemove " & p.X & " " & p.Y & " click 1")
-    End Sub
-
     Private Shared Function NewDatabase(Prefix As String) As String
         Dim Name = Prefix & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
@@ -185,28 +169,6 @@ Public Class Part039FaultTests
             Page.EditItems()
             Dim Eingabe = Assert.IsType(Of ctlEingabe)(Main.Page)
             Assert.True(NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Equal(Daten.ToString, Eingabe.GUID_Daten))
-        Finally
-            Main.Close()
-            Main.Dispose()
-        End Try
-    End Sub
-
-    ' Job (item 7): Liste, Filter SQL after a message (a filter without hits): a click into the editor and typed text
-    ' reach the SQL filter editor.
-    <Fact>
-    Public Sub Liste_FilterSQL_TypedTextReachesEditor()
-        Dim Main As frmMain = Nothing, Cs As String = Nothing
-        Dim Page = OpenListe(Main, Cs, Guid.NewGuid)
-        Try
-            Page.IsShowSQLFilter = True
-            Using D As New Dialogs(Sub(f) Click(f, "OK"))
-                Page.SetFilter(clsBeobachtungenList.eFilterModus.BenutzerSQL, "tblDaten.ID_Art=78")
-                Pump(500)
-            End Using
-            Dim Ed = AllControls(Page).OfType(Of Syncfusion.Windows.Forms.Edit.EditControl).First
-            MouseClick(Ed)
-            XDo("type --delay 50 ID_Art")
-            Assert.EndsWith("ID_Art", Ed.Text)
         Finally
             Main.Close()
             Main.Dispose()

@@ -92,9 +92,11 @@ Public Class Part039ReferenzTests
             SetServiceUrl(Server.ServiceUrl)
             Dim Main = Start(Cs)
             Dim App = Main.Application
+            Dim Saved As clsRefListPflege = Nothing
             Try
                 Exec(Cs, "CREATE TABLE MultiBaseCS_Referenz (ID INT); INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel'); INSERT INTO tblArtengruppen (ID_Gruppe, ID_Kategorie, Gruppe, Gruppe_wiss) VALUES (1, 4, 'Drosseln', 'Turdidae'); INSERT INTO tblArtenTyp (ID_ArtenTyp, ID_Sort, Artentyp) VALUES (140, 140, 'Art')")
                 App.AuthServer_AccessToken = "ref-admin"
+                Saved = New clsRefListPflege(App) ' the registry's reference-list options, put back at the end
                 Main.Show()
                 ' Optionen > Referenzlistenpflege: the project database (the dialog stores its own copy of the options, then OK).
                 Using Steps As New Answers(Sub(f)
@@ -130,6 +132,7 @@ Public Class Part039ReferenzTests
 
             Finally
                 App.AuthServer_AccessToken = ""
+                Saved?.Store()
                 Main.Close()
                 Main.Dispose()
             End Try
