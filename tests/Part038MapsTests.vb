@@ -132,7 +132,7 @@ Public Class Part038MapsTests
     End Sub
 
     ' Job (38.3): Auswertung with "Gesamte Datenbank" (no list handed over): the grouped species list finds the
-    ' observation entered, and the Rasterfrequenz runs over it instead of refusing for want of data.
+    ' observation entered, and the Rasterfrequenz counts it instead of refusing for want of data.
     <Fact>
     Public Sub Auswertung_GesamteDatenbank_FindsTheObservations()
         Dim Main As frmMain = Nothing, Cs As String = Nothing
@@ -145,7 +145,7 @@ Public Class Part038MapsTests
             Closer.Start()
             Main = Part003NavigationTests.Start(Cs)
             Main.Show()
-            Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (1001, @p0, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1);" &
+            Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_ArtenTyp) VALUES (1001, @p0, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1, 140);" &
                         "INSERT INTO tblDaten (GUID_Daten, ID_Art, ID_Kategorie, Datum, Jahr, xWGS84, yWGS84) VALUES (@p1, 1001, 1, @p2, 2023, 13.4, 52.52)", Guid.NewGuid, Guid.NewGuid, New Date(2023, 5, 1))
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Auswertung)
             Dim Page = Assert.IsType(Of ctlAnalysis)(Main.Page)
@@ -161,6 +161,9 @@ Public Class Part038MapsTests
             Next
             Assert.True(Page.DoAnalysis(eAnalysisType.Rasterfrequenz, 0), Page.LastErrorMsg)
             Assert.Equal("Rasterfrequenz", Page.Title)
+            ' The observation is counted: its sheet-quadrant key has the one-digit quadrant (two digits counted none).
+            Dim Rows = CType(Page.GridGroupingControl.DataSource, DataTable).Rows.Cast(Of DataRow)
+            Assert.Equal("1", Rows.First(Function(r) r("Spalte_1").Equals("belegte Quadranten"))("Spalte_2"))
         Finally
             Closer.Dispose()
             Main?.Close() : Main?.Dispose()

@@ -823,10 +823,9 @@ Public Class clsRasterItem
     End Function
 
     ''' <summary>
-    ''' Returns the cell code of a point, one digit 1 to 4 per level. Length counts the levels after
-    ''' the first, so Length 4 gives up to five digits. Length is capped at 8, giving at most nine
-    ''' digits such as 444444444, which stays below Integer.MaxValue (2,147,483,647). Length 0
-    ''' returns 0.
+    ''' Returns the cell code of a point, one digit 1 to 4 per level. Length counts the levels, so
+    ''' Length 4 gives up to four digits. Length is capped at 8, giving at most eight digits such as
+    ''' 44444444, which stays below Integer.MaxValue (2,147,483,647). Length 0 returns 0.
     ''' </summary>
     Function GetRasterValue(X As Double, Y As Double, Optional PROJ4 As String = "", Optional Length As Integer = 4, Optional ReturnValueIfCenter As Integer = 1) As Integer
         'Länge = 1 bei analysefeld, wenn IsCheckedRaster. Läge = 2 bei Kartenmaßstab etc...
@@ -868,7 +867,7 @@ Public Class clsRasterItem
             Else
                 Exit Do
             End If
-        Loop Until sOutput.Length = Length + 1
+        Loop Until sOutput.Length = Length
         If IsNumber(sOutput) Then
             Return CInt(sOutput)
         Else

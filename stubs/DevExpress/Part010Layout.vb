@@ -618,6 +618,16 @@ Namespace DevExpress.XtraLayout
             If hit IsNot Nothing AndAlso e.Button = MouseButtons.Left Then hit.Item2.PerformButtonClick(hit.Item3) : Invalidate()
         End Sub
 
+        Private _HeaderTip As ToolTip
+        ''' <summary>A header button's tooltip names it while the pointer rests on it (the icons of this build are blank).</summary>
+        Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            Dim hit = _HeaderButtons.FirstOrDefault(Function(h) h.Item1.Contains(e.Location))
+            Dim tip = If(hit Is Nothing, "", hit.Item3.ToolTip)
+            If _HeaderTip Is Nothing Then _HeaderTip = New ToolTip With {.ShowAlways = True}     ' also without a window manager, where no form is the active one
+            If _HeaderTip.GetToolTip(Me) <> tip Then _HeaderTip.SetToolTip(Me, tip)
+        End Sub
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             _HeaderButtons.Clear()
