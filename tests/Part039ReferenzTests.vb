@@ -139,4 +139,45 @@ Public Class Part039ReferenzTests
         End Using
     End Sub
 
+    ' Job (issue 37.9): Hilfe > "Fehlende Art anlegen" sends the report to the reference service, where Referenzlistenpflege
+    ' reads it (GetMissingSpeciesData). The dialog's OK runs outside the answering timer's tick (posted), because the
+    ' "Artmeldung gesendet" box it opens is modal and Mono does not tick a timer again while its own tick is running.
+    <Fact>
+    Public Sub Hilfe_FehlendeArtAnlegen_SendsReportToReferenceService()
+        Dim Cs = NewDatabase()
+        Using Server As New ReferenzServiceStandIn.ReferenzServer
+            Server.Start()
+            Server.AddUser("ref-admin", New ReferenzServiceStandIn.ReferenzServer.UserRights With {.IsAdmin = True})
+            SetServiceUrl(Server.ServiceUrl)
+            Dim Main = Start(Cs)
+            Dim App = Main.Application
+            Try
+                Exec(Cs, "INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel')")
+                Main.Show()
+                Using Steps As New Answers(Sub(f)
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeText)(f, "txtArtWissenschaftlich").Value = "Turdus iliacus"
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeComboListBox)(f, "txtKategorie").Value = "4"
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeText)(f, "txtUserName").Value = "Hans Tester"
+                                               f.BeginInvoke(Sub()
+                                                                 f.GetType.GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                                                                 f.Close()
+                                                             End Sub)
+                                           End Sub)
+                    Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Hilfe_CreateMissingSpecies)
+                    Assert.Equal(2, Steps.Seen.Count) ' the dialog, then "Artmeldung gesendet"
+                End Using
+                App.AuthServer_AccessToken = "ref-admin"
+                Dim Reports = App.NetObjects.Referenz.GetMissingSpeciesData()
+                Dim Report = Assert.Single(Reports.Rows.Cast(Of DataRow))
+                Assert.Equal("Turdus iliacus", Report("Art_Wissenschaftlich"))
+                Assert.Equal(4, CInt(Report("ID_Kategorie")))
+                Assert.Equal("Hans Tester", Report("User_Name"))
+            Finally
+                App.AuthServer_AccessToken = ""
+                Main.Close()
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
 End Class

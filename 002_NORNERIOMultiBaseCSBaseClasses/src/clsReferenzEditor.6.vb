@@ -346,7 +346,7 @@ Partial Public Class clsReferenzEditor
                 ' If no parent was imported, an existing species keeps its stored parent and a new
                 ' species gets none.
                 If intID_Parent = -1 Then
-                    If NZ(oDataRow_Art("ID_Art"), 0) > 0 Then
+                    If NZ(oDataRow_Art("ID_Art"), 0) <> 0 Then
                         intID_Parent = NZ(oDataRow_Art("ID_Parent"), 0)
                     Else
                         intID_Parent = 0
@@ -367,8 +367,9 @@ Partial Public Class clsReferenzEditor
                 oArtNodeData_Old = New clsArtNodeData
 
                 ' For an existing species, the old and new node data both start from the stored
-                ' row. The new data gets the resolved parent and ID.
-                If NZ(oDataRow_Art("ID_Art"), 0) > 0 Then
+                ' row. The new data gets the resolved parent and ID. Taxa added
+                ' here and not yet published (EintragNeu) are existing species with negative IDs.
+                If NZ(oDataRow_Art("ID_Art"), 0) <> 0 Then
                     With oArtNodeData_Old
                         .ID_ArtenTyp = NZ(oDataRow_Art("ID_ArtenTyp"), 0)
                         .Art_Deutsch = NZ(oDataRow_Art("Art_Deutsch"), "")
@@ -466,11 +467,11 @@ Partial Public Class clsReferenzEditor
 
                 ' A category or group of 0 from the import falls back to the stored value for an
                 ' existing species.
-                If oArtNodeData_New.ID_Kategorie = 0 And NZ(oDataRow_Art("ID_Art"), 0) > 0 Then
+                If oArtNodeData_New.ID_Kategorie = 0 And NZ(oDataRow_Art("ID_Art"), 0) <> 0 Then
                     oArtNodeData_New.ID_Kategorie = NZ(oDataRow_Art("ID_Kategorie"), 0)
                 End If
 
-                If oArtNodeData_New.ID_Gruppe = 0 And NZ(oDataRow_Art("ID_Art"), 0) > 0 Then
+                If oArtNodeData_New.ID_Gruppe = 0 And NZ(oDataRow_Art("ID_Art"), 0) <> 0 Then
                     oArtNodeData_New.ID_Gruppe = NZ(oDataRow_Art("ID_Gruppe"), 0)
                 End If
 
@@ -689,7 +690,7 @@ Partial Public Class clsReferenzEditor
 
                         ' The cascade runs only for species that already existed. A species
                         ' inserted in this run has no rows below it yet.
-                        If NZ(oDataRow_Art("ID_Art"), 0) > 0 Then
+                        If NZ(oDataRow_Art("ID_Art"), 0) <> 0 Then
 
                             If oArtNodeData_Old.SystemCode <> oArtNodeData_New.SystemCode Then
 

@@ -262,7 +262,8 @@ Namespace ReferenzServiceStandIn
             Using w = XmlWriter.Create(sb, New XmlWriterSettings With {.OmitXmlDeclaration = True})
                 dt.WriteXml(w, XmlWriteMode.DiffGram)
             End Using
-            Return sb.ToString
+            ' the rows are in no namespace, not in the answer element's default namespace (else the client reads no rows)
+            Return sb.Replace("<DocumentElement>", "<DocumentElement xmlns="""">").ToString
         End Function
 
         Private Shared Sub Send(ctx As HttpListenerContext, Status As Integer, Body As String)

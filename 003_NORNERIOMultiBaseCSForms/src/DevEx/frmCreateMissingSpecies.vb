@@ -66,10 +66,10 @@ Public Class frmCreateMissingSpecies
         With txtKategorie
             .Clear()
             .AddItem(0, cKeineAuswahl)
-            ' Categories use the fixed keys 1 to 7. Key 0 is reserved for cKeineAuswahl, which the
+            ' Categories (tblKategorie) use the fixed keys 1 to 7. Key 0 is reserved for cKeineAuswahl, which the
             ' checks below treat as nothing chosen.
             For i = 1 To 7
-                .AddItem(i, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.ArtenTyp, CStr(i),
+                .AddItem(i, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kategorien, CStr(i),
                     4))
             Next
             .Value = CStr(0)
