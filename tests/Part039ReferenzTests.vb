@@ -82,7 +82,7 @@ Public Class Part039ReferenzTests
 
     ' Job (issue 39.1): the species route of a new database. With the reference service granting the rights, the project
     ' database chosen as reference database in Optionen counts at once (no restart), and EintragNeu adds two taxa under
-    ' the group of the new list selected in the tree (a group without species yet).
+    ' the group of the new list selected in the tree (a group without species yet); ImportData then updates them from a file.
     <Fact>
     Public Sub SpeciesRoute_OptionsThenEintragNeu_AddsTaxaToNewList()
         Dim Cs = NewDatabase()
@@ -129,6 +129,25 @@ Public Class Part039ReferenzTests
                     End Using
                 Next
                 Assert.Equal(2L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblArten WHERE ID_Gruppe=1 AND Art_Wissenschaftlich LIKE 'Turdus %'")))
+                ' ImportData (ribbon) from a species file: the authors go onto the two new taxa (not yet published: negative IDs).
+                Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p039_" & Guid.NewGuid().ToString("N") & ".ods")
+                Dim ArtenDatei As New DataTable("tblArten")
+                ArtenDatei.Columns.Add("Art_Wissenschaftlich") : ArtenDatei.Columns.Add("Autor")
+                ArtenDatei.Rows.Add("Turdus merula", "Linnaeus, 1758") : ArtenDatei.Rows.Add("Turdus philomelos", "Brehm, 1831")
+                Assert.True(New NORNERIO.Standard.Controls.clsODS().DataTableToODS(ArtenDatei, Datei))
+                Using Steps As New Answers(Sub(f)
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeFileDialog)(f, "txtImportFile").Value = Datei
+                                               f.GetType.GetMethod("txtImportFile_FileDialogFinished", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                                               Dim Fields = Find(Of DevExpress.XtraEditors.CheckedListBoxControl)(f, "lstFields")
+                                               For i = 0 To Fields.Items.Count - 1 : Fields.SetItemChecked(i, True) : Next
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeComboListBox)(f, "cboCheckData").Value = "0" ' Nur Datenprüfung: Nein
+                                               f.DialogResult = DialogResult.OK
+                                           End Sub)
+                    Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Referenzpflege_ImportData))
+                    Assert.StartsWith("frmAssiImportReferenzDataBase", Steps.Seen.First)
+                End Using
+                IO.File.Delete(Datei)
+                Assert.Equal("Brehm, 1831", Scalar(Cs, "SELECT Autor FROM tblArten WHERE Art_Wissenschaftlich='Turdus philomelos'"))
 
             Finally
                 App.AuthServer_AccessToken = ""
