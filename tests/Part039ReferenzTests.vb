@@ -82,7 +82,7 @@ Public Class Part039ReferenzTests
 
     ' Job (issue 39.1): the species route of a new database. With the reference service granting the rights, the project
     ' database chosen as reference database in Optionen counts at once (no restart), and EintragNeu adds two taxa under
-    ' the group of the new list selected in the tree (a group without species yet).
+    ' the group of the new list selected in the tree (a group without species yet); ImportData then updates them from a file.
     <Fact>
     Public Sub SpeciesRoute_OptionsThenEintragNeu_AddsTaxaToNewList()
         Dim Cs = NewDatabase()
@@ -129,10 +129,70 @@ Public Class Part039ReferenzTests
                     End Using
                 Next
                 Assert.Equal(2L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblArten WHERE ID_Gruppe=1 AND Art_Wissenschaftlich LIKE 'Turdus %'")))
+                ' ImportData (ribbon) from a species file: the authors go onto the two new taxa (not yet published: negative IDs).
+                Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p039_" & Guid.NewGuid().ToString("N") & ".ods")
+                Dim ArtenDatei As New DataTable("tblArten")
+                ArtenDatei.Columns.Add("Art_Wissenschaftlich") : ArtenDatei.Columns.Add("Autor")
+                ArtenDatei.Rows.Add("Turdus merula", "Linnaeus, 1758") : ArtenDatei.Rows.Add("Turdus philomelos", "Brehm, 1831")
+                Assert.True(New NORNERIO.Standard.Controls.clsODS().DataTableToODS(ArtenDatei, Datei))
+                Using Steps As New Answers(Sub(f)
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeFileDialog)(f, "txtImportFile").Value = Datei
+                                               f.GetType.GetMethod("txtImportFile_FileDialogFinished", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                                               Dim Fields = Find(Of DevExpress.XtraEditors.CheckedListBoxControl)(f, "lstFields")
+                                               For i = 0 To Fields.Items.Count - 1 : Fields.SetItemChecked(i, True) : Next
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeComboListBox)(f, "cboCheckData").Value = "0" ' Nur Datenprüfung: Nein
+                                               f.DialogResult = DialogResult.OK
+                                           End Sub)
+                    Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Referenzpflege_ImportData))
+                    Assert.StartsWith("frmAssiImportReferenzDataBase", Steps.Seen.First)
+                End Using
+                IO.File.Delete(Datei)
+                Assert.Equal("Brehm, 1831", Scalar(Cs, "SELECT Autor FROM tblArten WHERE Art_Wissenschaftlich='Turdus philomelos'"))
 
             Finally
                 App.AuthServer_AccessToken = ""
                 Saved?.Store()
+                Main.Close()
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    ' Job (issue 37.9): Hilfe > "Fehlende Art anlegen" sends the report to the reference service, where Referenzlistenpflege
+    ' reads it (GetMissingSpeciesData). The dialog's OK runs outside the answering timer's tick (posted), because the
+    ' "Artmeldung gesendet" box it opens is modal and Mono does not tick a timer again while its own tick is running.
+    <Fact>
+    Public Sub Hilfe_FehlendeArtAnlegen_SendsReportToReferenceService()
+        Dim Cs = NewDatabase()
+        Using Server As New ReferenzServiceStandIn.ReferenzServer
+            Server.Start()
+            Server.AddUser("ref-admin", New ReferenzServiceStandIn.ReferenzServer.UserRights With {.IsAdmin = True})
+            SetServiceUrl(Server.ServiceUrl)
+            Dim Main = Start(Cs)
+            Dim App = Main.Application
+            Try
+                Exec(Cs, "INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel')")
+                Main.Show()
+                Using Steps As New Answers(Sub(f)
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeText)(f, "txtArtWissenschaftlich").Value = "Turdus iliacus"
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeComboListBox)(f, "txtKategorie").Value = "4"
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.EingabeText)(f, "txtUserName").Value = "Hans Tester"
+                                               f.BeginInvoke(Sub()
+                                                                 f.GetType.GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                                                                 f.Close()
+                                                             End Sub)
+                                           End Sub)
+                    Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Hilfe_CreateMissingSpecies)
+                    Assert.Equal(2, Steps.Seen.Count) ' the dialog, then "Artmeldung gesendet"
+                End Using
+                App.AuthServer_AccessToken = "ref-admin"
+                Dim Reports = App.NetObjects.Referenz.GetMissingSpeciesData()
+                Dim Report = Assert.Single(Reports.Rows.Cast(Of DataRow))
+                Assert.Equal("Turdus iliacus", Report("Art_Wissenschaftlich"))
+                Assert.Equal(4, CInt(Report("ID_Kategorie")))
+                Assert.Equal("Hans Tester", Report("User_Name"))
+            Finally
+                App.AuthServer_AccessToken = ""
                 Main.Close()
                 Main.Dispose()
             End Try
