@@ -227,4 +227,33 @@ Public Class Part039FaultTests
         End Using
     End Sub
 
+    ' Job (item 6): Korrekturliste, a double click on an entry opens its editor with the status field inside the window;
+    ' a changed status is stored.
+    <Fact>
+    Public Sub Korrekturliste_DoubleClick_StatusInsideEditor_Stored()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Eintrag = Guid.NewGuid, Daten = Guid.NewGuid, Inside As Boolean
+        Sql(Cs, "INSERT INTO tblDaten (GUID_Daten) VALUES (@p0)", Daten)
+        Sql(Cs, "INSERT INTO tblKorrekturElemente (GUID_KorrekturElement, GUID_Daten, ID_Status, KorrekturInfo, Date_Create, ID_Owner) VALUES (@p0, @p1, 0, 'Art prüfen', @p2, 0)", Eintrag, Daten, Now)
+        Using Host As New Form, L As New DevEx.KorrekturElemente_List With {.Dock = DockStyle.Fill}
+            Host.Controls.Add(L)
+            L.Application = App
+            Host.Show()
+            L.FillGrid(True)
+            Using D As New Dialogs(Sub(f)
+                                       Dim Status = f.Controls.Find("txtStatus", True).FirstOrDefault
+                                       If Status IsNot Nothing Then
+                                           Inside = f.ClientRectangle.Contains(f.RectangleToClient(Status.Parent.RectangleToScreen(Status.Bounds)))
+                                           CObj(Status).Value = "1"
+                                       End If
+                                       Click(f, "OK")
+                                   End Sub)
+                GetType(DevEx.KorrekturElemente_List).GetMethod("GridGroupingControl_CellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(L, {MouseButtons.Left, 0, 0, Nothing})
+            End Using
+        End Using
+        Assert.True(Inside)
+        Assert.Equal(1L, CLng(Scalar(Cs, "SELECT ID_Status FROM tblKorrekturElemente WHERE GUID_KorrekturElement=@p0", Eintrag)))
+    End Sub
+
 End Class

@@ -179,8 +179,9 @@ Namespace DevExpress.XtraLayout
         Public Sub HideToCustomization()
             Dim lc = FindOwner()
             Dim ci = TryCast(Me, LayoutControlItem)
-            If ci IsNot Nothing AndAlso ci.Control IsNot Nothing Then ci.Control.Visible = False
+            ' Out of the group first: hiding the control lays the group out, which placed (and showed) it again.
             If Parent IsNot Nothing Then Parent.Items.Remove(Me)
+            If ci IsNot Nothing AndAlso ci.Control IsNot Nothing Then ci.Control.Visible = False
             If lc IsNot Nothing Then
                 If Not lc.HiddenItems.Contains(Me) Then lc.HiddenItems.Add(Me)
                 lc.PerformLayout()
@@ -472,7 +473,14 @@ Namespace DevExpress.XtraLayout
 
         Private Shared Function Extent(group As LayoutControlGroup) As Size
             If group.Items.Count = 0 Then Return Size.Empty
-            Return New Size(group.Items.Max(Function(i) i.Location.X + i.Size.Width), group.Items.Max(Function(i) i.Location.Y + i.Size.Height))
+            Return New Size(group.Items.Max(Function(i) i.Location.X + DesignSize(i).Width), group.Items.Max(Function(i) i.Location.Y + DesignSize(i).Height))
+        End Function
+
+        ''' <summary>An item's designed size; a sub-group the designer gave none spans its items, as the real control sizes it
+        ''' (it was taken as empty, so its items were centred at half the root's width, e.g. 009 DevEx frmEditKorrekturElement).</summary>
+        Private Shared Function DesignSize(it As BaseLayoutItem) As Size
+            Dim g = TryCast(it, LayoutControlGroup)
+            Return If(g IsNot Nothing AndAlso g.Size.IsEmpty, Extent(g), it.Size)
         End Function
 
         ''' <summary>Places the group's items inside the given area (group coordinates scaled by the area's growth).</summary>
@@ -487,17 +495,17 @@ Namespace DevExpress.XtraLayout
             End If
             Dim off = ContentOffset(group)
             Dim ext = Extent(group)
-            Dim designed = If(group.Size.IsEmpty, area.Size, group.Size)
+            Dim designed = If(group.Size.IsEmpty AndAlso group.Parent Is Nothing, area.Size, DesignSize(group))
             Dim dw = area.Width - designed.Width
             Dim dh = area.Height - designed.Height
             ' Rows that only hidden items fill close up, as in the real layout (e.g. the fields of one kind in 001 frmAssiBeobachtungenEdit).
             Dim vis = group.Items.Where(Function(i) i.Visible).ToList()
             Dim Closed = Function(y As Integer) Enumerable.Range(0, Math.Max(0, y)).Count(Function(v) Not vis.Any(Function(i) v >= i.Location.Y AndAlso v < i.Location.Y + i.Size.Height))
             For Each it In group.Items
-                Dim r As New Rectangle(area.X + off.X + it.Location.X, area.Y + off.Y + it.Location.Y - Closed(it.Location.Y), it.Size.Width, it.Size.Height)
-                If it.Location.X + it.Size.Width >= ext.Width Then r.Width = Math.Max(1, r.Width + dw)
+                Dim r As New Rectangle(area.X + off.X + it.Location.X, area.Y + off.Y + it.Location.Y - Closed(it.Location.Y), DesignSize(it).Width, DesignSize(it).Height)
+                If it.Location.X + r.Width >= ext.Width Then r.Width = Math.Max(1, r.Width + dw)
                 Dim fixedHeight = it.SizeConstraintsType = SizeConstraintsType.Custom AndAlso it.MaxSize.Height > 0
-                If it.Location.Y + it.Size.Height >= ext.Height AndAlso Not fixedHeight Then r.Height = Math.Max(1, r.Height + dh)
+                If it.Location.Y + r.Height >= ext.Height AndAlso Not fixedHeight Then r.Height = Math.Max(1, r.Height + dh)
                 Place(it, r)
             Next
         End Sub
@@ -658,7 +666,7 @@ Namespace DevExpress.XtraLayout
             Dim off = ContentOffset(group)
             For Each it In group.Items
                 If Not it.Visible Then Continue For
-                Dim r As New Rectangle(area.X + off.X + it.Location.X, area.Y + off.Y + it.Location.Y, it.Size.Width, it.Size.Height)
+                Dim r As New Rectangle(area.X + off.X + it.Location.X, area.Y + off.Y + it.Location.Y, DesignSize(it).Width, DesignSize(it).Height)
                 Dim g = TryCast(it, LayoutControlGroup)
                 If g IsNot Nothing Then
                     PaintGroup(gr, g, r)

@@ -7,6 +7,11 @@ Namespace DevEx
         Inherits NORNERIO.Standard.Controls.FilterTextBox
         Implements System.ComponentModel.ISupportInitialize
 
+        ''' <summary>Die Beschriftung zeigt das Layout-Element; die eigene («Label1») bleibt aus.</summary>
+        Public Sub New()
+            IsLabelVisible = False
+        End Sub
+
         ''' <summary>Die DevEx-Designer rahmen das Feld mit BeginInit/EndInit ein.</summary>
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         End Sub
