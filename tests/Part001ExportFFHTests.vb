@@ -19,9 +19,9 @@ Public Class Part001ExportFFHTests
     <Fact>
     Public Sub Wizard_Arten_ThenStartExport_WritesSpeciesXml()
         Dim Name = "mbcs_p001ffh_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Execute(TestDb.ConnectionString, "CREATE DATABASE " & Name)
+        Execute(TestDb.ConnectionString, "CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate)
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
-        Execute(Cs, "CREATE TABLE MultiBaseCS (ID INT)")
+        Execute(Cs, "CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)")
         Dim App As New clsApplication
         Dim ErrorMsg As String = ""
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)

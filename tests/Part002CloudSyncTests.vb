@@ -10,11 +10,11 @@ Public Class Part002CloudSyncTests
         Dim Cs = New Npgsql.NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = "mbcs_cloud_" & Guid.NewGuid.ToString("N").Substring(0, 8)}.ConnectionString
         Using c As New Npgsql.NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
-            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & New Npgsql.NpgsqlConnectionStringBuilder(Cs).Database, c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & New Npgsql.NpgsqlConnectionStringBuilder(Cs).Database & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Using c As New Npgsql.NpgsqlConnection(Cs)
             c.Open()
-            Using cmd As New Npgsql.NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Dim App As New clsApplication
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, "", False, True, True)

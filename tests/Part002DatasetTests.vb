@@ -21,12 +21,12 @@ Public Class Part002DatasetTests
     <Fact>
     Public Sub Database_AsXMLFile_IsOpenedAgainAsImportDatabase_AndRefusedWhenChanged()
         Dim Name = "mbcs_dataset_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Sql(TestDb.ConnectionString, "CREATE DATABASE " & Name)
+        Sql(TestDb.ConnectionString, "CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate)
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Dim Dir = IO.Path.Combine(IO.Path.GetTempPath, Name)
         IO.Directory.CreateDirectory(Dir)
         Try
-            Sql(Cs, "CREATE TABLE MultiBaseCS (ID INT)")
+            Sql(Cs, "CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)")
             Dim App As New clsApplication
             Dim ErrorMsg As String = ""
             App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
@@ -59,10 +59,10 @@ Public Class Part002DatasetTests
     <Fact>
     Public Sub MasterData_Voegel_LoadsOnlyBirdSpecies()
         Dim Name = "mbcs_master_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Sql(TestDb.ConnectionString, "CREATE DATABASE " & Name)
+        Sql(TestDb.ConnectionString, "CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate)
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Try
-            Sql(Cs, "CREATE TABLE MultiBaseCS (ID INT)")
+            Sql(Cs, "CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)")
             Dim App As New clsApplication
             Dim ErrorMsg As String = ""
             App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
@@ -87,10 +87,10 @@ Public Class Part002DatasetTests
     <Fact>
     Public Sub DatenRegionen_OnPostgreSQL_IsRefused()
         Dim Name = "mbcs_regionen_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Sql(TestDb.ConnectionString, "CREATE DATABASE " & Name)
+        Sql(TestDb.ConnectionString, "CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate)
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Try
-            Sql(Cs, "CREATE TABLE MultiBaseCS (ID INT)")
+            Sql(Cs, "CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)")
             Dim App As New clsApplication
             Dim ErrorMsg As String = ""
             App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
@@ -109,10 +109,10 @@ Public Class Part002DatasetTests
     <Fact>
     Public Sub Aufnahme_IsStoredAndLoadedAgain()
         Dim Name = "mbcs_aufnahme_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Sql(TestDb.ConnectionString, "CREATE DATABASE " & Name)
+        Sql(TestDb.ConnectionString, "CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate)
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Try
-            Sql(Cs, "CREATE TABLE MultiBaseCS (ID INT)")
+            Sql(Cs, "CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)")
             Dim App As New clsApplication
             Dim ErrorMsg As String = ""
             App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)

@@ -56,12 +56,12 @@ Public Class Part002UiTests
         Dim Name = "mbcs_ui_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New Npgsql.NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
-            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Dim Cs = New Npgsql.NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Using c As New Npgsql.NpgsqlConnection(Cs)
             c.Open()
-            Using cmd As New Npgsql.NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
         End Using
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
         Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)

@@ -7,9 +7,9 @@ Public Class Part005ImportFormatsTests
     ''' <summary>A new MultiBaseCS database with the bird Turdus merula (2001), the plant Bellis perennis (3001) and a logged-in user.</summary>
     Private Shared Function NewSession(ByRef Cs As String) As clsApplication
         Dim Name = "mbcs_impfmt_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Exec(TestDb.ConnectionString, "CREATE DATABASE " & Name)
+        Exec(TestDb.ConnectionString, "CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate)
         Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
-        Exec(Cs, "CREATE TABLE MultiBaseCS (ID INT)")
+        Exec(Cs, "CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)")
         Dim App As New clsApplication
         Dim ErrorMsg As String = ""
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)

@@ -43,12 +43,12 @@ Public Class Part009DevExTests
         Dim Name = "mbcs_009dx_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New Npgsql.NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
-            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Dim Cs = New Npgsql.NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Using c As New Npgsql.NpgsqlConnection(Cs)
             c.Open()
-            Using cmd As New Npgsql.NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Dim App As New NORNERIO.MultiBaseCS.BaseClasses.clsApplication
         Dim ErrorMsg As String = ""

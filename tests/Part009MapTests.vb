@@ -9,12 +9,12 @@ Public Class Part009MapTests
         Dim Name = "mbcs_p009m_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
-            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Using c As New NpgsqlConnection(Cs)
             c.Open()
-            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Dim App As New clsApplication
         Dim ErrorMsg As String = ""
@@ -54,11 +54,11 @@ Public Class Part009MapTests
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = "mbcs_p009k_" & Guid.NewGuid.ToString("N").Substring(0, 8)}
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
-            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Cs.Database, c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Cs.Database & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Using c As New NpgsqlConnection(Cs.ConnectionString)
             c.Open()
-            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Folder = IO.Path.Combine(IO.Path.GetTempPath, Cs.Database)
         IO.Directory.CreateDirectory(Folder)

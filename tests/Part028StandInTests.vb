@@ -161,7 +161,7 @@ Public Class Part028StandInTests
         Dim Name = "mbcs_p028h_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New Npgsql.NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
-            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Dim Cs = New Npgsql.NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Dim Ort = Guid.NewGuid
@@ -174,7 +174,7 @@ Public Class Part028StandInTests
                           End Using
                       End Using
                   End Function
-        Sql("CREATE TABLE MultiBaseCS (ID INT)")
+        Sql("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)")
         Dim App As New NORNERIO.MultiBaseCS.BaseClasses.clsApplication
         Dim ErrorMsg As String = ""
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)

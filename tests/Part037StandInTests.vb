@@ -34,10 +34,10 @@ Public Class Part037StandInTests
         Dim Name = "mbcs_p037_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
-            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
-        Execute(Cs, "CREATE TABLE MultiBaseCS (ID INT)")
+        Execute(Cs, "CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)")
         Dim App As New clsApplication
         Dim ErrorMsg As String = ""
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)

@@ -210,10 +210,10 @@ Public Class Part038MapsTests
         Dim Name = "maps_p038_" & Guid.NewGuid.ToString("N").Substring(0, 8), ErrorMsg As String = ""
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
-            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
-        Execute(Cs, "CREATE TABLE MultiBaseCS (ID INT)")
+        Execute(Cs, "CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)")
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
         Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
         Try

@@ -10,4 +10,40 @@ Public Module TestDb
             Return s
         End Get
     End Property
+
+    Private _ProjectTemplate As String
+
+    ''' <summary>
+    ''' A project database as UpdateDataBase builds it from an empty one, made once per test run; the tests' project
+    ''' databases are its copies (CREATE DATABASE ... TEMPLATE) instead of each building the schema anew (about 8 s).
+    ''' </summary>
+    Public ReadOnly Property ProjectTemplate As String
+        Get
+            If _ProjectTemplate IsNot Nothing Then Return _ProjectTemplate
+            Dim Name = "mbcs_tpl_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Using c As New Npgsql.NpgsqlConnection(ConnectionString)
+                c.Open()
+                Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+            End Using
+            Dim Cs = New Npgsql.NpgsqlConnectionStringBuilder(ConnectionString) With {.Database = Name}.ConnectionString
+            Using c As New Npgsql.NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New Npgsql.NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+            End Using
+            Dim ErrorMsg As String = ""
+            Dim Db As New NORNERIO.MultiBaseCS.BaseClasses.clsApplication
+            Db.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+            If Not Db.Database.Version.UpdateDataBase(False, ErrorMsg, False) Then Throw New InvalidOperationException(ErrorMsg)
+            ' A database is copied only while no one else is connected to it.
+            Using c As New Npgsql.NpgsqlConnection(ConnectionString)
+                c.Open()
+                Using cmd As New Npgsql.NpgsqlCommand("SELECT pg_terminate_backend(pid) FROM pg_stat_activity WHERE datname = @n AND pid <> pg_backend_pid()", c)
+                    cmd.Parameters.AddWithValue("n", Name)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            _ProjectTemplate = Name
+            Return Name
+        End Get
+    End Property
 End Module
