@@ -131,7 +131,7 @@ Public Class Part003MasterDataTests
     <Fact>
     Public Sub Stammdaten_OpensFromMainWindow()
         Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
-        Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, Nothing))
+        Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, {False}))
         Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
         Try
             Main.Show()

@@ -23,7 +23,7 @@ Public Class Part003ReferenzTests
     ''' </summary>
     Private Shared Function EditSpeciesName(Rights As ReferenzServiceStandIn.ReferenzServer.UserRights) As String
         Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
-        Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, Nothing))
+        Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, {False}))
         Using Server As New ReferenzServiceStandIn.ReferenzServer
             Server.Start()
             Server.AddUser("ref-user", Rights)

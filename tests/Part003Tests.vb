@@ -5,17 +5,17 @@ Imports Npgsql
 ''' <summary>Part 003: the main program's start (clsStart) and its main window.</summary>
 Public Class Part003Tests
 
-    ''' <summary>An empty PostgreSQL database with the MultiBaseCS marker table, as the database creation leaves it.</summary>
-    Private Shared Function NewDatabase() As String
+    ''' <summary>An empty PostgreSQL database with the MultiBaseCS marker table, as the database creation leaves it, or (Empty False) a copy of the test run's project database.</summary>
+    Private Shared Function NewDatabase(Optional Empty As Boolean = False) As String
         Dim Name = "mbcs_start_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
-            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & If(Empty, "", " TEMPLATE " & TestDb.ProjectTemplate), c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Using c As New NpgsqlConnection(Cs)
             c.Open()
-            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+            Using cmd As New NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
         End Using
         Return Cs
     End Function
@@ -50,7 +50,7 @@ Public Class Part003Tests
     ' window; without a licence it says so and goes on without a licence session.
     <Fact>
     Public Sub Start_EmptyDatabase_CreatesSchemaAndShowsMainWindow()
-        Dim Main = Start(NewDatabase())
+        Dim Main = Start(NewDatabase(True))
         Assert.NotNull(Main)
         Try
             Main.Show()

@@ -8,7 +8,7 @@ Public Class Part039ReferenzTests
     Private Shared ReadOnly Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
 
     Private Shared Function NewDatabase() As String
-        Return CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, Nothing))
+        Return CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, {False}))
     End Function
 
     Private Shared Function Start(Cs As String) As frmMain
