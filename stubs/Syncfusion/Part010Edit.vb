@@ -289,7 +289,7 @@ Namespace Syncfusion.Windows.Forms.Edit
     Public Class ContextChoiceController
         Implements IContextChoiceController
         Private ReadOnly _Edit As EditControl
-        Private _Drop As ToolStripDropDown
+        Private _Drop As ChoiceDropDown
         Private _List As ListBox
         Friend Sub New(edit As EditControl)
             _Edit = edit
@@ -315,7 +315,7 @@ Namespace Syncfusion.Windows.Forms.Edit
                                           If e.KeyCode = Keys.Enter Then Pick() : e.Handled = True
                                           If e.KeyCode = Keys.Escape Then Close(DialogResult.Cancel)
                                       End Sub
-            _Drop = New ToolStripDropDown With {.AutoClose = True}
+            _Drop = New ChoiceDropDown With {.AutoClose = True}
             _Drop.Items.Add(New ToolStripControlHost(_List) With {.AutoSize = False, .Size = _List.Size})
             _Drop.Show(_Edit, _Edit.GetPositionFromCharIndex(_Edit.SelectionStart) + New Size(0, _Edit.Font.Height))
             _List.Focus()
@@ -329,10 +329,25 @@ Namespace Syncfusion.Windows.Forms.Edit
             If _Drop Is Nothing Then Return
             Dim d = _Drop
             _Drop = Nothing
+            d.Release()
             d.Close()
-            d.Dispose()
+            ' Disposed once the key that closed it is handled (its char and key-up still go to the list); typing goes on in the editor.
+            _Edit.BeginInvoke(New Action(AddressOf d.Dispose))
+            _Edit.Focus()
             _Edit.OnChoiceClosed(Me, result)
         End Sub
+        ''' <summary>The drop-down holds the keyboard while open (Mono): it leaves the list's keys to the list, whose Enter picks;
+        ''' closing lets the keyboard go (Mono keeps it on a drop-down closed by Close, and a disposed one ended the program).</summary>
+        Private Class ChoiceDropDown
+            Inherits ToolStripDropDown
+            Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
+                If {Keys.Up, Keys.Down, Keys.PageUp, Keys.PageDown, Keys.Home, Keys.End, Keys.Enter, Keys.Escape}.Contains(keyData) Then Return False
+                Return MyBase.ProcessDialogKey(keyData)
+            End Function
+            Friend Sub Release()
+                MyBase.ProcessDialogKey(Keys.Escape)
+            End Sub
+        End Class
     End Class
 
     ''' <summary>
