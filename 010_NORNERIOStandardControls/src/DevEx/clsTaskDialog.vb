@@ -337,7 +337,9 @@ Namespace DevEx
         ''' </summary>
         Private Shared Sub Signalton(Symbol As MessageBoxIcon)
             ' Sound errors are ignored so they never prevent the dialog. None, and any icon not
-            ' listed, plays no sound.
+            ' listed, plays no sound. Under Mono a system sound without an audio device never ends
+            ' and keeps a processor busy, so Mono plays none.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then Exit Sub
             Try
                 Select Case Symbol
                     Case MessageBoxIcon.Error
