@@ -315,10 +315,31 @@ Namespace Syncfusion.Windows.Forms.Edit
                                           If e.KeyCode = Keys.Enter Then Pick() : e.Handled = True
                                           If e.KeyCode = Keys.Escape Then Close(DialogResult.Cancel)
                                       End Sub
+            AddHandler _List.KeyPress, Sub(o, e) Weiterschreiben(e)
             _Drop = New ChoiceDropDown With {.AutoClose = True}
             _Drop.Items.Add(New ToolStripControlHost(_List) With {.AutoSize = False, .Size = _List.Size})
             _Drop.Show(_Edit, _Edit.GetPositionFromCharIndex(_Edit.SelectionStart) + New Size(0, _Edit.Font.Height))
             _List.Focus()
+        End Sub
+        ''' <summary>Typing goes on in the editor while the list is open: the list selects the first item that starts with
+        ''' the word; a character that ends the word closes it (and "." or a space asks anew, as in the editor).</summary>
+        Private Sub Weiterschreiben(e As KeyPressEventArgs)
+            If Char.IsControl(e.KeyChar) AndAlso e.KeyChar <> ChrW(Keys.Back) Then Return
+            e.Handled = True
+            If e.KeyChar <> ChrW(Keys.Back) Then
+                _Edit.SelectedText = e.KeyChar
+            ElseIf _Edit.SelectionStart > 0 Then
+                _Edit.Select(_Edit.SelectionStart - 1, 1)
+                _Edit.SelectedText = ""
+            End If
+            If Not (Char.IsLetterOrDigit(e.KeyChar) OrElse e.KeyChar = "_"c OrElse e.KeyChar = ChrW(Keys.Back)) Then
+                Close(DialogResult.Cancel)
+                If e.KeyChar = "."c OrElse e.KeyChar = " "c Then _Edit.BeginInvoke(New Action(AddressOf _Edit.ShowContextChoice))
+                Return
+            End If
+            Dim word = _Edit.Text.Substring(_Edit.CurrentWordStart, _Edit.SelectionStart - _Edit.CurrentWordStart)
+            Dim i = Items.FindIndex(Function(it) it.Text.StartsWith(word, StringComparison.OrdinalIgnoreCase))
+            If i >= 0 Then _List.SelectedIndex = i
         End Sub
         Friend Sub Pick()
             Dim it = TryCast(_List?.SelectedItem, ContextChoiceItem)
@@ -484,12 +505,17 @@ Namespace Syncfusion.Windows.Forms.Edit
         End Sub
 
         Friend Sub ReplaceCurrentWord(word As String)
+            Dim start = CurrentWordStart
+            Ersetzen(start, CurrentWordEnd(start) - start, word)
+        End Sub
+
+        Friend Function CurrentWordStart() As Integer
             Dim start = SelectionStart
             Do While start > 0 AndAlso (Char.IsLetterOrDigit(Text(start - 1)) OrElse Text(start - 1) = "_"c)
                 start -= 1
             Loop
-            Ersetzen(start, CurrentWordEnd(start) - start, word)
-        End Sub
+            Return start
+        End Function
 
         Private Function CurrentWordEnd(start As Integer) As Integer
             Dim e = start
