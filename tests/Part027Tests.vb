@@ -146,9 +146,13 @@ Public Class Part027Tests
         While Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MultiBaseCS")?.GetValue("LicenseConnectionString_400") Is Nothing AndAlso (DateTime.Now - t0).TotalSeconds < 10
             Threading.Thread.Sleep(100)
         End While
-        Using frm As New MultiBaseCS_Lizenzmanager.frmMain
-            Assert.Equal(cLicDb, LicDatabase(frm).ConnectionDataBase)
-        End Using
+        Try
+            Using frm As New MultiBaseCS_Lizenzmanager.frmMain
+                Assert.Equal(cLicDb, LicDatabase(frm).ConnectionDataBase)
+            End Using
+        Finally
+            Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS") : k.DeleteValue("LicenseConnectionString_400", False) : End Using
+        End Try
     End Sub
 
     ' Job: export the licence database information (host, database, checksum) as XML.
