@@ -500,7 +500,8 @@ Namespace DevExpress.XtraLayout
             Dim dh = area.Height - designed.Height
             ' Rows that only hidden items fill close up, as in the real layout (e.g. the fields of one kind in 001 frmAssiBeobachtungenEdit).
             Dim vis = group.Items.Where(Function(i) i.Visible).ToList()
-            Dim Closed = Function(y As Integer) Enumerable.Range(0, Math.Max(0, y)).Count(Function(v) Not vis.Any(Function(i) v >= i.Location.Y AndAlso v < i.Location.Y + DesignSize(i).Height))
+            Dim covered As New HashSet(Of Integer)(vis.SelectMany(Function(i) Enumerable.Range(i.Location.Y, Math.Max(0, DesignSize(i).Height))))
+            Dim Closed = Function(y As Integer) Enumerable.Range(0, Math.Max(0, y)).Count(Function(v) Not covered.Contains(v))
             For Each it In group.Items
                 Dim r As New Rectangle(area.X + off.X + it.Location.X, area.Y + off.Y + it.Location.Y - Closed(it.Location.Y), DesignSize(it).Width, DesignSize(it).Height)
                 If it.Location.X + r.Width >= ext.Width Then r.Width = Math.Max(1, r.Width + dw)
