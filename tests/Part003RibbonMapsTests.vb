@@ -42,10 +42,7 @@ Public Class Part003RibbonMapsTests
                                     Seen.Add(f.GetType.Name & ": " & f.Text & " " & TryCast(f, NORNERIO.Standard.Controls.DevEx.frmTaskDialog)?.Hauptanweisung)
                                     Dim Owner = f.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
                                     If TypeOf Owner Is FileDialog Then
-                                        ' Mono's own file dialog: the name goes into its file name box, then its Open button.
-                                        Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-                                        CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner), ComboBox).Text = FileName
-                                        CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick()
+                                        TestDb.OpenInFileDialog(Owner, FileName)
                                         Exit Sub
                                     End If
                                     Dim Buttons = Descendants(f).OfType(Of Button).ToList

@@ -45,8 +45,7 @@ Public Class Part030MbcsTests
                                     Dim Owner = f.GetType.GetField("owner", Flags)?.GetValue(f)
                                     f.BeginInvoke(Sub()
                                                       If TypeOf Owner Is FileDialog Then
-                                                          CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner), ComboBox).Text = FileName
-                                                          CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick()
+                                                          TestDb.OpenInFileDialog(Owner, FileName)
                                                       ElseIf f.Controls.Find("WizardControl", True).Length > 0 Then
                                                           OnWizard(f)
                                                           If f.Visible Then f.AutoValidate = AutoValidate.Disable : f.Close()

@@ -241,9 +241,7 @@ Public Class Part037StandInTests
             Answering(Sub(f)
                           Dim Owner = f.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
                           If TypeOf Owner IsNot FileDialog Then f.Close() : Return
-                          Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-                          CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner), ComboBox).Text = FileName
-                          CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick()
+                          TestDb.OpenInFileDialog(Owner, FileName)
                       End Sub, Sub() Assert.True(Main.RunRibbonCommand(CType(frmMain.eMapsFilesCommand.FileManager_AddNewFiles, eMenuConstants))))
             Dim Grid = AllControls(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
             Grid.TableControl.Rows(0).Selected = True

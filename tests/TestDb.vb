@@ -46,4 +46,22 @@ Public Module TestDb
             Return Name
         End Get
     End Property
+
+    ''' <summary>
+    ''' Mono's own file dialog: the name goes into its file name box, then its Open button. The dialog makes the folder's
+    ''' thumbnails on a thread that holds a lock while it waits for the window, and closing takes that lock: the thumbnails
+    ''' are let finish first (else both wait for ever; a user's click comes later).
+    ''' </summary>
+    Public Sub OpenInFileDialog(Dialog As FileDialog, FileName As String)
+        Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim View = GetType(FileDialog).GetField("mwfFileView", Flags).GetValue(Dialog)
+        Dim Creator = View.GetType.GetField("thumbCreator", Flags).GetValue(View)
+        If Creator IsNot Nothing Then
+            Dim Lock = Creator.GetType.GetField("lockobject", Flags).GetValue(Creator)
+            While Not Threading.Monitor.TryEnter(Lock) : Application.DoEvents() : End While
+            Threading.Monitor.Exit(Lock)
+        End If
+        CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Dialog), ComboBox).Text = FileName
+        CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Dialog), Button).PerformClick()
+    End Sub
 End Module
