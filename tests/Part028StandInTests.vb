@@ -56,8 +56,7 @@ Public Class Part028StandInTests
                                        Dim dlg = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
                                        If dlg Is Nothing Then Return
                                        answered = True ' again while the dialog stays open: Mono may ignore an answer given while it still lists the folder
-                                       AllControls(dlg).OfType(Of ComboBox)().First(Function(c) c.TabIndex = 1 AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = sFile
-                                       CType(dlg.AcceptButton, Button).PerformClick()
+                                       TestDb.OpenInFileDialog(dlg.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg), sFile)
                                    End Sub
                 t.Start()
                 MouseClick(drawn)
@@ -90,6 +89,8 @@ Public Class Part028StandInTests
                                         If inside Then f.BeginInvoke(Sub() MouseClick(drawn))
                                     Else
                                         fileDialog = f.Text
+                                        Dim Owner = f.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
+                                        If TypeOf Owner Is FileDialog Then TestDb.WaitForThumbnails(Owner)
                                         f.Close()
                                     End If
                                 End Sub

@@ -54,14 +54,19 @@ Public Module TestDb
     ''' </summary>
     Public Sub OpenInFileDialog(Dialog As FileDialog, FileName As String)
         Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-        Dim View = GetType(FileDialog).GetField("mwfFileView", Flags).GetValue(Dialog)
-        Dim Creator = View.GetType.GetField("thumbCreator", Flags).GetValue(View)
-        If Creator IsNot Nothing Then
-            Dim Lock = Creator.GetType.GetField("lockobject", Flags).GetValue(Creator)
-            While Not Threading.Monitor.TryEnter(Lock) : Application.DoEvents() : End While
-            Threading.Monitor.Exit(Lock)
-        End If
+        WaitForThumbnails(Dialog)
         CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Dialog), ComboBox).Text = FileName
         CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Dialog), Button).PerformClick()
+    End Sub
+
+    ''' <summary>Lets the thumbnails of Mono's file dialog (its window's owner) finish before it is answered or closed.</summary>
+    Public Sub WaitForThumbnails(Dialog As FileDialog)
+        Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim View = GetType(FileDialog).GetField("mwfFileView", Flags).GetValue(Dialog)
+        Dim Creator = View.GetType.GetField("thumbCreator", Flags).GetValue(View)
+        If Creator Is Nothing Then Return
+        Dim Lock = Creator.GetType.GetField("lockobject", Flags).GetValue(Creator)
+        While Not Threading.Monitor.TryEnter(Lock) : Application.DoEvents() : End While
+        Threading.Monitor.Exit(Lock)
     End Sub
 End Module
