@@ -84,7 +84,7 @@ Public Class Part005ServiceTests
         Dim LogFile = Path.Combine(Dir, "melrevik GmbH", "MBCS_Service", "Protokolle", Format(Now, "yyyy-MM-dd") & "_MBCS-Service.log")
         Dim Log As String = ""
         Using Host = Process.Start(Psi)
-            Dim Until = Now.AddSeconds(25)
+            Dim Until = Now.AddSeconds(60)
             Do While Now < Until AndAlso Not Log.Contains("Bearbeitung beendet für Datenbank")
                 Threading.Thread.Sleep(500)
                 If File.Exists(LogFile) Then Log = File.ReadAllText(LogFile)

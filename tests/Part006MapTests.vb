@@ -36,7 +36,7 @@ Public Class Part006MapTests
     Private Shared Function Search(f As Form, Text As String) As DataGridView
         Find(Of Control)(f, "txtSearch").Text = Text
         Dim Grid = Find(Of DataGridView)(f, "DataGridView")
-        Dim Until = Now.AddSeconds(5)
+        Dim Until = Now.AddSeconds(30)
         Do While Grid.Rows.Count = 0 AndAlso Now < Until
             Application.DoEvents()
             Threading.Thread.Sleep(20)

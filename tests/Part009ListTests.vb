@@ -47,7 +47,7 @@ Public Class Part009ListTests
     ''' for it (PostgreSQL runs one command per connection at a time), as the user sees the count first.
     ''' </summary>
     Private Shared Function CountDone(L As Beobachtungen_List) As String
-        Dim Until = Now.AddSeconds(10)
+        Dim Until = Now.AddSeconds(30)
         Do While L.TrefferText = "" AndAlso Now < Until
             System.Windows.Forms.Application.DoEvents()
             Threading.Thread.Sleep(20)

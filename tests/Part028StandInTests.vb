@@ -90,7 +90,7 @@ Public Class Part028StandInTests
                                     Else
                                         fileDialog = f.Text
                                         Dim Owner = f.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
-                                        If TypeOf Owner Is FileDialog Then TestDb.WaitForThumbnails(Owner)
+                                        If TypeOf Owner Is FileDialog Then TestDb.StopThumbnails(Owner)
                                         f.Close()
                                     End If
                                 End Sub

@@ -46,6 +46,15 @@ Public Class Part039FaultTests
         If b Is Nothing Then f.Close() Else b.PerformClick()
     End Sub
 
+    ''' <summary>Handles the window messages until the condition holds (a timer's search on a busy machine), at most 30 s.</summary>
+    Private Shared Sub PumpUntil(Condition As Func(Of Boolean))
+        Dim Until = Now.AddSeconds(30)
+        Do Until Condition() OrElse Now > Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
     ''' <summary>Handles the window messages for a while (timers, BeginInvoke).</summary>
     Private Shared Sub Pump(Milliseconds As Integer)
         Dim Until = Now.AddMilliseconds(Milliseconds)
@@ -216,7 +225,7 @@ Public Class Part039FaultTests
             Dim Suchfeld = CType(F.Controls.Find("cboSuchfeld", True)(0), ComboBox)
             Assert.Equal(2, Grid.Table.Records.Count)
             F.Controls.Find("txtQuery", True)(0).Text = "teich"
-            Pump(800)
+            PumpUntil(Function() Grid.Table.Records.Count <> 2)
             Assert.Equal(1, Grid.Table.Records.Count)
             Suchfeld.SelectedItem = "Bemerkung"
             Pump(100)

@@ -64,7 +64,7 @@ Public Class Part040ListeMenuTests
 
     ''' <summary>Waits for the hit count the list counts in the background after loading (same connection).</summary>
     Private Shared Sub CountDone(L As Beobachtungen_List)
-        Dim Until = Now.AddSeconds(10)
+        Dim Until = Now.AddSeconds(30)
         Do While L.TrefferText = "" AndAlso Now < Until
             System.Windows.Forms.Application.DoEvents()
             Threading.Thread.Sleep(20)

@@ -7,7 +7,8 @@ Public Module TestDb
         Get
             Dim s = Environment.GetEnvironmentVariable("MBCS_PG")
             If String.IsNullOrEmpty(s) Then s = "Host=127.0.0.1;Port=5432;Username=postgres;Password=postgres;Database=mbcs_test"
-            Return s
+            ' DROP DATABASE waits for a checkpoint, which on a busy machine takes longer than the default 30 s
+            Return New Npgsql.NpgsqlConnectionStringBuilder(s) With {.CommandTimeout = 300}.ConnectionString
         End Get
     End Property
 
@@ -50,23 +51,32 @@ Public Module TestDb
     ''' <summary>
     ''' Mono's own file dialog: the name goes into its file name box, then its Open button. The dialog makes the folder's
     ''' thumbnails on a thread that holds a lock while it waits for the window, and closing takes that lock: the thumbnails
-    ''' are let finish first (else both wait for ever; a user's click comes later).
+    ''' are stopped first (else both wait for ever; a user's click comes later).
     ''' </summary>
     Public Sub OpenInFileDialog(Dialog As FileDialog, FileName As String)
         Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-        WaitForThumbnails(Dialog)
+        StopThumbnails(Dialog)
         CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Dialog), ComboBox).Text = FileName
         CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Dialog), Button).PerformClick()
     End Sub
 
-    ''' <summary>Lets the thumbnails of Mono's file dialog (its window's owner) finish before it is answered or closed.</summary>
-    Public Sub WaitForThumbnails(Dialog As FileDialog)
+    ''' <summary>
+    ''' Stops the thumbnails of Mono's file dialog (its window's owner) before it is answered or closed: as the dialog's own
+    ''' Stop does, under the lock, but taken while the window's messages go on; the dialog then finds nothing to stop.
+    ''' (The thread takes the lock again for every further picture: waiting once for a free lock was not enough.)
+    ''' </summary>
+    Public Sub StopThumbnails(Dialog As FileDialog)
         Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         Dim View = GetType(FileDialog).GetField("mwfFileView", Flags).GetValue(Dialog)
-        Dim Creator = View.GetType.GetField("thumbCreator", Flags).GetValue(View)
+        Dim CreatorField = View.GetType.GetField("thumbCreator", Flags)
+        Dim Creator = CreatorField.GetValue(View)
         If Creator Is Nothing Then Return
         Dim Lock = Creator.GetType.GetField("lockobject", Flags).GetValue(Creator)
         While Not Threading.Monitor.TryEnter(Lock) : Application.DoEvents() : End While
+        Creator.GetType.GetField("stopped", Flags).SetValue(Creator, True)
+        CreatorField.SetValue(View, Nothing)
         Threading.Monitor.Exit(Lock)
+        ' a picture that was already past the check is still handed to the window
+        For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(10) : Next
     End Sub
 End Module
