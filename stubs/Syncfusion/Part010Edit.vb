@@ -318,7 +318,13 @@ Namespace Syncfusion.Windows.Forms.Edit
             AddHandler _List.KeyPress, Sub(o, e) Weiterschreiben(e)
             _Drop = New ChoiceDropDown With {.AutoClose = True}
             _Drop.Items.Add(New ToolStripControlHost(_List) With {.AutoSize = False, .Size = _List.Size})
-            _Drop.Show(_Edit, _Edit.GetPositionFromCharIndex(_Edit.SelectionStart) + New Size(0, _Edit.Font.Height))
+            ' below the caret's line, or above it where the screen ends below (the list would cover the line typed in)
+            Dim Caret = _Edit.GetPositionFromCharIndex(_Edit.SelectionStart)
+            If _Edit.PointToScreen(Caret).Y + _Edit.Font.Height + _List.Height + 4 <= Screen.FromControl(_Edit).WorkingArea.Bottom Then
+                _Drop.Show(_Edit, Caret + New Size(0, _Edit.Font.Height))
+            Else
+                _Drop.Show(_Edit, Caret, ToolStripDropDownDirection.AboveRight)
+            End If
             _List.Focus()
         End Sub
         ''' <summary>Typing goes on in the editor while the list is open: the list selects the first item that starts with
