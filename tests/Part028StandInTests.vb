@@ -19,12 +19,22 @@ Public Class Part028StandInTests
     ''' meanwhile, as a click by hand does.</summary>
     Friend Shared Sub MouseClick(c As Control)
         Dim p = c.PointToScreen(New Point(c.Width \ 2, c.Height \ 2))
+        ' On a busy machine the click reaches the window later: its messages are handled until the button is let go there.
+        Dim Up As Boolean
+        Dim OnUp As MouseEventHandler = Sub() Up = True
+        AddHandler c.MouseUp, OnUp
         Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
             While Not x.HasExited
                 Application.DoEvents()
                 Threading.Thread.Sleep(20)
             End While
         End Using
+        Dim Until = Now.AddSeconds(10)
+        Do Until Up OrElse Now > Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        RemoveHandler c.MouseUp, OnUp
         For i = 1 To 10
             Application.DoEvents()
             Threading.Thread.Sleep(20)
@@ -59,7 +69,12 @@ Public Class Part028StandInTests
                                        TestDb.OpenInFileDialog(dlg.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg), sFile)
                                    End Sub
                 t.Start()
-                MouseClick(drawn)
+                ' Mono's X drawing seldom fails while the dialog first lists its folder (BadAlloc for the list's offscreen
+                ' picture, seen once in a run) and the dialog closes unanswered: then a second click, as a user would.
+                For Attempt = 1 To 2
+                    MouseClick(drawn)
+                    If answered Then Exit For
+                Next
             End Using
             Assert.True(answered)
             Assert.Equal(sFile, field.Value)

@@ -141,10 +141,12 @@ Public Class Part036EingabeTests
                     Threading.Thread.Sleep(20)
                 End While
             End Using
-            For i = 1 To 20
+            ' the click reaches the window later on a busy machine
+            Dim Until = Now.AddSeconds(10)
+            Do While Seen Is Nothing AndAlso Now < Until
                 System.Windows.Forms.Application.DoEvents()
                 Threading.Thread.Sleep(20)
-            Next
+            Loop
         End Using
         Assert.Equal("frmEditIniFileConnectionItem", Seen)
     End Sub
