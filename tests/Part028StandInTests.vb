@@ -53,33 +53,36 @@ Public Class Part028StandInTests
     ' option): the button is drawn beside the text, and its click opens the file dialog whose choice fills the field.
     <Fact>
     Public Sub DevExFileField_ButtonPicksAFile()
-        Dim sFile = Path.Combine(Path.GetTempPath(), "wt28_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        ' the file in a folder of its own: the dialog lists only it
+        Dim sDir = Path.Combine(Path.GetTempPath(), "wt28_" & Guid.NewGuid().ToString("N"))
+        Dim sFile = Path.Combine(Directory.CreateDirectory(sDir).FullName, "Vorlage.xlsx")
         File.WriteAllText(sFile, "x")
-        Dim field As New NORNERIO.Standard.Controls.DevEx.EingabeFileDialog With {.Dock = DockStyle.Top}
-        Using frm = Shown(field)
-            Dim drawn = AllControls(field).OfType(Of Button)().Single(Function(b) b.Visible)
-            Assert.Equal("...", drawn.Text)
-            Assert.True(drawn.Width > 0 AndAlso drawn.Height > 0)
-            Dim answered As Boolean
-            Using t As New Timer With {.Interval = 200}
-                AddHandler t.Tick, Sub()
-                                       Dim dlg = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                       If dlg Is Nothing Then Return
-                                       answered = True ' again while the dialog stays open: Mono may ignore an answer given while it still lists the folder
-                                       TestDb.OpenInFileDialog(dlg.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg), sFile)
-                                   End Sub
-                t.Start()
-                ' Mono's X drawing seldom fails while the dialog first lists its folder (BadAlloc for the list's offscreen
-                ' picture, seen once in a run) and the dialog closes unanswered: then a second click, as a user would.
-                For Attempt = 1 To 2
+        Dim answered As Boolean, Value As String = Nothing
+        ' Mono's X drawing seldom fails while the dialog first lists its folder (BadAlloc for the list's offscreen
+        ' picture, seen in runs): the dialog then closes unanswered and the window under it is gone too. Then a second
+        ' try in a new window, as a user would start again.
+        For Attempt = 1 To 2
+            Dim field As New NORNERIO.Standard.Controls.DevEx.EingabeFileDialog With {.Dock = DockStyle.Top}
+            Using frm = Shown(field)
+                Dim drawn = AllControls(field).OfType(Of Button)().Single(Function(b) b.Visible)
+                Assert.Equal("...", drawn.Text)
+                Assert.True(drawn.Width > 0 AndAlso drawn.Height > 0)
+                Using t As New Timer With {.Interval = 200}
+                    AddHandler t.Tick, Sub()
+                                           Dim dlg = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                           If dlg Is Nothing Then Return
+                                           answered = True ' again while the dialog stays open: Mono may ignore an answer given while it still lists the folder
+                                           TestDb.OpenInFileDialog(dlg.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg), sFile)
+                                       End Sub
+                    t.Start()
                     MouseClick(drawn)
-                    If answered Then Exit For
-                Next
+                End Using
+                If answered Then Value = field.Value : Exit For
             End Using
-            Assert.True(answered)
-            Assert.Equal(sFile, field.Value)
-        End Using
-        File.Delete(sFile)
+        Next
+        Assert.True(answered)
+        Assert.Equal(sFile, Value)
+        Directory.Delete(sDir, True)
     End Sub
 
     ' Job: pick the Excel template by hand (Import menu, Excel template import): the file field's "..." button lies inside
