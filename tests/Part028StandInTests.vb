@@ -53,20 +53,23 @@ Public Class Part028StandInTests
     ' option): the button is drawn beside the text, and its click opens the file dialog whose choice fills the field.
     <Fact>
     Public Sub DevExFileField_ButtonPicksAFile()
-        ' the file in a folder of its own: the dialog lists only it
-        Dim sDir = Path.Combine(Path.GetTempPath(), "wt28_" & Guid.NewGuid().ToString("N"))
-        Dim sFile = Path.Combine(Directory.CreateDirectory(sDir).FullName, "Vorlage.xlsx")
+        ' files in a folder of their own: the dialog opens there from the field's file and lists only them
+        Dim sDir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "wt28_" & Guid.NewGuid().ToString("N"))).FullName
+        Dim sFile = Path.Combine(sDir, "Vorlage.xlsx")
         File.WriteAllText(sFile, "x")
-        Dim answered As Boolean, Value As String = Nothing
-        ' Mono's X drawing seldom fails while the dialog first lists its folder (BadAlloc for the list's offscreen
-        ' picture, seen in runs): the dialog then closes unanswered and the window under it is gone too. Then a second
-        ' try in a new window, as a user would start again.
-        For Attempt = 1 To 2
-            Dim field As New NORNERIO.Standard.Controls.DevEx.EingabeFileDialog With {.Dock = DockStyle.Top}
+        File.WriteAllText(Path.Combine(sDir, "Alt.xlsx"), "x")
+        Dim field As New NORNERIO.Standard.Controls.DevEx.EingabeFileDialog With {.Dock = DockStyle.Top, .Value = Path.Combine(sDir, "Alt.xlsx")}
+        ' A window's exception goes to the program's handler (003 clsStart); without one Mono closes every window. Mono's
+        ' X drawing seldom fails while the dialog lists a folder (BadAlloc for the list's offscreen picture, seen in runs
+        ' that listed /tmp): Mono draws a red cross for the list, and with the handler the dialog stays open as in the program.
+        Dim OnError As Threading.ThreadExceptionEventHandler = Sub(s, e) Console.WriteLine(e.Exception)
+        AddHandler Application.ThreadException, OnError
+        Try
             Using frm = Shown(field)
                 Dim drawn = AllControls(field).OfType(Of Button)().Single(Function(b) b.Visible)
                 Assert.Equal("...", drawn.Text)
                 Assert.True(drawn.Width > 0 AndAlso drawn.Height > 0)
+                Dim answered As Boolean
                 Using t As New Timer With {.Interval = 200}
                     AddHandler t.Tick, Sub()
                                            Dim dlg = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
@@ -77,11 +80,12 @@ Public Class Part028StandInTests
                     t.Start()
                     MouseClick(drawn)
                 End Using
-                If answered Then Value = field.Value : Exit For
+                Assert.True(answered)
+                Assert.Equal(sFile, field.Value)
             End Using
-        Next
-        Assert.True(answered)
-        Assert.Equal(sFile, Value)
+        Finally
+            RemoveHandler Application.ThreadException, OnError
+        End Try
         Directory.Delete(sDir, True)
     End Sub
 
