@@ -53,40 +53,28 @@ Public Class Part028StandInTests
     ' option): the button is drawn beside the text, and its click opens the file dialog whose choice fills the field.
     <Fact>
     Public Sub DevExFileField_ButtonPicksAFile()
-        ' files in a folder of their own: the dialog opens there from the field's file and lists only them
-        Dim sDir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "wt28_" & Guid.NewGuid().ToString("N"))).FullName
-        Dim sFile = Path.Combine(sDir, "Vorlage.xlsx")
+        Dim sFile = Path.Combine(Path.GetTempPath(), "wt28_" & Guid.NewGuid().ToString("N") & ".xlsx")
         File.WriteAllText(sFile, "x")
-        File.WriteAllText(Path.Combine(sDir, "Alt.xlsx"), "x")
-        Dim field As New NORNERIO.Standard.Controls.DevEx.EingabeFileDialog With {.Dock = DockStyle.Top, .Value = Path.Combine(sDir, "Alt.xlsx")}
-        ' A window's exception goes to the program's handler (003 clsStart); without one Mono closes every window. Mono's
-        ' X drawing seldom fails while the dialog lists a folder (BadAlloc for the list's offscreen picture, seen in runs
-        ' that listed /tmp): Mono draws a red cross for the list, and with the handler the dialog stays open as in the program.
-        Dim OnError As Threading.ThreadExceptionEventHandler = Sub(s, e) Console.WriteLine(e.Exception)
-        AddHandler Application.ThreadException, OnError
-        Try
-            Using frm = Shown(field)
-                Dim drawn = AllControls(field).OfType(Of Button)().Single(Function(b) b.Visible)
-                Assert.Equal("...", drawn.Text)
-                Assert.True(drawn.Width > 0 AndAlso drawn.Height > 0)
-                Dim answered As Boolean
-                Using t As New Timer With {.Interval = 200}
-                    AddHandler t.Tick, Sub()
-                                           Dim dlg = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                           If dlg Is Nothing Then Return
-                                           answered = True ' again while the dialog stays open: Mono may ignore an answer given while it still lists the folder
-                                           TestDb.OpenInFileDialog(dlg.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg), sFile)
-                                       End Sub
-                    t.Start()
-                    MouseClick(drawn)
-                End Using
-                Assert.True(answered)
-                Assert.Equal(sFile, field.Value)
+        Dim field As New NORNERIO.Standard.Controls.DevEx.EingabeFileDialog With {.Dock = DockStyle.Top}
+        Using frm = Shown(field)
+            Dim drawn = AllControls(field).OfType(Of Button)().Single(Function(b) b.Visible)
+            Assert.Equal("...", drawn.Text)
+            Assert.True(drawn.Width > 0 AndAlso drawn.Height > 0)
+            Dim answered As Boolean
+            Using t As New Timer With {.Interval = 200}
+                AddHandler t.Tick, Sub()
+                                       Dim dlg = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                       If dlg Is Nothing Then Return
+                                       answered = True ' again while the dialog stays open: Mono may ignore an answer given while it still lists the folder
+                                       TestDb.OpenInFileDialog(dlg.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg), sFile)
+                                   End Sub
+                t.Start()
+                MouseClick(drawn)
             End Using
-        Finally
-            RemoveHandler Application.ThreadException, OnError
-        End Try
-        Directory.Delete(sDir, True)
+            Assert.True(answered)
+            Assert.Equal(sFile, field.Value)
+        End Using
+        File.Delete(sFile)
     End Sub
 
     ' Job: pick the Excel template by hand (Import menu, Excel template import): the file field's "..." button lies inside

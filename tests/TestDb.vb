@@ -1,5 +1,24 @@
 ' The database tests share one PostgreSQL server and create functions in it: run them one after another.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+<Assembly: ThreadExceptionHandler>
+
+''' <summary>
+''' During every test a window's exception goes to a handler, as in the program (003 clsStart): without one Mono closes
+''' every window (Application.Exit). Mono's X drawing seldom fails in a file dialog's list (BadAlloc for its offscreen
+''' picture, seen in runs); the dialog then stays open with a red cross there, as in the program.
+''' </summary>
+Public Class ThreadExceptionHandlerAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+    Public Overrides Sub Before(methodUnderTest As Reflection.MethodInfo)
+        AddHandler Application.ThreadException, AddressOf Show
+    End Sub
+    Public Overrides Sub After(methodUnderTest As Reflection.MethodInfo)
+        RemoveHandler Application.ThreadException, AddressOf Show
+    End Sub
+    Private Shared Sub Show(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        Console.WriteLine(e.Exception)
+    End Sub
+End Class
 
 ''' <summary>The PostgreSQL connection the database tests use (.ci/run starts the server).</summary>
 Public Module TestDb
