@@ -104,6 +104,9 @@ Public Class Part010Tests
             GetType(FilterTextBoxStyle).GetMethod("SetFilter", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ftb, New Object() {True})
             Dim bs = DirectCast(Mitglied(ftb, "_BindingSource"), BindingSource)
             Assert.Equal(2, bs.Count)
+            ' its pick list's grid is no child of the window: else it lived on and restarted the tooltip timer of the
+            ' disposed field in a later test (seen once)
+            ftb.ClearDataTable()
         End Using
     End Sub
 

@@ -1,25 +1,19 @@
 ' The database tests share one PostgreSQL server and create functions in it: run them one after another.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-<Assembly: TestWindows>
+<Assembly: ThreadExceptionHandler>
 
 ''' <summary>
-''' Around every test, for the windows it shows. A window's exception goes to a handler, as in the program (003
-''' clsStart): without one Mono closes every window (Application.Exit). Mono's X drawing seldom fails in a file dialog's
-''' list (BadAlloc for its offscreen picture, seen in runs); the dialog then stays open with a red cross there, as in
-''' the program. After the test, a drop-down it left open (a field's pick list) is closed, as a click elsewhere closes
-''' it for a user: else its grid took the mouse in a later test and started the tooltip timer of its disposed field.
+''' During every test a window's exception goes to a handler, as in the program (003 clsStart): without one Mono closes
+''' every window (Application.Exit). Mono's X drawing seldom fails in a file dialog's list (BadAlloc for its offscreen
+''' picture, seen in runs); the dialog then stays open with a red cross there, as in the program.
 ''' </summary>
-Public Class TestWindowsAttribute
+Public Class ThreadExceptionHandlerAttribute
     Inherits Xunit.Sdk.BeforeAfterTestAttribute
     Public Overrides Sub Before(methodUnderTest As Reflection.MethodInfo)
         AddHandler Application.ThreadException, AddressOf Show
     End Sub
     Public Overrides Sub After(methodUnderTest As Reflection.MethodInfo)
         RemoveHandler Application.ThreadException, AddressOf Show
-        Dim Strips = CType(GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), List(Of WeakReference))
-        For Each DropDown In Strips.Select(Function(w) TryCast(w.Target, ToolStripDropDown)).Where(Function(d) d IsNot Nothing AndAlso d.Visible).ToList
-            DropDown.Close()
-        Next
     End Sub
     Private Shared Sub Show(sender As Object, e As Threading.ThreadExceptionEventArgs)
         Console.WriteLine(e.Exception)
