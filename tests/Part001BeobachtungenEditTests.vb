@@ -113,6 +113,48 @@ Public Class Part001BeobachtungenEditTests
         End Try
     End Sub
 
+    ' Job (issue 45.5): a field picked with the mouse in the wizard's field list (the list sets it, then closes) shows
+    ' the value field for it.
+    <Fact>
+    Public Sub Wizard_FieldPickedInItsList_ShowsTheValueField()
+        Dim Main As frmMain = Nothing
+        Try
+            Dim Cs As String = Nothing
+            Main = StartMain(Cs)
+            Main.Show()
+            Dim G = {Guid.NewGuid, Guid.NewGuid}
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                For Each g1 In G
+                    Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Anzahl) VALUES (@g, 1, '1')", c)
+                        cmd.Parameters.AddWithValue("g", g1) : cmd.ExecuteNonQuery()
+                    End Using
+                Next
+            End Using
+            Main.ShowModule(ShortcutBar.eModule.Liste)
+            Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Dim Wiz = CType(GetType(ctlListe).GetProperty("frmAssiBeobachtungenEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Page), NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiBeobachtungenEdit)
+            Wiz.GUID_Daten_Filter = Nothing
+            Wiz.GUID_Daten_SelectedEntrys = G.Select(Function(g1) g1.ToString).ToList
+            Wiz.EditDataField_Init = clsEnums.eEditDataField.None
+            Wiz.Show(Main)
+            Application.DoEvents()
+            Wiz.DataSourceModus = clsEnums.eDataSourceMode.SelectedEntrys
+            Find(Of NORNERIO.Standard.Controls.DevEx.WizardEx)(Wiz, "WizardControl").Weiter()
+            Dim Field = Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "cboField")
+            Dim Box = Field.Controls.OfType(Of DevExpress.XtraEditors.ComboBoxEdit)().Single().Controls.OfType(Of ComboBox)().Single()
+            Box.DroppedDown = True
+            Box.SelectedIndex = Box.Items.Cast(Of Object).Select(Function(i) i.ToString).ToList.IndexOf("Anzahl")
+            Box.DroppedDown = False
+            Dim Wert = Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "txtEingabe_Wert")
+            Assert.True(Wert.Visible AndAlso Not Wert.IsReadOnly)
+            Wiz.Close()
+        Finally
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
     ' The stored date is the German day.month.year the wizard's date field holds; a field with no column of
     ' its own is refused with a message and writes nothing.
     <Fact>

@@ -229,6 +229,25 @@ Public Class Part003Tests
         End Try
     End Sub
 
+    ' Job (issue 45.2): the INI editor opens with two saved connections and lists them by their names, sorted.
+    <Fact>
+    Public Sub EditIniFile_TwoSavedConnections_AreListedByName()
+        Dim App As New clsApplication
+        Dim IniFile = App.Version.INIFile_Folder_CommonDocuments & "MultiBaseCS.ini"
+        Dim Saved As String = If(IO.File.Exists(IniFile), IO.File.ReadAllText(IniFile), Nothing)
+        Try
+            IO.File.WriteAllText(IniFile, "[ConnectionStrings]" & vbCrLf & "1=Zweite|Provider=NPGSQL;Host=127.0.0.1;Database=mbcs_b" & vbCrLf & "2=Erste|Provider=NPGSQL;Host=127.0.0.1;Database=mbcs_a" & vbCrLf)
+            Using frm As New NORNERIO.MultiBaseCS.Forms.DevEx.frmEditIniFile(App)
+                frm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim List = CType(Field(frm, "lstDataBase"), DevExpress.XtraEditors.ListBoxControl)
+                Assert.Equal({"Erste", "Zweite"}, List.Items.Cast(Of Object).Select(Function(i) i.ToString))
+            End Using
+        Finally
+            If Saved Is Nothing Then IO.File.Delete(IniFile) Else IO.File.WriteAllText(IniFile, Saved)
+        End Try
+    End Sub
+
     ' Job: user management: frmEditUser refuses two different passwords, then creates the user, who can log in.
     <Fact>
     Public Sub EditUser_NewUser_IsStoredAndCanLogIn()

@@ -151,6 +151,27 @@ Public Class Part036EingabeTests
         Assert.Equal("frmEditIniFileConnectionItem", Seen)
     End Sub
 
+    ' Job (issue 45.8): in the Koordinaten-Assistent's latitude ("Grad, Minute, Sekunde") a comma with the caret at the
+    ' end (End key or a click after the text) throws nothing: the caret stays on the mask's last place and jumps past the
+    ' next mark (txtBreite_KeyDown).
+    <Fact>
+    Public Sub Koordinaten_CommaWithCaretAtTheEnd_JumpsPastTheNextMark()
+        Dim App As New clsApplication
+        Dim Mode = App.NetObjects.Registry.Get34uFormSetting("MultiBaseCS", "UserControls.frmKoordinaten", "EingabeTyp", "1")
+        Try
+            Using frm As New NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten With {.Application = App}
+                frm.Show()
+                Field(frm, "cboEingabeTyp").Value = "4"
+                Dim Box = CType(Field(frm, "txtBreite"), DevExpress.XtraEditors.TextEdit).Controls.OfType(Of TextBox)().Single()
+                Box.SelectionStart = Box.Text.Length
+                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Box, {New KeyEventArgs(Keys.Oemcomma)})
+                Assert.Equal(15, Box.SelectionStart) ' "___ ° __ ' __ ''": from the last place (12) past the mark at 14
+            End Using
+        Finally
+            App.NetObjects.Registry.Save34uFormSetting("MultiBaseCS", "UserControls.frmKoordinaten", "EingabeTyp", Mode)
+        End Try
+    End Sub
+
     ' Job (issue 37.2): the Koordinaten-Assistent's latitude (009 DevEx frmKoordinaten, "Grad, Minute, Sekunde") typed
     ' with Space/comma as the user jumps over the mask's literals (txtBreite_KeyDown), trailing ones included, is taken.
     <Fact>

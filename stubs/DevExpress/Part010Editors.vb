@@ -666,6 +666,10 @@ Namespace DevExpress.XtraEditors
             End If
             _LastText = Inner.Text
             OnTextChanged(EventArgs.Empty)
+            OnEditValueChanged()
+        End Sub
+        ''' <summary>Raises EditValueChanged; an editor whose value is not its text raises it when its value changes.</summary>
+        Protected Overridable Sub OnEditValueChanged()
             RaiseEvent EditValueChanged(Me, EventArgs.Empty)
         End Sub
     End Class
@@ -780,8 +784,9 @@ Namespace DevExpress.XtraEditors
             SelectionStart = Pos
             SelectionLength = 0
         End Sub
-        ''' <summary>Delete clears the placeholder at the caret and keeps the literals.</summary>
+        ''' <summary>The caret stays on the mask's editable places (End or a click after the text leaves it on the last one); Delete clears the placeholder at the caret and keeps the literals.</summary>
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            If SimpleMask() <> "" AndAlso SelectionLength = 0 Then SelectionStart = Math.Min(SelectionStart, MaskSlots().FindLastIndex(Function(sl) sl.Key))
             MyBase.OnKeyDown(e)
             If e.Handled OrElse e.KeyCode <> Keys.Delete OrElse SimpleMask() = "" OrElse Properties.ReadOnly Then Return
             e.Handled = True
@@ -907,30 +912,40 @@ Namespace DevExpress.XtraEditors
             If String.IsNullOrEmpty(f) Then f = "dd.MM.yyyy"
             Return f
         End Function
+        ''' <summary>The date held: typed text is taken only when it is accepted (Enter, leaving the field); until then the last valid date stands.</summary>
+        Private _Value As Object
+        Private Function Parse(s As String) As Object
+            Dim d As Date
+            If Date.TryParse(s, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) Then Return d
+            If Date.TryParseExact(s, Format(), Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) Then Return d
+            Return Nothing
+        End Function
         Public Overrides Property EditValue As Object
             Get
-                Dim d As Date
-                If Date.TryParse(Text, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) Then Return d
-                If Date.TryParseExact(Text, Format(), Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) Then Return d
-                Return Nothing
+                Return _Value
             End Get
             Set(value As Object)
-                If value Is Nothing OrElse value Is DBNull.Value Then
-                    Text = ""
-                ElseIf TypeOf value Is Date Then
-                    _LastValid = value
-                    Text = CDate(value).ToString(Format())
-                Else
-                    Text = Convert.ToString(value)
-                End If
+                Dim Old = _Value
+                Dim s = If(value Is Nothing OrElse value Is DBNull.Value, "", If(TypeOf value Is Date, CDate(value).ToString(Format()), Convert.ToString(value)))
+                _Value = If(TypeOf value Is Date, value, Parse(s))
+                Text = s
+                If Not Object.Equals(Old, _Value) Then MyBase.OnEditValueChanged()
             End Set
         End Property
-        Private _LastValid As Object
-        ''' <summary>As the real editor: text that is no date is not taken on leaving; the last valid date comes back.</summary>
+        ''' <summary>Typing changes the text only.</summary>
+        Protected Overrides Sub OnEditValueChanged()
+        End Sub
+        ''' <summary>Takes the text: a date, or empty text; text that is no date gives the last valid date back.</summary>
+        Private Sub Accept()
+            EditValue = If(Parse(Text), If(Text.Trim = "", Nothing, _Value))
+        End Sub
         Protected Overrides Sub OnValidating(e As CancelEventArgs)
-            If Text.Trim <> "" AndAlso EditValue Is Nothing Then EditValue = _LastValid
-            _LastValid = EditValue
+            Accept()
             MyBase.OnValidating(e)
+        End Sub
+        Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            If e.KeyCode = Keys.Enter Then Accept()
+            MyBase.OnKeyDown(e)
         End Sub
         Public Property DateTime As Date
             Get
@@ -949,15 +964,25 @@ Namespace DevExpress.XtraEditors
         Public Sub New()
             MyBase.New(New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDown}, New Repository.RepositoryItemComboBox)
             Properties.Buttons(0).Kind = DevExpress.XtraEditors.Controls.ButtonPredefines.Combo
+            ' A pick in the open list is committed when the list closes (Mono sets the index before it hides the list).
             AddHandler Combo.SelectedIndexChanged, Sub(o, e)
+                                                       _PickInList = Combo.DroppedDown
+                                                       If _PickInList Then Return
                                                        RaiseEvent SelectedIndexChanged(Me, e)
                                                        RaiseEvent SelectedValueChanged(Me, e)
                                                    End Sub
+            AddHandler Combo.DropDownClosed, Sub(o, e)
+                                                 If Not _PickInList Then Return
+                                                 _PickInList = False
+                                                 RaiseEvent SelectedIndexChanged(Me, e)
+                                                 RaiseEvent SelectedValueChanged(Me, e)
+                                             End Sub
             ' A refused QueryPopUp closes the list again as soon as it opens.
             AddHandler Combo.DropDown, Sub(o, e)
                                            If Not PopupAllowed() Then Combo.BeginInvoke(New Action(Sub() Combo.DroppedDown = False))
                                        End Sub
         End Sub
+        Private _PickInList As Boolean
         Private ReadOnly Property Combo As ComboBox
             Get
                 Return CType(Inner, ComboBox)

@@ -12,14 +12,11 @@ Public Class ListItem
         Me.Value = value
         Me.DisplayText = displayText
     End Sub
-    ''' <summary>
-    ''' Leaves Value and DisplayText as Nothing, so ToString returns Nothing for these items.
-    ''' </summary>
     Public Sub New(shortText As String)
         Me.ShortText = shortText
     End Sub
     Public Overrides Function ToString() As String
-        Return Me.DisplayText
+        Return Me.ShortText
     End Function
 End Class
 End Namespace
