@@ -187,4 +187,37 @@ Public Class Part003RibbonPlacesTests
         End Try
     End Sub
 
+    ' Job: the Regionen tab's search command lists the spatial units; a typed search term narrows the list to the unit,
+    ' which, picked there, is selected on the page.
+    <Fact>
+    Public Sub Regionen_SearchCommand_SelectsFoundRegion()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Seen As New List(Of String)
+        Dim Answering As Timer = Nothing
+        Dim Region = Guid.NewGuid, Listed = -1
+        Try
+            Scalar(Cs, "INSERT INTO tblRegionen (GUID_Region, GUID_Parent, Region, Kuerzel, ID_Regiontyp, Flag_Group, Flag_Valid, Flag_Visible, Flag_Deleted) VALUES (@p0, @p1, 'Landkreis Suchtest', 'LST', 5, 0, 1, 1, 0)", Region, New Guid("E4C99D0E-4CFE-4AB8-A7C5-9D17F0A01685"))
+            Main.Show()
+            Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Regionen)
+            Dim Page = Assert.IsType(Of ctlRegionen)(Main.Page)
+            Answering = Answer(Seen, Sub(f)
+                                         Field(Of Control)(f, "txtSuchbegriff").Text = "Suchtest"
+                                         Dim Until = Now.AddSeconds(1)
+                                         While Now < Until : System.Windows.Forms.Application.DoEvents() : End While
+                                         Dim View As Object = f.GetType.GetProperty("DataGridView", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+                                         Listed = View.RowCount
+                                         View.SelectRow(0)
+                                         CallPrivate(f, "OKButtonClick")
+                                     End Sub)
+            Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Regionen_Suchen))
+            Assert.Equal(1, Listed)
+            Assert.Equal(Region, Guid.Parse(Page.GUID_SelectedRegion))
+        Finally
+            Answering?.Stop()
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

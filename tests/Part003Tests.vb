@@ -300,6 +300,37 @@ Public Class Part003Tests
         End Try
     End Sub
 
+    ' Job: the options dialog from the app menu shows the database server's name and instance unless the administrator
+    ' hid them with AdminConfig's NoShowServerName (HKLM Software\MultiBaseCS), which the next reading of the options takes.
+    <Fact>
+    Public Sub AppMenu_Optionen_ShowsServerNameUnlessNoShowServerName()
+        Dim Main = Start(NewDatabase())
+        Dim Shown As New List(Of Boolean)
+        Using Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS")
+            Dim Saved = Key.GetValue("NoShowServerName")
+            Try
+                Main.Show()
+                Dim Note As Action(Of Form) = Sub(f)
+                                                  Shown.Add(CType(f, frmOptions).ShowServerName)
+                                                  f.Close()
+                                              End Sub
+                Using Steps As New DialogSteps(Note, Note)
+                    Key.DeleteValue("NoShowServerName", False)
+                    Main.Application.ResetOptionen()
+                    Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Optionen)
+                    Key.SetValue("NoShowServerName", "True")
+                    Main.Application.ResetOptionen()
+                    Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Optionen)
+                End Using
+                Assert.Equal({True, False}, Shown)
+            Finally
+                If Saved Is Nothing Then Key.DeleteValue("NoShowServerName", False) Else Key.SetValue("NoShowServerName", Saved)
+                Main.Close()
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
     ' Job: in the plain connection dialog's filter list the user picks the INI file's PostgreSQL entry and confirms it with Enter.
     <Fact>
     Public Sub PlainConnection_FilterListEnter_ReturnsChosenDatabase()

@@ -234,13 +234,18 @@ Partial Public Class clsFile
     ''' <summary>Opens the stored file with the program the system assigns to its type.</summary>
     Public Sub Open()
         If Not FileExistsIntern Then Exit Sub
-        ' Mono's shell start of a document fails ("Access denied", also with xdg-open installed): under Mono the file is
-        ' handed to xdg-open (Debian's xdg-utils) by its path with / (as MONO_IOMAP stores it), which opens it with the
-        ' program assigned to its type or says why not.
+        OpenPath(FilePathIntern)
+    End Sub
+
+    ''' <summary>Opens a file, a folder or a URL with the program the system assigns to it.</summary>
+    Public Shared Sub OpenPath(ByVal Path As String)
+        ' Mono's shell start of a document, folder or URL fails ("Access denied", "Cannot find the specified file", also
+        ' with xdg-open installed): under Mono it is handed to xdg-open (Debian's xdg-utils) by its path with / (as
+        ' MONO_IOMAP stores it), which opens it with the program assigned to it or says why not.
         If Type.GetType("Mono.Runtime") IsNot Nothing Then
-            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("xdg-open", """" & FilePathIntern.Replace("\"c, "/"c) & """") With {.UseShellExecute = False})
+            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("xdg-open", """" & Path.Replace("\"c, "/"c) & """") With {.UseShellExecute = False})
         Else
-            System.Diagnostics.Process.Start(FilePathIntern)
+            System.Diagnostics.Process.Start(Path)
         End If
     End Sub
 

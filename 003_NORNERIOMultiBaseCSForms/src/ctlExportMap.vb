@@ -570,7 +570,7 @@ Public Class ctlExportMap
 
     Public Sub OpenTemplateFolder()
 
-        Process.Start("explorer.exe", _App.System.TemplateDataFolder)
+        clsFile.OpenPath(_App.System.TemplateDataFolder)
 
     End Sub
 

@@ -36,7 +36,7 @@ Public Class ctlRegionen
         Get
             Try
                 ' The search form is built once and cached. ResetListSearch disposes it and
-                ' refreshes the Regionen dataset, so the next access rebuilds it with current
+                ' refreshes the spatial units' dataset, so the next access rebuilds it with current
                 ' data.
                 If _ListSearch Is Nothing Then
                     _ListSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
@@ -45,7 +45,7 @@ Public Class ctlRegionen
                         .SelectionBackColor = _App.System.SelectionColor
                         .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
                         .ListItemFont = _App.Optionen.ViewSettings.ListItemFont
-                        .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Region, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+                        .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
                         .FilterComboField = "Regiontyp"
                         .FilterFieldCaption = "Regiontyp"
                         .IndexColumn = "GUID_Region"
@@ -364,7 +364,7 @@ Public Class ctlRegionen
     Private Sub ResetListSearch()
         _ListSearch?.Dispose()
         _ListSearch = Nothing
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Region)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten)
     End Sub
     Private Sub Regionen_Tree_EditRegion(GUID_Region As String) Handles Regionen_Tree.EditRegion
         EditRegionIntern(GUID_Region)

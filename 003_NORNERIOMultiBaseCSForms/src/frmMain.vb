@@ -119,6 +119,7 @@ Partial Public Class frmMain
             Case eMenuConstants.cMenu_AppMenu_Optionen
                 Using frm As New BaseClasses.frmOptions
                     frm.Application = _App
+                    frm.ShowServerName = Not _App.Optionen.AdminSettings.IsNoShowServerName
                     If frm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
                 End Using
                 ' The dialog saved its own copy of the options: the session and the reference page read them anew.

@@ -1151,7 +1151,7 @@ Public Class FileManager
 			File.Open()
 		Else
 			If File.Server_FileExists Then
-				Diagnostics.Process.Start(File.Server_FileURL)
+				BaseClasses.clsFile.OpenPath(File.Server_FileURL)
 			End If
 		End If
 	End Sub

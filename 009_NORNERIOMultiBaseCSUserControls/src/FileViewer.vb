@@ -477,7 +477,7 @@ Public Class FileViewer
         Else
             If oFile.Server_FileExists Then
                 ' When there is no internal copy, the server URL is handed to the shell to open.
-                System.Diagnostics.Process.Start(oFile.Server_FileURL)
+                clsFile.OpenPath(oFile.Server_FileURL)
             End If
         End If
     End Sub
@@ -577,7 +577,7 @@ Public Class FileViewer
             oFile.Open()
         Else
             If oFile.Server_FileExists Then
-                System.Diagnostics.Process.Start(oFile.Server_FileURL)
+                clsFile.OpenPath(oFile.Server_FileURL)
             End If
         End If
     End Sub
