@@ -187,8 +187,8 @@ Public Class Part003RibbonPlacesTests
         End Try
     End Sub
 
-    ' Job: the Regionen tab's search command lists the spatial units; a typed search term narrows the list to the unit,
-    ' which, picked there, is selected on the page.
+    ' Job: the Regionen tab's search command lists the spatial units; after a search term is typed there (the form's
+    ' timer filters the list), the unit picked is selected on the page.
     <Fact>
     Public Sub Regionen_SearchCommand_SelectsFoundRegion()
         Dim Cs As String = ""
