@@ -33,7 +33,7 @@ Public Class Part003RibbonMapsTests
 
     ''' <summary>Runs a job and answers the modal windows it opens: a file dialog gets the file name and Open, a task
     ''' dialog its "Ja" (else its first button), any other window is closed. Returns the windows' titles.</summary>
-    Private Shared Function Answering(FileName As String, Job As Action) As List(Of String)
+    Friend Shared Function Answering(FileName As String, Job As Action) As List(Of String)
         Dim Seen As New List(Of String)
         Dim Answer As New Timer With {.Interval = 200}
         AddHandler Answer.Tick, Sub()
@@ -62,18 +62,19 @@ Public Class Part003RibbonMapsTests
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Descendants(x)))
     End Function
 
-    ''' <summary>A point shapefile (WGS 84, with .prj) written with NetTopologySuite.</summary>
-    Private Shared Function WriteShapefile() As String
-        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "p003maps_" & Guid.NewGuid.ToString("N"))
+    ''' <summary>A point shapefile (WGS 84, or ETRS89 / UTM 32N near the same place, with .prj) written with NetTopologySuite, in a
+    ''' folder whose name has capital letters (as ~/Desktop).</summary>
+    Friend Shared Function WriteShapefile(Optional Utm As Boolean = False) As String
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "P003Maps_" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(Folder)
         Dim Factory As New NetTopologySuite.Geometries.GeometryFactory
         Dim Features As New List(Of NetTopologySuite.Features.IFeature)
         For i = 0 To 2
-            Features.Add(New NetTopologySuite.Features.Feature(Factory.CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5)),
+            Features.Add(New NetTopologySuite.Features.Feature(Factory.CreatePoint(If(Utm, New NetTopologySuite.Geometries.Coordinate(500000 + i * 700, 5818000), New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5))),
                                                                 New NetTopologySuite.Features.AttributesTable From {{"Name", "Punkt " & i}}))
         Next
         Dim FileName = IO.Path.Combine(Folder, "teiche.shp")
-        NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures(Features, FileName, DotSpatial.Projections.ProjectionInfo.FromEpsgCode(4326).ToEsriString())
+        NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures(Features, FileName, DotSpatial.Projections.ProjectionInfo.FromEpsgCode(If(Utm, 25832, 4326)).ToEsriString())
         Return FileName
     End Function
 

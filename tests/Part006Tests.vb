@@ -68,7 +68,7 @@ Public Class Part006Tests
         End Using
     End Sub
 
-    ' Job: a tile file is imported into the local tile cache and exported again to a new file; the exported file holds the same tiles.
+    ' Job: a tile file is imported into the tile cache of a new setup and exported again to a new file; the exported file holds the same tiles.
     <Fact>
     Public Sub ImportThenExport_TileFile_RoundTripsTheTiles()
         Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "p006rt_" & Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
@@ -87,15 +87,13 @@ Public Class Part006Tests
         End Using
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
         Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
-        IO.Directory.CreateDirectory(Dir & "TileDBv5/en")
-        IO.File.WriteAllBytes(Dir & "TileDBv5/en/Data.gmdb", {})
+        ' A new, empty cache folder (the options' cache page resets the cache when it is changed); the tile cache there, as
+        ' the ribbon's "Kartencache bearbeiten" asks for it before it opens the editor.
+        IO.Directory.CreateDirectory(Dir)
         App.Parameter.WebTileFileCache.ParameterValue = Dir
+        App.Map.GMap_Cache_Reset()
+        Assert.NotNull(App.Map.GMap_Cache)
         With App.NetObjects.Access
-            Dim Cache As Data.SQLite.SQLiteConnection = .ConnectDatabase(Dir & "TileDBv5/en/Data.gmdb", "", True, False)
-            Cache.Open()
-            .Execute(Cache, "CREATE TABLE Tiles (id INTEGER PRIMARY KEY, X INTEGER, Y INTEGER, Zoom INTEGER, Type INTEGER, CacheTime DATETIME)", 0, Nothing)
-            .Execute(Cache, "CREATE TABLE TilesData (id INTEGER PRIMARY KEY, Tile BLOB)", 0, Nothing)
-            Cache.Close()
             Assert.True(.CreateDatabase(InFile, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact))
             Dim Conn As Data.SqlServerCe.SqlCeConnection = .ConnectDatabase(InFile, "", True, False)
             .Execute(Conn, "CREATE TABLE Tiles(ID int,Type int,Zoom int,X int,Y int,Tile ntext,InsertDate datetime)", 0, Nothing)

@@ -118,4 +118,133 @@ Public Class Part009MapTests
         End Try
     End Sub
 
+    Private Shared Function Descendants(Of T)(c As Control) As IEnumerable(Of T)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) If(TypeOf x Is T, {CObj(x)}, {}).Concat(Descendants(Of T)(x))).Cast(Of T)()
+    End Function
+
+    ''' <summary>A left click on the map control at a pixel: press and release.</summary>
+    Private Shared Sub ClickAt(Map As Control, X As Double, Y As Double)
+        Dim Click As New MouseEventArgs(MouseButtons.Left, 1, CInt(X), CInt(Y), 0)
+        For Each Name In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Map, {Click})
+        Next
+    End Sub
+
+    Private Shared Function Command(c As NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand) As clsEnums.eMenuConstants
+        Return CType(c, clsEnums.eMenuConstants)
+    End Function
+
+    ' Job (issue 46.2): Karte, "Shape-Datei hinzufügen" with a shapefile in ETRS89 / UTM 32N: its points are shown, in place.
+    <Fact>
+    Public Sub Karte_AddShapeFile_Utm_ShowsItsPoints()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = Part003RibbonMapsTests.WriteShapefile(True)
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.GMapMap)(Main.Page)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.Karte_Add_ShapeFile))))
+            Assert.Equal(3, Page.NumLayerFeatures(Page.MapLayers.Layer(0).Key))
+            Dim Markers = Descendants(Of GMap.NET.WindowsForms.GMapControl)(Page).First().Overlays.SelectMany(Function(o) o.Markers).ToList()
+            Assert.Equal(3, Markers.Where(Function(m) Math.Abs(m.Position.Lng - 9.01) < 0.02 AndAlso Math.Abs(m.Position.Lat - 52.5) < 0.1).Count())
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
+    ' Job (issue 46.3): WebTile-Karte, "Informationen": a click on a place shown in the map lists that place in the map's place info.
+    <Fact>
+    Public Sub WebTileKarte_Identify_ListsThePlaceClicked()
+        Dim Folder As String = Nothing, Place = Guid.NewGuid
+        Dim Main = StartMain(Place, Folder)
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.MapView)(Main.Page)
+            Assert.True(Page.Add_Orte("p009", "Teiche"))
+            Assert.True(Page.RefreshMap(True, False, False))
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_WebTileKarte_Identify))
+            Dim Viewer = Descendants(Of NORNERIO.Standard.GIS.MapViewer)(Page).Single()
+            Dim Map As NORNERIO.Standard.WebTile.Steuerung.WebTileViewer = Viewer.GetType().GetProperty("MapControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Viewer)
+            Dim At = Map.NachBildschirm(New NORNERIO.Standard.WebTile.Geometrie.PunktLatLng(52.62, 10.08))
+            ClickAt(Map, At.X, At.Y)
+            Dim Info = Descendants(Of NORNERIO.MultiBaseCS.UserControls.DevEx.Ort_Info)(Page).First()
+            Assert.True(Info.Visible)
+            Assert.Equal(Place, Guid.Parse(Assert.Single(Info.Items).GUID))
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
+    ' Job (issue 46.5): WebTile-Karte, "Kartenprojekt speichern", then "Kartenprojekt öffnen" of that file: the project opens
+    ' complete, on its background map.
+    <Fact>
+    Public Sub WebTileKarte_Projekt_ReopensOnItsBackground()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = Part003RibbonMapsTests.WriteShapefile()
+        Dim Project = IO.Path.ChangeExtension(FileName, "mbmap")
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.MapView)(Main.Page)
+            Dim Background = Descendants(Of NORNERIO.Standard.GIS.MapViewer)(Page).Single().HintergrundKennung
+            Assert.NotEqual("0", Background)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.WebTileKarte_Add_Geodaten))))
+            Part003RibbonMapsTests.Answering(Project, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.WebTileKarte_Projekt_Speichern))))
+            Dim Seen = Part003RibbonMapsTests.Answering(Project, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.WebTileKarte_Projekt_Oeffnen))))
+            Assert.DoesNotContain(Seen, Function(s) s.Contains("unvollständig"))
+            Assert.Equal(1, Page.MapLayers.Count)
+            Assert.Equal(Background, Descendants(Of NORNERIO.Standard.GIS.MapViewer)(Page).Single().HintergrundKennung)
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
+    ' Job (issue 46.10): Karte, "Informationen" reports on the layer chosen in the navigator's layer list: with two place
+    ' layers, a click on the place of the chosen one (not the first) lists that place.
+    <Fact>
+    Public Sub Karte_Identify_UsesTheLayerChosenInTheLayerList()
+        Dim Folder As String = Nothing, Place = Guid.NewGuid, Other = Guid.NewGuid
+        Dim Main = StartMain(Place, Folder)
+        Try
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, xWGS84, yWGS84, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 2, 'Seeufer', 13.4, 52.5, 0, 0, 0, 1)", CType(Main.Application.Database.OLEDBConnection, NpgsqlConnection))
+                cmd.Parameters.AddWithValue("o", Other)
+                cmd.ExecuteNonQuery()
+            End Using
+            Main.Application.NetObjects.ListOfItems.AddItem("p009b", Other.ToString("B"))
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.GMapMap)(Main.Page)
+            Assert.True(Page.Add_Orte("p009", "Teiche"))
+            Assert.True(Page.Add_Orte("p009b", "Seen"))
+            Assert.True(Page.RefreshMap(True, False, False))
+            Assert.Equal(2, Page.MapLayers.Count)
+            Dim Chosen = Page.MapLayers.Layer(1).Key
+            Dim IsOther = String.Equals(Chosen, "Seeufer", StringComparison.OrdinalIgnoreCase)
+            ' A click on that layer in the navigator's layer list.
+            Dim List = Descendants(Of NORNERIO.MultiBaseCS.UserControls.MapLayers)(Main.Navigator).Select(Function(l) Descendants(Of ListBox)(l).Single()).
+                Single(Function(l) l.Items.Cast(Of Object).Any(Function(i) CStr(i.Tag) = Chosen))
+            Dim Row = List.GetItemRectangle(List.Items.Cast(Of Object).ToList().FindIndex(Function(i) CStr(i.Tag) = Chosen))
+            ClickAt(List, Row.X + Row.Width / 2, Row.Y + Row.Height / 2)
+            Assert.Equal(Chosen, Main.Navigator.SelectedLayerKey(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.Karte))
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_WebTileKarte_Identify))
+            Dim Map = Descendants(Of GMap.NET.WindowsForms.GMapControl)(Page).First()
+            Dim At = Map.FromLatLngToLocal(If(IsOther, New GMap.NET.PointLatLng(52.5, 13.4), New GMap.NET.PointLatLng(52.62, 10.08)))
+            ClickAt(Map, At.X, At.Y)
+            Dim Info = Descendants(Of NORNERIO.MultiBaseCS.UserControls.Ort_Info)(Page).First()
+            Assert.True(Info.Visible)
+            Assert.Equal(If(IsOther, Other, Place), Guid.Parse(Assert.Single(Info.Items).GUID))
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
 End Class

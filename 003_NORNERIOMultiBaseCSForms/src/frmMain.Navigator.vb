@@ -155,6 +155,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub _ShortcutBar_Layer_SelectedLayerChanged() Handles _ShortcutBar.Layer_SelectedLayerChanged
+        ' The layer chosen in the layer list of the map shown is the one its identify reports on.
+        Dim Map As Object = LayerMap
+        If Map IsNot Nothing Then Map.IdentifyLayerKey = _ShortcutBar.SelectedLayerKey(If(TypeOf Map Is GMapMap, ShortcutBar.eModule.Karte, ShortcutBar.eModule.WebTileKarte))
         RefreshRibbon()
     End Sub
 

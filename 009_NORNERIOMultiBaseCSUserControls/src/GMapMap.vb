@@ -16,8 +16,8 @@ Public Class GMapMap
     Private _Layer_GUID_Daten As New Dictionary(Of String, List(Of String))
     Private _Layer_GUID_Ort As New Dictionary(Of String, List(Of String))
     Private _Layer_ID_GeographicItem As New Dictionary(Of String, List(Of Integer))
-    Private _Layer_Shape_Files As New Dictionary(Of String, String)
-    Private _Layer_GeoPackages As New Dictionary(Of String, String)
+    Private _Layer_Shape_Files As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+    Private _Layer_GeoPackages As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Private _Layer_WKT_Geometries As New Dictionary(Of String, String)
     Private _Layer_Caption As New Dictionary(Of String, String)
 
@@ -1070,9 +1070,10 @@ Public Class GMapMap
                 oGeoPackage = Nothing
                 Return False
             Case Is = 1
-                ' With one candidate, it is queued without asking. The key is the lower-case path
-                ' and feature name, and the value is the file name only plus the feature name.
-                _Layer_GeoPackages.Add(FileName.Trim.ToLower & "|" & EPSGsAvailable(0).Trim.ToLower, IO.Path.GetFileName(FileName.Trim) & "|" & EPSGsAvailable(0).Trim)
+                ' With one candidate, it is queued without asking. The key is the path as chosen
+                ' and the lower-case feature name (keys compare without case), and the value is the
+                ' file name only plus the feature name.
+                _Layer_GeoPackages.Add(FileName.Trim & "|" & EPSGsAvailable(0).Trim.ToLower, IO.Path.GetFileName(FileName.Trim) & "|" & EPSGsAvailable(0).Trim)
             Case Else
 
                 Dim oForm As New Standard.Components.Forms.frmInput
@@ -1104,9 +1105,9 @@ Public Class GMapMap
                 End If
 
 
-                ' The list values are "<path>|<layer>" in original case, so the key is lowered
-                ' here to match the format the loader splits.
-                _Layer_GeoPackages.Add(oForm.Value.ToLower, oForm.Value)
+                ' The list values are "<path>|<layer>" in original case, the format the loader
+                ' splits; the path must keep its case to be opened.
+                _Layer_GeoPackages.Add(oForm.Value, oForm.Value)
         End Select
 
 
@@ -1191,7 +1192,7 @@ Public Class GMapMap
 
         ' The file is only queued here. Its geometries are loaded by Add_Shape_Objects on the next
         ' RefreshMap.
-        _Layer_Shape_Files.Add(FileName.Trim.ToLower, IO.Path.GetFileName(FileName.Trim))
+        _Layer_Shape_Files.Add(FileName.Trim, IO.Path.GetFileName(FileName.Trim))
 
         If oShape Is Nothing Then
         Else
@@ -1337,7 +1338,7 @@ Public Class GMapMap
         Dim LayersAdd As Dictionary(Of String, String) = New Dictionary(Of String, String)
         Dim Pos As String()
 
-        ' Each GeoPackage key is "<lower-case path>|<lower-case feature name>". Anything that does
+        ' Each GeoPackage key is "<path>|<feature name>". Anything that does
         ' not split into exactly two parts, or whose file no longer exists, is skipped and stays
         ' queued.
         For Each LayerKey As String In _Layer_GeoPackages.Keys

@@ -591,7 +591,7 @@ Partial Public Class MapView
             Return False
         End If
 
-        DateiKey = FileName.Trim.ToLower
+        DateiKey = FileName.Trim
         Dateiname = Path.GetFileName(FileName.Trim)
 
         If Not _XML_Vorgelesen.TryGetValue(DateiKey, Dokument) Then
@@ -663,7 +663,7 @@ Partial Public Class MapView
         ' Keys are collected first because the drawing loop removes them from
         ' _Layer_XMLGeometrien. Keys whose file no longer exists stay queued.
         For Each Merkschluessel As String In _Layer_XMLGeometrien.Keys
-            'Key Format: DateiName.trim.tolower|Folder.trim.tolower
+            'Key Format: DateiName.trim|Folder.trim.tolower
             'Value: Bezeichnung der Datei im Layer
 
             If Merkschluessel.IndexOf("|"c) < 0 Then
@@ -754,9 +754,9 @@ Partial Public Class MapView
                 End If
 
                 Set_LayerDarstellung(ZielLayerKey, Dateibeschriftung(Bezeichnung, ZielLayerKey, VorlageLayerKey, Dateiname))
-                ' Dateiname is the lower-cased path from the key, so ".gpx" matches any
-                ' spelling of the extension.
-                Quelle_Merken(ZielLayerKey, If(Path.GetExtension(Dateiname) = ".gpx", eKartenQuelle.GPX, eKartenQuelle.KML), Dateiname, TeilSchluessel, Nothing)
+                ' Dateiname is the path from the key; the extension is lowered, so ".gpx" matches
+                ' any spelling of it.
+                Quelle_Merken(ZielLayerKey, If(Path.GetExtension(Dateiname).ToLower = ".gpx", eKartenQuelle.GPX, eKartenQuelle.KML), Dateiname, TeilSchluessel, Nothing)
 
             Next
 
@@ -775,7 +775,7 @@ Partial Public Class MapView
         ' released once no queued part of its file remains. The "|" in the prefix keeps
         ' "a.gpx" from matching "a.gpx2|...".
         For Each VorgeleseneDatei As String In New List(Of String)(_XML_Vorgelesen.Keys)
-            If Not _Layer_XMLGeometrien.Keys.Any(Function(k) k.StartsWith(VorgeleseneDatei & "|")) Then
+            If Not _Layer_XMLGeometrien.Keys.Any(Function(k) k.StartsWith(VorgeleseneDatei & "|", StringComparison.OrdinalIgnoreCase)) Then
                 _XML_Vorgelesen.Remove(VorgeleseneDatei)
             End If
         Next

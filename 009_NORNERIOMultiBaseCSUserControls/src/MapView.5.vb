@@ -83,8 +83,8 @@ Partial Public Class MapView
 
     ' Layer löschen, die bereits verwendet werden und danach prüfen, ob alle oder wie viele geladen sind
     For SerialNumber = Layernamen.Count - 1 To 0 Step -1
-      ' This key must be built exactly as in GeoPackage_Vormerken, trimmed and lower-case with
-      ' "|" between file and layer, or layers already queued are not recognised.
+      ' This key must be built as in GeoPackage_Vormerken, trimmed with "|" between file and
+      ' layer (keys compare without case), or layers already queued are not recognised.
       If _Layer_GeoPackages.ContainsKey($"{FileName.Trim.ToLower}|{Layernamen(SerialNumber).Trim.ToLower}") Then
         Layernamen.RemoveAt(SerialNumber)
       Else
@@ -176,9 +176,9 @@ Partial Public Class MapView
   End Function
 
   Private Sub GeoPackage_Vormerken(FileName As String, FeatureSet As String)
-    ' The key is trimmed and lower-case for comparison, while the stored value keeps the file
-    ' name and layer in their original case.
-    Dim Schluessel = $"{FileName.Trim().ToLower()}|{FeatureSet.Trim().ToLower()}"
+    ' The key keeps the path as chosen, to be opened by it, and the layer in lower case; keys
+    ' compare without case. The stored value keeps the file name and layer in their original case.
+    Dim Schluessel = $"{FileName.Trim()}|{FeatureSet.Trim().ToLower()}"
     If Not _Layer_GeoPackages.ContainsKey(Schluessel) Then
       _Layer_GeoPackages.Add(Schluessel, $"{Path.GetFileName(FileName.Trim())}|{FeatureSet.Trim()}")
     End If
@@ -271,7 +271,7 @@ Partial Public Class MapView
     End If
 
     'Datei(en) in Liste aufnehmen und als bekannt ausweisen
-    _Layer_Shape_Files.Add(FileName.Trim.ToLower(), Path.GetFileName(FileName.Trim))
+    _Layer_Shape_Files.Add(FileName.Trim, Path.GetFileName(FileName.Trim))
     Dateischluessel_Festlegen(FileName.Trim.ToLower, Path.GetFileName(FileName.Trim))
     ' The read data goes to the cache, which owns it from here on; clearing the local reference
     ' keeps this method from closing it.

@@ -215,7 +215,7 @@ Partial Public Class MapView
          MapViewer.SetzeHintergrund(Nothing)
          Return
       End If
-      Dim Provider = _App.NetObjects.GetWMTSProvider().GetMapProvider(Kennung)
+      Dim Provider = MapViewer.Maps.Finde(Kennung)
       ' An unknown or excluded map leaves the current background in place and only records a
       ' shortcoming.
       If Provider Is Nothing OrElse _App.ExcludeGMapMaps.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(Kennung)) Then
@@ -293,7 +293,7 @@ Partial Public Class MapView
                   Return Zielschluessel
                End If
             Else
-               Dim Schluessel As String = $"{Datei.Trim().ToLower()}|{If(oEbene.FeatureSet, "").Trim().ToLower()}"
+               Dim Schluessel As String = $"{Datei.Trim()}|{If(oEbene.FeatureSet, "").Trim().ToLower()}"
                ' Only queued here; RefreshMap loads it. For a repeated file and part, the first
                ' layer's label is kept.
                If Not _Layer_GeoPackages.ContainsKey(Schluessel) Then _Layer_GeoPackages.Add(Schluessel, Projekt_Bezeichnung(oEbene))

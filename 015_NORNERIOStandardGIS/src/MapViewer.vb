@@ -183,7 +183,7 @@ End Sub
     Private _Proxy As NORNERIO.Standard.BaseClasses.clsProxyProperties
     Private _Func As clsFunctions
     Private _Acc As NORNERIO.Standard.Components.clsAccess
-    Private _FactoryClass As clsGeometryFactory
+    Private _FactoryClass As New clsGeometryFactory
 
     Private _MapUserStartPoint As System.Drawing.Point 'Punkt für das Starten von Formen
     Private _MapUserCurrentPoint As System.Drawing.Point 'Punkt für das Zeichnen von Formen

@@ -23,4 +23,9 @@ Partial Public Class clsCoordinateSystem
         Return IsSame(PROJ4)
     End Function
 
+    ''' <summary>Same as IsEqual(EPSG) (callers in GMapViewer).</summary>
+    Public Function Item(EPSG As Integer) As Boolean
+        Return IsEqual(EPSG)
+    End Function
+
 End Class

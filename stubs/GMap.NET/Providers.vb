@@ -306,7 +306,7 @@ Namespace GMap.NET.CacheProviders
         Implements PureImageCache
         Private ReadOnly _tiles As New Dictionary(Of String, Byte())
         Public Property ConnectionString As String = ""
-        Public Property CacheLocation As String = ""
+        Public Overridable Property CacheLocation As String = ""
         Public ReadOnly Property Initialized As Boolean
         Public Function Initialize() As Boolean
             _Initialized = True
@@ -335,6 +335,24 @@ Namespace GMap.NET.CacheProviders
     End Class
     Public Class SQLitePureImageCache
         Inherits TileStoreCache
+        ''' <summary>The folder of the cache; setting it creates the cache database TileDBv5\en\Data.gmdb there when it is missing.</summary>
+        Public Overrides Property CacheLocation As String
+            Get
+                Return MyBase.CacheLocation
+            End Get
+            Set(value As String)
+                MyBase.CacheLocation = value
+                Dim Folder = Global.System.IO.Path.Combine(value, "TileDBv5", "en"), Db = Global.System.IO.Path.Combine(Folder, "Data.gmdb")
+                If value.Trim = "" OrElse Global.System.IO.File.Exists(Db) Then Return
+                Global.System.IO.Directory.CreateDirectory(Folder)
+                Using Conn As New Global.System.Data.SQLite.SQLiteConnection("Data Source=" & Db), Cmd = Conn.CreateCommand()
+                    Conn.Open()
+                    Cmd.CommandText = "CREATE TABLE Tiles (id INTEGER PRIMARY KEY, X INTEGER, Y INTEGER, Zoom INTEGER, Type INTEGER, CacheTime DATETIME);" &
+                                      "CREATE TABLE TilesData (id INTEGER PRIMARY KEY, Tile BLOB)"
+                    Cmd.ExecuteNonQuery()
+                End Using
+            End Set
+        End Property
     End Class
     Public Class MsSQLPureImageCache
         Inherits TileStoreCache
