@@ -134,6 +134,35 @@ Public Class Part009MapTests
         Return CType(c, clsEnums.eMenuConstants)
     End Function
 
+    ' Job (issue 46.1): Karte, "Geo-Package hinzufügen" with a GeoPackage in a folder whose name has capital letters (as
+    ' ~/Desktop): its one layer is shown with its points.
+    <Fact>
+    Public Sub Karte_AddGeoPackage_FolderWithCapitals_AddsLayer()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "P009Maps_" & Guid.NewGuid.ToString("N"), "Teiche.gpkg")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FileName))
+        Dim Points As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
+        For i = 0 To 2
+            Points.AddFeature(New DotSpatial.Data.Feature(New NetTopologySuite.Geometries.GeometryFactory().CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5))))
+        Next
+        Dim Package As New NORNERIO.Standard.GIS.clsGeoPackage(FileName)
+        Assert.True(Package.AddFeatureSet(Points, 4326, "Teiche"))
+        Package.Dispose()
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.GMapMap)(Main.Page)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.Karte_Add_GeoPackage))))
+            Assert.Equal(1, Page.MapLayers.Count)
+            Assert.Equal(3, Page.NumLayerFeatures(Page.MapLayers.Layer(0).Key))
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
     ' Job (issue 46.2): Karte, "Shape-Datei hinzufügen" with a shapefile in ETRS89 / UTM 32N: its points are shown, in place.
     <Fact>
     Public Sub Karte_AddShapeFile_Utm_ShowsItsPoints()
