@@ -30,8 +30,9 @@ Public Class Part001ShapeExportTests
         Return App
     End Function
 
-    ' Job: two observations go to a point shapefile (type Shape_Beobachtungen, field list as the dispatcher builds it)
-    ' and come back as two points at their WGS84 coordinates with their attribute fields.
+    ' Job: two observations go to a point shapefile (type Shape_Beobachtungen, field list as the dispatcher builds it,
+    ' the wizard's "Favoriten" group checked) and come back as two points at their WGS84 coordinates with their
+    ' attribute fields, the Favoriten ones (Jahr, Bemerkung) filled from the record.
     <Fact>
     Public Sub ShapeExport_TwoObservations_BecomePointsWithFields()
         Dim Cs As String = ""
@@ -40,7 +41,7 @@ Public Class Part001ShapeExportTests
         App.System.MainWindow = New Form
         Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eExportTypes.Shape_Beobachtungen, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
         For Each p In {(13.4, 52.5), (12.1, 51.3)}
-            Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1)}
+            Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1), .Bemerkung = "am Ufer"}
             Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
             Using c As New NpgsqlConnection(Cs)
                 c.Open()
@@ -59,6 +60,9 @@ Public Class Part001ShapeExportTests
             .UseForAllGUIDs = True
             .Init()
         End With
+        For i = 0 To List.Count - 1
+            If List.Item(i).DataSourceType = clsShapeField.eDataSourceType.Favoriten Then List.Item(i).IsVisible = True
+        Next
         Exp.Properties_Export_Shape_Beobachtungen.ShapeFieldList = List
         Exp.Properties_Export_Shape_Beobachtungen.Genauigkeit = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eToleranz.genau_bis_100_m
         Dim Dir = IO.Path.Combine(IO.Path.GetTempPath(), "shp_" & Guid.NewGuid.ToString("N"))
@@ -73,6 +77,8 @@ Public Class Part001ShapeExportTests
         Assert.Equal((13.4, 52.5), Punkte(1))
         Assert.Contains("ID_Art", Shape.DataTable.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
         Assert.Equal("2001", Convert.ToString(Shape.Features(0).DataRow("ID_Art")))
+        Assert.Equal(2024, Convert.ToInt32(Shape.Features(0).DataRow("Jahr")))
+        Assert.Equal("am Ufer", Convert.ToString(Shape.Features(0).DataRow("Bemerkung")).Trim)
         IO.Directory.Delete(Dir, True)
     End Sub
 

@@ -24,11 +24,16 @@ Public Class Part030CloudShapeTests
         AddHandler Closer.Tick, Sub()
                                     Dim f = Modal()
                                     If f Is Nothing OrElse (TypeOf f Is T AndAlso (Filling OrElse Not Done)) Then Return
-                                    Seen.Add(f.GetType.Name & " " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
+                                    Seen.Add(f.GetType.Name & " " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)) & String.Join(" ", Texts(f)))
                                     f.Close()
                                 End Sub
         Filler.Start() : Closer.Start()
         Return {Filler, Closer}
+    End Function
+
+    ''' <summary>The texts of a form's controls (the program's task dialog shows its message in labels).</summary>
+    Private Shared Function Texts(c As Control) As IEnumerable(Of String)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x.Text}.Concat(Texts(x)))
     End Function
 
     Private Shared Function Wizard(f As Form) As NORNERIO.Standard.Controls.DevEx.WizardEx
@@ -47,7 +52,8 @@ Public Class Part030CloudShapeTests
 
     ' Job (issue 30 item 5): Import > MultiBaseCS-Cloud signs in at the cloud service the settings name (the stand-in on a
     ' free port): the connection check asks that address, so the wizard passes its sign-in page (no "-96, keine
-    ' Internetverbindung") and, finished, the import's first transfer request reaches the stand-in.
+    ' Internetverbindung") and, finished, the import's first transfer request reaches the stand-in. Its refusal
+    ' (issue 46 item 8) is shown in the program's message.
     <Fact>
     Public Sub CloudImportWizard_SignsInAtLocalCloudService()
         Dim Cs As String = ""
@@ -80,13 +86,53 @@ Public Class Part030CloudShapeTests
             Main.Application.Version.AppType = clsEnums.eAppType.Professional ' the Server edition's import start asks the licence server (the stand-in refuses)
             Main.Application.User.GUID_User = Guid.NewGuid.ToString("B") ' the user of the session (the test session has none logged in)
             ' The stand-in serves no data transfers: the import's first one reaches it and gets its refusal.
-            Dim Refused = Assert.ThrowsAny(Of Exception)(Sub() Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Import_Cloud))
-            Assert.Contains("GetNumItemsByDatum is not served by the cloud stand-in", Refused.InnerException?.Message)
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Import_Cloud)
             Assert.Equal({"Page_ImportDatum", "Page_Filter"}, Pages)
-            Assert.Equal({"frmAssiImportCloud"}, Seen)
+            Assert.Equal("frmAssiImportCloud", Seen(0))
+            Assert.Contains("Der Import von Daten in die Datenbank war nicht erfolgreich.", Seen.Last)
+            Assert.Contains("GetNumItemsByDatum is not served by the cloud stand-in", Seen.Last)
         Finally
             For Each t In Tm : t.Dispose() : Next
             Threading.Thread.CurrentThread.CurrentCulture = Culture
+            For i = 0 To Names.Length - 1 : SetSetting(Names(i), Saved(i)) : Next
+            Server.Dispose()
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 46 item 8): Export > MultiBaseCS-Cloud of the database's observation; the cloud (stand-in) refuses the first
+    ' upload: the program's message shows the refusal and the export's progress window is closed.
+    <Fact>
+    Public Sub CloudExport_RefusedUpload_ShowsMessageAndClosesProgress()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Server As New CloudServiceStandIn.CloudServer()
+        Dim Base = "http://localhost:" & Server.Port & "/"
+        Dim Names = {"AK_MultiBaseCS_BaseClasses_MBCS_Cloud_Web_MBCS_Cloud", "AuthServerURL", "WebConnectionCheckURL"}
+        Dim Values = {Base & "MBCS_Cloud.asmx", Base & "auth/realms/multibasecs/protocol/openid-connect/", Base & "MBCS_Cloud.asmx"}
+        Dim Saved = Names.Select(Function(n, i) SetSetting(n, Values(i))).ToList
+        Dim Seen As New List(Of String), Tm As Timer() = {}
+        Try
+            Server.AddAccount("anna", "geheim", 7, "Testcloud")
+            Server.Start()
+            Main.Show()
+            Part003NavigationTests.SaveObservations(Main, Cs, 1)
+            Tm = Answer(Of NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiExportCloud)(Seen,
+                Sub(f)
+                    CType(f.Controls.Find("rgDatenquelle", True)(0), DevExpress.XtraEditors.RadioGroup).SelectedIndex = 1 ' the whole database
+                    Wizard(f).PerformNextClick()
+                    CType(f.Controls.Find("txtBenutzername", True)(0), NORNERIO.Standard.Controls.DevEx.EingabeText).Value = "anna#7"
+                    CType(f.Controls.Find("txtPassword", True)(0), NORNERIO.Standard.Controls.DevEx.EingabePassword).Value = "geheim"
+                    Wizard(f).PerformFinishClick()
+                End Sub)
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Export_Cloud)
+            Assert.Equal("frmAssiExportCloud", Seen(0))
+            Assert.Contains("Der Export von Daten war nicht erfolgreich.", Seen.Last)
+            Assert.Contains("is not served by the cloud stand-in", Seen.Last)
+            Assert.DoesNotContain(System.Windows.Forms.Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is NORNERIO.Standard.Components.Forms.frmProgress AndAlso f.Visible)
+        Finally
+            For Each t In Tm : t.Dispose() : Next
             For i = 0 To Names.Length - 1 : SetSetting(Names(i), Saved(i)) : Next
             Server.Dispose()
             Main.Close()

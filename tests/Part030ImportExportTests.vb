@@ -126,6 +126,29 @@ Public Class Part030MbcsTests
         End Try
     End Sub
 
+    ' Job (issue 46 item 7): Import > "MultiBaseCS-Datei" into a new database with "target must be empty" ticked: the
+    ' observation of the file arrives (the import's own record in tblImporte is no data of the target).
+    <Fact>
+    Public Sub ImportMenu_MbcsFile_TargetMustBeEmpty_ImportsIntoNewDatabase()
+        Dim GUID_Daten As String = "", Cs As String = ""
+        Dim FileName = ExportedFile(GUID_Daten)
+        Dim Main = StartTarget(Cs)
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
+        Dim Last = Registry.Get34uFormSetting(Title, "Assistents.frmAssiImportMBCS", "CheckTargetDBEmpty", "")
+        Try
+            Dim Seen = Answering(FileName, Sub(f)
+                                               CType(f.Controls.Find("chkCheckTargetDBEmpty", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
+                                               Finish(f)
+                                           End Sub, Sub() ClickMenu(Main, "Import", eMenuConstants.cMenu_Import_MBCE))
+            Assert.DoesNotContain(Seen, Function(s) s.Contains("nicht leer"))
+            Assert.Equal("1", CStr(Main.Application.Database.DLookup("COUNT(*)", "tblDaten", "GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, Main.Application.Database.OLEDBConnection, ",", True))))
+        Finally
+            Registry.Save34uFormSetting(Title, "Assistents.frmAssiImportMBCS", "CheckTargetDBEmpty", Last)
+            Main.Dispose()
+            IO.File.Delete(FileName)
+        End Try
+    End Sub
+
     ' Job (item 2): Export > "MultiBaseCS-Datei" with the file kind the wizard proposes writes an exchange file the
     ' engine opens, holding the observation; ticking XML keeps the file's folder.
     <Fact>

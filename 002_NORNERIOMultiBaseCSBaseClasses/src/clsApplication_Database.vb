@@ -161,8 +161,9 @@ Public Class clsApplication_Database
                     Return False
                 End If
             End If
+            ' Only committed imports count: a running import's own record (Flag_Commit 0) brought no data yet.
             If Me._Acc.ExistTable(_OleDBConnection, "tblImporte", Nothing, False) Then
-                If Me._Acc.DCount(_OleDBConnection, "*", "tblImporte", "", _CommandTimeOut, _OleDBTransaction, False) > 0 Then
+                If Me._Acc.DCount(_OleDBConnection, "*", "tblImporte", "Flag_Commit <> 0", _CommandTimeOut, _OleDBTransaction, False) > 0 Then
                     Return False
                 End If
             End If

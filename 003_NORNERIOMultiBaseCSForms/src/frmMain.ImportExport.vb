@@ -135,7 +135,14 @@ Partial Public Class frmMain
             If Files.Count = 0 Then Exit Sub
             Import.FileName = Files(0)
         End If
-        If Import.ShowAssistent() Then Import.StartImport()
+        AddHandler Import.ShowMsgBox_Error, AddressOf _App.ShowMsgBox_Error
+        If Import.ShowAssistent() Then
+            Try
+                Import.StartImport()
+            Catch ex As Exception
+                _App.ShowErrorMessage(ex)
+            End Try
+        End If
         RefreshStatusBar()
     End Sub
 
@@ -169,7 +176,11 @@ Partial Public Class frmMain
         ElseIf Export.DataSourceMode = eDataSourceMode.ActiveFilter AndAlso _Pages.TryGetValue(UserControls.ShortcutBar.eModule.Liste, Liste) Then
             For Each GUID_Daten In CType(Liste, ctlListe).FilterItems_List : Export.Observations.Add(GUID_Daten) : Next
         End If
-        Export.StartExport()
+        Try
+            Export.StartExport()
+        Catch ex As Exception
+            _App.ShowErrorMessage(ex)
+        End Try
     End Sub
 
 End Class

@@ -1391,6 +1391,8 @@ Partial Public Class clsExport
 			'-----------------------------------------------------------------------------------------
 		Catch ex As Exception
 			_App.BusyEnd("Export")
+			' The cloud exporter's DoExport ends here without closing its progress window.
+			_Export_Cloud?.StopExport()
 			' sError receives the original message. The thrown exception carries a fixed
 			' German text and keeps the original exception as InnerException.
 			sError = ex.Message

@@ -211,7 +211,7 @@ Public Class clsExport_Cloud
   ''' <summary>
   ''' Runs both at the normal end and on cancel. It drops the progress window and the cloud service.
   ''' </summary>
-  Private Function StopExport() As Boolean
+  Friend Function StopExport() As Boolean
 
     If _Progress IsNot Nothing Then
       _Progress.CloseProgress()

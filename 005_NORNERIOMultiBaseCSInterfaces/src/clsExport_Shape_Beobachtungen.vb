@@ -744,7 +744,7 @@ Friend Class clsExport_Shape_Beobachtungen
 						End Select
 
 						Select Case oShapeField.DataSourceType
-							Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.Arten, clsShapeField.eDataSourceType.OrtsDaten, clsShapeField.eDataSourceType.Herkunft, clsShapeField.eDataSourceType.AufnahmeDaten, clsShapeField.eDataSourceType.Sonderfunktion, clsShapeField.eDataSourceType.NetzCode, clsShapeField.eDataSourceType.VorkommenIDs
+							Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.Arten, clsShapeField.eDataSourceType.OrtsDaten, clsShapeField.eDataSourceType.Herkunft, clsShapeField.eDataSourceType.AufnahmeDaten, clsShapeField.eDataSourceType.Sonderfunktion, clsShapeField.eDataSourceType.NetzCode, clsShapeField.eDataSourceType.VorkommenIDs, clsShapeField.eDataSourceType.Favoriten
 								' Fields of these sources that are neither visible nor
 								' standard have no column, so they are skipped.
 								If oShapeField.IsVisible = False AndAlso oShapeField.IsStandardField = False Then
