@@ -130,6 +130,72 @@ Public Class Part003ZusatzmoduleTests
         End Try
     End Sub
 
+    ' Job: a new Gewölle survey gets its first observation through the list's add menu (Säugetiere) and the
+    ' observation dialog; the survey keeps its GUID, and the observation carries its group, date and the number typed.
+    <Fact>
+    Public Sub Erweiterungen_GewoelleSurvey_GetsFirstObservation()
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim Cs As String = "", App As clsApplication = Nothing
+        Dim Main = Start(Cs, App)
+        Dim Place = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Scheune Hof Meyer', 0, 0, 0, 1);" &
+                                           "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (3001, @a, '3.0.0.3001', 'Microtus arvalis', 'Feldmaus', 3)", c)
+                cmd.Parameters.AddWithValue("o", Place) : cmd.Parameters.AddWithValue("a", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim Ticker As New Timer With {.Interval = 200}
+        Try
+            Main.Show()
+            Main.ShowModule(ShortcutBar.eModule.Erweiterungen)
+            Dim Page = FindControl(Of ctlZusatzmodule)(Main)
+            Page.AddInType = clsEnums.eAddInType.Gewoelle
+            Page.AddAufnahme()
+            Page.GUID_Ort = Place.ToString
+            CType(FindControl(Of Zusatzmodule_Daten_Gewoelle)(Page).Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "12.04.2024"
+            Dim ErrMsg As String = ""
+            Assert.True(Page.Aufnahme_Store(ErrMsg), ErrMsg)
+            Dim Survey = Page.GUID_Aufnahme
+            ' The observation dialog: species and number typed, then OK.
+            Dim Field = Function(f As Form, Name As String) f.Controls.Find("ctl_" & CInt([Enum].Parse(GetType(frmEditZusatzBeobachtung).GetNestedType("eFields", Reflection.BindingFlags.NonPublic), Name)), True)(0)
+            Dim Seen As Form = Nothing
+            AddHandler Ticker.Tick, Sub()
+                                        Dim f = System.Windows.Forms.Application.OpenForms.OfType(Of frmEditZusatzBeobachtung).FirstOrDefault(Function(x) x.Visible)
+                                        If f Is Nothing OrElse f Is Seen Then Return
+                                        Seen = f
+                                        CType(Field(f, "Art"), NORNERIO.Standard.Controls.FilterTextBox).Value = "3001"
+                                        CType(Field(f, "Anzahl_Min"), NORNERIO.Standard.Controls.Eingabe).Value = "7"
+                                        f.GetType.GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                                    End Sub
+            Ticker.Start()
+            GetType(Zusatzmodule).GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(FindControl(Of Zusatzmodule)(Page), {Nothing, EventArgs.Empty, "400004"})
+            Ticker.Stop()
+            Assert.NotNull(Seen)
+            Assert.Equal(Survey, Page.GUID_Aufnahme)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT (SELECT COUNT(*) FROM tblAufnahme), d.GUID_Group, d.Datum, d.Anzahl_Min FROM tblDaten d WHERE d.ID_Art=3001", c)
+                    Using r = cmd.ExecuteReader()
+                        Assert.True(r.Read())
+                        Assert.Equal(1L, CLng(r(0)))
+                        Assert.Equal(New Guid(Survey), CType(r(1), Guid))
+                        Assert.Equal(New Date(2024, 4, 12), CDate(r(2)).Date)
+                        Assert.Equal(7, CInt(r(3)))
+                        Assert.False(r.Read())
+                    End Using
+                End Using
+            End Using
+        Finally
+            Ticker.Dispose()
+            Main.Close()
+            Main.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
     ' The page's next-record command steps to the next place holding records of the chosen add-on (beaver),
     ' skipping places without them.
     <Fact>

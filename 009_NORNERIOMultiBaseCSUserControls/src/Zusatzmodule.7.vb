@@ -105,9 +105,10 @@ Partial Public Class Zusatzmodule
                 End If
 
             Case 600003
-                ' Every data command first calls Aufnahme_Store(True, "", False) and abandons the
-                ' command when that returns False, so nothing is added, copied, opened or deleted
-                ' when that call fails.
+                ' Every data command first stores the survey and abandons the command when that
+                ' returns False, so nothing is added, copied, opened or deleted when that call fails.
+                ' The add commands store without deleting an empty survey, as it is about to get its
+                ' observation.
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
                 ' Deletion happens between two store calls. The second call runs only when the
                 ' first one succeeded.
@@ -147,56 +148,56 @@ Partial Public Class Zusatzmodule
 
             Case 400002
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Amphibien_Reptilien, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400003
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Fische, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400004
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Saeugetiere, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400005
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Voegel, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400006
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Wirbellose, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400007
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Pflanzen, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400008
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Pilze, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400010
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 ' Codes ending in 10 and 11 always use a fixed module type, Grossvoegel_Brutplatz or
                 ' Grossvoegel_Rastplatz, whatever AddInType is currently selected.
                 RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Brutplatz, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
@@ -205,14 +206,14 @@ Partial Public Class Zusatzmodule
 
             Case 400011
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Rastplatz, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400012
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 ' Takes its category from AddInDataList instead of a fixed eKategorie, so the new
                 ' observation follows the current list.
                 RaiseEvent AddBeobachtung(AddInDataList.ID_Kategorie, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
@@ -221,7 +222,7 @@ Partial Public Class Zusatzmodule
 
             Case 400013
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
 
                 sb = New StringBuilder
                 sb.Append("Eingabeformate: " & vbNewLine)
@@ -259,118 +260,118 @@ Partial Public Class Zusatzmodule
 
             Case 500002
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 ' The 500xxx codes repeat the 400xxx ones with the fourth argument set to True.
                 RaiseEvent AddBeobachtung(eKategorie.Amphibien_Reptilien, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
                 Aufnahme_Store(False, "", True)
 
             Case 500003
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Fische, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
                 Aufnahme_Store(False, "", True)
 
             Case 500004
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Saeugetiere, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500005
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Voegel, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500006
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Wirbellose, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500007
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Pflanzen, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500008
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Pilze, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500010
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Brutplatz, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500011
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
 
                 RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Rastplatz, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
                 Aufnahme_Store(False, "", True)
 
             Case 700002
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 ' The 700xxx codes repeat the 400xxx ones with the last argument set to True.
                 RaiseEvent AddBeobachtung(eKategorie.Amphibien_Reptilien, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700003
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Fische, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700004
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Saeugetiere, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700005
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Voegel, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700006
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Wirbellose, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700007
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Pflanzen, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700008
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Pilze, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700010
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Brutplatz, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700011
                 If Not CanAddBeobachtung Then Exit Sub
-                If Not Aufnahme_Store(True, "", False) Then Exit Sub
+                If Not Aufnahme_Store(False, "", False) Then Exit Sub
                 RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Rastplatz, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
