@@ -196,6 +196,40 @@ Public Class Part003ZusatzmoduleTests
         End Try
     End Sub
 
+    ' Job: a stored Gewölle survey opens again when its place is chosen while no survey is open; its list shows its
+    ' observation.
+    <Fact>
+    Public Sub Erweiterungen_ChosenPlace_OpensStoredSurvey()
+        Dim Cs As String = "", App As clsApplication = Nothing
+        Dim Main = Start(Cs, App)
+        Dim Place = Guid.NewGuid, Survey = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Scheune Hof Meyer', 0, 0, 0, 1);" &
+                                           "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (3001, @a, '3.0.0.3001', 'Microtus arvalis', 'Feldmaus', 3);" &
+                                           "INSERT INTO tblAufnahme (GUID_Aufnahme, ID_Aufnahme, ID_Aufnahmetyp, GUID_Ort, Datum) VALUES (@s, 1, 5, @o, '2024-04-12');" &
+                                           "INSERT INTO tblDaten (GUID_Daten, GUID_Ort, GUID_Group, ID_Art, ID_AddIn, ID_Kategorie, Anzahl_Min) VALUES (@d, @o, @s, 3001, 5, 3, 7)", c)
+                cmd.Parameters.AddWithValue("o", Place) : cmd.Parameters.AddWithValue("a", Guid.NewGuid)
+                cmd.Parameters.AddWithValue("s", Survey) : cmd.Parameters.AddWithValue("d", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Try
+            Main.Show()
+            Main.ShowModule(ShortcutBar.eModule.Erweiterungen)
+            Dim Page = FindControl(Of ctlZusatzmodule)(Main)
+            Page.AddInType = clsEnums.eAddInType.Gewoelle
+            ' Ort suchen: the place chosen in the search is handed to the page.
+            Page.GUID_Ort = Place.ToString
+            Assert.Equal(Survey, New Guid(Page.GUID_Aufnahme))
+            Dim Grid = CType(FindControl(Of Zusatzmodule)(Page).Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Assert.Equal({"Feldmaus"}, Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(r) CStr(r.Item("Art_Deutsch"))).ToArray)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' The page's next-record command steps to the next place holding records of the chosen add-on (beaver),
     ' skipping places without them.
     <Fact>

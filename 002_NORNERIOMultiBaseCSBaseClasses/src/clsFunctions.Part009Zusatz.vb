@@ -4,7 +4,8 @@ Option Strict Off
 Imports NORNERIO.Standard.BaseClasses
 
 ' Part 009: the step to the next location of the add-on modules page, declared nowhere; written as the
-' counterpart of GetGUID_Ort_Prev (same ranking, ascending), with the location as a parameter.
+' counterpart of GetGUID_Ort_Prev (same ranking, ascending), with the location as a parameter; and the survey
+' the page opens at a location chosen while no survey is open.
 Partial Public Class clsFunctions
 
   ''' <summary>Returns the GUID of the location just after GUID_Ort, or "" when there is none.</summary>
@@ -39,6 +40,22 @@ Partial Public Class clsFunctions
         Par.Value = New Guid(GUID_Ort)
         Cmd.Parameters.Add(Par)
       Next
+      Dim Result As Object = Cmd.ExecuteScalar()
+      If Result Is Nothing OrElse IsDBNull(Result) Then Return ""
+      Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Result.ToString)
+    End Using
+  End Function
+
+  ''' <summary>Returns the GUID of the first survey (lowest ID_Aufnahme) of the add-ins at GUID_Ort, or "" when there is none.</summary>
+  Public Function GetGUID_Aufnahme_Ort(ByVal App As clsApplication, ByVal GUID_Ort As String, ByVal ID_AddIn_IN_SQL As String) As String
+    Dim P As String = If(App.Database.DBMS = Enums.eDBMS.eOracle, ":g", "@g")
+    Using Cmd As System.Data.Common.DbCommand = CType(App.Database.OLEDBConnection, System.Data.Common.DbConnection).CreateCommand()
+      Cmd.CommandText = "SELECT GUID_Aufnahme FROM tblAufnahme WHERE GUID_Ort=" & P & " AND ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") ORDER BY ID_Aufnahme"
+      Cmd.Transaction = App.Database.OLEDBTransaction
+      Dim Par As System.Data.Common.DbParameter = Cmd.CreateParameter()
+      Par.ParameterName = P
+      Par.Value = New Guid(GUID_Ort)
+      Cmd.Parameters.Add(Par)
       Dim Result As Object = Cmd.ExecuteScalar()
       If Result Is Nothing OrElse IsDBNull(Result) Then Return ""
       Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Result.ToString)

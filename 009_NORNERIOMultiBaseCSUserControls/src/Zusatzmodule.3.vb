@@ -317,10 +317,13 @@ Partial Public Class Zusatzmodule
                 RaiseEvent SelectionChanged()
             Else
                 If IsUseAufnahme Then
+                    ' Without an open survey the place's stored survey of this add-in opens, or a new
+                    ' one at the place when it has none.
                     If _Aufnahme Is Nothing Then
+                        _Aufnahme = New clsAufnahme(_App, _App.NetObjects.Functions.GetGUID_Aufnahme_Ort(_App, value, ID_AddIn_In_SQL))
+                        _Aufnahme.GUID_Ort = value
                         RefreshData(True)
                         RaiseEvent SelectionChanged()
-                        Exit Property
                     End If
                     If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Ort, value) Then
                         _Aufnahme.GUID_Ort = value
