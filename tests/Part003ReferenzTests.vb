@@ -81,6 +81,84 @@ Public Class Part003ReferenzTests
         Assert.Equal("Schwarzdrossel", EditSpeciesName(New ReferenzServiceStandIn.ReferenzServer.UserRights With {.IsAdmin = True}))
     End Sub
 
+    ' Job: after a species import (ribbon ImportData) changed the shown taxon's author, the taxon shows the imported
+    ' author, and choosing another node in the tree keeps it (the old value is not written back).
+    <Fact>
+    Public Sub ReferenzPflege_ImportData_ShownTaxonShowsImport()
+        Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, {False}))
+        Using Server As New ReferenzServiceStandIn.ReferenzServer
+            Server.Start()
+            Server.AddUser("ref-user", New ReferenzServiceStandIn.ReferenzServer.UserRights With {.IsAdmin = True})
+            SetServiceUrl(Server.ServiceUrl)
+            Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+            Dim App = Main.Application
+            Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p003r_" & Guid.NewGuid().ToString("N") & ".ods")
+            Dim Ticker As New Timer With {.Interval = 200}
+            Try
+                Using c As New NpgsqlConnection(Cs)
+                    c.Open()
+                    Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS_Referenz (ID INT); INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel'); INSERT INTO tblArtengruppen (ID_Gruppe, Gruppe, Gruppe_wiss) VALUES (1, 'Drosseln', 'Turdidae'); " &
+                                                   "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Gruppe, Flag_Visible) VALUES (2001, @g, '4.1', 'Turdus merula', 'Amsel', 4, 1, 1)", c)
+                        cmd.Parameters.AddWithValue("g", Guid.NewGuid)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End Using
+                App.Optionen.RefListPflege.UseConnectionStringDataBase = True
+                App.Optionen.RefListPflege.ConnectionStringReferenz = "Provider=NPGSQL;" & Cs
+                App.AuthServer_AccessToken = "ref-user"
+                Main.Show()
+                Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.ReferenzPflege)
+                System.Windows.Forms.Application.DoEvents()
+                Dim Page = Assert.IsType(Of ctlReferenzEditor)(Main.Page)
+                Dim Arten = Find(Of ctlReferenzEditArten)(Page, "ctlReferenzEditArten")
+                Arten.GotoArt("", 2001)
+                Dim txtAutor = Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Find(Of ctlReferenzEditArt)(Arten, "CtlReferenzEditArt"), "txtAutor")
+                Assert.Equal("", txtAutor.Value)
+
+                ' ImportData from a species file with the author, answered in the import assistant.
+                Dim ArtenDatei As New DataTable("tblArten")
+                ArtenDatei.Columns.Add("Art_Wissenschaftlich") : ArtenDatei.Columns.Add("Autor")
+                ArtenDatei.Rows.Add("Turdus merula", "Linnaeus, 1758")
+                Assert.True(New NORNERIO.Standard.Controls.clsODS().DataTableToODS(ArtenDatei, Datei))
+                Dim Seen As Form = Nothing
+                AddHandler Ticker.Tick, Sub()
+                                            Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                            If f Is Nothing OrElse f Is Seen Then Return
+                                            If Seen IsNot Nothing Then f.Close() : Return
+                                            Seen = f
+                                            Find(Of NORNERIO.Standard.Controls.DevEx.EingabeFileDialog)(f, "txtImportFile").Value = Datei
+                                            f.GetType.GetMethod("txtImportFile_FileDialogFinished", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                                            Dim Fields = Find(Of DevExpress.XtraEditors.CheckedListBoxControl)(f, "lstFields")
+                                            For i = 0 To Fields.Items.Count - 1 : Fields.SetItemChecked(i, True) : Next
+                                            Find(Of NORNERIO.Standard.Controls.DevEx.EingabeComboListBox)(f, "cboCheckData").Value = "0"
+                                            f.DialogResult = DialogResult.OK
+                                        End Sub
+                Ticker.Start()
+                Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Referenzpflege_ImportData))
+                Ticker.Stop()
+                Assert.StartsWith("frmAssiImportReferenzDataBase", Seen.GetType.Name)
+                Assert.Equal("Linnaeus, 1758", txtAutor.Value)
+
+                ' Another node (the category) is chosen in the tree.
+                Dim Tree = Find(Of TreeView)(Arten, "trvArten")
+                GetType(ctlReferenzEditArten).GetMethod("trvArten_NodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Arten, {Tree, New TreeNodeMouseClickEventArgs(Tree.Nodes(0), MouseButtons.Left, 1, 0, 0)})
+                Using c As New NpgsqlConnection(Cs)
+                    c.Open()
+                    Using cmd As New NpgsqlCommand("SELECT Autor FROM tblArten WHERE ID_Art=2001", c)
+                        Assert.Equal("Linnaeus, 1758", CStr(cmd.ExecuteScalar))
+                    End Using
+                End Using
+            Finally
+                Ticker.Dispose()
+                IO.File.Delete(Datei)
+                App.AuthServer_AccessToken = ""
+                Main.Close()
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
     ' Rule: species data are written only with the edit rights the reference service grants; a user of the
     ' service without them keeps the stored name.
     <Fact>

@@ -685,6 +685,12 @@ Public Class ctlReferenzEditor
             ImportTable = .DataTable
         End With
         Call ReferenzEditor.Do_ImportData(ImportTable, ImportFields, CheckData, RoteListeStand)
+        ' The shown taxon is reloaded with what the import stored; its old values are not stored first.
+        With ctlReferenzEditArten.CtlReferenzEditArt
+            .CancelSave = True
+            .RefreshData(True)
+            .CancelSave = False
+        End With
 
     End Sub
 
