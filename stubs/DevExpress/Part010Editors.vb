@@ -784,9 +784,9 @@ Namespace DevExpress.XtraEditors
             SelectionStart = Pos
             SelectionLength = 0
         End Sub
-        ''' <summary>The caret stays on the mask's editable places (End or a click after the text leaves it on the last one); Delete clears the placeholder at the caret and keeps the literals.</summary>
+        ''' <summary>The caret stays on the mask's editable places (End or a click after the text leaves it on the last one; Backspace there clears the last one); Delete clears the placeholder at the caret and keeps the literals.</summary>
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
-            If SimpleMask() <> "" AndAlso SelectionLength = 0 Then SelectionStart = Math.Min(SelectionStart, MaskSlots().FindLastIndex(Function(sl) sl.Key))
+            If SimpleMask() <> "" AndAlso SelectionLength = 0 AndAlso e.KeyCode <> Keys.Back Then SelectionStart = Math.Min(SelectionStart, MaskSlots().FindLastIndex(Function(sl) sl.Key))
             MyBase.OnKeyDown(e)
             If e.Handled OrElse e.KeyCode <> Keys.Delete OrElse SimpleMask() = "" OrElse Properties.ReadOnly Then Return
             e.Handled = True
