@@ -117,6 +117,50 @@ Public Class Part003GruppeTests
         End Try
     End Sub
 
+    ' Job (issue 45.7): Gruppenansicht › "Beobachtung hinzufügen" opens the group's observation dialog as fast as the
+    ' other dialogs (the count field and the layout resized each other for many minutes while it was shown).
+    <Fact>
+    Public Sub Gruppenansicht_BeobachtungHinzufuegen_OpensWithinSeconds()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Try
+            Dim Observer = Guid.NewGuid, Place = Guid.NewGuid
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Flag_Visible) VALUES (@b, 7, 'Erika Muster', 1);" &
+                                               "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 'Teich am Wald', 0, 0, 0, 1)", c)
+                    cmd.Parameters.AddWithValue("b", Observer) : cmd.Parameters.AddWithValue("o", Place)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Gruppenansicht)
+            Dim Page = Assert.IsType(Of ctlGruppe)(Main.Page)
+            Dim G = Field(Of Gruppenbeobachtung)(Page, "Gruppenbeobachtung")
+            Page.Group_AddNew()
+            Field(Of NORNERIO.Standard.Controls.FilterTextBox)(G, "txtBeobachter").Value = Observer.ToString
+            Field(Of NORNERIO.Standard.Controls.Eingabe)(G, "txtDatum").Value = "01.05.2024"
+            Page.Set_GUID_Ort(Place.ToString)
+            Dim Seen As Form = Nothing
+            Dim Watch = Stopwatch.StartNew
+            Using t As New Timer With {.Interval = 200}
+                AddHandler t.Tick, Sub()
+                                       Seen = Application.OpenForms.OfType(Of DevEx.frmEditGruppenbeobachtung).FirstOrDefault(Function(x) x.Visible)
+                                       If Seen Is Nothing Then Return
+                                       t.Stop()
+                                       Seen.DialogResult = DialogResult.Cancel
+                                   End Sub
+                t.Start()
+                Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Eingabe_Amphibien))
+            End Using
+            Assert.NotNull(Seen)
+            Assert.InRange(Watch.Elapsed.TotalSeconds, 0, 30)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job: the ShortcutBar's "new group" command shows the Gruppenansicht page with a new, empty group.
     <Fact>
     Public Sub ShortcutBar_NewGroup_ShowsGruppenansichtWithNewGroup()

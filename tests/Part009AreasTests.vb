@@ -97,6 +97,59 @@ Public Class Part009AreasTests
         End Using
     End Sub
 
+    Private Shared Iterator Function Inner(c As Control) As IEnumerable(Of Control)
+        For Each k As Control In c.Controls
+            Yield k
+            For Each kk In Inner(k) : Yield kk : Next
+        Next
+    End Function
+
+    ' Job (issue 45.1): a place of the tree's list is renamed through the one-value input dialog (menu "Umbenennen",
+    ' 200002): the user clicks into the field, types, clicks OK, and the new name is stored.
+    <Fact>
+    Public Sub GebieteTree_RenamePlace_TypedNameIsStored()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Folder = Guid.NewGuid
+        Dim Hit As Boolean
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, GUID_Parent, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, '0D2CA10C-6EA3-4AE6-8206-83D153A03D1C', 'Gebiet', 0, 0, 1, 1)", c)
+                cmd.Parameters.AddWithValue("o", Folder)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Using F As New Form, T As New Gebiete_Tree With {.Dock = DockStyle.Fill}, Answer As New Timer With {.Interval = 200}
+            F.Controls.Add(T)
+            F.Show()
+            T.Application = App
+            T.TreeView_Init()
+            Dim Grid = CType(T.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Where(Function(r) CStr(r.Item("Ortsbezeichnung")) = "Gebiet").ToArray)
+            AddHandler Answer.Tick, Sub()
+                                        Dim Dlg = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.frmInput).FirstOrDefault(Function(x) x.Visible)
+                                        If Dlg Is Nothing Then Return
+                                        Answer.Stop()
+                                        Dim Box = Inner(Dlg.Controls.Find("txtValueText", True)(0)).OfType(Of TextBox).First()
+                                        AddHandler Box.MouseDown, Sub() Hit = True
+                                        Part028StandInTests.MouseClick(Box)
+                                        Using x = Process.Start(New ProcessStartInfo("xdotool", "key End type ' Nord'") With {.UseShellExecute = False})
+                                            x.WaitForExit()
+                                        End Using
+                                        For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+                                        Part028StandInTests.MouseClick(Dlg.Controls.Find("cmdOK", True)(0))
+                                    End Sub
+            Answer.Start()
+            GetType(Gebiete_Tree).GetMethod("Menu_Clicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(T, {New ToolStripMenuItem With {.Tag = 200002}, EventArgs.Empty})
+        End Using
+        Assert.True(Hit) ' the click reached the field
+        Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("SELECT Ortsbezeichnung FROM tblGeometrie WHERE GUID_Ort = @o", c)
+            c.Open()
+            cmd.Parameters.AddWithValue("o", Folder)
+            Assert.Equal("Gebiet Nord", CStr(cmd.ExecuteScalar))
+        End Using
+    End Sub
+
     ' Job: the module Regionen (spatial units) opens from the main window and its tree lists the units below "Räumliche Einheiten".
     <Fact>
     Public Sub MainWindow_ModuleRegionen_ListsSpatialUnits()

@@ -396,6 +396,7 @@ Namespace DevExpress.XtraLayout
         Private _Root As LayoutControlGroup
         Private _Initializing As Boolean
         Private _Arranging As Boolean
+        Private _Arranged As Size
 
         Public Sub New()
             SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer, True)
@@ -451,8 +452,12 @@ Namespace DevExpress.XtraLayout
         Protected Overrides Sub OnLayout(e As LayoutEventArgs)
             MyBase.OnLayout(e)
             If _Initializing OrElse _Arranging OrElse _Root Is Nothing Then Return
+            ' A control that sets its own bounds (e.g. 009 DevEx Anzahl its height) is not placed again while the layout keeps
+            ' its size, as in the real layout: placing it back had both resize each other without end under Application.DoEvents.
+            If e.AffectedProperty = "Bounds" AndAlso ClientSize = _Arranged Then Return
             _Arranging = True
             Try
+                _Arranged = ClientSize
                 Arrange(_Root, New Rectangle(Point.Empty, ClientSize))
             Finally
                 _Arranging = False
@@ -498,7 +503,8 @@ Namespace DevExpress.XtraLayout
             Dim designed = If(group.Size.IsEmpty AndAlso group.Parent Is Nothing, area.Size, DesignSize(group))
             Dim dw = area.Width - designed.Width
             Dim dh = area.Height - designed.Height
-            ' Rows that only hidden items fill close up, as in the real layout (e.g. the fields of one kind in 001 frmAssiBeobachtungenEdit).
+            ' Rows that only hidden items fill close up, as in the real layout (e.g. the fields of one kind in 001 frmAssiBeobachtungenEdit);
+            ' their height goes to the items at the bottom (e.g. 014 DevEx frmInput without its caption row).
             Dim vis = group.Items.Where(Function(i) i.Visible).ToList()
             Dim covered As New HashSet(Of Integer)(vis.SelectMany(Function(i) Enumerable.Range(i.Location.Y, Math.Max(0, DesignSize(i).Height))))
             Dim Closed = Function(y As Integer) Enumerable.Range(0, Math.Max(0, y)).Count(Function(v) Not covered.Contains(v))
@@ -506,7 +512,7 @@ Namespace DevExpress.XtraLayout
                 Dim r As New Rectangle(area.X + off.X + it.Location.X, area.Y + off.Y + it.Location.Y - Closed(it.Location.Y), DesignSize(it).Width, DesignSize(it).Height)
                 If it.Location.X + r.Width >= ext.Width Then r.Width = Math.Max(1, r.Width + dw)
                 Dim fixedHeight = it.SizeConstraintsType = SizeConstraintsType.Custom AndAlso it.MaxSize.Height > 0
-                If it.Location.Y + r.Height >= ext.Height AndAlso Not fixedHeight Then r.Height = Math.Max(1, r.Height + dh)
+                If it.Location.Y + r.Height >= ext.Height AndAlso Not fixedHeight Then r.Height = Math.Max(1, r.Height + dh + Closed(ext.Height))
                 Place(it, r)
             Next
         End Sub

@@ -140,7 +140,7 @@ Partial Class frmInput
         Me.txtValueText.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.txtValueText.IsLabelBold = False
         Me.txtValueText.IsLabelVisible = False
-        Me.txtValueText.IsReadOnly = True
+        Me.txtValueText.IsReadOnly = False
         Me.txtValueText.Label = "txtValueText"
         Me.txtValueText.LabelWidth = 150
         Me.txtValueText.Location = New System.Drawing.Point(0, 0)
@@ -163,7 +163,7 @@ Partial Class frmInput
         Me.txtValueComboBox.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.txtValueComboBox.IsLabelBold = False
         Me.txtValueComboBox.IsLabelVisible = False
-        Me.txtValueComboBox.IsReadOnly = True
+        Me.txtValueComboBox.IsReadOnly = False
         Me.txtValueComboBox.Label = "txtValueText"
         Me.txtValueComboBox.LabelWidth = 150
         Me.txtValueComboBox.Location = New System.Drawing.Point(0, 0)
@@ -185,7 +185,7 @@ Partial Class frmInput
         Me.txtValueMemo.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtValueMemo.IsLabelBold = False
         Me.txtValueMemo.IsLabelVisible = False
-        Me.txtValueMemo.IsReadOnly = True
+        Me.txtValueMemo.IsReadOnly = False
         Me.txtValueMemo.Label = "txtValueText"
         Me.txtValueMemo.LabelWidth = 150
         Me.txtValueMemo.Location = New System.Drawing.Point(0, 0)
