@@ -57,4 +57,27 @@ Public Class Part001WizardTests
         Assert.Equal(0L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblDaten WHERE GUID_Ort = @o", Ort)))
     End Sub
 
+    ' Job: the assistant for deleting a used spatial unit (frmAssiDeleteItem, opened by the Regionen page) is left with
+    ' its Cancel button, and the caller (ctlRegionen.DeleteRegionIntern) then deletes nothing.
+    <Fact>
+    Public Sub DeleteItemWizard_UsedRegion_CancelLeavesWizard()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Region = Guid.NewGuid
+        Scalar(Cs, "INSERT INTO tblRegionen (GUID_Region, ID_Region, GUID_Parent, Region, Flag_Group, Flag_Valid, Flag_Deleted, Flag_Visible, ID_Regiontyp, ID_Owner) VALUES (@o, 1, 'E4C99D0E-4CFE-4AB8-A7C5-9D17F0A01685', 'Landkreis Test', 0, 1, 0, 1, 5, 0); " &
+                   "INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible, GUID_Region) VALUES ('" & Guid.NewGuid.ToString & "', 'Zentrale', 0, 1, @o)", Region)
+        Dim R As New clsRegion(App, Region.ToString)
+        Assert.True(R.UseStatus.Sum > 0)
+        Using frm As New NORNERIO.MultiBaseCS.Assistents.frmAssiDeleteItem(App)
+            frm.AddDeleteItem(R)
+            frm.Show()
+            Application.DoEvents()
+            Dim Wizard = CType(frm.Controls.Find("WizardControl", True)(0), Syncfusion.Windows.Forms.Tools.WizardControl)
+            Assert.True(Wizard.CancelButton.Visible)
+            Wizard.CancelButton.PerformClick()
+            Assert.Equal(DialogResult.Cancel, frm.DialogResult)
+        End Using
+        Assert.Equal(1L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblRegionen WHERE GUID_Region = @o AND Flag_Deleted = 0", Region)))
+    End Sub
+
 End Class

@@ -144,7 +144,7 @@ Namespace Syncfusion.Windows.Forms.Tools
                 _nextVisible = value : Changed()
             End Set
         End Property
-        ''' <summary>True: the Cancel button stands where the Finish button would be; False: the Finish button is shown there.</summary>
+        ''' <summary>True: the Cancel button stands where the Finish button would be; False: the Finish button is shown there and the Cancel button in its own place.</summary>
         Public Property CancelOverFinish As Boolean
             Get
                 Return _cancelOverFinish
@@ -289,7 +289,6 @@ Namespace Syncfusion.Windows.Forms.Tools
             NextButton.Visible = p.NextVisible
             FinishButton.Enabled = p.FinishEnabled
             FinishButton.Visible = Not p.CancelOverFinish
-            CancelButton.Visible = p.CancelOverFinish
             HelpButton.Visible = p.HelpVisible
             HelpButton.Enabled = p.HelpEnabled
         End Sub
