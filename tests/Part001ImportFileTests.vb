@@ -92,4 +92,36 @@ Public Class Part001ImportFileTests
         Assert.Equal("Hof", App.Database.DLookup("Bemerkung", "tblDaten", "Datum='2024-05-02'"))
     End Sub
 
+    ' Job: on the Feldzuordnung page the target field of a source column is picked from the list of target fields
+    ' (the cell took free text, internal keys such as QUELLE).
+    <Fact>
+    Public Sub ImportFileWizard_FieldMapping_PicksTargetFromList()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim Table As New DataTable("Beobachtungen")
+        For Each Col In {"Art", "Datum", "Bemerkung"} : Table.Columns.Add(Col) : Next
+        Table.Rows.Add("Turdus merula", "2024-05-01", "Garten")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "ifile_" & Guid.NewGuid.ToString("N").Substring(0, 8) & ".xlsx")
+        Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
+        Using Frm As New frmAssiImportFileBeobachtungen(App)
+            Frm.Show()
+            Run(Frm, "RefreshTables", Datei)
+            For i = 1 To 3 : Wizard(Frm).Weiter() : Next
+            Assert.Equal("Page_FieldMapping", Wizard(Frm).SelectedPage.Name)
+            For i = 1 To 5 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+            Dim Grid = CType(Frm.Controls.Find("DataGrid_FieldMapping", True)(0), Control)
+            Dim View = Grid.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(c.Controls.Cast(Of Control))).OfType(Of DataGridView).First
+            Dim Row = View.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Caption").Value) = "Bemerkung")
+            Assert.NotEqual("", CStr(Row.Cells("Mapping").FormattedValue))
+            View.CurrentCell = Row.Cells("Mapping")
+            View.BeginEdit(True)
+            Dim List = Assert.IsAssignableFrom(Of ComboBox)(View.EditingControl)
+            List.SelectedIndex = List.FindStringExact("- nicht importieren -")
+            View.EndEdit()
+            Assert.Equal("-", CStr(Row.Cells("Mapping").Value))
+            Assert.False(Frm.FieldMapping.ContainsKey("BEMERKUNG"))
+        End Using
+        IO.File.Delete(Datei)
+    End Sub
+
 End Class

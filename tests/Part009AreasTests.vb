@@ -97,6 +97,35 @@ Public Class Part009AreasTests
         End Using
     End Sub
 
+    ' Job: text typed into the box under the place list ("In Liste suchen") narrows the list, which keeps its columns.
+    <Fact>
+    Public Sub GebieteTree_SearchInList_NarrowsList()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Root = "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each n In {"Teich", "Wiese"}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, GUID_Parent, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, @p, @n, 0, 0, 0, 1)", c)
+                    cmd.Parameters.AddWithValue("o", Guid.NewGuid) : cmd.Parameters.AddWithValue("p", New Guid(Root)) : cmd.Parameters.AddWithValue("n", n)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using F As New Form, T As New Gebiete_Tree With {.Dock = DockStyle.Fill}
+            F.Controls.Add(T)
+            F.Show()
+            T.Application = App
+            T.TreeView_Init()
+            Dim Bar = CType(T.Controls.Find("SimpleFilterBar", True)(0), NORNERIO.Standard.Controls.SimpleFilterBar)
+            Bar.FilterText = "Teich"
+            Bar.ApplyFilterText()
+            Assert.Equal({"Teich"}, Names(T))
+            Dim Grid = CType(T.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Assert.False(Grid.TableDescriptor.VisibleColumns.Contains("GUID_Ort"))
+        End Using
+    End Sub
+
     ' Job: the module Regionen (spatial units) opens from the main window and its tree lists the units below "Räumliche Einheiten".
     <Fact>
     Public Sub MainWindow_ModuleRegionen_ListsSpatialUnits()

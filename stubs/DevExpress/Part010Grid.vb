@@ -286,6 +286,24 @@ Namespace DevExpress.XtraEditors.Repository
             Return NullText
         End Function
     End Class
+
+    ''' <summary>The grid cell of a column whose editor is a RepositoryItemLookUpEdit: a list of the editor's rows; the row picked by its display text gives the value member.</summary>
+    Friend Class LookUpEditCell
+        Inherits DataGridViewComboBoxCell
+        Friend Edit As RepositoryItemLookUpEdit
+        Public Overrides Function Clone() As Object
+            Dim c = CType(MyBase.Clone(), LookUpEditCell)
+            c.Edit = Edit
+            Return c
+        End Function
+        Public Overrides Function ParseFormattedValue(formattedValue As Object, cellStyle As DataGridViewCellStyle, formattedValueTypeConverter As TypeConverter, valueTypeConverter As TypeConverter) As Object
+            For Each item In DevExpress.XtraGrid.GridControl.ListOf(Edit.DataSource, "")
+                Dim v = TypeDescriptor.GetProperties(item)(Edit.ValueMember)?.GetValue(item)
+                If Edit.GetDisplayText(v) = $"{formattedValue}" Then Return v
+            Next
+            Return DBNull.Value
+        End Function
+    End Class
 End Namespace
 
 Namespace DevExpress.XtraGrid
@@ -423,7 +441,17 @@ Namespace DevExpress.XtraGrid.Columns
         Public Property Fixed As FixedStyle
         Public Property FieldNameSortGroup As String = ""
         Public Property UnboundType As DevExpress.Data.UnboundColumnType
+        Private _ColumnEdit As DevExpress.XtraEditors.Repository.RepositoryItem
         Public Property ColumnEdit As DevExpress.XtraEditors.Repository.RepositoryItem
+            Get
+                Return _ColumnEdit
+            End Get
+            Set(value As DevExpress.XtraEditors.Repository.RepositoryItem)
+                If value Is _ColumnEdit Then Return
+                _ColumnEdit = value
+                View?.ColumnEditChanged(Me)
+            End Set
+        End Property
         Public ReadOnly Property OptionsColumn As New OptionsColumn
         Public ReadOnly Property OptionsFilter As New OptionsColumnFilter
         Public ReadOnly Property ImageOptions As New GridColumnImageOptions
@@ -805,6 +833,7 @@ Namespace DevExpress.XtraGrid.Views.Base
         Private _LastRow As Integer = InvalidRowHandle
         Private _LastCol As GridColumn
         Private _FilterString As String = ""
+        Private _SourceFilter As String = "", _RowFilter As String = ""
 
         Public Event FocusedRowChanged(sender As Object, e As FocusedRowChangedEventArgs)
         Public Event FocusedColumnChanged(sender As Object, e As FocusedColumnChangedEventArgs)
@@ -901,11 +930,13 @@ Namespace DevExpress.XtraGrid.Views.Base
             Next
         End Sub
 
-        Friend Sub ColumnAdded(c As GridColumn)
+        Friend Sub ColumnAdded(c As GridColumn, Optional index As Integer = -1)
             c.View = Me
             If _Grid Is Nothing OrElse c.Dgv IsNot Nothing Then Return
             Dim t = FieldType(c.FieldName)
             Dim d As DataGridViewColumn = If(t Is GetType(Boolean), New DataGridViewCheckBoxColumn, New DataGridViewTextBoxColumn)
+            Dim lookup = TryCast(c.ColumnEdit, DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit)
+            If lookup IsNot Nothing Then d = New DataGridViewComboBoxColumn With {.CellTemplate = New DevExpress.XtraEditors.Repository.LookUpEditCell With {.Edit = lookup}, .DataSource = lookup.DataSource, .DisplayMember = lookup.DisplayMember, .ValueMember = lookup.ValueMember}
             d.DataPropertyName = c.FieldName
             d.Name = c.FieldName
             d.HeaderText = c.GetCaption
@@ -914,7 +945,18 @@ Namespace DevExpress.XtraGrid.Views.Base
             d.Visible = c.Visible
             d.Tag = c
             c.Dgv = d
-            _Grid.Columns.Add(d)
+            If index < 0 Then _Grid.Columns.Add(d) Else _Grid.Columns.Insert(index, d)
+        End Sub
+
+        ''' <summary>A lookup editor shows its column as a list of the editor's rows; another editor gives the plain column back.</summary>
+        Friend Sub ColumnEditChanged(c As GridColumn)
+            If c.Dgv Is Nothing OrElse (Not TypeOf c.ColumnEdit Is DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit AndAlso Not TypeOf c.Dgv Is DataGridViewComboBoxColumn) Then Return
+            Dim index = c.Dgv.Index, shownAt = c.Dgv.DisplayIndex, w = c.Width
+            ColumnRemoved(c)
+            ColumnAdded(c, index)
+            c.Dgv.DisplayIndex = shownAt
+            c.Width = w
+            ApplyOptions()
         End Sub
 
         Friend Sub ColumnRemoved(c As GridColumn)
@@ -1180,6 +1222,10 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim dv = BoundView()
             If dv IsNot Nothing Then
                 Dim f = ActiveFilterString
+                ' The view's filter comes on top of the filter the source's view has of its own (a BindingSource's Filter), which it leaves alone.
+                If dv.RowFilter <> _RowFilter Then _SourceFilter = dv.RowFilter
+                If _SourceFilter <> "" Then f = If(f = "", _SourceFilter, "(" & _SourceFilter & ") And (" & f & ")")
+                _RowFilter = f
                 If dv.RowFilter <> f Then
                     dv.RowFilter = f
                     RaiseEvent ColumnFilterChanged(Me, EventArgs.Empty)
@@ -1272,6 +1318,8 @@ Namespace DevExpress.XtraGrid.Views.Base
         Protected Overridable Sub Grid_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs)
             Dim col = ColumnOf(e.ColumnIndex)
             If col Is Nothing OrElse e.RowIndex < 0 Then Return
+            Dim lookup = TryCast(col.ColumnEdit, DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit)
+            If lookup IsNot Nothing Then e.Value = lookup.GetDisplayText(e.Value) : e.FormattingApplied = True
             If col.DisplayFormat.FormatString <> "" AndAlso TypeOf e.Value Is IFormattable Then
                 e.Value = String.Format("{0:" & col.DisplayFormat.FormatString.Trim("{"c, "}"c).Replace("0:", "") & "}", e.Value)
                 e.FormattingApplied = True

@@ -155,7 +155,7 @@ Namespace Syncfusion.Grouping
                 Dim r As New RecordsInTableCollection
                 Dim dv = _Grid.BoundView
                 If dv IsNot Nothing Then
-                    Dim all As New DataView(dv.Table, "", dv.Sort, DataViewRowState.CurrentRows)
+                    Dim all As New DataView(dv.Table, _Grid.SourceFilter(dv), dv.Sort, DataViewRowState.CurrentRows)
                     r.AddRange(all.Cast(Of Object).Select(Function(x) New GridRecord(_Grid, x)))
                 Else
                     r.AddRange(FilteredRecords)
@@ -1240,6 +1240,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Private _TableModel As GridTableModel
         Private _Updates As Integer
         Private _DataSource As Object
+        Private _SourceFilter As String = "", _RowFilter As String = ""
         Public ReadOnly Property TableDescriptor As New GridTableDescriptor
         Public ReadOnly Property TableOptions As New GridTableOptionsStyleInfo
         Public ReadOnly Property TopLevelGroupOptions As New GridTopLevelGroupOptionsStyleInfo
@@ -1319,10 +1320,17 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             End Get
             Set(value As Object)
                 _DataSource = value
+                ' Only Nothing resets the table descriptor: a new source keeps its columns and the ones shown (where the source has them).
+                Dim Kept = If(value Is Nothing, New List(Of GridColumnDescriptor), TableDescriptor.Columns.ToList)
+                Dim Shown = TableDescriptor.VisibleColumns.Select(Function(v) v.Name).ToList
                 Dgv.Columns.Clear()
                 TableDescriptor.Columns.Clear()
                 Dgv.DataSource = value
-                BuildColumns()
+                BuildColumns(Kept)
+                If Kept.Count > 0 AndAlso Not Shown.SequenceEqual(Kept.Select(Function(c) c.Name)) Then
+                    TableDescriptor.VisibleColumns.SetAll(Shown.Where(Function(n) TableDescriptor.Columns.Contains(n)))
+                    ApplyVisibleColumns()
+                End If
                 ApplyFilters()
                 FilterBarRow.Rebuild()
                 RaiseEvent DataSourceChanged(Me, EventArgs.Empty)
@@ -1360,7 +1368,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             Return Shown.IndexOf(Dgv.Columns(columnIndex))
         End Function
 
-        Private Sub BuildColumns()
+        Private Sub BuildColumns(Kept As List(Of GridColumnDescriptor))
             Dim list As IList = Nothing
             If TypeOf _DataSource Is DataTable Then list = DirectCast(_DataSource, DataTable).DefaultView
             If list Is Nothing AndAlso TypeOf _DataSource Is IListSource Then list = DirectCast(_DataSource, IListSource).GetList
@@ -1371,9 +1379,11 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             If props IsNot Nothing Then
                 For Each p As PropertyDescriptor In props
                     Dim t = If(Nullable.GetUnderlyingType(p.PropertyType), p.PropertyType)
-                    Dim d As New GridColumnDescriptor(p.Name, t)
+                    Dim d = Kept.FirstOrDefault(Function(k) k.Name = p.Name)
                     Dim c As DataGridViewColumn = If(t Is GetType(Boolean), New DataGridViewCheckBoxColumn, New DataGridViewTextBoxColumn)
-                    c.Name = p.Name : c.DataPropertyName = p.Name : c.HeaderText = p.DisplayName : c.Tag = d
+                    c.Name = p.Name : c.DataPropertyName = p.Name : c.HeaderText = p.DisplayName
+                    If d IsNot Nothing Then c.HeaderText = d.HeaderText : c.Width = d.Width Else d = New GridColumnDescriptor(p.Name, t)
+                    c.Tag = d
                     d.Dgv = c
                     Dgv.Columns.Add(c)
                     TableDescriptor.Columns.Add(d)
@@ -1398,8 +1408,17 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Private Sub ApplyFilters()
             Dim dv = BoundView()
             If dv Is Nothing Then Return
-            dv.RowFilter = String.Join(" AND ", TableDescriptor.RecordFilters.Select(Function(f) f.Expression))
+            Dim parts = TableDescriptor.RecordFilters.Select(Function(f) f.Expression).ToList
+            If SourceFilter(dv) <> "" Then parts.Insert(0, If(parts.Count > 0, "(" & _SourceFilter & ")", _SourceFilter))
+            _RowFilter = String.Join(" AND ", parts)
+            dv.RowFilter = _RowFilter
         End Sub
+
+        ''' <summary>The filter the source's view has of its own (a BindingSource's Filter): the record filters come on top of it, the grid leaves it alone.</summary>
+        Friend Function SourceFilter(dv As DataView) As String
+            If dv.RowFilter <> _RowFilter Then _SourceFilter = dv.RowFilter
+            Return _SourceFilter
+        End Function
 
         Friend Sub RaiseQueryCellStyleInfo(e As GridTableCellStyleInfoEventArgs)
             RaiseEvent QueryCellStyleInfo(Me, e)

@@ -188,7 +188,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
         ' ID_Toleranz and Toleranz are shown as "-" even when mapped (the choice list leaves ID_Toleranz out).
         For i = 0 To DataGrid_FieldMapping.AnzahlZeilen - 1
             Dim sKey As String = CStr(NZ.NZ(DataGrid_FieldMapping.Wert(i, "Key"), "")).Trim.ToUpper
-            Dim sFieldName As String = If(FieldMapping.ContainsKey(sKey), FieldMapping(sKey).Key, "-")
+            Dim sFieldName As String = If(FieldMapping.ContainsKey(sKey), FieldMapping(sKey).Key.Trim.ToUpper, "-")
             If sFieldName.Trim.ToLower = "id_toleranz" OrElse sFieldName.Trim.ToLower = "toleranz" Then sFieldName = "-"
             DataGrid_FieldMapping.Wert(i, "Mapping") = sFieldName
         Next
