@@ -112,10 +112,12 @@ Public Class Part001ImportFileTests
             Dim Grid = CType(Frm.Controls.Find("DataGrid_FieldMapping", True)(0), Control)
             Dim View = Grid.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(c.Controls.Cast(Of Control))).OfType(Of DataGridView).First
             Dim Row = View.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Caption").Value) = "Bemerkung")
-            Assert.NotEqual("", CStr(Row.Cells("Mapping").FormattedValue))
+            Dim Shown = CStr(Row.Cells("Mapping").FormattedValue)
+            Assert.NotEqual("", Shown)
             View.CurrentCell = Row.Cells("Mapping")
             View.BeginEdit(True)
             Dim List = Assert.IsAssignableFrom(Of ComboBox)(View.EditingControl)
+            Assert.Equal(Shown, List.Text)
             List.SelectedIndex = List.FindStringExact("- nicht importieren -")
             View.EndEdit()
             Assert.Equal("-", CStr(Row.Cells("Mapping").Value))

@@ -287,7 +287,7 @@ Namespace DevExpress.XtraEditors.Repository
         End Function
     End Class
 
-    ''' <summary>The grid cell of a column whose editor is a RepositoryItemLookUpEdit: a list of the editor's rows; the row picked by its display text gives the value member.</summary>
+    ''' <summary>The grid cell of a column whose editor is a RepositoryItemLookUpEdit: a list of the editor's rows that opens on the cell's row; the row picked by its display text gives the value member.</summary>
     Friend Class LookUpEditCell
         Inherits DataGridViewComboBoxCell
         Friend Edit As RepositoryItemLookUpEdit
@@ -296,6 +296,11 @@ Namespace DevExpress.XtraEditors.Repository
             c.Edit = Edit
             Return c
         End Function
+        Public Overrides Sub InitializeEditingControl(rowIndex As Integer, initialFormattedValue As Object, dataGridViewCellStyle As DataGridViewCellStyle)
+            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            Dim list = CType(DataGridView.EditingControl, ComboBox)
+            list.SelectedIndex = list.FindStringExact($"{initialFormattedValue}")
+        End Sub
         Public Overrides Function ParseFormattedValue(formattedValue As Object, cellStyle As DataGridViewCellStyle, formattedValueTypeConverter As TypeConverter, valueTypeConverter As TypeConverter) As Object
             For Each item In DevExpress.XtraGrid.GridControl.ListOf(Edit.DataSource, "")
                 Dim v = TypeDescriptor.GetProperties(item)(Edit.ValueMember)?.GetValue(item)
