@@ -39,7 +39,7 @@ Public Class Part003ListeTests
     End Function
 
     ''' <summary>Waits for the hit count the list counts in the background after loading (same connection).</summary>
-    Private Shared Function CountDone(L As Beobachtungen_List) As String
+    Friend Shared Function CountDone(L As Beobachtungen_List) As String
         Dim Until = Now.AddSeconds(30)
         Do While L.TrefferText = "" AndAlso Now < Until
             System.Windows.Forms.Application.DoEvents()

@@ -54,6 +54,7 @@ Public Class Part003RibbonListeTests
         Assert.Equal("Liste", Main.Ribbon.Pages.Single(Function(p) p.Visible).Text)
         Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
         Assert.Equal(Arten.Length, Page.NumRows)
+        Part003ListeTests.CountDone(FindAll(Page).OfType(Of Beobachtungen_List).First)
         Return Page
     End Function
 
@@ -100,6 +101,8 @@ Public Class Part003RibbonListeTests
             CType(Panel.Controls.Find("cmdSetFilter2", True)(0), Button).PerformClick()
             Assert.Equal(1, Page.NumRows)
             Assert.Equal(clsBeobachtungenList.eFilterModus.FilterForm, Page.FilterModus)
+            ' as a user, who sees the hit count before the next click: the list counts on its connection in the background
+            Part003ListeTests.CountDone(FindAll(Page).OfType(Of Beobachtungen_List).First)
 
             Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Liste_Filter_entfernen))
             Assert.Equal(3, Page.NumRows)

@@ -347,8 +347,8 @@ Namespace GMap.NET.CacheProviders
                 Global.System.IO.Directory.CreateDirectory(Folder)
                 Using Conn As New Global.System.Data.SQLite.SQLiteConnection("Data Source=" & Db), Cmd = Conn.CreateCommand()
                     Conn.Open()
-                    Cmd.CommandText = "CREATE TABLE Tiles (id INTEGER PRIMARY KEY, X INTEGER, Y INTEGER, Zoom INTEGER, Type INTEGER, CacheTime DATETIME);" &
-                                      "CREATE TABLE TilesData (id INTEGER PRIMARY KEY, Tile BLOB)"
+                    Cmd.CommandText = "CREATE TABLE IF NOT EXISTS Tiles (id INTEGER PRIMARY KEY, X INTEGER, Y INTEGER, Zoom INTEGER, Type INTEGER, CacheTime DATETIME);" &
+                                      "CREATE TABLE IF NOT EXISTS TilesData (id INTEGER PRIMARY KEY, Tile BLOB)"
                     Cmd.ExecuteNonQuery()
                 End Using
             End Set
