@@ -124,6 +124,32 @@ Public Class Part023Tests
     End Sub
 
     <Fact>
+    Public Sub MapControl_MeasuresAfterIdentify()
+        WithMap(Sub(mc, shp)
+                    Dim key = mc.AddLayer_File(shp, True)
+                    mc.ZoomToFullExtent()
+                    mc.IsToolStripDevelopmentVisible = True
+                    mc.GetFeatureLayerByKey(key).IsSelected = True
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Dim mouse = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Dim p1 = map.ProjToPixel(New NetTopologySuite.Geometries.Coordinate(500000, 5700000))
+                    Dim p2 = map.ProjToPixel(New NetTopologySuite.Geometries.Coordinate(500300, 5700400))
+                    Friendly(Of ToolStripButton)(mc, "cmdIdentify").PerformClick()
+                    mouse("OnMouseDown").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p1.X, p1.Y, 0)})
+                    mouse("OnMouseUp").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p1.X, p1.Y, 0)})
+                    Dim legende = Friendly(Of ComponentFactory.Krypton.Toolkit.KryptonSplitContainer)(mc, "SplitterLegende")
+                    Assert.False(legende.Panel2Collapsed)
+                    Friendly(Of ToolStripButton)(mc, "devMeasureLine").PerformClick()
+                    ' The identify panel is closed: no empty area under the legend.
+                    Assert.True(legende.Panel2Collapsed)
+                    mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p1.X, p1.Y, 0)})
+                    mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p2.X, p2.Y, 0)})
+                    mouse("OnMouseDoubleClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, p2.X, p2.Y, 0)})
+                    Assert.True(Friendly(Of NORNERIO.Standard.DesktopGIS.Map_Measure)(mc, "Map_Measure").Visible)
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MapControl_SavesAndOpensProject()
         WithMap(Sub(mc, shp)
                     mc.AddLayer_File(shp, True)

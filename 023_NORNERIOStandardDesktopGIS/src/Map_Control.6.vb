@@ -647,8 +647,8 @@ Partial Public Class Map_Control
         ' only while its Panel1 is still shown.
         SplitterIdentify.Visible = SplitterIdentify.Panel1Collapsed = False
         ' Same pattern: the legend's Panel2 collapses exactly when the identify splitter's Panel1
-        ' is not collapsed.
-        SplitterLegende.Panel2Collapsed = SplitterIdentify.Panel1Collapsed = False
+        ' is collapsed too, so no empty area stays under the legend.
+        SplitterLegende.Panel2Collapsed = SplitterIdentify.Panel1Collapsed = True
 
         ' Clears the identify key and empties each highlight feature set that exists; the refresh
         ' redraws the map without the highlights.

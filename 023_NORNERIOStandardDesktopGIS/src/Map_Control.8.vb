@@ -627,6 +627,7 @@ Partial Public Class Map_Control
         ' The measure panel is the upper half of the legend's lower split, which starts collapsed.
         Me.SplitterLegende.Panel2Collapsed = False
         Me.SplitterIdentify.Panel1Collapsed = False
+        Me.SplitterIdentify.Visible = True
     End Sub
 
     Private Function GetEmptyImage(ByVal Extent As Extent, ByVal PROJ4 As String) As clsGeoRefImage
