@@ -163,6 +163,55 @@ Public Class Part009MapTests
         End Try
     End Sub
 
+    ' Job (issue 50.1): Karte, "Geo-Package hinzufügen" with a GeoPackage of two layers: the layer dialog offers both in its
+    ' list, and the layer the user picks there is shown with its points.
+    <Fact>
+    Public Sub Karte_AddGeoPackage_TwoLayers_PickedLayerIsAdded()
+        Dim Folder As String = Nothing, Offered As List(Of String) = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "P009Maps_" & Guid.NewGuid.ToString("N"), "Gebiete.gpkg")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FileName))
+        Dim Package As New NORNERIO.Standard.GIS.clsGeoPackage(FileName)
+        For n = 2 To 3
+            Dim Points As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
+            For i = 1 To n
+                Points.AddFeature(New DotSpatial.Data.Feature(New NetTopologySuite.Geometries.GeometryFactory().CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5))))
+            Next
+            Assert.True(Package.AddFeatureSet(Points, 4326, If(n = 2, "Wiesen", "Teiche")))
+        Next
+        Package.Dispose()
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                    If f Is Nothing Then Exit Sub
+                                    Dim Owner = f.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
+                                    If TypeOf Owner Is FileDialog Then TestDb.OpenInFileDialog(Owner, FileName) : Exit Sub
+                                    Answer.Stop()
+                                    Dim Box = Descendants(Of ComboBox)(f).FirstOrDefault(Function(b) b.Visible)
+                                    If Box Is Nothing Then f.Close() : Exit Sub
+                                    Offered = Box.Items.Cast(Of Object).Select(Function(x) x.ToString).ToList
+                                    Box.DroppedDown = True
+                                    Box.SelectedIndex = Offered.IndexOf("Wiesen")
+                                    Box.DroppedDown = False
+                                    Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                End Sub
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.GMapMap)(Main.Page)
+            Answer.Start()
+            Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.Karte_Add_GeoPackage)))
+            Assert.Equal({"- keine Auswahl -", "Teiche", "Wiesen"}, Offered)
+            Assert.Equal(1, Page.MapLayers.Count)
+            Assert.Equal(2, Page.NumLayerFeatures(Page.MapLayers.Layer(0).Key))
+        Finally
+            Answer.Dispose()
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
     ' Job (issue 46.2): Karte, "Shape-Datei hinzufügen" with a shapefile in ETRS89 / UTM 32N: its points are shown, in place.
     <Fact>
     Public Sub Karte_AddShapeFile_Utm_ShowsItsPoints()

@@ -23,7 +23,7 @@ Namespace Global.NORNERIO.Standard.Components.Forms
             End Set
         End Property
 
-        ''' <summary>Text types give the text box, list types the combo box.</summary>
+        ''' <summary>Text types give the text box (the combo box once an entry is added), list types the combo box.</summary>
         Public Property Type As NORNERIO.Standard.Controls.Eingabe.eType
             Get
                 Return If(InputType = eInputType.ComboBox, NORNERIO.Standard.Controls.Eingabe.eType.DropDownList, NORNERIO.Standard.Controls.Eingabe.eType.Textbox)
@@ -37,6 +37,12 @@ Namespace Global.NORNERIO.Standard.Components.Forms
                 End Select
             End Set
         End Property
+
+        ''' <summary>An entry added to the text box type is offered in the combo box, which still takes a typed value.</summary>
+        Public Shadows Sub AddItem(Value As Object, Text As String)
+            If InputType = eInputType.Textbox Then InputType = eInputType.ComboBox
+            MyBase.AddItem(Value, Text)
+        End Sub
 
         ''' <summary>Whether the list entries are sorted (the list box's own setting).</summary>
         Public Property IsSorted As Boolean
