@@ -236,6 +236,34 @@ Public Class Part009MapTests
         End Try
     End Sub
 
+    ' Job (issue 50.3): WebTile-Karte, "Geodaten hinzufügen" with a one-layer GeoPackage: its layer is shown with its points.
+    <Fact>
+    Public Sub WebTileKarte_AddGeoPackage_AddsLayer()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "P009Maps_" & Guid.NewGuid.ToString("N"), "Teiche.gpkg")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FileName))
+        Dim Points As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
+        For i = 0 To 2
+            Points.AddFeature(New NetTopologySuite.Geometries.GeometryFactory().CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5)))
+        Next
+        Dim Package As New NORNERIO.Standard.GIS.clsGeoPackage(FileName)
+        Assert.True(Package.AddFeatureSet(Points, 4326, "Teiche"))
+        Package.Dispose()
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.MapView)(Main.Page)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.WebTileKarte_Add_Geodaten))))
+            Assert.Equal(1, Page.MapLayers.Count)
+            Assert.Equal(3, Page.NumLayerFeatures(Page.MapLayers.Layer(0).Key))
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
     ' Job (issue 46.10): Karte, "Informationen" reports on the layer chosen in the navigator's layer list: with two place
     ' layers, a click on the place of the chosen one (not the first) lists that place.
     <Fact>

@@ -64,6 +64,13 @@ Partial Public Class Vektorsatz
     ''' A shapefile read through DotSpatial becomes a Vektorsatz with the same columns, rows, geometries and projection.
     ''' </summary>
     Public Shared Widening Operator CType(Quelle As DotSpatial.Data.Shapefile) As Vektorsatz
+        Return AusFeatureSet(Quelle)
+    End Operator
+
+    ''' <summary>
+    ''' A feature set read through DotSpatial (a shapefile, a GeoPackage layer) becomes a Vektorsatz in the same way.
+    ''' </summary>
+    Public Shared Function AusFeatureSet(Quelle As DotSpatial.Data.FeatureSet) As Vektorsatz
         If Quelle Is Nothing Then Return Nothing
         Dim oSatz As New Vektorsatz With {.FeatureType = Quelle.FeatureType, .Projection = Quelle.Projection, .Filename = Quelle.Filename, .Name = Quelle.Name}
         oSatz.DataTable = Quelle.DataTable.Clone()
@@ -72,7 +79,7 @@ Partial Public Class Vektorsatz
             If f.DataRow IsNot Nothing Then oObjekt.DataRow.ItemArray = f.DataRow.ItemArray
         Next
         Return oSatz
-    End Operator
+    End Function
 
 End Class
 

@@ -561,7 +561,7 @@ Public Class clsGeoPackage
     Dim oC As New clsCoordinateSystem(CInt(EPSG))
     oFC.ProjectionString = oC.PROJ4String
 
-    Return oFC
+    Return Vektorsatz.AusFeatureSet(oFC)
 
   End Function
 
