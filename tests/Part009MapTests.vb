@@ -276,4 +276,84 @@ Public Class Part009MapTests
         End Try
     End Sub
 
+    ' Job (issue 50.2): WebTile-Karte, "Beschriftung" on a point shapefile's layer, the field chosen in the label dialog
+    ' (the first it offers, "Name"; the colour magenta): the points' labels are drawn on the map.
+    <Fact>
+    Public Sub WebTileKarte_Beschriftung_DrawsThePointsLabels()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = Part003RibbonMapsTests.WriteShapefile()
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = TryCast(Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible), NORNERIO.MultiBaseCS.UserControls.DevEx.frmBeschriftung)
+                                    If f Is Nothing Then Exit Sub
+                                    f.Schriftfarbe = Color.Magenta
+                                    f.DialogResult = DialogResult.OK
+                                End Sub
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.MapView)(Main.Page)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.WebTileKarte_Add_Geodaten))))
+            Main.Navigator.SelectedLayerKey(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.WebTileKarte) = Page.MapLayers.Layer(0).Key
+            Answer.Start()
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_WebTileKarte_SelectedLayer_SetBeschriftung))
+            Answer.Stop()
+            Dim Viewer = Descendants(Of NORNERIO.Standard.GIS.MapViewer)(Page).Single()
+            Assert.Equal("Name", Viewer.Overlay(Page.MapLayers.Layer(0).Key).LabelField)
+            Dim Map As NORNERIO.Standard.WebTile.Steuerung.WebTileViewer = Viewer.GetType().GetProperty("MapControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Viewer)
+            Dim Magenta = 0
+            Using b As New Bitmap(Map.Width, Map.Height)
+                Map.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+                For x = 0 To b.Width - 1
+                    For y = 0 To b.Height - 1
+                        Dim c = b.GetPixel(x, y)
+                        If c.R > 200 AndAlso c.G < 80 AndAlso c.B > 200 Then Magenta += 1
+                    Next
+                Next
+            End Using
+            Assert.True(Magenta > 30, Magenta & " magenta pixels")
+        Finally
+            Answer.Dispose()
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
+    ' Job (issue 50.5): Karte, "Shape-Datei hinzufügen" with a shapefile whose dBASE header names Windows ANSI (language
+    ' driver 0x57) and that has no .cpg, then "Informationen" on its point: the place's name reads "Münster".
+    <Fact>
+    Public Sub Karte_AddShapeFile_AnsiHeaderWithoutCpg_IdentifyShowsUmlauts()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "P009Maps_" & Guid.NewGuid.ToString("N"), "orte.shp")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FileName))
+        Dim Feature As New NetTopologySuite.Features.Feature(New NetTopologySuite.Geometries.GeometryFactory().CreatePoint(New NetTopologySuite.Geometries.Coordinate(7.62, 51.96)), New NetTopologySuite.Features.AttributesTable From {{"Name", "Münster"}})
+        NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures({Feature}, FileName, DotSpatial.Projections.ProjectionInfo.FromEpsgCode(4326).ToEsriString(), System.Text.Encoding.GetEncoding(1252))
+        IO.File.Delete(IO.Path.ChangeExtension(FileName, ".cpg"))
+        Using Dbf = IO.File.OpenWrite(IO.Path.ChangeExtension(FileName, ".dbf"))
+            Dbf.Position = 29
+            Dbf.WriteByte(&H57)
+        End Using
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.GMapMap)(Main.Page)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.Karte_Add_ShapeFile))))
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_WebTileKarte_Identify))
+            Dim Map = Descendants(Of GMap.NET.WindowsForms.GMapControl)(Page).First()
+            Dim At = Map.FromLatLngToLocal(New GMap.NET.PointLatLng(51.96, 7.62))
+            ClickAt(Map, At.X, At.Y)
+            Dim Info = Descendants(Of NORNERIO.MultiBaseCS.UserControls.Shape_Info)(Page).First()
+            Assert.True(Info.Visible)
+            Dim Grid = Descendants(Of NORNERIO.Standard.Controls.GridGroupingEx)(Info).First()
+            Assert.Contains("Münster", Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(r) CStr(r.Item("Wert"))))
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
 End Class

@@ -460,7 +460,7 @@ Partial Public Class MapViewer
 
                 'Punkte Linien und Polygone, Beschriftung auf dem Punkt
                 Select Case ebene.FeatureType
-                    Case Geometrieart.Flaeche, Geometrieart.Linie
+                    Case Geometrieart.Punkt, Geometrieart.MultiPunkt
                         If ebene.Overlay IsNot Nothing Then
                             For Each Text_Marker In ebene.Overlay.Markierungen
                                 Text_Punkt = MapControl.NachBildschirm(Text_Marker.Position)

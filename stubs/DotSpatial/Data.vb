@@ -507,7 +507,17 @@ Namespace DotSpatial.Data
         End Function
 
         Friend Sub Load(fileName As String)
-            Dim read = NetTopologySuite.IO.Esri.Shapefile.ReadAllFeatures(fileName)
+            ' Without a .cpg the attributes are read in the code page that the dBASE header's language driver (byte 29) names;
+            ' NetTopologySuite reads Windows ANSI (0x03, 0x57) as UTF-8.
+            Dim options As New NetTopologySuite.IO.Esri.Shapefiles.Readers.ShapefileReaderOptions()
+            Dim dbfFile = Path.ChangeExtension(fileName, ".dbf")
+            If Not File.Exists(Path.ChangeExtension(fileName, ".cpg")) AndAlso File.Exists(dbfFile) Then
+                Using s = File.OpenRead(dbfFile)
+                    s.Position = 29
+                    If {&H3, &H57}.Contains(s.ReadByte()) Then options.Encoding = System.Text.Encoding.GetEncoding(1252)
+                End Using
+            End If
+            Dim read = NetTopologySuite.IO.Esri.Shapefile.ReadAllFeatures(fileName, options)
             DataTable = New DataTable()
             _features = New FeatureList(Me)
             If read.Length > 0 AndAlso read(0).Attributes IsNot Nothing Then
