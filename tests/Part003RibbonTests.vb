@@ -79,6 +79,28 @@ Public Class Part003RibbonTests
         End Try
     End Sub
 
+    ' Job (issue 51.2): a date typed into the Eingabe page's date field and saved with the ribbon's SaveData without
+    ' leaving the field is stored (the ribbon takes no focus, so the field is not left).
+    <Fact>
+    Public Sub Eingabe_DateTypedAndSavedFromRibbon_IsStored()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Dim Saved = Part003NavigationTests.SaveObservations(Main, Cs, 1)(0)
+            Dim Datum = CType(Main.Page.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe)
+            Datum.Controls.OfType(Of DevExpress.XtraEditors.DateEdit)().Single().Controls.OfType(Of TextBox)().Single().Text = "03.05.2024"
+            Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Eingabe_SaveData))
+            Assert.Equal(#2024-05-03#, CDate(Scalar(Cs, "SELECT Datum FROM tblDaten WHERE GUID_Daten = @p0", Guid.Parse(Saved))))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job: switching to another module shows that page's tab with its commands (Mono showed a tab put in before the
     ' old one left blank).
     <Fact>

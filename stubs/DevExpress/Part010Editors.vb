@@ -912,7 +912,7 @@ Namespace DevExpress.XtraEditors
             If String.IsNullOrEmpty(f) Then f = "dd.MM.yyyy"
             Return f
         End Function
-        ''' <summary>The date held: typed text is taken only when it is accepted (Enter, leaving the field); until then the last valid date stands.</summary>
+        ''' <summary>The date held: a date typed in full is taken at once, other typed text only when it is accepted (Enter, leaving the field); until then the last valid date stands.</summary>
         Private _Value As Object
         Private Function Parse(s As String) As Object
             Dim d As Date
@@ -932,8 +932,12 @@ Namespace DevExpress.XtraEditors
                 If Not Object.Equals(Old, _Value) Then MyBase.OnEditValueChanged()
             End Set
         End Property
-        ''' <summary>Typing changes the text only.</summary>
+        ''' <summary>Typing: a date typed in full (in the editor's format, as its mask shows it) becomes the value at once, as the real editor's value follows a valid typed date; other text changes the text only.</summary>
         Protected Overrides Sub OnEditValueChanged()
+            Dim d As Date
+            If Not Date.TryParseExact(Text, Format(), Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) OrElse TypeOf _Value Is Date AndAlso CDate(_Value).ToString(Format()) = Text Then Return
+            _Value = d
+            MyBase.OnEditValueChanged()
         End Sub
         ''' <summary>Takes the text: a date, or empty text; text that is no date gives the last valid date back.</summary>
         Private Sub Accept()
