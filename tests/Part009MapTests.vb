@@ -398,6 +398,50 @@ Public Class Part009MapTests
         End Try
     End Sub
 
+    ' Job (issue 50.2): Karte, "Beschriftung" on a point shapefile's layer, the field picked in the label field dialog
+    ' ("Name"): the points' labels are drawn on the map (in the layer's dark grey).
+    <Fact>
+    Public Sub Karte_Beschriftung_DrawsThePointsLabels()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = Part003RibbonMapsTests.WriteShapefile()
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = TryCast(Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible), NORNERIO.Standard.Components.Forms.frmInput)
+                                    If f Is Nothing Then Exit Sub
+                                    Answer.Stop()
+                                    Dim Box = Descendants(Of ComboBox)(f).First(Function(b) b.Visible)
+                                    Box.SelectedIndex = Box.Items.Cast(Of Object).Select(Function(x) x.ToString).ToList.IndexOf("Name")
+                                    Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                End Sub
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.GMapMap)(Main.Page)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.Karte_Add_ShapeFile))))
+            Main.Navigator.SelectedLayerKey(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.Karte) = Page.MapLayers.Layer(0).Key
+            Answer.Start()
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_WebTileKarte_SelectedLayer_SetBeschriftung))
+            Dim Map = Descendants(Of GMap.NET.WindowsForms.GMapControl)(Page).First()
+            Dim Grey = 0
+            Using b As New Bitmap(Map.Width, Map.Height)
+                Map.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+                For x = 0 To b.Width - 1
+                    For y = 0 To b.Height - 1
+                        Dim c = b.GetPixel(x, y)
+                        If c.R < 80 AndAlso c.G < 80 AndAlso c.B < 80 Then Grey += 1
+                    Next
+                Next
+            End Using
+            Assert.True(Grey > 30, Grey & " dark grey pixels")
+        Finally
+            Answer.Dispose()
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
     ' Job (issue 50.5): Karte, "Shape-Datei hinzufügen" with a shapefile whose dBASE header names Windows ANSI (language
     ' driver 0x57) and that has no .cpg, then "Informationen" on its point: the place's name reads "Münster".
     <Fact>

@@ -94,6 +94,18 @@ Partial Public Class GMapViewer
     End Sub
 
     Private Sub GMapControl_Paint(sender As Object, e As PaintEventArgs) Handles GMapControl.Paint
+        ' The labels of the layers, as MapViewer.MapControl_Paint draws them (without its overlap
+        ' check): a point's under its marker, an area's or line's centred on its centre marker.
+        For Each oOverlay In Overlays.Where(Function(o) o.IsVisible AndAlso o.IsLabelFeatures)
+            Dim IsPunkt = oOverlay.FeatureType = Geometrieart.Punkt OrElse oOverlay.FeatureType = Geometrieart.MultiPunkt
+            Using oStift As New MapViewer.Beschriftungsstift(oOverlay.LabelFont.SizeInPoints, oOverlay.LabelFont.Style, oOverlay.LabelColor, oOverlay.LabelFont.Name)
+                For Each oMarker In If(IsPunkt, oOverlay.Overlay, oOverlay.OverlayCenter).Markierungen
+                    Dim p = GMapControl.FromLatLngToLocal(oMarker.Position)
+                    MapViewer.ZeichneBeschriftung(e.Graphics, MapViewer.Beschriftungstext(oOverlay, oMarker), New Point(CInt(p.X), CInt(p.Y) + If(IsPunkt, oMarker.Groesse.Height \ 2 + 2, 0)), oStift, If(IsPunkt, oStift.UnterDemPunkt, oStift.AufDemPunkt))
+                Next
+            End Using
+        Next
+
         ' The grid over the map, as MapViewer.MapControl_Paint draws it: the cells in view (cells
         ' off the view are dropped by IsRasterValid), borders from 20 px cell width, numbers from 80 px.
         If Not IsShowRaster Then Exit Sub

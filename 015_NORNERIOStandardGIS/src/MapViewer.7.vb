@@ -105,7 +105,7 @@ Partial Public Class MapViewer
     ''' The fill is drawn last so it sits on top. Null, empty or whitespace text, a null surface or
     ''' a null pen draws nothing.
     ''' </summary>
-    Private Sub ZeichneBeschriftung(Zeichenflaeche As Graphics, Text As String, Stelle As Point, Stift As Beschriftungsstift, Format As StringFormat)
+    Friend Shared Sub ZeichneBeschriftung(Zeichenflaeche As Graphics, Text As String, Stelle As Point, Stift As Beschriftungsstift, Format As StringFormat)
         If Text Is Nothing OrElse Text.Trim = "" Then Exit Sub
         If Zeichenflaeche Is Nothing OrElse Stift Is Nothing Then Exit Sub
 
@@ -125,7 +125,7 @@ Partial Public Class MapViewer
     ''' field is blank, the Tag is no DataRow, the column is missing or the value is empty after
     ''' trimming.
     ''' </summary>
-    Private Function Beschriftungstext(Ebene As clsMapOverlay, Marker As Markierung) As String
+    Friend Shared Function Beschriftungstext(Ebene As clsMapOverlay, Marker As Markierung) As String
         If Ebene Is Nothing Then Return ""
         If Marker Is Nothing Then Return ""
 

@@ -30,7 +30,7 @@ Partial Public Class MapViewer
 		Public ReadOnly Leer As New List(Of DataColumn)
 	End Class
 
-	Private NotInheritable Class Beschriftungsstift
+	Friend NotInheritable Class Beschriftungsstift
 		Implements IDisposable
 
 #Region "Schnittstelle"
