@@ -43,6 +43,7 @@ Public Class Part001BeobachtungenEditTests
     End Function
 
     ' Job: two observations selected in the list, the list's wizard sets their count; the third keeps its count.
+    ' The count is the one the list shows (Anzahl_Min, issue 51.4).
     <Fact>
     Public Sub Wizard_FromList_SetsCountOfTheTwoSelectedObservations()
         Dim Main As frmMain = Nothing
@@ -61,7 +62,7 @@ Public Class Part001BeobachtungenEditTests
             Using c As New NpgsqlConnection(Cs)
                 c.Open()
                 For Each g1 In G
-                    Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Anzahl) VALUES (@g, 1, '1')", c)
+                    Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Anzahl_Min) VALUES (@g, 1, 1)", c)
                         cmd.Parameters.AddWithValue("g", g1) : cmd.ExecuteNonQuery()
                     End Using
                 Next
@@ -73,6 +74,7 @@ Public Class Part001BeobachtungenEditTests
             Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(2))
             Dim Selected = Page.SelectedListItems_List
             Assert.Equal(2, Selected.Count)
+            Part003ListeTests.CountDone(FindAll(Page).OfType(Of Beobachtungen_List).First)
 
             ' The list's command (Edit_WithAssi) fills the page's wizard this way and shows it.
             Dim Wiz = CType(GetType(ctlListe).GetProperty("frmAssiBeobachtungenEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Page), NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiBeobachtungenEdit)
@@ -96,16 +98,8 @@ Public Class Part001BeobachtungenEditTests
             Assert.Contains("Die Verarbeitung wurde erfolgreich abgeschlossen.", Find(Of DevExpress.XtraEditors.ListBoxControl)(Wiz, "lstResults").Items.Cast(Of Object).Select(Function(x) x.ToString))
             Wiz.Close()
 
-            Using c As New NpgsqlConnection(Cs)
-                c.Open()
-                For Each g1 In G
-                    Using cmd As New NpgsqlCommand("SELECT Anzahl FROM tblDaten WHERE GUID_Daten=@g", c)
-                        cmd.Parameters.AddWithValue("g", g1)
-                        Dim Expected = If(Selected.Any(Function(s) New Guid(s) = g1), "7", "1")
-                        Assert.Equal(Expected, CStr(cmd.ExecuteScalar))
-                    End Using
-                Next
-            End Using
+            ' The list, reloaded after the edit, shows the new count.
+            Assert.Equal({"7", "7", "1"}, Grid.Table.FilteredRecords.OrderBy(Function(r) If(Selected.Any(Function(s) New Guid(s) = New Guid(r.GetValue("GUID_Daten").ToString)), 0, 1)).Select(Function(r) r.GetValue("Anzahl_Min").ToString).ToArray)
         Finally
             Closer.Dispose()
             Main?.Close()
@@ -126,7 +120,7 @@ Public Class Part001BeobachtungenEditTests
             Using c As New NpgsqlConnection(Cs)
                 c.Open()
                 For Each g1 In G
-                    Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Anzahl) VALUES (@g, 1, '1')", c)
+                    Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Anzahl_Min) VALUES (@g, 1, 1)", c)
                         cmd.Parameters.AddWithValue("g", g1) : cmd.ExecuteNonQuery()
                     End Using
                 Next

@@ -74,7 +74,6 @@ Partial Public Class clsBeobachtungenEdit
     ''' <summary>The tblDaten column a field is stored in; "" for fields without a column of their own.</summary>
     Private Shared Function DatenColumn(ByVal Field As clsEnums.eEditDataField) As String
         Select Case Field
-            Case clsEnums.eEditDataField.Anzahl : Return "Anzahl"
             Case clsEnums.eEditDataField.Datum : Return "Datum"
             Case clsEnums.eEditDataField.Bemerkung : Return "Bemerkung"
             Case clsEnums.eEditDataField.Ortsbezeichnung : Return "Ortsbezeichnung"

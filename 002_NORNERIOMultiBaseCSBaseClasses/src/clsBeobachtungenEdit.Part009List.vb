@@ -76,6 +76,11 @@ Partial Public Class clsBeobachtungenEdit
                 Return True
             Case clsEnums.eEditDataField.Beobachtungstyp_Positiv, clsEnums.eEditDataField.Beobachtungstyp_Negativ, clsEnums.eEditDataField.Beobachtungstyp_NichtKartiert
                 Return SaveBeobachtungstyp(Field)
+            Case clsEnums.eEditDataField.Anzahl
+                ' The count as the entry page stores it: "7" or "5-7" into Anzahl_Min/Anzahl_Max and its accuracy.
+                Dim Beob As New clsBeobachtung(Application)
+                If Not Beob.SetNewAnzahl(NewValue) Then Errors.Add("'" & NewValue & "' ist keine gültige Anzahl.") : Return False
+                Return UpdateDaten("Anzahl_Min={0}, Anzahl_Max={1}, ID_GenauigkeitAnzahl={2}", "", Beob.AnzahlMin, Beob.AnzahlMax, Beob.ID_GenauigkeitAnzahl)
             Case Else
                 Return SaveDataFields(Field, NewValue, SpecialFunction, NewValueExt, NewValueExt2)
         End Select
