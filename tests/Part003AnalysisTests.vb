@@ -45,4 +45,46 @@ Public Class Part003AnalysisTests
         End Try
     End Sub
 
+    ' Job (issue 51.5): an analysis' grid dragged by its scroll bar to its right end, then Import › Datenprüfung: the
+    ' grid shows the check's result (fewer columns) and paints it.
+    <Fact>
+    Public Sub Auswertung_GridScrolledRight_Datenpruefung_Paints()
+        Dim Args As Object() = {""}
+        Dim Main = CType(Navigation("Start", Args), frmMain)
+        Dim Errors As New List(Of Exception)
+        Dim OnError As New Threading.ThreadExceptionEventHandler(Sub(s, e) Errors.Add(e.Exception))
+        AddHandler Application.ThreadException, OnError
+        Try
+            Main.Show()
+            Dim Saved = CType(Navigation("SaveObservations", {Main, Args(0), 2}), List(Of String))
+            Main.WindowState = FormWindowState.Normal
+            Main.Size = New Drawing.Size(640, 600)
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Auswertung)
+            Dim Page = Assert.IsType(Of ctlAnalysis)(Main.Page)
+            Page.ShowProgress = False
+            For Each GUID In Saved : Page.AddGUID(GUID) : Next
+            Assert.True(Page.DoAnalysis(clsEnums.eAnalysisType.Anzahlliste, 0))
+            Application.DoEvents()
+            Dim Table = Page.GridGroupingControl.TableControl
+            Dim Bar = Table.Controls.OfType(Of HScrollBar).Single
+            Dim p = Bar.PointToScreen(New Drawing.Point(Bar.Height + 4, Bar.Height \ 2))
+            Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " mousedown 1 sleep 0.2 mousemove " & (p.X + Bar.Width) & " " & p.Y & " sleep 0.2 mouseup 1") With {.UseShellExecute = False})
+                While Not x.HasExited
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                End While
+            End Using
+            For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+            Assert.True(Table.HorizontalScrollingOffset > 0)
+
+            Part005CheckTests.RunCheck(Main)
+            Table.Refresh()
+            Assert.Empty(Errors)
+        Finally
+            RemoveHandler Application.ThreadException, OnError
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -22,7 +22,7 @@ Public Class Part005CheckTests
 
     ''' <summary>Import menu > Datenprüfung as a user runs it: the wizard is finished (location check off: no state
     ''' outline in a test), the check runs and the Auswertung page shows its result.</summary>
-    Private Shared Function RunCheck(Main As frmMain) As ctlAnalysis
+    Friend Shared Function RunCheck(Main As frmMain) As ctlAnalysis
         Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Auswertung)
         Assert.IsType(Of ctlAnalysis)(Main.Page).IsShowJoinedData = False
         Using Answer As New Timer With {.Interval = 200}

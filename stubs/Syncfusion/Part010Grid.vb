@@ -763,6 +763,12 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Public ReadOnly Property ViewLayout As GridViewLayout
         Public ReadOnly Property CellToolTip As New GridCellToolTip
         Public Property EnableIntelliMouse As Boolean
+        ''' <summary>Scrolls back to the first column. Mono's DataGridView takes its first shown column from the
+        ''' horizontal scroll bar on a scroll or a resize only; kept past fewer columns, its painting fails.</summary>
+        Friend Sub ScrollToFirstColumn()
+            For Each Bar In Controls.OfType(Of HScrollBar)() : Bar.Value = Bar.Minimum : Next
+            OnResize(EventArgs.Empty)
+        End Sub
         Public Property AllowRowResizeUsingCellBoundaries As Boolean
         Public Property AllowColumnResizeUsingCellBoundaries As Boolean
         Public Property VScrollBehavior As GridScrollbarMode
@@ -1323,6 +1329,8 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
                 ' Only Nothing resets the table descriptor: a new source keeps its columns and the ones shown (where the source has them).
                 Dim Kept = If(value Is Nothing, New List(Of GridColumnDescriptor), TableDescriptor.Columns.ToList)
                 Dim Shown = TableDescriptor.VisibleColumns.Select(Function(v) v.Name).ToList
+                ' A new source is shown from its first column, however far the grid was scrolled.
+                _TableControl.ScrollToFirstColumn()
                 Dgv.Columns.Clear()
                 TableDescriptor.Columns.Clear()
                 Dgv.DataSource = value
