@@ -175,6 +175,91 @@ Public Class Part003RibbonListeTests
         End Try
     End Sub
 
+    ' Job (issue 51.1): the list menu's "Umkreissuche" around the selected observation, with a radius typed into its
+    ' dialog (500 m), narrows the list to the observations within that radius (the 1000 m offered would keep the third).
+    <Fact>
+    Public Sub Umkreissuche_TypedRadius_ListKeepsObservationsWithin()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Saved = SaveSettings(Main)
+        Dim Seen As New List(Of String)
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               T.Stop()
+                               Dim Dlg = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.frmInput).FirstOrDefault(Function(x) x.Visible)
+                               If Dlg IsNot Nothing Then
+                                   Part028StandInTests.MouseClick(FindAll(Dlg).OfType(Of TextBox).First(Function(b) b.Visible))
+                                   Using x = Process.Start(New ProcessStartInfo("xdotool", "key End BackSpace BackSpace BackSpace BackSpace BackSpace type 500") With {.UseShellExecute = False})
+                                       x.WaitForExit()
+                                   End Using
+                                   For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+                                   Part028StandInTests.MouseClick(Dlg.Controls.Find("cmdOK", True)(0))
+                               Else
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                       Seen.Add(f.GetType.Name) : f.Close()
+                                   Next
+                               End If
+                               T.Start()
+                           End Sub
+        Try
+            Main.Show()
+            ' at 10°E 52°N: the selected one and ones about 275 m, 690 m and 2 km east of it
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                For Each x In {10.0, 10.004, 10.01, 10.03}
+                    Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, xWGS84, yWGS84) VALUES (@g, 1, @x, 52)", c)
+                        cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.Parameters.AddWithValue("x", x) : cmd.ExecuteNonQuery()
+                    End Using
+                Next
+            End Using
+            Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
+            Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
+            Assert.Equal(4, Page.NumRows)
+            Dim List = FindAll(Page).OfType(Of Beobachtungen_List).First
+            Part003ListeTests.CountDone(List)
+            Dim Grid = FindAll(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
+            ' the list selects its first row on loading; the user's click selects the one at 10°E instead
+            Grid.Table.SelectedRecords.Clear()
+            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Where(Function(r) CDbl(r.GetValue("xWGS84")) = 10.0).ToArray)
+            T.Start()
+            ListMenu(List, "_ContextMenu").Items.Find("cCMenu_List_SpatialQuery", False).Single.PerformClick()
+            Assert.Empty(Seen)
+            Assert.Equal(2, Page.NumRows)
+        Finally
+            T.Dispose()
+            RestoreSettings(Main, Saved)
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 51.1): the tab's "Filtermarkierung" lists the observations marked in the user's filter table (PostgreSQL).
+    <Fact>
+    Public Sub FiltermarkierungCommand_ListsMarkedObservations()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Seen As New List(Of String)
+        Dim T = Closer(Seen)
+        Try
+            Main.Show()
+            Dim Page = OpenListe(Main, Cs, 1, 1, 2)
+            ' marked as the Auswertung's "Filtermarkierung einschalten" marks them
+            Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("SELECT GUID_Daten::text FROM tblDaten WHERE ID_Art=2", c)
+                c.Open()
+                Main.Application.NetObjects.Functions.Set_Flag_Filter(Main.Application, New List(Of String) From {CStr(cmd.ExecuteScalar)})
+            End Using
+            T.Start()
+            Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Liste_Filter_Filtermarkierung))
+            Assert.Empty(Seen)
+            Assert.Equal(1, Page.NumRows)
+        Finally
+            T.Dispose()
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job: the list menu's "Zum Etikettendruck hinzufügen" (the page's AddToEtikettendruck) shows the Etiketten page with a
     ' label of the selected observation.
     <Fact>

@@ -100,7 +100,7 @@ Partial Public Class clsBeobachtungenList
                     sFilter = FilterValue
                     If sFilter.Trim = "" Then Return "Dieser Filter lieferte keine Treffer."
                     sSpezRangeCondition = "Nach Einfügedatum"
-                Case eFilterModus.Flag_Filter
+                Case eFilterModus.Flag_Filter, eFilterModus.SpatialQuery
                     If IsNumber(FilterValue) = False Then Return "Kein gültiger Wert für das Feld Flag_Filter"
                     If CInt(FilterValue) > 1 Then Return "Kein gültiger Wert für das Feld Flag_Filter"
                     If CInt(FilterValue) < -1 Then Return "Kein gültiger Wert für das Feld Flag_Filter"

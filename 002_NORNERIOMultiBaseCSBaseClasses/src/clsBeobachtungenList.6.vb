@@ -321,9 +321,10 @@ Partial Public Class clsBeobachtungenList
             End If
         End If
 
-        ' Filter tables are joined only for these four products. For any other product they
+        ' Filter tables are joined only for these five products. For any other product they
         ' are left out.
         If Me._App.Database.DBMS = Enums.eDBMS.eOracle OrElse
+           Me._App.Database.DBMS = Enums.eDBMS.ePostGreSQL OrElse
            Me._App.Database.DBMS = Enums.eDBMS.OleDB OrElse
            Me._App.Database.DBMS = Enums.eDBMS.eMySQL OrElse
            Me._App.Database.DBMS = Enums.eDBMS.eSQLServer _
