@@ -188,7 +188,7 @@ Public Class Part003RibbonListeTests
                                T.Stop()
                                Dim Dlg = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.frmInput).FirstOrDefault(Function(x) x.Visible)
                                If Dlg IsNot Nothing Then
-                                   Part028StandInTests.MouseClick(FindAll(Dlg).OfType(Of TextBox).First(Function(b) b.Visible))
+                                   Part028StandInTests.MouseClick(FindAll(Dlg).First(Function(b) b.Visible AndAlso (TypeOf b Is TextBox OrElse TypeOf b Is ComboBox)))
                                    Using x = Process.Start(New ProcessStartInfo("xdotool", "key End BackSpace BackSpace BackSpace BackSpace BackSpace type 500") With {.UseShellExecute = False})
                                        x.WaitForExit()
                                    End Using
