@@ -98,4 +98,70 @@ Public Class Part003EingabeTests
         End Try
     End Sub
 
+    ' Job (issue 51.3): on the Eingabe page the species is picked from its list with the mouse, then a click into Anzahl
+    ' and the count typed: the field holds it (the list kept the program's keyboard after it closed; the keys went nowhere).
+    ' The window runs its own message loop (ShowDialog), as the program does: Application.DoEvents passes every key on.
+    <Fact>
+    Public Sub EingabeModule_CountTypedAfterSpeciesPickedFromList_IsTaken()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Artentyp) " &
+                                                                      "SELECT 1000 + i, gen_random_uuid(), '1.0.0.' || (1000 + i), 'Art ' || i, 'Art ' || i, 1, 130 FROM generate_series(1, 6) i", c)
+            c.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim Art As NORNERIO.Standard.Controls.FilterTextBox = Nothing, Anzahl As NORNERIO.MultiBaseCS.UserControls.Anzahl = Nothing
+        Dim Picked As String = Nothing, Count As Integer? = Nothing, [Step] = 0
+        ' Each step clicks or types with the X server's mouse and keyboard (xdotool); the window's loop handles it before the next.
+        Dim Xdo = Sub(Args As String, Target As Control, At As Rectangle)
+                      If Target IsNot Nothing Then
+                          Dim p = Target.PointToScreen(New Point(At.X + At.Width \ 2, At.Y + At.Height \ 2))
+                          Args = "mousemove " & p.X & " " & p.Y & " " & Args
+                      End If
+                      Process.Start(New ProcessStartInfo("xdotool", Args) With {.UseShellExecute = False}).WaitForExit()
+                  End Sub
+        Using T As New Timer With {.Interval = 1000}
+            Dim Ticks = 0
+            AddHandler T.Tick, Sub()
+                                   Ticks += 1
+                                   If [Step] = 0 Then
+                                       Main.MainMenuStrip.Items.Cast(Of ToolStripMenuItem).SelectMany(Function(m) m.DropDownItems.OfType(Of ToolStripMenuItem)).
+                                            First(Function(m) m.Name = clsEnums.eMenuConstants.cMenu_Modulauswahl_Eingabe.ToString).PerformClick()
+                                       CType(Main.Page, ctlEingabe).Beobachtung_AddNew(clsEnums.eKategorie.Amphibien_Reptilien)
+                                       Art = CType(Main.Page.Controls.Find("txtArt", True)(0), NORNERIO.Standard.Controls.FilterTextBox)
+                                       Anzahl = CType(Main.Page.Controls.Find("Anzahl", True)(0), NORNERIO.MultiBaseCS.UserControls.Anzahl)
+                                       [Step] = 1
+                                   ElseIf [Step] = 1 AndAlso Ticks > 4 Then ' the page takes clicks once it is laid out
+                                       Dim Button = Art.Controls.Find("btnEingabe", True)(0)
+                                       Xdo("click 1", Button, Button.ClientRectangle)
+                                       [Step] = 2
+                                   ElseIf [Step] = 2 AndAlso Art.IsPopupOpen Then
+                                       Dim List = CType(GetType(NORNERIO.Standard.Controls.FilterTextBoxStyle).GetProperty("_DataGridView", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Art), DataGridView)
+                                       Xdo("click 1", List, List.GetRowDisplayRectangle(List.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(Art.DisplayMember).Value) = "Art 3").Index, True))
+                                       [Step] = 3
+                                   ElseIf [Step] = 3 AndAlso Not Art.IsPopupOpen Then
+                                       Picked = Art.Value
+                                       Dim Box = Anzahl.Controls.Find("txtAnzahlMin", True)(0)
+                                       Xdo("click 1", Box, Box.ClientRectangle)
+                                       [Step] = 4
+                                   ElseIf [Step] = 4 Then
+                                       Xdo("type 7", Nothing, Nothing)
+                                       [Step] = 5
+                                   ElseIf [Step] = 5 OrElse Ticks > 30 Then
+                                       Count = Anzahl?.AnzahlMin
+                                       T.Stop()
+                                       Main.Close()
+                                   End If
+                               End Sub
+            T.Start()
+            Try
+                Main.ShowDialog()
+            Finally
+                Main.Dispose()
+            End Try
+        End Using
+        Assert.Equal("1003", Picked)
+        Assert.Equal(New Integer?(7), Count)
+    End Sub
+
 End Class

@@ -1244,7 +1244,10 @@ Partial Public Class FilterTextBoxStyle
                     Exit For
                 End If
             Next
-            ' Focus returns to the text box so typing goes on while the list is open.
+            ' Focus returns to the text box so typing goes on while the list is open. Mono's drop-down takes the
+            ' program's keyboard when shown and keeps it when hidden (typed keys, in this field or after a pick in
+            ' the next one, went nowhere): it lets the keyboard go here.
+            GetType(ToolStrip).GetProperty("KeyboardActive", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.SetValue(_Popup, False)
             txtEingabe.Focus()
 
 
