@@ -140,15 +140,7 @@ Public Class Part009MapTests
     Public Sub Karte_AddGeoPackage_FolderWithCapitals_AddsLayer()
         Dim Folder As String = Nothing
         Dim Main = StartMain(Guid.NewGuid, Folder)
-        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "P009Maps_" & Guid.NewGuid.ToString("N"), "Teiche.gpkg")
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FileName))
-        Dim Points As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
-        For i = 0 To 2
-            Points.AddFeature(New DotSpatial.Data.Feature(New NetTopologySuite.Geometries.GeometryFactory().CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5))))
-        Next
-        Dim Package As New NORNERIO.Standard.GIS.clsGeoPackage(FileName)
-        Assert.True(Package.AddFeatureSet(Points, 4326, "Teiche"))
-        Package.Dispose()
+        Dim FileName = TeicheGeoPackage()
         Try
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
             Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.GMapMap)(Main.Page)
@@ -290,15 +282,7 @@ Public Class Part009MapTests
     Public Sub WebTileKarte_AddGeoPackage_AddsLayer()
         Dim Folder As String = Nothing
         Dim Main = StartMain(Guid.NewGuid, Folder)
-        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "P009Maps_" & Guid.NewGuid.ToString("N"), "Teiche.gpkg")
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FileName))
-        Dim Points As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
-        For i = 0 To 2
-            Points.AddFeature(New NetTopologySuite.Geometries.GeometryFactory().CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5)))
-        Next
-        Dim Package As New NORNERIO.Standard.GIS.clsGeoPackage(FileName)
-        Assert.True(Package.AddFeatureSet(Points, 4326, "Teiche"))
-        Package.Dispose()
+        Dim FileName = TeicheGeoPackage()
         Try
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)
             Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.MapView)(Main.Page)
@@ -378,16 +362,7 @@ Public Class Part009MapTests
             Dim Viewer = Descendants(Of NORNERIO.Standard.GIS.MapViewer)(Page).Single()
             Assert.Equal("Name", Viewer.Overlay(Page.MapLayers.Layer(0).Key).LabelField)
             Dim Map As NORNERIO.Standard.WebTile.Steuerung.WebTileViewer = Viewer.GetType().GetProperty("MapControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Viewer)
-            Dim Magenta = 0
-            Using b As New Bitmap(Map.Width, Map.Height)
-                Map.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
-                For x = 0 To b.Width - 1
-                    For y = 0 To b.Height - 1
-                        Dim c = b.GetPixel(x, y)
-                        If c.R > 200 AndAlso c.G < 80 AndAlso c.B > 200 Then Magenta += 1
-                    Next
-                Next
-            End Using
+            Dim Magenta = Pixels(Map, Function(c) c.R > 200 AndAlso c.G < 80 AndAlso c.B > 200)
             Assert.True(Magenta > 30, Magenta & " magenta pixels")
         Finally
             Answer.Dispose()
@@ -422,16 +397,7 @@ Public Class Part009MapTests
             Answer.Start()
             Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_WebTileKarte_SelectedLayer_SetBeschriftung))
             Dim Map = Descendants(Of GMap.NET.WindowsForms.GMapControl)(Page).First()
-            Dim Grey = 0
-            Using b As New Bitmap(Map.Width, Map.Height)
-                Map.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
-                For x = 0 To b.Width - 1
-                    For y = 0 To b.Height - 1
-                        Dim c = b.GetPixel(x, y)
-                        If c.R < 80 AndAlso c.G < 80 AndAlso c.B < 80 Then Grey += 1
-                    Next
-                Next
-            End Using
+            Dim Grey = Pixels(Map, Function(c) c.R < 80 AndAlso c.G < 80 AndAlso c.B < 80)
             Assert.True(Grey > 30, Grey & " dark grey pixels")
         Finally
             Answer.Dispose()
@@ -476,5 +442,31 @@ Public Class Part009MapTests
             IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
         End Try
     End Sub
+
+    ' A GeoPackage with the layer "Teiche" of three points, in a new folder with capitals.
+    Private Shared Function TeicheGeoPackage() As String
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "P009Maps_" & Guid.NewGuid.ToString("N"), "Teiche.gpkg")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FileName))
+        Dim Points As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
+        For i = 0 To 2
+            Points.AddFeature(New NetTopologySuite.Geometries.GeometryFactory().CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5)))
+        Next
+        Dim Package As New NORNERIO.Standard.GIS.clsGeoPackage(FileName)
+        Assert.True(Package.AddFeatureSet(Points, 4326, "Teiche"))
+        Package.Dispose()
+        Return FileName
+    End Function
+
+    ' The pixels of the map's drawing that have the colour asked for.
+    Private Shared Function Pixels(Map As Control, IsColour As Func(Of Color, Boolean)) As Integer
+        Using b As New Bitmap(Map.Width, Map.Height)
+            Map.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+            For x = 0 To b.Width - 1
+                For y = 0 To b.Height - 1
+                    If IsColour(b.GetPixel(x, y)) Then Pixels += 1
+                Next
+            Next
+        End Using
+    End Function
 
 End Class
