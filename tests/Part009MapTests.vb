@@ -118,7 +118,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    Private Shared Function Descendants(Of T)(c As Control) As IEnumerable(Of T)
+    Friend Shared Function Descendants(Of T)(c As Control) As IEnumerable(Of T)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) If(TypeOf x Is T, {CObj(x)}, {}).Concat(Descendants(Of T)(x))).Cast(Of T)()
     End Function
 

@@ -33,10 +33,11 @@ Public Class Part023Tests
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "p023_" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(dir)
         Dim fs As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
+        fs.DataTable.Columns.Add("NR", GetType(Integer))
         fs.DataTable.Columns.Add("Name", GetType(String))
         Dim gf As New NetTopologySuite.Geometries.GeometryFactory()
         For i = 0 To 4
-            fs.AddFeature(gf.CreatePoint(New NetTopologySuite.Geometries.Coordinate(500000 + i * 100, 5700000 + i * 100))).DataRow("Name") = "P" & i
+            fs.AddFeature(gf.CreatePoint(New NetTopologySuite.Geometries.Coordinate(500000 + i * 100, 5700000 + i * 100))).DataRow.ItemArray = {i, "P" & i}
         Next
         fs.Projection = DotSpatial.Projections.ProjectionInfo.FromEpsgCode(25832)
         Dim shp = IO.Path.Combine(dir, "punkte.shp")
@@ -177,6 +178,44 @@ Public Class Part023Tests
                     Assert.Equal({"P1", "P3"}, grid.Table.FilteredRecords.Select(Function(r) CStr(r("Name"))).OrderBy(Function(n) n).ToArray())
                     dt.ShowOnlySelected = False
                     Assert.Equal(5, grid.Table.FilteredRecords.Count)
+                End Sub)
+    End Sub
+
+    ' Job (issue 54.1): a layer chosen in the legend, "Kategorieen hinzufügen", the field "Name" picked in the dialog:
+    ' one category per name, and each point is drawn in its category's colour.
+    <Fact>
+    Public Sub MapControl_AddsCategoriesByPickedField()
+        WithMap(Sub(mc, shp)
+                    Dim key = mc.AddLayer_File(shp, True)
+                    mc.ZoomToFullExtent()
+                    mc.IsToolStripDevelopmentVisible = True
+                    Dim layer = mc.GetFeatureLayerByKey(key)
+                    layer.IsSelected = True
+                    Dim Answer As New Timer With {.Interval = 200}
+                    AddHandler Answer.Tick, Sub()
+                                                Dim f = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.DevEx.frmInput)().FirstOrDefault(Function(x) x.Visible)
+                                                If f Is Nothing Then Exit Sub
+                                                Answer.Stop()
+                                                Dim Box = Part009MapTests.Descendants(Of ComboBox)(f).First(Function(b) b.Visible)
+                                                Box.SelectedIndex = Box.Items.Cast(Of Object).Select(Function(x) x.ToString).ToList.IndexOf("Name")
+                                                Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                            End Sub
+                    Answer.Start()
+                    Friendly(Of ToolStripButton)(mc, "devAddCategories").PerformClick()
+                    Answer.Dispose()
+                    Assert.Equal({"[Name] = 'P0'", "[Name] = 'P1'", "[Name] = 'P2'", "[Name] = 'P3'", "[Name] = 'P4'"}, layer.Symbology.Categories.Select(Function(c) c.FilterExpression).ToArray())
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Using bmp = map.SnapShot()
+                        Dim bg = bmp.GetPixel(0, 0)
+                        For i = 0 To 4
+                            Dim c = layer.Symbology.Categories(i).Symbolizer.DrawColor
+                            Dim p = map.ProjToPixel(New NetTopologySuite.Geometries.Coordinate(500000 + i * 100, 5700000 + i * 100))
+                            Dim px = bmp.GetPixel(p.X, p.Y)
+                            Assert.InRange(px.R, bg.R + (CInt(c.R) - bg.R) * 96 \ 255 - 3, bg.R + (CInt(c.R) - bg.R) * 96 \ 255 + 3)
+                            Assert.InRange(px.G, bg.G + (CInt(c.G) - bg.G) * 96 \ 255 - 3, bg.G + (CInt(c.G) - bg.G) * 96 \ 255 + 3)
+                            Assert.InRange(px.B, bg.B + (CInt(c.B) - bg.B) * 96 \ 255 - 3, bg.B + (CInt(c.B) - bg.B) * 96 \ 255 + 3)
+                        Next
+                    End Using
                 End Sub)
     End Sub
 

@@ -191,6 +191,38 @@ Partial Public Class Map_Control
         SetMapModus(eMapModus.CutSelectedFeatures)
     End Sub
 
+    ''' <summary>
+    ''' Draws the layer chosen in the legend by categories: one per value of the field picked from its columns,
+    ''' each with its filter expression and the symbolizer of the layer's feature type.
+    ''' </summary>
+    Private Sub devAddCategories_Click(ByVal sender As Object, ByVal e As EventArgs) Handles devAddCategories.Click
+        Dim oLayer As FeatureLayer = GetFeatureLayerByKey(SelectedLayerKey)
+        If oLayer Is Nothing OrElse oLayer.FeatureSet.DataTable.Columns.Count = 0 Then Exit Sub
+        Dim oColumn As DataColumn
+        Using oForm As New NORNERIO.Standard.Components.Forms.DevEx.frmInput With {.Title = _AppTitle, .HeaderText = "Kategorieen hinzufügen", .Label = "Feld:", .IsLabelVisible = True, .InputType = NORNERIO.Standard.Components.Forms.DevEx.frmInput.eInputType.ComboBox}
+            For Each oColumn In oLayer.FeatureSet.DataTable.Columns
+                oForm.AddItem(oColumn.ColumnName, oColumn.ColumnName)
+            Next
+            oForm.Value = oLayer.FeatureSet.DataTable.Columns(0).ColumnName
+            If oForm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            oColumn = oLayer.FeatureSet.DataTable.Columns(CStr(oForm.Value))
+        End Using
+        oLayer.Symbology.ClearCategories()
+        For Each oRow As DataRow In oLayer.FeatureSet.DataTable.DefaultView.ToTable(True, oColumn.ColumnName).Rows
+            Dim oCategorie As New clsMapLayerCategorie(oColumn, Convert.ToString(oRow(0), Globalization.CultureInfo.InvariantCulture))
+            Dim oCategory As FeatureCategory
+            Select Case oLayer.FeatureSet.FeatureType
+                Case DotSpatial.Data.FeatureType.Line : oCategory = New LineCategory(oCategorie.LineSymbolizer)
+                Case DotSpatial.Data.FeatureType.Polygon : oCategory = New PolygonCategory(oCategorie.PolygonSymbolizer)
+                Case Else : oCategory = New PointCategory(oCategorie.PointSymbolizer)
+            End Select
+            oCategory.FilterExpression = oCategorie.FilterExpression
+            oCategory.LegendText = oCategorie.FieldValue
+            oLayer.Symbology.AddCategory(oCategory)
+        Next
+        Map.Invalidate()
+    End Sub
+
 #End Region
 
 #Region " Data table and identify panels "

@@ -23,12 +23,46 @@ Namespace DotSpatial.Symbology
     ''' <summary>The categories a layer is drawn by (copied whole from layer to layer).</summary>
     Public Class FeatureScheme
         Inherits FeatureSymbolizer
-        Public ReadOnly Property Categories As New List(Of Object)
+        Public ReadOnly Property Categories As New List(Of FeatureCategory)
+        Public Sub AddCategory(category As FeatureCategory)
+            Categories.Add(category)
+        End Sub
+        Public Sub ClearCategories()
+            Categories.Clear()
+        End Sub
         Public Overrides ReadOnly Property DrawColor As Color
             Get
                 Return Color.Black
             End Get
         End Property
+    End Class
+
+    ''' <summary>The features its filter expression selects (e.g. [NAME] = 'A'), drawn in its symbolizer.</summary>
+    Public Class FeatureCategory
+        Public Property FilterExpression As String
+        Public Property LegendText As String
+        Public Property Symbolizer As FeatureSymbolizer
+    End Class
+
+    Public Class PointCategory
+        Inherits FeatureCategory
+        Public Sub New(symbolizer As PointSymbolizer)
+            Me.Symbolizer = symbolizer
+        End Sub
+    End Class
+
+    Public Class LineCategory
+        Inherits FeatureCategory
+        Public Sub New(symbolizer As LineSymbolizer)
+            Me.Symbolizer = symbolizer
+        End Sub
+    End Class
+
+    Public Class PolygonCategory
+        Inherits FeatureCategory
+        Public Sub New(symbolizer As PolygonSymbolizer)
+            Me.Symbolizer = symbolizer
+        End Sub
     End Class
 
     ''' <summary>Shows a layer's attribute table in a window.</summary>

@@ -461,13 +461,26 @@ Namespace DotSpatial.Symbology
             MyBase.Reproject(targetProjection)
         End Sub
 
+        ''' <summary>Draws the features (the selected ones in the selection symbolizer); a layer with categories draws the
+        ''' features each category's filter expression selects in that category's symbolizer.</summary>
         Public Overrides Sub DrawRegions(args As MapArgs, regions As List(Of Extent), selected As Boolean)
             If Not IsVisible OrElse _FeatureSet Is Nothing OrElse args.Device Is Nothing Then Return
+            If Not selected AndAlso Symbology.Categories.Count > 0 Then
+                For Each c In Symbology.Categories
+                    Dim rows As New HashSet(Of DataRow)(_FeatureSet.DataTable.Select(c.FilterExpression))
+                    DrawFeatures(args, c.Symbolizer.DrawColor, _FeatureSet.Features.Where(Function(f) rows.Contains(f.DataRow)))
+                Next
+                Return
+            End If
             Dim sym = If(selected, If(SelectionSymbolizer, Symbolizer), Symbolizer)
             Dim line As Color = If(sym Is Nothing, Color.Black, sym.DrawColor)
             If selected Then line = If(SelectionSymbolizer Is Nothing, Color.Cyan, line)
+            DrawFeatures(args, line, If(selected, _Selection.ToFeatureList(), _FeatureSet.Features.ToList()))
+        End Sub
+
+        Private Shared Sub DrawFeatures(args As MapArgs, line As Color, features As IEnumerable(Of IFeature))
             Using pen As New Pen(line, 1), brush As New SolidBrush(Color.FromArgb(96, line))
-                For Each f In If(selected, _Selection.ToFeatureList(), _FeatureSet.Features.ToList())
+                For Each f In features
                     If f.Geometry IsNot Nothing Then DrawGeometry(args, f.Geometry, pen, brush)
                 Next
             End Using
