@@ -150,6 +150,30 @@ Public Class Part023Tests
     End Sub
 
     <Fact>
+    Public Sub MapControl_LegendLowerHalfOpenOnlyWithMeasureResult()
+        WithMap(Sub(mc, shp)
+                    mc.AddLayer_File(shp, True)
+                    mc.ZoomToFullExtent()
+                    mc.IsToolStripDevelopmentVisible = True
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Dim mouse = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Dim p1 = map.ProjToPixel(New NetTopologySuite.Geometries.Coordinate(500000, 5700000))
+                    Dim p2 = map.ProjToPixel(New NetTopologySuite.Geometries.Coordinate(500300, 5700400))
+                    Dim legende = Friendly(Of ComponentFactory.Krypton.Toolkit.KryptonSplitContainer)(mc, "SplitterLegende")
+                    Friendly(Of ToolStripButton)(mc, "cmdSelectFeatures").PerformClick()
+                    Assert.True(legende.Panel2Collapsed)
+                    Friendly(Of ToolStripButton)(mc, "devMeasureLine").PerformClick()
+                    Assert.True(legende.Panel2Collapsed)
+                    mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p1.X, p1.Y, 0)})
+                    mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p2.X, p2.Y, 0)})
+                    mouse("OnMouseDoubleClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, p2.X, p2.Y, 0)})
+                    Assert.False(legende.Panel2Collapsed)
+                    Friendly(Of ToolStripButton)(mc, "cmdPan").PerformClick()
+                    Assert.True(legende.Panel2Collapsed)
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MapControl_SavesAndOpensProject()
         WithMap(Sub(mc, shp)
                     mc.AddLayer_File(shp, True)

@@ -592,12 +592,15 @@ Partial Public Class Map_Control
                 _MapUserDrawing = True
         End Select
 
-        ' The measure panel is hidden in every mode except the two measure modes. Those modes
-        ' leave its visibility as it is.
+        ' The measure panel is hidden, and its half collapsed, in every mode except the two
+        ' measure modes. Those modes leave its visibility as it is. The legend's lower half then
+        ' stays open only while the identify panel is shown.
         Select Case _MapModus
             Case eMapModus.MeasureLine, eMapModus.MeasurePolygon
             Case Else
                 Me.Map_Measure.Visible = False
+                Me.SplitterIdentify.Panel1Collapsed = True
+                Me.SplitterLegende.Panel2Collapsed = Me.SplitterIdentify.Panel2Collapsed
         End Select
 
         ' The map is refreshed before the buttons, and MapModeChanged is raised last, after
