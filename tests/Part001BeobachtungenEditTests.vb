@@ -183,6 +183,110 @@ Public Class Part001BeobachtungenEditTests
         End Try
     End Sub
 
+    ' Job (issue 55.1): two observations selected in the list, the wizard sets their date; the list's month and
+    ' year columns (the stored Monat/Jahr) follow it, the third observation keeps its own.
+    <Fact>
+    Public Sub Wizard_FromList_DateSetsMonthAndYearOfTheTwoSelectedObservations()
+        Dim Main As frmMain = Nothing
+        Try
+            Dim Rows = EditTwoInList(Main, Nothing, clsEnums.eEditDataField.Datum, Sub(Wiz) Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "txtEingabe_Wert").Value = "05.03.2020")
+            Assert.Equal({"5.3.2020", "5.3.2020", "10.1.2019"}, Rows.Select(Function(r) CDate(r.GetValue("Datum")).ToString("d.M.yyyy")).ToArray)
+            Assert.Equal({"3/2020", "3/2020", "1/2019"}, Rows.Select(Function(r) r.GetValue("Monat").ToString & "/" & r.GetValue("Jahr").ToString).ToArray)
+        Finally
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 55.2): the wizard's field "Geprüft" stores its date, checker and info text on the two selected
+    ' observations.
+    <Fact>
+    Public Sub Wizard_FromList_GeprueftStoresDateCheckerAndText()
+        Dim Main As frmMain = Nothing
+        Try
+            Dim User As String = Nothing, Cs As String = Nothing
+            EditTwoInList(Main, Cs, clsEnums.eEditDataField.GeprueftAll,
+                          Sub(Wiz)
+                              User = Main.Application.User.GUID_User
+                              Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "txtGeprueft_GeprueftAm").Value = "05.03.2020"
+                              Find(Of NORNERIO.Standard.Controls.FilterTextBox)(Wiz, "txtGeprueft_GeprueftDurch").Value = User
+                              Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "txtGeprueft_GeprueftInfo").Value = "Beleg gesehen"
+                          End Sub)
+            Dim Stored As New List(Of String)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT to_char(Datum_GeprueftAm, 'DD.MM.YYYY') || '|' || GUID_GeprueftVon::text || '|' || Geprueft_Info FROM tblDaten WHERE Datum_GeprueftAm IS NOT NULL OR Geprueft_Info IS NOT NULL", c)
+                    Using r = cmd.ExecuteReader
+                        While r.Read : Stored.Add(r.GetString(0)) : End While
+                    End Using
+                End Using
+            End Using
+            Dim Expected = "05.03.2020|" & New Guid(User).ToString & "|Beleg gesehen"
+            Assert.Equal({Expected, Expected}, Stored.ToArray)
+        Finally
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On a new database with three observations (dated 10.01.2019), selects the first two in the list, runs the
+    ''' list's wizard on them with Field (Fill types its values; Cs is the database) and returns the reloaded list's records, the
+    ''' selected ones first.
+    ''' </summary>
+    Private Shared Function EditTwoInList(ByRef Main As frmMain, ByRef Cs As String, Field As clsEnums.eEditDataField, Fill As Action(Of Form)) As List(Of Syncfusion.Grouping.Record)
+        Dim Seen As New List(Of String)
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                        Seen.Add(f.Text & ": " & String.Join(" ", FindAll(f).Select(Function(x) x.Text).Where(Function(t) t <> "")))
+                                        ' The wizard asks "Feldwerte löschen?" before Geprüft's date (not a number); the user says yes.
+                                        Dim Ja = FindAll(f).OfType(Of Button).FirstOrDefault(Function(x) x.Text = "&Ja")
+                                        If Ja IsNot Nothing Then Ja.PerformClick() Else f.Close()
+                                    Next
+                                End Sub
+        Try
+            Main = StartMain(Cs)
+            Main.Show()
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                For i = 1 To 3
+                    Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Anzahl_Min, Datum, Monat, Jahr) VALUES (@g, 1, 1, '2019-01-10', 1, 2019)", c)
+                        cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.ExecuteNonQuery()
+                    End Using
+                Next
+            End Using
+            Main.ShowModule(ShortcutBar.eModule.Liste)
+            Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
+            Dim Grid = FindAll(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
+            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(2))
+            Dim Selected = Page.SelectedListItems_List
+            Part003ListeTests.CountDone(FindAll(Page).OfType(Of Beobachtungen_List).First)
+            Dim Wiz = CType(GetType(ctlListe).GetProperty("frmAssiBeobachtungenEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Page), NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiBeobachtungenEdit)
+            Wiz.GUID_Daten_Filter = Nothing
+            Wiz.GUID_Daten_SelectedEntrys = Selected
+            Wiz.IsGroupModus = False
+            Wiz.EditDataField_Init = clsEnums.eEditDataField.None
+            Wiz.EditDataField_Locked = False
+            Closer.Start()
+            Wiz.Show(Main)
+            Application.DoEvents()
+            Wiz.DataSourceModus = clsEnums.eDataSourceMode.SelectedEntrys
+            Find(Of NORNERIO.Standard.Controls.DevEx.WizardEx)(Wiz, "WizardControl").Weiter()
+            Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "cboField").Value = CStr(CInt(Field))
+            Fill(Wiz)
+            Find(Of Button)(Wiz, "cmdStart").PerformClick()
+            Application.DoEvents()
+            Dim Results = Find(Of DevExpress.XtraEditors.ListBoxControl)(Wiz, "lstResults").Items.Cast(Of Object).Select(Function(x) x.ToString).ToList
+            Assert.True(Results.Contains("Die Verarbeitung wurde erfolgreich abgeschlossen."), String.Join(" | ", Results.Concat(Seen)))
+            Wiz.Close()
+            Return Grid.Table.FilteredRecords.OrderBy(Function(r) If(Selected.Any(Function(s) New Guid(s) = New Guid(r.GetValue("GUID_Daten").ToString)), 0, 1)).ToList
+        Finally
+            Closer.Dispose()
+        End Try
+    End Function
+
     Private Shared Iterator Function FindAll(C As Control) As IEnumerable(Of Control)
         For Each Child As Control In C.Controls
             Yield Child

@@ -46,19 +46,22 @@ Partial Public Class clsBeobachtungenEdit
     End Function
 
     ''' <summary>
-    ''' Writes NewValue into the tblDaten column of Field for the records GUIDs (formatted GUIDs, comma
-    ''' separated), limited to the categories ID_Kategories when given. Last_Update_Count holds the rows
-    ''' written; False when the field has no column of its own.
+    ''' Writes NewValue into the tblDaten column of Field (a date with its month and year) for the records
+    ''' GUIDs (formatted GUIDs, comma separated), limited to the categories ID_Kategories when given.
+    ''' Last_Update_Count holds the rows written; False when the field has no column of its own.
     ''' </summary>
     Private Function SaveDataToDataBase(ByVal Field As clsEnums.eEditDataField, ByVal NewValue As String, ByVal GUIDs As String, ByVal DateChanged As String, ByVal ID_Kategories As String, ByVal NewValueExt As String, ByVal NewValueExt2 As String) As Boolean
         Last_Update_Count = 0
         Dim Column As String = DatenColumn(Field)
         If Column = "" Then Return False
         Dim Value As Object = Nothing
+        Dim Beob As New clsBeobachtung(Application)
         If NewValue.Trim <> "" Then
             Select Case Field
                 Case clsEnums.eEditDataField.Datum
-                    Value = Date.ParseExact(NewValue.Trim, {"dd.MM.yyyy", "d.M.yyyy", "yyyy-MM-dd"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None)
+                    ' As on the entry page, clsBeobachtung.Datum sets the month and year with the date.
+                    Beob.Datum = Date.ParseExact(NewValue.Trim, {"dd.MM.yyyy", "d.M.yyyy", "yyyy-MM-dd"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None)
+                    Value = Beob.Datum
                 Case clsEnums.eEditDataField.Hoehe, clsEnums.eEditDataField.Art
                     Value = CLng(NewValue)
                 Case Else
@@ -68,6 +71,8 @@ Partial Public Class clsBeobachtungenEdit
         Dim SQL As String = "UPDATE tblDaten SET " & Column & "={0}, Date_Changed=" & DateChanged & " WHERE GUID_Daten IN (" & GUIDs & ")"
         If ID_Kategories.Trim <> "" Then SQL &= " AND ID_Kategorie IN (" & ID_Kategories & ")"
         Last_Update_Count = ExecuteParam(Application, SQL.Replace("{", "{{").Replace("}", "}}").Replace("{{0}}", "{0}"), Value)
+        ' The date's month and year are stored with it; a cleared date leaves them, as the entry page does.
+        If Beob.Jahr.HasValue Then ExecuteParam(Application, "UPDATE tblDaten SET Monat={0}, Jahr={1} WHERE GUID_Daten IN (" & GUIDs.Replace("{", "{{").Replace("}", "}}") & ")", Beob.Monat, Beob.Jahr)
         Return True
     End Function
 

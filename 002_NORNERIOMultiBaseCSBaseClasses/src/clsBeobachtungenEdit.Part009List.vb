@@ -81,6 +81,13 @@ Partial Public Class clsBeobachtungenEdit
                 Dim Beob As New clsBeobachtung(Application)
                 If Not Beob.SetNewAnzahl(NewValue) Then Errors.Add("'" & NewValue & "' ist keine gültige Anzahl.") : Return False
                 Return UpdateDaten("Anzahl_Min={0}, Anzahl_Max={1}, ID_GenauigkeitAnzahl={2}", "", Beob.AnzahlMin, Beob.AnzahlMax, Beob.ID_GenauigkeitAnzahl)
+            Case clsEnums.eEditDataField.GeprueftAll
+                ' The check date, checker and info text as the entry page stores them through clsBeobachtung.
+                Dim Beob As New clsBeobachtung(Application)
+                If IsDate(NewValue.Trim) Then Beob.Datum_GeprueftAm = CDate(NewValue.Trim)
+                Beob.GUID_GeprueftVon = NewValueExt
+                Beob.Geprueft_Info = NewValueExt2
+                Return UpdateDaten("Datum_GeprueftAm={0}, GUID_GeprueftVon={1}, Geprueft_Info={2}", "", Beob.Datum_GeprueftAm, If(Beob.GUID_GeprueftVon = "", DBNull.Value, CObj(New Guid(Beob.GUID_GeprueftVon))), If(Beob.Geprueft_Info = "", Nothing, Beob.Geprueft_Info))
             Case Else
                 Return SaveDataFields(Field, NewValue, SpecialFunction, NewValueExt, NewValueExt2)
         End Select
