@@ -30,7 +30,7 @@ Public Class Part001AnalysisWizardTests
                 Dim Wiz = CType(Frm.Controls.Find("WizardControl", True)(0), NORNERIO.Standard.Controls.DevEx.WizardEx)
                 Assert.True(Wiz.PerformFinishClick())
                 Assert.Equal(DialogResult.OK, Frm.DialogResult)
-                Assert.Equal(clsEnums.eDataSourceMode.DataBase, Frm.DataSourceModus)
+                Assert.Equal(clsEnums.eDataSourceMode.ActiveFilter, Frm.DataSourceModus)
                 Assert.False(Frm.IsAddSerieToChart)
                 Assert.True(Page.DoAnalysis(Frm.Type, 0))
             End Using

@@ -87,4 +87,54 @@ Public Class Part003AnalysisTests
         End Try
     End Sub
 
+    ''' <summary>Runs the Auswertung tab's Anzahlliste on the Auswertung page; returns the texts of the message boxes it showed (closed).</summary>
+    Private Shared Function RunAnzahlliste(Main As frmMain) As List(Of String)
+        Dim Seen As New List(Of String)
+        Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Auswertung)
+        Assert.IsType(Of ctlAnalysis)(Main.Page).ShowProgress = False
+        Using t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox)).ToList()
+                                       Seen.Add(CStr(m.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m))) : m.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Auswertung_Anzahlliste))
+        End Using
+        Return Seen
+    End Function
+
+    ' Job (issue 55.3): Auswertung › Anzahlliste counts the observations the Liste lists (two of three saved).
+    <Fact>
+    Public Sub AuswertungTab_Anzahlliste_CountsObservationsOfTheListe()
+        Dim Args As Object() = {""}
+        Dim Main = CType(Navigation("Start", Args), frmMain)
+        Try
+            Main.Show()
+            Dim Saved = CType(Navigation("SaveObservations", {Main, Args(0), 3}), List(Of String))
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Liste)
+            Dim Liste = Assert.IsType(Of ctlListe)(Main.Page)
+            Assert.True(Liste.SetFilter(clsBeobachtungenList.eFilterModus.BenutzerSQL, "tblDaten.GUID_Daten IN (" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Saved(0) & "," & Saved(1), Main.Application.Database.OLEDBConnection) & ")", NoMessage:=True))
+            Assert.Empty(RunAnzahlliste(Main))
+            Dim Row = Assert.Single(Assert.IsType(Of DataTable)(CType(Main.Page, ctlAnalysis).GridGroupingControl.DataSource).Rows.Cast(Of DataRow))
+            Assert.Equal(2, CInt(Row("Beobachtungen")))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 55.3): Auswertung › Anzahlliste with no observations listed tells why it shows nothing.
+    <Fact>
+    Public Sub AuswertungTab_Anzahlliste_WithoutObservations_ShowsItsMessage()
+        Dim Main = CType(Navigation("Start", {""}), frmMain)
+        Try
+            Main.Show()
+            Assert.Equal({"Es sind keine Daten für die Auswertung vorhanden."}, RunAnzahlliste(Main))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -71,7 +71,7 @@ Public Class Part003RibbonMasterTests
         End Try
     End Sub
 
-    ' Job: the Auswertung tab's month phenogram, its wizard finished, counts the observations per month in a chart.
+    ' Job: the Auswertung tab's month phenogram, its wizard finished on "Gesamte Datenbank", counts the observations per month in a chart.
     <Fact>
     Public Sub Auswertung_PhaenogrammMonat_RunsAnalysisAfterWizard()
         Dim Cs As String = ""
@@ -81,6 +81,7 @@ Public Class Part003RibbonMasterTests
                                     Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.GetType.Name = "frmAssiAnalysis")
                                     If f Is Nothing Then Return
                                     Finish.Stop()
+                                    CType(f.Controls.Find("optDataBase", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
                                     CType(f.Controls.Find("WizardControl", True)(0), NORNERIO.Standard.Controls.DevEx.WizardEx).PerformFinishClick()
                                 End Sub
         Dim Culture = Threading.Thread.CurrentThread.CurrentCulture

@@ -65,10 +65,23 @@ Partial Public Class frmMain
         AddHandler Page.SearchOrte, Sub(GUIDs_Ort) SearchGUIDs("tblDaten.GUID_Ort", GUIDs_Ort)
     End Sub
 
-    ''' <summary>An analysis command: the analysis's wizard, then the analysis on the page's observations.</summary>
-    Private Shared Function AnalysisCmd(Page As ctlAnalysis, Group As eMenuConstants, Command As eMenuConstants, Type As eAnalysisType, Optional Parent As eMenuConstants = 0) As PageCommand
+    ''' <summary>An analysis command: the analysis's wizard, then the analysis on the observations of its data source (with
+    ''' "Gesamte Datenbank" all of tblDaten, otherwise, and for an analysis without a choice of its own, those listed in the
+    ''' Liste page; SPA on the places its wizard chose); a failed analysis shows its message.</summary>
+    Private Function AnalysisCmd(Page As ctlAnalysis, Group As eMenuConstants, Command As eMenuConstants, Type As eAnalysisType, Optional Parent As eMenuConstants = 0) As PageCommand
         Return Cmd(Group, Command, Sub()
-                                       If Page.ShowAssistent(Type) Then Page.DoAnalysis(Type, 0)
+                                       Page.DataSourceMode = eDataSourceMode.ActiveFilter
+                                       If Not Page.ShowAssistent(Type) Then Exit Sub
+                                       Dim Liste As Control = Nothing
+                                       If Type <> eAnalysisType.SPABrutbestandszahlen Then
+                                           Page.ClearGUIDs()
+                                           If Page.DataSourceMode = eDataSourceMode.DataBase Then
+                                               If Not Page.CanWorkDataBaseWithoutGUIDs(Type) Then Page.GUIDs.AddDataTable(_App.Database.GetDataset("SELECT GUID_Daten FROM tblDaten").Tables(0), "GUID_Daten")
+                                           ElseIf _Pages.TryGetValue(ShortcutBar.eModule.Liste, Liste) Then
+                                               For Each Item In CType(Liste, ctlListe).FilterdListItems : Page.AddGUID(Item.GUID_Daten) : Next
+                                           End If
+                                       End If
+                                       If Not Page.DoAnalysis(Type, 0) AndAlso Page.LastErrorMsg <> "" Then MessageBox.Show(Me, Page.LastErrorMsg, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                    End Sub, Parent:=Parent)
     End Function
 

@@ -90,11 +90,11 @@ Partial Public Class frmAssiAnalysis
     'Datenbank oder Archiv
     Public ReadOnly Property DataSourceModus() As BaseClasses.clsEnums.eDataSourceMode
         Get
-            ' Every state other than a checked database option counts as archive.
+            ' Every state other than a checked database option counts as the current filter.
             If optDataBase.Checked = True Then
                 Return BaseClasses.clsEnums.eDataSourceMode.DataBase
             Else
-                Return BaseClasses.clsEnums.eDataSourceMode.DataBase
+                Return BaseClasses.clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property
