@@ -297,6 +297,56 @@ Public Class Part009MapTests
         End Try
     End Sub
 
+    ' Job (issue 55.4): Karte, "Geo-Package hinzufügen", then WebTile-Karte, "Geodaten hinzufügen", with a GeoPackage of a line
+    ' layer (geometry type MULTILINESTRING): on each map its layer is shown with its three lines.
+    <Fact>
+    Public Sub KarteUndWebTileKarte_AddGeoPackage_LineLayer_AddsLayer()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = TeicheGeoPackage(True)
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
+            Dim Karte = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.GMapMap)(Main.Page)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.Karte_Add_GeoPackage))))
+            Assert.Equal(1, Karte.MapLayers.Count)
+            Assert.Equal(3, Karte.NumLayerFeatures(Karte.MapLayers.Layer(0).Key))
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)
+            Dim WebTile = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.MapView)(Main.Page)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.WebTileKarte_Add_Geodaten))))
+            Assert.Equal(1, WebTile.MapLayers.Count)
+            Assert.Equal(3, WebTile.NumLayerFeatures(WebTile.MapLayers.Layer(0).Key))
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
+    ' Job (issue 55.4): WebTile-Karte, "Geodaten hinzufügen" with a GeoPackage whose layer has a geometry type the reader does
+    ' not take (GEOMETRYCOLLECTION): no "Specified cast is not valid" (the map is not reported incompletely updated).
+    <Fact>
+    Public Sub WebTileKarte_AddGeoPackage_UnreadGeometryType_NoCastError()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = TeicheGeoPackage()
+        Using c As New System.Data.SQLite.SQLiteConnection("Data Source=" & FileName)
+            c.Open()
+            Using cmd As New System.Data.SQLite.SQLiteCommand("UPDATE gpkg_geometry_columns SET geometry_type_name='GEOMETRYCOLLECTION'", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        System.Data.SQLite.SQLiteConnection.ClearAllPools()
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)
+            Dim Seen = Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.WebTileKarte_Add_Geodaten))))
+            Assert.DoesNotContain(Seen, Function(x) x.Contains("nicht vollständig"))
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
     ' Job (issue 46.10): Karte, "Informationen" reports on the layer chosen in the navigator's layer list: with two place
     ' layers, a click on the place of the chosen one (not the first) lists that place.
     <Fact>
@@ -443,13 +493,15 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' A GeoPackage with the layer "Teiche" of three points, in a new folder with capitals.
-    Private Shared Function TeicheGeoPackage() As String
+    ' A GeoPackage with the layer "Teiche" of three points (or, with Linien, three lines north from them), in a new folder with capitals.
+    Private Shared Function TeicheGeoPackage(Optional Linien As Boolean = False) As String
         Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "P009Maps_" & Guid.NewGuid.ToString("N"), "Teiche.gpkg")
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FileName))
-        Dim Points As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
+        Dim Points As New DotSpatial.Data.FeatureSet(If(Linien, DotSpatial.Data.FeatureType.Line, DotSpatial.Data.FeatureType.Point))
+        Dim Factory As New NetTopologySuite.Geometries.GeometryFactory
         For i = 0 To 2
-            Points.AddFeature(New NetTopologySuite.Geometries.GeometryFactory().CreatePoint(New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5)))
+            Dim At As New NetTopologySuite.Geometries.Coordinate(13.4 + i * 0.01, 52.5)
+            Points.AddFeature(If(Linien, CType(Factory.CreateLineString({At, New NetTopologySuite.Geometries.Coordinate(At.X, 52.51)}), NetTopologySuite.Geometries.Geometry), Factory.CreatePoint(At)))
         Next
         Dim Package As New NORNERIO.Standard.GIS.clsGeoPackage(FileName)
         Assert.True(Package.AddFeatureSet(Points, 4326, "Teiche"))

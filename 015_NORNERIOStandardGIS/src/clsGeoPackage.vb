@@ -427,9 +427,9 @@ Public Class clsGeoPackage
     Dim oGeoType As String = ""
     Dim EPSG As String = ""
 
-    If _Cnn Is Nothing Then Return New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon)
-    If FeatureSetName.Trim = "" Then Return New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon)
-    If ExistsFeatureSet(FeatureSetName) = False Then Return New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon)
+    If _Cnn Is Nothing Then Return Vektorsatz.AusFeatureSet(New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon))
+    If FeatureSetName.Trim = "" Then Return Vektorsatz.AusFeatureSet(New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon))
+    If ExistsFeatureSet(FeatureSetName) = False Then Return Vektorsatz.AusFeatureSet(New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon))
 
     Access.OpenConnection(_Cnn)
 
@@ -456,19 +456,19 @@ Public Class clsGeoPackage
 
     If BaseClasses.clsGlobalFunctions.IsNumber(EPSG) = False Then
       Access.CloseConnection(_Cnn, False)
-      Return New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon)
+      Return Vektorsatz.AusFeatureSet(New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon))
     End If
 
     Dim oCoord As New clsCoordinateSystems
     If oCoord.IsKnownSystem(CInt(EPSG)) = False Then
       Access.CloseConnection(_Cnn, False)
-      Return New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon)
+      Return Vektorsatz.AusFeatureSet(New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon))
     End If
 
     Select Case oGeoType.Trim.ToUpper
       Case "MULTIPOLYGON", "POLYGON"
         oFC = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon)
-      Case "MULTILINE", "LINE"
+      Case "MULTILINE", "LINE", "MULTILINESTRING", "LINESTRING"
         oFC = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Line)
       Case "MULTIPOINT", "POINT"
         oFC = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
@@ -517,7 +517,7 @@ Public Class clsGeoPackage
 
     If oFC Is Nothing Then
       Access.CloseConnection(_Cnn, False)
-      Return New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon)
+      Return Vektorsatz.AusFeatureSet(New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon))
     End If
 
     If AddAttributes Then
