@@ -146,4 +146,45 @@ Public Class Part003MasterDataTests
         End Try
     End Sub
 
+    ' Job: Stammdaten › Beobachter in a narrow window shows the observers from the first column with the horizontal
+    ' scroll bar's thumb at the left; each click on the bar's right arrow scrolls one column on, and the thumb stands
+    ' where the shown columns are (issue 55 item 5).
+    <Fact>
+    Public Sub Beobachter_ScrollBarArrow_StepsOneColumn()
+        Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, {False}))
+        Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+        Try
+            Main.Show()
+            Main.WindowState = FormWindowState.Normal
+            Main.Size = New Drawing.Size(640, 600)
+            Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.Stammdaten)
+            Application.DoEvents()
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Page.SetType(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMasterData.Beobachter)
+            Application.DoEvents()
+            Dim Table = CType(Page.Controls.Find("GridGroupingEx", True)(0), NORNERIO.Standard.Controls.GridGroupingEx).TableControl
+            Dim Bar = Table.Controls.OfType(Of HScrollBar).Single
+            Dim Shown = Table.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList
+            Assert.True(Bar.Visible)
+            Assert.Equal(0, Bar.Value)
+            For k = 1 To 2
+                Dim p = Bar.PointToScreen(New Drawing.Point(Bar.Width - Bar.Height \ 2, Bar.Height \ 2))
+                Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
+                    While Not x.HasExited
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(20)
+                    End While
+                End Using
+                For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+                Assert.Equal(Shown.Take(k).Sum(Function(c) c.Width), Bar.Value)
+                Assert.Equal(Shown(k).Index, Table.HitTest(Table.RowHeadersWidth + 3, Table.ColumnHeadersHeight \ 2).ColumnIndex)
+            Next
+            Assert.True(Bar.Value < Bar.Maximum - Bar.LargeChange)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -753,6 +753,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             AllowUserToAddRows = False
             AllowUserToDeleteRows = False
             SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            AddHandler HorizontalScrollBar.Scroll, AddressOf HorizontalScrollBar_Scroll
         End Sub
         Private ReadOnly _CurrentCell As GridCurrentCell
         Public Shadows ReadOnly Property CurrentCell As GridCurrentCell
@@ -768,6 +769,29 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Friend Sub ScrollToFirstColumn()
             For Each Bar In Controls.OfType(Of HScrollBar)() : Bar.Value = Bar.Minimum : Next
             OnResize(EventArgs.Empty)
+        End Sub
+        Protected Overrides Sub OnResize(e As EventArgs)
+            MyBase.OnResize(e)
+            HorizontalScrollBar_Scroll(HorizontalScrollBar, New ScrollEventArgs(ScrollEventType.ThumbPosition, HorizontalScrollBar.Value))
+        End Sub
+        ''' <summary>Scrolls column by column, as Syncfusion's grid: an arrow steps one shown column, the thumb stands at the
+        ''' first shown one. Mono's DataGridView (its handler runs first) shows whole columns from first_col_index, a display
+        ''' position, but finds it from the scroll bar in index order with the hidden columns' widths and steps by the width of
+        ''' the column at that index, so the thumb ran to the end while the first columns stayed.</summary>
+        Private Sub HorizontalScrollBar_Scroll(sender As Object, e As ScrollEventArgs)
+            Dim Shown = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList
+            If Shown.Count = 0 Then Return
+            Dim Lefts = Shown.Select(Function(c, n) Shown.Take(n).Sum(Function(x) x.Width)).ToList
+            Dim Room = ClientSize.Width - If(RowHeadersVisible, RowHeadersWidth, 0) - If(VerticalScrollBar.Visible, VerticalScrollBar.Width, 0)
+            Dim Last = Lefts.FindIndex(Function(l) Lefts.Last + Shown.Last.Width - l <= Room)
+            Dim First = Lefts.FindLastIndex(Function(l) l <= HorizontalScrollBar.Value)
+            Dim i = If(e.Type = ScrollEventType.SmallIncrement, First + 1, If(e.Type = ScrollEventType.SmallDecrement, First - 1, Lefts.FindLastIndex(Function(l) l <= e.NewValue)))
+            i = Math.Max(0, Math.Min(i, If(Last < 0, Shown.Count - 1, Last)))
+            GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(Me, If(i = 0, 0, Shown(i).DisplayIndex))
+            e.NewValue = Math.Min(Lefts(i), HorizontalScrollBar.Maximum)
+            HorizontalScrollBar.Value = e.NewValue
+            HorizontalScrollingOffset = e.NewValue
+            Invalidate()
         End Sub
         Public Property AllowRowResizeUsingCellBoundaries As Boolean
         Public Property AllowColumnResizeUsingCellBoundaries As Boolean
