@@ -180,4 +180,22 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    <Fact>
+    Public Sub MapControl_PansWithLeftDrag()
+        WithMap(Sub(mc, shp)
+                    mc.AddLayer_File(shp, True)
+                    mc.ZoomToFullExtent()
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Dim mouse = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Friendly(Of ToolStripButton)(mc, "cmdPan").PerformClick()
+                    Dim before = map.ViewExtents.Clone(), a = map.PixelToProj(New Point(100, 100)), b = map.PixelToProj(New Point(160, 140))
+                    mouse("OnMouseDown").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, 100, 100, 0)})
+                    mouse("OnMouseMove").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 0, 160, 140, 0)})
+                    mouse("OnMouseUp").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, 160, 140, 0)})
+                    ' The view moved by the dragged distance: the map point under the mouse went with it.
+                    Assert.Equal(before.MinX - (b.X - a.X), map.ViewExtents.MinX, 3)
+                    Assert.Equal(before.MaxY - (b.Y - a.Y), map.ViewExtents.MaxY, 3)
+                End Sub)
+    End Sub
+
 End Class

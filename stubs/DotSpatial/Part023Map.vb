@@ -891,6 +891,23 @@ Namespace DotSpatial.Controls
             MyBase.OnPaint(e)
             DrawLayers(e.Graphics)
         End Sub
+
+        Private _PanPoint As System.Drawing.Point
+
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            _PanPoint = e.Location
+            MyBase.OnMouseDown(e)
+        End Sub
+
+        ''' <summary>Pan mode: a drag with the left button moves the view with the mouse.</summary>
+        Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+            If _FunctionMode = FunctionMode.Pan AndAlso e.Button = MouseButtons.Left AndAlso e.Location <> _PanPoint Then
+                Dim a = PixelToProj(_PanPoint), b = PixelToProj(e.Location)
+                _PanPoint = e.Location
+                ViewExtents = New Extent(_ViewExtents.MinX + a.X - b.X, _ViewExtents.MinY + a.Y - b.Y, _ViewExtents.MaxX + a.X - b.X, _ViewExtents.MaxY + a.Y - b.Y)
+            End If
+            MyBase.OnMouseMove(e)
+        End Sub
     End Class
 
     Public Class ExtentArgs
