@@ -198,4 +198,41 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    <Fact>
+    Public Sub MapControl_CreatesEmptyShapefileAndAddsIt()
+        WithMap(Sub(mc, shp)
+                    Dim neu = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "flaechen.shp")
+                    Dim Answer As New Timer With {.Interval = 200}
+                    AddHandler Answer.Tick, Sub()
+                                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                                Dim Owner = f?.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
+                                                Dim Dialog = TryCast(f, NORNERIO.Standard.DesktopGIS.frmCreateShapeFile)
+                                                If TypeOf Owner Is FileDialog Then
+                                                    TestDb.OpenInFileDialog(Owner, neu)
+                                                ElseIf Dialog IsNot Nothing AndAlso Dialog.FileName = "" Then
+                                                    ' the file name field's button opens the save dialog (after the tick: Mono's timer does not tick in its own tick)
+                                                    Dim Feld = Descendants(Dialog.Controls.Find("txtFileName", True)(0)).OfType(Of DevExpress.XtraEditors.ButtonEdit).First()
+                                                    Dialog.BeginInvoke(Sub() Feld.PerformClick(Feld.Properties.Buttons(0)))
+                                                ElseIf Dialog IsNot Nothing Then
+                                                    Part028StandInTests.MouseClick(Dialog.Controls.Find("cmdOK", True)(0))
+                                                ElseIf f IsNot Nothing Then
+                                                    ' "Möchten Sie die neue Shape-Datei jetzt dem Projekt hinzufügen?"
+                                                    Descendants(f).OfType(Of Button).First(Function(x) {"Ja", "Yes"}.Contains(x.Text.Replace("&", ""))).PerformClick()
+                                                End If
+                                            End Sub
+                    Answer.Start()
+                    Friendly(Of ToolStripButton)(mc, "cmdCreateShapeFile").PerformClick()
+                    Answer.Dispose()
+                    For Each ext In {".shp", ".shx", ".dbf", ".prj"}
+                        Assert.True(IO.File.Exists(IO.Path.ChangeExtension(neu, ext)), ext)
+                    Next
+                    Assert.Equal(1, mc.LayerCount)
+                    Assert.Equal(DotSpatial.Data.FeatureType.Polygon, mc.GetFeatureLayerByKey(mc.LayerKeys(0)).FeatureSet.FeatureType)
+                End Sub)
+    End Sub
+
+    Private Shared Function Descendants(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Descendants(x)))
+    End Function
+
 End Class

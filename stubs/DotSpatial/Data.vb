@@ -461,6 +461,9 @@ Namespace DotSpatial.Data
             End Property
         End Class
 
+        ''' <summary>The shapefile shape type of each feature type (by its number).</summary>
+        Private Shared ReadOnly ShapeTypes As NetTopologySuite.IO.Esri.ShapeType() = {NetTopologySuite.IO.Esri.ShapeType.NullShape, NetTopologySuite.IO.Esri.ShapeType.Point, NetTopologySuite.IO.Esri.ShapeType.PolyLine, NetTopologySuite.IO.Esri.ShapeType.Polygon, NetTopologySuite.IO.Esri.ShapeType.MultiPoint}
+
         ''' <summary>Writes .shp/.shx/.dbf (and .prj when a projection is set) through NetTopologySuite.</summary>
         Public Sub SaveAs(fileName As String, overwrite As Boolean) Implements IFeatureSet.SaveAs
             If File.Exists(fileName) AndAlso Not overwrite Then Throw New IOException("File exists: " & fileName)
@@ -489,7 +492,13 @@ Namespace DotSpatial.Data
                 list.Add(New NetTopologySuite.Features.Feature(f.Geometry, attrs))
             Next
             Dim prj = If(Projection Is Nothing, Nothing, Projection.ToEsriString())
-            NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures(list, fileName, prj)
+            If list.Count = 0 Then
+                ' A set without features: the headers of its shape type and the dBASE fields, no records.
+                Dim fields = DataTable.Columns.Cast(Of DataColumn)().Select(Function(c) NetTopologySuite.IO.Esri.Dbf.Fields.DbfField.Create(fieldNames(c), c.DataType)).ToArray()
+                NetTopologySuite.IO.Esri.Shapefile.OpenWrite(fileName, New NetTopologySuite.IO.Esri.Shapefiles.Writers.ShapefileWriterOptions(ShapeTypes(FeatureType), fields) With {.Projection = prj}).Dispose()
+            Else
+                NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures(list, fileName, prj)
+            End If
             Me.Filename = fileName
             If String.IsNullOrEmpty(Name) Then Name = Path.GetFileNameWithoutExtension(fileName)
         End Sub
@@ -537,6 +546,8 @@ Namespace DotSpatial.Data
                     Next
                 End If
             Next
+            ' A shapefile without records has the header's shape type (its Z and M kinds end in the same digit).
+            If _features.Count = 0 Then FeatureType = CType(Array.IndexOf(ShapeTypes, CType(NetTopologySuite.IO.Esri.Shapefile.GetShapeType(fileName) Mod 10, NetTopologySuite.IO.Esri.ShapeType)), FeatureType)
             Dim prjFile = Path.ChangeExtension(fileName, ".prj")
             If File.Exists(prjFile) Then Projection = ProjectionInfo.FromEsriString(File.ReadAllText(prjFile))
             Me.Filename = fileName
