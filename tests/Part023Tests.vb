@@ -243,4 +243,55 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    <Fact>
+    Public Sub MapControl_PansWithLeftDrag()
+        WithMap(Sub(mc, shp)
+                    mc.AddLayer_File(shp, True)
+                    mc.ZoomToFullExtent()
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Dim mouse = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Friendly(Of ToolStripButton)(mc, "cmdPan").PerformClick()
+                    Dim before = map.ViewExtents.Clone(), a = map.PixelToProj(New Point(100, 100)), b = map.PixelToProj(New Point(160, 140))
+                    mouse("OnMouseDown").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, 100, 100, 0)})
+                    mouse("OnMouseMove").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 0, 160, 140, 0)})
+                    mouse("OnMouseUp").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, 160, 140, 0)})
+                    ' The view moved by the dragged distance: the map point under the mouse went with it.
+                    Assert.Equal(before.MinX - (b.X - a.X), map.ViewExtents.MinX, 3)
+                    Assert.Equal(before.MaxY - (b.Y - a.Y), map.ViewExtents.MaxY, 3)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_CreatesEmptyShapefileAndAddsIt()
+        WithMap(Sub(mc, shp)
+                    Dim neu = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "flaechen.shp")
+                    Dim Answer As New Timer With {.Interval = 200}
+                    AddHandler Answer.Tick, Sub()
+                                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                                Dim Owner = f?.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
+                                                Dim Dialog = TryCast(f, NORNERIO.Standard.DesktopGIS.frmCreateShapeFile)
+                                                If TypeOf Owner Is FileDialog Then
+                                                    TestDb.OpenInFileDialog(Owner, neu)
+                                                ElseIf Dialog IsNot Nothing AndAlso Dialog.FileName = "" Then
+                                                    ' the file name field's button opens the save dialog (after the tick: Mono's timer does not tick in its own tick)
+                                                    Dim Feld = Part009MapTests.Descendants(Of DevExpress.XtraEditors.ButtonEdit)(Dialog.Controls.Find("txtFileName", True)(0)).First()
+                                                    Dialog.BeginInvoke(Sub() Feld.PerformClick(Feld.Properties.Buttons(0)))
+                                                ElseIf Dialog IsNot Nothing Then
+                                                    Part028StandInTests.MouseClick(Dialog.Controls.Find("cmdOK", True)(0))
+                                                ElseIf f IsNot Nothing Then
+                                                    ' "Möchten Sie die neue Shape-Datei jetzt dem Projekt hinzufügen?"
+                                                    Part009MapTests.Descendants(Of Button)(f).First(Function(x) {"Ja", "Yes"}.Contains(x.Text.Replace("&", ""))).PerformClick()
+                                                End If
+                                            End Sub
+                    Answer.Start()
+                    Friendly(Of ToolStripButton)(mc, "cmdCreateShapeFile").PerformClick()
+                    Answer.Dispose()
+                    For Each ext In {".shp", ".shx", ".dbf", ".prj"}
+                        Assert.True(IO.File.Exists(IO.Path.ChangeExtension(neu, ext)), ext)
+                    Next
+                    Assert.Equal(1, mc.LayerCount)
+                    Assert.Equal(DotSpatial.Data.FeatureType.Polygon, mc.GetFeatureLayerByKey(mc.LayerKeys(0)).FeatureSet.FeatureType)
+                End Sub)
+    End Sub
+
 End Class
