@@ -47,61 +47,17 @@ Public Class Part001BeobachtungenEditTests
     <Fact>
     Public Sub Wizard_FromList_SetsCountOfTheTwoSelectedObservations()
         Dim Main As frmMain = Nothing
-        Dim Seen As New List(Of String)
-        Dim Closer As New Timer With {.Interval = 200}
-        AddHandler Closer.Tick, Sub()
-                                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
-                                        Seen.Add(f.Text) : f.Close()
-                                    Next
-                                End Sub
         Try
-            Dim Cs As String = Nothing
-            Main = StartMain(Cs)
-            Main.Show()
-            Dim G = {Guid.NewGuid, Guid.NewGuid, Guid.NewGuid}
-            Using c As New NpgsqlConnection(Cs)
-                c.Open()
-                For Each g1 In G
-                    Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Anzahl_Min) VALUES (@g, 1, 1)", c)
-                        cmd.Parameters.AddWithValue("g", g1) : cmd.ExecuteNonQuery()
-                    End Using
-                Next
-            End Using
-            Main.ShowModule(ShortcutBar.eModule.Liste)
-            Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
-            Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
-            Dim Grid = FindAll(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
-            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(2))
-            Dim Selected = Page.SelectedListItems_List
-            Assert.Equal(2, Selected.Count)
-            Part003ListeTests.CountDone(FindAll(Page).OfType(Of Beobachtungen_List).First)
-
-            ' The list's command (Edit_WithAssi) fills the page's wizard this way and shows it.
-            Dim Wiz = CType(GetType(ctlListe).GetProperty("frmAssiBeobachtungenEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Page), NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiBeobachtungenEdit)
-            Wiz.GUID_Daten_Filter = Nothing
-            Wiz.GUID_Daten_SelectedEntrys = Selected
-            Wiz.IsGroupModus = False
-            Wiz.EditDataField_Init = clsEnums.eEditDataField.None
-            Wiz.EditDataField_Locked = False
-            Closer.Start()
-            Wiz.Show(Main)
-            Application.DoEvents()
-            Wiz.DataSourceModus = clsEnums.eDataSourceMode.SelectedEntrys
-            Find(Of NORNERIO.Standard.Controls.DevEx.WizardEx)(Wiz, "WizardControl").Weiter()
-            Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "cboField").Value = CStr(CInt(clsEnums.eEditDataField.Anzahl))
-            Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "txtEingabe_Wert").Value = "7"
-            Dim Start = Find(Of Button)(Wiz, "cmdStart")
-            ' The button is drawn inside its layout (rows of the hidden field groups close up).
-            Assert.True(Start.Visible AndAlso Start.Parent.ClientRectangle.Contains(Start.Bounds), Start.Bounds.ToString)
-            Start.PerformClick()
-            Application.DoEvents()
-            Assert.Contains("Die Verarbeitung wurde erfolgreich abgeschlossen.", Find(Of DevExpress.XtraEditors.ListBoxControl)(Wiz, "lstResults").Items.Cast(Of Object).Select(Function(x) x.ToString))
-            Wiz.Close()
-
+            Dim Rows = EditTwoInList(Main, Nothing, clsEnums.eEditDataField.Anzahl,
+                                     Sub(Wiz)
+                                         Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "txtEingabe_Wert").Value = "7"
+                                         Dim Start = Find(Of Button)(Wiz, "cmdStart")
+                                         ' The button is drawn inside its layout (rows of the hidden field groups close up).
+                                         Assert.True(Start.Visible AndAlso Start.Parent.ClientRectangle.Contains(Start.Bounds), Start.Bounds.ToString)
+                                     End Sub)
             ' The list, reloaded after the edit, shows the new count.
-            Assert.Equal({"7", "7", "1"}, Grid.Table.FilteredRecords.OrderBy(Function(r) If(Selected.Any(Function(s) New Guid(s) = New Guid(r.GetValue("GUID_Daten").ToString)), 0, 1)).Select(Function(r) r.GetValue("Anzahl_Min").ToString).ToArray)
+            Assert.Equal({"7", "7", "1"}, Rows.Select(Function(r) r.GetValue("Anzahl_Min").ToString).ToArray)
         Finally
-            Closer.Dispose()
             Main?.Close()
             Main?.Dispose()
         End Try
