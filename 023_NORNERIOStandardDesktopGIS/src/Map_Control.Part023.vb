@@ -217,7 +217,6 @@ Partial Public Class Map_Control
                 Case Else : oCategory = New PointCategory(oCategorie.PointSymbolizer)
             End Select
             oCategory.FilterExpression = oCategorie.FilterExpression
-            oCategory.LegendText = oCategorie.FieldValue
             oLayer.Symbology.AddCategory(oCategory)
         Next
         Map.Invalidate()

@@ -40,7 +40,6 @@ Namespace DotSpatial.Symbology
     ''' <summary>The features its filter expression selects (e.g. [NAME] = 'A'), drawn in its symbolizer.</summary>
     Public Class FeatureCategory
         Public Property FilterExpression As String
-        Public Property LegendText As String
         Public Property Symbolizer As FeatureSymbolizer
     End Class
 
