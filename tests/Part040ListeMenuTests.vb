@@ -114,6 +114,44 @@ Public Class Part040ListeMenuTests
         End Try
     End Sub
 
+    ' Job (issue 58.1): "Filtermarkierung einschalten" on the two selected observations, then the tab's special filter
+    ' "Filtermarkierung" lists exactly those two (on PostgreSQL it reads the session's filter table); "ausschalten" on
+    ' one of them leaves the other.
+    <Fact>
+    Public Sub FiltermarkierungOnOff_SpecialFilterListsTheMarkedObservations()
+        Dim Main As frmMain = Nothing
+        Dim Seen As New List(Of String)
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                        Seen.Add(f.Text & ": " & String.Join(" ", FindAll(f).Select(Function(x) x.Text).Where(Function(t) t <> ""))) : f.Close()
+                                    Next
+                                End Sub
+        Try
+            Dim Cs As String = Nothing, Selected As List(Of String) = Nothing
+            Dim L = OpenListe(Main, Cs, Selected)
+            Dim Grid = FindAll(L).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
+            Dim Listed = Function() Grid.Table.FilteredRecords.Select(Function(r) New Guid(r.GetValue("GUID_Daten").ToString)).OrderBy(Function(g) g).ToArray
+            Closer.Start()
+            MenuEntry(L, "cCMenu_List_EditFilterOn").PerformClick()
+            ' The reloaded list counts on the session's connection; the filter command waits for it as a user would.
+            CountDone(L)
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Liste_Filter_Filtermarkierung))
+            Assert.True(Seen.Count = 0, String.Join(" | ", Seen))
+            Assert.Equal(Selected.Select(Function(s) New Guid(s)).OrderBy(Function(g) g).ToArray, Listed())
+            Grid.Table.SelectedRecords.Clear()
+            Grid.Table.SelectedRecords.Add(Grid.Table.FilteredRecords.First(Function(r) New Guid(r.GetValue("GUID_Daten").ToString) = New Guid(Selected(0))))
+            MenuEntry(L, "cCMenu_List_EditFilterOff").PerformClick()
+            CountDone(L)
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Liste_Filter_Filtermarkierung))
+            Assert.Equal({New Guid(Selected(1))}, Listed())
+        Finally
+            Closer.Dispose()
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
     ' A wizard entry: "Bemerkung bearbeiten" opens the bulk-edit wizard preset to Bemerkung (field locked);
     ' the text given there is stored on the two selected observations only.
     <Fact>

@@ -46,7 +46,28 @@ Partial Public Class clsBeobachtungenEdit
                 Dim Flag As String = NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(NewValue.Trim = "1", Application.Database.OLEDBConnection)
                 Select Case Field
                     Case clsEnums.eEditDataField.Export : Return UpdateDaten("Flag_Export=" & Flag, "")
-                    Case clsEnums.eEditDataField.Filter : Return UpdateDaten("Flag_Filter=" & Flag, "")
+                    Case clsEnums.eEditDataField.Filter
+                        ' On server databases the list's filter reads the marks from the session's filter table
+                        ' (clsBeobachtungenList SetFilter): the records' rows are deleted there and, when set, inserted with Flag_Filter 1.
+                        Select Case Application.Database.DBMS
+                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
+                                Dim FilterTable As String = Application.Database.FilterTable
+                                For Each sGUID As String In GUID_Daten
+                                    If SaveDataCancelRequested Then Return False
+                                    DoEvents()
+                                    Try
+                                        ExecuteParam(Application, "DELETE FROM " & FilterTable & " WHERE GUID_Daten={0}", New Guid(sGUID))
+                                        If NewValue.Trim = "1" Then ExecuteParam(Application, "INSERT INTO " & FilterTable & " (GUID_Daten,Flag_Filter) VALUES ({0},1)", New Guid(sGUID))
+                                        Count_Updated += 1
+                                    Catch ex As Exception
+                                        Count_Error += 1
+                                        Errors.Add(sGUID & ": " & ex.Message)
+                                    End Try
+                                    RaiseEvent Progress_PerformProgressStep()
+                                Next
+                                Return Count_Error = 0
+                        End Select
+                        Return UpdateDaten("Flag_Filter=" & Flag, "")
                     Case Else : Return UpdateDaten("Flag_Service=" & Flag, If(NewValue.Trim = "1", "", " AND Date_Service_Upload IS NULL"))
                 End Select
             Case clsEnums.eEditDataField.OrtszuordnungFest, clsEnums.eEditDataField.OrtszuordnungBasisort
