@@ -137,4 +137,40 @@ Public Class Part003AnalysisTests
         End Try
     End Sub
 
+    ' Job (issue 58.2): after an Auswertung-tab analysis whose wizard chose "Gesamte Datenbank", the Liste tab's
+    ' GruppierteArtenliste counts the observations listed (two of three saved), not all of tblDaten.
+    <Fact>
+    Public Sub ListeTab_GruppierteArtenliste_AfterGesamteDatenbank_CountsTheListedRows()
+        Dim Args As Object() = {""}
+        Dim Main = CType(Navigation("Start", Args), frmMain)
+        Dim Finish As New Timer With {.Interval = 200}
+        AddHandler Finish.Tick, Sub()
+                                    Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.GetType.Name = "frmAssiAnalysis")
+                                    If f Is Nothing Then Return
+                                    Finish.Stop()
+                                    CType(f.Controls.Find("optDataBase", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
+                                    CType(f.Controls.Find("WizardControl", True)(0), NORNERIO.Standard.Controls.DevEx.WizardEx).PerformFinishClick()
+                                End Sub
+        Try
+            Main.Show()
+            Dim Saved = CType(Navigation("SaveObservations", {Main, Args(0), 3}), List(Of String))
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Auswertung)
+            Assert.IsType(Of ctlAnalysis)(Main.Page).ShowProgress = False
+            Finish.Start()
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Auswertung_Phaenogramm_Monat))
+            Finish.Stop()
+
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Liste)
+            Dim Liste = Assert.IsType(Of ctlListe)(Main.Page)
+            Assert.True(Liste.SetFilter(clsBeobachtungenList.eFilterModus.BenutzerSQL, "tblDaten.GUID_Daten IN (" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Saved(0) & "," & Saved(1), Main.Application.Database.OLEDBConnection) & ")", NoMessage:=True))
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Liste_GruppierteArtenliste))
+            Dim Row = Assert.Single(Assert.IsType(Of DataTable)(Assert.IsType(Of ctlAnalysis)(Main.Page).GridGroupingControl.DataSource).Rows.Cast(Of DataRow))
+            Assert.Equal(2, CInt(Row("Anzahl")))
+        Finally
+            Finish.Dispose()
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

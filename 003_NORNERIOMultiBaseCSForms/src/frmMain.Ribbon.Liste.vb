@@ -94,6 +94,7 @@ Partial Public Class frmMain
     Private Sub Liste_Analysis(Page As ctlListe, AnalysisType As eAnalysisType)
         Dim Items = Page.FilterdListItems
         Dim Analysis = CType(Navigate(ShortcutBar.eModule.Auswertung), ctlAnalysis)
+        Analysis.DataSourceMode = eDataSourceMode.ActiveFilter
         Analysis.ClearGUIDs()
         For Each Item In Items : Analysis.AddGUID(Item.GUID_Daten) : Next
         Analysis.DoAnalysis(AnalysisType, 0)
