@@ -261,8 +261,10 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
-    <Fact>
-    Public Sub MapControl_CreatesEmptyShapefileAndAddsIt()
+    <Theory>
+    <InlineData("cmdCreateShapeFile")>
+    <InlineData("devCreateShapeFile")>
+    Public Sub MapControl_CreatesEmptyShapefileAndAddsIt(button As String)
         WithMap(Sub(mc, shp)
                     Dim neu = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "flaechen.shp")
                     Dim Answer As New Timer With {.Interval = 200}
@@ -284,10 +286,14 @@ Public Class Part023Tests
                                                 End If
                                             End Sub
                     Answer.Start()
-                    Friendly(Of ToolStripButton)(mc, "cmdCreateShapeFile").PerformClick()
+                    Friendly(Of ToolStripButton)(mc, button).PerformClick()
                     Answer.Dispose()
                     For Each ext In {".shp", ".shx", ".dbf", ".prj"}
                         Assert.True(IO.File.Exists(IO.Path.ChangeExtension(neu, ext)), ext)
+                    Next
+                    ' an empty shapefile's headers give its length as 50 16-bit words (big-endian at byte 24)
+                    For Each ext In {".shp", ".shx"}
+                        Assert.Equal(New Byte() {0, 0, 0, 50}, IO.File.ReadAllBytes(IO.Path.ChangeExtension(neu, ext)).Skip(24).Take(4).ToArray())
                     Next
                     Assert.Equal(1, mc.LayerCount)
                     Assert.Equal(DotSpatial.Data.FeatureType.Polygon, mc.GetFeatureLayerByKey(mc.LayerKeys(0)).FeatureSet.FeatureType)

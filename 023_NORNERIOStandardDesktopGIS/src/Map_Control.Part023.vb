@@ -172,7 +172,7 @@ Partial Public Class Map_Control
     End Sub
 
     Private Sub devCreateShapeFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles devCreateShapeFile.Click
-        CreateShapeFile()
+        CreateShapeFile(QueryLoadToProject:=True)
     End Sub
 
     Private Sub devStartDigitalisierung_Click(ByVal sender As Object, ByVal e As EventArgs) Handles devStartDigitalisierung.Click

@@ -496,6 +496,13 @@ Namespace DotSpatial.Data
                 ' A set without features: the headers of its shape type and the dBASE fields, no records.
                 Dim fields = DataTable.Columns.Cast(Of DataColumn)().Select(Function(c) NetTopologySuite.IO.Esri.Dbf.Fields.DbfField.Create(fieldNames(c), c.DataType)).ToArray()
                 NetTopologySuite.IO.Esri.Shapefile.OpenWrite(fileName, New NetTopologySuite.IO.Esri.Shapefiles.Writers.ShapefileWriterOptions(ShapeTypes(FeatureType), fields) With {.Projection = prj}).Dispose()
+                ' NetTopologySuite leaves the file length (byte 24, big-endian, in 16-bit words) 0 without records; an empty file's is the header's 50.
+                For Each ext In {".shp", ".shx"}
+                    Using s = File.OpenWrite(Path.ChangeExtension(fileName, ext))
+                        s.Position = 24
+                        s.Write(New Byte() {0, 0, 0, 50}, 0, 4)
+                    End Using
+                Next
             Else
                 NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures(list, fileName, prj)
             End If
