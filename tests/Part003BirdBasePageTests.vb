@@ -75,4 +75,39 @@ Public Class Part003BirdBasePageTests
         End Try
     End Sub
 
+
+    ' Job: the "Alle Nestverweise" grid of the BirdBase page turns horizontal scrolling off and gives each of its three
+    ' columns a third of its width (QueryColWidth), after a ring is loaded and after its panel is widened: no scroll bar.
+    <Fact>
+    Public Sub BirdBase_Nestverweise_ThreeColumnsFillWidth()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Try
+            Main.Show()
+            Dim B As New clsBirdBaseBeobachtung(Main.Application) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345",
+                .ID_Art = 1, .Datum = #5/1/2024#}
+            Assert.True(B.Store())
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_BirdBase)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.Forms.BirdBase.ctlBirdBase)(Main.Page)
+            Dim Grid = CType(Page.Controls.Find("GridGroupingControlVerweise", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Dim Check = Sub()
+                            System.Windows.Forms.Application.DoEvents()
+                            Dim Widths = Grid.TableControl.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.Width).ToList
+                            Assert.Equal(3, Widths.Count)
+                            Assert.All(Widths, Sub(w) Assert.InRange(w, (Grid.ClientSize.Width - 18) \ 3 - 1, (Grid.ClientSize.Width - 18) \ 3 + 1))
+                            Assert.DoesNotContain(Grid.TableControl.Controls.OfType(Of HScrollBar), Function(h) h.Visible)
+                        End Sub
+            Assert.True(Page.LoadRingnummer("DEW", "X", "12345"))
+            Check()
+            Dim Splitter = CType(Page.Controls.Find("SplitterEingabeRight", True)(0), SplitContainer)
+            Dim Before = Grid.Width
+            Splitter.SplitterDistance += 120
+            Assert.NotEqual(Before, Grid.Width)
+            Check()
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

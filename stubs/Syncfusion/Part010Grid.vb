@@ -995,9 +995,10 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             End Get
         End Property
 
+        ''' <summary>The shown columns (Mono's GetColumnCount(Visible) counts none: its columns' State lacks Visible).</summary>
         Public ReadOnly Property ColCount As Integer
             Get
-                Return _Grid.Dgv.Columns.GetColumnCount(DataGridViewElementStates.Visible)
+                Return _Grid.Dgv.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible)
             End Get
         End Property
 
