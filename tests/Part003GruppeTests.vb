@@ -178,4 +178,115 @@ Public Class Part003GruppeTests
         End Try
     End Sub
 
+    ''' <summary>Opens the Gruppenansicht with a new group whose head data (observer, date) is entered; one species and one place are in the database.</summary>
+    Private Shared Function NewGroup(Main As frmMain, Cs As String, Place As Guid) As ctlGruppe
+        Dim Observer = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (1001, @a, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1);" &
+                                           "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Flag_Visible) VALUES (@b, 7, 'Erika Muster', 1);" &
+                                           "INSERT INTO tblGeometrie (ID_Ort, GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (1, @o, 'Teich am Wald', 0, 0, 0, 1)", c)
+                cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("b", Observer) : cmd.Parameters.AddWithValue("o", Place)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Main.Show()
+        Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Gruppenansicht)
+        Dim Page = Assert.IsType(Of ctlGruppe)(Main.Page)
+        Dim G = Field(Of Gruppenbeobachtung)(Page, "Gruppenbeobachtung")
+        Page.Group_AddNew()
+        Field(Of NORNERIO.Standard.Controls.FilterTextBox)(G, "txtBeobachter").Value = Observer.ToString
+        Field(Of NORNERIO.Standard.Controls.Eingabe)(G, "txtDatum").Value = "01.05.2024"
+        Return Page
+    End Function
+
+    ''' <summary>Runs a click that shows a modal dialog of type T; Answer works the shown dialog (and closes it). Returns whether it was shown.</summary>
+    Private Shared Function WithDialog(Of T As Form)(Click As Action, Answer As Action(Of T)) As Boolean
+        Dim Seen As T = Nothing
+        Using Tm As New Timer With {.Interval = 200}
+            AddHandler Tm.Tick, Sub()
+                                    Seen = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
+                                    If Seen Is Nothing Then Return
+                                    Tm.Stop()
+                                    Answer(Seen)
+                                End Sub
+            Tm.Start()
+            Click()
+        End Using
+        Return Seen IsNot Nothing
+    End Function
+
+    ' Job (issue 58.5): Gruppenansicht › the place's "…" button opens the place search; the place chosen there becomes
+    ' the group's place (the entries of the group view's menus ran no command before).
+    <Fact>
+    Public Sub Gruppenansicht_OrtSuchen_ChosenPlaceBecomesGroupPlace()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Try
+            Dim Place = Guid.NewGuid
+            Dim G = Field(Of Gruppenbeobachtung)(NewGroup(Main, Cs, Place), "Gruppenbeobachtung")
+            Dim Ort = Field(Of NORNERIO.Standard.Controls.Eingabe)(G, "txtOrtsbezeichnung")
+            Dim Feld = Ort.Controls.OfType(Of DevExpress.XtraEditors.ButtonEdit).First(Function(b) b.Visible)   ' the field with its "…" button
+            Assert.True(Feld.Properties.Buttons(0).Visible)
+            Assert.True(WithDialog(Of frmSearchOrte)(Sub() Feld.PerformClick(Feld.Properties.Buttons(0)),
+                                                     Sub(F)
+                                                         Dim Grid = CType(F.GetType.GetProperty("GridGroupingControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F), NORNERIO.Standard.Controls.GridGroupingEx)
+                                                         For i = 1 To 50
+                                                             If Grid.Table.Records.Count > 0 Then Exit For
+                                                             Application.DoEvents() : Threading.Thread.Sleep(100)
+                                                         Next
+                                                         Grid.Table.Records(0).SetSelected(True)
+                                                         CallPrivate(F, "FormFooter_ApplyButtonClick")
+                                                     End Sub))
+            Assert.Equal(Place, Guid.Parse(G.GUID_Ort))
+            Assert.Equal("Teich am Wald", Ort.Value)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 58.5): Gruppenansicht › right click on an observation of the list › "Korrektureintrag hinzufügen" opens
+    ' the correction entry's editor for the selected observation.
+    <Fact>
+    Public Sub Gruppenansicht_ListKorrektureintrag_OpensEditorForSelectedRow()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim Place = Guid.NewGuid
+            Dim Page = NewGroup(Main, Cs, Place)
+            Dim G = Field(Of Gruppenbeobachtung)(Page, "Gruppenbeobachtung")
+            Page.Set_GUID_Ort(Place.ToString)
+            Assert.True(G.WriteDataToBeobachtung)
+            Using Dlg As New DevEx.frmEditGruppenbeobachtung   ' one observation, added as in Gruppenansicht_GroupWithTwoSpecies_IsStored
+                Dlg.Application = Page.Application
+                Dlg.InitControl()
+                Dlg.BeobachtungGroupBasis = G.BeobachtungGroupBasis
+                Dlg.New_ID_Kategorie = clsEnums.eKategorie.Amphibien_Reptilien
+                Dlg.GUID_Daten = ""
+                CallPrivate(Dlg, "LoadData", False)
+                Field(Of NORNERIO.Standard.Controls.FilterTextBox)(Dlg, "txtArt").Value = "1001"
+                CallPrivate(Dlg, "FormFooter_OKButtonClick")
+            End Using
+            G.RefreshList(True)   ' as ctlGruppe.Beobachtung_AddNew does after the dialog's OK
+            Dim Grid = Field(Of NORNERIO.Standard.Controls.GridGroupingEx)(G, "GridGroupingControl")
+            Assert.Equal(1, Grid.Table.Records.Count)
+            Grid.Table.Records(0).SetSelected(True)
+            Dim Item = Grid.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Korrektureintrag hinzufügen")
+            Dim Rows As List(Of String) = Nothing
+            Assert.True(WithDialog(Of frmEditKorrekturElement)(Sub() Item.PerformClick(),
+                                                               Sub(F)
+                                                                   Rows = New List(Of String)(F.GUIDs_Daten)
+                                                                   F.Close()
+                                                               End Sub))
+            Assert.Equal({Guid.Parse(G.GUID_Daten(0))}, Rows.Select(Function(x) Guid.Parse(x)).ToArray)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class
