@@ -81,4 +81,65 @@ Public Class Part009ImportsTests
         End Try
     End Sub
 
+    Private Shared Function GridOf(c As Control) As DevExpress.XtraGrid.GridControl
+        If TypeOf c Is DevExpress.XtraGrid.GridControl Then Return CType(c, DevExpress.XtraGrid.GridControl)
+        Return c.Controls.Cast(Of Control).Select(Function(x) GridOf(x)).FirstOrDefault(Function(x) x IsNot Nothing)
+    End Function
+
+    ' Job: Korrekturliste and Importe in a window about 800 px wide: a click on the grid's right scroll arrow shows the next
+    ' column first with the thumb at it, the left arrow goes back, and a drag of the thumb to the end shows the last column
+    ' whole (issue 59 item 4; at this width the thumb's end gives Importe's bar one less than its end value).
+    <Fact>
+    Public Sub ImporteAndKorrektur_ScrollBar_ReachesEveryColumn()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblImporte (GUID_Import, DateImport, FileName, ID_Importtyp) SELECT gen_random_uuid(), @d, 'arten_' || g || '.xlsx', 6 FROM generate_series(1, 3) g;" &
+                                           "INSERT INTO tblKorrekturElemente (GUID_KorrekturElement, ID_Status, KorrekturInfo, Bemerkung, Date_Create) SELECT gen_random_uuid(), 0, 'Datum fehlt, bitte beim Beobachter nachfragen ' || g, 'Anzahl ebenfalls prüfen, Foto fehlt noch', @d FROM generate_series(1, 3) g", c)
+                cmd.Parameters.AddWithValue("d", Date.Now)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim Xdo = Sub(Args As String)
+                      Using x = Process.Start(New ProcessStartInfo("xdotool", Args) With {.UseShellExecute = False})
+                          While Not x.HasExited
+                              Application.DoEvents()
+                              Threading.Thread.Sleep(20)
+                          End While
+                      End Using
+                      For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+                  End Sub
+        Try
+            Main.Show()
+            Main.WindowState = FormWindowState.Normal
+            Main.Size = New Drawing.Size(808, 750)
+            For Each Item In {clsEnums.eMenuConstants.cMenu_Modulauswahl_KorrekturElemente, clsEnums.eMenuConstants.cMenu_Modulauswahl_Importe}
+                Dim Grid = GridOf(Open(Main, Item))
+                Application.DoEvents()
+                Dim Bar = Grid.Controls.OfType(Of HScrollBar).Single
+                Dim Shown = Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList
+                Dim Left = If(Grid.RowHeadersVisible, Grid.RowHeadersWidth, 0)
+                Dim Room = Grid.ClientSize.Width - Left - If(Grid.Controls.OfType(Of VScrollBar).Single.Visible, Bar.Height, 0)
+                Dim FirstShown = Function() Shown.FindIndex(Function(c) c.Index = Grid.HitTest(Left + 3, Grid.ColumnHeadersHeight \ 2).ColumnIndex)
+                Assert.True(Bar.Visible, Item.ToString)
+                Dim p = Bar.PointToScreen(New Drawing.Point(Bar.Width - Bar.Height \ 2, Bar.Height \ 2))
+                Xdo("mousemove " & p.X & " " & p.Y & " click 1")
+                Assert.Equal(1, FirstShown())
+                Assert.Equal(Shown(0).Width, Bar.Value)
+                p = Bar.PointToScreen(New Drawing.Point(Bar.Height \ 2, Bar.Height \ 2))
+                Xdo("mousemove " & p.X & " " & p.Y & " click 1")
+                Assert.Equal(0, FirstShown())
+                p = Bar.PointToScreen(New Drawing.Point(Bar.Height + 4, Bar.Height \ 2))
+                Xdo("mousemove " & p.X & " " & p.Y & " mousedown 1 sleep 0.2 mousemove " & (p.X + Bar.Width) & " " & p.Y & " sleep 0.2 mouseup 1")
+                Dim k = FirstShown()
+                Assert.True(Shown.Skip(k).Sum(Function(c) c.Width) <= Room, Item.ToString & ": " & Shown(k).Name & " first, last column cut")
+                Assert.Equal(Shown.Take(k).Sum(Function(c) c.Width), Bar.Value)
+            Next
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -330,6 +330,35 @@ Namespace DevExpress.XtraGrid
             AllowUserToDeleteRows = False
             SelectionMode = DataGridViewSelectionMode.FullRowSelect
             BackgroundColor = SystemColors.Window
+            AddHandler HorizontalScrollBar.Scroll, AddressOf HorizontalScrollBar_Scroll
+        End Sub
+
+        Protected Overrides Sub OnResize(e As EventArgs)
+            MyBase.OnResize(e)
+            HorizontalScrollBar_Scroll(HorizontalScrollBar, New ScrollEventArgs(ScrollEventType.ThumbPosition, HorizontalScrollBar.Value))
+        End Sub
+
+        ''' <summary>Scrolls column by column, as the XtraGrid: an arrow steps one shown column, the thumb stands at the first
+        ''' shown one, the bar's end shows the last column whole. Mono's DataGridView (its handler runs first) shows whole
+        ''' columns from first_col_index, a display position, but finds it from the scroll bar in index order with the hidden
+        ''' columns' widths and steps by the width of the column at that index (as in the Syncfusion stand-in's GridTableControl).
+        ''' The bar's end (Maximum - LargeChange + 1, from the thumb's pixel one less) lies below the last column's left edge.</summary>
+        Private Sub HorizontalScrollBar_Scroll(sender As Object, e As ScrollEventArgs)
+            Dim Shown = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList
+            If Shown.Count = 0 Then Return
+            Dim Lefts = Shown.Select(Function(c, n) Shown.Take(n).Sum(Function(x) x.Width)).ToList
+            Dim Room = ClientSize.Width - If(RowHeadersVisible, RowHeadersWidth, 0) - If(VerticalScrollBar.Visible, VerticalScrollBar.Width, 0)
+            Dim Last = Lefts.FindIndex(Function(l) Lefts.Last + Shown.Last.Width - l <= Room)
+            If Last < 0 Then Last = Shown.Count - 1
+            Dim First = Lefts.FindLastIndex(Function(l) l <= HorizontalScrollBar.Value)
+            Dim AtEnd = e.NewValue > 0 AndAlso e.NewValue >= HorizontalScrollBar.Maximum - HorizontalScrollBar.LargeChange
+            Dim i = If(e.Type = ScrollEventType.SmallIncrement, First + 1, If(e.Type = ScrollEventType.SmallDecrement, First - 1, If(AtEnd, Last, Lefts.FindLastIndex(Function(l) l <= e.NewValue))))
+            i = Math.Max(0, Math.Min(i, Last))
+            GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(Me, If(i = 0, 0, Shown(i).DisplayIndex))
+            e.NewValue = Math.Min(Lefts(i), HorizontalScrollBar.Maximum)
+            HorizontalScrollBar.Value = e.NewValue
+            HorizontalScrollingOffset = e.NewValue
+            Invalidate()
         End Sub
 
         ''' <summary>The screen's dots per inch (Mono's Control has no DeviceDpi).</summary>
