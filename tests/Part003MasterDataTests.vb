@@ -187,4 +187,94 @@ Public Class Part003MasterDataTests
         End Try
     End Sub
 
+    ''' <summary>Stammdaten > Beobachter with three observers in a 640 px window: the grid and its horizontal scroll bar.</summary>
+    Private Shared Function OpenBeobachter(ByRef Main As frmMain, ByRef Bar As HScrollBar) As NORNERIO.Standard.Controls.GridGroupingEx
+        Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, {False}))
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For n = 1 To 3
+                Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@g, @b, 0, 1)", c)
+                    cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.Parameters.AddWithValue("b", "Beobachter " & n) : cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+        Main.Show()
+        Main.WindowState = FormWindowState.Normal
+        Main.Size = New Drawing.Size(640, 600)
+        Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.Stammdaten)
+        Application.DoEvents()
+        Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+        Page.SetType(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMasterData.Beobachter)
+        Application.DoEvents()
+        Dim Grid = CType(Page.Controls.Find("GridGroupingEx", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+        Bar = Grid.TableControl.Controls.OfType(Of HScrollBar).Single
+        Assert.True(Bar.Visible)
+        Return Grid
+    End Function
+
+    Private Shared Sub ClickAt(p As Drawing.Point)
+        Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
+            While Not x.HasExited
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+        End Using
+        For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+    End Sub
+
+    ''' <summary>Position among the shown columns of the column at the grid's left edge.</summary>
+    Private Shared Function FirstShown(Table As DataGridView, Shown As List(Of DataGridViewColumn)) As Integer
+        Return Shown.FindIndex(Function(c) c.Index = Table.HitTest(Table.RowHeadersWidth + 3, Table.ColumnHeadersHeight \ 2).ColumnIndex)
+    End Function
+
+    ' Job: on Stammdaten > Beobachter in a narrow window, clicking the scroll bar's track right of the thumb until the
+    ' thumb stands at the end shows the last column whole (the first column shown is the one from which the rest fits).
+    <Fact>
+    Public Sub Beobachter_ScrollBarTrackToEnd_ShowsLastColumn()
+        Dim Main As frmMain = Nothing, Bar As HScrollBar = Nothing
+        Try
+            Dim Table = OpenBeobachter(Main, Bar).TableControl
+            Dim Shown = Table.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList
+            For k = 1 To 4 : ClickAt(Bar.PointToScreen(New Drawing.Point(Bar.Width - Bar.Height - 3, Bar.Height \ 2))) : Next
+            Assert.Equal(Bar.Maximum - Bar.LargeChange + 1, Bar.Value)
+            Dim p = FirstShown(Table, Shown)
+            Dim Room = Table.ClientSize.Width - Table.RowHeadersWidth - Table.Controls.OfType(Of VScrollBar).Where(Function(v) v.Visible).Sum(Function(v) v.Width)
+            Assert.True(Shown.Skip(p).Sum(Function(c) c.Width) <= Room)
+            Assert.True(Shown.Skip(p - 1).Sum(Function(c) c.Width) > Room)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: on Stammdaten > Beobachter in a narrow window, after a sort by a column header (the grid scrolls on its own to
+    ' its current cell) the thumb stands at the first shown column and one click on the right arrow steps one column.
+    <Fact>
+    Public Sub Beobachter_SortByHeader_ThumbAtFirstShownColumn()
+        Dim Main As frmMain = Nothing, Bar As HScrollBar = Nothing
+        Dim Grid As NORNERIO.Standard.Controls.GridGroupingEx = Nothing, Key = "", Saved As Object = Nothing
+        Try
+            Grid = OpenBeobachter(Main, Bar)
+            Key = "HKEY_CURRENT_USER\Software\melrevik GmbH\" & Grid.AppTitle & "\FormSettings\" & Grid.RegistryName
+            Saved = Microsoft.Win32.Registry.GetValue(Key, "ColumnsSorted_" & Grid.RegistryType, "")
+            Dim Table = Grid.TableControl
+            Dim Shown = Table.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList
+            Dim Arrow = Bar.PointToScreen(New Drawing.Point(Bar.Width - Bar.Height \ 2, Bar.Height \ 2))
+            ClickAt(Arrow)
+            ClickAt(Arrow)
+            ClickAt(Table.PointToScreen(New Drawing.Point(Table.RowHeadersWidth + 20, Table.ColumnHeadersHeight \ 2)))
+            Assert.NotNull(Table.SortedColumn)
+            Dim p = FirstShown(Table, Shown)
+            Assert.Equal(Shown.Take(p).Sum(Function(c) c.Width), Bar.Value)
+            ClickAt(Arrow)
+            Assert.Equal(p + 1, FirstShown(Table, Shown))
+        Finally
+            If Key <> "" Then Microsoft.Win32.Registry.SetValue(Key, "ColumnsSorted_" & Grid.RegistryType, If(Saved, ""))
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

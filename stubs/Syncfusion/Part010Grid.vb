@@ -774,6 +774,12 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             MyBase.OnResize(e)
             HorizontalScrollBar_Scroll(HorizontalScrollBar, New ScrollEventArgs(ScrollEventType.ThumbPosition, HorizontalScrollBar.Value))
         End Sub
+        ''' <summary>Mono scrolls on its own (the current cell moving out of view, e.g. after a sort or a new source) with the
+        ''' bar's value in index order, hidden columns counted; bar and first shown column are matched again as by the thumb.</summary>
+        Protected Overrides Sub OnScroll(e As ScrollEventArgs)
+            If e.Type = ScrollEventType.ThumbPosition Then HorizontalScrollBar_Scroll(HorizontalScrollBar, New ScrollEventArgs(ScrollEventType.ThumbPosition, HorizontalScrollBar.Value))
+            MyBase.OnScroll(e)
+        End Sub
         ''' <summary>Scrolls column by column, as Syncfusion's grid: an arrow steps one shown column, the thumb stands at the
         ''' first shown one. Mono's DataGridView (its handler runs first) shows whole columns from first_col_index, a display
         ''' position, but finds it from the scroll bar in index order with the hidden columns' widths and steps by the width of
@@ -784,11 +790,15 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             Dim Lefts = Shown.Select(Function(c, n) Shown.Take(n).Sum(Function(x) x.Width)).ToList
             Dim Room = ClientSize.Width - If(RowHeadersVisible, RowHeadersWidth, 0) - If(VerticalScrollBar.Visible, VerticalScrollBar.Width, 0)
             Dim Last = Lefts.FindIndex(Function(l) Lefts.Last + Shown.Last.Width - l <= Room)
-            Dim First = Lefts.FindLastIndex(Function(l) l <= HorizontalScrollBar.Value)
-            Dim i = If(e.Type = ScrollEventType.SmallIncrement, First + 1, If(e.Type = ScrollEventType.SmallDecrement, First - 1, Lefts.FindLastIndex(Function(l) l <= e.NewValue)))
-            i = Math.Max(0, Math.Min(i, If(Last < 0, Shown.Count - 1, Last)))
+            If Last < 0 Then Last = Shown.Count - 1
+            ' The bar's end (Maximum - LargeChange + 1, below the last column's left edge) stands for the last column from which the rest fits.
+            Dim Ende = Math.Max(0, HorizontalScrollBar.Maximum - HorizontalScrollBar.LargeChange + 1)
+            Dim At = Function(v As Integer) If(v >= Ende, Last, Lefts.FindLastIndex(Function(l) l <= v))
+            Dim First = At(HorizontalScrollBar.Value)
+            Dim i = If(e.Type = ScrollEventType.SmallIncrement, First + 1, If(e.Type = ScrollEventType.SmallDecrement, First - 1, At(e.NewValue)))
+            i = Math.Max(0, Math.Min(i, Last))
             GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(Me, If(i = 0, 0, Shown(i).DisplayIndex))
-            e.NewValue = Math.Min(Lefts(i), HorizontalScrollBar.Maximum)
+            e.NewValue = Math.Min(Lefts(i), Ende)
             HorizontalScrollBar.Value = e.NewValue
             HorizontalScrollingOffset = e.NewValue
             Invalidate()
