@@ -791,9 +791,10 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             Dim Room = ClientSize.Width - If(RowHeadersVisible, RowHeadersWidth, 0) - If(VerticalScrollBar.Visible, VerticalScrollBar.Width, 0)
             Dim Last = Lefts.FindIndex(Function(l) Lefts.Last + Shown.Last.Width - l <= Room)
             If Last < 0 Then Last = Shown.Count - 1
-            ' The bar's end (Maximum - LargeChange + 1, below the last column's left edge) stands for the last column from which the rest fits.
+            ' The bar's end (Maximum - LargeChange + 1, below the last column's left edge; a drag of the thumb gives one less)
+            ' stands for the last column from which the rest fits.
             Dim Ende = Math.Max(0, HorizontalScrollBar.Maximum - HorizontalScrollBar.LargeChange + 1)
-            Dim At = Function(v As Integer) If(v >= Ende, Last, Lefts.FindLastIndex(Function(l) l <= v))
+            Dim At = Function(v As Integer) If(v > 0 AndAlso v >= Ende - 1, Last, Lefts.FindLastIndex(Function(l) l <= v))
             Dim First = At(HorizontalScrollBar.Value)
             Dim i = If(e.Type = ScrollEventType.SmallIncrement, First + 1, If(e.Type = ScrollEventType.SmallDecrement, First - 1, At(e.NewValue)))
             i = Math.Max(0, Math.Min(i, Last))
