@@ -146,6 +146,59 @@ Public Class Part003MasterDataTests
         End Try
     End Sub
 
+    ''' <summary>Clicks the middle of Area of Owner with xdotool, as the user does.</summary>
+    Private Shared Sub ClickAt(Owner As Control, Area As Drawing.Rectangle)
+        Dim p = Owner.PointToScreen(New Drawing.Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2))
+        Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
+            While Not x.HasExited
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+        End Using
+        For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+    End Sub
+
+    ' Job: Stammdaten › Beobachter, "Spaltenkonfiguration": a column ticked in the column selector, then OK; the grid shows
+    ' its columns in the order it keeps them (issue 59 item 3: "Ort" stood before "Nachname", "PLZ" after "Vorname").
+    <Fact>
+    Public Sub Beobachter_ColumnSelectorAddsColumn_HeadersInOrder()
+        Dim Main = Part003NavigationTests.Start()
+        Dim Reg = Main.Application.NetObjects.Registry
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = Application.OpenForms.OfType(Of NORNERIO.MultiBaseCS.UserControls.frmColumnSelection).FirstOrDefault(Function(x) x.Visible)
+                                    Dim Rows = CType(f?.Controls.Find("DataGridView", True)(0), DataGridView)
+                                    If Rows Is Nothing OrElse Rows.Rows.Count = 0 Then Return
+                                    Answer.Stop()
+                                    Dim Row = Rows.Rows.Cast(Of DataGridViewRow).First(Function(r) Not CBool(r.Cells(0).Value))
+                                    Rows.FirstDisplayedScrollingRowIndex = Row.Index
+                                    ClickAt(Rows, Rows.GetCellDisplayRectangle(0, Row.Index, False))
+                                    Dim OK = f.Controls.Find("cmdOK", True)(0)
+                                    ClickAt(OK, OK.ClientRectangle)
+                                End Sub
+        Try
+            For Each k In {"Columns_4", "ColumnsPosition_4"} : Reg.Delete34uFormSetting(Main.Application.Version.AppTitle, "Forms.ctlMasterData", k) : Next
+            Main.Show()
+            Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.Stammdaten)
+            Application.DoEvents()
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Page.SetType(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMasterData.Beobachter)
+            Application.DoEvents()
+            Answer.Start()
+            Assert.True(Main.RunRibbonCommand(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMenuConstants.cMenu_Stammdaten_Spaltenkonfiguration))
+            Application.DoEvents()
+            Dim Grid = CType(Page.Controls.Find("GridGroupingEx", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Dim Kept = Grid.TableDescriptor.VisibleColumns.Cast(Of Syncfusion.Windows.Forms.Grid.Grouping.GridVisibleColumnDescriptor).Select(Function(c) c.Name).ToList
+            Assert.Equal(Kept, Grid.TableControl.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.Name).ToList)
+            Assert.Equal(12, Kept.Count)
+        Finally
+            Answer.Dispose()
+            Main.Close()
+            Main.Dispose()
+            For Each k In {"Columns_4", "ColumnsPosition_4"} : Reg.Delete34uFormSetting(Main.Application.Version.AppTitle, "Forms.ctlMasterData", k) : Next
+        End Try
+    End Sub
+
     ' Job: Stammdaten › Beobachter in a narrow window shows the observers from the first column with the horizontal
     ' scroll bar's thumb at the left; each click on the bar's right arrow scrolls one column on, and the thumb stands
     ' where the shown columns are (issue 55 item 5).

@@ -1429,10 +1429,11 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             For Each c As DataGridViewColumn In Dgv.Columns
                 c.Visible = names.Any(Function(n) String.Equals(n, c.Name, StringComparison.OrdinalIgnoreCase))
             Next
-            Dim i = 0
-            For Each n In names
+            ' Each shown column in order, then each hidden one, goes behind all others: Mono's DisplayIndex setter moves no
+            ' other column (a place already taken ties, in no set order), so only the place past the last one is free.
+            For Each n In names.Concat(Dgv.Columns.Cast(Of DataGridViewColumn).Where(Function(x) Not x.Visible).Select(Function(x) x.Name)).ToList
                 Dim c = Dgv.Columns.Cast(Of DataGridViewColumn).FirstOrDefault(Function(x) String.Equals(x.Name, n, StringComparison.OrdinalIgnoreCase))
-                If c IsNot Nothing Then c.DisplayIndex = Math.Min(i, Dgv.Columns.Count - 1) : i += 1
+                If c IsNot Nothing Then c.DisplayIndex = Dgv.Columns.Count
             Next
             FilterBarRow.Rebuild()
         End Sub
