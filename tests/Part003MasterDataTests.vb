@@ -158,10 +158,13 @@ Public Class Part003MasterDataTests
         For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
     End Sub
 
-    ' Job: Stammdaten › Beobachter, "Spaltenkonfiguration": a column ticked in the column selector, then OK; the grid shows
-    ' its columns in the order it keeps them (issue 59 item 3: "Ort" stood before "Nachname", "PLZ" after "Vorname").
-    <Fact>
-    Public Sub Beobachter_ColumnSelectorAddsColumn_HeadersInOrder()
+    ' Job: Stammdaten › Beobachter, "Spaltenkonfiguration" (ribbon) or the grid menu's "Spaltenauswahl": a column ticked in
+    ' the column selector, then OK; the grid shows its columns in the order it keeps them (issue 59 item 3: "Ort" stood
+    ' before "Nachname", "PLZ" after "Vorname").
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Beobachter_ColumnSelectorAddsColumn_HeadersInOrder(FromGridMenu As Boolean)
         Dim Main = Part003NavigationTests.Start()
         Dim Reg = Main.Application.NetObjects.Registry
         Dim Answer As New Timer With {.Interval = 200}
@@ -185,9 +188,13 @@ Public Class Part003MasterDataTests
             Page.SetType(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMasterData.Beobachter)
             Application.DoEvents()
             Answer.Start()
-            Assert.True(Main.RunRibbonCommand(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMenuConstants.cMenu_Stammdaten_Spaltenkonfiguration))
-            Application.DoEvents()
             Dim Grid = CType(Page.Controls.Find("GridGroupingEx", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            If FromGridMenu Then
+                Grid.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Spaltenauswahl").PerformClick()
+            Else
+                Assert.True(Main.RunRibbonCommand(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMenuConstants.cMenu_Stammdaten_Spaltenkonfiguration))
+            End If
+            Application.DoEvents()
             Dim Kept = Grid.TableDescriptor.VisibleColumns.Cast(Of Syncfusion.Windows.Forms.Grid.Grouping.GridVisibleColumnDescriptor).Select(Function(c) c.Name).ToList
             Assert.Equal(Kept, Grid.TableControl.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.Name).ToList)
             Assert.Equal(12, Kept.Count)

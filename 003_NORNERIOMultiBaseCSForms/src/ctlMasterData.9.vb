@@ -613,9 +613,11 @@ Partial Public Class ctlMasterData
             Case 100008
                 ResetFilter()
 
+            Case 10012
+                ShowColumnSelector()
+
             ' These IDs are accepted and do nothing, the same as unknown IDs under Case Else.
             Case 10011
-            Case 10012
             Case 10014
             Case 10015
             Case 10016
