@@ -148,14 +148,7 @@ Public Class Part003MasterDataTests
 
     ''' <summary>Clicks the middle of Area of Owner with xdotool, as the user does.</summary>
     Private Shared Sub ClickAt(Owner As Control, Area As Drawing.Rectangle)
-        Dim p = Owner.PointToScreen(New Drawing.Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2))
-        Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
-            While Not x.HasExited
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            End While
-        End Using
-        For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+        ClickAt(Owner.PointToScreen(New Drawing.Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2)))
     End Sub
 
     ' Job: Stammdaten › Beobachter, "Spaltenkonfiguration" (ribbon) or the grid menu's "Spaltenauswahl": a column ticked in
