@@ -1,4 +1,4 @@
-Imports NORNERIO.MultiBaseCS.BaseClasses
+﻿Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.Forms
 
 ''' <summary>Part 003: the Auswertung module page (ctlAnalysis) in the main window.</summary>
@@ -114,7 +114,9 @@ Public Class Part003AnalysisTests
             Dim Saved = CType(Navigation("SaveObservations", {Main, Args(0), 3}), List(Of String))
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Liste)
             Dim Liste = Assert.IsType(Of ctlListe)(Main.Page)
+            Part003ListeTests.CountDone(Liste)
             Assert.True(Liste.SetFilter(clsBeobachtungenList.eFilterModus.BenutzerSQL, "tblDaten.GUID_Daten IN (" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Saved(0) & "," & Saved(1), Main.Application.Database.OLEDBConnection) & ")", NoMessage:=True))
+            Part003ListeTests.CountDone(Liste)
             Assert.Empty(RunAnzahlliste(Main))
             Dim Row = Assert.Single(Assert.IsType(Of DataTable)(CType(Main.Page, ctlAnalysis).GridGroupingControl.DataSource).Rows.Cast(Of DataRow))
             Assert.Equal(2, CInt(Row("Beobachtungen")))
@@ -162,7 +164,9 @@ Public Class Part003AnalysisTests
 
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Liste)
             Dim Liste = Assert.IsType(Of ctlListe)(Main.Page)
+            Part003ListeTests.CountDone(Liste)
             Assert.True(Liste.SetFilter(clsBeobachtungenList.eFilterModus.BenutzerSQL, "tblDaten.GUID_Daten IN (" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Saved(0) & "," & Saved(1), Main.Application.Database.OLEDBConnection) & ")", NoMessage:=True))
+            Part003ListeTests.CountDone(Liste)
             Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Liste_GruppierteArtenliste))
             Dim Row = Assert.Single(Assert.IsType(Of DataTable)(Assert.IsType(Of ctlAnalysis)(Main.Page).GridGroupingControl.DataSource).Rows.Cast(Of DataRow))
             Assert.Equal(2, CInt(Row("Anzahl")))

@@ -1,4 +1,4 @@
-Imports NORNERIO.MultiBaseCS.BaseClasses
+﻿Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.Forms
 Imports NORNERIO.MultiBaseCS.UserControls
 Imports Npgsql
@@ -46,6 +46,11 @@ Public Class Part003ListeTests
             Threading.Thread.Sleep(20)
         Loop
         Return L.TrefferText
+    End Function
+
+    ''' <summary>The same for the list of a Liste page.</summary>
+    Friend Shared Function CountDone(Page As ctlListe) As String
+        Return CountDone(CType(Page.Controls.Find("Beobachtungen_List", True)(0), Beobachtungen_List))
     End Function
 
     ''' <summary>Main window on a database with the given observations (species, date), module Liste shown, list loaded and counted.</summary>

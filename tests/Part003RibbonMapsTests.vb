@@ -1,4 +1,4 @@
-Imports NORNERIO.MultiBaseCS.BaseClasses
+﻿Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.MultiBaseCS.Forms
 Imports NORNERIO.MultiBaseCS.UserControls
@@ -203,7 +203,9 @@ Public Class Part003RibbonMapsTests
             Execute(Cs, "UPDATE tblDaten SET xWGS84 = 13.4, yWGS84 = 52.5")
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
             Dim Liste = Assert.IsType(Of ctlListe)(Main.Page)
+            Part003ListeTests.CountDone(Liste)
             Liste.SetFilter(clsBeobachtungenList.eFilterModus.Last_Beobachtungen, "")
+            Part003ListeTests.CountDone(Liste)
             Assert.Equal(2, Liste.NumRows)
             Dim Buttons = Descendants(Main.Navigator).OfType(Of ShortcutBarButtons).First
             Buttons.Zielmodul = ShortcutBar.eModule.Karte
