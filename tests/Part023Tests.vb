@@ -261,33 +261,38 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    ''' <summary>Creates the empty shapefile neu with the control's button, answering its dialogs as the user does (type as offered, Yes to adding it).</summary>
+    Private Shared Sub CreateShapefile(mc As NORNERIO.Standard.DesktopGIS.Map_Control, button As String, neu As String)
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                    Dim Owner = f?.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
+                                    Dim Dialog = TryCast(f, NORNERIO.Standard.DesktopGIS.frmCreateShapeFile)
+                                    If TypeOf Owner Is FileDialog Then
+                                        TestDb.OpenInFileDialog(Owner, neu)
+                                    ElseIf Dialog IsNot Nothing AndAlso Dialog.FileName = "" Then
+                                        ' the file name field's button opens the save dialog (after the tick: Mono's timer does not tick in its own tick)
+                                        Dim Feld = Part009MapTests.Descendants(Of DevExpress.XtraEditors.ButtonEdit)(Dialog.Controls.Find("txtFileName", True)(0)).First()
+                                        Dialog.BeginInvoke(Sub() Feld.PerformClick(Feld.Properties.Buttons(0)))
+                                    ElseIf Dialog IsNot Nothing Then
+                                        Part028StandInTests.MouseClick(Dialog.Controls.Find("cmdOK", True)(0))
+                                    ElseIf f IsNot Nothing Then
+                                        ' "Möchten Sie die neue Shape-Datei jetzt dem Projekt hinzufügen?"
+                                        Part009MapTests.Descendants(Of Button)(f).First(Function(x) {"Ja", "Yes"}.Contains(x.Text.Replace("&", ""))).PerformClick()
+                                    End If
+                                End Sub
+        Answer.Start()
+        Friendly(Of ToolStripButton)(mc, button).PerformClick()
+        Answer.Dispose()
+    End Sub
+
     <Theory>
     <InlineData("cmdCreateShapeFile")>
     <InlineData("devCreateShapeFile")>
     Public Sub MapControl_CreatesEmptyShapefileAndAddsIt(button As String)
         WithMap(Sub(mc, shp)
                     Dim neu = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "flaechen.shp")
-                    Dim Answer As New Timer With {.Interval = 200}
-                    AddHandler Answer.Tick, Sub()
-                                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                                Dim Owner = f?.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
-                                                Dim Dialog = TryCast(f, NORNERIO.Standard.DesktopGIS.frmCreateShapeFile)
-                                                If TypeOf Owner Is FileDialog Then
-                                                    TestDb.OpenInFileDialog(Owner, neu)
-                                                ElseIf Dialog IsNot Nothing AndAlso Dialog.FileName = "" Then
-                                                    ' the file name field's button opens the save dialog (after the tick: Mono's timer does not tick in its own tick)
-                                                    Dim Feld = Part009MapTests.Descendants(Of DevExpress.XtraEditors.ButtonEdit)(Dialog.Controls.Find("txtFileName", True)(0)).First()
-                                                    Dialog.BeginInvoke(Sub() Feld.PerformClick(Feld.Properties.Buttons(0)))
-                                                ElseIf Dialog IsNot Nothing Then
-                                                    Part028StandInTests.MouseClick(Dialog.Controls.Find("cmdOK", True)(0))
-                                                ElseIf f IsNot Nothing Then
-                                                    ' "Möchten Sie die neue Shape-Datei jetzt dem Projekt hinzufügen?"
-                                                    Part009MapTests.Descendants(Of Button)(f).First(Function(x) {"Ja", "Yes"}.Contains(x.Text.Replace("&", ""))).PerformClick()
-                                                End If
-                                            End Sub
-                    Answer.Start()
-                    Friendly(Of ToolStripButton)(mc, button).PerformClick()
-                    Answer.Dispose()
+                    CreateShapefile(mc, button, neu)
                     For Each ext In {".shp", ".shx", ".dbf", ".prj"}
                         Assert.True(IO.File.Exists(IO.Path.ChangeExtension(neu, ext)), ext)
                     Next
@@ -297,6 +302,53 @@ Public Class Part023Tests
                     Next
                     Assert.Equal(1, mc.LayerCount)
                     Assert.Equal(DotSpatial.Data.FeatureType.Polygon, mc.GetFeatureLayerByKey(mc.LayerKeys(0)).FeatureSet.FeatureType)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_DigitisesPolygonIntoNewEmptyShapefile()
+        WithMap(Sub(mc, shp)
+                    Dim neu = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "flaechen.shp")
+                    CreateShapefile(mc, "devCreateShapeFile", neu)
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Dim mouse = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Friendly(Of ListBox)(mc, "Legend").SelectedIndex = 0
+                    Friendly(Of ToolStripButton)(mc, "devStartDigitalisierung").PerformClick()
+                    Dim pts = {New Point(100, 100), New Point(300, 120), New Point(200, 300)}
+                    For Each p In pts
+                        mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+                    Next
+                    mouse("OnMouseDoubleClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, 200, 300, 0)})
+                    Dim stored = Assert.Single(DotSpatial.Data.FeatureSet.Open(neu).Features).Geometry.Coordinates
+                    For i = 0 To 2
+                        Assert.False(Double.IsNaN(stored(i).X))
+                        Assert.Equal(map.PixelToProj(pts(i)).X, stored(i).X, 6)
+                        Assert.Equal(map.PixelToProj(pts(i)).Y, stored(i).Y, 6)
+                    Next
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_ZoomsToSelectionWidenedByATenth()
+        WithMap(Sub(mc, shp)
+                    Dim fs As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point) With {.Projection = DotSpatial.Projections.ProjectionInfo.FromEpsgCode(4326)}
+                    fs.DataTable.Columns.Add("NR", GetType(Integer))
+                    For i = 0 To 2
+                        fs.AddFeature(New NetTopologySuite.Geometries.GeometryFactory().CreatePoint(New NetTopologySuite.Geometries.Coordinate(8 + i * 0.15, 49 + i * 0.035))).DataRow("NR") = i
+                    Next
+                    Dim wgs = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "wgs.shp")
+                    fs.SaveAs(wgs, True)
+                    Dim key = mc.AddLayer_File(wgs, True)
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    mc.SelectionAdd(key, Indices:=mc.GetIndices(key, New DotSpatial.Data.Extent(7.9, 48.9, 8.4, 49.1)))
+                    Friendly(Of ToolStripButton)(mc, "cmdZoomToSelection").PerformClick()
+                    Assert.True(map.ViewExtents.Contains(New DotSpatial.Data.Extent(8, 49, 8.3, 49.07)))
+                    Assert.Equal(0.36, map.ViewExtents.Width, 3)
+                    ' one point: a margin of a fraction of a degree
+                    mc.SelectionClear(True)
+                    mc.SelectionAdd(key, Index:=1)
+                    Friendly(Of ToolStripButton)(mc, "cmdZoomToSelection").PerformClick()
+                    Assert.InRange(map.ViewExtents.Width, 0.001, 0.1)
                 End Sub)
     End Sub
 

@@ -329,7 +329,8 @@ Namespace DotSpatial.Symbology
                 If f.Geometry IsNot Nothing Then e.ExpandToInclude(New Extent(f.Geometry.EnvelopeInternal))
             Next
             If e.IsEmpty OrElse MapFrame Is Nothing Then Return
-            e.ExpandBy(Math.Max(e.Width / 10, 1), Math.Max(e.Height / 10, 1))
+            Dim m = If(e.Width + e.Height > 0, Math.Max(e.Width, e.Height) / 10, If(Projection Is Nothing OrElse Projection.IsLatLon, 0.01, 1000))
+            e.ExpandBy(If(e.Width > 0, e.Width / 10, m), If(e.Height > 0, e.Height / 10, m))
             MapFrame.ViewExtents = e
         End Sub
 
@@ -704,7 +705,7 @@ Namespace DotSpatial.Controls
     Public Class Map
         Inherits UserControl
 
-        Private _ViewExtents As New Extent()
+        Private _ViewExtents As New Extent(-180, -90, 180, 90), _ExtentsInitialized As Boolean
         Private _Projection As ProjectionInfo
         Private _FunctionMode As FunctionMode = FunctionMode.None
 
@@ -741,7 +742,7 @@ Namespace DotSpatial.Controls
                 l.MapFrame = MapFrame
                 If _Projection Is Nothing AndAlso l.Projection IsNot Nothing Then _Projection = l.Projection
             Next
-            If _ViewExtents.IsEmpty AndAlso Layers.Count > 0 Then ViewExtents = GetMaxExtent()
+            If Not _ExtentsInitialized AndAlso Layers.Count > 0 Then ViewExtents = GetMaxExtent()
             RaiseEvent LayerAdded(Me, EventArgs.Empty)
             Invalidate()
         End Sub
@@ -784,7 +785,7 @@ Namespace DotSpatial.Controls
                     Dim c = e.Center
                     e = New Extent(c.X - s * Width / 2, c.Y - s * Height / 2, c.X + s * Width / 2, c.Y + s * Height / 2)
                 End If
-                _ViewExtents = e
+                _ViewExtents = e : _ExtentsInitialized = True
                 RaiseEvent ViewExtentsChanged(Me, New ExtentArgs(e))
                 Invalidate()
             End Set
