@@ -243,6 +243,92 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    ' "Kategorieen hinzufügen" on the layer chosen in the legend, the field picked in the dialog.
+    Private Shared Sub AddCategories(mc As NORNERIO.Standard.DesktopGIS.Map_Control, key As String, field As String)
+        mc.IsToolStripDevelopmentVisible = True
+        mc.GetFeatureLayerByKey(key).IsSelected = True
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.DevEx.frmInput)().FirstOrDefault(Function(x) x.Visible)
+                                    If f Is Nothing Then Exit Sub
+                                    Answer.Stop()
+                                    Dim Box = Part009MapTests.Descendants(Of ComboBox)(f).First(Function(b) b.Visible)
+                                    Box.SelectedIndex = Box.Items.Cast(Of Object).Select(Function(x) x.ToString).ToList.IndexOf(field)
+                                    Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                End Sub
+        Answer.Start()
+        Friendly(Of ToolStripButton)(mc, "devAddCategories").PerformClick()
+        Answer.Dispose()
+    End Sub
+
+    Private Shared Function Looks(layer As DotSpatial.Symbology.FeatureLayer) As String()
+        Return layer.Symbology.Categories.Select(Function(c) c.FilterExpression & " " & c.Symbolizer.DrawColor.ToArgb()).ToArray()
+    End Function
+
+    ' Job (issue 63.5): categories added, "Projekt speichern", "Projekt laden": the layer comes back with its categories and colours.
+    <Fact>
+    Public Sub MapControl_ProjectKeepsCategories()
+        WithMap(Sub(mc, shp)
+                    Dim key = mc.AddLayer_File(shp, True)
+                    AddCategories(mc, key, "Name")
+                    Dim before = Looks(mc.GetFeatureLayerByKey(key))
+                    Assert.Equal(5, before.Length)
+                    Dim prj = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "karte.dspx")
+                    mc.SaveProjectFile(prj)
+                    mc.ClearLayers()
+                    mc.OpenProjectFile(prj)
+                    Assert.Equal(before, Looks(mc.GetFeatureLayerByKey(mc.LayerKeys(0))))
+                End Sub)
+    End Sub
+
+    ' Job (issue 63.5): a layer with categories and labels saved as .dslx; "Darstellung laden" onto another layer gives it both.
+    <Fact>
+    Public Sub MapControl_DarstellungLadenCopiesCategoriesAndLabels()
+        WithMap(Sub(mc, shp)
+                    Dim key = mc.AddLayer_File(shp, True)
+                    AddCategories(mc, key, "Name")
+                    mc.GetFeatureLayerByKey(key).LabelLayer.FieldName = "Name"
+                    mc.LayerLabelVisible(key) = True
+                    Dim dslx = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "punkte.dslx")
+                    Assert.Equal(dslx, mc.LayerToFile(key, dslx))
+                    Dim key2 = mc.AddLayer_File(WritePointShapefile(), True)
+                    Assert.Empty(Looks(mc.GetFeatureLayerByKey(key2)))
+                    Assert.True(mc.LayerSymbologyLoad(key2, dslx))
+                    Assert.Equal(Looks(mc.GetFeatureLayerByKey(key)), Looks(mc.GetFeatureLayerByKey(key2)))
+                    Assert.True(mc.LayerLabelVisible(key2))
+                    Assert.Equal("Name", mc.GetFeatureLayerByKey(key2).LabelLayer.FieldName)
+                End Sub)
+    End Sub
+
+    ' Job (issue 63.5): "Beschriftung ein" from the layer's legend menu draws each point's name next to it; "aus" takes it away.
+    <Fact>
+    Public Sub MapControl_ShownLabelsDrawFieldText()
+        WithMap(Sub(mc, shp)
+                    Dim key = mc.AddLayer_File(shp, True)
+                    mc.ZoomToFullExtent()
+                    Dim layer = mc.GetFeatureLayerByKey(key)
+                    layer.LabelLayer.FieldName = "Name"
+                    layer.IsSelected = True
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Dim Shot = Function(item As String)
+                                   layer.ContextMenuItems.First(Function(m) m.Name = item).ClickHandler.Invoke(Nothing, EventArgs.Empty)
+                                   Return map.SnapShot()
+                               End Function
+                    Using bmpOff = Shot("Beschriftung aus"), bmpOn = Shot("Beschriftung ein")
+                        For i = 0 To 4
+                            Dim p = map.ProjToPixel(New NetTopologySuite.Geometries.Coordinate(500000 + i * 100, 5700000 + i * 100))
+                            Dim changed = 0
+                            For x = p.X To Math.Min(p.X + 20, bmpOn.Width - 1)
+                                For y = p.Y To Math.Min(p.Y + 10, bmpOn.Height - 1)
+                                    If bmpOn.GetPixel(x, y) <> bmpOff.GetPixel(x, y) Then changed += 1
+                                Next
+                            Next
+                            Assert.True(changed > 20, "label of point " & i & ": " & changed)
+                        Next
+                    End Using
+                End Sub)
+    End Sub
+
     <Fact>
     Public Sub MapControl_PansWithLeftDrag()
         WithMap(Sub(mc, shp)

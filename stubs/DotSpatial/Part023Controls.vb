@@ -1,6 +1,7 @@
 ' Stand-in for DotSpatial.Controls (legend, docking, status strip, application manager and project files),
 ' written from this repository's callers. Project files keep each layer's type and its [Serialize] properties
-' (feature layers their shapefile), so a saved map opens again with the same layers, view and projection.
+' (feature layers their shapefile, symbolizers, categories and label layer), so a saved map opens again with the
+' same layers, looks, view and projection.
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
@@ -316,6 +317,12 @@ Namespace DotSpatial.Controls
                                   New XAttribute("legendText", If(l.LegendText, "")), New XAttribute("key", If(l.Key, "")), New XAttribute("visible", l.IsVisible))
             Dim fl = TryCast(l, FeatureLayer)
             If fl IsNot Nothing AndAlso fl.FeatureSet IsNot Nothing Then e.Add(New XAttribute("file", If(fl.FeatureSet.Filename, "")))
+            If fl IsNot Nothing Then
+                For Each n In {"Symbolizer", "SelectionSymbolizer", "Symbology", "LabelLayer"}
+                    Dim v = GetType(FeatureLayer).GetProperty(n).GetValue(fl)
+                    If v IsNot Nothing Then e.Add(ObjectElement(n, v))
+                Next
+            End If
             Dim g = TryCast(l, IMapGroup)
             If g IsNot Nothing Then
                 For Each c In g.Layers
@@ -331,6 +338,43 @@ Namespace DotSpatial.Controls
                 If value IsNot Nothing Then e.Add(Member(a.Name, conv.ConvertToInvariantString(value)))
             Next
             Return e
+        End Function
+
+        ''' <summary>A member holding an object: its type and its settable properties (lists item by item), nested.</summary>
+        Private Shared Function ObjectElement(name As String, o As Object) As XElement
+            Dim e As New XElement("member", New XAttribute("name", name), New XAttribute("type", o.GetType().AssemblyQualifiedName))
+            If TypeOf o Is IList Then
+                For Each item In CType(o, IList)
+                    e.Add(ObjectElement("item", item))
+                Next
+                Return e
+            End If
+            For Each p In o.GetType().GetProperties()
+                Dim v = If(p.GetIndexParameters().Length = 0, p.GetValue(o), Nothing)
+                If v Is Nothing OrElse Not (p.CanWrite OrElse TypeOf v Is IList) Then Continue For
+                Dim conv = TypeDescriptor.GetConverter(p.PropertyType)
+                e.Add(If(conv.CanConvertFrom(GetType(String)), Member(p.Name, conv.ConvertToInvariantString(v)), ObjectElement(p.Name, v)))
+            Next
+            Return e
+        End Function
+
+        Private Shared Function ReadObject(e As XElement, Optional o As Object = Nothing) As Object
+            Dim t = Type.GetType(CStr(e.Attribute("type")), True)
+            If o Is Nothing Then o = If(t.GetConstructor(Type.EmptyTypes) Is Nothing, Runtime.Serialization.FormatterServices.GetUninitializedObject(t), Activator.CreateInstance(t))
+            Dim list = TryCast(o, IList)
+            If list IsNot Nothing Then list.Clear()
+            For Each m In e.Elements("member")
+                If list IsNot Nothing Then list.Add(ReadObject(m)) : Continue For
+                Dim p = t.GetProperty(CStr(m.Attribute("name")))
+                If m.Attribute("type") Is Nothing Then
+                    p.SetValue(o, TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(m.Attribute("value"))))
+                ElseIf p.CanWrite Then
+                    p.SetValue(o, ReadObject(m))
+                Else
+                    ReadObject(m, p.GetValue(o))
+                End If
+            Next
+            Return o
         End Function
 
         Friend Shared Function ReadLayer(e As XElement) As IMapLayer
@@ -349,6 +393,9 @@ Namespace DotSpatial.Controls
                 If a Is Nothing OrElse Not p.CanWrite Then Continue For
                 Dim m = e.Elements("member").FirstOrDefault(Function(x) CStr(x.Attribute("name")) = a.Name)
                 If m IsNot Nothing Then p.SetValue(l, TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(m.Attribute("value"))))
+            Next
+            For Each m In e.Elements("member").Where(Function(x) x.Attribute("type") IsNot Nothing)
+                GetType(FeatureLayer).GetProperty(CStr(m.Attribute("name"))).SetValue(l, ReadObject(m))
             Next
             Dim g = TryCast(l, IMapGroup)
             If g IsNot Nothing Then
@@ -369,7 +416,7 @@ End Namespace
 
 Namespace DotSpatial.Serialization
 
-    ''' <summary>Writes a layer (type, legend, [Serialize] properties, feature file) as XML.</summary>
+    ''' <summary>Writes a layer (type, legend, [Serialize] properties, feature file, symbology and labels) as XML.</summary>
     Public Class XmlSerializer
         Public Function Serialize(graph As Object) As String
             Dim l = TryCast(graph, DotSpatial.Controls.IMapLayer)

@@ -317,7 +317,7 @@ Namespace DotSpatial.Symbology
 
         Public Property Symbolizer As FeatureSymbolizer
         Public Property SelectionSymbolizer As FeatureSymbolizer
-        Public Property LabelLayer As New LabelLayer()
+        Private _LabelLayer As New LabelLayer()
         Public Property Symbology As New FeatureScheme()
         Public Property EditMode As Boolean
         Public Property FeatureLayerActions As New FeatureLayerActions()
@@ -364,6 +364,17 @@ Namespace DotSpatial.Symbology
             Get
                 Return _Selection
             End Get
+        End Property
+
+        ''' <summary>A new label layer raises ItemChanged, so the map draws it.</summary>
+        Public Property LabelLayer As LabelLayer
+            Get
+                Return _LabelLayer
+            End Get
+            Set(value As LabelLayer)
+                _LabelLayer = value
+                OnItemChanged()
+            End Set
         End Property
 
         Public Property ShowLabels As Boolean
@@ -470,12 +481,17 @@ Namespace DotSpatial.Symbology
                     Dim rows As New HashSet(Of DataRow)(_FeatureSet.DataTable.Select(c.FilterExpression))
                     DrawFeatures(args, c.Symbolizer.DrawColor, _FeatureSet.Features.Where(Function(f) rows.Contains(f.DataRow)))
                 Next
-                Return
+            Else
+                Dim sym = If(selected, If(SelectionSymbolizer, Symbolizer), Symbolizer)
+                Dim line As Color = If(sym Is Nothing, Color.Black, sym.DrawColor)
+                If selected Then line = If(SelectionSymbolizer Is Nothing, Color.Cyan, line)
+                DrawFeatures(args, line, If(selected, _Selection.ToFeatureList(), _FeatureSet.Features.ToList()))
             End If
-            Dim sym = If(selected, If(SelectionSymbolizer, Symbolizer), Symbolizer)
-            Dim line As Color = If(sym Is Nothing, Color.Black, sym.DrawColor)
-            If selected Then line = If(SelectionSymbolizer Is Nothing, Color.Cyan, line)
-            DrawFeatures(args, line, If(selected, _Selection.ToFeatureList(), _FeatureSet.Features.ToList()))
+            ' A shown label layer writes each feature's value of its field at the feature (its centroid).
+            If selected OrElse LabelLayer Is Nothing OrElse Not LabelLayer.IsVisible OrElse LabelLayer.FieldName = "" Then Return
+            For Each f In _FeatureSet.Features.Where(Function(x) x.Geometry IsNot Nothing)
+                args.Device.DrawString(Convert.ToString(f.DataRow(LabelLayer.FieldName)), SystemFonts.DefaultFont, Brushes.Black, args.ProjToPixel(f.Geometry.Centroid.Coordinate))
+            Next
         End Sub
 
         Private Shared Sub DrawFeatures(args As MapArgs, line As Color, features As IEnumerable(Of IFeature))
@@ -531,6 +547,7 @@ Namespace DotSpatial.Controls
         Inherits DotSpatial.Symbology.FeatureLayer
         Public Sub New(featureSet As IFeatureSet)
             MyBase.New(featureSet)
+            Symbolizer = New DotSpatial.Symbology.PointSymbolizer() : SelectionSymbolizer = New DotSpatial.Symbology.PointSymbolizer(Color.Cyan, DotSpatial.Symbology.PointShape.Ellipse, 4)
         End Sub
         Public Sub New()
             MyBase.New(New FeatureSet(FeatureType.Point))
@@ -541,6 +558,7 @@ Namespace DotSpatial.Controls
         Inherits DotSpatial.Symbology.FeatureLayer
         Public Sub New(featureSet As IFeatureSet)
             MyBase.New(featureSet)
+            Symbolizer = New DotSpatial.Symbology.LineSymbolizer() : SelectionSymbolizer = New DotSpatial.Symbology.LineSymbolizer(Color.Cyan, 1)
         End Sub
         Public Sub New()
             MyBase.New(New FeatureSet(FeatureType.Line))
@@ -551,6 +569,7 @@ Namespace DotSpatial.Controls
         Inherits DotSpatial.Symbology.FeatureLayer
         Public Sub New(featureSet As IFeatureSet)
             MyBase.New(featureSet)
+            Symbolizer = New DotSpatial.Symbology.PolygonSymbolizer(Color.Transparent, Color.Black, 1) : SelectionSymbolizer = New DotSpatial.Symbology.PolygonSymbolizer(Color.Transparent, Color.Cyan, 1)
         End Sub
         Public Sub New()
             MyBase.New(New FeatureSet(FeatureType.Polygon))
@@ -738,6 +757,8 @@ Namespace DotSpatial.Controls
             For Each l In Layers
                 RemoveHandler l.SelectionChanged, AddressOf Layer_SelectionChanged
                 AddHandler l.SelectionChanged, AddressOf Layer_SelectionChanged
+                RemoveHandler l.ItemChanged, AddressOf Layer_ItemChanged
+                AddHandler l.ItemChanged, AddressOf Layer_ItemChanged
                 l.MapFrame = MapFrame
                 If _Projection Is Nothing AndAlso l.Projection IsNot Nothing Then _Projection = l.Projection
             Next
@@ -748,6 +769,10 @@ Namespace DotSpatial.Controls
 
         Private Sub Layer_SelectionChanged(sender As Object, e As EventArgs)
             RaiseEvent SelectionChanged(sender, e)
+        End Sub
+
+        Private Sub Layer_ItemChanged(sender As Object, e As EventArgs)
+            Invalidate()
         End Sub
 
         Public Property FunctionMode As FunctionMode

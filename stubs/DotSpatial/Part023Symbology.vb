@@ -37,7 +37,7 @@ Namespace DotSpatial.Symbology
 
     ''' <summary>A plain shape of one colour, with an optional outline.</summary>
     Public Class SimpleSymbol
-        Implements ISymbol
+        Implements ISymbol, System.ICloneable
         Public Property Color As Color
         Public Property PointShape As PointShape
         Public Property Size As Size2D Implements ISymbol.Size
@@ -51,6 +51,9 @@ Namespace DotSpatial.Symbology
         Public Sub New(color As Color, shape As PointShape, size As Double)
             Me.Color = color : PointShape = shape : Me.Size = New Size2D(size, size)
         End Sub
+        Public Function Clone() As Object Implements System.ICloneable.Clone
+            Return MemberwiseClone()
+        End Function
     End Class
 
     ''' <summary>What point, line and polygon symbolizers share: copying settings from one another.</summary>
@@ -72,7 +75,7 @@ Namespace DotSpatial.Symbology
                     Dim target = CType(p.GetValue(Me), IList)
                     target.Clear()
                     For Each item In CType(p.GetValue(Other), IList)
-                        target.Add(item)
+                        target.Add(If(TypeOf item Is System.ICloneable, CType(item, System.ICloneable).Clone(), item))
                     Next
                 End If
             Next
