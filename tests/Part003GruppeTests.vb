@@ -246,6 +246,37 @@ Public Class Part003GruppeTests
         End Try
     End Sub
 
+    ''' <summary>A new group in the Gruppenansicht with one observation, shown in the group's list and selected (culture de-DE).</summary>
+    Private Shared Function OneObservation(Main As frmMain, Cs As String) As Gruppenbeobachtung
+        Dim Place = Guid.NewGuid
+        Dim Page = NewGroup(Main, Cs, Place)
+        Dim G = Field(Of Gruppenbeobachtung)(Page, "Gruppenbeobachtung")
+        Page.Set_GUID_Ort(Place.ToString)
+        Assert.True(G.WriteDataToBeobachtung)
+        Using Dlg As New DevEx.frmEditGruppenbeobachtung   ' one observation, added as in Gruppenansicht_GroupWithTwoSpecies_IsStored
+            Dlg.Application = Page.Application
+            Dlg.InitControl()
+            Dlg.BeobachtungGroupBasis = G.BeobachtungGroupBasis
+            Dlg.New_ID_Kategorie = clsEnums.eKategorie.Amphibien_Reptilien
+            Dlg.GUID_Daten = ""
+            CallPrivate(Dlg, "LoadData", False)
+            Field(Of NORNERIO.Standard.Controls.FilterTextBox)(Dlg, "txtArt").Value = "1001"
+            CallPrivate(Dlg, "FormFooter_OKButtonClick")
+        End Using
+        G.RefreshList(True)   ' as ctlGruppe.Beobachtung_AddNew does after the dialog's OK
+        Dim Grid = Field(Of NORNERIO.Standard.Controls.GridGroupingEx)(G, "GridGroupingControl")
+        Assert.Equal(1, Grid.Table.Records.Count)
+        Grid.Table.Records(0).SetSelected(True)
+        Return G
+    End Function
+
+    ''' <summary>The entry of the group list's row menu (or one of its submenus) with the given text.</summary>
+    Private Shared Function ListMenuItem(G As Gruppenbeobachtung, Text As String) As ToolStripMenuItem
+        Dim Items = Field(Of NORNERIO.Standard.Controls.GridGroupingEx)(G, "GridGroupingControl").ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).ToList
+        Items.AddRange(Items.SelectMany(Function(i) i.DropDownItems.OfType(Of ToolStripMenuItem)).ToList)
+        Return Items.First(Function(i) i.Text = Text)
+    End Function
+
     ' Job (issue 58.5): Gruppenansicht › right click on an observation of the list › "Korrektureintrag hinzufügen" opens
     ' the correction entry's editor for the selected observation.
     <Fact>
@@ -255,25 +286,8 @@ Public Class Part003GruppeTests
         Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
-            Dim Place = Guid.NewGuid
-            Dim Page = NewGroup(Main, Cs, Place)
-            Dim G = Field(Of Gruppenbeobachtung)(Page, "Gruppenbeobachtung")
-            Page.Set_GUID_Ort(Place.ToString)
-            Assert.True(G.WriteDataToBeobachtung)
-            Using Dlg As New DevEx.frmEditGruppenbeobachtung   ' one observation, added as in Gruppenansicht_GroupWithTwoSpecies_IsStored
-                Dlg.Application = Page.Application
-                Dlg.InitControl()
-                Dlg.BeobachtungGroupBasis = G.BeobachtungGroupBasis
-                Dlg.New_ID_Kategorie = clsEnums.eKategorie.Amphibien_Reptilien
-                Dlg.GUID_Daten = ""
-                CallPrivate(Dlg, "LoadData", False)
-                Field(Of NORNERIO.Standard.Controls.FilterTextBox)(Dlg, "txtArt").Value = "1001"
-                CallPrivate(Dlg, "FormFooter_OKButtonClick")
-            End Using
-            G.RefreshList(True)   ' as ctlGruppe.Beobachtung_AddNew does after the dialog's OK
+            Dim G = OneObservation(Main, Cs)
             Dim Grid = Field(Of NORNERIO.Standard.Controls.GridGroupingEx)(G, "GridGroupingControl")
-            Assert.Equal(1, Grid.Table.Records.Count)
-            Grid.Table.Records(0).SetSelected(True)
             Dim Item = Grid.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Korrektureintrag hinzufügen")
             Dim Rows As List(Of String) = Nothing
             Assert.True(WithDialog(Of frmEditKorrekturElement)(Sub() Item.PerformClick(),
@@ -283,6 +297,78 @@ Public Class Part003GruppeTests
                                                                End Sub))
             Assert.Equal({Guid.Parse(G.GUID_Daten(0))}, Rows.Select(Function(x) Guid.Parse(x)).ToArray)
         Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 62.2): Gruppenansicht › right click on an observation › "Literatureintrag hinzufügen (Beobachtung)" › a
+    ' literature chosen and OK: the observation is linked to it (tblLiteraturMapping), as the Liste's same command does;
+    ' its free-text Quelle stays empty.
+    <Fact>
+    Public Sub Gruppenansicht_ListLiteratureintrag_LinksChosenLiterature()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim Lit = Guid.NewGuid
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblLiteratur (ID_Literatur, GUID_Literatur, Titel, Autor) VALUES (1, @l, 'Amphibien am Teich', 'Muster')", c)
+                    cmd.Parameters.AddWithValue("l", Lit) : cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Dim G = OneObservation(Main, Cs)
+            Dim Daten = Guid.Parse(G.GUID_Daten(0))
+            Assert.True(WithDialog(Of NORNERIO.Standard.Components.Forms.DevEx.frmListSearch)(Sub() ListMenuItem(G, "Literatureintrag hinzufügen (Beobachtung)").PerformClick(),
+                                                                                            Sub(F)
+                                                                                                Dim View As Object = F.GetType.GetProperty("DataGridView", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(F)
+                                                                                                View.SelectRow(0)
+                                                                                                CallPrivate(F, "OKButtonClick")
+                                                                                            End Sub))
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT (SELECT COUNT(*) FROM tblLiteraturMapping WHERE GUID_Daten=@g AND GUID_Literatur=@l) || '/' || COALESCE((SELECT Quelle FROM tblDaten WHERE GUID_Daten=@g), '')", c)
+                    cmd.Parameters.AddWithValue("g", Daten) : cmd.Parameters.AddWithValue("l", Lit)
+                    Assert.Equal("1/", CStr(cmd.ExecuteScalar))
+                End Using
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 62.3): Gruppenansicht › right click on the list › "Spaltenkonfiguration" › a column ticked and OK: the list
+    ' shows the column, and a group list opened anew (as after a restart) shows it too.
+    <Fact>
+    Public Sub Gruppenansicht_Spaltenkonfiguration_TickedColumnIsShown()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim Reg = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
+        Dim Saved = Reg.Get34uFormSetting(Title, "UserControls.Gruppenbeobachtung", "Columns", Chr(0))
+        Try
+            Dim G = OneObservation(Main, Cs)
+            Dim Grid = Field(Of NORNERIO.Standard.Controls.GridGroupingEx)(G, "GridGroupingControl")
+            Assert.False(Grid.TableDescriptor.VisibleColumns.Contains("Ringnummer"))
+            Assert.True(WithDialog(Of frmColumnSelection)(Sub() ListMenuItem(G, "Spaltenkonfiguration").PerformClick(),
+                                                          Sub(F)
+                                                              Dim Rows = Field(Of DataGridView)(F, "DataGridView").Rows.Cast(Of DataGridViewRow)
+                                                              Rows.First(Function(r) CStr(r.Cells("Spalte").Value) = "Ringnummer").Cells("Sichtbar").Value = True
+                                                              CallPrivate(F, "FormFooter_OKButtonClick")
+                                                          End Sub))
+            Assert.True(Grid.TableDescriptor.VisibleColumns.Contains("Ringnummer"))
+            Dim Anew As New Gruppenbeobachtung With {.Application = Main.Application, .GUID_Group = G.GUID_Group}
+            Anew.RefreshList(True)
+            Assert.True(Field(Of NORNERIO.Standard.Controls.GridGroupingEx)(Anew, "GridGroupingControl").TableDescriptor.VisibleColumns.Contains("Ringnummer"))
+            Anew.Dispose()
+        Finally
+            If Saved = Chr(0) Then Reg.Delete34uFormSetting(Title, "UserControls.Gruppenbeobachtung", "Columns") Else Reg.Save34uFormSetting(Title, "UserControls.Gruppenbeobachtung", "Columns", Saved)
             Threading.Thread.CurrentThread.CurrentCulture = Culture
             Main.Close()
             Main.Dispose()

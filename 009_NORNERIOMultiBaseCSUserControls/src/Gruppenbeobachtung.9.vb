@@ -392,12 +392,12 @@ Partial Public Class Gruppenbeobachtung
 
             Dim Result As Boolean
 
-            ' Blank selections are skipped. Each reference is saved as its own Quellenangabe
-            ' entry, with the GUID normalised, for all records in GUIDs_Daten.
+            ' Blank selections are skipped. Each reference is saved as its own literature link
+            ' (tblLiteraturMapping), with the GUID normalised, for all records in GUIDs_Daten.
             If Item.ToString.Trim = "" Then
                 Continue For
             Else
-                Result = BeobachtungenEditDaten.SaveData(clsEnums.eEditDataField.Quelle, BaseClasses.clsGlobalFunctions.FormatGUID_Std(Item.ToString), clsBeobachtungenEdit.eSpecialFunctions.None, "", "")
+                Result = BeobachtungenEditDaten.SaveData(clsEnums.eEditDataField.LiteraturMapping, BaseClasses.clsGlobalFunctions.FormatGUID_Std(Item.ToString), clsBeobachtungenEdit.eSpecialFunctions.None, "", "")
             End If
 
         Next Item

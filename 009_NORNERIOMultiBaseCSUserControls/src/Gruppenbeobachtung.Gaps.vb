@@ -162,6 +162,10 @@ Partial Public Class Gruppenbeobachtung
         Menu_Clicked(Nothing, Nothing, CStr(CInt(eMenuConstants.SelectColumns)))
     End Sub
 
+    Private Sub _ColSelection_ApplyButtonClick() Handles _ColSelection.ApplyButtonClick
+        GridGroupingControl.SetVisibleColumns(_ColSelection.CheckedItems(False))
+    End Sub
+
     Private Sub cmdOrtCoordsCode_Click(sender As Object, e As EventArgs) Handles cmdOrtCoordsCode.Click
         Menu_Clicked(Nothing, Nothing, CStr(CInt(eMenuConstants.ShowCoordsCode)))
     End Sub
