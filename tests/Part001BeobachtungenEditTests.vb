@@ -83,6 +83,7 @@ Public Class Part001BeobachtungenEditTests
             End Using
             Main.ShowModule(ShortcutBar.eModule.Liste)
             Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Part003ListeTests.CountDone(Page)   ' the Liste loads and counts when opened
             Dim Wiz = CType(GetType(ctlListe).GetProperty("frmAssiBeobachtungenEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Page), NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiBeobachtungenEdit)
             Wiz.GUID_Daten_Filter = Nothing
             Wiz.GUID_Daten_SelectedEntrys = G.Select(Function(g1) g1.ToString).ToList
@@ -214,6 +215,7 @@ Public Class Part001BeobachtungenEditTests
             End Using
             Main.ShowModule(ShortcutBar.eModule.Liste)
             Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Part003ListeTests.CountDone(Page)   ' the Liste loads and counts when opened
             Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
             Dim Grid = FindAll(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
             Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(2))

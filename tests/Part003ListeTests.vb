@@ -69,6 +69,7 @@ Public Class Part003ListeTests
         End Using
         Main.ShowModule(ShortcutBar.eModule.Liste)
         Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+        CountDone(Page)   ' the Liste loads and counts when opened
         Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
         Assert.Equal(Rows.Length, Page.NumRows)
         Assert.Equal(Rows.Length & " Beobachtungen", CountDone(CType(Page.Controls.Find("Beobachtungen_List", True)(0), Beobachtungen_List)))
@@ -97,6 +98,31 @@ Public Class Part003ListeTests
         Finally
             Main?.Close()
             Main?.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 62.4): Modulauswahl › Liste shows the observations of the database when it opens, with the commands that
+    ' need rows (Gruppierte Artenliste) enabled, without "Refresh" pressed first.
+    <Fact>
+    Public Sub Modulauswahl_Liste_ShowsRowsWhenOpened()
+        Dim Cs As String = Nothing
+        Dim Main = StartMain(Cs)
+        Try
+            Main.Show()
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art) VALUES (@a, 1), (@b, 2)", c)
+                    cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("b", Guid.NewGuid) : cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Liste)
+            Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Assert.Equal(2, Page.NumRows)
+            Assert.True(Part003RibbonTests.RibbonItem(Main, clsEnums.eMenuConstants.cMenu_Liste_GruppierteArtenliste).Enabled)
+            Assert.Equal("2 Beobachtungen", CountDone(Page))
+        Finally
+            Main.Close()
+            Main.Dispose()
         End Try
     End Sub
 

@@ -51,6 +51,7 @@ Public Class Part003RibbonListeTests
         End Using
         Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
         Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+        Part003ListeTests.CountDone(Page)   ' the Liste loads and counts when opened
         Assert.Equal("Liste", Main.Ribbon.Pages.Single(Function(p) p.Visible).Text)
         Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
         Assert.Equal(Arten.Length, Page.NumRows)
@@ -214,6 +215,7 @@ Public Class Part003RibbonListeTests
             End Using
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
             Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Part003ListeTests.CountDone(Page)   ' the Liste loads and counts when opened
             Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
             Assert.Equal(4, Page.NumRows)
             Dim List = FindAll(Page).OfType(Of Beobachtungen_List).First
@@ -273,6 +275,7 @@ Public Class Part003RibbonListeTests
             Part003NavigationTests.SaveObservations(Main, Cs, 1)
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
             Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Part003ListeTests.CountDone(Page)   ' the Liste loads and counts when opened
             Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
             Dim Grid = FindAll(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
             Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(1))

@@ -100,6 +100,7 @@ Public Class Part037StandInTests
             Execute(Cs, "INSERT INTO tblDaten (GUID_Daten, ID_Art, Bemerkung) VALUES (@p0, 1, 'Teich'), (@p1, 1, 'Teich'), (@p2, 2, 'Wald')", Guid.NewGuid, Guid.NewGuid, Guid.NewGuid)
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
             Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            Part003ListeTests.CountDone(Page)   ' the Liste loads and counts when opened
             Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
             Dim Grid = AllControls(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First(Function(g) g.Visible)
             Dim Rows = Function() Grid.TableControl.Rows.Count

@@ -175,6 +175,7 @@ Public Class Part038ExportTests
         Try
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
             Dim Liste = Assert.IsType(Of ctlListe)(Main.Page)
+            Part003ListeTests.CountDone(Liste)   ' the Liste loads and counts when opened
             Assert.Single(Liste.FilterItems_List)
             ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_DarwinCore, Sub(f)
                                                                                       CType(f.Controls.Find("optFilter", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True

@@ -137,6 +137,7 @@ Public Class Part039FaultTests
         Main.Show()
         Sql(Cs, "INSERT INTO " & Table & " (GUID_Daten, ID_Art, Datum, ID_AddIn) VALUES (@p0, 1, '2024-04-12', 0)", Daten)
         Main.ShowModule(ShortcutBar.eModule.Liste)
+        Part003ListeTests.CountDone(Assert.IsType(Of ctlListe)(Main.Page))   ' the Liste loads and counts when opened
         Return Assert.IsType(Of ctlListe)(Main.Page)
     End Function
 

@@ -52,6 +52,7 @@ Public Class Part040ListeMenuTests
         End Using
         Main.ShowModule(ShortcutBar.eModule.Liste)
         Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+        Part003ListeTests.CountDone(Page)   ' the Liste loads and counts when opened
         Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
         Dim Grid = FindAll(Page).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
         Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(2))

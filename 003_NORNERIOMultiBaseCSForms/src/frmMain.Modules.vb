@@ -63,18 +63,18 @@ Partial Public Class frmMain
         ShowModule(_ModuleMenu(MenuItem))
     End Sub
 
-    ''' <summary>Shows the page of a module, created on its first call and kept for the next.</summary>
-    Public Sub ShowModule(Modul As ShortcutBar.eModule)
+    ''' <summary>Shows the page of a module, created on its first call and kept for the next (LoadList False: the caller loads the Liste itself).</summary>
+    Public Sub ShowModule(Modul As ShortcutBar.eModule, Optional LoadList As Boolean = True)
         Dim NewPage As Control = Nothing
         If Not _Pages.TryGetValue(Modul, NewPage) Then
-            NewPage = CreatePage(Modul)
+            NewPage = CreatePage(Modul, LoadList)
             If NewPage IsNot Nothing Then _Pages.Add(Modul, NewPage) : WirePage(NewPage)
         End If
         ShowPage(NewPage)
     End Sub
 
     ''' <summary>The page of each module whose control is in the build; Nothing for the others.</summary>
-    Private Function CreatePage(Modul As ShortcutBar.eModule) As Control
+    Private Function CreatePage(Modul As ShortcutBar.eModule, LoadList As Boolean) As Control
         Select Case Modul
             Case ShortcutBar.eModule.Eingabe
                 Return New ctlEingabe With {.Application = _App}
@@ -95,7 +95,9 @@ Partial Public Class frmMain
             Case ShortcutBar.eModule.Orte
                 Return New ctlOrteUndGebiete With {.Application = _App}
             Case ShortcutBar.eModule.Liste
-                Return New ctlListe With {.Application = _App}
+                Dim Liste As New ctlListe With {.Application = _App}
+                If LoadList Then Liste.RefreshList(True)
+                Return Liste
             Case ShortcutBar.eModule.ExportMap
                 Return New ctlExportMap(_App)
             Case ShortcutBar.eModule.Karte

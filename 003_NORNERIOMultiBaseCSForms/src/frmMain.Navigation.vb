@@ -6,10 +6,11 @@ Imports NORNERIO.MultiBaseCS.UserControls
 ''' </summary>
 Partial Public Class frmMain
 
-    ''' <summary>Selects a module in the navigator and shows its page; returns the page (Nothing when not in the build).</summary>
+    ''' <summary>Selects a module in the navigator and shows its page; returns the page (Nothing when not in the build).
+    ''' Every caller that navigates to the Liste sets its filter, which loads it, so the new Liste is not loaded here as well.</summary>
     Private Function Navigate(Modul As ShortcutBar.eModule) As Control
         _ShortcutBar.SelectedPage = Modul
-        ShowModule(Modul)
+        ShowModule(Modul, False)
         Return If(_Pages.ContainsKey(Modul), _Pages(Modul), Nothing)
     End Function
 
