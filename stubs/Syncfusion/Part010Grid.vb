@@ -923,8 +923,16 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
 
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             _Grid.RaiseMouseDown(New GridTableControlMouseEventArgs(Me, e))
+            Dim Kept = SelectedRows.Cast(Of DataGridViewRow).ToList
             ' A right click leaves the selection to the grid's handlers (Mono's DataGridView would select the row).
             If e.Button <> MouseButtons.Right Then MyBase.OnMouseDown(e)
+            ' Ctrl+click on a cell adds or removes its row, as on the row headers (Mono first moves the binding position to
+            ' the row, which selects it alone, then switches it).
+            Dim Hit = HitTest(e.X, e.Y)
+            If e.Button = MouseButtons.Left AndAlso (ModifierKeys And Keys.Control) = Keys.Control AndAlso Hit.Type = DataGridViewHitTestType.Cell AndAlso _Grid.TableOptions.ListBoxSelectionMode = System.Windows.Forms.SelectionMode.MultiExtended Then
+                For Each r In Kept : r.Selected = True : Next
+                Rows(Hit.RowIndex).Selected = Not Kept.Contains(Rows(Hit.RowIndex))
+            End If
         End Sub
 
         Protected Overrides Sub OnColumnWidthChanged(e As DataGridViewColumnEventArgs)
