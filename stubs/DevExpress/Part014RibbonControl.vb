@@ -53,6 +53,10 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Public Sub New()
             TabPage.Controls.Add(Strip)
+            ' An entry chosen from the overflow list closes the list before its command runs (Mono closes it after the click,
+            ' so a dialog the command opens, or its exception dialog, left the list standing, and after a command of a
+            ' sub-menu of the list it stood for the rest of the session); a sub-menu stays open at its place.
+            AddHandler Strip.OverflowButton.DropDown.ItemClicked, Sub() Strip.OverflowButton.HideDropDown()
         End Sub
 
         ''' <summary>Lays the strip out again when groups or links changed, then copies the items' state.</summary>
