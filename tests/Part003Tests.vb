@@ -350,6 +350,36 @@ Public Class Part003Tests
         End Using
     End Sub
 
+    ' Job (issue 62.1): Optionen > "Datenbankbenutzer" and "WebTileServer Kartencache" show their page (its designer's
+    ' resources were missing).
+    <Theory>
+    <InlineData("Datenbankbenutzer", "ctlDBUser")>
+    <InlineData("WebTileServer Kartencache", "ctlGMapCache")>
+    Public Sub AppMenu_Optionen_PageShows(Item As String, Page As String)
+        Dim Main = Start(NewDatabase())
+        Dim Shown As Boolean
+        Try
+            Main.Show()
+            ' The page is chosen after the step, so the steps close the message the Datenbankbenutzer page gives without a
+            ' licence database.
+            Using Steps As New DialogSteps(Sub(f) f.BeginInvoke(Sub()
+                                                                    Try
+                                                                        Dim List = CType(f.Controls.Find("lstMain", True).Single, ListBox)
+                                                                        List.SelectedItem = List.Items.Cast(Of Object).First(Function(x) CObj(x).ShortText = Item)
+                                                                        Shown = Part009MapTests.Descendants(Of Control)(f).Any(Function(c) c.GetType.Name = Page AndAlso c.Visible)
+                                                                    Finally
+                                                                        f.Close()
+                                                                    End Try
+                                                                End Sub))
+                Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Optionen)
+            End Using
+            Assert.True(Shown)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job: in the plain connection dialog's filter list the user picks the INI file's PostgreSQL entry and confirms it with Enter.
     <Fact>
     Public Sub PlainConnection_FilterListEnter_ReturnsChosenDatabase()

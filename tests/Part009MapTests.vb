@@ -118,6 +118,32 @@ Public Class Part009MapTests
         End Try
     End Sub
 
+    ' Job (issue 62.1): Karte and WebTile-Karte, "Overlays" opens the overlay choice (its designer's resources were missing).
+    <Theory>
+    <InlineData(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)>
+    <InlineData(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)>
+    Public Sub Overlays_OpensTheOverlayChoice(Modul As clsEnums.eMenuConstants)
+        Dim Folder As String = Nothing, Seen As New List(Of String)
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                        Seen.Add(f.GetType.Name) : f.Close()
+                                    Next
+                                End Sub
+        Try
+            Main.Menu_Clicked(Modul)
+            Closer.Start()
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_WebTileKarte_OverlayLayers))
+            Assert.Equal({"frmSelectOverlayLayers"}, Seen)
+        Finally
+            Closer.Dispose()
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
     Friend Shared Function Descendants(Of T)(c As Control) As IEnumerable(Of T)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) If(TypeOf x Is T, {CObj(x)}, {}).Concat(Descendants(Of T)(x))).Cast(Of T)()
     End Function

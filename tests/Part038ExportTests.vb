@@ -195,4 +195,28 @@ Public Class Part038ExportTests
         End Try
     End Sub
 
+    ' Job (issue 62.1): Export > Naturgucker, Werbeo, Coleoweb, Ornitho and BirdBase (SDF, EURING) open their wizard (its
+    ' designer's resources were missing).
+    <Theory>
+    <InlineData(eMenuConstants.cMenu_Export_REST_Naturgucker, "frmAssiExportNaturgucker")>
+    <InlineData(eMenuConstants.cMenu_Export_REST_Werbeo, "frmAssiExportWerbeo")>
+    <InlineData(eMenuConstants.cMenu_Export_REST_Coleoweb, "frmAssiExportColeoweb")>
+    <InlineData(eMenuConstants.cMenu_Export_REST_Ornitho, "frmAssiExportOrnitho")>
+    <InlineData(eMenuConstants.cMenu_Export_SDF, "frmAssiExportBirdBase")>
+    <InlineData(eMenuConstants.cMenu_Export_Euring, "frmAssiExportBirdBase")>
+    Public Sub PortalAndBirdBaseExports_OpenTheirWizard(Item As eMenuConstants, Wizard As String)
+        Dim Main = Part003NavigationTests.Start()
+        Dim Opened As String = Nothing
+        Try
+            Main.Show()
+            ClickMenu(Main, "Export", Item, Sub(f)
+                                                Opened = f.GetType.Name
+                                                f.Close()
+                                            End Sub)
+            Assert.Equal(Wizard, Opened)
+        Finally
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

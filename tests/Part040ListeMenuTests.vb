@@ -218,6 +218,46 @@ Public Class Part040ListeMenuTests
         End Try
     End Sub
 
+    ' Job (issue 62.1): "Literatureinträge anzeigen" (Beobachtung, Art) opens the literature list with the literature linked
+    ' to the selected observation or to its species (its designer's resources were missing).
+    <Theory>
+    <InlineData("cCMenu_List_EditLiteraturMappingBeobachtung")>
+    <InlineData("cCMenu_List_EditLiteraturMappingArt")>
+    Public Sub LiteratureintraegeAnzeigen_ListsTheLinkedLiterature(Entry As String)
+        Dim Main As frmMain = Nothing
+        Dim Listed As New List(Of String)
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                        Listed.AddRange(FindAll(f).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).SelectMany(Function(g) g.Table.FilteredRecords.Select(Function(r) CStr(r.GetValue("Titel")))))
+                                        f.Close()
+                                    Next
+                                End Sub
+        Try
+            Dim Cs As String = Nothing, Selected As List(Of String) = Nothing
+            Dim L = OpenListe(Main, Cs, Selected)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblLiteratur (GUID_Literatur, Titel) VALUES (@l, 'Brutvögel am Teich');" &
+                                               "INSERT INTO tblLiteraturMapping (ID_Mapping, GUID_Literatur, GUID_Daten) VALUES (1, @l, @g);" &
+                                               "INSERT INTO tblLiteraturMapping (ID_Mapping, GUID_Literatur, ID_Art) VALUES (2, @l, 1)", c)
+                    cmd.Parameters.AddWithValue("l", Guid.NewGuid) : cmd.Parameters.AddWithValue("g", New Guid(Selected(0)))
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Dim Grid = FindAll(L).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First
+            Grid.Table.SelectedRecords.Clear()
+            Grid.Table.SelectedRecords.Add(Grid.Table.FilteredRecords.First(Function(r) New Guid(r.GetValue("GUID_Daten").ToString) = New Guid(Selected(0))))
+            Closer.Start()
+            MenuEntry(L, Entry).PerformClick()
+            Assert.Equal({"Brutvögel am Teich"}, Listed)
+        Finally
+            Closer.Dispose()
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
     Private Shared Function Find(Of T As Control)(Parent As Control, Name As String) As T
         Return CType(Parent.Controls.Find(Name, True)(0), T)
     End Function

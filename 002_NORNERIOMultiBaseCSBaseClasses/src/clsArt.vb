@@ -959,7 +959,7 @@ Public Class clsArt
         End If
 
         ReplaceAsStatements(l_SB, _App.Database.OLEDBConnection)
-        Return _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, l_SB.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBConnection, True, 0)
+        Return _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, l_SB.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
     End Function
     ''' <summary>

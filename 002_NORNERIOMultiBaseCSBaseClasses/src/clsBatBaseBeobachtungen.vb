@@ -413,7 +413,7 @@ Public Class clsBatBaseBeobachtungen
     End If
 
     clsGlobalFunctions.ReplaceAsStatements(sql, _App.Database.OLEDBConnection)
-    Return _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, sql.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBConnection, True, 0)
+    Return _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, sql.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
   End Function
 

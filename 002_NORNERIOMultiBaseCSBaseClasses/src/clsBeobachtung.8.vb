@@ -139,7 +139,7 @@ Partial Public Class clsBeobachtung
             SBSel.Append("WHERE GUID_Literatur IN (" & Keys & ")")
         End If
         clsGlobalFunctions.ReplaceAsStatements(SBSel, _App.Database.OLEDBConnection)
-        Return _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, SBSel.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBConnection, True, 0)
+        Return _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, SBSel.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
     End Function
 #End Region
 #Region "Funktionen"
