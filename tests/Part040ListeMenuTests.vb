@@ -238,7 +238,7 @@ Public Class Part040ListeMenuTests
             Dim L = OpenListe(Main, Cs, Selected)
             Using c As New NpgsqlConnection(Cs)
                 c.Open()
-                Using cmd As New NpgsqlCommand("INSERT INTO tblLiteratur (GUID_Literatur, Titel) VALUES (@l, 'Brutvögel am Teich');" &
+                Using cmd As New NpgsqlCommand("INSERT INTO tblLiteratur (GUID_Literatur, ID_Literatur, Titel) VALUES (@l, 1, 'Brutvögel am Teich');" &
                                                "INSERT INTO tblLiteraturMapping (ID_Mapping, GUID_Literatur, GUID_Daten) VALUES (1, @l, @g);" &
                                                "INSERT INTO tblLiteraturMapping (ID_Mapping, GUID_Literatur, ID_Art) VALUES (2, @l, 1)", c)
                     cmd.Parameters.AddWithValue("l", Guid.NewGuid) : cmd.Parameters.AddWithValue("g", New Guid(Selected(0)))
