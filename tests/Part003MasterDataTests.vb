@@ -146,9 +146,9 @@ Public Class Part003MasterDataTests
         End Try
     End Sub
 
-    ''' <summary>Clicks the middle of Area of Owner with xdotool, as the user does.</summary>
-    Private Shared Sub ClickAt(Owner As Control, Area As Drawing.Rectangle)
-        ClickAt(Owner.PointToScreen(New Drawing.Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2)))
+    ''' <summary>Clicks the middle of Area of Owner with xdotool, holding the key Modifier down if one is given, as the user does.</summary>
+    Friend Shared Sub ClickAt(Owner As Control, Area As Drawing.Rectangle, Optional Modifier As String = Nothing)
+        ClickAt(Owner.PointToScreen(New Drawing.Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2)), Modifier)
     End Sub
 
     ' Job: Stammdaten › Beobachter, "Spaltenkonfiguration" (ribbon) or the grid menu's "Spaltenauswahl": a column ticked in
@@ -267,14 +267,17 @@ Public Class Part003MasterDataTests
         Return Grid
     End Function
 
-    Private Shared Sub ClickAt(p As Drawing.Point)
-        Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
-            While Not x.HasExited
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            End While
-        End Using
-        For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+    Private Shared Sub ClickAt(p As Drawing.Point, Optional Modifier As String = Nothing)
+        Dim Steps = {"keydown " & Modifier, "mousemove " & p.X & " " & p.Y & " click 1", "keyup " & Modifier}
+        For Each Args In If(Modifier Is Nothing, Steps.Skip(1).Take(1), Steps)
+            Using x = Process.Start(New ProcessStartInfo("xdotool", Args) With {.UseShellExecute = False})
+                While Not x.HasExited
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                End While
+            End Using
+            For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+        Next
     End Sub
 
     ''' <summary>Position among the shown columns of the column at the grid's left edge.</summary>

@@ -313,16 +313,16 @@ Public Class Part003RibbonListeTests
             Strip = Main.Ribbon.SelectedTab.Controls.OfType(Of ToolStrip).Single
             Dim Item = Strip.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Spaltenkonfiguration")
             Assert.True(Item.IsOnOverflow)
-            ClickAt(Strip, Strip.OverflowButton.Bounds)
+            Part003MasterDataTests.ClickAt(Strip, Strip.OverflowButton.Bounds)
             Assert.True(Strip.OverflowButton.DropDown.Visible)
             T.Start()
-            ClickAt(Strip.OverflowButton.DropDown, Item.Bounds)
+            Part003MasterDataTests.ClickAt(Strip.OverflowButton.DropDown, Item.Bounds)
             Assert.Equal({False}, ListOpen)
             ' and after an entry of a sub-menu of the list (the list stood there for the rest of the session)
             Dim Menu = CType(Strip.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "DetailModus"), ToolStripDropDownItem)
-            ClickAt(Strip, Strip.OverflowButton.Bounds)
-            ClickAt(Strip.OverflowButton.DropDown, Menu.Bounds)
-            ClickAt(Menu.DropDown, Menu.DropDownItems(0).Bounds)
+            Part003MasterDataTests.ClickAt(Strip, Strip.OverflowButton.Bounds)
+            Part003MasterDataTests.ClickAt(Strip.OverflowButton.DropDown, Menu.Bounds)
+            Part003MasterDataTests.ClickAt(Menu.DropDown, Menu.DropDownItems(0).Bounds)
             Assert.False(Menu.DropDown.Visible)
             Assert.False(Strip.OverflowButton.DropDown.Visible)
         Finally
@@ -330,18 +330,6 @@ Public Class Part003RibbonListeTests
             Main.Close()
             Main.Dispose()
         End Try
-    End Sub
-
-    ''' <summary>Clicks the middle of Area of Owner with xdotool, as the user does.</summary>
-    Private Shared Sub ClickAt(Owner As Control, Area As Drawing.Rectangle)
-        Dim p = Owner.PointToScreen(New Drawing.Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2))
-        Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 1") With {.UseShellExecute = False})
-            While Not x.HasExited
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            End While
-        End Using
-        For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
     End Sub
 
 End Class

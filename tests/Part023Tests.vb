@@ -212,21 +212,8 @@ Public Class Part023Tests
         WithMap(Sub(mc, shp)
                     Dim key = mc.AddLayer_File(shp, True)
                     mc.ZoomToFullExtent()
-                    mc.IsToolStripDevelopmentVisible = True
                     Dim layer = mc.GetFeatureLayerByKey(key)
-                    layer.IsSelected = True
-                    Dim Answer As New Timer With {.Interval = 200}
-                    AddHandler Answer.Tick, Sub()
-                                                Dim f = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.DevEx.frmInput)().FirstOrDefault(Function(x) x.Visible)
-                                                If f Is Nothing Then Exit Sub
-                                                Answer.Stop()
-                                                Dim Box = Part009MapTests.Descendants(Of ComboBox)(f).First(Function(b) b.Visible)
-                                                Box.SelectedIndex = Box.Items.Cast(Of Object).Select(Function(x) x.ToString).ToList.IndexOf("Name")
-                                                Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
-                                            End Sub
-                    Answer.Start()
-                    Friendly(Of ToolStripButton)(mc, "devAddCategories").PerformClick()
-                    Answer.Dispose()
+                    AddCategories(mc, key, "Name")
                     Assert.Equal({"[Name] = 'P0'", "[Name] = 'P1'", "[Name] = 'P2'", "[Name] = 'P3'", "[Name] = 'P4'"}, layer.Symbology.Categories.Select(Function(c) c.FilterExpression).ToArray())
                     Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
                     Using bmp = map.SnapShot()

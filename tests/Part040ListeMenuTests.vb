@@ -229,8 +229,8 @@ Public Class Part040ListeMenuTests
             Dim L = OpenListe(Main, Cs, Selected)
             Dim Dgv = CType(CObj(FindAll(L).OfType(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl).First.TableControl), DataGridView)
             Dim Col = Dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index
-            ClickAt(Dgv, Dgv.GetCellDisplayRectangle(Col, 2, False), Nothing)
-            ClickAt(Dgv, Dgv.GetCellDisplayRectangle(Col, 0, False), "Control_L")
+            Part003MasterDataTests.ClickAt(Dgv, Dgv.GetCellDisplayRectangle(Col, 2, False))
+            Part003MasterDataTests.ClickAt(Dgv, Dgv.GetCellDisplayRectangle(Col, 0, False), "Control_L")
             Assert.Equal({0, 2}, Dgv.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index).OrderBy(Function(i) i))
             Assert.Equal(2, CType(Main.Page, ctlListe).SelectedListItems_List.Count)
         Finally
@@ -277,21 +277,6 @@ Public Class Part040ListeMenuTests
             Main?.Close()
             Main?.Dispose()
         End Try
-    End Sub
-
-    ''' <summary>Clicks the middle of Area of Owner with xdotool, holding the key Modifier down if one is given, as the user does.</summary>
-    Private Shared Sub ClickAt(Owner As Control, Area As Drawing.Rectangle, Modifier As String)
-        Dim p = Owner.PointToScreen(New Drawing.Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2))
-        Dim Steps = {"keydown " & Modifier, "mousemove " & p.X & " " & p.Y & " click 1", "keyup " & Modifier}
-        For Each Args In If(Modifier Is Nothing, Steps.Skip(1).Take(1), Steps)
-            Using x = Process.Start(New ProcessStartInfo("xdotool", Args) With {.UseShellExecute = False})
-                While Not x.HasExited
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(20)
-                End While
-            End Using
-            For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
-        Next
     End Sub
 
     Private Shared Function Find(Of T As Control)(Parent As Control, Name As String) As T
