@@ -150,6 +150,54 @@ Public Class Part003RibbonPlacesTests
         End Try
     End Sub
 
+    ' Job (issue 66.1): a new place from the Orte tab, located with the Koordinaten-Assistent (UTM 33 of 13.42 E / 52.53 N),
+    ' stores the raster its tolerance calls for: the assistant's "genau (bis 100m)" the quadrant and five digits of TK25
+    ' and LAEA raster, "Raster (Quadrant)" one digit, "Raster (MTB)" the MTB alone.
+    <Fact>
+    Public Sub Orte_NewPlaceFromCoordinateWizard_StoresRasterOfItsTolerance()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Seen As New List(Of String)
+        Dim Answering As Timer = Nothing
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Main.Application.User.UserGroup = eUserGroup.DatenbankAdmin_4
+            Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_OrteGebiete)
+            For Each Toleranz In {eToleranz.genau_bis_100_m, eToleranz.Raster_Quadrant, eToleranz.Raster_MTB}
+                Answering = Answer(Seen, Sub(f)
+                                             If TypeOf f IsNot frmEditOrt Then ClickYes(f) : Return
+                                             Field(Of NORNERIO.Standard.Controls.Eingabe)(f, "txtOrtsbezeichnung").Value = "Teich " & CInt(Toleranz)
+                                             Dim Wizard = Answer(Seen, Sub(k)
+                                                                           If TypeOf k IsNot NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten Then ClickYes(k) : Return
+                                                                           Field(Of DevExpress.XtraBars.Navigation.TabPane)(k, "TabEingabeart").SelectedPageIndex = 0
+                                                                           Field(Of NORNERIO.Standard.GIS.Controls.DevEx.Combo_EPSG)(k, "cboEPSG1").EPSG = 25833
+                                                                           Field(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(k, "txtRechtswert").Value = "392821"
+                                                                           Field(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(k, "txtHochwert").Value = "5821162"
+                                                                           Field(Of DevExpress.XtraWizard.WizardControl)(k, "WizardControl").PerformFinishClick()
+                                                                       End Sub)
+                                             CType(GetType(frmEditOrt).GetField("_btnKoordinatenAssistent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton).PerformClick()
+                                             Wizard.Stop()
+                                             Field(Of NORNERIO.Standard.Controls.FilterTextBox)(f, "txtToleranz").Value = Toleranz
+                                             CallPrivate(f, "FormFooter_OKButtonClick")
+                                         End Sub)
+                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Orte_NeuerOrt))
+                Answering.Stop()
+            Next
+            Dim Stored = Function(t As eToleranz) Scalar(Cs, "SELECT concat(MTB, ' / ', coalesce(MTBQ::text, '-'), ' / ', coalesce(nullif(Raster, ''), '-'), ' / ', coalesce(nullif(LAEARaster, ''), '-')) FROM tblGeometrie WHERE Ortsbezeichnung = @p0 AND Flag_Deleted = 0", "Teich " & CInt(t))
+            Assert.True(Stored(eToleranz.genau_bis_100_m) IsNot Nothing, String.Join("; ", Seen))
+            Assert.Equal("3446 / 4 / 41331 / 32114", Stored(eToleranz.genau_bis_100_m))
+            Assert.Equal("3446 / 4 / 4 / 3", Stored(eToleranz.Raster_Quadrant))
+            Assert.Equal("3446 / - / - / -", Stored(eToleranz.Raster_MTB))
+        Finally
+            Answering?.Stop()
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job: the Regionen tab's new-region command stores the spatial unit entered in its dialog; its delete command deletes
     ' the selected unit.
     <Fact>

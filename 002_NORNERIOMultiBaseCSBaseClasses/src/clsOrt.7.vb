@@ -353,22 +353,22 @@ Partial Public Class clsOrt
 			If _Raster.Trim.ToUpper = "NULL" Then _Raster = ""
 			If _LAEARaster.Trim.ToUpper = "NULL" Then _LAEARaster = ""
 
-			' The tolerance sets how many raster digits are kept. Point-accurate and 300 m use
-			' none, and any tolerance not listed gets 5.
+			' The tolerance sets how many raster digits are kept. Raster (MTB) and ungenau use
+			' none, and any tolerance not listed (genau bis 500 m) gets 5.
 			Select Case _ID_Toleranz
-				Case clsEnums.eToleranz.genau_bis_100_m, clsEnums.eToleranz.genau_100_bis_500_m
+				Case clsEnums.eToleranz.Raster_MTB, clsEnums.eToleranz.ungenau
 					ToleranzRasterStellen = 0
 
-				Case clsEnums.eToleranz.genau_500_bis_1000_m
+				Case clsEnums.eToleranz.Raster_TK25_Quadrant_ungenau, clsEnums.eToleranz.Raster_Quadrant
 					ToleranzRasterStellen = 1
 
-				Case clsEnums.eToleranz.Raster_16tel_Quadrant
+				Case clsEnums.eToleranz.Raster_4tel_Quadrant
 					ToleranzRasterStellen = 2
 
-				Case clsEnums.eToleranz.Raster_4tel_Quadrant
+				Case clsEnums.eToleranz.Raster_16tel_Quadrant
 					ToleranzRasterStellen = 3
 
-				Case clsEnums.eToleranz.Raster_Quadrant
+				Case clsEnums.eToleranz.genau_500_bis_1000_m
 					ToleranzRasterStellen = 4
 
 				Case Else
@@ -378,7 +378,7 @@ Partial Public Class clsOrt
 			' MTBQ is only maintained while an MTB exists.
 			If _MTB.HasValue = True Then
 				' Quadrant 0 means no quadrant, and it clears an existing MTBQ below.
-				If _ID_Toleranz = clsEnums.eToleranz.genau_bis_100_m OrElse _ID_Toleranz = clsEnums.eToleranz.genau_100_bis_500_m Then
+				If _ID_Toleranz = clsEnums.eToleranz.Raster_MTB OrElse _ID_Toleranz = clsEnums.eToleranz.ungenau Then
 					lngTK25Quadrant = 0
 				Else
 					' Sollte ein Fundpunkt bei 1000m-Toleranz z.B. die MTB 4730 aber den Quadranten 3 haben
@@ -449,10 +449,10 @@ Partial Public Class clsOrt
 			If blnRecalculateRasterValue = True Then
 				' TK-Rasters neu berechnen, da Raster so nicht richtig
 				If _MTB.HasValue = True Then
-					' Raster bei Punktgenau/300m leeren, sonst neu berechnen
+					' Raster bei MTB/ungenau leeren, sonst neu berechnen
 					Select Case _ID_Toleranz
-						' Point-accurate and 300 m finds carry no raster.
-						Case clsEnums.eToleranz.genau_bis_100_m, clsEnums.eToleranz.genau_100_bis_500_m
+						' Raster (MTB) and ungenau finds carry no raster.
+						Case clsEnums.eToleranz.Raster_MTB, clsEnums.eToleranz.ungenau
 							NewRaster = ""
 						Case Else
 							NewRaster = _App.NetObjects.Fundpunkt(ToleranzRasterStellen)
@@ -466,9 +466,9 @@ Partial Public Class clsOrt
 				End If
 
 				If _LAEACellCode.HasValue = True Then
-					' Raster bei Punktgenau/300m leeren, sonst neu berechnen
+					' Raster bei MTB/ungenau leeren, sonst neu berechnen
 					Select Case _ID_Toleranz
-						Case clsEnums.eToleranz.genau_bis_100_m, clsEnums.eToleranz.genau_100_bis_500_m
+						Case clsEnums.eToleranz.Raster_MTB, clsEnums.eToleranz.ungenau
 							NewRasterLAEAWert = ""
 						Case Else
 							NewRasterLAEAWert = _App.NetObjects.Fundpunkt.LAEA10RasterValue(ToleranzRasterStellen)
