@@ -9,7 +9,7 @@ Public Class Part030CloudShapeTests
     ''' <summary>Answers the modal forms the Import menu opens: one timer hands the wizard of type T to Fill (once); the other
     ''' (Mono fires no timer again while its tick runs) notes any other modal form (a message, also one shown while Fill
     ''' runs) by its text and closes it, and so the wizard if it is still open after Fill.</summary>
-    Private Shared Function Answer(Of T As Form)(Seen As List(Of String), Fill As Action(Of T)) As Timer()
+    Friend Shared Function Answer(Of T As Form)(Seen As List(Of String), Fill As Action(Of T)) As Timer()
         Dim Filler As New Timer With {.Interval = 200}, Closer As New Timer With {.Interval = 300}
         Dim Done = False, Filling = False
         Dim Modal = Function() System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
@@ -41,7 +41,7 @@ Public Class Part030CloudShapeTests
     End Function
 
     ''' <summary>Sets one of 002's settings (My.Settings, Friend there); returns the value it had.</summary>
-    Private Shared Function SetSetting(Name As String, Value As String) As String
+    Friend Shared Function SetSetting(Name As String, Value As String) As String
         Dim t = GetType(clsApplication).Assembly.GetType("NORNERIO.MultiBaseCS.BaseClasses.My.MySettings")
         Dim Settings = t.GetProperty("Default").GetValue(Nothing)
         Dim Item = t.GetProperty("Item", New Type() {GetType(String)})
@@ -187,6 +187,63 @@ Public Class Part030CloudShapeTests
             For Each Ext In {".shp", ".shx", ".dbf", ".prj"}
                 IO.File.Delete(IO.Path.ChangeExtension(Datei, Ext))
             Next
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 66 item 3): Import > Universalimport of a table whose coordinate columns have no name the wizard knows: the
+    ' user chooses them from the lists of the file's columns that the X and Y fields offer (they were plain boxes), and
+    ' the observation arrives at that position.
+    <Fact>
+    Public Sub FileImportWizard_CoordinateColumnsChosenFromLists()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (1001, @g, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1)", c)
+                cmd.Parameters.AddWithValue("g", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim Table As New DataTable("Beobachtungen")
+        For Each Col In {"Art", "Datum", "Laenge", "Breite"} : Table.Columns.Add(Col) : Next
+        Table.Rows.Add("Hyla arborea", "01.06.2024", "12,5", "51,3")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p066_" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Section = "Assistents.frmAssiImportFileBeobachtungen"
+        Dim Saved = Registry.Get34uFormSettingKeys(Title, Section).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Section, k, ""))
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim Seen As New List(Of String)
+        Dim Tm = Answer(Of NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportFileBeobachtungen)(Seen,
+            Sub(f)
+                GetType(NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportFileBeobachtungen).GetMethod("RefreshTables", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Datei})
+                Wizard(f).Weiter()
+                For Each Pick In {("txt_FieldName_X", "Laenge"), ("txt_FieldName_Y", "Breite")}
+                    Dim Combo = f.Controls.Find(Pick.Item1, True)(0).Controls.OfType(Of DevExpress.XtraEditors.ComboBoxEdit)().Single(Function(c) c.Visible)
+                    Combo.SelectedIndex = Combo.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList().IndexOf(Pick.Item2)
+                Next
+                For i = 1 To 3 : Wizard(f).Weiter() : Next
+                f.ValueMapping("ID_ART|HYLA ARBOREA") = "1001"
+                Wizard(f).Weiter()
+                Wizard(f).PerformFinishClick()
+            End Sub)
+        Try
+            Main.Show()
+            Main.Application.Version.AppType = clsEnums.eAppType.Professional ' the Server edition's import start asks the licence server (the stand-in refuses)
+            Main.Application.User.GUID_User = Guid.NewGuid.ToString("B") ' the user of the session (the test session has none logged in)
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Import_File_Beobachtungen)
+            Assert.Equal("frmAssiImportFileBeobachtungen", Seen(0))
+            Dim Row = Main.Application.Database.GetDataset("SELECT xWGS84, yWGS84 FROM tblDaten WHERE ID_Art=1001").Tables(0).Rows.Cast(Of DataRow).Single()
+            Assert.Equal({12.5, 51.3}, {Math.Round(CDbl(Row(0)), 4), Math.Round(CDbl(Row(1)), 4)})
+        Finally
+            For Each t In Tm : t.Dispose() : Next
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            For Each Key In Registry.Get34uFormSettingKeys(Title, Section)
+                If Saved.ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Section, Key, Saved(Key)) Else Registry.Delete34uFormSetting(Title, Section, Key)
+            Next
+            IO.File.Delete(Datei)
             Main.Close()
             Main.Dispose()
         End Try

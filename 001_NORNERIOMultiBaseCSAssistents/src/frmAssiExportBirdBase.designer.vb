@@ -454,7 +454,7 @@ Partial Class frmAssiExportBirdBase
         Me.txtFileName2.TextColor = System.Drawing.Color.Black
         Me.txtFileName2.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFileName2.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
+        Me.txtFileName2.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName2.Value = ""
         Me.txtFileName2.ValueMember = ""
         Me.txtFileName2.Visible = False
@@ -521,7 +521,7 @@ Partial Class frmAssiExportBirdBase
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
         '

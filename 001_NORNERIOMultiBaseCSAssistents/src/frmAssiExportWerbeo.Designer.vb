@@ -577,7 +577,7 @@ Partial Class frmAssiExportWerbeo
         Me.txtSurvey.TextColor = System.Drawing.Color.Black
         Me.txtSurvey.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSurvey.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSurvey.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.txtSurvey.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtSurvey.Value = ""
         Me.txtSurvey.ValueMember = ""
         '
@@ -643,7 +643,7 @@ Partial Class frmAssiExportWerbeo
         Me.txtPortal.TextColor = System.Drawing.Color.Black
         Me.txtPortal.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPortal.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPortal.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.txtPortal.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtPortal.Value = ""
         Me.txtPortal.ValueMember = ""
         '

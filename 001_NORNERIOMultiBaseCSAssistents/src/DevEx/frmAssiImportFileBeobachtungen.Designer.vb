@@ -351,7 +351,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_X.Name = "txt_FieldName_X"
     Me.txt_FieldName_X.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_X.TabIndex = 2
-    Me.txt_FieldName_X.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_X.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_X.Value = ""
     '
     'txt_FieldName_Y
@@ -364,7 +364,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_Y.Name = "txt_FieldName_Y"
     Me.txt_FieldName_Y.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_Y.TabIndex = 3
-    Me.txt_FieldName_Y.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_Y.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_Y.Value = ""
     '
     'txt_FieldName_EPSG
@@ -377,7 +377,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_EPSG.Name = "txt_FieldName_EPSG"
     Me.txt_FieldName_EPSG.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_EPSG.TabIndex = 4
-    Me.txt_FieldName_EPSG.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_EPSG.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_EPSG.Value = ""
     '
     'txt_FieldName_Toleranz
@@ -390,7 +390,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_Toleranz.Name = "txt_FieldName_Toleranz"
     Me.txt_FieldName_Toleranz.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_Toleranz.TabIndex = 5
-    Me.txt_FieldName_Toleranz.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_Toleranz.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_Toleranz.Value = ""
     '
     'txt_FieldName_MTB
@@ -403,7 +403,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_MTB.Name = "txt_FieldName_MTB"
     Me.txt_FieldName_MTB.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_MTB.TabIndex = 6
-    Me.txt_FieldName_MTB.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_MTB.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_MTB.Value = ""
     '
     'txt_FieldName_MTBQ
@@ -416,7 +416,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_MTBQ.Name = "txt_FieldName_MTBQ"
     Me.txt_FieldName_MTBQ.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_MTBQ.TabIndex = 7
-    Me.txt_FieldName_MTBQ.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_MTBQ.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_MTBQ.Value = ""
     '
     'txt_FieldName_Rasterwert
@@ -429,7 +429,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_Rasterwert.Name = "txt_FieldName_Rasterwert"
     Me.txt_FieldName_Rasterwert.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_Rasterwert.TabIndex = 8
-    Me.txt_FieldName_Rasterwert.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_Rasterwert.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_Rasterwert.Value = ""
     '
     'rootFundpunkt
@@ -642,7 +642,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_Ortsbezeichnung.Name = "txt_FieldName_Ortsbezeichnung"
     Me.txt_FieldName_Ortsbezeichnung.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_Ortsbezeichnung.TabIndex = 3
-    Me.txt_FieldName_Ortsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_Ortsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_Ortsbezeichnung.Value = ""
     '
     'txt_FieldName_OrtsbezeichnungZusatz
@@ -655,7 +655,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_OrtsbezeichnungZusatz.Name = "txt_FieldName_OrtsbezeichnungZusatz"
     Me.txt_FieldName_OrtsbezeichnungZusatz.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_OrtsbezeichnungZusatz.TabIndex = 4
-    Me.txt_FieldName_OrtsbezeichnungZusatz.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_OrtsbezeichnungZusatz.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_OrtsbezeichnungZusatz.Value = ""
     '
     'txt_FieldName_GUID_Ort
@@ -668,7 +668,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_GUID_Ort.Name = "txt_FieldName_GUID_Ort"
     Me.txt_FieldName_GUID_Ort.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_GUID_Ort.TabIndex = 5
-    Me.txt_FieldName_GUID_Ort.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_GUID_Ort.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_GUID_Ort.Value = ""
     '
     'txt_FieldName_Biotop
@@ -681,7 +681,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_Biotop.Name = "txt_FieldName_Biotop"
     Me.txt_FieldName_Biotop.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_Biotop.TabIndex = 6
-    Me.txt_FieldName_Biotop.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_Biotop.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_Biotop.Value = ""
     '
     'txt_FieldName_Region
@@ -694,7 +694,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_Region.Name = "txt_FieldName_Region"
     Me.txt_FieldName_Region.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_Region.TabIndex = 7
-    Me.txt_FieldName_Region.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_Region.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_Region.Value = ""
     '
     'txt_FieldName_Hoehe
@@ -707,7 +707,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_FieldName_Hoehe.Name = "txt_FieldName_Hoehe"
     Me.txt_FieldName_Hoehe.Size = New System.Drawing.Size(438, 21)
     Me.txt_FieldName_Hoehe.TabIndex = 8
-    Me.txt_FieldName_Hoehe.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
+    Me.txt_FieldName_Hoehe.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.txt_FieldName_Hoehe.Value = ""
     '
     'rootFundort
