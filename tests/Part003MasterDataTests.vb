@@ -146,6 +146,33 @@ Public Class Part003MasterDataTests
         End Try
     End Sub
 
+    ' Job: Stammdaten › Arten, "In Liste suchen": "Amsel" typed and Enter leaves only the Amsel in the species list; the
+    ' text deleted and Enter, all species are back (issue 67 item 1: the species list stayed as it was).
+    <Fact>
+    Public Sub Arten_SearchInList_ShowsMatchingSpecies()
+        Dim Main = Part003NavigationTests.Start()
+        Try
+            AddSpecies(Main.Application)
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Stammdaten)
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Assert.Equal(2, Page.NumRows)
+            Dim Text = Page.Controls.Find("txtSuchtext", True)(0)
+            ClickAt(Text, Text.ClientRectangle)
+            For Each Args In {"type Amsel", "key Return", "key End BackSpace BackSpace BackSpace BackSpace BackSpace Return"}
+                Using x = Process.Start(New ProcessStartInfo("xdotool", Args) With {.UseShellExecute = False})
+                    While Not x.HasExited : Application.DoEvents() : Threading.Thread.Sleep(20) : End While
+                End Using
+                For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+                If Args = "key Return" Then Assert.Equal("Amsel", Page.Values("Art_Deutsch"))
+            Next
+            Assert.Equal(2, Page.NumRows)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>Clicks the middle of Area of Owner with xdotool, holding the key Modifier down if one is given, as the user does.</summary>
     Friend Shared Sub ClickAt(Owner As Control, Area As Drawing.Rectangle, Optional Modifier As String = Nothing)
         ClickAt(Owner.PointToScreen(New Drawing.Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2)), Modifier)

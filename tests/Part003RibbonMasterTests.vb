@@ -248,4 +248,47 @@ Public Class Part003RibbonMasterTests
         End Try
     End Sub
 
+    ' Job: Stammdaten › Arten › Vögel, then › Artenbaum; ribbon › Artensuche › "Artensuche Voegel" opens the group's species
+    ' search and the tree goes to the species chosen there (issue 67 item 2: the ribbon kept the grid's disabled entries).
+    <Fact>
+    Public Sub Artenbaum_ArtensucheVoegel_GoesToChosenSpecies()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Listed As Integer = -1
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.DevEx.frmListSearch).FirstOrDefault(Function(x) x.Visible)
+                                    If f Is Nothing Then Return
+                                    Answer.Stop()
+                                    Listed = f.Datatable.Rows.Count
+                                    Dim Flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+                                    Dim View As Object = f.GetType.GetProperty("DataGridView", Flags).GetValue(f)
+                                    For r = 0 To View.RowCount - 1
+                                        If CInt(View.GetRowCellValue(r, "ID_Art")) = 2002 Then View.ClearSelection() : View.SelectRow(r)
+                                    Next
+                                    f.GetType.GetMethod("OKButtonClick", Flags).Invoke(f, Nothing)
+                                    If f.Visible Then f.Close()
+                                End Sub
+        Try
+            Execute(Cs, "INSERT INTO tblKategorie (ID_Kategorie, Kategorie) SELECT 4, 'Vögel' WHERE NOT EXISTS (SELECT 1 FROM tblKategorie WHERE ID_Kategorie=4);" &
+                        "INSERT INTO tblArtengruppen (ID_Gruppe, ID_Kategorie, Gruppe, Gruppe_wiss) VALUES (1, 4, 'Drosseln', 'Turdidae');" &
+                        "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Gruppe, Flag_Visible) VALUES (2001, @p0, '4.1', 'Turdus merula', 'Amsel', 4, 1, 1), (2002, @p1, '4.1', 'Erithacus rubecula', 'Rotkehlchen', 4, 1, 1)", Guid.NewGuid, Guid.NewGuid)
+            Main.Show()
+            Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Stammdaten)
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            For Each Link In {eMenuConstants.cMenu_Stammdaten_Arten_Voegel, eMenuConstants.cMenu_Stammdaten_Artenbaum}
+                Main.Navigator.GetType.GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Main.Navigator, {New ToolStripMenuItem With {.Tag = CInt(Link)}, EventArgs.Empty})
+                For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+            Next
+            Answer.Start()
+            Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Stammdaten_Artensuche_Voegel))
+            Assert.Equal(2, Listed)
+            Assert.Equal(2002, CType(Page.Controls.Find("Arten_Tree", True)(0), Arten_Tree).ID_Art_Selected)
+        Finally
+            Answer.Dispose()
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

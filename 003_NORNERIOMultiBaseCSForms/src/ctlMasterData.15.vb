@@ -200,6 +200,12 @@ Partial Public Class ctlMasterData
     End Sub
 
     Private Sub SimpleFilterBar_FilterChanged(FilterText As String, FilterField As String) Handles SimpleFilterBar.FilterChanged
+        ' Lists that load at most MaxRows (species, Geographische Einheiten) are not filtered on the loaded
+        ' rows: the search goes to the data as a WHERE clause and the grid is reloaded.
+        If Not SimpleFilterBar.ReturnBindingSource Then
+            Data.SQLFilter = SimpleFilterBar.WhereClause
+            RefreshGrid(False, True)
+        End If
         FilterBar.HeaderDescription = Standard.Components.clsGlobalFunctions.FormatTausendertrennzeichen(NumFilteredRows) & " Treffer"
         RaiseEvent FilterChanged()
     End Sub

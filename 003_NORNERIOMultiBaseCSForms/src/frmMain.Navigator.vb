@@ -91,6 +91,7 @@ Partial Public Class frmMain
             Dim MasterData = CType(Navigate(ShortcutBar.eModule.Stammdaten), ctlMasterData)
             MasterData.IsShowArtenAsTree = (Command = eMenuConstants.cMenu_Stammdaten_Artenbaum)
             MasterData.SetType(Table)
+            RefreshRibbon()
             Exit Sub
         End If
         Select Case Command
