@@ -146,8 +146,8 @@ Public Class Part003MasterDataTests
         End Try
     End Sub
 
-    ' Job: Stammdaten › Arten, "In Liste suchen": "Amsel" typed and Enter leaves only the Amsel in the species list; the
-    ' text deleted and Enter, all species are back (issue 67 item 1: the species list stayed as it was).
+    ' Job: Stammdaten › Arten, "In Liste suchen": "sel" typed and Enter leaves only the Amsel in the species list (the bar
+    ' finds names ending with the text); the text deleted and Enter, all species are back.
     <Fact>
     Public Sub Arten_SearchInList_ShowsMatchingSpecies()
         Dim Main = Part003NavigationTests.Start()
@@ -159,7 +159,7 @@ Public Class Part003MasterDataTests
             Assert.Equal(2, Page.NumRows)
             Dim Text = Page.Controls.Find("txtSuchtext", True)(0)
             ClickAt(Text, Text.ClientRectangle)
-            For Each Args In {"type Amsel", "key Return", "key End BackSpace BackSpace BackSpace BackSpace BackSpace Return"}
+            For Each Args In {"type sel", "key Return", "key End BackSpace BackSpace BackSpace Return"}
                 Using x = Process.Start(New ProcessStartInfo("xdotool", Args) With {.UseShellExecute = False})
                     While Not x.HasExited : Application.DoEvents() : Threading.Thread.Sleep(20) : End While
                 End Using

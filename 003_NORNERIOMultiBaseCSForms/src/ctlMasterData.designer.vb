@@ -166,7 +166,7 @@ Partial Class ctlMasterData
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(412, 95)
         Me.SimpleFilterBar.TabIndex = 1
-        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.Hinten
+        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.Vorn
         '
         'FilterBar
         '
