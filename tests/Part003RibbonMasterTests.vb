@@ -249,7 +249,8 @@ Public Class Part003RibbonMasterTests
     End Sub
 
     ' Job: Stammdaten › Arten › Vögel, then › Artenbaum; ribbon › Artensuche › "Artensuche Voegel" opens the group's species
-    ' search and the tree goes to the species chosen there (issue 67 item 2: the ribbon kept the grid's disabled entries).
+    ' search and the tree goes to the species chosen there (issue 67 item 2: the ribbon kept the grid's disabled entries);
+    ' in the list, the grid menu's "Im Artenbaum anzeigen" goes to the tree at the selected species.
     <Fact>
     Public Sub Artenbaum_ArtensucheVoegel_GoesToChosenSpecies()
         Dim Cs As String = ""
@@ -284,6 +285,12 @@ Public Class Part003RibbonMasterTests
             Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Stammdaten_Artensuche_Voegel))
             Assert.Equal(2, Listed)
             Assert.Equal(2002, CType(Page.Controls.Find("Arten_Tree", True)(0), Arten_Tree).ID_Art_Selected)
+            ' back in the list, the grid menu's "Im Artenbaum anzeigen" shows the selected species in the tree
+            Main.Navigator.GetType.GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Main.Navigator, {New ToolStripMenuItem With {.Tag = CInt(eMenuConstants.cMenu_Stammdaten_Arten_Voegel)}, EventArgs.Empty})
+            Page.SelectRow(Page.GetRowIndex("2001"))
+            GetType(ctlMasterData).GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Page, {New ToolStripMenuItem With {.Tag = 10084}, EventArgs.Empty})
+            Assert.False(Page.IsGridVisible)
+            Assert.Equal(2001, CType(Page.Controls.Find("Arten_Tree", True)(0), Arten_Tree).ID_Art_Selected)
         Finally
             Answer.Dispose()
             Main.Close()

@@ -30,6 +30,11 @@ Partial Public Class frmMain
                                                                      Map.RefreshMap(True, False, False)
                                                                  End Sub
             AddHandler CType(Page, ctlMasterData).SearchBeobachtungen, Sub(WhereClause) CType(Navigate(ShortcutBar.eModule.Liste), ctlListe).SetFilter(BaseClasses.clsBeobachtungenList.eFilterModus.BenutzerSQL, WhereClause)
+            AddHandler CType(Page, ctlMasterData).ShowInArtenbaum, Sub(ID_Art)
+                                                                       CType(Page, ctlMasterData).IsShowArtenAsTree = True
+                                                                       RefreshRibbon()
+                                                                       CType(Page, ctlMasterData).Arten_Tree.GotoArt("", ID_Art)
+                                                                   End Sub
         ElseIf TypeOf Page Is ctlListe Then
             Dim Liste = CType(Page, ctlListe)
             AddHandler Liste.ShowEingabe, AddressOf ShowBeobachtung
