@@ -24,10 +24,10 @@ Public Class Part003Tests
     ''' Starts the program as an administrator sets it up: the standard database in the program folder's
     ''' MultiBaseCS_Admin.ini, splash and connection dialog switched off by the AdminConfig flags (HKLM Software\MultiBaseCS).
     ''' </summary>
-    Private Shared Function Start(Cs As String, Optional Steps As DialogSteps = Nothing) As frmMain
+    Private Shared Function Start(Cs As String, Optional Steps As DialogSteps = Nothing, Optional Ini As String = "") As frmMain
         Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_start_" & Guid.NewGuid.ToString("N").Substring(0, 8))
         IO.Directory.CreateDirectory(Folder)
-        IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf & Ini)
         Dim Flags = {"NoSplashScreen", "NoDataBaseConnectionDialog"}
         Using Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS")
             Dim Saved = Flags.Select(Function(f) Key.GetValue(f)).ToList
@@ -374,6 +374,50 @@ Public Class Part003Tests
                 Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Optionen)
             End Using
             Assert.True(Shown)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 67.3): with the tile cache on the PostgreSQL server (admin INI "Verbindung WebTileServerCache"), Optionen >
+    ' "WebTileServer Kartencache" lists per layer the tiles a map stored in the cache, and "Alle Kacheln löschen" removes
+    ' the chosen layer's (its table "GMapNETcache" was missing).
+    <Fact>
+    Public Sub AppMenu_Optionen_ServerTileCache_ListsAndDeletesTiles()
+        Dim Cs = NewDatabase()
+        Dim Main = Start(Cs, Nothing, "[Admin]" & vbCrLf & "Verbindung WebTileServerCache=Provider=NPGSQL;" & Cs & vbCrLf)
+        Dim Layers = NORNERIO.Standard.GIS.clsGMapMaps.ValidMapProvidersSorted().Values.Take(2).ToList
+        Dim Listed As New List(Of String)
+        Try
+            Main.Show()
+            ' As a map keeps the tiles it fetched: two of the first layer, one of the second.
+            Dim Cache = Main.Application.Map.GMap_Cache
+            Cache.PutImageToCache({1, 2}, Layers(0).DbId, New GMap.NET.GPoint(4, 3), 3)
+            Cache.PutImageToCache({3, 4}, Layers(0).DbId, New GMap.NET.GPoint(5, 3), 3)
+            Cache.PutImageToCache({5, 6}, Layers(1).DbId, New GMap.NET.GPoint(8, 5), 4)
+            Using Steps As New DialogSteps(Sub(f) f.BeginInvoke(Sub()
+                                                                    Try
+                                                                        Dim List = CType(f.Controls.Find("lstMain", True).Single, ListBox)
+                                                                        List.SelectedItem = List.Items.Cast(Of Object).First(Function(x) CObj(x).ShortText = "WebTileServer Kartencache")
+                                                                        Dim Grid = Part009MapTests.Descendants(Of DataGridView)(f).Single(Function(g) g.Visible)
+                                                                        Dim Rows = Function() String.Join(", ", Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Caption").Value & ": " & r.Cells("Tiles").Value).OrderBy(Function(x) x))
+                                                                        Listed.Add(Rows())
+                                                                        Grid.ClearSelection()
+                                                                        Grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("Type").Value) = Layers(0).DbId).Selected = True
+                                                                        Grid.ContextMenuStrip.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Alle Kacheln löschen").PerformClick()
+                                                                        Listed.Add(Rows())
+                                                                    Finally
+                                                                        f.Close()
+                                                                    End Try
+                                                                End Sub),
+                                           Sub(f) Part009MapTests.Descendants(Of Button)(f).First(Function(x) {"Ja", "Yes"}.Contains(x.Text.Replace("&", ""))).PerformClick())
+                Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Optionen)
+            End Using
+            Assert.Equal({String.Join(", ", {Layers(0).Name & ": 2", Layers(1).Name & ": 1"}.OrderBy(Function(x) x)), Layers(1).Name & ": 1"}, Listed)
+            ' Read back from the server (the page made the program's cache anew): the second layer's tile is still there.
+            Assert.Null(Main.Application.Map.GMap_Cache.GetImageFromCache(Layers(0).DbId, New GMap.NET.GPoint(4, 3), 3))
+            Assert.Equal(New Byte() {5, 6}, Main.Application.Map.GMap_Cache.GetImageFromCache(Layers(1).DbId, New GMap.NET.GPoint(8, 5), 4))
         Finally
             Main.Close()
             Main.Dispose()

@@ -301,25 +301,25 @@ Namespace GMap.NET.MapProviders
 End Namespace
 
 Namespace GMap.NET.CacheProviders
-    ''' <summary>Tile cache in a table of a database (by connection string) or a file (by CacheLocation).</summary>
+    ''' <summary>Tile cache in a table of a database (by connection string) or a file (by CacheLocation); this base keeps the tiles in memory.</summary>
     Public MustInherit Class TileStoreCache
         Implements PureImageCache
         Private ReadOnly _tiles As New Dictionary(Of String, Byte())
         Public Property ConnectionString As String = ""
         Public Overridable Property CacheLocation As String = ""
         Public ReadOnly Property Initialized As Boolean
-        Public Function Initialize() As Boolean
+        Public Overridable Function Initialize() As Boolean
             _Initialized = True
             Return True
         End Function
         Private Shared Function Key(type As Integer, pos As GPoint, zoom As Integer) As String
             Return type & "/" & zoom & "/" & pos.X & "/" & pos.Y
         End Function
-        Public Function PutImageToCache(tile As Byte(), type As Integer, pos As GPoint, zoom As Integer) As Boolean Implements PureImageCache.PutImageToCache
+        Public Overridable Function PutImageToCache(tile As Byte(), type As Integer, pos As GPoint, zoom As Integer) As Boolean Implements PureImageCache.PutImageToCache
             _tiles(Key(type, pos, zoom)) = tile
             Return True
         End Function
-        Public Function GetImageFromCache(type As Integer, pos As GPoint, zoom As Integer) As Byte() Implements PureImageCache.GetImageFromCache
+        Public Overridable Function GetImageFromCache(type As Integer, pos As GPoint, zoom As Integer) As Byte() Implements PureImageCache.GetImageFromCache
             Dim b As Byte() = Nothing
             _tiles.TryGetValue(Key(type, pos, zoom), b)
             Return b
@@ -363,8 +363,55 @@ Namespace GMap.NET.CacheProviders
     Public Class OraclePureImageCache
         Inherits TileStoreCache
     End Class
+    ''' <summary>Keeps its tiles in the table "GMapNETcache" of the PostgreSQL database named by ConnectionString (made when
+    ''' missing), with the columns the program's SQL reads and deletes: "Type", zoom, x, y, tile and "InsertDate" (a date, as its
+    ''' age rule CURRENT_DATE-"InsertDate" counts days).</summary>
     Public Class PostgreSQLPureImageCache
         Inherits TileStoreCache
+        Private Function Open() As Npgsql.NpgsqlConnection
+            Dim Cs As New Global.System.Data.Common.DbConnectionStringBuilder With {.ConnectionString = ConnectionString}
+            Cs.Remove("Provider")
+            Dim Conn As New Npgsql.NpgsqlConnection(Cs.ConnectionString)
+            Conn.Open()
+            Return Conn
+        End Function
+        Private Function Command(Conn As Npgsql.NpgsqlConnection, Sql As String, type As Integer, pos As GPoint, zoom As Integer) As Npgsql.NpgsqlCommand
+            Dim Cmd As New Npgsql.NpgsqlCommand(Sql, Conn)
+            Cmd.Parameters.AddWithValue("t", type) : Cmd.Parameters.AddWithValue("z", zoom)
+            Cmd.Parameters.AddWithValue("x", CInt(pos.X)) : Cmd.Parameters.AddWithValue("y", CInt(pos.Y))
+            Return Cmd
+        End Function
+        Public Overrides Function Initialize() As Boolean
+            Try
+                Using Conn = Open(), Cmd As New Npgsql.NpgsqlCommand("CREATE TABLE IF NOT EXISTS ""GMapNETcache"" (""Type"" integer NOT NULL, zoom integer NOT NULL, x integer NOT NULL, y integer NOT NULL, tile bytea, ""InsertDate"" date DEFAULT CURRENT_DATE)", Conn)
+                    Cmd.ExecuteNonQuery()
+                End Using
+                Return MyBase.Initialize()
+            Catch ex As Exception
+                Return False
+            End Try
+        End Function
+        Public Overrides Function PutImageToCache(tile As Byte(), type As Integer, pos As GPoint, zoom As Integer) As Boolean
+            Try
+                Using Conn = Open(), Cmd = Command(Conn, "DELETE FROM ""GMapNETcache"" WHERE ""Type""=@t AND zoom=@z AND x=@x AND y=@y;" &
+                                                         "INSERT INTO ""GMapNETcache"" (""Type"", zoom, x, y, tile) VALUES (@t, @z, @x, @y, @tile)", type, pos, zoom)
+                    Cmd.Parameters.AddWithValue("tile", tile)
+                    Cmd.ExecuteNonQuery()
+                End Using
+                Return True
+            Catch ex As Exception
+                Return False
+            End Try
+        End Function
+        Public Overrides Function GetImageFromCache(type As Integer, pos As GPoint, zoom As Integer) As Byte()
+            Try
+                Using Conn = Open(), Cmd = Command(Conn, "SELECT tile FROM ""GMapNETcache"" WHERE ""Type""=@t AND zoom=@z AND x=@x AND y=@y", type, pos, zoom)
+                    Return TryCast(Cmd.ExecuteScalar(), Byte())
+                End Using
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
     End Class
     Public Class AccessPureImageCache
         Inherits TileStoreCache
