@@ -132,7 +132,7 @@ Public Class Part003MasterDataTests
     Public Sub Stammdaten_OpensFromMainWindow()
         Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
         Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, {False}))
-        Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+        Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing, ""}), frmMain)
         Try
             Main.Show()
             Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.Stammdaten)
@@ -233,7 +233,7 @@ Public Class Part003MasterDataTests
     Public Sub Beobachter_ScrollBarArrow_StepsOneColumn()
         Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
         Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, {False}))
-        Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+        Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing, ""}), frmMain)
         Try
             Main.Show()
             Main.WindowState = FormWindowState.Normal
@@ -279,7 +279,7 @@ Public Class Part003MasterDataTests
                 End Using
             Next
         End Using
-        Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+        Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing, ""}), frmMain)
         Main.Show()
         Main.WindowState = FormWindowState.Normal
         Main.Size = New Drawing.Size(640, 600)

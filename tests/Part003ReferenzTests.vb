@@ -28,7 +28,7 @@ Public Class Part003ReferenzTests
             Server.Start()
             Server.AddUser("ref-user", Rights)
             SetServiceUrl(Server.ServiceUrl)
-            Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+            Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing, ""}), frmMain)
             Dim App = Main.Application
             Try
                 Using c As New NpgsqlConnection(Cs)
@@ -91,7 +91,7 @@ Public Class Part003ReferenzTests
             Server.Start()
             Server.AddUser("ref-user", New ReferenzServiceStandIn.ReferenzServer.UserRights With {.IsAdmin = True})
             SetServiceUrl(Server.ServiceUrl)
-            Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+            Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing, ""}), frmMain)
             Dim App = Main.Application
             Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p003r_" & Guid.NewGuid().ToString("N") & ".ods")
             Dim Ticker As New Timer With {.Interval = 200}

@@ -12,7 +12,7 @@ Public Class Part039ReferenzTests
     End Function
 
     Private Shared Function Start(Cs As String) As frmMain
-        Return CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+        Return CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing, ""}), frmMain)
     End Function
 
     Private Shared Sub Exec(Cs As String, Sql As String)
