@@ -112,7 +112,8 @@ Public Class Part003RibbonMonitoringTests
 
     ' Job: the project database, named as its own reference database, gets a new species through the Referenzlistenpflege
     ' tab: the species view's "new entry" command opens the add-taxon dialog under the chosen group, and its species is
-    ' stored in tblArten (the program's route that brings species into a project database).
+    ' stored in tblArten (the program's route that brings species into a project database) with the species type 140,
+    ' which the Eingabe species list takes.
     <Fact>
     Public Sub Referenzpflege_NewEntryCommand_AddsSpeciesToProjectDatabase()
         Dim Answered = False
@@ -132,7 +133,7 @@ Public Class Part003RibbonMonitoringTests
                     Try
                         Execute(Cs, "CREATE TABLE MultiBaseCS_Referenz (ID INT); INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel');" &
                                 "INSERT INTO tblArtengruppen (ID_Gruppe, Gruppe, Gruppe_wiss) VALUES (1, 'Drosseln', 'Turdidae');" &
-                                "INSERT INTO tblArtenTyp (ID_ArtenTyp, ID_Sort, ArtenTyp, Beschreibung) VALUES (1, 1, 'Art', 'Art');" &
+                                "INSERT INTO tblArtenTyp (ID_ArtenTyp, ID_Sort, ArtenTyp, Beschreibung) VALUES (140, 140, 'Art', 'Art');" &
                                 "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Gruppe, Flag_Visible) VALUES (2001, @p0, '4.1', 'Turdus merula', 'Amsel', 4, 1, 1)", Guid.NewGuid)
                         App.Optionen.RefListPflege.UseConnectionStringDataBase = True
                         App.Optionen.RefListPflege.ConnectionStringReferenz = "Provider=NPGSQL;" & Cs
@@ -148,7 +149,7 @@ Public Class Part003RibbonMonitoringTests
 
                         Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Stammdaten_EintragNeu))
                         Assert.True(Answered)
-                        Assert.Equal("Singdrossel", CStr(Scalar(Cs, "SELECT Art_Deutsch FROM tblArten WHERE Art_Wissenschaftlich='Turdus philomelos' AND ID_Art < 0 AND ID_Gruppe=1 AND ID_Kategorie=4")))
+                        Assert.Equal("Singdrossel", CStr(Scalar(Cs, "SELECT Art_Deutsch FROM tblArten WHERE Art_Wissenschaftlich='Turdus philomelos' AND ID_Art < 0 AND ID_Gruppe=1 AND ID_Kategorie=4 AND ID_ArtenTyp=140")))
                     Finally
                         App.AuthServer_AccessToken = ""
                     End Try
