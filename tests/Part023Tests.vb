@@ -401,6 +401,28 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    ' Job (issue 70.4): "Neue Shape-Datei anlegen", a polygon digitised into it, Identify on it: the grid shows its field Id from the .dbf.
+    <Fact>
+    Public Sub MapControl_IdentifiesFieldOfFeatureInNewShapefile()
+        WithMap(Sub(mc, shp)
+                    CreateShapefile(mc, "devCreateShapeFile", IO.Path.Combine(IO.Path.GetDirectoryName(shp), "flaechen.shp"))
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Dim mouse = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Friendly(Of ListBox)(mc, "Legend").SelectedIndex = 0
+                    Friendly(Of ToolStripButton)(mc, "devStartDigitalisierung").PerformClick()
+                    For Each p In {New Point(100, 100), New Point(300, 120), New Point(200, 300)}
+                        mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+                    Next
+                    mouse("OnMouseDoubleClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, 200, 300, 0)})
+                    Friendly(Of ToolStripButton)(mc, "cmdIdentify").PerformClick()
+                    mouse("OnMouseDown").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, 200, 170, 0)})
+                    mouse("OnMouseUp").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, 200, 170, 0)})
+                    Dim identify = Friendly(Of NORNERIO.Standard.DesktopGIS.Map_Identify)(mc, "Map_Identify")
+                    Dim t = CType(identify.GetType().GetField("_IdentifyFeatureTable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(identify), DataTable)
+                    Assert.Equal({"Id"}, t.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Feldname"))).ToArray())
+                End Sub)
+    End Sub
+
     <Fact>
     Public Sub MapControl_ZoomsToSelectionWidenedByATenth()
         WithMap(Sub(mc, shp)

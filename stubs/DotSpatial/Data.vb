@@ -536,12 +536,12 @@ Namespace DotSpatial.Data
             Dim read = NetTopologySuite.IO.Esri.Shapefile.ReadAllFeatures(fileName, options)
             DataTable = New DataTable()
             _features = New FeatureList(Me)
-            If read.Length > 0 AndAlso read(0).Attributes IsNot Nothing Then
-                For Each n In read(0).Attributes.GetNames()
-                    Dim t = read(0).Attributes.GetType(n)
-                    DataTable.Columns.Add(n, If(t Is Nothing OrElse t Is GetType(Object), GetType(String), t))
+            ' The columns are the dBASE header's fields (a file without records has them too), typed as their values are read.
+            Using reader = NetTopologySuite.IO.Esri.Shapefile.OpenRead(fileName, options)
+                For Each fld In reader.Fields
+                    DataTable.Columns.Add(fld.Name, If(TypeOf fld Is NetTopologySuite.IO.Esri.Dbf.Fields.DbfNumericField, fld.GetType().BaseType.GetGenericArguments()(0), If(fld.FieldType = NetTopologySuite.IO.Esri.Dbf.DbfType.Date, GetType(Date), If(fld.FieldType = NetTopologySuite.IO.Esri.Dbf.DbfType.Logical, GetType(Boolean), GetType(String)))))
                 Next
-            End If
+            End Using
             For Each rf In read
                 ' A one-part polygon shape is a Polygon (NetTopologySuite reads every polygon shape as MultiPolygon).
                 Dim f As New Feature(If(TypeOf rf.Geometry Is MultiPolygon AndAlso rf.Geometry.NumGeometries = 1, rf.Geometry.GetGeometryN(0), rf.Geometry))
