@@ -154,22 +154,22 @@ Partial Public Class clsBeobachtung
     End If
 
 
-    ' This gives the raster string length required by the tolerance. For example, UTM1 needs 2
-    ' characters and an unknown tolerance needs 5.
+    ' This gives the raster string length required by the tolerance. For example, Raster (4tel
+    ' Quadrant) needs 2 characters, and genau bis 500 m or an unknown tolerance needs 5.
     Select Case _ID_Toleranz
-      Case CInt(clsEnums.eToleranz.genau_bis_100_m)
+      Case CInt(clsEnums.eToleranz.Raster_MTB)
         RasterLength = RasterLengthTolerance0
-      Case CInt(clsEnums.eToleranz.genau_100_bis_500_m)
+      Case CInt(clsEnums.eToleranz.ungenau)
         RasterLength = RasterLengthTolerance0
-      Case CInt(clsEnums.eToleranz.genau_500_bis_1000_m)
+      Case CInt(clsEnums.eToleranz.Raster_TK25_Quadrant_ungenau)
         RasterLength = RasterLengthTolerance1
-      Case CInt(clsEnums.eToleranz.genau_500_bis_1000_m)
-        RasterLength = RasterLengthTolerance1
-      Case CInt(clsEnums.eToleranz.Raster_16tel_Quadrant)
-        RasterLength = RasterLengthTolerance2
-      Case CInt(clsEnums.eToleranz.Raster_4tel_Quadrant)
-        RasterLength = RasterLengthTolerance3
       Case CInt(clsEnums.eToleranz.Raster_Quadrant)
+        RasterLength = RasterLengthTolerance1
+      Case CInt(clsEnums.eToleranz.Raster_4tel_Quadrant)
+        RasterLength = RasterLengthTolerance2
+      Case CInt(clsEnums.eToleranz.Raster_16tel_Quadrant)
+        RasterLength = RasterLengthTolerance3
+      Case CInt(clsEnums.eToleranz.genau_500_bis_1000_m)
         RasterLength = RasterLengthTolerance4
       Case Else
         RasterLength = RasterLengthTolerance5
@@ -178,8 +178,8 @@ Partial Public Class clsBeobachtung
 
     If _MTB.HasValue Then
       Select Case _ID_Toleranz
-        ' Hoch and Mittel carry no quadrant. A quadrant of 0 clears a stored one below.
-        Case CInt(clsEnums.eToleranz.genau_100_bis_500_m), CInt(clsEnums.eToleranz.genau_bis_100_m)
+        ' Raster (MTB) and ungenau carry no quadrant. A quadrant of 0 clears a stored one below.
+        Case CInt(clsEnums.eToleranz.ungenau), CInt(clsEnums.eToleranz.Raster_MTB)
           MTBQ = 0
         Case Else
           MTBQ = _App.NetObjects.Fundpunkt.TK25Quadrant
@@ -205,7 +205,7 @@ Partial Public Class clsBeobachtung
 
     ' The stored raster strings are rebuilt when they are shorter than required, empty, "0" or not
     ' numeric. A longer string is kept, so raising the precision does not shorten it. For example,
-    ' a stored "3" with UTM1 (length 2) is rebuilt.
+    ' a stored "3" with Raster (4tel Quadrant) (length 2) is rebuilt.
     If _Raster.Length < RasterLength Then MakeNeg1 = True
     If _Raster.Trim <> "0" AndAlso _Raster.Trim <> "" Then
       If Standard.Components.clsGlobalFunctions.IsNumber(_Raster) = False Then MakeNeg1 = True
@@ -229,7 +229,7 @@ Partial Public Class clsBeobachtung
       ' When the toleranz has been degraded the funktions above are not updating the raster values
       If _MTB.HasValue Then
         Select Case _ID_Toleranz
-          Case CInt(clsEnums.eToleranz.genau_bis_100_m), CInt(clsEnums.eToleranz.genau_100_bis_500_m)
+          Case CInt(clsEnums.eToleranz.Raster_MTB), CInt(clsEnums.eToleranz.ungenau)
             Raster = ""
           Case Else
             Raster = _App.NetObjects.Fundpunkt(RasterLength)
@@ -241,7 +241,7 @@ Partial Public Class clsBeobachtung
       End If
       If _LAEACellCode.HasValue Then
         Select Case _ID_Toleranz
-          Case CInt(clsEnums.eToleranz.genau_bis_100_m), CInt(clsEnums.eToleranz.genau_100_bis_500_m)
+          Case CInt(clsEnums.eToleranz.Raster_MTB), CInt(clsEnums.eToleranz.ungenau)
             LaeaRaster = ""
           Case Else
             LaeaRaster = _App.NetObjects.Fundpunkt.LAEA10RasterValue(RasterLength)
