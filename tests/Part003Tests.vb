@@ -424,6 +424,45 @@ Public Class Part003Tests
         End Try
     End Sub
 
+    ' Job (issue 70.5): with the tile cache on the PostgreSQL server (admin INI "Verbindung WebTileServerCache"), Karte >
+    ' "Kartencache bearbeiten" opens the editor on the file cache and counts its tile.
+    <Fact>
+    Public Sub Karte_EditTileCache_ServerTileCache_ShowsFileCache()
+        Dim Cs = NewDatabase()
+        Dim Dir = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_tiles_" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Dim CacheFile = IO.Path.Combine(Dir, "TileDBv5", "en", "Data.gmdb")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(CacheFile))
+        Using Cache As New Data.SQLite.SQLiteConnection("Data Source=" & CacheFile)
+            Cache.Open()
+            Using cmd = Cache.CreateCommand()
+                cmd.CommandText = "CREATE TABLE Tiles (id INTEGER PRIMARY KEY, X INTEGER, Y INTEGER, Zoom INTEGER, Type INTEGER, CacheTime DATETIME); INSERT INTO Tiles VALUES (1, 4, 3, 3, 1, '2024-06-01 10:00:00')"
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim Main = Start(Cs, Nothing, "Verbindung WebTileServerCache=Provider=NPGSQL;" & Cs & vbCrLf & "WebTileFileCache=" & Dir & vbCrLf)
+        Dim Shown As String = ""
+        Try
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
+            Using Steps As New DialogSteps(Sub(f) f.BeginInvoke(Sub()
+                                                                    Try
+                                                                        Dim Items = CType(CType(f.Controls.Find("PropertyGrid", True).Single, PropertyGrid).SelectedObject, IEnumerable).Cast(Of Object)
+                                                                        Shown = String.Join(", ", Items.Where(Function(i) CObj(i).Kategorie = "Allgemeine Daten" AndAlso {"Datenbank", "Kacheln"}.Contains(CObj(i).Name)).Select(Function(i) CObj(i).Name & ": " & CObj(i).Value))
+                                                                    Finally
+                                                                        f.Close()
+                                                                    End Try
+                                                                End Sub))
+                Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Extras_WebTileServerCache))
+            End Using
+            Assert.Equal("Datenbank: " & CacheFile & ", Kacheln: 1", Shown)
+        Finally
+            Main.Close()
+            Main.Dispose()
+            Data.SQLite.SQLiteConnection.ClearAllPools()
+            IO.Directory.Delete(Dir, True)
+        End Try
+    End Sub
+
     ' Job: in the plain connection dialog's filter list the user picks the INI file's PostgreSQL entry and confirms it with Enter.
     <Fact>
     Public Sub PlainConnection_FilterListEnter_ReturnsChosenDatabase()

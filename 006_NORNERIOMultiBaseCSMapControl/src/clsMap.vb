@@ -1209,7 +1209,10 @@ Public Class clsMap
         Try
             If Me.Application.Parameter.ConnectionStringWebTileServer.Value.Trim = "" And Me.Application.Parameter.WebTileFileCache.Value.Trim = "" Then Return False
 
-            If Me.Application.Parameter.ConnectionStringWebTileServer.Value.Trim <> "" Then
+            ' Mono has no OLE DB: its OleDbConnection constructor throws, and the finaliser of that
+            ' half-made object throws again and ends the program. Under Mono the server cache is left
+            ' out, so oleConn stays Nothing and the local cache branch below runs.
+            If Me.Application.Parameter.ConnectionStringWebTileServer.Value.Trim <> "" AndAlso Type.GetType("Mono.Runtime") Is Nothing Then
                 oleConn = New OleDb.OleDbConnection
                 ' SQLOLEDB takes Integrated Security=SSPI, so a SqlClient-style "True" in the
                 ' stored string is rewritten before opening.

@@ -44,11 +44,13 @@ Partial Public Class frmGMapEditor
 
     ''' <summary>
     ''' Opens the server cache over OLE DB and the local SQLite cache file, each only when its
-    ''' setting is not blank.
+    ''' setting is not blank. Mono has no OLE DB: its OleDbConnection constructor throws, and the
+    ''' finaliser of that half-made object throws again and ends the program. Under Mono the server
+    ''' cache is therefore left out and the form uses the local cache file.
     ''' </summary>
     Private Sub ConnectDatabase()
         Try
-            If Application.Parameter.ConnectionStringWebTileServer.Value.Trim <> "" Then
+            If Application.Parameter.ConnectionStringWebTileServer.Value.Trim <> "" AndAlso Type.GetType("Mono.Runtime") Is Nothing Then
                 _OLEDBConnectionGMAP = New System.Data.OleDb.OleDbConnection
                 ' OLE DB providers take the value SSPI for Windows login, so the SqlClient form
                 ' "Integrated Security=True" is rewritten before opening.
