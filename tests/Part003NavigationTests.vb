@@ -182,6 +182,7 @@ Public Class Part003NavigationTests
                                     If f Is Nothing Then Exit Sub
                                     If f.Controls.Find("txtShapeFile", True).Length = 0 Then f.Close() : Exit Sub   ' "Der Export wurde abgeschlossen."
                                     CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
+                                    CType(f.Controls.Find("optDataBase", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True   ' "Gesamte Datenbank" (the default, the Liste page's filter, is not open)
                                     f.DialogResult = DialogResult.OK
                                 End Sub
         Try

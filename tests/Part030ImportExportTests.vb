@@ -21,7 +21,7 @@ Public Class Part030MbcsTests
     End Function
 
     ''' <summary>Next until the page that offers Finish, then Finish (as the user clicks them).</summary>
-    Private Shared Sub Finish(f As Form)
+    Friend Shared Sub Finish(f As Form)
         Dim W = Wizard(f)
         For i = 1 To 20
             If W.SelectedPage.AllowFinish Then Exit For
@@ -171,6 +171,7 @@ Public Class Part030MbcsTests
                               Xml.Checked = True
                               AfterXml = CObj(f).FileName
                               CType(f.Controls.Find("optMBS", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
+                              CType(f.Controls.Find("optDataBase", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True   ' "Gesamte Datenbank" (the default, the Liste page's filter, is not open)
                               Finish(f)
                           End Sub, Sub() ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_MBCE))
             Assert.Equal(IO.Path.Combine(Folder, "export.xml"), AfterXml)

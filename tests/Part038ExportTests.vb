@@ -28,6 +28,24 @@ Public Class Part038ExportTests
         Return Main
     End Function
 
+    ''' <summary>The program with three observations of Laubfrosch saved through the Eingabe page and five of Erdkröte, all
+    ''' at 13.4/52.5, the Liste page filtered to the three of Laubfrosch.</summary>
+    Private Shared Function StartWithFilteredListe(ByRef Cs As String) As frmMain
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Main.Show()
+        Part003NavigationTests.SaveObservations(Main, Cs, 3)
+        Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (1002, @p0, '1.0.0.1002', 'Bufo bufo', 'Erdkröte', 1)", Guid.NewGuid)
+        For i = 1 To 5 : Execute(Cs, "INSERT INTO tblDaten (GUID_Daten, ID_Art, Datum) VALUES (@p0, 1002, @p1)", Guid.NewGuid, #5/1/2024#) : Next
+        Execute(Cs, "UPDATE tblDaten SET xWGS84 = 13.4, yWGS84 = 52.5")
+        Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
+        Dim Liste = Assert.IsType(Of ctlListe)(Main.Page)
+        Part003ListeTests.CountDone(Liste)   ' the Liste loads and counts when opened
+        Assert.True(Liste.SetFilter(clsBeobachtungenList.eFilterModus.BenutzerSQL, "tblDaten.ID_Art=1001", NoMessage:=True))
+        Assert.Equal("3 Treffer", Part003ListeTests.CountDone(Liste))
+        Assert.Equal(3, Liste.FilterItems_List.Count)
+        Return Main
+    End Function
+
     ''' <summary>Clicks an item of the main menu while a timer answers each modal window once: a wizard goes to OnWizard,
     ''' any other window (the closing message) is closed.</summary>
     Private Shared Sub ClickMenu(Main As frmMain, Menu As String, Item As eMenuConstants, OnWizard As Action(Of Form))
@@ -63,6 +81,7 @@ Public Class Part038ExportTests
         Try
             ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_Shape_ShapeFile, Sub(f)
                                                                                           CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
+                                                                                          CType(f.Controls.Find("optDataBase", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True   ' "Gesamte Datenbank" (the default, the Liste page's filter, is not open)
                                                                                           f.DialogResult = DialogResult.OK
                                                                                       End Sub)
             Dim Shape = DotSpatial.Data.FeatureSet.Open(File)
@@ -83,6 +102,7 @@ Public Class Part038ExportTests
         Try
             ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_XLSX, Sub(f)
                                                                                 CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
+                                                                                CType(f.Controls.Find("optDataBase", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True   ' "Gesamte Datenbank" (the default, the Liste page's filter, is not open)
                                                                                 f.DialogResult = DialogResult.OK
                                                                             End Sub)
             Using Doc = DocumentFormat.OpenXml.Packaging.SpreadsheetDocument.Open(File, False)
@@ -217,6 +237,95 @@ Public Class Part038ExportTests
             Assert.Equal(Wizard, Opened)
         Finally
             Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 70 item 2): Export > Webservice, Werbeo with the wizard's "Aktueller Filter" (its default) maps the species
+    ' of the Liste page's filter and sends those observations (Weiter threw a NullReferenceException: the wizard opened
+    ' without the filter).
+    <Fact>
+    Public Sub Werbeo_ActiveFilter_SendsListObservations()
+        Dim Cs As String = ""
+        Dim Main = StartWithFilteredListe(Cs)
+        Dim Free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Free.Start() : Dim Port = CType(Free.LocalEndpoint, Net.IPEndPoint).Port : Free.Stop()
+        Dim OldURL = Part030CloudShapeTests.SetSetting("WerbeoURL", "http://localhost:" & Port & "/werbeo/api/v1")
+        ' The wizard saves its login, options and species mapping; they are put back afterwards.
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
+        Dim Sections = {"Assistents.frmAssiExportWerbeo", "Assistents.frmAssiExportWerbeo_ArtMapping_3"}
+        Dim Saved = Sections.Select(Function(s) Registry.Get34uFormSettingKeys(Title, s).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, s, k, ""))).ToList
+        Dim Seen As New List(Of String), Tm As Timer() = {}, Mapped As New List(Of Integer)
+        Using Srv As New WerbeoServiceStandIn.WerbeoServer(Port, New Dictionary(Of String, String) From {{"wb@example.org", "geheim"}},
+                                                           New Dictionary(Of Integer, String) From {{3, "Flora"}}, New Dictionary(Of Integer, String) From {{77, "Hyla arborea"}})
+            Try
+                Srv.Start()
+                Dim Rest As New clsREST_Werbeo(Main.Application)
+                Dim Survey As New clsREST_Werbeo_Survey With {.name = "MBCS Frösche"}
+                Survey.AddTag("MBCS")
+                Rest.CreateSurvey(Rest.CheckLoginData("wb@example.org", "geheim"), 3, Survey, "")
+                Tm = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.Assistents.frmAssiExportWerbeo)(Seen,
+                    Sub(f)
+                        Dim W = CType(f.Controls.Find("WizardControl", True)(0), Syncfusion.Windows.Forms.Tools.WizardControl)
+                        W.NextButton.PerformClick()
+                        CType(f.Controls.Find("txtBenutzername", True)(0), Object).Value = "wb@example.org"
+                        CType(f.Controls.Find("txtPassword", True)(0), Object).Value = "geheim"
+                        W.NextButton.PerformClick()
+                        Pick(f, "txtPortal", "Flora")
+                        Pick(f, "txtSurvey", "MBCS Frösche")
+                        W.NextButton.PerformClick()
+                        Mapped.AddRange(CObj(f).ArtMapping.Keys)
+                        W.FinishButton.PerformClick()
+                    End Sub)
+                Main.Menu_Clicked(eMenuConstants.cMenu_Export_REST_Werbeo)
+                Assert.Equal({1001}, Mapped)
+                Assert.Equal({77, 77, 77}, Srv.Occurrences.Select(Function(o) CInt(o("taxon")("id"))))
+            Finally
+                For Each t In Tm : t.Dispose() : Next
+                Part030CloudShapeTests.SetSetting("WerbeoURL", OldURL)
+                For i = 0 To Sections.Length - 1
+                    For Each Key In Registry.Get34uFormSettingKeys(Title, Sections(i))
+                        If Saved(i).ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Sections(i), Key, Saved(i)(Key)) Else Registry.Delete34uFormSetting(Title, Sections(i), Key)
+                    Next
+                Next
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    ' Job (issue 70 item 3): Export > Shape and Export > MultiBaseCS-Datei with the wizards' "Aktueller Filter" (their
+    ' default) export the observations of the Liste page's filter (both exported the whole database).
+    <Fact>
+    Public Sub ShapeAndMbcs_ActiveFilter_ExportListObservations()
+        Dim Cs As String = ""
+        Dim Main = StartWithFilteredListe(Cs)
+        Dim Dir = IO.Path.Combine(IO.Path.GetTempPath(), "p070_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Dir)
+        Dim Shp = IO.Path.Combine(Dir, "beob.shp"), Mbce As String = ""
+        ' The MBCS wizard proposes the last file name it was finished with; it is put back afterwards.
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
+        Dim LastName = Registry.Get34uFormSetting(Title, "Assistents.frmAssiExportMBCS", "FileName", "")
+        Try
+            ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_Shape_ShapeFile, Sub(f)
+                                                                                          CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = Shp
+                                                                                          f.DialogResult = DialogResult.OK
+                                                                                      End Sub)
+            Assert.Equal(3, DotSpatial.Data.FeatureSet.Open(Shp).Features.Count)
+            ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_MBCE, Sub(f)
+                                                                                Dim Field As Object = f.Controls.Find("txtFileName", True)(0)
+                                                                                Mbce = IO.Path.Combine(Dir, "export" & IO.Path.GetExtension(CStr(Field.Value)))
+                                                                                Field.Value = Mbce
+                                                                                Part030MbcsTests.Finish(f)
+                                                                            End Sub)
+            Using c As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & Mbce)
+                c.Open()
+                Using cmd As New System.Data.SqlServerCe.SqlCeCommand("SELECT COUNT(*) FROM tblDaten", c)
+                    Assert.Equal(3, CInt(cmd.ExecuteScalar()))
+                End Using
+            End Using
+        Finally
+            Registry.Save34uFormSetting(Title, "Assistents.frmAssiExportMBCS", "FileName", LastName)
+            Main.Dispose()
+            IO.Directory.Delete(Dir, True)
         End Try
     End Sub
 

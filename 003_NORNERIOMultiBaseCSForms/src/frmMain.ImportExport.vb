@@ -167,10 +167,12 @@ Partial Public Class frmMain
         If Not _ExportMenu.ContainsKey(MenuItem) Then Exit Sub
         Dim Export As New Interfaces.clsExport With {.Application = _App, .Type = _ExportMenu(MenuItem)}
         If _ExportXMLType.ContainsKey(MenuItem) Then Export.Properties_Export_XML_Beobachtungen.Export_Type = _ExportXMLType(MenuItem)
+        ' The Werbeo wizard lists the species of the active filter when it opens, so it gets the Liste page's filter first.
+        Dim Liste As Control = Nothing
+        Export.Properties_Export_REST_Werbeo.GUID_Daten_Filter = If(_Pages.TryGetValue(UserControls.ShortcutBar.eModule.Liste, Liste), CType(Liste, ctlListe).FilterItems_List, New List(Of String))
         If Not Export.ShowAssistent() Then Exit Sub
         ' The engines export the observations the host hands on: for the whole database, all of them; for the active
         ' filter, those of the Liste page's filter.
-        Dim Liste As Control = Nothing
         If Export.DataSourceMode = eDataSourceMode.DataBase Then
             Export.Observations.AddDataTable(_App.Database.GetDataset("SELECT GUID_Daten FROM tblDaten").Tables(0), "GUID_Daten")
         ElseIf Export.DataSourceMode = eDataSourceMode.ActiveFilter AndAlso _Pages.TryGetValue(UserControls.ShortcutBar.eModule.Liste, Liste) Then

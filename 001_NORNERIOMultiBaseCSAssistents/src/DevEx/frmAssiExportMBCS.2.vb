@@ -60,13 +60,13 @@ Partial Public Class frmAssiExportMBCS
 
     Public ReadOnly Property DataSourceModus As clsEnums.eDataSourceMode
         Get
-            ' If neither option is checked, the mode is Beides.
+            ' If neither option is checked, the mode is the active filter.
             If optDataBase.Checked = True Then
                 Return clsEnums.eDataSourceMode.DataBase
             ElseIf optNoData.Checked = True Then
                 Return clsEnums.eDataSourceMode.EmptyDataBase
             Else
-                Return clsEnums.eDataSourceMode.DataBase
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property

@@ -43,7 +43,7 @@ Partial Public Class frmAssiExportShape
             If optDataBase.Checked Then
                 Return clsEnums.eDataSourceMode.DataBase
             Else
-                Return clsEnums.eDataSourceMode.DataBase
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property
