@@ -242,7 +242,8 @@ Public Class Part038ExportTests
 
     ' Job (issue 70 item 2): Export > Webservice, Werbeo with the wizard's "Aktueller Filter" (its default) maps the species
     ' of the Liste page's filter and sends those observations (Weiter threw a NullReferenceException: the wizard opened
-    ' without the filter).
+    ' without the filter). Job (issue 66 item 2): portal and project are chosen from the lists the portal (the stand-in)
+    ' gives, and the observations reach that project (both fields were plain boxes showing "0").
     <Fact>
     Public Sub Werbeo_ActiveFilter_SendsListObservations()
         Dim Cs As String = ""
@@ -333,58 +334,6 @@ Public Class Part038ExportTests
     Private Shared Sub Pick(f As Form, Field As String, Text As String)
         Dim Combo = f.Controls.Find(Field, True)(0).Controls.OfType(Of DevExpress.XtraEditors.ComboBoxEdit)().Single(Function(c) c.Visible)
         Combo.SelectedIndex = Combo.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList().IndexOf(Text)
-    End Sub
-
-    ' Job (issue 66 item 2): Export > Webservice, Werbeo: portal and project are chosen from the lists the portal (the
-    ' stand-in) gives, and the observation reaches that project (both fields were plain boxes showing "0"; the wizard
-    ' stopped with "Bitte wählen Sie ein Portal für den Export aus.").
-    <Fact>
-    Public Sub Werbeo_PortalAndProjectChosenFromLists_ObservationReachesPortal()
-        Dim Cs As String = ""
-        Dim Main = StartWithObservation(Cs)
-        Dim Free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        Free.Start() : Dim Port = CType(Free.LocalEndpoint, Net.IPEndPoint).Port : Free.Stop()
-        Dim OldURL = Part030CloudShapeTests.SetSetting("WerbeoURL", "http://localhost:" & Port & "/werbeo/api/v1")
-        ' The wizard saves its login, options and species mapping; they are put back afterwards.
-        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
-        Dim Sections = {"Assistents.frmAssiExportWerbeo", "Assistents.frmAssiExportWerbeo_ArtMapping_3"}
-        Dim Saved = Sections.Select(Function(s) Registry.Get34uFormSettingKeys(Title, s).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, s, k, ""))).ToList
-        Dim Seen As New List(Of String), Tm As Timer() = {}
-        Using Srv As New WerbeoServiceStandIn.WerbeoServer(Port, New Dictionary(Of String, String) From {{"wb@example.org", "geheim"}},
-                                                           New Dictionary(Of Integer, String) From {{3, "Flora"}}, New Dictionary(Of Integer, String) From {{77, "Hyla arborea"}})
-            Try
-                Srv.Start()
-                Dim Rest As New clsREST_Werbeo(Main.Application)
-                Dim Survey As New clsREST_Werbeo_Survey With {.name = "MBCS Frösche"}
-                Survey.AddTag("MBCS")
-                Rest.CreateSurvey(Rest.CheckLoginData("wb@example.org", "geheim"), 3, Survey, "")
-                Tm = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.Assistents.frmAssiExportWerbeo)(Seen,
-                    Sub(f)
-                        Dim W = CType(f.Controls.Find("WizardControl", True)(0), Syncfusion.Windows.Forms.Tools.WizardControl)
-                        CType(f.Controls.Find("optDataBase", True)(0), ComponentFactory.Krypton.Toolkit.KryptonRadioButton).Checked = True
-                        W.NextButton.PerformClick()
-                        CType(f.Controls.Find("txtBenutzername", True)(0), Object).Value = "wb@example.org"
-                        CType(f.Controls.Find("txtPassword", True)(0), Object).Value = "geheim"
-                        W.NextButton.PerformClick()
-                        Pick(f, "txtPortal", "Flora")
-                        Pick(f, "txtSurvey", "MBCS Frösche")
-                        W.NextButton.PerformClick()
-                        W.FinishButton.PerformClick()
-                    End Sub)
-                Main.Menu_Clicked(eMenuConstants.cMenu_Export_REST_Werbeo)
-                Assert.Equal("frmAssiExportWerbeo", Seen(0))
-                Assert.Equal(77, CInt(Srv.Occurrences.Single()("taxon")("id")))
-            Finally
-                For Each t In Tm : t.Dispose() : Next
-                Part030CloudShapeTests.SetSetting("WerbeoURL", OldURL)
-                For i = 0 To Sections.Length - 1
-                    For Each Key In Registry.Get34uFormSettingKeys(Title, Sections(i))
-                        If Saved(i).ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Sections(i), Key, Saved(i)(Key)) Else Registry.Delete34uFormSetting(Title, Sections(i), Key)
-                    Next
-                Next
-                Main.Dispose()
-            End Try
-        End Using
     End Sub
 
     ' Job (issue 66 item 4): Export > BirdBase, SDF-Datei to two new files typed into the file page's fields, then
