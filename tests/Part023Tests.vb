@@ -423,6 +423,56 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    ' Job (issue 73.2): a square digitised in the first view of a new empty layer is stored as a square.
+    <Fact>
+    Public Sub MapControl_StoresSquareDigitisedInFirstView()
+        WithMap(Sub(mc, shp)
+                    Dim neu = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "flaechen.shp")
+                    CreateShapefile(mc, "devCreateShapeFile", neu)
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Dim mouse = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Friendly(Of ListBox)(mc, "Legend").SelectedIndex = 0
+                    Friendly(Of ToolStripButton)(mc, "devStartDigitalisierung").PerformClick()
+                    For Each p In {New Point(100, 100), New Point(300, 100), New Point(300, 300), New Point(100, 300)}
+                        mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+                    Next
+                    mouse("OnMouseDoubleClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, 100, 300, 0)})
+                    Dim box = Assert.Single(DotSpatial.Data.FeatureSet.Open(neu).Features).Geometry.EnvelopeInternal
+                    Assert.True(box.Width > 0)
+                    Assert.Equal(box.Width, box.Height, 6)
+                End Sub)
+    End Sub
+
+    ' Job (issue 73.3): "Shape-Datei Attributfeld hinzufügen" (String, Feldgröße 20) on an own shapefile with Name C20 / Nr N5:
+    ' the saved .dbf has the new field as C20 and keeps the widths of its own fields.
+    <Fact>
+    Public Sub MapControl_AddedFieldAndOwnFieldsKeepTheirWidths()
+        WithMap(Sub(mc, shp)
+                    Dim own = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "eigen.shp")
+                    Using w = NetTopologySuite.IO.Esri.Shapefile.OpenWrite(own, New NetTopologySuite.IO.Esri.Shapefiles.Writers.ShapefileWriterOptions(NetTopologySuite.IO.Esri.ShapeType.Point, {New NetTopologySuite.IO.Esri.Dbf.Fields.DbfCharacterField("Name", 20), New NetTopologySuite.IO.Esri.Dbf.Fields.DbfNumericInt32Field("Nr", 5)}))
+                        w.Write(New NetTopologySuite.Features.Feature(New NetTopologySuite.Geometries.Point(8, 49), New NetTopologySuite.Features.AttributesTable From {{"Name", "Eiche"}, {"Nr", 7}}))
+                    End Using
+                    mc.AddLayer_File(own, True)
+                    Friendly(Of ListBox)(mc, "Legend").SelectedIndex = 0
+                    Dim Answer As New Timer With {.Interval = 200}
+                    AddHandler Answer.Tick, Sub()
+                                                Dim f = TryCast(Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible), NORNERIO.Standard.DesktopGIS.frmCreateShapeField)
+                                                If f Is Nothing Then Return
+                                                Answer.Stop()
+                                                CObj(f.Controls.Find("txtFieldName", True)(0)).Value = "Typ"
+                                                CObj(f.Controls.Find("txtFieldSize", True)(0)).Value = "20"
+                                                Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                            End Sub
+                    Answer.Start()
+                    Friendly(Of ToolStripButton)(mc, "cmdAddShapeField").PerformClick()
+                    Answer.Dispose()
+                    ' the dBASE header: 32-byte field descriptors from byte 32 (name, type at 11, width at 16)
+                    Dim dbf = IO.File.ReadAllBytes(IO.Path.ChangeExtension(own, ".dbf"))
+                    Dim fields = Enumerable.Range(0, (dbf(8) + dbf(9) * 256 - 33) \ 32).Select(Function(i) System.Text.Encoding.ASCII.GetString(dbf, 32 + i * 32, 11).TrimEnd(ChrW(0)) & " " & ChrW(dbf(43 + i * 32)) & dbf(48 + i * 32)).ToArray()
+                    Assert.Equal({"Name C20", "Nr N5", "Typ C20"}, fields)
+                End Sub)
+    End Sub
+
     <Fact>
     Public Sub MapControl_ZoomsToSelectionWidenedByATenth()
         WithMap(Sub(mc, shp)

@@ -492,10 +492,16 @@ Namespace DotSpatial.Data
                 list.Add(New NetTopologySuite.Features.Feature(f.Geometry, attrs))
             Next
             Dim prj = If(Projection Is Nothing, Nothing, Projection.ToEsriString())
+            ' The dBASE fields: a text column as wide as its MaxLength (a new field's Feldgröße), a column read from a shapefile
+            ' as its header gave it (width, decimals), any other with NetTopologySuite's default for its type.
+            Dim fields = DataTable.Columns.Cast(Of DataColumn)().Select(Function(c) If(c.DataType Is GetType(String) AndAlso c.MaxLength > 0, New NetTopologySuite.IO.Esri.Dbf.Fields.DbfCharacterField(fieldNames(c), Math.Min(c.MaxLength, 254)), If(TryCast(c.ExtendedProperties("DbfField"), NetTopologySuite.IO.Esri.Dbf.Fields.DbfField), NetTopologySuite.IO.Esri.Dbf.Fields.DbfField.Create(fieldNames(c), c.DataType)))).ToArray()
+            ' The shape type of the first shape (as NetTopologySuite's WriteAllFeatures takes it), else of the feature type.
+            Dim g = list.Select(Function(x) x.Geometry).FirstOrDefault(Function(x) x IsNot Nothing AndAlso Not x.IsEmpty)
+            Using w = NetTopologySuite.IO.Esri.Shapefile.OpenWrite(fileName, New NetTopologySuite.IO.Esri.Shapefiles.Writers.ShapefileWriterOptions(If(g Is Nothing, ShapeTypes(FeatureType), NetTopologySuite.IO.Esri.Shapefile.GetShapeType(g)), fields) With {.Projection = prj})
+                w.Write(list)
+            End Using
             If list.Count = 0 Then
                 ' A set without features: the headers of its shape type and the dBASE fields, no records.
-                Dim fields = DataTable.Columns.Cast(Of DataColumn)().Select(Function(c) NetTopologySuite.IO.Esri.Dbf.Fields.DbfField.Create(fieldNames(c), c.DataType)).ToArray()
-                NetTopologySuite.IO.Esri.Shapefile.OpenWrite(fileName, New NetTopologySuite.IO.Esri.Shapefiles.Writers.ShapefileWriterOptions(ShapeTypes(FeatureType), fields) With {.Projection = prj}).Dispose()
                 ' NetTopologySuite leaves the file length (byte 24, big-endian, in 16-bit words) 0 without records; an empty file's is the header's 50.
                 For Each ext In {".shp", ".shx"}
                     Using s = File.OpenWrite(Path.ChangeExtension(fileName, ext))
@@ -503,8 +509,6 @@ Namespace DotSpatial.Data
                         s.Write(New Byte() {0, 0, 0, 50}, 0, 4)
                     End Using
                 Next
-            Else
-                NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures(list, fileName, prj)
             End If
             Me.Filename = fileName
             If String.IsNullOrEmpty(Name) Then Name = Path.GetFileNameWithoutExtension(fileName)
@@ -536,10 +540,11 @@ Namespace DotSpatial.Data
             Dim read = NetTopologySuite.IO.Esri.Shapefile.ReadAllFeatures(fileName, options)
             DataTable = New DataTable()
             _features = New FeatureList(Me)
-            ' The columns are the dBASE header's fields (a file without records has them too), typed as their values are read.
+            ' The columns are the dBASE header's fields (a file without records has them too), typed as their values are read;
+            ' each keeps its field (width, decimals) for SaveAs.
             Using reader = NetTopologySuite.IO.Esri.Shapefile.OpenRead(fileName, options)
                 For Each fld In reader.Fields
-                    DataTable.Columns.Add(fld.Name, If(TypeOf fld Is NetTopologySuite.IO.Esri.Dbf.Fields.DbfNumericField, fld.GetType().BaseType.GetGenericArguments()(0), If(fld.FieldType = NetTopologySuite.IO.Esri.Dbf.DbfType.Date, GetType(Date), If(fld.FieldType = NetTopologySuite.IO.Esri.Dbf.DbfType.Logical, GetType(Boolean), GetType(String)))))
+                    DataTable.Columns.Add(fld.Name, If(TypeOf fld Is NetTopologySuite.IO.Esri.Dbf.Fields.DbfNumericField, fld.GetType().BaseType.GetGenericArguments()(0), If(fld.FieldType = NetTopologySuite.IO.Esri.Dbf.DbfType.Date, GetType(Date), If(fld.FieldType = NetTopologySuite.IO.Esri.Dbf.DbfType.Logical, GetType(Boolean), GetType(String))))).ExtendedProperties("DbfField") = fld
                 Next
             End Using
             For Each rf In read

@@ -804,17 +804,29 @@ Namespace DotSpatial.Controls
             End Get
             Set(value As Extent)
                 If value Is Nothing OrElse value.IsEmpty Then Return
-                Dim e = value.Clone()
-                If Width > 0 AndAlso Height > 0 AndAlso e.Width > 0 AndAlso e.Height > 0 Then
-                    Dim sx = e.Width / Width, sy = e.Height / Height, s = Math.Max(sx, sy)
-                    Dim c = e.Center
-                    e = New Extent(c.X - s * Width / 2, c.Y - s * Height / 2, c.X + s * Width / 2, c.Y + s * Height / 2)
-                End If
+                Dim e = OneScale(value)
                 _ViewExtents = e : _ExtentsInitialized = True
                 RaiseEvent ViewExtentsChanged(Me, New ExtentArgs(e))
                 Invalidate()
             End Set
         End Property
+
+        ''' <summary>The extent widened so that both axes keep one scale on the control.</summary>
+        Private Function OneScale(value As Extent) As Extent
+            Dim e = value.Clone()
+            If Width > 0 AndAlso Height > 0 AndAlso e.Width > 0 AndAlso e.Height > 0 Then
+                Dim sx = e.Width / Width, sy = e.Height / Height, s = Math.Max(sx, sy)
+                Dim c = e.Center
+                e = New Extent(c.X - s * Width / 2, c.Y - s * Height / 2, c.X + s * Width / 2, c.Y + s * Height / 2)
+            End If
+            Return e
+        End Function
+
+        ''' <summary>Until a view is set, the start view (the world) keeps one scale on both axes at the map's size.</summary>
+        Protected Overrides Sub OnResize(e As EventArgs)
+            MyBase.OnResize(e)
+            If Not _ExtentsInitialized Then _ViewExtents = OneScale(New Extent(-180, -90, 180, 90))
+        End Sub
 
         Public ReadOnly Property Extent As Extent
             Get
