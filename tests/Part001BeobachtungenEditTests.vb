@@ -186,8 +186,40 @@ Public Class Part001BeobachtungenEditTests
         End Try
     End Sub
 
+    ' Job (issue 73.4): a field the wizard offers beyond its first short lists is stored on the two selected observations
+    ' in the column its change log names: Beobachter and Einheit picked by name from their lists, "Anzahl (Maximum)" and
+    ' "Länge Flügel" (tblDatenZusatz, its rows added) typed. The third observation keeps its value.
+    <Theory>
+    <InlineData(clsEnums.eEditDataField.Beobachter, "Muster, Max", "(SELECT Beobachter FROM tblBeobachter b WHERE b.GUID_Beobachter = d.GUID_Beobachter)")>
+    <InlineData(clsEnums.eEditDataField.Einheit, "Exemplare", "(SELECT Einheit FROM tblEinheiten e WHERE e.ID_Einheit = d.ID_Einheit)")>
+    <InlineData(clsEnums.eEditDataField.Anzahl_Max, "99", "d.Anzahl_Max::text")>
+    <InlineData(clsEnums.eEditDataField.Fluegellaenge, "72", "z.LenFluegel::text")>
+    Public Sub Wizard_FromList_StoresTheOfferedFieldInItsColumn(Field As clsEnums.eEditDataField, Typed As String, Stored As String)
+        Dim Main As frmMain = Nothing
+        Try
+            Dim Cs As String = Nothing
+            Dim Rows = EditTwoInList(Main, Cs, Field,
+                                     Sub(Wiz)
+                                         Dim List = Find(Of NORNERIO.Standard.Controls.FilterTextBox)(Wiz, "txtFilterTextBox_Wert")
+                                         If List.Visible Then List.Text = Typed Else Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(Wiz, "txtEingabe_Wert").Value = Typed
+                                     End Sub)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Assert.Equal({Typed, Typed, ""}, Rows.Select(Function(r)
+                                                                 Using cmd As New NpgsqlCommand("SELECT COALESCE(" & Stored & ", '') FROM tblDaten d LEFT JOIN tblDatenZusatz z ON z.GUID_Daten = d.GUID_Daten WHERE d.GUID_Daten = @g", c)
+                                                                     cmd.Parameters.AddWithValue("g", New Guid(r.GetValue("GUID_Daten").ToString))
+                                                                     Return CStr(cmd.ExecuteScalar)
+                                                                 End Using
+                                                             End Function).ToArray)
+            End Using
+        Finally
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>
-    ''' On a new database with three observations (dated 10.01.2019), selects the first two in the list, runs the
+    ''' On a new database with three observations (dated 10.01.2019), an observer and a unit, selects the first two in the list, runs the
     ''' list's wizard on them with Field (Fill types its values; Cs is the database) and returns the reloaded list's records, the
     ''' selected ones first.
     ''' </summary>
@@ -212,6 +244,9 @@ Public Class Part001BeobachtungenEditTests
                         cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.ExecuteNonQuery()
                     End Using
                 Next
+                Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter) VALUES (@g, 'Muster, Max'); INSERT INTO tblEinheiten (ID_Einheit, GUID_Einheit, Einheit) VALUES (1, @g, 'Exemplare')", c)
+                    cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.ExecuteNonQuery()
+                End Using
             End Using
             Main.ShowModule(ShortcutBar.eModule.Liste)
             Dim Page = Assert.IsType(Of ctlListe)(Main.Page)

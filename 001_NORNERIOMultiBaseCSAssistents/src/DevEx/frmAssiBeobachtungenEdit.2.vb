@@ -169,7 +169,8 @@ Partial Public Class frmAssiBeobachtungenEdit
                 ' set aside: field not in this version's eEditDataField
                 ' Case eEditDataField.Art_Sichtbestimmt_Lt, eEditDataField.Kartierungstemplate_Code, eEditDataField.ID_Personen, eEditDataField.Kartierungs_Nr, eEditDataField.Verantwortlich, eEditDataField.Objektname, eEditDataField.Gruppen_Nr, eEditDataField.Individuen_Anzahl_maximum, eEditDataField.Ortsangabe, eEditDataField.Genauigkeit_Seehoehe_Oben, eEditDataField.Genauigkeit_Seehoehe_Unten, eEditDataField.Position_lat, eEditDataField.Position_long, eEditDataField.Datum_Bis_unsicher, eEditDataField.GUID_Taxonomie, eEditDataField.Raster_BZ1, eEditDataField.GUID_Ort_Verwaltung, eEditDataField.Raster_TK25, eEditDataField.PositionInfo, eEditDataField.Geogen_Genauigkeit, eEditDataField.Taxonomie_ComName, eEditDataField.Einfuegen_am
                 '     Return False
-                Case eEditDataField.Datum, eEditDataField.Anzahl, eEditDataField.Bemerkung, eEditDataField.Ortsbezeichnung, eEditDataField.WeitereBeobachter, eEditDataField.Quelle
+                Case eEditDataField.Datum, eEditDataField.Anzahl, eEditDataField.Bemerkung, eEditDataField.Ortsbezeichnung, eEditDataField.WeitereBeobachter, eEditDataField.Quelle,
+                     eEditDataField.Merkmal, eEditDataField.Region, eEditDataField.AnzahlDetails, eEditDataField.GeprueftAm, eEditDataField.GeprueftInfo, eEditDataField.Beobachter, eEditDataField.Bestimmer, eEditDataField.GeprueftVon, eEditDataField.Atlas, eEditDataField.Herkunft, eEditDataField.Sammlung
                     Return False
                 Case Else
                     Return True
@@ -205,20 +206,13 @@ Partial Public Class frmAssiBeobachtungenEdit
 
 
     ''' <summary>
-    ''' The source control depends on the chosen field. Text fields read the filter text box, with
-    ''' null becoming "". Numeric-like fields read txtEingabe_Wert. GUID fields read that control's
-    ''' Tag. Datum_Bis_unsicher reads the remark input, and Geprueft reads the check-date input. Any
-    ''' other field yields "".
+    ''' The source control depends on the chosen field. A field picked from a list (the species, a
+    ''' reference field: FieldList) reads the filter text box, with null becoming "". Remark and
+    ''' Geprueft read their own inputs. Any other field reads the typed txtEingabe_Wert.
     ''' </summary>
     Private ReadOnly Property NewValue As String
         Get
             Select Case EditDataField
-
-                Case eEditDataField.Quelle, eEditDataField.Substrat, eEditDataField.Genauigkeit_Anzahl, eEditDataField.Bestimmer
-                    Return NZ(txtFilterTextBox_Wert.Value, "")
-
-                Case eEditDataField.Hoehe, eEditDataField.Datum, eEditDataField.Anzahl, eEditDataField.Ortsbezeichnung, eEditDataField.WeitereBeobachter, eEditDataField.Einheit, eEditDataField.VerhaltenZustand, eEditDataField.Habitat
-                    Return txtEingabe_Wert.Value
 
                 Case eEditDataField.Bemerkung
                     Return txtEingabeBemerkung_Wert.Value
@@ -237,8 +231,22 @@ Partial Public Class frmAssiBeobachtungenEdit
                     Return txtGeprueft_GeprueftAm.Value
 
                 Case Else
-                    Return ""
+                    Return If(EditDataField = eEditDataField.Art OrElse FieldList <> 0, NZ(txtFilterTextBox_Wert.Value, ""), txtEingabe_Wert.Value)
             End Select
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The list of a reference field's values: the combo list named as the clsMemoryData list whose text
+    ''' its change log stores (clsBeobachtungenEdit.StoreOfField), a BirdBase list as BirdBase_ and its
+    ''' column; 0 for a field without one.
+    ''' </summary>
+    Private ReadOnly Property FieldList As clsComboBoxDatasets.eComboDatasetTyp
+        Get
+            Dim Column As String = "", List As clsComboBoxDatasets.eComboDatasetTyp
+            Dim Memory As clsMemoryData.eMemoryDataType = clsBeobachtungenEdit.StoreOfField(EditDataField, Nothing, Column, "")
+            If Memory <> 0 AndAlso ([Enum].TryParse(Memory.ToString, List) OrElse [Enum].TryParse("BirdBase_" & Column.Replace("ID_", ""), List)) Then Return List
+            Return 0
         End Get
     End Property
 

@@ -250,7 +250,7 @@ Namespace DevEx
           Me.txtEingabe_Wert.IsButtonVisible = False
           Me.txtEingabe_Wert.IsReadOnly = False
 
-        Case eEditDataField.WeitereBeobachter, eEditDataField.Anzahl, eEditDataField.Einheit, eEditDataField.Geschlecht, eEditDataField.VerhaltenZustand, eEditDataField.Substrat, eEditDataField.Habitat
+        Case eEditDataField.WeitereBeobachter, eEditDataField.Anzahl, eEditDataField.Geschlecht, eEditDataField.Substrat, eEditDataField.Habitat
           Me.BereichZeigen(Me.grpEingabe, True)
           Me.txtEingabe_Wert.IsButtonVisible = False
           Me.txtEingabe_Wert.IsReadOnly = False
@@ -262,10 +262,17 @@ Namespace DevEx
 
           Me.txtEingabe_Wert.ButtonToolTip = "Datum auswählen ..."
 
-        ' Any field not listed above is edited through the filter text box.
+        ' Any field not listed above is picked in the filter text box when it has a list (the species,
+        ' a reference field: FieldList), else typed into the value box.
         Case Else
-          Me.BereichZeigen(Me.grpFilterTextBox, True)
-          Me.txtFilterTextBox_Wert.IsReadOnly = False
+          If EditDataField = eEditDataField.Art OrElse FieldList <> 0 Then
+            Me.BereichZeigen(Me.grpFilterTextBox, True)
+            Me.txtFilterTextBox_Wert.IsReadOnly = False
+          Else
+            Me.BereichZeigen(Me.grpEingabe, True)
+            Me.txtEingabe_Wert.IsButtonVisible = False
+            Me.txtEingabe_Wert.IsReadOnly = False
+          End If
       End Select
 
       Return True

@@ -1498,6 +1498,24 @@ Namespace DevEx
 
                 '     Me.txtFilterTextBox_Wert.Refresh()
                 '     Me.txtFilterTextBox_Wert.Value = UnbekannteInformation
+
+                ' A reference field picks from the list of its values (FieldList), of all categories; it
+                ' starts empty, so Start without a pick asks "Feldwerte löschen?".
+                Case Else
+                    If FieldList <> 0 Then
+                        Value_Refresh.Clear()
+                        Value_Refresh.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(FieldList))
+
+                        Me.txtFilterTextBox_Wert.Type = FilterTextBox.eType.DropDownList
+                        Me.txtFilterTextBox_Wert.OwnerForm = Me.ParentForm
+                        Me.txtFilterTextBox_Wert.AddDataTable( _
+                          Application.NetObjects.ComboBoxDatasets.StdDataTable(FieldList, True, 0, clsEnums.eAddInType.Unbekannt), _
+                          Application.NetObjects.ComboBoxDatasets.DisplayMember(FieldList), _
+                          Application.NetObjects.ComboBoxDatasets.ValueMember(FieldList), _
+                          Value_Refresh)
+                        Me.txtFilterTextBox_Wert.Refresh()
+                        Me.txtFilterTextBox_Wert.Value = ""
+                    End If
             End Select
 
             ' Mirrors the early exit after RefreshDesign: layout, wait cursor and cursor are
