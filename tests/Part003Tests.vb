@@ -169,33 +169,46 @@ Public Class Part003Tests
         End Using
     End Sub
 
-    ' Job: frmLogin refuses a database user's wrong password (with a message, the dialog stays) and logs the user in with the right one.
+    ' Job (issue 73.1): in a new database the session user Admin switches user management on (Optionen › Benutzerverwaltung,
+    ' Admin's password) and saves; the next start asks for a login, refuses a wrong password (with a message, the dialog
+    ' stays) and logs Admin in with the right one.
     <Fact>
     Public Sub Login_DatabaseUser_WrongPasswordRefused_RightPasswordLogsIn()
-        Dim Main = Start(NewDatabase())
+        Dim Cs = NewDatabase(True)
+        Dim Main = Start(Cs)
         Try
-            Dim App = Main.Application
-            App.User.CreateAdmin(False)
-            Using frm As New NORNERIO.MultiBaseCS.Forms.DevEx.frmLogin, Steps As New DialogSteps
-                frm.Application = App
-                frm.Show()
-                System.Windows.Forms.Application.DoEvents()
-                Field(frm, "cboUserName").Value = "Admin"
-                Field(frm, "txtPassword").Value = "falsch"
-                Dim OK = CType(Field(Field(frm, "FormFooter"), "AcceptButton"), IButtonControl)
-                OK.PerformClick()
-                Assert.Single(Steps.Seen)
-                Assert.NotEqual(DialogResult.OK, frm.DialogResult) ' refused (the session already runs as the admin account without user management)
-                Assert.True(frm.Visible)
-                Field(frm, "txtPassword").Value = "admin"
-                OK.PerformClick()
-                Assert.Single(Steps.Seen)
-                Assert.Equal("Admin", App.User.Login)
-                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Main.Show()
+            Using f As New frmOptions, Steps As New DialogSteps(Sub(p)
+                                                                    CType(p, NORNERIO.Standard.Components.Forms.frmInputExt).Value = "admin"
+                                                                    ClickOK(p)
+                                                                End Sub)
+                f.Application = Main.Application
+                f.Show()
+                f.Section = clsOptionen.eOptionSection.Benutzerverwaltung
+                Dim Check As Object = f.Controls.Find("chkUseLogin", True).Single()
+                Assert.True(Check.Enabled)
+                Check.Checked = True
+                Assert.True(Check.Checked)
+                CType(f.Controls.Find("cmdOK", True).Single(), Button).PerformClick()
             End Using
         Finally
             Main.Dispose()
         End Try
+        ' The clicks run after the timer's tick, so the next tick answers the message that the wrong password brings.
+        Using Steps As New DialogSteps(Sub(l) l.BeginInvoke(Sub()
+                                                                Field(l, "cboUserName").Value = "Admin"
+                                                                Field(l, "txtPassword").Value = "falsch"
+                                                                ClickOK(l)
+                                                                Field(l, "txtPassword").Value = "admin"
+                                                                ClickOK(l)
+                                                            End Sub))
+            Main = Start(Cs)
+            Assert.StartsWith("frmLogin", Steps.Seen(0))
+            Assert.StartsWith("MessageBoxForm", Steps.Seen(1)) ' the wrong password is refused
+            Assert.Equal(2, Steps.Seen.Count)
+            Assert.Equal("Admin", Main.Application.User.Login)
+            Main.Dispose()
+        End Using
     End Sub
 
     ' Job: frmEditIniFile adds a connection item through its item dialog and saves it into the INI file.

@@ -71,7 +71,7 @@ Public Class Part039ReferenzTests
         Try
             Dim App = Main.Application
             Assert.False(CBool(App.UseLogin))
-            Assert.Equal(clsEnums.eUserGroup.Admin_3, App.User.UserGroup)
+            Assert.Equal(clsEnums.eUserGroup.DatenbankAdmin_4, App.User.UserGroup)
             Assert.NotEqual("", If(App.User.GUID_User, "").Trim)
             Assert.True(App.User.EditKorrekturItems)
         Finally

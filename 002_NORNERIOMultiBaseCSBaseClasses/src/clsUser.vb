@@ -446,7 +446,7 @@ Public Class clsUser
 
 #Region "Admin"
     ''' <summary>
-    ''' Creates the admin account (login "Admin", password "admin", group Admin) when none exists;
+    ''' Creates the admin account (login "Admin", password "admin", group database administrator) when none exists;
     ''' with DoReset an existing admin gets that password and the admin rights back.
     ''' </summary>
     Public Function CreateAdmin(DoReset As Boolean) As eCreateAdminStatus
@@ -460,7 +460,7 @@ Public Class clsUser
                 .UserName = "Datenbankadministrator"
             End If
             .SetNewPassword("admin", False)
-            .UserGroup = clsEnums.eUserGroup.Admin_3
+            .UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4
             .Import = GetUserGroupRightsData(.UserGroup, clsEnums.eUserGroupDefaultData.Import, True)
             .Export = GetUserGroupRightsData(.UserGroup, clsEnums.eUserGroupDefaultData.Export, True)
             .ExportMBCS = GetUserGroupRightsData(.UserGroup, clsEnums.eUserGroupDefaultData.ExportMBCS, True)
