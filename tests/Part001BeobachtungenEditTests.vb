@@ -187,13 +187,16 @@ Public Class Part001BeobachtungenEditTests
     End Sub
 
     ' Job (issue 73.4): a field the wizard offers beyond its first short lists is stored on the two selected observations
-    ' in the column its change log names: Beobachter and Einheit picked by name from their lists, "Anzahl (Maximum)" and
-    ' "Länge Flügel" (tblDatenZusatz, its rows added) typed. The third observation keeps its value.
+    ' in the column its change log names: Beobachter, Einheit and Geschlecht picked by name from their lists, "Anzahl (Maximum)"
+    ' and "Länge Flügel" (tblDatenZusatz, its rows added) typed; Ersteller, no column by that name, in the entry page's
+    ' GUID_Creator, picked from the users. The third observation keeps its value.
     <Theory>
     <InlineData(clsEnums.eEditDataField.Beobachter, "Muster, Max", "(SELECT Beobachter FROM tblBeobachter b WHERE b.GUID_Beobachter = d.GUID_Beobachter)")>
     <InlineData(clsEnums.eEditDataField.Einheit, "Exemplare", "(SELECT Einheit FROM tblEinheiten e WHERE e.ID_Einheit = d.ID_Einheit)")>
     <InlineData(clsEnums.eEditDataField.Anzahl_Max, "99", "d.Anzahl_Max::text")>
     <InlineData(clsEnums.eEditDataField.Fluegellaenge, "72", "z.LenFluegel::text")>
+    <InlineData(clsEnums.eEditDataField.Ersteller, "Datenbankadministrator", "(SELECT UserName FROM tblUser u WHERE u.GUID_User = d.GUID_Creator)")>
+    <InlineData(clsEnums.eEditDataField.Geschlecht, "weiblich", "(ARRAY['männlich', 'weiblich'])[z.ID_Geschlecht]")>
     Public Sub Wizard_FromList_StoresTheOfferedFieldInItsColumn(Field As clsEnums.eEditDataField, Typed As String, Stored As String)
         Dim Main As frmMain = Nothing
         Try

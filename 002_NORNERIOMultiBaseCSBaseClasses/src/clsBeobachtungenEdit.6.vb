@@ -198,7 +198,8 @@ Partial Public Class clsBeobachtungenEdit
             ' StoreLogForDaten returns before ClearLogs and the pending log for either table is left untouched.
             Case clsEnums.eEditDataField.DataValid, clsEnums.eEditDataField.KorrekturDataValid, clsEnums.eEditDataField.DruckstatusValid, clsEnums.eEditDataField.DataValidAll
                 Exit Function
-            Case clsEnums.eEditDataField.Biotop
+            ' Biotop (BatBase) is the BatBase entry page's Biotop, clsBeobachtungZusatz.ID_Biotop.
+            Case clsEnums.eEditDataField.Biotop, clsEnums.eEditDataField.BioTopBatBase
                 oLogTable = clsDatenLog.eLogTable.tblDatenZusatz
                 FieldString = "ID_Biotop"
             ' These fields use the enum member name as the column name in tblDatenZusatz, so
@@ -230,7 +231,14 @@ Partial Public Class clsBeobachtungenEdit
             Case clsEnums.eEditDataField.Finger5laenge : FieldString = "Len5Finger"
             Case clsEnums.eEditDataField.Daumenlaenge : FieldString = "LenDaumen"
             Case clsEnums.eEditDataField.GeprueftAm : FieldString = "Datum_GeprueftAm"
-            Case clsEnums.eEditDataField.GeprueftVon : FieldString = "GUID_GeprueftVon"
+            Case clsEnums.eEditDataField.GeprueftVon : FieldString = "GUID_GeprueftVon" : StoreOfField = clsMemoryData.eMemoryDataType.Beobachter
+            Case clsEnums.eEditDataField.Besitzer : FieldString = "GUID_User"
+            Case clsEnums.eEditDataField.Ersteller : FieldString = "GUID_Creator"
+            Case clsEnums.eEditDataField.Zusatzmodul : FieldString = "ID_AddIn"
+            Case clsEnums.eEditDataField.Negativnachweis : FieldString = "ID_Art_Negativnachweis"
+            Case clsEnums.eEditDataField.NichtKartiert : FieldString = "ID_Art_NichtKartiert"
+            ' Monat / Jahr clears the date (clsBeobachtung.SetMonatJahrFromText); the month and year are stored with it.
+            Case clsEnums.eEditDataField.MonatJahr : FieldString = "Datum"
             Case clsEnums.eEditDataField.GeprueftInfo : FieldString = "Geprueft_Info"
             Case clsEnums.eEditDataField.Genauigkeit_Anzahl : FieldString = "ID_GenauigkeitAnzahl"
             Case clsEnums.eEditDataField.Genauigkeit_Datum : FieldString = "ID_GenauigkeitDatum"

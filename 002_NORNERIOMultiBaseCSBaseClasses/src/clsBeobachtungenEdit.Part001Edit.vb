@@ -46,7 +46,7 @@ Partial Public Class clsBeobachtungenEdit
     End Function
 
     ''' <summary>
-    ''' Writes NewValue into the column of Field (a date with its month and year) for the records
+    ''' Writes NewValue into the column of Field (a date with its month and year; Monat / Jahr as these, the date cleared) for the records
     ''' GUIDs (formatted GUIDs, comma separated), limited to the categories ID_Kategories when given.
     ''' Last_Update_Count holds the rows written; False when the field has no column of its own.
     ''' </summary>
@@ -63,6 +63,9 @@ Partial Public Class clsBeobachtungenEdit
                     ' As on the entry page, clsBeobachtung.Datum sets the month and year with the date.
                     Beob.Datum = Date.ParseExact(NewValue.Trim, {"dd.MM.yyyy", "d.M.yyyy", "yyyy-MM-dd"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None)
                     Value = Beob.Datum
+                Case clsEnums.eEditDataField.MonatJahr
+                    ' As on the entry page, the month and year without the date (stored below).
+                    If Not Beob.SetMonatJahrFromText(NewValue) Then Throw New FormatException("'" & NewValue & "' ist kein Monat / Jahr.")
                 Case clsEnums.eEditDataField.Hoehe, clsEnums.eEditDataField.Art
                     Value = CLng(NewValue)
                 Case Else
@@ -78,7 +81,7 @@ Partial Public Class clsBeobachtungenEdit
         If Table <> "tblDaten" Then ExecuteParam(Application, ("INSERT INTO tblDatenZusatz (GUID_Daten) SELECT GUID_Daten FROM tblDaten WHERE GUID_Daten IN (" & GUIDs & ") AND GUID_Daten NOT IN (SELECT GUID_Daten FROM tblDatenZusatz)").Replace("{", "{{").Replace("}", "}}"))
         Last_Update_Count = ExecuteParam(Application, SQL.Replace("{", "{{").Replace("}", "}}").Replace("{{0}}", "{0}"), Value)
         If Table <> "tblDaten" Then ExecuteParam(Application, ("UPDATE tblDaten SET Date_Changed=" & DateChanged & " WHERE GUID_Daten IN (" & GUIDs & ")").Replace("{", "{{").Replace("}", "}}"))
-        ' The date's month and year are stored with it; a cleared date leaves them, as the entry page does.
+        ' The date's (or Monat / Jahr's) month and year are stored with it; a cleared date leaves them, as the entry page does.
         If Beob.Jahr.HasValue Then ExecuteParam(Application, "UPDATE tblDaten SET Monat={0}, Jahr={1} WHERE GUID_Daten IN (" & GUIDs.Replace("{", "{{").Replace("}", "}}") & ")", Beob.Monat, Beob.Jahr)
         Return True
     End Function

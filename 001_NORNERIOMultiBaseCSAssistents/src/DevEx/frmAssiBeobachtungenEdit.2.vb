@@ -170,7 +170,8 @@ Partial Public Class frmAssiBeobachtungenEdit
                 ' Case eEditDataField.Art_Sichtbestimmt_Lt, eEditDataField.Kartierungstemplate_Code, eEditDataField.ID_Personen, eEditDataField.Kartierungs_Nr, eEditDataField.Verantwortlich, eEditDataField.Objektname, eEditDataField.Gruppen_Nr, eEditDataField.Individuen_Anzahl_maximum, eEditDataField.Ortsangabe, eEditDataField.Genauigkeit_Seehoehe_Oben, eEditDataField.Genauigkeit_Seehoehe_Unten, eEditDataField.Position_lat, eEditDataField.Position_long, eEditDataField.Datum_Bis_unsicher, eEditDataField.GUID_Taxonomie, eEditDataField.Raster_BZ1, eEditDataField.GUID_Ort_Verwaltung, eEditDataField.Raster_TK25, eEditDataField.PositionInfo, eEditDataField.Geogen_Genauigkeit, eEditDataField.Taxonomie_ComName, eEditDataField.Einfuegen_am
                 '     Return False
                 Case eEditDataField.Datum, eEditDataField.Anzahl, eEditDataField.Bemerkung, eEditDataField.Ortsbezeichnung, eEditDataField.WeitereBeobachter, eEditDataField.Quelle,
-                     eEditDataField.Merkmal, eEditDataField.Region, eEditDataField.AnzahlDetails, eEditDataField.GeprueftAm, eEditDataField.GeprueftInfo, eEditDataField.Beobachter, eEditDataField.Bestimmer, eEditDataField.GeprueftVon, eEditDataField.Atlas, eEditDataField.Herkunft, eEditDataField.Sammlung
+                     eEditDataField.Merkmal, eEditDataField.Region, eEditDataField.AnzahlDetails, eEditDataField.GeprueftAm, eEditDataField.GeprueftInfo, eEditDataField.Beobachter, eEditDataField.Bestimmer, eEditDataField.GeprueftVon, eEditDataField.Atlas, eEditDataField.Herkunft, eEditDataField.Sammlung,
+                     eEditDataField.Besitzer, eEditDataField.Ersteller, eEditDataField.MonatJahr
                     Return False
                 Case Else
                     Return True
@@ -238,14 +239,23 @@ Partial Public Class frmAssiBeobachtungenEdit
 
     ''' <summary>
     ''' The list of a reference field's values: the combo list named as the clsMemoryData list whose text
-    ''' its change log stores (clsBeobachtungenEdit.StoreOfField), a BirdBase list as BirdBase_ and its
-    ''' column; 0 for a field without one.
+    ''' its change log stores (clsBeobachtungenEdit.StoreOfField), else named as its ID_ or GUID_ column
+    ''' without that prefix, a BirdBase list as BirdBase_ and that name; for the columns whose list is named
+    ''' otherwise the list their entry page takes; 0 for a field without one.
     ''' </summary>
     Private ReadOnly Property FieldList As clsComboBoxDatasets.eComboDatasetTyp
         Get
             Dim Column As String = "", List As clsComboBoxDatasets.eComboDatasetTyp
             Dim Memory As clsMemoryData.eMemoryDataType = clsBeobachtungenEdit.StoreOfField(EditDataField, Nothing, Column, "")
-            If Memory <> 0 AndAlso ([Enum].TryParse(Memory.ToString, List) OrElse [Enum].TryParse("BirdBase_" & Column.Replace("ID_", ""), List)) Then Return List
+            Dim Name As String = Column.Replace("GUID_", "").Replace("ID_", "")
+            Select Case Column
+                Case "ID_Biotop" : Return clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope
+                Case "ID_Traegerbaum" : Return clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume
+                Case "GUID_User", "GUID_Creator" : Return clsComboBoxDatasets.eComboDatasetTyp.Benutzer
+                Case "ID_AddIn" : Return clsComboBoxDatasets.eComboDatasetTyp.EditZusatzmodule
+                Case "ID_Art_Negativnachweis", "ID_Art_NichtKartiert" : Return Application.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(CType(ID_Kategorie, clsEnums.eKategorie))
+            End Select
+            If (Memory <> 0 AndAlso [Enum].TryParse(Memory.ToString, List)) OrElse (Name <> Column AndAlso ([Enum].TryParse(Name, List) OrElse [Enum].TryParse("BirdBase_" & Name, List))) Then Return List
             Return 0
         End Get
     End Property

@@ -250,7 +250,7 @@ Namespace DevEx
           Me.txtEingabe_Wert.IsButtonVisible = False
           Me.txtEingabe_Wert.IsReadOnly = False
 
-        Case eEditDataField.WeitereBeobachter, eEditDataField.Anzahl, eEditDataField.Geschlecht, eEditDataField.Substrat, eEditDataField.Habitat
+        Case eEditDataField.WeitereBeobachter, eEditDataField.Anzahl
           Me.BereichZeigen(Me.grpEingabe, True)
           Me.txtEingabe_Wert.IsButtonVisible = False
           Me.txtEingabe_Wert.IsReadOnly = False

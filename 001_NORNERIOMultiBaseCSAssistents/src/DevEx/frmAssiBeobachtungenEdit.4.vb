@@ -141,7 +141,7 @@ Namespace DevEx
 
                 ' Three fields share the species list. The display column is forced to
                 ' Art_User_Display further down instead of the dataset's own display member.
-                Case clsEnums.eEditDataField.Art
+                Case clsEnums.eEditDataField.Art, clsEnums.eEditDataField.Negativnachweis, clsEnums.eEditDataField.NichtKartiert
 
                     ' s_Sql_Select_1 serves twice: as the only Value_Refresh column and as the
                     ' display member forced after AddDataTable.
@@ -326,8 +326,7 @@ Namespace DevEx
                 '     Me.txtFilterTextBox_Wert.Value = "0"
 
 
-                ' Symbol and name of sex both use estdGeschlecht and start at the formatted empty
-                ' GUID.
+                ' Sex picks from its list of numbers and starts empty, as a reference field in Case Else.
                 Case clsEnums.eEditDataField.Geschlecht
 
                     Value_Refresh.Clear()
@@ -342,7 +341,7 @@ Namespace DevEx
                       Value_Refresh)
 
                     Me.txtFilterTextBox_Wert.Refresh()
-                    Me.txtFilterTextBox_Wert.Value = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
+                    Me.txtFilterTextBox_Wert.Value = ""
 
 
                 ' set aside: field not in this version's eEditDataField
