@@ -378,6 +378,7 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    ' Issue 73.2: a square digitised in the first view of the new empty layer is stored as a square.
     <Fact>
     Public Sub MapControl_DigitisesPolygonIntoNewEmptyShapefile()
         WithMap(Sub(mc, shp)
@@ -387,13 +388,15 @@ Public Class Part023Tests
                     Dim mouse = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                     Friendly(Of ListBox)(mc, "Legend").SelectedIndex = 0
                     Friendly(Of ToolStripButton)(mc, "devStartDigitalisierung").PerformClick()
-                    Dim pts = {New Point(100, 100), New Point(300, 120), New Point(200, 300)}
+                    Dim pts = {New Point(100, 100), New Point(300, 100), New Point(300, 300), New Point(100, 300)}
                     For Each p In pts
                         mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
                     Next
-                    mouse("OnMouseDoubleClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, 200, 300, 0)})
-                    Dim stored = Assert.Single(DotSpatial.Data.FeatureSet.Open(neu).Features).Geometry.Coordinates
-                    For i = 0 To 2
+                    mouse("OnMouseDoubleClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, 100, 300, 0)})
+                    Dim shape = Assert.Single(DotSpatial.Data.FeatureSet.Open(neu).Features).Geometry
+                    Assert.Equal(shape.EnvelopeInternal.Width, shape.EnvelopeInternal.Height, 6)
+                    Dim stored = shape.Coordinates
+                    For i = 0 To 3
                         Assert.False(Double.IsNaN(stored(i).X))
                         Assert.Equal(map.PixelToProj(pts(i)).X, stored(i).X, 6)
                         Assert.Equal(map.PixelToProj(pts(i)).Y, stored(i).Y, 6)
@@ -420,26 +423,6 @@ Public Class Part023Tests
                     Dim identify = Friendly(Of NORNERIO.Standard.DesktopGIS.Map_Identify)(mc, "Map_Identify")
                     Dim t = CType(identify.GetType().GetField("_IdentifyFeatureTable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(identify), DataTable)
                     Assert.Equal({"Id"}, t.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Feldname"))).ToArray())
-                End Sub)
-    End Sub
-
-    ' Job (issue 73.2): a square digitised in the first view of a new empty layer is stored as a square.
-    <Fact>
-    Public Sub MapControl_StoresSquareDigitisedInFirstView()
-        WithMap(Sub(mc, shp)
-                    Dim neu = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "flaechen.shp")
-                    CreateShapefile(mc, "devCreateShapeFile", neu)
-                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
-                    Dim mouse = Function(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                    Friendly(Of ListBox)(mc, "Legend").SelectedIndex = 0
-                    Friendly(Of ToolStripButton)(mc, "devStartDigitalisierung").PerformClick()
-                    For Each p In {New Point(100, 100), New Point(300, 100), New Point(300, 300), New Point(100, 300)}
-                        mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
-                    Next
-                    mouse("OnMouseDoubleClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, 100, 300, 0)})
-                    Dim box = Assert.Single(DotSpatial.Data.FeatureSet.Open(neu).Features).Geometry.EnvelopeInternal
-                    Assert.True(box.Width > 0)
-                    Assert.Equal(box.Width, box.Height, 6)
                 End Sub)
     End Sub
 
