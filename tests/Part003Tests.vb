@@ -171,7 +171,7 @@ Public Class Part003Tests
 
     ' Job (issue 73.1): in a new database the session user Admin switches user management on (Optionen › Benutzerverwaltung,
     ' Admin's password) and saves; the next start asks for a login, refuses a wrong password (with a message, the dialog
-    ' stays) and logs Admin in with the right one.
+    ' stays, the password field is emptied) and logs Admin in with the right one.
     <Fact>
     Public Sub Login_DatabaseUser_WrongPasswordRefused_RightPasswordLogsIn()
         Dim Cs = NewDatabase(True)
@@ -195,16 +195,19 @@ Public Class Part003Tests
             Main.Dispose()
         End Try
         ' The clicks run after the timer's tick, so the next tick answers the message that the wrong password brings.
+        Dim Left As Object = Nothing
         Using Steps As New DialogSteps(Sub(l) l.BeginInvoke(Sub()
                                                                 Field(l, "cboUserName").Value = "Admin"
                                                                 Field(l, "txtPassword").Value = "falsch"
                                                                 ClickOK(l)
+                                                                Left = Field(l, "txtPassword").Value
                                                                 Field(l, "txtPassword").Value = "admin"
                                                                 ClickOK(l)
                                                             End Sub))
             Main = Start(Cs)
             Assert.StartsWith("frmLogin", Steps.Seen(0))
             Assert.StartsWith("MessageBoxForm", Steps.Seen(1)) ' the wrong password is refused
+            Assert.Equal("", Left) ' and cleared
             Assert.Equal(2, Steps.Seen.Count)
             Assert.Equal("Admin", Main.Application.User.Login)
             Main.Dispose()

@@ -423,7 +423,7 @@ Public Class clsUser
             Return False
         End If
         If Not String.Equals(clsGlobalFunctions.NZ(Col(R, "UserPasswordHash"), "").ToString.Trim, HashPassword(Password), StringComparison.OrdinalIgnoreCase) Then
-            ErrMessage = "Das eingegebene Kennwort ist nicht korrekt."
+            ErrMessage = "Das eingegebene Passwort ist nicht korrekt."
             Return False
         End If
         FromRow(R)
