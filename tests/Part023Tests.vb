@@ -401,6 +401,16 @@ Public Class Part023Tests
                         Assert.Equal(map.PixelToProj(pts(i)).X, stored(i).X, 6)
                         Assert.Equal(map.PixelToProj(pts(i)).Y, stored(i).Y, 6)
                     Next
+                    ' Issue 77.3: after a view is set and the window is resized, a square digitised is stored as a square too.
+                    Friendly(Of ToolStripButton)(mc, "cmdZoomAll").PerformClick()
+                    mc.FindForm().Size = New Size(750, 600)
+                    Application.DoEvents()
+                    For Each p In pts
+                        mouse("OnMouseClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+                    Next
+                    mouse("OnMouseDoubleClick").Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, 100, 300, 0)})
+                    Dim second = DotSpatial.Data.FeatureSet.Open(neu).Features(1).Geometry.EnvelopeInternal
+                    Assert.Equal(second.Width, second.Height, 6)
                 End Sub)
     End Sub
 

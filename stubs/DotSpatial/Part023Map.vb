@@ -822,10 +822,10 @@ Namespace DotSpatial.Controls
             Return e
         End Function
 
-        ''' <summary>Until a view is set, the start view (the world) keeps one scale on both axes at the map's size.</summary>
+        ''' <summary>The view (until one is set, the world) keeps one scale on both axes at the map's new size.</summary>
         Protected Overrides Sub OnResize(e As EventArgs)
             MyBase.OnResize(e)
-            If Not _ExtentsInitialized Then _ViewExtents = OneScale(New Extent(-180, -90, 180, 90))
+            _ViewExtents = OneScale(If(_ExtentsInitialized, _ViewExtents, New Extent(-180, -90, 180, 90)))
         End Sub
 
         Public ReadOnly Property Extent As Extent
