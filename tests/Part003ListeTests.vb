@@ -142,6 +142,55 @@ Public Class Part003ListeTests
         End Try
     End Sub
 
+    ' Job (issue 76.3): Liste opened as Admin; app menu › Benutzer wechseln to a second user (erika), then Liste › Refresh
+    ' loads the list for her in the same run (her own filter table on the same PostgreSQL connection), without an error.
+    <Fact>
+    Public Sub BenutzerWechseln_ListeRefresh_LoadsForTheNewUser()
+        Dim Main As frmMain = Nothing
+        Dim Seen As New List(Of String)
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                        Seen.Add(f.GetType.Name & ": " & f.Text)
+                                        If TypeOf f IsNot NORNERIO.MultiBaseCS.Forms.DevEx.frmLogin Then f.Close() : Continue For
+                                        Dim Member = Function(Owner As Object, Name As String) Owner.GetType.GetProperty(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Owner)
+                                        Member(f, "cboUserName").Value = "erika"
+                                        Member(f, "txtPassword").Value = "erika"
+                                        Dim Footer = Member(f, "FormFooter")
+                                        Footer.GetType.GetMethod("cmdOK_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Footer, {Nothing, EventArgs.Empty})
+                                    Next
+                                End Sub
+        Dim Cs As String = Nothing
+        Try
+            Main = StartMain(Cs)
+            Main.Show()
+            Dim Insert = Sub()
+                             Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art) VALUES (@g, 1)", c)
+                                 c.Open() : cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.ExecuteNonQuery()
+                             End Using
+                         End Sub
+            Insert()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Liste)
+            Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            CountDone(Page)
+            Assert.Equal(1, Page.NumRows)
+            Dim Erika As New clsUser(Main.Application) With {.Login = "erika", .UserName = "Erika"}
+            Erika.SetNewPassword("erika", False)
+            Assert.True(Erika.Store())
+            Answer.Start()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Benutzer_wechseln)
+            Assert.Equal("erika", Main.Application.User.Login)
+            Insert()
+            Part003RibbonTests.RibbonItem(Main, clsEnums.eMenuConstants.cMenu_Liste_Refresh).PerformClick()
+            Assert.Equal(2, Page.NumRows)
+            Assert.Equal({"frmLogin: Benutzeranmeldung"}, Seen)
+        Finally
+            Answer.Dispose()
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
     Private Shared Iterator Function FindAll(C As Control) As IEnumerable(Of Control)
         For Each Child As Control In C.Controls
             Yield Child

@@ -1188,8 +1188,8 @@ Public Class clsApplication_Database
                             If Me._Acc.ExistTable(_OleDBConnection, Me.User.FilterTableName.Trim, _OleDBTransaction, True) = False Then
                                 Return False
                             End If
-                            If Not Me._Acc.ExistIndexByName(_OleDBConnection, Me.User.FilterTableName.Trim, "Index_Flag_Filter", _CommandTimeOut, _OleDBTransaction) Then
-                                sCreateTempTableSQL = "CREATE INDEX Index_Flag_Filter ON " & Me.User.FilterTableName.Trim & " (Flag_Filter)"
+                            If Not Me._Acc.ExistIndexByName(_OleDBConnection, Me.User.FilterTableName.Trim, "I_" & Me.User.FilterTableName.Trim & "_F", _CommandTimeOut, _OleDBTransaction) Then
+                                sCreateTempTableSQL = "CREATE INDEX I_" & Me.User.FilterTableName.Trim & "_F ON " & Me.User.FilterTableName.Trim & " (Flag_Filter)"
                                 Me._Acc.Execute(_OleDBConnection, sCreateTempTableSQL, _CommandTimeOut, _OleDBTransaction, True)
                             End If
                         Case Enums.eDBMS.eOracle
@@ -1250,12 +1250,12 @@ Public Class clsApplication_Database
                             If Me._Acc.ExistTable(_OleDBConnection, Me.User.FilterTableName_Orte.Trim, _OleDBTransaction, True) = False Then
                                 Return False
                             End If
-                            ' The index name differs from the one used for the Daten filter table.
-                            ' In PostgreSQL, index names must be unique within a schema, and both
-                            ' temp tables share the session's temp schema. SQL Server scopes index
-                            ' names per table, so there both tables reuse Index_Flag_Filter.
-                            If Me._Acc.ExistIndexByName(_OleDBConnection, Me.User.FilterTableName_Orte.Trim, "Index_Flag_Filter_Orte", _CommandTimeOut, _OleDBTransaction) = False Then
-                                sCreateTempTableSQL = "CREATE INDEX Index_Flag_Filter_Orte ON " & Me.User.FilterTableName_Orte.Trim & " (Flag_Filter)"
+                            ' The index is named after its table, as in the Oracle branch. In
+                            ' PostgreSQL, index names must be unique within a schema, and all temp
+                            ' tables of the connection (those of every user signed in on it) share
+                            ' the session's temp schema. SQL Server scopes index names per table.
+                            If Me._Acc.ExistIndexByName(_OleDBConnection, Me.User.FilterTableName_Orte.Trim, "I_" & Me.User.FilterTableName_Orte.Trim & "_F", _CommandTimeOut, _OleDBTransaction) = False Then
+                                sCreateTempTableSQL = "CREATE INDEX I_" & Me.User.FilterTableName_Orte.Trim & "_F ON " & Me.User.FilterTableName_Orte.Trim & " (Flag_Filter)"
                                 Me._Acc.Execute(_OleDBConnection, sCreateTempTableSQL, _CommandTimeOut, _OleDBTransaction, True)
                             End If
                         Case Enums.eDBMS.eOracle
