@@ -63,6 +63,26 @@ Public Class Part005ServiceTests
         Assert.False(Connect(Cs).Database.Version.MustUpdateDataBase())
     End Sub
 
+    ' Job (issue 76.8): a work pass meets a Config.xml that can't be read; the reading error reaches the service's log
+    ' ("Error: ReadDataFromXML: ...") and the pass goes on with no database.
+    <Fact>
+    Public Sub WorkPass_UnreadableConfig_LogsTheReadingError()
+        Dim Dir = PublicFolder("")
+        File.WriteAllText(Path.Combine(Dir, "melrevik GmbH", "MBCS_Service", "Config", "Config.xml"), "<MBCS_Service><Database><ConnectionString>kaputt")
+        Dim OldPublic = Environment.GetEnvironmentVariable("PUBLIC")
+        Environment.SetEnvironmentVariable("PUBLIC", Dir)
+        Dim Log As New List(Of String)
+        Try
+            Dim Service As New NORNERIO.MultiBaseCS.Interfaces.MBCSService
+            AddHandler Service.AddLogItem, Sub(t) Log.Add(t)
+            Service.StartWork()
+        Finally
+            Environment.SetEnvironmentVariable("PUBLIC", OldPublic)
+        End Try
+        Assert.Contains(Log, Function(l) l.Contains("Error: ReadDataFromXML: "))
+        Assert.Contains(Log, Function(l) l.EndsWith("MultiBaseCS Datenbanken: 0"))
+    End Sub
+
     ' Job: the service runs in mono-service; its pass meets a queued import and checks the licence. There is none (no licence
     ' database; the account check cannot run in a service, which has no desktop), so the import is refused and marked failed.
     <Fact>

@@ -26,7 +26,8 @@ Public Class clsMBCSServiceItems
     Public Property Common_UpdateTableVersion As Boolean = False
 
     ''' <summary>
-    ''' Empties the list and reads it again from XMLFile; False when the file is missing or unreadable.
+    ''' Empties the list and reads it again from XMLFile; False when the file is missing. A file that can't be read
+    ''' throws its error to the caller, which logs it.
     ''' </summary>
     Public Function ReadDataFromXML(XMLFile As String) As Boolean
         ServiceItems.Clear()
@@ -46,7 +47,7 @@ Public Class clsMBCSServiceItems
             Next
             Return True
         Catch ex As Exception
-            Return False
+            Throw
         End Try
     End Function
 
