@@ -160,7 +160,7 @@ Public Class Part003ListeTests
                                         Footer.GetType.GetMethod("cmdOK_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Footer, {Nothing, EventArgs.Empty})
                                     Next
                                 End Sub
-        Dim Cs As String = Nothing
+        Dim Cs As String = Nothing, Saved As String = Nothing
         Try
             Main = StartMain(Cs)
             Main.Show()
@@ -177,6 +177,7 @@ Public Class Part003ListeTests
             Dim Erika As New clsUser(Main.Application) With {.Login = "erika", .UserName = "Erika"}
             Erika.SetNewPassword("erika", False)
             Assert.True(Erika.Store())
+            Saved = Main.Application.NetObjects.Registry.Get34uFormSetting(Main.Application.Version.AppTitle, "Forms.frmLogin", "LastUserName", Chr(0))
             Answer.Start()
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Benutzer_wechseln)
             Assert.Equal("erika", Main.Application.User.Login)
@@ -186,6 +187,8 @@ Public Class Part003ListeTests
             Assert.Equal({"frmLogin: Benutzeranmeldung"}, Seen)
         Finally
             Answer.Dispose()
+            ' the login dialog keeps its last user name in the registry: put it back
+            If Saved = Chr(0) Then Main.Application.NetObjects.Registry.Delete34uFormSetting(Main.Application.Version.AppTitle, "Forms.frmLogin", "LastUserName") Else If Saved IsNot Nothing Then Main.Application.NetObjects.Registry.Save34uFormSetting(Main.Application.Version.AppTitle, "Forms.frmLogin", "LastUserName", Saved)
             Main?.Close()
             Main?.Dispose()
         End Try

@@ -176,6 +176,8 @@ Public Class Part003Tests
     Public Sub Login_DatabaseUser_WrongPasswordRefused_RightPasswordLogsIn()
         Dim Cs = NewDatabase(True)
         Dim Main = Start(Cs)
+        Dim Reg = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
+        Dim Saved = Reg.Get34uFormSetting(Title, "Forms.frmLogin", "LastUserName", Chr(0))
         Try
             Main.Show()
             Using f As New frmOptions, Steps As New DialogSteps(Sub(p)
@@ -204,13 +206,17 @@ Public Class Part003Tests
                                                                 Field(l, "txtPassword").Value = "admin"
                                                                 ClickOK(l)
                                                             End Sub))
-            Main = Start(Cs)
-            Assert.StartsWith("frmLogin", Steps.Seen(0))
-            Assert.StartsWith("MessageBoxForm", Steps.Seen(1)) ' the wrong password is refused
-            Assert.Equal("", Left) ' and cleared
-            Assert.Equal(2, Steps.Seen.Count)
-            Assert.Equal("Admin", Main.Application.User.Login)
-            Main.Dispose()
+            Try
+                Main = Start(Cs)
+                Assert.StartsWith("frmLogin", Steps.Seen(0))
+                Assert.StartsWith("MessageBoxForm", Steps.Seen(1)) ' the wrong password is refused
+                Assert.Equal("", Left) ' and cleared
+                Assert.Equal(2, Steps.Seen.Count)
+                Assert.Equal("Admin", Main.Application.User.Login)
+                Main.Dispose()
+            Finally ' the login dialog keeps its last user name in the registry: put it back
+                If Saved = Chr(0) Then Reg.Delete34uFormSetting(Title, "Forms.frmLogin", "LastUserName") Else Reg.Save34uFormSetting(Title, "Forms.frmLogin", "LastUserName", Saved)
+            End Try
         End Using
     End Sub
 
