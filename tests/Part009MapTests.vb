@@ -449,6 +449,42 @@ Public Class Part009MapTests
         End Try
     End Sub
 
+    ' Job (issue 76.7): WebTile-Karte, "Geodaten hinzufügen" of a GPX file with waypoints, its layer "track.gpx - Wegpunkte"
+    ' chosen, "Informationen", a click on a waypoint: the panel's Feld and Wert columns take the widths the panel gives
+    ' them (40 % / 60 % of the grid less its scroll bar).
+    <Fact>
+    Public Sub WebTileKarte_IdentifyGpxWaypoint_ShowsFieldAndValueWide()
+        Dim Folder As String = Nothing
+        Dim Main = StartMain(Guid.NewGuid, Folder)
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "P009Maps_" & Guid.NewGuid.ToString("N"), "track.gpx")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FileName))
+        IO.File.WriteAllText(FileName, "<?xml version=""1.0""?><gpx version=""1.1"" creator=""t"" xmlns=""http://www.topografix.com/GPX/1/1""><wpt lat=""52.5"" lon=""13.4""><name>Teich</name></wpt><wpt lat=""52.52"" lon=""13.45""><name>Ufer</name></wpt>" &
+                                       "<trk><name>Weg</name><trkseg><trkpt lat=""52.5"" lon=""13.4""/><trkpt lat=""52.52"" lon=""13.45""/></trkseg></trk></gpx>")
+        Try
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.UserControls.MapView)(Main.Page)
+            Part003RibbonMapsTests.Answering(FileName, Sub() Assert.True(Main.RunRibbonCommand(Command(NORNERIO.MultiBaseCS.Forms.frmMain.eMapsFilesCommand.WebTileKarte_Add_Geodaten))))
+            Dim Layer = Enumerable.Range(0, Page.MapLayers.Count).Select(Function(i) Page.MapLayers.Layer(i)).Single(Function(l) l.Caption.Contains("Wegpunkte"))
+            Main.Navigator.SelectedLayerKey(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.WebTileKarte) = Layer.Key
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_WebTileKarte_Identify))
+            Dim Viewer = Descendants(Of NORNERIO.Standard.GIS.MapViewer)(Page).Single()
+            Dim Map As NORNERIO.Standard.WebTile.Steuerung.WebTileViewer = Viewer.GetType().GetProperty("MapControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Viewer)
+            Dim At = Map.NachBildschirm(New NORNERIO.Standard.WebTile.Geometrie.PunktLatLng(52.5, 13.4))
+            ClickAt(Map, At.X, At.Y)
+            Application.DoEvents()
+            Dim Info = Descendants(Of NORNERIO.MultiBaseCS.UserControls.DevEx.Shape_Info)(Page).First()
+            Assert.True(Info.Visible)
+            Dim Grid = Descendants(Of NORNERIO.Standard.Controls.DevEx.GridEx)(Info).First()
+            Dim Breite = Grid.Width - SystemInformation.VerticalScrollBarWidth
+            Assert.Equal({CInt(Math.Round(Breite * 0.4)), CInt(Math.Round(Breite * 0.6))}, {Grid.SpalteBreite("Feld"), Grid.SpalteBreite("Wert")})
+        Finally
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Folder, True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(FileName), True)
+        End Try
+    End Sub
+
     ' Job (issue 50.2): Karte, "Beschriftung" on a point shapefile's layer, the field picked in the label field dialog
     ' ("Name"): the points' labels are drawn on the map (in the layer's dark grey).
     <Fact>

@@ -482,6 +482,11 @@ Public Class Shape_Info
     Private Sub lstObjects_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstObjects.SelectedIndexChanged
         Call RefreshItemData()
     End Sub
+
+    ' The map fills the panel while its side panel is still hidden (grid too narrow), so the widths follow its size.
+    Private Sub Shape_Info_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+        Call RefreshGridStyle()
+    End Sub
 End Class
 
 End Namespace
