@@ -221,13 +221,45 @@ Public Class Part001BeobachtungenEditTests
         End Try
     End Sub
 
+    ' Job (issue 76.4): on the two selected observations (all three with Einheit "Exemplare"), Einheit's list row
+    ' "- keine Auswahl -" picked: the wizard asks "Feldwerte löschen?" as for a value left empty; Ja clears the unit
+    ' of those two (no 0 stored), the third keeps its unit.
+    <Fact>
+    Public Sub Wizard_FromList_NoChoiceInAReferenceList_AsksAndClears()
+        Dim Main As frmMain = Nothing
+        Try
+            Dim Cs As String = Nothing, Seen As New List(Of String)
+            Dim Rows = EditTwoInList(Main, Cs, clsEnums.eEditDataField.Einheit,
+                                     Sub(Wiz)
+                                         Using c As New NpgsqlConnection(Cs)
+                                             c.Open()
+                                             Using cmd As New NpgsqlCommand("UPDATE tblDaten SET ID_Einheit = 1", c) : cmd.ExecuteNonQuery() : End Using
+                                         End Using
+                                         Find(Of NORNERIO.Standard.Controls.FilterTextBox)(Wiz, "txtFilterTextBox_Wert").Text = "- keine Auswahl -"
+                                     End Sub, Seen)
+            Assert.Contains(Seen, Function(s) s.Contains("Feldwerte löschen?"))
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Assert.Equal({"", "", "1"}, Rows.Select(Function(r)
+                                                            Using cmd As New NpgsqlCommand("SELECT COALESCE(ID_Einheit::text, '') FROM tblDaten WHERE GUID_Daten = @g", c)
+                                                                cmd.Parameters.AddWithValue("g", New Guid(r.GetValue("GUID_Daten").ToString))
+                                                                Return CStr(cmd.ExecuteScalar)
+                                                            End Using
+                                                        End Function).ToArray)
+            End Using
+        Finally
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>
     ''' On a new database with three observations (dated 10.01.2019), an observer and a unit, selects the first two in the list, runs the
     ''' list's wizard on them with Field (Fill types its values; Cs is the database) and returns the reloaded list's records, the
-    ''' selected ones first.
+    ''' selected ones first; Seen gets the dialogs it answered.
     ''' </summary>
-    Private Shared Function EditTwoInList(ByRef Main As frmMain, ByRef Cs As String, Field As clsEnums.eEditDataField, Fill As Action(Of Form)) As List(Of Syncfusion.Grouping.Record)
-        Dim Seen As New List(Of String)
+    Private Shared Function EditTwoInList(ByRef Main As frmMain, ByRef Cs As String, Field As clsEnums.eEditDataField, Fill As Action(Of Form), Optional Seen As List(Of String) = Nothing) As List(Of Syncfusion.Grouping.Record)
+        If Seen Is Nothing Then Seen = New List(Of String)
         Dim Closer As New Timer With {.Interval = 200}
         AddHandler Closer.Tick, Sub()
                                     For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList

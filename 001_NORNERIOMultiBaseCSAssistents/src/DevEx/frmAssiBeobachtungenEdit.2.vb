@@ -208,7 +208,7 @@ Partial Public Class frmAssiBeobachtungenEdit
 
     ''' <summary>
     ''' The source control depends on the chosen field. A field picked from a list (the species, a
-    ''' reference field: FieldList) reads the filter text box, with null becoming "". Remark and
+    ''' reference field: FieldList) reads the filter text box, with null and the no-choice row becoming "". Remark and
     ''' Geprueft read their own inputs. Any other field reads the typed txtEingabe_Wert.
     ''' </summary>
     Private ReadOnly Property NewValue As String
@@ -232,6 +232,8 @@ Partial Public Class frmAssiBeobachtungenEdit
                     Return txtGeprueft_GeprueftAm.Value
 
                 Case Else
+                    ' A reference field's no-choice row ("- keine Auswahl -", key 0 or the empty GUID) is an empty value.
+                    If FieldList <> 0 AndAlso txtFilterTextBox_Wert.ValueText = Application.NetObjects.ComboBoxDatasets.EmptyItemText Then Return ""
                     Return If(EditDataField = eEditDataField.Art OrElse FieldList <> 0, NZ(txtFilterTextBox_Wert.Value, ""), txtEingabe_Wert.Value)
             End Select
         End Get
