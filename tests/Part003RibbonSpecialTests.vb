@@ -242,4 +242,34 @@ Public Class Part003RibbonSpecialTests
         End Using
     End Sub
 
+    ' Job: on the Erweiterungen tab, with a place chosen, "Fischotter" shows the otter add-in's list of the place with the
+    ' record stored there (issue 76 item 1: the command chose the otter monitoring type, whose list has no FROM clause, and
+    ' ended in the exception dialog).
+    <Fact>
+    Public Sub Erweiterungen_Fischotter_ListsRecordsOfPlace()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Seen As New List(Of String)
+        Using t = Closer(Seen)
+            Try
+                Main.Show()
+                Dim Place = Guid.NewGuid
+                Execute(Cs, "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@p0, 1, 'Mühlgraben', 0, 0, 0, 1);" &
+                            "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (158, @p1, '3.0.0.158', 'Lutra lutra', 'Fischotter', 3);" &
+                            "INSERT INTO tblDaten (GUID_Daten, GUID_Ort, ID_Art, ID_AddIn, ID_Kategorie, Jahr) VALUES (@p2, @p0, 158, @p3, 3, 2024)", Place, Guid.NewGuid, Guid.NewGuid, CInt(eAddInType.Fischotter))
+                Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Erweiterungen)
+                Dim Page = Assert.IsType(Of ctlZusatzmodule)(Main.Page)
+                Page.GUID_Ort = Place.ToString
+                t.Start()
+                Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Erweiterungen_Fischotter))
+                Assert.Empty(Seen)
+                Dim Grid = CType(FindControl(Of Zusatzmodule)(Page).Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+                Assert.Equal({"Fischotter"}, Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(r) CStr(r.Item("Art_Deutsch"))).ToArray)
+            Finally
+                Main.Close()
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -123,7 +123,7 @@ Partial Public Class frmMain
             Case eMenuConstants.cMenu_Erweiterungen_Fledermaeuse : ShowAddInType(eAddInType.Fledermaus)
             Case eMenuConstants.cMenu_Erweiterungen_Gewoelle : ShowAddInType(eAddInType.Gewoelle)
             Case eMenuConstants.cMenu_Erweiterungen_Haselmaeuse : ShowAddInType(eAddInType.Haselmaus)
-            Case eMenuConstants.cMenu_Erweiterungen_Fischotter : ShowAddInType(eAddInType.Fischotter_Monitoring)
+            Case eMenuConstants.cMenu_Erweiterungen_Fischotter : ShowAddInType(eAddInType.Fischotter)
             Case eMenuConstants.cMenu_Erweiterungen_AlleArten : ShowAddInType(eAddInType.Unbekannt)
         End Select
     End Sub

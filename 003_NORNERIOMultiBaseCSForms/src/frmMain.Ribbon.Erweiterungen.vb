@@ -30,7 +30,7 @@ Partial Public Class frmMain
             AddIn(eMenuConstants.cMenu_Erweiterungen_Fledermaeuse, eAddInType.Fledermaus),
             AddIn(eMenuConstants.cMenu_Erweiterungen_Gewoelle, eAddInType.Gewoelle),
             AddIn(eMenuConstants.cMenu_Erweiterungen_Haselmaeuse, eAddInType.Haselmaus),
-            AddIn(eMenuConstants.cMenu_Erweiterungen_Fischotter, eAddInType.Fischotter_Monitoring),
+            AddIn(eMenuConstants.cMenu_Erweiterungen_Fischotter, eAddInType.Fischotter),
             Mode(eMenuConstants.cMenu_Erweiterungen_DetailMode_Karte, DetailModus.GMapViewer),
             Mode(eMenuConstants.cMenu_Erweiterungen_DetailMode_Ortsdaten, DetailModus.Ortsdaten),
             Mode(eMenuConstants.cMenu_Erweiterungen_DetailMode_Biberrevierkarte, DetailModus.Biberrevierkarte),
