@@ -230,15 +230,19 @@ Public Class Part003RibbonMasterTests
         End Try
     End Sub
 
-    ' Job: the app menu's Hilfe entries Fehlerprotokoll and Aktionsprotokoll show the error and action log lists of the Stammdaten page.
+    ' Job: the app menu's Hilfe entries Fehlerprotokoll and Aktionsprotokoll show the error and action log lists of the Stammdaten page,
+    ' also when Stammdaten was left showing the species tree (issue 76 item 5: the tree stayed).
     <Fact>
     Public Sub AppMenu_Protokolle_ShowLogListsInStammdaten()
         Dim Main = Part003NavigationTests.Start()
         Try
             Main.Show()
+            Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Stammdaten)
+            Main.Navigator.GetType.GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Main.Navigator, {New ToolStripMenuItem With {.Tag = CInt(eMenuConstants.cMenu_Stammdaten_Artenbaum)}, EventArgs.Empty})
             Main.Menu_Clicked(eMenuConstants.cMenu_Hilfe_Fehlerprotokoll)
             Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
             Assert.Equal(eMasterData.ErrorLog, Page.Type)
+            Assert.True(CBool(Page.IsGridVisible))
             Main.Menu_Clicked(eMenuConstants.cMenu_Hilfe_Aktionsprotokoll)
             Assert.Equal(eMasterData.ActionLog, Page.Type)
             Assert.True(Page.IsFieldInDataset("Aktion"))

@@ -140,8 +140,11 @@ Partial Public Class frmMain
                 _App.System.ShowHelp(eHelpContext.Allgemeines_Hilfe)
 
             Case eMenuConstants.cMenu_Hilfe_Fehlerprotokoll, eMenuConstants.cMenu_Hilfe_Aktionsprotokoll
-                ' The logs are master data lists (tblErrorLog, tblLog) of the Stammdaten page.
-                CType(Navigate(UserControls.ShortcutBar.eModule.Stammdaten), ctlMasterData).SetType(If(MenuItem = eMenuConstants.cMenu_Hilfe_Fehlerprotokoll, eMasterData.ErrorLog, eMasterData.ActionLog))
+                ' The logs are master data lists (tblErrorLog, tblLog) of the Stammdaten page, shown as a list, not the species tree.
+                With CType(Navigate(UserControls.ShortcutBar.eModule.Stammdaten), ctlMasterData)
+                    .IsShowArtenAsTree = False
+                    .SetType(If(MenuItem = eMenuConstants.cMenu_Hilfe_Fehlerprotokoll, eMasterData.ErrorLog, eMasterData.ActionLog))
+                End With
 
             Case eMenuConstants.cMenu_Hilfe_CreateMissingSpecies
                 Using frm As New DevEx.frmCreateMissingSpecies With {.Application = _App}
