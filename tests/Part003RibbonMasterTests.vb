@@ -254,7 +254,8 @@ Public Class Part003RibbonMasterTests
 
     ' Job: Stammdaten › Arten › Vögel, then › Artenbaum; ribbon › Artensuche › "Artensuche Voegel" opens the group's species
     ' search and the tree goes to the species chosen there (issue 67 item 2: the ribbon kept the grid's disabled entries);
-    ' in the list, the grid menu's "Im Artenbaum anzeigen" goes to the tree at the selected species.
+    ' in the list, the grid menu's "Im Artenbaum anzeigen" goes to the tree at the selected species, or at the species of the
+    ' row whose header was right-clicked.
     <Fact>
     Public Sub Artenbaum_ArtensucheVoegel_GoesToChosenSpecies()
         Dim Cs As String = ""
@@ -295,6 +296,19 @@ Public Class Part003RibbonMasterTests
             GetType(ctlMasterData).GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Page, {New ToolStripMenuItem With {.Tag = 10084}, EventArgs.Empty})
             Assert.False(Page.IsGridVisible)
             Assert.Equal(2001, CType(Page.Controls.Find("Arten_Tree", True)(0), Arten_Tree).ID_Art_Selected)
+            ' back in the list, a right click on the row header of the other species, then the grid menu's entry: the tree goes to
+            ' the species of the row clicked (issue 76 item 6: the row header kept the selection, the tree stayed at the Amsel)
+            Main.Navigator.GetType.GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Main.Navigator, {New ToolStripMenuItem With {.Tag = CInt(eMenuConstants.cMenu_Stammdaten_Arten_Voegel)}, EventArgs.Empty})
+            Dim Grid = CType(Page.Controls.Find("GridGroupingEx", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Dim Rows As DataGridView = Grid.TableControl
+            Dim p = Rows.PointToScreen(Rows.GetCellDisplayRectangle(-1, Page.GetRowIndex("2002"), False).Location + New Drawing.Size(5, 5))
+            Using x = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " click 3") With {.UseShellExecute = False})
+                While Not x.HasExited : Application.DoEvents() : Threading.Thread.Sleep(20) : End While
+            End Using
+            For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+            Grid.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Im Artenbaum anzeigen").PerformClick()
+            Grid.ContextMenuStrip.Close()
+            Assert.Equal(2002, CType(Page.Controls.Find("Arten_Tree", True)(0), Arten_Tree).ID_Art_Selected)
         Finally
             Answer.Dispose()
             Main.Close()

@@ -356,10 +356,11 @@ Partial Public Class GridGroupingEx
             _LastContextMenuRowIndex = RowIndex
             _LastContextMenuColIndex = ColIndex
 
-            ' Negative indices lie on header or filter cells, so the selection and the last
-            ' context value stay unchanged.
+            ' Negative rows lie on header or filter cells, so the selection and the last context
+            ' value stay unchanged. A negative column is a record's row header: a right click there
+            ' selects the record as on its cells, but the row header holds no value.
             If RowIndex < 0 Then Exit Sub
-            If ColIndex < 0 Then Exit Sub
+            If ColIndex < 0 AndAlso record Is Nothing Then Exit Sub
 
             Select Case e.Inner.Button
 
@@ -373,6 +374,7 @@ Partial Public Class GridGroupingEx
                             Table.SelectedRecords.Clear()
                             Table.SelectedRecords.Add(record)
                         End If
+                        If ColIndex < 0 Then Exit Sub
                         ' Guid values are stored in the FormatGUID_Std form, and other values
                         ' become an empty string when null.
                         If TableDescriptor.Columns(TableDescriptor.VisibleColumns(ColIndex).Name).FieldDescriptor.FieldPropertyType Is Type.GetType("System.Guid") Then
