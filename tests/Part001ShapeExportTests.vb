@@ -32,7 +32,8 @@ Public Class Part001ShapeExportTests
 
     ' Job: two observations go to a point shapefile (type Shape_Beobachtungen, field list as the dispatcher builds it,
     ' the wizard's "Favoriten" group checked) and come back as two points at their WGS84 coordinates with their
-    ' attribute fields, the Favoriten ones (Jahr, Bemerkung) filled from the record.
+    ' attribute fields, the Favoriten ones (Jahr, Bemerkung) filled from the record (issue 77.2: a text with umlauts whole
+    ' in its column narrowed to its length in characters).
     <Fact>
     Public Sub ShapeExport_TwoObservations_BecomePointsWithFields()
         Dim Cs As String = ""
@@ -41,7 +42,7 @@ Public Class Part001ShapeExportTests
         App.System.MainWindow = New Form
         Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eExportTypes.Shape_Beobachtungen, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
         For Each p In {(13.4, 52.5), (12.1, 51.3)}
-            Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1), .Bemerkung = "am Ufer"}
+            Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1), .Bemerkung = "am Großen Teich"}
             Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
             Using c As New NpgsqlConnection(Cs)
                 c.Open()
@@ -78,7 +79,7 @@ Public Class Part001ShapeExportTests
         Assert.Contains("ID_Art", Shape.DataTable.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
         Assert.Equal("2001", Convert.ToString(Shape.Features(0).DataRow("ID_Art")))
         Assert.Equal(2024, Convert.ToInt32(Shape.Features(0).DataRow("Jahr")))
-        Assert.Equal("am Ufer", Convert.ToString(Shape.Features(0).DataRow("Bemerkung")).Trim)
+        Assert.Equal("am Großen Teich", Convert.ToString(Shape.Features(0).DataRow("Bemerkung")).Trim)
         IO.Directory.Delete(Dir, True)
     End Sub
 

@@ -436,23 +436,52 @@ Public Class Part023Tests
                         w.Write(New NetTopologySuite.Features.Feature(New NetTopologySuite.Geometries.Point(8, 49), New NetTopologySuite.Features.AttributesTable From {{"Name", "Eiche"}, {"Nr", 7}}))
                     End Using
                     mc.AddLayer_File(own, True)
-                    Friendly(Of ListBox)(mc, "Legend").SelectedIndex = 0
-                    Dim Answer As New Timer With {.Interval = 200}
-                    AddHandler Answer.Tick, Sub()
-                                                Dim f = TryCast(Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible), NORNERIO.Standard.DesktopGIS.frmCreateShapeField)
-                                                If f Is Nothing Then Return
-                                                Answer.Stop()
-                                                CObj(f.Controls.Find("txtFieldName", True)(0)).Value = "Typ"
-                                                CObj(f.Controls.Find("txtFieldSize", True)(0)).Value = "20"
-                                                Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
-                                            End Sub
-                    Answer.Start()
-                    Friendly(Of ToolStripButton)(mc, "cmdAddShapeField").PerformClick()
-                    Answer.Dispose()
-                    ' the dBASE header: 32-byte field descriptors from byte 32 (name, type at 11, width at 16)
-                    Dim dbf = IO.File.ReadAllBytes(IO.Path.ChangeExtension(own, ".dbf"))
-                    Dim fields = Enumerable.Range(0, (dbf(8) + dbf(9) * 256 - 33) \ 32).Select(Function(i) System.Text.Encoding.ASCII.GetString(dbf, 32 + i * 32, 11).TrimEnd(ChrW(0)) & " " & ChrW(dbf(43 + i * 32)) & dbf(48 + i * 32)).ToArray()
-                    Assert.Equal({"Name C20", "Nr N5", "Typ C20"}, fields)
+                    AddShapeField(mc, "Typ", "20")
+                    Assert.Equal({"Name C20", "Nr N5", "Typ C20"}, DbfFields(own))
+                End Sub)
+    End Sub
+
+    ''' <summary>"Shape-Datei Attributfeld hinzufügen" on the first layer: the field's name and Feldgröße (String), then OK.</summary>
+    Private Shared Sub AddShapeField(mc As NORNERIO.Standard.DesktopGIS.Map_Control, name As String, size As String)
+        Friendly(Of ListBox)(mc, "Legend").SelectedIndex = 0
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = TryCast(Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible), NORNERIO.Standard.DesktopGIS.frmCreateShapeField)
+                                    If f Is Nothing Then Return
+                                    Answer.Stop()
+                                    CObj(f.Controls.Find("txtFieldName", True)(0)).Value = name
+                                    CObj(f.Controls.Find("txtFieldSize", True)(0)).Value = size
+                                    Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                End Sub
+        Answer.Start()
+        Friendly(Of ToolStripButton)(mc, "cmdAddShapeField").PerformClick()
+        Answer.Dispose()
+    End Sub
+
+    ''' <summary>The dBASE header's fields as "name type width": 32-byte field descriptors from byte 32 (name, type at 11, width at 16).</summary>
+    Private Shared Function DbfFields(shp As String) As String()
+        Dim dbf = IO.File.ReadAllBytes(IO.Path.ChangeExtension(shp, ".dbf"))
+        Return Enumerable.Range(0, (dbf(8) + dbf(9) * 256 - 33) \ 32).Select(Function(i) System.Text.Encoding.ASCII.GetString(dbf, 32 + i * 32, 11).TrimEnd(ChrW(0)) & " " & ChrW(dbf(43 + i * 32)) & dbf(48 + i * 32)).ToArray()
+    End Function
+
+    ' Job (issue 77.1): "Shape-Datei Attributfeld hinzufügen" on an own polygon shapefile in Windows ANSI (language driver 0x57,
+    ' no .cpg): the set is saved with the new field and reads back with its umlauts, whole.
+    <Fact>
+    Public Sub MapControl_AddsFieldToAnsiShapefileWithoutCpg()
+        WithMap(Sub(mc, shp)
+                    Dim own = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "ansi.shp")
+                    Using w = NetTopologySuite.IO.Esri.Shapefile.OpenWrite(own, New NetTopologySuite.IO.Esri.Shapefiles.Writers.ShapefileWriterOptions(NetTopologySuite.IO.Esri.ShapeType.Polygon, {New NetTopologySuite.IO.Esri.Dbf.Fields.DbfCharacterField("Name", 20), New NetTopologySuite.IO.Esri.Dbf.Fields.DbfNumericInt32Field("Nr", 5)}) With {.Encoding = System.Text.Encoding.GetEncoding(1252)})
+                        w.Write(New NetTopologySuite.Features.Feature(New NetTopologySuite.IO.WKTReader().Read("POLYGON((8 49, 9 49, 9 50, 8 49))"), New NetTopologySuite.Features.AttributesTable From {{"Name", "Süßkirsche Hügelrand"}, {"Nr", 7}}))
+                    End Using
+                    IO.File.Delete(IO.Path.ChangeExtension(own, ".cpg"))
+                    Using Dbf = IO.File.OpenWrite(IO.Path.ChangeExtension(own, ".dbf"))
+                        Dbf.Position = 29
+                        Dbf.WriteByte(&H57)
+                    End Using
+                    mc.AddLayer_File(own, True)
+                    AddShapeField(mc, "Art", "15")
+                    Assert.Equal({"Name C20", "Nr N5", "Art C15"}, DbfFields(own))
+                    Assert.Equal("Süßkirsche Hügelrand", CStr(DotSpatial.Data.FeatureSet.Open(own).Features(0).DataRow("Name")))
                 End Sub)
     End Sub
 

@@ -288,6 +288,8 @@ Namespace DotSpatial.Data
 
         Private _features As FeatureList
         Private _extent As Extent
+        ' The dBASE file's code page: the one it was read in, else Windows ANSI (one byte a character, as the widths count).
+        Private _encoding As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
 
         Public Property DataTable As DataTable = New DataTable() Implements IFeatureSet.DataTable
         Public Property FeatureType As FeatureType Implements IFeatureSet.FeatureType
@@ -497,7 +499,7 @@ Namespace DotSpatial.Data
             Dim fields = DataTable.Columns.Cast(Of DataColumn)().Select(Function(c) If(c.DataType Is GetType(String) AndAlso c.MaxLength > 0, New NetTopologySuite.IO.Esri.Dbf.Fields.DbfCharacterField(fieldNames(c), Math.Min(c.MaxLength, 254)), If(TryCast(c.ExtendedProperties("DbfField"), NetTopologySuite.IO.Esri.Dbf.Fields.DbfField), NetTopologySuite.IO.Esri.Dbf.Fields.DbfField.Create(fieldNames(c), c.DataType)))).ToArray()
             ' The shape type of the first shape (as NetTopologySuite's WriteAllFeatures takes it), else of the feature type.
             Dim g = list.Select(Function(x) x.Geometry).FirstOrDefault(Function(x) x IsNot Nothing AndAlso Not x.IsEmpty)
-            Using w = NetTopologySuite.IO.Esri.Shapefile.OpenWrite(fileName, New NetTopologySuite.IO.Esri.Shapefiles.Writers.ShapefileWriterOptions(If(g Is Nothing, ShapeTypes(FeatureType), NetTopologySuite.IO.Esri.Shapefile.GetShapeType(g)), fields) With {.Projection = prj})
+            Using w = NetTopologySuite.IO.Esri.Shapefile.OpenWrite(fileName, New NetTopologySuite.IO.Esri.Shapefiles.Writers.ShapefileWriterOptions(If(g Is Nothing, ShapeTypes(FeatureType), NetTopologySuite.IO.Esri.Shapefile.GetShapeType(g)), fields) With {.Projection = prj, .Encoding = _encoding})
                 w.Write(list)
             End Using
             If list.Count = 0 Then
@@ -543,6 +545,7 @@ Namespace DotSpatial.Data
             ' The columns are the dBASE header's fields (a file without records has them too), typed as their values are read;
             ' each keeps its field (width, decimals) for SaveAs.
             Using reader = NetTopologySuite.IO.Esri.Shapefile.OpenRead(fileName, options)
+                _encoding = reader.Encoding
                 For Each fld In reader.Fields
                     DataTable.Columns.Add(fld.Name, If(TypeOf fld Is NetTopologySuite.IO.Esri.Dbf.Fields.DbfNumericField, fld.GetType().BaseType.GetGenericArguments()(0), If(fld.FieldType = NetTopologySuite.IO.Esri.Dbf.DbfType.Date, GetType(Date), If(fld.FieldType = NetTopologySuite.IO.Esri.Dbf.DbfType.Logical, GetType(Boolean), GetType(String))))).ExtendedProperties("DbfField") = fld
                 Next
