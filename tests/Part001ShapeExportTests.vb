@@ -33,7 +33,8 @@ Public Class Part001ShapeExportTests
     ' Job: two observations go to a point shapefile (type Shape_Beobachtungen, field list as the dispatcher builds it,
     ' the wizard's "Favoriten" group checked) and come back as two points at their WGS84 coordinates with their
     ' attribute fields, the Favoriten ones (Jahr, Bemerkung) filled from the record (issue 77.2: a text with umlauts whole
-    ' in its column narrowed to its length in characters).
+    ' in its column narrowed to its length in characters), and with the "Orte" group checked too the place's Nummer
+    ' (issue 78).
     <Fact>
     Public Sub ShapeExport_TwoObservations_BecomePointsWithFields()
         Dim Cs As String = ""
@@ -41,13 +42,20 @@ Public Class Part001ShapeExportTests
         App.TestLauf = True
         App.System.MainWindow = New Form
         Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eExportTypes.Shape_Beobachtungen, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
+        Dim Ort = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Nummer, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 'Teich', 'N7', 0, 0, 0, 1)", c)
+                cmd.Parameters.AddWithValue("o", Ort) : cmd.ExecuteNonQuery()
+            End Using
+        End Using
         For Each p In {(13.4, 52.5), (12.1, 51.3)}
             Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1), .Bemerkung = "am Großen Teich"}
             Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
             Using c As New NpgsqlConnection(Cs)
                 c.Open()
-                Using cmd As New NpgsqlCommand("UPDATE tblDaten SET xWGS84 = @x, yWGS84 = @y WHERE GUID_Daten = @g", c)
-                    cmd.Parameters.AddWithValue("x", p.Item1) : cmd.Parameters.AddWithValue("y", p.Item2) : cmd.Parameters.AddWithValue("g", Guid.Parse(B.GUID_Daten.ToString))
+                Using cmd As New NpgsqlCommand("UPDATE tblDaten SET xWGS84 = @x, yWGS84 = @y, GUID_Ort = @o WHERE GUID_Daten = @g", c)
+                    cmd.Parameters.AddWithValue("o", Ort) : cmd.Parameters.AddWithValue("x", p.Item1) : cmd.Parameters.AddWithValue("y", p.Item2) : cmd.Parameters.AddWithValue("g", Guid.Parse(B.GUID_Daten.ToString))
                     cmd.ExecuteNonQuery()
                 End Using
             End Using
@@ -62,7 +70,7 @@ Public Class Part001ShapeExportTests
             .Init()
         End With
         For i = 0 To List.Count - 1
-            If List.Item(i).DataSourceType = clsShapeField.eDataSourceType.Favoriten Then List.Item(i).IsVisible = True
+            If List.Item(i).DataSourceType = clsShapeField.eDataSourceType.Favoriten OrElse List.Item(i).DataSourceType = clsShapeField.eDataSourceType.OrtsDaten Then List.Item(i).IsVisible = True
         Next
         Exp.Properties_Export_Shape_Beobachtungen.ShapeFieldList = List
         Exp.Properties_Export_Shape_Beobachtungen.Genauigkeit = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eToleranz.genau_bis_100_m
@@ -80,6 +88,7 @@ Public Class Part001ShapeExportTests
         Assert.Equal("2001", Convert.ToString(Shape.Features(0).DataRow("ID_Art")))
         Assert.Equal(2024, Convert.ToInt32(Shape.Features(0).DataRow("Jahr")))
         Assert.Equal("am Großen Teich", Convert.ToString(Shape.Features(0).DataRow("Bemerkung")).Trim)
+        Assert.Equal("N7", Convert.ToString(Shape.Features(0).DataRow("Nummer")).Trim)
         IO.Directory.Delete(Dir, True)
     End Sub
 

@@ -432,9 +432,9 @@ Friend Class clsExport_Shape_Beobachtungen
 			' Only standard or visible fields get a column. The fill loop in
 			' AddDatasetToFeatureSet applies the same filter for the Daten-like sources.
 			If Properties.ShapeFieldList.Item(iLoop).IsStandardField = True OrElse Properties.ShapeFieldList.Item(iLoop).IsVisible = True Then
-				' Any Aufnahme field or an xCenter/yCenter field needs the shapeImportIDs
+				' Any Aufnahme or Orte field or an xCenter/yCenter field needs the Ortsdaten
 				' dataset, which carries the extra columns read later.
-				If Properties.ShapeFieldList.Item(iLoop).DataSourceType = clsShapeField.eDataSourceType.AufnahmeDaten Then
+				If Properties.ShapeFieldList.Item(iLoop).DataSourceType = clsShapeField.eDataSourceType.AufnahmeDaten OrElse Properties.ShapeFieldList.Item(iLoop).DataSourceType = clsShapeField.eDataSourceType.OrtsDaten Then
 					_DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 				End If
 
