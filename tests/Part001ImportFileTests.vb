@@ -126,4 +126,53 @@ Public Class Part001ImportFileTests
         IO.File.Delete(Datei)
     End Sub
 
+    ' Job (issue 76 item 2): on the Wertzuordnung page the user sets the species of a source value through "Artzuordnung
+    ' festlegen", but the species search offers none and is left with OK: the value stays without a target, and Weiter
+    ' asks "Import trotz fehlender Wertzuordnungen fortsetzen?" (a search without a hit mapped the value to 0, so the
+    ' wizard went on without asking and the import skipped its rows silently).
+    <Fact>
+    Public Sub ImportFileWizard_SpeciesSearchWithoutHit_AsksForUnmappedValue()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim Table As New DataTable("Beobachtungen")
+        For Each Col In {"Art", "Datum"} : Table.Columns.Add(Col) : Next
+        ' A new name each run: the wizard remembers finished value mappings in the registry.
+        Dim Name = "Unbekannt " & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Table.Rows.Add(Name, "2024-05-01")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "ifile_" & Guid.NewGuid.ToString("N").Substring(0, 8) & ".xlsx")
+        Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
+        Dim Seen As New List(Of String)
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                    If f Is Nothing Then Return
+                                    Seen.Add(f.GetType.Name & ": " & TryCast(f, NORNERIO.Standard.Controls.DevEx.frmTaskDialog)?.Hauptanweisung)
+                                    If TypeOf f Is NORNERIO.MultiBaseCS.UserControls.DevEx.frmSearchArt Then
+                                        Dim Footer = f.GetType.GetProperty("FormFooter", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(f)
+                                        CType(Footer, NORNERIO.Standard.Controls.DevEx.FormFooter).AcceptButton.PerformClick()
+                                    Else
+                                        f.Close()
+                                    End If
+                                End Sub
+        Try
+            Using Frm = OpenWizard(App, Datei)
+                Dim Key = "ID_ART|" & Name.ToUpper
+                Assert.False(Frm.ValueMapping.ContainsKey(Key))
+                Answer.Start()
+                CType(Frm.Controls.Find("DataGrid_ValueMapping", True)(0), NORNERIO.Standard.Controls.DevEx.GridEx).ZeileAuswaehlen(0)
+                Dim Group = GetType(frmAssiImportFileBeobachtungen).GetProperty("grp_ReferenceMapping", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Frm)
+                Group.PerformButtonClick(CType(Group.CustomHeaderButtons, IEnumerable).Cast(Of Object).First(Function(b) CStr(b.Tag) = "SetArtMapping"))
+                Assert.Equal("frmSearchArt: ", Seen.Single())
+                Assert.False(Frm.ValueMapping.ContainsKey(Key))
+                Wizard(Frm).Weiter()
+                Assert.Equal("frmTaskDialog: Import trotz fehlender Wertzuordnungen fortsetzen?", Seen.Last())
+                ' No is the answer (the question closed): the wizard stays on the page.
+                Assert.Equal("Page_ReferenceMapping", Wizard(Frm).SelectedPage.Name)
+            End Using
+        Finally
+            Answer.Dispose()
+            IO.File.Delete(Datei)
+        End Try
+    End Sub
+
 End Class

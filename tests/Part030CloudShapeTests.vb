@@ -8,7 +8,8 @@ Public Class Part030CloudShapeTests
 
     ''' <summary>Answers the modal forms the Import menu opens: one timer hands the wizard of type T to Fill (once); the other
     ''' (Mono fires no timer again while its tick runs) notes any other modal form (a message, also one shown while Fill
-    ''' runs) by its text and closes it, and so the wizard if it is still open after Fill.</summary>
+    ''' runs) by its text and closes it, and so the wizard if it is still open after Fill; the import's error list and
+    ''' summary (frmShowLogs) are noted with their rows and answered by their OK / "Import übernehmen".</summary>
     Friend Shared Function Answer(Of T As Form)(Seen As List(Of String), Fill As Action(Of T)) As Timer()
         Dim Filler As New Timer With {.Interval = 200}, Closer As New Timer With {.Interval = 300}
         Dim Done = False, Filling = False
@@ -25,7 +26,15 @@ Public Class Part030CloudShapeTests
                                     Dim f = Modal()
                                     If f Is Nothing OrElse (TypeOf f Is T AndAlso (Filling OrElse Not Done)) Then Return
                                     Seen.Add(f.GetType.Name & " " & f.Text & ": " & CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)) & String.Join(" ", Texts(f)))
-                                    f.Close()
+                                    If TypeOf f Is NORNERIO.Standard.Components.Forms.DevEx.frmShowLogs Then
+                                        Dim Grid = CType(f.Controls.Find("DataGrid_Logs", True)(0), NORNERIO.Standard.Controls.DevEx.GridEx)
+                                        For r = 0 To Grid.AnzahlZeilen - 1
+                                            Seen.Add("  " & String.Join(" | ", Grid.SpaltenNamen.Select(Function(c) CStr(Grid.Wert(r, c)))))
+                                        Next
+                                        CType(f.Controls.Find("FormFooter", True)(0), NORNERIO.Standard.Controls.DevEx.FormFooter).ApplyButton.PerformClick()
+                                    Else
+                                        f.Close()
+                                    End If
                                 End Sub
         Filler.Start() : Closer.Start()
         Return {Filler, Closer}
@@ -243,6 +252,58 @@ Public Class Part030CloudShapeTests
             For Each Key In Registry.Get34uFormSettingKeys(Title, Section)
                 If Saved.ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Section, Key, Saved(Key)) Else Registry.Delete34uFormSetting(Title, Section, Key)
             Next
+            IO.File.Delete(Datei)
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 76 item 2): Import > Universalimport of a table whose species is mapped to a species without a category:
+    ' the import shows the engine's error list ("Es ist keine gültige Artangabe vorhanden.") and its summary, as the
+    ' first commit's own caller has them shown, instead of "Der Import wurde erfolgreich abgeschlossen." having stored
+    ' nothing.
+    <Fact>
+    Public Sub FileImportWizard_SpeciesWithoutCategory_ShowsErrorListAndSummary()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (2001, @g, '4.0.0.2001', 'Turdus merula', 'Amsel', 0)", c)
+                cmd.Parameters.AddWithValue("g", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim Table As New DataTable("Beobachtungen")
+        For Each Col In {"Art", "Datum"} : Table.Columns.Add(Col) : Next
+        Table.Rows.Add("Turdus merula", "01.06.2024")
+        Table.Rows.Add("Turdus merula", "02.06.2024")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p076_" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim Seen As New List(Of String)
+        Dim Tm = Answer(Of NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportFileBeobachtungen)(Seen,
+            Sub(f)
+                GetType(NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportFileBeobachtungen).GetMethod("RefreshTables", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Datei})
+                For i = 1 To 4 : Wizard(f).Weiter() : Next
+                f.ValueMapping("ID_ART|TURDUS MERULA") = "2001"
+                Wizard(f).Weiter()
+                Wizard(f).PerformFinishClick()
+            End Sub)
+        Try
+            Main.Show()
+            Main.Application.Version.AppType = clsEnums.eAppType.Professional ' the Server edition's import start asks the licence server (the stand-in refuses)
+            Main.Application.User.GUID_User = Guid.NewGuid.ToString("B") ' the user of the session (the test session has none logged in)
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Import_File_Beobachtungen)
+            Assert.Equal("frmAssiImportFileBeobachtungen", Seen(0))
+            ' The error list (its two rows) and then the summary, each a frmShowLogs; no success message.
+            Assert.Equal(2, Seen.Where(Function(s) s.StartsWith("frmShowLogs ")).Count)
+            Assert.Equal(2, Seen.Where(Function(s) s.EndsWith("Es ist keine gültige Artangabe vorhanden.")).Count)
+            Assert.DoesNotContain(Seen, Function(s) s.Contains("erfolgreich abgeschlossen"))
+            Assert.Equal("0", CStr(Main.Application.Database.DLookup("COUNT(*)", "tblDaten", "ID_Art=2001")))
+        Finally
+            For Each t In Tm : t.Dispose() : Next
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
             IO.File.Delete(Datei)
             Main.Close()
             Main.Dispose()

@@ -31,7 +31,7 @@ Public Class Part030MbcsTests
     End Sub
 
     ''' <summary>Runs a job and answers each modal window it opens once: Mono's file dialog gets FileName and Open, a wizard
-    ''' goes to OnWizard (closed afterwards if still open), a message its Ja, else it is closed. Returns the windows seen (type, title, text).</summary>
+    ''' goes to OnWizard (closed afterwards if still open), a message its Ja, the import summary its "Import übernehmen", else it is closed. Returns the windows seen (type, title, text).</summary>
     Private Shared Function Answering(FileName As String, OnWizard As Action(Of Form), Job As Action) As List(Of String)
         Dim Seen As New List(Of String)
         Dim Done As New HashSet(Of Form)
@@ -50,7 +50,7 @@ Public Class Part030MbcsTests
                                                           OnWizard(f)
                                                           If f.Visible Then f.AutoValidate = AutoValidate.Disable : f.Close()
                                                       Else
-                                                          Dim Yes = Descendants(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text = "&Ja")
+                                                          Dim Yes = Descendants(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text = "&Ja" OrElse b.Text = "Import übernehmen")
                                                           If Yes IsNot Nothing Then Yes.PerformClick() Else f.Close()
                                                       End If
                                                   End Sub)

@@ -128,7 +128,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
         If Not _ImportMenu.ContainsKey(MenuItem) Then Exit Sub
-        Dim Import As New Interfaces.clsImport With {.Application = _App, .Type = _ImportMenu(MenuItem)}
+        Dim Import As New Interfaces.clsImport With {.Application = _App, .Type = _ImportMenu(MenuItem), .ShowImportErrors = True, .ShowImportStat = True}
         If MenuItem = eMenuConstants.cMenu_Import_MBCE Then
             ' The MBCS file import opens the file it is handed (ShowAssistent): the user picks it first.
             Dim Files = _App.ShowOpenFileDialog("MultiBaseCS-Datei importieren", "frmMain", "LastImportMBCSFile", "MultiBaseCS-Dateien (*.mbce; *.xml)|*.mbce;*.xml", 1, False)

@@ -98,7 +98,8 @@ Partial Public Class frmAssiImportFileBeobachtungen
             SearchArt.Kategorie_Init = ID_Kategorie
             SearchArt.RefreshForm()
         End If
-        If SearchArt.ShowDialog(Application.System.MainWindow) <> DialogResult.OK Then Return
+        ' A cancelled search or one that found no species (ID 0) leaves the mappings untouched.
+        If SearchArt.ShowDialog(Application.System.MainWindow) <> DialogResult.OK OrElse SearchArt.Selected_ID_Art = 0 Then Return
         WertzuordnungSetzen(Zeilen, CStr(SearchArt.Selected_ID_Art))
     End Sub
 
