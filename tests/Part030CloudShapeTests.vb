@@ -220,8 +220,9 @@ Public Class Part030CloudShapeTests
         Table.Rows.Add("Hyla arborea", "01.06.2024", "12,5", "51,3")
         Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p066_" & Guid.NewGuid.ToString("N") & ".xlsx")
         Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
-        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Section = "Assistents.frmAssiImportFileBeobachtungen"
-        Dim Saved = Registry.Get34uFormSettingKeys(Title, Section).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Section, k, ""))
+        ' The wizard keeps its settings and its field and value mappings in the registry: put them back after.
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Sections = {"", "_FieldMapping", "_ValueMapping"}.Select(Function(x) "Assistents.frmAssiImportFileBeobachtungen" & x).ToArray
+        Dim Saved = Sections.ToDictionary(Function(Sec) Sec, Function(Sec) Registry.Get34uFormSettingKeys(Title, Sec).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Sec, k, "")))
         Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Dim Seen As New List(Of String)
@@ -249,8 +250,10 @@ Public Class Part030CloudShapeTests
         Finally
             For Each t In Tm : t.Dispose() : Next
             Threading.Thread.CurrentThread.CurrentCulture = Culture
-            For Each Key In Registry.Get34uFormSettingKeys(Title, Section)
-                If Saved.ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Section, Key, Saved(Key)) Else Registry.Delete34uFormSetting(Title, Section, Key)
+            For Each Section In Sections
+                For Each Key In Registry.Get34uFormSettingKeys(Title, Section)
+                    If Saved(Section).ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Section, Key, Saved(Section)(Key)) Else Registry.Delete34uFormSetting(Title, Section, Key)
+                Next
             Next
             IO.File.Delete(Datei)
             Main.Close()
@@ -279,6 +282,9 @@ Public Class Part030CloudShapeTests
         Table.Rows.Add("Turdus merula", "02.06.2024")
         Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p076_" & Guid.NewGuid.ToString("N") & ".xlsx")
         Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
+        ' The wizard keeps its settings and its field and value mappings in the registry: put them back after.
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Sections = {"", "_FieldMapping", "_ValueMapping"}.Select(Function(x) "Assistents.frmAssiImportFileBeobachtungen" & x).ToArray
+        Dim Saved = Sections.ToDictionary(Function(Sec) Sec, Function(Sec) Registry.Get34uFormSettingKeys(Title, Sec).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Sec, k, "")))
         Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Dim Seen As New List(Of String)
@@ -304,6 +310,11 @@ Public Class Part030CloudShapeTests
         Finally
             For Each t In Tm : t.Dispose() : Next
             Threading.Thread.CurrentThread.CurrentCulture = Culture
+            For Each Section In Sections
+                For Each Key In Registry.Get34uFormSettingKeys(Title, Section)
+                    If Saved(Section).ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Section, Key, Saved(Section)(Key)) Else Registry.Delete34uFormSetting(Title, Section, Key)
+                Next
+            Next
             IO.File.Delete(Datei)
             Main.Close()
             Main.Dispose()
