@@ -359,13 +359,13 @@ Friend Class clsExport_Excel_Beobachtungen
             For i As Integer = 0 To Properties.ShapeFieldList.Count - 1
                 If Not Properties.ShapeFieldList.Item(i).IsStandardField AndAlso
                    Not Properties.ShapeFieldList.Item(i).IsVisible Then Continue For
-                ' Requesting XY coordinates or the xCenter/yCenter Ort fields switches the
-                ' query to the Erbaten dataset type. The Ort_WKB geometry used for the centre
-                ' is only read when the type is Erbaten.
-                If Properties.ShapeFieldList.Item(i).DataSourceType = clsShapeField.eDataSourceType.AufnahmeDaten Then _
+                ' Any Aufnahme or Orte field (Nummer, ...) or an xCenter/yCenter field switches the
+                ' query to the Ortsdaten dataset type, which carries the place columns and the
+                ' Ort_WKB geometry used for the centre.
+                If Properties.ShapeFieldList.Item(i).DataSourceType = clsShapeField.eDataSourceType.AufnahmeDaten OrElse Properties.ShapeFieldList.Item(i).DataSourceType = clsShapeField.eDataSourceType.OrtsDaten Then _
                 _DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 
-                If Properties.ShapeFieldList.Item(i).DataSourceType = clsShapeField.eDataSourceType.OrtsDaten Then
+                If Properties.ShapeFieldList.Item(i).DataSourceType = clsShapeField.eDataSourceType.OtherData Then
                     If Properties.ShapeFieldList.Item(i).FieldName.Trim.ToLower = "xCenter".Trim.ToLower Then
                         _DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
                     End If
@@ -723,6 +723,7 @@ Friend Class clsExport_Excel_Beobachtungen
 
                         Case clsShapeField.eDataSourceType.Daten,
                              clsShapeField.eDataSourceType.Arten,
+                             clsShapeField.eDataSourceType.OrtsDaten,
                              clsShapeField.eDataSourceType.Herkunft,
                              clsShapeField.eDataSourceType.AufnahmeDaten,
                              clsShapeField.eDataSourceType.Sonderfunktion,
@@ -1069,7 +1070,7 @@ Friend Class clsExport_Excel_Beobachtungen
                                 End If
                             Next
 
-                        Case clsShapeField.eDataSourceType.OrtsDaten, clsShapeField.eDataSourceType.OtherData
+                        Case clsShapeField.eDataSourceType.OtherData
                             Select Case oField.FieldName.Trim.ToLower
                                 Case "EPSG".ToLower
                                     WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, CStr(_EPSG))
