@@ -94,20 +94,22 @@ Public Class Part038ExportTests
     End Sub
 
     ' Job (item 7): Export > Excel writes the species' German and scientific names and author (the cells stayed empty);
-    ' with the "Orte" group ticked too, the observation's place's Nummer (issue 80.3: no rows were written).
+    ' with the groups "Beobachtung" and "Orte" ticked, the observation's place's Nummer under its header (issue 80.3: no rows
+    ' were written).
     <Fact>
     Public Sub ExcelExport_WritesSpeciesNamesAndAuthor()
         Dim Cs As String = ""
         Dim Main = StartWithObservation(Cs)
         Dim Ort = Guid.NewGuid
-        Execute(Cs, "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Nummer, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@p0, 'Großer Garten', 'GG-12', 0, 0, 0, 1); UPDATE tblDaten SET GUID_Ort = @p0", Ort)
+        Execute(Cs, "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Nummer, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@p0, 'Großer Garten', 'GG-12', 0, 0, 0, 1); UPDATE tblDaten SET GUID_Ort = @p0; INSERT INTO tblDaten (GUID_Daten, ID_Art, Datum, GUID_Ort) VALUES (@p1, 1001, @p2, @p0)", Ort, Guid.NewGuid, #5/1/2024#)   ' one without coordinates and LAEA cells
         Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "p038x_" & Guid.NewGuid.ToString("N") & ".xlsx")
         Try
             ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_XLSX, Sub(f)
                                                                                 CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
                                                                                 CType(f.Controls.Find("optDataBase", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True   ' "Gesamte Datenbank" (the default, the Liste page's filter, is not open)
-                                                                                Dim Orte = CType(f.Controls.Find("TreeListView", True)(0), TreeView).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "Orte")
-                                                                                For Each n As TreeNode In Orte.Nodes : n.Checked = True : Next   ' the group's box ticks all its fields
+                                                                                For Each Group In CType(f.Controls.Find("TreeListView", True)(0), TreeView).Nodes.Cast(Of TreeNode).Where(Function(n) n.Text = "Beobachtung" OrElse n.Text = "Orte")
+                                                                                    For Each n As TreeNode In Group.Nodes : n.Checked = True : Next   ' the group's box ticks all its fields
+                                                                                Next
                                                                                 f.DialogResult = DialogResult.OK
                                                                             End Sub)
             Using Doc = DocumentFormat.OpenXml.Packaging.SpreadsheetDocument.Open(File, False)
@@ -115,7 +117,8 @@ Public Class Part038ExportTests
                 Assert.Contains("Laubfrosch", Text)
                 Assert.Contains("Hyla arborea", Text)
                 Assert.Contains("(Laurenti, 1768)", Text)
-                Assert.Contains("GG-12", Text)
+                Dim Rows = Doc.WorkbookPart.WorksheetParts.First.Worksheet.Descendants(Of DocumentFormat.OpenXml.Spreadsheet.Row).Select(Function(r) r.Elements(Of DocumentFormat.OpenXml.Spreadsheet.Cell).Select(Function(c) c.InnerText).ToList).ToList
+                Assert.All(Rows.Skip(1), Sub(r) Assert.Equal("GG-12", r(Rows(0).IndexOf("Nummer"))))   ' under its header (empty LAEA cell names had no cell)
             End Using
         Finally
             Main.Dispose()

@@ -737,12 +737,16 @@ Friend Class clsExport_Excel_Beobachtungen
                                     If IsNumber(NZ(obj("LAEACellCode"), "")) Then
                                         sCellText = _App.NetObjects.GISFunctions.GetLAEA10CellName(CInt(NZ(obj("LAEACellCode"), "")))
                                         WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
+                                    Else
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, "")
                                     End If
 
                                 Case "LAEA1CellName".ToLower
                                     If IsNumber(NZ(obj("LAEA1CellCode"), "")) Then
                                         sCellText = _App.NetObjects.GISFunctions.GetLAEA1CellName(CInt(NZ(obj("LAEA1CellCode"), "")))
                                         WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, sCellText)
+                                    Else
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, "")
                                     End If
 
                                 ' Under IsUseVerwendung, records with usage level 2 keep the
