@@ -198,6 +198,8 @@ Public Class Part023Tests
                     Dim dt = Friendly(Of NORNERIO.Standard.DesktopGIS.Map_DataTable)(mc, "Map_DataTable")
                     Dim grid = Friendly(Of NORNERIO.Standard.Controls.GridGroupingEx)(dt, "GridGrouping")
                     Assert.Equal(5, grid.Table.FilteredRecords.Count)
+                    ' The count line (issue 81.2): the secondary header shows its description.
+                    Assert.Contains(Part009MapTests.Descendants(Of Label)(Friendly(Of Control)(dt, "HeaderTable")), Function(l) l.Visible AndAlso l.Text = "5 Elemente (2 Elemente ausgewählt)")
                     dt.ShowOnlySelected = True
                     Assert.Equal({"P1", "P3"}, grid.Table.FilteredRecords.Select(Function(r) CStr(r("Name"))).OrderBy(Function(n) n).ToArray())
                     dt.ShowOnlySelected = False

@@ -251,12 +251,15 @@ Namespace ComponentFactory.Krypton.Toolkit
         End Function
     End Class
 
-    ''' <summary>Text/image values shown by a Krypton control; Text is handed on to the owning control.</summary>
+    ''' <summary>Text/image values shown by a Krypton control; Text is handed on to the owning control, ExtraText (a header's
+    ''' Description) to the control that shows it, where there is one.</summary>
     Partial Public Class LabelValues
         Private ReadOnly _Owner As Control
+        Private ReadOnly _ExtraOwner As Control
         Private _Text As String = ""
-        Public Sub New(owner As Control)
-            _Owner = owner
+        Private _ExtraText As String = ""
+        Public Sub New(owner As Control, Optional extraOwner As Control = Nothing)
+            _Owner = owner : _ExtraOwner = extraOwner
         End Sub
         Public Property Text As String
             Get
@@ -267,7 +270,15 @@ Namespace ComponentFactory.Krypton.Toolkit
                 If _Owner IsNot Nothing Then _Owner.Text = value Else _Text = value
             End Set
         End Property
-        Public Property ExtraText As String = ""
+        Public Property ExtraText As String
+            Get
+                If _ExtraOwner IsNot Nothing Then Return _ExtraOwner.Text
+                Return _ExtraText
+            End Get
+            Set(value As String)
+                If _ExtraOwner IsNot Nothing Then _ExtraOwner.Text = value Else _ExtraText = value
+            End Set
+        End Property
         Public Property Image As Image
         Public Property Heading As String
             Get

@@ -14,13 +14,16 @@ Namespace ComponentFactory.Krypton.Toolkit
         Inherits System.Windows.Forms.Panel
         Private ReadOnly _HeaderPrimary As New Label With {.Dock = DockStyle.Top, .Height = 24, .TextAlign = ContentAlignment.MiddleLeft, .Font = New Font(Control.DefaultFont, FontStyle.Bold)}
         Private ReadOnly _HeaderSecondary As New Label With {.Dock = DockStyle.Bottom, .Height = 20, .TextAlign = ContentAlignment.MiddleLeft}
+        ''' <summary>The secondary header's description, on its right, as Krypton draws it.</summary>
+        Private ReadOnly _DescriptionSecondary As New Label With {.Dock = DockStyle.Right, .AutoSize = True, .TextAlign = ContentAlignment.MiddleRight}
         Public ReadOnly Property Panel As New KryptonPanel With {.Dock = DockStyle.Fill}
         Public ReadOnly Property ValuesPrimary As LabelValues
         Public ReadOnly Property ValuesSecondary As LabelValues
 
         Public Sub New()
             ValuesPrimary = New LabelValues(_HeaderPrimary)
-            ValuesSecondary = New LabelValues(_HeaderSecondary)
+            ValuesSecondary = New LabelValues(_HeaderSecondary, _DescriptionSecondary)
+            _HeaderSecondary.Controls.Add(_DescriptionSecondary)
             Controls.Add(Panel)
             Controls.Add(_HeaderSecondary)
             Controls.Add(_HeaderPrimary)
