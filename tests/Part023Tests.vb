@@ -207,6 +207,39 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    ' Job (issue 81.1): in the attribute table "Bearbeitung starten", a value typed into a NR cell, "Änderungen übernehmen":
+    ' the shapefile reads back with it; a value typed then dropped with "Änderungen verwerfen" is not written; out of the edit
+    ' mode the cells are read-only again.
+    <Fact>
+    Public Sub MapControl_DataTableEditsValueIntoShapefile()
+        WithMap(Sub(mc, shp)
+                    mc.ShowDataTable(mc.AddLayer_File(shp, True))
+                    Dim dt = Friendly(Of NORNERIO.Standard.DesktopGIS.Map_DataTable)(mc, "Map_DataTable")
+                    Dim Rows As DataGridView = Friendly(Of NORNERIO.Standard.Controls.GridGroupingEx)(dt, "GridGrouping").TableControl
+                    Dim Button = Function(name As String) Friendly(Of ComponentFactory.Krypton.Toolkit.ButtonSpecAny)(dt, name)
+                    ' A click on the first NR cell, the value typed, then the next row: False if the cell takes no input.
+                    Dim Type = Function(value As String)
+                                   Rows.CurrentCell = Rows.Rows(0).Cells("NR")
+                                   If Not Rows.BeginEdit(True) Then Return False
+                                   Rows.EditingControl.Text = value
+                                   Rows.CurrentCell = Rows.Rows(1).Cells("NR")
+                                   Return True
+                               End Function
+                    Button("cmdEditData").PerformClick()
+                    Assert.True(Type("7"))
+                    Assert.Equal(ComponentFactory.Krypton.Toolkit.ButtonEnabled.True, Button("cmdEditDataCommit").Enabled)
+                    Button("cmdEditDataCommit").PerformClick()
+                    Assert.Equal(7, CInt(DotSpatial.Data.FeatureSet.Open(shp).Features(0).DataRow("NR")))
+                    Assert.False(Type("8"))
+                    Button("cmdEditData").PerformClick()
+                    Assert.True(Type("9"))
+                    Button("cmdEditDataCancel").PerformClick()
+                    Assert.Equal(7, CInt(DotSpatial.Data.FeatureSet.Open(shp).Features(0).DataRow("NR")))
+                    Assert.Equal(7, CInt(Rows.Rows(0).Cells("NR").Value))
+                    Assert.False(Type("8"))
+                End Sub)
+    End Sub
+
     ' Job (issue 54.1): a layer chosen in the legend, "Kategorieen hinzufügen", the field "Name" picked in the dialog:
     ' one category per name, and each point is drawn in its category's colour.
     <Fact>

@@ -93,7 +93,7 @@ Public Class Map_DataTable
             _EditEnabled = value
 
             'Tabelle aktualisieren
-            RefreshGrid(False)
+            RefreshGrid(True)
 
             'Buttons Einrichten
             RefreshButtons()
@@ -287,8 +287,8 @@ Public Class Map_DataTable
                 'Datenquelle definieren (nur bei Bedarf neu festlegen)
                 .IsShowFilterBar = True
                 .FilterBarModus = GridGroupingEx.eFilterBarModus.Simple
-                ' Only applied when the source is set. Edit mode toggling with RefreshGrid(False)
-                ' switches editability through Appearance.AnyCell.ReadOnly instead.
+                ' Applied with the grid's design when the source is set, also on every switch of
+                ' the edit mode.
                 .IsReadOnly = Not EditEnabled
                 .SetDataSource(DataTable, True, True)
                 ' Hidden only from view. Both columns stay in the data for filters and index
