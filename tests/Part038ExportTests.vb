@@ -293,6 +293,72 @@ Public Class Part038ExportTests
         End Using
     End Sub
 
+    ' Job (issue 80 item 1): Import > Webservice, Werbeo: after the sign-in, portal and project are chosen from the lists
+    ' the portal (the stand-in) gives, and with a date range the project's occurrence is stored (both fields were plain
+    ' boxes showing "0": "Bitte wählen Sie ein Portal für den Import aus.").
+    <Fact>
+    Public Sub WerbeoImport_PortalAndProjectPicked_StoresOccurrences()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Free.Start() : Dim Port = CType(Free.LocalEndpoint, Net.IPEndPoint).Port : Free.Stop()
+        Dim OldURL = Part030CloudShapeTests.SetSetting("WerbeoURL", "http://localhost:" & Port & "/werbeo/api/v1")
+        ' The wizard saves its login, choices and dates; they are put back afterwards.
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Section = "Assistents.frmAssiImportWerbeo"
+        Dim Saved = Registry.Get34uFormSettingKeys(Title, Section).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Section, k, ""))
+        Dim Seen As New List(Of String), Tm As Timer() = {}
+        Using Srv As New WerbeoServiceStandIn.WerbeoServer(Port, New Dictionary(Of String, String) From {{"wb@example.org", "geheim"}},
+                                                           New Dictionary(Of Integer, String) From {{5, "Flora Sachsen"}}, New Dictionary(Of Integer, String) From {{77, "Abies alba"}})
+            Try
+                Srv.Start()
+                Main.Show()
+                ' The project "Tannen" of the portal holds an observation (sent there as the export does), which then leaves the database.
+                Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (2001, @p0, '6.0.0.2001', 'Abies alba', 'Weiß-Tanne', 6)", Guid.NewGuid)
+                Dim B As New clsBeobachtung(Main.Application) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1), .AnzahlMin = 3}
+                Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+                Execute(Cs, "UPDATE tblDaten SET xWGS84 = 13.4, yWGS84 = 52.5")
+                Dim Rest As New clsREST_Werbeo(Main.Application)
+                Dim Token = Rest.CheckLoginData("wb@example.org", "geheim")
+                Dim Survey As New clsREST_Werbeo_Survey With {.name = "Tannen"}
+                Survey.AddTag("MBCS")
+                Survey.id = Rest.CreateSurvey(Token, 5, Survey, "")
+                Dim Export As New NORNERIO.MultiBaseCS.Interfaces.clsExport_REST_Werbeo(Main.Application) With {.ShowProgress = False, .ShowMessages = False, .Properties = New NORNERIO.MultiBaseCS.Interfaces.clsExport_REST_Werbeo_Properties With {
+                    .EMailAdresse = "wb@example.org", .Password = "geheim", .ID_Portal = 5, .ID_Survey = Survey.id, .ArtMapping = New Dictionary(Of Integer, Integer), .IsGetTaxonMapping = True}}
+                Export.Observations.Add(B.GUID_Daten)
+                Assert.True(Export.StartExport() AndAlso Export.DoExport())
+                Survey.tags.Clear()   ' the import takes only projects without the MultiBaseCS tag
+                Rest.CreateSurvey(Token, 5, Survey, "")
+                Execute(Cs, "DELETE FROM tblDatenZusatz; DELETE FROM tblDaten")
+                Tm = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportWerbeo)(Seen,
+                    Sub(f)
+                        Dim W = CType(f.Controls.Find("WizardControl", True)(0), NORNERIO.Standard.Controls.DevEx.WizardEx)
+                        CType(f.Controls.Find("txtBenutzername", True)(0), Object).Value = "wb@example.org"
+                        CType(f.Controls.Find("txtPassword", True)(0), Object).Value = "geheim"
+                        W.PerformNextClick()
+                        Pick(f, "txtPortal", "Flora Sachsen")
+                        Pick(f, "txtSurvey", "Tannen")
+                        CType(f.Controls.Find("txtDatumStart", True)(0), Object).Value = "01.01.2024"
+                        CType(f.Controls.Find("txtDatumEnde", True)(0), Object).Value = "31.12.2024"
+                        W.PerformNextClick()
+                        W.PerformFinishClick()
+                    End Sub)
+                Main.Application.Version.AppType = eAppType.Professional ' the Server edition's import start asks the licence server (the stand-in refuses)
+                Main.Application.User.GUID_User = Guid.NewGuid.ToString("B") ' the user of the session (the test session has none logged in)
+                Main.Menu_Clicked(eMenuConstants.cMenu_Import_REST_Werbeo)
+                Dim Row = Main.Application.Database.GetDataset("SELECT GUID_Daten, ID_Art, Datum, Anzahl_Min FROM tblDaten").Tables(0).Rows.Cast(Of DataRow).SingleOrDefault()
+                Assert.True(Row IsNot Nothing, String.Join("; ", Seen))
+                Assert.Equal({Guid.Parse(B.GUID_Daten).ToString, "2001", "2024-05-01", "3"}, {Guid.Parse(Row(0).ToString).ToString, CStr(Row(1)), CDate(Row(2)).ToString("yyyy-MM-dd"), CStr(Row(3))})
+            Finally
+                For Each t In Tm : t.Dispose() : Next
+                Part030CloudShapeTests.SetSetting("WerbeoURL", OldURL)
+                For Each Key In Registry.Get34uFormSettingKeys(Title, Section)
+                    If Saved.ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Section, Key, Saved(Key)) Else Registry.Delete34uFormSetting(Title, Section, Key)
+                Next
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
     ' Job (issue 70 item 3): Export > Shape and Export > MultiBaseCS-Datei with the wizards' "Aktueller Filter" (their
     ' default) export the observations of the Liste page's filter (both exported the whole database).
     <Fact>

@@ -277,7 +277,7 @@ Partial Class frmAssiImportWerbeo
         Me.txtPortal.SelectOnFocus = True
         Me.txtPortal.Size = New System.Drawing.Size(396, 21)
         Me.txtPortal.TabIndex = 0
-        Me.txtPortal.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
+        Me.txtPortal.Type = Standard.Controls.DevEx.Eingabe.eType.DropDownList
         '
         'txtSurvey
         '
@@ -290,7 +290,7 @@ Partial Class frmAssiImportWerbeo
         Me.txtSurvey.SelectOnFocus = True
         Me.txtSurvey.Size = New System.Drawing.Size(396, 21)
         Me.txtSurvey.TabIndex = 1
-        Me.txtSurvey.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
+        Me.txtSurvey.Type = Standard.Controls.DevEx.Eingabe.eType.DropDownList
         '
         'txtDatumStart
         '
