@@ -97,4 +97,82 @@ Public Class Part003OrteTests
         End Try
     End Sub
 
+    ' Job (issue 80 item 2): Orte, a place's menu, Geometrie, "Geometrie zuordnen (Geo-Datei)" with a polygon shapefile
+    ' (Name, Nr): Attributfeld lists the file's columns and Attributwert the chosen column's values; the place gets the
+    ' polygon of the value picked there (both were plain text boxes that opened no list).
+    <Fact>
+    Public Sub PlaceMenu_GeometryFromShapefile_FieldAndValuePickedFromLists()
+        Dim Cs As String = Nothing
+        Dim Main = StartMain(Cs)
+        Dim Place = Guid.NewGuid
+        Dim Dir = IO.Path.Combine(IO.Path.GetTempPath(), "p080_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Dir)
+        Dim File = IO.Path.Combine(Dir, "flaechen.shp")
+        Dim Shape As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Polygon)
+        Shape.DataTable.Columns.Add("Name", GetType(String))
+        Shape.DataTable.Columns.Add("Nr", GetType(Integer))
+        Dim Wkt As New NetTopologySuite.IO.WKTReader
+        For Each Item In {("Flaeche A", 1, "POLYGON((13.30 52.50, 13.31 52.50, 13.31 52.51, 13.30 52.51, 13.30 52.50))"), ("Flaeche B", 2, "POLYGON((13.40 52.52, 13.42 52.52, 13.42 52.53, 13.40 52.53, 13.40 52.52))")}
+            Dim F = Shape.AddFeature(Wkt.Read(Item.Item3))
+            F.DataRow("Name") = Item.Item1 : F.DataRow("Nr") = Item.Item2
+        Next
+        Shape.SaveAs(File, True)
+        ' The dialog keeps the last file and its map switch; they are put back afterwards.
+        Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Section = "UserControls.frmSearchShapeItem"
+        Dim Saved = Registry.Get34uFormSettingKeys(Title, Section).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Section, k, ""))
+        Dim Lists As New List(Of String), Page As NORNERIO.MultiBaseCS.Forms.ctlOrteUndGebiete = Nothing, OldType As clsEnums.eOrteDisplayType
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim Dlg = System.Windows.Forms.Application.OpenForms.OfType(Of frmSearchShapeItem).FirstOrDefault(Function(x) x.Visible)
+                                    If Dlg Is Nothing Then Return
+                                    Answer.Stop()
+                                    CType(Dlg.Controls.Find("txtShapeFile", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = File   ' as its file dialog hands it on
+                                    Lists.Add(Pick(Dlg, "txtShapeField", "Name"))
+                                    Lists.Add(Pick(Dlg, "txtFieldValue", "Flaeche B"))
+                                    GetType(frmSearchShapeItem).GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Dlg, Nothing)
+                                End Sub
+        Try
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, GUID_Parent, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, '0D2CA10C-6EA3-4AE6-8206-83D153A03D1C', 'Teich am Wald', 0, 0, 0, 1)", c)
+                    cmd.Parameters.AddWithValue("o", Place) : cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Main.Show()
+            Main.Application.User.UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4   ' a guest may edit no place
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_OrteGebiete)
+            Page = Assert.IsType(Of NORNERIO.MultiBaseCS.Forms.ctlOrteUndGebiete)(Main.Page)
+            OldType = Page.DisplayType   ' kept in the registry, put back afterwards
+            Page.DisplayType = clsEnums.eOrteDisplayType.Tree
+            Dim Tree = CType(Page.Controls.Find("Gebiete_Tree", True)(0), Gebiete_Tree)
+            Dim Grid = CType(Tree.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Grid.Table.SelectedRecords.Clear()
+            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Where(Function(r) CStr(r.Item("Ortsbezeichnung")) = "Teich am Wald").ToArray)
+            Dim Menu = CType(GetType(Gebiete_Tree).GetProperty("_ContextMenu_List", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Tree), ContextMenuStrip)
+            Answer.Start()
+            Dim Geometrie = Menu.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Geometrie")
+            Geometrie.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Geometrie zuordnen (Geo-Datei)").PerformClick()
+            Assert.Equal({"- keine Auswahl -|Name|Nr", "- keine Auswahl -|Flaeche A|Flaeche B"}, Lists)
+            Dim Ort As New clsOrt(Main.Application, Place.ToString)
+            Assert.Equal({13.41, 52.525}, {Math.Round(Ort.xWGS84, 4), Math.Round(Ort.yWGS84, 4)})
+        Finally
+            Answer.Dispose()
+            If Page IsNot Nothing Then Page.DisplayType = OldType
+            For Each Key In Registry.Get34uFormSettingKeys(Title, Section)
+                If Saved.ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Section, Key, Saved(Key)) Else Registry.Delete34uFormSetting(Title, Section, Key)
+            Next
+            Main.Close()
+            Main.Dispose()
+            IO.Directory.Delete(Dir, True)
+        End Try
+    End Sub
+
+    ''' <summary>Chooses the entry with this text in the list the field shows, as a click in its drop-down does; returns the list's entries.</summary>
+    Private Shared Function Pick(f As Form, Field As String, Text As String) As String
+        Dim Combo = f.Controls.Find(Field, True)(0).Controls.OfType(Of DevExpress.XtraEditors.ComboBoxEdit)().Single(Function(c) c.Visible)
+        Dim Items = Combo.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList()
+        Combo.SelectedIndex = Items.IndexOf(Text)
+        Return String.Join("|", Items)
+    End Function
+
 End Class

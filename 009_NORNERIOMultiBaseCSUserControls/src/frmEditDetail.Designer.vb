@@ -201,7 +201,7 @@ Partial Class frmEditDetail
         Me.cboDetailField.TextColor = System.Drawing.Color.Black
         Me.cboDetailField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboDetailField.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboDetailField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.cboDetailField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboDetailField.Value = ""
         Me.cboDetailField.ValueMember = ""
         '

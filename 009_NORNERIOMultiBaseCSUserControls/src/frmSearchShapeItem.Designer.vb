@@ -315,7 +315,7 @@ Partial Class frmSearchShapeItem
         Me.txtShapeField.TextColor = System.Drawing.Color.Black
         Me.txtShapeField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtShapeField.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.txtShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtShapeField.Value = ""
         Me.txtShapeField.ValueMember = ""
         '
@@ -378,7 +378,7 @@ Partial Class frmSearchShapeItem
         Me.txtFieldValue.TextColor = System.Drawing.Color.Black
         Me.txtFieldValue.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtFieldValue.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFieldValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.txtFieldValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtFieldValue.Value = ""
         Me.txtFieldValue.ValueMember = ""
         '
