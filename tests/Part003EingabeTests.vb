@@ -219,7 +219,7 @@ Public Class Part003EingabeTests
 
     ' Job (issue 80 item 2): Eingabe, Zusatzfelder, "Zusatzfeld hinzufügen / bearbeiten" of a saved observation: the field
     ' lists the additional fields, a value is stored under the field picked there; a name typed into it adds a new field
-    ' (the field was a plain text box showing "-1": no existing field could be picked).
+    ' (the field was a plain text box showing "-1": no existing field could be picked); a yes/no field's value is picked from its list.
     <Fact>
     Public Sub EingabeModule_AdditionalFieldPickedFromList_StoresValue()
         Dim Cs As String = ""
@@ -237,6 +237,10 @@ Public Class Part003EingabeTests
                                     Round += 1
                                     If Round = 1 Then
                                         Combo.SelectedIndex = Items.IndexOf("Wassertemperatur (VD)")   ' picked in its drop-down
+                                    ElseIf Round = 2 Then
+                                        Combo.SelectedIndex = Items.IndexOf("Beschattet (VD)")   ' a yes/no field: its value is picked from a list too
+                                        Dim Value = Dlg.Controls.Find("cboDetailValue", True)(0).Controls.OfType(Of DevExpress.XtraEditors.ComboBoxEdit)().Single(Function(c) c.Visible)
+                                        Value.SelectedIndex = Value.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList().IndexOf("Ja")
                                     Else
                                         Part028StandInTests.MouseClick(Combo)   ' a click into the field and a new name typed, taken when the field is left
                                         Using x = Process.Start(New ProcessStartInfo("xdotool", "key ctrl+a type Wasserstand") With {.UseShellExecute = False})
@@ -245,13 +249,13 @@ Public Class Part003EingabeTests
                                         For i = 1 To 20 : System.Windows.Forms.Application.DoEvents() : Threading.Thread.Sleep(20) : Next
                                         GetType(NORNERIO.Standard.Controls.DevEx.Eingabe).GetMethod("Combo_Validating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Field, {Combo, New System.ComponentModel.CancelEventArgs})
                                     End If
-                                    CType(Dlg.Controls.Find("cboDetailValue", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = If(Round = 1, "12", "hoch")
+                                    If Round <> 2 Then CType(Dlg.Controls.Find("cboDetailValue", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = If(Round = 1, "12", "hoch")
                                     GetType(NORNERIO.MultiBaseCS.UserControls.frmEditDetail).GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Dlg, Nothing)
                                 End Sub
         Try
             Main.Show()
             Dim Saved = Part003NavigationTests.SaveObservations(Main, Cs, 1)
-            Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("INSERT INTO tblUserFields (ID_UF, UserField, ID_DT, Flag_1, Flag_Details) VALUES (101, 'Wassertemperatur', 1, 1, 1)", c)
+            Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("INSERT INTO tblUserFields (ID_UF, UserField, ID_DT, Flag_1, Flag_Details) VALUES (101, 'Wassertemperatur', 1, 1, 1), (102, 'Beschattet', 9, 1, 1)", c)
                 c.Open()
                 cmd.ExecuteNonQuery()
             End Using
@@ -261,11 +265,11 @@ Public Class Part003EingabeTests
             Dim Split = CType(Page.Controls.Find("SplitterMain", True)(0), ComponentFactory.Krypton.Toolkit.KryptonSplitContainer)
             Dim Details = Split.Panel2.Controls.OfType(Of NORNERIO.MultiBaseCS.UserControls.DevEx.Daten_Details).Single()
             Dim Button = CType(GetType(NORNERIO.MultiBaseCS.UserControls.DevEx.Daten_Details).GetField("cmdEditDetails", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Details), DevExpress.XtraBars.Navigation.AccordionContextButton)
-            For i = 1 To 2
+            For i = 1 To 3
                 Answer.Start()
                 Button.PerformClick()   ' "Zusatzfeld hinzufügen oder bearbeiten" of the Zusatzfelder group
             Next
-            Assert.Equal(Enumerable.Repeat("- Zusatzfeld auswählen oder neu hinzufügen -|Wassertemperatur (VD)", 2), Lists)
+            Assert.Equal(Enumerable.Repeat("- Zusatzfeld auswählen oder neu hinzufügen -|Beschattet (VD)|Wassertemperatur (VD)", 3), Lists)
             Dim Rows As New List(Of String)
             Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("SELECT concat(ID_UF, ' ', UserItem, ' = ', Wert) FROM tblDetails WHERE GUID_Daten = @d ORDER BY ID_UF DESC", c)
                 c.Open()
@@ -274,7 +278,7 @@ Public Class Part003EingabeTests
                     While r.Read() : Rows.Add(r.GetString(0)) : End While
                 End Using
             End Using
-            Assert.Equal({"101  = 12", "0 Wasserstand = hoch"}, Rows)
+            Assert.Equal({"102  = 1", "101  = 12", "0 Wasserstand = hoch"}, Rows)
         Finally
             Answer.Dispose()
             If Page IsNot Nothing Then Page.IsShowZusatzfelder = OldShow

@@ -235,7 +235,7 @@ Public Class frmEditDetail
                     Case 9
                         txtDetailValue.Visible = False
                         With cboDetailValue
-                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
                             .Clear()
                             .AddItem(1, "Ja", "", Nothing)
                             .AddItem(0, "Nein", "", Nothing)
@@ -255,7 +255,7 @@ Public Class frmEditDetail
                     Case 11
                         txtDetailValue.Visible = False
                         With cboDetailValue
-                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
                             .SetDataSource(Detail.RefListDataset(True).Tables(0), "ID", "Wert")
                             .AllowedChars = ""
                             .IsButtonVisible = False
@@ -301,7 +301,7 @@ Public Class frmEditDetail
                         .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                         .Value = ""
                     Else
-                        .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+                        .Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
                         .SetDataSource(LIST.Tables(0), "Wert", "Wert")
                         .AllowedChars = ""
                         .Value = ""
