@@ -99,7 +99,8 @@ Public Class Part003OrteTests
 
     ' Job (issue 80 item 2): Orte, a place's menu, Geometrie, "Geometrie zuordnen (Geo-Datei)" with a polygon shapefile
     ' (Name, Nr): Attributfeld lists the file's columns and Attributwert the chosen column's values; the place gets the
-    ' polygon of the value picked there (both were plain text boxes that opened no list).
+    ' polygon of the value picked there (both were plain text boxes that opened no list); before that, the same with a
+    ' GeoPackage, whose layer is picked from its list too.
     <Fact>
     Public Sub PlaceMenu_GeometryFromShapefile_FieldAndValuePickedFromLists()
         Dim Cs As String = Nothing
@@ -117,6 +118,9 @@ Public Class Part003OrteTests
             F.DataRow("Name") = Item.Item1 : F.DataRow("Nr") = Item.Item2
         Next
         Shape.SaveAs(File, True)
+        Dim Package As New NORNERIO.Standard.GIS.clsGeoPackage(IO.Path.Combine(Dir, "flaechen.gpkg"))   ' the same polygons as the layer "Flaechen" of a GeoPackage
+        Assert.True(Package.AddFeatureSet(Shape, 4326, "Flaechen"))
+        Package.Dispose()
         ' The dialog keeps the last file and its map switch; they are put back afterwards.
         Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Section = "UserControls.frmSearchShapeItem"
         Dim Saved = Registry.Get34uFormSettingKeys(Title, Section).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Section, k, ""))
@@ -126,9 +130,10 @@ Public Class Part003OrteTests
                                     Dim Dlg = System.Windows.Forms.Application.OpenForms.OfType(Of frmSearchShapeItem).FirstOrDefault(Function(x) x.Visible)
                                     If Dlg Is Nothing Then Return
                                     Answer.Stop()
-                                    CType(Dlg.Controls.Find("txtShapeFile", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = File   ' as its file dialog hands it on
+                                    CType(Dlg.Controls.Find("txtShapeFile", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = If(Lists.Count = 0, IO.Path.ChangeExtension(File, "gpkg"), File)   ' as its file dialog hands it on
+                                    If Lists.Count = 0 Then Lists.Add(Pick(Dlg, "txtLayerName", "Flaechen"))   ' a GeoPackage's layer first
                                     Lists.Add(Pick(Dlg, "txtShapeField", "Name"))
-                                    Lists.Add(Pick(Dlg, "txtFieldValue", "Flaeche B"))
+                                    Lists.Add(Pick(Dlg, "txtFieldValue", If(Lists.Count = 2, "Flaeche A", "Flaeche B")))
                                     GetType(frmSearchShapeItem).GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Dlg, Nothing)
                                 End Sub
         Try
@@ -149,11 +154,15 @@ Public Class Part003OrteTests
             Grid.Table.SelectedRecords.Clear()
             Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Where(Function(r) CStr(r.Item("Ortsbezeichnung")) = "Teich am Wald").ToArray)
             Dim Menu = CType(GetType(Gebiete_Tree).GetProperty("_ContextMenu_List", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Tree), ContextMenuStrip)
-            Answer.Start()
             Dim Geometrie = Menu.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Geometrie")
+            Answer.Start()
             Geometrie.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Geometrie zuordnen (Geo-Datei)").PerformClick()
-            Assert.Equal({"- keine Auswahl -|Name|Nr", "- keine Auswahl -|Flaeche A|Flaeche B"}, Lists)
             Dim Ort As New clsOrt(Main.Application, Place.ToString)
+            Assert.Equal({13.305, 52.505}, {Math.Round(Ort.xWGS84, 4), Math.Round(Ort.yWGS84, 4)})
+            Answer.Start()
+            Geometrie.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Geometrie zuordnen (Geo-Datei)").PerformClick()
+            Assert.Equal({"- keine Auswahl -|Flaechen", "- keine Auswahl -|fid|Name|Nr", "- keine Auswahl -|Flaeche A|Flaeche B", "- keine Auswahl -|Name|Nr", "- keine Auswahl -|Flaeche A|Flaeche B"}, Lists)
+            Ort = New clsOrt(Main.Application, Place.ToString)
             Assert.Equal({13.41, 52.525}, {Math.Round(Ort.xWGS84, 4), Math.Round(Ort.yWGS84, 4)})
         Finally
             Answer.Dispose()

@@ -252,7 +252,7 @@ Partial Class frmSearchShapeItem
         Me.txtLayerName.TextColor = System.Drawing.Color.Black
         Me.txtLayerName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtLayerName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLayerName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+        Me.txtLayerName.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtLayerName.Value = ""
         Me.txtLayerName.ValueMember = ""
         '
