@@ -159,6 +159,7 @@ Public Class Part003OrteTests
             Geometrie.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Geometrie zuordnen (Geo-Datei)").PerformClick()
             Dim Ort As New clsOrt(Main.Application, Place.ToString)
             Assert.Equal({13.305, 52.505}, {Math.Round(Ort.xWGS84, 4), Math.Round(Ort.yWGS84, 4)})
+            Main.Application.NetObjects.CoordSys.FromEPSG(25832)   ' as a UTM file read before leaves it; the shapefile has no .prj
             Answer.Start()
             Geometrie.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Geometrie zuordnen (Geo-Datei)").PerformClick()
             Assert.Equal({"- keine Auswahl -|Flaechen", "- keine Auswahl -|fid|Name|Nr", "- keine Auswahl -|Flaeche A|Flaeche B", "- keine Auswahl -|Name|Nr", "- keine Auswahl -|Flaeche A|Flaeche B"}, Lists)

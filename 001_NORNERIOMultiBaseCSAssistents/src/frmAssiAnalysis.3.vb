@@ -312,8 +312,7 @@ Partial Public Class frmAssiAnalysis
 
             ' Reads the .prj next to the shape file into the application-wide coordinate system
             ' object. An EPSG above 0 means it was recognised.
-            _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim)
-            If _App.NetObjects.CoordSys.EPSG > 0 Then
+            If _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim) AndAlso _App.NetObjects.CoordSys.EPSG > 0 Then
                 cboEPSGShape.EPSG = CType(_App.NetObjects.CoordSys.EPSG, clsCoordinateSystems.eKnownEPSGSystems)
             Else
                 ' Without a recognised .prj, the system is guessed from the centre easting of the

@@ -55,8 +55,7 @@ Partial Public Class clsReferenzEditor
             strSaveShapeFile = .FileName
         End With
         If System.IO.File.Exists(strSaveShapeFile) = False Then Return False
-        Application.NetObjects.CoordSys.FromESRIPRJFile(strSaveShapeFile)
-        sEPSG = Application.NetObjects.CoordSys.EPSG
+        sEPSG = If(Application.NetObjects.CoordSys.FromESRIPRJFile(strSaveShapeFile), Application.NetObjects.CoordSys.EPSG, 0)
         ' EPSG 0 means no known projection could be read from the .prj file. The source EPSG is
         ' needed for the conversion to 4326.
         If sEPSG = 0 Then
@@ -293,8 +292,7 @@ Partial Public Class clsReferenzEditor
             strSaveShapeFile = .FileName
         End With
         If System.IO.File.Exists(strSaveShapeFile) = False Then Return
-        Application.NetObjects.CoordSys.FromESRIPRJFile(strSaveShapeFile)
-        sEPSG = Application.NetObjects.CoordSys.EPSG
+        sEPSG = If(Application.NetObjects.CoordSys.FromESRIPRJFile(strSaveShapeFile), Application.NetObjects.CoordSys.EPSG, 0)
         If sEPSG = 0 Then
             MessageBox.Show("Die Shape-Datei besitzt keine gültige Projektion.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return

@@ -63,8 +63,7 @@ Public Class clsSpatial_Field_Calulator
     ' With no EPSG given, it is read from the shapefile's projection file; if none is found there,
     ' the call fails.
     If EPSG = 0 Then
-      Application.NetObjects.CoordSys.FromESRIPRJFile(FileName)
-      If Application.NetObjects.CoordSys.EPSG > 0 Then EPSG = Application.NetObjects.CoordSys.EPSG
+      If Application.NetObjects.CoordSys.FromESRIPRJFile(FileName) AndAlso Application.NetObjects.CoordSys.EPSG > 0 Then EPSG = Application.NetObjects.CoordSys.EPSG
     End If
     If EPSG = 0 Then Return False
 

@@ -171,8 +171,7 @@ Public Class frmImportShapeInfos
 
 		' An EPSG from the .prj file is used only if it is positive. Otherwise the system is
 		' guessed from the X midpoint of the extent.
-		_App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim)
-		If (_App.NetObjects.CoordSys.EPSG > 0) Then
+		If _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim) AndAlso (_App.NetObjects.CoordSys.EPSG > 0) Then
 			cboEPSGShape.EPSG = _App.NetObjects.CoordSys.EPSG
 		Else
 			' Example: MinX 3,400,000 and MaxX 3,600,000 give 3,500,000, which selects Gauß-Krüger

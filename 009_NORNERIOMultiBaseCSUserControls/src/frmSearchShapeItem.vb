@@ -424,8 +424,7 @@ Public Class frmSearchShapeItem
                     _ShapeFile.UpdateExtent()
                     ' The .prj is looked up beside the original path, not beside the temporary
                     ' local copy.
-                    _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim)
-                    If _App.NetObjects.CoordSys.EPSG > 0 Then
+                    If _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim) AndAlso _App.NetObjects.CoordSys.EPSG > 0 Then
                         cboEPSGShape.EPSG = _App.NetObjects.CoordSys.EPSG
                     Else
                         '-----alte-Shape-Datei-ohne-PRJ-----

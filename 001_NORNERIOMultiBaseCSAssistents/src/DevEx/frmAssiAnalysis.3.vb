@@ -251,8 +251,7 @@ Partial Public Class frmAssiAnalysis
       _ShapeFile.AusdehnungNeuRechnen()
 
       ' This fills the shared _App.NetObjects.CoordSys, so whatever it held before is overwritten.
-      _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim)
-      If _App.NetObjects.CoordSys.EPSG > 0 Then
+      If _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim) AndAlso _App.NetObjects.CoordSys.EPSG > 0 Then
         cboEPSGShape.EPSG = _App.NetObjects.CoordSys.EPSG
       Else
         ' Guesses the system from the middle of the X extent when the .prj gives no EPSG code. For

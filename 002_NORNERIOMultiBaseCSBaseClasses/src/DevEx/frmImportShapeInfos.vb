@@ -192,9 +192,9 @@ Public Class frmImportShapeInfos
 		' The extent is recomputed before it is read for the guess below.
 		_ShapeFile.AusdehnungNeuRechnen()
 
-		_App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim)
+		Dim PrjRead As Boolean = _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim)
 		' An EPSG code read from the .prj file wins; the extent is only used when none is found.
-		If _App.NetObjects.CoordSys.EPSG > 0 Then
+		If PrjRead AndAlso _App.NetObjects.CoordSys.EPSG > 0 Then
 			cboEPSGShape.EPSG = CType(_App.NetObjects.CoordSys.EPSG, clsCoordinateSystems.eKnownEPSGSystems)
 		Else
 			' Guesses the system from the mean X of the extent, e.g. MinX 3,400,000 and MaxX

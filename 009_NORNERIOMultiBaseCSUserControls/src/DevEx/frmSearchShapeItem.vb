@@ -788,11 +788,11 @@ Public Class frmSearchShapeItem
                     _ShapeFile.AusdehnungNeuRechnen()
 
                     ' EPSG-Wert aus Prj-Datei auswerten
-                    _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim)
+                    Dim PrjRead As Boolean = _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim)
 
                     ' An EPSG above zero means the .prj next to the original path was recognised.
                     ' Its code wins over the extent guess below.
-                    If _App.NetObjects.CoordSys.EPSG > 0 Then
+                    If PrjRead AndAlso _App.NetObjects.CoordSys.EPSG > 0 Then
                         cboEPSGShape.EPSG = _App.NetObjects.CoordSys.EPSG
                     Else
                         ' No usable .prj, so the system is guessed from the easting of the
