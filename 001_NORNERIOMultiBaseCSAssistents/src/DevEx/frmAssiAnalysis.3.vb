@@ -250,7 +250,7 @@ Partial Public Class frmAssiAnalysis
       ' The extent is recalculated here because the guess below reads Ausdehnung.
       _ShapeFile.AusdehnungNeuRechnen()
 
-      ' This fills the shared _App.NetObjects.CoordSys, so whatever it held before is overwritten.
+      ' This fills the shared _App.NetObjects.CoordSys; a missing or unknown .prj leaves what it held before, so only a read counts.
       If _App.NetObjects.CoordSys.FromESRIPRJFile(ShapeFile.Trim) AndAlso _App.NetObjects.CoordSys.EPSG > 0 Then
         cboEPSGShape.EPSG = _App.NetObjects.CoordSys.EPSG
       Else
