@@ -91,4 +91,25 @@ Public Class Part003LabelTests
         End Try
     End Sub
 
+    ' Job: on a new database the Etiketten page opened from the module selection takes AddEtikett as its first command:
+    ' an empty label row with Anzahl 1 in its grid and in the collection, no exception.
+    <Fact>
+    Public Sub EtikettenModule_AddEtikettFirst_AddsRowWithAnzahl1()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Try
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Etikettendruck)
+            Dim Page = Assert.IsType(Of ctlEtiketten)(Main.Page)
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Etiketten_AddEtikett))
+            Assert.Equal(1, Page.Count)
+            Dim Grid = Page.Controls.Find("GridGroupingControl", True).OfType(Of NORNERIO.Standard.Controls.GridGroupingEx).Single
+            Assert.Equal(1, Grid.Table.Records.Count)
+            Assert.Equal(1, CInt(Grid.Table.Records(0).GetValue("Anzahl")))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -85,6 +85,7 @@ Partial Public Class frmMain
             Case ShortcutBar.eModule.Etiketten
                 Dim Etiketten As New ctlEtiketten With {.Application = _App}
                 Etiketten.InitControl()
+                Etiketten.RefreshGrid()
                 Return Etiketten
             Case ShortcutBar.eModule.Explorer
                 Return New frmExplorer With {.TopLevel = False, .FormBorderStyle = FormBorderStyle.None, .Visible = True}
