@@ -217,6 +217,58 @@ Public Class Part003EingabeTests
         End Try
     End Sub
 
+    ' Job (issue 85 item 3): Eingabe › Vögel, "Fundpunkt verorten" with TK25 sheet 4640 and Quadrant NO (2), OK, SaveData:
+    ' the observation keeps its quadrant (Raster (Quadrant), MTBQ 2) and the field shows "4640 / NO / 2" after reloading
+    ' (it was stored as Raster (MTB) without MTBQ).
+    <Fact>
+    Public Sub EingabeModule_SheetAndQuadrantFromDialog_KeepsQuadrant()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Dim Observer = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Artentyp) VALUES (4001, @a, '4.0.0.4001', 'Turdus merula', 'Amsel', 4, 140);" &
+                                                                      "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Flag_Visible) VALUES (@b, 7, 'Erika Muster', 1)", c)
+            c.Open()
+            cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("b", Observer)
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim Seen As New List(Of String), Stored As String
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Eingabe)
+            Dim Page = Assert.IsType(Of ctlEingabe)(Main.Page)
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Eingabe_Voegel))
+            Dim B = CType(Page.Controls.Find("Beobachtung", True)(0), NORNERIO.MultiBaseCS.UserControls.Beobachtung)
+            CType(B.Controls.Find("txtArt", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = "4001"
+            CType(B.Controls.Find("txtBeobachter", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = Observer.ToString
+            CType(B.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "01.05.2024"
+            Dim Timers = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten)(Seen, Sub(k)
+                                                                                                                           CType(k.Controls.Find("TabEingabeart", True)(0), DevExpress.XtraBars.Navigation.TabPane).SelectedPageIndex = 2
+                                                                                                                           CType(k.Controls.Find("txtTK25MTB", True)(0), NORNERIO.Standard.Controls.DevEx.Eingabe).Value = "4640"
+                                                                                                                           CType(k.Controls.Find("optTK25RasterQuadrant", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
+                                                                                                                           CType(k.Controls.Find("cboTK25MTBQ", True)(0), NORNERIO.Standard.Controls.DevEx.EingabeComboListBox).Value = "2"
+                                                                                                                           CType(k.Controls.Find("WizardControl", True)(0), DevExpress.XtraWizard.WizardControl).PerformFinishClick()
+                                                                                                                       End Sub)
+            CType(GetType(NORNERIO.MultiBaseCS.UserControls.Beobachtung).GetProperty("cmdOrtRasterAssistent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(B), ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup).PerformClick()
+            For Each T In Timers : T.Stop() : Next
+            Assert.Equal("4640 / NO / 2", CStr(CType(B.Controls.Find("txtMTB", True)(0), NORNERIO.Standard.Controls.Eingabe).Value))
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Eingabe_SaveData))
+            Page.ReloadData()
+            Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("SELECT concat(ID_Toleranz, ' / ', MTB, ' / ', coalesce(MTBQ::text, '-')) FROM tblDaten WHERE GUID_Daten = @d", c)
+                c.Open()
+                cmd.Parameters.AddWithValue("d", Guid.Parse(Page.GUID_Daten))
+                Stored = CStr(cmd.ExecuteScalar())
+            End Using
+            Assert.Equal(CInt(clsEnums.eToleranz.Raster_Quadrant) & " / 4640 / 2", Stored)
+            Assert.Equal("4640 / NO / 2", CStr(CType(B.Controls.Find("txtMTB", True)(0), NORNERIO.Standard.Controls.Eingabe).Value))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job (issue 80 item 2): Eingabe, Zusatzfelder, "Zusatzfeld hinzufügen / bearbeiten" of a saved observation: the field
     ' lists the additional fields, a value is stored under the field picked there; a name typed into it adds a new field
     ' (the field was a plain text box showing "-1": no existing field could be picked); a yes/no field's value is picked from its list.

@@ -41,23 +41,23 @@ Partial Public Class Beobachtung
                     Set_Fundpunkt(FRMAssistent.xWGS84, FRMAssistent.yWGS84, clsEnums.eToleranz.genau_bis_100_m, 5)
                 Case DevEx.frmKoordinaten.Result_frmAssiKoordinaten.Raster
                     x_Neu = FRMAssistent.Raster.Length
-                    ' A raster of just "0" counts as no raster (depth 0). Otherwise the depth is
-                    ' the string length, e.g. a 3-character raster gives Einhundert and anything
-                    ' over 5 gives Hundert.
+                    ' A raster of just "0" is the whole sheet (depth 0, Raster (MTB)). Otherwise the
+                    ' depth is the string length, e.g. a quadrant "2" gives Raster (Quadrant), a
+                    ' 3-character raster Raster (16tel Quadrant) and anything over 5 genau (bis 100m).
                     If x_Neu = 1 And FRMAssistent.Raster.Trim = "0" Then x_Neu = 0
                     Select Case x_Neu
                         Case 0
-                            Toleranz = clsEnums.eToleranz.unbekannt
-                        Case 1
                             Toleranz = clsEnums.eToleranz.Raster_MTB
-                        Case 2
+                        Case 1
                             Toleranz = clsEnums.eToleranz.Raster_Quadrant
-                        Case 3
+                        Case 2
                             Toleranz = clsEnums.eToleranz.Raster_4tel_Quadrant
-                        Case 4
+                        Case 3
                             Toleranz = clsEnums.eToleranz.Raster_16tel_Quadrant
+                        Case 4
+                            Toleranz = clsEnums.eToleranz.genau_500_bis_1000_m
                         Case 5
-                            Toleranz = clsEnums.eToleranz.genau_bis_100_m
+                            Toleranz = clsEnums.eToleranz.genau_100_bis_500_m
                         Case Else
                             Toleranz = clsEnums.eToleranz.genau_bis_100_m
                     End Select

@@ -30,7 +30,7 @@ Partial Public Class Gruppenbeobachtung
             .yWGS84 = _Fundpunkt.Y
 
             ' The current tolerance sets how deep the grid square passed to the assistant is.
-            ' Streng and Exakt pass no square, and each less certain level passes a coarser
+            ' ungenau and Raster (MTB) pass no square, and each finer level passes a deeper
             ' TK25 depth from 1 to 5.
             Select Case CInt(txtToleranz.Value)
 
@@ -66,11 +66,11 @@ Partial Public Class Gruppenbeobachtung
 
                         ' The chosen grid square's length gives its depth: one to five
                         ' characters map to the tolerance levels below and more than five to
-                        ' Ungenau. A square of "12" gives Ziemlich_unsicher with RasterOp 2.
+                        ' genau (bis 100m). A square of "12" gives Raster (4tel Quadrant) with RasterOp 2.
                         auswahl_raster = .Raster.Length
 
                         ' A lone "0" means no grid square, so it counts as depth 0, the same
-                        ' as an empty string, and gives Streng.
+                        ' as an empty string, and gives Raster (MTB).
                         If auswahl_raster = 1 And .Raster.Trim = "0" Then
                             auswahl_raster = 0
                         End If
@@ -78,17 +78,17 @@ Partial Public Class Gruppenbeobachtung
                         Select Case auswahl_raster
 
                             Case 0
-                                GLToleranz = clsEnums.eToleranz.unbekannt
-                            Case 1
                                 GLToleranz = clsEnums.eToleranz.Raster_MTB
-                            Case 2
+                            Case 1
                                 GLToleranz = clsEnums.eToleranz.Raster_Quadrant
-                            Case 3
+                            Case 2
                                 GLToleranz = clsEnums.eToleranz.Raster_4tel_Quadrant
-                            Case 4
+                            Case 3
                                 GLToleranz = clsEnums.eToleranz.Raster_16tel_Quadrant
+                            Case 4
+                                GLToleranz = clsEnums.eToleranz.genau_500_bis_1000_m
                             Case 5
-                                GLToleranz = clsEnums.eToleranz.genau_bis_100_m
+                                GLToleranz = clsEnums.eToleranz.genau_100_bis_500_m
                             Case Else
                                 GLToleranz = clsEnums.eToleranz.genau_bis_100_m
                         End Select
