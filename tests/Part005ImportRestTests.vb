@@ -95,13 +95,13 @@ Public Class Part005ImportRestTests
     End Sub
 
     ' Job: the import menu's dispatcher opens the naturgucker.de wizard (login checked against the local stand-in, period,
-    ' observer) and the import it prepares brings the account's sighting of that period into the database.
+    ' observer) and the import it prepares brings the account's sighting of that period into the database, at its position.
     <Fact>
     Public Sub NaturguckerWizard_ThenImport_BringsSightingOfThePeriod()
         Dim Md5 = "5f4dcc3b5aa765d61d8327deb882cf99"
         Using Srv As New NaturguckerServiceStandIn.NaturguckerServer(8092, New Dictionary(Of String, String) From {{"ng@example.org", Md5}}, New Dictionary(Of Integer, String) From {{4711, "Ciconia ciconia"}})
             Dim G = Guid.NewGuid.ToString
-            Srv.Sightings.Add(New Dictionary(Of String, String) From {{"guid", G}, {"datum", "01.05.2024"}, {"fiart", "4711"}, {"anzahl", "2"}, {"lat", "52.5"}, {"lng", "13.4"}, {"email1", "ng@example.org"}, {"bemerkung", "Nest"}})
+            Srv.Sightings.Add(New Dictionary(Of String, String) From {{"guid", G}, {"datum", "01.05.2024"}, {"fiart", "4711"}, {"anzahl", "2"}, {"lat", "51.0400"}, {"lng", "13.7300"}, {"email1", "ng@example.org"}, {"bemerkung", "Nest"}})
             Srv.Start()
             Dim Cs As String = ""
             Dim App = NewSession(Cs)
@@ -139,8 +139,8 @@ Public Class Part005ImportRestTests
                 Answer.Dispose()
                 Threading.Thread.CurrentThread.CurrentCulture = Culture
             End Try
-            Dim Row = App.Database.GetDataset("SELECT ID_Art, Datum, Anzahl_Min, GUID_Beobachter FROM tblDaten").Tables(0).Rows.Cast(Of DataRow).Single()
-            Assert.Equal({"3001", "2024-05-01", "2", GB}, {CStr(Row(0)), CDate(Row(1)).ToString("yyyy-MM-dd"), CStr(Row(2)), Row(3).ToString})
+            Dim Row = App.Database.GetDataset("SELECT ID_Art, Datum, Anzahl_Min, GUID_Beobachter, xWGS84, yWGS84 FROM tblDaten").Tables(0).Rows.Cast(Of DataRow).Single()
+            Assert.Equal({"3001", "2024-05-01", "2", GB, "13.73", "51.04"}, {CStr(Row(0)), CDate(Row(1)).ToString("yyyy-MM-dd"), CStr(Row(2)), Row(3).ToString, CDbl(Row(4)).ToString(Globalization.CultureInfo.InvariantCulture), CDbl(Row(5)).ToString(Globalization.CultureInfo.InvariantCulture)})
         End Using
     End Sub
 

@@ -109,7 +109,9 @@ Namespace NaturguckerServiceStandIn
                                 ("anzahl", Field(s, "anzahl")), ("fialter", Field(s, "fialter")), ("figeschlecht", Field(s, "figeschlecht")), ("fiwas", Field(s, "fiwas")),
                                 ("geschaetzt", Field(s, "geschaetzt")), ("bemerkung", Field(s, "bemerkung")), ("lat", Field(s, "lat")), ("lng", Field(s, "lng")),
                                 ("vorname", ""), ("name", s("email1")), ("bundesland", ""), ("land", "")}
-                    sb.Append("""" & kv.Item1 & """:""" & kv.Item2.Replace("\", "\\").Replace("""", "\""") & """,")
+                    ' Species number, count, codes and position are JSON numbers, as the portal lists them; the rest is text.
+                    Dim n As Double
+                    sb.Append("""" & kv.Item1 & """:" & If({"fiart", "anzahl", "fialter", "figeschlecht", "fiwas", "lat", "lng"}.Contains(kv.Item1) AndAlso Double.TryParse(kv.Item2, NumberStyles.Float, CultureInfo.InvariantCulture, n), kv.Item2, """" & kv.Item2.Replace("\", "\\").Replace("""", "\""") & """") & ",")
                 Next
                 sb.Length -= 1
                 sb.Append("}")
