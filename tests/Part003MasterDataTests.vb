@@ -360,4 +360,101 @@ Public Class Part003MasterDataTests
         End Try
     End Sub
 
+    ''' <summary>A timer that notes the text of each message box shown while it runs and answers it with its Yes button (else closes it).</summary>
+    Private Shared Function AnswerYes(Seen As List(Of String)) As Timer
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox) AndAlso x.Visible).ToList()
+                                   Seen.Add(CStr(m.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m)))
+                                   Dim Yes = m.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse {"YES", "JA"}.Contains(b.Text.Replace("&", "").ToUpper))
+                                   If Yes IsNot Nothing Then Yes.PerformClick() Else m.Close()
+                               Next
+                           End Sub
+        T.Start()
+        Return T
+    End Function
+
+    ''' <summary>Selects the row of Key on the Stammdaten page and runs the ribbon's "Eintrag löschen"; returns the texts of the message boxes (answered Yes).</summary>
+    Private Shared Function DeleteRow(Main As frmMain, Page As ctlMasterData, Key As Guid) As List(Of String)
+        Dim Seen As New List(Of String)
+        Assert.True(Page.SelectRow(Page.GetRowIndex(Key.ToString)))
+        Application.DoEvents()
+        Using T = AnswerYes(Seen)
+            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Stammdaten_EintragLoeschen))
+            Application.DoEvents()
+        End Using
+        Return Seen
+    End Function
+
+    ' Job (issue 84): as the Admin account (Datenbankadministrator, group 4, loaded as the start loads it), Stammdaten ›
+    ' Beobachter "Eintrag löschen" deletes the selected observer after the question; Stammdaten › Benutzer refuses to
+    ' delete the Admin row ("Der Benutzer [Admin] kann nicht gelöscht werden.") and the row stays.
+    <Fact>
+    Public Sub AdminAccount_DeletesObserver_AdminRowStays()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Try
+            Dim App = Main.Application
+            App.User.CreateAdmin(False)
+            Assert.True(App.User.LoadAdmin())
+            App.User.UseLogin = True        ' user management on: the Benutzer list may be edited
+            Assert.True(App.User.Store())
+            Dim Carl = Guid.NewGuid
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@a, 'Anna Berg', 0, 1), (@c, 'Carl Dorn', 0, 1)", c)
+                    cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("c", Carl) : cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Stammdaten)
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Page.SetType(clsEnums.eMasterData.Beobachter)
+            Assert.StartsWith("Möchten Sie den ausgewählten Beobachter wirklich löschen?", DeleteRow(Main, Page, Carl).Single)
+            Assert.Equal(-1, Page.GetRowIndex(Carl.ToString))
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT COUNT(*) FROM tblBeobachter WHERE Flag_Deleted = 0 AND Beobachter IN ('Anna Berg', 'Carl Dorn')", c)
+                    Assert.Equal(1L, CLng(cmd.ExecuteScalar))
+                End Using
+            End Using
+
+            Page.SetType(clsEnums.eMasterData.User)
+            Dim Admin = Guid.Parse(App.User.GUID_User)
+            Assert.Equal("Der Benutzer [Admin] kann nicht gelöscht werden.", DeleteRow(Main, Page, Admin).Last)
+            Assert.NotEqual(-1, Page.GetRowIndex(Admin.ToString))
+            Assert.True(New clsUser(App).LoadAdmin())
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job (issue 84): Stammdaten › Sammlung "Eintrag löschen": a user of the lower group Erfasser is refused ("Sie besitzen
+    ' keine Berechtigung für diese Aktion.") and the collection stays; the Admin account's group 4 deletes it.
+    <Fact>
+    Public Sub Sammlung_Delete_ErfasserRefused_AdminAccountDeletes()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Try
+            Dim App = Main.Application
+            Dim S As New clsSammlung(App, "Herbar", "")
+            Assert.True(S.Store())
+            Dim Key = Guid.Parse(S.GUID_Sammlung)
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Stammdaten)
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Page.SetType(clsEnums.eMasterData.Sammlung)
+            App.User.UserGroup = clsEnums.eUserGroup.Erfasser_2
+            Assert.Equal({"Sie besitzen keine Berechtigung für diese Aktion."}, DeleteRow(Main, Page, Key))
+            Assert.NotEqual(-1, Page.GetRowIndex(Key.ToString))
+            App.User.UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4
+            Assert.StartsWith("Möchten Sie die ausgewählte Sammlung wirklich löschen?", DeleteRow(Main, Page, Key).Single)
+            Assert.Equal(-1, Page.GetRowIndex(Key.ToString))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

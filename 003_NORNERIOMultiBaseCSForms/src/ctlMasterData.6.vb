@@ -113,9 +113,9 @@ Partial Public Class ctlMasterData
                         Continue For
                     End If
                     oItem = New clsUser(Me._App, sGUID)
-                    ' Only an admin-group account whose login, trimmed and in any case, is "admin"
+                    ' Only a DatenbankAdmin_4 account whose login, trimmed and in any case, is "admin"
                     ' is protected. Other admin accounts are deleted like any user.
-                    If oItem.UserGroup = eUserGroup.Admin_3 AndAlso oItem.Login.Trim.ToLower = "admin" Then
+                    If oItem.UserGroup = eUserGroup.DatenbankAdmin_4 AndAlso oItem.Login.Trim.ToLower = "admin" Then
                         oLockCount += 1
                     Else
                         If oItem.Delete() Then
@@ -136,9 +136,9 @@ Partial Public Class ctlMasterData
                 Dim oItem As clsBeobachter
 
                 ' Observers, atlases, origins, collections and the free-text replacements require
-                ' Admin or GroupAdmin.
+                ' Admin_3 or DatenbankAdmin_4.
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
+                    Case eUserGroup.Admin_3, eUserGroup.DatenbankAdmin_4
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -271,7 +271,7 @@ Partial Public Class ctlMasterData
                 Dim oItem As clsAtlas
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
+                    Case eUserGroup.Admin_3, eUserGroup.DatenbankAdmin_4
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -362,7 +362,7 @@ Partial Public Class ctlMasterData
                 Dim oItem As clsHerkunft
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
+                    Case eUserGroup.Admin_3, eUserGroup.DatenbankAdmin_4
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -447,7 +447,7 @@ Partial Public Class ctlMasterData
                 Dim oItem As clsSammlung
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
+                    Case eUserGroup.Admin_3, eUserGroup.DatenbankAdmin_4
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -532,7 +532,7 @@ Partial Public Class ctlMasterData
                 Dim oItem As clsLiteratur
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
+                    Case eUserGroup.Admin_3, eUserGroup.DatenbankAdmin_4
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -757,7 +757,7 @@ Partial Public Class ctlMasterData
                 End If
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
+                    Case eUserGroup.Admin_3, eUserGroup.DatenbankAdmin_4
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -829,7 +829,7 @@ Partial Public Class ctlMasterData
                 End If
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
+                    Case eUserGroup.Admin_3, eUserGroup.DatenbankAdmin_4
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -887,7 +887,7 @@ Partial Public Class ctlMasterData
                 End If
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
+                    Case eUserGroup.Admin_3, eUserGroup.DatenbankAdmin_4
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -942,9 +942,9 @@ Partial Public Class ctlMasterData
                 End If
 
                 Select Case Me._App.User.UserGroup
-                    ' Only the Admin group may delete worker jobs; GroupAdmin is refused here
+                    ' Only DatenbankAdmin_4 may delete worker jobs; Admin_3 is refused here
                     ' although other branches allow it.
-                    Case eUserGroup.Admin_3
+                    Case eUserGroup.DatenbankAdmin_4
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -319,8 +319,8 @@ Partial Public Class ctlMasterData
 		enumMasterData = Data.Type
 		Select Case enumMasterData
 			Case eMasterData.Beobachter
-				' Bulk edit exists only for Beobachter, and only administrators may use it.
-				If _App.User.UserGroup <> clsEnums.eUserGroup.Admin_3 Then
+				' Bulk edit exists only for Beobachter, and only the Datenbankadministrator may use it.
+				If _App.User.UserGroup <> clsEnums.eUserGroup.DatenbankAdmin_4 Then
 					Exit Sub
 				End If
 			Case Else

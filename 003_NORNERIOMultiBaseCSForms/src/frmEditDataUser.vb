@@ -158,14 +158,14 @@ Public Class frmEditDataUser
     End Sub
 
     ''' <summary>
-    ''' Every field currently follows the same rule: it is editable only by members of the Admin
-    ''' group.
+    ''' Every field currently follows the same rule: it is editable only by members of the
+    ''' DatenbankAdmin_4 group.
     ''' </summary>
     Public Function AllowEditField(ByVal Field As clsEnums.eEditDataFieldUser) As Boolean
 
         Select Case Field
             Case Else
-                If _App.User.UserGroup = clsEnums.eUserGroup.Admin_3 Then
+                If _App.User.UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4 Then
                     Return True
                 Else
                     Return False
@@ -870,7 +870,7 @@ Public Class frmEditDataUser
 
         ' Non-admins are closed out before FillFields runs, so the fields are never filled for
         ' them.
-        If _App.User.UserGroup <> clsEnums.eUserGroup.Admin_3 Then
+        If _App.User.UserGroup <> clsEnums.eUserGroup.DatenbankAdmin_4 Then
             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Me.Close()
         Else

@@ -62,8 +62,8 @@ Partial Public Class frmEditOrt
 
         'Wenn der Ort Child-Verküpfungen aufweist, die gesperrt sind, die Sperrre aber nicht
         'prüfen, um das Update der Änderungen sicher zu stellen.
-        If _App.NetObjects.LockItems.Item_Childs_Locked(_GUID_Ort) AndAlso _App.User.UserGroup = clsEnums.eUserGroup.Admin_3 Then
-            ' Only a supervisor gets this prompt when child observations are locked. Answering
+        If _App.NetObjects.LockItems.Item_Childs_Locked(_GUID_Ort) AndAlso _App.User.UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4 Then
+            ' Only the Datenbankadministrator gets this prompt when child observations are locked. Answering
             ' anything but Yes leaves the site unsaved.
             If MessageBox.Show("Diesem Ort sind Beobachtungen mit einen Änderungsschutz zugeordnet. Die Änderungen an diesem Ort müssten jedoch an diese Beobachtungen übertragen werden." & vbNewLine & vbNewLine & "Möchten Sie die Änderungen an diesem Ort speichern?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> Windows.Forms.DialogResult.Yes Then
                 Exit Sub

@@ -330,9 +330,9 @@ Partial Public Class frmEditOrt
                 Return False
             End If
 
-            ' Locked child observations block the edit for every group except AKNatSchutz_Admin.
+            ' Locked child observations block the edit for every group except DatenbankAdmin_4.
             If _App.NetObjects.LockItems.Item_Childs_Locked(_GUID_Ort) = True Then
-                If _App.User.UserGroup <> BaseClasses.clsEnums.eUserGroup.Admin_3 Then
+                If _App.User.UserGroup <> BaseClasses.clsEnums.eUserGroup.DatenbankAdmin_4 Then
                     MessageBox.Show("Diesem Ort sind Beobachtungen mit einen Änderungsschutz zugeordnet." & vbNewLine &
                                     "Sie können die gewählte Aktion daher nicht ausführen.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Return False

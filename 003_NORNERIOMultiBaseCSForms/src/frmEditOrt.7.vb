@@ -236,7 +236,7 @@ Partial Public Class frmEditOrt
         ' Unsaved sites return here, because the warning concerns IDs that belong to stored sites.
         If Ort.GUID_Ort.Trim = "" Then Exit Sub
 
-        If _App.User.UserGroup <> clsEnums.eUserGroup.Admin_3 Then
+        If _App.User.UserGroup <> clsEnums.eUserGroup.DatenbankAdmin_4 Then
             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion." & vbCrLf & vbCrLf & "Das bearbeiten von bereits gespeicherten Ortskennungen für das BfN ist nur unter dem Login 'Admin' möglich.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
