@@ -430,6 +430,58 @@ Public Class Part003MasterDataTests
         End Try
     End Sub
 
+    ' Job (issue 84): as the Admin account (group 4, user management on), Stammdaten › Benutzer, two users selected, the
+    ' grid menu's "Ausgewählte Einträge bearbeiten": in its dialog the field Abteilung, "Kartierung" typed, OK → both users
+    ' hold it in tblUser.
+    <Fact>
+    Public Sub AdminAccount_BulkEditsTwoUsers_AbteilungStored()
+        Dim Cs As String = ""
+        Dim Main = Part003NavigationTests.Start(Cs)
+        Dim Seen As New List(Of String)
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = Application.OpenForms.OfType(Of frmEditDataUser).FirstOrDefault(Function(x) x.Visible AndAlso Field(x, "cboField").Value <> "")
+                                    If f Is Nothing Then Return
+                                    Answer.Stop()
+                                    Seen.Add(f.Text)
+                                    Field(f, "cboField").Value = CInt(clsEnums.eEditDataFieldUser.Abteilung).ToString
+                                    Field(f, "txtWertText").Value = "Kartierung"
+                                    ClickOK(f)
+                                End Sub
+        Try
+            Dim App = Main.Application
+            App.User.CreateAdmin(False)
+            Assert.True(App.User.LoadAdmin())
+            App.User.UseLogin = True        ' user management on: the Benutzer list may be edited
+            Assert.True(App.User.Store())
+            Dim Users = {"berg", "dorn"}.Select(Function(l) New clsUser(App) With {.Login = l, .UserName = l}).ToList
+            For Each u In Users : Assert.True(u.Store()) : Next
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Stammdaten)
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Page.SetType(clsEnums.eMasterData.User)
+            Application.DoEvents()
+            Dim Grid = CType(Page.Controls.Find("GridGroupingEx", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Grid.Table.SelectedRecords.Clear()
+            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Where(Function(r) Users.Any(Function(u) Guid.Parse(u.GUID_User) = Guid.Parse(r.GetValue("GUID_User").ToString))).ToArray)
+            Assert.Equal(2, Grid.Table.SelectedRecords.Count)
+            Answer.Start()
+            Grid.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Ausgewählte Einträge bearbeiten").PerformClick()
+            Application.DoEvents()
+            Assert.Single(Seen)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT COUNT(*) FROM tblUser WHERE Abteilung = 'Kartierung' AND Login IN ('berg', 'dorn')", c)
+                    Assert.Equal(2L, CLng(cmd.ExecuteScalar))
+                End Using
+            End Using
+        Finally
+            Answer.Dispose()
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job (issue 84): Stammdaten › Sammlung "Eintrag löschen": a user of the lower group Erfasser is refused ("Sie besitzen
     ' keine Berechtigung für diese Aktion.") and the collection stays; the Admin account's group 4 deletes it.
     <Fact>

@@ -318,8 +318,8 @@ Partial Public Class ctlMasterData
 
 		enumMasterData = Data.Type
 		Select Case enumMasterData
-			Case eMasterData.Beobachter
-				' Bulk edit exists only for Beobachter, and only the Datenbankadministrator may use it.
+			Case eMasterData.User
+				' Bulk edit exists only for the user list, and only the Datenbankadministrator may use it.
 				If _App.User.UserGroup <> clsEnums.eUserGroup.DatenbankAdmin_4 Then
 					Exit Sub
 				End If
@@ -332,7 +332,7 @@ Partial Public Class ctlMasterData
 		System.Windows.Forms.Application.DoEvents()
 
 		Select Case Data.Type
-			Case eMasterData.Beobachter
+			Case eMasterData.User
 				_EditDataUser = New frmEditDataUser
 				With _EditDataUser
 					.Application = _App
