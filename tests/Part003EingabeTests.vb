@@ -164,13 +164,8 @@ Public Class Part003EingabeTests
         Assert.Equal(New Integer?(7), Count)
     End Sub
 
-    ' Job (issue 70.1): a bird seen at its own point (Eingabe › Vögel, the Ort header's "Fundpunkt verorten" at UTM 33 of
-    ' 13.42 E / 52.53 N) stores the raster its tolerance calls for: "genau (bis 100m)" the quadrant and five digits of TK25
-    ' and LAEA raster, "Raster (MTB)" the MTB alone.
-    <Fact>
-    Public Sub EingabeModule_OwnPoint_StoresRasterOfItsTolerance()
-        Dim Cs As String = ""
-        Dim Main = Start(Cs)
+    ''' <summary>Adds the Amsel (4001) and an observer; returns the observer's key.</summary>
+    Private Shared Function AddAmselAndObserver(Cs As String) As Guid
         Dim Observer = Guid.NewGuid
         Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Artentyp) VALUES (4001, @a, '4.0.0.4001', 'Turdus merula', 'Amsel', 4, 140);" &
                                                                       "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Flag_Visible) VALUES (@b, 7, 'Erika Muster', 1)", c)
@@ -178,7 +173,34 @@ Public Class Part003EingabeTests
             cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("b", Observer)
             cmd.ExecuteNonQuery()
         End Using
-        Dim Seen As New List(Of String), Stored As New Dictionary(Of clsEnums.eToleranz, String)
+        Return Observer
+    End Function
+
+    ''' <summary>Eingabe › Vögel: the Amsel, the observer and a date, then the Ort header's "Fundpunkt verorten", whose dialog Fill fills and this finishes.</summary>
+    Private Shared Function LocatedBird(Main As frmMain, Page As ctlEingabe, Observer As Guid, Fill As Action(Of NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten)) As NORNERIO.MultiBaseCS.UserControls.Beobachtung
+        Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Eingabe_Voegel))
+        Dim B = CType(Page.Controls.Find("Beobachtung", True)(0), NORNERIO.MultiBaseCS.UserControls.Beobachtung)
+        CType(B.Controls.Find("txtArt", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = "4001"
+        CType(B.Controls.Find("txtBeobachter", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = Observer.ToString
+        CType(B.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "01.05.2024"
+        Dim Timers = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten)(New List(Of String), Sub(k)
+                                                                                                                                   Fill(k)
+                                                                                                                                   CType(k.Controls.Find("WizardControl", True)(0), DevExpress.XtraWizard.WizardControl).PerformFinishClick()
+                                                                                                                               End Sub)
+        CType(GetType(NORNERIO.MultiBaseCS.UserControls.Beobachtung).GetProperty("cmdOrtRasterAssistent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(B), ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup).PerformClick()
+        For Each T In Timers : T.Stop() : Next
+        Return B
+    End Function
+
+    ' Job (issue 70.1): a bird seen at its own point (Eingabe › Vögel, the Ort header's "Fundpunkt verorten" at UTM 33 of
+    ' 13.42 E / 52.53 N) stores the raster its tolerance calls for: "genau (bis 100m)" the quadrant and five digits of TK25
+    ' and LAEA raster, "Raster (MTB)" the MTB alone.
+    <Fact>
+    Public Sub EingabeModule_OwnPoint_StoresRasterOfItsTolerance()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Dim Observer = AddAmselAndObserver(Cs)
+        Dim Stored As New Dictionary(Of clsEnums.eToleranz, String)
         Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
@@ -186,20 +208,12 @@ Public Class Part003EingabeTests
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Eingabe)
             Dim Page = Assert.IsType(Of ctlEingabe)(Main.Page)
             For Each Toleranz In {clsEnums.eToleranz.genau_bis_100_m, clsEnums.eToleranz.Raster_MTB}
-                Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Eingabe_Voegel))
-                Dim B = CType(Page.Controls.Find("Beobachtung", True)(0), NORNERIO.MultiBaseCS.UserControls.Beobachtung)
-                CType(B.Controls.Find("txtArt", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = "4001"
-                CType(B.Controls.Find("txtBeobachter", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = Observer.ToString
-                CType(B.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "01.05.2024"
-                Dim Timers = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten)(Seen, Sub(k)
-                                                                                                                               CType(k.Controls.Find("TabEingabeart", True)(0), DevExpress.XtraBars.Navigation.TabPane).SelectedPageIndex = 0
-                                                                                                                               CType(k.Controls.Find("cboEPSG1", True)(0), NORNERIO.Standard.GIS.Controls.DevEx.Combo_EPSG).EPSG = 25833
-                                                                                                                               CType(k.Controls.Find("txtRechtswert", True)(0), NORNERIO.Standard.Controls.DevEx.Eingabe).Value = "392821"
-                                                                                                                               CType(k.Controls.Find("txtHochwert", True)(0), NORNERIO.Standard.Controls.DevEx.Eingabe).Value = "5821162"
-                                                                                                                               CType(k.Controls.Find("WizardControl", True)(0), DevExpress.XtraWizard.WizardControl).PerformFinishClick()
-                                                                                                                           End Sub)
-                CType(GetType(NORNERIO.MultiBaseCS.UserControls.Beobachtung).GetProperty("cmdOrtRasterAssistent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(B), ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup).PerformClick()
-                For Each T In Timers : T.Stop() : Next
+                Dim B = LocatedBird(Main, Page, Observer, Sub(k)
+                                                              CType(k.Controls.Find("TabEingabeart", True)(0), DevExpress.XtraBars.Navigation.TabPane).SelectedPageIndex = 0
+                                                              CType(k.Controls.Find("cboEPSG1", True)(0), NORNERIO.Standard.GIS.Controls.DevEx.Combo_EPSG).EPSG = 25833
+                                                              CType(k.Controls.Find("txtRechtswert", True)(0), NORNERIO.Standard.Controls.DevEx.Eingabe).Value = "392821"
+                                                              CType(k.Controls.Find("txtHochwert", True)(0), NORNERIO.Standard.Controls.DevEx.Eingabe).Value = "5821162"
+                                                          End Sub)
                 CType(B.Controls.Find("txtToleranz", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = CInt(Toleranz)
                 Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Eingabe_SaveData))
                 Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("SELECT concat(MTB, ' / ', coalesce(MTBQ::text, '-'), ' / ', coalesce(nullif(Raster, ''), '-'), ' / ', coalesce(nullif(LAEARaster, ''), '-')) FROM tblDaten WHERE GUID_Daten = @d", c)
@@ -224,34 +238,20 @@ Public Class Part003EingabeTests
     Public Sub EingabeModule_SheetAndQuadrantFromDialog_KeepsQuadrant()
         Dim Cs As String = ""
         Dim Main = Start(Cs)
-        Dim Observer = Guid.NewGuid
-        Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Artentyp) VALUES (4001, @a, '4.0.0.4001', 'Turdus merula', 'Amsel', 4, 140);" &
-                                                                      "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Flag_Visible) VALUES (@b, 7, 'Erika Muster', 1)", c)
-            c.Open()
-            cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("b", Observer)
-            cmd.ExecuteNonQuery()
-        End Using
-        Dim Seen As New List(Of String), Stored As String
+        Dim Observer = AddAmselAndObserver(Cs)
+        Dim Stored As String
         Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
             Main.Show()
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Eingabe)
             Dim Page = Assert.IsType(Of ctlEingabe)(Main.Page)
-            Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Eingabe_Voegel))
-            Dim B = CType(Page.Controls.Find("Beobachtung", True)(0), NORNERIO.MultiBaseCS.UserControls.Beobachtung)
-            CType(B.Controls.Find("txtArt", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = "4001"
-            CType(B.Controls.Find("txtBeobachter", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = Observer.ToString
-            CType(B.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "01.05.2024"
-            Dim Timers = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten)(Seen, Sub(k)
-                                                                                                                           CType(k.Controls.Find("TabEingabeart", True)(0), DevExpress.XtraBars.Navigation.TabPane).SelectedPageIndex = 2
-                                                                                                                           CType(k.Controls.Find("txtTK25MTB", True)(0), NORNERIO.Standard.Controls.DevEx.Eingabe).Value = "4640"
-                                                                                                                           CType(k.Controls.Find("optTK25RasterQuadrant", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
-                                                                                                                           CType(k.Controls.Find("cboTK25MTBQ", True)(0), NORNERIO.Standard.Controls.DevEx.EingabeComboListBox).Value = "2"
-                                                                                                                           CType(k.Controls.Find("WizardControl", True)(0), DevExpress.XtraWizard.WizardControl).PerformFinishClick()
-                                                                                                                       End Sub)
-            CType(GetType(NORNERIO.MultiBaseCS.UserControls.Beobachtung).GetProperty("cmdOrtRasterAssistent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(B), ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup).PerformClick()
-            For Each T In Timers : T.Stop() : Next
+            Dim B = LocatedBird(Main, Page, Observer, Sub(k)
+                                                          CType(k.Controls.Find("TabEingabeart", True)(0), DevExpress.XtraBars.Navigation.TabPane).SelectedPageIndex = 2
+                                                          CType(k.Controls.Find("txtTK25MTB", True)(0), NORNERIO.Standard.Controls.DevEx.Eingabe).Value = "4640"
+                                                          CType(k.Controls.Find("optTK25RasterQuadrant", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
+                                                          CType(k.Controls.Find("cboTK25MTBQ", True)(0), NORNERIO.Standard.Controls.DevEx.EingabeComboListBox).Value = "2"
+                                                      End Sub)
             Assert.Equal("4640 / NO / 2", CStr(CType(B.Controls.Find("txtMTB", True)(0), NORNERIO.Standard.Controls.Eingabe).Value))
             Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Eingabe_SaveData))
             Page.ReloadData()

@@ -388,53 +388,11 @@ Public Class Part003MasterDataTests
 
     ' Job (issue 84): as the Admin account (Datenbankadministrator, group 4, loaded as the start loads it), Stammdaten ›
     ' Beobachter "Eintrag löschen" deletes the selected observer after the question; Stammdaten › Benutzer refuses to
-    ' delete the Admin row ("Der Benutzer [Admin] kann nicht gelöscht werden.") and the row stays.
+    ' delete the Admin row ("Der Benutzer [Admin] kann nicht gelöscht werden.") and the row stays; there, two users
+    ' selected, the grid menu's "Ausgewählte Einträge bearbeiten": in its dialog the field Abteilung, "Kartierung" typed,
+    ' OK → both users hold it in tblUser.
     <Fact>
-    Public Sub AdminAccount_DeletesObserver_AdminRowStays()
-        Dim Cs As String = ""
-        Dim Main = Part003NavigationTests.Start(Cs)
-        Try
-            Dim App = Main.Application
-            App.User.CreateAdmin(False)
-            Assert.True(App.User.LoadAdmin())
-            App.User.UseLogin = True        ' user management on: the Benutzer list may be edited
-            Assert.True(App.User.Store())
-            Dim Carl = Guid.NewGuid
-            Using c As New NpgsqlConnection(Cs)
-                c.Open()
-                Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@a, 'Anna Berg', 0, 1), (@c, 'Carl Dorn', 0, 1)", c)
-                    cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("c", Carl) : cmd.ExecuteNonQuery()
-                End Using
-            End Using
-            Main.Show()
-            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Stammdaten)
-            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
-            Page.SetType(clsEnums.eMasterData.Beobachter)
-            Assert.StartsWith("Möchten Sie den ausgewählten Beobachter wirklich löschen?", DeleteRow(Main, Page, Carl).Single)
-            Assert.Equal(-1, Page.GetRowIndex(Carl.ToString))
-            Using c As New NpgsqlConnection(Cs)
-                c.Open()
-                Using cmd As New NpgsqlCommand("SELECT COUNT(*) FROM tblBeobachter WHERE Flag_Deleted = 0 AND Beobachter IN ('Anna Berg', 'Carl Dorn')", c)
-                    Assert.Equal(1L, CLng(cmd.ExecuteScalar))
-                End Using
-            End Using
-
-            Page.SetType(clsEnums.eMasterData.User)
-            Dim Admin = Guid.Parse(App.User.GUID_User)
-            Assert.Equal("Der Benutzer [Admin] kann nicht gelöscht werden.", DeleteRow(Main, Page, Admin).Last)
-            Assert.NotEqual(-1, Page.GetRowIndex(Admin.ToString))
-            Assert.True(New clsUser(App).LoadAdmin())
-        Finally
-            Main.Close()
-            Main.Dispose()
-        End Try
-    End Sub
-
-    ' Job (issue 84): as the Admin account (group 4, user management on), Stammdaten › Benutzer, two users selected, the
-    ' grid menu's "Ausgewählte Einträge bearbeiten": in its dialog the field Abteilung, "Kartierung" typed, OK → both users
-    ' hold it in tblUser.
-    <Fact>
-    Public Sub AdminAccount_BulkEditsTwoUsers_AbteilungStored()
+    Public Sub AdminAccount_DeletesObserver_AdminRowStays_BulkEditsUsers()
         Dim Cs As String = ""
         Dim Main = Part003NavigationTests.Start(Cs)
         Dim Seen As New List(Of String)
@@ -456,11 +414,26 @@ Public Class Part003MasterDataTests
             Assert.True(App.User.Store())
             Dim Users = {"berg", "dorn"}.Select(Function(l) New clsUser(App) With {.Login = l, .UserName = l}).ToList
             For Each u In Users : Assert.True(u.Store()) : Next
+            Dim Carl = Guid.NewGuid
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@a, 'Anna Berg', 0, 1), (@c, 'Carl Dorn', 0, 1)", c)
+                    cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("c", Carl) : cmd.ExecuteNonQuery()
+                End Using
+            End Using
             Main.Show()
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Stammdaten)
             Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Page.SetType(clsEnums.eMasterData.Beobachter)
+            Assert.StartsWith("Möchten Sie den ausgewählten Beobachter wirklich löschen?", DeleteRow(Main, Page, Carl).Single)
+            Assert.Equal(-1, Page.GetRowIndex(Carl.ToString))
+            Assert.Equal(1L, CLng(Part003RibbonTests.Scalar(Cs, "SELECT COUNT(*) FROM tblBeobachter WHERE Flag_Deleted = 0 AND Beobachter IN ('Anna Berg', 'Carl Dorn')")))
+
             Page.SetType(clsEnums.eMasterData.User)
-            Application.DoEvents()
+            Dim Admin = Guid.Parse(App.User.GUID_User)
+            Assert.Equal("Der Benutzer [Admin] kann nicht gelöscht werden.", DeleteRow(Main, Page, Admin).Last)
+            Assert.NotEqual(-1, Page.GetRowIndex(Admin.ToString))
+            Assert.True(New clsUser(App).LoadAdmin())
             Dim Grid = CType(Page.Controls.Find("GridGroupingEx", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
             Grid.Table.SelectedRecords.Clear()
             Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Where(Function(r) Users.Any(Function(u) Guid.Parse(u.GUID_User) = Guid.Parse(r.GetValue("GUID_User").ToString))).ToArray)
@@ -469,12 +442,7 @@ Public Class Part003MasterDataTests
             Grid.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Ausgewählte Einträge bearbeiten").PerformClick()
             Application.DoEvents()
             Assert.Single(Seen)
-            Using c As New NpgsqlConnection(Cs)
-                c.Open()
-                Using cmd As New NpgsqlCommand("SELECT COUNT(*) FROM tblUser WHERE Abteilung = 'Kartierung' AND Login IN ('berg', 'dorn')", c)
-                    Assert.Equal(2L, CLng(cmd.ExecuteScalar))
-                End Using
-            End Using
+            Assert.Equal(2L, CLng(Part003RibbonTests.Scalar(Cs, "SELECT COUNT(*) FROM tblUser WHERE Abteilung = 'Kartierung' AND Login IN ('berg', 'dorn')")))
         Finally
             Answer.Dispose()
             Main.Close()

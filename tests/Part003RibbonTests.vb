@@ -7,7 +7,7 @@ Imports Npgsql
 ''' <summary>Part 003: the main window's ribbon, one tab per module page, whose commands run the page's jobs.</summary>
 Public Class Part003RibbonTests
 
-    Private Shared Function Scalar(Cs As String, Sql As String, ParamArray Values() As Object) As Object
+    Friend Shared Function Scalar(Cs As String, Sql As String, ParamArray Values() As Object) As Object
         Using c As New NpgsqlConnection(Cs)
             c.Open()
             Using cmd As New NpgsqlCommand(Sql, c)
