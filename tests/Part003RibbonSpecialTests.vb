@@ -242,7 +242,7 @@ Public Class Part003RibbonSpecialTests
         End Using
     End Sub
 
-    ' Job: on the Erweiterungen tab, with a place chosen, "Fischotter" shows the otter add-in's list of the place with the
+    ' Job: on the Erweiterungen tab "Fischotter", then a place chosen, show the otter add-in's list of the place with the
     ' record stored there (issue 76 item 1: the command chose the otter monitoring type, whose list has no FROM clause, and
     ' ended in the exception dialog).
     <Fact>
@@ -259,9 +259,9 @@ Public Class Part003RibbonSpecialTests
                             "INSERT INTO tblDaten (GUID_Daten, GUID_Ort, ID_Art, ID_AddIn, ID_Kategorie, Jahr) VALUES (@p2, @p0, 158, @p3, 3, 2024)", Place, Guid.NewGuid, Guid.NewGuid, CInt(eAddInType.Fischotter))
                 Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Erweiterungen)
                 Dim Page = Assert.IsType(Of ctlZusatzmodule)(Main.Page)
-                Page.GUID_Ort = Place.ToString
                 t.Start()
                 Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_Erweiterungen_Fischotter))
+                Page.GUID_Ort = Place.ToString
                 Assert.Empty(Seen)
                 Dim Grid = CType(FindControl(Of Zusatzmodule)(Page).Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
                 Assert.Equal({"Fischotter"}, Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(r) CStr(r.Item("Art_Deutsch"))).ToArray)

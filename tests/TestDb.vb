@@ -1,6 +1,9 @@
+Imports Microsoft.Win32
+
 ' The database tests share one PostgreSQL server and create functions in it: run them one after another.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 <Assembly: ThreadExceptionHandler>
+<Assembly: RegistryPutBack>
 
 ''' <summary>
 ''' During every test a window's exception goes to a handler, as in the program (003 clsStart): without one Mono closes
@@ -18,6 +21,58 @@ Public Class ThreadExceptionHandlerAttribute
     Private Shared Sub Show(sender As Object, e As Threading.ThreadExceptionEventArgs)
         Console.WriteLine(e.Exception)
     End Sub
+End Class
+
+''' <summary>
+''' The program keeps its user's settings (a page's last choice, a grid's columns, the last paths) under HKEY_CURRENT_USER\Software
+''' and its start flags under HKEY_LOCAL_MACHINE\Software\MultiBaseCS (with Mono files under $HOME and /etc/mono): after every
+''' test both are put back as they were before it, so that no test finds another's settings, in any order and in a second run.
+''' </summary>
+Public Class RegistryPutBackAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+    Private Shared ReadOnly Roots As (Hive As RegistryKey, Path As String)() = {(Registry.CurrentUser, "Software"), (Registry.LocalMachine, "Software\MultiBaseCS")}
+    ' per root: every key (its path) with its values (name: value and kind)
+    Private Shared Saved As Dictionary(Of String, Dictionary(Of String, Object()))()
+
+    Public Overrides Sub Before(methodUnderTest As Reflection.MethodInfo)
+        Saved = Roots.Select(Function(r) Read(r.Hive, r.Path)).ToArray
+    End Sub
+
+    Public Overrides Sub After(methodUnderTest As Reflection.MethodInfo)
+        ' A key the test made stays, without values: Mono keeps a handle of every key it opened, also under another spelling
+        ' of its path (the program's "...\FormSettings\" for an empty form name), and writes through it after the key is gone.
+        Dim None As New Dictionary(Of String, Object())
+        For i = 0 To Roots.Length - 1
+            Dim Hive = Roots(i).Hive, Before = Saved(i), Now = Read(Hive, Roots(i).Path)
+            For Each Key In Now.Keys.Union(Before.Keys).Where(Function(k) Text(If(Now.ContainsKey(k), Now(k), None)) <> Text(If(Before.ContainsKey(k), Before(k), None))).ToList
+                Using k = Hive.CreateSubKey(Key)
+                    For Each Name In k.GetValueNames : k.DeleteValue(Name) : Next
+                    If Before.ContainsKey(Key) Then
+                        For Each v In Before(Key) : k.SetValue(v.Key, v.Value(0), CType(v.Value(1), RegistryValueKind)) : Next
+                    End If
+                End Using
+            Next
+        Next
+    End Sub
+
+    ''' <summary>Path (where it exists) and every key under it, with their values.</summary>
+    Private Shared Function Read(Hive As RegistryKey, Path As String) As Dictionary(Of String, Dictionary(Of String, Object()))
+        Dim Keys As New Dictionary(Of String, Dictionary(Of String, Object()))
+        Using k = Hive.OpenSubKey(Path)
+            If k Is Nothing Then Return Keys
+            Keys(Path) = k.GetValueNames.ToDictionary(Function(n) n, Function(n) New Object() {k.GetValue(n, Nothing, RegistryValueOptions.DoNotExpandEnvironmentNames), k.GetValueKind(n)})
+            For Each Name In k.GetSubKeyNames
+                For Each Inner In Read(Hive, Path & "\" & Name) : Keys(Inner.Key) = Inner.Value : Next
+            Next
+        End Using
+        Return Keys
+    End Function
+
+    ''' <summary>A key's values as one text, to compare.</summary>
+    Private Shared Function Text(Values As Dictionary(Of String, Object())) As String
+        Return String.Join(vbLf, Values.OrderBy(Function(v) v.Key).Select(Function(v) v.Key & "=" & v.Value(1).ToString & ":" &
+                                     If(TypeOf v.Value(0) Is Array, String.Join(",", CType(v.Value(0), Array).Cast(Of Object)), Convert.ToString(v.Value(0), Globalization.CultureInfo.InvariantCulture))))
+    End Function
 End Class
 
 ''' <summary>The PostgreSQL connection the database tests use (.ci/run starts the server).</summary>
