@@ -110,6 +110,34 @@ Public Class Part010Tests
         End Using
     End Sub
 
+    ' Its pick list's grid stays in its drop-down after the window is disposed: a pointer over a cell there starts the
+    ' list tooltip's timer, whose tick finds the field disposed and shows nothing (it threw into the next message loop:
+    ' seen as the Orte page failing to open in CheckTempTable's DoEvents).
+    <Fact>
+    Public Sub FilterTextBox_ListToolTipAfterDispose_ThrowsNothing()
+        Dim dt As New DataTable
+        dt.Columns.Add("ID", GetType(Integer))
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add(1, "Berlin")
+        Dim ftb As New FilterTextBox With {.IsShowListToolTips = True, .ListToolTipsDelay = 10}
+        Dim Grid As DataGridView
+        Using f = Auf(ftb)
+            Assert.True(ftb.AddDataTable(dt, "Name", "ID", New List(Of String) From {"Name"}))
+            ftb.Refresh()
+            Grid = DirectCast(Mitglied(ftb, "_DataGridView"), DataGridView)
+        End Using
+        Try
+            GetType(DataGridView).GetMethod("OnCellMouseEnter", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Grid, {New DataGridViewCellEventArgs(1, 0)})
+            Dim Until = Now.AddMilliseconds(300)
+            Do While Now < Until
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+        Finally
+            ftb.ClearDataTable()
+        End Try
+    End Sub
+
     ' Job: the footer hands its OK and Cancel clicks on as events; a hidden button is not shown.
     <Fact>
     Public Sub FormFooter_ButtonsRaiseEvents()

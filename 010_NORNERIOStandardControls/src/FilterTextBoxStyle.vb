@@ -1663,7 +1663,7 @@ Partial Public Class FilterTextBoxStyle
     ''' twice.
     ''' </summary>
     Private Sub TimerToolTip_Tick(sender As Object, e As EventArgs) Handles TimerToolTip.Tick
-        Dim mpo As Point = Me.PointToClient(Control.MousePosition)
+        Dim mpo As Point
         Try
             TimerToolTip.Enabled = False
             TimerToolTip.Stop()
