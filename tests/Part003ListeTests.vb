@@ -120,6 +120,16 @@ Public Class Part003ListeTests
             Assert.Equal(2, Page.NumRows)
             Assert.True(Part003RibbonTests.RibbonItem(Main, clsEnums.eMenuConstants.cMenu_Liste_GruppierteArtenliste).Enabled)
             Assert.Equal("2 Beobachtungen", CountDone(Page))
+            ' Liste › Refresh counts again on a pool thread; the status bar shows the count, set on the window's thread
+            ' (drawing from two threads once crashed a test host in libgdiplus).
+            Dim Status = FindAll(Main).OfType(Of StatusStrip).First.Items.OfType(Of ToolStripStatusLabel).First(Function(l) l.Spring)
+            Dim SetOn As New Concurrent.ConcurrentBag(Of Integer)
+            AddHandler Status.TextChanged, Sub() SetOn.Add(Threading.Thread.CurrentThread.ManagedThreadId)
+            Part003RibbonTests.RibbonItem(Main, clsEnums.eMenuConstants.cMenu_Liste_Refresh).PerformClick()
+            Dim Until = Now.AddSeconds(30)
+            Do While Status.Text <> "2 Beobachtungen" AndAlso Now < Until : System.Windows.Forms.Application.DoEvents() : Loop
+            Assert.Equal("2 Beobachtungen", Status.Text)
+            Assert.All(SetOn, Sub(Id) Assert.Equal(Threading.Thread.CurrentThread.ManagedThreadId, Id))
         Finally
             Main.Close()
             Main.Dispose()

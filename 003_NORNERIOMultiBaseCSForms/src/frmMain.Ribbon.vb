@@ -118,8 +118,9 @@ Partial Public Class frmMain
         Cursor = Cursors.Default
     End Sub
 
+    ''' <summary>The list raises its hit count on the thread that counted it; the status bar is set on the window's thread.</summary>
     Private Sub SetWaitDescription(Description As String)
-        _lblStatus.Text = Description
+        If InvokeRequired Then BeginInvoke(Sub() _lblStatus.Text = Description) Else _lblStatus.Text = Description
     End Sub
 
 #End Region
