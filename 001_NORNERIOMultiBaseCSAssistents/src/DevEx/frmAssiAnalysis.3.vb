@@ -196,6 +196,7 @@ Partial Public Class frmAssiAnalysis
 
       If _ShapeFile IsNot Nothing Then _ShapeFile.Dispose()
       _ShapeFile = Nothing
+      _ShapeFilePath = ""
 
       ' Resets the combo, field list and element list before any check, so a rejected file leaves
       ' none of the previous file's data on the page.
@@ -233,6 +234,7 @@ Partial Public Class frmAssiAnalysis
       ' This message is shown even when ShowMsg is False.
       If _ShapeFile.Geometrieart <> Geometrieart.Flaeche Then
         clsTaskDialog.ZeigeMeldung(Nothing, "Keine Polygon-Shape-Datei", "Die angegebene Shape-Datei ist keine Polygon-Shape-Datei.", cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+        _ShapeFile.Dispose()
         _ShapeFile = Nothing
         txtShapeFile.Value = ""
         Return False
@@ -242,6 +244,7 @@ Partial Public Class frmAssiAnalysis
         If ShowMsg Then
           clsTaskDialog.ZeigeMeldung(Nothing, "Shape-Datei ist leer", "Die gewählte Shape-Datei enthält keine Elemente.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End If
+        _ShapeFile.Dispose()
         _ShapeFile = Nothing
         txtShapeFile.Value = ""
         Return False
