@@ -754,6 +754,7 @@ Public Class frmAssiAnalysisBatBase
   Private Sub frmAssiAnalysisBatBase_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked
     ' The help button on the form title bar opens the same help as the wizard Help button.
     Call Me.WizardControl_Help(Nothing, Nothing)
+    e.Cancel = True
   End Sub
 
   Private Sub frmAssiAnalysisBatBase_Shown(sender As Object, e As EventArgs) Handles Me.Shown

@@ -712,6 +712,7 @@ Public Class frmAssiAnalysisBatBase
             End If
 
         End With
+        tmpDialog.Dispose()
 
         ' Only a confirmed choice is stored and applied. Cancelling the dialog leaves the current
         ' path as it is.
