@@ -293,7 +293,7 @@ Public Class frmAssiAnalysisBiber
 
     Private Sub txtShapeFile_ButtonClick(Sender As Object) Handles txtShapeFile.ButtonClick
 
-        Dim FileDialog As New OpenFileDialog
+        Using FileDialog As New OpenFileDialog
         Dim LastFile As IO.FileInfo
         Dim LastDir As String = ""
         With FileDialog
@@ -318,6 +318,7 @@ Public Class frmAssiAnalysisBiber
             _App.NetObjects.Registry.Save34uFormSetting(cApplicationName, cRegistryName, "LastOpenShapeFile", LastDir)
         End With
         txtShapeFile.Value = LastDir
+        End Using
 
     End Sub
 
