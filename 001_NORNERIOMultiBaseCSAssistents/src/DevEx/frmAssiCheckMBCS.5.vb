@@ -275,16 +275,18 @@ Partial Public Class frmAssiCheckMBCS
 
         ' Non-xml files are ignored here. Unlike the dialog path, a missing file, a load failure
         ' or a duplicate ends the whole drop at once. Files after it are not processed, and
-        ' RefreshList is not reached.
+        ' the list is refreshed before leaving.
         For i As Integer = 0 To Files.Count - 1 Step +1
             Extension = IO.Path.GetExtension(files(i)).Trim.ToLower
             Select Case Extension
                 Case ".xml"
                     If IO.File.Exists(Files(i)) = False Then
+                        RefreshList()
                         Exit Sub
                     End If
                     UserChecks = New clsUserChecks
                     If UserChecks.LoadFromXML(Files(i)) = False Then
+                        RefreshList()
                         Exit Sub
                     End If
 
@@ -292,6 +294,7 @@ Partial Public Class frmAssiCheckMBCS
                     For Each UserCheck1 As clsUserCheck In _UserChecks
                         For Each UserCheck2 As clsUserCheck In UserChecks.UserChecks
                             If UserCheck1.FileName.Trim.ToLower = UserCheck2.FileName.Trim.ToLower Then
+                                RefreshList()
                                 Exit Sub
                             End If
                         Next
