@@ -627,6 +627,7 @@ Public Class frmAssiDeleteItem
             _GUID_Replace = ""
             Me.DialogResult = DialogResult.Cancel
             Me.Close()
+            Exit Sub
         End If
 
         ' When no record is used anywhere, the dialog closes with OK and an empty replacement, and
