@@ -258,7 +258,7 @@ Public Class frmAssiExportBirdBase
                     eExport_BirdBase_Type.Beobachtungen_Excel_Wiederfunde_mit_Beringungsdaten
                     .Filter = "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods"
                     .FilterIndex = 1
-                    .DefaultExt = "*.xlsx"
+                    .DefaultExt = ".xlsx"
                 Case Else
                     .Filter = "SDF-Dateien (*.sdf)|*.sdf"
                     .DefaultExt = ".sdf"
@@ -385,7 +385,7 @@ Public Class frmAssiExportBirdBase
                     MsgBox("Bitte geben Sie einen Dateinamen für die Beringungsdaten an.", MsgBoxStyle.Exclamation, _App.Version.AppTitle)
                     e.Cancel = True
                     Exit Sub
-                ElseIf Not System.IO.Directory.Exists(IO.Path.GetDirectoryName(Me.txtFileName.Value)) Then
+                ElseIf Not VerzeichnisExistiert(Me.txtFileName.Value) Then
                     MsgBox("Bitte geben Sie einen gültigen Dateinamen (einschließlich Pfadangabe) für die Beringungsdaten an.", MsgBoxStyle.Exclamation, _App.Version.AppTitle)
                     e.Cancel = True
                     Exit Sub
@@ -393,7 +393,7 @@ Public Class frmAssiExportBirdBase
                     MsgBox("Bitte geben Sie einen Dateinamen für die Wiederfunddaten an.", MsgBoxStyle.Exclamation, _App.Version.AppTitle)
                     e.Cancel = True
                     Exit Sub
-                ElseIf Not System.IO.Directory.Exists(IO.Path.GetDirectoryName(Me.txtFileName2.Value)) Then
+                ElseIf Not VerzeichnisExistiert(Me.txtFileName2.Value) Then
                     MsgBox("Bitte geben Sie einen gültigen Dateinamen (einschließlich Pfadangabe) für die Wiederfunddaten an.", MsgBoxStyle.Exclamation, _App.Version.AppTitle)
                     e.Cancel = True
                     Exit Sub
@@ -403,7 +403,7 @@ Public Class frmAssiExportBirdBase
                     MsgBox("Bitte geben Sie einen Dateinamen an.", MsgBoxStyle.Exclamation, _App.Version.AppTitle)
                     e.Cancel = True
                     Exit Sub
-                ElseIf Not System.IO.Directory.Exists(IO.Path.GetDirectoryName(Me.txtFileName.Value)) Then
+                ElseIf Not VerzeichnisExistiert(Me.txtFileName.Value) Then
                     MsgBox("Bitte geben Sie einen gültigen Dateinamen (einschließlich Pfadangabe) an.", MsgBoxStyle.Exclamation, _App.Version.AppTitle)
                     e.Cancel = True
                     Exit Sub
@@ -411,6 +411,16 @@ Public Class frmAssiExportBirdBase
         End Select
 
     End Sub
+
+    Private Function VerzeichnisExistiert(ByVal Pfad As String) As Boolean
+        Try
+            Return System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(Pfad))
+        Catch ex As ArgumentException
+            Return False
+        Catch ex As System.IO.PathTooLongException
+            Return False
+        End Try
+    End Function
 
 
     ''' <summary>

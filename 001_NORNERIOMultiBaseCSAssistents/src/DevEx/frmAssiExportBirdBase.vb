@@ -66,7 +66,7 @@ Public Class frmAssiExportBirdBase
 
                 ' A bare name such as "ARTEN.DBF" has an empty directory part and is rejected, so
                 ' the path must name an existing folder. The file itself need not exist.
-                If Not Directory.Exists(Path.GetDirectoryName(txtFileName.Value)) Then
+                If Not VerzeichnisExistiert(txtFileName.Value) Then
                     clsTaskDialog.ZeigeMeldung(Nothing, "Ungültiger Dateiname", "Bitte geben Sie einen gültigen Dateinamen (einschließlich Pfadangabe) für die Beringungsdaten an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                     e.Cancel = True
                     Return
@@ -78,7 +78,7 @@ Public Class frmAssiExportBirdBase
                     Return
                 End If
 
-                If Not Directory.Exists(Path.GetDirectoryName(txtFileName2.Value)) Then
+                If Not VerzeichnisExistiert(txtFileName2.Value) Then
                     clsTaskDialog.ZeigeMeldung(Nothing, "Ungültiger Dateiname", "Bitte geben Sie einen gültigen Dateinamen (einschließlich Pfadangabe) für die Wiederfunddaten an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                     e.Cancel = True
                     Return
@@ -92,7 +92,7 @@ Public Class frmAssiExportBirdBase
                     Return
                 End If
 
-                If Not Directory.Exists(Path.GetDirectoryName(txtFileName.Value)) Then
+                If Not VerzeichnisExistiert(txtFileName.Value) Then
                     clsTaskDialog.ZeigeMeldung(Nothing, "Ungültiger Dateiname", "Bitte geben Sie einen gültigen Dateinamen (einschließlich Pfadangabe) an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                     e.Cancel = True
                     Return
@@ -100,6 +100,16 @@ Public Class frmAssiExportBirdBase
 
         End Select
     End Sub
+
+    Private Function VerzeichnisExistiert(Pfad As String) As Boolean
+        Try
+            Return Directory.Exists(Path.GetDirectoryName(Pfad))
+        Catch ex As ArgumentException
+            Return False
+        Catch ex As PathTooLongException
+            Return False
+        End Try
+    End Function
 
     Private Sub txtFileName_ButtonClick() Handles txtFileName.ButtonClick
         Dim dlgSave As New SaveFileDialog
@@ -126,7 +136,7 @@ Public Class frmAssiExportBirdBase
                     ' as the first choice.
                     .Filter = "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods"
                     .FilterIndex = 1
-                    .DefaultExt = "*.xlsx"
+                    .DefaultExt = ".xlsx"
                 Case Else
                     .Filter = "SDF-Dateien (*.sdf)|*.sdf"
                     .DefaultExt = ".sdf"
