@@ -324,7 +324,7 @@ Namespace DevEx
                     End If
                     ' The key is the trimmed, upper-cased UserField, so stored entries that differ
                     ' only in case or surrounding spaces count as the same co-factor.
-                    If _CoFaktoren.ContainsKey(CoFaktor.UserField.Trim.ToUpper) Then Return
+                    If _CoFaktoren.ContainsKey(CoFaktor.UserField.Trim.ToUpper) Then Continue For
                     _CoFaktoren.Add(CoFaktor.UserField.Trim.ToUpper, CoFaktor)
                 Next
             End If
