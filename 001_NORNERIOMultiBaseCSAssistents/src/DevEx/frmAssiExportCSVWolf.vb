@@ -154,7 +154,7 @@ Public Class frmAssiExportCSVWolf
     End Sub
 
     Private Sub txtExportPath_ButtonClick(Sender As Object) Handles txtExportPath.ButtonClick
-        Dim Dialog As New Windows.Forms.FolderBrowserDialog
+        Using Dialog As New Windows.Forms.FolderBrowserDialog
 
         With Dialog
             If txtExportPath.Value.Trim <> "" Then .SelectedPath = txtExportPath.Value.Trim
@@ -165,6 +165,7 @@ Public Class frmAssiExportCSVWolf
         End With
 
         txtExportPath.Value = Dialog.SelectedPath
+        End Using
     End Sub
 
 #End Region
