@@ -315,7 +315,6 @@ Public Class frmAssiExportFFH
     Private Function RefreshUGs() As Boolean
         Dim strSQL As New Text.StringBuilder
         Dim dataSet As DataSet
-        Dim lngXWGS84, lngYWGS84 As Double
         Dim strID_Ort_FFH_BFN As String
         Dim enuBioReg As clsEnums.eBioGeogrRegion
         Dim objItemLabel As ComponentFactory.Krypton.Toolkit.KryptonListItem
@@ -406,17 +405,12 @@ Public Class frmAssiExportFFH
                 ' The region comes from the BfN place ID first. The coordinates are used only when
                 ' that lookup gives KeineAngabe.
                 strID_Ort_FFH_BFN = _App.NetObjects.Functions.GetFFHIDOrtBfN(CStr(NZ(dataRow("ID_Ort_FFH_BFN"), "")))
-                ' Coordinates are read before the region is known, so every row needs non-NULL
-                ' xWGS84 and yWGS84. CDbl throws on DBNull even when the BfN ID alone would decide
-                ' the region.
-                lngXWGS84 = CDbl(dataRow("xWGS84"))
-                lngYWGS84 = CDbl(dataRow("yWGS84"))
 
                 'Biogeografische Region ermitteln
                 enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(strID_Ort_FFH_BFN)
 
                 'Wenn enuBioReg=KeineAngabe, dann Wert ermitteln
-                If enuBioReg = clsEnums.eBioGeogrRegion.Nicht_Erkannt Then enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(lngXWGS84, lngYWGS84)
+                If enuBioReg = clsEnums.eBioGeogrRegion.Nicht_Erkannt Then enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(CDbl(dataRow("xWGS84")), CDbl(dataRow("yWGS84")))
 
                 ' Only places in the selected region are listed and remembered in colIDs. A
                 ' skipped GUID is evaluated again if it shows up in a later row.
@@ -508,14 +502,12 @@ Public Class frmAssiExportFFH
 
                 enuBioReg = 0
                 strID_Ort_FFH_BFN = _App.NetObjects.Functions.GetFFHIDOrtBfN(CStr(NZ(dataRow("ID_Ort_FFH_BFN"), "")))
-                lngXWGS84 = CDbl(dataRow("xWGS84"))
-                lngYWGS84 = CDbl(dataRow("yWGS84"))
 
                 'Biogeografische Region ermitteln
                 enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(strID_Ort_FFH_BFN)
 
                 'Wenn enuBioReg=KeineAngabe, dann Wert ermitteln
-                If enuBioReg = clsEnums.eBioGeogrRegion.Nicht_Erkannt Then enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(lngXWGS84, lngYWGS84)
+                If enuBioReg = clsEnums.eBioGeogrRegion.Nicht_Erkannt Then enuBioReg = _App.NetObjects.Functions.GetFFHBioReg(CDbl(dataRow("xWGS84")), CDbl(dataRow("yWGS84")))
 
                 If enuBioReg = BioReg Then
                     objItemLabel = New ComponentFactory.Krypton.Toolkit.KryptonListItem(CStr(NZ(dataRow("Ortsbezeichnung"), "")))
@@ -776,12 +768,12 @@ Public Class frmAssiExportFFH
             If txtFileName.Value = "" Then
                 strDirectory = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Desktop)
             Else
-                strDirectory = System.IO.Path.GetDirectoryName(txtFileName.Value)
+                strDirectory = If(System.IO.Path.GetDirectoryName(txtFileName.Value), System.IO.Path.GetPathRoot(txtFileName.Value))
             End If
 
             ' GetDirectoryName returns no trailing separator, so one is added before the file name
             ' is appended.
-            If strDirectory.EndsWith("\") = False Then strDirectory = strDirectory & "\"
+            If strDirectory <> "" AndAlso strDirectory.EndsWith("\") = False Then strDirectory = strDirectory & "\"
             strDirectory = strDirectory & objStringBuilder.ToString
 
             txtFileName.Value = strDirectory

@@ -266,7 +266,7 @@ Public Class frmAssiExportFFH
           ' the period, or if it has the status detail with Wert '1' whatever the habitat type.
           SQL.Append("AND (")
           ' BETWEEN includes both bounds.
-          SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHLRTBewertung WHERE ID_LRT=" & Me.ID_LRT & " AND Jahr BETWEEN " & Me._App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Me.Jahr) & " AND " & Me._App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Me.Jahr) & ") OR ")
+          SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHLRTBewertung WHERE ID_LRT=" & Me.ID_LRT & " AND Jahr BETWEEN " & Me._App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Me.Jahr) & " AND " & Me._App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Me._App.NetObjects.Functions.GetFFHDataPeriodNumber(Me.Jahr)) & ") OR ")
           ' Each DBMS gets its own conversion of Wert to text, so that it can be compared with the
           ' string '1'.
           Select Case Me._App.Database.DBMS 'Erloschene
@@ -295,7 +295,7 @@ Public Class frmAssiExportFFH
         If Me.OnlyUsedUGs Then
           SQL.Append("AND (")
           ' Unlike the LRT query, species ratings count here only with Flag_Zeitraum=0.
-          SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE Flag_Zeitraum=0 AND ID_Art=" & Me.ID_Art & " AND Jahr BETWEEN " & Me._App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Me.Jahr) & " AND " & Me._App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Me.Jahr) & ") OR ")
+          SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE Flag_Zeitraum=0 AND ID_Art=" & Me.ID_Art & " AND Jahr BETWEEN " & Me._App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Me.Jahr) & " AND " & Me._App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Me._App.NetObjects.Functions.GetFFHDataPeriodNumber(Me.Jahr)) & ") OR ")
           Select Case Me._App.Database.DBMS 'Erloschene
             Case Enums.eDBMS.NativeX
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND CAST(Wert AS VARCHAR(MAX))='1')")
@@ -321,8 +321,8 @@ Public Class frmAssiExportFFH
       ' The region comes from the BfN code first. The coordinates are used only when the code
       ' yields Unknown.
       iID_Ort_bfn = Me._App.NetObjects.Functions.GetFFHIDOrtBfN(CStr(Standard.Components.clsGlobalFunctions.NZ(Zeile("ID_Ort_FFH_BFN"), "")))
-      X = CDbl(Zeile.Item("xWGS84"))
-      Y = CDbl(Zeile.Item("yWGS84"))
+      X = CDbl(Standard.Components.clsGlobalFunctions.NZ(Zeile.Item("xWGS84"), 0))
+      Y = CDbl(Standard.Components.clsGlobalFunctions.NZ(Zeile.Item("yWGS84"), 0))
       BioReg = Me._App.NetObjects.Functions.GetFFHBioReg(iID_Ort_bfn)
       If BioReg = clsEnums.eBioGeogrRegion.Unknown Then BioReg = Me._App.NetObjects.Functions.GetFFHBioReg(X, Y)
 
@@ -357,7 +357,7 @@ Public Class frmAssiExportFFH
         'UGs mit Bewertungen oder erloschene
         If Me.OnlyUsedUGs Then
           SQL.Append("AND (")
-          SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHLRTBewertung WHERE ID_LRT=" & Me.ID_LRT & " AND Jahr BETWEEN " & Me._App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Me.Jahr) & " AND " & Me._App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Me.Jahr) & ") OR ")
+          SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHLRTBewertung WHERE ID_LRT=" & Me.ID_LRT & " AND Jahr BETWEEN " & Me._App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Me.Jahr) & " AND " & Me._App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Me._App.NetObjects.Functions.GetFFHDataPeriodNumber(Me.Jahr)) & ") OR ")
           Select Case Me._App.Database.DBMS 'Erloschene
             Case Enums.eDBMS.NativeX
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND CAST(Wert AS VARCHAR(MAX))='1')")
@@ -383,7 +383,7 @@ Public Class frmAssiExportFFH
         'UGs mit Bewertungen oder erloschene
         If Me.OnlyUsedUGs Then
           SQL.Append("AND (")
-          SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE Flag_Zeitraum=0 AND ID_Art=" & Me.ID_Art & " AND Jahr BETWEEN " & Me._App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Me.Jahr) & " AND " & Me._App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Me.Jahr) & ") OR ")
+          SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE Flag_Zeitraum=0 AND ID_Art=" & Me.ID_Art & " AND Jahr BETWEEN " & Me._App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Me.Jahr) & " AND " & Me._App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Me._App.NetObjects.Functions.GetFFHDataPeriodNumber(Me.Jahr)) & ") OR ")
           Select Case Me._App.Database.DBMS 'Erloschene
             Case Enums.eDBMS.NativeX
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND CAST(Wert AS VARCHAR(MAX))='1')")
@@ -405,8 +405,8 @@ Public Class frmAssiExportFFH
         BioReg = clsEnums.eBioGeogrRegion.Unknown
 
         iID_Ort_bfn = Me._App.NetObjects.Functions.GetFFHIDOrtBfN(CStr(Standard.Components.clsGlobalFunctions.NZ(Zeile("ID_Ort_FFH_BFN"), "")))
-        X = CDbl(Zeile.Item("xWGS84"))
-        Y = CDbl(Zeile.Item("yWGS84"))
+        X = CDbl(Standard.Components.clsGlobalFunctions.NZ(Zeile.Item("xWGS84"), 0))
+        Y = CDbl(Standard.Components.clsGlobalFunctions.NZ(Zeile.Item("yWGS84"), 0))
         BioReg = Me._App.NetObjects.Functions.GetFFHBioReg(iID_Ort_bfn)
         If BioReg = clsEnums.eBioGeogrRegion.Unknown Then BioReg = Me._App.NetObjects.Functions.GetFFHBioReg(X, Y)
 
