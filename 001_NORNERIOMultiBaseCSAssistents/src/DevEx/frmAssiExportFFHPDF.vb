@@ -178,7 +178,7 @@ Public Class frmAssiExportFFHPDF
 
         Select Case ExportType
             Case eFFHExportType.Arten
-                CheckCombo(txtArt, CStr(CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_Art", "0"))))
+                CheckCombo(txtArt, _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_Art", "0"))
                 ' Aktuelle Periode setzen (z.Z. wird der gleiche wert benötigt)
 
                 cboJahr.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "JahrArten", CStr(JahrAktuellerBericht))
@@ -189,7 +189,7 @@ Public Class frmAssiExportFFHPDF
 
             Case eFFHExportType.LRT
                 ' Aktuelle Periode setzen (z.Z. wird der gleiche wert benötigt)
-                CheckCombo(txtLRT, CStr(CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_LRT", "0"))))
+                CheckCombo(txtLRT, _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_LRT", "0"))
                 cboJahr.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "JahrLRT", CStr(JahrAktuellerBericht))
                 txtAusgabePfad.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "FolderPathLRT", "")
                 cboExportMode.Value = CStr(CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ExportModusLRT", "1")))
