@@ -121,7 +121,7 @@ Public Class frmAssiExportFFHVerbreitung
         With FC
             .Filter = "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods"
             .FilterIndex = 1
-            .DefaultExt = "*.xlsx"
+            .DefaultExt = "xlsx"
 
             Tmp = txtFileName.Value
             ' With no path entered, the dialog's start folder stays empty.
