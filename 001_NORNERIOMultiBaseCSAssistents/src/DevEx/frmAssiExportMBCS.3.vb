@@ -36,7 +36,7 @@ Partial Public Class frmAssiExportMBCS
     ' 2004–2019 give 2004–2019. A value of 0 or less is treated as an empty table and leaves the
     ' range as it is.
     If _Min_Jahr_FFHLRTBewertung > 0 Then
-      If _Min_Jahr_FFH > _Min_Jahr_FFHLRTBewertung Then _Min_Jahr_FFH = _Min_Jahr_FFHLRTBewertung
+      If _Min_Jahr_FFH <= 0 OrElse _Min_Jahr_FFH > _Min_Jahr_FFHLRTBewertung Then _Min_Jahr_FFH = _Min_Jahr_FFHLRTBewertung
     End If
     If _Max_Jahr_FFHLRTBewertung > 0 Then
       If _Max_Jahr_FFH < _Max_Jahr_FFHLRTBewertung Then _Max_Jahr_FFH = _Max_Jahr_FFHLRTBewertung
