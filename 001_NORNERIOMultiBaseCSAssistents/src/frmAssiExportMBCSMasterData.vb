@@ -769,6 +769,7 @@ Public Class frmAssiExportMBCSMasterData
     ''' </summary>
     Private Sub frmAssiExportMBCS_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         WizardControl_Help(Nothing, Nothing)
+        e.Cancel = True
     End Sub
 
     ''' <summary>

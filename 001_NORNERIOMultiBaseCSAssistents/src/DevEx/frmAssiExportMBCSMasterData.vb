@@ -676,7 +676,7 @@ Public Class frmAssiExportMBCSMasterData
 		If txtFileName.Value.Trim = "" Then Exit Sub
 
 		sDateiname = Path.GetDirectoryName(txtFileName.Value)
-		If Not sDateiname.EndsWith("\") Then sDateiname &= "\"
+		If sDateiname <> "" AndAlso Not sDateiname.EndsWith("\") Then sDateiname &= "\"
 		sDateiname &= Path.GetFileNameWithoutExtension(txtFileName.Value)
 
 		If optXML.Checked Then
