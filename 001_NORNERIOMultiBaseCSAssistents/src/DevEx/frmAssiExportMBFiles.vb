@@ -94,7 +94,7 @@ Public Class frmAssiExportMBFiles
     Private Sub txtFileName_ButtonClick(Sender As Object) Handles txtFileName.ButtonClick
         Dim fn As String = ""
 
-        fn = _App.ShowSaveFileDialog("Bilder und Dokumente exportieren", cRegistryName, "LastExportFile", "MultiBaseCS Bilder und Dokumente-Datei (*.mbfilesx)|*.mbfilesx", 1, ".mbfiles", "MultiBaseCS_Dokumente.mbfilesx")
+        fn = _App.ShowSaveFileDialog("Bilder und Dokumente exportieren", cRegistryName, "LastExportFile", "MultiBaseCS Bilder und Dokumente-Datei (*.mbfilesx)|*.mbfilesx", 1, ".mbfilesx", "MultiBaseCS_Dokumente.mbfilesx")
         ' An empty result means no file was chosen, and the earlier value stays.
         If fn = "" Then
             Exit Sub
