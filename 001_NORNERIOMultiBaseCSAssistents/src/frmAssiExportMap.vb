@@ -431,9 +431,13 @@ Public Class frmAssiExportMap
             If Not File.Exists(aFile.FullName) Then Continue For
 
             ' While reading a template, DTDs are ignored and no external resources are resolved.
-            Using xmlReader As XmlReader = XmlReader.Create(aFile.FullName, New XmlReaderSettings With {.DtdProcessing = DtdProcessing.Ignore, .XmlResolver = Nothing})
-                xPathDoc = New XPathDocument(xmlReader)
-            End Using
+            Try
+                Using xmlReader As XmlReader = XmlReader.Create(aFile.FullName, New XmlReaderSettings With {.DtdProcessing = DtdProcessing.Ignore, .XmlResolver = Nothing})
+                    xPathDoc = New XPathDocument(xmlReader)
+                End Using
+            Catch ex As Exception
+                Continue For
+            End Try
             foldername = System.IO.Path.GetFileName(Path.GetDirectoryName(aFile.FullName))
             xpathNavig = xPathDoc.CreateNavigator
 
@@ -634,6 +638,7 @@ Public Class frmAssiExportMap
     ''' </summary>
     Private Sub frmAssiExportMap_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.HelpButtonClicked
         WizardControl_Help(Nothing, Nothing)
+        e.Cancel = True
     End Sub
 
     Private Sub cmdLayerAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdLayerAdd.Click

@@ -449,7 +449,11 @@ Public Class frmAssiExportMap
             If Not IO.File.Exists(fiDatei.FullName) Then Continue For
 
             'Vorlage von der Festplatte einlesen:
-            xDoc = New XPathDocument(fiDatei.FullName)
+            Try
+                xDoc = New XPathDocument(fiDatei.FullName)
+            Catch ex As Exception
+                Continue For
+            End Try
             xNav = xDoc.CreateNavigator()
             xNI = xNav.Select("//ExportMap")
             If xNI.Count = 0 Then Continue For
