@@ -208,7 +208,8 @@ Public Class frmAssiExportOrnitho
                     .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "eMail", "")
                     .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "Password", "")
                 End If
-                If DatumEnde.HasValue Then .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumStart", DateAdd(DateInterval.Day, 1, DatumEnde.Value).ToString("dd.MM.yyyy"))
+                ' An end date of today or later is kept as the next start, because records may still change later that day.
+                If DatumEnde.HasValue Then .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumStart", If(DatumEnde.Value.Date < Date.Today, DateAdd(DateInterval.Day, 1, DatumEnde.Value), DatumEnde.Value).ToString("dd.MM.yyyy"))
                 .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "StoreLoginData", CStr(IIf(chkStoreLoginData.Checked, "1", "0")))
                 .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "GUID_Beobachter", GUID_Beobachter)
             End With

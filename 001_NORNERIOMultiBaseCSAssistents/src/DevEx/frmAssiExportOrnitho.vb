@@ -177,8 +177,9 @@ Public Class frmAssiExportOrnitho
                                                    "DatumStart", "")
             ' A stored start date that cannot be parsed leaves the field empty. Next on the date
             ' page is then blocked until a start date is entered.
-            If IsDate(aenderungsdatum) Then
-                txtDatumStart.EditValue = CDate(aenderungsdatum)
+            Dim datumGelesen As Date
+            If Date.TryParseExact(aenderungsdatum, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, datumGelesen) Then
+                txtDatumStart.EditValue = datumGelesen
             Else
                 txtDatumStart.EditValue = Nothing
             End If
@@ -332,8 +333,9 @@ Public Class frmAssiExportOrnitho
                 Dim datumRegistry As Date = DatumEnde.Value
                 ' The next start date is the day after this end date. Since both dates count as
                 ' included, an export ending 31.03.2024 stores 01.04.2024 as the next start, so
-                ' the next run neither repeats nor skips a day.
-                datumRegistry = DateAdd(DateInterval.Day, 1, datumRegistry)
+                ' the next run neither repeats nor skips a day. An end date of today or later is
+                ' kept as the next start, because records may still change later that day.
+                If datumRegistry < Date.Today Then datumRegistry = DateAdd(DateInterval.Day, 1, datumRegistry)
                 .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumStart", datumRegistry.ToString("dd.MM.yyyy"))
             End If
 
