@@ -196,6 +196,7 @@ Partial Public Class frmAssiExportShape
             _IsLoading = True
             With Me.TreeListView
                 .BeginUpdate()
+                Try
                 For i As Integer = 0 To _Fields.Count - 1
                     If _Fields.Item(i).IsStandardField = False Then
                         If Groups.ContainsKey(_Fields.Item(i).DataSourceType) = False Then Groups.Add(_Fields.Item(i).DataSourceType, New List(Of clsShapeField))
@@ -243,7 +244,9 @@ Partial Public Class frmAssiExportShape
                     ElternHakenNachziehen(GroupRoot)
                 Next
 
-                .EndUpdate()
+                Finally
+                    .EndUpdate()
+                End Try
             End With
 
             For Each oField As System.Collections.DictionaryEntry In StandardFields
@@ -434,7 +437,7 @@ Partial Public Class frmAssiExportShape
                     If CInt(Me.txtJahrBis.Value) >= CInt(Me.txtJahrVon.Value) Then
                         AnzahlJahre = CInt(Me.txtJahrBis.Value) - CInt(Me.txtJahrVon.Value) + 1
                     Else
-                        AnzahlJahre = CInt(Me.txtJahrBis.Value) - CInt(Me.txtJahrVon.Value) + 1
+                        AnzahlJahre = CInt(Me.txtJahrVon.Value) - CInt(Me.txtJahrBis.Value) + 1
                     End If
                 End If
                 AnzahlFelder += (AnzahlJahre * Kombinationen)
