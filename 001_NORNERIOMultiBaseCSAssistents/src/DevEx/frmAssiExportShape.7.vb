@@ -327,13 +327,13 @@ Partial Public Class frmAssiExportShape
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtBatBase_ZentralX.Value) = False Then Return False
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtBatBase_ZentralY.Value) = False Then Return False
 
-                    ' CType rounds before the range test, so an X of 180.4 becomes 180 and passes,
-                    ' while 180.6 becomes 181 and fails.
-                    If CType(txtBatBase_ZentralX.Value, Integer) < -180 Then Return False
-                    If CType(txtBatBase_ZentralX.Value, Integer) > 180 Then Return False
+                    ' The values are compared without rounding, so an X of 180.4 fails as
+                    ' well as 180.6.
+                    If CDbl(txtBatBase_ZentralX.Value) < -180 Then Return False
+                    If CDbl(txtBatBase_ZentralX.Value) > 180 Then Return False
 
-                    If CType(txtBatBase_ZentralY.Value, Integer) < -90 Then Return False
-                    If CType(txtBatBase_ZentralY.Value, Integer) > 90 Then Return False
+                    If CDbl(txtBatBase_ZentralY.Value) < -90 Then Return False
+                    If CDbl(txtBatBase_ZentralY.Value) > 90 Then Return False
                 End If
 
         End Select
