@@ -204,9 +204,9 @@ Partial Public Class frmAssiExportShape
     Private Sub FeldauswahlSpeichern()
         'XML Datei erstellen
 
-        Dim dlgOpenFile As New SaveFileDialog
         Dim Dateiname As String = ""
 
+        Using dlgOpenFile As New SaveFileDialog
         With dlgOpenFile
             .Filter = "Extensible Markup Language Datei (*.xml)|*.xml"
             .FilterIndex = 1
@@ -220,6 +220,7 @@ Partial Public Class frmAssiExportShape
                 Dateiname = .FileName
             End If
         End With
+        End Using
 
         'bearbeitung abbrechen, wenn cancel geklickt wurde
         If Dateiname = "" Then Exit Sub
@@ -289,6 +290,7 @@ Partial Public Class frmAssiExportShape
             ' loading flag.
             Throw New Exception("Die Feldkonfiguration konnte nicht erfolgreich geladen werden.", ex)
         Finally
+            dlgOpenFile.Dispose()
             _IsLoading = False
         End Try
     End Sub
