@@ -657,7 +657,7 @@ Public Class frmAssiExportWerbeo
     End Function
 
     ''' <summary>
-    ''' If the portal returns no surveys, a message is shown and the current list is left unchanged.
+    ''' If the portal returns no surveys, a message is shown and only "- keine Auswahl -" is offered.
     ''' The saved "ID_Survey" setting is selected only if that ID is in the new list; otherwise "0"
     ''' is selected.
     ''' </summary>
@@ -671,6 +671,9 @@ Public Class frmAssiExportWerbeo
 
         If Surveys.Count = 0 Then
             MsgBox("Es können keine Projekte von der Plattform WerBeo abgerufen werden.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), _App.Version.AppTitle)
+            txtSurvey.Clear()
+            txtSurvey.AddItem("0", "- keine Auswahl -", "", Nothing)
+            txtSurvey.Value = "0"
             Exit Sub
         End If
 
@@ -960,6 +963,7 @@ Public Class frmAssiExportWerbeo
 
     Private Sub frmAssiExportWerbeo_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked
         WizardControl_Help(Nothing, Nothing)
+        e.Cancel = True
     End Sub
 
     ''' <summary>

@@ -457,7 +457,7 @@ Namespace DevEx
 
         ''' <summary>
         ''' Preselects the last stored ID_Survey if it is still offered, otherwise "- keine Auswahl
-        ''' -". With no surveys returned, the existing list is left unchanged.
+        ''' -". With no surveys returned, only "- keine Auswahl -" is offered.
         ''' </summary>
         Private Sub RefreshSurveys()
             Dim ID As Integer
@@ -470,6 +470,9 @@ Namespace DevEx
             If Listsurveys.Count = 0 Then
                 clsTaskDialog.ZeigeMeldung(Nothing, "Keine Projekte abrufbar", "Es können keine Projekte von der Plattform WerBeo abgerufen werden.", _
                                            _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                txtSurvey.Clear()
+                txtSurvey.AddItem("0", "- keine Auswahl -")
+                txtSurvey.Value = "0"
                 Exit Sub
             End If
             ID = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_Survey", "0"))
@@ -778,6 +781,8 @@ Namespace DevEx
                         Exit Sub
                     Else
                         _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "UseNoRealObservers", cboUseNoRealObservers.Value)
+                        _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_Portal", CStr(ID_Portal))
+                        _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_Survey", CStr(ID_Survey))
                         RefreshMappingArten(False)
                     End If
             End Select
