@@ -122,7 +122,7 @@ Partial Public Class frmAssiHerausgabe
         Handles txtShapeFile.ButtonClick
 
 
-        Dim _frmDlg As New OpenFileDialog
+        Using _frmDlg As New OpenFileDialog
         Dim _sFile As String = ""
         Dim _file As FileInfo
 
@@ -160,6 +160,7 @@ Partial Public Class frmAssiHerausgabe
 
             End Select
         End With
+        End Using
 
     End Sub
 
@@ -231,7 +232,7 @@ Partial Public Class frmAssiHerausgabe
     Private Sub txtAusgabePath_ButtonClick() _
         Handles txtAusgabePath.ButtonClick
 
-        Dim _frmDlg As New SaveFileDialog
+        Using _frmDlg As New SaveFileDialog
         Dim _sFile As String = ""
         Dim _file As FileInfo
 
@@ -267,6 +268,7 @@ Partial Public Class frmAssiHerausgabe
 
             End If
         End With
+        End Using
 
 
     End Sub
