@@ -2,6 +2,7 @@ Imports NORNERIO.Standard.Components.Forms.DevEx
 Imports NORNERIO.Standard.Controls.DevEx
 Imports DevExpress.XtraEditors
 Imports System.ComponentModel
+Imports System.Globalization
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.Standard.RessourcenFiles
@@ -353,19 +354,20 @@ Public Class frmAssiImportCloud
         chkChangedMasterData.Checked = CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ChangedMasterData", "0"))
 
         Dim strDatum As String = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumStart", "")
+        Dim dtDatum As Date
 
-        ' IsDate and CDate parse by the current culture, while the text was written as dd.MM.yyyy
-        ' by DatumAlsText. A value that does not parse leaves the field empty.
-        If IsDate(strDatum) Then
-            txtDatumStart.EditValue = CDate(strDatum)
+        ' The text is parsed exactly as dd.MM.yyyy, the form written by DatumAlsText. A value that
+        ' does not parse leaves the field empty.
+        If Date.TryParseExact(strDatum, "dd.MM.yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, dtDatum) Then
+            txtDatumStart.EditValue = dtDatum
         Else
             txtDatumStart.EditValue = Nothing
         End If
 
         strDatum = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumEnde", "")
 
-        If IsDate(strDatum) Then
-            txtDatumEnde.EditValue = CDate(strDatum)
+        If Date.TryParseExact(strDatum, "dd.MM.yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, dtDatum) Then
+            txtDatumEnde.EditValue = dtDatum
         Else
             txtDatumEnde.EditValue = Nothing
         End If
