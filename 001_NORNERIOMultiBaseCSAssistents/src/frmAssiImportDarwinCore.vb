@@ -274,6 +274,7 @@ Public Class frmAssiImportDarwinCore
 	Private Sub frmAssiImportDarwinCore_HelpButtonClicked(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.HelpButtonClicked
 		' The form's title bar help button opens the same help topic as the wizard's help button.
 		WizardControl_Help(Nothing, Nothing)
+		e.Cancel = True
 	End Sub
 	''' <summary>
 	''' Abbruch-Button wurde angeklickt
@@ -1349,6 +1350,7 @@ Public Class frmAssiImportDarwinCore
 		' The file is written in ISO-8859-1, which the XML declaration records so that
 		' LoadFieldMappings reads it back with the same encoding.
 		oXMLFile = New XmlTextWriter(FileName, System.Text.Encoding.GetEncoding("ISO-8859-1"))
+		Try
 		With oXMLFile
 			'Kopfdaten
 			.Formatting = Formatting.Indented
@@ -1430,6 +1432,10 @@ Public Class frmAssiImportDarwinCore
 
 		'schließen
 		oXMLFile.Close()
+		Catch
+			oXMLFile.Close()
+			Throw
+		End Try
 
 		If File.Exists(FileName) Then
 			Return True
@@ -1483,7 +1489,7 @@ Public Class frmAssiImportDarwinCore
 					sMapping = clsGlobalFunctions.GetChildValue(oXmlNodeChildChild, "MappingValue", "")
 					' Keys have the form "TARGET|VALUE", and the part after the first "|" is
 					' compared with the current distinct values.
-					sValues = sKey.Split("|"c)
+					sValues = sKey.Split(New Char() {"|"c}, 2)
 					If sValues.Length > 1 Then sValue = sValues(1)
 					'Vorhandensein im aktuellen Wertebereich der Datenquelle testen
 					If _DistinctValues(oImportTargetField.Key).Keys.Contains(sValue.Trim.ToUpper) Then

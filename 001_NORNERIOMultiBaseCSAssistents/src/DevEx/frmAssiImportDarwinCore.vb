@@ -579,6 +579,7 @@ Public Class frmAssiImportDarwinCore
         Next
 
         If _XML_Meta.Trim = "" Then
+            Zip.Close()
             clsTaskDialog.ZeigeMeldung(Nothing,
                                        "Kein gültiges Darwin Core-Archiv",
                                        "Die angegebene Datei ist kein gültiges Darwin Core-Archiv." &
@@ -593,6 +594,7 @@ Public Class frmAssiImportDarwinCore
         End If
 
         If _XML_Metadata.Trim = "" Then
+            Zip.Close()
             clsTaskDialog.ZeigeMeldung(Nothing,
                                        "Kein gültiges Darwin Core-Archiv",
                                        "Die angegebene Datei ist kein gültiges Darwin Core-Archiv." &
@@ -615,6 +617,7 @@ Public Class frmAssiImportDarwinCore
             ' to that namespace so the XPath queries below match.
             xmlNamespaceManager.AddNamespace("ex", "http://rs.tdwg.org/dwc/text/")
         Catch ex As Exception
+            Zip.Close()
             clsTaskDialog.ZeigeMeldung(Nothing,
                         "Kein gültiges Darwin Core-Archiv",
                         "Die angegebene Datei ist kein gültiges Darwin Core-Archiv." &
@@ -696,6 +699,7 @@ Public Class frmAssiImportDarwinCore
         ' An occurrence core without a numeric id index is rejected, because the ID column name is
         ' derived from it.
         If _Datatable_Occurrence_IDFieldIndex = -1 Then
+            Zip.Close()
             clsTaskDialog.ZeigeMeldung(Nothing,
                         "Kein gültiges Darwin Core-Archiv",
                         "Die angegebene Datei ist kein gültiges Darwin Core-Archiv." &
@@ -764,6 +768,7 @@ Public Class frmAssiImportDarwinCore
         ' that extension pass with the index left at -1.
         If LeseBuffer_MultiMediaFiles.Count > 0 AndAlso
             _Datatable_MultiMedia_IDFieldIndex = -1 Then
+            Zip.Close()
             clsTaskDialog.ZeigeMeldung(Nothing,
                         "Kein gültiges Darwin Core-Archiv",
                         "Die angegebene Datei ist kein gültiges Darwin Core-Archiv." &
@@ -800,6 +805,7 @@ Public Class frmAssiImportDarwinCore
                                                              Nothing, Nothing, Nothing, ".", Nothing, strError)
                 LeseBuffer.Clear()
                 If strError.Trim <> "" Then
+                    Zip.Close()
                     clsTaskDialog.ZeigeMeldung(Nothing,
                                                "Datei nicht geladen",
                                                "Die Datei [" & Entry.Name.Trim & "] konnte nicht geladen werden:" &
@@ -829,6 +835,7 @@ Public Class frmAssiImportDarwinCore
                                                             Nothing, Nothing, Nothing, ".", Nothing, strError)
                 LeseBuffer.Clear()
                 If strError.Trim <> "" Then
+                    Zip.Close()
                     clsTaskDialog.ZeigeMeldung(Nothing,
                                                "Datei nicht geladen",
                                                "Die Datei [" & Entry.Name.Trim & "] konnte nicht geladen werden:" &
@@ -1667,6 +1674,7 @@ Public Class frmAssiImportDarwinCore
             End With
         End If
 
+        Try
         For Each Key As String In ImportTargetFields.List.Keys
             Feld = ImportTargetFields.List.Item(Key)
 
@@ -1750,6 +1758,10 @@ Public Class frmAssiImportDarwinCore
             If File.Exists(FileName) Then Return True
             Return False
         End With
+        Catch
+            XmlWriter.Close()
+            Throw
+        End Try
 
 
     End Function
@@ -1800,10 +1812,10 @@ Public Class frmAssiImportDarwinCore
                     Value = GetChildValue(ValueMapping, "MappingValue", "")
 
                     ' Keys are written as the target key, "|", then the upper-case source value.
-                    ' Only the part between the first and any second "|" is compared. A row whose
-                    ' source value itself contains "|" therefore does not match and is skipped, as
-                    ' are rows for source values that do not occur in the current archive.
-                    MappingKeySplit = Zeilenkey.Split("|"c)
+                    ' Everything after the first "|" is compared, so a source value that itself
+                    ' contains "|" stays whole. Rows for source values that do not occur in the
+                    ' current archive are skipped.
+                    MappingKeySplit = Zeilenkey.Split(New Char() {"|"c}, 2)
                     If MappingKeySplit.Length > 1 Then Zeilencaption = MappingKeySplit(1)
                     If _DistinctValues(Feld.Key).Keys.Contains(Zeilencaption.Trim.ToUpper) Then
                         ' Inside this loop ValueMapping names the current XML node and hides the
