@@ -90,6 +90,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
 
           CloseConnections(True)
           xConn?.Dispose()
+          If IO.File.Exists(TempFileName) Then IO.File.Delete(TempFileName)
 
           Exit Sub
         End If
@@ -248,6 +249,9 @@ Partial Public Class frmAssiImportFileBeobachtungen
                                                MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
           CloseConnections(True)
+          If IO.File.Exists(TempFileName) Then
+            Call Standard.Components.clsGlobalFunctions.DeleteShapeFile(TempFileName)
+          End If
           Exit Sub
         End If
 
@@ -260,6 +264,11 @@ Partial Public Class frmAssiImportFileBeobachtungen
                    "Sie können für diesen Import nur Shape-Dateien vom Typ »Punkt« verwenden.",
                    Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
           CloseConnections(True)
+          Shape?.Schliessen()
+          Shape?.Dispose()
+          If IO.File.Exists(TempFileName) Then
+            Call Standard.Components.clsGlobalFunctions.DeleteShapeFile(TempFileName)
+          End If
           Exit Sub
         End If
 
