@@ -283,7 +283,7 @@ Namespace DevEx
             ImportTargetFieldValue = GetChildValue(ChildNode, "MappingValue")
             ' Keys have the form "FieldKey|VALUE". Only the segment after the first bar is
             ' compared with the distinct values. For example, "K|WALD" checks "WALD".
-            SplitCode = Key.Split("|"c)
+            SplitCode = Key.Split(New Char() {"|"c}, 2)
             If SplitCode.Length > 1 Then Distinct = SplitCode(1)
             ' Mappings for values not present in the current import are dropped.
             If _DistinctValues(ImportField.Key).Keys.Contains(Distinct.Trim.ToUpper) Then
@@ -501,6 +501,7 @@ Namespace DevEx
       ' read it back.
       XMLDocument = New Xml.XmlTextWriter(FileName, System.Text.Encoding.GetEncoding("ISO-8859-1"))
 
+      Try
       With XMLDocument
 
         .Formatting = System.Xml.Formatting.Indented
@@ -594,6 +595,10 @@ Namespace DevEx
       ' check below.
       XMLDocument.WriteEndElement()
       XMLDocument.Close()
+      Catch
+        XMLDocument.Close()
+        Throw
+      End Try
 
       If IO.File.Exists(FileName) Then Return True Else Return False
 
