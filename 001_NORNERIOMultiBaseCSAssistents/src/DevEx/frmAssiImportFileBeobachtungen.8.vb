@@ -60,7 +60,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
         For i As Integer = 0 To _Import_DataTable.Rows.Count - 1
             Wert = NZ(_Import_DataTable.Rows(i)(Feldname), "").ToString.Trim
             If Wert.Trim = "" Then Continue For
-            If Werte.Contains(Wert.Trim) Then Continue For
+            If Werte.Contains(If(Wert.Length > 100, Wert.Substring(0, 100) & "...", Wert).Trim) Then Continue For
             ' The limit check comes after the blank and duplicate filters and before the add, so
             ' at most ten distinct non-blank values are collected, and the scan stops once ten are
             ' held.
