@@ -131,7 +131,7 @@ Partial Public Class frmAssiImportInSax : Inherits NORNERIO.Standard.Controls.De
             ' rather than plain string equality. A saved portal that is no longer listed leaves
             ' the placeholder selected.
             If clsGlobalFunctions.GUID_Equal(savedClient, oClient.Key) Then
-                selectedClient = savedClient
+                selectedClient = oClient.Key
             End If
         Next
 
