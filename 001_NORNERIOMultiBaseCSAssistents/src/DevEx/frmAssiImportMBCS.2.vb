@@ -297,7 +297,7 @@ Namespace DevEx
                 ' A leading "where " is dropped case-insensitively so the condition can be
                 ' embedded in FilterText. For example, "where Jahr > 2000" yields "Jahr > 2000".
                 If txtFilter_SQL.Text.Trim.ToLower.StartsWith("where ") Then
-                    Return txtFilter_SQL.Text.Substring(6).Trim
+                    Return txtFilter_SQL.Text.Trim.Substring(6).Trim
                 Else
                     Return txtFilter_SQL.Text.Trim
                 End If
