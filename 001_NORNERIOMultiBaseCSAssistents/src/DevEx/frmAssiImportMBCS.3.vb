@@ -298,6 +298,7 @@ Partial Public Class frmAssiImportMBCS
 
         cboFilter_ID_Qualitaet.Clear()
         cboFilter_ID_Qualitaet.IsSorted = True
+        lAusgewählterFilter = 0
         sValue = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Filter_ID_Qualitaet", "0")
         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) = True Then _
             lAusgewählterFilter = CInt(sValue)
