@@ -279,19 +279,24 @@ Public Class frmAssiImportOrnitho
 
         _Data_Ornitho.Clear()
 
-        ' A missing file, or one without observer nodes, returns before Init_ValueMapping runs.
+        ' A missing file returns before Init_ValueMapping runs.
         ' BeobachterMapping and the grid then keep their previous content, while _Data_Ornitho is
         ' already empty.
         If Not File.Exists(txtFileName.Value.Trim) Then Exit Sub
 
-        Doc = New XmlDocument
-        ' A file that is not well-formed XML makes Load throw after _Data_Ornitho has been
-        ' cleared.
-        Doc.Load(txtFileName.Value.Trim)
+        ' A .json file is read as the import reads it; a file that cannot be read throws an
+        ' XmlException after _Data_Ornitho has been cleared, which BeforeNext reports.
+        If Path.GetExtension(txtFileName.Value.Trim).ToLower = ".json" Then
+            Doc = _App.NetObjects.Access.JSONToXML(File.ReadAllText(txtFileName.Value.Trim))
+            If Doc Is Nothing Then Throw New XmlException("Die JSON-Datei konnte nicht gelesen werden.")
+        Else
+            Doc = New XmlDocument
+            Doc.Load(txtFileName.Value.Trim)
+        End If
 
         If Doc.SelectNodes("//observer").Count > 0 Then Knoten = Doc.SelectNodes("//observer")
 
-        If Knoten Is Nothing Then Exit Sub
+        If Knoten Is Nothing Then Knoten = Doc.SelectNodes("//observer")
 
         For Each KnotenBeobachter As Xml.XmlNode In Knoten
             ncBeobachter = GetChildValue(KnotenBeobachter, "Name", "")
@@ -395,7 +400,7 @@ Public Class frmAssiImportOrnitho
                 End If
             End If
             If sGUID_Beobachter.Trim = "" AndAlso sNachname.Trim <> "" AndAlso sVorname.Trim <> "" Then
-                MultiBaseRecords = DataTable_Beobachter.Select("Vorname='" & sVorname.Substring(0, 1) & " %' AND Nachname LIKE '%" & sNachname & "%'")
+                MultiBaseRecords = DataTable_Beobachter.Select("Vorname LIKE '" & sVorname.Substring(0, 1) & " %' AND Nachname LIKE '%" & sNachname & "%'")
                 If MultiBaseRecords.Count > 0 Then
                     sGUID_Beobachter = NZ(MultiBaseRecords(0)("GUID_Beobachter").ToString(), "")
                     sBeobachter = NZ(MultiBaseRecords(0)("Beobachter"), "")
@@ -403,7 +408,7 @@ Public Class frmAssiImportOrnitho
                 End If
             End If
             If sGUID_Beobachter.Trim = "" AndAlso sNachname.Trim <> "" AndAlso sVorname.Trim <> "" Then
-                MultiBaseRecords = DataTable_Beobachter.Select("Vorname='" & sVorname.Substring(0, 1) & ".%' AND Nachname LIKE '%" & sNachname & "%'")
+                MultiBaseRecords = DataTable_Beobachter.Select("Vorname LIKE '" & sVorname.Substring(0, 1) & ".%' AND Nachname LIKE '%" & sNachname & "%'")
                 If MultiBaseRecords.Count > 0 Then
                     sGUID_Beobachter = NZ(MultiBaseRecords(0)("GUID_Beobachter").ToString(), "")
                     sBeobachter = NZ(MultiBaseRecords(0)("Beobachter"), "")
@@ -707,7 +712,13 @@ Public Class frmAssiImportOrnitho
 
                 ' This runs every time Next leaves the file page, so the whole mapping is rebuilt.
                 ' Manual assignments survive only because they are also written to the registry.
-                CheckXMLFile()
+                Try
+                    CheckXMLFile()
+                Catch ex As XmlException
+                    clsTaskDialog.ZeigeMeldung(Nothing, "XML-Datei nicht lesbar", "Die angegebene Datei kann nicht gelesen werden. Bitte geben Sie eine XML-Datei aus dem Portal ornitho.de an.", _App.Version.AppTitle, , MessageBoxIcon.Warning)
+                    e.Cancel = True
+                    Exit Sub
+                End Try
 
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastXMLFile", FileName)
 
