@@ -348,6 +348,7 @@ Public Class frmAssiImportShape
                     oShapeFile = Standard.GIS.clsFunctions.OpenShapeFile(FileName)
 
                     If oShapeFile Is Nothing Then
+                        DeleteShapeFile(FileNameToDelete)
                         MessageBox.Show("Die angegebene Shape-Datei kann nicht geöffnet werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If

@@ -350,6 +350,7 @@ Public Class frmAssiImportShape
         Dim tmpFileFolder As String = ""
         Dim ShpGeometry As Geometrieart
         Dim tmpEPSG As Integer = 0
+        Dim MyGeoPackage As clsGeoPackage = Nothing
 
         ' Returns True only after _DataTable and cboEPSG are set and, in the transposed mode, the
         ' year lists are filled. Every failure shows a message and returns False.
@@ -407,7 +408,7 @@ Public Class frmAssiImportShape
                         Return False
                     End If
 
-                    Dim MyGeoPackage As New clsGeoPackage(tmpShapeFile)
+                    MyGeoPackage = New clsGeoPackage(tmpShapeFile)
                     ' The layer name is taken from cboDataTable, which txtShapeFile_ValueChanged
                     ' fills with the layers of the package.
                     Dim tmpFeatureSet As Vektorsatz = MyGeoPackage.GetFeatureSet(cboDataTable.Value, True, "")
@@ -415,6 +416,9 @@ Public Class frmAssiImportShape
 
                     If tmpFeatureSet.AnzahlZeilen = 0 Then
                         clsTaskDialog.ZeigeMeldung(CObj(Nothing), "Geo-Package ist leer", "Das angegebene Geo-Package enthält keine Elemente.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                        MyGeoPackage.Dispose()
+                        MyGeoPackage = Nothing
+                        If System.IO.File.Exists(tmpFileName) Then System.IO.File.Delete(tmpFileName)
                         Return False
                     End If
 
@@ -452,11 +456,16 @@ Public Class frmAssiImportShape
                     Dim MyShapeFile As Vektorsatz = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(tmpShapeFile)
                     If MyShapeFile Is Nothing Then
                         clsTaskDialog.ZeigeMeldung(CObj(Nothing), "Shape-Datei nicht geöffnet", "Die angegebene Shape-Datei kann nicht geöffnet werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                        Standard.Components.clsGlobalFunctions.DeleteShapeFile(tmpFileName)
                         Return False
                     End If
 
                     If MyShapeFile.AnzahlZeilen = 0 Then
                         clsTaskDialog.ZeigeMeldung(CObj(Nothing), "Shape-Datei ist leer", "Die angegebene Shape-Datei enthält keine Elemente.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                        MyShapeFile.Schliessen()
+                        MyShapeFile.Dispose()
+                        MyShapeFile = Nothing
+                        Standard.Components.clsGlobalFunctions.DeleteShapeFile(tmpFileName)
                         Return False
                     End If
 
@@ -535,7 +544,10 @@ Public Class frmAssiImportShape
 
         Catch ex As Exception
             ' tmpFileName holds a path only if a local copy was made.
+            MyGeoPackage?.Dispose()
+            MyGeoPackage = Nothing
             Standard.Components.clsGlobalFunctions.DeleteShapeFile(tmpFileName)
+            If System.IO.Path.GetExtension(tmpFileName).ToLower = ".gpkg" AndAlso System.IO.File.Exists(tmpFileName) Then System.IO.File.Delete(tmpFileName)
             clsTaskDialog.ZeigeMeldung(CObj(Nothing), "Prüfung fehlgeschlagen", "Bei der Prüfung der angegebenen Datei ist ein Fehler aufgetreten.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             Return False
         End Try
