@@ -181,6 +181,10 @@ Namespace DevEx
             dicSurvey = Rest.GetSurveys(Me.ID_Portal)
             If (dicSurvey.Count = 0) Then
                 Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Nothing, "Keine Projekte abrufbar", "Es können keine Projekte von der Plattform WerBeo abgerufen werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                ' The projects of a previously chosen portal are removed, so none can be imported.
+                txtSurvey.Clear()
+                txtSurvey.AddItem("0", "- keine Auswahl -")
+                txtSurvey.Value = "0"
                 Return
             End If
             ID_Survey = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_Survey", "0"))
@@ -283,7 +287,7 @@ Namespace DevEx
         End Sub
 
         Private Sub WizardControl_BeforeFinish(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles WizardControl.BeforeFinish
-            If Standard.Components.clsGlobalFunctions.GUID_Empty(txtPortal.Value) Then
+            If ID_Portal = 0 Then
                 _App.ShowTaskDialog(Me, _App.Version.AppTitle, "Fehlende Angabe", Microsoft.Samples.TaskDialogIcon.Warning, "Bitte geben Sie einen Beobachter für den Import an.", Microsoft.Samples.TaskDialogCommonButtons.Ok, "", 250UI, "", Microsoft.Samples.TaskDialogIcon.Information)
                 e.Cancel = True
             Else
