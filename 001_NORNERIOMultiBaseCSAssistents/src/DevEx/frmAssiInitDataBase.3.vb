@@ -121,6 +121,7 @@ Partial Public Class frmAssiInitDataBase
 
 
             Dim Cnn As ConnectionSettings
+            Dim AnzahlVorServer As Integer = lstDataBases.Items.Count
 
             ' Versuch mit SQL-Login sa (Programm läuft mit Administratorrechten, da eine Datenbankversion mit Suffix vorhanden ist
 
@@ -182,6 +183,9 @@ Partial Public Class frmAssiInitDataBase
                 ' alone decides whether the MultiBaseCS_HomeUser attempt runs.
                 DieKopiereDatenbankExistiert = True
             Catch ex As Exception
+                Do While lstDataBases.Items.Count > AnzahlVorServer
+                    lstDataBases.Items.RemoveAt(lstDataBases.Items.Count - 1)
+                Loop
             End Try
 
             ' Versuch mit SQL-Login MultiBaseCS_HomeUser (Programm wird mit Standardrechten gestartetm, da keine Versionsnummer in der .ini vorhanden ist
