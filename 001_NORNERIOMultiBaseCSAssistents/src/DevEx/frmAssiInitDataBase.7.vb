@@ -89,11 +89,16 @@ Partial Public Class frmAssiInitDataBase
             If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                 'Nachbearbeiten der MEMO Felder
                 If oMemoFields.Count > 0 Then
-                    ' The int key WHERE assumes the row's key equals its 1-based position iRow.
-                    ' The renumbering below sets this only for the four listed tables.
-                    Select Case oTable.KeyFieldDataType.Name.ToLower
+                    ' The int key WHERE uses the 1-based position iRow for the four tables
+                    ' renumbered below, and the row's own key value for all others.
+                    Select Case sTableKeyDataype.ToLower
                         Case "Int".ToLower, "Int32".ToLower
-                            sWHERE = oTable.KeyFieldName & "=" & CStr(iRow)
+                            Select Case oTable.Table
+                                Case clsTables.eTables.tblATLAS, clsTables.eTables.tblSammlung, clsTables.eTables.tblHerkunft, clsTables.eTables.tblBeobachter
+                                    sWHERE = oTable.KeyFieldName & "=" & CStr(iRow)
+                                Case Else
+                                    sWHERE = oTable.KeyFieldName & "=" & oRow(oTable.KeyFieldName).ToString
+                            End Select
                         Case "guid".ToLower
                             sWHERE = oTable.GUIDFieldName & "=" & FormatGUID(oRow(oTable.GUIDFieldName).ToString, oCnn, ",", True)
                         Case Else
@@ -264,10 +269,16 @@ Partial Public Class frmAssiInitDataBase
                 'Nachbearbeiten der MEMO Felder
                 If oMemoFields.Count > 0 Then
                     ' Same WHERE rule as the row-by-row insert: int keys are matched against the
-                    ' 1-based row position, GUID keys against the row's own GUID column.
-                    Select Case oTable.KeyFieldDataType.Name.ToLower
+                    ' 1-based row position for the four renumbered tables and the row's own key
+                    ' otherwise, GUID keys against the row's own GUID column.
+                    Select Case If(oTable.KeyFieldDataType Is Nothing, "", oTable.KeyFieldDataType.Name.ToLower)
                         Case "Int".ToLower, "Int32".ToLower
-                            sWHERE = oTable.KeyFieldName & "=" & CStr(iRow)
+                            Select Case oTable.Table
+                                Case clsTables.eTables.tblATLAS, clsTables.eTables.tblSammlung, clsTables.eTables.tblHerkunft, clsTables.eTables.tblBeobachter
+                                    sWHERE = oTable.KeyFieldName & "=" & CStr(iRow)
+                                Case Else
+                                    sWHERE = oTable.KeyFieldName & "=" & oRow(oTable.KeyFieldName).ToString
+                            End Select
                         Case "guid".ToLower
                             sWHERE = oTable.GUIDFieldName & "=" & FormatGUID(oRow(oTable.GUIDFieldName).ToString, oCnn, ",", True)
                         Case Else
