@@ -61,11 +61,11 @@ Public Class frmAssiQueryDatumsbereich
                     If DatumStart.HasValue AndAlso DatumEnde.HasValue Then
                         ' Dates are written year-month-day (yyyy-MM-dd) so SQL Server reads them
                         ' in that order.
-                        sbFilter.Append("#FIELDDATUM# BETWEEN CONVERT(DATE, '" & DatumStart.Value.ToString("yyyy-MM-dd") & "', 102) AND CONVERT(DATE, '" & DatumEnde.Value.ToString("yyyy-MM-dd") & "', 102)")
+                        sbFilter.Append("CONVERT(DATE, #FIELDDATUM#) BETWEEN CONVERT(DATE, '" & DatumStart.Value.ToString("yyyy-MM-dd") & "', 102) AND CONVERT(DATE, '" & DatumEnde.Value.ToString("yyyy-MM-dd") & "', 102)")
                     ElseIf DatumStart.HasValue Then
                         sbFilter.Append("#FIELDDATUM# >= CONVERT(DATE, '" & DatumStart.Value.ToString("yyyy-MM-dd") & "', 102)")
                     ElseIf DatumEnde.HasValue Then
-                        sbFilter.Append("#FIELDDATUM# <= CONVERT(DATE, '" & DatumEnde.Value.ToString("yyyy-MM-dd") & "', 102)")
+                        sbFilter.Append("CONVERT(DATE, #FIELDDATUM#) <= CONVERT(DATE, '" & DatumEnde.Value.ToString("yyyy-MM-dd") & "', 102)")
                     End If
             End Select
 
@@ -96,6 +96,7 @@ Public Class frmAssiQueryDatumsbereich
         _App = Application
 
         Dim sTempVal As String
+        Dim dTempVal As Date
 
         With Page_Main
             .DescriptionText = "Geben Sie das Datenfeld und den Datumsbereich für die Filterung an." & vbCrLf &
@@ -115,17 +116,17 @@ Public Class frmAssiQueryDatumsbereich
         cboFilterField.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "FilterModus", CStr(CInt(BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Beobachtung)))
 
         sTempVal = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumStart", "")
-        ' IsDate rejects the empty string saved for a missing date and any unreadable value,
-        ' leaving the field empty. CDate reads the text with the current culture.
-        If IsDate(sTempVal) Then
-            txtDatumStart.EditValue = CDate(sTempVal)
+        ' TryParseExact rejects the empty string saved for a missing date and any unreadable value,
+        ' leaving the field empty. It reads the text in the saved dd.MM.yyyy form, whatever the culture.
+        If Date.TryParseExact(sTempVal, "dd.MM.yyyy", Global.System.Globalization.CultureInfo.InvariantCulture, Global.System.Globalization.DateTimeStyles.None, dTempVal) Then
+            txtDatumStart.EditValue = dTempVal
         Else
             txtDatumStart.EditValue = Nothing
         End If
 
         sTempVal = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumEnde", "")
-        If IsDate(sTempVal) Then
-            txtDatumEnde.EditValue = CDate(sTempVal)
+        If Date.TryParseExact(sTempVal, "dd.MM.yyyy", Global.System.Globalization.CultureInfo.InvariantCulture, Global.System.Globalization.DateTimeStyles.None, dTempVal) Then
+            txtDatumEnde.EditValue = dTempVal
         Else
             txtDatumEnde.EditValue = Nothing
         End If
