@@ -267,9 +267,9 @@ Namespace DevEx
                 Next
                 lst_Objects.UnSelectAll()
                 lblGPXFileStatus.Text = ""
-                WizardControl.FertigErlaubt = False
+                Check_Finish(Nothing, EventArgs.Empty)
                 ' A single element is preselected. This raises SelectedIndexChanged, so
-                ' Check_Finish enables Finish after the reset on the line above, and the order of
+                ' Check_Finish enables Finish after the check on the line above, and the order of
                 ' the two lines matters.
                 If lst_Objects.Items.Count = 1 Then lst_Objects.SelectedIndex = 0
                 Return True
