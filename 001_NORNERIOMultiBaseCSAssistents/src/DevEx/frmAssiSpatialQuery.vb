@@ -642,7 +642,7 @@ Public Class frmAssiSpatialQuery
             chkClearWebTileMap.Checked = .Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ClearWebTileMap", "0")
             chkCreateArtenliste.Checked = .Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "CreateArtenliste", "0")
             GeometriesString = .Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "SQLStatement", "")
-            GeometriesString = GeometriesString.Replace(vbTab & "&lt;", "<").Replace("&gt;", ">").Replace("&amp;", "&").Replace("&quot;", """").Replace("&apos;", "'")
+            GeometriesString = GeometriesString.Replace("&lt;", "<").Replace("&gt;", ">").Replace("&amp;", "&").Replace("&quot;", """").Replace("&apos;", "'")
             txtSQLStatement.Value = GeometriesString
         End With
 
