@@ -283,6 +283,8 @@ Public Class frmAssiUpdateGeometriesFromShape
                         If vTempVectorSet.AnzahlZeilen = 0 Then
                             clsTaskDialog.ZeigeMeldung(Nothing, "Geo-Package ist leer", "Das angegebene Geo-Package enthält keine Elemente.",
                                                           _App.Version.AppTitle, vbOKOnly Or vbExclamation, vbDefaultButton1)
+                            .Dispose()
+                            If IO.File.Exists(vOrigFile) Then System.IO.File.Delete(vOrigFile)
                             Result = False
                             Exit Function
                         Else
@@ -340,6 +342,10 @@ Public Class frmAssiUpdateGeometriesFromShape
                     If vShapeFile.AnzahlZeilen = 0 Then
                         clsTaskDialog.ZeigeMeldung(Nothing, "Shape-Datei ist leer", "Die angegebene Shape-Datei enthält keine Elemente.",
                                                       _App.Version.AppTitle, vbOKOnly Or vbExclamation, vbDefaultButton1)
+                        vShapeFile.Schliessen()
+                        vShapeFile.Dispose()
+                        vShapeFile = Nothing
+                        clsGlobalFunctions.DeleteShapeFile(vOrigFile)
                         Result = False
                         Exit Function
                     Else
