@@ -118,10 +118,10 @@ Public Class frmAssiAnalysisBatBase
       ' Custom winter dates apply only in mode 3. For modes 1 and 2 this returns Nothing whatever
       ' the text boxes hold.
       If cboZeitraumModus.Value <> 3 Then Return Nothing
-      If IsDate(txtWinterStart.Value) Then Return CDate(txtWinterStart.Value)
+      If IsDate(txtWinterEnde.Value) Then Return CDate(txtWinterEnde.Value)
       ' When the text is only day and month, the year 2000 is appended to make it a date. For
       ' example, "31.03." becomes 31.03.2000, so only the day and month carry meaning.
-      If IsDate(txtWinterStart.Value & "2000") Then Return CDate(txtWinterStart.Value & "2000")
+      If IsDate(txtWinterEnde.Value & "2000") Then Return CDate(txtWinterEnde.Value & "2000")
 
       Return Nothing
     End Get
@@ -129,8 +129,8 @@ Public Class frmAssiAnalysisBatBase
   Public ReadOnly Property WinterStart As Date?
     Get
       If cboZeitraumModus.Value <> 3 Then Return Nothing
-      If IsDate(txtWinterEnde.Value) Then Return CDate(txtWinterEnde.Value)
-      If IsDate(txtWinterEnde.Value & "2000") Then Return CDate(txtWinterEnde.Value & "2000")
+      If IsDate(txtWinterStart.Value) Then Return CDate(txtWinterStart.Value)
+      If IsDate(txtWinterStart.Value & "2000") Then Return CDate(txtWinterStart.Value & "2000")
 
       Return Nothing
     End Get
@@ -528,6 +528,7 @@ Public Class frmAssiAnalysisBatBase
         Return False
       End If
 
+      Try
       If Not Shape.FeatureType = FeatureType.Polygon Then
         MessageBox.Show("Die angegebene Shape-Datei ist keine Polygon-Shape-Datei.",
                         cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -553,6 +554,9 @@ Public Class frmAssiAnalysisBatBase
                         cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Return False
       End If
+      Finally
+        Shape.Close()
+      End Try
     End If
 
     Return True
