@@ -372,6 +372,7 @@ Partial Public Class frmAssiBeobachtungenEdit
                 oControl.Value = frmCal.Datum.ToString("dd.MM.yyyy")
             End If
         End With
+        frmCal.Dispose()
 
     End Sub
 
