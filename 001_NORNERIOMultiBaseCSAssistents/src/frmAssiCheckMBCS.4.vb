@@ -298,8 +298,12 @@ Partial Public Class frmAssiCheckMBCS
         Dim cFrmConnection As New Forms.frmConnectionString
         Dim cUDL As New clsUDLData
 
-        If cFrmConnection.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If cFrmConnection.ShowDialog <> Windows.Forms.DialogResult.OK Then
+            cFrmConnection.Dispose()
+            Exit Sub
+        End If
         cConnectionstring = cFrmConnection.ConnectionString
+        cFrmConnection.Dispose()
         ' A cancelled dialog or an empty connection string leaves the field and its Tag unchanged.
         If cConnectionstring.Trim = "" Then Exit Sub
 
@@ -359,16 +363,23 @@ Partial Public Class frmAssiCheckMBCS
         For i = 0 To FileList.Count - 1
             Select Case IO.Path.GetExtension(FileList(i)).Trim().ToLower
                 Case ".xml"
-                    If Not IO.File.Exists(FileList(i)) Then Exit Sub
+                    If Not IO.File.Exists(FileList(i)) Then
+                        Me.RefreshList()
+                        Exit Sub
+                    End If
 
                     cChecks = New clsUserChecks()
-                    If Not cChecks.LoadFromXML(FileList(i)) Then Exit Sub
+                    If Not cChecks.LoadFromXML(FileList(i)) Then
+                        Me.RefreshList()
+                        Exit Sub
+                    End If
 
                     ' The same duplicate rule applies as in cmdAddUserCheck_Click, but a match
                     ' ends the whole handler instead of skipping only this file.
                     For Each cExistingCheck As clsUserCheck In Me._UserChecks
                         For Each cNewCheck As clsUserCheck In cChecks.UserChecks
                             If cExistingCheck.FileName.Trim.ToLower = cNewCheck.FileName.Trim.ToLower Then
+                                Me.RefreshList()
                                 Exit Sub
 
                             End If
