@@ -520,6 +520,7 @@ Public Class frmAssiDeleteItem
 				GUID = ListSearch.SelectedValues.Item(0).ToString
 			End If
 		End If
+		ListSearch.Dispose()
 
 		' A fresh object is built from the picked GUID only to show its display name in the
 		' read-only field.
