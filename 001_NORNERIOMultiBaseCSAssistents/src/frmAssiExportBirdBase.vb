@@ -144,7 +144,7 @@ Public Class frmAssiExportBirdBase
     ''' Leaving through Cancel closes the form with a Cancel result, so callers can tell an abort
     ''' from a finished wizard.
     ''' </summary>
-    Private Sub WizardControlPage1_CancelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Page_Modus.CancelClick, Page_Dateiname.CancelClick
+    Private Sub WizardControlPage1_CancelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Page_Modus.CancelClick, Page_Dateiname.CancelClick, Page_Datenquelle.CancelClick
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
     End Sub
