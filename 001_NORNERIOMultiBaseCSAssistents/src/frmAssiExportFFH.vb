@@ -346,7 +346,7 @@ Public Class frmAssiExportFFH
 
                 If OnlyUsedUGs Then
                     strSQL.Append("AND (")
-                    strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHLRTBewertung WHERE ID_LRT=" & CStr(ID_LRT) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Jahr)) & ") OR ")
+                    strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHLRTBewertung WHERE ID_LRT=" & CStr(ID_LRT) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(_App.NetObjects.Functions.GetFFHDataPeriodNumber(Jahr))) & ") OR ")
 
                     ' Wert is compared with the string '1', and the cast syntax differs per DBMS.
                     ' Keep all three branches in step with the second pass.
@@ -377,7 +377,7 @@ Public Class frmAssiExportFFH
 
                 If OnlyUsedUGs Then
                     strSQL.Append("AND (")
-                    strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE ID_Art=" & CStr(ID_Art) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Jahr)) & ") OR ")
+                    strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE ID_Art=" & CStr(ID_Art) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(_App.NetObjects.Functions.GetFFHDataPeriodNumber(Jahr))) & ") OR ")
 
                     Select Case _App.Database.DBMS
                         Case Enums.eDBMS.eSQLServer
@@ -447,7 +447,7 @@ Public Class frmAssiExportFFH
 
                 If OnlyUsedUGs Then
                     strSQL.Append("AND (")
-                    strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHLRTBewertung WHERE ID_LRT=" & CStr(ID_LRT) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Jahr)) & ") OR ")
+                    strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHLRTBewertung WHERE ID_LRT=" & CStr(ID_LRT) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(_App.NetObjects.Functions.GetFFHDataPeriodNumber(Jahr))) & ") OR ")
 
                     Select Case _App.Database.DBMS
                         Case Enums.eDBMS.eSQLServer
@@ -476,7 +476,7 @@ Public Class frmAssiExportFFH
 
                 If OnlyUsedUGs Then
                     strSQL.Append("AND (")
-                    strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE ID_Art=" & CStr(ID_Art) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Jahr)) & ") OR ")
+                    strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE ID_Art=" & CStr(ID_Art) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(_App.NetObjects.Functions.GetFFHDataPeriodNumber(Jahr))) & ") OR ")
 
                     Select Case _App.Database.DBMS
                         Case Enums.eDBMS.eSQLServer
