@@ -211,10 +211,9 @@ Public Class frmAssiExportFFH2017
          BioRegENum = clsData.eGeometrys.None
          BioregStr = CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(r.Item("ID_Ort_FFH_BFN"), ""))
 
-         ' CDbl throws on DBNull, so every returned site needs both coordinates, even when its ID
-         ' already names the region.
-         Dim x As Double = CDbl(r.Item("xWGS84"))
-         Dim y As Double = CDbl(r.Item("yWGS84"))
+         ' CDbl throws on DBNull, so a site whose ID names no region needs both coordinates.
+         Dim x As Double
+         Dim y As Double
 
 
 
@@ -225,7 +224,11 @@ Public Class frmAssiExportFFH2017
          If BioregStr.ToUpper.Contains("KON") Then BioRegENum = clsData.eGeometrys.Kontinental
 
          ' The coordinates are used only when the ID names no region.
-         If BioRegENum = clsData.eGeometrys.None Then BioRegENum = _App.NetObjects.Functions.GetFFHBioReg(x, y)
+         If BioRegENum = clsData.eGeometrys.None Then
+            x = CDbl(r.Item("xWGS84"))
+            y = CDbl(r.Item("yWGS84"))
+            BioRegENum = _App.NetObjects.Functions.GetFFHBioReg(x, y)
+         End If
          If BioRegENum = BioReg Then Count += 1
 
       Next
@@ -307,12 +310,12 @@ Public Class frmAssiExportFFH2017
       If txtFileName.Value = "" Then
          BasePfad = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
       Else
-         BasePfad = System.IO.Path.GetDirectoryName(txtFileName.Value)
+         BasePfad = If(System.IO.Path.GetDirectoryName(txtFileName.Value), System.IO.Path.GetPathRoot(txtFileName.Value))
       End If
 
       ' GetDirectoryName returns "C:\" for a root file but "C:\Daten" otherwise, so the separator
-      ' is added only when missing. A bare name with no folder yields "" and then just "\".
-      If BasePfad.EndsWith("\") = False Then BasePfad = BasePfad & "\"
+      ' is added only when missing. A bare name with no folder yields "" and stays without one.
+      If BasePfad <> "" AndAlso BasePfad.EndsWith("\") = False Then BasePfad = BasePfad & "\"
       FFHPfad = BasePfad & sb.ToString
 
       txtFileName.Value = FFHPfad
@@ -361,7 +364,7 @@ Public Class frmAssiExportFFH2017
     End Sub
 
     Private Sub txtFileName_ButtonClick() Handles txtFileName.ButtonClick
-      Dim dlgSaveFile As New SaveFileDialog()
+      Using dlgSaveFile As New SaveFileDialog()
       Dim dyvioFileInfo As FileInfo
       Dim strPath As String
 
@@ -395,6 +398,7 @@ Public Class frmAssiExportFFH2017
       End With
 
       txtFileName.Value = strPath
+      End Using
 
     End Sub
    ''' <summary>
