@@ -365,7 +365,7 @@ Partial Public Class frmAssiExportHabides
             Me.txtCountPopulationIndividuals.Value = CStr(.Individuals)
             Me.txtCountPopulationBreedingPairs.Value = CStr(.BreedingPairs)
             Me.txtCountPopulationOtherNumber.Value = CStr(.OtherNumber)
-            Me.txtCountPopulationOtherNumber.Value = CStr(.OtherType)
+            Me.txtCountPopulationOtherType.Value = CStr(.OtherType)
         End With
 
         Me.txtComment.Text = _HabidesDerogation.Comments
