@@ -137,6 +137,7 @@ Partial Public Class frmAssiExportMBCS
         ' The wait cursor was reset above, so cancelling here leaves the form with its normal
         ' cursor.
         If frmS.ShowDialog <> DialogResult.OK Then
+            frmS.Dispose()
             Return
         Else
 
@@ -154,6 +155,7 @@ Partial Public Class frmAssiExportMBCS
             Cursor = Cursors.Default
             System.Windows.Forms.Application.DoEvents()
         End If
+        frmS.Dispose()
 
     End Sub
 
