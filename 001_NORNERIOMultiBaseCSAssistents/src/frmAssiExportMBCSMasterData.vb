@@ -709,9 +709,9 @@ Public Class frmAssiExportMBCSMasterData
 
         If txtFileName.Value.Trim = "" Then Exit Sub
 
-        FilePath = System.IO.Path.GetDirectoryName(txtFileName.Value)
+        FilePath = If(System.IO.Path.GetDirectoryName(txtFileName.Value), System.IO.Path.GetPathRoot(txtFileName.Value))
 
-        If Not FilePath.EndsWith("\") Then FilePath &= "\"
+        If FilePath <> "" AndAlso Not FilePath.EndsWith("\") Then FilePath &= "\"
 
         FilePath &= System.IO.Path.GetFileNameWithoutExtension(txtFileName.Value)
 
