@@ -286,7 +286,6 @@ Public Class frmAssiExportMap
     End Sub
 
     Private Sub RefreshSelectedTemplateData()
-        PictureBox.SuspendLayout()
         If lstTemplates.SelectedItem Is Nothing Then Exit Sub
         ' The items are the ListViewItems added in RefreshTemplatesList, whose Tag holds the full
         ' path of the template file.
@@ -297,6 +296,7 @@ Public Class frmAssiExportMap
         ' The file may have been removed since the list was built. In that case the previous
         ' template data stays loaded.
         If Not File.Exists(ListItem.Tag) Then Exit Sub
+        PictureBox.SuspendLayout()
         LoadTemplateData(ListItem.Tag)
         PictureBox.ResumeLayout()
 
@@ -544,6 +544,8 @@ Public Class frmAssiExportMap
 
             If Not success Then
                 MessageBox.Show("Die Kartenvorlage konnte nicht gespeichert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                If Directory.Exists(NewTemplatePath) Then Directory.Delete(NewTemplatePath, True)
+                Exit Sub
             End If
 
             'jetzt alle Elemente aus dem Templates Ordner kopieren
