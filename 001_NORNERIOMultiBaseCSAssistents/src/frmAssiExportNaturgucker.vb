@@ -138,7 +138,7 @@ Public Class frmAssiExportNaturgucker
     ' Anmeldedaten prüfen
     Try
       ' Login data is checked online first. Registry values are only written after the check
-      ' succeeds, and a check failure is wrapped and rethrown rather than cancelling the step.
+      ' succeeds, and a check failure is reported and cancels the step.
       Dim restClient As New clsREST_Naturgucker(_App)
       If Not restClient.CheckLoginData(txtBenutzername.Value, PasswordMD5) Then
         MessageBox.Show("Bitte geben Sie gültige Zugangsdaten für das Portal naturgucker.de an.",
@@ -149,7 +149,11 @@ Public Class frmAssiExportNaturgucker
         Exit Sub
       End If
     Catch ex As Exception
-      Throw New Exception("Die Zugangsdaten für das Portal naturgucker.de konnten nicht geprüft werden.", ex)
+      MessageBox.Show("Die Zugangsdaten für das Portal naturgucker.de konnten nicht geprüft werden." & Environment.NewLine & ex.Message,
+                      _App.Version.AppTitle,
+                      MessageBoxButtons.OK, MessageBoxIcon.Error)
+      e.Cancel = True
+      Exit Sub
     End Try
 
     ' Parameter merken
