@@ -272,7 +272,7 @@ Public Class frmAssiExportOrnitho
         ShowDatePicker(txtDatumStart)
     End Sub
     Private Sub ShowDatePicker(ByVal oControl As Standard.Controls.Eingabe)
-        Dim oFrm As New Standard.Components.Forms.frmDatePicker
+        Using oFrm As New Standard.Components.Forms.frmDatePicker
         Dim oLocation As Point
 
         oLocation = grp_Filter_Aenderungsdatum.PointToScreen(oControl.Location)
@@ -288,6 +288,7 @@ Public Class frmAssiExportOrnitho
                 oControl.Value = oFrm.Datum.ToString("dd.MM.yyyy")
             End If
         End With
+        End Using
     End Sub
     Private Sub txtDescription_LinkClicked(sender As Object, e As LinkClickedEventArgs) Handles txtDescription.LinkClicked
         Process.Start(e.LinkText)
