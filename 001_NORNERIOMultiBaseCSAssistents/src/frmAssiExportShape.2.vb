@@ -224,11 +224,11 @@ Partial Public Class frmAssiExportShape
             ' Winter dates apply only when cboZeitraumModus is 3; any other mode yields Nothing,
             ' as does text that is not a date even with the year appended.
             If cboZeitraumModus.Value <> 3 Then Return Nothing
-            If IsDate(txtWinterStart.Value) = True Then Return CDate(txtWinterStart.Value)
+            If IsDate(txtWinterEnde.Value) = True Then Return CDate(txtWinterEnde.Value)
             ' Input without a year is retried with "2000" appended, so a day-month entry such as
             ' "01.11." parses as 01.11.2000. Only day and month carry meaning then. Parsing
             ' follows the current culture.
-            If IsDate(txtWinterStart.Value & "2000") = True Then Return CDate(txtWinterStart.Value & "2000")
+            If IsDate(txtWinterEnde.Value & "2000") = True Then Return CDate(txtWinterEnde.Value & "2000")
 
             Return Nothing
         End Get
@@ -237,8 +237,8 @@ Partial Public Class frmAssiExportShape
     ReadOnly Property BatBase_WinterStart As Date?
         Get
             If cboZeitraumModus.Value <> 3 Then Return Nothing
-            If IsDate(txtWinterEnde.Value) = True Then Return CDate(txtWinterEnde.Value)
-            If IsDate(txtWinterEnde.Value & "2000") = True Then Return CDate(txtWinterEnde.Value & "2000")
+            If IsDate(txtWinterStart.Value) = True Then Return CDate(txtWinterStart.Value)
+            If IsDate(txtWinterStart.Value & "2000") = True Then Return CDate(txtWinterStart.Value & "2000")
 
             Return Nothing
         End Get
