@@ -142,6 +142,7 @@ Partial Public Class frmAssiExportShape
             _IsLoading = True
             With TreeListView
                 .BeginUpdate()
+                Try
                 For i As Integer = 0 To _Fields.Count - 1
                     ' Only non-standard fields go into the tree. Standard fields always export and
                     ' are only listed as text.
@@ -308,7 +309,9 @@ Partial Public Class frmAssiExportShape
                     End If
                 Next
 
-                .EndUpdate()
+                Finally
+                    .EndUpdate()
+                End Try
 
             End With
 
@@ -411,7 +414,7 @@ Partial Public Class frmAssiExportShape
                     If CInt(txtJahrBis.Value) >= CInt(txtJahrVon.Value) Then
                         iYearCount = CInt(txtJahrBis.Value) - CInt(txtJahrVon.Value) + 1
                     Else
-                        iYearCount = CInt(txtJahrBis.Value) - CInt(txtJahrVon.Value) + 1
+                        iYearCount = CInt(txtJahrVon.Value) - CInt(txtJahrBis.Value) + 1
                     End If
                 End If
                 ' Example: years 2018 to 2020 give 3 years. With 4 per-year fields and 5 other
