@@ -477,10 +477,12 @@ Partial Public Class frmAssiExportShape
                 ' events; with the flag set, those handlers skip write-back and field counting.
                 _IsLoading = True
                 UpdateTreeList()
+                _IsLoading = False
                 MessageBox.Show("Die Feldkonfiguration wurde geladen.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 _IsLoading = True
                 UpdateTreeList()
+                _IsLoading = False
                 MessageBox.Show("Die Feldkonfiguration konnte nicht geladen werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Catch ex As Exception
