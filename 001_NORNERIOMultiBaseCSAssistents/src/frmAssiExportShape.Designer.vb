@@ -777,7 +777,7 @@ Partial Class frmAssiExportShape
         '
         'chkAddWorkerItems
         '
-        Me.chkAddWorkerItems.Location = New System.Drawing.Point(19, 37)
+        Me.chkAddWorkerItems.Location = New System.Drawing.Point(19, 64)
         Me.chkAddWorkerItems.Name = "chkAddWorkerItems"
         Me.chkAddWorkerItems.Size = New System.Drawing.Size(373, 20)
         Me.chkAddWorkerItems.TabIndex = 8
