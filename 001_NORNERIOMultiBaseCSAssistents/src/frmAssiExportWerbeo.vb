@@ -391,6 +391,8 @@ Public Class frmAssiExportWerbeo
 
                 ' persönliche Einstellungen aktualisieren
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "UseNoRealObservers", CStr(IIf(chkUseNoRealObservers.Checked, "1", "0")))
+                _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_Portal", CStr(ID_Portal))
+                _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "ID_Survey", CStr(ID_Survey))
 
                 ' Das Artmapping aktualisieren
                 Call RefreshMappingArten(False)
