@@ -140,7 +140,7 @@ Public Class frmAssiGPXObject
             lst_Objects.ClearSelected()
             '***
             lblGPXFileStatus.Text = ""
-            WizardControl.FinishButton.Enabled = False
+            Check_Finish(Nothing, EventArgs.Empty)
             '*** Bei einem Objekt automatisch auswählen ***
             If lst_Objects.Items.Count = 1 Then lst_Objects.SelectedIndex = 0
             CheckGPXFile = True
