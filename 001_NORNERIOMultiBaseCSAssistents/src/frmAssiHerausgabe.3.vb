@@ -193,6 +193,9 @@ Partial Public Class frmAssiHerausgabe
                 End If
         End Select
 
+        SetNextPage(Page_Geometriequelle)
+        SetNextPage(Page_Shape_Datei)
+
         ' This check runs after the mode switch, so it applies to every mode, including those
         ' where the box is hidden.
         If Not _AllowExportShape Then
@@ -425,6 +428,7 @@ Partial Public Class frmAssiHerausgabe
         ' Only polygon shapefiles can define a search area. A file that fails to open or has
         ' another geometry type is rejected.
         If Shape Is Nothing OrElse Shape.FeatureType <> FeatureType.Polygon Then
+            If Shape IsNot Nothing Then Shape.Close()
             Cursor = Cursors.Default
             Return False
         End If
