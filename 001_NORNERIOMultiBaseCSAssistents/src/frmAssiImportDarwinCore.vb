@@ -413,6 +413,7 @@ Public Class frmAssiImportDarwinCore
 		End If
 
 		oCSV = New clsCSV		'CSV-Instanz
+		Try
 		'Daten entleeren
 		If Not (Me._Datatable_MultiMedia Is Nothing) Then
 			Me._Datatable_MultiMedia.Dispose()
@@ -630,10 +631,12 @@ Public Class frmAssiImportDarwinCore
 			End If
 		Next
 
-		oZip.Close()
+		Finally
+			oZip.Close()
+		End Try
 
 		'Prüfung, ob Occurrence-Daten vorhanden sind
-		If Me._Datatable_Occurrence.Rows.Count = 0 Then
+		If Me._Datatable_Occurrence Is Nothing OrElse Me._Datatable_Occurrence.Rows.Count = 0 Then
 			Windows.Forms.MessageBox.Show("Das angegebene Darwin Core-Archiv enthält keine Daten.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 			txtFileName.Value = ""
 			Exit Sub
@@ -650,7 +653,7 @@ Public Class frmAssiImportDarwinCore
 		End If
 		'Prüfung, ob das Indexfeld der MultiMedia-Datei in der Datenquelle vorhanden ist
 		If _Datatable_MultiMedia_IDFieldIndex > -1 Then
-			If Me._Datatable_MultiMedia.Columns.Count <= _Datatable_MultiMedia_IDFieldIndex Then
+			If Me._Datatable_MultiMedia Is Nothing OrElse Me._Datatable_MultiMedia.Columns.Count <= _Datatable_MultiMedia_IDFieldIndex Then
 				Windows.Forms.MessageBox.Show("Die angegebene Datei ist kein gültiges Darwin Core-Archiv." & vbNewLine & vbNewLine & "Das Indexfeld ist in der MultiMedia-Datei nicht vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				txtFileName.Value = ""
 				Exit Sub
@@ -702,9 +705,9 @@ Public Class frmAssiImportDarwinCore
 		'Alle verfügbaren Felder der Datenquelle laden
 		For i As Integer = 0 To Me._Datatable_Occurrence.Columns.Count - 1
 			' Columns are matched to terms by position, with column i using the term declared for
-			' index i. Columns at or beyond the number of declared terms are neither offered as
-			' user fields nor added to _AllFields.
-			If Me._Datatable_Occurrence_FieldTypes.Count <= i Then Exit For
+			' index i. Columns without a declared term are neither offered as user fields nor
+			' added to _AllFields.
+			If Not Me._Datatable_Occurrence_FieldTypes.ContainsKey(i) Then Continue For
 			sValue = ""
 			'Welcher Feldtyp ist es?
 			Select Case Me._Datatable_Occurrence_FieldTypes(i).ToLower
@@ -1465,7 +1468,11 @@ Public Class frmAssiImportDarwinCore
 		'Datei laden
 		oXmlDoc = New XmlDocument
 		oXmlDoc.XmlResolver = Nothing
-		oXmlDoc.Load(FileName)
+		Try
+			oXmlDoc.Load(FileName)
+		Catch ex As XmlException
+			Return False
+		End Try
 		oXmlNodeMain = oXmlDoc.DocumentElement
 
 		'Haupteinträge
