@@ -101,6 +101,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
                                          MessageBoxIcon.Exclamation)
                     CloseConnections(True)
                     If OleDbCon IsNot Nothing Then OleDbCon.Dispose()
+                    If File.Exists(tempFileName) Then File.Delete(tempFileName)
                     Exit Sub
                 Else
                     Application.NetObjects.Access.OpenConnection(OleDbCon)
@@ -286,6 +287,9 @@ Partial Public Class frmAssiImportFileBeobachtungen
                                          MessageBoxButtons.OK,
                                          MessageBoxIcon.Exclamation)
                     CloseConnections(True)
+                    objSHAPE.Close()
+                    objSHAPE.Dispose()
+                    If File.Exists(tempFileName) Then NORNERIO.Standard.Components.clsGlobalFunctions.DeleteShapeFile(tempFileName)
                     Exit Sub
                 End If
 
