@@ -150,6 +150,58 @@ Partial Public Class frmAssiImportFileBeobachtungen
         Dim tmpArray() As String
         Dim tmpProperty As String
 
+        'Toleranzfeld ermitteln
+        If _AllFields.ContainsKey("TOLERANZ") Then
+            txt_FieldName_Toleranz.Value = _AllFields("TOLERANZ")
+        End If
+        If _AllFields.ContainsKey("ID_TOLERANZ") Then
+            txt_FieldName_Toleranz.Value = _AllFields("ID_TOLERANZ")
+        End If
+
+        ' Ortsbezeichnung
+        If _AllFields.ContainsKey("ORTSBEZEICHNUNG") Then
+            txt_FieldName_Ortsbezeichnung.Value = _AllFields("ORTSBEZEICHNUNG")
+        End If
+        If _AllFields.ContainsKey("FUNDORT") Then
+            txt_FieldName_Ortsbezeichnung.Value = _AllFields("FUNDORT")
+        End If
+        If _AllFields.ContainsKey("ORT") Then
+            txt_FieldName_Ortsbezeichnung.Value = _AllFields("ORT")
+        End If
+
+        ' Ortsbezeichnung Zusatz
+        If _AllFields.ContainsKey("ORTSBEZEICHNUNG_ZUSATZ") Then
+            txt_FieldName_OrtsbezeichnungZusatz.Value = _AllFields("ORTSBEZEICHNUNG_ZUSATZ")
+        End If
+        If _AllFields.ContainsKey("FUNDORT_ZUSATZ") Then
+            txt_FieldName_OrtsbezeichnungZusatz.Value = _AllFields("FUNDORT_ZUSATZ")
+        End If
+
+        ' GUID Ort
+        If _AllFields.ContainsKey("GUID_ORT") Then
+            txt_FieldName_GUID_Ort.Value = _AllFields("GUID_ORT")
+        End If
+
+        ' Biotop
+        If _AllFields.ContainsKey("BIOTOP") Then
+            txt_FieldName_Biotop.Value = _AllFields("BIOTOP")
+        End If
+
+        ' Region
+        If _AllFields.ContainsKey("REGION") Then
+            txt_FieldName_Region.Value = _AllFields("REGION")
+        End If
+
+        ' HÖHE
+        If _AllFields.ContainsKey("HOEHE") Then
+            txt_FieldName_Hoehe.Value = _AllFields("HOEHE")
+        End If
+
+        ' Both spellings are checked; if a file has both, HÖHE wins because it is checked last.
+        If _AllFields.ContainsKey("HÖHE") Then
+            txt_FieldName_Hoehe.Value = _AllFields("HÖHE")
+        End If
+
         Select Case ImportMode
             Case eImportMode.DataTable
 
@@ -334,59 +386,6 @@ Partial Public Class frmAssiImportFileBeobachtungen
 
         End Select
 
-
-        'Toleranzfeld ermitteln
-        If _AllFields.ContainsKey("TOLERANZ") Then
-            txt_FieldName_Toleranz.Value = _AllFields("TOLERANZ")
-        End If
-        If _AllFields.ContainsKey("ID_TOLERANZ") Then
-            txt_FieldName_Toleranz.Value = _AllFields("ID_TOLERANZ")
-        End If
-
-        ' Ortsbezeichnung
-        If _AllFields.ContainsKey("ORTSBEZEICHNUNG") Then
-            txt_FieldName_Ortsbezeichnung.Value = _AllFields("ORTSBEZEICHNUNG")
-        End If
-        If _AllFields.ContainsKey("FUNDORT") Then
-            txt_FieldName_Ortsbezeichnung.Value = _AllFields("FUNDORT")
-        End If
-        If _AllFields.ContainsKey("ORT") Then
-            txt_FieldName_Ortsbezeichnung.Value = _AllFields("ORT")
-        End If
-
-        ' Ortsbezeichnung Zusatz
-        If _AllFields.ContainsKey("ORTSBEZEICHNUNG_ZUSATZ") Then
-            txt_FieldName_OrtsbezeichnungZusatz.Value = _AllFields("ORTSBEZEICHNUNG_ZUSATZ")
-        End If
-        If _AllFields.ContainsKey("FUNDORT_ZUSATZ") Then
-            txt_FieldName_OrtsbezeichnungZusatz.Value = _AllFields("FUNDORT_ZUSATZ")
-        End If
-
-        ' GUID Ort
-        If _AllFields.ContainsKey("GUID_ORT") Then
-            txt_FieldName_GUID_Ort.Value = _AllFields("GUID_ORT")
-        End If
-
-        ' Biotop
-        If _AllFields.ContainsKey("BIOTOP") Then
-            txt_FieldName_Biotop.Value = _AllFields("BIOTOP")
-        End If
-
-        ' Region
-        If _AllFields.ContainsKey("REGION") Then
-            txt_FieldName_Region.Value = _AllFields("REGION")
-        End If
-
-        ' HÖHE
-        If _AllFields.ContainsKey("HOEHE") Then
-            txt_FieldName_Hoehe.Value = _AllFields("HOEHE")
-        End If
-
-        ' Both spellings are checked; if a file has both, HÖHE wins because it is checked last.
-        If _AllFields.ContainsKey("HÖHE") Then
-            txt_FieldName_Hoehe.Value = _AllFields("HÖHE")
-        End If
-
         'Fieldmapping zusammenbauen aus Standardfeldern, die auch definiert sind
         FieldMapping.Clear()
         For Each kvp As KeyValuePair(Of String, clsImportTargetField) In ImportTargetFields.List
@@ -560,10 +559,11 @@ Partial Public Class frmAssiImportFileBeobachtungen
                 ' Closing brackets are doubled so the table name stays one bracketed identifier,
                 ' for example Data]X becomes [Data]]X].
                 t = Application.NetObjects.Access.GetDataSet(mdbConn, "SELECT * FROM [" & TableName.Replace("]", "]]") & "]", 0, False, Nothing, False, 0)
-                If t Is Nothing Then
-                    Exit Sub
-                End If
-                If t.Tables.Count = 0 Then
+                If t Is Nothing OrElse t.Tables.Count = 0 Then
+                    Application.NetObjects.Access.CloseConnection(mdbConn, True)
+                    If File.Exists(ImportTMPFile) = True Then
+                        File.Delete(ImportTMPFile)
+                    End If
                     Exit Sub
                 End If
 
