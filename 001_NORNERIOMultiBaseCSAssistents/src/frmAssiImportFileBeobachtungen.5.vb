@@ -358,11 +358,12 @@ Partial Public Class frmAssiImportFileBeobachtungen
 
         If SearchArt.ShowDialog(Me.Application.System.MainWindow) = Windows.Forms.DialogResult.OK Then
             AktID_Art = SearchArt.Selected_ID_Art
+        Else
+            Return 'canceled
         End If
 
-        ' AktID_Art may still hold the ID read from the last row, so the method returns only when
-        ' neither the dialog nor that row gave a species. When the dialog is cancelled on a mapped
-        ' row, that ID is written again.
+        ' A cancelled dialog returns above. The method also returns when the dialog gave no
+        ' species.
         If AktID_Art = 0 Then Return 'canceled
 
 
@@ -476,6 +477,8 @@ Partial Public Class frmAssiImportFileBeobachtungen
     Private Sub EditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
         If TypeOf (e.Control) Is DataGridViewComboBoxEditingControl Then
             With DirectCast(e.Control, DataGridViewComboBoxEditingControl)
+                RemoveHandler .MouseWheel, AddressOf ComboBoxEditingControl_MouseWheel
+                RemoveHandler .KeyDown, AddressOf ComboBoxEditingControl_KeyDown
                 AddHandler .MouseWheel, AddressOf ComboBoxEditingControl_MouseWheel
                 AddHandler .KeyDown, AddressOf ComboBoxEditingControl_KeyDown
             End With
