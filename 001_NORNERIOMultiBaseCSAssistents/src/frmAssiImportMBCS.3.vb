@@ -513,8 +513,6 @@ Partial Public Class frmAssiImportMBCS
         Dim nMinJahrLRT As Integer = 0
         Dim nMaxJahrLRT As Integer = 0
 
-        ShowWaitBar("Importinformationen werden abgerufen...")
-
         ' Preconditions per mode: database mode needs a connection, a dataset must be named
         ' MultiBaseCS_Datenbank (any case), and online mode needs a storage ID. Otherwise the
         ' method returns without querying.
@@ -531,6 +529,8 @@ Partial Public Class frmAssiImportMBCS
                 If MBCSStorage_ID_Storage.Trim = "" Then Return
 
         End Select
+
+        ShowWaitBar("Importinformationen werden abgerufen...")
 
         UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
