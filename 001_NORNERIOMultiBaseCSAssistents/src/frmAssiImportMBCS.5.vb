@@ -137,6 +137,7 @@ Partial Public Class frmAssiImportMBCS
         ' Sender and e are passed as Nothing because WizardControl_Help reads neither. The
         ' title-bar help button and the wizard help button therefore open the same topic.
         WizardControl_Help(Nothing, Nothing)
+        e.Cancel = True
     End Sub
 
     ''' <summary>
