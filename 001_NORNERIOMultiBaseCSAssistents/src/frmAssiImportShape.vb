@@ -197,7 +197,10 @@ Public Class frmAssiImportShape
                         FilePath = FilePath & "\"
                     End If
                     FileTemp = FilePath & FileTemp
-                    System.IO.File.Copy(FileName, FileTemp, True)
+                    Try
+                        System.IO.File.Copy(FileName, FileTemp, True)
+                    Catch
+                    End Try
                     If System.IO.File.Exists(FileTemp) = True Then
                         FileName = FileTemp
                         FileNameToDelete = FileTemp
@@ -258,6 +261,7 @@ Public Class frmAssiImportShape
         Dim EPSG As Integer = 0
         Dim PRJFile As clsCoordinateSystem
         Dim oShapeFile As Shapefile = Nothing
+        Dim GeoPackage As clsGeoPackage = Nothing
 
         Try
 
@@ -298,7 +302,7 @@ Public Class frmAssiImportShape
                         Return False
                     End If
 
-                    Dim GeoPackage As New clsGeoPackage(FileName)
+                    GeoPackage = New clsGeoPackage(FileName)
 
                     Dim FeatureSet As FeatureSet
 
@@ -309,6 +313,11 @@ Public Class frmAssiImportShape
                     EPSG = GeoPackage.GetEPSG(cboDataTable.Value)
 
                     If FeatureSet.NumRows = 0 Then
+                        GeoPackage.Dispose()
+                        GeoPackage = Nothing
+                        If System.IO.File.Exists(FileNameToDelete) = True Then
+                            System.IO.File.Delete(FileNameToDelete)
+                        End If
                         MessageBox.Show("Das angegebene Geo-Package enthält keine Elemente.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -354,6 +363,10 @@ Public Class frmAssiImportShape
                     End If
 
                     If oShapeFile.NumRows = 0 Then
+                        oShapeFile.Close()
+                        oShapeFile.Dispose()
+                        oShapeFile = Nothing
+                        DeleteShapeFile(FileNameToDelete)
                         MessageBox.Show("Die angegebene Shape-Datei enthält keine Elemente.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -447,7 +460,11 @@ Public Class frmAssiImportShape
 
             ' Any failure removes the temporary shape copy and reports a generic message; the
             ' wizard stays on the first page.
+            GeoPackage?.Dispose()
             DeleteShapeFile(FileNameToDelete)
+            If System.IO.File.Exists(FileNameToDelete) = True Then
+                System.IO.File.Delete(FileNameToDelete)
+            End If
             MessageBox.Show("Bei der Prüfung der angegebenen Datei ist ein Fehler aufgetreten.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
 
@@ -470,9 +487,9 @@ Public Class frmAssiImportShape
                     Exit Sub
                 End If
 
-                ' A file with exactly one row can be finished straight from the first page; the
-                ' further pages are then skipped.
-                If _DataTable.Rows.Count = 1 Then
+                ' A transposed import with exactly one row can be finished straight from the first
+                ' page; the further pages are then skipped.
+                If _DataTable.Rows.Count = 1 AndAlso _ImportAssi = eImportAssiType.Shape_Transponierte_Orte Then
                     WizardControl.FinishButton.Enabled = True
                     WizardControl.NextButton.Enabled = False
                 Else
