@@ -282,7 +282,7 @@ Partial Public Class frmAssiImportWinArt
                 "|Alle unterstützten Dateiformate|*.dbf;*.db3;*.db4;*.db5;*.db6;*.db7;*.db8;*.xlsx;*.ods"
             .Title = "WinArt-Datei auswählen"
             .DefaultExt = "*.dbf"
-            .FilterIndex = 6
+            .FilterIndex = 7
             .Multiselect = True
             sLastFile = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastImportWinArtFile", "")
             '
@@ -450,6 +450,7 @@ Partial Public Class frmAssiImportWinArt
     Private Sub frmAssiImportWinArt_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         ' The title-bar help button goes to the same handler. Its arguments are not used there.
         Call WizardControl_Help(Nothing, Nothing)
+        e.Cancel = True
     End Sub
     '
     Private Sub frmAssiImportWinArt_Shown(sender As Object, e As EventArgs) Handles Me.Shown
