@@ -105,6 +105,7 @@ Partial Public Class frmAssiInitDataBase
         End If
       End If
 
+      Dim ItemCount As Integer = lstDataBases.Items.Count
       ' The first pass lists databases with the sa login. Any exception is swallowed, and
       ' Successfull stays False, which triggers the second pass with the application's own login.
       Try
@@ -124,7 +125,7 @@ Partial Public Class frmAssiInitDataBase
           If Database.Name.Trim = "" Then Continue For
           If Not Database.Tables.Contains("MultiBaseCS") Then Continue For
           If Database.Tables.Contains("MultiBaseCS_Home") And Database.Name.Trim = "MultiBaseCS_Home" Then
-            If "Provider=SQLOLEDB.1;Password=<home-user-password>;User ID=MultiBaseCS_HomeUser;Initial Catalog=" & Database.Name.Trim & ";Data Source=Localhost\MultiBaseCS".Trim.ToLower = _App.Database.ConnectionString.Trim.ToLower Then Continue For
+            If ("Provider=SQLOLEDB.1;Password=<home-user-password>;User ID=MultiBaseCS_HomeUser;Initial Catalog=" & Database.Name.Trim & ";Data Source=Localhost\MultiBaseCS").Trim.ToLower = _App.Database.ConnectionString.Trim.ToLower Then Continue For
             Dim lstItem As New KryptonListItem("MultiBaseCS Home-Datenbank (Lokaler SQL-Server)")
             ' Tag carries the connection string that BeforeNext later connects with and copies
             ' into txtDataBase. The label is for display only.
@@ -132,13 +133,13 @@ Partial Public Class frmAssiInitDataBase
             If _App.NetObjects.Access.IsCnnStringEqual(lstItem.Tag.ToString, _App.Database.ConnectionString) Then Continue For
             lstDataBases.Items.Add(lstItem)
           ElseIf Database.Tables.Contains("MultiBaseCS_BirdBaseBeringer") And Database.Name.Trim = "MultiBaseCS_BirdBaseBeringer" Then
-            If "Provider=SQLOLEDB.1;Password=<home-user-password>;User ID=MultiBaseCS_HomeUser;Initial Catalog=" & Database.Name.Trim & ";Data Source=Localhost\MultiBaseCS".Trim.ToLower = _App.Database.ConnectionString.Trim.ToLower Then Continue For
+            If ("Provider=SQLOLEDB.1;Password=<home-user-password>;User ID=MultiBaseCS_HomeUser;Initial Catalog=" & Database.Name.Trim & ";Data Source=Localhost\MultiBaseCS").Trim.ToLower = _App.Database.ConnectionString.Trim.ToLower Then Continue For
             Dim lstItem As New KryptonListItem("MultiBaseCS BirdBase-Beringer-Datenbank (Lokaler SQL-Server)")
             lstItem.Tag = "Provider=SQLOLEDB.1;Password=<home-user-password>;User ID=MultiBaseCS_HomeUser;Initial Catalog=" & Database.Name.Trim & ";Data Source=Localhost\MultiBaseCS"
             If _App.NetObjects.Access.IsCnnStringEqual(lstItem.Tag.ToString, _App.Database.ConnectionString) Then Continue For
             lstDataBases.Items.Add(lstItem)
           Else
-            If "Provider=SQLOLEDB.1;Password=<home-user-password>;User ID=MultiBaseCS_HomeUser;Initial Catalog=" & Database.Name.Trim & ";Data Source=Localhost\MultiBaseCS".Trim.ToLower = _App.Database.ConnectionString.Trim.ToLower Then Continue For
+            If ("Provider=SQLOLEDB.1;Password=<home-user-password>;User ID=MultiBaseCS_HomeUser;Initial Catalog=" & Database.Name.Trim & ";Data Source=Localhost\MultiBaseCS").Trim.ToLower = _App.Database.ConnectionString.Trim.ToLower Then Continue For
             Dim lstItem As New KryptonListItem(Database.Name & " (Lokaler SQL-Server)")
             lstItem.Tag = "Provider=SQLOLEDB.1;Password=<home-user-password>;User ID=MultiBaseCS_HomeUser;Initial Catalog=" & Database.Name.Trim & ";Data Source=Localhost\MultiBaseCS"
             If _App.NetObjects.Access.IsCnnStringEqual(lstItem.Tag.ToString, _App.Database.ConnectionString) Then Continue For
@@ -153,6 +154,9 @@ Partial Public Class frmAssiInitDataBase
       End Try
 
       If Not Successfull Then
+        While lstDataBases.Items.Count > ItemCount
+          lstDataBases.Items.RemoveAt(lstDataBases.Items.Count - 1)
+        End While
         Try
           SQLServer = New Server(System.Environment.MachineName & "\MultiBaseCS")
           With SQLServer.ConnectionContext
@@ -263,6 +267,7 @@ Partial Public Class frmAssiInitDataBase
     End If
     If sTemp.Trim = "" Then sTemp = "[kein Bilderverzeichnis in der Datenbank konfiguriert]"
     Properties.AddItem("Bilderverzeichnins", sTemp)
+    _App.NetObjects.Access.CloseConnection(Objekt, True)
 
     GridGrouping.SetDataSource(Properties.DataTable, True, True)
     ' The two widths total 523 pixels.
