@@ -186,15 +186,15 @@ Partial Public Class frmAssiInitDataBase
             Dim sDescription As String = clsGlobalFunctions.NZ(dRow.Item("Description"), "")
             Dim sSQLStatement As String = clsGlobalFunctions.NZ(dRow.Item("SQLStatement"), "")
 
-            ' Texts over 4000 characters are inserted cut to their first 4000. The full text is
+            ' On Oracle, texts over 4000 characters are inserted cut to their first 4000. The full text is
             ' queued for a CLOB update keyed by the new ID_SQL. For example, a 5000-character text
             ' is inserted with 4000 characters and the queued update carries all 5000.
-            If sDescription.Length > 4000 Then
+            If _App.Database.DBMS = Enums.eDBMS.eOracle AndAlso sDescription.Length > 4000 Then
                 _App.NetObjects.Functions.OracleUpdateCLOB_Add("tblUserSQL", "Description", sDescription, "ID_SQL=" & lCount)
                 sDescription = sDescription.Substring(0, 4000)
             End If
 
-            If sSQLStatement.Length > 4000 Then
+            If _App.Database.DBMS = Enums.eDBMS.eOracle AndAlso sSQLStatement.Length > 4000 Then
                 _App.NetObjects.Functions.OracleUpdateCLOB_Add("tblUserSQL", "SQLStatement", sSQLStatement, "ID_SQL=" & lCount)
                 sSQLStatement = sSQLStatement.Substring(0, 4000)
             End If
