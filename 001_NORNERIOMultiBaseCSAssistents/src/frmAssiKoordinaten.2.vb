@@ -399,6 +399,7 @@ Partial Public Class frmAssiKoordinaten
                     If Not IsNumeric(sGrad) Then Return -9999
                     ' Every input that cannot be parsed or is out of range returns -9999 rather
                     ' than throwing, so callers must check for that value.
+                    If CDbl(sGrad) < -90 Or CDbl(sGrad) > 90 Then Return -9999
                     Return CDbl(sGrad)
                 Case 2
                     ' Grad, Dezimalminute
@@ -545,6 +546,7 @@ Partial Public Class frmAssiKoordinaten
                 Case 1
                     'Dezimalgrad
                     If Not IsNumeric(sGrad) Then Return -9999
+                    If CDbl(sGrad) < -180 Or CDbl(sGrad) > 180 Then Return -9999
                     Return CDbl(sGrad)
                 Case 2
                     ' Grad, Dezimalminute
