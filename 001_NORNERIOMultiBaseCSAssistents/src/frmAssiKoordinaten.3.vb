@@ -295,6 +295,9 @@ Partial Public Class frmAssiKoordinaten
                         Exit Sub
                     End If
 
+                Else
+                    MsgBox("Aus den angegebenen Daten konnte kein gültiger Fundpunkt ermittelt werden. Bitte prüfen Sie die eingegebenen Rasterwerte.", MsgBoxStyle.Exclamation, cApplicationName)
+                    Exit Sub
                 End If
 
 
@@ -387,6 +390,9 @@ Partial Public Class frmAssiKoordinaten
                         Exit Sub
                     End If
 
+                Else
+                    MsgBox("Aus den angegebenen Daten konnte kein gültiger Fundpunkt ermittelt werden. Bitte prüfen Sie die eingegebenen Rasterwerte.", MsgBoxStyle.Exclamation, cApplicationName)
+                    Exit Sub
                 End If
 
 
@@ -554,7 +560,7 @@ Partial Public Class frmAssiKoordinaten
     Private Sub txtUserRasterFile_ButtonClick() Handles txtUserRasterFile.ButtonClick
 
         Dim reg As New NORNERIO.Standard.BaseClasses.clsRegistry
-        Dim openFD As New OpenFileDialog
+        Using openFD As New OpenFileDialog
 
         Dim sPath As String = ""
         With openFD
@@ -585,6 +591,7 @@ Partial Public Class frmAssiKoordinaten
             FillUserRasterData()
 
         End With
+        End Using
 
     End Sub
     ''' <summary>
