@@ -60,11 +60,11 @@ Public Class frmAssiQueryDatumsbereich
                     If IsDate(txtDatumStart.Value) AndAlso IsDate(txtDatumEnde.Value) Then
                         ' SQL Server gets the year-first text instead of the dotted form used
                         ' above.
-                        txtWhere.Append("#FIELDDATUM# BETWEEN CONVERT(DATE, '" & CDate(txtDatumStart.Value).ToString("yyyy-MM-dd") & "', 102) AND CONVERT(DATE, '" & CDate(txtDatumEnde.Value).ToString("yyyy-MM-dd") & "', 102)")
+                        txtWhere.Append("CONVERT(DATE, #FIELDDATUM#) BETWEEN CONVERT(DATE, '" & CDate(txtDatumStart.Value).ToString("yyyy-MM-dd") & "', 102) AND CONVERT(DATE, '" & CDate(txtDatumEnde.Value).ToString("yyyy-MM-dd") & "', 102)")
                     ElseIf IsDate(txtDatumStart.Value) Then
-                        txtWhere.Append("#FIELDDATUM# >= CONVERT(DATE, '" & CDate(txtDatumStart.Value).ToString("yyyy-MM-dd") & "', 102)")
+                        txtWhere.Append("CONVERT(DATE, #FIELDDATUM#) >= CONVERT(DATE, '" & CDate(txtDatumStart.Value).ToString("yyyy-MM-dd") & "', 102)")
                     ElseIf IsDate(txtDatumEnde.Value) Then
-                        txtWhere.Append("#FIELDDATUM# <= CONVERT(DATE, '" & CDate(txtDatumEnde.Value).ToString("yyyy-MM-dd") & "', 102)")
+                        txtWhere.Append("CONVERT(DATE, #FIELDDATUM#) <= CONVERT(DATE, '" & CDate(txtDatumEnde.Value).ToString("yyyy-MM-dd") & "', 102)")
                     End If
             End Select
 
@@ -173,6 +173,7 @@ Public Class frmAssiQueryDatumsbereich
                 txtDatumStart.Value = frmDP.Datum.ToString("dd.MM.yyyy")
             End If
         End With
+        frmDP.Dispose()
 
     End Sub
 
@@ -191,6 +192,7 @@ Public Class frmAssiQueryDatumsbereich
                 txtDatumEnde.Value = frmDP.Datum.ToString("dd.MM.yyyy")
             End If
         End With
+        frmDP.Dispose()
     End Sub
 
     Private Sub txtDatumEnde_ButtonClick(ByVal Sender As Object) Handles txtDatumEnde.ButtonClick
