@@ -156,6 +156,9 @@ Public Class frmAssiSelectShapeObject
                 End If
 
                 _SelectedFeatures.Clear()
+                If _ShapeFile.NumRows = 1 Then
+                    _SelectedFeatures.Add(_ShapeFile.GetFeature(0))
+                End If
             Case Me.Page_Referenzsystem.Name
                 Me.lblShapeFileStatus.Text = ""
 
@@ -184,8 +187,8 @@ Public Class frmAssiSelectShapeObject
     Private Sub cboShapeField_ValueChanged() Handles cboShapeField.ValueChanged
         Me.lblShapeFileStatus.Text = ""
         Me.cboShapeFeldWert.Clear()
-        Me.cboShapeField.IsSorted = True
-        Me.cboShapeField.IsCheckForDistinctValues = True
+        Me.cboShapeFeldWert.IsSorted = True
+        Me.cboShapeFeldWert.IsCheckForDistinctValues = True
 
         If _ShapeFile Is Nothing Then
             Return
