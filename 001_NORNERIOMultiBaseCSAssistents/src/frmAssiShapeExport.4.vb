@@ -103,9 +103,10 @@ Partial Public Class frmAssiShapeExport
                 If nValue = "" Then Continue For
                 valueStrings = nValue.Split({"|"c})
                 If valueStrings.Length >= 2 Then
-                    ' A key that appears twice makes Add throw, and the Catch then ends the whole
-                    ' fill with the tree already cleared.
-                    ValueList.Add(valueStrings(0).Trim, valueStrings(1).Trim)
+                    ' A key that appears twice keeps the name of its first entry.
+                    If Not ValueList.ContainsKey(valueStrings(0).Trim) Then
+                        ValueList.Add(valueStrings(0).Trim, valueStrings(1).Trim)
+                    End If
                 End If
             Next
 
@@ -127,6 +128,7 @@ Partial Public Class frmAssiShapeExport
 
             With TreeListView
                 .BeginUpdate()
+                Try
 
                 For i As Integer = 0 To _Fields.Count - 1
                     If Not _Fields.Item(i).IsStandardField Then
@@ -221,9 +223,10 @@ Partial Public Class frmAssiShapeExport
                         End If
                     Else
                         ' Standard fields never get a tree node; they are only listed by caption,
-                        ' sorted alphabetically. A duplicate caption makes Add throw and ends the
-                        ' fill.
-                        StandardFieldsSorted.Add(_Fields.Item(i).FieldCaption, _Fields.Item(i).FieldCaption)
+                        ' sorted alphabetically. A duplicate caption is listed only once.
+                        If Not StandardFieldsSorted.ContainsKey(_Fields.Item(i).FieldCaption) Then
+                            StandardFieldsSorted.Add(_Fields.Item(i).FieldCaption, _Fields.Item(i).FieldCaption)
+                        End If
                         ' StandardFields Direkt eintragen
                     End If
                 Next
@@ -237,7 +240,9 @@ Partial Public Class frmAssiShapeExport
                         oContainerListViewObject_Spez.Nodes.Sort()
                     End If
                 Next
-                .EndUpdate()
+                Finally
+                    .EndUpdate()
+                End Try
             End With
 
 
@@ -355,7 +360,7 @@ Partial Public Class frmAssiShapeExport
                         If CType(txtJahrBis.Value, Integer) >= CType(txtJahrVon.Value, Integer) Then
                             jahre = CType(txtJahrBis.Value, Integer) - CType(txtJahrVon.Value, Integer) + 1
                         Else
-                            jahre = CType(txtJahrBis.Value, Integer) - CType(txtJahrVon.Value, Integer) + 1
+                            jahre = CType(txtJahrVon.Value, Integer) - CType(txtJahrBis.Value, Integer) + 1
                         End If
                     End If
 
