@@ -344,6 +344,7 @@ Partial Public Class frmAssiShapeExport
 
         Finally
             _IsLoading = False
+            UpdateFieldCount()
 
         End Try
     End Sub
