@@ -75,7 +75,14 @@ Public Class frmAssiShapeImport
 
             ' The file check is mode-specific, so a path that is already filled in is validated
             ' again for the new mode.
-            If txtShapeFile.Value.Trim <> "" Then Call CheckShapeFile()
+            If txtShapeFile.Value.Trim <> "" Then
+                If CheckShapeFile() = False Then
+                    _ShapeFile = Nothing
+                    WizardControl.NextButton.Enabled = False
+                Else
+                    WizardControl.NextButton.Enabled = True
+                End If
+            End If
         End Set
     End Property
 
