@@ -13,7 +13,8 @@ Public Class frmAssiShapeObject
   ''' </summary>
   Private _AllowedShapeFileTyp As FeatureType? = Nothing
   ''' <summary>
-  ''' Filled only by choosing a field value, and cleared whenever the file or field changes.
+  ''' Filled by choosing a field value (or with the only feature of a one-element file), and
+  ''' cleared whenever the file or field changes.
   ''' </summary>
   Private _SelectedFeatures As New List(Of Feature)
 
@@ -127,6 +128,7 @@ Public Class frmAssiShapeObject
           End If
         End If
 
+        Me.lblShapeFileStatus.Text = ""
         Return True
       End If
     Catch ex As Exception
@@ -174,6 +176,9 @@ Public Class frmAssiShapeObject
         End If
         '- SelectedFeatures löschen
         _SelectedFeatures.Clear()
+        If _ShapeFile.NumRows = 1 Then
+          _SelectedFeatures.Add(_ShapeFile.GetFeature(0))
+        End If
       ElseIf strName = Me.Page_Referenzsystem.Name Then
         Me.lblShapeFileStatus.Text = ""
 
@@ -211,8 +216,8 @@ Public Class frmAssiShapeObject
 
       Me.cboShapeFeldWert.Clear()
 
-      Me.cboShapeField.IsSorted = True
-      Me.cboShapeField.IsCheckForDistinctValues = True
+      Me.cboShapeFeldWert.IsSorted = True
+      Me.cboShapeFeldWert.IsCheckForDistinctValues = True
 
       '- Shape-Datei ist erstellt, das Script kann abgebrochen werden
       If _ShapeFile Is Nothing Then
@@ -265,6 +270,8 @@ Public Class frmAssiShapeObject
 
       Next
     Catch ex As Exception
+      _SelectedFeatures.Clear()
+      Me.lblElementauswahlStatus.Text = "Keine Elemente gefunden"
 
     End Try
   End Sub
