@@ -235,7 +235,7 @@ Public Class frmAssiUpdateGeometriesFromShape
     Private Sub txtShapeFile_ValueChanged() Handles txtShapeFile.ValueChanged
         Dim sDSN As String = ""
         Dim sTempFile As String = ""
-        Dim aGeoPackage As clsGeoPackage
+        Dim aGeoPackage As clsGeoPackage = Nothing
         Dim aFile As clsFileFunctions
         Dim sNewFileName As String = ""
         Dim sTempFolder As String = ""
@@ -250,6 +250,7 @@ Public Class frmAssiUpdateGeometriesFromShape
                 cboDataTable.Enabled = False
                 cboDataTable.Visible = True
                 sDSN = txtShapeFile.Value
+                Try
 
                 If clsGlobalFunctions.IsOnNetworkDrive(sDSN) Then
                     aFile = New clsFileFunctions
@@ -287,6 +288,13 @@ Public Class frmAssiUpdateGeometriesFromShape
                 cboDataTable.SetFirstValue()
                 cboDataTable.Enabled = True
                 cboDataTable.Visible = True
+                Catch ex As Exception
+                    aGeoPackage?.Dispose()
+                    If File.Exists(sTempFile) Then
+                        File.Delete(sTempFile)
+                    End If
+                    MessageBox.Show("Die angegebene Datei kann nicht gelesen werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                End Try
 
         End Select
 
@@ -349,6 +357,10 @@ Public Class frmAssiUpdateGeometriesFromShape
                     ' columns to offer.
                     If aFeatureSet.NumRows = 0 Then
                         MessageBox.Show("Das angegebene Geo-Package enthält keine Elemente.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        aGeoPackage.Dispose()
+                        If File.Exists(sTempFile) Then
+                            File.Delete(sTempFile)
+                        End If
                         Return False
                     Else
                         _DataTable = aFeatureSet.DataTable
@@ -388,6 +400,9 @@ Public Class frmAssiUpdateGeometriesFromShape
                         Return False
                     ElseIf aShapeFile.NumRows = 0 Then
                         MessageBox.Show("Die angegebene Shape-Datei enthält keine Elemente.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        aShapeFile.Close()
+                        aShapeFile.Dispose()
+                        clsGlobalFunctions.DeleteShapeFile(sTempFile)
                         Return False
                     Else
                         _DataTable = aShapeFile.DataTable
