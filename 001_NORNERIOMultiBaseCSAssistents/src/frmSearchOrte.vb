@@ -472,6 +472,7 @@ Public Class frmSearchOrte
             If _Dataset Is Nothing Then
                 _Dataset = New clsOrte(_App)
                 _Dataset.DatasetTyp = clsOrte.eDatasetTyp.Table
+                _Dataset.OnlyFilteredItems = (_SpatialFilterItems > 0)
             End If
 
             _Dataset.IncludeGliederung = _IncludeGliederung
@@ -498,6 +499,12 @@ Public Class frmSearchOrte
             End If
 
             '=============================================================
+            If _Datatable Is Nothing Then
+                _Dataset.WhereClause = SQL.ToString
+                _Dataset.MaxItems = 1000
+                _Datatable = _Dataset.Dataset.Tables(0)
+            End If
+
             If _SuchText <> "" And cboSuchfeld.Text = "- Alle Felder -" Then
                 ' Columns come from the previously loaded _Datatable, so the searchable fields
                 ' follow the last result's schema.
@@ -525,9 +532,9 @@ Public Class frmSearchOrte
                     ElseIf FieldTyp = System.Type.GetType("System.Int32").FullName OrElse FieldTyp = System.Type.GetType("System.Decimal").FullName Then
                         If IsNumeric(_SuchText) Then
                             If SQLFilter.ToString.Trim = "" Then
-                                SQLFilter.Append("[" & _Datatable.Columns(i).ColumnName & "] = " & _SuchText)
+                                SQLFilter.Append("[" & _Datatable.Columns(i).ColumnName & "] = " & CDec(_SuchText).ToString(System.Globalization.CultureInfo.InvariantCulture))
                             Else
-                                SQLFilter.Append(" OR [" & _Datatable.Columns(i).ColumnName & "] = " & _SuchText)
+                                SQLFilter.Append(" OR [" & _Datatable.Columns(i).ColumnName & "] = " & CDec(_SuchText).ToString(System.Globalization.CultureInfo.InvariantCulture))
                             End If
                         End If
                     End If
@@ -546,7 +553,7 @@ Public Class frmSearchOrte
                     SQLFilter.Append("[" & cboSuchfeld.Text & "] LIKE '%" & _SuchText.Replace("'", "''") & "%'")
 
                 ElseIf FieldTyp = System.Type.GetType("System.Int32").FullName OrElse FieldTyp = System.Type.GetType("System.Decimal").FullName Then
-                    If IsNumeric(_SuchText) Then SQLFilter.Append("[" & cboSuchfeld.Text & "] = " & _SuchText)
+                    If IsNumeric(_SuchText) Then SQLFilter.Append("[" & cboSuchfeld.Text & "] = " & CDec(_SuchText).ToString(System.Globalization.CultureInfo.InvariantCulture))
                 End If
             End If
             '========================================================================
@@ -998,6 +1005,7 @@ Public Class frmSearchOrte
         If e.Inner.MouseEventArgs.Button = Windows.Forms.MouseButtons.Left Then
             ' A left double-click selects just that record and accepts at once.
             Dim ind As Integer = e.Inner.RowIndex - 2
+            If ind < 0 Then Return
             GridGroupingControl.Table.SelectedRecords.Clear()
             GridGroupingControl.Table.SelectedRecords.Add(GridGroupingControl.Table.Records(ind))
             btnUebernehmen_Click()
