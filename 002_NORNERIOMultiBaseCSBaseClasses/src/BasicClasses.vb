@@ -64,6 +64,7 @@ Public Class clsEditableItems
             If Not _Hashtable_EditableItems.ContainsKey(CInt(ID_Entity)) Then
                 FillEditableItems(ID_Entity)
             End If
+            If Not _Hashtable_EditableItems.ContainsKey(CInt(ID_Entity)) Then Return New List(Of String)
             Return DirectCast(_Hashtable_EditableItems(CInt(ID_Entity)), List(Of String))
         End Get
     End Property
@@ -77,9 +78,9 @@ Public Class clsEditableItems
             ' When cancelled, an empty list comes back, not a partial one.
             If CancelRequested = True Then Return _List
 
-            RaiseEvent SetProgressData("Prüfe Elemente auf Berechtigung", DirectCast(_Hashtable_Items(CInt(ID_Entity)), List(Of String)).Count)
+            RaiseEvent SetProgressData("Prüfe Elemente auf Berechtigung", Items(CType(ID_Entity, eEditableEntity)).Count)
 
-            For Each str As String In DirectCast(_Hashtable_Items(CInt(ID_Entity)), List(Of String))
+            For Each str As String In Items(CType(ID_Entity, eEditableEntity))
                 If CancelRequested = True Then Exit For
                 DoEvents()
                 If _List_Editable.Contains(str) = False Then
@@ -313,6 +314,7 @@ Public Class clsEditableItems
 
         ' Hashtable.Add throws on a key that already exists. This works only because
         ' Editable_Items calls the fill just when the key is missing.
+        If CancelRequested = True Then Exit Sub
         _Hashtable_EditableItems.Add(CInt(ID_Entity), _Liste_Editable)
 
     End Sub
@@ -403,9 +405,9 @@ Public Class clsFilesList
             Return _WhereClause
         End Get
         Set(Value As String)
-            ' Only a change beyond case and surrounding whitespace drops the cached data. The new
+            ' Only a change beyond surrounding whitespace drops the cached data. The new
             ' text is stored either way.
-            If _WhereClause.Trim.ToLower <> Value.Trim.ToLower Then
+            If _WhereClause.Trim <> Value.Trim Then
                 Reset()
             End If
             _WhereClause = Value
