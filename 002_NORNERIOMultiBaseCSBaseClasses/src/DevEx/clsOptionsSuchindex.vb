@@ -97,10 +97,10 @@ Public Class clsOptionsSuchindex
   ''' </summary>
   Private Shared Function Rang(ByVal Eintrag As clsOptionsEintrag, ByVal Suche As String) As Integer
     If Eintrag.BeschriftungNormal.StartsWith(Suche, StringComparison.Ordinal) Then Return 0
-    If Eintrag.BeschriftungNormal.IndexOf(Suche, StringComparison.Ordinal) >= 0 Then Return 1
     For Each Wort In Eintrag.BeschriftungNormal.Split(" "c)
-      If Wort.StartsWith(Suche, StringComparison.Ordinal) Then Return 2
+      If Wort.StartsWith(Suche, StringComparison.Ordinal) Then Return 1
     Next
+    If Eintrag.BeschriftungNormal.IndexOf(Suche, StringComparison.Ordinal) >= 0 Then Return 2
     Return 3
   End Function
 
