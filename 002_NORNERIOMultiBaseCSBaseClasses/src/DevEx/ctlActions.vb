@@ -534,6 +534,8 @@ Namespace DevEx
 
             'Prüfen, ob das eine Flächendatei ist
             If (ShapeDatei.Geometrieart <> Geometrieart.Flaeche) Then
+                ShapeDatei.Schliessen()
+                ShapeDatei.Dispose()
                 clsTaskDialog.ZeigeMeldung(Nothing, "Shape-Datei nicht verwendbar", "Die angegebene Shape-Datei kann nicht verwendet werden." & vbCrLf & vbCrLf & "Bitte wählen Sie eine Polygon-Shapedatei aus.", App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
@@ -542,6 +544,8 @@ Namespace DevEx
             tKoordinatensystem = New clsCoordinateSystem
             tKoordinatensystem.FromESRIPRJFile(tShapeFile)
             If (tKoordinatensystem.EPSG = 0) Then
+                ShapeDatei.Schliessen()
+                ShapeDatei.Dispose()
                 clsTaskDialog.ZeigeMeldung(Nothing, "Shape-Datei nicht verwendbar", "Die angegebene Shape-Datei kann nicht verwendet werden." & vbCrLf & vbCrLf & "Bitte wählen Sie eine Shapedatei mit einem gültigen Projektionssystem aus.", App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
