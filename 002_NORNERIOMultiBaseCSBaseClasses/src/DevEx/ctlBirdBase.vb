@@ -126,6 +126,19 @@ Namespace DevEx
 			chkUseAbgeschriebenRingserie.Checked = _BirdBase.IsInsertAbgeschriebenOnRingserie
 			chkUseBirdBaseMode_Beobachter.Checked = _BirdBase.IsUseBirdBaseMode_Beobachter
 			chkUseBirdBaseMode_BStatus_2.Checked = _BirdBase.IsUseBirdBaseMode_BStatus_2
+			chkUseKAForNotHomeZentralen.Checked = _BirdBase.IsUseKARingserieForNotHomeZentralen
+			chkUpdateKorrekturData.Checked = _BirdBase.IsUpdateKorrekturdataOnLoad
+			chkShowKreisOnReferenzort.Checked = _BirdBase.IsShowKreisOnReferenzort
+			chkShowVectorAsMeter.Checked = _BirdBase.IsShowVectorAsMeter
+
+			cboBeobachter.Value = _BirdBase.GUID_Beobachter
+			txtPraefixBeringungHome.Value = _BirdBase.PraefixBeringungHome
+			txtPraefixBeringungNotHome.Value = _BirdBase.PraefixBeringungNotHome
+			txtPraefixWiederfundHome.Value = _BirdBase.PraefixWiederfundHome
+			txtPraefixWiederfundNotHome.Value = _BirdBase.PraefixWiederfundNotHome
+			txtPfadBriefe.Value = _BirdBase.BasisFolder_Briefe
+			txtPfadImporte.Value = _BirdBase.BasisFolder_Importe
+			txtPfadEditor.Value = _BirdBase.PathTextEditor
 
 			Laedt = False
 
