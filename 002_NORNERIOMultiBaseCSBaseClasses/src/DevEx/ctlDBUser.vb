@@ -114,6 +114,7 @@ Public Class ctlDBUser
         If Not Application.User.UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4 Then
             _cmdExclusive.Visible = False
             _cmdAddMessage.Visible = False
+            _cmdRefresh.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Refresh)
 
             LayoutMain.Refresh()
 
@@ -259,6 +260,8 @@ Public Class ctlDBUser
 
                 If .ShowDialog(App.System.MainWindow) = Windows.Forms.DialogResult.OK Then
                     strMessage = .Value
+                Else
+                    Exit Sub
                 End If
             End With
         End Using
