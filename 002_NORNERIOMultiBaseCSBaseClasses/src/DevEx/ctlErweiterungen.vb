@@ -113,6 +113,9 @@ Public Class ctlErweiterungen
         Me.chkShowBirdBase.Enabled = True
         Me.chkShowWebTileKarte.Enabled = True
         Me.chkShowFischkataster.Enabled = True
+        Me.chkJahrAutomatisch.Enabled = True
+        Me.chkShowTaxaPflege.Enabled = True
+        Me.txtJahr.Enabled = True
 
         Dim isHome As Boolean = App.Version.AppType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAppType.Home
 
@@ -273,7 +276,9 @@ Public Class ctlErweiterungen
         If Laedt Then Exit Sub
         If _Options Is Nothing Then Exit Sub
         MerkeAenderung()
-        _Options.IsShowModul_BirdBase_Opt = chkShowBirdBase.Checked
+        If Not (IsBirdBase OrElse IsBirdBaseZentrale) Then
+            _Options.IsShowModul_BirdBase_Opt = chkShowBirdBase.Checked
+        End If
 
         _Gelesen = False
         LoadData()
