@@ -120,7 +120,7 @@ Partial Public Class ctlFundpunktanzeige
 
         ' ReadSettings runs once per instance. Later LoadData calls keep whatever the controls
         ' currently show rather than overwriting them from _Options.
-        If _ReadSettings Then Return
+        If _ReadSettings OrElse _Options Is Nothing Then Return
         ReadSettings()
     End Sub
 
