@@ -214,9 +214,9 @@ Partial Public Class ctlFundpunktanzeige
     Private Sub txtZeitraum2_ValueChanged() Handles txtZeitraum2.ValueChanged
         Try
             txtZeitraum1.Value = CStr(Val(txtZeitraum2.Value) - 1)
-            _Options.Zeitraum_Jahr_1 = CInt(Val(txtZeitraum2.Value))
+            If IsNumber(txtZeitraum2.Value) Then _Options.Zeitraum_Jahr_1 = CInt(Val(txtZeitraum2.Value))
         Catch ex As Exception
-            txtZeitraum4.Value = ""
+            txtZeitraum1.Value = ""
         End Try
     End Sub
 
@@ -227,7 +227,7 @@ Partial Public Class ctlFundpunktanzeige
     ''' </summary>
     Private Sub Zeitraum_Validating(sender As Object, e As CancelEventArgs) Handles Me.Validating
         Dim Jahr1, Jahr2, Jahr3 As Integer
-        ' Static keeps the count for the lifetime of this instance, and nothing resets it.
+        ' Static keeps the count for the lifetime of this instance. A passing check resets it.
         Static nCount As Integer = 0
         Const sMeldung As String = "Bitte prüfen Sie die Zeiträume für die Darstellung der Zeitraumkarten."
 
@@ -247,10 +247,12 @@ Partial Public Class ctlFundpunktanzeige
 
             txtZeitraum2.Focus()
             nCount += 1
+        Else
+            nCount = 0
         End If
 
-        ' Once two failed checks have been counted, every later validation rewrites the years to
-        ' Jahr1, +10, +20, even valid ones. Example: 1200 becomes 1500, 1510, 1520. 1980 becomes
+        ' Once two failed checks in a row have been counted, the years are rewritten to
+        ' Jahr1, +10, +20. Example: 1200 becomes 1500, 1510, 1520. 1980 becomes
         ' 1980, 1990, 2000.
         If nCount >= 2 Then
             If Jahr1 < 1500 Then Jahr1 = 1500
