@@ -176,12 +176,12 @@ Public Class ctlMapCache
                 If Eingabe.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 If CStr(Eingabe.Value).Contains("-") Then
                     Strings = CStr(Eingabe.Value).Split("-"c)
-                    ' Input with more than one dash leaves both bounds at -1, which gives the
-                    ' range 0 to 30.
+                    ' Input with more than one dash deletes nothing.
                     If Strings.Count = 2 Then
                         If IsNumber(Strings(0).Trim) Then strVon = CInt(Strings(0).Trim)
                         If IsNumber(Strings(1).Trim) Then strBis = CInt(Strings(1).Trim)
                     End If
+                    If Strings.Count <> 2 Then Exit Sub
                 ElseIf IsNumber(Eingabe.Value) Then
                     strVon = CInt(Eingabe.Value)
                     strBis = CInt(Eingabe.Value)
