@@ -123,11 +123,11 @@ Public Class ctlOptions
     ''' Passt verfügbare Felder an die Nutzerberechtigung an.
     ''' </summary>
     Private Sub SetzeBedienbarkeit()
-        ' These three start out editable on every call, so a reload starts from that state before
-        ' the admin check restricts them.
+        ' These three start out editable on every call (the change log only outside BirdBase), so a
+        ' reload starts from that state before the admin check restricts them.
         cboBundesland.Enabled = True
         cboBiotoptyp.IsReadOnly = False
-        chkLogForDaten.Enabled = True
+        chkLogForDaten.Enabled = (App.Version.AppEdition <> eAppEdition.BirdBase)
         ' User groups with a numeric value of 4 or more count as admin.
         Dim IsAdmin As Boolean = (CInt(App.User.UserGroup) >= 4)
         Dim IsHome As Boolean = (App.Version.AppType = eAppType.Home)
