@@ -338,9 +338,9 @@ Public Class ctlOptionsseite
   End Sub
 
   Private Shared Sub SetzeFokus(ByVal Ziel As Control)
-    ' Controls that cannot be selected, for example hidden or disabled ones, get no focus at all,
-    ' not even through a panel's child.
-    If Not Ziel.CanSelect Then Exit Sub
+    ' Controls that cannot be selected, for example hidden or disabled ones, get no focus at all.
+    ' A panel is never selectable itself, so it may still pass focus to a child.
+    If Not Ziel.CanSelect AndAlso Not TypeOf Ziel Is PanelControl Then Exit Sub
     If TypeOf Ziel Is PanelControl Then
       ' A panel passes focus to its first visible, enabled editor. Direct children are tried
       ' before nested ones.
