@@ -285,6 +285,9 @@ Public Class ctlRefListPflege
     End Function
 
 
+    ' Folder of the connection file last chosen on this page; the text box holds a connection string.
+    Private _LastFolder As String = ""
+
     Private Sub txtReferenzdatenbankConnectionString_ButtonClick(ByVal Sender As Object) Handles txtReferenzdatenbankConnectionString.ButtonClick
 
         Dim [of] As OpenFileDialog
@@ -308,9 +311,9 @@ Public Class ctlRefListPflege
                 [of] = New OpenFileDialog
                 With [of]
                     ' The last folder is offered only if it exists.
-                    If txtReferenzdatenbankConnectionString.Value.Trim <> "" Then
-                        If IO.Directory.Exists(IO.Path.GetDirectoryName(txtReferenzdatenbankConnectionString.Value)) Then
-                            .InitialDirectory = IO.Path.GetDirectoryName(txtReferenzdatenbankConnectionString.Value)
+                    If _LastFolder.Trim <> "" Then
+                        If IO.Directory.Exists(_LastFolder) Then
+                            .InitialDirectory = _LastFolder
                         End If
                     End If
                     .Filter = "Microsoft Data Link Datei|*.udl|Connection-String Datei|*.ConnectionString|Alle unterstützen Dateien|*.udl;*.ConnectionString"
@@ -325,6 +328,7 @@ Public Class ctlRefListPflege
                 ' On cancel or a missing file the previous connection stays unchanged.
                 If _file.Trim = "" Then Exit Sub
                 If Not IO.File.Exists(_file) Then Exit Sub
+                _LastFolder = IO.Path.GetDirectoryName(_file)
 
                 Dim udl As New clsUDLData
                 udl.FromUDLFile(_file)
