@@ -123,6 +123,7 @@ Public Class ctlSichtbarkeit
         ' mark, so a second Store without new edits does nothing.
         If Not HasChanged Then Exit Sub
         _Options.Store()
+        _OptionsAdditionalFields.Store()
 
         VergissAenderung()
     End Sub
