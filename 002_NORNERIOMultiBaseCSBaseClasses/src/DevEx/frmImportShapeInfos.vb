@@ -103,6 +103,7 @@ Public Class frmImportShapeInfos
 		' Felder mit den Auswahlmöglichkeiten (enumerFelder) laden
 		'-----------------------------------------------------------------
 		With txtDataBaseField
+			.Clear()
 			.AddItem("0", "- keine Auswahl -", "", Nothing)
 			.AddItem(CType(clsEnums.eShapeInfoImportField.Biotop, Integer).ToString, "Biotop", "", Nothing)
 			.AddItem(CType(clsEnums.eShapeInfoImportField.Merkmal, Integer).ToString, "Merkmal", "", Nothing)
