@@ -322,6 +322,10 @@ Public Partial Class frmOptions
     '''   Verfügbare Optionsseiten vorbereiten.
     ''' </summary>
     Private Sub BaueSeiten()
+        For Each AlteSeite In _Seiten.Values
+            AlteSeite.Dispose()
+        Next
+        _Aktuell = Nothing
         _Seiten.Clear()
         _Geladen.Clear()
         _Suchindex.Leeren()
