@@ -298,8 +298,18 @@ Public Class frmSelectOverlayLayers
 
     ' The table is rebuilt so the new registry values appear, then rebound to the grid through the
     ' filter bar.
+    Dim dicSichtbar As New Dictionary(Of String, Boolean)
+    For Each objRow As DataRowView In GridGroupingControl.Zeilen
+      dicSichtbar(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(objRow("Key"), "").ToString) = CBool(objRow("Sichtbar"))
+    Next
+
     RefreshData()
     RefreshList()
+
+    For Each objRow As DataRowView In GridGroupingControl.Zeilen
+      strWMSName = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(objRow("Key"), "").ToString
+      If dicSichtbar.ContainsKey(strWMSName) Then objRow.Row("Sichtbar") = dicSichtbar(strWMSName)
+    Next
   End Sub
 
   ''' <summary>
@@ -454,9 +464,9 @@ Public Class frmSelectOverlayLayers
 
 #Region "Form- und Steuerelementeereignisse"
   Private Sub FormFooter_CancelButtonClick() Handles FormFooter.CancelButtonClick
-    ' Dispose runs before Close, so the grid is already unbound when the form closes.
-    Dispose()
+    ' Dispose runs after Close, so the window status is saved before the form is released.
     Close()
+    Dispose()
   End Sub
 
   Private Sub FormFooter_OKButtonClick() Handles FormFooter.OKButtonClick
@@ -473,12 +483,12 @@ Public Class frmSelectOverlayLayers
       _OverlayMapsVisible(strKey) = CBool(objRow("Sichtbar"))
     Next
 
+    DialogResult = DialogResult.OK
+    Close()
+
     ' Dispose clears the grid's DataSource, so the visibility values must be read from the rows
     ' before this call.
     Dispose()
-
-    DialogResult = DialogResult.OK
-    Close()
   End Sub
 
   Private Sub SimpleFilterBar_BindingSourceChanged(ByVal BindingSource As BindingSource) Handles SimpleFilterBar.BindingSourceChanged
