@@ -363,7 +363,7 @@ Public Class GMapViewer
     ''' leaves every overlay as it was. The map is reloaded after the changes are applied.
     ''' </summary>
     Public Sub SelectOverlayLayers()
-        Dim oFrm As New frmSelectOverlayLayers(Me.Application)
+        Using oFrm As New frmSelectOverlayLayers(Me.Application)
         Dim OverlayMapsVisible As New Dictionary(Of String, Boolean)
 
         oFrm.OverlayMaps = Me.GMapViewerInt.OverlayMaps
@@ -380,6 +380,7 @@ Public Class GMapViewer
             Me.IsOverlayVisible(kvp.Key) = kvp.Value
         Next
         Me.RefreshMap(True)
+        End Using
 
     End Sub
 
