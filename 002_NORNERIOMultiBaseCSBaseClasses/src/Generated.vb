@@ -188,7 +188,7 @@ Public Class clsLockItem
 
     Public ReadOnly Property Date_Insert() As Date
         Get
-            Return _Date_Insert.Value
+            Return _Date_Insert.GetValueOrDefault()
         End Get
     End Property
 
