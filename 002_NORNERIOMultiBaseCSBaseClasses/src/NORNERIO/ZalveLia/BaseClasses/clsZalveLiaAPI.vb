@@ -68,9 +68,9 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 				If value.Trim = "" Then Return -1000
 				If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(value.Trim) Then Return -1000
 
-				' The Integer conversion uses the current culture, so the dot is swapped for a
-				' comma. Under a comma-decimal culture "412.7" becomes 413.
-				Return value.Trim.Replace(".", ",")
+				' The service writes a dot for decimals, so the value is read with the invariant
+				' culture and then rounded to Integer. "412.7" becomes 413.
+				Return CInt(Double.Parse(value.Trim, Globalization.CultureInfo.InvariantCulture))
 			Else
 				Return -1000
 			End If
@@ -119,6 +119,7 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 			If JSON.Trim = "" Then Return Items
 
 			xml = Application.NetObjects.Access.JSONToXML(JSON.Trim)
+			If xml Is Nothing Then Return Items
 
 			xmlNodes = xml.SelectNodes("data/GeocodingPlacesGeoJSON/features")
 
@@ -135,11 +136,11 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 
 				value = NZ(item.SelectSingleNode("geometry").SelectNodes("coordinates")(0).InnerText, "")
 				If value.Trim = "" Then Continue For
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(value.Trim) Then Item_.xWGS84 = value.Trim.Replace(".", ",")
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(value.Trim) Then Item_.xWGS84 = Double.Parse(value.Trim, Globalization.CultureInfo.InvariantCulture)
 
 				value = NZ(item.SelectSingleNode("geometry").SelectNodes("coordinates")(1).InnerText, "")
 				If value.Trim = "" Then Continue For
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(value.Trim) Then Item_.yWGS84 = value.Trim.Replace(".", ",")
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(value.Trim) Then Item_.yWGS84 = Double.Parse(value.Trim, Globalization.CultureInfo.InvariantCulture)
 
 				' Features without a non-blank label are dropped.
 				If item.SelectSingleNode("properties") Is Nothing Then Continue For
@@ -194,6 +195,7 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 			If JSON.Trim = "" Then Return ""
 
 			xml = Application.NetObjects.Access.JSONToXML(JSON.Trim)
+			If xml Is Nothing Then Return ""
 
 			xmlNodes = xml.SelectNodes("data/GeocodingPlacesGeoJSON/features")
 
