@@ -391,6 +391,13 @@ Namespace Softwarekomponenten
             'Die Auswertung des Programmordners kann eine Weile dauern und soll die
             'Anwendung nicht einfrieren.
             Erzeugt = Await Task.Run(Function() clsKomponentenBericht.Erstellen("", Nothing).Exportieren(Pfad, clsKomponentenBericht.eFormat.Alle))
+         Catch Ex As Exception
+            clsTaskDialog.ZeigeMeldung(Nothing, "Softwarekomponenten nicht gespeichert",
+                                       "Die Aufstellung der Softwarekomponenten ließ sich nicht speichern:" &
+                                       Environment.NewLine & Environment.NewLine & Ex.Message,
+                                       Titel, MessageBoxButtons.OK, MessageBoxIcon.Error,
+                                       MessageBoxDefaultButton.Button1)
+            Exit Sub
          Finally
             ' The overlay is closed even when the export fails.
             If Splash IsNot Nothing Then SplashScreenManager.CloseOverlayForm(Splash)
