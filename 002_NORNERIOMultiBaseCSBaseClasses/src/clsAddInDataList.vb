@@ -711,7 +711,7 @@ Public Class clsAddInDataList
                 ColumnCaptions.Add("Art_Wissenschaftlich", "Artbezeichnung (wissenschaftlich)")
                 ColumnCaptions.Add("Qualitaet", "Qualität")
                 ColumnCaptions.Add("GenauigkeitAnzahl", "Genauigkeit (Anzahl)")
-            Case clsEnums.eAddInType.Grossvoegel_Brutplatz
+            Case clsEnums.eAddInType.Grossvoegel_Brutplatz, clsEnums.eAddInType.Grossvoegel_Rastplatz
                 _StdFields.AddItemsToCollection("Art_Deutsch,Art_Wissenschaftlich,Datum,Monat,Jahr,Beobachter,Nachweistyp,Reproduktion,Bemerkung", ",")
                 _AllFields.AddItemsToCollection("Art_Deutsch,Art_Wissenschaftlich,Datum,Monat,Jahr,Beobachter,Herkunft,Nachweistyp,Reproduktion,Bemerkung", ",")
                 _AllFields.AddItemsToCollection("ID_Art,ID_Daten,GUID_Daten,Ringnummer,ID_FundTyp,FundTyp,WeitereBeobachter,Einheit,Anzahl_Min,Details", ",")
@@ -1214,7 +1214,7 @@ Public Class clsAddInDataList
                 sbSQL.Append(sCloseBrackets & "LEFT OUTER JOIN tblHerkunft ON tblDaten.GUID_Herkunft=tblHerkunft.GUID_Herkunft ")
                 sbSQL.Append(sCloseBrackets & "LEFT OUTER JOIN tblDetails TabDummyArt ON tblDaten.GUID_Daten=TabDummyArt.GUID_Daten AND TabDummyArt.ID_UF=3 ")
                 sbSQL.Append(sCloseBrackets & "LEFT OUTER JOIN tblUserRefList TabGenauigkeitAnzahl ON tblDaten.ID_GenauigkeitAnzahl=TabGenauigkeitAnzahl.ID_URef ")
-            Case clsEnums.eAddInType.Grossvoegel_Brutplatz
+            Case clsEnums.eAddInType.Grossvoegel_Brutplatz, clsEnums.eAddInType.Grossvoegel_Rastplatz
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
                         Case Enums.eDBMS.eAccess
