@@ -370,8 +370,12 @@ Partial Public Class clsApplication
         NetObjects.Query.InitQuery(SB.ToString)
         NetObjects.Query.ExecuteNonQuery()
 
-        ' The user is remembered only after the insert has run.
-        _LoginGUIDUser = GUID_User
+        ' The user is remembered only after the insert has run, and forgotten after a logout.
+        If ID_Action = eUserLoginAction.Logout Then
+            _LoginGUIDUser = ""
+        Else
+            _LoginGUIDUser = GUID_User
+        End If
     End Sub
 
     Public Function HasAppRight(ByVal AppRight As String) As Boolean
@@ -540,6 +544,7 @@ Partial Public Class clsApplication
             End Try
 
             .ShowDialog()
+            .Dispose()
 
         End With
     End Sub
@@ -585,11 +590,12 @@ Partial Public Class clsApplication
 
         ' Doubling quotes and then cutting at 255 can split a doubled pair and leave one lone
         ' quote at the end, which would close the SQL literal early. A trailing pair is removed
-        ' first, then a single quote. This also drops a real trailing apostrophe.
+        ' first, then a single quote when the trailing run of quotes is odd. This also drops a
+        ' real trailing apostrophe.
         If Beschreibung.EndsWith("''") Then Beschreibung = Beschreibung.Substring(0, Beschreibung.Length - 2)
-        If Beschreibung.EndsWith("'") Then Beschreibung = Beschreibung.Substring(0, Beschreibung.Length - 1)
+        If (Beschreibung.Length - Beschreibung.TrimEnd("'"c).Length) Mod 2 = 1 Then Beschreibung = Beschreibung.Substring(0, Beschreibung.Length - 1)
         If Aktion.EndsWith("''") Then Aktion = Aktion.Substring(0, Aktion.Length - 2)
-        If Aktion.EndsWith("'") Then Aktion = Aktion.Substring(0, Aktion.Length - 1)
+        If (Aktion.Length - Aktion.TrimEnd("'"c).Length) Mod 2 = 1 Then Aktion = Aktion.Substring(0, Aktion.Length - 1)
 
         SQL.Append("INSERT INTO tblLog (ID_Log, ID_Action, Datum, DBUser, Aktion, Description, CountNewRS, CountChangedRS) VALUES (")
         SQL.Append(ID_Log & "," & ID_Action & "," & clsGlobalFunctions.FormatDate(Now, Database.OLEDBConnection, False) & ",")
