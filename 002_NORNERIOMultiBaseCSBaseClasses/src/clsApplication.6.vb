@@ -150,6 +150,7 @@ Partial Public Class clsApplication
                         Exit Do
                     End If
                 Loop
+                frmLogin.Dispose()
             End If
         End If
 
@@ -568,7 +569,7 @@ Partial Public Class clsApplication
         CheckString.Append("AppVersion='" & Version.Version & "' AND ")
         CheckString.Append("Procedur='" & oErrorLog.ErrProcedur.Replace("'", "''") & "' AND ")
         CheckString.Append("ErrSource='" & oErrorLog.ErrSource.Trim.Replace("'", "''") & "' AND ")
-        CheckString.Append("ErrDescription='" & oErrorLog.ErrMessage.Replace("'", "''") & "'")
+        CheckString.Append("ErrDescription='" & clsGlobalFunctions.Substring(oErrorLog.ErrMessage, 255).Replace("'", "''") & "'")
         Try
             If NetObjects.Access.DCount(cnns, "*", "tblErrorLog", CheckString.ToString, 30, trans, False) > 0 Then Return True
         Catch ex As Exception
@@ -593,7 +594,7 @@ Partial Public Class clsApplication
         CheckString.Append("'" & Version.Version & "'," & oErrorLog.ErrNumber & ",")
         ' The message is stored with at most 255 characters. Other texts are inserted in full,
         ' apart from the Oracle cuts above.
-        CheckString.Append("'" & clsGlobalFunctions.Substring(oErrorLog.ErrMessage.Replace("'", "''"), 255) & "','" & oErrorLog.ErrSource.Trim.Replace("'", "''") & "',")
+        CheckString.Append("'" & clsGlobalFunctions.Substring(oErrorLog.ErrMessage, 255).Replace("'", "''") & "','" & oErrorLog.ErrSource.Trim.Replace("'", "''") & "',")
         CheckString.Append("'" & OwnerName & "','" & Environment.UserName.Replace("'", "''") & "','" & HostName & "',")
         CheckString.Append("'" & strIpAddress & "','" & oErrorLog.ErrProcedur.Replace("'", "''") & "','" & oErrorLog.CauseList.Replace("'", "''") & "','" & oErrorLog.StackList.Replace("'", "''") & "','" & oErrorLog.DebugInfo.Replace("'", "''") & "'," & clsGlobalFunctions.FormatDate(Now, cnns, True) & ")")
         Try
