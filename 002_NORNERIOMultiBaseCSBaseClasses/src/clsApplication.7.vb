@@ -57,21 +57,21 @@ Partial Public Class clsApplication
             End If
 
             If nodes.Current.SelectSingleNode("ConfigValue") IsNot Nothing Then
-                ' InnerXml returns markup, so an escaped character such as &amp; is passed on
-                ' exactly as it appears in the file.
-                ConfigValue = nodes.Current.SelectSingleNode("ConfigValue").InnerXml.Trim
+                ' Value returns the text content, so an escaped character such as &amp; is
+                ' passed on as the character it stands for.
+                ConfigValue = nodes.Current.SelectSingleNode("ConfigValue").Value.Trim
             End If
 
             If nodes.Current.SelectSingleNode("RegistryKey") IsNot Nothing Then
-                RegistryKey = nodes.Current.SelectSingleNode("RegistryKey").InnerXml.Trim
+                RegistryKey = nodes.Current.SelectSingleNode("RegistryKey").Value.Trim
             End If
 
             If nodes.Current.SelectSingleNode("RegistryFormName") IsNot Nothing Then
-                RegistryFormName = nodes.Current.SelectSingleNode("RegistryFormName").InnerXml.Trim
+                RegistryFormName = nodes.Current.SelectSingleNode("RegistryFormName").Value.Trim
             End If
 
             If nodes.Current.SelectSingleNode("RegistrySection") IsNot Nothing Then
-                RegistrySection = nodes.Current.SelectSingleNode("RegistrySection").InnerXml.Trim
+                RegistrySection = nodes.Current.SelectSingleNode("RegistrySection").Value.Trim
             End If
 
             ' Each item is applied at once. If a later item throws, the registry and database
@@ -94,6 +94,7 @@ Partial Public Class clsApplication
         ' The file is created new, so an existing file of that name is overwritten. The
         ' encoding is also declared in the XML header.
         Dim writer As New XmlTextWriter(FileName, Global.System.Text.Encoding.GetEncoding("ISO-8859-1"))
+        Try
 
         With writer
             .Formatting = Global.System.Xml.Formatting.Indented
@@ -142,6 +143,9 @@ Partial Public Class clsApplication
             .WriteEndElement()
             .Close()
         End With
+        Finally
+            writer.Close()
+        End Try
 
         If File.Exists(FileName) = False Then Return False
 
