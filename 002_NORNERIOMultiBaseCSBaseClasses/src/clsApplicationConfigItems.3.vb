@@ -176,7 +176,7 @@ Partial Public Class clsApplicationConfigItems
         If dsAccess Is Nothing Then
             Return False
         End If
-        ' All seven columns must exist. If any is missing, the method returns before any IsUseItem
+        ' All eight columns must exist. If any is missing, the method returns before any IsUseItem
         ' flag is cleared.
         If dsAccess.Tables(0).Columns.Contains("IsUseItem") = False Then
             Return False
@@ -199,6 +199,9 @@ Partial Public Class clsApplicationConfigItems
         If dsAccess.Tables(0).Columns.Contains("ID_Parameter") = False Then
             Return False
         End If
+        If dsAccess.Tables(0).Columns.Contains("ID_ConfigType") = False Then
+            Return False
+        End If
         Dim fok As Boolean
         Dim RegistryKey As String
         Dim RegistryFormName As String
@@ -218,12 +221,15 @@ Partial Public Class clsApplicationConfigItems
             RegistrySection = NZ(row.Item("RegistrySection"), "")
             ConfigValue = NZ(row.Item("ConfigValue"), "")
             ID_Parameter = NZ(row.Item("ID_Parameter"), 0)
-            ID_ConfigType = NZ(row.Item("ID_Parameter"), 0)
+            ID_ConfigType = NZ(row.Item("ID_ConfigType"), 0)
             ' Rows are matched by type-specific keys, not by ID_ConfigValue. Section or form name
             ' and key are compared trimmed and case-insensitively. The first matching item takes
             ' the row. A later row for the same item overwrites it, and rows with no match are
             ' ignored.
             For Each asyConfig As clsApplicationConfigItem In ApplicationConfigItems
+                If CInt(asyConfig.ID_ConfigType) <> ID_ConfigType Then
+                    Continue For
+                End If
                 Select Case asyConfig.ID_ConfigType
                     Case clsEnums.eApplicationConfigType.AppSetting
                         If asyConfig.RegistrySection.Trim.ToLower <> RegistrySection.Trim.ToLower Then
@@ -304,16 +310,16 @@ Partial Public Class clsApplicationConfigItems
                 End If
             End If
             If Not iter.Current.SelectSingleNode("ConfigValue") Is Nothing Then
-                ConfigValue = iter.Current.SelectSingleNode("ConfigValue").InnerXml.Trim
+                ConfigValue = iter.Current.SelectSingleNode("ConfigValue").Value.Trim
             End If
             If Not iter.Current.SelectSingleNode("RegistryKey") Is Nothing Then
-                RegistryKey = iter.Current.SelectSingleNode("RegistryKey").InnerXml.Trim
+                RegistryKey = iter.Current.SelectSingleNode("RegistryKey").Value.Trim
             End If
             If Not iter.Current.SelectSingleNode("RegistryFormName") Is Nothing Then
-                RegistryFormName = iter.Current.SelectSingleNode("RegistryFormName").InnerXml.Trim
+                RegistryFormName = iter.Current.SelectSingleNode("RegistryFormName").Value.Trim
             End If
             If Not iter.Current.SelectSingleNode("RegistrySection") Is Nothing Then
-                RegistrySection = iter.Current.SelectSingleNode("RegistrySection").InnerXml.Trim
+                RegistrySection = iter.Current.SelectSingleNode("RegistrySection").Value.Trim
             End If
             For Each asyConfig As clsApplicationConfigItem In ApplicationConfigItems
                 Select Case asyConfig.ID_ConfigType
