@@ -1658,14 +1658,18 @@ SkipProcess:
 
     lngRet = Me.CheckDataBase_FieldIndexes(oTables, oProgress, IsNewDataBase, Schema)
     If lngRet < 0 Then
-      Return CBool(lngRet)
+      oProgress.CloseProgress()
+      oProgress.Dispose()
+      Return False
     End If
 
     ' 200 is passed as the old version, so only multi-indexes with a TableVersion above 200 are
     ' considered.
     lngRet = Me.CheckDataBase_MultiIndexes(oProgress, 200, IsNewDataBase, Schema)
     If lngRet < 0 Then
-      Return CBool(lngRet)
+      oProgress.CloseProgress()
+      oProgress.Dispose()
+      Return False
     End If
 
     If Not oProgress Is Nothing Then
