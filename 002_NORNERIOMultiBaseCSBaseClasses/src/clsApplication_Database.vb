@@ -576,7 +576,7 @@ Public Class clsApplication_Database
         Connection.Append(Uri.EscapeDataString(If(Password, "")))
         Connection.Append("@127.0.0.1")
         If udlData.DataSource.Contains(":") Then
-            Connection.Append(udlData.DataSource.Substring(udlData.DataSource.IndexOf(":") + 1))
+            Connection.Append(udlData.DataSource.Substring(udlData.DataSource.IndexOf(":")))
         Else
             Connection.Append(":5432")
         End If
@@ -804,7 +804,7 @@ Public Class clsApplication_Database
         Me._Hostname = udlData.HostName
         Select Case _Acc.DBMS(_OleDBConnection)
             Case Enums.eDBMS.ePostGreSQL
-                ServerPort = Access.ExecuteScalar(_OleDBConnection, "SELECT inet_server_port()", _CommandTimeOut, _OleDBTransaction, True)
+                ServerPort = NZ(Access.ExecuteScalar(_OleDBConnection, "SELECT inet_server_port()", _CommandTimeOut, _OleDBTransaction, True), "").ToString
                 ' The port is appended only when the host name has none yet, for example "dbhost"
                 ' becomes "dbhost:5432".
                 If ServerPort.Trim <> "" And Not Me._Hostname.Contains(":") Then
@@ -1373,18 +1373,19 @@ Public Class clsApplication_Database
 
                     SQLScript.Clear()
                     SQLScript.Append("--file """ & BackupFilePath & """ ")
-                    SQLScript.Append("--dbname=""" & GetPostgreSQLDBName(Username, Password) & """ ")
+                    SQLScript.Append("--dbname=""" & GetPostgreSQLDBName(Username, "").Replace(":@", "@") & """ ")
                     ' Custom-format archive with large objects. On restore it drops existing
                     ' objects, if present, and recreates the database.
                     SQLScript.Append("--format=c --large-objects --create --clean --if-exists")
 
-                    Dim oProcess As New Process()
+                    Using oProcess As New Process()
                     Dim oProcessInfo As New ProcessStartInfo()
 
                     oProcessInfo.Arguments = SQLScript.ToString
                     oProcessInfo.FileName = "C:\Program Files\pgAdmin 4\runtime\pg_dump.exe"
                     oProcessInfo.WindowStyle = ProcessWindowStyle.Maximized
                     oProcessInfo.UseShellExecute = False
+                    oProcessInfo.EnvironmentVariables("PGPASSWORD") = Password
                     oProcessInfo.RedirectStandardOutput = True
                     oProcessInfo.CreateNoWindow = True
                     oProcess.StartInfo = oProcessInfo
@@ -1401,6 +1402,7 @@ Public Class clsApplication_Database
                         Backup = True
                         Exit Do
                     End If
+                    End Using
                     ' This flag is set only when both user name and password were passed in. In
                     ' that case a failed dump ends after one attempt and no login dialog is shown.
                     If ShowLoginDialog Then
