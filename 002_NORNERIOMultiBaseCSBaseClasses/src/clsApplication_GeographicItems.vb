@@ -238,13 +238,15 @@ Public Class clsApplication_GeographicItems
 						End If
 					Next
 					.Features.ResumeEvents()
-					.SaveAs(ShapeFilePath & "GeographicItems.shp", True)
+					If frm.IsCancelClicked = False Then
+						.SaveAs(ShapeFilePath & "GeographicItems.shp", True)
 
-					Application.DoEvents()
-					Application.DoEvents()
-					Application.DoEvents()
+						Application.DoEvents()
+						Application.DoEvents()
+						Application.DoEvents()
 
-					File.WriteAllText(ShapeFilePath & "GeographicItems.version", RevVersion)
+						File.WriteAllText(ShapeFilePath & "GeographicItems.version", RevVersion)
+					End If
 				End With
 				frm.CloseProgress()
 				frm = Nothing
