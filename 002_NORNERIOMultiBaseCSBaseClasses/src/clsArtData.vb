@@ -137,7 +137,7 @@ Public Class clsArtData
 
             End If
 
-            If (Art_Deutsch.Trim <> "") And (Art_Deutsch.Trim <> Art_Wissenschaftlich.Trim) Then
+            If (Art_German.Trim <> "") And (Art_German.Trim <> Art_Wissenschaftlich.Trim) Then
                 If Text.Length > 0 Then
                     Text.Append(" / ")
                 End If
