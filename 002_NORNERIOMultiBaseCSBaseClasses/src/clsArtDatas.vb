@@ -262,7 +262,8 @@ Public Class clsArtDatas
     If WhereClause.Trim = "" Then Return False
 
     strSQL.Append("SELECT tblArten.ID_Art,Masse_Min.Wert_String AS Masse_Min,Masse_Max.Wert_String AS Masse_Max,Masse_Min.Wert_Long AS Masse_Min_Long,Masse_Max.Wert_Long AS Masse_Max_Long,Fluegellaenge_Min.Wert_String AS Fluegellaenge_Min,Fluegellaenge_Min.Wert_Long AS Fluegellaenge_Min_Long,")
-    strSQL.Append("Fluegellaenge_Max.Wert_String AS Fluegellaenge_Max,Fluegellaenge_Max.Wert_Long AS Fluegellaenge_Max_Long,Teilfederlaenge_Min.Wert_String AS Teilfederlaenge_Min,Teilfederlaenge_Min.Wert_Long AS Teilfederlaenge_Min_Long,Teilfederlaenge_Max.Wert_String AS Teilfederlaenge_Max,Teilfederlaenge_Max.Wert_Long AS Teilfederlaenge_Max_Long,BelegNotwendig.Wert_Bit AS BelegNotwendig ")
+    strSQL.Append("Fluegellaenge_Max.Wert_String AS Fluegellaenge_Max,Fluegellaenge_Max.Wert_Long AS Fluegellaenge_Max_Long,Teilfederlaenge_Min.Wert_String AS Teilfederlaenge_Min,Teilfederlaenge_Min.Wert_Long AS Teilfederlaenge_Min_Long,Teilfederlaenge_Max.Wert_String AS Teilfederlaenge_Max,Teilfederlaenge_Max.Wert_Long AS Teilfederlaenge_Max_Long,")
+    strSQL.Append("Unterarmlaenge_Min.Wert_String AS Unterarmlaenge_Min,Unterarmlaenge_Max.Wert_String AS Unterarmlaenge_Max,Laenge5Finger_Min.Wert_String AS Laenge5Finger_Min,Laenge5Finger_Max.Wert_String AS Laenge5Finger_Max,Masse_BatBase_Min.Wert_String AS Masse_BatBase_Min,Masse_BatBase_Max.Wert_String AS Masse_BatBase_Max,BelegNotwendig.Wert_Bit AS BelegNotwendig ")
     strSQL.Append("FROM tblArten ")
     ' LEFT joins keep species that lack some detail rows. Missing values come back as null and are
     ' skipped below.
@@ -273,14 +274,14 @@ Public Class clsArtDatas
     strSQL.Append("LEFT OUTER JOIN tblArtenDetails Teilfederlaenge_Min ON tblArten.ID_Art = Teilfederlaenge_Min.ID_Art AND Teilfederlaenge_Min.ID_Referenz = 78 ")
     strSQL.Append("LEFT OUTER JOIN tblArtenDetails Teilfederlaenge_Max ON tblArten.ID_Art = Teilfederlaenge_Max.ID_Art AND Teilfederlaenge_Max.ID_Referenz = 79 ")
 
-    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Unterarmlaenge_Min ON tblArten.ID_Art = Fluegellaenge_Min.ID_Art AND Fluegellaenge_Min.ID_Referenz = 90 ")
-    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Unterarmlaenge_Max ON tblArten.ID_Art = Fluegellaenge_Max.ID_Art AND Fluegellaenge_Max.ID_Referenz = 89 ")
+    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Unterarmlaenge_Min ON tblArten.ID_Art = Unterarmlaenge_Min.ID_Art AND Unterarmlaenge_Min.ID_Referenz = 90 ")
+    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Unterarmlaenge_Max ON tblArten.ID_Art = Unterarmlaenge_Max.ID_Art AND Unterarmlaenge_Max.ID_Referenz = 89 ")
 
-    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Laenge5Finger_Min ON tblArten.ID_Art = Teilfederlaenge_Min.ID_Art AND Teilfederlaenge_Min.ID_Referenz = 88 ")
-    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Laenge5Finger_Max ON tblArten.ID_Art = Teilfederlaenge_Max.ID_Art AND Teilfederlaenge_Max.ID_Referenz = 87 ")
+    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Laenge5Finger_Min ON tblArten.ID_Art = Laenge5Finger_Min.ID_Art AND Laenge5Finger_Min.ID_Referenz = 88 ")
+    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Laenge5Finger_Max ON tblArten.ID_Art = Laenge5Finger_Max.ID_Art AND Laenge5Finger_Max.ID_Referenz = 87 ")
 
-    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Masse_BatBase_Min ON tblArten.ID_Art = Teilfederlaenge_Min.ID_Art AND Teilfederlaenge_Min.ID_Referenz = 91 ")
-    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Masse_BatBase_Max ON tblArten.ID_Art = Teilfederlaenge_Max.ID_Art AND Teilfederlaenge_Max.ID_Referenz = 92 ")
+    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Masse_BatBase_Min ON tblArten.ID_Art = Masse_BatBase_Min.ID_Art AND Masse_BatBase_Min.ID_Referenz = 91 ")
+    strSQL.Append("LEFT OUTER JOIN tblArtenDetails Masse_BatBase_Max ON tblArten.ID_Art = Masse_BatBase_Max.ID_Art AND Masse_BatBase_Max.ID_Referenz = 92 ")
 
     strSQL.Append("LEFT OUTER JOIN tblArtenDetails BelegNotwendig ON tblArten.ID_Art = BelegNotwendig.ID_Art AND BelegNotwendig.ID_Referenz = 80 ")
     strSQL.Append("WHERE " & WhereClause)
