@@ -31,7 +31,7 @@ Public Class clsArtNodeData
             ' The integer is compared as text. SystemCode must not be Nothing, and the constructor
             ' sets it to "". Example: "12.5" with ID_Art 7 gives "12.5.7", with ID_Art 5 it stays
             ' "12.5", and ID_Art 0 adds nothing.
-            If Not SystemCode.EndsWith(ID_Art) And ID_Art <> 0 Then
+            If Not (SystemCode = ID_Art.ToString OrElse SystemCode.EndsWith("." & ID_Art.ToString)) And ID_Art <> 0 Then
                 Return SystemCode & "." & ID_Art
             Else
                 Return SystemCode
