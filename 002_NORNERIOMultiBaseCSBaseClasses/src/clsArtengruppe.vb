@@ -87,6 +87,7 @@ Public Class clsArtengruppe
                 Return _ID_Arten
             Catch ex As Exception
                 ' On any error the caller gets a new empty list.
+                _ID_Arten = Nothing
                 Return New List(Of Integer)
             End Try
         End Get
