@@ -120,7 +120,7 @@ Public Class clsAufnahme
             _HasChanges = True
             _Datum = Value
          Else
-            If _Datum.Value <> Value Then
+            If Not Value.HasValue OrElse _Datum.Value <> Value.Value Then
                _HasChanges = True
                _Datum = Value
             End If
@@ -138,7 +138,7 @@ Public Class clsAufnahme
             _HasChanges = True
             _DatumGenehmigung = Value
          Else
-            If _DatumGenehmigung.Value <> Value Then
+            If Not Value.HasValue OrElse _DatumGenehmigung.Value <> Value.Value Then
                _HasChanges = True
                _DatumGenehmigung = Value
             End If
