@@ -129,7 +129,7 @@ Public Class clsAufnahmeDetails
     Public ReadOnly Property Item_Wert_Referenz(Index As Integer) As String
         Get
             If Index < 0 OrElse Not Index < Count Then Return ""
-            Return NZ(Dataset.Tables(0).Rows(Index)("Wert_Referenz"), "").ToString
+            Return NZ(Dataset.Tables(0).Rows(Index)("ItemValue"), "").ToString
         End Get
     End Property
     Public ReadOnly Property Item_ID_Referenz(Index As Integer) As Integer
