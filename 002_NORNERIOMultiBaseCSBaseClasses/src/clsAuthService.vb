@@ -275,6 +275,9 @@ Public Class clsAuthService
             Return False
         End Try
 
+        HWR.Dispose()
+        HWR = Nothing
+
         Return True
 
     End Function
