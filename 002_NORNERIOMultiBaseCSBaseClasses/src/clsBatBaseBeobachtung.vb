@@ -367,7 +367,7 @@ Public Class clsBatBaseBeobachtung
         ID_Alter = CInt(NZ(ds.Tables(0).Rows(0).Item("ID_Alter"), 0))
         ID_Qualitaet = CInt(NZ(ds.Tables(0).Rows(0).Item("ID_Qualitaet"), 0))
         GUID_Beobachter = FormatGUID_Std(NZ(ds.Tables(0).Rows(0).Item("GUID_Beobachter"), "").ToString)
-        Datum = DirectCast(ds.Tables(0).Rows(0).Item("Datum"), Date?)
+        Datum = If(IsDBNull(ds.Tables(0).Rows(0).Item("Datum")), Nothing, DirectCast(ds.Tables(0).Rows(0).Item("Datum"), Date?))
         ID_Art = CInt(NZ(ds.Tables(0).Rows(0).Item("ID_Art"), 0))
         ' Measurements are parsed with CDbl_DE after '.' is turned into ','. An empty or null
         ' value leaves the field at Nothing.
@@ -393,7 +393,7 @@ Public Class clsBatBaseBeobachtung
         _Art = Nothing
       End If
     Catch ex As Exception
-
+      Throw
     End Try
   End Sub
 
@@ -445,6 +445,7 @@ Public Class clsBatBaseBeobachtung
           ' record right after it.
           If _GUID_Daten.Trim = "" Then Neu = True
           Store = .Store(True)
+          If Store = False Then Return False
           If _GUID_Daten.Trim = "" Then _GUID_Daten = .GUID_Daten
           ' Zusatz is stored after the main record so that it can carry the key created for a
           ' new record.
