@@ -286,7 +286,7 @@ Public Class clsBatBaseBeringung
                 GUID_Ort = FormatGUID_Std(NZ(ds.Tables(0).Rows(0)("GUID_Ort"), "").ToString)
                 GUID_Beobachter = FormatGUID_Std(NZ(ds.Tables(0).Rows(0)("GUID_Beobachter"), "").ToString)
 
-                Datum = ds.Tables(0).Rows(0)("Datum")
+                If Not IsDBNull(ds.Tables(0).Rows(0)("Datum")) Then Datum = CDate(ds.Tables(0).Rows(0)("Datum"))
                 ID_Art = NZ(ds.Tables(0).Rows(0)("ID_Art"), 0)
 
                 If NZ(ds.Tables(0).Rows(0)("Masse"), "").ToString.Trim <> "" Then
@@ -391,6 +391,7 @@ Public Class clsBatBaseBeringung
                     If _GUID_Daten.Trim = "" Then tmpIsNew = True
 
                     Store = .Store(True)
+                    If Store = False Then Return False
 
                     If _GUID_Daten.Trim = "" Then _GUID_Daten = .GUID_Daten
                     ' A Zusatz created before the record had a key carries an empty key. It is
