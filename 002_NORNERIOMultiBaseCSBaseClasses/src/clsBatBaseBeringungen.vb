@@ -338,7 +338,7 @@ Public Class clsBatBaseBeringungen
             End If
             ' Adapts the AS aliases to the connection's database type before the query runs.
             Standard.Components.clsGlobalFunctions.ReplaceAsStatements(sb,_App.Database.OLEDBConnection)
-            Return _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,sb.ToString,_App.Database.CommandTimeOut,False,_App.Database.OLEDBConnection)
+            Return _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,sb.ToString,_App.Database.CommandTimeOut,False,_App.Database.OLEDBTransaction)
         Catch ex As Exception
             Return Nothing
         End Try
@@ -976,7 +976,7 @@ Public Class clsBatBaseBeringungen
 
     ''' <summary>
     ''' Loads the first ring number in the current sort order under the filter. DatumBeringung picks
-    ''' from ringing rows with Flag_Beringung=1, and DateCreate from all rows. In both cases the
+    ''' from ringing rows with Flag_Beringung 1 or -1, and DateCreate from all rows. In both cases the
     ''' ring number must pass the filter, and rows are sorted by date, then ring number. The plain
     ''' order takes MIN(Ringnummer). Returns False when nothing matches, when the query fails, or
     ''' when the found row has an empty ring number.
@@ -1002,19 +1002,19 @@ Public Class clsBatBaseBeringungen
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE Flag_Beringung=1 "
+                            sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
                                 sql = sql & " AND " & sWhere
                             End If
                             sql = sql & ")"
-                            sql = sql & " AND ROWNUM < 2 ORDER BY Datum,Ringnummer"
+                            sql = "SELECT * FROM (" & sql & " ORDER BY Datum,Ringnummer) WHERE ROWNUM < 2"
                         Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE Flag_Beringung=1 "
+                            sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
@@ -1026,7 +1026,7 @@ Public Class clsBatBaseBeringungen
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT TOP 1 Ringnummer,Datum FROM tblDaten WHERE Flag_Beringung=1 "
+                            sql = "SELECT TOP 1 Ringnummer,Datum FROM tblDaten WHERE Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
@@ -1066,7 +1066,7 @@ Public Class clsBatBaseBeringungen
                                 sql = sql & " AND " & sWhere
                             End If
                             sql = sql & ")"
-                            sql = sql & " AND ROWNUM < 2 ORDER BY Date_Create,Ringnummer"
+                            sql = "SELECT * FROM (" & sql & " ORDER BY Date_Create,Ringnummer) WHERE ROWNUM < 2"
                         Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
@@ -1150,19 +1150,19 @@ Public Class clsBatBaseBeringungen
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE Flag_Beringung=1 "
+                            sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
                                 sql = sql & " AND " & sWhere
                             End If
                             sql = sql & ")"
-                            sql = sql & " AND ROWNUM < 2 ORDER BY Datum DESC,Ringnummer DESC"
+                            sql = "SELECT * FROM (" & sql & " ORDER BY Datum DESC,Ringnummer DESC) WHERE ROWNUM < 2"
                         Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE Flag_Beringung=1 "
+                            sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
@@ -1174,7 +1174,7 @@ Public Class clsBatBaseBeringungen
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT TOP 1 Ringnummer,Datum FROM tblDaten WHERE Flag_Beringung=1 "
+                            sql = "SELECT TOP 1 Ringnummer,Datum FROM tblDaten WHERE Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
@@ -1209,7 +1209,7 @@ Public Class clsBatBaseBeringungen
                                 sql = sql & " AND " & sWhere
                             End If
                             sql = sql & ")"
-                            sql = sql & " AND ROWNUM < 2 ORDER BY Date_Create DESC,Ringnummer DESC"
+                            sql = "SELECT * FROM (" & sql & " ORDER BY Date_Create DESC,Ringnummer DESC) WHERE ROWNUM < 2"
                         Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
@@ -1296,19 +1296,19 @@ Public Class clsBatBaseBeringungen
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer>'" & _Ringnummer.Replace("'","''") & "') OR Datum>" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung=1 "
+                            sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer>'" & _Ringnummer.Replace("'","''") & "') OR Datum>" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
                                 sql = sql & " AND " & sWhere
                             End If
                             sql = sql & ")"
-                            sql = sql & " AND ROWNUM < 2 ORDER BY Datum,Ringnummer"
+                            sql = "SELECT * FROM (" & sql & " ORDER BY Datum,Ringnummer) WHERE ROWNUM < 2"
                         Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer>'" & _Ringnummer.Replace("'","''") & "') OR Datum>" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung=1 "
+                            sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer>'" & _Ringnummer.Replace("'","''") & "') OR Datum>" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
@@ -1320,7 +1320,7 @@ Public Class clsBatBaseBeringungen
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT TOP 1 Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer>'" & _Ringnummer.Replace("'","''") & "') OR Datum>" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung=1 "
+                            sql = "SELECT TOP 1 Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer>'" & _Ringnummer.Replace("'","''") & "') OR Datum>" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
@@ -1355,7 +1355,7 @@ Public Class clsBatBaseBeringungen
                                 sql = sql & " AND " & sWhere
                             End If
                             sql = sql & ")"
-                            sql = sql & " AND ROWNUM < 2 ORDER BY Date_Create,Ringnummer"
+                            sql = "SELECT * FROM (" & sql & " ORDER BY Date_Create,Ringnummer) WHERE ROWNUM < 2"
                         Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
@@ -1442,19 +1442,19 @@ Public Class clsBatBaseBeringungen
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer<'" & _Ringnummer.Replace("'","''") & "') OR Datum<" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung=1 "
+                            sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer<'" & _Ringnummer.Replace("'","''") & "') OR Datum<" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
                                 sql = sql & " AND " & sWhere
                             End If
                             sql = sql & ")"
-                            sql = sql & " AND ROWNUM < 2 ORDER BY Datum DESC,Ringnummer DESC"
+                            sql = "SELECT * FROM (" & sql & " ORDER BY Datum DESC,Ringnummer DESC) WHERE ROWNUM < 2"
                         Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer<'" & _Ringnummer.Replace("'","''") & "') OR Datum<" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung=1 "
+                            sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer<'" & _Ringnummer.Replace("'","''") & "') OR Datum<" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
@@ -1466,7 +1466,7 @@ Public Class clsBatBaseBeringungen
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
-                            sql = "SELECT TOP 1 Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer<'" & _Ringnummer.Replace("'","''") & "') OR Datum<" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung=1 "
+                            sql = "SELECT TOP 1 Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & " AND Ringnummer<'" & _Ringnummer.Replace("'","''") & "') OR Datum<" & FormatDate(_Sort_Current_Datum,_App.Database.OLEDBConnection,False,False) & ") AND Flag_Beringung IN (1,-1) "
                             sql = sql & " AND Ringnummer IN ("
                             sql = sql & "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
@@ -1501,7 +1501,7 @@ Public Class clsBatBaseBeringungen
                                 sql = sql & " AND " & sWhere
                             End If
                             sql = sql & ")"
-                            sql = sql & " AND ROWNUM < 2 ORDER BY Date_Create DESC,Ringnummer DESC"
+                            sql = "SELECT * FROM (" & sql & " ORDER BY Date_Create DESC,Ringnummer DESC) WHERE ROWNUM < 2"
                         Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
@@ -1605,6 +1605,7 @@ Public Class clsBatBaseBeringungen
             Call Clear()
             Dim sDatenRingnummer As String = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,"Ringnummer","tblDaten","GUID_Daten=" & FormatGUID(GUID_Daten,_App.Database.OLEDBConnection,",",True),_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction),"")
             If sDatenRingnummer.Trim = "" Then
+                _Ringnummer = ""
                 Return False
             End If
             _Ringnummer = sDatenRingnummer.Trim
@@ -1654,7 +1655,7 @@ Public Class clsBatBaseBeringungen
             sSQL = "UPDATE tblDaten SET Ringnummer='" & NewRingnummer.Replace("'","''") & "',Zentrale='" & sZentrale.Replace("'","''") & "',Date_Changed=" & sDate
             ' Matches on the old number, so the ringing and every recovery carrying it are renamed
             ' together.
-            sSQL = sSQL & " WHERE Ringnummer='" & _Ringnummer.Replace("'","''") & "'"
+            sSQL = sSQL & " WHERE Ringnummer='" & _Ringnummer.Replace("'","''") & "' AND ID_AddIn=13"
             _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection,sSQL,_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction)
             ' Must change before ReadFromDatabase, which reloads by _Ringnummer.
             _Ringnummer = NewRingnummer
