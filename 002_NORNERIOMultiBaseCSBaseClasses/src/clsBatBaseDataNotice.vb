@@ -133,8 +133,8 @@ Public Class clsBatBaseDataNotice
         End Set
     End Property
     ''' <summary>
-    ''' Blank or unparsable stored text yields Nothing rather than an error. Parsing goes through
-    ''' IsDate/CDate and so follows the current culture.
+    ''' Blank or unparsable stored text yields Nothing rather than an error. The fixed day.month.year
+    ''' form is read first; other text goes through IsDate/CDate and so follows the current culture.
     ''' </summary>
     Public Property Beringung_Datum() As Date?
         Get
@@ -142,6 +142,8 @@ Public Class clsBatBaseDataNotice
             If tmp.Trim() = "" Then
                 Return Nothing
             Else
+                Dim d As Date
+                If Date.TryParseExact(tmp.Trim(), "dd.MM.yyyy", Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) Then Return d
                 If Not IsDate(tmp) Then
                     Return Nothing
                 Else
@@ -166,6 +168,8 @@ Public Class clsBatBaseDataNotice
             If tmp.Trim() = "" Then
                 Return Nothing
             Else
+                Dim d As Date
+                If Date.TryParseExact(tmp.Trim(), "dd.MM.yyyy", Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) Then Return d
                 If Not IsDate(tmp) Then
                     Return Nothing
                 Else
