@@ -34,8 +34,8 @@ Public Class clsBatBaseDataset
             Return _Ringnummer
         End Get
         Set(ByVal value As String)
-            If value.Trim <> _Ringnummer Then
-                _Ringnummer = value.Replace(".", "").Trim
+            If value.Replace(".", "").Replace(" ", "").Trim <> _Ringnummer Then
+                _Ringnummer = value.Replace(".", "").Replace(" ", "").Trim
                 _Dataset = Nothing
 
             End If
