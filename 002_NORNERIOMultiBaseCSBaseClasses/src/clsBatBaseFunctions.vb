@@ -25,13 +25,14 @@ Public Class clsBatBaseFunctions
         If Ringnummer.Trim = "" Then Return ""
         Dim strChar As String
         Dim I As Integer = Ringnummer.Length - 1
-        Do
+        Do While I >= 0
             strChar = Ringnummer.Substring(I, 1)
             If IsNumber(strChar) Then
                 Return Ringnummer.Substring(0, I + 1)
             End If
             I -= 1
         Loop
+        Return ""
     End Function
     ''' <summary>
     ''' Returns the non-digit characters after the last digit. Example: "A123456XY" gives "XY", and
@@ -43,7 +44,7 @@ Public Class clsBatBaseFunctions
         Ringnummer = Ringnummer.Replace(".", "").Replace(" ", "").Trim
         If Ringnummer.Trim = "" Then Return ""
         Dim I As Integer = Ringnummer.Length - 1
-        Do
+        Do While I >= 0
             strChar = Ringnummer.Substring(I, 1)
             If IsNumber(strChar) Then
                 Return strRingnummer
@@ -52,6 +53,7 @@ Public Class clsBatBaseFunctions
             End If
             I -= 1
         Loop
+        Return strRingnummer
     End Function
     Public Function GetValidDatabaseExistsRingnummer(Ringnummer As String) As String
         Ringnummer = Ringnummer.Replace(".", "").Replace(" ", "").Trim
@@ -125,8 +127,8 @@ Public Class clsBatBaseFunctions
         End If
         Select Case Application.Database.DBMS
             Case eDBMS.eOracle
-                If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDaten", "Ringnummer='" & EscapeSql(Ringnummer) & "' AND ID_AddIn=13 AND Zentrale=''", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) > 0 Then
-                    Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "UPDATE tblDaten SET Zentrale='" & EscapeSql(strZentrale.Trim) & "' WHERE Ringnummer='" & EscapeSql(Ringnummer) & "' AND ID_AddIn=13 AND Zentrale=''", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
+                If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDaten", "Ringnummer='" & EscapeSql(Ringnummer) & "' AND ID_AddIn=13 AND Zentrale IS NULL", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) > 0 Then
+                    Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "UPDATE tblDaten SET Zentrale='" & EscapeSql(strZentrale.Trim) & "' WHERE Ringnummer='" & EscapeSql(Ringnummer) & "' AND ID_AddIn=13 AND Zentrale IS NULL", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
                 End If
             Case Else
                 ' An empty suffix may be stored as NULL or as an empty string, so both are filled.
@@ -413,7 +415,7 @@ Public Class clsBatBaseFunctions
             If strRingnummer = "" Then Continue For
             strGUID_Daten = NZ(drDatenZusatz("GUID_Daten"), "").ToString
             lngID_FundTyp_Kez = NZ(drDatenZusatz("ID_FundTyp"), 0)
-            Beobachtungsdatum_Kez = drDatenZusatz("Datum")
+            Beobachtungsdatum_Kez = If(IsDBNull(drDatenZusatz("Datum")), CType(Nothing, Date?), CDate(drDatenZusatz("Datum")))
             ' Positions come from the place geometry, not from the record's own coordinates. A
             ' place without geometry counts as 0,0.
             xOrt = NZ(drDatenZusatz("xWGS84_Ort"), 0)
@@ -452,15 +454,15 @@ Public Class clsBatBaseFunctions
                 ' number gets zero figures.
                 If lngID_FundTyp_Kez = 540 Then
                     Beringungsdatum = CDate(NZ(drDatenZusatz("Datum"), Nothing))
-                    ' A null Datum becomes Date.MinValue through CDate(Nothing). This string is
-                    ' how MinValue prints with a dd.MM.yyyy culture. Skipping the row here leaves
-                    ' bolKEZ False, so the rest of this ring number gets zero figures.
-                    If Beringungsdatum.ToString = "01.01.0001 00:00:00" Then Continue For
+                    ' A null Datum becomes Date.MinValue through CDate(Nothing). Skipping the row
+                    ' here leaves bolKEZ False, so the rest of this ring number gets zero figures.
+                    If Beringungsdatum.Value = Date.MinValue Then Continue For
                     lngID_Art_Kez = NZ(drDatenZusatz("ID_Art"), 0)
                     lngID_AlterAtKez = NZ(drDatenZusatz("ID_Alter"), 0)
                     strGeburtszeitpunkt_Kez = NZ(drDatenZusatz("Geburt"), "")
                     If lngID_Art_Kez > 0 And Beringungsdatum.HasValue And lngID_AlterAtKez > 0 Then
                         Geburtszeitpunkt = GetGeburtsZeitpunkt(Beringungsdatum.Value, strGeburtszeitpunkt_Kez, lngID_AlterAtKez)
+                        If Geburtszeitpunkt.Value = Date.MinValue Then Geburtszeitpunkt = Nothing
                     Else
                         Geburtszeitpunkt = Nothing
                     End If
@@ -493,10 +495,10 @@ Public Class clsBatBaseFunctions
                 ' are rounded to whole units below.
                 dist_birth_kom = Application.NetObjects.GISFunctions.GetLengthFromWGS84(xWGS842, yWGS842, xWGS843, yWGS843)
                 dist = Application.NetObjects.GISFunctions.GetLengthFromWGS84(xWGS841, yWGS841, xWGS843, yWGS843)
-                ' Geburtszeitpunkt is Nothing only when species, ringing date or age class was
-                ' missing. GetGeburtsZeitpunkt itself returns Date.MinValue rather than Nothing.
+                ' Geburtszeitpunkt is Nothing when species, ringing date or age class was
+                ' missing, or when GetGeburtsZeitpunkt returned Date.MinValue.
                 ' The "0" written here is not in the yyMMdd form of the other intervals.
-                If Not Geburtszeitpunkt.HasValue Then
+                If Not Geburtszeitpunkt.HasValue Or Not Beobachtungsdatum_Kez.HasValue Then
                     strTimeDifferenceBirthKomp = CStr(0)
                 Else
                     strTimeDifferenceBirthKomp = GetZeitDifferenz(Geburtszeitpunkt.Value, Beobachtungsdatum_Kez.Value)
@@ -620,18 +622,18 @@ Public Class clsBatBaseFunctions
             ' month.
             Case 1, 2, 3, 4, 5
                 If Beringungsdatum.Month < 6 Then
-                    Return New Date(Year(Beringungsdatum) - 1, GeburtsTagUndMonat.Month, GeburtsTagUndMonat.Day)
+                    Return New Date(Year(Beringungsdatum) - 1, GeburtsTagUndMonat.Month, Math.Min(GeburtsTagUndMonat.Day, Date.DaysInMonth(Year(Beringungsdatum) - 1, GeburtsTagUndMonat.Month)))
                 ElseIf Month(Beringungsdatum) > 5 Then
-                    Return New Date(Year(Beringungsdatum) - 1, GeburtsTagUndMonat.Month, GeburtsTagUndMonat.Day)
+                    Return New Date(Year(Beringungsdatum) - 1, GeburtsTagUndMonat.Month, Math.Min(GeburtsTagUndMonat.Day, Date.DaysInMonth(Year(Beringungsdatum) - 1, GeburtsTagUndMonat.Month)))
                 End If
             ' In these age classes, a ringing before June counts as born the year before, and from
             ' June on as born the same year. Example: with birth day 15 June, a ringing on
             ' 02.04.2021 gives 15.06.2020, and one on 10.07.2021 gives 15.06.2021.
             Case 6, 7, 8, 11, 12, 13
                 If Beringungsdatum.Month < 6 Then
-                    Return New Date(Year(Beringungsdatum) - 1, GeburtsTagUndMonat.Month, GeburtsTagUndMonat.Day)
+                    Return New Date(Year(Beringungsdatum) - 1, GeburtsTagUndMonat.Month, Math.Min(GeburtsTagUndMonat.Day, Date.DaysInMonth(Year(Beringungsdatum) - 1, GeburtsTagUndMonat.Month)))
                 ElseIf Month(Beringungsdatum) > 5 Then
-                    Return New Date(Year(Beringungsdatum), GeburtsTagUndMonat.Month, GeburtsTagUndMonat.Day)
+                    Return New Date(Year(Beringungsdatum), GeburtsTagUndMonat.Month, Math.Min(GeburtsTagUndMonat.Day, Date.DaysInMonth(Year(Beringungsdatum), GeburtsTagUndMonat.Month)))
                 End If
             Case 9, 10
                 Return Date.MinValue
