@@ -359,7 +359,7 @@ Partial Public Class clsBeobachter
     NewDataRowResult = _BeobachterRingausgabeAbgeschriebenTable.NewRow
     ' The total sits in the right half, label in Spalte4 and count in Spalte6.
     NewDataRowResult("Spalte4") = "Anzahl abgeschrieben:"
-    NewDataRowResult("Spalte6") = Beobachter.Anzahl_Verloren
+    NewDataRowResult("Spalte6") = SumRingnummer
     _BeobachterRingausgabeAbgeschriebenTable.Rows.Add(NewDataRowResult)
 
     Return _BeobachterRingausgabeAbgeschriebenTable
