@@ -272,7 +272,7 @@ Partial Public Class clsBeobachter
 
     Public ReadOnly Property Date_Insert As DateTime
         Get
-            Return _Date_Insert
+            Return _Date_Insert.GetValueOrDefault()
         End Get
     End Property
 
