@@ -128,11 +128,11 @@ Public Class clsBeobachterLizenz
         ClearData()
         If GUID_Empty(GUID_BeobachterLizenz) Then Exit Sub
 
-        SQLCmd.Append("SELECT tblBeobachterLizenz.GUID_BeobachterLizenz AS GUID_BeobachterLizenz, tblBeobachterLizenz.GUID_Beobachter AS GUID_Beobachter, ")
-        SQLCmd.Append("tblBeobachterLizenz.Datum_Start AS Datum_Start, tblBeobachterLizenz.Datum_Ende AS Datum_Ende, ")
-        SQLCmd.Append("tblBeobachterLizenz.ID_Bundesland AS ID_Bundesland, tblBeobachterLizenz.Bemerkung AS Bemerkung ")
-        SQLCmd.Append("FROM tblBeobachterLizenz ")
-        SQLCmd.Append("WHERE tblBeobachterLizenz.GUID_BeobachterLizenz=" & FormatGUID(GUID_BeobachterLizenz, Application.Database.OLEDBConnection, ",", True))
+        SQLCmd.Append("SELECT tblBeobachterLizenzen.GUID_BeobachterLizenz AS GUID_BeobachterLizenz, tblBeobachterLizenzen.GUID_Beobachter AS GUID_Beobachter, ")
+        SQLCmd.Append("tblBeobachterLizenzen.Datum_Start AS Datum_Start, tblBeobachterLizenzen.Datum_Ende AS Datum_Ende, ")
+        SQLCmd.Append("tblBeobachterLizenzen.ID_Bundesland AS ID_Bundesland, tblBeobachterLizenzen.Bemerkung AS Bemerkung ")
+        SQLCmd.Append("FROM tblBeobachterLizenzen ")
+        SQLCmd.Append("WHERE tblBeobachterLizenzen.GUID_BeobachterLizenz=" & FormatGUID(GUID_BeobachterLizenz, Application.Database.OLEDBConnection, ",", True))
 
         Dim ds As DataSet = Application.Database.GetDataset(SQLCmd.ToString)
 
