@@ -210,7 +210,7 @@ Partial Public Class clsBeobachtung
                 _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 
                 If sBemerkung.Length > 4000 Then
-                    _App.NetObjects.Functions.OracleUpdateCLOB_Add("tblDaten", "Bemerkung", sBemerkung, "GUID_Daten=" & clsGlobalFunctions.FormatGUID(_GUID_Daten, _App.Database.OLEDBConnection, ",", True))
+                    _App.NetObjects.Functions.OracleUpdateCLOB_Add(sTable, "Bemerkung", sBemerkung, "GUID_Daten=" & clsGlobalFunctions.FormatGUID(_GUID_Daten, _App.Database.OLEDBConnection, ",", True))
                     sBemerkung = sBemerkung.Substring(0, 4000)
                 End If
         End Select
