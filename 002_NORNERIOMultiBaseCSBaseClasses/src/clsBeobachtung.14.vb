@@ -62,10 +62,10 @@ Partial Public Class clsBeobachtung
                 ' used only if at least one of its coordinates is non-zero.
                 If xWGS84 = 0 AndAlso yWGS84 = 0 Then
                     If NZ(dt.Rows(0).Item("xWGS84"), 0) <> 0 OrElse NZ(dt.Rows(0).Item("yWGS84"), 0) <> 0 Then
-                        SetNewFundpunkt(NZ(dt.Rows(0).Item("xWGS84"), ""), NZ(dt.Rows(0).Item("yWGS84"), ""), NZ(dt.Rows(0).Item("ID_Toleranz"), ""))
+                        SetNewFundpunkt(NZ(dt.Rows(0).Item("xWGS84"), ""), NZ(dt.Rows(0).Item("yWGS84"), ""), NZ(dt.Rows(0).Item("ID_Toleranz"), Nothing))
                     End If
                 End If
-                If ID_Toleranz = 0 Then ID_Toleranz = CInt(NZ(dt.Rows(0).Item("ID_Toleranz"), ""))
+                If ID_Toleranz = 0 Then ID_Toleranz = CInt(NZ(dt.Rows(0).Item("ID_Toleranz"), 0))
 
                 If Ortsbezeichnung.Trim = "" Then Ortsbezeichnung = CStr(NZ(dt.Rows(0).Item("Ortsbezeichnung"), ""))
                 If Datum Is Nothing Then
