@@ -221,6 +221,20 @@ Partial Public Class clsBeobachtung
      If Change = True Then Item.Store(False, False)
      If Item.ID_Beobachter > 0 Then _GUID_Bestimmer = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Item.GUID_Beobachter)
 
+    Case "GeprueftVon"
+     Dim Item As New clsBeobachter(_App, kvp.Value.Trim, "", "")
+     If Item.ID_Beobachter = 0 Then Change = True
+     If Item.Flag_Deleted = True Then
+      Item.Flag_Deleted = False
+      Change = True
+     End If
+     If Item.Flag_Visible = False Then
+      Item.Flag_Visible = True
+      Change = True
+     End If
+     If Change = True Then Item.Store(False, False)
+     If Item.ID_Beobachter > 0 Then _GUID_GeprueftVon = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Item.GUID_Beobachter)
+
     Case "Herkunft"
      Dim Item As New clsHerkunft(_App, kvp.Value.Trim, "")
      If Item.ID_Herkunft = 0 Then Change = True
@@ -301,7 +315,7 @@ Partial Public Class clsBeobachtung
     ' Only a match against the whole accumulated text blocks an append. Example: "Berg" plus
     ' "berg" stays "Berg", "Berg" plus "Tal" gives "Berg, Tal", and adding "Berg" after that
     ' appends it again.
-    If Me.Ortsbezeichnung.Trim.ToLower <> sText.Trim.ToLower Then Me.Ortsbezeichnung &= ", " & sText
+    If Me.Ortsbezeichnung.Trim.ToLower <> sText.Trim.ToLower Then Me.Ortsbezeichnung &= ", " & sText.Trim
    End If
   End If
  End Sub
