@@ -213,7 +213,7 @@ Partial Public Class clsBeobachtung
       MakeNeg1 = True
     End If
     If _Raster.Length > 0 AndAlso _MTBQ.HasValue Then
-      If CInt(_Raster.Substring(0, 1)) <> _MTBQ.Value.ToString Then MakeNeg1 = True
+      If _Raster.Substring(0, 1) <> _MTBQ.Value.ToString Then MakeNeg1 = True
     End If
 
     If _LAEARaster.Length < RasterLength Then MakeNeg1 = True
