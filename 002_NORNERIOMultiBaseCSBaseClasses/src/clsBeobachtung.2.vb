@@ -537,9 +537,9 @@ Partial Public Class clsBeobachtung
           Case clsEnums.eGenauigkeit_Anzahl.Schaetzung
             Return Me.AnzahlMin.Value & " (Schätzung)"
           Case clsEnums.eGenauigkeit_Anzahl.Bereich
-            ' Bereich shows a range from both counts and needs AnzahlMax to have a value. For
-            ' example, min 5 and max 12 give "5 - 12". Without a maximum, reading .Value throws.
-            Return Me.AnzahlMin.Value & " - " & Me.AnzahlMax.Value
+            ' Bereich shows a range from both counts when AnzahlMax has a value. For
+            ' example, min 5 and max 12 give "5 - 12". Without a maximum, the bare number is shown.
+            If Me.AnzahlMax.HasValue Then Return Me.AnzahlMin.Value & " - " & Me.AnzahlMax.Value
         End Select
         ' Accuracy values not listed above show the bare number. For example, 5 gives "5".
         Return CStr(Me.AnzahlMin.Value)
@@ -714,7 +714,7 @@ Partial Public Class clsBeobachtung
       Return CType(_ID_GenauigkeitDatum, clsEnums.eGenauigkeit_Datum)
     End Get
     Set(ByVal Value As clsEnums.eGenauigkeit_Datum)
-      _ID_GenauigkeitDatum = CInt(Value)
+      Me.ID_GenauigkeitDatum = CInt(Value)
     End Set
   End Property
 
@@ -778,14 +778,14 @@ Partial Public Class clsBeobachtung
       ' and is logged.
       If _ID_Art = 0 Then
         _HasChanges = True
-        _App.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDaten, "ID_Kategorie", CStr(CInt(Me.ID_Kategorie)), CStr(CInt(Value)), "", "")
+        If _App.Optionen.Options.IsLogForDaten = True Then _App.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDaten, "ID_Kategorie", CStr(CInt(Me.ID_Kategorie)), CStr(CInt(Value)), "", "")
         _ID_Kategorie = Value
       Else
         _HasChanges = True
-        _App.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDaten, "ID_Kategorie", CStr(CInt(Me.ID_Kategorie)), CStr(CInt(Value)), "", "")
+        If _App.Optionen.Options.IsLogForDaten = True Then _App.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDaten, "ID_Kategorie", CStr(CInt(Me.ID_Kategorie)), CStr(CInt(Value)), "", "")
         ' The species belongs to one category, so a category change clears it. The reset is logged
         ' here while the old species is still set.
-        _App.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDaten, "ID_Art", CStr(Me.ID_Art), "0", "", "")
+        If _App.Optionen.Options.IsLogForDaten = True Then _App.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDaten, "ID_Art", CStr(Me.ID_Art), "0", "", "")
         ' Clearing the species also clears both alternative species references, since they follow
         ' the same category.
         _ID_Art = 0
