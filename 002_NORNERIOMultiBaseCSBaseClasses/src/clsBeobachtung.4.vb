@@ -53,7 +53,7 @@ Partial Public Class clsBeobachtung
             If _GUID_Ort.Trim <> "" And Not Flag_Basisort Then Exit Property
             ' Both sides are trimmed, so a value that differs only in surrounding spaces does
             ' not trigger a lookup.
-            If Not _Toleranz.Trim = Value.Trim Then
+            If _Toleranz Is Nothing OrElse Not _Toleranz.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 ' Access compares case-insensitively through UPPER. Other databases use plain
                 ' equality, so case matching there follows the database's collation.
@@ -87,7 +87,7 @@ Partial Public Class clsBeobachtung
         End Get
         Set(ByVal Value As String)
             ' As with Toleranz, an unknown age name keeps the current ID.
-            If Not _Alter.Trim = Value.Trim Then
+            If _Alter Is Nothing OrElse Not _Alter.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
                     Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
@@ -117,7 +117,7 @@ Partial Public Class clsBeobachtung
             Return _Qualitaet
         End Get
         Set(ByVal Value As String)
-            If Not _Qualitaet.Trim = Value.Trim Then
+            If _Qualitaet Is Nothing OrElse Not _Qualitaet.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
                     Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
@@ -150,13 +150,14 @@ Partial Public Class clsBeobachtung
         Set(ByVal Value As String)
             ' With no name loaded yet, every assignment triggers a lookup and marks the record
             ' changed, even if the name would equal the stored one. Once a name is cached,
-            ' only a trimmed difference does.
+            ' only a trimmed difference or a pending typed name does.
             If _Beobachter Is Nothing Then
                 ' An ID_Beobachter above 0 is taken as a match for the typed name.
                 Dim StrWert As New clsBeobachter(_App, Value.ToString().Trim(), "", "")
                 If StrWert.ID_Beobachter > 0 Then
                     ' Assigned through the GUID_Beobachter property, not the field, so that
                     ' setter's own logic runs.
+                    If _JoinChanges.ContainsKey("Beobachter") Then _JoinChanges.Remove("Beobachter")
                     Me.GUID_Beobachter = FormatGUID_Std(StrWert.GUID_Beobachter)
                 Else
                     ' Dictionary.Add throws on a duplicate key, so any earlier pending name is
@@ -173,9 +174,10 @@ Partial Public Class clsBeobachtung
                 ' pending.
                 _HasChanges = True
             Else
-                If Not _Beobachter.Trim = Value.Trim() Then
+                If Not _Beobachter.Trim = Value.Trim() OrElse _JoinChanges.ContainsKey("Beobachter") Then
                     Dim StrWert As New clsBeobachter(_App, Value.ToString().Trim(), "", "")
                     If StrWert.ID_Beobachter > 0 Then
+                        If _JoinChanges.ContainsKey("Beobachter") Then _JoinChanges.Remove("Beobachter")
                         Me.GUID_Beobachter = FormatGUID_Std(StrWert.GUID_Beobachter)
                     Else
                         If _JoinChanges.ContainsKey("Beobachter") Then
@@ -199,7 +201,7 @@ Partial Public Class clsBeobachtung
             Return _Verhalten
         End Get
         Set(ByVal Value As String)
-            If Not _Verhalten.Trim = Value.Trim Then
+            If _Verhalten Is Nothing OrElse Not _Verhalten.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
                     Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
@@ -225,7 +227,7 @@ Partial Public Class clsBeobachtung
             Return _Reproduktion
         End Get
         Set(ByVal Value As String)
-            If Not _Reproduktion.Trim = Value.Trim Then
+            If _Reproduktion Is Nothing OrElse Not _Reproduktion.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
                     Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
@@ -251,7 +253,7 @@ Partial Public Class clsBeobachtung
             Return _Nachweistyp
         End Get
         Set(ByVal Value As String)
-            If Not _Nachweistyp.Trim = Value.Trim Then
+            If _Nachweistyp Is Nothing OrElse Not _Nachweistyp.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
                     Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
@@ -287,6 +289,7 @@ Partial Public Class clsBeobachtung
                 ' counts as found.
                 Dim StrWert As New clsHerkunft(_App, Value.ToString().Trim(), "")
                 If StrWert.ID_Herkunft > 0 Then
+                    If _JoinChanges.ContainsKey("Herkunft") Then _JoinChanges.Remove("Herkunft")
                     Me.GUID_Herkunft = FormatGUID_Std(StrWert.GUID_Herkunft)
                 Else
                     ' Remove before Add, because the key may already hold an earlier pending
@@ -299,9 +302,10 @@ Partial Public Class clsBeobachtung
                 End If
                 _HasChanges = True
             Else
-                If Not _Herkunft.Trim = Value.Trim Then
+                If Not _Herkunft.Trim = Value.Trim OrElse _JoinChanges.ContainsKey("Herkunft") Then
                     Dim StrWert As New clsHerkunft(_App, Value.ToString().Trim(), "")
                     If StrWert.ID_Herkunft > 0 Then
+                        If _JoinChanges.ContainsKey("Herkunft") Then _JoinChanges.Remove("Herkunft")
                         Me.GUID_Herkunft = FormatGUID_Std(StrWert.GUID_Herkunft)
                     Else
                         If _JoinChanges.ContainsKey("Herkunft") Then
@@ -337,6 +341,7 @@ Partial Public Class clsBeobachtung
                 ' pending key differ.
                 Dim StrWert As New clsBeobachter(_App, Value.ToString().Trim(), "", "")
                 If StrWert.ID_Beobachter > 0 Then
+                    If _JoinChanges.ContainsKey("GeprueftVon") Then _JoinChanges.Remove("GeprueftVon")
                     Me.GUID_GeprueftVon = FormatGUID_Std(StrWert.GUID_Beobachter)
                 Else
                     If _JoinChanges.ContainsKey("GeprueftVon") Then
@@ -347,9 +352,10 @@ Partial Public Class clsBeobachtung
                 End If
                 _HasChanges = True
             Else
-                If Not _GeprueftVon.Trim = Value.Trim Then
+                If Not _GeprueftVon.Trim = Value.Trim OrElse _JoinChanges.ContainsKey("GeprueftVon") Then
                     Dim StrWert As New clsBeobachter(_App, Value.ToString().Trim(), "", "")
                     If StrWert.ID_Beobachter > 0 Then
+                        If _JoinChanges.ContainsKey("GeprueftVon") Then _JoinChanges.Remove("GeprueftVon")
                         Me.GUID_GeprueftVon = FormatGUID_Std(StrWert.GUID_Beobachter)
                     Else
                         If _JoinChanges.ContainsKey("GeprueftVon") Then
@@ -384,6 +390,7 @@ Partial Public Class clsBeobachtung
                 ' cleared.
                 Dim StrWert As New clsBeobachter(_App, Value.ToString().Trim(), "", "")
                 If StrWert.ID_Beobachter > 0 Then
+                    If _JoinChanges.ContainsKey("Bestimmer") Then _JoinChanges.Remove("Bestimmer")
                     Me.GUID_Bestimmer = FormatGUID_Std(StrWert.GUID_Beobachter)
                 Else
                     If _JoinChanges.ContainsKey("Bestimmer") Then
@@ -394,9 +401,10 @@ Partial Public Class clsBeobachtung
                 End If
                 _HasChanges = True
             Else
-                If Not _Bestimmer.Trim = Value.Trim Then
+                If Not _Bestimmer.Trim = Value.Trim OrElse _JoinChanges.ContainsKey("Bestimmer") Then
                     Dim StrWert As New clsBeobachter(_App, Value.ToString().Trim(), "", "")
                     If StrWert.ID_Beobachter > 0 Then
+                        If _JoinChanges.ContainsKey("Bestimmer") Then _JoinChanges.Remove("Bestimmer")
                         Me.GUID_Bestimmer = FormatGUID_Std(StrWert.GUID_Beobachter)
                     Else
                         If _JoinChanges.ContainsKey("Bestimmer") Then
@@ -432,6 +440,7 @@ Partial Public Class clsBeobachtung
                 ' pending.
                 Dim StrWert As New clsSammlung(_App, Value.ToString().Trim(), "")
                 If StrWert.ID_Sammlung > 0 Then
+                    If _JoinChanges.ContainsKey("Sammlung") Then _JoinChanges.Remove("Sammlung")
                     Me.GUID_Sammlung = FormatGUID_Std(StrWert.GUID_Sammlung)
                 Else
                     If _JoinChanges.ContainsKey("Sammlung") Then
@@ -442,9 +451,10 @@ Partial Public Class clsBeobachtung
                 End If
                 _HasChanges = True
             Else
-                If Not _Sammlung.Trim = Value.Trim Then
+                If Not _Sammlung.Trim = Value.Trim OrElse _JoinChanges.ContainsKey("Sammlung") Then
                     Dim StrWert As New clsSammlung(_App, Value.ToString().Trim(), "")
                     If StrWert.ID_Sammlung > 0 Then
+                        If _JoinChanges.ContainsKey("Sammlung") Then _JoinChanges.Remove("Sammlung")
                         Me.GUID_Sammlung = FormatGUID_Std(StrWert.GUID_Sammlung)
                     Else
                         If _JoinChanges.ContainsKey("Sammlung") Then
