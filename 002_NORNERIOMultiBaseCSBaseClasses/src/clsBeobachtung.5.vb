@@ -20,7 +20,7 @@ Partial Public Class clsBeobachtung
         Set(ByVal value As String)
             ' The check uses the cached field, not the getter, so FillJoinData is not called here.
             ' Names that differ only in outer spaces count as equal.
-            If Not _Schicht.Trim = value.Trim Then
+            If _Schicht Is Nothing OrElse Not _Schicht.Trim = value.Trim Then
                 Dim newID_Schicht As Integer
                 ' On PostgreSQL and MariaDB both sides are upper-cased, so the match ignores case.
                 ' On other systems it is a plain equality match. Doubling single quotes keeps the
@@ -54,7 +54,7 @@ Partial Public Class clsBeobachtung
             Return _Deckungsgrad
         End Get
         Set(ByVal value As String)
-            If Not _Deckungsgrad.Trim = value.Trim Then
+            If _Deckungsgrad Is Nothing OrElse Not _Deckungsgrad.Trim = value.Trim Then
                 Dim newID_Deckungsgrad As Integer
                 Select Case _App.Database.DBMS
                     Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
@@ -82,7 +82,7 @@ Partial Public Class clsBeobachtung
             Return _Wuchsstelle
         End Get
         Set(ByVal value As String)
-            If Not _Wuchsstelle.Trim = value.Trim Then
+            If _Wuchsstelle Is Nothing OrElse Not _Wuchsstelle.Trim = value.Trim Then
                 Dim newID_Wuchsstelle As Integer
                 Select Case _App.Database.DBMS
                     Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
@@ -110,7 +110,7 @@ Partial Public Class clsBeobachtung
             Return _Substrat
         End Get
         Set(ByVal value As String)
-            If Not _Substrat.Trim = value.Trim Then
+            If _Substrat Is Nothing OrElse Not _Substrat.Trim = value.Trim Then
                 Dim newID_Substrat As Integer
                 Select Case _App.Database.DBMS
                     Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
