@@ -100,7 +100,7 @@ Partial Public Class clsBeobachtung
         Get
             If _Mapping_Literatur Is Nothing Then Call FillMappingLiteratur()
             If Index < 0 Or Index >= Mapping_Literatur_Count Then
-                Return 0
+                Return ""
             Else
                 Return _Mapping_Literatur.Item(Index)
             End If
