@@ -497,9 +497,9 @@ Public Class clsBeobachtungWetter
 		_WetterBezug = Left(NZ(DS.Tables(0).Rows(0).Item("WetterBezug"), "").ToString, 10)
 		_WetterZeit = NZ(DS.Tables(0).Rows(0).Item("WetterZeit"), Nothing)
 		' NZ with Nothing can return the default Date instead of no value, and this line turns
-		' that back into no time. The text match depends on the current culture's day.month.year
-		' format.
-		If _WetterZeit.ToString = "01.01.0001 00:00:00" Then _WetterZeit = Nothing
+		' that back into no time. The comparison with Date.MinValue does not depend on the current
+		' culture.
+		If _WetterZeit.HasValue AndAlso _WetterZeit.Value = Date.MinValue Then _WetterZeit = Nothing
 		_Temperatur = DBValueToNullableDouble(DS.Tables(0).Rows(0).Item("Temperatur"))
 		_TemperaturMin = DBValueToNullableDouble(DS.Tables(0).Rows(0).Item("TemperaturMin"))
 		_TemperaturMax = DBValueToNullableDouble(DS.Tables(0).Rows(0).Item("TemperaturMax"))
