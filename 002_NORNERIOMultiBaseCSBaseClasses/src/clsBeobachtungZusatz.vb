@@ -143,7 +143,7 @@ Public Class clsBeobachtungZusatz
                 If _DatumWiedervorlage.Value.Year < 1753 Then
                     _HasChanges = True
                     If Application.Optionen.Options.IsLogForDaten Then
-                        Application.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDatenZusatz, "DatumWiedervorlage", NullableToString(DatumWiedervorlage, True), NullableToString(value, True), "", "")
+                        Application.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDatenZusatz, "DatumWiedervorlage", NullableToString(DatumWiedervorlage, True), NullableToString(CType(Nothing, Date?), True), "", "")
                     End If
                     _DatumWiedervorlage = Nothing
                 End If
@@ -442,7 +442,9 @@ Public Class clsBeobachtungZusatz
         Set(value As Integer)
             If Is_Equal(ID_Art_Wirtsvogel, value) Then Exit Property
             _HasChanges = True
-            Application.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDatenZusatz, "ID_Art_Wirtsvogel", ID_Art_Wirtsvogel, value, "", "")
+            If Application.Optionen.Options.IsLogForDaten Then
+                Application.NetObjects.DatenLog.AddLog(_GUID_Daten, clsDatenLog.eLogTable.tblDatenZusatz, "ID_Art_Wirtsvogel", ID_Art_Wirtsvogel, value, "", "")
+            End If
             _ID_Art_Wirtsvogel = value
         End Set
     End Property
@@ -939,11 +941,11 @@ Public Class clsBeobachtungZusatz
         _Zeitdifferenz = Left(NZ(RecordSet.Tables(0).Rows(0)("Zeitdifferenz"), "").ToString, 8)
         _WWZeitdifferenz = Left(NZ(RecordSet.Tables(0).Rows(0)("wwZeitdifferenz"), "").ToString, 8)
         _Geburt = NZ(RecordSet.Tables(0).Rows(0)("Geburt"), Nothing)
-        ' A default DateTime that comes back from the read is turned into no date. The text
-        ' comparison matches only when the current culture formats dates as dd.MM.yyyy HH:mm:ss.
-        If _Geburt.ToString = "01.01.0001 00:00:00" Then _Geburt = Nothing
+        ' A default DateTime that comes back from the read is turned into no date. The
+        ' comparison with Date.MinValue does not depend on the current culture.
+        If _Geburt.HasValue AndAlso _Geburt.Value = Date.MinValue Then _Geburt = Nothing
         _DatumWiedervorlage = NZ(RecordSet.Tables(0).Rows(0)("DatumWiedervorlage"), Nothing)
-        If _DatumWiedervorlage.ToString = "01.01.0001 00:00:00" Then _DatumWiedervorlage = Nothing
+        If _DatumWiedervorlage.HasValue AndAlso _DatumWiedervorlage.Value = Date.MinValue Then _DatumWiedervorlage = Nothing
         _Lebensalter = Left(NZ(RecordSet.Tables(0).Rows(0)("Lebensalter"), "").ToString, 8)
         _ID_UnklareMeldung = NZ(RecordSet.Tables(0).Rows(0)("ID_UnklareMeldung"), 0)
         _ID_Bearbeitungsstatus = NZ(RecordSet.Tables(0).Rows(0)("ID_Bearbeitungsstatus"), 0)
