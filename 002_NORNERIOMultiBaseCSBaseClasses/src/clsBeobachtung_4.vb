@@ -33,6 +33,7 @@ Partial Public Class clsBeobachtung
                 If A.ID_Atlas > 0 Then
                     ' A known atlas name is stored only as its GUID. The GUID goes through the
                     ' GUID_Atlas property in standard form, not straight into _GUID_Atlas.
+                    If _JoinChanges.ContainsKey("Atlas") Then _JoinChanges.Remove("Atlas")
                     Me.GUID_Atlas = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(A.GUID_Atlas)
                 Else
                     ' Dictionary.Add throws on a duplicate key, so any earlier unmatched name is
@@ -48,10 +49,13 @@ Partial Public Class clsBeobachtung
                 _HasChanges = True
             Else
                 ' Names are compared trimmed, so "Atlas A " and "Atlas A" do not count as a change
-                ' and cause no lookup.
-                If _Atlas.Trim <> value.Trim Then
+                ' and cause no lookup, unless a typed name is still pending.
+                If _Atlas.Trim <> value.Trim OrElse _JoinChanges.ContainsKey("Atlas") Then
                     Dim A As New clsAtlas(_App, value.ToString.Trim)
                     If A.ID_Atlas > 0 Then
+                        If _JoinChanges.ContainsKey("Atlas") Then
+                            _JoinChanges.Remove("Atlas")
+                        End If
                         Me.GUID_Atlas = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(A.GUID_Atlas)
                     Else
                         If _JoinChanges.ContainsKey("Atlas") Then
