@@ -278,6 +278,7 @@ Public Class frmAssiImportXLSX
     ''' </summary>
     Private Sub frmAssiImportXLSX_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles MyBase.HelpButtonClicked
         WizardControl_Help(Nothing, Nothing)
+        e.Cancel = True
     End Sub
 #End Region
 

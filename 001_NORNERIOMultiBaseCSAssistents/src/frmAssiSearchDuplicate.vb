@@ -170,6 +170,7 @@ Public Class frmAssiSearchDuplicate
     ''' </summary>
     Private Sub frmAssiSearchDuplicate_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         _App.System.ShowHelp(clsEnums.eHelpContext.Liste_Duplikatsuche, "")
+        e.Cancel = True
     End Sub
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As System.EventArgs) Handles WizardControl.Help
         _App.System.ShowHelp(clsEnums.eHelpContext.Liste_Duplikatsuche, "")

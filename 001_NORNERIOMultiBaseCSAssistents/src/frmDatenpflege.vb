@@ -249,6 +249,7 @@ Public Class frmDatenpflege
 
     Private Sub frmDatenpflege_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         _App.System.ShowHelp(eHelpContext.Werkzeuge_Dienstprogramme, "")
+        e.Cancel = True
     End Sub
 
 #End Region

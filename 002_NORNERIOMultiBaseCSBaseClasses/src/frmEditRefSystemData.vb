@@ -108,5 +108,6 @@ Public Class frmEditRefSystemData
     ''' </summary>
     Private Sub frmEditRefSystemData_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked
         FormFooter_HelpButtonClick()
+        e.Cancel = True
     End Sub
 End Class

@@ -981,5 +981,6 @@ Public Class frmOptions
     Private Sub frmOptions_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         ' The title-bar help button reuses cmdHelp_Click, which ignores its arguments.
         cmdHelp_Click(Nothing, Nothing)
+        e.Cancel = True
     End Sub
 End Class

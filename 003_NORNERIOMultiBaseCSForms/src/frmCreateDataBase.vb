@@ -496,6 +496,7 @@ Public Class frmCreateDataBase
     ''' </summary>
     Private Sub frmConnection_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.HelpButtonClicked
         _App.System.ShowHelp(clsEnums.eHelpContext.SQL_Server_MultiBaseCS_Datenbank_anlegen, "")
+        e.Cancel = True
     End Sub
 
 #End Region

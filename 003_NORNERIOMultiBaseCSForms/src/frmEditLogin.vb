@@ -104,5 +104,6 @@ Public Class frmEditLogin
         Catch exc As Exception
             _App.AddErrorLog(exc.Message, cErrorSource, cErrorModul, "frmEditLogin_HelpButtonClicked", 0, 0, "", False)
         End Try
+        e.Cancel = True
     End Sub
 End Class

@@ -706,6 +706,7 @@ Partial Public Class frmEditOrt
 
   Private Sub frmEditOrt_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked
     _App.System.ShowHelp(249)
+    e.Cancel = True
   End Sub
 
   Private Sub txtArt_ButtonClick(Sender As Object) Handles txtArt.ButtonClick

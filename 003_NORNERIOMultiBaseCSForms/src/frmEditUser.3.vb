@@ -473,6 +473,7 @@ Partial Public Class frmEditUser
 
     Private Sub frmEditUser_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         _App.System.ShowHelp(clsEnums.eHelpContext.Benutzerverwaltung, "")
+        e.Cancel = True
     End Sub
 
 #Region "Herkunftsorte"

@@ -634,6 +634,7 @@ Public Class frmConnection
 
     Private Sub frmConnection_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Anwendung_Uebersicht, "")
+        e.Cancel = True
     End Sub
 
     Private Sub cmdHilfe_Click(sender As Object, e As System.EventArgs) Handles cmdHilfe.Click

@@ -415,6 +415,7 @@ Namespace DevEx
         ''' </summary>
         Private Sub frmCreateDataBase_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked
             _App.System.ShowHelp(clsEnums.eHelpContext.SQL_Server_MultiBaseCS_Datenbank_anlegen, "")
+            e.Cancel = True
         End Sub
 
         Private Sub txtProjektName_ValueChanged(Sender As Object) Handles txtProjektName.ValueChanged

@@ -205,6 +205,7 @@ Public Class frmEditLogin
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "frmEditLogin_HelpButtonClicked", 0, 0, "", False)
         End Try
+        e.Cancel = True
     End Sub
 End Class
 End Namespace

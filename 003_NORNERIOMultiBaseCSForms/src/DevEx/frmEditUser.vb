@@ -1153,6 +1153,7 @@ Public Class frmEditUser
 
     Private Sub frmEditUser_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         Call _App.System.ShowHelp(eHelpContext.Benutzerverwaltung, "")
+        e.Cancel = True
     End Sub
 
     Private Sub HerkunftHinzufuegen()
