@@ -190,6 +190,7 @@ Partial Public Class frmAssiAnalysis
     Private Sub frmAssiAnalysis_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         ' Passes Nothing for sender and e, which WizardControl_Help uses neither of.
         WizardControl_Help(Nothing, Nothing)
+        e.Cancel = True
     End Sub
 #End Region
 #Region "Seite Ausgabemodus"
@@ -266,6 +267,7 @@ Partial Public Class frmAssiAnalysis
                 Return True
             End If
             ' From here on, any rejection leaves the EPSG box and both lists empty.
+            _ShapeFilePath = ""
             cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Unknown
             lstGebietsliste_ShapeElements.Items.Clear()
             lstGebietsliste_ShapeFields.Items.Clear()

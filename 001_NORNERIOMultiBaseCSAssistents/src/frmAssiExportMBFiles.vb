@@ -88,7 +88,7 @@ Public Class frmAssiExportMBFiles
     Private Sub txtFileName_ButtonClick(Sender As Object) Handles txtFileName.ButtonClick
         Dim sFileName As String = ""
 
-        sFileName = _App.ShowSaveFileDialog("Bilder und Dokumente exportieren", cRegistryName, "LastExportFile", "MultiBaseCS Bilder und Dokumente-Datei (*.mbfilesx)|*.mbfilesx", 1, ".mbfiles", "MultiBaseCS_Dokumente.mbfilesx")
+        sFileName = _App.ShowSaveFileDialog("Bilder und Dokumente exportieren", cRegistryName, "LastExportFile", "MultiBaseCS Bilder und Dokumente-Datei (*.mbfilesx)|*.mbfilesx", 1, ".mbfilesx", "MultiBaseCS_Dokumente.mbfilesx")
         ' An empty result leaves any earlier file name in place.
         If sFileName = "" Then Exit Sub
 

@@ -58,10 +58,10 @@ Public Class frmAssiExportMDBBatBase
             '1- starr, 2 - Artensteckbrief, 3 benutzerdefiniert
             If cboZeitraumModus.Value <> 3 Then Return Nothing
             ' A full date typed by the user is returned with its own year.
-            If IsDate(txtWinterStart.Value) Then Return txtWinterStart.Value
-            ' A day and month without a year, such as "01.10.", is completed with year 2000 to
-            ' parse, giving 01.10.2000; 2000 is a leap year, so "29.02." is accepted too.
-            If IsDate(txtWinterStart.Value & "2000") Then Return txtWinterStart.Value & "2000"
+            If IsDate(txtWinterEnde.Value) Then Return txtWinterEnde.Value
+            ' A day and month without a year, such as "31.03.", is completed with year 2000 to
+            ' parse, giving 31.03.2000; 2000 is a leap year, so "29.02." is accepted too.
+            If IsDate(txtWinterEnde.Value & "2000") Then Return txtWinterEnde.Value & "2000"
             Return Nothing
         End Get
     End Property
@@ -70,9 +70,9 @@ Public Class frmAssiExportMDBBatBase
         Get
             '1- starr, 2 - Artensteckbrief, 3 benutzerdefiniert
             If cboZeitraumModus.Value <> 3 Then Return Nothing
-            If IsDate(txtWinterEnde.Value) Then Return txtWinterEnde.Value
-            ' Same year completion as in WinterEnde, for example "31.03." becomes 31.03.2000.
-            If IsDate(txtWinterEnde.Value & "2000") Then Return txtWinterEnde.Value & "2000"
+            If IsDate(txtWinterStart.Value) Then Return txtWinterStart.Value
+            ' Same year completion as in WinterEnde, for example "01.10." becomes 01.10.2000.
+            If IsDate(txtWinterStart.Value & "2000") Then Return txtWinterStart.Value & "2000"
             Return Nothing
         End Get
     End Property

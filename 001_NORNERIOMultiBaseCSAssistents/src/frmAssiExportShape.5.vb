@@ -363,12 +363,12 @@ Partial Public Class frmAssiExportShape
         If chkBatBase_Zentralpunkt.Checked And chkBatBase_Zentralpunkt.Enabled Then
           If Not clsGlobalFunctions.IsNumber(txtBatBase_ZentralX.Value) Then Return False
           If Not clsGlobalFunctions.IsNumber(txtBatBase_ZentralY.Value) Then Return False
-          ' X must lie within -180 to 180 and Y within -90 to 90. Both are compared after CInt
-          ' rounds them to whole numbers.
-          If CInt(txtBatBase_ZentralX.Value) < -180 Then Return False
-          If CInt(txtBatBase_ZentralX.Value) > 180 Then Return False
-          If CInt(txtBatBase_ZentralY.Value) < -90 Then Return False
-          If CInt(txtBatBase_ZentralY.Value) > 90 Then Return False
+          ' X must lie within -180 to 180 and Y within -90 to 90. Both are compared without
+          ' rounding.
+          If CDbl(txtBatBase_ZentralX.Value) < -180 Then Return False
+          If CDbl(txtBatBase_ZentralX.Value) > 180 Then Return False
+          If CDbl(txtBatBase_ZentralY.Value) < -90 Then Return False
+          If CDbl(txtBatBase_ZentralY.Value) > 90 Then Return False
         End If
 
         Return True

@@ -285,10 +285,9 @@ Partial Public Class frmAssiImportFileBeobachtungen
                     sTargetValue = GetChildValue(oValueMappingChildNode, "Key")
                     sMappingValue = GetChildValue(oValueMappingChildNode, "MappingValue")
                     ' The stored key is the field key, a "|", then the upper-cased source value,
-                    ' for example "F1|BUCHE" gives the source value "BUCHE". Only the second part
-                    ' is used, so a source value that itself contains "|" keeps only the text up
-                    ' to the next "|".
-                    Dim aKey() As String = sTargetValue.Split(CType("|", Char))
+                    ' for example "F1|BUCHE" gives the source value "BUCHE". Everything after the
+                    ' first "|" is used, so a source value that itself contains "|" stays whole.
+                    Dim aKey() As String = sTargetValue.Split(New Char() {"|"c}, 2)
                     If aKey.Length > 1 Then sSourceValue = aKey(1)
 
                     ' The lookup works only because the keys of _DistinctValues are held trimmed
@@ -484,6 +483,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
         ' The file is written as ISO-8859-1, and the XML declaration states that encoding, so Load
         ' reads it back correctly.
         oXMLWriter = New System.Xml.XmlTextWriter(FileName, System.Text.Encoding.GetEncoding("ISO-8859-1"))
+        Try
         With oXMLWriter
             .Formatting = System.Xml.Formatting.Indented
             .Indentation = 4
@@ -573,6 +573,10 @@ Partial Public Class frmAssiImportFileBeobachtungen
 
         oXMLWriter.WriteEndElement()
         oXMLWriter.Close()
+        Catch
+            oXMLWriter.Close()
+            Throw
+        End Try
 
         If System.IO.File.Exists(FileName) Then Return True Else Return False
 

@@ -72,9 +72,14 @@ Partial Public Class frmAssiInitDataBase
 
             If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                 If MemoFieldNames.Count > 0 Then
-                    Select Case oTable.KeyFieldDataType.Name.ToLower
+                    Select Case DataTypeNameKeyField.ToLower
                         Case "Int".ToLower, "Int32".ToLower
-                            KeyFilter = oTable.KeyFieldName & "=" & KeyIndex
+                            Select Case oTable.Table
+                                Case clsTables.eTables.tblAtlas, clsTables.eTables.tblSammlung, clsTables.eTables.tblHerkunft, clsTables.eTables.tblBeobachter
+                                    KeyFilter = oTable.KeyFieldName & "=" & KeyIndex
+                                Case Else
+                                    KeyFilter = oTable.KeyFieldName & "=" & oRow.Item(oTable.KeyFieldName).ToString
+                            End Select
                         Case "guid".ToLower
                             KeyFilter = oTable.GUIDFieldName & "=" & FormatGUID(oRow.Item(oTable.GUIDFieldName).ToString, oCnn, ",", True)
                     End Select
@@ -241,9 +246,14 @@ Partial Public Class frmAssiInitDataBase
 
             If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                 If MemoFieldNames.Count > 0 Then
-                    Select Case oTable.KeyFieldDataType.Name.ToLower
+                    Select Case If(oTable.KeyFieldDataType Is Nothing, "", oTable.KeyFieldDataType.Name.ToLower)
                         Case "Int".ToLower, "Int32".ToLower
-                            KeyFilter = oTable.KeyFieldName & "=" & KeyIndex
+                            Select Case oTable.Table
+                                Case clsTables.eTables.tblAtlas, clsTables.eTables.tblSammlung, clsTables.eTables.tblHerkunft, clsTables.eTables.tblBeobachter
+                                    KeyFilter = oTable.KeyFieldName & "=" & KeyIndex
+                                Case Else
+                                    KeyFilter = oTable.KeyFieldName & "=" & oRowOrgin.Item(oTable.KeyFieldName).ToString
+                            End Select
                         Case "guid".ToLower
                             KeyFilter = oTable.GUIDFieldName & "=" & FormatGUID(oRowOrgin.Item(oTable.GUIDFieldName).ToString, oCnn, ",", True)
                     End Select

@@ -136,10 +136,10 @@ Public Class frmAssiMarkExport
                 ' the year 2000 is appended, so "15.10." becomes 15.10.2000. Because 2000 is a
                 ' leap year, "29.02." still parses. Outside mode 3, or when neither form parses,
                 ' the result stays Nothing.
-                If IsDate(txtWinterStart.Value) Then
-                    Return CDate(txtWinterStart.Value)
-                ElseIf IsDate(txtWinterStart.Value & "2000") Then
-                    Return CDate(txtWinterStart.Value & "2000")
+                If IsDate(txtWinterEnde.Value) Then
+                    Return CDate(txtWinterEnde.Value)
+                ElseIf IsDate(txtWinterEnde.Value & "2000") Then
+                    Return CDate(txtWinterEnde.Value & "2000")
                 End If
 
             End If
@@ -156,10 +156,10 @@ Public Class frmAssiMarkExport
 
                 ' This uses the same rule as WinterEnde: a full date first, then day and month
                 ' with 2000 appended.
-                If IsDate(txtWinterEnde.Value) Then
-                    Return CDate(txtWinterEnde.Value)
-                ElseIf IsDate(txtWinterEnde.Value & "2000") Then
-                    Return CDate(txtWinterEnde.Value & "2000")
+                If IsDate(txtWinterStart.Value) Then
+                    Return CDate(txtWinterStart.Value)
+                ElseIf IsDate(txtWinterStart.Value & "2000") Then
+                    Return CDate(txtWinterStart.Value & "2000")
                 End If
 
             End If

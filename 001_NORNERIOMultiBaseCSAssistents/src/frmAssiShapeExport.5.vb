@@ -330,13 +330,13 @@ Partial Public Class frmAssiShapeExport
                         If Not IsNumeric(txtBatBase_ZentralX.Value) Then Return False
                         If Not IsNumeric(txtBatBase_ZentralY.Value) Then Return False
 
-                        ' These are longitude and latitude bounds. CInt rounds first, so 180.4
-                        ' passes and 180.6 fails.
-                        If CInt(txtBatBase_ZentralX.Value) < -180 Then Return False
-                        If CInt(txtBatBase_ZentralX.Value) > 180 Then Return False
+                        ' These are longitude and latitude bounds, compared without rounding, so
+                        ' 180.4 fails as well as 180.6.
+                        If CDbl(txtBatBase_ZentralX.Value) < -180 Then Return False
+                        If CDbl(txtBatBase_ZentralX.Value) > 180 Then Return False
 
-                        If CInt(txtBatBase_ZentralY.Value) < -90 Then Return False
-                        If CInt(txtBatBase_ZentralY.Value) > 90 Then Return False
+                        If CDbl(txtBatBase_ZentralY.Value) < -90 Then Return False
+                        If CDbl(txtBatBase_ZentralY.Value) > 90 Then Return False
                     End If
 
                     Return True

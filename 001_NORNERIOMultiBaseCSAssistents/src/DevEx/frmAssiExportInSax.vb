@@ -119,7 +119,7 @@ Public Class frmAssiExportInSax
             ' Eintrag hinzufügen
             txtClient.AddItem(oEintrag.Key, oEintrag.Value)
             ' Prüfen, ob Favorit
-            If clsGlobalFunctions.GUID_Equal(strFavorit, oEintrag.Key) Then strID = strFavorit
+            If clsGlobalFunctions.GUID_Equal(strFavorit, oEintrag.Key) Then strID = oEintrag.Key
         Next
 
         ' Favoritenauswahl reaktivieren

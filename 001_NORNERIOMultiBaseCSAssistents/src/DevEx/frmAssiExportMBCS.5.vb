@@ -91,8 +91,8 @@ Partial Public Class frmAssiExportMBCS
     ''' </summary>
     Private Sub optFormatVersion4_CheckedChanged(sender As Object, e As EventArgs) Handles optMBS.CheckedChanged, optXML.CheckedChanged
         If txtFileName.Value.Trim() = "" Then Exit Sub
-        Dim stemp As String = System.IO.Path.GetDirectoryName(txtFileName.Value)
-        If Not stemp.EndsWith(System.IO.Path.DirectorySeparatorChar) Then stemp = stemp & System.IO.Path.DirectorySeparatorChar
+        Dim stemp As String = If(System.IO.Path.GetDirectoryName(txtFileName.Value), System.IO.Path.GetPathRoot(txtFileName.Value))
+        If stemp <> "" AndAlso Not stemp.EndsWith(System.IO.Path.DirectorySeparatorChar) Then stemp = stemp & System.IO.Path.DirectorySeparatorChar
         stemp = stemp & System.IO.Path.GetFileNameWithoutExtension(txtFileName.Value)
         If optXML.Checked Then
             txtFileName.Value = stemp & ".xml"
@@ -214,6 +214,7 @@ Partial Public Class frmAssiExportMBCS
     ''' </summary>
     Private Sub frmAssiExportMBCS_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles MyBase.HelpButtonClicked
         WizardControl_Help(Nothing, Nothing)
+        e.Cancel = True
     End Sub
 
     Private Sub frmAssiExportMBCS_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown

@@ -107,9 +107,11 @@ Public Class frmAssiExportNaturgucker
                 Return
             End If
         Catch ex
-            ' A failed check, as opposed to rejected credentials, escapes the Finish step, so no
-            ' login settings are written.
-            Throw New Exception("Die Zugangsdaten für das Portal naturgucker.de konnten nicht geprüft werden.", ex)
+            ' A failed check, as opposed to rejected credentials, is reported and cancels the
+            ' Finish step, so no login settings are written.
+            Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Nothing, "Zugangsdaten nicht geprüft", "Die Zugangsdaten für das Portal naturgucker.de konnten nicht geprüft werden." & Environment.NewLine & ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            e.Cancel = True
+            Return
         End Try
 
         Reg = _App.NetObjects.Registry

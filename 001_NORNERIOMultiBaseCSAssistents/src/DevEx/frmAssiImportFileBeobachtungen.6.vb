@@ -21,6 +21,44 @@ Partial Public Class frmAssiImportFileBeobachtungen
     ''' </summary>
     Private Sub RefreshDefault_FieldMapping()
 
+        ' These name defaults run before the saved settings in both modes, so a saved choice whose
+        ' column still exists in this file wins over a column called TOLERANZ, ORT, BIOTOP and so on.
+        If _AllFields.ContainsKey("TOLERANZ") Then
+            Me.txt_FieldName_Toleranz.Value = _AllFields("TOLERANZ")
+        ElseIf _AllFields.ContainsKey("ID_TOLERANZ") Then
+            Me.txt_FieldName_Toleranz.Value = _AllFields("ID_TOLERANZ")
+        End If
+        If _AllFields.ContainsKey("ORTSBEZEICHNUNG") Then
+            Me.txt_FieldName_Ortsbezeichnung.Value = _AllFields("ORTSBEZEICHNUNG")
+        ElseIf _AllFields.ContainsKey("FUNDORT") Then
+            Me.txt_FieldName_Ortsbezeichnung.Value = _AllFields("FUNDORT")
+        ElseIf _AllFields.ContainsKey("ORT") Then
+            Me.txt_FieldName_Ortsbezeichnung.Value = _AllFields("ORT")
+        End If
+        If _AllFields.ContainsKey("ORTSBEZEICHNUNG_ZUSATZ") Then
+            Me.txt_FieldName_OrtsbezeichnungZusatz.Value = _AllFields("ORTSBEZEICHNUNG_ZUSATZ")
+        ElseIf _AllFields.ContainsKey("FUNDORT_ZUSATZ") Then
+            Me.txt_FieldName_OrtsbezeichnungZusatz.Value = _AllFields("FUNDORT_ZUSATZ")
+        End If
+
+        If _AllFields.ContainsKey("GUID_ORT") Then
+            Me.txt_FieldName_GUID_Ort.Value = _AllFields("GUID_ORT")
+        End If
+
+        If _AllFields.ContainsKey("BIOTOP") Then
+            Me.txt_FieldName_Biotop.Value = _AllFields("BIOTOP")
+        End If
+
+        If _AllFields.ContainsKey("REGION") Then
+            Me.txt_FieldName_Region.Value = _AllFields("REGION")
+        End If
+
+        If _AllFields.ContainsKey("HOEHE") Then
+            Me.txt_FieldName_Hoehe.Value = _AllFields("HOEHE")
+        ElseIf _AllFields.ContainsKey("HÖHE") Then
+            Me.txt_FieldName_Hoehe.Value = _AllFields("HÖHE")
+        End If
+
         'Default-Settings setzen
         Select Case Me.ImportMode
 
@@ -177,43 +215,6 @@ Partial Public Class frmAssiImportFileBeobachtungen
         End Select
 
 
-        ' These name defaults run after the saved settings in both modes, so a file column called
-        ' TOLERANZ, ORT, BIOTOP and so on replaces a saved choice for the same box.
-        If _AllFields.ContainsKey("TOLERANZ") Then
-            Me.txt_FieldName_Toleranz.Value = _AllFields("TOLERANZ")
-        ElseIf _AllFields.ContainsKey("ID_TOLERANZ") Then
-            Me.txt_FieldName_Toleranz.Value = _AllFields("ID_TOLERANZ")
-        End If
-        If _AllFields.ContainsKey("ORTSBEZEICHNUNG") Then
-            Me.txt_FieldName_Ortsbezeichnung.Value = _AllFields("ORTSBEZEICHNUNG")
-        ElseIf _AllFields.ContainsKey("FUNDORT") Then
-            Me.txt_FieldName_Ortsbezeichnung.Value = _AllFields("FUNDORT")
-        ElseIf _AllFields.ContainsKey("ORT") Then
-            Me.txt_FieldName_Ortsbezeichnung.Value = _AllFields("ORT")
-        End If
-        If _AllFields.ContainsKey("ORTSBEZEICHNUNG_ZUSATZ") Then
-            Me.txt_FieldName_OrtsbezeichnungZusatz.Value = _AllFields("ORTSBEZEICHNUNG_ZUSATZ")
-        ElseIf _AllFields.ContainsKey("FUNDORT_ZUSATZ") Then
-            Me.txt_FieldName_OrtsbezeichnungZusatz.Value = _AllFields("FUNDORT_ZUSATZ")
-        End If
-
-        If _AllFields.ContainsKey("GUID_ORT") Then
-            Me.txt_FieldName_GUID_Ort.Value = _AllFields("GUID_ORT")
-        End If
-
-        If _AllFields.ContainsKey("BIOTOP") Then
-            Me.txt_FieldName_Biotop.Value = _AllFields("BIOTOP")
-        End If
-
-        If _AllFields.ContainsKey("REGION") Then
-            Me.txt_FieldName_Region.Value = _AllFields("REGION")
-        End If
-
-        If _AllFields.ContainsKey("HOEHE") Then
-            Me.txt_FieldName_Hoehe.Value = _AllFields("HOEHE")
-        ElseIf _AllFields.ContainsKey("HÖHE") Then
-            Me.txt_FieldName_Hoehe.Value = _AllFields("HÖHE")
-        End If
 
         '************
         '* Mapping
