@@ -93,7 +93,7 @@ Public Class MapViewer
     ''' overlay as it was.
     ''' </summary>
     Public Shadows Function SelectOverlayLayers() As Boolean
-        Dim oFrm As New frmSelectOverlayLayers(_App)
+        Using oFrm As New frmSelectOverlayLayers(_App)
         Dim OverlayMapsVisible As New Dictionary(Of String, Boolean)
         oFrm.OverlayMaps = OverlayMaps
         For Each Key As String In OverlayMaps.Keys
@@ -108,6 +108,7 @@ Public Class MapViewer
         Next
         RefreshMap(True)
         Return True
+        End Using
     End Function
 
     ''' <summary>

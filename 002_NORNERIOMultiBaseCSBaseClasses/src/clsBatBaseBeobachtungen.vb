@@ -1088,7 +1088,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If Not (Where.Trim = "") Then sql &= " AND " & Where
               sql &= ")"
-              sql &= " AND ROWNUM < 2 ORDER BY Datum,Ringnummer"
+              sql = "SELECT * FROM (" & sql & " ORDER BY Datum,Ringnummer) WHERE ROWNUM < 2"
 
             Case eDBMS.eMySQL
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
@@ -1141,7 +1141,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If Not (Where.Trim = "") Then sql &= " AND " & Where
               sql &= ")"
-              sql &= " AND ROWNUM < 2 ORDER BY Date_Create,Ringnummer"
+              sql = "SELECT * FROM (" & sql & " ORDER BY Date_Create,Ringnummer) WHERE ROWNUM < 2"
 
             Case eDBMS.eMySQL
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
@@ -1232,7 +1232,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If Not (Where.Trim = "") Then sql &= " AND " & Where
               sql &= ")"
-              sql &= " AND ROWNUM < 2 ORDER BY Datum DESC,Ringnummer DESC"
+              sql = "SELECT * FROM (" & sql & " ORDER BY Datum DESC,Ringnummer DESC) WHERE ROWNUM < 2"
 
             Case eDBMS.eMySQL
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
@@ -1283,7 +1283,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If Not (Where.Trim = "") Then sql &= " AND " & Where
               sql &= ")"
-              sql &= " AND ROWNUM < 2 ORDER BY Date_Create DESC,Ringnummer DESC"
+              sql = "SELECT * FROM (" & sql & " ORDER BY Date_Create DESC,Ringnummer DESC) WHERE ROWNUM < 2"
 
             Case eDBMS.eMySQL
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
@@ -1377,7 +1377,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If Not (Where.Trim = "") Then sql &= " AND " & Where
               sql &= ")"
-              sql &= " AND ROWNUM < 2 ORDER BY Datum,Ringnummer"
+              sql = "SELECT * FROM (" & sql & " ORDER BY Datum,Ringnummer) WHERE ROWNUM < 2"
 
             Case eDBMS.eMySQL
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
@@ -1431,7 +1431,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If Not (Where.Trim = "") Then sql &= " AND " & Where
               sql &= ")"
-              sql &= " AND ROWNUM < 2 ORDER BY Date_Create,Ringnummer"
+              sql = "SELECT * FROM (" & sql & " ORDER BY Date_Create,Ringnummer) WHERE ROWNUM < 2"
 
             Case eDBMS.eMySQL
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
@@ -1526,7 +1526,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If Not (Where.Trim = "") Then sql &= " AND " & Where
               sql &= ")"
-              sql &= " AND ROWNUM < 2 ORDER BY Datum DESC,Ringnummer DESC"
+              sql = "SELECT * FROM (" & sql & " ORDER BY Datum DESC,Ringnummer DESC) WHERE ROWNUM < 2"
 
             Case eDBMS.eMySQL
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
@@ -1576,7 +1576,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= "SELECT Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If Not (Where.Trim = "") Then sql &= " AND " & Where
               sql &= ")"
-              sql &= " AND ROWNUM < 2 ORDER BY Date_Create DESC,Ringnummer DESC"
+              sql = "SELECT * FROM (" & sql & " ORDER BY Date_Create DESC,Ringnummer DESC) WHERE ROWNUM < 2"
 
             Case eDBMS.eMySQL
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
@@ -1683,7 +1683,10 @@ Public Class clsBatBaseBeobachtungen
     Try
       Clear()
       Ringnummer = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ringnummer", "tblDaten", "GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
-      If (Ringnummer.Trim = "") Then Return False
+      If (Ringnummer.Trim = "") Then
+        _Ringnummer = ""
+        Return False
+      End If
       _Ringnummer = Ringnummer.Trim
       ReadFromDatabase()
       Return True
@@ -1735,10 +1738,10 @@ Public Class clsBatBaseBeobachtungen
 
       'Neue Ringnummer eintragen
       strDateNow = clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False)
-      ' Matches by ring number, not by the loaded GUIDs, and has no ID_AddIn condition, so every
-      ' tblDaten row carrying the old number is renamed. _Ringnummer must still hold the old
-      ' number here and is replaced only afterwards.
-      sql = "UPDATE tblDaten SET Ringnummer='" & NewRingnummer.Replace("'", "''") & "',Zentrale='" & Zentrale.Replace("'", "''") & "',Date_Changed=" & strDateNow & " WHERE Ringnummer='" & _Ringnummer.Replace("'", "''") & "'"
+      ' Matches by ring number, not by the loaded GUIDs, so every BatBase row (ID_AddIn 13)
+      ' carrying the old number is renamed. _Ringnummer must still hold the old number here and
+      ' is replaced only afterwards.
+      sql = "UPDATE tblDaten SET Ringnummer='" & NewRingnummer.Replace("'", "''") & "',Zentrale='" & Zentrale.Replace("'", "''") & "',Date_Changed=" & strDateNow & " WHERE Ringnummer='" & _Ringnummer.Replace("'", "''") & "' AND ID_AddIn=13"
       _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, sql, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
       _Ringnummer = NewRingnummer

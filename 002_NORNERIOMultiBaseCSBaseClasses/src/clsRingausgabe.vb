@@ -225,7 +225,7 @@ Public Class clsRingausgabe
                 _HasChanges = True
                 _Ausgabedatum = value
             Else
-                If _Ausgabedatum.Value <> value Then
+                If Not value.HasValue OrElse _Ausgabedatum.Value <> value.Value Then
                     _HasChanges = True
                     _Ausgabedatum = value
                 End If

@@ -467,6 +467,8 @@ Public Class ctlActions
         ' Only polygon shapefiles are accepted; other geometry types are rejected with the same
         ' message.
         If Shape.FeatureType <> FeatureType.Polygon Then
+            Shape.Close()
+            Shape.Dispose()
             MessageBox.Show("Die angegebene Shape-Datei kann nicht verwendet werden." & ControlChars.NewLine & ControlChars.NewLine &
             "Bitte wählen Sie eine Polygon-Shapedatei aus.",
             _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -477,6 +479,8 @@ Public Class ctlActions
         CoordinateSystem.FromESRIPRJFile(Pfad)
         ' An EPSG code of 0 means no usable projection was read, so the file is rejected.
         If CoordinateSystem.EPSG = 0 Then
+            Shape.Close()
+            Shape.Dispose()
             MessageBox.Show("Die angegebene Shape-Datei kann nicht verwendet werden." & ControlChars.NewLine & ControlChars.NewLine &
             "Bitte wählen Sie eine Shapedatei mit einem gültigen Projektionssystem aus.",
             _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -140,6 +140,8 @@ Public Class ctlDBUser
             .Value = ""
             If .ShowDialog(_App.System.MainWindow) = DialogResult.OK Then
                 Message = .Value
+            Else
+                Exit Sub
             End If
         End With
 

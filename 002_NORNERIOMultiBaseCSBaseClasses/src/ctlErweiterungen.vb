@@ -97,6 +97,9 @@ Public Class ctlErweiterungen
         chkShowBirdBase.Enabled = True
         chkShowWebTileKarte.Enabled = True
         chkShowFischkataster.Enabled = True
+        chkJahrAutomatisch.Enabled = True
+        chkShowTaxaPflege.Enabled = True
+        txtJahr.Enabled = True
 
         If _App.Version.AppType = clsEnums.eAppType.Home Then
             Header1.Values.Description = "Einige Optionen sind in der MultiBaseCS Home-Edition nicht verfügbar."
@@ -245,7 +248,9 @@ Public Class ctlErweiterungen
 
         _HasChanged = True
 
-        _Options.IsShowModul_BirdBase_Opt = chkShowBirdBase.Checked
+        If (Not IsBirdBase) AndAlso (Not IsBirdBaseZentrale) Then
+            _Options.IsShowModul_BirdBase_Opt = chkShowBirdBase.Checked
+        End If
 
         _ReadSettings = False
         LoadData()

@@ -280,9 +280,9 @@ Partial Public Class ctlFundpunktanzeige
     Private Sub txtZeitraum2_ValueChanged() Handles txtZeitraum2.ValueChanged
         Try
             Me.txtZeitraum1.Value = CStr(Val(txtZeitraum2.Value) - 1)
-            Me._Options.Zeitraum_Jahr_1 = Val(txtZeitraum2.Value)
+            If IsNumber(txtZeitraum2.Value) Then Me._Options.Zeitraum_Jahr_1 = Val(txtZeitraum2.Value)
         Catch ex As Exception
-            txtZeitraum4.Value = ""
+            txtZeitraum1.Value = ""
         End Try
     End Sub
     ''' <summary>
@@ -298,9 +298,8 @@ Partial Public Class ctlFundpunktanzeige
         Dim d4 As Integer = Val(txtZeitraum4.Value)
 
         Dim s As String = "Bitte prüfen Sie die Zeiträume für die Darstellung der Zeitraumkarten."
-        ' Static keeps this count for the life of the control instance, and nothing here resets
-        ' it. Once two failed checks have been counted, the reset below runs on every later
-        ' validation, even when the years are consistent.
+        ' Static keeps this count for the life of the control instance. A passing check resets
+        ' it, so the reset below runs only after two failed checks in a row.
         Static counter As Integer = 0
         Dim hasError As Boolean
         ' Required order is 1 < d2 < d3 < d4. The d4 <= d2 test is already covered by the other
@@ -313,6 +312,8 @@ Partial Public Class ctlFundpunktanzeige
             MessageBox.Show(s, "Inkonsistente  Zeiträume", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtZeitraum2.Focus()
             counter += 1
+        Else
+            counter = 0
         End If
         ' Reset example: entered 1200 becomes 1500, 1510 and 1520; entered 1900 becomes 1900, 1910
         ' and 1920. This always leaves the three years strictly ascending.

@@ -116,6 +116,7 @@ Public Class ctlGMapCache
                     If clsGlobalFunctions.IsNumber(Zoom(0).Trim) Then ZoomStart = CInt(Zoom(0).Trim)
                     If clsGlobalFunctions.IsNumber(Zoom(1).Trim) Then ZoomBis = CInt(Zoom(1).Trim)
                 End If
+                If Zoom.Count <> 2 Then Exit Sub
             Else
                 If clsGlobalFunctions.IsNumber(Eingabe.Value) Then
                     ZoomStart = CInt(Eingabe.Value)
@@ -126,8 +127,8 @@ Public Class ctlGMapCache
             End If
 
             ' An open end of the range falls back to 0 or 30. For example, "5-" deletes zooms 5 to
-            ' 30, "-" deletes 0 to 30, and "7" deletes only 7. Input with more than one dash also
-            ' leaves both ends open.
+            ' 30, "-" deletes 0 to 30, and "7" deletes only 7. Input with more than one dash deletes
+            ' nothing.
             If ZoomBis = -1 Then ZoomBis = 30
             If ZoomStart = -1 Then ZoomStart = 0
 

@@ -63,10 +63,11 @@ Public Class ctlOptions
     Public Function LoadData() As Boolean
         If Me._App Is Nothing Then Return False
 
-        ' These are unlocked first so that a repeated load reflects only the current user's group.
+        ' These are unlocked first so that a repeated load reflects only the current user's group
+        ' (the change log stays locked in the BirdBase edition).
         Me.cboBundesland.IsReadOnly = False
         Me.cboBiotoptyp.IsReadOnly = False
-        Me.chkLogForDaten.Enabled = True
+        Me.chkLogForDaten.Enabled = (Me._App.Version.AppEdition <> clsEnums.eAppEdition.BirdBase)
 
         'Lesezugriff
         If Me._App.User.UserGroup < 4 Then

@@ -97,6 +97,9 @@ Public Class ctlRefListPflege
     End Sub
 
 
+    ' Folder of the connection file last chosen on this page; the text box holds a connection string.
+    Private _LastFolder As String = ""
+
     Private Sub txtReferenzdatenbankConnectionString_UDL_ButtonClick() Handles txtReferenzdatenbankConnectionString.ButtonClick
         Dim ExplorerDialog As OpenFileDialog = Nothing
         Dim FileName As String = ""
@@ -111,9 +114,9 @@ Public Class ctlRefListPflege
             Case Else
                 ExplorerDialog = New OpenFileDialog
                 With ExplorerDialog
-                    If txtReferenzdatenbankConnectionString.Value.Trim <> "" Then
-                        If System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(txtReferenzdatenbankConnectionString.Value)) Then
-                            .InitialDirectory = System.IO.Path.GetDirectoryName(txtReferenzdatenbankConnectionString.Value)
+                    If _LastFolder.Trim <> "" Then
+                        If System.IO.Directory.Exists(_LastFolder) Then
+                            .InitialDirectory = _LastFolder
                         End If
                     End If
                     .Filter = "Microsoft Data Link Datei|*.udl|Connection-String Datei|*.ConnectionString|Alle unterstützen Dateien|*.udl;*.ConnectionString"
@@ -131,6 +134,7 @@ Public Class ctlRefListPflege
                 End With
                 ' A file that no longer exists leaves the current connection unchanged.
                 If Not File.Exists(FileName) Then Exit Sub
+                _LastFolder = System.IO.Path.GetDirectoryName(FileName)
                 ' -----------------------------------------
 
                 udlData = New NORNERIO.Standard.Components.clsUDLData

@@ -118,6 +118,7 @@ Public Class ctlSichtbarkeit
     Public Sub Store()
         If _HasChanged Then
             _Options.Store()
+            _OptionsAdditionalFields.Store()
         End If
     End Sub
     ''' <summary>

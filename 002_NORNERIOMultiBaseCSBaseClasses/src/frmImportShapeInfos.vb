@@ -80,6 +80,7 @@ Public Class frmImportShapeInfos
 		Dim sShapeFile As String = ""
 
 		With txtDataBaseField
+			.Clear()
 			.AddItem("0", "- keine Auswahl -", "", Nothing)
 			.AddItem(CInt(clsEnums.eShapeInfoImportField.Biotop).ToString, "Biotop", "", Nothing)
 			.AddItem(CInt(clsEnums.eShapeInfoImportField.Merkmal).ToString, "Merkmal", "", Nothing)

@@ -218,8 +218,15 @@ Public Class frmSelectOverlayLayers
         End With
 
         ' The table is rebuilt first so that RefreshList binds the grid to a source that already
-        ' holds the new values.
+        ' holds the new values. Visibility toggles not yet confirmed with OK are carried over.
+        Dim Sichtbar As New Dictionary(Of String, Boolean)
+        For Each Record As Record In GridGroupingControl.Table.Records
+            Sichtbar(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Record.GetValue("Key"), ""))) = CBool(Record.GetValue("Sichtbar"))
+        Next
         RefreshData()
+        For Each Row As DataRow In _DataTable.Rows
+            If Sichtbar.ContainsKey(CStr(Row("Key"))) Then Row("Sichtbar") = Sichtbar(CStr(Row("Key")))
+        Next
         RefreshList()
     End Sub
 
