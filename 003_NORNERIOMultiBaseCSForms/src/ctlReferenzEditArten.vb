@@ -428,7 +428,7 @@ Public Class ctlReferenzEditArten
          SystemCode = NZ(_App.NetObjects.Access.DLookup(_RefEditor.DataBase.Connection, "SystemCode", "tblArten", "ID_Art=" & ID_Art, 0, Nothing, True), "")
          sTemp2 = SystemCode
       End If
-      If Not sTemp2.EndsWith(ID_Art) Then
+      If Not (sTemp2 = CStr(ID_Art) OrElse sTemp2.EndsWith("." & ID_Art)) Then
          sTemp2 = SystemCode & "." & ID_Art
       End If
       iPos = sTemp2.IndexOf(".")
@@ -1836,7 +1836,7 @@ Public Class ctlReferenzEditArten
    Private Sub CtlReferenzEditArt_DataChanged(SystemCode As String, ID_Art As Integer) Handles CtlReferenzEditArt.DataChanged
       Dim sTemp As String = SystemCode
       Dim nodes() As TreeNode
-      If Not sTemp.EndsWith(ID_Art) Then
+      If Not (sTemp = CStr(ID_Art) OrElse sTemp.EndsWith("." & ID_Art)) Then
          sTemp = SystemCode & "." & ID_Art
       End If
       nodes = trvArten.Nodes.Find(sTemp, True)

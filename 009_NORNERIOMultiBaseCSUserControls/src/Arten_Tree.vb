@@ -484,7 +484,7 @@ Public Class Arten_Tree
 
         ' Node keys end with the species ID. For example, SystemCode "12.3" with ID_Art 45 gives
         ' "12.3.45".
-        If stemp.EndsWith(CStr(ID_Art)) = False Then
+        If (stemp = CStr(ID_Art) OrElse stemp.EndsWith("." & ID_Art)) = False Then
             stemp = SystemCode & "." & ID_Art
         End If
 

@@ -747,7 +747,7 @@ Public Class frmSearchArtWithTree
 
         Dim sSystemCode As String
         sSystemCode = SystemCode
-        If Not sSystemCode.EndsWith(ID_Art) Then
+        If Not (sSystemCode = CStr(ID_Art) OrElse sSystemCode.EndsWith(cSeperator & ID_Art)) Then
             sSystemCode = SystemCode & cSeperator & ID_Art
         End If
 

@@ -415,9 +415,9 @@ Partial Public Class frmSearchOrte
                     ElseIf aColumnProperty = System.Type.GetType("System.Int32").FullName OrElse aColumnProperty = System.Type.GetType("System.Decimal").FullName Then
                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Filter_Suchtext.Trim) Then
                             If sb_SQLMerker.ToString.Trim = "" Then
-                                sb_SQLMerker.Append("[" & .ColumnName & "] = " & Filter_Suchtext.Trim)
+                                sb_SQLMerker.Append("[" & .ColumnName & "] = " & Double.Parse(Filter_Suchtext.Trim, Globalization.NumberStyles.Any).ToString(Globalization.CultureInfo.InvariantCulture))
                             Else
-                                sb_SQLMerker.Append(" OR [" & .ColumnName & "] = " & Filter_Suchtext.Trim)
+                                sb_SQLMerker.Append(" OR [" & .ColumnName & "] = " & Double.Parse(Filter_Suchtext.Trim, Globalization.NumberStyles.Any).ToString(Globalization.CultureInfo.InvariantCulture))
                             End If
                         End If
                     End If
@@ -442,7 +442,7 @@ Partial Public Class frmSearchOrte
                 End Select
             ElseIf aColumnProperty = System.Type.GetType("System.Int32").FullName OrElse aColumnProperty = System.Type.GetType("System.Decimal").FullName Then
                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Filter_Suchtext.Trim) Then
-                    sb_SQLMerker.Append("[" & strColumnName & "] = " & Filter_Suchtext.Trim)
+                    sb_SQLMerker.Append("[" & strColumnName & "] = " & Double.Parse(Filter_Suchtext.Trim, Globalization.NumberStyles.Any).ToString(Globalization.CultureInfo.InvariantCulture))
                 End If
             End If
         End If

@@ -1478,9 +1478,9 @@ Public Class frmSearchOrte
                     Case GetType(Integer).FullName, GetType(Decimal).FullName
                         If IsNumber(Filter_Suchtext.Trim) = True Then
                             If Where.ToString.Trim = "" Then
-                                Where.Append("[" & Column.ColumnName & "] = " & Filter_Suchtext.Trim)
+                                Where.Append("[" & Column.ColumnName & "] = " & Double.Parse(Filter_Suchtext.Trim, Globalization.NumberStyles.Any).ToString(Globalization.CultureInfo.InvariantCulture))
                             Else
-                                Where.Append(" OR [" & Column.ColumnName & "] = " & Filter_Suchtext.Trim)
+                                Where.Append(" OR [" & Column.ColumnName & "] = " & Double.Parse(Filter_Suchtext.Trim, Globalization.NumberStyles.Any).ToString(Globalization.CultureInfo.InvariantCulture))
                             End If
 
                         End If
@@ -1506,7 +1506,7 @@ Public Class frmSearchOrte
                     End Select
                 Case GetType(Integer).FullName, GetType(Decimal).FullName
                     If IsNumber(Filter_Suchtext.Trim) = True Then
-                        Where.Append("[" & FieldnameGrid & "] = " & Filter_Suchtext.Trim)
+                        Where.Append("[" & FieldnameGrid & "] = " & Double.Parse(Filter_Suchtext.Trim, Globalization.NumberStyles.Any).ToString(Globalization.CultureInfo.InvariantCulture))
                     End If
             End Select
         End If
