@@ -41,6 +41,25 @@ Public Class Part002DataTests
         Assert.Equal(New DateTime(2024, 5, 1), Loaded.Datum.Value.Date)
     End Sub
 
+    ' An observer name typed over the stored one and then taken back keeps the stored observer and adds none.
+    <Fact>
+    Public Sub Observation_TypedObserverTakenBack_KeepsStoredObserver()
+        Dim App = NewSession()
+        Dim B As New clsBeobachtung(App)
+        B.ID_Art = 1001
+        B.Datum = New DateTime(2024, 5, 1)
+        B.Beobachter = "Anna Berg"
+        Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+        Dim Loaded As New clsBeobachtung(App, B.GUID_Daten)
+        Dim Stored = Loaded.GUID_Beobachter
+        Assert.Equal("Anna Berg", Loaded.Beobachter)
+        Loaded.Beobachter = "Unbekannt X"
+        Loaded.Beobachter = "Anna Berg"
+        Assert.True(Loaded.Store(), String.Join("; ", Loaded.LastCanStoreErrors))
+        Assert.Equal(Stored, New clsBeobachtung(App, B.GUID_Daten).GUID_Beobachter)
+        Assert.Equal(0, New clsBeobachter(App, "Unbekannt X", "", "").ID_Beobachter)
+    End Sub
+
     ' Job: the observation list filtered by species counts the stored observations of that species.
     <Fact>
     Public Sub ObservationList_SpeciesFilter_CountsStoredObservation()

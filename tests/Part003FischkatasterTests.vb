@@ -78,6 +78,7 @@ Public Class Part003FischkatasterTests
             Find(Of NORNERIO.Standard.Controls.Eingabe)(Kataster, "txtDatumBefischung").Value = "01.05.2024"
             Find(Of NORNERIO.Standard.Controls.FilterTextBox)(Kataster, "txtBefischer").Value = Fischer.ToString
             Find(Of NORNERIO.Standard.Controls.Eingabe)(Kataster, "txtAbschnitt").Value = "Abschnitt 3"
+            Find(Of NORNERIO.Standard.Controls.Eingabe)(Kataster, "txtDatumGenehmigung").Value = "01.04.2024"
             Dim Fehler As String = ""
             Assert.True(Page.Store(True, Fehler), Fehler)
             Dim Stored = Kataster.GUID_Aufnahme
@@ -97,6 +98,16 @@ Public Class Part003FischkatasterTests
             Assert.Equal(Guid.Parse(Stored), Guid.Parse(Kataster.GUID_Aufnahme))
             Assert.Equal("Mühlenbach", Find(Of NORNERIO.Standard.Controls.Eingabe)(Kataster, "txtGewaesser").Value)
             Assert.Equal("Abschnitt 3", Find(Of NORNERIO.Standard.Controls.Eingabe)(Kataster, "txtAbschnitt").Value)
+            ' An emptied approval date is stored as none.
+            Find(Of NORNERIO.Standard.Controls.Eingabe)(Kataster, "txtDatumGenehmigung").Value = ""
+            Assert.True(Page.Store(True, Fehler), Fehler)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT COUNT(*) FROM tblAufnahme WHERE GUID_Ort=@o AND DatumGenehmigung IS NULL", c)
+                    cmd.Parameters.AddWithValue("o", Bach)
+                    Assert.Equal(1L, CLng(cmd.ExecuteScalar()))
+                End Using
+            End Using
 
             ' Job: a species' catch by length classes, entered in the catch form the page opens: with boundary
             ' length 10, class 5 counts as juvenile and class 12 as adult, stored as two records of the fishing.

@@ -216,7 +216,7 @@ Public Class Part039FaultTests
     Public Sub SearchOrte_TypedText_ListsMatchingPlaces()
         Dim Cs As String = Nothing
         Dim App = NewSession(Cs)
-        For Each n In {"Teich am Wald", "Wiese"}
+        For Each n In {"Teich am Wald 1,5", "Wiese 1,5"}
             Sql(Cs, "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Bemerkung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@p0, @p1, 'Wiese', 0, 0, 0, 1)", Guid.NewGuid, n)
         Next
         Using F As New frmSearchOrte(App, "", "")
@@ -234,6 +234,10 @@ Public Class Part039FaultTests
             Suchfeld.SelectedItem = "- Alle Felder -"
             Pump(100)
             Assert.Equal(1, Grid.Table.Records.Count)
+            ' A German decimal is a number to the numeric columns and text to the others.
+            F.Controls.Find("txtQuery", True)(0).Text = "1,5"
+            PumpUntil(Function() Grid.Table.Records.Count <> 1)
+            Assert.Equal(2, Grid.Table.Records.Count)
         End Using
     End Sub
 
