@@ -679,6 +679,7 @@ Partial Public Class clsFunctions
 
             For Each iLayer In oWMSCapabilities.Capability.Layer.ChildLayers
 
+                If iLayer.Name Is Nothing Then Continue For
                 If iLayer.Name.Trim().ToUpper() = Name.Trim().ToUpper() Then
                     Return iLayer
                 End If
@@ -724,6 +725,7 @@ Partial Public Class clsFunctions
 
             For Each iLayer In oWMSCapabilities.Capability.Layer.ChildLayers
 
+                If iLayer.Name Is Nothing Then Continue For
                 If iLayer.Name.Trim().ToUpper() = Name.Trim().ToUpper() Then
                     Return iLayer
                 End If
