@@ -433,7 +433,12 @@ Partial Public Class clsFunctions
                 Return 0
         End Select
 
-        Zone = Me.CoordSys.GetEPSGForAreaCalculation(oGeometry.Centroid.X, oGeometry.Centroid.Y)
+        Dim CenterX As Double = oGeometry.Centroid.X
+        Dim CenterY As Double = oGeometry.Centroid.Y
+        If EPSG <> 4326 Then
+            Proj.ProjectPoint(CenterX, CenterY, EPSG, 4326)
+        End If
+        Zone = Me.CoordSys.GetEPSGForAreaCalculation(CenterX, CenterY)
         If Zone = 0 Then
             Zone = 6933
         End If
