@@ -22,6 +22,7 @@ Partial Public Class clsFunctions
 
         ' A blank path counts as nothing to delete.
         If ShapeFilePath.Trim = "" Then Return True
+        If Path.GetDirectoryName(ShapeFilePath) = "" Then ShapeFilePath = Path.Combine(".", ShapeFilePath)
         If File.Exists(Path.GetDirectoryName(ShapeFilePath) & "\" & Path.GetFileNameWithoutExtension(ShapeFilePath) & ".dbf") = True Then
             File.Delete(Path.GetDirectoryName(ShapeFilePath) & "\" & Path.GetFileNameWithoutExtension(ShapeFilePath) & ".dbf")
             If File.Exists(Path.GetDirectoryName(ShapeFilePath) & "\" & Path.GetFileNameWithoutExtension(ShapeFilePath) & ".dbf") = True Then
@@ -188,7 +189,7 @@ Partial Public Class clsFunctions
         Dim DiffX As Double
 
         For i As Integer = 0 To oPoly.NumPoints - 1
-            If oPoly.Coordinates(i).X < Xmin Or Xmin = 0 Then
+            If i = 0 OrElse oPoly.Coordinates(i).X < Xmin Then
                 Xmin = oPoly.Coordinates(i).X
                 MinIndex = i
             End If
@@ -270,7 +271,12 @@ Partial Public Class clsFunctions
 
                 ' Millisekunde counts sixtieths of a second, so /3600 turns it into minutes.
                 ' Example: 52.5125 gives 30 + 45/60 = 30.75 minutes.
-                Result = CDbl_DE(Minute + Sekunde / 60 + CDbl(Millisekunde / 3600)).ToString("00.00000")
+                Dim Minuten As Double = Math.Round(Minute + Sekunde / 60 + CDbl(Millisekunde / 3600), 5, MidpointRounding.AwayFromZero)
+                If Minuten >= 60 Then
+                    Minuten -= 60
+                    If Dezimalgrad < 0 Then Grad -= 1 Else Grad += 1
+                End If
+                Result = CDbl_DE(Minuten).ToString("00.00000")
 
                 If IsBreite Then
                     ' The hemisphere comes from Dezimalgrad, not Grad, because Grad is 0 for
