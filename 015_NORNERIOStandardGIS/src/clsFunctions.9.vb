@@ -266,7 +266,7 @@ Partial Public Class clsFunctions
             Next
             ' The ring is always written closed: if the first and last coordinates differ, the
             ' first one is repeated.
-            If (oCoordinateFirst.X <> oCoordinateLast.X) Or (oCoordinateFirst.Y <> oCoordinateLast.Y) Then
+            If oCoordinateFirst IsNot Nothing AndAlso ((oCoordinateFirst.X <> oCoordinateLast.X) Or (oCoordinateFirst.Y <> oCoordinateLast.Y)) Then
                 SB.Append(oCoordinateFirst.X & "|" & oCoordinateFirst.Y & "|")
             End If
             Return SB.ToString
@@ -490,6 +490,7 @@ Partial Public Class clsFunctions
         Dim MS As System.IO.MemoryStream
         Dim Bytes() As Byte
         Dim Engine As New SqlCeEngine
+        Try
         Engine.LocalConnectionString = "Datasource=" & Filename
         Engine.CreateDatabase()
         Application.DoEvents()
@@ -595,15 +596,17 @@ Partial Public Class clsFunctions
             If IsCanceled Then Exit For
         Next
 
-        Img?.Dispose()
-        Img = Nothing
-        oProgress?.CloseProgress()
-        oProgress?.Dispose()
-        oProgress = Nothing
-        Access.CloseConnection(Connection, True)
-
         ' On cancel the tiles inserted so far stay in the file, but the result is False.
         Return Not IsCanceled
+        Finally
+            Img?.Dispose()
+            Img = Nothing
+            oProgress?.CloseProgress()
+            oProgress?.Dispose()
+            oProgress = Nothing
+            If Access IsNot Nothing Then Access.CloseConnection(Connection, True)
+            Engine.Dispose()
+        End Try
     End Function
 
 #End Region
