@@ -27,9 +27,11 @@ Partial Public Class GMapViewer
 
             For Each oLine As GMapRoute In oOverlay.Overlay.Routes
                 ' A 20 px wide pen gives the line a click tolerance of about 10 px on each side.
-                If oLine.IsInside(CInt(oPointLocal.X), CInt(oPointLocal.Y), New Pen(Color.Red, 20)) Then
-                    oItemsSelected.Add(oLine)
-                End If
+                Using oPen As New Pen(Color.Red, 20)
+                    If oLine.IsInside(CInt(oPointLocal.X), CInt(oPointLocal.Y), oPen) Then
+                        oItemsSelected.Add(oLine)
+                    End If
+                End Using
             Next
 
             For Each oMarker As GMapMarker In oOverlay.Overlay.Markers
