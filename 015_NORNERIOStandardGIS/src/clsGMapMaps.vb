@@ -513,6 +513,7 @@ Public Class clsGMapMaps
                             TileHeight = 256
                             ' ScaleDenominator is a "|"-separated list parsed with CDbl_DE, one
                             ' value per zoom level, in the same order as MatrixSize.
+                            Scales = Nothing
                             ScaleDenominator = NZ(Row("ScaleDenominator"), "").ToString
                             If ScaleDenominator.Trim <> "" Then
                                 sScaleDenominator = ScaleDenominator.Split("|")
@@ -525,6 +526,7 @@ Public Class clsGMapMaps
                             ' MatrixSize has the form "width,height|width,height|…", with integer
                             ' tile counts per level. An entry without a comma or with a
                             ' non-integer part throws, which stops the whole load.
+                            Sizes = Nothing
                             MatrixSize = NZ(Row("MatrixSize"), "").ToString
                             If MatrixSize.Trim <> "" Then
                                 MatrixSizeTemp = MatrixSize.Split("|")
@@ -656,6 +658,7 @@ Public Class clsGMapMaps
                         If IsNumber(GetXMLChildValue(Node, "OriginX")) = True Then TopLeftLon = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(GetXMLChildValue(Node, "OriginX"), 0))
                         If IsNumber(GetXMLChildValue(Node, "OriginY")) = True Then TopLeftLat = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(GetXMLChildValue(Node, "OriginY"), 0))
 
+                        Scales = Nothing
                         ScaleDenominator = NZ(GetXMLChildValue(Node, "ScaleDenominator"), "").ToString
                         If ScaleDenominator.Trim <> "" Then
                             sScaleDenominator = ScaleDenominator.Split("|")
@@ -665,6 +668,7 @@ Public Class clsGMapMaps
                             Next
                         End If
 
+                        Sizes = Nothing
                         MatrixSize = NZ(GetXMLChildValue(Node, "MatrixSize"), "").ToString
                         If MatrixSize.Trim <> "" Then
                             MatrixSizeTemp = MatrixSize.Split("|")
