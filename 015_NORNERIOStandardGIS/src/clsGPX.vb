@@ -2,6 +2,7 @@ Imports NetTopologySuite.Geometries
 Imports DotSpatial.Data
 Imports DotSpatial.Projections
 Imports System.Xml
+Imports System.Globalization
 Imports ProjNet
 Imports ProjNet.CoordinateSystems
 
@@ -501,12 +502,14 @@ Public Class clsGPX
 
             With oXMLObj
                 .WriteStartElement("metadata")
-                .WriteStartElement("bounds")
-                .WriteAttributeString("minlon", mExtent.MinX.ToString.Replace(",", "."))
-                .WriteAttributeString("minlat", mExtent.MinY.ToString.Replace(",", "."))
-                .WriteAttributeString("maxlon", mExtent.MaxX.ToString.Replace(",", "."))
-                .WriteAttributeString("maxlat", mExtent.MaxY.ToString.Replace(",", "."))
-                .WriteEndElement()
+                If mExtent IsNot Nothing Then
+                    .WriteStartElement("bounds")
+                    .WriteAttributeString("minlon", mExtent.MinX.ToString.Replace(",", "."))
+                    .WriteAttributeString("minlat", mExtent.MinY.ToString.Replace(",", "."))
+                    .WriteAttributeString("maxlon", mExtent.MaxX.ToString.Replace(",", "."))
+                    .WriteAttributeString("maxlat", mExtent.MaxY.ToString.Replace(",", "."))
+                    .WriteEndElement()
+                End If
                 .WriteStartElement("link")
                 .WriteAttributeString("href", "http://www.species-survey.example")
                 WriteElement(oXMLObj, "text", "MultiBaseCS - Die moderne Artenerfassung")
@@ -583,15 +586,17 @@ Public Class clsGPX
 
             Next
 
-            'ATTENTION: Firma Garmin speichert Koordinaten neuerdings mit PUNKT und nicht KOMMA (dann kann es Probleme beim konv. geben. Deshalb  Komma erzwingen
-            x = oNode.Attributes("lon").Value.Replace(".", ",")
-            y = oNode.Attributes("lat").Value.Replace(".", ",")
+            'ATTENTION: Firma Garmin speichert Koordinaten neuerdings mit PUNKT und nicht KOMMA (dann kann es Probleme beim konv. geben. Deshalb  Punkt erzwingen
+            Dim dX As Double
+            Dim dY As Double
+            x = oNode.Attributes("lon").Value
+            y = oNode.Attributes("lat").Value
 
-            ' Swapping point for comma lets IsNumeric and CDbl read the decimals only where the
-            ' current culture uses the comma as decimal separator, e.g. "7.5" becomes "7,5".
+            ' Coordinates are read with point or comma as decimal separator, whatever the
+            ' current culture, e.g. "7.5" and "7,5" both give 7.5.
             ' Non-numeric coordinates drop the waypoint silently and still return True.
-            If IsNumeric(x) = True And IsNumeric(y) Then
-                oCord = New Coordinate(CDbl(x), CDbl(y))
+            If ParseCoordinate(x, dX) And ParseCoordinate(y, dY) Then
+                oCord = New Coordinate(dX, dY)
                 mItem = New clsGPXItem
                 With mItem
                     .Name = mFeatureName
@@ -606,6 +611,9 @@ Public Class clsGPX
         Catch ex As Exception
             Return False
         End Try
+    End Function
+    Private Function ParseCoordinate(ByVal Value As String, ByRef Result As Double) As Boolean
+        Return Double.TryParse(Value.Replace(",", "."), NumberStyles.Float, CultureInfo.InvariantCulture, Result)
     End Function
     Private Function Insert_TRK(ByVal oNode As XmlNode) As Boolean
         Dim oChild As XmlNode = Nothing
@@ -646,10 +654,12 @@ Public Class clsGPX
                         For x = 0 To oInsideChild.ChildNodes.Count - 1
                             oChild = oInsideChild.ChildNodes.Item(x)
                             If oChild.Name.Trim.ToLower = "trkpt" Then
-                                y = oChild.Attributes("lon").Value.Replace(".", ",")
-                                z = oChild.Attributes("lat").Value.Replace(".", ",")
-                                If IsNumeric(y) = True And IsNumeric(z) Then
-                                    oCord = New Coordinate(CDbl(y), CDbl(z))
+                                Dim dY As Double
+                                Dim dZ As Double
+                                y = oChild.Attributes("lon").Value
+                                z = oChild.Attributes("lat").Value
+                                If ParseCoordinate(y, dY) And ParseCoordinate(z, dZ) Then
+                                    oCord = New Coordinate(dY, dZ)
                                     mLines.Add(oCord)
                                 End If
                             End If
@@ -739,10 +749,12 @@ Public Class clsGPX
 
                 Select Case oChild.Name.Trim.ToLower
                     Case "rtept"
-                        x = oChild.Attributes("lon").Value.Replace(".", ",")
-                        y = oChild.Attributes("lat").Value.Replace(".", ",")
-                        If IsNumeric(x) = True And IsNumeric(y) Then
-                            oCord = New Coordinate(CDbl(x), CDbl(y))
+                        Dim dX As Double
+                        Dim dY As Double
+                        x = oChild.Attributes("lon").Value
+                        y = oChild.Attributes("lat").Value
+                        If ParseCoordinate(x, dX) And ParseCoordinate(y, dY) Then
+                            oCord = New Coordinate(dX, dY)
                             mLines.Add(oCord)
                         End If
 
