@@ -76,6 +76,7 @@ Public Class clsGeoNames
         Try
             Response = request.GetResponse
             If Response.StatusCode <> HttpStatusCode.OK Then
+                Response.Close()
                 Return listgn
             End If
         Catch ex As Exception
@@ -84,7 +85,10 @@ Public Class clsGeoNames
         End Try
 
         'Response geliefert --> jetzt untersuchen
-        Dim xdoc = New XPathDocument(Response.GetResponseStream)
+        Dim xdoc As XPathDocument
+        Using Response
+            xdoc = New XPathDocument(Response.GetResponseStream)
+        End Using
         Dim xnav As XPathNavigator = xdoc.CreateNavigator
         xnav.MoveToRoot()
 
@@ -93,8 +97,8 @@ Public Class clsGeoNames
 
         Do While xitr.MoveNext
             Dim gnd As New GeoNameData
-            If xitr.Current.SelectSingleNode("title") IsNot Nothing Then gnd.title = xitr.Current.SelectSingleNode("title").InnerXml
-            If xitr.Current.SelectSingleNode("summary") IsNot Nothing Then gnd.summary = xitr.Current.SelectSingleNode("summary").InnerXml
+            If xitr.Current.SelectSingleNode("title") IsNot Nothing Then gnd.title = xitr.Current.SelectSingleNode("title").Value
+            If xitr.Current.SelectSingleNode("summary") IsNot Nothing Then gnd.summary = xitr.Current.SelectSingleNode("summary").Value
             If xitr.Current.SelectSingleNode("elevation") IsNot Nothing Then If clsGlobalFunctions.IsNumber(xitr.Current.SelectSingleNode("elevation").InnerXml) Then gnd.elevation = CInt(xitr.Current.SelectSingleNode("elevation").InnerXml)
             ' The decimal point is turned into a comma before CDbl_DE converts the value.
             If xitr.Current.SelectSingleNode("lng") IsNot Nothing Then If clsGlobalFunctions.IsNumber(xitr.Current.SelectSingleNode("lng").InnerXml) Then gnd.xWGS84 = clsGlobalFunctions.CDbl_DE(xitr.Current.SelectSingleNode("lng").InnerXml.Replace(".", ","))
@@ -118,7 +122,7 @@ Public Class clsGeoNames
         Geoname = Geoname.Replace("ß", "ss")
 
         ' Results are always requested in German.
-        Dim URL As String = ServerURL & "/wikipediaSearch?q=" & Geoname & "&maxRows=" & MaxRows & "&username=" & _UserName & "&lang=de"
+        Dim URL As String = ServerURL & "/wikipediaSearch?q=" & Uri.EscapeDataString(Geoname) & "&maxRows=" & MaxRows & "&username=" & _UserName & "&lang=de"
 
         Return GetListFromURL(URL)
     End Function
@@ -148,7 +152,7 @@ Public Class clsGeoNames
 
         ' Coordinates go into the query with a decimal point even when the current culture formats
         ' them with a comma.
-        Dim URL As String = ServerURL & "/srtm3?lat=" & yWGS84.ToString.Replace(",", ".") & "&lng=" & xWGS84.ToString.Replace(",", ".") & "&username=YOUR_GEONAMES_USERNAME"
+        Dim URL As String = ServerURL & "/srtm3?lat=" & yWGS84.ToString.Replace(",", ".") & "&lng=" & xWGS84.ToString.Replace(",", ".") & "&username=" & _UserName
 
         Dim l_request As HttpWebRequest
         Dim l_response As HttpWebResponse
@@ -168,11 +172,13 @@ Public Class clsGeoNames
 
             Try
                 l_response = l_request.GetResponse
-                If l_response.StatusCode <> HttpStatusCode.OK Then Continue For
+                If l_response.StatusCode <> HttpStatusCode.OK Then
+                    l_response.Close()
+                    Continue For
+                End If
             Catch ex As Exception
-                ' A timeout is recognised only by the word in the message text, matched without
-                ' regard to case.
-                If ex.Message.ToLower.Contains("Timeout".ToLower) Then
+                ' A timeout is recognised by the status of the web exception.
+                If TypeOf ex Is WebException AndAlso DirectCast(ex, WebException).Status = WebExceptionStatus.Timeout Then
                     _HasTimeOut = True
                 End If
                 sError = ex.Message
@@ -182,6 +188,8 @@ Public Class clsGeoNames
             l_res_stream = l_response.GetResponseStream
             Dim sr = New System.IO.StreamReader(l_res_stream, System.Text.Encoding.UTF8)
             l_str_response = sr.ReadToEnd.Trim
+            sr.Close()
+            l_response.Close()
 
             If clsGlobalFunctions.IsNumber(l_str_response) Then
                 ' The sign is dropped and anything above 9000 counts as invalid, so -12 becomes 12
