@@ -294,6 +294,7 @@ Public Class clsGeoPackage
       oCmd.Parameters.Add("@BinValue", DbType.Binary, Integer.MaxValue - 1)
       oCmd.Parameters("@BinValue").Value = oWriter.Write(feat.Geometry)
       oCmd.ExecuteNonQuery()
+      oCmd.Dispose()
 
       If oProgress IsNot Nothing Then
         oProgress.PerformStep()
@@ -310,19 +311,19 @@ Public Class clsGeoPackage
     oRes = Access.GetDataSet(_Cnn, "SELECT * FROM gpkg_contents WHERE LOWER(table_name)='" & FeatureSetName.ToLower & "'")
     If oRes.Tables(0).Rows.Count > 0 Then
       Sb.Clear()
-      If CDbl(oRes.Tables(0).Rows(0).Item("min_x")) > oFeatureSet.Extent.MinX Then
+      If oRes.Tables(0).Rows(0).IsNull("min_x") OrElse CDbl(oRes.Tables(0).Rows(0).Item("min_x")) > oFeatureSet.Extent.MinX Then
         If Sb.Length > 0 Then Sb.Append(",")
         Sb.Append("min_x=" & oFeatureSet.Extent.MinX.ToString.Replace(",", "."))
       End If
-      If CDbl(oRes.Tables(0).Rows(0).Item("min_y")) > oFeatureSet.Extent.MinY Then
+      If oRes.Tables(0).Rows(0).IsNull("min_y") OrElse CDbl(oRes.Tables(0).Rows(0).Item("min_y")) > oFeatureSet.Extent.MinY Then
         If Sb.Length > 0 Then Sb.Append(",")
         Sb.Append("min_y=" & oFeatureSet.Extent.MinY.ToString.Replace(",", "."))
       End If
-      If CDbl(oRes.Tables(0).Rows(0).Item("max_x")) < oFeatureSet.Extent.MaxX Then
+      If oRes.Tables(0).Rows(0).IsNull("max_x") OrElse CDbl(oRes.Tables(0).Rows(0).Item("max_x")) < oFeatureSet.Extent.MaxX Then
         If Sb.Length > 0 Then Sb.Append(",")
         Sb.Append("max_x=" & oFeatureSet.Extent.MaxX.ToString.Replace(",", "."))
       End If
-      If CDbl(oRes.Tables(0).Rows(0).Item("max_y")) < oFeatureSet.Extent.MaxY Then
+      If oRes.Tables(0).Rows(0).IsNull("max_y") OrElse CDbl(oRes.Tables(0).Rows(0).Item("max_y")) < oFeatureSet.Extent.MaxY Then
         If Sb.Length > 0 Then Sb.Append(",")
         Sb.Append("max_y=" & oFeatureSet.Extent.MaxY.ToString.Replace(",", "."))
       End If
@@ -474,7 +475,7 @@ Public Class clsGeoPackage
         oFC = New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
     End Select
 
-    oPM = New PrecisionModel(PrecisionModels.FloatingSingle)
+    oPM = New PrecisionModel(PrecisionModels.Floating)
     oCSF = NetTopologySuite.NtsGeometryServices.Instance.DefaultCoordinateSequenceFactory
 
     oRead = New GeoPackageGeoReader(oCSF, oPM)
