@@ -301,7 +301,9 @@ Public Class clsGeoRefImage
 		If _Image Is Nothing Then
 			If oStream IsNot Nothing Then
 				Try
-					_Image = Image.FromStream(oStream, True)
+					Using oLoaded As Image = Image.FromStream(oStream, True)
+						_Image = New Bitmap(oLoaded)
+					End Using
 					If oStream Is Nothing Then
 					Else
 						oStream.Close()
@@ -319,7 +321,9 @@ Public Class clsGeoRefImage
 		If _Image Is Nothing Then
 			If oStream IsNot Nothing Then
 				Try
-					_Image = Image.FromStream(oStream, False)
+					Using oLoaded As Image = Image.FromStream(oStream, False)
+						_Image = New Bitmap(oLoaded)
+					End Using
 					If oStream Is Nothing Then
 					Else
 						oStream.Close()
@@ -376,6 +380,7 @@ Public Class clsGeoRefImage
 			End If
 			Try
 				oScaledBitmap = New Bitmap(_Image, CInt(_Image.Width * _Scale), CInt(_Image.Height * _Scale))
+				_Image.Dispose()
 				_Image = oScaledBitmap
 			Catch ex As Exception
 				' A failed resize leaves no image and a zero extent, and _IsValid stays False.
@@ -402,6 +407,7 @@ Public Class clsGeoRefImage
 					Next
 				Next
 			Next
+			_Image.Dispose()
 			_Image = oScaledBitmap
 		End If
 
@@ -673,6 +679,7 @@ Public Class clsGeoRefImage
 
 		Dim oLocation As System.Drawing.Point = Me.GetImagePoint(Coordinate.X, Coordinate.Y, _PROJ4)
 
+		CheckPixelFormat()
 		Using oFormat As New StringFormat, Borderbrush As New SolidBrush(BorderColor), ForeBrush As New SolidBrush(FontColor)
 			oFormat.FormatFlags = FormatFlags
 			oFormat.Alignment = HAlignment
@@ -708,6 +715,7 @@ Public Class clsGeoRefImage
 						  Optional ByVal VAlignment As StringAlignment = StringAlignment.Center,
 						  Optional ByVal FormatFlags As StringFormatFlags = Nothing)
 
+		CheckPixelFormat()
 		Using oFormat As New StringFormat, ForeBrush As New SolidBrush(FontColor)
 			oFormat.FormatFlags = FormatFlags
 			oFormat.Alignment = HAlignment
@@ -727,6 +735,7 @@ Public Class clsGeoRefImage
 								   Optional ByVal VAlignment As StringAlignment = StringAlignment.Center,
 								   Optional ByVal FormatFlags As StringFormatFlags = Nothing)
 
+		CheckPixelFormat()
 		Using oFormat As New StringFormat, Borderbrush As New SolidBrush(BorderColor), ForeBrush As New SolidBrush(FontColor)
 			oFormat.FormatFlags = FormatFlags
 			oFormat.Alignment = HAlignment
@@ -761,6 +770,7 @@ Public Class clsGeoRefImage
 		Dim oLocation As System.Drawing.Point = Me.GetImagePoint(Coordinate.X, Coordinate.Y, _PROJ4)
 
 
+		CheckPixelFormat()
 		Using oFormat As New StringFormat, ForeBrush As New SolidBrush(FontColor)
 			oFormat.FormatFlags = FormatFlags
 			oFormat.Alignment = HAlignment
@@ -791,6 +801,7 @@ Public Class clsGeoRefImage
 		End If
 
 
+		CheckPixelFormat()
 		Using oPen As New Pen(Color, Width)
 			oPen.DashStyle = LineDashStyle
 			Using oGraphic As Graphics = Graphics.FromImage(_Image)
@@ -998,7 +1009,9 @@ Public Class clsGeoRefImage
 
 		' The extent and PROJ4 come from the service's image rather than from the request, so they
 		' may differ from the requested area.
+		Dim oOldImage As Image = Me._Image
 		Me._Image = oService.Image
+		If oOldImage IsNot Nothing AndAlso oOldImage IsNot Me._Image Then oOldImage.Dispose()
 		Me._xLeft = oService.ImageExtent.MinX
 		Me._yTop = oService.ImageExtent.MaxY
 		Me._yBottom = oService.ImageExtent.MinY
@@ -1246,6 +1259,7 @@ Public Class clsGeoRefImage
 		End While
 
 		If bBitmapOk = False Then
+			If bmpDestination IsNot Nothing Then bmpDestination.Dispose()
 			Me.Clear()
 			Return False
 		End If
@@ -1405,7 +1419,9 @@ Public Class clsGeoRefImage
 	Private Sub CheckPixelFormat()
 		If _Image Is Nothing Then Exit Sub
 		If _Image.PixelFormat = System.Drawing.Imaging.PixelFormat.Format32bppArgb Then Exit Sub
+		Dim oOldImage As Image = _Image
 		_Image = ConvertTo(_Image, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+		oOldImage.Dispose()
 	End Sub
 
 	Private Function ConvertTo(InBitmap As Image, ToPixelFormat As System.Drawing.Imaging.PixelFormat) As Bitmap
@@ -1439,6 +1455,7 @@ Public Class clsGeoRefImage
 			_Bitmap.MakeTransparent(Color)
 
 			' From here on, _Image and _Bitmap refer to the same bitmap.
+			_Image.Dispose()
 			_Image = _Bitmap
 			Return True
 		Catch ex As Exception
