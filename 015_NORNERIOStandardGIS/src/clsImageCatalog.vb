@@ -455,6 +455,7 @@ Public Class clsImageCatalog
         Dim Dateien As ArrayList
         Dim value As Integer = 0
         Dim Progress As New frmProgress(False)
+        Dim xmlWriter As Xml.XmlTextWriter = Nothing
 
         Try
             If _XMLDataFile.Trim = "" Then
@@ -492,7 +493,7 @@ Public Class clsImageCatalog
 
             ' The file is written as UTF-16 because of UnicodeEncoding.
             Dim xmlenc As New System.Text.UnicodeEncoding()
-            Dim xmlWriter As New Xml.XmlTextWriter(_XMLDataFile, xmlenc)
+            xmlWriter = New Xml.XmlTextWriter(_XMLDataFile, xmlenc)
 
             With xmlWriter
                 .Formatting = Xml.Formatting.Indented
@@ -567,8 +568,8 @@ Public Class clsImageCatalog
                         .WriteStartElement("z:row")
                         .WriteAttributeString("ID", NewID.ToString)
                         .WriteAttributeString("Pfad", RasterFile.FullName)
-                        ' Decimal commas become dots here, and ReadXMLFile turns them back into
-                        ' commas before conversion.
+                        ' Decimal commas become dots here, and ReadXMLFile parses them with the
+                        ' invariant culture.
                         .WriteAttributeString("X", _ImageData.xLeft.ToString.Replace(",", "."))
                         .WriteAttributeString("Y", _ImageData.yTop.ToString.Replace(",", "."))
                         .WriteAttributeString("PicWidth", _ImageData.Width.ToString)
@@ -606,6 +607,9 @@ Public Class clsImageCatalog
 
             Return True
         Catch ex As Exception
+            If xmlWriter Is Nothing = False Then
+                xmlWriter.Close()
+            End If
             Progress.HasFinished = True
             MessageBox.Show("Das Einlesen der Karten-Parameter wurde mit einem Fehler abgebrochen.",
                                 _AppTitle, MessageBoxButtons.OK,
@@ -624,6 +628,7 @@ Public Class clsImageCatalog
     Private Function ReadXMLFile() As DataTable
         Dim DT As New DataTable
         Dim neueZeile As DataRow
+        Dim sr As System.Xml.XmlTextReader = Nothing
 
         Try
             If File.Exists(_XMLDataFile) = False Then
@@ -643,7 +648,7 @@ Public Class clsImageCatalog
                 .Columns.Add("UserName", System.Type.GetType("System.String"))
             End With
 
-            Dim sr As New System.Xml.XmlTextReader(_XMLDataFile)
+            sr = New System.Xml.XmlTextReader(_XMLDataFile)
             ' DTD processing is prohibited, so a file carrying a DTD fails to load and Nothing is
             ' returned.
             sr.DtdProcessing = Xml.DtdProcessing.Prohibit
@@ -656,15 +661,15 @@ Public Class clsImageCatalog
                                     neueZeile = DT.NewRow
                                     neueZeile("ID") = .GetAttribute("ID")
                                     neueZeile("UserName") = .GetAttribute("UserName")
-                                    ' Dots written by SaveImageDataToXMLFile are turned back into
-                                    ' commas before the string is converted into the Double
+                                    ' Dots written by SaveImageDataToXMLFile are parsed with the
+                                    ' invariant culture before the value is stored in the Double
                                     ' column.
-                                    neueZeile("BAy") = .GetAttribute("BAy").Replace(".", ",")
-                                    neueZeile("BAx") = .GetAttribute("BAx").Replace(".", ",")
+                                    neueZeile("BAy") = Double.Parse(.GetAttribute("BAy"), System.Globalization.CultureInfo.InvariantCulture)
+                                    neueZeile("BAx") = Double.Parse(.GetAttribute("BAx"), System.Globalization.CultureInfo.InvariantCulture)
                                     neueZeile("PicHeight") = .GetAttribute("PicHeight")
                                     neueZeile("PicWidth") = .GetAttribute("PicWidth")
-                                    neueZeile("Y") = .GetAttribute("Y").Replace(".", ",")
-                                    neueZeile("X") = .GetAttribute("X").Replace(".", ",")
+                                    neueZeile("Y") = Double.Parse(.GetAttribute("Y"), System.Globalization.CultureInfo.InvariantCulture)
+                                    neueZeile("X") = Double.Parse(.GetAttribute("X"), System.Globalization.CultureInfo.InvariantCulture)
                                     neueZeile("Pfad") = .GetAttribute("Pfad")
                                     neueZeile("EPSG") = .GetAttribute("EPSG")
                                     DT.Rows.Add(neueZeile)
@@ -675,6 +680,9 @@ Public Class clsImageCatalog
             End With
             Return DT
         Catch ex As Exception
+            If sr Is Nothing = False Then
+                sr.Close()
+            End If
             Return Nothing
         End Try
     End Function
@@ -1141,6 +1149,7 @@ Public Class clsImageCatalog
 
             End If
 
+            gr.Dispose()
             GC.Collect()
 
             ' Wenn ein Bild erstellt worden ist, 
