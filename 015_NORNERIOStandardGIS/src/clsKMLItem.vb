@@ -169,8 +169,8 @@ Public Class clsKMLItem
 
         _GeometryType = eGeometryType.Polygon
         _Coordinates_Polygons_OuterBoundary = New List(Of String)
-        ' Every coordinate that Coordinates yields goes into this single ring string.
-        For Each oCoordinatePolygon In oGeometryPolygon.Coordinates
+        ' Every coordinate of the outer shell goes into this single ring string.
+        For Each oCoordinatePolygon In oGeometryPolygon.Shell.Coordinates
             If oBeginCoordinate Is Nothing Then
                 oBeginCoordinate = oCoordinatePolygon
             End If
@@ -208,7 +208,7 @@ Public Class clsKMLItem
             oEndCoordinate = Nothing
             oStringBuilder.Clear()
 
-            For Each oCoordinatePolygon In oPolygon.Coordinates
+            For Each oCoordinatePolygon In oPolygon.Shell.Coordinates
                 If oBeginCoordinate Is Nothing Then
                     oBeginCoordinate = oCoordinatePolygon
                 End If
