@@ -954,7 +954,7 @@ Public Class clsMapOverlay
         IconFundpunkt = oOverlay.IconFundpunkt
         IconSize = oOverlay.IconSize
         IconVerlauf = oOverlay.IconVerlauf
-        IconImage = oOverlay.IconImage
+        IconImage = If(oOverlay.IconImage Is Nothing, Nothing, DirectCast(oOverlay.IconImage.Clone(), Image))
         IconFile = oOverlay.IconFile
         IsShowCenterPoints = oOverlay.IsShowCenterPoints
         IsVisible = oOverlay.IsVisible
@@ -1333,7 +1333,7 @@ Public Class clsMapOverlay
         If Overlay IsNot Nothing Then Overlay.IstSichtbar = IsVisible AndAlso VectorVisible
         If OverlayCenter IsNot Nothing Then OverlayCenter.IstSichtbar = IsVisible AndAlso IsShowCenterPoints
 
-        If Not IsVisible Then Exit Sub
+        If Not IsVisible OrElse Overlay Is Nothing Then Exit Sub
 
         If IsVisible Then
             Dim oColor = Color.FromArgb(Alpha, FillColor)
