@@ -165,10 +165,11 @@ Public Class clsPolygonRasters
                         Case eRasterStep.Stufe_3
                             RasterX = 0.125
                     End Select
-                    GetChildRasters(oGeometry, xMin, yMin, RasterStep, oRasters_Contains, oRasters_Intersect)
-                    GetChildRasters(oGeometry, xMin, yMin + RasterX, RasterStep, oRasters_Contains, oRasters_Intersect)
-                    GetChildRasters(oGeometry, xMin + RasterX, yMin, RasterStep, oRasters_Contains, oRasters_Intersect)
-                    GetChildRasters(oGeometry, xMin + RasterX, yMin + RasterX, RasterStep, oRasters_Contains, oRasters_Intersect)
+                    If Not GetChildRasters(oGeometry, xMin, yMin, RasterStep, oRasters_Contains, oRasters_Intersect) Then Return False
+                    If Not GetChildRasters(oGeometry, xMin, yMin + RasterX, RasterStep, oRasters_Contains, oRasters_Intersect) Then Return False
+                    If Not GetChildRasters(oGeometry, xMin + RasterX, yMin, RasterStep, oRasters_Contains, oRasters_Intersect) Then Return False
+                    If Not GetChildRasters(oGeometry, xMin + RasterX, yMin + RasterX, RasterStep, oRasters_Contains, oRasters_Intersect) Then Return False
+                    Return True
 
             End Select
         Catch ex As Exception
@@ -217,7 +218,7 @@ Public Class clsPolygonRasters
             ' A step of 0.5 is exact in binary floating point, so the loop values do not drift.
             For i As Double = LeftRaster To RightRaster Step 0.5
                 For q As Double = BottomRaster To TopRaster Step 0.5
-                    GetChildRasters(oGeometry, i, q, eRasterStep.Stufe_1, oContainRasters, oIntersectRasters)
+                    If Not GetChildRasters(oGeometry, i, q, eRasterStep.Stufe_1, oContainRasters, oIntersectRasters) Then Return False
                 Next
             Next
 
