@@ -800,7 +800,15 @@ Public Class clsProjection
 
         ' False from ProjectPointsEx means the pair was not routed there or a leg failed. The
         ' arrays then go to the library in one step.
-        If ProjectPointsEx(PointsX, PointsY, PointsZ, ProjectionInfoSource, ProjectionInfoTarget) = True Then Return True
+        Dim arrExX() As Double = CType(PointsX.Clone(), Double())
+        Dim arrExY() As Double = CType(PointsY.Clone(), Double())
+        Dim arrExZ() As Double = CType(PointsZ.Clone(), Double())
+        If ProjectPointsEx(arrExX, arrExY, arrExZ, ProjectionInfoSource, ProjectionInfoTarget) = True Then
+            Array.Copy(arrExX, PointsX, arrExX.Length)
+            Array.Copy(arrExY, PointsY, arrExY.Length)
+            Array.Copy(arrExZ, PointsZ, arrExZ.Length)
+            Return True
+        End If
 
         ' The library expects interleaved pairs x0, y0, x1, y1, and so on. Three points give an
         ' array of length 6, with x1 at index 2.
@@ -1063,9 +1071,6 @@ Public Class clsProjection
         Else
             iEPSGTarget = CoordSystems.GetEPSGFromProj4String(Proj4Target)
         End If
-
-        iEPSGSource = CoordSystems.GetEPSGFromProj4String(Proj4Source)
-        iEPSGTarget = CoordSystems.GetEPSGFromProj4String(Proj4Target)
 
         'ob die System überhaupt bekannt sind
         If iEPSGSource = 0 OrElse iEPSGTarget = 0 Then Return False
