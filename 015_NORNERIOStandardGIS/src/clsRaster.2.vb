@@ -137,7 +137,7 @@ Partial Public Class clsRaster
 
             _NewRasterItem = GetTK25(_TK25)
 
-            If _NewRasterItem.Polygon IsNot Nothing Then
+            If _NewRasterItem IsNot Nothing AndAlso _NewRasterItem.Polygon IsNot Nothing Then
                 NewGeometry = New Feature(_NewRasterItem.Polygon)
                 NewFeature = _RasterFeatures.AddFeature(NewGeometry)
 
@@ -324,6 +324,9 @@ Partial Public Class clsRaster
 
                                 Case "MBCSRasterItem"
 
+                                    MyRasterItemName = ""
+                                    MyRasterItemGeom = ""
+                                    MyRasterItemValue = 0
                                     Do While .MoveToNextAttribute <> False
 
                                         Select Case .Name
@@ -346,6 +349,7 @@ Partial Public Class clsRaster
                                     If MyRasterItemGeom <> "" Then
 
                                         NewPolygon = clsFunctions.StringToGeometry(MyRasterItemGeom)
+                                        If NewPolygon IsNot Nothing Then
                                         NewGeometry = New Feature(NewPolygon)
                                         NewFeature = _RasterFeatures.AddFeature(NewGeometry)
                                         With NewFeature
@@ -357,6 +361,7 @@ Partial Public Class clsRaster
                                             .DataRow("Name") = MyRasterItemName
                                             .DataRow("Value") = MyRasterItemValue
                                         End With
+                                        End If
 
                                     End If
 
@@ -388,6 +393,7 @@ Partial Public Class clsRaster
 
             ' Header fields read before the error are kept, and only the feature set is dropped.
             _RasterFeatures = Nothing
+            If _readeRasterXML IsNot Nothing Then _readeRasterXML.Close()
             Exit Sub
 
         End Try
@@ -833,8 +839,8 @@ Partial Public Class clsRaster
             ' Only with a known EPSG code is an existing .prj replaced by one from
             ' clsCoordinateSystem. Otherwise whatever SaveAs wrote stays.
             If CoordSystem.EPSG > 0 Then
-                If File.Exists(FileName.Replace(".shp", ".prj")) Then
-                    File.Delete(FileName.Replace(".shp", ".prj"))
+                If File.Exists(Path.ChangeExtension(FileName, ".prj")) Then
+                    File.Delete(Path.ChangeExtension(FileName, ".prj"))
                 End If
                 CoordSystem.WritePRJFile(FileName)
             End If
