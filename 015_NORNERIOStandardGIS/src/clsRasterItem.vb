@@ -388,6 +388,7 @@ Public Class clsRasterItem
                             If RasterWert.ToString.Length > 1 Then
                                 ' RasterWert is a ByVal property parameter, so dropping its first
                                 ' digit here changes only the local copy.
+                                If RasterWert.ToString.Substring(1, 1) = "0" Then Return Nothing
                                 RasterWert = RasterWert.ToString.Substring(1)
                             Else
                                 RasterWert = 0
@@ -611,31 +612,31 @@ Public Class clsRasterItem
                     If dMinY = 9999 Then
                         Select Case i
                             Case 1
-                                dMinY = Y1
+                                dMinY = oY1
                                 IndexMaxX = 1
                             Case 2
-                                dMinY = Y2
+                                dMinY = oY2
                                 IndexMaxX = 2
                             Case 3
-                                dMinY = Y3
+                                dMinY = oY3
                                 IndexMaxX = 3
                             Case 4
-                                dMinY = Y4
+                                dMinY = oY4
                                 IndexMaxX = 4
                         End Select
                     Else
                         Select Case i
                             Case 1
-                                dMaxY = Y1
+                                dMaxY = oY1
                                 IndexMaxY = 1
                             Case 2
-                                dMaxY = Y2
+                                dMaxY = oY2
                                 IndexMaxY = 2
                             Case 3
-                                dMaxY = Y3
+                                dMaxY = oY3
                                 IndexMaxY = 3
                             Case 4
-                                dMaxY = Y4
+                                dMaxY = oY4
                                 IndexMaxY = 4
                         End Select
                     End If
@@ -833,10 +834,10 @@ Public Class clsRasterItem
         If Length = 0 Then Return 0
         If PROJ4 = "" Then PROJ4 = _PROJ4
         If Length > 8 Then Length = 8
-        ' Both systems are created on first use and kept for later calls of this method and of
-        ' GetRasterCenter.
+        ' The source system is created on first use and kept for later calls of this method and
+        ' of GetRasterCenter; the target system is built from this call's PROJ4.
         If _Source Is Nothing Then _Source = New clsCoordinateSystem(_PROJ4)
-        If _Target Is Nothing Then _Target = New clsCoordinateSystem(PROJ4)
+        _Target = New clsCoordinateSystem(PROJ4)
 
         If _Source.IsSame(_Target.PROJ4String) = False Then
             Dim oCS As New clsProjection
