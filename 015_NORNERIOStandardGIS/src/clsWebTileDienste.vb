@@ -645,7 +645,7 @@ Public Class clsWebTileDienste
         Dim nDienst As New NummernKachelProvider(New Guid(nGUID),
             clsGlobalFunctions.NZ(oRow("Caption"), "").ToString(),
             nProjektion, nMuster, CInt(clsGlobalFunctions.NZ(oRow("MinZoom"), 0)),
-            CInt(clsGlobalFunctions.NZ(oRow("MaxZoom"), 0)),
+            CInt(clsGlobalFunctions.NZ(oRow("MaxZoom"), 18)),
             nMusterOverlay,
             CBool(clsGlobalFunctions.NZ(oRow("InvertedAxisY"), 0)),
             clsGlobalFunctions.NZ(oRow("Copyright"), "").ToString())
