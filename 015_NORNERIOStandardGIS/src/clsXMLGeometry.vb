@@ -233,20 +233,25 @@ Public Class clsXMLGeometry
                 Dim zip As ZipFile
                 Dim zipEntry As ZipEntry
                 zip = New ZipFile(FileName)
+                Try
                 For i As Integer = 0 To zip.Count - 1
                     zipEntry = zip(i)
 
                     ' Only the first file entry of a KMZ archive is parsed, and any further
                     ' entries are ignored. Directory entries are passed over by IsFile.
                     If zipEntry.IsFile Then
-                        Dim stmstream As Stream = zip.GetInputStream(zipEntry)
-                        Dim srStream As New StreamReader(stmstream)
-                        Dim strResult As String = srStream.ReadToEnd
-                        xmlDocumentItem.LoadXml(strResult)
+                        Using stmstream As Stream = zip.GetInputStream(zipEntry)
+                            Using srStream As New StreamReader(stmstream)
+                                Dim strResult As String = srStream.ReadToEnd
+                                xmlDocumentItem.LoadXml(strResult)
+                            End Using
+                        End Using
                         Exit For
                     End If
                 Next
-                zip.Close()
+                Finally
+                    zip.Close()
+                End Try
             Else
                 xmlDocumentItem.Load(FileName)
             End If
@@ -526,7 +531,7 @@ Public Class clsXMLGeometry
                 ElseIf TypeOf (oItem.Geometry) Is Polygon Then
                     Dim gmPolygon As Polygon
                     gmPolygon = oItem.Geometry
-                    For Each oCoord In gmPolygon.Coordinates
+                    For Each oCoord In gmPolygon.Shell.Coordinates
                         If sbResult.Length > 0 Then sbResult.Append(" ")
                         sbResult.Append(oCoord.X.ToString.Replace(",", ".") & "," & oCoord.Y.ToString.Replace(",", "."))
                         sbResult.Append("," & CStr(oItem.Elevation))
@@ -539,6 +544,19 @@ Public Class clsXMLGeometry
                     Me.WriteElement(oXMLObj, "coordinates", sbResult.ToString)
                     .WriteEndElement()
                     .WriteEndElement()
+                    For Each oHole In gmPolygon.Holes
+                        sbResult.Clear()
+                        For Each oCoord In oHole.Coordinates
+                            If sbResult.Length > 0 Then sbResult.Append(" ")
+                            sbResult.Append(oCoord.X.ToString.Replace(",", ".") & "," & oCoord.Y.ToString.Replace(",", "."))
+                            sbResult.Append("," & CStr(oItem.Elevation))
+                        Next
+                        .WriteStartElement("innerBoundaryIs")
+                        .WriteStartElement("LinearRing")
+                        Me.WriteElement(oXMLObj, "coordinates", sbResult.ToString)
+                        .WriteEndElement()
+                        .WriteEndElement()
+                    Next
                     .WriteEndElement()
                     .WriteStartElement("Style")
                     .WriteStartElement("PolyStyle")
@@ -829,7 +847,7 @@ Public Class clsXMLGeometry
                     Case "ele", "elevation"
                         If IsNumber(oNodeAct.InnerText.Trim) Then
                             If intElevation = 0 Then
-                                intElevation = oNodeAct.InnerText.Replace(".", ",")
+                                intElevation = CInt(BaseClasses.clsGlobalFunctions.CDbl_DE(oNodeAct.InnerText.Replace(".", ",")))
                             Else
                                 ' This is a running average, not a mean over all values. Ele
                                 ' values 100, 200 and 300 give (100+200)/2 = 150, then
@@ -837,7 +855,7 @@ Public Class clsXMLGeometry
                                 ' rounded on assignment to Integer, half to even, so 100 and
                                 ' 105 give 102.5 and then 102. A first value of 0 counts as
                                 ' unset and is replaced outright by the next one.
-                                intElevation = (intElevation + CInt(oNodeAct.InnerText.Replace(".", ","))) / 2
+                                intElevation = (intElevation + CInt(BaseClasses.clsGlobalFunctions.CDbl_DE(oNodeAct.InnerText.Replace(".", ",")))) / 2
                             End If
                         End If
                 End Select
@@ -1031,7 +1049,7 @@ Public Class clsXMLGeometry
             If oNodeAct Is Nothing Then Return Nothing
 
             strCoordinates = oNodeAct.InnerText
-            strCoordinates = strCoordinates.Replace(vbCrLf, " ")
+            strCoordinates = strCoordinates.Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             ' Tuples are separated by spaces and hold lon,lat and an optional altitude, in
             ' that order, so X is longitude and Y latitude.
             strValues = strCoordinates.Split(New Char() {" "c})
@@ -1106,7 +1124,7 @@ Public Class clsXMLGeometry
             If oNodeAct Is Nothing Then Return Nothing
 
             strCoordinates = oNodeAct.InnerText
-            strCoordinates = strCoordinates.Replace(vbCrLf, " ")
+            strCoordinates = strCoordinates.Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
             strValues = strCoordinates.Split(New Char() {" "c})
             For Each strValue In strValues
                 If strValue.Trim = "" Then Continue For
