@@ -72,18 +72,18 @@ Public Class clsXMLGeometryItem
     Public ReadOnly Property CanReturnLine As Boolean
         Get
             If TypeOf _Geometry Is Geometry Then
-                Return False
-            Else
                 Return True
+            Else
+                Return False
             End If
         End Get
     End Property
     Public ReadOnly Property CanReturnPolygon As Boolean
         Get
             If TypeOf _Geometry Is Geometry Then
-                Return False
-            Else
                 Return True
+            Else
+                Return False
             End If
         End Get
     End Property
@@ -101,7 +101,7 @@ Public Class clsXMLGeometryItem
     Public ReadOnly Property LineString() As Geometry
         Get
             Dim Func As New clsFunctions
-            If CanReturnPolygon = False Then Return Nothing
+            If CanReturnLine = False Then Return Nothing
             ' Returns Nothing when the check above fails, so callers must handle Nothing.
             Return Func.GeometryToLine(_Geometry)
 
