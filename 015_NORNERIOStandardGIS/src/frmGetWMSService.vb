@@ -158,7 +158,7 @@ Public Class frmGetWMSService
                     If IsNumber(txtScaleHintMax.Value.Replace(".", ",")) = True Then
                         .ScaleHint_Max = clsGlobalFunctions.CDbl_DE(txtScaleHintMax.Value.Replace(".", ","))
                     End If
-                    If IsNumber(txtScaleHintMin.Value) = True Then
+                    If IsNumber(txtScaleHintMin.Value.Replace(".", ",")) = True Then
                         .ScaleHint_Min = clsGlobalFunctions.CDbl_DE(txtScaleHintMin.Value.Replace(".", ","))
                     End If
 
@@ -378,12 +378,14 @@ Public Class frmGetWMSService
         ' Filling the set first keeps the combo sorted by layer name rather than by capability
         ' order.
         For Each aL As BruTile.Wms.Layer In myCapabilities.Capability.Layer.ChildLayers
-            mySSet.Add(aL.Name)
+            If aL.Name IsNot Nothing Then
+                mySSet.Add(aL.Name)
+            End If
         Next
 
         For Each s As String In mySSet
             For Each aL As BruTile.Wms.Layer In myCapabilities.Capability.Layer.ChildLayers
-                If aL.Name.Trim.ToUpper = s.Trim.ToUpper Then
+                If aL.Name IsNot Nothing AndAlso aL.Name.Trim.ToUpper = s.Trim.ToUpper Then
                     cboLayer.AddItem(aL.Name.Trim, aL.Title.Trim & " (" & aL.Name.Trim & ")")
                     Exit For
                 End If
@@ -462,6 +464,8 @@ Public Class frmGetWMSService
         txtBezeichnung.Value = L.Title
 
         'Styles und SRS, die zum Layer gehören
+        cboStyle.Clear()
+        cboSRS.Clear()
         SSet = New SortedSet(Of String)
 
         For Each style As BruTile.Wms.Style In L.Style
