@@ -123,6 +123,8 @@ Public Class frmMapPMF
                             ' clipboard.
                             Clipboard.Clear()
                             Return oImg
+                        Else
+                            oImg.Dispose()
                         End If
 
                     End If
@@ -515,7 +517,7 @@ Public Class frmMapPMF
             Catch ex As Exception
                 ' A failure here is only shown in a dialog, and the function still returns True.
                 MessageBox.Show("Es ist ein Fehler aufgetreten: " & vbCrLf & vbCrLf & _
-                                ex.InnerException.ToString, "MultiBaseCS", MessageBoxButtons.OK, _
+                                If(ex.InnerException, ex).ToString, "MultiBaseCS", MessageBoxButtons.OK, _
                                 MessageBoxIcon.Exclamation)
             End Try
 
