@@ -130,10 +130,10 @@ Public Class frmShapeDefinitionManager
 
         While objEnumer.MoveNext
             Dim kvp As DictionaryEntry = CType(objEnumer.Current, DictionaryEntry)
-            If ValueAsNumeric Then
+            If ValueAsNumeric AndAlso kvp.Value.ToString <> "" Then
                 lstValues.Items.Add(kvp.Value.ToString)
             Else
-                lstValues.Items.Add("'" & kvp.Value.ToString & "'")
+                lstValues.Items.Add("'" & kvp.Value.ToString.Replace("'", "''") & "'")
             End If
 
         End While
