@@ -20,15 +20,15 @@ Public Declare Function ProLatTransform Lib "prolat.dll" (ByVal iFrom As Integer
 Public Declare Sub ProLatClose Lib "prolat.dll" (ByVal Handle As Integer)
 Public Declare Function ProLatScaleConvergence Lib "prolat.dll" (ByVal Handle As Integer, <[In](), Out()> ByVal X() As Double, <[In](), Out()> ByVal Y() As Double, <[In](), Out()> ByVal Scale() As Double, <[In](), Out()> ByVal Convergence() As Double, ByVal NCount As Integer) As Integer
 Public Declare Function ProLatEllipsoidInverse Lib "prolat.dll" (ByVal Handle As Integer, <[In](), Out()> ByVal LatFrom() As Double, <[In](), Out()> ByVal LonFrom() As Double, <[In](), Out()> ByVal LatTo() As Double, <[In](), Out()> ByVal LonTo() As Double, <[In](), Out()> ByVal Geodesic() As Double, <[In](), Out()> ByVal AzForward() As Double, <[In](), Out()> ByVal AzBack() As Double, ByVal NCount As Integer) As Integer
-Public Declare Function ProLatEllipsoidInverse2 Lib "prolat.dll" (ByVal a As Double, ByVal rf As Double, <[In](), Out()> ByVal LatFrom() As Double, <[In](), Out()> ByVal LonFrom() As Double, <[In](), Out()> ByVal LatTo() As Double, <[In](), Out()> ByVal LonTo() As Double, <[In](), Out()> ByVal Geodesic As Double, <[In](), Out()> ByVal AzForward() As Double, <[In](), Out()> ByVal dfAzBack As Double, ByVal iNCount As Integer) As Integer
+Public Declare Function ProLatEllipsoidInverse2 Lib "prolat.dll" (ByVal a As Double, ByVal rf As Double, <[In](), Out()> ByVal LatFrom() As Double, <[In](), Out()> ByVal LonFrom() As Double, <[In](), Out()> ByVal LatTo() As Double, <[In](), Out()> ByVal LonTo() As Double, <[In](), Out()> ByVal Geodesic() As Double, <[In](), Out()> ByVal AzForward() As Double, <[In](), Out()> ByVal dfAzBack() As Double, ByVal iNCount As Integer) As Integer
 ''' <summary>
 ''' With Out alone, whatever the arrays held beforehand is not passed in; only results come back.
 ''' NFound is passed ByRef so the native side can set it.
 ''' </summary>
 Public Declare Function ProLatGetDMS Lib "prolat.dll" (ByVal sData As String, <Out()> ByVal v1() As Double, <Out()> ByVal v2() As Double, <Out()> ByVal v3() As Double, ByVal NSpace As Integer, ByRef NFound As Integer, ByVal sErrMsg As String, ByVal MsgSize As Integer, ByVal Order As Integer) As Integer
-Public Declare Function ProLatGetDMSSingle Lib "prolat.dll" (ByVal sData As String, <[In](), Out()> ByVal v1() As Double, <[In](), Out()> ByVal Heading As Integer, ByVal NSpace As Integer, <[In](), Out()> ByVal NFound As Integer, ByVal sErrMsg As String, ByVal MsgSize As Integer) As Integer
-Public Declare Function ProLatGetLat Lib "prolat.dll" (ByVal sData As String, <[In](), Out()> ByVal Lat As Double) As Integer
-Public Declare Function ProLatGetLon Lib "prolat.dll" (ByVal sData As String, <[In](), Out()> ByVal Lon As Double) As Integer
+Public Declare Function ProLatGetDMSSingle Lib "prolat.dll" (ByVal sData As String, <[In](), Out()> ByVal v1() As Double, <[In](), Out()> ByRef Heading As Integer, ByVal NSpace As Integer, <[In](), Out()> ByRef NFound As Integer, ByVal sErrMsg As String, ByVal MsgSize As Integer) As Integer
+Public Declare Function ProLatGetLat Lib "prolat.dll" (ByVal sData As String, <[In](), Out()> ByRef Lat As Double) As Integer
+Public Declare Function ProLatGetLon Lib "prolat.dll" (ByVal sData As String, <[In](), Out()> ByRef Lon As Double) As Integer
 ''' <summary>
 ''' The callee writes into sOut, so pass a string already at least OutSpace characters long, e.g.
 ''' New String(" "c, 256) with OutSpace 256.
