@@ -84,8 +84,7 @@ Public Class BruTileLayer
 		' Skips a five-character prefix such as "EPSG:", so "EPSG:3857" gives code 3857. An Srs
 		' shorter than five characters makes Substring throw.
 		If Integer.TryParse(TileSource.Schema.Srs.Substring(5), Code) Then
-			_Projection = New ProjectionInfo()
-			_Projection.AuthorityCode = Code
+			_Projection = ProjectionInfo.FromEpsgCode(Code)
 		Else
 			' An Srs whose remainder is not an integer falls back to Web Mercator rather than
 			' failing.
@@ -440,7 +439,7 @@ Public Class BruTileLayer
 	Private Shared Sub AddAllProperties(ByRef properties As List(Of String))
 		properties.Add("TileSource")
 		properties.Add("TileCache")
-		properties.Add("ShowErrorsInTile")
+		properties.Add("ShowErrorInTile")
 	End Sub
 
 	Public Sub Randomize(generator As Random) Implements IRandomizable.Randomize
@@ -477,10 +476,14 @@ Public Class BruTileLayer
 
 	Public Sub LegendSymbolPainted(g As Graphics, box As Rectangle) Implements ILegendItem.LegendSymbolPainted
 		' The logo is stretched to whatever box the legend supplies.
-		g.DrawImage(My.Resources.BruTileLogoBig, box)
+		Using logo = My.Resources.BruTileLogoBig
+			g.DrawImage(logo, box)
+		End Using
 	End Sub
 	Public Sub PrintLegendItem(g As Graphics, font As Font, fontColor As Color, maxExtent As SizeF) Implements IPrintLegendItem.PrintLegendItem
-		g.DrawString(TileSource.Schema.Name, font, New SolidBrush(fontColor), New RectangleF(New PointF(), maxExtent))
+		Using brush As New SolidBrush(fontColor)
+			g.DrawString(TileSource.Schema.Name, font, brush, New RectangleF(New PointF(), maxExtent))
+		End Using
 	End Sub
 
 	Public Function GetLegendSymbolSize() As Size Implements ILegendItem.GetLegendSymbolSize
@@ -579,14 +582,16 @@ Public Class BruTileLayer
 			For Each handle As Threading.WaitHandle In waitHandles
 				' No timeout, so drawing blocks until the slowest fetch finishes or fails.
 				handle.WaitOne()
+				handle.Dispose()
 			Next
 
 			'Now draw the tiles on the draw rectangle
 			For Each tileInfo As TileInfo In tiles
-				' Every tile must be in the cache by now. A missing one (a non-web error, or a web
-				' error with ShowErrorInTile off) gives the stream no buffer and throws. The outer
-				' Catch then skips the remaining tiles.
-				Using ms As System.IO.MemoryStream = New System.IO.MemoryStream(TileCache.Find(tileInfo.Index))
+				' Every tile should be in the cache by now. A missing one (a non-web error, or a web
+				' error with ShowErrorInTile off) is skipped and the remaining tiles are still drawn.
+				Dim tileBytes As Byte() = TileCache.Find(tileInfo.Index)
+				If tileBytes Is Nothing Then Continue For
+				Using ms As System.IO.MemoryStream = New System.IO.MemoryStream(tileBytes)
 					Using bm As Drawing.Image = Drawing.Image.FromStream(ms)
 						' create the draw rectangle to fit exactly pixels
 						Dim min As PointF = args.ProjToPixel(New Coordinate(tileInfo.Extent.MinX, tileInfo.Extent.MinY))
@@ -631,8 +636,10 @@ Public Class BruTileLayer
 			If ShowErrorInTile Then
 				Using bitmap As Drawing.Bitmap = New Drawing.Bitmap(source.Schema.GetTileWidth(level), source.Schema.GetTileHeight(level))
 					Using graphics As Drawing.Graphics = Drawing.Graphics.FromImage(bitmap)
-						graphics.DrawString(ex.Message, New Drawing.Font(Drawing.FontFamily.GenericSansSerif, 12), New Drawing.SolidBrush(Drawing.Color.Black), _
-											New Drawing.RectangleF(0, 0, source.Schema.GetTileWidth(level), source.Schema.GetTileHeight(level)))
+						Using errorFont As New Drawing.Font(Drawing.FontFamily.GenericSansSerif, 12), errorBrush As New Drawing.SolidBrush(Drawing.Color.Black)
+							graphics.DrawString(ex.Message, errorFont, errorBrush, _
+												New Drawing.RectangleF(0, 0, source.Schema.GetTileWidth(level), source.Schema.GetTileHeight(level)))
+						End Using
 					End Using
 					Using ms = New IO.MemoryStream()
 						bitmap.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
