@@ -124,6 +124,7 @@ Imports DotSpatial.Data
     <DotSpatial.Serialization.Serialize("StandardWebTileMap")> Public Property StandardWebTileMap As clsGMapFunctions.eStandardWebTileMaps
         Get
             ' The enum value is derived from the provider Id on each read rather than stored.
+            If MapProvider Is Nothing Then Return eStandardWebTileMaps.NoDefinition
             Return GetEnumFromGUID(MapProvider.Id.ToString())
         End Get
         Set(value As clsGMapFunctions.eStandardWebTileMaps)
@@ -420,11 +421,13 @@ Imports DotSpatial.Data
     End Function
 
     Public Sub LegendSymbolPainted(g As Graphics, ByVal box As System.Drawing.Rectangle) Implements IMapLayer.LegendSymbolPainted
-        g.DrawImage(_SymbolImage, box)
+        If _SymbolImage IsNot Nothing Then g.DrawImage(_SymbolImage, box)
     End Sub
 
     Public Sub PrintLegendItem(ByVal g As System.Drawing.Graphics, ByVal font As System.Drawing.Font, ByVal fontColor As System.Drawing.Color, ByVal maxExtent As System.Drawing.SizeF) Implements IMapLayer.PrintLegendItem
-        g.DrawString(LegendText, font, New System.Drawing.SolidBrush(fontColor), New System.Drawing.RectangleF(New System.Drawing.PointF(0, 0), maxExtent))
+        Using b As New System.Drawing.SolidBrush(fontColor)
+            g.DrawString(LegendText, font, b, New System.Drawing.RectangleF(New System.Drawing.PointF(0, 0), maxExtent))
+        End Using
     End Sub
 
     Public Function GetLegendSymbolSize() As System.Drawing.Size Implements IMapLayer.GetLegendSymbolSize
@@ -456,11 +459,13 @@ Imports DotSpatial.Data
     End Function
 
     ''' <summary>
-    ''' Only the memory cache dictionary is emptied here. The rendered bitmap and the GMap
-    ''' control are left untouched.
+    ''' The cached tile images, the rendered bitmap and the GMap control are disposed here.
     ''' </summary>
     Public Sub Dispose() Implements System.IDisposable.Dispose
-        _MemoryCache.Clear()
+        ClearMemoryCache()
+        If _GraphicsImage IsNot Nothing Then _GraphicsImage.Dispose()
+        _GraphicsImage = Nothing
+        _GMap.Dispose()
         GC.Collect()
     End Sub
 
@@ -550,6 +555,8 @@ Imports DotSpatial.Data
         ' the layer hidden with an empty key and legend text and returns False.
         Try
             _Projection = Nothing
+            _GraphicsGeoExtent = Nothing
+            ClearMemoryCache()
             _MapProvider = Nothing
             _IsVisible = False
             _LegendItemVisible = False
@@ -814,7 +821,7 @@ Imports DotSpatial.Data
                     ' current image size.
                     If _GraphicsImage IsNot Nothing Then _GraphicsImage.Dispose()
                     _GraphicsImage = New Bitmap(args.ImageRectangle.Width, args.ImageRectangle.Height)
-                    Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(_GraphicsImage)
+                    Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(_GraphicsImage)
 
                     CompleteTiles = 0
                     NumTiles = tiles.Count
@@ -858,7 +865,7 @@ Imports DotSpatial.Data
                         ' images meet without gaps. The source rectangle covers the whole
                         ' tile, which is scaled into that area.
                         g.DrawImage(_Image.Img, New Drawing.Rectangle(p.X, p1.Y, p1.X - p.X, p.Y - p1.Y), 0, 0, TileSource.Schema.GetTileWidth(_TileLevel), TileSource.Schema.GetTileHeight(_TileLevel), GraphicsUnit.Pixel)
-                        If DrawTileBorders Then g.DrawRectangle(New System.Drawing.Pen(System.Drawing.Brushes.Red, 1), New Drawing.Rectangle(p.X, p1.Y, p1.X - p.X, p.Y - p1.Y))
+                        If DrawTileBorders Then g.DrawRectangle(System.Drawing.Pens.Red, New Drawing.Rectangle(p.X, p1.Y, p1.X - p.X, p.Y - p1.Y))
 
                         ' A tile taken from the memory cache is already present, so only newly
                         ' loaded images are added.
@@ -871,6 +878,7 @@ Imports DotSpatial.Data
 
                         RaiseEvent TilesLoaded(LegendText, CompleteTiles, NumTiles)
                     Next
+                    End Using
 
                     ' These are stored only after every tile has been drawn. If an exception
                     ' occurs inside the loop, they still describe the previous view, so the
@@ -903,6 +911,13 @@ Imports DotSpatial.Data
             _MemoryCache(k).Dispose()
             _MemoryCache.Remove(k)
         End While
+    End Sub
+
+    Private Sub ClearMemoryCache()
+        For Each img As GMapImage In _MemoryCache.Values
+            img.Dispose()
+        Next
+        _MemoryCache.Clear()
     End Sub
 
     Private _GraphicsImage As Image = Nothing
