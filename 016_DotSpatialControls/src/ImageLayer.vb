@@ -351,11 +351,14 @@ Public Class ImageLayer
         Return False
     End Function
     Public Sub LegendSymbolPainted(g As Graphics, box As Rectangle) Implements ILegendItem.LegendSymbolPainted
-        ' The icon is set only by a successful load, so this needs a loaded file.
+        ' The icon is set only by a successful load, so nothing is drawn before that.
+        If _SymbolImage Is Nothing Then Return
         g.DrawImage(_SymbolImage, box)
     End Sub
     Public Sub PrintLegendItem(g As Graphics, font As Font, fontColor As Color, maxExtent As SizeF) Implements ILegendItem.PrintLegendItem
-        g.DrawString(LegendText, font, New SolidBrush(fontColor), New RectangleF(New PointF(0, 0), maxExtent))
+        Using brush As New SolidBrush(fontColor)
+            g.DrawString(LegendText, font, brush, New RectangleF(New PointF(0, 0), maxExtent))
+        End Using
     End Sub
     Public Function GetLegendSymbolSize() As Drawing.Size Implements ILegendItem.GetLegendSymbolSize
         ' The 16 by 16 box the file type icon is drawn into.
@@ -409,7 +412,9 @@ Public Class ImageLayer
         Try
             ' Replaces the image that is currently held. If the constructor throws, the catch
             ' returns False and the earlier image, file name and key stay in place.
-            _GeoRefImage = New NORNERIO.Standard.GIS.clsGeoRefImage(FileName, 5000, True)
+            Dim newImage As New NORNERIO.Standard.GIS.clsGeoRefImage(FileName, 5000, True)
+            If Not _GeoRefImage Is Nothing Then _GeoRefImage.Dispose()
+            _GeoRefImage = newImage
 
             If IsValid = False Then
                 _Projection = Nothing
@@ -476,14 +481,12 @@ Public Class ImageLayer
                 ScaledWidth = CInt(_GeoRefImage.Width * ImageAllllX)
                 ScaledHeight = CInt(_GeoRefImage.Height * ImageAllllY)
                 ' The offset of the image's left edge from the view's left edge, in map units,
-                ' converted to pixels by the next lines.
-                ScaledX = CInt(_GeoRefImage.xLeft - args.MinX)
+                ' converted to pixels.
+                ScaledX = CInt((_GeoRefImage.xLeft - args.MinX) / GeographischeAufloesungX)
                 ' Screen y grows downward while map y grows upward, so the offset is MaxY
                 ' minus yTop. With MaxY = 1000, yTop = 900 and 2 units per pixel, the top edge
                 ' lands 50 pixels below the top of the view.
-                ScaledY = CInt(-(_GeoRefImage.yTop - args.MaxY))
-                ScaledX = CInt(ScaledX / GeographischeAufloesungX)
-                ScaledY = CInt(ScaledY / GeographischeAufloesungY)
+                ScaledY = CInt(-(_GeoRefImage.yTop - args.MaxY) / GeographischeAufloesungY)
 
                 args.Device.DrawImage(_GeoRefImage.Image, ScaledX, ScaledY, ScaledWidth, ScaledHeight)
             End If
