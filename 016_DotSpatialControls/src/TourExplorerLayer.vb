@@ -417,6 +417,7 @@ Imports NORNERIO.Standard.RessourcenFiles
     End Function
 
     Public Sub LegendSymbolPainted(g As Graphics, box As Rectangle) Implements ILegendItem.LegendSymbolPainted
+        If _SymbolImage Is Nothing Then Return
         g.DrawImage(_SymbolImage, box)
     End Sub
 
@@ -424,7 +425,9 @@ Imports NORNERIO.Standard.RessourcenFiles
     ''' The text is drawn from the top-left corner and clipped to maxExtent.
     ''' </summary>
     Public Sub PrintLegendItem(g As Graphics, font As Font, fontColor As Color, maxExtent As SizeF) Implements ILegendItem.PrintLegendItem
-        g.DrawString(LegendText, font, New SolidBrush(fontColor), New RectangleF(New Point(0, 0), maxExtent))
+        Using brush As New SolidBrush(fontColor)
+            g.DrawString(LegendText, font, brush, New RectangleF(New Point(0, 0), maxExtent))
+        End Using
     End Sub
 
     ''' <summary>
@@ -479,6 +482,7 @@ Imports NORNERIO.Standard.RessourcenFiles
     End Sub
 
     Public Function VisibleAtExtent(geographicExtent As Extent) As Boolean Implements ILayer.VisibleAtExtent
+        If Not IsValid Then Return False
         Return Extent.Intersects(geographicExtent)
     End Function
 
@@ -555,8 +559,11 @@ Imports NORNERIO.Standard.RessourcenFiles
                 SelInfo = MagicMaps.SetArea(CInt(args.GeographicExtents.MinX), CInt(args.GeographicExtents.MinY), CInt(args.GeographicExtents.MaxX), CInt(args.GeographicExtents.MaxY))
                 If SelInfo = clsTourExplorer.SelectionInfo.OutOfMap Then Exit Sub
                 ' The image is drawn at the origin, so it is taken to cover the whole image
-                ' rectangle. It replaces the previous image field; Dispose releases only the
+                ' rectangle. It replaces and releases the previous image; Dispose releases the
                 ' last one.
+                If Not _GraphicsImage Is Nothing Then
+                    _GraphicsImage.Dispose()
+                End If
                 _GraphicsImage = MagicMaps.GetImage(0)
                 args.Device.DrawImage(_GraphicsImage, New Point(0, 0))
 
