@@ -613,7 +613,9 @@ Public Class WMSLayer
     End Sub
 
     Public Sub PrintLegendItem(ByVal g As System.Drawing.Graphics, ByVal font As System.Drawing.Font, ByVal fontColor As System.Drawing.Color, ByVal maxExtent As System.Drawing.SizeF) Implements DotSpatial.Symbology.ILegendItem.PrintLegendItem
-        g.DrawString(LegendText, font, New SolidBrush(fontColor), New RectangleF(New PointF, maxExtent))
+        Using TextBrush As New SolidBrush(fontColor)
+            g.DrawString(LegendText, font, TextBrush, New RectangleF(New PointF, maxExtent))
+        End Using
     End Sub
 
     Public Function GetLegendSymbolSize() As System.Drawing.Size Implements DotSpatial.Symbology.ILegendItem.GetLegendSymbolSize
@@ -676,6 +678,7 @@ Public Class WMSLayer
         Return
     End Sub
     Public Function VisibleAtExtent(ByVal geographicExtent As DotSpatial.Data.Extent) As Boolean Implements IMapLayer.VisibleAtExtent
+        If Me.Extent Is Nothing Then Return False
         Return Me.Extent.Intersects(geographicExtent)
     End Function
     Public Sub Invalidate(ByVal region As DotSpatial.Data.Extent) Implements IMapLayer.Invalidate
