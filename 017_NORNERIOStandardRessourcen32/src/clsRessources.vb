@@ -472,14 +472,20 @@ Public Class clsRessources
 
     End Function
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
     ''' <summary>
-    ''' The bitmap copy is disposed before returning; the icon wraps the separate handle from
-    ''' GetHicon, so it stays usable afterwards.
+    ''' The bitmap copy is disposed before returning; the returned icon is its own copy, so the
+    ''' handle from GetHicon is released and the icon stays usable afterwards.
     ''' </summary>
     Public Shared Function ImageToIcon(ByVal SourceImage As System.Drawing.Image) As System.Drawing.Icon
 
         Dim bm As New System.Drawing.Bitmap(SourceImage)
-        ImageToIcon = System.Drawing.Icon.FromHandle(bm.GetHicon())
+        Dim hIcon As IntPtr = bm.GetHicon()
+        Using tmpIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
+            ImageToIcon = CType(tmpIcon.Clone(), System.Drawing.Icon)
+        End Using
+        DestroyIcon(hIcon)
         bm.Dispose()
 
     End Function
