@@ -184,7 +184,11 @@ Public Class clsRessourcen
         Dim bmp As New Bitmap(SourceImage)
         ' The icon handle holds its own copy of the pixels, so the bitmap can be disposed
         ' right after GetHicon.
-        ImageToIcon = Icon.FromHandle(bmp.GetHicon)
+        Dim hIcon As IntPtr = bmp.GetHicon
+        Using tmpIcon As Icon = Icon.FromHandle(hIcon)
+            ImageToIcon = CType(tmpIcon.Clone, Icon)
+        End Using
+        NativeMethods.DestroyIcon(hIcon)
         bmp.Dispose()
     End Function
 
