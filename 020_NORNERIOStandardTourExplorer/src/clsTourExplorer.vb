@@ -70,9 +70,11 @@ Public Class clsTourExplorer
                                         list.Add((strKeyName))
                                     End If
                                 Next
+                                reg_sub_key.Close()
 
                             End If
                         Next
+                        reg_key.Close()
                     End If
                     reg_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry), False)
                     If reg_key IsNot Nothing Then
@@ -85,9 +87,11 @@ Public Class clsTourExplorer
                                         list.Add((strKeyName))
                                     End If
                                 Next
+                                reg_sub_key.Close()
 
                             End If
                         Next
+                        reg_key.Close()
                     End If
 
                 Case eCountry.Österreich
@@ -101,6 +105,7 @@ Public Class clsTourExplorer
                                 list.Add(("Österreich"))
                             End If
                         Next
+                        reg_key.Close()
                     End If
                     reg_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry) & "\FlyAway", False)
                     If reg_key IsNot Nothing Then
@@ -109,6 +114,7 @@ Public Class clsTourExplorer
                                 list.Add(("Österreich"))
                             End If
                         Next
+                        reg_key.Close()
                     End If
 
                 Case eCountry.Schweiz
@@ -119,6 +125,7 @@ Public Class clsTourExplorer
                                 list.Add(("Schweiz"))
                             End If
                         Next
+                        reg_key.Close()
                     End If
                     reg_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry) & "\FlyAway", False)
                     If reg_key IsNot Nothing Then
@@ -127,6 +134,7 @@ Public Class clsTourExplorer
                                 list.Add(("Schweiz"))
                             End If
                         Next
+                        reg_key.Close()
                     End If
 
             End Select
@@ -152,24 +160,28 @@ Public Class clsTourExplorer
             For i As Integer = 10 To 3 Step -1
                 reg_sub_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MagicMaps\Tour Explorer\" & Me.CountryName(oCountry) & "\FlyAway\" & i & ".0", False)
                 If reg_sub_key IsNot Nothing Then
+                    reg_sub_key.Close()
                     Return (i)
                 End If
             Next
             For i As Integer = 10 To 3 Step -1
                 reg_sub_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry) & "\FlyAway\" & i & ".0", False)
                 If reg_sub_key IsNot Nothing Then
+                    reg_sub_key.Close()
                     Return (i)
                 End If
             Next
             For i As Integer = 10 To 3 Step -1
                 reg_sub_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WOW6432Node\MagicMaps\Tour Explorer\" & Me.CountryName(oCountry) & "\FlyAway\" & i & ".0", False)
                 If reg_sub_key IsNot Nothing Then
+                    reg_sub_key.Close()
                     Return (i)
                 End If
             Next
             For i As Integer = 10 To 3 Step -1
                 reg_sub_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WOW6432Node\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry) & "\FlyAway\" & i & ".0", False)
                 If reg_sub_key IsNot Nothing Then
+                    reg_sub_key.Close()
                     Return (i)
                 End If
             Next
@@ -196,28 +208,36 @@ Public Class clsTourExplorer
             If reg_sub_key IsNot Nothing Then
                 ' INSTDIR is trimmed before it is returned. The four roots are tried in a
                 ' fixed order and the first existing "<version>.0" key wins.
-                Return (reg_sub_key.GetValue("INSTDIR").ToString.Trim)
+                Dim strDir As String = reg_sub_key.GetValue("INSTDIR").ToString.Trim
+                reg_sub_key.Close()
+                Return (strDir)
             Else
                 If nVersion = 0 Then
                     nVersion = Me.GetLatestVersion(oCountry)
                 End If
                 reg_sub_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry) & "\FlyAway\" & nVersion & ".0", False)
                 If reg_sub_key IsNot Nothing Then
-                    Return (reg_sub_key.GetValue("INSTDIR").ToString.Trim)
+                    Dim strDir As String = reg_sub_key.GetValue("INSTDIR").ToString.Trim
+                    reg_sub_key.Close()
+                    Return (strDir)
                 Else
                     If nVersion = 0 Then
                         nVersion = Me.GetLatestVersion(oCountry)
                     End If
                     reg_sub_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WOW6432Node\MagicMaps\Tour Explorer\" & Me.CountryName(oCountry) & "\FlyAway\" & nVersion & ".0", False)
                     If reg_sub_key IsNot Nothing Then
-                        Return (reg_sub_key.GetValue("INSTDIR").ToString.Trim)
+                        Dim strDir As String = reg_sub_key.GetValue("INSTDIR").ToString.Trim
+                        reg_sub_key.Close()
+                        Return (strDir)
                     Else
                         If nVersion = 0 Then
                             nVersion = Me.GetLatestVersion(oCountry)
                         End If
                         reg_sub_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WOW6432Node\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry) & "\FlyAway\" & nVersion & ".0", False)
                         If reg_sub_key IsNot Nothing Then
-                            Return (reg_sub_key.GetValue("INSTDIR").ToString.Trim)
+                            Dim strDir As String = reg_sub_key.GetValue("INSTDIR").ToString.Trim
+                            reg_sub_key.Close()
+                            Return (strDir)
                         End If
                     End If
                 End If
@@ -276,12 +296,14 @@ Public Class clsTourExplorer
                                             intCount += 1
                                         End If
                                     Next
+                                    reg_sub_key.Close()
                                 Else
                                     intCount += 1
                                 End If
 
                             End If
                         Next
+                        reg_key.Close()
                     End If
                     reg_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry), False)
                     If reg_key IsNot Nothing Then
@@ -295,12 +317,14 @@ Public Class clsTourExplorer
                                             intCount += 1
                                         End If
                                     Next
+                                    reg_sub_key.Close()
                                 Else
                                     intCount += 1
                                 End If
 
                             End If
                         Next
+                        reg_key.Close()
                     End If
                     reg_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WOW6432Node\MagicMaps\Tour Explorer\" & Me.CountryName(oCountry), False)
                     If reg_key IsNot Nothing Then
@@ -314,12 +338,14 @@ Public Class clsTourExplorer
                                             intCount += 1
                                         End If
                                     Next
+                                    reg_sub_key.Close()
                                 Else
                                     intCount += 1
                                 End If
 
                             End If
                         Next
+                        reg_key.Close()
                     End If
                     reg_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WOW6432Node\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry), False)
                     If reg_key IsNot Nothing Then
@@ -333,12 +359,14 @@ Public Class clsTourExplorer
                                             intCount += 1
                                         End If
                                     Next
+                                    reg_sub_key.Close()
                                 Else
                                     intCount += 1
                                 End If
 
                             End If
                         Next
+                        reg_key.Close()
                     End If
 
 
@@ -352,6 +380,7 @@ Public Class clsTourExplorer
                                 intCount += 1
                             End If
                         Next
+                        reg_key.Close()
                     End If
                     reg_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry) & "\FlyAway", False)
                     If reg_key IsNot Nothing Then
@@ -360,6 +389,7 @@ Public Class clsTourExplorer
                                 intCount += 1
                             End If
                         Next
+                        reg_key.Close()
                     End If
                     reg_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WOW6432Node\MagicMaps\Tour Explorer\" & Me.CountryName(oCountry) & "\FlyAway", False)
                     If reg_key IsNot Nothing Then
@@ -368,6 +398,7 @@ Public Class clsTourExplorer
                                 intCount += 1
                             End If
                         Next
+                        reg_key.Close()
                     End If
                     reg_key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WOW6432Node\MagicMaps\Tour Explorer 50\" & Me.CountryName(oCountry) & "\FlyAway", False)
                     If reg_key IsNot Nothing Then
@@ -376,6 +407,7 @@ Public Class clsTourExplorer
                                 intCount += 1
                             End If
                         Next
+                        reg_key.Close()
                     End If
 
             End Select
@@ -734,6 +766,7 @@ Public Class clsTourExplorer
             ' Returns IntPtr.Zero on failure. The raw buffer is still held at this point.
             Dim hBitmap As IntPtr = FillHBitmapFromRawRGB(p, width, height, DIBInfoStruct)
             If hBitmap = IntPtr.Zero Then
+                FreeRawRGB(p)
                 Throw New Exception("Beim erstellen des HBITMAP in Dll ""MMConnector.dll"" trat ein Fehler auf!")
             End If
 
