@@ -211,7 +211,7 @@ Namespace Engine
                 Dim ausrichtung As PdfTextAlignment = AusrichtungFuer(zelle)
                 Dim innen As Double = Math.Max(1.0, breite - polster.Left - polster.Right)
                 Dim textY As Double = Y + polster.Top
-                If schrift IsNot Nothing AndAlso Not String.IsNullOrEmpty(zelle.Value) Then
+                If schrift IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(zelle.Value) Then
                     ' If the cell has a style, its TextColor is used even when the grid style has
                     ' another. The grid colour applies only when the cell has no style.
                     Dim farbe As System.Drawing.Color = If(stil IsNot Nothing, stil.TextColor, If(Grid.Style IsNot Nothing, Grid.Style.TextColor, System.Drawing.Color.Black))
