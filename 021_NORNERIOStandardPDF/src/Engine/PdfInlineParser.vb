@@ -59,8 +59,9 @@ Friend NotInheritable Class PdfInlineParser
          Dim SchlussIndex As Integer = Text.IndexOf(">"c, Index)
          If SchlussIndex < 0 Then
             'einzelnes "<" ohne Schlussmarke gilt als Klartext
-            Puffer.Append(Text.Substring(Index))
-            Exit While
+            Puffer.Append("<"c)
+            Index += 1
+            Continue While
          End If
          Dim Tag As String = Text.Substring(Index, SchlussIndex - Index + 1)
          Dim LowerTag As String = Tag.ToLowerInvariant()
