@@ -358,7 +358,7 @@ Namespace Engine
         Public Sub DrawText(Text As String, oFont As PdfFont, oColor As Drawing.Color, PosX_mm As Integer, PosY_mm As Integer, Optional Alignment As PdfTextAlignment = PdfTextAlignment.Left)
             If String.IsNullOrEmpty(Text) Then Return
             Dim sValue As String = Text
-            If sValue.ToLowerInvariant.Contains("<br/>") Then sValue = sValue.Replace("<br/>", vbNewLine)
+            If sValue.ToLowerInvariant.Contains("<br/>") Then sValue = System.Text.RegularExpressions.Regex.Replace(sValue, "<br/>", vbNewLine, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             sValue = sValue.Trim
             Dim Lines As List(Of String) = PdfTextFlow.BreakIntoLines(sValue, oFont, 0.0)
             ' These are absolute page positions in mm. Margins are not added and no page break
@@ -592,7 +592,7 @@ Namespace Engine
             ' in points, so the top margin is taken off. With date and subject, 90 + 6 + 12 = 108
             ' mm; GetPointY gives 306, and the default margin leaves _PosY at 266.
             _PosY = GetPointY(Y) - _MarginTop
-            _PosX = GetPointX(Y) - _MarginLeft
+            _PosX = 0
 
             _PageIndex = Backup_PageIndex
         End Sub
