@@ -134,6 +134,7 @@ Friend NotInheritable Class PdfTextFlow
       If Position >= Text.Length Then Return Text.Length
       ' Breaks after a space or hyphen, e.g. "well-known" splits into "well-" and "known"; a
       ' hyphen that is the last fitting character is passed over.
+      If Position > 0 AndAlso Text(Position) = " "c Then Return Position
       For iChar As Integer = Position To 1 Step -1
          Dim zeichen As Char = Text(iChar - 1)
          If zeichen = " "c Then Return iChar
