@@ -687,7 +687,7 @@ Public Class Functions
       Dim fiFile As New FileInfo(sFileName)
       ' The extension check is case-sensitive, so a file ending in ".PDF" returns -1.
       If fiFile.Extension = ".pdf" Then
-        Dim oSR As New StreamReader(sFileName)
+        Using oSR As New StreamReader(sFileName)
         Dim sLine As String
 
         ' The file is read as plain text line by line. The first "/Count" entry that yields a
@@ -703,9 +703,9 @@ Public Class Functions
             If iPos2 > -1 Then
               ' An offset of 7 skips "/Count" plus one following character. The value ends at the
               ' next "/" or, if there is none, at the end of the line.
-              iCount = sLine.Substring(iPos + 7, iPos2 - iPos - 7)
+              iCount = sLine.Substring(iPos + 7, Math.Max(iPos2 - iPos - 7, 0))
             Else
-              iCount = sLine.Substring(iPos + 7)
+              iCount = sLine.Substring(Math.Min(iPos + 7, sLine.Length))
             End If
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(iCount) = True Then
               oSR.Close()
@@ -716,6 +716,7 @@ Public Class Functions
         End While
 
         oSR.Close()
+        End Using
       Else
         Return -1
       End If
