@@ -3,9 +3,10 @@ Public Class General
         Try
             If System.IO.File.Exists(sFileName) Then
                 Dim oFile As New System.IO.FileInfo(sFileName)
-                ' The comparison is case-sensitive, so ".PDF" files return -1.
-                If oFile.Extension = ".pdf" Then
-                    Dim oInput As New System.IO.StreamReader(sFileName)
+                ' The comparison ignores case, so ".PDF" files are accepted too.
+                If String.Equals(oFile.Extension, ".pdf", StringComparison.OrdinalIgnoreCase) Then
+                    Using oInput As New System.IO.StreamReader(sFileName)
+                    Dim iPages As Integer = -1
                     While oInput.EndOfStream = False
                         Dim sLine As String = oInput.ReadLine()
                         If sLine.Contains("/Count") Then
@@ -20,16 +21,17 @@ Public Class General
                             Else
                                 sCount = sLine.Substring(iIndex + 7)
                             End If
-                            ' A non-numeric count keeps the scan going; the first numeric one is
+                            ' A non-numeric count keeps the scan going; the largest numeric one is
                             ' returned.
+                            sCount = System.Text.RegularExpressions.Regex.Match(sCount, "^\s*-?\d+").Value
                             If IsNumeric(sCount) Then
-                                oInput.Close()
-                                Return CInt(sCount)
+                                iPages = Math.Max(iPages, CInt(sCount))
                             End If
                         End If
                     End While
                     oInput.Close()
-                    Return -1
+                    Return iPages
+                    End Using
                 Else
                     Return -1
                 End If
