@@ -106,7 +106,7 @@ Public Class PDFAdress
 
         If PLZ.Trim <> "" Then stmp.Append(PLZ.Trim & " ")
         If Ort.Trim <> "" Then stmp.Append(Ort.Trim)
-        addresszeilen.Add(stmp.ToString)
+        If stmp.Length > 0 Then addresszeilen.Add(stmp.ToString)
 
         If Land.Trim <> "" Then
             addresszeilen.Add(Land.Trim)
