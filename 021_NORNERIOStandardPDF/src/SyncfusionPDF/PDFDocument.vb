@@ -311,7 +311,7 @@ Public Class PDFDocument
     ' position.
     Dim PosY As Integer = Me.AddBetreff()
     Me._PosY = Me.GetPointY(Me._Doc, PosY)
-    Me._PosX = Me.GetPointX(Me._Doc, PosY)
+    Me._PosX = Me.GetPointX(Me._Doc, 25)
     ' The flow continues on page 1 even if the letterhead text paginated further.
     Me._Page = Me._Doc.Pages(0)
     'back to page 1
@@ -461,7 +461,7 @@ Public Class PDFDocument
       Dim bEmp = New Graphics.PdfLayoutFormat
       bEmp.Break = Graphics.PdfLayoutBreakType.FitPage
       bEmp.Layout = Graphics.PdfLayoutType.Paginate
-      Dim oRect = New RectangleF(Me.GetPointX(Me._Doc, 25), Me.GetPointY(Me._Doc, _PosY), Me.GetPointX(Me._Doc, 165), Me.GetPointY(Me._Doc, 6))
+      Dim oRect = New RectangleF(Me.GetPointX(Me._Doc, 25), Me.GetPointY(Me._Doc, _PosY), Me.mmToPixel(165), Me.mmToPixel(6))
       oText.Draw(pdfPage, oRect, bEmp)
       _PosY += 6
     End If
@@ -475,7 +475,7 @@ Public Class PDFDocument
       Dim bEmp = New Graphics.PdfLayoutFormat
       bEmp.Break = Graphics.PdfLayoutBreakType.FitPage
       bEmp.Layout = Graphics.PdfLayoutType.Paginate
-      Dim oRect = New RectangleF(Me.GetPointX(Me._Doc, 25), Me.GetPointY(Me._Doc, _PosY), Me.GetPointX(Me._Doc, 160), Me.GetPointY(Me._Doc, 6))
+      Dim oRect = New RectangleF(Me.GetPointX(Me._Doc, 25), Me.GetPointY(Me._Doc, _PosY), Me.mmToPixel(160), Me.mmToPixel(6))
       oText.Draw(pdfPage, oRect, bEmp)
       _PosY += 12
     End If
