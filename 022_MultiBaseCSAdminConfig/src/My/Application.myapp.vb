@@ -126,8 +126,8 @@ Namespace My
 
                 Return False
             Catch
-                ' If building or showing the dialog fails, the application keeps running.
-                Return False
+                ' If building or showing the dialog fails, the caller shows a simple message instead.
+                Throw
             End Try
         End Function
     End Class
