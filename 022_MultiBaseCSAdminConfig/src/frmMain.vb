@@ -166,6 +166,7 @@ Public Class frmMain
                     ' Each line is cut down to the method name. For example, "   bei A.B()" has
                     ' "(" at index 10, so Substring(1, 9) gives "  bei A.B", Trim gives "bei A.B",
                     ' and removing the German prefix leaves "A.B".
+                    If aItems(i).IndexOf("(") < 1 Then Continue For
                     sStackItem = aItems(i).ToString.Substring(1, aItems(i).IndexOf("(") - 1).Trim
                     If sStackItem.StartsWith("bei ") = True Then
                         sStackItem = sStackItem.Substring(4).Trim
