@@ -222,7 +222,7 @@ Partial Public Class Map_Control
                 Case cMenu_Zoom_Prev_Extent
                     NORNERIO.Standard.Components.clsGlobalFunctions.ShowNotImplemented(_AppTitle, "Diese Funktion ist noch nicht implementiert.")
                 Case cMenu_Zoom_To_Selected_Layer
-                    ZoomToLayer(Map.Layers.SelectedLayer.Key)
+                    If Map.Layers.SelectedLayer IsNot Nothing Then ZoomToLayer(Map.Layers.SelectedLayer.Key)
                 Case cMenu_Zoom_To_Selection
                     ZoomToSelection()
 
