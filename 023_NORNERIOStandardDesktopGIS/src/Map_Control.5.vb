@@ -157,9 +157,9 @@ Partial Public Class Map_Control
 
         Dim TempListe As New List(Of IMapLayer)
         Dim Layer As New WMSLayer
-        ' Any proxy already set on the passed service is replaced by the control's Proxy, so the
-        ' Proxy argument of the other overload does not survive to the layer.
-        WMSService.Proxy = Me.Proxy
+        ' A proxy already set on the passed service is kept; only a service without one gets the
+        ' control's Proxy.
+        If WMSService.Proxy Is Nothing Then WMSService.Proxy = Me.Proxy
         Layer.WMSService = WMSService
 
         ' The duplicate check runs after the service is assigned and before anything is removed,
@@ -404,7 +404,7 @@ Partial Public Class Map_Control
     Public Function ExportMap(Optional FileName As String = "") As String
 
         If FileName.Trim = "" Then
-            Dim Filedialog As New SaveFileDialog
+            Using Filedialog As New SaveFileDialog
             With Filedialog
                 .Filter = "Portable Network Graphics-Dateien (*.png)|*.png|Graphics Interchange Format (*.gif)|*.gif|Tagged Image File Format (*.tif)|*.tif|JPEG File Interchange Format (*.jpg)|*.jpg"
                 .FilterIndex = 1
@@ -427,6 +427,7 @@ Partial Public Class Map_Control
                 ' written.
                 Reg.Save34uFormSetting(_AppTitle, cRegistryName, "LastSaveMapFile", FileName)
             End With
+            End Using
         End If
 
         ' Also catches a passed name made only of blanks.
@@ -445,6 +446,7 @@ Partial Public Class Map_Control
         ' PROJ4 is only set when the map has a non-blank projection string.
         If _MapProjectionData.MapProjectionProj4.Trim <> "" Then Bildbeschreibung.PROJ4 = _MapProjectionData.MapProjectionProj4.Trim
         Bildbeschreibung.Save(FileName, True, True)
+        Bitmap.Dispose()
         Cursor.Current = Cursors.Default
 
         ' The path is returned only when the file exists afterwards; an empty string means nothing
@@ -461,8 +463,8 @@ Partial Public Class Map_Control
     ''' <param name="OnlySelected">O = Alle Feature, 1 = Selections</param>
     Private Function CopyFeatureSet(oFeatureLayer As FeatureLayer, OnlySelected As Boolean, BufferWidth As Double) As FeatureSet
 
-        ' The new set takes the feature type of the source layer.
-        Dim oFeatureSet As New FeatureSet(oFeatureLayer.FeatureSet.FeatureType)
+        ' The new set takes the feature type of the source layer, or polygon when buffering.
+        Dim oFeatureSet As New FeatureSet(If(BufferWidth > 0, FeatureType.Polygon, oFeatureLayer.FeatureSet.FeatureType))
         Dim oFeature As Feature
         Dim NewGeometry As Geometry
 
