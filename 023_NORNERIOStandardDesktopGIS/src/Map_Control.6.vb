@@ -50,6 +50,7 @@ Partial Public Class Map_Control
                     If .EPSG > 0 Then EPSG = .EPSG
                 End If
             End With
+            oFrmExportShapeFile.Dispose()
         End If
         If FileName.Trim() = "" Then Return ""
         ' Any shapefile already under the target name is removed first; if the main file still
@@ -57,9 +58,9 @@ Partial Public Class Map_Control
         NORNERIO.Standard.GIS.clsFunctions.DeleteShapeFile(FileName)
         If System.IO.File.Exists(FileName) Then Return ""
         oFeatureSet = CopyFeatureSet(oFeatureLayer, OnlySelected, BufferWidth)
-        ' Reprojection runs only when the target EPSG differs from the layer's and the resulting
-        ' PROJ4 differs from the layer's PROJ4 string.
-        If iLayerEPGS <> EPSG Then
+        ' Reprojection runs only when a target EPSG above 0 is given, differs from the layer's and
+        ' the resulting PROJ4 differs from the layer's PROJ4 string.
+        If EPSG > 0 AndAlso iLayerEPGS <> EPSG Then
             CoordSys.FromEPSG(EPSG)
             If CoordSys.IsEqual(cLayerPROJ4.Trim()) = False Then Proj.ProjectFeatureSet(oFeatureSet, cLayerPROJ4, CoordSys.PROJ4String)
         End If
@@ -360,6 +361,7 @@ Partial Public Class Map_Control
             ' status text.
             AddLayer_Files = False
         Finally
+            _LoadingInProgress = False
             Me.Cursor = Cursors.Default
             Me.UseWaitCursor = False
             SetStatusBarText(eStatusBarText.Status, "", True)
@@ -469,6 +471,7 @@ Partial Public Class Map_Control
         Catch ex As Exception
             Return ""
         Finally
+            _LoadingInProgress = False
             RefreshButtons()
             SetWaitCursor(False)
             SetStatusBarText(eStatusBarText.Status, "", True)
