@@ -298,6 +298,7 @@ Partial Public Class Map_Control
 
         RaiseEvent SelectionChanged()
 
+        Me.Map.ResumeLayout(True)
         If RefreshMap Then Me.Map.Refresh()
     End Sub
     Public Sub SelectionAll(ByVal LayerKey As String, Optional RefreshMap As Boolean = True)
@@ -484,7 +485,7 @@ Partial Public Class Map_Control
                 WGS84_y = NZ(oRow(yColumnName), 0)
                 oGeometry = Me.Factory.CreatePoint(New NetTopologySuite.Geometries.Coordinate(WGS84_x, WGS84_y))
             End If
-            oRow(WKBColumnName) = oGeometry.AsBinary
+            If Not oGeometry Is Nothing Then oRow(WKBColumnName) = oGeometry.AsBinary
         Next
 
         Return DataTable
@@ -545,6 +546,7 @@ Partial Public Class Map_Control
             Next
 
             For Each oDataRow As System.Data.DataRow In WKBDataTable.Rows
+                If oDataRow.IsNull(WKBColumnName) Then Continue For
                 Dim Fid() As Byte = DirectCast(oDataRow.Item(WKBColumnName), Byte())
 
                 Dim msShape As New System.IO.MemoryStream(Fid)
@@ -620,7 +622,7 @@ Partial Public Class Map_Control
         oFeatureSet = Nothing
 
         '****** Create the .prj file:
-        sPRJFile = FileName.Replace(".shp", ".prj")
+        sPRJFile = System.IO.Path.ChangeExtension(FileName, ".prj")
         oCoordinateSystem = New clsCoordinateSystem(EPSG)
 
         ' A .prj file is written only for a positive EPSG code; any existing one is deleted first.
