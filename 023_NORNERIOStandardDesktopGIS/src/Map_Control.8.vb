@@ -60,7 +60,7 @@ Partial Public Class Map_Control
                                     Dim MapFeature As Feature = _MapEditFeatureSet.Features(_MapEditFeatureIndex)
                                     Dim NewCoordinates As New List(Of Coordinate)
                                     NewCoordinates = MapFeature.Geometry.Coordinates.ToList()
-                                    NewCoordinates.RemoveAt(_MapEditPointIndex)
+                                    NewCoordinates.RemoveAt(Me._MapEditPoints(_MapEditPointIndex).Point_Index)
                                     Me.Functions.CheckCoordinatesForPolygon(NewCoordinates)
                                     ' Clearing the selected vertex before rebuilding stops the
                                     ' stored index from pointing at a vertex that has shifted.
@@ -82,7 +82,8 @@ Partial Public Class Map_Control
                                     Dim MapFeature As Feature = _MapEditFeatureSet.Features(_MapEditFeatureIndex)
                                     Dim NewCoordinates As New List(Of Coordinate)
                                     NewCoordinates = MapFeature.Geometry.Coordinates.ToList()
-                                    NewCoordinates.RemoveAt(_MapEditPointIndex)
+                                    If NewCoordinates.Count < 3 Then Exit Sub
+                                    NewCoordinates.RemoveAt(Me._MapEditPoints(_MapEditPointIndex).Point_Index)
                                     _MapEditPointIndex = -1
                                     _MapEditFeatureSet.Features(_MapEditFeatureIndex).Geometry = Me.Factory.CreateLineString(NewCoordinates.ToArray())
                                     _MapEditFeatureSet.Save()
@@ -371,7 +372,7 @@ Partial Public Class Map_Control
     End Function
 
     Private Sub SetUserEditPoints(oFeature As Feature)
-        Dim PointOffset As Integer = 0
+        Dim PointOffset As Integer = 1
         _MapEditPoints.Clear()
         Select Case _MapEditFeatureSet.FeatureType
             Case DotSpatial.Data.FeatureType.Polygon
