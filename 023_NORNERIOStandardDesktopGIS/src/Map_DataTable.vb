@@ -33,7 +33,7 @@ Public Class Map_DataTable
     <Browsable(False)> _
     Public ReadOnly Property EditRecords() As clsEditFeatureData
         Get
-            ' Created on first use and not reset when the layer changes.
+            ' Created on first use and cleared when the layer changes.
             If _EditRecords Is Nothing Then
                 _EditRecords = New clsEditFeatureData
             End If
@@ -57,8 +57,9 @@ Public Class Map_DataTable
         End Get
         Set(ByVal value As FeatureLayer)
             _FeatureLayer = value
-            ' Only the cached table and modes are reset. The grid keeps its old source until
+            ' Only the cached table, pending edits and modes are reset. The grid keeps its old source until
             ' RefreshGrid(True) is called.
+            EditRecords.Clear()
             _DataTable = Nothing
             _EditEnabled = False
             _ShowOnlySelected = False
@@ -444,7 +445,9 @@ Public Class Map_DataTable
                     GridGrouping.TableDescriptor.RecordFilters.Add(FieldName, FilterCompareOperator.Equals, GridGrouping.LastContextMenuValue)
                 Case cContextMenu_CopyValue
                     ' Clipboard.SetText throws on null or empty text.
-                    Clipboard.SetText(GridGrouping.LastContextMenuValue)
+                    If NZ(GridGrouping.LastContextMenuValue, "").ToString <> "" Then
+                        Clipboard.SetText(NZ(GridGrouping.LastContextMenuValue, "").ToString)
+                    End If
                 Case cContextMenu_ShowEingabe
                     If DataTable.Columns.Contains("GUID_Daten") Then
                         ' With several selected records, the values are joined by "|" into one
@@ -466,7 +469,7 @@ Public Class Map_DataTable
                         FieldName = GridGrouping.SelectedValues("GUID_Daten", "|")
                     End If
                     If DataTable.Columns.Contains("ID_AddIn") Then
-                        ID_AddIn = NZ(GridGrouping.SelectedValues("ID_AddIn", "|"), 0)
+                        Integer.TryParse(NZ(GridGrouping.SelectedValues("ID_AddIn", "|"), 0).ToString, ID_AddIn)
                     End If
                     ' Raised only when both a data GUID and a positive add-in ID are present.
                     If FieldName.Trim <> "" And ID_AddIn > 0 Then
