@@ -92,6 +92,7 @@ Public Class Map_Identify
         Dim cc As New clsControls
         Dim RS As New clsRessourcen
 
+        If _ContextMenu IsNot Nothing Then _ContextMenu.Dispose()
         _ContextMenu = New ContextMenuStrip
         With _ContextMenu
             .Items.Clear()
