@@ -37,12 +37,12 @@ Public Class clsMapLayerCategorie
     Public ReadOnly Property FilterExpression() As String
         Get
             ' Numeric columns compare without quotes, e.g. [Nr] = 5, while other columns quote the
-            ' value, e.g. [Typ] = 'A'. The value is inserted as it stands. Both branches read
+            ' value, e.g. [Typ] = 'A', with any quote in it doubled. Both branches read
             ' ColumnName, so a column must be set.
             If IsColumnNumeric(_DataColumn) Then
                 Return "[" & _DataColumn.ColumnName & "] = " & _FieldValue
             Else
-                Return "[" & _DataColumn.ColumnName & "] = '" & _FieldValue & "'"
+                Return "[" & _DataColumn.ColumnName & "] = '" & _FieldValue.Replace("'", "''") & "'"
             End If
         End Get
     End Property
