@@ -28,18 +28,19 @@ Public Class frmExportShapeFile
 
     Public Property Buffer As Double
         Get
-            ' Dots become commas before parsing, so "2.5" reads as 2,5 under a comma-decimal
-            ' culture. Empty or non-numeric text gives 0.
-            If IsNumber(txtBuffer.Value.Replace(".", ",")) = False Then
+            ' Commas become dots and the text is parsed independently of the culture, so "2,5"
+            ' and "2.5" both read as 2.5. Empty or non-numeric text gives 0.
+            Dim dValue As Double
+            If Double.TryParse(txtBuffer.Value.Replace(",", "."), System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, dValue) = False Then
                 Return 0
             Else
-                Return CDbl(txtBuffer.Value.Replace(".", ","))
+                Return dValue
             End If
         End Get
         Set(ByVal value As Double)
             ' Written with a dot, so 2,5 shows as "2.5" and reads back through the getter
             ' unchanged.
-            txtBuffer.Value = value.ToString.Replace(",", ".")
+            txtBuffer.Value = value.ToString(System.Globalization.CultureInfo.InvariantCulture).Replace(",", ".")
         End Set
     End Property
 
