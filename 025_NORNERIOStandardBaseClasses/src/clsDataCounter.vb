@@ -138,6 +138,8 @@ Public Class clsDataCounter
             Count = _Data.Item(Key) - Count
             _Data.Remove(Key)
             _DataTag.Remove(Key)
+        Else
+            Count = -Count
         End If
         _Data.Add(Key, Count)
         _DataTag.Add(Key, Tag)
@@ -156,7 +158,7 @@ Public Class clsDataCounter
                     With dr
                         .Item("Key") = Item_Key(i)
                         .Item("Count") = Item_Count(i)
-                        .Item("Tag") = Item_Tag(i).ToString
+                        .Item("Tag") = Convert.ToString(Item_Tag(i))
                     End With
                 Next
             End With
