@@ -399,7 +399,11 @@ Public Class clsFileFunctions
 
         If sFilePath = "" Or sFileName = "" Then
             Dim sTempFile As String = Me.GetTempFileName(sExt, sTempPath)
-            If sFileName = "" Then sFileName = sTempFile
+            If sFileName = "" Then
+                sFileName = sTempFile
+            ElseIf System.IO.Path.GetExtension(sFileName) <> sExt Then
+                sFileName = sFileName & sExt
+            End If
             sFilePath = sTempPath
         Else
             If System.IO.Path.GetExtension(sFilePath & "\" & sFileName) <> sExt Then
@@ -454,10 +458,10 @@ Public Class clsFileFunctions
         Try
             If Not File.Exists(sFilePath) Then Return False
             Dim fi As New FileInfo(sFilePath)
-            Dim fs As FileStream = fi.OpenRead
-            byt = New Byte(CInt(fs.Length - 1)) {}
-            Dim read = fs.Read(byt, 0, CInt((fs.Length)))
-            fs.Close()
+            Using fs As FileStream = fi.OpenRead
+                byt = New Byte(CInt(fs.Length - 1)) {}
+                Dim read = fs.Read(byt, 0, CInt((fs.Length)))
+            End Using
             oArray = byt
             Return True
         Catch ex As Exception
@@ -516,7 +520,11 @@ Public Class clsFileFunctions
 
         If sFilePath = "" Or sFileName = "" Then
             sTempFile = Me.GetTempFileName(sExt, sTempPath)
-            If sFileName = "" Then sFileName = sTempFile
+            If sFileName = "" Then
+                sFileName = sTempFile
+            ElseIf System.IO.Path.GetExtension(sFileName) <> sExt Then
+                sFileName = sFileName & sExt
+            End If
             sFilePath = sTempPath
         Else
             If System.IO.Path.GetExtension(sFilePath & "\" & sFileName) <> sExt Then
