@@ -27,14 +27,19 @@ Public Class clsGlobalFunctions
     Public Shared Sub RemoveItem(ByVal list As Collection, ByVal value As String, Optional ignoreCase As Boolean = True)
         If Contains(list, value, ignoreCase) Then
             If ignoreCase Then
-                For Each a As String In list
-                    If a.ToLower = value.ToLower Then
-                        list.Remove(a)
+                For i As Integer = 1 To list.Count
+                    If CStr(list(i)).ToLower = value.ToLower Then
+                        list.Remove(i)
                         Exit For
                     End If
                 Next
             Else
-                list.Remove(value)
+                For i As Integer = 1 To list.Count
+                    If CStr(list(i)) = value Then
+                        list.Remove(i)
+                        Exit For
+                    End If
+                Next
             End If
         End If
     End Sub
@@ -63,7 +68,7 @@ Public Class clsGlobalFunctions
             ' Every item in the Collection must be a String, or Cast throws.
             Return list.Cast(Of String).Any(Function(s) s.Equals(value, StringComparison.OrdinalIgnoreCase))
         Else
-            Return list.Contains(value)
+            Return list.Cast(Of String).Contains(value)
         End If
     End Function
     Public Shared Function Contains(ByVal list As clsCollection, ByVal value As String, Optional ignoreCase As Boolean = True) As Boolean
@@ -183,13 +188,13 @@ Public Class clsGlobalFunctions
     ''' <summary>
     ''' Shortens by keeping the head and the tail around ReplaceText. For example, 15 characters
     ''' with MaxLength 10: Round(7/2)=4 gives "abcd", then "...", then the last 3, giving
-    ''' "abcd...mno". Math.Round rounds halves to even, so 2.5 gives 2. Text shorter than MaxLength
+    ''' "abcd...mno". Math.Round rounds halves to even, so 2.5 gives 2. Text no longer than MaxLength
     ''' is returned unchanged. MaxLength must be at least ReplaceText.Length.
     ''' </summary>
     Public Shared Function GetStringWithLength(Text As String, MaxLength As Integer, Optional ByVal ReplaceText As String = "...") As String
         Dim iHalfLength, iRemainDiff As Integer
         Dim sb As New StringBuilder
-        If Text.Length < MaxLength Then Return Text
+        If Text.Length <= MaxLength Then Return Text
         iHalfLength = CInt(Math.Round((MaxLength - ReplaceText.Length) / 2, 0))
         sb.Append(Text.Substring(0, iHalfLength))
         sb.Append(ReplaceText)
@@ -255,7 +260,9 @@ Public Class clsGlobalFunctions
             Return 0
         End If
 
-        Return Double.Parse(Value.ToString.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
+        Dim sValue As String = Value.ToString
+        If sValue.IndexOf(".") < sValue.IndexOf(",") Then sValue = sValue.Replace(".", "")
+        Return Double.Parse(sValue.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
 
     End Function
 
