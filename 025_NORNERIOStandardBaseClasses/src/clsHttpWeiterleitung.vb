@@ -102,7 +102,7 @@ Public NotInheritable Class clsHttpWeiterleitung
         ' Counts requests sent so far, the first one included.
         Dim Sprung = 1
 
-        While Sprung <= MaxSpruenge
+        While Sprung < MaxSpruenge
             Dim Ziel = Weiterleitungsziel(Anfrage, Antwort)
             If Ziel Is Nothing Then Exit While
 
