@@ -69,7 +69,7 @@ Partial Public Class clsINIFile
             Return DefaultValue
         End If
 
-        Dim strBuf As New System.Text.StringBuilder(4096)
+        Dim strBuf As New System.Text.StringBuilder(Math.Max(BufferSize, 4096))
         ' For a missing key the API copies DefaultValue, so ret is above 0 and the default is
         ' returned. Text longer than the buffer is truncated.
         Dim ret As Integer = GetPrivateProfileString(Section,
