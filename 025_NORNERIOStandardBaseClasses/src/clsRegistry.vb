@@ -124,6 +124,7 @@ Public Class clsRegistry
                 For Each aKey As String In aReg.GetValueNames
                     aList.Add(aKey)
                 Next
+                aReg.Close()
             End If
             Return aList
         Catch ex As Exception
@@ -307,7 +308,8 @@ Public Class clsRegistry
                     aReg = Registry.CurrentUser.OpenSubKey("", True)
                     ' CreateSubKey creates every missing level of RegPath in one call, e.g.
                     ' both Settings and Section on the first write.
-                    aReg.CreateSubKey(RegPath)
+                    aReg.CreateSubKey(RegPath).Close()
+                    aReg.Close()
                     ' Reopened writable so that aReg points at the target key, not at the hive
                     ' root.
                     aReg = Registry.CurrentUser.OpenSubKey(RegPath, True)
