@@ -41,11 +41,12 @@ Public Class clsSoapDienstHalter
         If _Dienst Is Nothing OrElse Not ProxyGleich(Proxy) OrElse _Adresse <> adr OrElse _TimeoutMs <> zeitlimit Then
             ' A caller still holding the old instance gets ObjectDisposedException on its next
             ' call.
+            Dim neu = New clsSoapDienst(_Vertrag, Proxy, zeitlimit, Adresse:=adr)
             If _Dienst IsNot Nothing Then _Dienst.Dispose()
             _Proxy = Proxy
             _Adresse = adr
             _TimeoutMs = zeitlimit
-            _Dienst = New clsSoapDienst(_Vertrag, Proxy, zeitlimit, Adresse:=adr)
+            _Dienst = neu
         End If
         Return _Dienst
     End Function
