@@ -128,7 +128,7 @@ Public Class clsUnDo
                 Me._UnDoList.Clear()
             Else
                 For aIndex As Integer = Me._UnDoList.Count - 1 To 0 Step -1
-                    If Me._UnDoList(aIndex).UnDoKey = UnDoKey And Me._UnDoList(aIndex).UnDoObject = UnDoObject Then Me._UnDoList.RemoveAt(aIndex)
+                    If Me._UnDoList(aIndex).UnDoKey = UnDoKey And Object.Equals(Me._UnDoList(aIndex).UnDoObject, UnDoObject) Then Me._UnDoList.RemoveAt(aIndex)
                 Next
             End If
 
