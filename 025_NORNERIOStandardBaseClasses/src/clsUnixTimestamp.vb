@@ -1,11 +1,11 @@
 Public Class clsUnixTimestamp
     ''' <summary>
-    ''' Whole seconds since 1970-01-01, with no time-zone conversion. Math.Abs makes a date before
-    ''' 1970 give the same positive count as its mirror date after 1970.
+    ''' Whole seconds since 1970-01-01, with no time-zone conversion. A date before
+    ''' 1970 gives a negative count.
     ''' </summary>
     Public Shared Function GetTimestamp(ByVal FromDateTime As Date) As Integer
         Dim StartDate As New Date(1970, 1, 1)
-        Return Math.Abs(FromDateTime.Subtract(StartDate).TotalSeconds)
+        Return FromDateTime.Subtract(StartDate).TotalSeconds
     End Function
 
     ''' <summary>
