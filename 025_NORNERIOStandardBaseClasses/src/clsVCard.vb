@@ -319,6 +319,7 @@ Public Class clsVCard
     ''' </summary>
     Public Function OpenVCardFile(ByVal FileName As String) As Boolean
         Dim bVCard As Boolean
+        Dim StreamReader As StreamReader = Nothing
 
         ClearData()
 
@@ -330,18 +331,17 @@ Public Class clsVCard
             Dim FileInfo As New FileInfo(FileName)
             If FileInfo.Extension.ToLower <> ".vcf" Then Return False
 
-            Dim StreamReader As New StreamReader(FileName, System.Text.Encoding.GetEncoding(1252))
+            StreamReader = New StreamReader(FileName, System.Text.Encoding.GetEncoding(1252))
             Dim sLine As String = StreamReader.ReadLine
             Dim sSubCase As String
             Dim sValue As String
             Dim sSplit(), sValueSplit() As String
 
-            sLine = ReplaceSZ(sLine)
-
             ' Lines without a colon are skipped. These include blank lines and folded continuation
             ' lines.
             While sLine Is Nothing = False
-                sSplit = sLine.Split(New Char() {":"c})
+                sLine = ReplaceSZ(sLine)
+                sSplit = sLine.Split(New Char() {":"c}, 2)
 
                 If sSplit.Length > 1 Then
                     ' Only the property name is upper-cased. The values, including "VCARD" in
@@ -401,11 +401,11 @@ Public Class clsVCard
                                     mEmail3 = sValueSplit(0)
                                 End If
                             End If
-                        Case "ADR;WORK;PREF;CHARSET", "ADR;WORK;PREF;ENCODING"
+                        Case "ADR;WORK;PREF;CHARSET", "ADR;WORK;PREF;ENCODING", "ADR;WORK;ENCODING"
                             If sValueSplit.Length > 2 Then mStrasseFirma = sValueSplit(2)
                             If sValueSplit.Length > 3 Then mOrtFirma = sValueSplit(3)
                             If sValueSplit.Length > 5 Then mPLZFirma = sValueSplit(5)
-                        Case "ADR;HOME;PREF;CHARSET", "ADR;HOME;PREF;ENCODING"
+                        Case "ADR;HOME;PREF;CHARSET", "ADR;HOME;PREF;ENCODING", "ADR;HOME;ENCODING"
                             If sValueSplit.Length > 2 Then mStrassePrivat = sValueSplit(2)
                             If sValueSplit.Length > 3 Then mOrtPrivat = sValueSplit(3)
                             If sValueSplit.Length > 5 Then mPLZPrivat = sValueSplit(5)
@@ -428,6 +428,8 @@ Public Class clsVCard
 
         Catch ex As Exception
             Return False
+        Finally
+            If StreamReader IsNot Nothing Then StreamReader.Close()
         End Try
 
     End Function
