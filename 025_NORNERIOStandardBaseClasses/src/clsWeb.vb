@@ -137,6 +137,8 @@ Public Class clsWeb
     ''' Lädt einen Link herunter und speichert ihn unter dem angegebenen Dateinamen ab.
     ''' </summary>
     Public Function DownloadLinkToFile(Link As String, FileName As String) As Boolean
+        Dim remoteFileResponse As WebResponse = Nothing
+        Dim remoteFileWriter As FileStream = Nothing
         Try
 
             If File.Exists(FileName) Then
@@ -150,10 +152,10 @@ Public Class clsWeb
 
             Dim remoteFile As WebRequest = WebRequest.Create(Link)
             remoteFile.Proxy = Proxy.Proxy()
-            Dim remoteFileResponse As WebResponse = remoteFile.GetResponse()
+            remoteFileResponse = remoteFile.GetResponse()
             Dim remoteFileStream As Stream = remoteFileResponse.GetResponseStream()
             Dim remoteFileReader As New BinaryReader(remoteFileStream)
-            Dim remoteFileWriter As New FileStream(FileName, FileMode.Create)
+            remoteFileWriter = New FileStream(FileName, FileMode.Create)
             Dim byteSize As Long
 
             ' ContentLength is -1 when the server sends no length. Then the loop runs from 1 to
@@ -181,6 +183,8 @@ Public Class clsWeb
             End If
         Catch ex As Exception
             ' Every failure, whether DNS, HTTP or file, collapses to False with no detail.
+            If remoteFileWriter IsNot Nothing Then remoteFileWriter.Close()
+            If remoteFileResponse IsNot Nothing Then remoteFileResponse.Close()
             Return False
         End Try
 
