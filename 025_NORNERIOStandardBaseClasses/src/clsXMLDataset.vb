@@ -138,7 +138,7 @@ Public Class clsXMLDataset
 
             ' Because the selector returns Object, Max uses the default comparer and yields
             ' Nothing on an empty table instead of throwing.
-            Dim oMax As Object = _DataTables(TableName.Trim.ToLower).AsEnumerable.Max(Function(row) row(sFieldName))
+            Dim oMax As Object = _DataTables(TableName.Trim.ToLower).AsEnumerable.Where(Function(row) Not IsDBNull(row(sFieldName))).Max(Function(row) row(sFieldName))
             If IsNothing(oMax) Then Return 0
 
             If (clsGlobalFunctions.IsNumber(oMax)) = False Then Return 0
@@ -163,7 +163,7 @@ Public Class clsXMLDataset
             If _DataTables.ContainsKey(TableName.Trim.ToLower) = False Then Return 0
             If _DataTables(TableName.Trim.ToLower).Columns.Contains(sFieldName) = False Then Return 0
 
-            Dim oMin As Object = _DataTables(TableName.Trim.ToLower).AsEnumerable.Min(Function(row) row(sFieldName))
+            Dim oMin As Object = _DataTables(TableName.Trim.ToLower).AsEnumerable.Where(Function(row) Not IsDBNull(row(sFieldName))).Min(Function(row) row(sFieldName))
             If IsNothing(oMin) Then Return 0
 
             If (clsGlobalFunctions.IsNumber(oMin)) = False Then Return 0
@@ -208,7 +208,7 @@ Public Class clsXMLDataset
             ' Only characters invalid in file names, and spaces below, are replaced; XML name
             ' rules are not enforced. Example: "a  b?" becomes "a__b_", then "a_b_" after
             ' collapsing, then "a_b".
-            s = Text.RegularExpressions.Regex.Replace(s, $"[{String.Join(String.Empty, New String(IO.Path.GetInvalidFileNameChars))}]", "_")
+            s = Text.RegularExpressions.Regex.Replace(s, $"[{Text.RegularExpressions.Regex.Escape(New String(IO.Path.GetInvalidFileNameChars))}]", "_")
             s = s.Replace(" ", "_")
             s = s.Trim
 
@@ -242,10 +242,10 @@ Public Class clsXMLDataset
 
             oNewRow = _DataTables(TableName.Trim.ToLower).NewRow
             For Each oColumn As DataColumn In oRow.Table.Columns
-                ' Values are copied by the source column names, so this only succeeds where those
-                ' names match the target columns. Otherwise the assignment throws and False is
-                ' returned.
-                oNewRow(oColumn.ColumnName) = oRow(oColumn.ColumnName)
+                ' Values are copied into the target columns under the sanitised source column
+                ' names, so this only succeeds where those match. Otherwise the assignment throws
+                ' and False is returned.
+                oNewRow(GetValidXMLName(oColumn.ColumnName)) = oRow(oColumn.ColumnName)
             Next
             _DataTables(TableName.Trim.ToLower).Rows.Add(oNewRow)
             Return True
@@ -297,11 +297,11 @@ Public Class clsXMLDataset
 
             'Spalten auslassen
             If IsNothing(oExculdeColumns) = False Then
-                ' Exclusions are matched here against the sanitised names, while the append check
-                ' above matched them against the original names.
+                ' Exclusions are sanitised and matched here against the sanitised names, while the
+                ' append check above matched them against the original names.
                 For Each s As String In oExculdeColumns
-                    If oNewTable.Columns.Contains(s) = True Then
-                        oNewTable.Columns.Remove(s)
+                    If oNewTable.Columns.Contains(GetValidXMLName(s)) = True Then
+                        oNewTable.Columns.Remove(GetValidXMLName(s))
                     End If
                 Next
             End If
@@ -419,7 +419,7 @@ Public Class clsXMLDataset
             ' Example: "C:\data\stock.xml" gives "C:\data\stock.xsd" here and
             ' "C:\data\stock.checksum" below. Files that differ only in extension share these
             ' names.
-            sSchemaFile = IO.Path.GetDirectoryName(FileName) & "\" & IO.Path.GetFileNameWithoutExtension(FileName) & ".xsd"
+            sSchemaFile = IO.Path.Combine(IO.Path.GetDirectoryName(FileName), IO.Path.GetFileNameWithoutExtension(FileName) & ".xsd")
             sCheckSumFileName = ""
 
             'Wenn das Schema mitgespeichert werden soll, das Dateisystem vorbereiten
@@ -454,14 +454,14 @@ Public Class clsXMLDataset
             sChecksum = oFiles.GetChecksum(sOutfile)
 
             'Gibt es schon eine Prüfsumme? Dann lösche sie
-            If IO.File.Exists(IO.Path.GetDirectoryName(sOutfile) & "\" & IO.Path.GetFileNameWithoutExtension(sOutfile) & ".checksum") Then
+            If IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(sOutfile), IO.Path.GetFileNameWithoutExtension(sOutfile) & ".checksum")) Then
                 ' The checksum is taken after the XML is fully written, and LoadXML rejects the
                 ' file unless it matches this value.
-                IO.File.Delete(IO.Path.GetDirectoryName(sOutfile) & "\" & IO.Path.GetFileNameWithoutExtension(sOutfile) & ".checksum")
+                IO.File.Delete(IO.Path.Combine(IO.Path.GetDirectoryName(sOutfile), IO.Path.GetFileNameWithoutExtension(sOutfile) & ".checksum"))
             End If
 
             'Prüfsumme hinzufügen
-            IO.File.WriteAllText(IO.Path.GetDirectoryName(sOutfile) & "\" & IO.Path.GetFileNameWithoutExtension(sOutfile) & ".checksum", sChecksum)
+            IO.File.WriteAllText(IO.Path.Combine(IO.Path.GetDirectoryName(sOutfile), IO.Path.GetFileNameWithoutExtension(sOutfile) & ".checksum"), sChecksum)
 
             Return True
 
@@ -491,12 +491,12 @@ Public Class clsXMLDataset
             If IO.File.Exists(FileName) = False Then Return False
 
             'Prüfsumme noch vorhanden?
-            If IO.File.Exists(IO.Path.GetDirectoryName(FileName) & "\" & IO.Path.GetFileNameWithoutExtension(FileName) & ".checksum") = False Then Return False
+            If IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(FileName), IO.Path.GetFileNameWithoutExtension(FileName) & ".checksum")) = False Then Return False
 
             'Daten einladen, falls die Prüfsumme gleich ist.
             sChecksum = oFiles.GetChecksum(FileName)
             ' A missing .checksum file has already rejected the load above.
-            sStoredChecksum = IO.File.ReadAllText(IO.Path.GetDirectoryName(FileName) & "\" & IO.Path.GetFileNameWithoutExtension(FileName) & ".checksum")
+            sStoredChecksum = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(FileName), IO.Path.GetFileNameWithoutExtension(FileName) & ".checksum"))
 
             ' Whitespace around either checksum is ignored, and a mismatch rejects the file before
             ' it is parsed.
