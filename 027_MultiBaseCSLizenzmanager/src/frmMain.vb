@@ -201,7 +201,7 @@ Public Class frmMain
                                             ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, _
                                             "Lizenzinformationen importieren", _
                                             "Importiert die Lizenzinformationen mit Hilfe eines Lizenzschlüssels.", _
-                                            Keys.Delete, _
+                                            Keys.None, _
                                             True, _
                                             True, _
                                             AddressOf Menu_Clicked)
@@ -465,6 +465,7 @@ Public Class frmMain
         ' the point where the innermost exception was thrown.
         For iStackLine As Integer = aStackLines.GetUpperBound(0) To aStackLines.GetLowerBound(0) Step -1
           '-- Modulname des aktuellen Stack-Levels holen
+          If aStackLines(iStackLine).IndexOf("(") < 1 Then Continue For
           sTempModule = aStackLines(iStackLine).ToString.Substring(1, aStackLines(iStackLine).IndexOf("(") - 1).Trim
           If sTempModule.StartsWith("bei ") Then
             sTempModule = sTempModule.Substring(4).Trim
@@ -546,7 +547,7 @@ Public Class frmMain
       With FDlg
         .Filter = "Datenbank-Verbindungsdateien (*.UDL, *.PostgreSQL, *.ConnectionString)|*.udl;*.postgresql;*.connectionstring"
         .FilterIndex = 1
-        .InitialDirectory = Application.ExecutablePath
+        .InitialDirectory = Application.StartupPath
         .Title = "Verbindungsdatei zur Lizenzdatenbank auswählen"
         .CheckPathExists = True
         ' With RestoreDirectory False, the dialog does not put back the process's current
