@@ -1324,13 +1324,18 @@ Imports System.Windows.Forms
         Picture.SetResolution(96, 96)
         Return Picture
     End Function
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
     ''' <summary>
-    ''' Shared, so it can be called without an instance. The icon is built from an HICON taken from
-    ''' a temporary bitmap, and the bitmap can be disposed once the handle exists.
+    ''' Shared, so it can be called without an instance. The icon is a copy of an HICON taken from
+    ''' a temporary bitmap; the bitmap and the handle are released before returning.
     ''' </summary>
     Public Shared Function ImageToIcon(ByVal SourceImage As Image) As Icon
         Dim objBitmap As New Bitmap(SourceImage)
-        ImageToIcon = Icon.FromHandle(objBitmap.GetHicon)
+        Dim hIcon As IntPtr = objBitmap.GetHicon
+        Using tmpIcon As Icon = Icon.FromHandle(hIcon)
+            ImageToIcon = CType(tmpIcon.Clone, Icon)
+        End Using
+        DestroyIcon(hIcon)
         objBitmap.Dispose()
     End Function
     Public Function GetIcon(ByVal nIcon As eTortendiagramm, ByVal nIconSize As eFundpunkteSize, ByVal nIconFarbe As eTortendiagrammColor) As Icon
