@@ -685,12 +685,13 @@ Public Class Functions
 
     If File.Exists(sFileName) Then
       Dim fiFile As New FileInfo(sFileName)
-      ' The extension check is case-sensitive, so a file ending in ".PDF" returns -1.
-      If fiFile.Extension = ".pdf" Then
+      ' The extension check ignores case, so a file ending in ".PDF" is read too.
+      If String.Equals(fiFile.Extension, ".pdf", StringComparison.OrdinalIgnoreCase) Then
         Using oSR As New StreamReader(sFileName)
         Dim sLine As String
+        Dim iPages As Integer = -1
 
-        ' The file is read as plain text line by line. The first "/Count" entry that yields a
+        ' The file is read as plain text line by line. The largest "/Count" entry that yields a
         ' number is returned as the page count.
         While Not oSR.EndOfStream
           sLine = oSR.ReadLine()
@@ -707,15 +708,16 @@ Public Class Functions
             Else
               iCount = sLine.Substring(Math.Min(iPos + 7, sLine.Length))
             End If
+            iCount = System.Text.RegularExpressions.Regex.Match(iCount, "^\s*-?\d+").Value
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(iCount) = True Then
-              oSR.Close()
-              Return CInt(iCount)
+              iPages = Math.Max(iPages, CInt(iCount))
             End If
 
           End If
         End While
 
         oSR.Close()
+        Return iPages
         End Using
       Else
         Return -1

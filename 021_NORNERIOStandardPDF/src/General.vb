@@ -15,11 +15,10 @@ Public Class General
                             Dim sCount As String
                             If iEnd > -1 Then
                                 ' Offset 7 skips "/Count" and one separator, so "/Count 12/Kids"
-                                ' yields "12"; a line too short for the offset throws and returns
-                                ' -1.
-                                sCount = sLine.Substring(iIndex + 7, iEnd - iIndex - 7)
+                                ' yields "12".
+                                sCount = sLine.Substring(iIndex + 7, Math.Max(iEnd - iIndex - 7, 0))
                             Else
-                                sCount = sLine.Substring(iIndex + 7)
+                                sCount = sLine.Substring(Math.Min(iIndex + 7, sLine.Length))
                             End If
                             ' A non-numeric count keeps the scan going; the largest numeric one is
                             ' returned.

@@ -644,7 +644,7 @@ Namespace Engine
                 Dim BreiteText As Double = oFont.MeasureText(Briefkopf.OrtDatum.Trim)
                 ' This is the right edge for the date. The text width is subtracted, so the date
                 ' ends there, right-aligned.
-                Dim OffsetRahmenRechts As Double = GetPointX(25) + (GetPointX(165) - _MarginLeft)
+                Dim OffsetRahmenRechts As Double = GetPointX(25) + GetPointX(165)
                 _Canvases(0).DrawString(Briefkopf.OrtDatum.Trim,
                               oFont,
                               Briefkopf.OrtDatumFont.FontColor,
@@ -654,7 +654,7 @@ Namespace Engine
             If Briefkopf.Betreff.Trim <> "" Then
                 ZeichneBlock(Briefkopf.Betreff,
                          Briefkopf.BetreffFont,
-                         25, Y, GetPointX(160) - _MarginLeft, True)
+                         25, Y, GetPointX(160), True)
                 Y += 12
             End If
             Return Y

@@ -951,7 +951,7 @@ Public Class PDFDocument
     'html text
     oBrush = New PdfSolidBrush(New PdfColor(oColor))
     If Text.ToLower.Contains("<br/>") Then
-      Text = Text.Replace("<br/>", vbNewLine)
+      Text = System.Text.RegularExpressions.Regex.Replace(Text, "<br/>", vbNewLine, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
     End If
     If Text.ToLower.Contains("<b>") Then iWithFlowDoc = True
     If Text.ToLower.Contains("<i>") Then iWithFlowDoc = True
@@ -1071,7 +1071,7 @@ Public Class PDFDocument
 
     oBrush = New PdfSolidBrush(New PdfColor(oColor))
     If Text.ToLower.Contains("<br/>") Then
-      Text = Text.Replace("<br/>", vbNewLine)
+      Text = System.Text.RegularExpressions.Regex.Replace(Text, "<br/>", vbNewLine, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
     End If
     If Text.ToLower.Contains("<b>") Then iWithFlowDoc = True
     If Text.ToLower.Contains("<i>") Then iWithFlowDoc = True

@@ -84,8 +84,8 @@ Namespace My
 
                     For i As Integer = stackFrames.GetUpperBound(0) To stackFrames.GetLowerBound(0) Step -1
                         ' Each trace line starts with an indent and ends with a parameter list,
-                        ' and the text between them is the method. A line without "(" gives a
-                        ' negative length and throws, which ends in the Catch below.
+                        ' and the text between them is the method. A line without "(" is skipped.
+                        If stackFrames(i).IndexOf("(") < 1 Then Continue For
                         prepMethod = stackFrames(i).ToString.Substring(1, stackFrames(i).IndexOf("(") - 1).Trim
 
                         ' On a German runtime, frames carry the localized "bei " prefix; traces in
