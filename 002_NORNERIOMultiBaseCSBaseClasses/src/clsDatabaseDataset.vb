@@ -238,7 +238,7 @@ Public Class clsDataBaseDataset
 
         ' Max compares the raw cell values. On a table without rows it yields Nothing, which gives
         ' 0 below.
-        oValue = _DataTables.Item(TableName.Trim.ToLower).AsEnumerable.Max(Function(row) row(sFieldName))
+        oValue = _DataTables.Item(TableName.Trim.ToLower).AsEnumerable.Where(Function(row) Not IsDBNull(row(sFieldName))).Max(Function(row) row(sFieldName))
 
         If (oValue Is Nothing) Then Return 0
         If (NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(oValue) = False) Then Return 0
@@ -259,7 +259,7 @@ Public Class clsDataBaseDataset
         If (_DataTables.ContainsKey(TableName.Trim.ToLower) = False) Then Return 0
         If (_DataTables.Item(TableName.Trim.ToLower).Columns.Contains(sFieldName) = False) Then Return 0
 
-        oValue = _DataTables.Item(TableName.Trim.ToLower).AsEnumerable.Min(Function(row) row(sFieldName))
+        oValue = _DataTables.Item(TableName.Trim.ToLower).AsEnumerable.Where(Function(row) Not IsDBNull(row(sFieldName))).Min(Function(row) row(sFieldName))
 
         If (oValue Is Nothing) Then Return 0
         If (NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(oValue) = False) Then Return 0
@@ -288,7 +288,7 @@ Public Class clsDataBaseDataset
         Dim sName As String = Name
 
         ' Every character that is invalid in a file name is replaced by an underscore.
-        sName = System.Text.RegularExpressions.Regex.Replace(sName, $"[{String.Join(String.Empty, {New String(System.IO.Path.GetInvalidFileNameChars())})}]", "_")
+        sName = System.Text.RegularExpressions.Regex.Replace(sName, $"[{System.Text.RegularExpressions.Regex.Escape(New String(System.IO.Path.GetInvalidFileNameChars()))}]", "_")
         sName = sName.Replace(" ", "_")
         sName = sName.Trim()
 
@@ -325,10 +325,10 @@ Public Class clsDataBaseDataset
 
         oTempRow = _DataTables.Item(TableName.Trim.ToLower).NewRow
 
-        ' Every column of the source row must exist under the same name in the stored table.
+        ' Every column of the source row must exist under its XML-adjusted name in the stored table.
         For Each oColumn As DataColumn In oRow.Table.Columns
 
-            oTempRow.Item(oColumn.ColumnName) = oRow.Item(oColumn.ColumnName)
+            oTempRow.Item(Me.GetValidXMLName(oColumn.ColumnName)) = oRow.Item(oColumn.ColumnName)
 
         Next
 
@@ -385,8 +385,8 @@ Public Class clsDataBaseDataset
 
             For Each sColumnName As String In oExculdeColumns
 
-                ' Removal compares the exclusion list with the already adjusted column names.
-                If (oTempTable.Columns.Contains(sColumnName) = True) Then oTempTable.Columns.Remove(sColumnName)
+                ' Removal compares the adjusted exclusion names with the already adjusted column names.
+                If (oTempTable.Columns.Contains(Me.GetValidXMLName(sColumnName)) = True) Then oTempTable.Columns.Remove(Me.GetValidXMLName(sColumnName))
 
             Next
 
@@ -539,7 +539,7 @@ Public Class clsDataBaseDataset
             Dim sXMLFileName As String = FileName
             ' Companion files sit beside the XML with the same base name. For example,
             ' C:\data\base.xml goes with C:\data\base.xsd and C:\data\base.checksum.
-            Dim sSchemaFileName As String = Path.GetDirectoryName(FileName) + "\" + Path.GetFileNameWithoutExtension(FileName) + ".xsd"
+            Dim sSchemaFileName As String = Path.Combine(Path.GetDirectoryName(FileName), Path.GetFileNameWithoutExtension(FileName) + ".xsd")
             Dim sChecksum As String = ""
 
             If (WriteSchema = True) Then
@@ -573,9 +573,9 @@ Public Class clsDataBaseDataset
             ' no longer matches it.
             sChecksum = oFileFunctions.GetChecksum(sXMLFileName)
 
-            If (IO.File.Exists(Path.GetDirectoryName(sXMLFileName) + "\" + Path.GetFileNameWithoutExtension(sXMLFileName) + ".checksum") = True) Then IO.File.Delete(Path.GetDirectoryName(sXMLFileName) + "\" + Path.GetFileNameWithoutExtension(sXMLFileName) + ".checksum")
+            If (IO.File.Exists(Path.Combine(Path.GetDirectoryName(sXMLFileName), Path.GetFileNameWithoutExtension(sXMLFileName) + ".checksum")) = True) Then IO.File.Delete(Path.Combine(Path.GetDirectoryName(sXMLFileName), Path.GetFileNameWithoutExtension(sXMLFileName) + ".checksum"))
 
-            IO.File.WriteAllText(Path.GetDirectoryName(sXMLFileName) + "\" + Path.GetFileNameWithoutExtension(sXMLFileName) + ".checksum", sChecksum)
+            IO.File.WriteAllText(Path.Combine(Path.GetDirectoryName(sXMLFileName), Path.GetFileNameWithoutExtension(sXMLFileName) + ".checksum"), sChecksum)
 
             Return True
 
@@ -601,10 +601,10 @@ Public Class clsDataBaseDataset
         Me.Clear()
 
         If (IO.File.Exists(FileName) = False) Then Return False
-        If (IO.File.Exists(Path.GetDirectoryName(FileName) + "\" + Path.GetFileNameWithoutExtension(FileName) + ".checksum") = False) Then Return False
+        If (IO.File.Exists(Path.Combine(Path.GetDirectoryName(FileName), Path.GetFileNameWithoutExtension(FileName) + ".checksum")) = False) Then Return False
 
         Dim sChechsumNew As String = oFileFunctions.GetChecksum(FileName)
-        Dim sChechsumOld As String = IO.File.ReadAllText(Path.GetDirectoryName(FileName) + "\" + Path.GetFileNameWithoutExtension(FileName) + ".checksum")
+        Dim sChechsumOld As String = IO.File.ReadAllText(Path.Combine(Path.GetDirectoryName(FileName), Path.GetFileNameWithoutExtension(FileName) + ".checksum"))
 
         ' Both values are trimmed, so whitespace around the stored checksum, such as a final line
         ' break, does not fail the comparison.

@@ -367,10 +367,11 @@ Public Class clsFileFunctions
         If FileIO.FileSystem.FileExists(sFilePath) Then
             Try
                 Dim fi As New FileInfo(sFilePath)
-                Dim oFileStream As FileStream = fi.OpenRead()
-                Dim oCrypto As New MD5CryptoServiceProvider
-                Dim oHash() As Byte = oCrypto.ComputeHash(oFileStream)
-                oFileStream.Close()
+                Dim oHash() As Byte
+                Using oFileStream As FileStream = fi.OpenRead()
+                    Dim oCrypto As New MD5CryptoServiceProvider
+                    oHash = oCrypto.ComputeHash(oFileStream)
+                End Using
                 sResult = BitConverter.ToString(oHash).Replace("-", "").ToLower
             Catch ex As Exception
                 Return ""

@@ -319,7 +319,8 @@ Public Class clsRegistry
                 If aReg Is Nothing Then
                     'Path not Exist, Create Path
                     aReg = Registry.LocalMachine.OpenSubKey("", True)
-                    aReg.CreateSubKey(RegPath)
+                    aReg.CreateSubKey(RegPath).Close()
+                    aReg.Close()
                     aReg = Registry.LocalMachine.OpenSubKey(RegPath, True)
                 End If
             Case eRegistryType.HKEY_USERS
@@ -327,7 +328,8 @@ Public Class clsRegistry
                 If aReg Is Nothing Then
                     'Path not Exist, Create Path
                     aReg = Registry.Users.OpenSubKey("", True)
-                    aReg.CreateSubKey(RegPath)
+                    aReg.CreateSubKey(RegPath).Close()
+                    aReg.Close()
                     aReg = Registry.Users.OpenSubKey(RegPath, True)
                 End If
             Case eRegistryType.HKEY_CURRENT_CONFIG
@@ -335,7 +337,8 @@ Public Class clsRegistry
                 If aReg Is Nothing Then
                     'Path not Exist, Create Path
                     aReg = Registry.CurrentConfig.OpenSubKey("", True)
-                    aReg.CreateSubKey(RegPath)
+                    aReg.CreateSubKey(RegPath).Close()
+                    aReg.Close()
                     aReg = Registry.CurrentConfig.OpenSubKey(RegPath, True)
                 End If
             Case eRegistryType.HKEY_CLASSES_ROOT
@@ -343,7 +346,8 @@ Public Class clsRegistry
                 If aReg Is Nothing Then
                     'Path not Exist, Create Path
                     aReg = Registry.ClassesRoot.OpenSubKey("", True)
-                    aReg.CreateSubKey(RegPath)
+                    aReg.CreateSubKey(RegPath).Close()
+                    aReg.Close()
                     aReg = Registry.ClassesRoot.OpenSubKey(RegPath, True)
                 End If
             Case Else
