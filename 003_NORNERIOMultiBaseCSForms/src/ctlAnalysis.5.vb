@@ -194,7 +194,7 @@ Partial Public Class ctlAnalysis
 
                 ' Copies the value under the cursor at the moment the context menu opened, not the
                 ' current cell.
-                Clipboard.SetText(NZ(Me.GridGroupingControl.LastContextMenuValue, ""))
+                If Me.GridGroupingControl.LastContextMenuValue <> "" Then Clipboard.SetText(NZ(Me.GridGroupingControl.LastContextMenuValue, ""))
 
             Case 10002
 

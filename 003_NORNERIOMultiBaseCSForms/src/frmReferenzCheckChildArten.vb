@@ -136,7 +136,7 @@ Public Class frmReferenzCheckChildArten
 
             Case CMNU_CopyValue
                 ' Wert in Zwischenablage kopieren...
-                Clipboard.SetText(GridGroupingEx.LastContextMenuValue)
+                If GridGroupingEx.LastContextMenuValue <> "" Then Clipboard.SetText(GridGroupingEx.LastContextMenuValue)
 
             Case CMNU_Aktion_NotUse
                 SetUse(False, True)

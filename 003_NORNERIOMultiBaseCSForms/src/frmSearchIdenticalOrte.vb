@@ -152,7 +152,7 @@ Public Class frmSearchIdenticalOrte
 
             Case CMNU_CopyValue
 
-                Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
+                If GridGroupingControl.LastContextMenuValue <> "" Then Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
 
             Case CMNU_CopyGUID_Ort
 

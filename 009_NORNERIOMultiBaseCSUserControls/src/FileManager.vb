@@ -339,7 +339,7 @@ Public Class FileManager
 
 		Select Case CInt(TagValue)
 			Case cCMenu_CopyValue
-				Clipboard.SetText(NZ(Me.GridGroupingControl.LastContextMenuValue, ""))
+				If Me.GridGroupingControl.LastContextMenuValue <> "" Then Clipboard.SetText(NZ(Me.GridGroupingControl.LastContextMenuValue, ""))
 
 			Case cCMenu_AddFiles
 				AddNewFiles()

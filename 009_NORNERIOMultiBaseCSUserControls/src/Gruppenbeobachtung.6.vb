@@ -354,7 +354,7 @@ Partial Public Class Gruppenbeobachtung
             Case eMenuConstants.CopyValue
                 ' Copies the cell value the grid recorded when its context menu opened, not the
                 ' current selection.
-                Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
+                If GridGroupingControl.LastContextMenuValue <> "" Then Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
 
             Case eMenuConstants.DeleteBeobachtung
                 DeleteSelectedBeobachtungen()

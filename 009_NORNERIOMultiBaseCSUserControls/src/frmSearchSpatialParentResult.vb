@@ -146,7 +146,7 @@ Public Class frmSearchSpatialParentResult
             Case frmSearchIdenticalOrte_CMNU_CopyValue
                 ' Copies the value of the cell the context menu was opened on, not the whole
                 ' selection.
-                Clipboard.SetText(Me.GridGroupingControl.LastContextMenuValue)
+                If Me.GridGroupingControl.LastContextMenuValue <> "" Then Clipboard.SetText(Me.GridGroupingControl.LastContextMenuValue)
             Case frmSearchIdenticalOrte_CMNU_CopyGUID_Ort
                 Call CopyGUID_Ort()
             Case frmSearchIdenticalOrte_CMNU_Aktion_None

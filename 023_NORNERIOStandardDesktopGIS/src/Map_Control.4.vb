@@ -243,7 +243,7 @@ Partial Public Class Map_Control
 
         If FileName.Trim = "" Then
 
-            Dim oLoadDialog As New OpenFileDialog()
+            Using oLoadDialog As New OpenFileDialog()
             With oLoadDialog
                 .Filter = "Desktop-GIS Layer-Datei (*.dslx)|*.dslx"
                 .FilterIndex = 1
@@ -271,6 +271,7 @@ Partial Public Class Map_Control
                 Reg.Save34uFormSetting(_AppTitle, cRegistryName, "LastOpenLayerFile", FileName)
 
             End With
+            End Using
 
         End If
 
@@ -310,7 +311,7 @@ Partial Public Class Map_Control
 
         If FileName.Trim = "" Then
 
-            Dim oLoadDialog As New OpenFileDialog()
+            Using oLoadDialog As New OpenFileDialog()
             With oLoadDialog
                 .Filter = "Desktop-GIS Layer-Datei (*.dslx)|*.dslx"
                 .FilterIndex = 1
@@ -336,6 +337,7 @@ Partial Public Class Map_Control
                 Reg.Save34uFormSetting(_AppTitle, cRegistryName, "LastOpenLayerFile", FileName)
 
             End With
+            End Using
 
         End If
 
@@ -439,7 +441,7 @@ Partial Public Class Map_Control
         If FileName.Trim = "" Then
 
             'Speichern-Dialog anzeigen
-            Dim oSaveDialog As New SaveFileDialog()
+            Using oSaveDialog As New SaveFileDialog()
             With oSaveDialog
                 .Filter = "Desktop-GIS Layer-Datei (*.dslx)|*.dslx"
                 .FilterIndex = 1
@@ -464,6 +466,7 @@ Partial Public Class Map_Control
                 Reg.Save34uFormSetting(_AppTitle, cRegistryName, "LastSaveLayerFile", FileName)
 
             End With
+            End Using
 
         End If
 

@@ -87,6 +87,7 @@ Partial Public Class Map_Control
         Dim oSaveFileDialog As New System.Windows.Forms.SaveFileDialog
 
         If FileName.Trim() = "" Then
+            Using oSaveFileDialog
             With oSaveFileDialog
                 .Filter = "Desktop-GIS Projekt|*.dspx"
                 .FilterIndex = 1
@@ -107,6 +108,7 @@ Partial Public Class Map_Control
                 If FileName = "" Then Exit Sub
                 Reg.Save34uFormSetting(_AppTitle, cRegistryName, "LastProjectFile", FileName)
             End With
+            End Using
         End If
 
         ' An existing project file is deleted first; if it cannot be removed, the save is
@@ -170,6 +172,7 @@ Partial Public Class Map_Control
 
         ' Ermittlung Dateiname
         If FileName.Trim() = "" Then
+            Using oOpenFileDialog
             With oOpenFileDialog
                 .Filter = "Desktop-GIS Projekt|*.dspx"
                 .FilterIndex = 1
@@ -189,6 +192,7 @@ Partial Public Class Map_Control
                 If FileName = "" Then Exit Sub
                 Reg.Save34uFormSetting(_AppTitle, cRegistryName, "LastProjectFile", FileName)
             End With
+            End Using
         End If
 
         ' A passed-in FileName that does not exist ends the call silently.
@@ -304,6 +308,7 @@ Partial Public Class Map_Control
 
             If FileNames.Count = 0 Then
 
+                Using oOpenFileDialog
                 With oOpenFileDialog
                     .Filter = "Alle unterstützten Formate|*.shp;*.jpg;*.tif;*.png;*.gif;*.mws;*.pmf;*.mwsx;*.dslx"
                     .FilterIndex = 1
@@ -328,6 +333,7 @@ Partial Public Class Map_Control
                         FileNames.Add(cFileName)
                     Next
                 End With
+                End Using
 
             End If
 
@@ -380,6 +386,7 @@ Partial Public Class Map_Control
         Try
             If FileName.Trim() = "" Then
 
+                Using oOpenFileDialog
                 With oOpenFileDialog
                     .Filter = "Alle unterstützten Formate|*.shp;*.jpg;*.tif;*.png;*.gif;*.mws;*.pmf;*.mwsx;*.dslx"
                     .FilterIndex = 1
@@ -400,6 +407,7 @@ Partial Public Class Map_Control
                     Reg.Save34uFormSetting(_AppTitle, cRegistryName, "LastOpenFile", .FileName)
                     FileName = .FileName
                 End With
+                End Using
 
             End If
 

@@ -512,6 +512,7 @@ Partial Public Class Map_Control
         '***** Shape File Name
         If FileName.Trim = "" Or FeatureType = FeatureType.Unspecified Then
             frm = New frmCreateShapeFile
+            Using frm
             With frm
                 .AppTitle = Me.AppTitle
                 .EPSG = Me.EPSG
@@ -520,6 +521,7 @@ Partial Public Class Map_Control
             FileName = frm.FileName
             FeatureType = DirectCast(frm.FeatureType, DotSpatial.Data.FeatureType)
             EPSG = frm.EPSG
+            End Using
         End If
 
         If FileName.Trim = "" Then Return ""
@@ -652,11 +654,13 @@ Partial Public Class Map_Control
 
         If FieldName.Trim = "" Then
             frm = New frmCreateShapeField
+            Using frm
             If Not frm.ShowDialog = Windows.Forms.DialogResult.OK Then Return False
 
             FieldName = frm.FieldName
             FieldType = DirectCast(frm.FieldType, DotSpatial.Data.FieldDataType)
             FieldSize = frm.FieldSize
+            End Using
         End If
 
         If FieldName.Trim = "" Then Return False

@@ -124,7 +124,7 @@ Public Class Map_Identify
         If Not (BaseClasses.clsGlobalFunctions.IsNumber(oVar)) Then Exit Sub
         Select Case CInt(oVar)
             Case cCMenu_List_CopyValue
-                Clipboard.SetText(GridGrouping.LastContextMenuValue)
+                If GridGrouping.LastContextMenuValue <> "" Then Clipboard.SetText(GridGrouping.LastContextMenuValue)
 
             Case cCMenu_List_ShowEingabe
                 ' A missing GUID_Daten column or a null value leaves the string empty, and no

@@ -118,7 +118,7 @@ Public Class frmReferenzCheckChildArten
 
         Select Case CInt(tag)
             Case CMNU_CopyValue
-                Clipboard.SetText(GridGroupingEx.LastContextMenuValue)
+                If GridGroupingEx.LastContextMenuValue <> "" Then Clipboard.SetText(GridGroupingEx.LastContextMenuValue)
 
             Case CMNU_Aktion_NotUse
                 SetUse(False, True)

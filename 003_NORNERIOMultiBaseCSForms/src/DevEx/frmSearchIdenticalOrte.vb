@@ -135,7 +135,7 @@ Public Class frmSearchIdenticalOrte
         Select Case CInt(myTag)
 
             Case CMNU_CopyValue
-                Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
+                If GridGroupingControl.LastContextMenuValue <> "" Then Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
 
             Case CMNU_CopyGUID_Ort
                 CopyGUID_Ort()

@@ -318,7 +318,7 @@ Public Class FileManager
 
         Select Case CInt(aTag)
             Case cCMenu_CopyValue
-                Clipboard.SetText(NZ(GridGroupingControl.LastContextMenuValue, ""))
+                If GridGroupingControl.LastContextMenuValue <> "" Then Clipboard.SetText(NZ(GridGroupingControl.LastContextMenuValue, ""))
 
             Case cCMenu_AddFiles
                 AddNewFiles()

@@ -276,7 +276,7 @@ Partial Public Class Gruppenbeobachtung
                 RaiseEvent AddBeobachtung(7, 10000017)
             Case eMenuConstants.SetStatusGUIDToClipboard
                 ' Unlike the GUID copies above, the clipboard is not cleared first.
-                Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
+                If GridGroupingControl.LastContextMenuValue <> "" Then Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
             Case eMenuConstants.popupDeleteMarkierteBeobachtung
                 DeleteSelectedBeobachtungen()
             Case eMenuConstants.popupEditMarkierteBeobachtung

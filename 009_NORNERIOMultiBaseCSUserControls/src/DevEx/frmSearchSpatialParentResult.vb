@@ -106,7 +106,7 @@ Public Class frmSearchSpatialParentResult
         If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(oID) Then Return
         Select Case CInt(oID)
             Case cCMNU_CopyValue
-                Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
+                If GridGroupingControl.LastContextMenuValue <> "" Then Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
 
             Case cCMNU_CopyGUID_Ort
                 CopyGUID_Ort()
