@@ -377,7 +377,7 @@ Public Class clsSpatialQuery_Daten
                         _Progress.IsCancelClicked = False
                     End If
                 End If
-                PR.AddPolygon(G, 4326)
+                If Not PR.AddPolygon(G, 4326) Then Geometrys_Without_Raster.Add(G)
                 _Progress?.PerformStep()
             Next
 

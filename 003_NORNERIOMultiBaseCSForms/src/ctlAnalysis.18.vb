@@ -213,7 +213,13 @@ Partial Public Class ctlAnalysis
 
                 ' All features carrying the same element value go into one raster set, so an area
                 ' made of several polygons is queried as one unit.
-                mRasters.AddPolygon(mGeometry, 4326)
+                If mRasters.AddPolygon(mGeometry, 4326) = False Then
+                    SetError("Die Geometriedaten konnten nicht in Raster aufgeteilt werden.")
+                    _WorkState = eWorkState.NoWork
+                    If IsNothing(mShapefile) = False Then mShapefile.Close()
+                    mShapefile?.Dispose()
+                    Return False
+                End If
 
                 'Bereich Daten: Attribute sammeln:
                 For Each mAttributeField In _Gebietsliste_ShapeAttributeFields

@@ -274,8 +274,8 @@ Public Class clsExport_BFN_Monitoring_Shape
             ' A .prj file is written only when the EPSG code resolves to a coordinate system.
             ' Otherwise any existing .prj beside the target is kept.
             If CoordSys.EPSG > 0 Then
-                If IO.File.Exists(sFileName.Replace(".shp", ".prj")) Then
-                    IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If IO.File.Exists(IO.Path.ChangeExtension(sFileName, ".prj")) Then
+                    IO.File.Delete(IO.Path.ChangeExtension(sFileName, ".prj"))
                 End If
                 CoordSys.WritePRJFile(sFileName)
             End If
@@ -287,8 +287,8 @@ Public Class clsExport_BFN_Monitoring_Shape
             oFeatureSet.SaveAs(sFileName, True)
             CoordSys = New clsCoordinateSystem(EPSG)
             If CoordSys.EPSG > 0 Then
-                If IO.File.Exists(sFileName.Replace(".shp", ".prj")) Then
-                    IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If IO.File.Exists(IO.Path.ChangeExtension(sFileName, ".prj")) Then
+                    IO.File.Delete(IO.Path.ChangeExtension(sFileName, ".prj"))
                 End If
                 CoordSys.WritePRJFile(sFileName)
             End If

@@ -361,7 +361,7 @@ Friend Class clsExport_Shape_BatBase
 
                 ' Assumes sFileName ends in ".shp"; the .prj name is derived by replacing that
                 ' extension.
-                If IO.File.Exists(sFileName.Replace(".shp", ".prj")) Then IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If IO.File.Exists(IO.Path.ChangeExtension(sFileName, ".prj")) Then IO.File.Delete(IO.Path.ChangeExtension(sFileName, ".prj"))
                 Coordinatesystem.WritePRJFile(sFileName)
 
             End If
@@ -376,7 +376,7 @@ Friend Class clsExport_Shape_BatBase
 
             If Coordinatesystem.EPSG > 0 Then
 
-                If IO.File.Exists(sFileName.Replace(".shp", ".prj")) Then IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If IO.File.Exists(IO.Path.ChangeExtension(sFileName, ".prj")) Then IO.File.Delete(IO.Path.ChangeExtension(sFileName, ".prj"))
                 Coordinatesystem.WritePRJFile(sFileName)
 
             End If

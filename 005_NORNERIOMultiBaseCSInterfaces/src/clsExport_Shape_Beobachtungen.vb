@@ -363,8 +363,8 @@ Friend Class clsExport_Shape_Beobachtungen
 			' The .prj is replaced only when the coordinate system resolves to an EPSG code
 			' above 0.
 			If oCRS.EPSG > 0 Then
-				If File.Exists(sFileName.Replace(".shp", ".prj")) = True Then
-					File.Delete(sFileName.Replace(".shp", ".prj"))
+				If File.Exists(Path.ChangeExtension(sFileName, ".prj")) = True Then
+					File.Delete(Path.ChangeExtension(sFileName, ".prj"))
 				End If
 				oCRS.WritePRJFile(sFileName)
 			End If
@@ -377,8 +377,8 @@ Friend Class clsExport_Shape_Beobachtungen
 
 			oCRS = New clsCoordinateSystem(EPSG)
 			If oCRS.EPSG > 0 Then
-				If File.Exists(sFileName.Replace(".shp", ".prj")) = True Then
-					File.Delete(sFileName.Replace(".shp", ".prj"))
+				If File.Exists(Path.ChangeExtension(sFileName, ".prj")) = True Then
+					File.Delete(Path.ChangeExtension(sFileName, ".prj"))
 				End If
 				oCRS.WritePRJFile(sFileName)
 			End If

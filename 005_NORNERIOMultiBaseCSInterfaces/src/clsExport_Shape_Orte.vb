@@ -271,7 +271,7 @@ Friend Class clsExport_Shape_Orte
             ' A .prj is only written when the EPSG code resolves to a value above 0. Any
             ' existing .prj is deleted first so that it cannot describe a different system.
             If oCoordinaten.EPSG > 0 Then
-                If File.Exists(sFileName.Replace(".shp", ".prj")) Then File.Delete(sFileName.Replace(".shp", ".prj"))
+                If File.Exists(Path.ChangeExtension(sFileName, ".prj")) Then File.Delete(Path.ChangeExtension(sFileName, ".prj"))
                 oCoordinaten.WritePRJFile(sFileName)
             End If
 
@@ -283,7 +283,7 @@ Friend Class clsExport_Shape_Orte
             ' Koordinatensystem des Outputs als *.PRJ schreiben
             oCoordinaten = New clsCoordinateSystem(Me.EPSG)
             If oCoordinaten.EPSG > 0 Then
-                If File.Exists(sFileName.Replace(".shp", ".prj")) Then File.Delete(sFileName.Replace(".shp", ".prj"))
+                If File.Exists(Path.ChangeExtension(sFileName, ".prj")) Then File.Delete(Path.ChangeExtension(sFileName, ".prj"))
                 oCoordinaten.WritePRJFile(sFileName)
             End If
 

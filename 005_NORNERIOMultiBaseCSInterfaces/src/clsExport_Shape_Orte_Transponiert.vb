@@ -259,7 +259,7 @@ Friend Class clsExport_Shape_Orte_Transponiert
                 ' Any existing .prj is removed first, so the new projection is not mixed with
                 ' an old one. When EPSG is not above zero, no .prj is written and an old one
                 ' stays.
-                If System.IO.File.Exists(sFileName.Replace(".shp", ".prj")) Then System.IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If System.IO.File.Exists(System.IO.Path.ChangeExtension(sFileName, ".prj")) Then System.IO.File.Delete(System.IO.Path.ChangeExtension(sFileName, ".prj"))
                 oCoordinateSystem.WritePRJFile(sFileName)
             End If
 
@@ -270,7 +270,7 @@ Friend Class clsExport_Shape_Orte_Transponiert
             oFeatureSet.SaveAs(sFileName, True)
             Dim oCoordinateSystem As New clsCoordinateSystem(EPSG)
             If oCoordinateSystem.EPSG > 0 Then
-                If System.IO.File.Exists(sFileName.Replace(".shp", ".prj")) Then System.IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If System.IO.File.Exists(System.IO.Path.ChangeExtension(sFileName, ".prj")) Then System.IO.File.Delete(System.IO.Path.ChangeExtension(sFileName, ".prj"))
                 oCoordinateSystem.WritePRJFile(sFileName)
             End If
         End If

@@ -224,11 +224,8 @@ Friend Class clsExport_Shape_Raster
             ' A .prj is written only when the code resolved to a valid EPSG. An existing one
             ' is deleted first.
             If oCoordSys.EPSG > 0 Then
-                ' The .prj path comes from String.Replace, which is case-sensitive and
-                ' replaces every ".shp" in the path, so sFileName is expected to end in
-                ' lower-case ".shp", e.g. "cells.shp" gives "cells.prj".
-                If IO.File.Exists(sFileName.Replace(".shp", ".prj")) = True Then
-                    IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If IO.File.Exists(IO.Path.ChangeExtension(sFileName, ".prj")) = True Then
+                    IO.File.Delete(IO.Path.ChangeExtension(sFileName, ".prj"))
                 End If
                 oCoordSys.WritePRJFile(sFileName)
             End If
@@ -244,8 +241,8 @@ Friend Class clsExport_Shape_Raster
 
             oCoordSys = New Standard.GIS.clsCoordinateSystem(EPSG)
             If oCoordSys.EPSG > 0 Then
-                If IO.File.Exists(sFileName.Replace(".shp", ".prj")) = True Then
-                    IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If IO.File.Exists(IO.Path.ChangeExtension(sFileName, ".prj")) = True Then
+                    IO.File.Delete(IO.Path.ChangeExtension(sFileName, ".prj"))
                 End If
                 oCoordSys.WritePRJFile(sFileName)
             End If

@@ -188,7 +188,7 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
             If oProj.EPSG > 0 Then
                 ' Any existing .prj is deleted first, so the new file never mixes with an old
                 ' projection.
-                If System.IO.File.Exists(sFileName.Replace(".shp", ".prj")) Then System.IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If System.IO.File.Exists(System.IO.Path.ChangeExtension(sFileName, ".prj")) Then System.IO.File.Delete(System.IO.Path.ChangeExtension(sFileName, ".prj"))
                 oProj.WritePRJFile(sFileName)
             End If
 
@@ -199,7 +199,7 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
             oFeatureSet.SaveAs(sFileName, True)
             oProj = New clsCoordinateSystem(EPSG)
             If oProj.EPSG > 0 Then
-                If System.IO.File.Exists(sFileName.Replace(".shp", ".prj")) Then System.IO.File.Delete(sFileName.Replace(".shp", ".prj"))
+                If System.IO.File.Exists(System.IO.Path.ChangeExtension(sFileName, ".prj")) Then System.IO.File.Delete(System.IO.Path.ChangeExtension(sFileName, ".prj"))
                 oProj.WritePRJFile(sFileName)
             End If
 

@@ -335,7 +335,7 @@ Partial Public Class frmMap
                             End If
                         End If
                     Catch ex As Exception
-                        MessageBox.Show("Es ist ein Fehler aufgetreten: " & vbCrLf & vbCrLf & ex.InnerException.ToString, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        MessageBox.Show("Es ist ein Fehler aufgetreten: " & vbCrLf & vbCrLf & If(ex.InnerException, ex).ToString, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End Try
 
                 Case BaseClasses.clsEnums.eMapTypes.MagicMaps

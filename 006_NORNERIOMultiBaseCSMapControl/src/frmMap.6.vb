@@ -388,7 +388,7 @@ Partial Public Class frmMap
                         Next
 
                     Catch pmf_ex As Exception
-                        MessageBox.Show("Es ist ein Fehler aufgetreten: " & vbNewLine & vbNewLine & pmf_ex.InnerException.ToString, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        MessageBox.Show("Es ist ein Fehler aufgetreten: " & vbNewLine & vbNewLine & If(pmf_ex.InnerException, pmf_ex).ToString, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     End Try
             End Select
 
@@ -469,7 +469,7 @@ Partial Public Class frmMap
                         End If
 
                     Catch pmf_ex As Exception
-                        MessageBox.Show("Es ist ein Fehler aufgetreten: " & vbNewLine & vbNewLine & pmf_ex.InnerException.ToString, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        MessageBox.Show("Es ist ein Fehler aufgetreten: " & vbNewLine & vbNewLine & If(pmf_ex.InnerException, pmf_ex).ToString, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Exit Sub
                     End Try
 

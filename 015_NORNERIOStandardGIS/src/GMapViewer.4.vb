@@ -569,7 +569,9 @@ Partial Public Class GMapViewer
 				If bFound = False Then
 					' Routes are hit-tested in pixels with a pen 20 wide around the click point,
 					' and otherwise against the search rectangle.
-					If oRoute.IsInside(CInt(oPointLocal.X), CInt(oPointLocal.Y), New Pen(Color.Red, 20)) = True Then bFound = True
+					Using oPen As New Pen(Color.Red, 20)
+						If oRoute.IsInside(CInt(oPointLocal.X), CInt(oPointLocal.Y), oPen) = True Then bFound = True
+					End Using
 				End If
 
 				If bFound = False Then

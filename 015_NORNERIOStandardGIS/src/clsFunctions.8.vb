@@ -308,10 +308,10 @@ Partial Public Class clsFunctions
                         Minute += 1
                         Sekunde = 0
                     End If
-                    If Minute > 59 Then
-                        Grad += 1
-                        Minute = 0
-                    End If
+                End If
+                If Minute > 59 Then
+                    If Dezimalgrad < 0 Then Grad -= 1 Else Grad += 1
+                    Minute = 0
                 End If
 
                 Result = CDbl_DE(Sekunde + Millisekunde / 60).ToString("00.00000")
@@ -351,7 +351,7 @@ Partial Public Class clsFunctions
                 End If
 
                 If Minute > 59 Then
-                    Grad += 1
+                    If Dezimalgrad < 0 Then Grad -= 1 Else Grad += 1
                     Minute = 0
                 End If
 
@@ -422,7 +422,7 @@ Partial Public Class clsFunctions
         End If
 
         If Minute > 59 Then
-            Grad += 1
+            If Dezimalgrad < 0 Then Grad -= 1 Else Grad += 1
             Minute = 0
         End If
 

@@ -575,11 +575,11 @@ Public Class clsGPX
                                 ' readings 100, 200, 300 give 100, 150, 225. Whenever the running
                                 ' value is 0, the next reading replaces it instead of being
                                 ' averaged in.
-                                intWertHoehe = CInt(nChild.InnerText.Replace(".", ","))
+                                intWertHoehe = CInt(Double.Parse(nChild.InnerText.Replace(",", "."), CultureInfo.InvariantCulture))
                             Else
                                 ' CInt rounds halves to the even number, so 100 and 201 average to
                                 ' 150.5 and store 150.
-                                intWertHoehe = CInt((intWertHoehe + CInt(nChild.InnerText.Replace(".", ","))) / 2)
+                                intWertHoehe = CInt((intWertHoehe + CInt(Double.Parse(nChild.InnerText.Replace(",", "."), CultureInfo.InvariantCulture))) / 2)
                             End If
                         End If
                 End Select
@@ -677,9 +677,9 @@ Public Class clsGPX
                         ' Unlike waypoints, ele is not checked with IsNumeric here, so a
                         ' non-numeric value throws and the whole track is dropped.
                         If intHoehe = 0 Then
-                            intHoehe = CInt(oInsideChild.InnerText.Replace(".", ","))
+                            intHoehe = CInt(Double.Parse(oInsideChild.InnerText.Replace(",", "."), CultureInfo.InvariantCulture))
                         Else
-                            intHoehe = CInt((intHoehe + CInt(oInsideChild.InnerText.Replace(".", ","))) / 2)
+                            intHoehe = CInt((intHoehe + CInt(Double.Parse(oInsideChild.InnerText.Replace(",", "."), CultureInfo.InvariantCulture))) / 2)
                         End If
 
                 End Select
@@ -763,9 +763,9 @@ Public Class clsGPX
 
                     Case "ele", "elevation"
                         If intHoehe = 0 Then
-                            intHoehe = CInt(oChild.InnerText.Replace(".", ","))
+                            intHoehe = CInt(Double.Parse(oChild.InnerText.Replace(",", "."), CultureInfo.InvariantCulture))
                         Else
-                            intHoehe = CInt((intHoehe + CInt(oChild.InnerText.Replace(".", ","))) / 2)
+                            intHoehe = CInt((intHoehe + CInt(Double.Parse(oChild.InnerText.Replace(",", "."), CultureInfo.InvariantCulture))) / 2)
                         End If
 
                 End Select

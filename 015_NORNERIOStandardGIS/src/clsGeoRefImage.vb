@@ -632,6 +632,7 @@ Public Class clsGeoRefImage
 		If Width < 1 Then Return False
 		If Height < 1 Then Return False
 
+		CheckPixelFormat()
 		Using oGraphic As Graphics = Graphics.FromImage(_Image)
 
 			oGraphic.InterpolationMode = InterpolationMode.HighQualityBicubic
@@ -647,6 +648,7 @@ Public Class clsGeoRefImage
 	''' </summary>
 	Public Function DrawRahmen() As Boolean
 
+		CheckPixelFormat()
 		Using oPen As New Pen(Color.Black, 1)
 			Using oGraphic As Graphics = Graphics.FromImage(_Image)
 
@@ -1265,6 +1267,7 @@ Public Class clsGeoRefImage
 		End If
 
 		'Image laden
+		If Me._Image IsNot Nothing Then Me._Image.Dispose()
 		Me._Image = bmpDestination
 		If Me._Image.Width <> Width Or Me._Image.Height <> Height Then
 			Dim oImage As New NORNERIO.Standard.Components.clsImage

@@ -198,6 +198,7 @@ Partial Public Class clsRaster
             For Each _TK25 In TK25Num
 
                 _NewRasterItem = GetTK25(_TK25)
+                If _NewRasterItem Is Nothing Then Continue For
                 For i As Integer = 1 To 4
                     For j As Integer = 1 To 15
 

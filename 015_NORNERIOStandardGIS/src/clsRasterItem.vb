@@ -914,7 +914,7 @@ Public Class clsRasterItem
         Y = (Y + Y5) / 2
         If PROJ4 = "" Then PROJ4 = _PROJ4
         If _Source Is Nothing Then _Source = New clsCoordinateSystem(_PROJ4)
-        If _Target Is Nothing Then _Target = New clsCoordinateSystem(PROJ4)
+        _Target = New clsCoordinateSystem(PROJ4)
 
         If _Source.IsSame(_Target.PROJ4String) = False Then
             Dim oCS As New clsProjection

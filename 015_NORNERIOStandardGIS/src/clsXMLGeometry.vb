@@ -615,7 +615,7 @@ Public Class clsXMLGeometry
                     For jx As Integer = 0 To gmMultiPolygon.Count - 1
                         sbResult.Clear()
                         gmPolygon = gmMultiPolygon(jx)
-                        For Each oCoord In gmPolygon.Coordinates
+                        For Each oCoord In gmPolygon.Shell.Coordinates
                             If sbResult.Length > 0 Then sbResult.Append(" ")
                             sbResult.Append(oCoord.X.ToString.Replace(",", ".") & "," & oCoord.Y.ToString.Replace(",", "."))
                             sbResult.Append("," & CStr(oItem.Elevation))
@@ -626,6 +626,19 @@ Public Class clsXMLGeometry
                         Me.WriteElement(oXMLObj, "coordinates", sbResult.ToString)
                         .WriteEndElement()
                         .WriteEndElement()
+                        For Each oHole In gmPolygon.Holes
+                            sbResult.Clear()
+                            For Each oCoord In oHole.Coordinates
+                                If sbResult.Length > 0 Then sbResult.Append(" ")
+                                sbResult.Append(oCoord.X.ToString.Replace(",", ".") & "," & oCoord.Y.ToString.Replace(",", "."))
+                                sbResult.Append("," & CStr(oItem.Elevation))
+                            Next
+                            .WriteStartElement("innerBoundaryIs")
+                            .WriteStartElement("LinearRing")
+                            Me.WriteElement(oXMLObj, "coordinates", sbResult.ToString)
+                            .WriteEndElement()
+                            .WriteEndElement()
+                        Next
                         .WriteEndElement()
                     Next
                     .WriteEndElement()
@@ -928,7 +941,7 @@ Public Class clsXMLGeometry
                 strX = strCoordinates(2).Replace(".", ",")
                 ' An elevation of 0 is treated as absent, and the item's Elevation is then not
                 ' assigned.
-                If IsNumber(strX) Then intElevation = strX
+                If IsNumber(strX) Then intElevation = CInt(BaseClasses.clsGlobalFunctions.CDbl_DE(strX))
             End If
 
             oItem = New clsXMLGeometryItem
@@ -1074,7 +1087,7 @@ Public Class clsXMLGeometry
                     strX = strCoordinate(2).Replace(".", ",")
                     If IsNumber(strX) Then
                         intCountElevation += 1
-                        intAverageElevation = intAverageElevation + CInt(strX)
+                        intAverageElevation = intAverageElevation + CInt(BaseClasses.clsGlobalFunctions.CDbl_DE(strX))
                     End If
                 End If
 
@@ -1142,7 +1155,7 @@ Public Class clsXMLGeometry
                     strX = strCoordinate(2).Replace(".", ",")
                     If IsNumber(strX) Then
                         intCountElevation += 1
-                        intAverageElevation = intAverageElevation + CInt(strX)
+                        intAverageElevation = intAverageElevation + CInt(BaseClasses.clsGlobalFunctions.CDbl_DE(strX))
                     End If
                 End If
             Next
@@ -1310,13 +1323,13 @@ Public Class clsXMLGeometry
                         strName = oNodeAct.InnerText.Trim
                     Case "ele", "elevation"
                         If intElevation = 0 Then
-                            intElevation = oNodeAct.InnerText.Replace(".", ",")
+                            intElevation = CInt(Double.Parse(oNodeAct.InnerText.Replace(",", "."), Globalization.CultureInfo.InvariantCulture))
                         Else
                             ' This is the same running average as for waypoints, but without
                             ' an IsNumber check. A non-numeric ele makes the conversion to
                             ' Integer throw, the catch returns False, and the track is not
                             ' added.
-                            intElevation = (intElevation + CInt(oNodeAct.InnerText.Replace(".", ","))) / 2
+                            intElevation = (intElevation + CInt(Double.Parse(oNodeAct.InnerText.Replace(",", "."), Globalization.CultureInfo.InvariantCulture))) / 2
                         End If
                 End Select
 
@@ -1386,11 +1399,11 @@ Public Class clsXMLGeometry
                         strName = oNodeAct.InnerText.Trim
                     Case "ele", "elevation"
                         If intElevation = 0 Then
-                            intElevation = oNodeAct.InnerText.Replace(".", ",")
+                            intElevation = CInt(Double.Parse(oNodeAct.InnerText.Replace(",", "."), Globalization.CultureInfo.InvariantCulture))
                         Else
                             ' This is the same running average as for tracks. A non-numeric
                             ' ele throws, so the route is not added and False is returned.
-                            intElevation = (intElevation + CInt(oNodeAct.InnerText.Replace(".", ","))) / 2
+                            intElevation = (intElevation + CInt(Double.Parse(oNodeAct.InnerText.Replace(",", "."), Globalization.CultureInfo.InvariantCulture))) / 2
                         End If
                 End Select
 

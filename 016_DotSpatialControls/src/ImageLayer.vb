@@ -402,7 +402,7 @@ Public Class ImageLayer
     Public Sub Reproject(targetProjection As ProjectionInfo) Implements ILayer.Reproject
     End Sub
     Public Function VisibleAtExtent(geographicExtent As Data.Extent) As Boolean Implements ILayer.VisibleAtExtent
-        ' Assumes a loaded image, since Extent is Nothing otherwise.
+        If Not IsValid Then Return False
         Return Extent.Intersects(geographicExtent)
     End Function
     Public Sub Invalidate(region As Data.Extent) Implements IMapLayer.Invalidate

@@ -609,6 +609,7 @@ Public Class WMSLayer
 
     Public Sub LegendSymbolPainted(ByVal g As System.Drawing.Graphics, ByVal box As System.Drawing.Rectangle) Implements DotSpatial.Symbology.ILegendItem.LegendSymbolPainted
         ' _SymbolImage is loaded only by a successful SetMap.
+        If _SymbolImage Is Nothing Then Return
         g.DrawImage(_SymbolImage, box)
     End Sub
 

@@ -124,6 +124,7 @@ Partial Public Class clsGlobalFunctions
         If Path.Trim = "" Then Return True
 
         Try
+            If System.IO.Path.GetDirectoryName(Path) = "" Then Path = System.IO.Path.Combine(".", Path)
             If File.Exists(System.IO.Path.GetDirectoryName(Path) & "\" & System.IO.Path.GetFileNameWithoutExtension(Path) & ".shp") Then File.Delete(System.IO.Path.GetDirectoryName(Path) & "\" & System.IO.Path.GetFileNameWithoutExtension(Path) & ".shp")
             If File.Exists(System.IO.Path.GetDirectoryName(Path) & "\" & System.IO.Path.GetFileNameWithoutExtension(Path) & ".dbf") Then File.Delete(System.IO.Path.GetDirectoryName(Path) & "\" & System.IO.Path.GetFileNameWithoutExtension(Path) & ".dbf")
             If File.Exists(System.IO.Path.GetDirectoryName(Path) & "\" & System.IO.Path.GetFileNameWithoutExtension(Path) & ".shx") Then File.Delete(System.IO.Path.GetDirectoryName(Path) & "\" & System.IO.Path.GetFileNameWithoutExtension(Path) & ".shx")

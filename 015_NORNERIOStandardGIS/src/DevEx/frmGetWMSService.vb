@@ -138,7 +138,7 @@ Public Class frmGetWMSService
           If clsGlobalFunctions.IsNumber(txtScaleHintMax.Value.Replace(".", ",")) Then
             .ScaleHint_Max = clsGlobalFunctions.CDbl_DE(txtScaleHintMax.Value.Replace(".", ","))
           End If
-          If clsGlobalFunctions.IsNumber(txtScaleHintMin.Value) Then
+          If clsGlobalFunctions.IsNumber(txtScaleHintMin.Value.Replace(".", ",")) Then
             .ScaleHint_Min = clsGlobalFunctions.CDbl_DE(txtScaleHintMin.Value.Replace(".", ","))
           End If
         End With
@@ -378,6 +378,8 @@ Public Class frmGetWMSService
     txtBezeichnung.Value = QueryLayer.Titel
 
     ''--- Übernehmen der Darstellungstypen
+    cboStyle.Clear()
+    cboSRS.Clear()
     QuerySRSVorhanden = New SortedSet(Of String)
     ' First collects distinct style names, sorted. The set is then cleared and reused for
     ' reference systems.
