@@ -10,6 +10,9 @@ Public Class Part023Tests
         t.Columns.Add("Anzahl", GetType(Integer))
         Assert.Equal("[Art] = 'Eiche'", New NORNERIO.Standard.DesktopGIS.clsMapLayerCategorie(t.Columns("Art"), "Eiche").FilterExpression)
         Assert.Equal("[Anzahl] = 5", New NORNERIO.Standard.DesktopGIS.clsMapLayerCategorie(t.Columns("Anzahl"), "5").FilterExpression)
+        Dim quoted = New NORNERIO.Standard.DesktopGIS.clsMapLayerCategorie(t.Columns("Art"), "O'Brien").FilterExpression
+        t.Rows.Add("O'Brien", 1)
+        Assert.Single(t.Select(quoted))
     End Sub
 
     <Fact>

@@ -48,13 +48,16 @@ Public Class Part025Tests
     <Fact>
     Public Sub VCard_WriteThenOpen_KeepsNameAndMail()
         Dim f = Path.Combine(NewTempDir(), "k.vcf")
-        Dim v As New clsVCard With {.Vorname = "Anna", .Nachname = "Muster", .EmailPref = "a@b.de", .OrtPrivat = "Dresden"}
+        Dim v As New clsVCard With {.Vorname = "Anna", .Nachname = "Muster", .EmailPref = "a@b.de", .OrtPrivat = "Dresden", .StrassePrivat = "Weg 3", .URLFirma = "http://www.example.de"}
         Assert.True(v.WriteToVCardFile(f))
         Dim r As New clsVCard
         Assert.True(r.OpenVCardFile(f))
         Assert.Equal("Anna", r.Vorname)
         Assert.Equal("Muster", r.Nachname)
         Assert.Equal("a@b.de", r.EmailPref)
+        Assert.Equal("Weg 3", r.StrassePrivat)
+        Assert.Equal("Dresden", r.OrtPrivat)
+        Assert.Equal("http://www.example.de", r.URLFirma)
     End Sub
 
     <Fact>
