@@ -161,7 +161,7 @@ Partial Class frmExportShapeFile
         Me.txtBuffer.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtBuffer.TextColor = System.Drawing.Color.Black
         Me.txtBuffer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileSave
+        Me.txtBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBuffer.Value = ""
         '
         'cboEPSG
