@@ -94,6 +94,44 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
+    ' Job: "Auswahl exportieren" with a buffer width typed in its dialog writes the buffered selection as polygons.
+    <Fact>
+    Public Sub MapControl_ExportsSelectionWithTypedBuffer()
+        WithMap(Sub(mc, shp)
+                    Dim key = mc.AddLayer_File(shp, True)
+                    mc.SelectionAdd(key, Indices:=mc.GetIndices(key, New DotSpatial.Data.Extent(499950, 5699950, 500250, 5700250)))
+                    Dim out = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "auswahl.shp")
+                    Dim Typed As Boolean
+                    Dim Answer As New Timer With {.Interval = 200}
+                    AddHandler Answer.Tick, Sub()
+                                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                                Dim Dialog = TryCast(f, NORNERIO.Standard.DesktopGIS.frmExportShapeFile)
+                                                If Dialog IsNot Nothing AndAlso Not Typed Then
+                                                    Typed = True
+                                                    Dialog.FileName = out
+                                                    Dim Buffer = CType(Dialog.Controls.Find("txtBuffer", True)(0), NORNERIO.Standard.Controls.Eingabe)
+                                                    Part009MapTests.Descendants(Of TextBox)(Buffer).First().Focus()
+                                                    Buffer.Value = "50"
+                                                    ' after the tick: Mono's timer does not tick in its own tick, and a refusal opens a message
+                                                    Dialog.BeginInvoke(Sub() Part028StandInTests.MouseClick(Dialog.Controls.Find("cmdOK", True)(0)))
+                                                ElseIf Dialog IsNot Nothing Then
+                                                    ' still open: the typed width was refused
+                                                    Dialog.Close()
+                                                ElseIf f IsNot Nothing Then
+                                                    Part009MapTests.Descendants(Of Button)(f).First().PerformClick()
+                                                End If
+                                            End Sub
+                    Answer.Start()
+                    Dim Result = mc.ExportShapeFile(key, "", 0, True)
+                    Answer.Dispose()
+                    Assert.Equal(out, Result)
+                    Dim fs = DotSpatial.Data.FeatureSet.Open(out)
+                    Assert.Equal(3, fs.Features.Count)
+                    ' a circle of 50 m: pi * 50 * 50 = 7854 square metres
+                    Assert.All(fs.Features, Sub(x) Assert.InRange(x.Geometry.Area, 7000, 8000))
+                End Sub)
+    End Sub
+
     <Fact>
     Public Sub MapControl_SelectsFeaturesInExtent()
         WithMap(Sub(mc, shp)
