@@ -32,6 +32,43 @@ Public Class Part016Tests
         End Try
     End Sub
 
+    ' Job: a WMS layer in the map asks its service for the drawn area and draws the image it answers.
+    <Fact>
+    Public Sub WMSLayer_DrawsServiceImageIntoMapImage()
+        Dim probe As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+        probe.Start() : Dim port = CType(probe.LocalEndpoint, System.Net.IPEndPoint).Port : probe.Stop()
+        Dim listener As New System.Net.HttpListener()
+        listener.Prefixes.Add("http://127.0.0.1:" & port & "/wms/")
+        listener.Start()
+        Dim server = System.Threading.Tasks.Task.Run(
+            Sub()
+                Dim ctx = listener.GetContext()
+                Using bmp As New Bitmap(256, 256), ms As New MemoryStream()
+                    Using g As Graphics = Graphics.FromImage(bmp)
+                        g.Clear(Color.Blue)
+                    End Using
+                    bmp.Save(ms, Imaging.ImageFormat.Png)
+                    ctx.Response.ContentType = "image/png"
+                    ctx.Response.OutputStream.Write(ms.ToArray(), 0, CInt(ms.Length))
+                End Using
+                ctx.Response.Close()
+            End Sub)
+        Try
+            Dim layer As New DotSpatial.Controls.WMSLayer With {.WMSService = New NORNERIO.Standard.GIS.clsWMSService With {.BasisURL = "http://127.0.0.1:" & port & "/wms/service", .Layer = "TK25", .SRS = "EPSG:4326"}}
+            Dim world As New DotSpatial.Data.Extent(8.9, 50.9, 9.1, 51.0)
+            Using map As New Bitmap(256, 256)
+                Using g As Graphics = Graphics.FromImage(map)
+                    g.Clear(Color.White)
+                    layer.DrawRegions(New DotSpatial.Controls.MapArgs(New Rectangle(0, 0, 256, 256), world, g), New List(Of DotSpatial.Data.Extent) From {world}, False)
+                End Using
+                Assert.True(server.Wait(5000))
+                Assert.Equal(Color.Blue.ToArgb(), map.GetPixel(128, 128).ToArgb())
+            End Using
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub BruTileLayer_DrawsCachedTileIntoMapImage()
         Dim cache As New BruTile.Cache.MemoryCache(Of Byte())(10, 20)

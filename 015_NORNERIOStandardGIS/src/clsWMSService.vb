@@ -180,6 +180,8 @@ Partial Public Class clsWMSService
 
     Public ReadOnly Property Image As Image
         Get
+            ' An area set without loading (SetArea with LoadImage False) is fetched on the first read.
+            If _Image Is Nothing AndAlso _ImageErrorText = "" AndAlso _ImageExtent IsNot Nothing Then SetArea(_ImageExtent, PROJ4)
             Return _Image
         End Get
     End Property
