@@ -557,7 +557,7 @@ Public Class clsGMapMaps
                             With WMTSProvider
                                 .InvertedAxisY = NZ(Row("InvertedAxisY"), 0)
                                 .Area = RectLatLng.FromLTRB(TopLeftX, BottomRightY, BottomRightX, TopLeftY)
-                                .MaxZoom = CInt(NZ(Row("MaxZoom"), 0))
+                                .MaxZoom = CInt(NZ(Row("MaxZoom"), 18))
                                 .MinZoom = NZ(Row("MinZoom"), 0)
                                 .Proj4 = NZ(Row("Proj4"), "").ToString
                                 .ScaleDenominator = Scales
