@@ -57,9 +57,11 @@ Partial Public Class clsBeobachtungenEdit
             ' short list, a single query runs at the last id.
             If SQLQueryCondition.Length > Application.Database.MaxQueryLength Or i = GUID_Daten.Count - 1 Then
                 DS = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, SQLQuery.ToString & "WHERE GUID_Daten IN (" & SQLQueryCondition.ToString & ")", Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
-                If DS.Tables(0) Is Nothing Then Continue For
-                If DS.Tables(0).Rows.Count = 0 Then Continue For
                 SQLQueryCondition.Clear()
+                If DS.Tables(0) Is Nothing OrElse DS.Tables(0).Rows.Count = 0 Then
+                    RaiseEvent Progress_PerformProgressStep()
+                    Continue For
+                End If
                 For Each DRBeo As DataRow In DS.Tables(0).Rows
                     If SaveDataCancelRequested Then
                         Exit For
