@@ -19,7 +19,7 @@ Partial Public Class clsBeobachtungenEdit
         Dim vSQL As New StringBuilder
         Dim vSQLUpdate As String
         Dim Raster As String = ""
-        Dim MTBQ As String = ""
+        Dim MTBQ As String = "NULL"
         Dim PrecisionName As String = ""
         Dim LAEARaster As String = ""
         Dim PrecisionLAEA10 As String = ""
