@@ -498,7 +498,7 @@ Partial Public Class clsBeobachtungenList
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "FileName", "tblImporte", "GUID_Import IN (" & FilterValue & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Import: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Import IN (" & FilterValue & ")"
-                    sFilter = "tblDaten.GUID_Import IN (" & FilterValue & ") AND " & "tblDaten.GUID_Daten IN (SELECT DISTINCT GUID_Daten FROM KorrekturElemente)"
+                    sFilter = "tblDaten.GUID_Import IN (" & FilterValue & ") AND " & "tblDaten.GUID_Daten IN (SELECT DISTINCT GUID_Daten FROM tblKorrekturElemente)"
                 Case eFilterModus.GUID_Datenbankherkunft
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Datenbankherkunft"
                     Select Case _App.Database.DBMS
