@@ -115,7 +115,7 @@ Partial Public Class clsBeobachtungenList
         If Not Me._App.Database.DBMS = Enums.eDBMS.eAccess Then
             ' The ID_UF=3 condition sits in the ON clause. That way it limits which detail
             ' rows are matched without turning the outer join into an inner one.
-            strSQL.Append(SlashEnd & "LEFT OUTER JOIN tblDetails TabDummyArt ON tblDaten.GUID_Daten=TabDummyArt.GUID_Daten AND TabDummyArt.ID_UF=3 ")
+            strSQL.Append("LEFT OUTER JOIN tblDetails TabDummyArt ON tblDaten.GUID_Daten=TabDummyArt.GUID_Daten AND TabDummyArt.ID_UF=3 ")
 
             If CBool(Me.IsFieldInclude("Besatz")) Then
                 strSQL.Append("LEFT OUTER JOIN tblBesatz ON tblDaten.ID_Besatz=tblBesatz.ID_Besatz ")
