@@ -173,6 +173,7 @@ Partial Public Class clsBeobachtungenList
 		UpdateWhereClauseSyntaxInt(WhereClause, "GUID_Daten", "tblDaten.GUID_Daten")
 		UpdateWhereClauseSyntaxInt(WhereClause, "GUID_Datenbankherkunft", "tblDaten.GUID_Datenbankherkunft")
 		UpdateWhereClauseSyntaxInt(WhereClause, "GUID_Ort", "tblDaten.GUID_Ort")
+		WhereClause = Replace(WhereClause, "(SELECT tblDaten.GUID_Ort FROM tblFilterOrte)", "(SELECT GUID_Ort FROM tblFilterOrte)", , , CompareMethod.Text)
 		UpdateWhereClauseSyntaxInt(WhereClause, "GUID_Sammlung", "tblDaten.GUID_Sammlung")
 		UpdateWhereClauseSyntaxInt(WhereClause, "GUID_Herkunft", "tblDaten.GUID_Herkunft")
 		UpdateWhereClauseSyntaxInt(WhereClause, "GUID_Datenbankherkunft", "tblDaten.GUID_Datenbankherkunft")
@@ -296,7 +297,11 @@ Partial Public Class clsBeobachtungenList
 		'Soll doch einfach die Anzahl der gefundenen beobachtungen zurückgeben...
 		If sWhereClause.Trim = "" Then Return ""
 
-		sSQL.Append("SELECT COUNT(*) ")
+		If sOrderClause.Trim <> "" Then
+			sSQL.Append("SELECT 1 ")
+		Else
+			sSQL.Append("SELECT COUNT(*) ")
+		End If
 		sSQL.Append(Me.GetJoinSQL(nFilterModus))
 		sSQL.Append(" WHERE " & Me.GetSQLWhereClause(sWhereClause, nFilterModus))
 
