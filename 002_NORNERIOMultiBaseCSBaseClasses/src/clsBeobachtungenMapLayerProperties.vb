@@ -1255,7 +1255,7 @@ DesignOnly(False), _
         Try
             If File.Exists(FileName) = False Then Return False
 
-            Dim reader As XmlTextReader = New XmlTextReader(FileName)
+            Using reader As XmlTextReader = New XmlTextReader(FileName)
             With reader
                 ' With no resolver, external entities and DTD references in the file are not
                 ' fetched.
@@ -1354,6 +1354,7 @@ DesignOnly(False), _
                 Loop
                 .Close()
             End With
+            End Using
 
             ' The field is set directly, so ValidChanged is not raised here.
             _IsValid = False
