@@ -1029,10 +1029,11 @@ Partial Public Class clsBirdBaseBeobachtung
             End Select
         End Get
         Set(value As String)
-            ' The incoming value is compared with the normalised getter result, not with the
-            ' raw field. For a colour ring, re-sending the same text with different spacing
-            ' can still count as a change and overwrite the stored text.
-            If Is_Equal(value, Sonderkennzeichen) Then Exit Property
+            ' The incoming value is compared with the raw field and with the normalised getter
+            ' result, so re-sending the stored or the displayed text is no change. For a colour
+            ' ring, re-sending the same text with different spacing can still count as a change
+            ' and overwrite the stored text.
+            If Is_Equal(value, _Sonderkennzeichen) OrElse Is_Equal(value, Sonderkennzeichen) Then Exit Property
             _Sonderkennzeichen = value
             _HasChangesSonderkennzeichen = True
         End Set
