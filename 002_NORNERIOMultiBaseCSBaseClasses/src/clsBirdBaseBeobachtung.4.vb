@@ -398,6 +398,9 @@ Partial Public Class clsBirdBaseBeobachtung
 
                     If ID_Vorgang = 0 Then
                         ' Fehler: Es konnte nicht das Aktenzeichen ermittelt werden.
+                        If _App.Database.HasTransaction = True And bUseOwnTransaction = True Then
+                            _App.Database.RollbackTransaction()
+                        End If
                         Return False
                     End If
                 End If
@@ -415,7 +418,7 @@ Partial Public Class clsBirdBaseBeobachtung
 
                 ' The last case number is recorded only when a new number was drawn above and the
                 ' record was actually stored.
-                If bHasNewVorgang = True Then
+                If bHasNewVorgang = True And bMainOK = True Then
                     Functions.SetLastID_Vorgang(Zentrale, ID_FundTyp, ID_Vorgang)
                 End If
 
@@ -426,7 +429,11 @@ Partial Public Class clsBirdBaseBeobachtung
                 End If
 
                 If _App.Database.HasTransaction = True And bUseOwnTransaction = True Then
-                    _App.Database.CommitTransaction()
+                    If bMainOK = True Then
+                        _App.Database.CommitTransaction()
+                    Else
+                        _App.Database.RollbackTransaction()
+                    End If
                 End If
 
                 HasChanges = False
