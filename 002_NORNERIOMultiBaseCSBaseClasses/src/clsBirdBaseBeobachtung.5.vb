@@ -129,11 +129,11 @@ Partial Public Class clsBirdBaseBeobachtung
                 If Gewicht.Value > 10000 Then
                     .Gewicht = Math.Round(Gewicht.Value, 0)
                 Else
-                    .Gewicht = Gewicht.Value.ToString("0.0").Replace(".", ", ")
+                    .Gewicht = Gewicht.Value.ToString("0.0").Replace(".", ",")
                 End If
             End If
-            If Fluegellaenge.HasValue Then .Fluegellaenge = Fluegellaenge.Value.ToString("0.0").Replace(".", ", ")
-            If Teilfederlaenge.HasValue Then .Teilfederlaenge = Teilfederlaenge.Value.ToString("0.0").Replace(".", ", ")
+            If Fluegellaenge.HasValue Then .Fluegellaenge = Fluegellaenge.Value.ToString("0.0").Replace(".", ",")
+            If Teilfederlaenge.HasValue Then .Teilfederlaenge = Teilfederlaenge.Value.ToString("0.0").Replace(".", ",")
             sTemp = _App.NetObjects.BirdBaseMapping.Get_BStatCode1(ID_BStatus_1)
             ' An empty mapped code becomes "0" so the status and find columns are never blank.
             If sTemp.Trim = "" Then sTemp = "0"
@@ -428,7 +428,7 @@ Partial Public Class clsBirdBaseBeobachtung
 
             oRow = _DataTableZusammenfassung.NewRow
             oRow("Feld") = "Geschlecht"
-            oRow("Wert") = Alter
+            oRow("Wert") = Geschlecht
             .Rows.Add(oRow)
 
             oRow = _DataTableZusammenfassung.NewRow
