@@ -83,7 +83,7 @@ Partial Public Class clsBirdBaseBeobachtung
             'Test only necessary if the ring number will be changed
             If _DeleteAlias.Contains(FormatGUID_Std(oItem.Key)) = True Then Continue For
 
-            If oItem.Value.Zentrale = oRingnummer.Zentrale And oItem.Value.Ringserie = oRingnummer.Ringserie And oItem.Value.Ringnummer = oRingnummer.Ringnummer Then
+            If oItem.Value.Alias_Zentrale = oRingnummer.Zentrale And oItem.Value.Alias_Ringserie = oRingnummer.Ringserie And oItem.Value.Alias_Ringnummer = oRingnummer.Ringnummer Then
                 Return False
             End If
         Next
@@ -352,7 +352,7 @@ Partial Public Class clsBirdBaseBeobachtung
         ' stored alias is queued for deletion on save.
         If GUID_Empty(sGUID_Alias) Then
             For Each oItem As KeyValuePair(Of String, clsRingnummerAlias) In ListAlias
-                If oItem.Value.Zentrale = Zentrale And oItem.Value.Ringserie = Ringserie And oItem.Value.Ringnummer = Ringnummer Then
+                If oItem.Value.Alias_Zentrale = Zentrale And oItem.Value.Alias_Ringserie = Ringserie And oItem.Value.Alias_Ringnummer = Ringnummer Then
                     _ListAlias.Remove(oItem.Key)
                     Exit For
                 End If
