@@ -235,9 +235,9 @@ Partial Public Class clsBirdBaseBeobachtung
                 ' The Fundtyp label is always looked up in German, whatever language is set
                 ' elsewhere.
                 .Item("Fundtyp") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTyp, Me.ID_FundTyp, clsEnums.eSprache.German)
-                .Item("Zentrale") = FormatGUID_Std(Me.Zentrale)
-                .Item("Ringserie") = FormatGUID_Std(Me.Ringserie)
-                .Item("Ringnummer") = FormatGUID_Std(Me.Ringnummer)
+                .Item("Zentrale") = Me.Zentrale
+                .Item("Ringserie") = Me.Ringserie
+                .Item("Ringnummer") = Me.Ringnummer
             End With
             _DataTableVerweise.Rows.Add(tmpRow)
         End If
