@@ -607,8 +607,8 @@ Partial Public Class clsBirdBaseBeobachtung
             Text = Ort.FirstRegion_DatumText(clsEnums.eRegionTyp.Kreis, ID_Sprache, Me.Datum)
             If Text.Trim <> "" Then
                 sb.Append(Text)
-                Text = Ort.FirstRegion_DatumText(clsEnums.eRegionTyp.Bundesland, ID_Sprache, Me.Datum)
-                If Text.Trim <> "" Then sb.Append(", " & Text)
+                Dim TextBundesland As String = Ort.FirstRegion_DatumText(clsEnums.eRegionTyp.Bundesland, ID_Sprache, Me.Datum)
+                If TextBundesland.Trim <> "" Then sb.Append(", " & TextBundesland)
                 sb.Append(vbNewLine)
             End If
 
