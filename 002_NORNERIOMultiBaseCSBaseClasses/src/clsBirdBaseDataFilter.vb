@@ -221,13 +221,13 @@ Public Class clsBirdBaseDataFilter
             Else
                 Dim strW As String = WhereClause()
                 ' Rows whose three ring parts concatenate to an empty string are not counted.
-                ' The count adds the user filter to the outer query as well as ID_AddIn 14 and
-                ' ID_FundTyp 540.
+                ' The count requires ID_AddIn 14 and ID_FundTyp 540 in the outer query and applies
+                ' the user filter through a RingnummerText subquery, as navigation does.
                 s.Append("SELECT COUNT(*) FROM tblDaten WHERE NOT tblDaten.Zentrale + tblDaten.Ringserie + tblDaten.Ringnummer='' ")
                 s.Append("AND ID_AddIn=" & 14 & " ")
                 s.Append("AND ID_FundTyp=" & 540 & " ")
                 If strW.Trim <> "" Then
-                    s.Append("AND (" & strW & ")")
+                    s.Append("AND RingnummerText IN (SELECT RingnummerText FROM tblDaten WHERE ID_AddIn=" & 14 & " AND " & strW & ")")
                 End If
                 ' NZ maps a NULL scalar result to 0 before conversion, so a query that returns
                 ' no value gives 0.
@@ -670,7 +670,16 @@ Public Class clsBirdBaseDataFilter
                         If strAddWhere.Trim <> "" Then strSQL += " AND " & strAddWhere
                         strSQL += ")"
                         strSQL += " ORDER BY Datum,RingnummerText"
-                    ' Any DBMS not matched above, including MySQL in this sort mode, gets the
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
+                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Datum = #1900-1-1#
+                        strSQL = "SELECT Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
+                        strSQL += " AND ((Datum=" & FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & " AND RingnummerText > '" & _Sort_Current_Ringnummer.ToString.Replace("'", "''") & "') OR Datum > " & FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & ")"
+                        strSQL += " AND RingnummerText IN ("
+                        strSQL += "SELECT RingnummerText FROM tblDaten WHERE NOT Ringnummer IS NULL AND NOT Zentrale IS NULL AND NOT Ringserie IS NULL AND ID_AddIn=" & 14
+                        If strAddWhere.Trim <> "" Then strSQL += " AND " & strAddWhere
+                        strSQL += ")"
+                        strSQL += " ORDER BY Datum,RingnummerText LIMIT 1"
+                    ' Any DBMS not matched above gets the
                     ' TOP 1 form.
                     Case Else
                         If _Sort_Current_Datum Is Nothing Then _Sort_Current_Datum = #1900-1-1#
@@ -697,7 +706,7 @@ Public Class clsBirdBaseDataFilter
             Case eBatBaseSortModus.Erfassungsdatum
                 Select Case _App.Database.DBMS
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         ' In Erfassungsdatum mode the step compares Date_Create against
                         ' Current_Date_Create, not Current_Datum. The caller has to keep
@@ -711,7 +720,7 @@ Public Class clsBirdBaseDataFilter
                     ' MySQL form: the same key condition as the other branches, limited with
                     ' LIMIT 1.
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND ((Date_Create=" & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & " AND RingnummerText > '" & _Sort_Current_Ringnummer.ToString.Replace("'", "''") & "') OR Date_Create > " & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & ")"
                         strSQL += " AND RingnummerText IN ("
@@ -720,7 +729,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL += " ORDER BY Date_Create,RingnummerText LIMIT 1"
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT TOP (1) Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         ' As in the Datum case, equal Date_Create values are ordered by
                         ' RingnummerText, so the tie-break here must match the ORDER BY.
@@ -731,7 +740,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL += " ORDER BY Date_Create,RingnummerText"
                     Case Else
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT TOP 1 Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND ((Date_Create=" & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & " AND RingnummerText > '" & _Sort_Current_Ringnummer.ToString.Replace("'", "''") & "') OR Date_Create > " & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & ")"
                         strSQL += " AND RingnummerText IN ("
@@ -894,7 +903,7 @@ Public Class clsBirdBaseDataFilter
             Case eBatBaseSortModus.Erfassungsdatum
                 Select Case _App.Database.DBMS
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         ' Previous by entry date: the same Date_Create with a smaller ring
                         ' text, or any earlier Date_Create.
@@ -905,7 +914,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL = "SELECT * FROM (" & strSQL & " ORDER BY Date_Create DESC,RingnummerText DESC) WHERE ROWNUM < 2"
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND ((Date_Create=" & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & " AND RingnummerText < '" & _Sort_Current_Ringnummer.ToString.Replace("'", "''") & "') OR Date_Create < " & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & ")"
                         strSQL += " AND RingnummerText IN ("
@@ -914,7 +923,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL += " ORDER BY Date_Create DESC,RingnummerText DESC LIMIT 1"
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT TOP (1) Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND ((Date_Create=" & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & " AND RingnummerText < '" & _Sort_Current_Ringnummer.ToString.Replace("'", "''") & "') OR Date_Create < " & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & ")"
                         strSQL += " AND RingnummerText IN ("
@@ -923,7 +932,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL += " ORDER BY Date_Create DESC,RingnummerText DESC"
                     Case Else
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT TOP 1 Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND ((Date_Create=" & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & " AND RingnummerText < '" & _Sort_Current_Ringnummer.ToString.Replace("'", "''") & "') OR Date_Create < " & FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, False) & ")"
                         strSQL += " AND RingnummerText IN ("
