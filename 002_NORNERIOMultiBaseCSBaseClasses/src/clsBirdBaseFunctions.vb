@@ -636,10 +636,12 @@ Public Class clsBirdBaseFunctions
         'das dem BirdBase entspricht
         If X_Minuten >= 60 Then
             X_Grad += 1
+            X_Minuten -= 60
         End If
 
         If Y_Minuten >= 60 Then
             Y_Grad += 1
+            Y_Minuten -= 60
         End If
 
         If X_Neg = True Then X_Grad *= -1
@@ -1365,9 +1367,14 @@ Public Class clsBirdBaseFunctions
 
                     ' Follows GUID_VerweisBeobachter from observer to observer. The walk ends
                     ' at a missing row (that GUID is returned), at KeinBriefdruck anywhere in
-                    ' the chain (""), at an empty or self reference, or at any addressing
-                    ' other than Verwendungsbeobachter.
+                    ' the chain (""), at an empty, self or already visited reference, or at
+                    ' any addressing other than Verwendungsbeobachter.
+                    Dim lstVisited As New List(Of String)
                     Do
+                        If lstVisited.Contains(clsGlobalFunctions.FormatGUID_Std(GUID_Beobachter_Adressat)) Then
+                            Return clsGlobalFunctions.FormatGUID_Std(GUID_Beobachter_Adressat)
+                        End If
+                        lstVisited.Add(clsGlobalFunctions.FormatGUID_Std(GUID_Beobachter_Adressat))
                         Dim ds As DataSet = _App.Database.GetDataset(strSQL.ToString & "WHERE GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter_Adressat, _App.Database.OLEDBConnection, ",", True))
 
                         If ds.Tables(0).Rows.Count = 0 Then
