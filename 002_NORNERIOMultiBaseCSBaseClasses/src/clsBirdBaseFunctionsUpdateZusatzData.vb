@@ -904,12 +904,12 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 			dblEntfernungLastFund = 0
 
 
-			If bln_mitSchlupf Then
+			If bln_mitSchlupf AndAlso dbl_LastLongitude <> 0 AndAlso dbl_LastLatitude <> 0 Then
 				dblEntfernung = Application.NetObjects.GISFunctions.GetLengthFromWGS84(dbl_BeringungX, dbl_BeringungY, dbl_LastLongitude, dbl_LastLatitude)
 			End If
 
 			' A previous coordinate of exactly 0 counts as missing. The row then keeps ww distance
-			' 0 and its direction is not recalculated.
+			' 0 and an empty direction.
 			If dbl_LastX <> 0 AndAlso dbl_LastY <> 0 Then
 				dblEntfernungLastFund = Application.NetObjects.GISFunctions.GetLengthFromWGS84(dbl_LastX, dbl_LastY, dbl_LastLongitude, dbl_LastLatitude)
 			End If
@@ -918,7 +918,10 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 			dblEntfernungLastFund = Math.Round(dblEntfernungLastFund, 0)
 
 			'Flugrichtung
-			If bln_mitSchlupf Then
+			strFlugrichtungVorfund = ""
+			strFlugrichtungLetzterFund = ""
+
+			If bln_mitSchlupf AndAlso dbl_LastLongitude <> 0 AndAlso dbl_LastLatitude <> 0 Then
 				strFlugrichtungVorfund = GetFlugrichtung(dbl_BeringungX, dbl_BeringungY, dbl_LastLongitude, dbl_LastLatitude)
 			End If
 
@@ -1413,6 +1416,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 		Dim intDone As Integer = 0
 		Dim c1 As Integer = 0
 		Dim lst_BearbeiteteRingnummern As New List(Of String)
+		Dim bln_NeueRingnummer As Boolean = False
 
 		If WhereClause.Trim <> "" Then
 			If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDatenZusatz INNER JOIN tblDaten ON tblDatenzusatz.GUID_Daten=tblDaten.GUID_Daten",
@@ -1492,6 +1496,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 				End If
 
 				rc = rc And UpdateDruckstatusRingnummer(CStr(NZ(dr("Zentrale"), "")), CStr(NZ(dr("Ringserie"), "")), CStr(NZ(dr("Ringnummer"), "")))
+				bln_NeueRingnummer = True
 				lst_BearbeiteteRingnummern.Add(strItem)
 
 				If _IsCanceled Then
@@ -1507,6 +1512,8 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 			Next
 
 			RaiseEvent LogAction("Datenpflege: DoWork_BirdBase_Druckstatus (" & c1 & " Ringnummern bearbeitet)")
+			If Not bln_NeueRingnummer Then Exit Do
+			bln_NeueRingnummer = False
 		Loop
 		Return rc
 	End Function
