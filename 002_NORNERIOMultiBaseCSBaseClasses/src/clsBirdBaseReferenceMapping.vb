@@ -74,9 +74,9 @@ Public Class clsBirdBaseReferenceMapping
         ' → IBRA Tab "Species" [125] (+ IBRA Tab "Ring_Types" [62] nicht vorhanden)
         With _App.Database.GetDataset("SELECT ID_Art AS ID_Art,Art_Kuerzel_BirdBase AS Art_Kuerzel_BirdBase FROM tblArten WHERE NOT Art_Kuerzel_BirdBase IS NULL AND Art_Kuerzel_BirdBase <> ''")
             For Each cRow As DataRow In .Tables(0).Rows
-                ' The check uses the raw value as read. It skips a row only when that code
-                ' already exists exactly as stored, so the first row with a code wins.
-                If _Mapping_Arten.ContainsKey(NZ(cRow.Item("Art_Kuerzel_BirdBase"), "")) = True Then
+                ' The check uses the value normalised as it is stored. It skips a row when that
+                ' normalised code already exists, so the first row with a code wins.
+                If _Mapping_Arten.ContainsKey(NZ(cRow.Item("Art_Kuerzel_BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
@@ -108,7 +108,7 @@ Public Class clsBirdBaseReferenceMapping
         ' → IBRA Tab "Causes_of_death" [143] 
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=72")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_Fundursache.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_Fundursache.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
