@@ -78,8 +78,8 @@ Public Class clsBirdBaseSettings
             ' format Store writes.
             IsInsertAbgeschriebenOnBeobachter = .Get34uAppSetting(cAppTitle, cSection, "IsInsertAbgeschriebenOnBeobachter", "0")
             IsInsertAbgeschriebenOnRingserie = .Get34uAppSetting(cAppTitle, cSection, "IsInsertAbgeschriebenOnRingserie", "0")
-            ' A missing key yields False here, although the property starts out as True.
-            IsUpdateKorrekturdataOnLoad = .Get34uAppSetting(cAppTitle, cSection, "IsUpdateKorrekturdataOnLoad", "0")
+            ' A missing key yields True here, matching the value the property starts out with.
+            IsUpdateKorrekturdataOnLoad = .Get34uAppSetting(cAppTitle, cSection, "IsUpdateKorrekturdataOnLoad", "1")
             PathTextEditor = .Get34uAppSetting(cAppTitle, cSection, "PathTextEditor", PathTextEditor).ToString()
             IsShowKreisOnReferenzort = .Get34uAppSetting(cAppTitle, cSection, "IsShowKreisOnReferenzort", "1")
             IsShowVectorAsMeter = .Get34uAppSetting(cAppTitle, cSection, "IsShowVectorAsMeter", "0")
