@@ -326,9 +326,9 @@ Public Class clsBirdBaseZentrale
 
     Select Case _App.Database.DBMS
       Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
-        sql.Append("UPPER(Zentrale) IN (" & Zentrale_Alias_InSQL(True) & ") AND GUID_Ringserie=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND UPPER(Ringnummer) LIKE UPPER('" & SqlText(Ringnummer.Trim) & "')")
+        sql.Append("UPPER(Zentrale) IN (" & Zentrale_Alias_InSQL(True) & ") AND tblRinge.GUID_Ringserie=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND UPPER(Ringnummer) LIKE UPPER('" & SqlText(Ringnummer.Trim) & "')")
       Case Else
-        sql.Append("Zentrale IN (" & Zentrale_Alias_InSQL(True) & ") AND GUID_Ringserie=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND Ringnummer LIKE '" & SqlText(Ringnummer.Trim) & "'")
+        sql.Append("Zentrale IN (" & Zentrale_Alias_InSQL(True) & ") AND tblRinge.GUID_Ringserie=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND Ringnummer LIKE '" & SqlText(Ringnummer.Trim) & "'")
     End Select
 
 
@@ -398,7 +398,9 @@ Public Class clsBirdBaseZentrale
     _Ringserien = New System.Collections.Generic.List(Of String)
     ' Longest series names come first, e.g. "AB12" before "AB". The list is filled once and kept
     ' until ResetRingserien is called.
-    Dim ds As System.Data.DataSet = _App.Database.GetDataset("SELECT Ringserie AS Ringserie FROM tblRingserien WHERE Zentrale IN (" & Zentrale_Alias_InSQL(True) & ") ORDER BY LEN(Ringserie) DESC")
+    Dim lenFunc As String = "LEN"
+    If _App.Database.DBMS = Enums.eDBMS.eOracle OrElse _App.Database.DBMS = Enums.eDBMS.ePostGreSQL Then lenFunc = "LENGTH"
+    Dim ds As System.Data.DataSet = _App.Database.GetDataset("SELECT Ringserie AS Ringserie FROM tblRingserien WHERE Zentrale IN (" & Zentrale_Alias_InSQL(True) & ") ORDER BY " & lenFunc & "(Ringserie) DESC")
     For Each row As System.Data.DataRow In ds.Tables(0).Rows
       _Ringserien.Add(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row.Item("Ringserie"), "")))
     Next
