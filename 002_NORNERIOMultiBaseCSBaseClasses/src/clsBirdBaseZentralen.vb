@@ -311,6 +311,7 @@ Public Class clsBirdBaseZentralen
         Else
             Dim aryRows() As DataRow
             Dim strActualZentrale As String
+            Dim lstVisited As New List(Of String)
 
             If Zentrale.Zentrale_Verweis.Trim <> "" Then
                 strActualZentrale = Zentrale.Zentrale_Verweis
@@ -319,10 +320,16 @@ Public Class clsBirdBaseZentralen
             End If
 
             ' Follows the chain row by row. It stops when the code matches no row or several
-            ' rows, when the matched row has no alias and no reference, or when the row points
-            ' to itself. Whichever code was reached at that point becomes Zentrale_Valid.
+            ' rows, when the matched row has no alias and no reference, when the row points
+            ' to itself, or when the code was already reached earlier in the chain. Whichever
+            ' code was reached at that point becomes Zentrale_Valid.
             ' Example: A refers to B, and B has neither, so A is valid as B.
             Do
+                If lstVisited.Contains(strActualZentrale.Trim.ToUpper) Then
+                    Zentrale.Zentrale_Valid = strActualZentrale
+                    Return True
+                End If
+                lstVisited.Add(strActualZentrale.Trim.ToUpper)
                 aryRows = oDataset.Tables(0).Select("Zentrale='" & strActualZentrale.Trim.ToUpper.Replace("'", "''") & "'")
                 ' A missing or ambiguous code is not an error here. The chain simply ends at
                 ' the current code.
