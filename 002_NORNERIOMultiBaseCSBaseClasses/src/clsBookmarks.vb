@@ -94,9 +94,8 @@ Public Class clsBookmarks
                 values = s.Split(New Char() {","c})
                 For Each value In values
                     If value.Trim = "" Then Continue For
-                    ' A repeated entry makes Add throw. The exception is swallowed, so the
-                    ' list holds only the entries read before the repeat.
-                    tmp.Add(value, value)
+                    ' A repeated entry is kept only once, so the entries after it are still read.
+                    If Not tmp.ContainsKey(value) Then tmp.Add(value, value)
                 Next
             Catch ex As Exception
 
@@ -127,6 +126,7 @@ Public Class clsBookmarks
                 BookmarksText(BookmarkEntity) = result.ToString
 
             Catch ex As Exception
+                Throw
             End Try
 
         End Set
@@ -139,7 +139,7 @@ Public Class clsBookmarks
 
             ' Returns True both when the item is added and when it is already present.
             If Not tmp.ContainsKey(BookmarkItem.Trim) Then
-                tmp.Add(BookmarkItem, BookmarkItem)
+                tmp.Add(BookmarkItem.Trim, BookmarkItem.Trim)
                 Me.BookmarksList(BookmarkEntity) = tmp
             End If
             Return True
