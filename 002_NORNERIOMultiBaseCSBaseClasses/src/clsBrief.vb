@@ -528,7 +528,7 @@ Public Class clsBrief
         _Adressat = _Adressat.Replace(vbCrLf, ", ")
         _Adressat = _Adressat.Replace(vbCr, "")
         _Adressat = _Adressat.Replace(vbLf, "")
-        _Adressat = _Adressat.Replace(Anrede & ", ", Anrede & " ")
+        If Not String.IsNullOrEmpty(Anrede) Then _Adressat = _Adressat.Replace(Anrede & ", ", Anrede & " ")
         _Adressat = _Adressat.Trim
         _HasChanges = True
         SetPDFDocument_Brief = Store()
