@@ -805,7 +805,9 @@ Public Class clsBriefEditor
             TableContent.Rows.Add(Row)
         Next
 
-        DoInsertTableInt(oDoc, TableContent, AddBeforePosX)
+        If TableContent.Rows.Count > 0 Then
+            DoInsertTableInt(oDoc, TableContent, AddBeforePosX)
+        End If
 
     End Sub
 
