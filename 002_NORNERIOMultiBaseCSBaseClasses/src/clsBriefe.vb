@@ -126,6 +126,8 @@ Public Class clsBriefe
       SQL.Append("SELECT * FROM tblBriefe WHERE GUID_Import=" & clsGlobalFunctions.FormatGUID(GUID_Import, _App.Database.OLEDBConnection, ",", True))
     End If
 
+    If SQL.Length = 0 Then Exit Sub
+
     Dim DS As DataSet = _App.Database.GetDataset(SQL.ToString)
     Dim Brief As clsBrief
 
