@@ -296,7 +296,7 @@ EmptyRecord:
                                     ' separator is turned into a point for the SQL literal.
                                     ' For example, 1234,5 becomes 1234.5.
                                     sFieldValue = Row(oColumn.ColumnName).ToString.Replace(",", ".")
-                                Case "Double".ToLower, "Single".ToLower
+                                Case "Double".ToLower, "Single".ToLower, "Decimal".ToLower
                                     sFieldValue = Row(oColumn.ColumnName).ToString.Replace(",", ".")
                                 Case "guid".ToLower
                                     sFieldValue = Standard.Components.clsGlobalFunctions.FormatGUID(Row(oColumn.ColumnName).ToString, _App.Database.OLEDBConnection, ",", True)
