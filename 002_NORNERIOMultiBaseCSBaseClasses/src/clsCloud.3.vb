@@ -166,6 +166,7 @@ Partial Public Class clsCloud
         Dim oFile As clsFile = Nothing
         Dim bErrorFound As Boolean = False
         Dim ErrorMessage As String
+        Dim iOpen As Integer = -1
 
         Try
             If oCloudTable.CloudTable <> clsCloudTables.eCloudTables.tblFiles Then Exit Sub
@@ -175,6 +176,7 @@ Partial Public Class clsCloud
             ' Runs backwards because failed IDs are removed with RemoveAt(i); counting down keeps
             ' the indices still to visit unchanged.
             For i As Integer = oCloudTable.SendIDs.Count - 1 To 0 Step -1
+                iOpen = i
                 ' Every ID counts as failed until the file exists locally and the server returns
                 ' an empty message. A failed ID leaves SendIDs, so its record is not sent in the
                 ' data loop that follows.
@@ -200,7 +202,14 @@ Partial Public Class clsCloud
 
 
         Catch ex As Exception
-
+            ' IDs not yet handled leave SendIDs, so their records are not sent without a file.
+            For j As Integer = Math.Min(iOpen, oCloudTable.SendIDs.Count - 1) To 0 Step -1
+                oCloudTable.SendIDs.RemoveAt(j)
+            Next
+            _SyncErrorMessage = ex.Message
+            _SyncErrorNumber = 0
+            _SyncErrorSource = "UploadFilesToCloud"
+            RaiseEvent SyncErrorIntern()
         End Try
 
     End Sub
