@@ -55,6 +55,9 @@ Partial Public Class clsCloud
                         ' older value ID_LockType_Tmp held.
                         Dim oCmd = New OleDbCommand("UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE ID_Locktype_Tmp <> ID_LockType AND ID_LockType > 0 AND Flag_Deleted = 0", _App.Database.OLEDBConnection)
                         oCmd.ExecuteNonQuery()
+                        ' A lock switched off (type 0, kept in ID_LockType_Tmp) stays off: the
+                        ' restore at the end of this block leaves it out.
+                        Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item IN (" & sList.ToString & ") AND Flag_Deleted = 0")
                         ' The uploaded items stay at lock type 0 only while their
                         ' Date_Service_Upload is written. The last statement of this block sets
                         ' them back from ID_LockType_Tmp.
@@ -70,7 +73,7 @@ Partial Public Class clsCloud
                         ' Restores only the listed items. Each statement runs on its own without a
                         ' transaction. If one of them throws, the earlier ones stay applied, the
                         ' later ones are skipped, and the listed items keep lock type 0.
-                        oCmd = New OleDbCommand("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & sList.ToString & ") AND Flag_Deleted = 0", _App.Database.OLEDBConnection)
+                        oCmd = New OleDbCommand("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & sList.ToString & ") AND Flag_Deleted = 0" & sKeepOff, _App.Database.OLEDBConnection)
                         oCmd.ExecuteNonQuery()
                     End If
                 ' From here on, each table gets only its Date_Service_Upload update, keyed by its
@@ -179,11 +182,12 @@ Partial Public Class clsCloud
                         ' GUID_Ort used as GUID_Item.
                         Dim oCmd = New OleDbCommand("UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE ID_Locktype_Tmp <> ID_LockType AND ID_LockType > 0 AND Flag_Deleted = 0", _App.Database.OLEDBConnection)
                         oCmd.ExecuteNonQuery()
+                        Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item IN (" & sList.ToString & ") AND Flag_Deleted = 0")
                         oCmd = New OleDbCommand("UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item IN (" & sList.ToString & ") AND Flag_Deleted = 0", _App.Database.OLEDBConnection)
                         oCmd.ExecuteNonQuery()
                         oCmd = New OleDbCommand("UPDATE tblGeometrie SET Date_Service_Upload=Date_Changed WHERE GUID_Ort IN (" & sList.ToString & ")", _App.Database.OLEDBConnection)
                         oCmd.ExecuteNonQuery()
-                        oCmd = New OleDbCommand("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & sList.ToString & ") AND Flag_Deleted = 0", _App.Database.OLEDBConnection)
+                        oCmd = New OleDbCommand("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & sList.ToString & ") AND Flag_Deleted = 0" & sKeepOff, _App.Database.OLEDBConnection)
                         oCmd.ExecuteNonQuery()
                     End If
 
