@@ -307,6 +307,9 @@ Partial Public Class clsCloud
                         _CloudTables.AddIDItems(_CloudTables(i).CloudTable, ds1)
 
                     Case clsCloudTables.eCloudTables.tblFiles
+                        If _App.NetObjects.Access.ExistField(_App.Database.OLEDBConnection, "tblFiles", "Flag_Service", _App.Database.OLEDBTransaction) = False Then
+                            Continue For
+                        End If
                         ds1 = _App.NetObjects.Access.GetDataSet _
                             (_App.Database.OLEDBConnection, "SELECT GUID_File AS GUID_File FROM tblFiles WHERE Flag_Service IN (1,-1) AND (Date_Changed <> Date_Service_Upload OR Date_Service_Upload IS NULL)", _CommandTimeOut, False, _App.Database.OLEDBTransaction)
                         _CloudTables.AddIDItems(_CloudTables(i).CloudTable, ds1)
