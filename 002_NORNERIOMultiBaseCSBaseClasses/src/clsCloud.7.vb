@@ -40,6 +40,7 @@ Partial Public Class clsCloud
     Private Sub CheckForDeletedItems()
 
         Dim DeleteRecord As Boolean
+        Dim RecordWritten As Boolean
         Dim IDDeletedRecord As Integer
         Dim Beobachtung As clsBeobachtung
         Dim DS As DataSet
@@ -93,6 +94,7 @@ Partial Public Class clsCloud
                 Dim r As DataRow
                 Dim GUID As String
                 Dim AccessItem As String
+                RecordWritten = False
                 For Each r In DS.Tables(0).Rows
                     ' The flag is reset for each row. The GUID is looked up in the tables in the
                     ' order below, and the first table that holds it wins. Once a match is
@@ -111,6 +113,7 @@ Partial Public Class clsCloud
 
                     ' Rows without a GUID get no deletion and no tblDeletedRecords entry.
                     If GUID.Trim = "" Then Continue For
+                    RecordWritten = True
 
                     LogText = "Deleted: tblDaten: GUID_Daten: " & GUID
                     If DeleteRecord = False Then
@@ -198,6 +201,9 @@ Partial Public Class clsCloud
                         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, AccessItem, _CommandTimeOut, _App.Database.OLEDBTransaction)
                     End If
                 Next
+
+                ' A batch without any GUID cannot move the download date, so the download ends.
+                If RecordWritten = False Then Exit Do
 
             Loop
 
