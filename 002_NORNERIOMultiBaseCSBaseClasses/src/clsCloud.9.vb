@@ -9,7 +9,8 @@ Partial Public Class clsCloud
 
 #Region "CreateMissingOrte"
     ''' <summary>
-    ''' Any exception stops the loop for all remaining GUIDs and is not reported.
+    ''' An exception while a location is built or stored is reported, and the next GUID follows.
+    ''' Any other exception stops the loop for all remaining GUIDs and is not reported.
     ''' </summary>
     Private Sub CreateMissingOrte(ByVal oDataset As DataSet)
         Try
@@ -29,9 +30,12 @@ Partial Public Class clsCloud
                 ' observation in tblDaten or tblTrash that points to it. This must run before the
                 ' next statement clears the locks, or the saved value is lost.
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE (GUID_Item=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ")) AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", _CommandTimeOut, _App.Database.OLEDBTransaction)
+                ' Locks switched off (type 0, kept in ID_LockType_Tmp) are left out of the restore.
+                Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ")")
                 ' Clears all these locks so that Store below can write the location. The locks are
                 ' put back after Store from ID_LockType_Tmp.
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ")", _CommandTimeOut, _App.Database.OLEDBTransaction)
+                Try
 
                 ' One clsOrt instance is reused for every row, and only its GUID is changed for
                 ' each new location.
@@ -88,15 +92,38 @@ Partial Public Class clsCloud
                     .Store()
                 End With
 
-                ' Puts back the lock types saved before Store, for the same set of rows. If an
-                ' exception happens before this line, the catch ends the loop and this restore is
-                ' skipped.
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" + FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) + " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ")", _CommandTimeOut, _App.Database.OLEDBTransaction)
+                Catch exOrt As Exception
+                    _SyncErrorMessage = exOrt.Message
+                    _SyncErrorNumber = 0
+                    _SyncErrorSource = "CreateMissingOrte"
+                    RaiseEvent SyncErrorIntern()
+                Finally
+                ' Puts back the lock types saved before Store, for the same set of rows. This
+                ' runs even if an exception happens after the locks were cleared; that error is
+                ' reported and the next GUID follows.
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE (GUID_Item=" + FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) + " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & "))" & sKeepOff, _CommandTimeOut, _App.Database.OLEDBTransaction)
+                End Try
             Next
         Catch ex As Exception
 
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Of the tblLockStatus rows that match Condition, those whose lock is switched off
+    ''' (ID_LockType 0, the type kept in ID_LockType_Tmp), as " AND NOT GUID_Item IN (...)"; ""
+    ''' when there is none. Asked before locks are cleared for a write and added to the statement
+    ''' that puts the types back, it keeps a switched-off lock off and its type kept.
+    ''' </summary>
+    Private Function SkipSwitchedOffLocks(ByVal Condition As String) As String
+        Dim sList As New Text.StringBuilder
+        For Each oRow As DataRow In _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Item FROM tblLockStatus WHERE (" & Condition & ") AND ID_LockType = 0 AND ID_LockType_Tmp > 0", _CommandTimeOut, False, _App.Database.OLEDBTransaction).Tables(0).Rows
+            If sList.Length > 0 Then sList.Append(",")
+            sList.Append(FormatGUID(oRow("GUID_Item").ToString, _App.Database.OLEDBConnection, ",", True))
+        Next
+        If sList.Length = 0 Then Return ""
+        Return " AND NOT GUID_Item IN (" & sList.ToString & ")"
+    End Function
 #End Region
 #Region "LoadMissingItems"
     ''' <summary>
@@ -123,7 +150,7 @@ Partial Public Class clsCloud
                         sb.Append(",'" & oDataset.Tables(0).Rows(i)(oCloudTable.GUID_FieldName).ToString.Replace("{", "").Replace("}", "") & "'")
                     End If
                     iIDCount += 1
-                Else
+                ElseIf i < oDataset.Tables(0).Rows.Count - 1 Then
                     Continue For
                 End If
 
