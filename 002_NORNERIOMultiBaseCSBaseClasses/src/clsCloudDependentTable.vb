@@ -34,9 +34,8 @@ Public Class clsCloudDependentTable
     End Property
 
     ''' <summary>
-    ''' Default property. It returns "" when no parent row is flagged as updated, and also when
-    ''' anything throws. Callers must treat "" as nothing to execute, because no error reaches
-    ''' them.
+    ''' Default property. It returns "" when no parent row is flagged as updated. Callers must
+    ''' treat "" as nothing to execute. Any error is passed on to them.
     ''' </summary>
     Default Public ReadOnly Property DeleteSQL(ByVal ParentItems As DataSet, ByVal DBMS As Enums.eDBMS) As String
         Get
@@ -64,7 +63,7 @@ Public Class clsCloudDependentTable
                 Return strDeleteSQL
 
             Catch ex As Exception
-                Return ""
+                Throw
             End Try
         End Get
     End Property
@@ -98,9 +97,9 @@ Public Class clsCloudDependentTable
                 Return SelectSQL
 
             Catch ex As Exception
-                ' This also covers a DataSet without tables, or a row whose IsUpdated value
-                ' cannot be converted, since both throw inside SQLWhereClause.
-                Return ""
+                ' This also passes on errors from a DataSet without tables, or a row whose
+                ' IsUpdated value cannot be converted, since both throw inside SQLWhereClause.
+                Throw
             End Try
         End Get
     End Property
