@@ -168,6 +168,13 @@ Public Class clsCloudFunctions
     End Try
   End Function
 
+  ''' <summary>
+  ''' Copies the saved lock type of GUID_Item back from ID_LockType_Tmp.
+  ''' </summary>
+  Private Sub RestoreLockStatus(ByVal GUID_Item As String)
+    _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+  End Sub
+
 #End Region
 
 #Region "Public Functions"
@@ -428,12 +435,14 @@ Public Class clsCloudFunctions
             If Not DoDeleteData Then
               If DoDeleteDS Then
                 RaiseEvent DeletedItem(CloudTable.CloudTable, DeleteGUID)
+                If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
                 Continue For
               End If
 
               If DoSkip Then
                 'gelöschte Datensätze werden nicht gelöscht und nicht überschrieben
                 RaiseEvent DeletedItem(CloudTable.CloudTable, DeleteGUID)
+                If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
                 Continue For
               End If
             End If
@@ -482,6 +491,7 @@ Public Class clsCloudFunctions
             If Not DoDeleteData AndAlso DoDeleteDS Then
               'gelöschte Datensätze werden nicht gelöscht
               RaiseEvent DeletedItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             ElseIf DoDeleteDS AndAlso Not CloudTable.HasFlagDeleted Then
               'Flag_Deleted wird überschrieben; am Ende den Datensatz löschen
@@ -990,32 +1000,35 @@ Public Class clsCloudFunctions
           ' The binary writes need the row to exist, so they run after the INSERT. A binary that
           ' was NULL in the cloud is passed as Nothing, and Update* returns True without touching
           ' the field.
+          Dim BinaryOK As Boolean = True
           Select Case CloudTable.CloudTable
             Case eCloudTables.tblGeometrie
-              UpdateGeometry(strParentGUID, oWKB)
+              BinaryOK = UpdateGeometry(strParentGUID, oWKB)
 
             Case eCloudTables.tblUser
-              UpdateUserBinaryValue(strGUID_User, "UserGroup", oUserGroup)
-              UpdateUserBinaryValue(strGUID_User, "UserPassword", oUserPassword)
-              UpdateUserBinaryValue(strGUID_User, "UseLogin", oUseLogin)
-              UpdateUserBinaryValue(strGUID_User, "Export", oExport)
-              UpdateUserBinaryValue(strGUID_User, "ExportMBCS", oExportMBCS)
-              UpdateUserBinaryValue(strGUID_User, "Import", oImport)
-              UpdateUserBinaryValue(strGUID_User, "FFHMonitoring", oFFHMonitoring)
-              UpdateUserBinaryValue(strGUID_User, "MaxListe", oMaxListe)
-              UpdateUserBinaryValue(strGUID_User, "NoIntern", oNoIntern)
-              UpdateUserBinaryValue(strGUID_User, "OnlyProtect", oOnlyProtect)
-              UpdateUserBinaryValue(strGUID_User, "ChangePassword", oChangePassword)
-              UpdateUserBinaryValue(strGUID_User, "CloudUser", oCloudUser)
-              UpdateUserBinaryValue(strGUID_User, "SQLSelect", oSQLSelect)
-              UpdateUserBinaryValue(strGUID_User, "SQLUpdate", oSQLUpdate)
-              UpdateUserBinaryValue(strGUID_User, "NoFalse", oNoFalse)
-              UpdateUserBinaryValue(strGUID_User, "Herkuenfte", oHerkuenfte)
-              UpdateUserBinaryValue(strGUID_User, "UseHerkuenfte", oUseHerkuenfte)
-              UpdateUserBinaryValue(strGUID_User, "DisableUserSQL", oDisableUserSQL)
-              UpdateUserBinaryValue(strGUID_User, "DisableHerausgabe", oDisableHerausgabe)
-              UpdateUserBinaryValue(strGUID_User, "EditKorrekturItems", oEditKorrekturItems)
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "UserGroup", oUserGroup) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "UserPassword", oUserPassword) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "UseLogin", oUseLogin) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "Export", oExport) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "ExportMBCS", oExportMBCS) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "Import", oImport) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "FFHMonitoring", oFFHMonitoring) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "MaxListe", oMaxListe) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "NoIntern", oNoIntern) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "OnlyProtect", oOnlyProtect) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "ChangePassword", oChangePassword) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "CloudUser", oCloudUser) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "SQLSelect", oSQLSelect) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "SQLUpdate", oSQLUpdate) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "NoFalse", oNoFalse) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "Herkuenfte", oHerkuenfte) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "UseHerkuenfte", oUseHerkuenfte) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "DisableUserSQL", oDisableUserSQL) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "DisableHerausgabe", oDisableHerausgabe) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "EditKorrekturItems", oEditKorrekturItems) AndAlso BinaryOK
           End Select
+
+          If Not BinaryOK Then Throw New Exception("Binärdaten konnten nicht geschrieben werden.")
 
           ' The ID recorded here is lID from the download, not lID_Tmp.
           oRowID = oDatasetIDs.Tables(0).NewRow()
@@ -1038,46 +1051,55 @@ Public Class clsCloudFunctions
           Case eCloudTables.tblAtlas
             If Not ChangedAtlas Then
               RaiseEvent SkipUpdateItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             End If
           Case eCloudTables.tblAufnahme
             If Not ChangedAufnahmen Then
               RaiseEvent SkipUpdateItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             End If
           Case eCloudTables.tblDaten
             If Not ChangedBeobachtungen Then
               RaiseEvent SkipUpdateItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             End If
           Case eCloudTables.tblGeometrie
             If Not ChangedOrte Then
               RaiseEvent SkipUpdateItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             End If
           Case eCloudTables.tblBeobachter
             If Not ChangedBeobachter Then
               RaiseEvent SkipUpdateItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             End If
           Case eCloudTables.tblSammlung
             If Not ChangedSammlung Then
               RaiseEvent SkipUpdateItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             End If
           Case eCloudTables.tblHerkunft
             If Not ChangedHerkunft Then
               RaiseEvent SkipUpdateItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             End If
           Case eCloudTables.tblLiteratur
             If Not ChangedLiteratur Then
               RaiseEvent SkipUpdateItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             End If
           Case eCloudTables.tblRegionen
             If Not ChangedRegionen Then
               RaiseEvent SkipUpdateItem(CloudTable.CloudTable, DeleteGUID)
+              If CanDisableLockStatus AndAlso DoUpdate Then RestoreLockStatus(DeleteGUID)
               Continue For
             End If
 
@@ -1105,7 +1127,7 @@ Public Class clsCloudFunctions
             Select Case C.ColumnName.ToUpper
               ' The key GUID, the ID, Flag_Visible, ID_Cloud and the geometry columns are never
               ' changed by an update.
-              Case CloudTable.GUID_FieldName.ToUpper, "ID_Cloud".ToUpper, CloudTable.ID_FieldName.ToUpper, "Flag_Visible".ToUpper, "xRef".ToUpper, "yRef".ToUpper, "sFeature".ToUpper, "UpdateRef".ToUpper, "Rechtswert".ToUpper, "Hochwert".ToUpper, "GEOM".ToUpper, "oGeoemtry".ToUpper
+              Case CloudTable.GUID_FieldName.ToUpper, "ID_Cloud".ToUpper, CloudTable.ID_FieldName.ToUpper, "Flag_Visible".ToUpper, "xRef".ToUpper, "yRef".ToUpper, "sFeature".ToUpper, "UpdateRef".ToUpper, "Rechtswert".ToUpper, "Hochwert".ToUpper, "GEOM".ToUpper, "oGeometrie".ToUpper
                 'Skip
                 strValue = DeleteMarker
 
@@ -1956,7 +1978,7 @@ Public Class clsCloudFunctions
               ' ID_Daten is looked up in the parent table by GUID_Daten instead of being copied
               ' from the download. GetIDFromGUID yields 0 when nothing matches.
               Case "ID_Daten".ToUpper
-                strValue = GetIDFromGUID(TargetTable, "GUID_Daten", GUID_Daten, "ID_Daten")
+                strValue = GetIDFromGUID(TargetTable, "GUID_Daten", clsGlobalFunctions.NZ(oRow(CloudDependentTable.Parent_GUID_FieldName).ToString, ""), "ID_Daten")
 
               Case Else
                 If oDataset.Tables(0).Columns.Contains(C.ColumnName) Then
@@ -2040,8 +2062,7 @@ Public Class clsCloudFunctions
                 strValue = DeleteMarker
 
               Case CloudDependentTable.ID_FieldName.ToUpper
-                lID = GetMaxID(CloudDependentTable.TableName, CloudDependentTable.ID_FieldName) + 1
-                strValue = lID
+                strValue = DeleteMarker
 
               Case "ID_Daten".ToUpper
                 strValue = GetIDFromGUID(TargetTable, "GUID_Daten", GUID_Daten, "ID_Daten")
