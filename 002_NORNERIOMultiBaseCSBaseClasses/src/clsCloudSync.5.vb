@@ -396,7 +396,7 @@ Partial Class clsCloudSync
                                                             IDsText.Clear()
                                                             For Each rd In oDatasetCloudResultDependent.Tables(0).Rows
                                                                 If IDsText.Length > 0 Then IDsText.Append(",")
-                                                                IDsText.Append(CloudTable.CloudDependentTables(i).Parent_GUID_FieldName)
+                                                                IDsText.Append(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(rd(CloudTable.CloudDependentTables(i).Parent_GUID_FieldName), "").ToString)
                                                             Next
 
                                                             LogError("Abhängige Daten konnte nicht gespeichert werden. (" & CloudTable.CloudDependentTables(i).Parent_GUID_FieldName & ":  " & IDsText.ToString & ")", "DownloadDataFromCloud", 0, "")
