@@ -114,9 +114,21 @@ Partial Public Class clsCloudSync
                     Else
                         'tblLockStatus
                         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblLockStatus WHERE GUID_Item=" & FormatGUID(strItemGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction, True)
-                        ' A row without a GUID touches no data table and writes no
-                        ' tblDeletedRecords row.
+                        ' A row without a GUID touches no data table. Its server date is carried
+                        ' by the fixed-GUID row so the watermark still moves forward.
                         If strItemGUID.Trim = "" Then
+                            intID_DR_Restored = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_DR", "tblDeletedRecords", "GUID_DR=" & FormatGUID("00000000-0000-0000-0000-000000000001", _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
+                            If intID_DR_Restored = 0 Then
+                                intID_DR_Restored = _App.NetObjects.Access.DMax(_App.Database.OLEDBConnection, "ID_DR", "tblDeletedRecords", "", 0, Nothing, True) + 1
+                                strCommand = "INSERT INTO tblDeletedRecords (ID_DR,GUID_DR,Delete_Date,Flag_InService,Date_Service_Download) VALUES ("
+                                strCommand &= intID_DR_Restored & "," & FormatGUID("00000000-0000-0000-0000-000000000001", _App.Database.OLEDBConnection, ",", True) & "," & FormatDate(dtmDeleteDate, _App.Database.OLEDBConnection, True) & "," & FormatBoolean(True, _App.Database.OLEDBConnection) & "," & FormatDate(dtmDeleteDate_Service, _App.Database.OLEDBConnection, True) & ")"
+                                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strCommand, _CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                            Else
+                                strCommand = "UPDATE tblDeletedRecords SET Flag_InService=" & FormatBoolean(True, _App.Database.OLEDBConnection) & ","
+                                strCommand &= "Date_Service_Download=" & FormatDate(dtmDeleteDate_Service, _App.Database.OLEDBConnection, True) & " "
+                                strCommand &= "WHERE ID_DR=" & intID_DR_Restored
+                                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strCommand, _CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                            End If
                             Continue For
                         End If
                         'tblDaten
