@@ -99,7 +99,7 @@ Partial Public Class clsCloudSync
 			' only synced ones.
 			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblGeometrieRegionMapping WHERE NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
-				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblRegionen), "tblGeometrieRegionMapping.GUID_Ort")
+				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblGeometrie), "tblGeometrieRegionMapping.GUID_Ort")
 			End If
 
 			intProgress += 1
