@@ -65,10 +65,13 @@ Partial Public Class clsCloudSync
                 End If
 
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE (GUID_Item=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ")) AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", _CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                ' Locks switched off (type 0, kept in ID_LockType_Tmp) are left out of the restore.
+                Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ")")
                 ' Clears the same locks to 0 so Store can write the location; this step must stay
                 ' between the save above and the restore below.
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ")", _CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
+                Try
                 If oOrt Is Nothing Then
                     oOrt = New clsOrt(_App, sGUID_Ort, False)
                 Else
@@ -135,10 +138,13 @@ Partial Public Class clsCloudSync
                     .Store()
 
                 End With
-                ' Puts the saved locks back. This runs only when Store returns without an
-                ' exception; any exception leaves the loop through the outer Catch and skips the
-                ' remaining rows.
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ")", _CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                Catch exOrt As Exception
+                    LogError(exOrt.Message, "CreateMissingOrte", 0, "")
+                Finally
+                ' Puts the saved locks back. This runs also when building or storing the
+                ' location throws; that error is logged and the remaining rows still run.
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE (GUID_Item=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & " OR GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") OR GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True) & "))" & sKeepOff, _CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                End Try
             Next
 
         Catch ex As Exception
@@ -236,13 +242,14 @@ Partial Public Class clsCloudSync
                                 If oDatentmpdep.Tables(0).Rows.Count = 0 Then Continue For
 
                                 ' Each dependent table gets its own transaction. A failure rolls
-                                ' back only that table, is not passed to LogError, and the next
+                                ' back only that table, is passed to LogError, and the next
                                 ' table still loads.
                                 _App.Database.BeginTransaction()
                                 CloudFunctions.DownloadDataFromCloudDependentCompleted(oDatentmpdep, oCloudTable.CloudDependentTables(a), MemoFieldsDependent, True)
                                 If _App.Database.HasTransaction Then _App.Database.CommitTransaction()
                             Catch ex3 As Exception
                                 If _App.Database.HasTransaction Then _App.Database.RollbackTransaction()
+                                LogError(ex3.Message, "LoadMissingItems", 0, "")
                             End Try
                         Next
                     End If
@@ -255,6 +262,22 @@ Partial Public Class clsCloudSync
             LogError(ex.Message, "LoadMissingItems", 0, "")
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Of the tblLockStatus rows that match Condition, those whose lock is switched off
+    ''' (ID_LockType 0, the type kept in ID_LockType_Tmp), as " AND NOT GUID_Item IN (...)"; ""
+    ''' when there is none. Asked before locks are cleared for a write and added to the statement
+    ''' that puts the types back, it keeps a switched-off lock off and its type kept.
+    ''' </summary>
+    Private Function SkipSwitchedOffLocks(ByVal Condition As String) As String
+        Dim sList As New Text.StringBuilder
+        For Each oRow As DataRow In _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Item FROM tblLockStatus WHERE (" & Condition & ") AND ID_LockType = 0 AND ID_LockType_Tmp > 0", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0).Tables(0).Rows
+            If sList.Length > 0 Then sList.Append(",")
+            sList.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oRow("GUID_Item").ToString, _App.Database.OLEDBConnection, ",", True))
+        Next
+        If sList.Length = 0 Then Return ""
+        Return " AND NOT GUID_Item IN (" & sList.ToString & ")"
+    End Function
 
     Private Sub _DataMaintenance_LogError(ErrMsg As String) Handles _DataMaintenance.LogError
         ' Error number -99 marks errors that come from the data maintenance.
