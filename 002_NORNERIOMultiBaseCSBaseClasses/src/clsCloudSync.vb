@@ -493,7 +493,10 @@ Partial Public Class clsCloudSync
         Dim ErrMsg As String = ""
         Dim FalscheVersion As Boolean
 
-        If _IsStopped Then Exit Sub
+        If _IsStopped Then
+            SyncStop()
+            Exit Sub
+        End If
 
         If Not CloudService.HasWebConnection Then
             LogError("Es ist keine Internetverbindung vorhanden.", "DoWork", -1)
@@ -685,7 +688,7 @@ Partial Public Class clsCloudSync
             Do
                 ErrCode = _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblRegionen " &
                                                          "SET Flag_Service=" & Standard.Components.clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL " &
-                                                         "WHERE GUID_Region IN (SELECT DISTINCT GUID_Parent FROM tblRegionen WHERE Flag_Service=1) AND Flag_Service=0", _CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                                                         "WHERE GUID_Region IN (SELECT DISTINCT GUID_Parent FROM tblRegionen WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ") AND Flag_Service=0", _CommandTimeOut, _App.Database.OLEDBTransaction, True)
             Loop While ErrCode > 0
         Catch ex As Exception
             ' Logged with code 0 and not rethrown, so the sync goes on.
@@ -704,7 +707,7 @@ Partial Public Class clsCloudSync
             Do
                 ErrCode = _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblGeometrie " &
                                                          "SET Flag_Service=" & Standard.Components.clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL " &
-                                                         "WHERE GUID_Ort IN (SELECT DISTINCT GUID_Parent FROM tblGeometrie WHERE Flag_Service=1) AND Flag_Service=0 AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0)", _CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                                                         "WHERE GUID_Ort IN (SELECT DISTINCT GUID_Parent FROM tblGeometrie WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ") AND Flag_Service=0 AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0)", _CommandTimeOut, _App.Database.OLEDBTransaction, True)
             Loop While ErrCode > 0
         Catch ex As Exception
             LogError(ex.Message, "SetFlagServiceForGeometrieParents", 0)
