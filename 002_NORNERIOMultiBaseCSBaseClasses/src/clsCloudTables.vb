@@ -377,12 +377,15 @@ Public Class clsCloudTable
         If Not GUID_FieldName.Trim = "" Then bGUID_Converting = True
 
         ' The connection must be open because FormatGUID and the parent lookups receive it.
-        If Not _App.Database.IsConnectionOpen Then _App.Database.OLEDBConnection.Open()
+        If Not _App.Database.IsConnectionOpen Then
+            _App.Database.OLEDBConnection.Open()
+            bCloseConnectionAtEnd = True
+        End If
 
-        ' When the list starts empty, row keys are added without the Contains lookup. This relies
-        ' on the dataset holding each key only once. Once the list had entries before the call,
-        ' every row key is checked against all keys collected so far, including those added
-        ' earlier in this call.
+        ' When the list starts empty, row keys are added without the Contains lookup until a
+        ' parent key has been queued. This relies on the dataset holding each key only once. Once
+        ' the list had entries before the call, or a parent key was queued, every row key is
+        ' checked against all keys collected so far, including those added earlier in this call.
         If _WorkIDs.Count = 0 Then
             bFirstLoad = True
             bAdd_ObjectSearch = True
@@ -422,6 +425,7 @@ Public Class clsCloudTable
                             If Not _WorkIDs.Contains(FormatGUID(sParentGUID, _App.Database.OLEDBConnection, ",", True)) Then
                                 _WorkIDs.Add(FormatGUID(sParentGUID, _App.Database.OLEDBConnection, ",", True))
                                 oRES.Add(FormatGUID(sParentGUID, _App.Database.OLEDBConnection, ",", True))
+                                bFirstLoad = False
                             End If
                         Next
 
@@ -434,12 +438,15 @@ Public Class clsCloudTable
                             If Not _WorkIDs.Contains(FormatGUID(sParentGUID, _App.Database.OLEDBConnection, ",", True)) Then
                                 _WorkIDs.Add(FormatGUID(sParentGUID, _App.Database.OLEDBConnection, ",", True))
                                 oRES.Add(FormatGUID(sParentGUID, _App.Database.OLEDBConnection, ",", True))
+                                bFirstLoad = False
                             End If
                         Next
 
                 End Select
             End If
         Next
+
+        If bCloseConnectionAtEnd Then _App.Database.OLEDBConnection.Close()
 
     End Function
 
