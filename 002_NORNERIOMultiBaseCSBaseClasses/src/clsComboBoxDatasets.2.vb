@@ -20,9 +20,8 @@ Partial Public Class clsComboBoxDatasets
             Dim row() As DataRow
             ' sfilter stays empty when the value is blank, fails its IsNumber check, is an
             ' all-zero GUID in a case that checks for one, or has a list type with no filter
-            ' case below. DataTable.Select with an empty expression returns every row. In all
-            ' those cases the result is therefore the first row of the table, not Nothing,
-            ' unless the table has no rows.
+            ' case below. DataTable.Select with an empty expression returns every row, so in
+            ' all those cases no search is made and the result is Nothing.
             Dim sfilter As String = ""
 
             ' The BatBase_ and BirdBase_ Beringer, BeringerUndFinder, BeringerGruppen and
@@ -493,8 +492,9 @@ Partial Public Class clsComboBoxDatasets
 
             ' Braces are removed from the whole expression, not just from a GUID literal. A
             ' quoted text value containing { or } is therefore searched for without them. The
-            ' check only skips the Replace calls; an empty filter still goes on to Select.
+            ' check skips the Replace calls, and an empty filter returns Nothing without a search.
             If sfilter.Trim <> "" Then sfilter = sfilter.Replace("{", "").Replace("}", "")
+            If sfilter.Trim = "" Then Return Nothing
 
             ' Only Tables(0) is searched. _TMPDataset and its first table must exist, or this
             ' line throws. A filter naming a column the table does not have makes Select throw
