@@ -96,7 +96,7 @@ Partial Public Class clsComboBoxDatasets
         End With
       Case eComboDatasetTyp.ArtDerBeobachtung
         With oDataTable
-          If .Select("ArtDerBeobachtung=0").Length = 0 Then
+          If .Select("ArtDerBeobachtung=-1").Length = 0 Then
             Dim n As DataRow = .NewRow
             With n
               .Item("ArtDerBeobachtungText") = EmptyText
