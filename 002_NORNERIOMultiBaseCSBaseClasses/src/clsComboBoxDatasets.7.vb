@@ -202,6 +202,7 @@ Partial Public Class clsComboBoxDatasets
                      eComboDatasetTyp.BatBase_Beringer,
                      eComboDatasetTyp.BatBase_BeringerUndFinder,
                      eComboDatasetTyp.BirdBase_Beringer,
+                     eComboDatasetTyp.BirdBase_BeringerUndFinder,
                      eComboDatasetTyp.BirdBase_Zentralen,
                      eComboDatasetTyp.BirdBase_BeringerGruppen
 
