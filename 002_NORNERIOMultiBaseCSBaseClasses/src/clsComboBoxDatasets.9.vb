@@ -331,8 +331,6 @@ Partial Public Class clsComboBoxDatasets
 
             Return False
         Else
-            Value = Value.Replace("'", "''")
-
             ' For these types nothing is ever added, and False tells the caller so. The first
             ' group matches the always-True types in ContainsValue.
             Select Case ComboDatasetTyp
@@ -437,6 +435,9 @@ Partial Public Class clsComboBoxDatasets
 
 
                 End Select
+                If oAddRow Is Nothing Then
+                    Return False
+                End If
             Else
                 'übertragen
                 oAddRow = DataTable.Rows.Add(New Object() {})
