@@ -258,7 +258,7 @@ Partial Public Class clsComboBoxDatasets
                                     Start = TmpArtName.IndexOf("(")
                                     If Start > -1 Then
                                         Ende = TmpArtName.IndexOf(")", Start)
-                                        TmpArtName = TmpArtName.Substring(0, Start).Trim & " " & TmpArtName.Substring(Ende).Trim
+                                        If Ende > -1 Then TmpArtName = TmpArtName.Substring(0, Start).Trim & " " & TmpArtName.Substring(Ende).Trim
                                     End If
                                     ArtName = TmpArtName.Split(New Char() {" "c})
 
