@@ -88,12 +88,19 @@ Public Class clsConfigMapServerLayer
                     ' trimmed value.
                     _ConnectionStringConnection = _ConnectionString.Trim
 
+                    Dispose()
                     _Connection = fMapServerFunctions.GetConnection(_ConnectionString.Trim)
                     _Acc.OpenConnection(_Connection)
 
                 Catch ex As Exception
                     ' Any exception from creating or opening the connection is swallowed. Callers
                     ' must treat a Nothing result as "no database available".
+                    If _Connection IsNot Nothing Then
+                        Try
+                            _Connection.dispose()
+                        Catch
+                        End Try
+                    End If
                     _Connection = Nothing
                 End Try
 
