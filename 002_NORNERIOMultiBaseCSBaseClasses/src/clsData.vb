@@ -14,8 +14,8 @@ Public Class clsData
     ''' 832, 844, 851, 857, 863, 870, 871, 880, 886, 892, 898, 912, 918, 921, 922, 927, 934, 938,
     ''' 981, 987, 988, 1090 and 1094. Every number from 1095 to 2238 has an entry. Reading an absent
     ''' number through the indexer throws KeyNotFoundException, so callers that can meet such
-    ''' numbers need TryGetValue or ContainsKey. The values are not all distinct, so turning this
-    ''' map round into a dictionary keyed by new id with Add would throw on the repeats.
+    ''' numbers need TryGetValue or ContainsKey. The values are all distinct, so this map can be
+    ''' turned round into a dictionary keyed by new id with Add.
     ''' </summary>
     Public ReadOnly Property FFH_Sachsen_Change_Items As Dictionary(Of Integer, Integer)
         Get
@@ -552,7 +552,7 @@ Public Class clsData
             tmp.Add(505, 2866)
             tmp.Add(506, 2867)
             tmp.Add(507, 2868)
-            tmp.Add(508, 2870)
+            tmp.Add(508, 2869)
             tmp.Add(509, 2870)
             tmp.Add(510, 2871)
             tmp.Add(511, 2872)
@@ -812,7 +812,7 @@ Public Class clsData
             tmp.Add(757, 3086)
             tmp.Add(758, 3087)
             tmp.Add(759, 3088)
-            tmp.Add(760, 4092)
+            tmp.Add(760, 3089)
             tmp.Add(761, 3090)
             tmp.Add(762, 3091)
             tmp.Add(763, 3092)
@@ -890,7 +890,7 @@ Public Class clsData
             tmp.Add(841, 3152)
             tmp.Add(842, 3153)
             tmp.Add(843, 3154)
-            tmp.Add(845, 4095)
+            tmp.Add(845, 3155)
             tmp.Add(846, 3156)
             tmp.Add(847, 3157)
             tmp.Add(848, 3158)
@@ -2156,7 +2156,7 @@ Public Class clsData
             tmp.Add(2025, 4229)
             tmp.Add(2026, 4230)
             tmp.Add(2027, 4231)
-            tmp.Add(2028, 4244)
+            tmp.Add(2028, 4232)
 
             ' 2029 -> 4233 and 2083 -> 4287 keep old + 2204.
             tmp.Add(2029, 4233)
@@ -2214,7 +2214,7 @@ Public Class clsData
             tmp.Add(2081, 4285)
             tmp.Add(2082, 4286)
             tmp.Add(2083, 4287)
-            tmp.Add(2084, 4291)
+            tmp.Add(2084, 4288)
 
 
             ' 2085 -> 4289 through 2202 -> 4406 keep old + 2204.
@@ -2349,7 +2349,7 @@ Public Class clsData
             tmp.Add(2210, 3363)
 
 
-            tmp.Add(2211, 4407)
+            tmp.Add(2211, 3364)
             ' 2212 to 2220 take 3365 to 3373 (old + 1153), ending right below 1124 -> 3374.
             tmp.Add(2212, 3365)
             tmp.Add(2213, 3366)
