@@ -548,6 +548,7 @@ Public Class clsDataBaseConvert
         Dim sWert As String
         Dim datarow As DataRow
         Dim v As Integer = 0
+        Dim bDetailsOK As Boolean = True
         Dim lisCloudDaten As New List(Of String)
         Dim lisDatenGUID As New List(Of String)
         Dim lisGeometrieGUID As New List(Of String)
@@ -919,9 +920,10 @@ Public Class clsDataBaseConvert
         Catch ex As Exception
             ' An error in steps 1 to 7 is logged and rolled back here, but the method does not
             ' return. It falls through to step 8, so change dates are still refreshed for the
-            ' GUIDs collected before the failure. The returned value then depends only on step 8.
+            ' GUIDs collected before the failure. The method then returns False.
             _LastExceptionMessage = "Convert_37To38: " & ex.Message
             _App.Database.RollbackTransaction()
+            bDetailsOK = False
         End Try
 
         '8. Alle Datensätze deren Detail oder notwendige Zusatzinfo geändert wurden, bekommen ein neues Änderungsdatum -------------------------------------------
@@ -983,7 +985,7 @@ Public Class clsDataBaseConvert
             _App.Database.CommitTransaction()
             v = 0
 
-            Return True
+            Return bDetailsOK
 
         Catch ex As Exception
             _LastExceptionMessage = "Convert_37To38: " & ex.Message
