@@ -92,7 +92,7 @@ Partial Public Class clsDataMaintenance
                            ' ToString follows the current culture and can produce a decimal
                            ' comma. The comma is swapped for a dot so the number stays a valid
                            ' SQL literal.
-                           strSQL = "UPDATE tblDaten SET xWGS84=" + objFP.X.ToString.Replace(",", ".") + ",yWGS84=" + objFP.Y.ToString.Replace(",", ".") + ",Date_Changed=" + strDate + " WHERE GUID_Daten=" + FormatGUID(strGUID_Datensatz, DataBase.OLEDBConnection, ",", True)
+                           strSQL = "UPDATE " + If(enmMode = 1, "tblDaten", "tblTrash") + " SET xWGS84=" + objFP.X.ToString.Replace(",", ".") + ",yWGS84=" + objFP.Y.ToString.Replace(",", ".") + ",Date_Changed=" + strDate + " WHERE GUID_Daten=" + FormatGUID(strGUID_Datensatz, DataBase.OLEDBConnection, ",", True)
                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, strSQL, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
                        Next
                    End If
