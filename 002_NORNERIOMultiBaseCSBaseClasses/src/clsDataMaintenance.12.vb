@@ -72,7 +72,7 @@ Partial Public Class clsDataMaintenance
                     Case eDBMS.eAccess
                         ' Access uses the joined UPDATE form. Other systems set ID_UF through a
                         ' correlated subquery on UserField.
-                        DetailsSQL = "UPDATE tblDetails LEFT JOIN tblUserFields ON tblDetails.UserItem = tblUserFields.UserField SET tblDetails.UserItem=NULL, tblDetails.ID_UF=[tbluserFields].[ID_UF] WHERE (((tblUserFields.ID_DT)=1))"
+                        DetailsSQL = "UPDATE tblDetails LEFT JOIN tblUserFields ON tblDetails.UserItem = tblUserFields.UserField SET tblDetails.UserItem=NULL, tblDetails.ID_UF=[tbluserFields].[ID_UF] WHERE (((tblUserFields.ID_DT)=1)) AND NOT tblDetails.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"
                     Case Else
                         DetailsSQL = "UPDATE tblDetails SET UserItem=NULL,ID_UF=(SELECT ID_UF FROM tblUserFields WHERE UserField=tblDetails.UserItem) WHERE UserItem IN (SELECT UserField FROM tblUserFields WHERE ID_DT=1) AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"
                 End Select
