@@ -222,6 +222,8 @@ Partial Public Class clsDataMaintenance
     Dim frmInput As frmInputExt = Nothing
     Dim OldItem As String = ""
 
+    Try
+
     ' Refreshes the list before reading so it shows the current field names.
     _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsUser)
 
@@ -340,6 +342,11 @@ Partial Public Class clsDataMaintenance
     End If
 
     Return True
+
+    Finally
+      frmList.Dispose()
+      If frmInput IsNot Nothing Then frmInput.Dispose()
+    End Try
 
   End Function
 
