@@ -239,6 +239,8 @@ Partial Public Class clsDataMaintenance
                 If Not IsDate(Uhrzeit) Then Continue For
 
                 Datum = CDate(Uhrzeit)
+                ' A record already at midnight counts as matching a detail of 24:00 and is not moved again.
+                If ÄnderungTage > 0 AndAlso Datum.Hour = 0 AndAlso Datum.Minute = 0 Then Continue For
                 ' The new value is the record's date plus the detail time, parsed with the current
                 ' culture. That culture must read dd.MM.yyyy HH:mm. Any seconds of the old value
                 ' are dropped.
@@ -307,6 +309,7 @@ Partial Public Class clsDataMaintenance
         ' The dialog result is ignored, and the routine always reports True.
         Dim objForm As New Forms.frmConnectionString
         objForm.ShowDialog()
+        objForm.Dispose()
         Return True
     End Function
 
