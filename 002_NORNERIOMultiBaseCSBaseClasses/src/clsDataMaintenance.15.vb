@@ -60,7 +60,7 @@ Partial Public Class clsDataMaintenance
 							objWriter.WriteLine("DELETE TOP (5000) FROM " & TableName)
 						Next
 					Case Else
-						objWriter.WriteLine("DELETE TOP FROM " & TableName)
+						objWriter.WriteLine("DELETE FROM " & TableName)
 				End Select
 			Else
 				objWriter.WriteLine("DELETE FROM " & TableName)
@@ -81,7 +81,7 @@ Partial Public Class clsDataMaintenance
 							objWriter.WriteLine("DELETE TOP (5000) FROM " & TableName)
 						Next
 					Case Else
-						objWriter.WriteLine("DELETE TOP FROM " & TableName)
+						objWriter.WriteLine("DELETE FROM " & TableName)
 				End Select
 			Else
 				objWriter.WriteLine("DELETE FROM " & TableName)
