@@ -207,7 +207,8 @@ Partial Public Class clsDataMaintenance
 
             Return True
         Catch ex As Exception
-            ' Any exception ends the import with False and no message to the user.
+            ' Any exception ends the import with False and shows its message to the user.
+            MessageBox.Show("Beim Arten-Mapping ist ein Fehler aufgetreten. Bereits bearbeitete Datensätze bleiben aktualisiert." & Environment.NewLine & Environment.NewLine & ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         Finally
 
