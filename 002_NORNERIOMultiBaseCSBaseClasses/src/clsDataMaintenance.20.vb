@@ -202,13 +202,20 @@ Partial Public Class clsDataMaintenance
             .MultiSelect = False
 
         End With
-        If fDlg.ShowDialog <> DialogResult.OK Then Return False
+        If fDlg.ShowDialog <> DialogResult.OK Then
+            fDlg.Dispose()
+            Return False
+        End If
         cValueString = fDlg.SelectedValue
+        fDlg.Dispose()
 
-        ' The selected Wert decides the branch. If IsNumber accepts it and it converts to a
-        ' value above 0, it is taken as ID_UF. Anything else leaves nSelectedValue at 0 and is
-        ' matched as a UserItem name.
+        ' The selected Wert decides the branch. If IsNumber accepts it, it converts to a
+        ' value above 0 and it is not the name of a listed user field, it is taken as ID_UF.
+        ' Anything else leaves nSelectedValue at 0 and is matched as a UserItem name.
         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(cValueString) Then nSelectedValue = CInt(cValueString)
+        For Each drCheck As DataRow In dtNew.Rows
+            If drCheck.Item("Feldname").ToString = cValueString Then nSelectedValue = 0
+        Next
 
         SetProgressData("Detail-Werte werden gelöscht... Bitte warten...", 0, 100, 0)
         ' DoEvents lets the progress display repaint before the query, which may take a long
