@@ -261,6 +261,10 @@ Partial Public Class clsDataMaintenance
 
             Next
 
+            ' Picks up GUIDs gathered before a trailing run of duplicates, where Continue For
+            ' skipped the last-row flush. With nothing pending, no statement is sent.
+            Store_BatBase_KorrekturInformationen(oCheck, sbGUIDs)
+
             ' A record keeps Flag_KorrekturDataValid=0 when its GUID was not among the Beringung
             ' or Wiederfunde of its ring number, so the query can return it again. Leaving once a
             ' batch brings no new ring number keeps the loop from running forever.
@@ -292,6 +296,7 @@ Partial Public Class clsDataMaintenance
         Dim rrow As DataRow
         Dim dictRingnummern As New List(Of String)
         Dim sZentrale As String, sRingserie As String, sRingnummer As String
+        Dim MoreToDo As Boolean = False
 
         If Me.Exclude_BirdBase_Korrekturinformationen = True Then Return True
 
@@ -390,6 +395,8 @@ Partial Public Class clsDataMaintenance
 
             If lCount > 0 Then RaiseEvent LogAction("DoWork_BirdBase_KorrekturInformationen: In Bearbeitung (" & lCount & " Elemente bearbeitet)")
 
+            MoreToDo = False
+
             For iRow As Integer = 0 To dstR.Tables(0).Rows.Count - 1
 
                 rrow = dstR.Tables(0).Rows(iRow)
@@ -402,6 +409,8 @@ Partial Public Class clsDataMaintenance
                 ' another Zentrale or Ringserie counts as a separate ring number.
                 Dim sStatus As String = sZentrale & " " & sRingserie & " " & sRingnummer
                 If dictRingnummern.Contains(sStatus) = True Then Continue For
+
+                MoreToDo = True
 
                 ' The key above serves only to skip duplicates. The ring number is loaded from the
                 ' column values as read, not from the trimmed upper-case parts.
@@ -460,6 +469,9 @@ Partial Public Class clsDataMaintenance
             ' skipped the last-row store. With nothing pending, no statement is sent.
             Store_BirdBase_KorrekturInformationen(oCheck, sbGUIDs)
 
+            ' Leaving once a batch brings no new ring number keeps the loop from running forever.
+            If MoreToDo = False Then Exit Do
+
         Loop
 
         If lCount > 0 Then RaiseEvent LogAction("DoWork_BirdBase_KorrekturInformationen: Fertiggestellt")
@@ -467,6 +479,43 @@ Partial Public Class clsDataMaintenance
         Return bRet
 
     End Function
+
+    ''' <summary>
+    ''' Writes one group for types 101 to 199: deletes, inserts the pending notes, flags the
+    ''' records and clears both oCheck's notes and the caller's GUID builder.
+    ''' </summary>
+    Private Sub Store_BatBase_KorrekturInformationen(ByRef oCheck As clsCheckBatBaseBeobachtung, ByRef oSBGUIDs As StringBuilder)
+
+        Dim sSQLInsert As New StringBuilder
+
+        If oSBGUIDs.Length > 0 Then
+            DataBase.Execute("DELETE FROM tblKorrekturInformationen WHERE GUID_Daten IN (" & oSBGUIDs.ToString() & ") AND ID_KorrekturTyp BETWEEN 101 AND 199")
+        End If
+
+        For Each oTempKorr As clsKorrekturInformationenItem In oCheck.KorrekturData
+
+            If clsGlobalFunctions.GUID_Empty(oTempKorr.GUID_Daten) = True Then Continue For
+
+            If sSQLInsert.Length > 0 Then sSQLInsert.Append(",")
+            sSQLInsert.Append("(" & clsGlobalFunctions.FormatGUID(System.Guid.NewGuid.ToString, DataBase.OLEDBConnection, ",", True) & "," &
+                clsGlobalFunctions.FormatGUID(oTempKorr.GUID_Daten, DataBase.OLEDBConnection, ",", True) & "," &
+                CInt(oTempKorr.ID_KorrekturTyp) & "," &
+                clsGlobalFunctions.FormatValue(oTempKorr.Bemerkung, True, True, "", eDBMS.eUnbekannt, False, False, False) & ")")
+        Next
+
+        If sSQLInsert.Length > 0 Then
+            DataBase.Execute("INSERT INTO tblKorrekturInformationen (GUID_KorrekturInformationen,GUID_Daten,ID_KorrekturTyp,Bemerkung) VALUES " & sSQLInsert.ToString)
+        End If
+
+        oCheck.Reset()
+
+        If oSBGUIDs.Length > 0 Then
+            DataBase.Execute("UPDATE tblDatenZusatz SET Flag_KorrekturDataValid=1 WHERE GUID_Daten IN (" & oSBGUIDs.ToString() & ")")
+        End If
+
+        oSBGUIDs.Clear()
+
+    End Sub
 
     ''' <summary>
     ''' Writes one group: it deletes notes of types 1 to 99 for the collected GUIDs, inserts the
