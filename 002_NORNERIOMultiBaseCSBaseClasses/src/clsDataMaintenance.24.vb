@@ -68,9 +68,9 @@ Partial Public Class clsDataMaintenance
 
             For lngPhase As Integer = 1 To 2
 
-                ' The count restarts each phase, so the footer and the final log show only the
-                ' phase reached last.
-                lngCount = 0
+                ' The count starts at the first phase and runs on through both, so the footer and
+                ' the final log show the total of both phases.
+                If lngPhase = 1 Then lngCount = 0
                 Select Case lngPhase
                     Case 1
                         ' DISTINCT on the rounded coordinate and tolerance handles each pair once,
