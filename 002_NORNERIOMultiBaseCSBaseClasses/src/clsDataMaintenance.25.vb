@@ -618,10 +618,11 @@ Partial Public Class clsDataMaintenance
 
                     sqlText.Clear()
                     sqlText.Append("SELECT GUID_Bewertung FROM tblFFHBewertung WHERE ")
-                    ' The follow-up query matches on ID_KBS, GUID_Ort and Jahr only and leaves
-                    ' out the kept rating. Which rows are then deleted is decided by the field
-                    ' comparisons below.
+                    ' The follow-up query matches on ID_KBS, GUID_Ort, Jahr, Bewertung and
+                    ' Bewertung_Gutachterlich of the kept rating and leaves out the kept rating.
+                    ' Which rows are then deleted is decided by the field comparisons below.
                     sqlText.Append($"ID_KBS={ID_KBS} AND GUID_Ort={FormatGUID(GUID_Ort, DataBase.DBMS, ",", True)} AND Jahr={Jahr} AND NOT GUID_Bewertung={FormatGUID(GUID_Bewertung, DataBase.DBMS, ",", True)}")
+                    sqlText.Append($" AND EXISTS (SELECT K.GUID_Bewertung FROM tblFFHBewertung K WHERE K.GUID_Bewertung={FormatGUID(GUID_Bewertung, DataBase.DBMS, ",", True)} AND (K.Bewertung = tblFFHBewertung.Bewertung OR (K.Bewertung IS NULL AND tblFFHBewertung.Bewertung IS NULL)) AND (K.Bewertung_Gutachterlich = tblFFHBewertung.Bewertung_Gutachterlich OR (K.Bewertung_Gutachterlich IS NULL AND tblFFHBewertung.Bewertung_Gutachterlich IS NULL)))")
                     rst = DataBase.GetDataset(sqlText.ToString)
 
                     ' The kept rating is never deleted in this loop. Another row is deleted
@@ -720,6 +721,7 @@ Partial Public Class clsDataMaintenance
                     sqlText.Clear()
                     sqlText.Append("SELECT GUID_Bewertung FROM tblFFHLRTBewertung WHERE ")
                     sqlText.Append($"ID_KBSLRT={ID_KBSLRT} AND GUID_Ort={FormatGUID(GUID_Ort, DataBase.DBMS, ",", True)} AND Jahr={Jahr} AND NOT GUID_Bewertung={FormatGUID(GUID_Bewertung, DataBase.DBMS, ",", True)}")
+                    sqlText.Append($" AND EXISTS (SELECT K.GUID_Bewertung FROM tblFFHLRTBewertung K WHERE K.GUID_Bewertung={FormatGUID(GUID_Bewertung, DataBase.DBMS, ",", True)} AND (K.Bewertung = tblFFHLRTBewertung.Bewertung OR (K.Bewertung IS NULL AND tblFFHLRTBewertung.Bewertung IS NULL)) AND (K.Bewertung_Gutachterlich = tblFFHLRTBewertung.Bewertung_Gutachterlich OR (K.Bewertung_Gutachterlich IS NULL AND tblFFHLRTBewertung.Bewertung_Gutachterlich IS NULL)))")
                     rst = DataBase.GetDataset(sqlText.ToString)
 
                     ' The kept LRT rating is never deleted in this loop.
