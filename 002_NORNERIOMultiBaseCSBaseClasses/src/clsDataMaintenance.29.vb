@@ -342,7 +342,8 @@ Partial Public Class clsDataMaintenance
                 ' upper-cased to match the data dictionary.
                 strSql.Append("DBMS_STATS.GATHER_TABLE_STATS(USER, '" & tblSourceObject.Table(i).TableName.Trim.ToUpper & "'); ")
                 lngFieldCount = lngFieldCount + 1
-                ' A block is closed after 11 calls (count > 10) or at the last list entry. For
+                ' A block is closed after 11 calls (count > 10) or at the last list entry; a block
+                ' still open after the loop is closed there. For
                 ' example, 25 existing tables give blocks of 11, 11 and 3.
                 If lngFieldCount > 10 Or i = tblSourceObject.Count - 1 Then
                     strSql.Append("END;")
@@ -361,6 +362,14 @@ Partial Public Class clsDataMaintenance
                 End If
             End If
         Next
+
+        If lngFieldCount > 0 Then
+            strSql.Append("END;")
+            Try
+                _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, strSql.ToString, 0, Nothing, True)
+            Catch ex As Exception
+            End Try
+        End If
     End Sub
 
 End Class
