@@ -36,10 +36,10 @@ Partial Public Class clsDataMaintenance
             ' A table type of 0 is rewritten as 1.
             _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblUserSQL", .FieldName = "ID_TableType", .FieldValue = "1", .WhereClause = "ID_TableType=0"})
 
-            ' The category is copied from the record's species. Because the ID_Locktype=0 test
-            ' sits in the WHERE after the left join, only records that have a lock entry of
-            ' type 0 qualify.
-            _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "ID_Kategorie", .FieldValue = "(SELECT ID_Kategorie FROM tblArten WHERE tblArten.ID_Art = tblDaten.ID_Art)", .WhereClause = "GUID_Daten IN (SELECT GUID_Daten FROM tblDaten LEFT OUTER JOIN tblLockStatus ON tblDaten.GUID_Daten=tblLockStatus.GUID_Item WHERE (tblDaten.ID_Kategorie IS NULL OR tblDaten.ID_Kategorie=0) AND tblDaten.ID_Art > 0 AND tblLockStatus.ID_Locktype=0)"})
+            ' The category is copied from the record's species. Records with no lock entry,
+            ' or with a lock entry of type 0, qualify; only species with a category, as the
+            ' update repeats until no record qualifies.
+            _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "ID_Kategorie", .FieldValue = "(SELECT ID_Kategorie FROM tblArten WHERE tblArten.ID_Art = tblDaten.ID_Art)", .WhereClause = "GUID_Daten IN (SELECT GUID_Daten FROM tblDaten LEFT OUTER JOIN tblLockStatus ON tblDaten.GUID_Daten=tblLockStatus.GUID_Item WHERE (tblDaten.ID_Kategorie IS NULL OR tblDaten.ID_Kategorie=0) AND tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE ID_Kategorie > 0) AND (tblLockStatus.ID_Locktype IS NULL OR tblLockStatus.ID_Locktype=0))"})
 
             ' A grid of '0' or the literal text 'NULL' is treated as no grid at all. LIKE
             ' without wildcards matches the whole value, with the database's own case
