@@ -110,6 +110,7 @@ Partial Public Class clsDataMaintenance
                             _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, Table.TableName, Fields(indexField).FieldName, "UPPER('{' || " & Table.TableName & "." & Fields(indexField).FieldName & " || '}')", "LENGTH(" & Table.TableName & "." & Fields(indexField).FieldName & ") < 37 AND NVL(" & Table.TableName & "." & Fields(indexField).FieldName & ",' ') <> ' '", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Nothing, True)
                             _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, Table.TableName, Fields(indexField).FieldName, "UPPER(" & Table.TableName & "." & Fields(indexField).FieldName & ")", Table.TableName & "." & Fields(indexField).FieldName & " <> UPPER(" & Table.TableName & "." & Fields(indexField).FieldName & ")", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Nothing, True)
                             PerfomProgressStep()
+                            If IsDefaultValueField(Table, Fields(indexField)) = True Then PerfomProgressStep()
                             ' On Oracle a GUID field never reaches the default-value update below.
                             Continue For
                         End If
