@@ -279,7 +279,7 @@ Partial Public Class clsDataMaintenance
                 ' when that text is not numeric, and NULL <> 0 is not true, so such rows drop
                 ' out. A leading "0" is also excluded. The LEFT OUTER JOIN plus ISNULL treats
                 ' a missing tblDatenZusatz row the same as Durchgang = 0.
-                mySQL.Append("WHERE TRY_CAST(LEFT(d.Quelle, CHARINDEX('<DURCHGANG>', d.Quelle) - 1) AS INT) <> 0 AND ISNULL(dz.Durchgang,0) = 0 AND d.Quelle LIKE '<DURCHGANGSQL>%'")
+                mySQL.Append("WHERE TRY_CAST(LEFT(d.Quelle, NULLIF(CHARINDEX('<DURCHGANG>', d.Quelle), 0) - 1) AS INT) <> 0 AND ISNULL(dz.Durchgang,0) = 0 AND d.Quelle LIKE '<DURCHGANGSQL>%'")
 
             Case Enums.eDBMS.ePostGreSQL
                 mySQL.Append("SELECT DISTINCT(d.Quelle) AS Quelle FROM tblDaten AS d ")
