@@ -73,6 +73,10 @@ Public Class clsDataMaintenanceSpecial
         Dim ID_Mapping As Integer = 0
         Dim CurrentART As String = ""
         Dim LastART As String = ""
+        Dim LastGUID_Ort As String = ""
+        Dim LastID_Art As Integer = 0
+        Dim LastJahr As Integer = 0
+        Dim LastFlag_Zeitraum As Boolean = False
         Dim DataBaseValues As New Dictionary(Of Integer, Integer)
         Try
             If _App.Database.OLEDBConnection Is Nothing Then Return False
@@ -176,9 +180,13 @@ Public Class clsDataMaintenanceSpecial
                 ' LastART is empty only before the first row, so the first row never flushes.
                 ' After that, every key change flushes the aggregation collected so far.
                 If CurrentART <> LastART And LastART <> "" Then
-                    Update_FFH_GesamtBewertungen_Ex(DataBaseValues, ID_Art, GUID_Ort, Jahr, CInt(Flag_Zeitraum))
+                    Update_FFH_GesamtBewertungen_Ex(DataBaseValues, LastID_Art, LastGUID_Ort, LastJahr, CInt(LastFlag_Zeitraum))
                 End If
                 LastART = CurrentART
+                LastGUID_Ort = GUID_Ort
+                LastID_Art = ID_Art
+                LastJahr = Jahr
+                LastFlag_Zeitraum = Flag_Zeitraum
 
                 ' Rows holding stored aggregate ratings go into DataBaseValues for comparison,
                 ' and mapped single ratings feed the aggregation. A second row with the same
@@ -230,7 +238,7 @@ Public Class clsDataMaintenanceSpecial
         Dim clsNewBew As clsFFHBewertung
 
         Try
-            ' Without aggregated items nothing is written, and neither buffer is cleared.
+            ' Without aggregated items nothing is written, but both buffers are still cleared.
             If FFHAggregation.Bewertung_Has_Items = True Then
                 Dim Value As Integer = 0
                 If DataBaseValues.ContainsKey(eAggregationAttributeType.Population) = True Then
@@ -282,12 +290,12 @@ Public Class clsDataMaintenanceSpecial
                         clsNewBew.Store()
                     End If
                 End If
-                ' Cleared only after writing, so the next group starts with empty buffers.
-                FFHAggregation.Clear()
-                DataBaseValues.Clear()
             End If
+            ' Cleared after writing, so the next group starts with empty buffers.
+            FFHAggregation.Clear()
+            DataBaseValues.Clear()
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -339,7 +347,7 @@ Public Class clsDataMaintenanceSpecial
             sb.Append("SELECT tblFFHBewertung.GUID_Bewertung, tblFFHBewertung.Bewertung, tblFFHBewertung.Wert_Double, tblFFHBewertung.Wert_Long, ")
             sb.Append("tblFFHKBS.Grenze_A, tblFFHKBS.Grenze_C, tblFFHKBS.ID_DataType ")
             sb.Append("FROM tblFFHBewertung INNER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS ")
-            sb.Append("WHERE tblFFHBewertung.ID_KBS IN (SELECT ID_KBS FROM tblFFHKBS WHERE ID_DataType IN (1,2,3) AND (NOT Grenze_A IS NULL AND Grenze_A > 0) OR (NOT Grenze_C IS NULL AND Grenze_C > 0)")
+            sb.Append("WHERE tblFFHBewertung.ID_KBS IN (SELECT ID_KBS FROM tblFFHKBS WHERE ID_DataType IN (1,2,3) AND ((NOT Grenze_A IS NULL AND Grenze_A > 0) OR (NOT Grenze_C IS NULL AND Grenze_C > 0))")
             ' For Bund only Flag_20016 counts. Any other state also accepts its own column,
             ' which is named after the enum's numeric value (Flag_<n>).
             Select Case Bundesland
@@ -359,7 +367,7 @@ Public Class clsDataMaintenanceSpecial
             If ID_KBS_IN_SQL.Trim <> "" Then
                 sb.Append(" AND (tblFFHKBS.ID_KBS IN (" & ID_KBS_IN_SQL & "))")
             End If
-            sb.Append(") AND NOT tblFFHBewertung.Wert_Double IS NULL OR NOT tblFFHBewertung.Wert_Long IS NULL")
+            sb.Append(") AND (NOT tblFFHBewertung.Wert_Double IS NULL OR NOT tblFFHBewertung.Wert_Long IS NULL)")
             If IntJahr > 0 Then
                 sb.Append(" AND Jahr=" & CStr(IntJahr) & " AND Flag_Zeitraum=" & clsGlobalFunctions.FormatBoolean(Flag_Zeitraum, _App.Database.OLEDBConnection))
             End If
@@ -377,7 +385,7 @@ Public Class clsDataMaintenanceSpecial
             ' Converts stored type-3 percentages to fractions in place before recalculation,
             ' e.g. 45 becomes 0.45. This runs over every type-3 row, independent of the
             ' filters above.
-            _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblFFHBewertung SET Wert_Double=Wert_Double/100,Date_Changed=" & LastUpdate & " WHERE ID_KBS IN (SELECT ID_KBS FROM tblFFHKBS WHERE ID_DataType=3) AND Wert_Double > 1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
+            _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblFFHBewertung SET Wert_Double=Wert_Double/100,Date_Changed=" & LastUpdate & " WHERE ID_KBS IN (SELECT ID_KBS FROM tblFFHKBS WHERE ID_DataType=3) AND Wert_Double > 1 AND Wert_Double <= 100", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 
             With _Progress
                 .MaxValue = rsData.Tables(0).Rows.Count
@@ -435,7 +443,7 @@ Public Class clsDataMaintenanceSpecial
                 LastUpdate = FormatDate(Now, _App.Database.OLEDBConnection, False, False)
                 ' Writes the clamped Wert_Double back, so type-3 values end up stored as
                 ' fractions.
-                SQL = "UPDATE tblFFHBEwertung SET Bewertung=" & CStr(Bewertung_Neu) & ", Wert_Double=" & FormatValue(dblAWert, False, False, "") & ", Date_Changed=" & LastUpdate & " WHERE GUID_Bewertung=" & FormatGUID(GUID_Bewertung, _App.Database.OLEDBConnection, ",", True)
+                SQL = "UPDATE tblFFHBEwertung SET Bewertung=" & CStr(Bewertung_Neu) & ", Wert_Double=" & IIf(dblAWert = -1, "NULL", FormatValue(dblAWert, False, False, "")) & ", Date_Changed=" & LastUpdate & " WHERE GUID_Bewertung=" & FormatGUID(GUID_Bewertung, _App.Database.OLEDBConnection, ",", True)
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
             Next
 
