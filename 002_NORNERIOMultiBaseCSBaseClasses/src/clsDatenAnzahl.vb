@@ -321,11 +321,14 @@ Public Class clsDatenAnzahl
                 Count = Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDatenAnzahl", "GUID_DatenAnzahl=" & clsGlobalFunctions.FormatGUID(_GUID_DatenAnzahl, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
         End Select
 
-        ' Nothing to insert for an empty count. The parent change date is still updated, even
-        ' when UpdateChangeDate is False, and the change flag stays set.
+        ' Nothing to insert for an empty count. The parent change date is updated only when
+        ' UpdateChangeDate is True, and the change flag is cleared.
         If Count = 0 Then
             If bAdd Then
-                Call clsGlobalFunctions.UpdateChangeDateByGUID(Application, clsCloudTables.eCloudTables.tblDaten, _GUID_Daten, "")
+                Me._HasChanges = False
+                If UpdateChangeDate Then
+                    Call clsGlobalFunctions.UpdateChangeDateByGUID(Application, clsCloudTables.eCloudTables.tblDaten, _GUID_Daten, "")
+                End If
                 Return True
             End If
             SQL.Append("INSERT INTO tblDatenAnzahl (")
