@@ -68,6 +68,7 @@ Public Class clsDatenAnzahlen
 	End Property
 	Public ReadOnly Property HasItem(ByVal ID_AnzahlTyp As Integer) As Boolean
 		Get
+			If DatasetAnzahlen Is Nothing Then Return False
 			If DatasetAnzahlen.Tables(0).Select("ID_AnzahlTyp=" & ID_AnzahlTyp).Length = 0 Then Return False
 			Return True
 		End Get
@@ -89,7 +90,7 @@ Public Class clsDatenAnzahlen
 	''' <returns>True, wenn erfolgreich</returns>
 	Public Function SetData(ByVal Anzahlen As SortedList(Of Integer, Integer)) As Boolean
 		Dim aSetDataItems As New List(Of Integer)
-		Dim blnFound As Boolean = False, blnReset As Boolean = False
+		Dim blnFound As Boolean = False, blnReset As Boolean = False, blnOk As Boolean = True
 		Dim oDatenAnzahl As clsDatenAnzahl
 		If _App.Database.OLEDBConnection Is Nothing Then Return False
 		If HasLockedChilds = True Then Return False
@@ -115,18 +116,18 @@ Public Class clsDatenAnzahlen
 			If oDatenAnzahl Is Nothing Then
 				' SetValue removes the entry instead of storing it when the value is 0 or
 				' negative.
-				SetValue(oEntry.Key, oEntry.Value)
+				If SetValue(oEntry.Key, oEntry.Value) = False Then blnOk = False
 				blnReset = True
 			Else
 				If oDatenAnzahl.Anzahl.HasValue = True Then
 					' Wert nur setzen, wenn Anzahl unterschiedlich
 					If oDatenAnzahl.Anzahl.Value <> oEntry.Value Then
-						SetValue(oEntry.Key, oEntry.Value)
+						If SetValue(oEntry.Key, oEntry.Value) = False Then blnOk = False
 						blnReset = True
 					End If
 				Else
 					' Wert einfach setzen
-					SetValue(oEntry.Key, oEntry.Value)
+					If SetValue(oEntry.Key, oEntry.Value) = False Then blnOk = False
 					blnReset = True
 				End If
 			End If
@@ -136,7 +137,7 @@ Public Class clsDatenAnzahlen
 			clsGlobalFunctions.UpdateChangeDateByGUID(_App, clsCloudTables.eCloudTables.tblDaten, _GUID_Daten, "")
 			Reset()
 		End If
-		Return True
+		Return blnOk
 	End Function
 	''' <summary>
 	''' Returns False only when there is no connection or the record is locked. It returns True
@@ -208,6 +209,7 @@ Public Class clsDatenAnzahlen
 			If oOption Is Nothing Then
 				' Neu speichern
 				oOption = Add(ID_AnzahlTyp, Anzahl)
+				If oOption Is Nothing Then Return False
 				blnSuccess = oOption.Store(True)
 				' Drop the cached dataset after a successful store so the next read reloads
 				' it, including the new row.
@@ -223,6 +225,7 @@ Public Class clsDatenAnzahlen
 					oOption.Anzahl = Anzahl
 					blnSuccess = oOption.Store(True)
 				End If
+				If blnSuccess = True Then _DatasetAnzahlen?.Dispose() : _DatasetAnzahlen = Nothing
 			End If
 		Else
 			' Ggf. Anzahl löschen
