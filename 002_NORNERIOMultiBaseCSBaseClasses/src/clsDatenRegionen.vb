@@ -230,6 +230,9 @@ Public Class clsDatenRegionen
 
         Dim strType As String = ""
 
+        Dim blnOwnsRun As Boolean = False
+        Dim blnDeleted As Boolean = False
+
         Try
             If Me.Applikation Is Nothing Then
                 RaiseEvent LogError("Das Application Objekt ist nicht vorhanden.")
@@ -287,11 +290,14 @@ Public Class clsDatenRegionen
             RaiseEvent LogAction(strType & "Datensätze für die Berechnung: " & FormatTausendertrennzeichen(lngAnzahl))
 
             ' A call made while another run is active returns True without computing.
-            If _IsBusy Then
-                Return True
-            Else
-                _IsBusy = True
-            End If
+            SyncLock _DatenRegionData
+                If _IsBusy Then
+                    Return True
+                Else
+                    _IsBusy = True
+                    blnOwnsRun = True
+                End If
+            End SyncLock
 
             _DatenRegionData.Clear()
 
@@ -332,6 +338,7 @@ Public Class clsDatenRegionen
                         Exit Function
                     Else
                         Shape.Close()
+                        Shape = Nothing
 
                         Projection = New clsCoordinateSystem
                         ' The reference system comes from the .prj file next to the shape
@@ -690,6 +697,7 @@ Public Class clsDatenRegionen
                     End If
 
                     ' One row per list entry, each with the next ID.
+                    blnDeleted = False
                     For Each Datenwert As Data In ListData
                         lngIndex += 1
                         ID_DatenRegion += 1
@@ -727,12 +735,13 @@ Public Class clsDatenRegionen
                                 End Select
 
                                 ' A negative count from Execute ends the run with False.
-                                If Me.Applikation.NetObjects.Access.Execute(Me.Applikation.Database.OLEDBConnection,
+                                If Not blnDeleted AndAlso Me.Applikation.NetObjects.Access.Execute(Me.Applikation.Database.OLEDBConnection,
                                                                             strSQLDelete.ToString,
                                                                             Me.Applikation.Database.CommandTimeOut,
                                                                             Me.Applikation.Database.OLEDBTransaction, True) < 0 Then
                                     Return False
                                 End If
+                                blnDeleted = True
 
                                 strSQL.Clear()
                                 strSQL.Append("INSERT INTO tblDatenRegionen (ID_DatenRegion,GUID_Daten,Entfernung,")
@@ -838,10 +847,12 @@ Public Class clsDatenRegionen
 
                             strSQL.Clear()
 
-                            Me.Applikation.NetObjects.Access.Execute(Me.Applikation.Database.OLEDBConnection,
+                            If Me.Applikation.NetObjects.Access.Execute(Me.Applikation.Database.OLEDBConnection,
                                                                                                                 SQL,
                                                                                                                 Me.Applikation.Database.CommandTimeOut,
-                                                                                                                Me.Applikation.Database.OLEDBTransaction, True)
+                                                                                                                Me.Applikation.Database.OLEDBTransaction, True) < 1 Then
+                                Return False
+                            End If
                         End If
                 End Select
 
@@ -923,16 +934,22 @@ Public Class clsDatenRegionen
             Throw New Exception("CalculateDatenRegionen war nicht erfolgreich.", ex)
         Finally
             ' Runs on every exit, including the early Exit Function and Return paths. It
-            ' closes the progress window, disposes the feature set and clears the busy flag.
-            _Progress?.CloseProgress()
-            _Progress?.Dispose()
-            _Progress = Nothing
+            ' closes an open shape file and disposes the feature set; only the call that set
+            ' the busy flag closes the progress window and clears the flag.
+            Shape?.Close()
+            Shape = Nothing
+
+            If blnOwnsRun Then
+                _Progress?.CloseProgress()
+                _Progress?.Dispose()
+                _Progress = Nothing
+            End If
 
             Feature?.Dispose()
             Feature = Nothing
             GC.Collect()
 
-            _IsBusy = False
+            If blnOwnsRun Then _IsBusy = False
         End Try
     End Function
 
