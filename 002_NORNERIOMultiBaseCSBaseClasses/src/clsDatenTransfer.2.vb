@@ -221,6 +221,11 @@ Partial Public Class clsDatenTransfer
 
                 dstRecords = Me.Application.Database.GetDataset("SELECT GUID_Daten AS GUID_Daten FROM tblTrash WHERE Date_Changed >= " & clsGlobalFunctions.FormatDate(dtmLast, Me.Application.Database.OLEDBConnection))
 
+                If dstRecords Is Nothing Then
+                    RaiseEvent LogError("TransferData: GetDataset nicht erfolgreich. (tblTrash)")
+                    Return False
+                End If
+
                 If Not dstRecords Is Nothing Then
                     If dstRecords.Tables(0).Rows.Count > 0 Then
 
@@ -268,6 +273,11 @@ Partial Public Class clsDatenTransfer
                 ' GUID_DR is aliased to GUID_Daten so this block can use the same code as the
                 ' trash block above.
                 dstRecords = Me.Application.Database.GetDataset("SELECT GUID_DR AS GUID_Daten FROM tblDeletedRecords WHERE Delete_Date >= " & clsGlobalFunctions.FormatDate(dtmLast, Me.Application.Database.OLEDBConnection))
+
+                If dstRecords Is Nothing Then
+                    RaiseEvent LogError("TransferData: GetDataset nicht erfolgreich. (tblDeletedRecords)")
+                    Return False
+                End If
 
                 If Not dstRecords Is Nothing Then
 
@@ -384,7 +394,7 @@ Partial Public Class clsDatenTransfer
 
                                     If CancelRequested Then
                                         RaiseEvent LogAction("Abbruch angefordert")
-                                        Exit For
+                                        Return False
                                     End If
 
                                     ' On Postgres, the code first asks which of these GUIDs exist
@@ -441,7 +451,7 @@ Partial Public Class clsDatenTransfer
 
                                 If CancelRequested Then
                                     RaiseEvent LogAction("Abbruch angefordert")
-                                    Exit For
+                                    Return False
                                 End If
 
                                 dtmLastInserted = clsGlobalFunctions.DBValueToNullableDate(dtrBeob("Date_Insert"))
@@ -577,10 +587,9 @@ Partial Public Class clsDatenTransfer
 
                             ' Datensätze in Zieldatenbank einfügen
                             If InsertRowsToTable(dstRecords.Tables(0), intDBMS_Target, strSchema, blnGeomZ) = False Then
-                                ' Exit For leaves only the j loop, and the next date group is
-                                ' still processed.
+                                ' The run ends here, so no later date group is processed.
                                 RaiseEvent LogError("TransferData: InsertRowsToTable nicht erfolgreich")
-                                Exit For
+                                Return False
                             End If
 
                             ' Progress is logged each time the count in _InsertedIDs has grown by
