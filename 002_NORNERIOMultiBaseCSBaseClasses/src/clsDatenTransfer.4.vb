@@ -437,7 +437,7 @@ Partial Public Class clsDatenTransfer
 		'Geometrie
 		If Me.AttributFields.Contains(clsEnums.eDataTransferField.Gewaesser) = True Then
 			' Location attributes come from tblGeometrie, joined on GUID_Ort. The fields from
-			' Gewaesser through Einzugsgebiet set this flag, including the name lookups whose
+			' Gewaesser through Bearbeiter set this flag, including the name lookups whose
 			' joins go through tblGeometrie.
 			bJoinTblGeometrie = True
 			sBuilder.Append("tblGeometrie.Gewaesser AS Gewaesser, ")
@@ -514,12 +514,15 @@ Partial Public Class clsDatenTransfer
 
 		End If
 		If Me.AttributFields.Contains(clsEnums.eDataTransferField.Paechter) = True Then
+			bJoinTblGeometrie = True
 			sBuilder.Append("tblPaechter.Beobachter AS Paechter, ")
 		End If
 		If Me.AttributFields.Contains(clsEnums.eDataTransferField.Eigentuemer) = True Then
+			bJoinTblGeometrie = True
 			sBuilder.Append("tblEigentuemer.Beobachter AS Eigentuemer, ")
 		End If
 		If Me.AttributFields.Contains(clsEnums.eDataTransferField.Bearbeiter) = True Then
+			bJoinTblGeometrie = True
 			sBuilder.Append("tblBearbeiter.Beobachter AS Bearbeiter, ")
 		End If
 
