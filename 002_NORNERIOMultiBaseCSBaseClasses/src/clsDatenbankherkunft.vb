@@ -323,7 +323,7 @@ Public Class clsDatenbankherkunft
                 Else
                     Dim tmpOldDBHerkunft As String = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Datenbankherkunft", "tblDatenbankherkunft", "GUID_Datenbankherkunft=" & FormatGUID(_GUID_DBHerkunft, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString.Trim
                     'existierender Datensatz, aber schon eine Datenbankherkunft übernommen -> das heißt, es könnte eine Änderung auftreten. Ist die Datenbankherkunft anders? Dann schauen, ob nicht die neu eingefügte schon vorhanden ist.
-                    If tmpOldDBHerkunft.ToLower <> _DBHerkunft.ToLower Then
+                    If tmpOldDBHerkunft.ToLower <> _DBHerkunft.Trim.ToLower Then
                         Select Case _App.Database.DBMS
                             Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Datenbankherkunft", "tblDatenbankherkunft", "LTRIM(RTRIM(UPPER(Datenbankherkunft)))=UPPER(" & FormatValue(_DBHerkunft.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
