@@ -97,7 +97,7 @@ Public Class clsDetailField
                     Return _RefListDataset
                 End If
             End If
-            Return Nothing
+            Return _RefListDataset
         End Get
     End Property
     ''' <summary>
