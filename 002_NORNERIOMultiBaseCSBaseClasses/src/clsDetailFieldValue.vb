@@ -112,8 +112,7 @@ Public Class clsDetailFieldValue
 #Region "Konstruktor"
 
     ''' <summary>
-    ''' Exceptions while loading are swallowed. The object then holds whatever was set before the
-    ''' failure.
+    ''' Exceptions while loading are passed on to the caller.
     ''' </summary>
     Public Sub New(Application As clsApplication, ID_URef As Integer)
         Try
@@ -121,6 +120,7 @@ Public Class clsDetailFieldValue
             _ID_URef = ID_URef
             ReadFromDatabase()
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
