@@ -529,6 +529,7 @@ Public Class clsDetails
 
                 If lDetail Is Nothing Then
                     lDetail = Add(ID_UF, Wert)
+                    If lDetail Is Nothing Then Exit Function
                     lDetail.Wert = Wert
                     SetValue = lDetail.Store(True)
                     ' The dataset is dropped only after an insert or a delete. After an update of
@@ -558,6 +559,7 @@ Public Class clsDetails
 
                 If lDetail Is Nothing Then
                     lDetail = Add(UserItem, Wert)
+                    If lDetail Is Nothing Then Exit Function
                     lDetail.Wert = Wert
                     SetValue = lDetail.Store(True)
                     If SetValue = True Then
