@@ -297,19 +297,19 @@ Public Class clsEtiketten
                     End If
                 End If
                 If xPNI.Current.SelectSingleNode("Zeile1") Is Nothing = False Then
-                    oEtikett.Zeile1 = xPNI.Current.SelectSingleNode("Zeile1").InnerXml.Trim
+                    oEtikett.Zeile1 = xPNI.Current.SelectSingleNode("Zeile1").Value.Trim
                 End If
                 If xPNI.Current.SelectSingleNode("Zeile2") Is Nothing = False Then
-                    oEtikett.Zeile2 = xPNI.Current.SelectSingleNode("Zeile2").InnerXml.Trim
+                    oEtikett.Zeile2 = xPNI.Current.SelectSingleNode("Zeile2").Value.Trim
                 End If
                 If xPNI.Current.SelectSingleNode("Zeile3") Is Nothing = False Then
-                    oEtikett.Zeile3 = xPNI.Current.SelectSingleNode("Zeile3").InnerXml.Trim
+                    oEtikett.Zeile3 = xPNI.Current.SelectSingleNode("Zeile3").Value.Trim
                 End If
                 If xPNI.Current.SelectSingleNode("Zeile4") Is Nothing = False Then
-                    oEtikett.Zeile4 = xPNI.Current.SelectSingleNode("Zeile4").InnerXml.Trim
+                    oEtikett.Zeile4 = xPNI.Current.SelectSingleNode("Zeile4").Value.Trim
                 End If
                 If xPNI.Current.SelectSingleNode("Zeile5") Is Nothing = False Then
-                    oEtikett.Zeile5 = xPNI.Current.SelectSingleNode("Zeile5").InnerXml.Trim
+                    oEtikett.Zeile5 = xPNI.Current.SelectSingleNode("Zeile5").Value.Trim
                 End If
                 ' Labels with a missing, non-numeric or non-positive Anzahl are dropped. The
                 ' result is True only if at least one label was added. Loaded labels are
@@ -354,7 +354,10 @@ Public Class clsEtiketten
                     Num_Etiketten_Rows = Math.Floor(267 / Etikett_Height)
             End Select
 
-            _Writer = PdfWriter.GetInstance(_Doc, New IO.FileStream(FileName, IO.FileMode.Create))
+            Dim oStream As IO.FileStream = Nothing
+            Try
+            oStream = New IO.FileStream(FileName, IO.FileMode.Create)
+            _Writer = PdfWriter.GetInstance(_Doc, oStream)
             _Writer.Open()
             _Doc.Open()
 
@@ -396,11 +399,20 @@ Public Class clsEtiketten
                 Next
             Next
 
+            If Curr_Etiketten_Column = 0 Then
+                _Writer.PageEmpty = False
+            End If
+
             _Doc.Close()
             _Writer.Close()
-            _PDF = Nothing
-            _Doc = Nothing
-            _Writer = Nothing
+            Finally
+                If oStream IsNot Nothing Then
+                    oStream.Dispose()
+                End If
+                _PDF = Nothing
+                _Doc = Nothing
+                _Writer = Nothing
+            End Try
 
             ' The result only reflects whether the file exists after closing, not whether any
             ' label was placed.
