@@ -1151,10 +1151,10 @@ Public Class clsExportMapProperties
 
         ' No MoveNext is called, so Current is still the document root, which is why every
         ' path starts with "ExportMap/".
-        If xmlNav.Current.SelectSingleNode("ExportMap/Titel") IsNot Nothing Then Titel = xmlNav.Current.SelectSingleNode("ExportMap/Titel").InnerXml.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Titel") IsNot Nothing Then Titel = xmlNav.Current.SelectSingleNode("ExportMap/Titel").Value.Trim
         ' Line breaks are stored as "#" (see SaveToXMLStream), so every "#" in this element
         ' turns back into vbNewLine.
-        If xmlNav.Current.SelectSingleNode("ExportMap/Beschreibung") IsNot Nothing Then Beschreibung = xmlNav.Current.SelectSingleNode("ExportMap/Beschreibung").InnerXml.Trim.Replace("#", vbNewLine)
+        If xmlNav.Current.SelectSingleNode("ExportMap/Beschreibung") IsNot Nothing Then Beschreibung = xmlNav.Current.SelectSingleNode("ExportMap/Beschreibung").Value.Trim.Replace("#", vbNewLine)
         ' Genauigkeit is read before Darstellung, so the correction for aggregating types
         ' happens inside the Darstellung setter, not here. Assigning CInt to the enum property
         ' relies on Option Strict Off.
@@ -1188,10 +1188,10 @@ Public Class clsExportMapProperties
         Vorschaukarte_FileName = ""
         Vorschaukarte_URL = ""
 
-        If xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/Dateiname") IsNot Nothing Then Grundkarte_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/Dateiname").InnerXml.Trim
-        If xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/URL") IsNot Nothing Then Grundkarte_URL = xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/URL").InnerXml.Trim
-        If xmlNav.Current.SelectSingleNode("ExportMap/Vorschaukarte/Dateiname") IsNot Nothing Then Vorschaukarte_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Vorschaukarte/Dateiname").InnerXml.Trim
-        If xmlNav.Current.SelectSingleNode("ExportMap/Vorschaukarte/URL") IsNot Nothing Then Vorschaukarte_URL = xmlNav.Current.SelectSingleNode("ExportMap/Vorschaukarte/URL").InnerXml.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/Dateiname") IsNot Nothing Then Grundkarte_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/Dateiname").Value.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/URL") IsNot Nothing Then Grundkarte_URL = xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/URL").Value.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Vorschaukarte/Dateiname") IsNot Nothing Then Vorschaukarte_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Vorschaukarte/Dateiname").Value.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Vorschaukarte/URL") IsNot Nothing Then Vorschaukarte_URL = xmlNav.Current.SelectSingleNode("ExportMap/Vorschaukarte/URL").Value.Trim
         If xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/EPSG") IsNot Nothing Then
             strValue = xmlNav.Current.SelectSingleNode("ExportMap/Grundkarte/EPSG").InnerXml.Trim
             If IsNumber(strValue) Then
@@ -1438,6 +1438,9 @@ Public Class clsExportMapProperties
                 Layer.Icon_FileName = ""
                 If xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/Dateiname") IsNot Nothing Then
                     Layer.Icon_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/Dateiname").InnerXml.Trim
+                End If
+                If xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/URL") IsNot Nothing Then
+                    Layer.Icon_URL = xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/URL").Value.Trim
                 End If
                 If xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/Groesse") IsNot Nothing Then
                     strValue = xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/Groesse").InnerXml.Trim
