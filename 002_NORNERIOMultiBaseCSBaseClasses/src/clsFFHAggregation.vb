@@ -207,6 +207,7 @@ Public Class clsFFHAggregation
                     If _HasItems_Pop = True Then
                         anzahlkriterien = anzahlkriterien + Me.BewertungPopulation
                     End If
+                    If (_HasItems_Beein AndAlso Me.BewertungBeeintraechtigung = 0) OrElse (_HasItems_Hab AndAlso Me.BewertungHabitat = 0) OrElse (_HasItems_Pop AndAlso Me.BewertungPopulation = 0) Then Return 0
 
                     Select Case anzahlkriterien
                         Case 2, 3
@@ -371,7 +372,7 @@ Public Class clsFFHAggregation
         End Select
 
         ' The group stays flagged even when this row carries no rating.
-        If Bewertung = 0 AndAlso BewertungGutachterlich = 0 Then Exit Sub
+        If Bewertung = 0 AndAlso BewertungGutachterlich <= 0 Then Exit Sub
 
         Select Case ID_KBSGruppe
             Case 1
