@@ -257,7 +257,7 @@ Public Class clsFFHBewertung
 
     Public ReadOnly Property Date_Insert As Date
         Get
-            Return _Date_Insert.Value
+            Return _Date_Insert.GetValueOrDefault(New Date(1900, 1, 1))
         End Get
     End Property
 
@@ -398,6 +398,10 @@ Public Class clsFFHBewertung
     Private Sub ReadFromDatabase()
         Dim iData As DataSet
         Dim strSQL As New System.Text.StringBuilder
+        Dim iKBS As Integer = _ID_KBS
+        Dim iArt As Integer = _ID_Art
+        Dim strOrt As String = _GUID_Ort
+        Dim iJahr As Integer = _Jahr
 
         If _App.Database.OLEDBConnection Is Nothing Then Exit Sub
         If GUID_Empty(_GUID_Bewertung) = True AndAlso _ID_KBS = 0 Then Exit Sub
@@ -464,6 +468,14 @@ Public Class clsFFHBewertung
 
             _ID_DataType = NZ(iData.Tables(0).Rows(0).Item("ID_DataType"), 5)
             _HasChanges = False
+        End If
+
+        ' A record that is not yet stored keeps its key fields from before the reload.
+        If GUID_Empty(_GUID_Bewertung) = True Then
+            _ID_KBS = iKBS
+            _ID_Art = iArt
+            _GUID_Ort = strOrt
+            _Jahr = iJahr
         End If
 
         ' CheckData runs after _HasChanges was reset. A freshly loaded record therefore reports
@@ -825,6 +837,7 @@ Public Class clsFFHBewertung
             ' criteria of one assessment share one observer.
             _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblFFHBewertung SET GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & ", Date_Changed=" & strNow & " WHERE ID_Art=" & _ID_Art & " AND GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND Jahr=" & Jahr_Bewertung & " AND Flag_Zeitraum=0", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
+            _HasChanges = False
             Return True
         Else
             Select Case _App.Database.DBMS
