@@ -104,7 +104,7 @@ Public Class clsFFHKBSItem
     ''' </summary>
     Public ReadOnly Property A As String
         Get
-            If (_A.Trim() = "" OrElse _A.Trim() = "...") AndAlso _Grenze_A > 0 Then
+            If (_A.Trim() = "" OrElse _A.Trim() = "..." OrElse Asc(_A.Trim()) = 133) AndAlso _Grenze_A > 0 Then
                 Select Case ID_DataType
                     ' The Double is joined using the current culture, so 12.5 shows as "12,5"
                     ' under German culture.
@@ -128,7 +128,7 @@ Public Class clsFFHKBSItem
         Get
             ' This text is built only when both limits are positive, with C as the lower and A as
             ' the upper bound: Grenze_C = 30 and Grenze_A = 70 as percent give "30 bis 70 %".
-            If (_B.Trim() = "" OrElse _B.Trim() = "...") AndAlso _Grenze_C > 0 AndAlso _Grenze_A > 0 Then
+            If (_B.Trim() = "" OrElse _B.Trim() = "..." OrElse Asc(_B.Trim()) = 133) AndAlso _Grenze_C > 0 AndAlso _Grenze_A > 0 Then
                 Select Case ID_DataType
                     Case clsEnums.eFFHDataType.DT_Prozent : Return _Grenze_C & " bis " & _Grenze_A & " %"
                     Case Else : Return _Grenze_C & " bis " & _Grenze_A
@@ -150,7 +150,7 @@ Public Class clsFFHKBSItem
         Get
             ' This mirrors A using the lower limit: Grenze_C = 30 gives "< 30", or "< 30 %" for
             ' percent values.
-            If (_C.Trim() = "" OrElse _C.Trim() = "...") AndAlso _Grenze_C > 0 Then
+            If (_C.Trim() = "" OrElse _C.Trim() = "..." OrElse Asc(_C.Trim()) = 133) AndAlso _Grenze_C > 0 Then
                 Select Case ID_DataType
                     Case clsEnums.eFFHDataType.DT_Prozent : Return "< " & _Grenze_C & " %"
                     Case Else : Return "< " & _Grenze_C
