@@ -26,9 +26,8 @@ Public Class clsFFHKBSItems
         End Get
         Set(ByVal Value As clsApplication)
             _App = Value
-            ' Only the criteria dataset is dropped here. The overall-ratings dataset and both
-            ' derived tables stay as they are until ClearData or ClearDataTable is called.
-            _Dataset = Nothing
+            ' All datasets and derived tables are dropped here.
+            Call ClearData()
         End Set
     End Property
 
@@ -168,11 +167,12 @@ Public Class clsFFHKBSItems
 
     ''' <summary>
     ''' If FillDataset returns early because a key is unset or there is no connection, _Dataset
-    ''' stays Nothing and Tables(0) cannot be read.
+    ''' stays Nothing and the count is 0.
     ''' </summary>
     ReadOnly Property Dataset_Items() As Integer
         Get
             If _Dataset Is Nothing Then Call FillDataset()
+            If _Dataset Is Nothing Then Return 0
             Return _Dataset.Tables(0).Rows.Count
 
         End Get
