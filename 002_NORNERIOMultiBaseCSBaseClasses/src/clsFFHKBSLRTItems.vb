@@ -36,7 +36,7 @@ Public Class clsFFHKBSLRTItems
   Public Property Application() As clsApplication
     Set(ByVal Value As clsApplication)
       _App = Value
-      _Dataset = Nothing
+      ClearData()
     End Set
     Get
       Application = _App
@@ -143,6 +143,7 @@ Public Class clsFFHKBSLRTItems
     Get
       ' FillDataset can exit without loading, so _Dataset may still be Nothing after this call.
       If _Dataset Is Nothing Then FillDataset()
+      If _Dataset Is Nothing Then Return 0
       Dataset_Items = _Dataset.Tables(0).Rows.Count
     End Get
   End Property
