@@ -209,6 +209,7 @@ Public Class clsFFHLRTRegistrationFormPDF
     AddContentEx_Header(oSection)
     AddContentEx_Footer(oSection)
     AddContentEx_Gebiet(oSection)
+    _Artenlisten.Clear()
     ' Bewertung must run before Artenliste. Each criterion that has a species list appends that
     ' list to _Artenlisten and prints "Anlage n", where n is the list's position. Artenliste then
     ' builds annex idx + 1 from the same positions, so the numbers match only in this order.
@@ -218,6 +219,7 @@ Public Class clsFFHLRTRegistrationFormPDF
     ' All content goes into the Word document first and is converted to PDF as a whole at the end.
     Dim docConverter As New Syncfusion.DocToPDFConverter.DocToPDFConverter
     pdfDoc = docConverter.ConvertToPDF(wordDoc)
+    wordDoc.Close()
 
     Return pdfDoc
   End Function
@@ -696,6 +698,7 @@ Public Class clsFFHLRTRegistrationFormPDF
 
     '*** KBS-Parameter (tblFFHKriterienDef, tblFFHKriterienBewertung) in Tabelle eintragen
     For Each Row As DataRow In dtKBS.Rows
+      If Me.OnlyBFNParameter AndAlso clsGlobalFunctions.NZ(Row("ID_Mapping"), 0).ToString.Trim = "0" Then Continue For
       Select Case clsGlobalFunctions.NZ(Row("ID_DataType"), 0)
         ' Data types 6 to 17 take the marker that the legend labels "Zusatzinformation", whatever
         ' their mapping.
@@ -966,7 +969,9 @@ Public Class clsFFHLRTRegistrationFormPDF
         If clsGlobalFunctions.NZ(dtLRTArten.Rows(i).Item("Art_wissenschaftlich"), "").ToString.Trim.ToUpper <> clsGlobalFunctions.NZ(dtLRTArten.Rows(i).Item("Art_deutsch"), "").ToString.Trim.ToUpper AndAlso clsGlobalFunctions.NZ(dtLRTArten.Rows(i).Item("Art_deutsch"), "").ToString.Trim <> "" Then Art.Append(" / " & clsGlobalFunctions.NZ(dtLRTArten.Rows(i).Item("Art_deutsch"), "").ToString.Trim)
         'Spalte 1
         '355 pt = 483-26-20 px
-        text = clsGlobalFunctions.GetMeasuredString(Art.ToString, 355, New System.Drawing.Font("Calibri", 10))
+        Using MeasureFont As New System.Drawing.Font("Calibri", 10)
+          text = clsGlobalFunctions.GetMeasuredString(Art.ToString, 355, MeasureFont)
+        End Using
         If Seite Is Nothing Then Seite = New List(Of String)
         Seite.Add(text)
 
