@@ -253,6 +253,9 @@ Public Class clsFFHLRTSummaryPDF
 
     pdf = conv.ConvertToPDF(doc)
 
+    conv.Dispose()
+    doc.Close()
+
     Return pdf
   End Function
 
@@ -822,6 +825,8 @@ Public Class clsFFHLRTSummaryPDF
     Dim k As Integer = 0
 
 
+    _Artenlisten.Clear()
+
     oPara = oSection.AddParagraph
     ' The criteria start on a new page, as do the overall rating and each species appendix.
     oPara.AppendBreak(Syncfusion.DocIO.DLS.BreakType.PageBreak)
@@ -908,6 +913,7 @@ Public Class clsFFHLRTSummaryPDF
     Next
 
     For Each hRow As DataRow In dt.Rows
+      If NZ(hRow("ID_Mapping"), 0).ToString.Trim = "0" AndAlso OnlyBFNParameter = True Then Continue For
 
       Select Case NZ(hRow("ID_DataType"), 0)
         ' Data types 6 to 17 get the map-unit icon. Other rows get the mapping icon when
@@ -1241,14 +1247,17 @@ Public Class clsFFHLRTSummaryPDF
           sCellText.Append(" / " & NZ(oRow("Art_deutsch"), "").ToString.Trim)
         End If
 
-        Dim sText = GetMeasuredString(sCellText.ToString, 700, New System.Drawing.Font("Calibri", 10))
+        Dim oMeasureFont As New System.Drawing.Font("Calibri", 10)
+        Dim sText = GetMeasuredString(sCellText.ToString, 700, oMeasureFont)
+        oMeasureFont.Dispose()
         If sText.Contains(": ") = True Then
-          oText = oPara.AppendText(sText.Substring(0, 15))
+          Dim iCodeEnd As Integer = sText.IndexOf(": ") + 2
+          oText = oPara.AppendText(sText.Substring(0, iCodeEnd))
           oText.CharacterFormat.FontName = "Calibri"
           oText.CharacterFormat.FontSize = 8
           oText.CharacterFormat.Bold = True
 
-          oText = oPara.AppendText(sText.Substring(15))
+          oText = oPara.AppendText(sText.Substring(iCodeEnd))
           oText.CharacterFormat.FontName = "Calibri"
           oText.CharacterFormat.FontSize = 8
         Else

@@ -52,6 +52,10 @@ Namespace Syncfusion.DocIO.DLS
             Sections.Add(Abschnitt)
             Return Abschnitt
         End Function
+
+        ''' <summary>Releases the document after its conversion; the in-memory stand-in holds nothing to free.</summary>
+        Public Sub Close()
+        End Sub
     End Class
 
     Public Class PageMargins

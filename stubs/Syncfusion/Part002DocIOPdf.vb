@@ -24,6 +24,10 @@ Namespace Syncfusion.DocToPDFConverter
             If Pdf.Pages.Count = 0 Then Pdf.Pages.Add()
             Return Pdf
         End Function
+
+        ''' <summary>Releases the converter after ConvertToPDF; the stand-in holds nothing to free.</summary>
+        Public Sub Dispose()
+        End Sub
     End Class
 
     ''' <summary>A slice of a page's height: one line of a paragraph or one table row.</summary>
