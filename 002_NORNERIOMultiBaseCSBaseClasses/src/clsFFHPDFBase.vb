@@ -299,11 +299,11 @@ Public MustInherit Class clsFFHPDFBase
                         ' The geometry is passed with SRID 4326 and the results are printed in
                         ' metres. For lines, Umfang receives the length.
                         _App.NetObjects.GISFunctions.GetAreaAndLength(Me.OrtData.Geometry, 4326, Flaeche, Umfang)
-                        AddGebietZeile(oTabelle, "Umfang:", Umfang.ToString("0,00") & " m")
-                        AddGebietZeile(oTabelle, "Fläche:", Flaeche.ToString("0,00") & " m²")
+                        AddGebietZeile(oTabelle, "Umfang:", Umfang.ToString("0.00") & " m")
+                        AddGebietZeile(oTabelle, "Fläche:", Flaeche.ToString("0.00") & " m²")
                     Case OgcGeometryType.LineString, OgcGeometryType.MultiLineString
                         _App.NetObjects.GISFunctions.GetAreaAndLength(Me.OrtData.Geometry, 4326, Flaeche, Umfang)
-                        AddGebietZeile(oTabelle, "Länge:", Umfang.ToString("0,00") & " m")
+                        AddGebietZeile(oTabelle, "Länge:", Umfang.ToString("0.00") & " m")
                 End Select
             End If
             oDoc.AddPdfGrid(oTabelle)
