@@ -205,6 +205,8 @@ Public Class clsFFHRegistrationFormPDF
 
         Dim renderer As New Syncfusion.DocToPDFConverter.DocToPDFConverter()
         Dim pdfDocument As Syncfusion.Pdf.PdfDocument = renderer.ConvertToPDF(oDoc)
+        renderer.Dispose()
+        oDoc.Close()
 
         Return pdfDocument
     End Function
@@ -243,7 +245,7 @@ Public Class clsFFHRegistrationFormPDF
         oNewText.CharacterFormat.Bold = True
         oNewPara.ParagraphFormat.HorizontalAlignment = HorizontalAlignment.Right
 
-        oNewPara = oTable.Item(1, 1).AddParagraph()
+        oNewPara = oTable.Item(1, 0).AddParagraph()
         oNewText = oNewPara.AppendText(sHEADLINE)
         oNewText.CharacterFormat.FontName = "Calibri"
         oNewText.CharacterFormat.FontSize = 8
@@ -729,6 +731,7 @@ Public Class clsFFHRegistrationFormPDF
         iAktuelle_Zeile += 1
 
         For Each ROW As DataRow In dt.Rows
+            If NORNERIO.Standard.Components.clsGlobalFunctions.NZ(ROW("ID_Mapping"), 0).ToString.Trim = "0" AndAlso OnlyBFNParameter = True Then Continue For
 
             ' Data types 6 to 17 always get the info icon, whatever their ID_Mapping. Other rows
             ' get the BfN icon only when ID_Mapping is not "0".
@@ -760,9 +763,6 @@ Public Class clsFFHRegistrationFormPDF
                         oNewText.CharacterFormat.Bold = False
                         oNewPara.ParagraphFormat.HorizontalAlignment = HorizontalAlignment.Center
                         oT.Item(iAktuelle_Zeile, 0).Width = 30
-                        ' The row index is not advanced here, so the next criterion reuses this
-                        ' table row. The empty paragraph already added to column 0 stays in that
-                        ' cell.
                         If OnlyBFNParameter = True Then Continue For
                     End If
 
