@@ -248,7 +248,12 @@ Public Class clsFFHSummaryPDF
 
         Dim oConv As New Syncfusion.DocToPDFConverter.DocToPDFConverter()
         Dim pdfDoc As Syncfusion.Pdf.PdfDocument
-        pdfDoc = oConv.ConvertToPDF(oDoc)
+        Try
+            pdfDoc = oConv.ConvertToPDF(oDoc)
+        Finally
+            oConv.Dispose()
+            oDoc.Close()
+        End Try
 
         Return pdfDoc
     End Function
@@ -570,7 +575,7 @@ Public Class clsFFHSummaryPDF
                         oPara = CType(oTable(iAnzahlY, 1), Syncfusion.DocIO.DLS.WTextBody).AddParagraph()
                         ' For polygons dUmfang holds the perimeter. In the line case below, the
                         ' same variable holds the length.
-                        sText = oPara.AppendText(dUmfang.ToString("0,00") & " m")
+                        sText = oPara.AppendText(dUmfang.ToString("0.00") & " m")
                         sText.CharacterFormat.FontName = "Calibri"
                         sText.CharacterFormat.FontSize = 10
                         sText.CharacterFormat.Bold = False
@@ -584,7 +589,7 @@ Public Class clsFFHSummaryPDF
                         oTable(iAnzahlY, 0).Width = 150
 
                         oPara = CType(oTable(iAnzahlY, 1), Syncfusion.DocIO.DLS.WTextBody).AddParagraph()
-                        sText = oPara.AppendText(dFlaeche.ToString("0,00") & " m²")
+                        sText = oPara.AppendText(dFlaeche.ToString("0.00") & " m²")
                         sText.CharacterFormat.FontName = "Calibri"
                         sText.CharacterFormat.FontSize = 10
                         sText.CharacterFormat.Bold = False
@@ -601,7 +606,7 @@ Public Class clsFFHSummaryPDF
                         oTable(iAnzahlY, 0).Width = 150
 
                         oPara = CType(oTable(iAnzahlY, 1), Syncfusion.DocIO.DLS.WTextBody).AddParagraph()
-                        sText = oPara.AppendText(dUmfang.ToString("0,00") & " m")
+                        sText = oPara.AppendText(dUmfang.ToString("0.00") & " m")
                         sText.CharacterFormat.FontName = "Calibri"
                         sText.CharacterFormat.FontSize = 10
                         sText.CharacterFormat.Bold = False
