@@ -417,6 +417,11 @@ Public Class clsFiles
 		Catch ex As Exception
 			_LastErrorMessage = ex.Message
 			ErrorMessages.Add(ex.Message)
+			Try
+				If zipOutputStream IsNot Nothing Then zipOutputStream.Dispose()
+			Catch
+			End Try
+			zipOutputStream = Nothing
 			If File.Exists(FileName) Then System.IO.File.Delete(FileName)
 			Return False
 		Finally
@@ -526,6 +531,11 @@ Public Class clsFiles
 		Catch ex As Exception
 			_LastErrorMessage = ex.Message
 			ErrorMessages.Add(ex.Message)
+			Try
+				If zipOutputStream IsNot Nothing Then zipOutputStream.Dispose()
+			Catch
+			End Try
+			zipOutputStream = Nothing
 			If File.Exists(FileName) Then System.IO.File.Delete(FileName)
 			Return False
 		Finally
