@@ -312,7 +312,7 @@ Public Class clsFilterField
             Case clsEnums.eDataType.eAuswahlID
                 If DataTable Is Nothing Then Return ""
                 If DisplayValue.Trim = "" Then Return ""
-                Dim oRow() As DataRow = DataTable.Select(ValueMember & "='" & DisplayValue.Trim.Replace("'", "''") & "'")
+                Dim oRow() As DataRow = DataTable.Select(DisplayMember & "='" & DisplayValue.Trim.Replace("'", "''") & "'")
                 If oRow Is Nothing Then Return ""
                 If oRow.Length = 0 Then Return ""
                 Return NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow(0).Item(ValueMember), "")
