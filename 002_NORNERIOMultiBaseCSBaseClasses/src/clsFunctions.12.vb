@@ -108,6 +108,7 @@ Partial Public Class clsFunctions
             Dim lstRegionen_Rec As List(Of String)
 
             lstRegionen_Rec = GetParentsGUIDsExt(Application, GUID_Ort_Internal, "")
+            lstRegionen_Rec.Reverse()
             For Each strRegion As String In lstRegionen_Rec
                 If lstRegionen.Contains(strRegion) = False Then lstRegionen.Insert(0, strRegion)
             Next
