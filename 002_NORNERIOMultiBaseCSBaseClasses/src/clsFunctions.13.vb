@@ -386,6 +386,8 @@ Partial Public Class clsFunctions
 
         If OnlyForOrt Then
             rSQL.Append("AND GUID_Ort= " & clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True) & " ")
+        ElseIf Parents_GUIDs.Trim = "" Then
+            rSQL.Append("AND GUID_Ort= " & clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True) & " ")
         Else
 
             rSQL.Append("AND (GUID_Ort IN (" & Parents_GUIDs & ") OR GUID_Ort= " & clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True) & ") ")
@@ -523,6 +525,7 @@ Partial Public Class clsFunctions
         Dim rZIP As New ZipFile(MBCXFileName)
 
         If rZIP Is Nothing Then Return ""
+        Try
 
         rZIP.Password = "<ZIP_PASSWORD>"
         Dim rZipEntry As ZipEntry
@@ -554,6 +557,9 @@ Partial Public Class clsFunctions
         Next
 
         Return ""
+        Finally
+            rZIP.Close()
+        End Try
 
     End Function
 
