@@ -16,6 +16,7 @@ Partial Public Class clsFunctions
 
     Public Function MBCXToDataBaseFile(MBCXFileName As String, Optional DataBaseFileName As String = "") As String
         Dim zipFile As New ZipFile(MBCXFileName)
+        Try
         Dim zipEntry As ZipEntry
         Dim zipInputStream As Stream
         Dim StreamBuffer As Byte() = New Byte(4095) {}
@@ -75,6 +76,9 @@ Partial Public Class clsFunctions
         zipFile.Close()
         zipFile = Nothing
         Return ""
+        Finally
+            If zipFile IsNot Nothing Then zipFile.Close()
+        End Try
     End Function
 
     Public Function GetDatumFromExcelString(
