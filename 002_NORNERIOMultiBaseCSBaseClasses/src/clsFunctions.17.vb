@@ -117,7 +117,7 @@ Partial Public Class clsFunctions
                     ' Coordinates are rounded to 4 decimals so tiny differences between data
                     ' sources do not count, e.g. 8.12344 and 8.12341 both become 8.1234.
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Daten) Then
-                        DblData = NORNERIO.Standard.BaseClasses.clsGlobalFunctions.CDbl_DE(Daten.Replace(".", ", "))
+                        DblData = NORNERIO.Standard.BaseClasses.clsGlobalFunctions.CDbl_DE(Daten.Replace(".", ","))
                         DblData = Math.Round(DblData, 4)
                         Daten = DblData.ToString
                     End If
@@ -195,7 +195,7 @@ Partial Public Class clsFunctions
                      "yMaxBBox".ToLower
                     Daten = clsGlobalFunctions.NZ(oDataRow_Source(ActualKey), "")
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Daten) Then
-                        DblData = NORNERIO.Standard.BaseClasses.clsGlobalFunctions.CDbl_DE(Daten.Replace(".", ", "))
+                        DblData = NORNERIO.Standard.BaseClasses.clsGlobalFunctions.CDbl_DE(Daten.Replace(".", ","))
                         DblData = Math.Round(DblData, 4)
                         Daten = DblData.ToString
                     End If
@@ -276,9 +276,9 @@ Partial Public Class clsFunctions
         End If
 
         If WKBData_Source.Trim <> WKBData_Target.Trim Then
-            ' This entry passes the source text before the target text, the reverse of the other
+            ' This entry passes the target text before the source text, like the other
             ' entries in this method.
-            ChangedItems.Add(New clsDataRowChangeItem(Table, "WKB", KeyFieldValue, WKBData_Source.Trim, WKBData_Target.Trim))
+            ChangedItems.Add(New clsDataRowChangeItem(Table, "WKB", KeyFieldValue, WKBData_Target.Trim, WKBData_Source.Trim))
         End If
 
         ' True only when no field and no geometry differs.
