@@ -113,7 +113,7 @@ Partial Public Class clsFunctions
                 ds = Nothing
 
                 SQL = "SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = '" & TableName.Replace("'", "''") & "'"
-                ds = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, SQL, 0, False, Nothing, True, 0)
+                ds = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, SQL, 0, False, Application.Database.OLEDBTransaction, True, 0)
                 If ds IsNot Nothing Then
                     For Each _DataRow As DataRow In ds.Tables(0).Rows
                         If (_DataRow("TABLE_NAME").ToString.ToUpper = TableName.ToUpper) = True Then
@@ -281,7 +281,7 @@ Partial Public Class clsFunctions
         End If
         If g IsNot Nothing Then
             ' Null Geometrien und Punkte auf 0.0 / 0.0 ausfiltern 
-            If g.AsText = "POINT(0.0000000000000000 0.0000000000000000)" Then g = Nothing
+            If TypeOf g Is Point AndAlso Not g.IsEmpty AndAlso g.Coordinate.X = 0.0# AndAlso g.Coordinate.Y = 0.0# Then g = Nothing
         End If
 
         Return g
@@ -342,7 +342,7 @@ Partial Public Class clsFunctions
             Case "Schweiz".ToLower, "Switzerland".ToLower
                 Return "Switzerland"
             Case "Dänemark".ToLower, "Danmark".ToLower
-                Return "Danmark"
+                Return "Denmark"
             Case "Niederlande".ToLower
                 Return "Netherlands"
             Case "Frankreich".ToLower
