@@ -118,9 +118,9 @@ Partial Public Class clsFunctions
                 value = GUID_Kopie
 
               Case "Jahr".ToLower().Trim()
-                ' The caller's Jahr_Target is written as given. Deletion and reading above use the
-                ' period end year instead.
-                value = CStr(Jahr_Target)
+                ' The target's period end year is written, the same year that deletion and reading
+                ' above use.
+                value = CStr(JahrTarget)
 
               Case "Date_Create".ToLower().Trim(), "Date_Changed".ToLower().Trim(), "Date_Insert".ToLower().Trim()
                 value = DateNow
@@ -167,7 +167,7 @@ Partial Public Class clsFunctions
           For Each Row_LRTBewertungenArten As DataRow In reader_LRTBewertungenArten.Tables(0).Rows
             strSQL.Clear()
             strSQL.Append("INSERT INTO tblFFHLRTBewertungArten (GUID_Bewertung,ID_LRTArt) VALUES (")
-            strSQL.Append(FormatGUID(GUID_Kopie, App.Database.OLEDBConnection, ",", True) & ",")
+            strSQL.Append(GUID_Kopie & ",")
             strSQL.Append(NZ(Row_LRTBewertungenArten("ID_LRTArt"), 0) & ")")
             App.NetObjects.Access.Execute(App.Database.OLEDBConnection, strSQL.ToString, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True)
           Next
