@@ -347,7 +347,7 @@ Partial Public Class clsFunctions
         dr = DataTable.Select(sb.ToString)
 
         For Each row As System.Data.DataRow In dr
-            sValue = CStr(row.Item(ValueMember))
+            sValue = CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row.Item(ValueMember), ""))
             If sValue.Trim = "" Then
                 Continue For
             Else
@@ -400,7 +400,7 @@ Partial Public Class clsFunctions
             sSystemCode = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDR.Item("SystemCode"), "").ToString.Trim
             iCount = StringCount(sSystemCode, ".")
             If iCount > iMax Then iMax = iCount
-            If iCount < iMin OrElse iMin = 0 Then iMin = iCount
+            If iCount < iMin OrElse dict_SystemCodesByCount.Count = 0 Then iMin = iCount
             If Not dict_SystemCodesByCount.ContainsKey(iCount) Then
                 ' diese Art haben wir mit dieser Anzahl des Systemcodes noch nicht, also Liste mit diesem Systemcode anlegen
                 oSystemCodesByCount = New List(Of String)
@@ -539,7 +539,7 @@ Partial Public Class clsFunctions
         sReturn = GetParameter(Cnn, Trans, flgField)
         If sReturn.Trim = "" Then Return New Date(1900, 1, 1)
 
-        Search = PortalID & "." & SurveyID & "." & Username.Trim.ToUpper
+        Search = PortalID & "." & SurveyID & "." & Username.Trim.ToUpper & ":"
         sSplit1 = sReturn.Split("|"c)
         For Each sText As String In sSplit1
             If sText.Trim.StartsWith(Search) Then
