@@ -57,7 +57,7 @@ Partial Public Class clsFunctions
     End Select
 
     sSQL.Append("SELECT tblArten.Art_Deutsch AS Art_Deutsch, tblArten.Art_Wissenschaftlich AS Art_Wissenschaftlich, tblArten.Autor AS Autor, tblArten.Art_User AS Art_User, tblArten.Art_Subgenus AS Art_Subgenus, ")
-    sSQL.Append("tblArten.RL20016 AS RL20016, tblArtenRLStand.RLStand20016 AS RLStandStand20016, tblArten.FFH AS FFH, tblArten.BNatSchG as BNatSchG, tblArten.SystemCode AS SystemCode, tblArten.ID_TaxaStatus AS ID_TaxaStatus, ")
+    sSQL.Append("tblArten.RL20016 AS RL20016, tblArtenRLStand.RLStand20016 AS RLStand20016, tblArten.FFH AS FFH, tblArten.BNatSchG as BNatSchG, tblArten.SystemCode AS SystemCode, tblArten.ID_TaxaStatus AS ID_TaxaStatus, ")
     If App.System.Bundesland <> eBundeslaender.Deutschland Then
       ' The state code becomes part of the column name, e.g. "RL" plus the code. A matching RL and
       ' RLStand column must exist in tblArten and tblArtenRLStand.
@@ -198,7 +198,7 @@ Partial Public Class clsFunctions
     If NZ(DS.Tables(0).Rows(0).Item("Secundum"), "").ToString.Trim <> "" Then
       DR = _DataTable_ArtData.NewRow
       DR.Item("Bezeichnung") = "Secundum"
-      If NZ(DS.Tables(0).Rows(0).Item("Autor"), "").ToString.Trim <> "" Then
+      If NZ(DS.Tables(0).Rows(0).Item("SecundumAutor"), "").ToString.Trim <> "" Then
         DR.Item("Wert") = NZ(DS.Tables(0).Rows(0).Item("Secundum"), "") & ", Autor: " & NZ(DS.Tables(0).Rows(0).Item("SecundumAutor"), "")
       Else
         DR.Item("Wert") = NZ(DS.Tables(0).Rows(0).Item("Secundum"), "")
