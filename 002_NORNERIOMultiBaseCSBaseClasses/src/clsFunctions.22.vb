@@ -119,7 +119,9 @@ Partial Public Class clsFunctions
 
         sqlBuilder.Clear()
         sqlBuilder.Append("SELECT tblFFHLRTArten.ID_LRTArt AS ID_LRTArt ")
-        sqlBuilder.Append(GetFFHLRTArtBasisSQL(App, ID_LRT, ID_LRTArtenliste, Jahr, Bundesland, BioGeoReg, ID_Art))
+        Dim BasisSQL As String = GetFFHLRTArtBasisSQL(App, ID_LRT, ID_LRTArtenliste, Jahr, Bundesland, BioGeoReg, ID_Art)
+        If BasisSQL = "" Then Return 0
+        sqlBuilder.Append(BasisSQL)
         ds = App.Database.GetDataset(sqlBuilder.ToString)
         If ds.Tables(0).Rows.Count = 0 Then
             ds.Dispose()
@@ -153,7 +155,9 @@ Partial Public Class clsFunctions
 
         sqlBuilder.Clear()
         sqlBuilder.Append("SELECT tblFFHLRTArten.ID_Art AS ID_Art, tblFFHLRTArten.ID_LRTArt AS ID_LRTArt, tblArten.Art_Deutsch AS Art_Deutsch, tblArten.Art_Wissenschaftlich AS Art_Wissenschaftlich, tblArten.Autor AS Autor, tblFFHLRTArten.Anzeigename AS Anzeigename, tblArten.BfN_Code AS BfN_Code ")
-        sqlBuilder.Append(GetFFHLRTArtBasisSQL(App, ID_LRT, ID_LRTArtenliste, Jahr, Bundesland, BioGeoReg, 0))
+        Dim BasisSQL As String = GetFFHLRTArtBasisSQL(App, ID_LRT, ID_LRTArtenliste, Jahr, Bundesland, BioGeoReg, 0)
+        If BasisSQL = "" Then BasisSQL = "FROM tblFFHLRTArten INNER JOIN tblArten ON tblFFHLRTArten.ID_Art = tblArten.ID_Art WHERE 1=0"
+        sqlBuilder.Append(BasisSQL)
         _DataTable_LRTArten = App.Database.GetDataset(sqlBuilder.ToString).Tables(0)
 
         GetFFHLRTArten = _DataTable_LRTArten
