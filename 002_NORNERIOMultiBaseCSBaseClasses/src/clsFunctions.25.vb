@@ -132,6 +132,7 @@ Partial Public Class clsFunctions
                             ' Values between -1 and 0 pass the check above and are raised to 0
                             ' here.
                             If dWert_Double < 0 Then dWert_Double = 0
+                            oRow.Item("Wert_Double") = dWert_Double
 
                             dBewertung = GetFFHBewertung(dWert_Double, Grenze_A, Grenze_C)
                         End If
