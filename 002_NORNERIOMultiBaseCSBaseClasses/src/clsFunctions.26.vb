@@ -106,7 +106,7 @@ Partial Public Class clsFunctions
             If GetFFHRowStatusIsFilled(DR) Then IDs.Add(NZ(DR("ID_KBS"), -1))
         Next
 
-        If IDs.Count = 0 Then Return New List(Of udtCheckFFHItems)
+        If IDs.Count = 0 Then Exit Function
 
         For Each DR As DataRow In DS.Tables(0).Rows
 
@@ -256,7 +256,7 @@ Partial Public Class clsFunctions
             If GetFFHRowStatusIsFilled(DR) Then IDs.Add(NZ(DR("ID_KBSLRT"), -1))
         Next
 
-        If IDs.Count = 0 Then Return New List(Of udtCheckFFHItems)
+        If IDs.Count = 0 Then Exit Function
 
         For Each DR As DataRow In DS.Tables(0).Rows
 
