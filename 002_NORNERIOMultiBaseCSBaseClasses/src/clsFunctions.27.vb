@@ -37,16 +37,16 @@ Partial Public Class clsFunctions
                     ' must already be a valid SQL list, for example 3,7,12. A blank or
                     ' whitespace-only value drops the add-in filter completely.
                     If ID_AddIn_IN_SQL.Trim = "" Then
-                        strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
+                        strSQL.Append("SELECT GUID_Ort FROM (SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                               " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
-                              " WHERE ROWNUM < 2" & _
-                              " ORDER BY tblGeometrie.Ortsbezeichnung,tblGeometrie.ID_Ort")
+                              " ORDER BY tblGeometrie.Ortsbezeichnung,tblGeometrie.ID_Ort)" & _
+                              " WHERE ROWNUM < 2")
                     Else
-                        strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
+                        strSQL.Append("SELECT GUID_Ort FROM (SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                               " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
-                              " WHERE ROWNUM < 2" & _
-                              " AND ID_AddIn IN (" & ID_AddIn_IN_SQL & ")" & _
-                              " ORDER BY tblGeometrie.Ortsbezeichnung,tblGeometrie.ID_Ort")
+                              " WHERE ID_AddIn IN (" & ID_AddIn_IN_SQL & ")" & _
+                              " ORDER BY tblGeometrie.Ortsbezeichnung,tblGeometrie.ID_Ort)" & _
+                              " WHERE ROWNUM < 2")
                     End If
 
                 ' MySQL has no TOP, so the row limit is written as LIMIT 1 at the end, after
@@ -100,16 +100,16 @@ Partial Public Class clsFunctions
                 ' row that was stored earliest.
                 Case Enums.eDBMS.eOracle
                     If ID_AddIn_IN_SQL.Trim = "" Then
-                        strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
+                        strSQL.Append("SELECT GUID_Ort FROM (SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                            " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
-                           " WHERE ROWNUM < 2" & _
-                           " ORDER BY tblGeometrie.GUID_Ort")
+                           " ORDER BY tblGeometrie.GUID_Ort)" & _
+                           " WHERE ROWNUM < 2")
                     Else
-                        strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
+                        strSQL.Append("SELECT GUID_Ort FROM (SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                            " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
-                           " WHERE ROWNUM < 2" & _
-                           " AND ID_AddIn IN (" & ID_AddIn_IN_SQL & ")" & _
-                           " ORDER BY tblGeometrie.GUID_Ort")
+                           " WHERE ID_AddIn IN (" & ID_AddIn_IN_SQL & ")" & _
+                           " ORDER BY tblGeometrie.GUID_Ort)" & _
+                           " WHERE ROWNUM < 2")
                     End If
 
                 Case Enums.eDBMS.eMySQL
@@ -208,18 +208,18 @@ Partial Public Class clsFunctions
             Select Case App.Database.DBMS
                 Case Enums.eDBMS.eOracle
                     If ID_AddIn_IN_SQL.Trim = "" Then
-                        strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
+                        strSQL.Append("SELECT GUID_Ort FROM (SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                     " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
-                                    " WHERE ROWNUM < 2" & _
-                                    " ORDER BY tblGeometrie.Ortsbezeichnung DESC,tblGeometrie.ID_Ort DESC")
+                                    " ORDER BY tblGeometrie.Ortsbezeichnung DESC,tblGeometrie.ID_Ort DESC)" & _
+                                    " WHERE ROWNUM < 2")
                     Else
                         ' As in the unfiltered case, the add-in list is inserted as given. It
                         ' must be a valid SQL list whose values match the ID_AddIn column.
-                        strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
+                        strSQL.Append("SELECT GUID_Ort FROM (SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                     " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
-                                    " WHERE ROWNUM < 2" & _
-                                    " AND ID_AddIn IN (" & ID_AddIn_IN_SQL & ")" & _
-                                    " ORDER BY tblGeometrie.Ortsbezeichnung DESC,tblGeometrie.ID_Ort DESC")
+                                    " WHERE ID_AddIn IN (" & ID_AddIn_IN_SQL & ")" & _
+                                    " ORDER BY tblGeometrie.Ortsbezeichnung DESC,tblGeometrie.ID_Ort DESC)" & _
+                                    " WHERE ROWNUM < 2")
                     End If
 
                 ' MySQL again puts LIMIT 1 after the descending ORDER BY instead of using TOP.
@@ -269,16 +269,16 @@ Partial Public Class clsFunctions
             Select Case App.Database.DBMS
                 Case Enums.eDBMS.eOracle
                     If ID_AddIn_IN_SQL.Trim = "" Then
-                        strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
+                        strSQL.Append("SELECT GUID_Ort FROM (SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                    " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
-                                   " WHERE ROWNUM < 2" & _
-                                   " ORDER BY tblGeometrie.GUID_Ort DESC")
+                                   " ORDER BY tblGeometrie.GUID_Ort DESC)" & _
+                                   " WHERE ROWNUM < 2")
                     Else
-                        strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
+                        strSQL.Append("SELECT GUID_Ort FROM (SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                    " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
-                                   " WHERE ROWNUM < 2" & _
-                                   " AND ID_AddIn IN (" & ID_AddIn_IN_SQL & ")" & _
-                                   " ORDER BY tblGeometrie.GUID_Ort DESC")
+                                   " WHERE ID_AddIn IN (" & ID_AddIn_IN_SQL & ")" & _
+                                   " ORDER BY tblGeometrie.GUID_Ort DESC)" & _
+                                   " WHERE ROWNUM < 2")
                     End If
 
 
