@@ -53,7 +53,7 @@ Partial Public Class clsFunctions
       For Each Parameter As String In strParameters
         ' The old entry for this key is left out and the new date is appended at the end, so each
         ' key appears only once.
-        If Parameter.Trim.StartsWith(strSearchFor) Then
+        If Parameter.Trim.StartsWith(strSearchFor & "::") Then
           'Do nothing because this is our parameter, will be added later!
         Else
           If Parameter.Trim = "" Then Continue For
