@@ -343,6 +343,7 @@ Partial Public Class clsFunctions
 			cmdMultiBaseCS = New SqlClient.SqlCommand("EXEC sp_addrolemember 'db_backupoperator','MultiBaseCS_HomeUser'", cnMultiBaseCS)
 			iAffected = cmdMultiBaseCS.ExecuteNonQuery
 
+			cnMultiBaseCS.Dispose()
 			Return True
 
 		Catch ex As Exception
@@ -433,12 +434,13 @@ Partial Public Class clsFunctions
 			cmdMultiBaseCS = New SqlClient.SqlCommand("CREATE TABLE MultiBaseCS_Home (ID INT)", cnMultiBaseCS)
 			iAffected = cmdMultiBaseCS.ExecuteNonQuery
 
+			cnMultiBaseCS.Dispose()
 			Return True
 
 		Catch ex As Exception
 
-			' Steps already executed are not undone. sErrorMsg keeps whatever the first,
-			' failed connection attempt wrote.
+			' Steps already executed are not undone. sErrorMsg receives the exception text.
+			sErrorMsg = ex.Message
 			If cnMultiBaseCS IsNot Nothing Then
 				cnMultiBaseCS.Dispose()
 				cnMultiBaseCS = Nothing
@@ -538,9 +540,12 @@ Partial Public Class clsFunctions
 			cmdMultiBaseCS = New SqlClient.SqlCommand("CREATE TABLE MultiBaseCS_BirdBaseBeringer (ID INT)", cnMultiBaseCS)
 			iAffected = cmdMultiBaseCS.ExecuteNonQuery
 
+			cnMultiBaseCS.Dispose()
 			Return True
 
 		Catch ex As Exception
+
+			sErrorMsg = ex.Message
 
 			If cnMultiBaseCS IsNot Nothing Then
 				cnMultiBaseCS.Dispose()
