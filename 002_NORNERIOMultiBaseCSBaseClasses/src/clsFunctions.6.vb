@@ -47,7 +47,7 @@ Partial Public Class clsFunctions
     SQL.Append("WHERE ")
     SQL.Append("tblDaten.ID_AddIn=" & 1 & " AND ")
     SQL.Append("(tblDaten.GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True) & " OR tblGeometrie.GUID_Parent=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True) & ") ")
-    ' Only the first row of this ordering is evaluated below.
+    ' Every row is evaluated below and the latest visit by year, month and day is kept.
     SQL.Append("ORDER BY Datum DESC, Monat DESC, Jahr DESC")
 
     DS = Application.Database.GetDataset(SQL.ToString)
@@ -57,14 +57,24 @@ Partial Public Class clsFunctions
     ' Day is taken only from Datum. If Datum is not a date, Day stays 0, so the month or year
     ' format is used. For example, Monat 3 and Jahr 2021 give "03/2021", and Datum 5 March 2021
     ' gives "05.03.2021".
-    If IsDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DS.Tables(0).Rows(0)("Datum"), "")) Then
-      Day = CDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DS.Tables(0).Rows(0)("Datum"), "")).Day
-      Month = CDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DS.Tables(0).Rows(0)("Datum"), "")).Month
-      Year = CDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DS.Tables(0).Rows(0)("Datum"), "")).Year
-    Else
-      Month = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DS.Tables(0).Rows(0)("Monat"), 0)
-      Year = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DS.Tables(0).Rows(0)("Jahr"), 0)
-    End If
+    For Each Row As DataRow In DS.Tables(0).Rows
+      Dim rowDay As Integer = 0
+      Dim rowMonth As Integer = 0
+      Dim rowYear As Integer = 0
+      If IsDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Row("Datum"), "")) Then
+        rowDay = CDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Row("Datum"), "")).Day
+        rowMonth = CDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Row("Datum"), "")).Month
+        rowYear = CDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Row("Datum"), "")).Year
+      Else
+        rowMonth = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Row("Monat"), 0)
+        rowYear = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Row("Jahr"), 0)
+      End If
+      If CLng(rowYear) * 10000 + rowMonth * 100 + rowDay > CLng(Year) * 10000 + Month * 100 + Day Then
+        Day = rowDay
+        Month = rowMonth
+        Year = rowYear
+      End If
+    Next
     DS.Dispose()
     DS = Nothing
     If (Day = 0) AndAlso (Month = 0) AndAlso (Year = 0) Then Return ""
@@ -110,11 +120,11 @@ Partial Public Class clsFunctions
         ' A missing Gueltig_Ab converts to Date.MinValue. It is then treated as 1753-01-01, so
         ' an open start excludes only dates before 1753.
         DateFrom = CDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_DataTable_Biberrevierdetails.Rows(i)("Gueltig_Ab"), Nothing))
-        If DateFrom.ToString = "01.01.0001 00:00:00" Then DateFrom = New Date(1753, 1, 1)
+        If DateFrom = Date.MinValue Then DateFrom = New Date(1753, 1, 1)
         DateUntil = CDate(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_DataTable_Biberrevierdetails.Rows(i)("Gueltig_Bis"), Nothing))
         ' A missing Gueltig_Bis counts as today. Such a row is removed when Datum lies in the
         ' future.
-        If DateUntil.ToString = "01.01.0001 00:00:00" Then DateUntil = Now.Date
+        If DateUntil = Date.MinValue Then DateUntil = Now.Date
         If DateFrom > Datum.Value OrElse DateUntil < Datum.Value Then
           _DataTable_Biberrevierdetails.Rows.RemoveAt(i)
           Continue For
@@ -209,7 +219,7 @@ Partial Public Class clsFunctions
         End If
 
         If Application.Optionen.LocalizationSettings.GMap_MaxKachelCount > 0 AndAlso Application.Map.GMap_UseDataMaintenance Then
-          SQL = "DELETE FROM GMapNETcache WHERE InsertDate < (SELECT MIN (B.InsertDate) FROM (SELECT A.InsertDate FROM (SELECT InsertDate FROM GMAPNETCACHE ORDER BY InsertDate DESC) A WHERE ROWNUM < " & Application.Optionen.LocalizationSettings.GMap_MaxKachelCount & ") B)"
+          SQL = "DELETE FROM GMapNETcache WHERE InsertDate < (SELECT MIN (B.InsertDate) FROM (SELECT A.InsertDate FROM (SELECT InsertDate FROM GMAPNETCACHE ORDER BY InsertDate DESC) A WHERE ROWNUM <= " & Application.Optionen.LocalizationSettings.GMap_MaxKachelCount & ") B)"
           Application.ErrorDebugInfo = SQL
           Application.NetObjects.Access.Execute(DBConnection, SQL, Application.Database.CommandTimeOut, Nothing, True)
         End If
