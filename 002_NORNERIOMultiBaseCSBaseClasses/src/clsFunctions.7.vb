@@ -241,7 +241,7 @@ Partial Public Class clsFunctions
                     ' With Flag_Begruendung set, the user picks A/B/C for the rating directly.
                     ' Without it, the value dropdown lists the texts of columns A, B and C,
                     ' and the rating follows from the chosen text.
-                    If CBool(NZ(oRow.Cells("Flag_Begruendung").Value, "")) = True Then
+                    If CBool(NZ(oRow.Cells("Flag_Begruendung").Value, 0)) = True Then
 
                         Select Case NZ(oRow.Cells("Bewertung_Grid").Value, "")
                             Case 1
