@@ -217,7 +217,7 @@ Partial Public Class clsFunctions
                     ' With Flag_Begruendung the grade itself is chosen from A, B, C. Without
                     ' it, the value is chosen from the option texts and the grade follows from
                     ' the match.
-                    If NZ(oRow.Cells("Flag_Begruendung").Value, "") Then
+                    If CBool(NZ(oRow.Cells("Flag_Begruendung").Value, 0)) Then
                         Select Case NZ(oRow.Cells("Bewertung_Grid").Value, "")
                             Case 1
                                 BewertungD = "A"
