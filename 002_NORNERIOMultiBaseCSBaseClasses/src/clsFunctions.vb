@@ -273,9 +273,9 @@ Partial Public Class clsFunctions
                 Return False
         End Select
 
-        ' The schema is kept ending in a dot so it can be put straight in front of the table
-        ' name.
-        If SchemaName.EndsWith(".") = False Then SchemaName = SchemaName & "."
+        ' A non-empty schema is kept ending in a dot so it can be put straight in front of the
+        ' table name.
+        If SchemaName.Trim <> "" AndAlso SchemaName.EndsWith(".") = False Then SchemaName = SchemaName & "."
 
         If SchemaName.Trim <> "" Then
             TableName_Full = SchemaName & TableName.Trim
@@ -519,7 +519,7 @@ Partial Public Class clsFunctions
         ' set counts as success.
         If oFeatureSet.Features.Count = 0 Then Return True
 
-        ' At this point SchemaName already ends with a dot, and TableName is passed untrimmed.
+        ' At this point SchemaName is empty or ends with a dot, and TableName is passed untrimmed.
         Return InsertFeatureSetToTable(Application, oFeatureSet, oCnn, DBMS, TableName, SchemaName, PrimaryKeyFieldName,
                                        PrimaryKeyFieldDataType, HasGeometrie, EPSG)
 
