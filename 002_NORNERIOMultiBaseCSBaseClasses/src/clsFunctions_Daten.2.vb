@@ -48,10 +48,9 @@ Partial Public Class clsFunctions
         End Select
 
         ' At the lowest matching record, the result falls back to the first record instead of
-        ' staying empty. This call passes an empty quality filter, so ID_Qualitaet_In_SQL does not
-        ' apply to the fallback.
+        ' staying empty. The quality filter and add-in setting are passed on to the fallback.
         If GUID_Daten.Trim = "" Then
-            GUID_Daten = GetGUID_Daten_First(App, "", True)
+            GUID_Daten = GetGUID_Daten_First(App, ID_Qualitaet_In_SQL, ExcludeAddInData)
         End If
 
         Return GUID_Daten
