@@ -488,7 +488,8 @@ Public Class clsFundpunkt
     If Not _CoordSys.IsEqual(CoordSysWGS.PROJ4String) Then
       Dim C As New NetTopologySuite.Geometries.Coordinate(_X, _Y)
       If _Proj.ProjectPoint(C, CoordSysWGS.PROJ4String, PROJ4) Then
-        RefSystem = _CoordSys
+        RefSystem = New clsCoordinateSystem
+        RefSystem.FromPROJ4String(PROJ4)
         Return C
       Else
         ' On a failed projection RefSystem is left as passed in.
@@ -580,6 +581,7 @@ Public Class clsFundpunkt
     If PROJ4 = "" Then PROJ4 = CoordSysWGS.PROJ4String
 
     Dim RasterItem As clsRasterItem = _GISFunctions.GetTK25Item(_X, _Y, CoordSysWGS.PROJ4String)
+    If RasterItem Is Nothing Then Return Nothing
     Dim RasterValue As Integer = RasterItem.GetRasterValue(_X, _Y, CoordSysWGS.PROJ4String, Length, 1)
     Dim p As NetTopologySuite.Geometries.Coordinate = RasterItem.GetRasterCenter(RasterValue, PROJ4)
     Return p
@@ -602,6 +604,7 @@ Public Class clsFundpunkt
     If PROJ4 = "" Then PROJ4 = CoordSysWGS.PROJ4String
 
     Dim RasterItem As clsRasterItem = _GISFunctions.GetLAEA10Item(_X, _Y, CoordSysWGS.PROJ4String)
+    If RasterItem Is Nothing Then Return Nothing
     Dim RasterValue As Integer = RasterItem.GetRasterValue(_X, _Y, CoordSysWGS.PROJ4String, Length, 1)
     Dim p As NetTopologySuite.Geometries.Coordinate = RasterItem.GetRasterCenter(RasterValue, PROJ4)
     Return p
