@@ -569,7 +569,9 @@ Public Class clsGroupList
       End With
     End If
 
+    _WorkState = eWorkState.InProgress
     Ergebnis = DoWorkInt()
+    _WorkState = eWorkState.NoWork
 
     If ShowProgressPrivate = True Then
       If Not ProgressStyle Is Nothing Then
@@ -654,6 +656,11 @@ Public Class clsGroupList
 
     Next Index
 
+    If _WorkState = eWorkState.CancelQuestioned Then
+      _WorkState = eWorkState.NoWork
+      Return False
+    End If
+
     Return True
   End Function
 
@@ -705,8 +712,8 @@ Public Class clsGroupList
       RaiseEvent WorkStep()
 
       If _WorkState = eWorkState.CancelQuestioned Then
-        _WorkState = eWorkState.NoWork
         RaiseEvent WorkCanceled()
+        Exit Sub
       End If
 
       IDArt = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DataRow.Item("ID_Art"), 0)
@@ -879,6 +886,8 @@ Public Class clsGroupList
         If IDArtFamily > 0 Then
           NewFamily = Application.NetObjects.ArtData.ArtData(IDArtFamily).DisplayText
         End If
+      Else
+        Continue For
       End If
 
       ' Existing items are taken out here and put back under the same key at the end of the loop,
@@ -968,6 +977,7 @@ Public Class clsGroupList
       ' This puts the item back, whether it is new or was removed above. Each DoWork call adds to
       ' the _GroupListItems already present, so counts from earlier runs remain.
       _GroupListItems.Add(NewKey, GroupListItem)
+      _ItemIndex = -1
 
 
     Next DataRow
