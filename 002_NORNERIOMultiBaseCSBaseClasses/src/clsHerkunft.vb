@@ -494,9 +494,9 @@ Public Class clsHerkunft
         Select Case _App.Database.DBMS
             Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                 ' GROSS KLEIN Schreibung wird nicht beachtet
-                _ID_Herkunft = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Herkunft", "tblHerkunft", "LTRIM(RTRIM(UPPER(Herkunft))) LIKE UPPER(" & FormatValue(Herkunft.Trim, True, True, "", _App.Database.DBMS) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
+                _ID_Herkunft = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Herkunft", "tblHerkunft", "LTRIM(RTRIM(UPPER(Herkunft)))=UPPER(" & FormatValue(Herkunft.Trim, True, True, "", _App.Database.DBMS) & ") AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
             Case Else
-                _ID_Herkunft = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Herkunft", "tblHerkunft", "LTRIM(RTRIM(Herkunft)) LIKE " & FormatValue(Herkunft.Trim, True, True, "", _App.Database.DBMS), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
+                _ID_Herkunft = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Herkunft", "tblHerkunft", "LTRIM(RTRIM(Herkunft))=" & FormatValue(Herkunft.Trim, True, True, "", _App.Database.DBMS) & " AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
         End Select
         _GUID_Herkunft = ""
 
