@@ -302,15 +302,15 @@ Partial Public Class clsBirdBaseBeobachtung
             End If
             tmpRow = _DataTableAlias.NewRow
             With tmpRow
-                ' The display text is built from the alias ring, while the Zentrale, Ringserie
-                ' and Ringnummer columns take the non-alias fields. Example: alias parts "A",
-                ' "B", "123" give "A B 123".
+                ' The display text and the Zentrale, Ringserie and Ringnummer columns are built
+                ' from the alias ring, so DeleteAlias finds an unsaved alias by them. Example:
+                ' alias parts "A", "B", "123" give "A B 123".
                 .Item("RingnummerText") = tmpKVP.Value.Alias_Zentrale & " " &
                                           tmpKVP.Value.Alias_Ringserie & " " &
                                           tmpKVP.Value.Alias_Ringnummer
-                .Item("Zentrale") = tmpKVP.Value.Zentrale
-                .Item("Ringserie") = tmpKVP.Value.Ringserie
-                .Item("Ringnummer") = tmpKVP.Value.Ringnummer
+                .Item("Zentrale") = tmpKVP.Value.Alias_Zentrale
+                .Item("Ringserie") = tmpKVP.Value.Alias_Ringserie
+                .Item("Ringnummer") = tmpKVP.Value.Alias_Ringnummer
                 .Item("ID_AliasTyp") = tmpKVP.Value.ID_AliasTyp
                 .Item("AliasTyp") = tmpKVP.Value.AliasTyp
                 ' GUID columns are strings in FormatGUID_Std form, which is the same form the
