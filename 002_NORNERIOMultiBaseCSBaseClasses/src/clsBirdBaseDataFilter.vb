@@ -348,7 +348,7 @@ Public Class clsBirdBaseDataFilter
                         ' Erfassungsdatum mode sorts by Date_Create first and uses
                         ' RingnummerText as the tie-break. Rows entered at the same time stay
                         ' in a stable order.
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND RingnummerText IN ("
                         strSQL += "SELECT RingnummerText FROM tblDaten WHERE NOT Ringnummer IS NULL AND NOT Zentrale IS NULL AND NOT Ringserie IS NULL AND ID_AddIn=" & 14
@@ -356,7 +356,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL = "SELECT * FROM (" & strSQL & " ORDER BY Date_Create,RingnummerText) WHERE ROWNUM < 2"
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND RingnummerText IN ("
                         strSQL += "SELECT RingnummerText FROM tblDaten WHERE NOT Ringnummer IS NULL AND NOT Zentrale IS NULL AND NOT Ringserie IS NULL AND ID_AddIn=" & 14
@@ -365,7 +365,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += " ORDER BY Date_Create,RingnummerText LIMIT 1"
 
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT TOP (1) Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND RingnummerText IN ("
                         strSQL += "SELECT RingnummerText FROM tblDaten WHERE NOT Ringnummer IS NULL AND NOT Zentrale IS NULL AND NOT Ringserie IS NULL AND Ringnummer <> '' AND Zentrale <> '' AND Ringserie <> '' AND ID_AddIn=" & 14
@@ -373,7 +373,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL += " ORDER BY Date_Create,RingnummerText"
                     Case Else
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT TOP 1 Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND RingnummerText IN ("
                         strSQL += "SELECT RingnummerText FROM tblDaten WHERE NOT Ringnummer IS NULL AND NOT Zentrale IS NULL AND NOT Ringserie IS NULL AND Ringnummer <> '' AND Zentrale <> '' AND Ringserie <> '' AND ID_AddIn=" & 14
@@ -513,7 +513,7 @@ Public Class clsBirdBaseDataFilter
             Case eBatBaseSortModus.Erfassungsdatum
                 Select Case _App.Database.DBMS
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND RingnummerText IN ("
                         strSQL += "SELECT RingnummerText FROM tblDaten WHERE NOT Ringnummer IS NULL AND NOT Zentrale IS NULL AND NOT Ringserie IS NULL AND ID_AddIn=" & 14
@@ -521,7 +521,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL = "SELECT * FROM (" & strSQL & " ORDER BY Date_Create DESC,RingnummerText DESC) WHERE ROWNUM < 2"
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND RingnummerText IN ("
                         strSQL += "SELECT RingnummerText FROM tblDaten WHERE NOT Ringnummer IS NULL AND NOT Zentrale IS NULL AND NOT Ringserie IS NULL AND ID_AddIn=" & 14
@@ -529,7 +529,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL += " ORDER BY Date_Create DESC,RingnummerText DESC LIMIT 1"
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT TOP (1) Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND RingnummerText IN ("
                         strSQL += "SELECT RingnummerText FROM tblDaten WHERE NOT Ringnummer IS NULL AND NOT Zentrale IS NULL AND NOT Ringserie IS NULL AND Ringnummer <> '' AND Zentrale <> '' AND Ringserie <> '' AND ID_AddIn=" & 14
@@ -537,7 +537,7 @@ Public Class clsBirdBaseDataFilter
                         strSQL += ")"
                         strSQL += " ORDER BY Date_Create DESC,RingnummerText DESC"
                     Case Else
-                        If _Sort_Current_Datum Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
+                        If _Sort_Current_Date_Create Is Nothing Then _Sort_Current_Date_Create = #1900-1-1#
                         strSQL = "SELECT TOP 1 Zentrale AS Zentrale,Ringserie AS Ringserie,Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
                         strSQL += " AND RingnummerText IN ("
                         strSQL += "SELECT RingnummerText FROM tblDaten WHERE NOT Ringnummer IS NULL AND NOT Zentrale IS NULL AND NOT Ringserie IS NULL AND Ringnummer <> '' AND Zentrale <> '' AND Ringserie <> '' AND ID_AddIn=" & 14

@@ -908,9 +908,9 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 				dblEntfernung = Application.NetObjects.GISFunctions.GetLengthFromWGS84(dbl_BeringungX, dbl_BeringungY, dbl_LastLongitude, dbl_LastLatitude)
 			End If
 
-			' A previous coordinate of exactly 0 counts as missing. The row then keeps ww distance
-			' 0 and an empty direction.
-			If dbl_LastX <> 0 AndAlso dbl_LastY <> 0 Then
+			' A previous or current coordinate of exactly 0 counts as missing. The row then keeps ww
+			' distance 0 and an empty direction.
+			If dbl_LastX <> 0 AndAlso dbl_LastY <> 0 AndAlso dbl_LastLongitude <> 0 AndAlso dbl_LastLatitude <> 0 Then
 				dblEntfernungLastFund = Application.NetObjects.GISFunctions.GetLengthFromWGS84(dbl_LastX, dbl_LastY, dbl_LastLongitude, dbl_LastLatitude)
 			End If
 
@@ -925,7 +925,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 				strFlugrichtungVorfund = GetFlugrichtung(dbl_BeringungX, dbl_BeringungY, dbl_LastLongitude, dbl_LastLatitude)
 			End If
 
-			If dbl_LastX <> 0 AndAlso dbl_LastY <> 0 Then
+			If dbl_LastX <> 0 AndAlso dbl_LastY <> 0 AndAlso dbl_LastLongitude <> 0 AndAlso dbl_LastLatitude <> 0 Then
 				strFlugrichtungLetzterFund = GetFlugrichtung(dbl_LastX, dbl_LastY, dbl_LastLongitude, dbl_LastLatitude)
 			End If
 
@@ -1258,9 +1258,9 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 	End Function
 
 	''' <summary>
-	''' Works through invalid records in batches of 5000 until none are left. The loop ends only
-	''' when the query returns no rows, so each processed ring must leave its records with
-	''' Flag_DataValid=1.
+	''' Works through invalid records in batches of 5000 until none are left. The loop ends when
+	''' the query returns no rows, or when a batch holds only rings already processed in this call
+	''' (their records kept Flag_DataValid=0).
 	''' </summary>
 	Public Function UpdateZusatzDataNonValid(Optional ByVal ShowProgress As Boolean = False, Optional ByVal UpdateChangeDate As Boolean = True, Optional ByVal oProgress As NORNERIO.Standard.Components.Forms.frmProgress = Nothing,
 														  Optional ByVal WhereClause As String = "", Optional ByVal MaxItems As Integer = 0) As Boolean
@@ -1273,6 +1273,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 		Dim c1 As Integer = 0
 		Dim intCount As Integer
 		Dim lst_BearbeiteteRingnummern As New List(Of String)
+		Dim bln_NeueRingnummer As Boolean = False
 
 		If WhereClause.Trim <> "" Then
 			intCount = Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDatenZusatz INNER JOIN tblDaten ON tblDatenzusatz.GUID_Daten=tblDaten.GUID_Daten",
@@ -1365,6 +1366,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 				' And does not short-circuit, so later rings are still processed after a failure.
 				' rc only records that one of them failed.
 				rc = rc And UpdateZusatzDataRingnummer(CStr(NZ(dr("Zentrale"), "")), CStr(NZ(dr("Ringserie"), "")), CStr(NZ(dr("Ringnummer"), "")))
+				bln_NeueRingnummer = True
 				lst_BearbeiteteRingnummern.Add(strItem)
 
 				If _IsCanceled Then
@@ -1396,6 +1398,8 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 				Application.Database.OLEDBTransaction, True)
 
 			RaiseEvent LogAction("Datenpflege: DoWork_BirdBase (" & c1 & " Ringnummern bearbeitet)")
+			If Not bln_NeueRingnummer Then Exit Do
+			bln_NeueRingnummer = False
 		Loop
 		Return rc
 	End Function

@@ -121,7 +121,7 @@ Public Class clsBirdBaseReferenceMapping
         ' → IBRA Tab "Accuracies" [11] 
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=79")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_BStatus1.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_BStatus1.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
@@ -135,7 +135,7 @@ Public Class clsBirdBaseReferenceMapping
         ' (odern falsch erfasste Tab "Species"?)
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=80")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_BStatus2.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_BStatus2.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
@@ -148,7 +148,7 @@ Public Class clsBirdBaseReferenceMapping
         ' → IBRA Tab "OtherRingAttachments" [27] 
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=81")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_BStatus3.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_BStatus3.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
@@ -161,7 +161,7 @@ Public Class clsBirdBaseReferenceMapping
         ' → IBRA Tab "PopulationsSubPopulations" [50] 
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=82")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_BStatus4.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_BStatus4.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
@@ -174,7 +174,7 @@ Public Class clsBirdBaseReferenceMapping
         ' → IBRA Tab "ref_RingFates" [20] 
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=85")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_Fundstatus.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_Fundstatus.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
@@ -185,7 +185,7 @@ Public Class clsBirdBaseReferenceMapping
         ' Fundzustand
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=73")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_Fundzustand.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_Fundzustand.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
@@ -198,7 +198,7 @@ Public Class clsBirdBaseReferenceMapping
         ' → IBRA Tab "AttachmentCategories" [7] 
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=83")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_Sonderkennzeichen_Art.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_Sonderkennzeichen_Art.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
@@ -210,7 +210,7 @@ Public Class clsBirdBaseReferenceMapping
         ' → IBRA Tab "OtherRingAtt" [234] 
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=84")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_Sonderkennzeichen_Inhalt.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_Sonderkennzeichen_Inhalt.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 
@@ -222,7 +222,7 @@ Public Class clsBirdBaseReferenceMapping
         ' → IBRA Tab "CheckTypes" [3] 
         With _App.Database.GetDataset("SELECT ID_URef AS ID_URef,BirdBase AS BirdBase FROM tblUserRefList WHERE ID_UF=86")
             For Each cRow As DataRow In .Tables(0).Rows
-                If _Mapping_VerifikationRingNummer.ContainsKey(NZ(cRow.Item("BirdBase"), "")) = True Then
+                If _Mapping_VerifikationRingNummer.ContainsKey(NZ(cRow.Item("BirdBase"), "").ToString.ToUpper.Trim) = True Then
                     Continue For
                 End If
 

@@ -677,7 +677,7 @@ Public Class clsBrief
         _Adressat = _Adressat.Replace(vbCrLf, ", ")
         _Adressat = _Adressat.Replace(vbCr, "")
         _Adressat = _Adressat.Replace(vbLf, "")
-        _Adressat = _Adressat.Replace(PDFDocument.Briefkopf.Anschrift.Anrede & ", ", PDFDocument.Briefkopf.Anschrift.Anrede & " ")
+        If Not String.IsNullOrEmpty(PDFDocument.Briefkopf.Anschrift.Anrede) Then _Adressat = _Adressat.Replace(PDFDocument.Briefkopf.Anschrift.Anrede & ", ", PDFDocument.Briefkopf.Anschrift.Anrede & " ")
         _Adressat = _Adressat.Trim
         _HasChanges = True
         SetPDFDocument_Import = Store()
