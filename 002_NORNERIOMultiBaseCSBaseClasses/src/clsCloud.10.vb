@@ -132,6 +132,7 @@ Partial Public Class clsCloud
 
                         ' reset lock status
                         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True) & " AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", _CommandTimeOut, _App.Database.OLEDBTransaction)
+                        Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True))
                         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
 
                         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM " & CloudDependentTable.TableName & " WHERE " & CloudDependentTable.Parent_GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
@@ -139,7 +140,7 @@ Partial Public Class clsCloud
                         MasterGUID.Add(sThisGUID)
 
                         ' restore lock status
-                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
+                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True) & sKeepOff, _CommandTimeOut, _App.Database.OLEDBTransaction)
 
                     End If
                 End If
@@ -226,6 +227,7 @@ EmptyRecord:
 
                 ' reset lock status
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True) & " AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", _CommandTimeOut, _App.Database.OLEDBTransaction)
+                Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True))
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
 
                 Dim oCommand As OleDbCommand
@@ -340,7 +342,7 @@ EmptyRecord:
                 oCommand.ExecuteNonQuery()
 
                 ' restore lock status
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True) & sKeepOff, _CommandTimeOut, _App.Database.OLEDBTransaction)
 
             Catch ex As Exception
                 If _App.Database.HasTransaction() Then

@@ -374,7 +374,7 @@ Partial Public Class clsCloud
                                                 End If
                                             Case "Int".ToLower, "Int32".ToLower
                                                 sValue = DataRow(col.ColumnName).ToString.Replace(",", ".")
-                                            Case "Double".ToLower, "Single".ToLower
+                                            Case "Double".ToLower, "Single".ToLower, "Decimal".ToLower
                                                 sValue = DataRow(col.ColumnName).ToString.Replace(",", ".")
                                             Case "guid".ToLower
                                                 sValue = FormatGUID(DataRow(col.ColumnName).ToString, _App.Database.OLEDBConnection, ",", True)
@@ -411,7 +411,7 @@ Partial Public Class clsCloud
                     oCommand.ExecuteNonQuery()
 
                     If OrtGUID.Trim <> "" Then
-                        UpdateGeometry(OrtGUID, sBuffer)
+                        If Not UpdateGeometry(OrtGUID, sBuffer) Then Throw New Exception("Binärdaten konnten nicht geschrieben werden.")
                     End If
 
                 Catch ex As Exception
@@ -447,7 +447,7 @@ Partial Public Class clsCloud
                         sValue = "-#-#-#-#-"
 
                         Select Case col.ColumnName.ToUpper
-                            Case CloudTable.GUID_FieldName.ToUpper, "ID_Cloud".ToUpper, CloudTable.ID_FieldName.ToUpper, "Flag_Visible".ToUpper, "Flag_LastImport".ToUpper, "xRef".ToUpper, "yRef".ToUpper, "sFeature".ToUpper, "UpdateRef".ToUpper, "Rechtswert".ToUpper, "Hochwert".ToUpper, "GEOM".ToUpper, "oGeoemtry".ToUpper
+                            Case CloudTable.GUID_FieldName.ToUpper, "ID_Cloud".ToUpper, CloudTable.ID_FieldName.ToUpper, "Flag_Visible".ToUpper, "Flag_LastImport".ToUpper, "xRef".ToUpper, "yRef".ToUpper, "sFeature".ToUpper, "UpdateRef".ToUpper, "Rechtswert".ToUpper, "Hochwert".ToUpper, "GEOM".ToUpper, "oGeometrie".ToUpper
                                 sValue = "-#-#-#-#-"
 
                             Case "Date_Changed".ToUpper
@@ -518,7 +518,7 @@ Partial Public Class clsCloud
                                                 End If
                                             Case "Int".ToLower, "Int32".ToLower
                                                 sValue = DataRow(col.ColumnName).ToString.Replace(",", ".")
-                                            Case "Double".ToLower, "Single".ToLower
+                                            Case "Double".ToLower, "Single".ToLower, "Decimal".ToLower
                                                 sValue = DataRow(col.ColumnName).ToString.Replace(",", ".")
                                             Case "guid".ToLower
                                                 sValue = FormatGUID(DataRow(col.ColumnName).ToString, _App.Database.OLEDBConnection, ",", True)
@@ -563,7 +563,7 @@ Partial Public Class clsCloud
                     oCommand.ExecuteNonQuery()
 
                     If OrtGUID.Trim <> "" Then
-                        UpdateGeometry(OrtGUID, sBuffer)
+                        If Not UpdateGeometry(OrtGUID, sBuffer) Then Throw New Exception("Binärdaten konnten nicht geschrieben werden.")
                     End If
 
                 Catch ex As Exception

@@ -175,6 +175,22 @@ Public Class clsCloudFunctions
     _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
   End Sub
 
+  ''' <summary>
+  ''' Of the tblLockStatus rows that match Condition, those whose lock is switched off
+  ''' (ID_LockType 0, the type kept in ID_LockType_Tmp), as " AND NOT GUID_Item IN (...)"; "" when
+  ''' there is none. Asked before locks are cleared for a write and added to the statement that
+  ''' puts the types back, it keeps a switched-off lock off and its type kept.
+  ''' </summary>
+  Private Function SkipSwitchedOffLocks(ByVal Condition As String) As String
+    Dim sList As New System.Text.StringBuilder
+    For Each oRow As DataRow In _App.Database.GetDataset("SELECT GUID_Item FROM tblLockStatus WHERE (" & Condition & ") AND ID_LockType = 0 AND ID_LockType_Tmp > 0").Tables(0).Rows
+      If sList.Length > 0 Then sList.Append(",")
+      sList.Append(Standard.Components.clsGlobalFunctions.FormatGUID(oRow("GUID_Item").ToString, _App.Database.OLEDBConnection))
+    Next
+    If sList.Length = 0 Then Return ""
+    Return " AND NOT GUID_Item IN (" & sList.ToString & ")"
+  End Function
+
 #End Region
 
 #Region "Public Functions"
@@ -1561,33 +1577,35 @@ Public Class clsCloudFunctions
 
           ' A NULL binary in the cloud never clears a local binary, because Nothing is not
           ' written.
+          Dim BinaryOK As Boolean = True
           Select Case CloudTable.CloudTable
             Case eCloudTables.tblGeometrie
-              UpdateGeometry(strParentGUID, oWKB)
+              BinaryOK = UpdateGeometry(strParentGUID, oWKB)
 
             Case eCloudTables.tblUser
-              UpdateUserBinaryValue(strGUID_User, "UserGroup", oUserGroup)
-              UpdateUserBinaryValue(strGUID_User, "UserPassword", oUserPassword)
-              UpdateUserBinaryValue(strGUID_User, "UseLogin", oUseLogin)
-              UpdateUserBinaryValue(strGUID_User, "Export", oExport)
-              UpdateUserBinaryValue(strGUID_User, "ExportMBCS", oExportMBCS)
-              UpdateUserBinaryValue(strGUID_User, "Import", oImport)
-              UpdateUserBinaryValue(strGUID_User, "FFHMonitoring", oFFHMonitoring)
-              UpdateUserBinaryValue(strGUID_User, "MaxListe", oMaxListe)
-              UpdateUserBinaryValue(strGUID_User, "NoIntern", oNoIntern)
-              UpdateUserBinaryValue(strGUID_User, "OnlyProtect", oOnlyProtect)
-              UpdateUserBinaryValue(strGUID_User, "ChangePassword", oChangePassword)
-              UpdateUserBinaryValue(strGUID_User, "CloudUser", oCloudUser)
-              UpdateUserBinaryValue(strGUID_User, "SQLSelect", oSQLSelect)
-              UpdateUserBinaryValue(strGUID_User, "SQLUpdate", oSQLUpdate)
-              UpdateUserBinaryValue(strGUID_User, "NoFalse", oNoFalse)
-              UpdateUserBinaryValue(strGUID_User, "UseHerkuenfte", oUseHerkuenfte)
-              UpdateUserBinaryValue(strGUID_User, "Herkuenfte", oHerkuenfte)
-              UpdateUserBinaryValue(strGUID_User, "DisableUserSQL", oDisableUserSQL)
-              UpdateUserBinaryValue(strGUID_User, "DisableHerausgabe", oDisableHerausgabe)
-              UpdateUserBinaryValue(strGUID_User, "EditKorrekturItems", oEditKorrekturItems)
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "UserGroup", oUserGroup) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "UserPassword", oUserPassword) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "UseLogin", oUseLogin) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "Export", oExport) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "ExportMBCS", oExportMBCS) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "Import", oImport) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "FFHMonitoring", oFFHMonitoring) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "MaxListe", oMaxListe) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "NoIntern", oNoIntern) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "OnlyProtect", oOnlyProtect) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "ChangePassword", oChangePassword) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "CloudUser", oCloudUser) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "SQLSelect", oSQLSelect) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "SQLUpdate", oSQLUpdate) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "NoFalse", oNoFalse) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "UseHerkuenfte", oUseHerkuenfte) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "Herkuenfte", oHerkuenfte) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "DisableUserSQL", oDisableUserSQL) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "DisableHerausgabe", oDisableHerausgabe) AndAlso BinaryOK
+              BinaryOK = UpdateUserBinaryValue(strGUID_User, "EditKorrekturItems", oEditKorrekturItems) AndAlso BinaryOK
           End Select
 
+          If Not BinaryOK Then Throw New Exception("Binärdaten konnten nicht geschrieben werden.")
 
           oRowID = oDatasetIDs.Tables(0).NewRow()
 
@@ -1759,6 +1777,7 @@ Public Class clsCloudFunctions
     Dim strValue As String
     Dim strField As String
     Dim strDaten As String = ""
+    Dim sKeepOff As String = ""
 
     Const DeleteMarker As String = "-#-#-#-#-"
 
@@ -1888,6 +1907,9 @@ Public Class clsCloudFunctions
       If CanDisableLockStatus Then
         'LockStatus auf tmp kopieren
         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE GUID_Item IN (" & strGUIDListDaten.ToString & ")" & " AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", CommandTimeOut, _App.Database.OLEDBTransaction, False)
+        ' A parent whose lock is switched off (type 0, kept in ID_LockType_Tmp) stays off: the
+        ' restore after the commit leaves it out.
+        sKeepOff = SkipSwitchedOffLocks("GUID_Item IN (" & strGUIDListDaten.ToString & ")")
         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item IN (" & strGUIDListDaten.ToString & ")", CommandTimeOut, _App.Database.OLEDBTransaction, False)
       End If
 
@@ -2065,7 +2087,7 @@ Public Class clsCloudFunctions
                 strValue = DeleteMarker
 
               Case "ID_Daten".ToUpper
-                strValue = GetIDFromGUID(TargetTable, "GUID_Daten", GUID_Daten, "ID_Daten")
+                strValue = GetIDFromGUID(TargetTable, "GUID_Daten", clsGlobalFunctions.NZ(oRow(CloudDependentTable.Parent_GUID_FieldName).ToString, ""), "ID_Daten")
 
               Case Else
                 If oDataset.Tables(0).Columns.Contains(C.ColumnName) Then
@@ -2169,7 +2191,7 @@ Public Class clsCloudFunctions
       'das initiale Update hat auch LockStatus bereits frei gegeben
       If CanDisableLockStatus Then
         'LockStatus auf Pending zurücksetzen
-        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & strGUIDListDaten.ToString & ")", CommandTimeOut, _App.Database.OLEDBTransaction, False)
+        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & strGUIDListDaten.ToString & ")" & sKeepOff, CommandTimeOut, _App.Database.OLEDBTransaction, False)
       End If
 
     Catch ex As Exception

@@ -69,6 +69,9 @@ Partial Public Class clsCloudSync
                         ' must run before the next statement, which zeroes ID_LockType; in the
                         ' other order the saved value would be lost.
                         _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE ID_Locktype_Tmp <> ID_LockType AND ID_LockType > 0 AND Flag_Deleted = 0")
+                        ' A lock switched off (type 0, kept in ID_LockType_Tmp) stays off: the
+                        ' restore below leaves it out.
+                        Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
                         ' Locks are suspended only for the uploaded items, so the stamp below
                         ' runs while their ID_LockType is 0. Deleted lock rows are left alone
                         ' here and in the restore.
@@ -86,7 +89,7 @@ Partial Public Class clsCloudSync
                         ' Puts back the lock type saved by the snapshot, for the same item
                         ' list. It must run after the stamps; if it ran earlier, the stamp
                         ' would happen with the locks already back in place.
-                        _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
+                        _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0" & sKeepOff)
 
                     End If
 
@@ -127,11 +130,12 @@ Partial Public Class clsCloudSync
                         ' Same snapshot, suspend, stamp and restore order as for observations.
                         ' The snapshot again spans all live lock rows, not only this list.
                         _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE ID_Locktype_Tmp <> ID_LockType AND ID_LockType > 0 AND Flag_Deleted = 0")
+                        Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
                         _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
 
                         _App.Database.Execute("UPDATE tblBeobachter SET Date_Service_Upload=Date_Changed WHERE GUID_Beobachter IN (" & i_GUIDs.ToString & ")")
 
-                        _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
+                        _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0" & sKeepOff)
 
                     End If
 
@@ -238,11 +242,12 @@ Partial Public Class clsCloudSync
                         ' Same snapshot, suspend, stamp and restore order as for observations,
                         ' with the snapshot spanning all live lock rows.
                         _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE ID_Locktype_Tmp <> ID_LockType AND ID_LockType > 0 AND Flag_Deleted = 0")
+                        Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
                         _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
 
                         _App.Database.Execute("UPDATE tblHerkunft SET Date_Service_Upload=Date_Changed WHERE GUID_Herkunft IN (" & i_GUIDs.ToString & ")")
 
-                        _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
+                        _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0" & sKeepOff)
                     End If
 
                 Case clsCloudTables.eCloudTables.tblSammlung
@@ -299,11 +304,12 @@ Partial Public Class clsCloudSync
                         ' Same snapshot, suspend, stamp and restore order as for observations,
                         ' with the snapshot spanning all live lock rows.
                         _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE ID_Locktype_Tmp <> ID_LockType AND ID_LockType > 0 AND Flag_Deleted = 0")
+                        Dim sKeepOff As String = SkipSwitchedOffLocks("GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
                         _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
 
                         _App.Database.Execute("UPDATE tblGeometrie SET Date_Service_Upload=Date_Changed WHERE GUID_Ort IN (" & i_GUIDs.ToString & ")")
 
-                        _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0")
+                        _App.Database.Execute("UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item IN (" & i_GUIDs.ToString & ") AND Flag_Deleted = 0" & sKeepOff)
 
                     End If
 
