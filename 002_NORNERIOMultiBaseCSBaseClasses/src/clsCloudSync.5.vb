@@ -252,17 +252,17 @@ Partial Class clsCloudSync
                                 Select Case _App.Database.DBMS
                                     Case eDBMS.eOracle
                                         LogDeb = "SELECT " & CloudTable.GUID_FieldName & " AS " & CloudTable.GUID_FieldName &
-                                            " FROM " & CloudTable.TableName & " WHERE Flag_Service=1 AND Flag_DownloadQuery=1 AND Date_Service_Download < " &
+                                            " FROM " & CloudTable.TableName & " WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND Flag_DownloadQuery=1 AND Date_Service_Download < " &
                                             NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(MaxDateDownload, _App.Database.OLEDBConnection, True) & " AND ROWNUM < 101"
 
                                     Case eDBMS.eMySQL
                                         LogDeb = "SELECT " & CloudTable.GUID_FieldName & " AS " & CloudTable.GUID_FieldName &
-                                            " FROM " & CloudTable.TableName & " WHERE Flag_Service=1 AND Flag_DownloadQuery=1 AND Date_Service_Download < " &
+                                            " FROM " & CloudTable.TableName & " WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND Flag_DownloadQuery=1 AND Date_Service_Download < " &
                                             NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(MaxDateDownload, _App.Database.OLEDBConnection, True) & " LIMIT 100"
 
                                     Case Else
                                         LogDeb = "SELECT TOP 100 " & CloudTable.GUID_FieldName & " AS " & CloudTable.GUID_FieldName &
-                                            " FROM " & CloudTable.TableName & " WHERE Flag_Service=1 AND Flag_DownloadQuery=1 AND Date_Service_Download < " &
+                                            " FROM " & CloudTable.TableName & " WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND Flag_DownloadQuery=1 AND Date_Service_Download < " &
                                             NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(MaxDateDownload, _App.Database.OLEDBConnection, True)
                                 End Select
 

@@ -54,7 +54,7 @@ Partial Public Class clsCloudSync
 
 			'Alle fehlenden Orte in tblGeometrie einfügen
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblDaten WHERE Flag_Service=1 AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblGeometrie), "tblDaten.GUID_Ort")
 			End If
@@ -65,31 +65,31 @@ Partial Public Class clsCloudSync
 			' returns only the places the cloud did not deliver, and only those are created
 			' locally. Swapping the two steps would create every missing place locally before
 			' any download.
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblDaten WHERE Flag_Service=1 AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				CreateMissingOrte(dtsMain)
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblFFHBewertung WHERE Flag_Service=1 AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblFFHBewertung WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblGeometrie), "tblFFHBewertung.GUID_Ort")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblFFHLRTBewertung WHERE Flag_Service=1 AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblFFHLRTBewertung WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblGeometrie), "tblFFHLRTBewertung.GUID_Ort")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblAufnahme WHERE Flag_Service=1 AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblAufnahme WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblGeometrie), "tblAufnahme.GUID_Ort")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblHerkunft WHERE Flag_Service=1 AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblHerkunft WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblGeometrie), "tblHerkunft.GUID_Ort")
 			End If
@@ -103,7 +103,7 @@ Partial Public Class clsCloudSync
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblTrash WHERE Flag_Service=1 AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblTrash WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblGeometrie), "tblTrash.GUID_Ort")
 			End If
@@ -112,7 +112,7 @@ Partial Public Class clsCloudSync
 			intProgress += 1
 			' This follows the same load-then-create order as for tblDaten, here for trash
 			' records.
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblTrash WHERE Flag_Service=1 AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Ort AS GUID_Ort FROM tblTrash WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				CreateMissingOrte(dtsMain)
 			End If
@@ -125,7 +125,7 @@ Partial Public Class clsCloudSync
 			' when every GUID it finds was already requested in an earlier round. The fixed
 			' GUID excluded in the query is never looked up.
 			Do
-				dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Parent AS GUID_Ort FROM tblGeometrie WHERE Flag_Service=1 AND NOT GUID_Parent IN (SELECT GUID_Ort FROM tblGeometrie) AND NOT GUID_Parent=" & FormatGUID("{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}", _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+				dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Parent AS GUID_Ort FROM tblGeometrie WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Parent IN (SELECT GUID_Ort FROM tblGeometrie) AND NOT GUID_Parent=" & FormatGUID("{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}", _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
 				If dtsMain Is Nothing Then Exit Do
 				If dtsMain.Tables(0).Rows.Count = 0 Then Exit Do
@@ -159,37 +159,37 @@ Partial Public Class clsCloudSync
 			Loop
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Atlas AS GUID_Atlas FROM tblDaten WHERE Flag_Service=1 AND NOT GUID_Atlas IN (SELECT GUID_Atlas FROM tblAtlas)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Atlas AS GUID_Atlas FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Atlas IN (SELECT GUID_Atlas FROM tblAtlas)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblAtlas), "tblDaten.GUID_Atlas")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Atlas AS GUID_Atlas FROM tblTrash WHERE Flag_Service=1 AND NOT GUID_Atlas IN (SELECT GUID_Atlas FROM tblAtlas)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Atlas AS GUID_Atlas FROM tblTrash WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Atlas IN (SELECT GUID_Atlas FROM tblAtlas)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblAtlas), "tblTrash.GUID_Atlas")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblDaten WHERE Flag_Service=1 AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblBeobachter), "tblDaten.GUID_Beobachter")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblAufnahme WHERE Flag_Service=1 AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblAufnahme WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblBeobachter), "tblAufnahme.GUID_Beobachter")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblFFHBewertung WHERE Flag_Service=1 AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblFFHBewertung WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblBeobachter), "tblFFHBewertung.GUID_Beobachter")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblFFHLRTBewertung WHERE Flag_Service=1 AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblFFHLRTBewertung WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblBeobachter), "tblFFHLRTBewertung.GUID_Beobachter")
 			End If
@@ -197,79 +197,79 @@ Partial Public Class clsCloudSync
 			intProgress += 1
 			' Betreuer, Paechter, Bearbeiter and Eigentuemer all refer to tblBeobachter, so
 			' each column is aliased to GUID_Beobachter and loaded with the observer table.
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Betreuer AS GUID_Beobachter FROM tblGeometrie WHERE Flag_Service=1 AND NOT GUID_Betreuer IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Betreuer AS GUID_Beobachter FROM tblGeometrie WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Betreuer IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblBeobachter), "tblGeometrie.GUID_Beobachter")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Paechter AS GUID_Beobachter FROM tblGeometrie WHERE Flag_Service=1 AND NOT GUID_Paechter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Paechter AS GUID_Beobachter FROM tblGeometrie WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Paechter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblBeobachter), "tblGeometrie.GUID_Paechter")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Bearbeiter AS GUID_Beobachter FROM tblGeometrie WHERE Flag_Service=1 AND NOT GUID_Bearbeiter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Bearbeiter AS GUID_Beobachter FROM tblGeometrie WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Bearbeiter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblBeobachter), "tblGeometrie.GUID_Bearbeiter")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Eigentuemer AS GUID_Beobachter FROM tblGeometrie WHERE Flag_Service=1 AND NOT GUID_Eigentuemer IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Eigentuemer AS GUID_Beobachter FROM tblGeometrie WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Eigentuemer IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblBeobachter), "tblGeometrie.GUID_Eigentuemer")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblTrash WHERE Flag_Service=1 AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Beobachter AS GUID_Beobachter FROM tblTrash WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Beobachter IN (SELECT GUID_Beobachter FROM tblBeobachter)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblBeobachter), "tblTrash.GUID_Beobachter")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Herkunft AS GUID_Herkunft FROM tblDaten WHERE Flag_Service=1 AND NOT GUID_Herkunft IN (SELECT GUID_Herkunft FROM tblHerkunft)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Herkunft AS GUID_Herkunft FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Herkunft IN (SELECT GUID_Herkunft FROM tblHerkunft)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblHerkunft), "tblDaten.GUID_Herkunft")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Herkunft AS GUID_Herkunft FROM tblTrash WHERE Flag_Service=1 AND NOT GUID_Herkunft IN (SELECT GUID_Herkunft FROM tblHerkunft)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Herkunft AS GUID_Herkunft FROM tblTrash WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Herkunft IN (SELECT GUID_Herkunft FROM tblHerkunft)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblHerkunft), "tblTrash.GUID_Herkunft")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Sammlung AS GUID_Sammlung FROM tblDaten WHERE Flag_Service=1 AND NOT GUID_Sammlung IN (SELECT GUID_Sammlung FROM tblSammlung)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Sammlung AS GUID_Sammlung FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Sammlung IN (SELECT GUID_Sammlung FROM tblSammlung)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblSammlung), "tblDaten.GUID_Sammlung")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Sammlung AS GUID_Sammlung FROM tblTrash WHERE Flag_Service=1 AND NOT GUID_Sammlung IN (SELECT GUID_Sammlung FROM tblSammlung)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Sammlung AS GUID_Sammlung FROM tblTrash WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Sammlung IN (SELECT GUID_Sammlung FROM tblSammlung)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblSammlung), "tblTrash.GUID_Sammlung")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Datenbankherkunft AS GUID_Datenbankherkunft FROM tblDaten WHERE Flag_Service=1 AND NOT GUID_Datenbankherkunft IN (SELECT GUID_Datenbankherkunft FROM tblDatenbankherkunft)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Datenbankherkunft AS GUID_Datenbankherkunft FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Datenbankherkunft IN (SELECT GUID_Datenbankherkunft FROM tblDatenbankherkunft)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblDatenbankherkunft), "tblDaten.GUID_Datenbankherkunft")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Datenbankherkunft AS GUID_Datenbankherkunft FROM tblTrash WHERE Flag_Service=1 AND NOT GUID_Datenbankherkunft IN (SELECT GUID_Datenbankherkunft FROM tblDatenbankherkunft)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Datenbankherkunft AS GUID_Datenbankherkunft FROM tblTrash WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Datenbankherkunft IN (SELECT GUID_Datenbankherkunft FROM tblDatenbankherkunft)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblDatenbankherkunft), "tblTrash.GUID_Datenbankherkunft")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Import AS GUID_Import FROM tblDaten WHERE Flag_Service=1 AND NOT GUID_Import IN (SELECT GUID_Import FROM tblImporte)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Import AS GUID_Import FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Import IN (SELECT GUID_Import FROM tblImporte)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblImporte), "tblDaten.GUID_Import")
 			End If
 
 			intProgress += 1
-			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Import AS GUID_Import FROM tblAufnahme WHERE Flag_Service=1 AND NOT GUID_Import IN (SELECT GUID_Import FROM tblImporte)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+			dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Import AS GUID_Import FROM tblAufnahme WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Import IN (SELECT GUID_Import FROM tblImporte)", _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 			If dtsMain IsNot Nothing AndAlso dtsMain.Tables(0).Rows.Count > 0 Then
 				LoadMissingItems(dtsMain, _CloudTables.Item(clsCloudTables.eCloudTables.tblImporte), "tblAufnahme.GUID_Import")
 			End If
@@ -287,7 +287,7 @@ Partial Public Class clsCloudSync
 			' Parent regions are loaded in rounds, like parent places, until no new parent
 			' GUID turns up. The fixed GUID in the query is excluded from the check.
 			Do
-				dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Parent AS GUID_Region FROM tblRegionen WHERE Flag_Service=1 AND NOT GUID_Parent IN (SELECT GUID_Region FROM tblRegionen) AND NOT GUID_Parent=" & FormatGUID("{E4C99D0E-4CFE-4AB8-A7C5-9D17F0A01685}", _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+				dtsMain = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Parent AS GUID_Region FROM tblRegionen WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND NOT GUID_Parent IN (SELECT GUID_Region FROM tblRegionen) AND NOT GUID_Parent=" & FormatGUID("{E4C99D0E-4CFE-4AB8-A7C5-9D17F0A01685}", _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
 				If dtsMain Is Nothing Then Exit Do
 				If dtsMain.Tables(0).Rows.Count = 0 Then Exit Do
