@@ -70,10 +70,10 @@ Partial Public Class clsDataMaintenance
 			F = New clsFundpunkt
 
                ' Phase 1 handles place geometries in tblGeometrie. Phase 2 handles observations
-               ' that have no place or are flagged as base place. Modified restarts at zero in
-               ' each phase, so the footer and the final log count only the current phase.
+               ' that have no place or are flagged as base place. Modified starts at zero in
+               ' phase 1 and runs on through both, so the footer and the final log show the total.
                For i As Integer = 1 To 2
-                   Modified = 0
+                   If i = 1 Then Modified = 0
 
                    Select Case i
                        Case 1
@@ -419,7 +419,7 @@ Partial Public Class clsDataMaintenance
                Throw New Exception("Die Datenpflege zum Prüfen der LAEA-Raster war nicht erfolgreich.", ex)
            Finally
                ' Finally runs on every exit, including cancel and errors. It switches cancelling
-               ' off again and logs completion with the current phase's count.
+               ' off again and logs completion with the count of both phases.
                If Progress IsNot Nothing Then Progress.AllowCancel = False
                If Modified > 0 Then
                    RaiseEvent LogAction("DoWork_CheckLAEARaster: Fertiggestellt: " & Modified & " Elemente aktualisiert")
