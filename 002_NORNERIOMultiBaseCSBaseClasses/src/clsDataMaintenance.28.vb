@@ -63,7 +63,7 @@ Partial Public Class clsDataMaintenance
 							Select Case DataBase.DBMS
 								Case eDBMS.eOracle
 									ds = DataBase.GetDataset("SELECT * FROM (SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Ort AS ID_Ort, ID_Toleranz AS ID_Toleranz FROM tblGeometrie WHERE ID_Ort > " & lngLastID_Ort & " AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND MTB IS NULL AND xWGS84 BETWEEN 5.8333334 AND 16 AND yWGS84 BETWEEN 45 AND 55.1 ORDER BY ID_Ort) WHERE ROWNUM < 501")
-								Case eDBMS.eMySQL
+								Case eDBMS.eMySQL, eDBMS.ePostGreSQL
 									ds = DataBase.GetDataset("SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Ort AS ID_Ort, ID_Toleranz AS ID_Toleranz FROM tblGeometrie WHERE ID_Ort > " & lngLastID_Ort & " AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND MTB IS NULL AND xWGS84 BETWEEN 5.8333334 AND 16 AND yWGS84 BETWEEN 45 AND 55.1 ORDER BY ID_Ort LIMIT 500")
 								Case Else
 									ds = DataBase.GetDataset("SELECT TOP (500) xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Ort AS ID_Ort, ID_Toleranz AS ID_Toleranz FROM tblGeometrie WHERE ID_Ort > " & lngLastID_Ort & " AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND MTB IS NULL AND xWGS84 BETWEEN 5.8333334 AND 16 AND yWGS84 BETWEEN 45 AND 55.1 ORDER BY ID_Ort")
@@ -72,7 +72,7 @@ Partial Public Class clsDataMaintenance
 							Select Case DataBase.DBMS
 								Case eDBMS.eOracle
 									ds = DataBase.GetDataset("SELECT * FROM (SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Daten AS ID_Daten, ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE ID_Daten > " & lngLastID_Daten & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND MTB IS NULL AND xWGS84 BETWEEN 5.8333334 AND 16 AND yWGS84 BETWEEN 45 AND 55.1 AND (GUID_Ort IS NULL OR Flag_Basisort=1) ORDER BY ID_Daten) WHERE ROWNUM < 10001")
-								Case eDBMS.eMySQL
+								Case eDBMS.eMySQL, eDBMS.ePostGreSQL
 									ds = DataBase.GetDataset("SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Daten AS ID_Daten, ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE ID_Daten > " & lngLastID_Daten & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND MTB IS NULL AND xWGS84 BETWEEN 5.8333334 AND 16 AND yWGS84 BETWEEN 45 AND 55.1 AND (GUID_Ort IS NULL OR Flag_Basisort=1) ORDER BY ID_Daten LIMIT 10000")
 								Case Else
 									ds = DataBase.GetDataset("SELECT TOP (10000) xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Daten AS ID_Daten, ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE ID_Daten > " & lngLastID_Daten & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND MTB IS NULL AND xWGS84 BETWEEN 5.8333334 AND 16 AND yWGS84 BETWEEN 45 AND 55.1 AND (GUID_Ort IS NULL OR Flag_Basisort=1) ORDER BY ID_Daten")
