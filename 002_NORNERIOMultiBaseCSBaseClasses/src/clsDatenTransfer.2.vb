@@ -14,8 +14,9 @@ Partial Public Class clsDatenTransfer
 
     ''' <summary>
     ''' This runs one incremental transfer: it deletes trashed and deleted records, then reinserts
-    ''' new and changed records grouped by date. It returns False when a prerequisite is missing or
-    ''' an exception is thrown. Deletes that already ran are not undone.
+    ''' new and changed records grouped by date. It returns False when a prerequisite is missing, a
+    ''' query or insert batch fails, a cancel is requested or an exception is thrown. Deletes that
+    ''' already ran are not undone.
     ''' </summary>
     Public Function TransferData() As Boolean
 
@@ -367,9 +368,8 @@ Partial Public Class clsDatenTransfer
 
                             If dstRecords Is Nothing Then
                                 RaiseEvent LogError("TransferData: GetDataset nicht erfolgreich. (" & stbSQL.ToString() & ")")
-                                ' Exit For leaves only the j loop. The rest of this date group is
-                                ' skipped, and the i loop goes on with the next date.
-                                Exit For
+                                ' The run ends here, so no later date group is processed.
+                                Return False
                             End If
 
                             If dstRecords.Tables(0).Rows.Count = 0 Then
