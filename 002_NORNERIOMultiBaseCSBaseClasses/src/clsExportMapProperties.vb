@@ -1273,7 +1273,7 @@ Public Class clsExportMapProperties
 
         Beschriftung = ""
         UseText = False
-        If xmlNav.Current.SelectSingleNode("ExportMap/Beschriftung/Text") IsNot Nothing Then Beschriftung = xmlNav.Current.SelectSingleNode("ExportMap/Beschriftung/Text").InnerXml.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Beschriftung/Text") IsNot Nothing Then Beschriftung = xmlNav.Current.SelectSingleNode("ExportMap/Beschriftung/Text").Value.Trim
         If xmlNav.Current.SelectSingleNode("ExportMap/Beschriftung/Schriftart") IsNot Nothing Then Beschriftung_Schriftart = GetFontFromString(xmlNav.Current.SelectSingleNode("ExportMap/Beschriftung/Schriftart").InnerXml.Trim)
         If xmlNav.Current.SelectSingleNode("ExportMap/Beschriftung/Farbe") IsNot Nothing Then
             strValue = xmlNav.Current.SelectSingleNode("ExportMap/Beschriftung/Farbe").InnerXml.Trim
@@ -1308,8 +1308,8 @@ Public Class clsExportMapProperties
         Legende_FileName = ""
         Legende_URL = ""
         UseLegende = False
-        If xmlNav.Current.SelectSingleNode("ExportMap/Legende/Dateiname") IsNot Nothing Then Legende_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Legende/Dateiname").InnerXml.Trim
-        If xmlNav.Current.SelectSingleNode("ExportMap/Legende/URL") IsNot Nothing Then Legende_URL = xmlNav.Current.SelectSingleNode("ExportMap/Legende/URL").InnerXml.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Legende/Dateiname") IsNot Nothing Then Legende_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Legende/Dateiname").Value.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Legende/URL") IsNot Nothing Then Legende_URL = xmlNav.Current.SelectSingleNode("ExportMap/Legende/URL").Value.Trim
         If xmlNav.Current.SelectSingleNode("ExportMap/Legende/Position_X") IsNot Nothing And xmlNav.Current.SelectSingleNode("ExportMap/Legende/Position_Y") IsNot Nothing Then
             If IsNumber(xmlNav.Current.SelectSingleNode("ExportMap/Legende/Position_X").InnerXml.Trim) And IsNumber(xmlNav.Current.SelectSingleNode("ExportMap/Legende/Position_Y").InnerXml.Trim) Then
                 Legende_Position = New Point(xmlNav.Current.SelectSingleNode("ExportMap/Legende/Position_X").InnerXml.Trim, xmlNav.Current.SelectSingleNode("ExportMap/Legende/Position_Y").InnerXml.Trim)
@@ -1357,8 +1357,8 @@ Public Class clsExportMapProperties
         Logo_FileName = ""
         Logo_URL = ""
         UseLogo = False
-        If xmlNav.Current.SelectSingleNode("ExportMap/Logo/Dateiname") IsNot Nothing Then Logo_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Logo/Dateiname").InnerXml.Trim
-        If xmlNav.Current.SelectSingleNode("ExportMap/Logo/URL") IsNot Nothing Then Logo_URL = xmlNav.Current.SelectSingleNode("ExportMap/Logo/URL").InnerXml.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Logo/Dateiname") IsNot Nothing Then Logo_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Logo/Dateiname").Value.Trim
+        If xmlNav.Current.SelectSingleNode("ExportMap/Logo/URL") IsNot Nothing Then Logo_URL = xmlNav.Current.SelectSingleNode("ExportMap/Logo/URL").Value.Trim
         If xmlNav.Current.SelectSingleNode("ExportMap/Logo/Position_X") IsNot Nothing And xmlNav.Current.SelectSingleNode("ExportMap/Logo/Position_Y") IsNot Nothing Then
             If IsNumber(xmlNav.Current.SelectSingleNode("ExportMap/Logo/Position_X").InnerXml.Trim) And IsNumber(xmlNav.Current.SelectSingleNode("ExportMap/Logo/Position_Y").InnerXml.Trim) Then
                 Logo_Position = New Point(xmlNav.Current.SelectSingleNode("ExportMap/Logo/Position_X").InnerXml.Trim, xmlNav.Current.SelectSingleNode("ExportMap/Logo/Position_Y").InnerXml.Trim)
@@ -1437,7 +1437,7 @@ Public Class clsExportMapProperties
                 End If
                 Layer.Icon_FileName = ""
                 If xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/Dateiname") IsNot Nothing Then
-                    Layer.Icon_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/Dateiname").InnerXml.Trim
+                    Layer.Icon_FileName = xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/Dateiname").Value.Trim
                 End If
                 If xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/URL") IsNot Nothing Then
                     Layer.Icon_URL = xmlNav.Current.SelectSingleNode("ExportMap/Layer/Layer_" & i & "/Icon/URL").Value.Trim
