@@ -107,7 +107,7 @@ Public Class clsFFHKBSLRTItem
     ''' </summary>
     Public ReadOnly Property A As String
         Get
-            If (_A.Trim = "" OrElse _A.Trim = "...") Then
+            If (_A.Trim = "" OrElse _A.Trim = "..." OrElse Asc(_A) = 133) Then
                 If _Grenze_A > 0 Then
                     Select Case ID_DataType
                         Case clsEnums.eFFHDataType.DT_Prozent
@@ -128,7 +128,7 @@ Public Class clsFFHKBSLRTItem
     End Property
     Public ReadOnly Property B As String
         Get
-            If (_B.Trim = "" OrElse _B.Trim = "...") Then
+            If (_B.Trim = "" OrElse _B.Trim = "..." OrElse Asc(_B) = 133) Then
                 ' B needs both limits above 0. With only one set it falls back to "keine Angabe".
                 If _Grenze_C > 0 AndAlso _Grenze_A > 0 Then
                     Select Case ID_DataType
@@ -149,7 +149,7 @@ Public Class clsFFHKBSLRTItem
     End Property
     Public ReadOnly Property C As String
         Get
-            If (_C.Trim = "" OrElse _C.Trim = "...") Then
+            If (_C.Trim = "" OrElse _C.Trim = "..." OrElse Asc(_C) = 133) Then
                 If _Grenze_C > 0 Then
                     Select Case ID_DataType
                         Case clsEnums.eFFHDataType.DT_Prozent

@@ -155,6 +155,7 @@ Public Class clsFFHLRTAggregation
                     If _HasItems_Beein Then iCheck += BewertungBeeintraechtigung
                     If _HasItems_Hab Then iCheck += BewertungHabitat
                     If _HasItems_Art Then iCheck += BewertungArteninventar
+                    If (_HasItems_Beein AndAlso BewertungBeeintraechtigung = 0) OrElse (_HasItems_Hab AndAlso BewertungHabitat = 0) OrElse (_HasItems_Art AndAlso BewertungArteninventar = 0) Then Return 0
 
                     'Werte berechnen
                     Select Case iCheck
@@ -316,7 +317,7 @@ Public Class clsFFHLRTAggregation
                 _HasItems_Beein = True
         End Select
 
-        If Bewertung = 0 And BewertungGutachterlich = 0 Then
+        If Bewertung = 0 And BewertungGutachterlich <= 0 Then
             'in diesem Fall interessiert nur, ob es IDs_Required gibt
             Exit Sub
         End If

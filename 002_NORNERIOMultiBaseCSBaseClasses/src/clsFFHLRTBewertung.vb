@@ -291,8 +291,7 @@ Public Class clsFFHLRTBewertung
     End Property
     Public ReadOnly Property Date_Insert As Date
         Get
-            ' Throws when no insert date is held.
-            Return _Date_Insert.Value
+            Return _Date_Insert.GetValueOrDefault(New Date(1900, 1, 1))
         End Get
     End Property
     Public ReadOnly Property Flag_Service As Boolean
@@ -429,6 +428,10 @@ Public Class clsFFHLRTBewertung
     ''' </summary>
     Private Sub ReadFromDatabase()
         Dim sql As New StringBuilder
+        Dim iKBSLRT As Integer = _ID_KBSLRT
+        Dim iLRT As Integer = _ID_LRT
+        Dim strOrt As String = _GUID_Ort
+        Dim iJahr As Integer = _Jahr
         If _App.Database.OLEDBConnection Is Nothing Then Exit Sub
         If GUID_Empty(_GUID_Bewertung) = True AndAlso _ID_KBSLRT = 0 Then Exit Sub
 
@@ -495,6 +498,13 @@ Public Class clsFFHLRTBewertung
             ' HasChanges = True.
             _HasChanges = False
             FillMapping_Arten()
+        End If
+        ' A record that is not yet stored keeps its key fields from before the reload.
+        If GUID_Empty(_GUID_Bewertung) = True Then
+            _ID_KBSLRT = iKBSLRT
+            _ID_LRT = iLRT
+            _GUID_Ort = strOrt
+            _Jahr = iJahr
         End If
         CheckData()
 
@@ -840,6 +850,7 @@ Public Class clsFFHLRTBewertung
             ' Species links are written only after the assessment row was written
             ' successfully.
             Store_Mapping_Arten()
+            _HasChanges = False
             Return True
         Else
             Select Case _App.Database.DBMS
