@@ -256,7 +256,7 @@ Public Class clsFFHLRTRegistrationFormPDF
     TextRange.CharacterFormat.Bold = True
     Paragraph.ParagraphFormat.HorizontalAlignment = Syncfusion.DocIO.DLS.HorizontalAlignment.Right
 
-    Paragraph = Table(1, 1).AddParagraph
+    Paragraph = Table(1, 0).AddParagraph
     TextRange = Paragraph.AppendText(Text)
     TextRange.CharacterFormat.FontName = "Calibri"
     TextRange.CharacterFormat.FontSize = 8
@@ -533,10 +533,7 @@ Public Class clsFFHLRTRegistrationFormPDF
             Table(cntKopfdaten, 0).Width = 150
 
             Paragraph = Table(cntKopfdaten, 1).AddParagraph
-            ' The comma in "0,00" is a .NET group separator and the format has no decimal point.
-            ' The value is rounded to whole metres with grouping, e.g. 12345.6 prints as 12,346,
-            ' using the current culture's group sign.
-            TextRange = Paragraph.AppendText(LengthM.ToString("0,00") & " m")
+            TextRange = Paragraph.AppendText(LengthM.ToString("0.00") & " m")
             TextRange.CharacterFormat.FontName = "Calibri"
             TextRange.CharacterFormat.FontSize = 10
             TextRange.CharacterFormat.Bold = False
@@ -550,7 +547,7 @@ Public Class clsFFHLRTRegistrationFormPDF
             Table(cntKopfdaten, 0).Width = 150
 
             Paragraph = Table(cntKopfdaten, 1).AddParagraph
-            TextRange = Paragraph.AppendText(AreaM2.ToString("0,00") & " m²")
+            TextRange = Paragraph.AppendText(AreaM2.ToString("0.00") & " m²")
             TextRange.CharacterFormat.FontName = "Calibri"
             TextRange.CharacterFormat.FontSize = 10
             TextRange.CharacterFormat.Bold = False
@@ -567,7 +564,7 @@ Public Class clsFFHLRTRegistrationFormPDF
             Table(cntKopfdaten, 0).Width = 150
 
             Paragraph = Table(cntKopfdaten, 1).AddParagraph
-            TextRange = Paragraph.AppendText(LengthM.ToString("0,00") & " m")
+            TextRange = Paragraph.AppendText(LengthM.ToString("0.00") & " m")
             TextRange.CharacterFormat.FontName = "Calibri"
             TextRange.CharacterFormat.FontSize = 10
             TextRange.CharacterFormat.Bold = False
@@ -1013,14 +1010,15 @@ Public Class clsFFHLRTRegistrationFormPDF
         For Each ArtSeite As String In Seite
 
           Paragraph = Table(Zeile, Spalte).AddParagraph
-          ' Only entries built with a code prefix contain ": ". Their first 15 characters print
-          ' bold and the rest in normal weight. Padding entries take the plain branch.
+          ' Only entries built with a code prefix contain ": ". The code up to and including ": "
+          ' prints bold and the rest in normal weight. Padding entries take the plain branch.
           If ArtSeite.Contains(": ") Then
-            TextRange = Paragraph.AppendText(ArtSeite.Substring(0, 15))
+            Dim CodeEnd As Integer = ArtSeite.IndexOf(": ") + 2
+            TextRange = Paragraph.AppendText(ArtSeite.Substring(0, CodeEnd))
             TextRange.CharacterFormat.FontName = "Calibri"
             TextRange.CharacterFormat.FontSize = 8
             TextRange.CharacterFormat.Bold = True
-            TextRange = Paragraph.AppendText(ArtSeite.Substring(15))
+            TextRange = Paragraph.AppendText(ArtSeite.Substring(CodeEnd))
             TextRange.CharacterFormat.FontName = "Calibri"
             TextRange.CharacterFormat.FontSize = 8
           Else

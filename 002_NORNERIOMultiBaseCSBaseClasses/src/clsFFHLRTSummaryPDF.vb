@@ -282,7 +282,7 @@ Public Class clsFFHLRTSummaryPDF
     oTextPart.CharacterFormat.Bold = True
     oPara.ParagraphFormat.HorizontalAlignment = Syncfusion.DocIO.DLS.HorizontalAlignment.Right
 
-    oPara = DirectCast(table(1, 1), Syncfusion.DocIO.DLS.WTextBody).AddParagraph
+    oPara = DirectCast(table(1, 0), Syncfusion.DocIO.DLS.WTextBody).AddParagraph
     oTextPart = oPara.AppendText(sBezeichnung_LRT)
     oTextPart.CharacterFormat.FontName = "Calibri"
     oTextPart.CharacterFormat.FontSize = 8.0!
@@ -595,10 +595,7 @@ Public Class clsFFHLRTSummaryPDF
             iTable(j, 0).Width = 150.0!
 
             oPara = DirectCast(iTable(j, 1), Syncfusion.DocIO.DLS.WTextBody).AddParagraph
-            ' In a .NET custom format, a comma between digit placeholders is a group separator.
-            ' "0,00" therefore prints a whole number with grouping: 1234.56 becomes 1,235, using
-            ' the current culture's separator.
-            oTextPart = oPara.AppendText(lSize_Track_Umfang.ToString("0,00") & " m")
+            oTextPart = oPara.AppendText(lSize_Track_Umfang.ToString("0.00") & " m")
             oTextPart.CharacterFormat.FontName = "Calibri"
             oTextPart.CharacterFormat.FontSize = 10
             oTextPart.CharacterFormat.Bold = False
@@ -613,9 +610,7 @@ Public Class clsFFHLRTSummaryPDF
             iTable(j, 0).Width = 150.0!
 
             oPara = DirectCast(iTable(j, 1), Syncfusion.DocIO.DLS.WTextBody).AddParagraph
-            ' The area uses the same "0,00" format, so it is rounded to whole square metres with
-            ' thousands grouping.
-            oTextPart = oPara.AppendText(lSize_Track_Feld.ToString("0,00") & " m²")
+            oTextPart = oPara.AppendText(lSize_Track_Feld.ToString("0.00") & " m²")
             oTextPart.CharacterFormat.FontName = "Calibri"
             oTextPart.CharacterFormat.FontSize = 10
             oTextPart.CharacterFormat.Bold = False
@@ -633,8 +628,7 @@ Public Class clsFFHLRTSummaryPDF
             iTable(j, 0).Width = 150.0!
 
             oPara = DirectCast(iTable(j, 1), Syncfusion.DocIO.DLS.WTextBody).AddParagraph
-            ' The length uses the same whole-number "0,00" format.
-            oTextPart = oPara.AppendText(lSize_Track_Umfang.ToString("0,00") & " m")
+            oTextPart = oPara.AppendText(lSize_Track_Umfang.ToString("0.00") & " m")
             oTextPart.CharacterFormat.FontName = "Calibri"
             oTextPart.CharacterFormat.FontSize = 10
             oTextPart.CharacterFormat.Bold = False
@@ -943,8 +937,6 @@ Public Class clsFFHLRTSummaryPDF
             oPara.ParagraphFormat.HorizontalAlignment = Syncfusion.DocIO.DLS.HorizontalAlignment.Center
             oTable(k, 0).Width = 30.0!
 
-            ' k is not advanced for a skipped row, so the next criterion is written into the
-            ' same table row index.
             If OnlyBFNParameter = True Then
               Continue For
             End If

@@ -286,7 +286,7 @@ Public Class clsFFHSummaryPDF
         txt.CharacterFormat.FontSize = 8
         txt.CharacterFormat.Bold = True
         Para.ParagraphFormat.HorizontalAlignment = Syncfusion.DocIO.DLS.HorizontalAlignment.Right
-        Para = CType(oTable(1, 1), Syncfusion.DocIO.DLS.WTextBody).AddParagraph()
+        Para = CType(oTable(1, 0), Syncfusion.DocIO.DLS.WTextBody).AddParagraph()
         txt = Para.AppendText(sOrtLabel)
         txt.CharacterFormat.FontName = "Calibri"
         txt.CharacterFormat.FontSize = 8

@@ -155,6 +155,8 @@ Public Class clsQuartierbogenPDF
     'Convert to PDF
     Dim renderer As DocToPDFConverter = New DocToPDFConverter()
     Dim pdfDoc As PdfDocument = renderer.ConvertToPDF(doc)
+    renderer.Dispose()
+    doc.Close()
     Return pdfDoc
   End Function
 #End Region
