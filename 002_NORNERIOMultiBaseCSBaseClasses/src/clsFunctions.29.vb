@@ -38,11 +38,11 @@ Partial Public Class clsFunctions
     ''' </summary>
     Public Function GetGUID_Group_Next(ByVal App As clsApplication, ByVal GUID_Group As String, Optional ByVal ExcludeAddInData As Boolean = True) As String
         ' ID_AddIn=0 restricts the step to groups from ordinary data. With False, add-in
-        ' groups are included in the step but not in the end-of-list fallback.
+        ' groups are included in the step and in the end-of-list fallback.
         If ExcludeAddInData Then
             Select Case App.Database.DBMS
                 Case eDBMS.eOracle
-                    GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 AND ROWNUM < 2 ORDER BY GUID_Group", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
+                    GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM (SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group) WHERE ROWNUM < 2", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case eDBMS.eMySQL
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group LIMIT 1", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case eDBMS.eSQLServer
@@ -57,7 +57,7 @@ Partial Public Class clsFunctions
         Else
             Select Case App.Database.DBMS
                 Case eDBMS.eOracle
-                    GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ROWNUM < 2 ORDER BY GUID_Group", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
+                    GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM (SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group) WHERE ROWNUM < 2", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case eDBMS.eMySQL
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group LIMIT 1", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case eDBMS.eSQLServer
@@ -70,9 +70,8 @@ Partial Public Class clsFunctions
         End If
         If GetGUID_Group_Next.Trim = "" Then
             ' At the end of the list the last group is returned, so repeated calls stop there
-            ' instead of wrapping to the first. This fallback always excludes add-in data,
-            ' even when ExcludeAddInData is False.
-            GetGUID_Group_Next = GetGUID_Group_Last(App, True)
+            ' instead of wrapping to the first. The add-in setting is passed on to the fallback.
+            GetGUID_Group_Next = GetGUID_Group_Last(App, ExcludeAddInData)
         End If
     End Function
 
@@ -85,7 +84,7 @@ Partial Public Class clsFunctions
         If ExcludeAddInData Then
             Select Case App.Database.DBMS
                 Case eDBMS.eOracle
-                    GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 AND ROWNUM < 2 ORDER BY GUID_Group DESC", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
+                    GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM (SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group DESC) WHERE ROWNUM < 2", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case eDBMS.eMySQL
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group DESC LIMIT 1", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case eDBMS.eSQLServer
@@ -100,7 +99,7 @@ Partial Public Class clsFunctions
         Else
             Select Case App.Database.DBMS
                 Case eDBMS.eOracle
-                    GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ROWNUM < 2 ORDER BY GUID_Group DESC", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
+                    GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM (SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group DESC) WHERE ROWNUM < 2", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case eDBMS.eMySQL
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group DESC LIMIT 1", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case eDBMS.eSQLServer
@@ -112,9 +111,9 @@ Partial Public Class clsFunctions
             End Select
         End If
         If GetGUID_Group_Prev.Trim = "" Then
-            ' Before the first group the first group is returned. This fallback always
-            ' excludes add-in data, regardless of ExcludeAddInData.
-            GetGUID_Group_Prev = GetGUID_Group_First(App, True)
+            ' Before the first group the first group is returned. The add-in setting is passed
+            ' on to the fallback.
+            GetGUID_Group_Prev = GetGUID_Group_First(App, ExcludeAddInData)
         End If
     End Function
 
@@ -204,12 +203,11 @@ Partial Public Class clsFunctions
 
         End Select
         ' When no later record matches, or GUID_Daten is not in the table, the result is the
-        ' last record by ID_Daten. That fallback always drops the quality filter and always
-        ' excludes add-in data, whatever the caller passed. It can therefore return a record
-        ' the filter would have skipped. At the last record the caller gets that record's own
-        ' GUID back; there is no wrap to the first.
+        ' last record by ID_Daten. The quality filter and add-in setting are passed on to that
+        ' fallback. At the last record the caller gets that record's own GUID back; there is no
+        ' wrap to the first.
         If GetGUID_Daten_Next.Trim = "" Then
-            GetGUID_Daten_Next = GetGUID_Daten_Last(App, "", True)
+            GetGUID_Daten_Next = GetGUID_Daten_Last(App, ID_Qualitaet_In_SQL, ExcludeAddInData)
         End If
     End Function
 
@@ -247,9 +245,8 @@ Partial Public Class clsFunctions
 
         End Select
         If GetGUID_Daten_Next.Trim = "" Then
-            ' Same fallback as the GUID overload: the last record, with no quality filter and
-            ' without add-in data.
-            GetGUID_Daten_Next = GetGUID_Daten_Last(App, "", True)
+            ' Same fallback as the GUID overload: the last record under the same filters.
+            GetGUID_Daten_Next = GetGUID_Daten_Last(App, ID_Qualitaet_In_SQL, ExcludeAddInData)
         End If
     End Function
 
@@ -285,10 +282,9 @@ Partial Public Class clsFunctions
                                                                                                                      & ")", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
         End Select
         If GetGUID_Daten_Prev.Trim = "" Then
-            ' Before the first record the result is the first record by ID_Daten, with no
-            ' quality filter and with add-in data excluded, independent of the arguments
-            ' given.
-            GetGUID_Daten_Prev = GetGUID_Daten_First(App, "", True)
+            ' Before the first record the result is the first record by ID_Daten under the
+            ' same filters.
+            GetGUID_Daten_Prev = GetGUID_Daten_First(App, ID_Qualitaet_In_SQL, ExcludeAddInData)
         End If
     End Function
 End Class
