@@ -526,7 +526,7 @@ Public Class clsFundpunkt
     If Not _CoordSys.IsEqual(CoordSysWGS.PROJ4String) Then
       Dim C As New NetTopologySuite.Geometries.Coordinate(_X, _Y)
       If _Proj.ProjectPoint(C, CoordSysWGS.PROJ4String, _CoordSys.PROJ4String) Then
-        RefSystem = _CoordSys
+        RefSystem = New clsCoordinateSystem(EPSG)
         Return C
       Else
         RefSystem = CoordSysWGS
@@ -555,7 +555,7 @@ Public Class clsFundpunkt
       _CoordSys.FromEPSG(g)
       If _CoordSys.IsInBounds(C, CoordSysWGS.PROJ4String) Then
         If _Proj.ProjectPoint(C, CoordSysWGS.PROJ4String, _CoordSys.PROJ4String) Then
-          RefSystem = _CoordSys
+          RefSystem = New clsCoordinateSystem(g)
           Return C
         End If
         Return Nothing
