@@ -479,14 +479,14 @@ Public Class clsLiteratur
         MyBase.New()
         _App = Application
         ClearData()
-        ' The lookup uses the title only; soft-deleted rows are matched too. When several rows
+        ' The lookup uses the title only; soft-deleted rows are not matched. When several rows
         ' match, whichever one the lookup returns is loaded. Autor and Jahr are applied only
         ' when nothing matches.
         Select Case _App.Database.DBMS
             Case eDBMS.eOracle, eDBMS.ePostGreSQL
-                _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
+                _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ") AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
             Case Else
-                _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(Titel)) LIKE " & FormatValue(Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
+                _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(Titel)) LIKE " & FormatValue(Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
         End Select
         _GUID_Literatur = ""
         If _ID_Literatur = 0 Then

@@ -300,9 +300,9 @@ Public Class clsSammlung
             Case eDBMS.eOracle, eDBMS.ePostGreSQL
                 ' Oracle and PostgreSQL compare names in upper case here. Other systems match
                 ' according to the database collation.
-                _ID_Sammlung = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Sammlung", "tblSammlung", "LTRIM(RTRIM(UPPER(Sammlung))) LIKE UPPER(" & FormatValue(Sammlung.Trim, True, True, "", _App.Database.DBMS) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
+                _ID_Sammlung = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Sammlung", "tblSammlung", "LTRIM(RTRIM(UPPER(Sammlung)))=UPPER(" & FormatValue(Sammlung.Trim, True, True, "", _App.Database.DBMS) & ") AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
             Case Else
-                _ID_Sammlung = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Sammlung", "tblSammlung", "LTRIM(RTRIM(Sammlung)) LIKE " & FormatValue(Sammlung.Trim, True, True, "", _App.Database.DBMS), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
+                _ID_Sammlung = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Sammlung", "tblSammlung", "LTRIM(RTRIM(Sammlung))=" & FormatValue(Sammlung.Trim, True, True, "", _App.Database.DBMS) & " AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
         End Select
 
 
