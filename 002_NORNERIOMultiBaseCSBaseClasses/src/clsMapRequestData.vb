@@ -303,6 +303,8 @@ Public Class clsMapRequestData
                     ' attempt still counts as done. Later reads then return Nothing and do not
                     ' retry until ConnectionString_GeoItems is set to a different value.
                     _ConnectionStringConnection = _ConnectionString.Trim
+                    _Acc.CloseConnection(_Connection, True)
+                    _Connection = Nothing
                     _Connection = MapServerFunctions.GetConnection(_ConnectionString.Trim)
                     ' The connection is opened through the instance's own _Acc, so one request
                     ' object owns both the access helper and the connection it opened.
@@ -310,6 +312,10 @@ Public Class clsMapRequestData
                 Catch ex As Exception
                     ' Any failure in creating or opening leaves the cached connection as Nothing
                     ' instead of raising, so callers must check the returned value.
+                    Try
+                        _Acc.CloseConnection(_Connection, True)
+                    Catch
+                    End Try
                     _Connection = Nothing
                 End Try
 
