@@ -70,7 +70,7 @@ Public Class clsOrtsDetailFieldValue
     Public Sub New(ByVal Application As clsApplication,
                    ByVal ID_Referenz As Integer)
 
-        ' Exceptions are swallowed, so a failed load leaves the cleared values.
+        ' Exceptions while loading are passed on to the caller.
         Try
             Me.Application = Application
 
@@ -79,6 +79,7 @@ Public Class clsOrtsDetailFieldValue
             ReadFromDatabase()
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
