@@ -1145,7 +1145,7 @@ Public Class clsOverviewMapLayerProperties
 
 		' With DTD processing prohibited, a document type declaration ends the read with an
 		' exception instead of being processed.
-		Dim xmlReader As XmlReader = New XmlTextReader(FileName) With {.DtdProcessing = DtdProcessing.Prohibit}
+		Using xmlReader As XmlReader = New XmlTextReader(FileName) With {.DtdProcessing = DtdProcessing.Prohibit}
 		With xmlReader
 			While .Read()
 				Select Case .NodeType
@@ -1298,7 +1298,7 @@ Public Class clsOverviewMapLayerProperties
 			End While
 		End With
 		xmlReader.Close()
-		xmlReader = Nothing
+		End Using
 
            ' _IsValid is set directly, so no ValidChanged is raised even if the layer was valid
            ' before.
