@@ -37,4 +37,38 @@ Public Class Part002CloudSyncTests
         End Using
     End Sub
 
+    ' Job: a sync started while the stop flag is still set ends at once and leaves the sync free again (status NoAction),
+    ' so that the next start runs instead of being refused for ever.
+    <Fact>
+    Public Sub CloudSync_StartWhileStoppedLeavesSyncFree()
+        Dim S = Sync("anna#7", "geheim")
+        S.IsStopped = True
+        Assert.True(S.StartSync())
+        Assert.Equal(clsCloudSync.eSyncStatus.NoAction, S.SyncStatus)
+        Assert.True(S.StartSync())
+    End Sub
+
+    ' Job: the upload stamps the observations the cloud took; their locks are lifted for that and put back. A lock the
+    ' user switched off (type 0, its type kept in ID_Locktype_Tmp to switch it on again) stays off and keeps its type.
+    <Fact>
+    Public Sub CloudSync_UploadKeepsSwitchedOffLock()
+        Dim S = Sync("anna#7", "geheim")
+        Dim App = S.Application
+        If Not App.Database.IsConnectionOpen Then App.Database.OLEDBConnection.Open()
+        Dim G = Function(x As String) NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(x, App.Database.OLEDBConnection, ",", True)
+        Dim Locked = Guid.NewGuid.ToString, Off = Guid.NewGuid.ToString
+        App.Database.Execute("INSERT INTO tblLockStatus (GUID_Item, ID_Entity, ID_Locktype, ID_Locktype_Tmp, Flag_Deleted) VALUES (" & G(Locked) & ", 1, 5, 0, 0)")
+        App.Database.Execute("INSERT INTO tblLockStatus (GUID_Item, ID_Entity, ID_Locktype, ID_Locktype_Tmp, Flag_Deleted) VALUES (" & G(Off) & ", 1, 0, 7, 0)")
+        Dim Sent As New DataSet
+        Sent.Tables.Add().Columns.Add("GUID_Daten", GetType(String))
+        Sent.Tables(0).Rows.Add("{" & Locked & "}")
+        Sent.Tables(0).Rows.Add("{" & Off & "}")
+        GetType(clsCloudSync).GetMethod("UploadDataToCloudCompleted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(S, New Object() {Sent, clsCloudTables.eCloudTables.tblDaten})
+        If Not App.Database.IsConnectionOpen Then App.Database.OLEDBConnection.Open()
+        Dim Lock = Function(x As String, Column As String) Convert.ToInt32(App.Database.ExecuteScalar("SELECT " & Column & " FROM tblLockStatus WHERE GUID_Item=" & G(x)))
+        Assert.Equal(5, Lock(Locked, "ID_Locktype"))
+        Assert.Equal(0, Lock(Off, "ID_Locktype"))
+        Assert.Equal(7, Lock(Off, "ID_Locktype_Tmp"))
+    End Sub
+
 End Class

@@ -51,4 +51,30 @@ Public Class Part002RemainingTests
         End Using
     End Sub
 
+    ' Job: the FFH registration form of a species at a site, printed with only the BfN criteria, when the species
+    ' also has an additional-information criterion (data type 6 to 17) without a BfN mapping: that row is left out
+    ' and the form is laid out as a PDF.
+    <Fact>
+    Public Sub FFHRegistrationFormPDF_OnlyBfN_UnmappedZusatzinfo_GivesPdf()
+        Dim App = NewSession()
+        App.System.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen
+        Dim GUID_Ort = Guid.NewGuid
+        Dim Cnn = CType(App.Database.OLEDBConnection, NpgsqlConnection)
+        Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung) VALUES (@g, 'Teichgebiet');" &
+                                       "INSERT INTO tblFFHKBS (ID_KBS, ID_Art, ID_KBSGruppe, Kriterium, ID_DataType, Flag_Visible, ID_Projekt, Flag_" & CInt(NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen) & ") " &
+                                       "VALUES (1, 1001, 8, 'Gewässertyp', " & CInt(clsEnums.eFFHDataType.DT_Zusatzinfo) & ", 1, 1, 1)", Cnn)
+            cmd.Parameters.AddWithValue("g", GUID_Ort) : cmd.ExecuteNonQuery()
+        End Using
+        Dim Items As New clsFFHKBSItems(App, GUID_Ort.ToString, 1001, 2010) With {.AddZusatzInfo = True}
+        Assert.Equal(1, Items.Dataset_Items)
+
+        Dim Report As New clsFFHRegistrationFormPDF(App) With {.GUID_Ort = GUID_Ort.ToString, .ID_Art = 1001, .Jahr = 2010, .OnlyBFNParameter = True}
+        Dim Pdf = Report.GetPDFDocumentEx()
+        Assert.NotNull(Pdf)
+        Using s As New IO.MemoryStream
+            Pdf.Save(s)
+            Assert.StartsWith("%PDF", Text.Encoding.ASCII.GetString(s.ToArray, 0, 4))
+        End Using
+    End Sub
+
 End Class

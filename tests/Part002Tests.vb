@@ -140,4 +140,17 @@ Public Class Part002Tests
         End Using
     End Sub
 
+    ' Job: the WERBEO service keeps one last work date per portal, survey and user (tblParameter);
+    ' storing the date of user "AB" keeps the stored date of user "ABC" of the same portal and survey.
+    <Fact>
+    Public Sub Functions_WerbeoLastWorkDate_KeepsUserWithLongerName()
+        Using Db As New FreshDb()
+            Dim F As New clsFunctions()
+            Db.Exec("CREATE TABLE tblParameter (ID_Parameter integer NOT NULL, Parameter varchar(255), Wert text)")
+            Assert.True(F.SetWerbeoLastWorkDate(Db.Connection, Nothing, True, 3, 7, "ABC", New Date(2024, 5, 1)))
+            Assert.True(F.SetWerbeoLastWorkDate(Db.Connection, Nothing, True, 3, 7, "AB", New Date(2024, 6, 1)))
+            Assert.Equal(New Date(2024, 5, 1), F.GetWerbeoLastWorkDate(Db.Connection, Nothing, True, 3, 7, "ABC"))
+        End Using
+    End Sub
+
 End Class

@@ -98,6 +98,22 @@ Public Class Part003AnalysisMoreTests
             End Sub)
     End Sub
 
+    ' A record without a species (ID_Art empty) in the selection is not counted under another species.
+    <Fact>
+    Public Sub GruppierteArtenliste_RecordWithoutSpecies_IsNotCounted()
+        OnAnalysisPage(
+            Sub(Page, Cs)
+                Page.AddGUID(AddRecord(Cs))
+                Dim Id = Guid.NewGuid
+                Execute(Cs, "INSERT INTO tblDaten (GUID_Daten, Datum) VALUES (@p0, @p1)", Id, New Date(2023, 6, 1))
+                Page.AddGUID(Id.ToString)
+                Assert.True(Page.DoAnalysis(clsEnums.eAnalysisType.GruppierteArtenliste, 0), Page.LastErrorMsg)
+                Dim Row = Assert.Single(CType(Page.GridGroupingControl.DataSource, DataTable).Rows.Cast(Of DataRow))
+                Assert.Equal("Laubfrosch", Row("Art_Deutsch"))
+                Assert.Equal(1, CInt(Row("Anzahl")))
+            End Sub)
+    End Sub
+
     ' Job: the wolf livestock-kill analysis totals the killed animals of parameter 187 per animal and C rating.
     ' It read "GUID_Daten" unqualified, which both joined tables hold (PostgreSQL refused it, the page showed zeros).
     <Fact>

@@ -1,0 +1,78 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports Npgsql
+
+''' <summary>Part 002: BirdBase ring numbers and the ring's derived data on a PostgreSQL session.</summary>
+Public Class Part002BirdBaseRingTests
+
+    ''' <summary>A new MultiBaseCS database, its schema created through the session's UpdateDataBase.</summary>
+    Private Shared Function NewSession() As clsApplication
+        Dim Name = "mbcs_bbring_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.Equal("", ErrorMsg)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Return App
+    End Function
+
+    Private Shared Sub Exec(App As clsApplication, Sql As String, ParamArray Values() As Object)
+        Using cmd As New NpgsqlCommand(Sql, CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            For i = 0 To Values.Length - 1 : cmd.Parameters.AddWithValue("p" & i, Values(i)) : Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' Job: a ring number typed as one text ("DEW XA 101") is split by the home centre's ring series into centre, series
+    ' and number, and the ring is found in its series.
+    <Fact>
+    Public Sub ParseRingnummer_SplitsByRingSeriesOfHomeCentre()
+        Dim App = NewSession()
+        Exec(App, "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Zentrale, ID_Personentyp, Flag_Aktuell, Flag_HomeZentrale, Flag_Deleted, Flag_Visible) VALUES (@p0, 9, 'Vogelwarte', 'DEW', @p1, 1, 1, 0, 1)",
+             Guid.NewGuid, CInt(clsEnums.ePersonentyp.BirdBase_Zentrale))
+        App.NetObjects.BirdBaseZentralen.FillZentralen()
+        Dim S As New clsRingserie(App) With {.Zentrale = "DEW", .Ringserie = "XA", .ID_AddIn = clsEnums.eAddInType.Birdbase}
+        Assert.True(S.Store())
+        Assert.Equal(2, S.Ringe.CreateRinge(101, 102, 1, "", Nothing))
+
+        Dim R As New clsBirdBaseRingnummer(App)
+        Assert.True(R.ParseRingnummer("DEW XA 101"))
+        Assert.Equal({"DEW", "XA", "101"}, {R.Zentrale, R.Ringserie, R.Ringnummer})
+        Assert.True(App.NetObjects.BirdBaseZentralen("DEW").IsRingValidByGUIDRingserie(S.GUID_Ringserie, "101"))
+    End Sub
+
+    ' Job: a recovery stored without coordinates after a dated ringing gets its derived data (days since ringing)
+    ' but no flight distance: nothing is measured to position 0/0.
+    <Fact>
+    Public Sub StoreRecoveryWithoutCoordinates_KeepsFlightDistanceZero()
+        Dim App = NewSession()
+        Dim Ringer = Guid.NewGuid, Finder = Guid.NewGuid, Ort = Guid.NewGuid
+        Exec(App, "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Nachname, Flag_Deleted, Flag_Visible) VALUES (@p0, 7, 'Beringer', 'Beringer', 0, 1), (@p1, 8, 'Finder', 'Finder', 0, 1);" &
+                  "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@p2, 1, 'Teich', 0, 0, 0, 1, 8.5, 52.1)", Ringer, Finder, Ort)
+        Dim B As New clsBirdBaseBeobachtung(App) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345",
+            .ID_Art = 1, .Datum = #5/1/2024#, .GUID_Beobachter = Ringer.ToString, .GUID_Ort = Ort.ToString, .xWGS84 = 8.5, .yWGS84 = 52.1}
+        Assert.True(B.Store())
+        Dim W As New clsBirdBaseBeobachtung(App) With {.ID_FundTyp = clsEnums.eFundTyp.Wiederfund, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345",
+            .ID_Art = 1, .Datum = #6/1/2025#, .GUID_Beobachter = Finder.ToString}
+        Assert.True(W.Store())
+
+        Using cmd As New NpgsqlCommand("SELECT Tagesdifferenz, COALESCE(Flugstrecke, 0), COALESCE(wwFlugstrecke, 0) FROM tblDatenZusatz WHERE GUID_Daten = @g", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("g", Guid.Parse(W.GUID_Daten))
+            Using r = cmd.ExecuteReader
+                Assert.True(r.Read)
+                Assert.Equal(396, Convert.ToInt32(r(0)))
+                Assert.Equal(0.0, Convert.ToDouble(r(1)))
+                Assert.Equal(0.0, Convert.ToDouble(r(2)))
+            End Using
+        End Using
+    End Sub
+
+End Class
