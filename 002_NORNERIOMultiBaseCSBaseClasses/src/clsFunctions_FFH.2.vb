@@ -123,6 +123,7 @@ Partial Public Class clsFunctions
                   If Wert_Double > 1 Then Wert_Double /= 100
                   If Wert_Double > 1 Then Wert_Double = 1
                   If Wert_Double < 0 Then Wert_Double = 0
+                  Row("Wert_Double") = Wert_Double
                   Bewertung_Auto = Me.GetFFHBewertung(Wert_Double, Grenze_A, Grenze_C)
                 End If
 
