@@ -140,6 +140,7 @@ Public Class Part040ListeMenuTests
             Assert.True(Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Liste_Filter_Filtermarkierung))
             Assert.True(Seen.Count = 0, String.Join(" | ", Seen))
             Assert.Equal(Selected.Select(Function(s) New Guid(s)).OrderBy(Function(g) g).ToArray, Listed())
+            CountDone(L)
             Grid.Table.SelectedRecords.Clear()
             Grid.Table.SelectedRecords.Add(Grid.Table.FilteredRecords.First(Function(r) New Guid(r.GetValue("GUID_Daten").ToString) = New Guid(Selected(0))))
             MenuEntry(L, "cCMenu_List_EditFilterOff").PerformClick()
