@@ -4,25 +4,6 @@ Imports Npgsql
 ''' <summary>Part 002: the observation list's filters and a BirdBase record's aliases on a PostgreSQL session.</summary>
 Public Class Part002BeobachtungenTests
 
-    Private Shared Function NewSession() As clsApplication
-        Dim Name = "mbcs_beob_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Using c As New NpgsqlConnection(TestDb.ConnectionString)
-            c.Open()
-            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
-        End Using
-        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
-        Using c As New NpgsqlConnection(Cs)
-            c.Open()
-            Using cmd As New NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
-        End Using
-        Dim App As New clsApplication
-        Dim ErrorMsg As String = ""
-        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
-        Assert.Equal("", ErrorMsg)
-        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
-        Return App
-    End Function
-
     Private Shared Sub Exec(App As clsApplication, Sql As String, ParamArray Values() As Object)
         Using cmd As New NpgsqlCommand(Sql, CType(App.Database.OLEDBConnection, NpgsqlConnection))
             For i = 0 To Values.Length - 1 : cmd.Parameters.AddWithValue("p" & i, Values(i)) : Next
@@ -42,7 +23,7 @@ Public Class Part002BeobachtungenTests
     ' subquery named the table KorrekturElemente without its tbl prefix, so the filter always failed).
     <Fact>
     Public Sub ObservationList_ImportKorrekturElementeFilter_FindsRecord()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         Dim B = StoredObservation(App)
         Dim Import = Guid.NewGuid
         Exec(App, "UPDATE tblDaten SET GUID_Import=@p0 WHERE GUID_Daten=@p1", Import, Guid.Parse(B.GUID_Daten))
@@ -57,7 +38,7 @@ Public Class Part002BeobachtungenTests
     ' ORDER BY, which PostgreSQL rejects, so a valid filter was reported as an error).
     <Fact>
     Public Sub ObservationList_CheckWhereClauseWithOrder_FindsRecord()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         StoredObservation(App)
         Dim HasRecords As Boolean = False
         Assert.Equal("", New clsBeobachtungenList(App).CheckWhereClause("tblDaten.ID_Art=1001", clsBeobachtungenList.eFilterModus.BenutzerSQL, HasRecords, "tblDaten.Datum"))
@@ -68,7 +49,7 @@ Public Class Part002BeobachtungenTests
     ' chosen in the alias list (by its row's ring parts, as the edit form passes them) removes that one.
     <Fact>
     Public Sub BirdBaseAlias_DeleteChosenUnsavedAlias_RemovesThatAlias()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         Dim B As New clsBirdBaseBeobachtung(App) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345"}
         For Each Nr In {"111", "222"}
             Assert.NotEqual("", B.AddAlias(New clsBirdBaseRingnummer(App) With {.Zentrale = "DEW", .Ringserie = "X", .Ringnummer = Nr}, clsEnums.eAliasTyp.Zusatzring))

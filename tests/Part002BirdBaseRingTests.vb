@@ -4,26 +4,6 @@ Imports Npgsql
 ''' <summary>Part 002: BirdBase ring numbers and the ring's derived data on a PostgreSQL session.</summary>
 Public Class Part002BirdBaseRingTests
 
-    ''' <summary>A new MultiBaseCS database, its schema created through the session's UpdateDataBase.</summary>
-    Private Shared Function NewSession() As clsApplication
-        Dim Name = "mbcs_bbring_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Using c As New NpgsqlConnection(TestDb.ConnectionString)
-            c.Open()
-            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
-        End Using
-        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
-        Using c As New NpgsqlConnection(Cs)
-            c.Open()
-            Using cmd As New NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
-        End Using
-        Dim App As New clsApplication
-        Dim ErrorMsg As String = ""
-        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
-        Assert.Equal("", ErrorMsg)
-        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
-        Return App
-    End Function
-
     Private Shared Sub Exec(App As clsApplication, Sql As String, ParamArray Values() As Object)
         Using cmd As New NpgsqlCommand(Sql, CType(App.Database.OLEDBConnection, NpgsqlConnection))
             For i = 0 To Values.Length - 1 : cmd.Parameters.AddWithValue("p" & i, Values(i)) : Next
@@ -35,7 +15,7 @@ Public Class Part002BirdBaseRingTests
     ' and number, and the ring is found in its series.
     <Fact>
     Public Sub ParseRingnummer_SplitsByRingSeriesOfHomeCentre()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         Exec(App, "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Zentrale, ID_Personentyp, Flag_Aktuell, Flag_HomeZentrale, Flag_Deleted, Flag_Visible) VALUES (@p0, 9, 'Vogelwarte', 'DEW', @p1, 1, 1, 0, 1)",
              Guid.NewGuid, CInt(clsEnums.ePersonentyp.BirdBase_Zentrale))
         App.NetObjects.BirdBaseZentralen.FillZentralen()
@@ -53,7 +33,7 @@ Public Class Part002BirdBaseRingTests
     ' but no flight distance: nothing is measured to position 0/0.
     <Fact>
     Public Sub StoreRecoveryWithoutCoordinates_KeepsFlightDistanceZero()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         Dim Ringer = Guid.NewGuid, Finder = Guid.NewGuid, Ort = Guid.NewGuid
         Exec(App, "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Nachname, Flag_Deleted, Flag_Visible) VALUES (@p0, 7, 'Beringer', 'Beringer', 0, 1), (@p1, 8, 'Finder', 'Finder', 0, 1);" &
                   "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@p2, 1, 'Teich', 0, 0, 0, 1, 8.5, 52.1)", Ringer, Finder, Ort)

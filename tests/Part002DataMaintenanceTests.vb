@@ -4,22 +4,6 @@ Imports Npgsql
 ''' <summary>Part 002: work items of the data maintenance (clsDataMaintenance.DoWork) on a PostgreSQL session.</summary>
 Public Class Part002DataMaintenanceTests
 
-    ''' <summary>A new MultiBaseCS database, its schema created through the session's UpdateDataBase.</summary>
-    Private Shared Function NewSession() As clsApplication
-        Dim Name = "mbcs_dm_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Using c As New NpgsqlConnection(TestDb.ConnectionString)
-            c.Open()
-            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
-        End Using
-        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
-        Dim App As New clsApplication
-        Dim ErrorMsg As String = ""
-        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
-        Assert.Equal("", ErrorMsg)
-        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
-        Return App
-    End Function
-
     ''' <summary>Runs one work item through DoWork, as the import (clsImport) does.</summary>
     Private Shared Sub Run(App As clsApplication, WorkItem As clsDataMaintenance.eWorkItems)
         Dim DM As New clsDataMaintenance(App)
@@ -46,7 +30,7 @@ Public Class Part002DataMaintenanceTests
         Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
-            Dim App = NewSession()
+            Dim App = Part002DataTests.NewSession()
             Dim G = Guid.NewGuid
             Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Datum) VALUES (@g, 1001, @d); " &
                                            "INSERT INTO tblDetails (GUID_Details, GUID_Daten, ID_UF, Wert) VALUES (@gd, @g, 7, '24:00')", CType(App.Database.OLEDBConnection, NpgsqlConnection))
@@ -69,7 +53,7 @@ Public Class Part002DataMaintenanceTests
     ' were written to tblDaten, so the trash record never got them).
     <Fact>
     Public Sub DataMaintenance_Coordinates_FillsTrashRecordFromMapSheet()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         Dim G = Guid.NewGuid
         Using cmd As New NpgsqlCommand("INSERT INTO tblTrash (GUID_Daten, ID_Art, MTB) VALUES (@g, 1001, 3446)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
             cmd.Parameters.AddWithValue("g", G)
@@ -90,7 +74,7 @@ Public Class Part002DataMaintenanceTests
     ' entry of type 0 got it); a record whose species has no category is left as it is and the pass ends.
     <Fact>
     Public Sub DataMaintenance_Standard_FillsCategoryOfUnlockedRecord()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         Dim G = Guid.NewGuid
         Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (2001, @ga, '4.0.0.2001', 'Turdus merula', 'Amsel', 4); " &
                                        "INSERT INTO tblDaten (GUID_Daten, ID_Art) VALUES (@g, 2001), (@g2, 1001)", CType(App.Database.OLEDBConnection, NpgsqlConnection))

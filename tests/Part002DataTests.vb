@@ -5,7 +5,7 @@ Imports Npgsql
 Public Class Part002DataTests
 
     ''' <summary>A new MultiBaseCS database, its schema created through the session's UpdateDataBase.</summary>
-    Private Shared Function NewSession() As clsApplication
+    Friend Shared Function NewSession() As clsApplication
         Dim Name = "mbcs_data_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()

@@ -4,29 +4,11 @@ Imports Npgsql
 ''' <summary>Part 002: helpers of clsFunctions on a PostgreSQL session.</summary>
 Public Class Part002FunctionsTests
 
-    Private Shared Function NewSession() As clsApplication
-        Dim Name = "mbcs_p002f_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Using c As New NpgsqlConnection(TestDb.ConnectionString)
-            c.Open()
-            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
-        End Using
-        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
-        Using c As New NpgsqlConnection(Cs)
-            c.Open()
-            Using cmd As New NpgsqlCommand("CREATE TABLE IF NOT EXISTS MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
-        End Using
-        Dim App As New clsApplication
-        Dim ErrorMsg As String = ""
-        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
-        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
-        Return App
-    End Function
-
     ' Job: the selected species are turned into system codes for a selection; a code without dots read before a code
     ' with dots is kept (the lowest dot count was overwritten by the next code, so "BN" was missing).
     <Fact>
     Public Sub SystemCodes_CodeWithoutDotsFirst_IsKept()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         For Each Item In {(1001, "BN"), (1002, "CX.UMK")}
             Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, ID_Kategorie) VALUES (@id, @guid, @code, @name, 1)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
                 cmd.Parameters.AddWithValue("id", Item.Item1)
@@ -43,7 +25,7 @@ Public Class Part002FunctionsTests
     ' comes back (the query had no FROM clause and failed).
     <Fact>
     Public Sub FFHLRTArten_UnknownSpeciesList_GivesEmptyTable()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         Dim Table = App.NetObjects.Functions.GetFFHLRTArten(App, 1, 99999, 2020, NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen, clsEnums.eBioGeogrRegion.Kontinental)
         Assert.NotNull(Table)
         Assert.True(Table.Columns.Contains("ID_LRTArt"))
@@ -54,7 +36,7 @@ Public Class Part002FunctionsTests
     ' none of his own (the other user's date was returned, so his data since then was skipped).
     <Fact>
     Public Sub WerbeoLastWorkDate_NamePrefixOfOtherUser_GivesNoDate()
-        Dim App = NewSession()
+        Dim App = Part002DataTests.NewSession()
         Dim WorkDate As New DateTime(2024, 5, 1, 10, 30, 0)
         Assert.True(App.Database.Parameter.SetWerbeoLastWorkDate(False, 3, 7, "Anna", WorkDate))
         Assert.Equal(WorkDate, App.Database.Parameter.GetWerbeoLastWorkDate(False, 3, 7, "Anna"))
