@@ -418,12 +418,12 @@ Public Class clsImport
             _Flag_Commit = CBool(NZ(datarow("Flag_Commit"), 0))
             ' A null date becomes Nothing through NZ, and CDate(Nothing) gives DateTime.MinValue.
             _Date_Create = CDate(NZ(dataset.Tables(0).Rows(0).Item("Date_Create"), Nothing))
-            If _Date_Create.ToString = "01.01.0001 00:00:00" Then _Date_Create = Now
+            If _Date_Create = Date.MinValue Then _Date_Create = Now
             ' Date_Insert is read only when the column exists. Otherwise it stays Nothing and the
             ' Date_Insert property throws when read.
             If dataset.Tables(0).Columns.Contains("Date_Insert") Then _Date_Insert = DBValueToNullableDate(datarow("Date_Insert"), False)
             _Date_Changed = CDate(NZ(dataset.Tables(0).Rows(0).Item("Date_Changed"), Nothing))
-            If _Date_Changed.ToString = "01.01.0001 00:00:00" Then _Date_Changed = Now
+            If _Date_Changed = Date.MinValue Then _Date_Changed = Now
             _Date_Service_Upload = CDate(NZ(dataset.Tables(0).Rows(0).Item("Date_Service_Upload"), Nothing))
             If _Date_Service_Upload.ToString = "01.01.0001 00:00:00" Then _Date_Service_Upload = Nothing
             _Date_Service_Download = CDate(NZ(dataset.Tables(0).Rows(0).Item("Date_Service_Download"), Nothing))
@@ -879,7 +879,7 @@ Public Class clsImport
                 If _App.NetObjects.Access.DeleteRows(Connection, "tblGeometrieTimeLine", "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE GUID_Import=" & _GUID_Import.FormatGUID(Connection, ",", True) & ")", _App.Optionen.Options.Delete_Rows, lngDeleteBlocks, Transaction, oProgress, False, False, False) = -1 Then blnDeleteOK = False
                 If _App.NetObjects.Access.DeleteRows(Connection, "tblGeometrieShapeData", "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE GUID_Import=" & _GUID_Import.FormatGUID(Connection, ",", True) & ")", _App.Optionen.Options.Delete_Rows, lngDeleteBlocks, Transaction, oProgress, False, False, False) = -1 Then blnDeleteOK = False
                 If _App.NetObjects.Access.DeleteRows(Connection, "tblGeometrieRegionMapping", "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE GUID_Import=" & _GUID_Import.FormatGUID(Connection, ",", True) & ")", _App.Optionen.Options.Delete_Rows, lngDeleteBlocks, Transaction, oProgress, False, False, False) = -1 Then blnDeleteOK = False
-                If _App.NetObjects.Access.DeleteRows(Connection, "tblGeometrieRegionMapping", "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE GUID_Import=" & _GUID_Import.FormatGUID(Connection, ",", True) & ")", _App.Optionen.Options.Delete_Rows, lngDeleteBlocks, Transaction, oProgress, False, False, False) = -1 Then blnDeleteOK = False
+                If _App.NetObjects.Access.DeleteRows(Connection, "tblGeometrieOrtstypen", "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE GUID_Import=" & _GUID_Import.FormatGUID(Connection, ",", True) & ")", _App.Optionen.Options.Delete_Rows, lngDeleteBlocks, Transaction, oProgress, False, False, False) = -1 Then blnDeleteOK = False
                 If _App.NetObjects.Access.DeleteRows(Connection, "tblGeometrieJournal", "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE GUID_Import=" & _GUID_Import.FormatGUID(Connection, ",", True) & ")", _App.Optionen.Options.Delete_Rows, lngDeleteBlocks, Transaction, oProgress, False, False, False) = -1 Then blnDeleteOK = False
                 If _App.NetObjects.Access.DeleteRows(Connection, "tblGeometrieGeometrie", "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE GUID_Import=" & _GUID_Import.FormatGUID(Connection, ",", True) & ")", _App.Optionen.Options.Delete_Rows, lngDeleteBlocks, Transaction, oProgress, False, False, False) = -1 Then blnDeleteOK = False
                 If _App.NetObjects.Access.DeleteRows(Connection, "tblGeometrieDetails", "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE GUID_Import=" & _GUID_Import.FormatGUID(Connection, ",", True) & ")", _App.Optionen.Options.Delete_Rows, lngDeleteBlocks, Transaction, oProgress, False, False, False) = -1 Then blnDeleteOK = False
