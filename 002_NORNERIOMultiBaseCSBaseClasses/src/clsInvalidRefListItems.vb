@@ -40,7 +40,7 @@ Public Class clsInvalidRefListItems
 
     ''' <summary>
     ''' Returns "" when the item has no restriction rows. Otherwise it joins one group per row with
-    ''' OR. Example: a row with ID_Kategorie=3 and ID_Valid_Art=17 gives "(NOT ID_Art IN (SELECT
+    ''' AND. Example: a row with ID_Kategorie=3 and ID_Valid_Art=17 gives "(NOT ID_Art IN (SELECT
     ''' ID_Art FROM tblArten WHERE (ID_Kategorie=3) AND NOT ID_Art=17))".
     ''' </summary>
     Public Function GetItemUpdateWhereClause(ByVal Table As eTables, ByVal ID_Item As Integer) As String
@@ -60,17 +60,17 @@ Public Class clsInvalidRefListItems
                 sb1.Clear()
                 sb2.Clear()
 
-                ' Category, group and species keys are OR-joined, so the subquery covers every
-                ' species matching any key the row sets.
+                ' Category, group and species keys are AND-joined, so the subquery covers every
+                ' species matching all keys the row sets.
                 If NZ(_Row("ID_Kategorie"), 0) > 0 Then sb2.Append("ID_Kategorie=" & NZ(_Row("ID_Kategorie"), 0))
 
                 If NZ(_Row("ID_Gruppe"), 0) > 0 Then
-                    If sb2.Length > 0 Then sb2.Append(" OR ")
+                    If sb2.Length > 0 Then sb2.Append(" AND ")
                     sb2.Append("ID_Gruppe=" & NZ(_Row("ID_Gruppe"), 0))
                 End If
 
                 If NZ(_Row("ID_Art"), 0) > 0 Then
-                    If sb2.Length > 0 Then sb2.Append(" OR ")
+                    If sb2.Length > 0 Then sb2.Append(" AND ")
                     sb2.Append("ID_Art=" & NZ(_Row("ID_Art"), 0))
                 End If
 
@@ -90,9 +90,9 @@ Public Class clsInvalidRefListItems
                 End If
                 If sb2.Length > 0 Then sb1.Append(" AND " & sb2.ToString)
                 sb1.Append(")")
-                ' With several rows, a record matches when its species lies outside at least one
+                ' With several rows, a record matches when its species lies outside every
                 ' row's restricted set.
-                If sbSql.Length > 0 Then sbSql.Append(" OR ")
+                If sbSql.Length > 0 Then sbSql.Append(" AND ")
                 sbSql.Append("(" & sb1.ToString & ")")
             Next
             Return sbSql.ToString
