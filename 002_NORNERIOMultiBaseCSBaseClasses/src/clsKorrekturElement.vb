@@ -194,9 +194,9 @@ Public Class clsKorrekturElement
                     _Bemerkung = NORNERIO.Standard.Components.clsGlobalFunctions.RemoveInvalidChars(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(.Item("Bemerkung"), ""))
                     _KorrekturInfo = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(.Item("KorrekturInfo"), "")
                     _Date_Create = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DB_DS.Tables(0).Rows(0).Item("Date_Create"), Nothing)
-                    ' A NULL column yields the default date, recognised here by its text form
+                    ' A NULL column yields the default date, recognised here by its value
                     ' and replaced with the current time.
-                    If (_Date_Create.ToString = "01.01.0001 00:00:00") Then
+                    If (_Date_Create = Date.MinValue) Then
                         _Date_Create = Now
                     End If
                     ' The column is checked first because the table may lack it; then
@@ -205,7 +205,7 @@ Public Class clsKorrekturElement
                         _Date_Insert = NORNERIO.Standard.Components.clsGlobalFunctions.DBValueToNullableDate(DB_DS.Tables(0).Rows(0).Item("Date_Insert"), False)
                     End If
                     _Date_Changed = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DB_DS.Tables(0).Rows(0).Item("Date_Changed"), Nothing)
-                    If (_Date_Changed.ToString = "01.01.0001 00:00:00") Then
+                    If (_Date_Changed = Date.MinValue) Then
                         _Date_Changed = Now
                     End If
                     ' Freshly loaded values count as unchanged.
