@@ -25,9 +25,9 @@ Public Class clsKorrekturElementeList
             Return _WhereClause
         End Get
         Set(value As String)
-            ' Case and surrounding spaces are ignored, so only a real filter change drops the
+            ' Surrounding spaces are ignored, so only a real filter change drops the
             ' cached dataset.
-            If Not _WhereClause.Trim.ToLower = value.Trim.ToLower Then Reset()
+            If Not _WhereClause.Trim = value.Trim Then Reset()
             _WhereClause = value
         End Set
     End Property
