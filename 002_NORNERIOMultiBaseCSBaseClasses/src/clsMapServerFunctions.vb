@@ -20,9 +20,9 @@ Public Class clsMapServerFunctions
 
         Encrypted = ConnectionString
         Encrypted = _Acc.ConnectionString_Decrypt(ConnectionString.Trim)
-        If Not ConnectionString.Trim = "" Then
+        If Not Encrypted.Trim = "" Then
             oData = New NORNERIO.Standard.Components.clsUDLData
-            oData.FromConnectionString(ConnectionString)
+            oData.FromConnectionString(Encrypted)
             oProps = New NORNERIO.Standard.Controls.DataBaseConnectionProperties
             With oProps
                 .ServerName = oData.DataSource
@@ -626,8 +626,8 @@ Public Class clsMapServerFunctions
                 MTB = NORNERIO.Standard.Components.clsGlobalFunctions.DBValueToInteger(row("MTB"))
                 LAEACellCode = NORNERIO.Standard.Components.clsGlobalFunctions.DBValueToDouble(row("LAEACellCode"))
 
-                Raster = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row("Raster"), "")
-                LAEARaster = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row("LAEARaster"), "")
+                If oDataset.Tables(0).Columns.Contains("Raster") Then Raster = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row("Raster"), "")
+                If oDataset.Tables(0).Columns.Contains("LAEARaster") Then LAEARaster = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row("LAEARaster"), "")
 
                 'F-Core:
                 GetDataFromToleranz(xWGS84, yWGS84, MTB, LAEACellCode, ID_Toleranz_Target, sToleranzInfo, Raster, LAEARaster, ID_RasterSystem)
@@ -698,12 +698,14 @@ Public Class clsMapServerFunctions
                 Case eRasterType.LAEA10
 
                     'Projektion WGS84 des Punktes:
+                    Dim xLAEA As Double = xWGS84
+                    Dim yLAEA As Double = yWGS84
                     If LAEACellCode = 0 OrElse LAEARaster.Trim = "" Then
-                        ProjectPoint(xWGS84, yWGS84, 4326, 3035)
+                        ProjectPoint(xLAEA, yLAEA, 4326, 3035)
                     End If
 
                     If LAEACellCode = 0 Then
-                        LAEACellCode = NORNERIO.Standard.GIS.clsRasterFunctions.GetLAEA10Num(xWGS84, yWGS84)
+                        LAEACellCode = NORNERIO.Standard.GIS.clsRasterFunctions.GetLAEA10Num(xLAEA, yLAEA)
                     End If
 
                     If LAEACellCode > 0 Then
@@ -715,7 +717,7 @@ Public Class clsMapServerFunctions
 
                         'Toleranzinfo-Teileigenft:
                         If LAEARaster.Trim = "" Then
-                            LAEARaster = NORNERIO.Standard.GIS.clsRasterFunctions.GetRasterValue(xWGS84, yWGS84, oItem.oExtent, ID_Raster)
+                            LAEARaster = NORNERIO.Standard.GIS.clsRasterFunctions.GetRasterValue(xLAEA, yLAEA, oItem.oExtent, ID_Raster)
                         Else
                             If LAEARaster.Length > ID_Raster Then LAEARaster = LAEARaster.Substring(0, ID_Raster)
                         End If
