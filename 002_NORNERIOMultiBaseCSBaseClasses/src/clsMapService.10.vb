@@ -11,8 +11,8 @@ Partial Public Class clsMapService
 
     ''' <summary>
     ''' Appends one Layer element to oNode_ParentLayer, with a fixed extent and a default style.
-    ''' BasisURL and Name also go into raw markup for the legend link, so they must already be valid
-    ''' XML attribute text.
+    ''' BasisURL is escaped for the legend link markup; Name also goes into it raw, so it must already
+    ''' be valid XML attribute text.
     ''' </summary>
     Private Sub AddDefaultLayer_TK25(ByVal oDoc As System.Xml.XmlDocument, ByVal oNode_ParentLayer As System.Xml.XmlElement, ByVal BasisURL As String, ByVal Title As String, ByVal Name As String, ByVal [Abstract] As String)
         Dim oNode_Layer As XmlElement
@@ -55,7 +55,7 @@ Partial Public Class clsMapService
         oNode_SubElement.InnerText = [Abstract]
         oNode_Layer.AppendChild(oNode_SubElement)
 
-        sKeywordList = "TK25|Raster"
+        sKeywordList = "TK25,Raster"
         ' The KeywordList element is written only when there is text. Blank pieces are skipped so
         ' that no empty Keyword element appears.
         If sKeywordList.Trim <> "" Then
@@ -263,7 +263,7 @@ Partial Public Class clsMapService
         ' BasisURL followed by
         ' &SERVICE=WMS&VERSION=1.1.1&REQUEST=GetLegendGraphic&LAYER=<Name>&FORMAT=image/png&STYLE=default.
         ' BasisURL therefore has to end where more query parameters can follow.
-        oNode_SubElement.InnerXml = "<Format>image/png</Format><OnlineResource xmlns:xlink=" & Chr(34) & "http://www.w3.org/1999/xlink" & Chr(34) & " xlink:Type=" & Chr(34) & "simple" & Chr(34) & " xlink:href=" & Chr(34) & BasisURL & "&amp;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & Name & "&amp;FORMAT=image/png&amp;STYLE=default" & Chr(34) & " />"
+        oNode_SubElement.InnerXml = "<Format>image/png</Format><OnlineResource xmlns:xlink=" & Chr(34) & "http://www.w3.org/1999/xlink" & Chr(34) & " xlink:type=" & Chr(34) & "simple" & Chr(34) & " xlink:href=" & Chr(34) & System.Security.SecurityElement.Escape(BasisURL) & "&amp;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & Name & "&amp;FORMAT=image/png&amp;STYLE=default" & Chr(34) & " />"
         oNode_Style.AppendChild(oNode_SubElement)
 
     End Sub
@@ -311,7 +311,7 @@ Partial Public Class clsMapService
         oNode_SubElement.InnerText = [Abstract]
         oNode_Layer.AppendChild(oNode_SubElement)
 
-        sKeywordList = "LAEA|Raster"
+        sKeywordList = "LAEA,Raster"
         ' The KeywordList element is written only when there is text, and blank pieces never
         ' produce an empty Keyword element.
         If sKeywordList.Trim <> "" Then
@@ -510,9 +510,9 @@ Partial Public Class clsMapService
         oNode_SubElement.SetAttribute("width", "16")
         oNode_SubElement.SetAttribute("height", "16")
         ' The &amp; entities are decoded when InnerXml is parsed, so the href holds plain &
-        ' separators. BasisURL and Name are inserted without escaping and must already be valid
-        ' inside a quoted XML attribute.
-        oNode_SubElement.InnerXml = "<Format>image/png</Format><OnlineResource xmlns:xlink=" & Chr(34) & "http://www.w3.org/1999/xlink" & Chr(34) & " xlink:Type=" & Chr(34) & "simple" & Chr(34) & " xlink:href=" & Chr(34) & BasisURL & "&amp;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & Name & "&amp;FORMAT=image/png&amp;STYLE=default" & Chr(34) & " />"
+        ' separators. BasisURL is escaped; Name is inserted without escaping and must already be
+        ' valid inside a quoted XML attribute.
+        oNode_SubElement.InnerXml = "<Format>image/png</Format><OnlineResource xmlns:xlink=" & Chr(34) & "http://www.w3.org/1999/xlink" & Chr(34) & " xlink:type=" & Chr(34) & "simple" & Chr(34) & " xlink:href=" & Chr(34) & System.Security.SecurityElement.Escape(BasisURL) & "&amp;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & Name & "&amp;FORMAT=image/png&amp;STYLE=default" & Chr(34) & " />"
         oNode_Style.AppendChild(oNode_SubElement)
 
     End Sub
