@@ -184,7 +184,7 @@ Partial Public Class clsMapService
                                     If IsDrawGeometry AndAlso oPoly.NumPoints > 0 Then
 
                                         PolyPoints.Clear()
-                                        oCoordinatesWGS84 = oPoly.ExteriorRing.Coordinates.ToList
+                                        oCoordinatesWGS84 = oPoly.ExteriorRing.Copy.Coordinates.ToList
                                         For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                             ' The coordinate is read back after the call, so
                                             ' PointToImagePoint is expected to overwrite X and Y
@@ -208,7 +208,7 @@ Partial Public Class clsMapService
                                         If oPoly.Holes.Length > 0 Then
                                             For k As Integer = 0 To oPoly.Holes.Length - 1
                                                 PolyPoints.Clear()
-                                                oCoordinatesWGS84 = CType(oPoly.Holes(k), LineString).Coordinates.ToList
+                                                oCoordinatesWGS84 = CType(oPoly.Holes(k).Copy, LineString).Coordinates.ToList
                                                 For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                                     PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                                     PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -244,7 +244,7 @@ Partial Public Class clsMapService
                                 oPoly = oGeometry
                                 If IsDrawGeometry AndAlso oPoly.NumPoints > 0 Then
                                     PolyPoints.Clear()
-                                    oCoordinatesWGS84 = oPoly.ExteriorRing.Coordinates.ToList
+                                    oCoordinatesWGS84 = oPoly.ExteriorRing.Copy.Coordinates.ToList
                                     For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                         PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                         PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -257,7 +257,7 @@ Partial Public Class clsMapService
                                     If oPoly.Holes.Length > 0 Then
                                         For k As Integer = 0 To oPoly.Holes.Length - 1
                                             PolyPoints.Clear()
-                                            oCoordinatesWGS84 = CType(oPoly.Holes(k), LineString).Coordinates.ToList
+                                            oCoordinatesWGS84 = CType(oPoly.Holes(k).Copy, LineString).Coordinates.ToList
                                             For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                                 PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                                 PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -298,7 +298,7 @@ Partial Public Class clsMapService
                                 oPoly = oMultiPoly_temp.Geometries(c)
                                 If IsDrawGeometry AndAlso oPoly.NumPoints > 0 Then
                                     PolyPoints.Clear()
-                                    oCoordinatesWGS84 = oPoly.ExteriorRing.Coordinates.ToList
+                                    oCoordinatesWGS84 = oPoly.ExteriorRing.Copy.Coordinates.ToList
                                     For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                         PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                         PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -311,7 +311,7 @@ Partial Public Class clsMapService
                                     If oPoly.Holes.Length > 0 Then
                                         For k As Integer = 0 To oPoly.Holes.Length - 1
                                             PolyPoints.Clear()
-                                            oCoordinatesWGS84 = CType(oPoly.Holes(k), LineString).Coordinates.ToList
+                                            oCoordinatesWGS84 = CType(oPoly.Holes(k).Copy, LineString).Coordinates.ToList
                                             For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                                 PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                                 PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -340,7 +340,7 @@ Partial Public Class clsMapService
                             oPoly = oGeometry
                             If IsDrawGeometry AndAlso oPoly.NumPoints > 0 Then
                                 PolyPoints.Clear()
-                                oCoordinatesWGS84 = oPoly.ExteriorRing.Coordinates.ToList
+                                oCoordinatesWGS84 = oPoly.ExteriorRing.Copy.Coordinates.ToList
                                 For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                     PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                     PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -353,7 +353,7 @@ Partial Public Class clsMapService
                                 If oPoly.Holes.Length > 0 Then
                                     For k As Integer = 0 To oPoly.Holes.Length - 1
                                         PolyPoints.Clear()
-                                        oCoordinatesWGS84 = CType(oPoly.Holes(k), LineString).Coordinates.ToList
+                                        oCoordinatesWGS84 = CType(oPoly.Holes(k).Copy, LineString).Coordinates.ToList
                                         For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                             PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                             PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -395,7 +395,7 @@ Partial Public Class clsMapService
                                     ' oLines and have no fill region.
                                     If IsDrawGeometry And oLineString.NumPoints > 0 Then
                                         PolyPoints.Clear()
-                                        oCoordinatesWGS84 = oLineString.Coordinates.ToList
+                                        oCoordinatesWGS84 = oLineString.Copy.Coordinates.ToList
                                         For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                             PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                             PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -420,7 +420,7 @@ Partial Public Class clsMapService
                                 oLineString = oGeometry
                                 If IsDrawGeometry AndAlso oLineString.NumPoints > 0 Then
                                     PolyPoints.Clear()
-                                    oCoordinatesWGS84 = oLineString.Coordinates.ToList
+                                    oCoordinatesWGS84 = oLineString.Copy.Coordinates.ToList
                                     For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                         PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                         PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -456,7 +456,7 @@ Partial Public Class clsMapService
                                 oLineString = oMultiLine_temp.Geometries(c)
                                 If IsDrawGeometry And oLineString.NumPoints > 0 Then
                                     PolyPoints.Clear()
-                                    oCoordinatesWGS84 = oLineString.Coordinates.ToList
+                                    oCoordinatesWGS84 = oLineString.Copy.Coordinates.ToList
                                     For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                         PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                         PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
@@ -480,7 +480,7 @@ Partial Public Class clsMapService
                             oLineString = oGeometry
                             If IsDrawGeometry AndAlso oLineString.NumPoints > 0 Then
                                 PolyPoints.Clear()
-                                oCoordinatesWGS84 = oLineString.Coordinates.ToList
+                                oCoordinatesWGS84 = oLineString.Copy.Coordinates.ToList
                                 For ii As Integer = 0 To oCoordinatesWGS84.Count - 1
                                     PointToImagePoint(oCoordinatesWGS84(ii), oData)
                                     PolyPoints.Add(New System.Drawing.Point(oCoordinatesWGS84(ii).X, oCoordinatesWGS84(ii).Y))
