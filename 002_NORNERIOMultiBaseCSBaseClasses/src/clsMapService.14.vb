@@ -100,6 +100,8 @@ Partial Public Class clsMapService
                     cGUID_Default_Gemeinde, cGUID_Default_GemeindeCaption, cGUID_Default_KreisfreieStadt, cGUID_Default_KreisfreieStadtCaption
 
                     boolFill = False
+                    bFlag_DrawOutlines = False
+                    bFlag_FillGeometries = False
 
                     Select Case strGUIDLayer
 
@@ -289,6 +291,10 @@ Partial Public Class clsMapService
                             If alstPointIconPixels.Count = 0 Then Continue For
 
                             oGeometries = New List(Of NetTopologySuite.Geometries.Geometry)
+                            alstPointAreaPath = New List(Of Drawing2D.GraphicsPath)
+                            alstGemarkungsREGIONs = New List(Of Region)
+                            alstGemarkungsPATHs = New List(Of Drawing2D.GraphicsPath)
+                            alstTextPoints = New List(Of udtTextPoints)
 
                     End Select
 
@@ -300,6 +306,12 @@ Partial Public Class clsMapService
                     intCaptionSize = 10
                     enCaptionStyle = FontStyle.Regular
                     intFillPercent = 100
+                    strFillColor = ""
+                    strOutlineColor = ""
+                    strLineColor = ""
+                    strIconColor = ""
+                    strIconBorderColor = ""
+                    strCaptionColor = ""
 
                     strIconFilename = oConfigMapServerLayer.IconFile
                     intIconStyle = oConfigMapServerLayer.IconStyle
@@ -356,6 +368,8 @@ Partial Public Class clsMapService
                 For Each oPath As Drawing2D.GraphicsPath In alstGemarkungsPATHs
                     oGraphics.DrawPath(oPen, oPath)
                 Next
+                oForeBrush.Dispose()
+                oPen.Dispose()
 
             End If
 
@@ -369,6 +383,7 @@ Partial Public Class clsMapService
                 For Each oPath As Drawing2D.GraphicsPath In alstPointAreaPath
                     oGraphics.DrawPath(oPen, oPath)
                 Next
+                oPen.Dispose()
 
             End If
 
@@ -456,6 +471,9 @@ Partial Public Class clsMapService
                                 oGraphics.DrawEllipse(oPen, oPoint.X - CInt(intIconSize / 2), oPoint.Y - CInt(intIconSize / 2), intIconSize, intIconSize)
                             Next
                     End Select
+                    oPen.Dispose()
+                    oEndBrush.Dispose()
+                    oForeBrush.Dispose()
 
                 End If
 
@@ -485,7 +503,7 @@ Partial Public Class clsMapService
                 oForeBrush = New SolidBrush(oBackColor)
                 If oForeBrush Is Nothing Then Continue For
 
-                oShadowPen = New Pen(New SolidBrush(Color.White), 1)
+                oShadowPen = New Pen(Color.White, 1)
                 'Hinweis 1: klasse waagrecht, senkrecht zentriert
                 oStringFormat.LineAlignment = StringAlignment.Center
                 oStringFormat.Alignment = StringAlignment.Center
@@ -510,11 +528,17 @@ Partial Public Class clsMapService
                     oGraphics.DrawString(oPointBox.Text, oFont, oForeBrush, oPointBox.oPoint, oStringFormat)
 
                 Next
+                oShadowPen.Dispose()
+                oForeBrush.Dispose()
+                oStringFormat.Dispose()
+                oBrush.Dispose()
+                oFont.Dispose()
 
             End If
 
         Next
 
+        oGraphics.Dispose()
         GetWMSMap = oBitmap
 
     End Function
