@@ -211,6 +211,31 @@ Partial Public Class clsMapService
                         End If
                     End If
 
+                    'MultiPoint
+                Case OgcGeometryType.MultiPoint
+                    _Proj.ProjectGeometry(oGeom, 4326, oData.EPSG)
+                    For Each oCor As Coordinate In oGeom.Coordinates
+                        dXWGS84_Koord = Math.Round(oCor.X, 5) : dYWGS84_Koord = Math.Round(oCor.Y, 5)
+                        If oListAllPointsAsText.Contains(CStr(dXWGS84_Koord) & "-" & CStr(dYWGS84_Koord)) Then Continue For
+                        oListAllPointsAsText.Add(CStr(dXWGS84_Koord) & "-" & CStr(dYWGS84_Koord))
+                        oImagePoint = GetImagePointFromCoords(dXWGS84_Koord, dYWGS84_Koord, oData)
+                        If oImagePoint.HasValue Then
+                            If oListAllCaptionsAsText.Contains(oImagePoint.Value.X.ToString() & "-" & oImagePoint.Value.Y.ToString()) = False Then
+                                If IsDrawGeometry Then
+                                    oListAllCaptionsAsText.Add(oImagePoint.Value.X.ToString() & "-" & oImagePoint.Value.Y.ToString())
+                                    oPoints.Add(oImagePoint.Value)
+                                End If
+                                If IsDrawText Then
+                                    oudtTextPoint = New udtTextPoints
+                                    oudtTextPoint.oPoint = New Point(oImagePoint.Value.X, oImagePoint.Value.Y - 15)
+                                    oudtTextPoint.oPointIcon = Nothing
+                                    oudtTextPoint.Text = strCaptionValue
+                                    oTextPoints.Add(oudtTextPoint)
+                                End If
+                            End If
+                        End If
+                    Next oCor
+
                     'MultiPolygon
                 Case OgcGeometryType.MultiPolygon
                     oMultiPolygon = CType(oGeom, MultiPolygon)
@@ -233,7 +258,7 @@ Partial Public Class clsMapService
                                         ' ToArray copies it, so later rings do not change paths
                                         ' already built.
                                         oPointList.Clear()
-                                        For Each oCor As Coordinate In oPolygon.ExteriorRing.Coordinates
+                                        For Each oCor As Coordinate In oPolygon.ExteriorRing.Copy.Coordinates
                                             PointToImagePoint(oCor, oData)
                                             ' The Double to Integer narrowing rounds half to even,
                                             ' so 10.5 becomes pixel 10 and 11.5 becomes pixel 12.
@@ -254,7 +279,7 @@ Partial Public Class clsMapService
                                         If oPolygon.Holes.Length > 0 Then
                                             For intJ As Integer = 0 To oPolygon.Holes.Length - 1
                                                 oPointList.Clear()
-                                                For Each oCor As Coordinate In CType(oPolygon.Holes(intJ), LineString).Coordinates
+                                                For Each oCor As Coordinate In CType(oPolygon.Holes(intJ).Copy, LineString).Coordinates
                                                     PointToImagePoint(oCor, oData)
                                                     oPointList.Add(New Point(oCor.X, oCor.Y))
                                                 Next oCor
@@ -291,7 +316,7 @@ Partial Public Class clsMapService
                                 'Punkte holen
                                 If IsDrawGeometry AndAlso oPolygon.NumPoints > 0 Then
                                     oPointList.Clear()
-                                    For Each oCor As Coordinate In oPolygon.ExteriorRing.Coordinates
+                                    For Each oCor As Coordinate In oPolygon.ExteriorRing.Copy.Coordinates
                                         PointToImagePoint(oCor, oData)
                                         oPointList.Add(New Point(oCor.X, oCor.Y))
                                     Next oCor
@@ -305,7 +330,7 @@ Partial Public Class clsMapService
                                     If oPolygon.Holes.Length > 0 Then
                                         For intJ As Integer = 0 To oPolygon.Holes.Length - 1
                                             oPointList.Clear()
-                                            For Each oCor As Coordinate In CType(oPolygon.Holes(intJ), LineString).Coordinates
+                                            For Each oCor As Coordinate In CType(oPolygon.Holes(intJ).Copy, LineString).Coordinates
                                                 PointToImagePoint(oCor, oData)
                                                 oPointList.Add(New Point(oCor.X, oCor.Y))
                                             Next oCor
@@ -348,7 +373,7 @@ Partial Public Class clsMapService
                                 'Punkte holen
                                 If IsDrawGeometry AndAlso oPolygon.NumPoints > 0 Then
                                     oPointList.Clear()
-                                    For Each oCor As Coordinate In oPolygon.ExteriorRing.Coordinates
+                                    For Each oCor As Coordinate In oPolygon.ExteriorRing.Copy.Coordinates
                                         PointToImagePoint(oCor, oData)
                                         oPointList.Add(New Point(oCor.X, oCor.Y))
                                     Next oCor
@@ -362,7 +387,7 @@ Partial Public Class clsMapService
                                     If oPolygon.Holes.Length > 0 Then
                                         For intJ As Integer = 0 To oPolygon.Holes.Length - 1
                                             oPointList.Clear()
-                                            For Each oCor As Coordinate In CType(oPolygon.Holes(intJ), LineString).Coordinates
+                                            For Each oCor As Coordinate In CType(oPolygon.Holes(intJ).Copy, LineString).Coordinates
                                                 PointToImagePoint(oCor, oData)
                                                 oPointList.Add(New Point(oCor.X, oCor.Y))
                                             Next oCor
@@ -396,7 +421,7 @@ Partial Public Class clsMapService
                             'Punkte holen
                             If IsDrawGeometry AndAlso oPolygon.NumPoints > 0 Then
                                 oPointList.Clear()
-                                For Each oCor As Coordinate In oPolygon.ExteriorRing.Coordinates
+                                For Each oCor As Coordinate In oPolygon.ExteriorRing.Copy.Coordinates
                                     PointToImagePoint(oCor, oData)
                                     oPointList.Add(New Point(oCor.X, oCor.Y))
                                 Next oCor
@@ -410,7 +435,7 @@ Partial Public Class clsMapService
                                 If oPolygon.Holes.Length > 0 Then
                                     For intJ As Integer = 0 To oPolygon.Holes.Length - 1
                                         oPointList.Clear()
-                                        For Each oCor As Coordinate In CType(oPolygon.Holes(intJ), LineString).Coordinates
+                                        For Each oCor As Coordinate In CType(oPolygon.Holes(intJ).Copy, LineString).Coordinates
                                             PointToImagePoint(oCor, oData)
                                             oPointList.Add(New Point(oCor.X, oCor.Y))
                                         Next oCor
@@ -453,7 +478,7 @@ Partial Public Class clsMapService
                                     oLineString = CType(oMultiLineStringNew.Geometries(intN), LineString)
                                     If IsDrawGeometry And oLineString.NumPoints > 0 Then
                                         oPointList.Clear()
-                                        For Each oCor As Coordinate In oLineString.Coordinates
+                                        For Each oCor As Coordinate In oLineString.Copy.Coordinates
                                             PointToImagePoint(oCor, oData)
                                             oPointList.Add(New Point(oCor.X, oCor.Y))
                                         Next oCor
@@ -482,7 +507,7 @@ Partial Public Class clsMapService
                                 oLineString = CType(oGeomWGS84, LineString)
                                 If IsDrawGeometry AndAlso oLineString.NumPoints > 0 Then
                                     oPointList.Clear()
-                                    For Each oCor As Coordinate In oLineString.Coordinates
+                                    For Each oCor As Coordinate In oLineString.Copy.Coordinates
                                         PointToImagePoint(oCor, oData)
                                         oPointList.Add(New Point(oCor.X, oCor.Y))
                                     Next oCor
@@ -516,7 +541,7 @@ Partial Public Class clsMapService
                                 oLineString = CType(oMultiLineStringNew.Geometries(intN), LineString)
                                 If IsDrawGeometry And oLineString.NumPoints > 0 Then
                                     oPointList.Clear()
-                                    For Each oCor As Coordinate In oLineString.Coordinates
+                                    For Each oCor As Coordinate In oLineString.Copy.Coordinates
                                         PointToImagePoint(oCor, oData)
                                         oPointList.Add(New Point(oCor.X, oCor.Y))
                                     Next oCor
@@ -540,7 +565,7 @@ Partial Public Class clsMapService
                             oLineString = CType(oGeomWGS84, LineString)
                             If IsDrawGeometry AndAlso oLineString.NumPoints > 0 Then
                                 oPointList.Clear()
-                                For Each oCor As Coordinate In oLineString.Coordinates
+                                For Each oCor As Coordinate In oLineString.Copy.Coordinates
                                     PointToImagePoint(oCor, oData)
                                     oPointList.Add(New Point(oCor.X, oCor.Y))
                                 Next oCor
