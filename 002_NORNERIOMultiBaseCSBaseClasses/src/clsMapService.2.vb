@@ -14,7 +14,7 @@ Partial Public Class clsMapService
         Dim iFL As Integer = 0
         Dim arrValues() As String
         Dim IPValid As Boolean = False
-        Dim Result As Image
+        Dim Result As Image = Nothing
         Dim XMLResult As Xml.XmlDocument
         Dim TextResult As String
         Dim sbIPAnfang As New Text.StringBuilder
@@ -755,9 +755,9 @@ Partial Public Class clsMapService
                     Dim ms As New System.IO.MemoryStream
                     Result.Save(ms, ImageFormat.Png)
                     MapRequestData.ResultLength = CInt(ms.Length)
+                    ms.WriteTo(context.Response.OutputStream)
                     ms.Dispose()
                     ms = Nothing
-                    Result.Save(context.Response.OutputStream, ImageFormat.Png)
                     Result.Dispose()
                     context.Response.ContentType = "image/png"
                     context.Response.End()
@@ -767,9 +767,9 @@ Partial Public Class clsMapService
                     Dim ms As New System.IO.MemoryStream
                     Result.Save(ms, ImageFormat.Png)
                     MapRequestData.ResultLength = CInt(ms.Length)
+                    ms.WriteTo(context.Response.OutputStream)
                     ms.Dispose()
                     ms = Nothing
-                    Result.Save(context.Response.OutputStream, ImageFormat.Png)
                     Result.Dispose()
                     context.Response.ContentType = "image/png"
                     context.Response.End()
@@ -779,14 +779,19 @@ Partial Public Class clsMapService
             Select Case ex.Message.Trim().ToLower
                 Case "Der Thread wurde abgebrochen.".ToLower
                 Case Else
-                    RaiseEvent HasError(ex)
+                    If Not TypeOf ex Is System.Threading.ThreadAbortException Then RaiseEvent HasError(ex)
             End Select
         Finally
-            For Each sLayer In ConfigMapServer.Layers
-                If sLayer.Connection Is Nothing = False Then
-                    _Acc.CloseConnection(sLayer.Connection, True)
-                End If
-            Next
+            If Result Is Nothing = False Then
+                Result.Dispose()
+            End If
+            If ConfigMapServer Is Nothing = False Then
+                For Each sLayer In ConfigMapServer.Layers
+                    If sLayer.Connection Is Nothing = False Then
+                        _Acc.CloseConnection(sLayer.Connection, True)
+                    End If
+                Next
+            End If
             If ConfigMapServer Is Nothing = False Then
                 ConfigMapServer.Dispose()
                 ConfigMapServer = Nothing
