@@ -50,8 +50,6 @@ Partial Public Class clsMapService
         Else
             If CurDs.Tables(0).Rows.Count = 0 Then
                 Return ""
-            Else
-                oData.ResultBeobachtungen += CurDs.Tables(0).Rows.Count
             End If
         End If
 
@@ -76,6 +74,8 @@ Partial Public Class clsMapService
                 End If
             End If
         Next
+
+        oData.ResultBeobachtungen += CurDs.Tables(0).Rows.Count
 
         For n = CurDs.Tables(0).Columns.Count - 1 To 0 Step -1
             If oLayer.DefaultFields_Orte_Contains(CurDs.Tables(0).Columns(n).ColumnName) = True Then
@@ -102,7 +102,7 @@ Partial Public Class clsMapService
                 If objColumn.ColumnName.Trim.ToUpper = "WKB" Then
                     'Skippen
                 Else
-                    oText.Append(Chr(34) & Row.Item(objColumn.ColumnName).ToString.Trim & Chr(34) & " ")
+                    oText.Append(Chr(34) & HttpUtility.HtmlEncode(Row.Item(objColumn.ColumnName).ToString.Trim) & Chr(34) & " ")
                 End If
             Next
             oText.Append("<br/>")
@@ -202,7 +202,7 @@ Partial Public Class clsMapService
 
         For Each Row As DataRow In CurDs.Tables(0).Rows
             For Each objColumn As DataColumn In CurDs.Tables(0).Columns
-                oText.Append(Chr(34) & Row.Item(objColumn.ColumnName).ToString.Trim & Chr(34) & " ")
+                oText.Append(Chr(34) & HttpUtility.HtmlEncode(Row.Item(objColumn.ColumnName).ToString.Trim) & Chr(34) & " ")
             Next
             oText.Append("<br/>")
         Next
@@ -259,6 +259,10 @@ Partial Public Class clsMapService
                 dts = _Acc.GetDataSet(oLayerConfig.Connection, _FuncMapServer.GetDataQuery_WFS("", 1, oLayerConfig.Flag_Exclude_Quality_NoValue, oLayerConfig.Flag_Exclude_Quality_False, oLayerConfig.Flag_Exclude_SensitiveSpecies, oLayerConfig.Flag_Exclude_Verwendung, oData.ID_Bundesland, oData.IDsSensitiveSpecies, oLayerConfig.Connection), 0, False, Nothing, True, 0)
 
         End Select
+
+        If dts Is Nothing Then
+            Return ""
+        End If
 
         For n As Integer = 0 To oXmlFrom.Count - 1
             For inNote As Integer = 0 To oXmlFrom(n).ChildNodes.Count - 1
