@@ -43,9 +43,11 @@ Partial Public Class clsMapService
 		Dim nKoordSys As Integer = 0
 
 		oSB.Append("(")
+		Dim nStart As Integer = oSB.Length
 
 		For iChild As Integer = 0 To ChildNode.ChildNodes.Count - 1
-			If iChild > 0 Then
+			Dim nBefore As Integer = oSB.Length
+			If oSB.Length > nStart Then
 				Select Case nVerkettung
 					Case eVerkettung.eAnd
 						oSB.Append(" AND ")
@@ -53,6 +55,7 @@ Partial Public Class clsMapService
 						oSB.Append(" OR ")
 				End Select
 			End If
+			Dim nAfterConnector As Integer = oSB.Length
 
 			sWhere = ""
 			sLiteral = ""
@@ -116,7 +119,10 @@ Partial Public Class clsMapService
 					ogc_bbox_yMax2 = 0
 
 					If ChildNode.ChildNodes(iChild).SelectSingleNode("gml:Box", oManager) IsNot Nothing Then
-						sBBox_srsName = ChildNode.ChildNodes(iChild).SelectSingleNode("gml:Box", oManager).Attributes.GetNamedItem("srsName", "").InnerText
+						Dim oSrsName As XmlNode = ChildNode.ChildNodes(iChild).SelectSingleNode("gml:Box", oManager).Attributes.GetNamedItem("srsName", "")
+						If oSrsName IsNot Nothing Then
+							sBBox_srsName = oSrsName.InnerText
+						End If
 						If ChildNode.ChildNodes(iChild).SelectSingleNode("gml:Box/gml:coordinates", oManager) IsNot Nothing Then
 							sBBox_Box = ChildNode.ChildNodes(iChild).SelectSingleNode("gml:Box/gml:coordinates", oManager).InnerText
 						End If
@@ -218,7 +224,13 @@ Partial Public Class clsMapService
 					sOperator = sPropertyName & " IS NULL"
 
 				Case "ogc:PropertyIsBetween".ToLower
-					sWhere = sPropertyName & " BETWEEN " & sLiteral
+					Dim oLower As XmlNode = ChildNode.ChildNodes(iChild).SelectSingleNode("ogc:LowerBoundary", oManager)
+					Dim oUpper As XmlNode = ChildNode.ChildNodes(iChild).SelectSingleNode("ogc:UpperBoundary", oManager)
+					If oLower IsNot Nothing AndAlso oUpper IsNot Nothing Then
+						sWhere = sPropertyName & " BETWEEN " & FormatFilterLiteral(oLower.InnerText, oFilterColumn) & " AND " & FormatFilterLiteral(oUpper.InnerText, oFilterColumn)
+					Else
+						sWhere = sPropertyName & " BETWEEN " & sLiteral
+					End If
 					sOperator = sPropertyName & " BETWEEN "
 
 				Case "ogc:Literal".ToLower
@@ -227,6 +239,8 @@ Partial Public Class clsMapService
 
 			If Not sWhere.Trim = "" Then
 				oSB.Append(sWhere)
+			ElseIf oSB.Length = nAfterConnector Then
+				oSB.Length = nBefore
 			End If
 
 		Next
