@@ -214,7 +214,7 @@ Partial Public Class clsMapService
 
             'Feature Member
             xElmFeatureMember = DirectCast(xDoc.CreateNode(Xml.XmlNodeType.Element, "gml", "featureMember", gmlns), Xml.XmlElement)
-            xE.AppendChild(xElmFeatureMember)
+            xDoc.DocumentElement.AppendChild(xElmFeatureMember)
 
 
             xElmLayer = DirectCast(xDoc.CreateNode(Xml.XmlNodeType.Element, "ms", oLayer.Name.Trim, msns), Xml.XmlElement)
