@@ -210,7 +210,7 @@ Partial Public Class clsMapService
         'Anlegen Root-Element mit Namespace für XSD und targetNamespace
         rootParent = xmlDoc.CreateNode(Xml.XmlNodeType.Element, "xsd", "schema", _XMLSchema)
 
-        rootParent.SetAttribute("xmlns:mbcs", "https://www.mapservice.example")
+        rootParent.SetAttribute("xmlns:mbcs", "https://cloud.mapservice.example/MapService.ashx?ID_CLOUD=1&version=1.0.0&service=WFS&REQUEST=Getcapabilities")
         rootParent.SetAttribute("xmlns:xsd", "http://www.w3.org/2001/XMLSchema")
         rootParent.SetAttribute("xmlns:gml", "http://www.opengis.net/gml")
         rootParent.SetAttribute("targetNamespace", "https://cloud.mapservice.example/MapService.ashx?ID_CLOUD=1&version=1.0.0&service=WFS&REQUEST=Getcapabilities")
@@ -235,7 +235,7 @@ Partial Public Class clsMapService
 
             'Find Layer in oData-Config
             If (oConfigMapServer.ContainsMapServiceLayer(sGuid) = False) Then
-                Return xmlDoc
+                Continue For
             End If
 
             Dim oLayer As clsConfigMapServerLayer
@@ -325,13 +325,17 @@ Partial Public Class clsMapService
                 xElement.SetAttribute("name", oColumn.ColumnName.Trim)
 
                 Select Case oColumn.DataType.Name.ToLower
-                    Case Is = "Int32".ToLower
+                    Case Is = "Int32".ToLower, "Int16".ToLower
                         xElement.SetAttribute("type", "xsd:int")
+                    Case Is = "Int64".ToLower
+                        xElement.SetAttribute("type", "xsd:long")
+                    Case Is = "Boolean".ToLower
+                        xElement.SetAttribute("type", "xsd:boolean")
                     Case Is = "Int".ToLower
                         xElement.SetAttribute("type", "xsd:int")
                     Case Is = "Byte".ToLower
                         xElement.SetAttribute("type", "xsd:int")
-                    Case Is = "Single".ToLower
+                    Case Is = "Single".ToLower, "Double".ToLower
                         xElement.SetAttribute("type", "xsd:double")
                     Case Is = "Decimal".ToLower
                         xElement.SetAttribute("type", "xsd:double")
