@@ -313,11 +313,10 @@ Partial Public Class clsMapService
 		' DCPType
 		' ****************************************************************************************
 		oNode = oDoc.CreateNode(XmlNodeType.Element, "DCPType", "")
-		' BasisURL is placed into the markup text as it is, without escaping. It must not contain
-		' a double quote, '<' or a bare '&', or setting InnerXml throws. The same URL is given for
+		' BasisURL is escaped before it is placed into the markup text. The same URL is given for
 		' both GET and POST.
-		oNode.InnerXml = "<HTTP><Get onlineResource=""" & oData.BasisURL & """ /></HTTP>" & _
-											 "<HTTP><Post onlineResource=""" & oData.BasisURL & """ /></HTTP>"
+		oNode.InnerXml = "<HTTP><Get onlineResource=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></HTTP>" & _
+											 "<HTTP><Post onlineResource=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></HTTP>"
 		oNode_GetCapabilities.AppendChild(oNode)
 
 		' ****************************************************************************************
@@ -339,8 +338,8 @@ Partial Public Class clsMapService
 		' DCPType
 		' ****************************************************************************************
 		oNode = oDoc.CreateNode(XmlNodeType.Element, "DCPType", "")
-		oNode.InnerXml = "<HTTP><Get onlineResource=""" & oData.BasisURL & """ /></HTTP>" & _
-											 "<HTTP><Post onlineResource=""" & oData.BasisURL & """ /></HTTP>"
+		oNode.InnerXml = "<HTTP><Get onlineResource=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></HTTP>" & _
+											 "<HTTP><Post onlineResource=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></HTTP>"
 		oNode_DescribeFeatureType.AppendChild(oNode)
 
 		' ****************************************************************************************
@@ -360,8 +359,8 @@ Partial Public Class clsMapService
 		' DCPType
 		' ****************************************************************************************
 		oNode = oDoc.CreateNode(XmlNodeType.Element, "DCPType", "")
-		oNode.InnerXml = "<HTTP><Get onlineResource=""" & oData.BasisURL & """ /></HTTP>" & _
-											 "<HTTP><Post onlineResource=""" & oData.BasisURL & """ /></HTTP>"
+		oNode.InnerXml = "<HTTP><Get onlineResource=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></HTTP>" & _
+											 "<HTTP><Post onlineResource=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></HTTP>"
 		oNode_GetFeature.AppendChild(oNode)
 
 		' ****************************************************************************************
@@ -456,10 +455,10 @@ Partial Public Class clsMapService
 			' LatLongBoundingBox / Bugfixing Komma - Punkt
 			' Koordinaten in Grad (WGS84)
 			' ****************************************************************************************
-			dMinX = oConfigMapServerLayer.xMinWGS84.ToString().Replace(".", ",")
-			dMinY = oConfigMapServerLayer.yMinWGS84.ToString().Replace(".", ",")
-			dMaxX = oConfigMapServerLayer.xMaxWGS84.ToString().Replace(".", ",")
-			dMaxY = oConfigMapServerLayer.yMaxWGS84.ToString().Replace(".", ",")
+			dMinX = oConfigMapServerLayer.xMinWGS84
+			dMinY = oConfigMapServerLayer.yMinWGS84
+			dMaxX = oConfigMapServerLayer.xMaxWGS84
+			dMaxY = oConfigMapServerLayer.yMaxWGS84
 
 
 			oNode = oDoc.CreateNode(XmlNodeType.Element, "LatLongBoundingBox", "")
