@@ -92,7 +92,7 @@ Partial Public Class clsMapService
         Node_DCPType = xmlDoc.CreateNode(System.Xml.XmlNodeType.Element, "DCPType", "")
         ' The same endpoint is offered for GET and POST. The xlink namespace is declared inline on
         ' each OnlineResource, because InnerXml has no outer declaration to rely on.
-        Node_DCPType.InnerXml = "<HTTP>" + "<Get><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & oData.BasisURL & """ /></Get>" + "<Post><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & oData.BasisURL & """ /></Post></HTTP>"
+        Node_DCPType.InnerXml = "<HTTP>" + "<Get><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></Get>" + "<Post><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></Post></HTTP>"
         NodeGetCapabilities.AppendChild(Node_DCPType)
 
         'Anhängen des Tags GetMap an das Tag Capability
@@ -105,7 +105,7 @@ Partial Public Class clsMapService
         Node_Format.InnerText = "image/png"
         NodeGetMap.AppendChild(Node_Format)
         Node_DCPType = xmlDoc.CreateNode(System.Xml.XmlNodeType.Element, "DCPType", "")
-        Node_DCPType.InnerXml = "<HTTP>" + "<Get><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & oData.BasisURL & """ /></Get>" + "<Post><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & oData.BasisURL & """ /></Post></HTTP>"
+        Node_DCPType.InnerXml = "<HTTP>" + "<Get><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></Get>" + "<Post><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></Post></HTTP>"
         NodeGetMap.AppendChild(Node_DCPType)
 
         'Anhängen des Tags GetFeatureInfo an das Tag Capability
@@ -122,7 +122,7 @@ Partial Public Class clsMapService
         Node_Format.InnerText = "application/vnd.ogc.gml"
         NodeGetFeatureInfo.AppendChild(Node_Format)
         Node_DCPType = xmlDoc.CreateNode(System.Xml.XmlNodeType.Element, "DCPType", "")
-        Node_DCPType.InnerXml = "<HTTP>" + "<Get><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & oData.BasisURL & """ /></Get>" + "<Post><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & oData.BasisURL & """ /></Post></HTTP>"
+        Node_DCPType.InnerXml = "<HTTP>" + "<Get><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></Get>" + "<Post><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></Post></HTTP>"
         NodeGetFeatureInfo.AppendChild(Node_DCPType)
 
         'Anhängen des Tags GetLegendGraphic
@@ -133,7 +133,7 @@ Partial Public Class clsMapService
         Node_Format.InnerXml = "image/png"
         NodeGetLegendGraphic.AppendChild(Node_Format)
         Node_DCPType = xmlDoc.CreateNode(System.Xml.XmlNodeType.Element, "DCPType", "")
-        Node_DCPType.InnerXml = "<HTTP>" + "<Get><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & oData.BasisURL & """ /></Get>" + "<Post><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & oData.BasisURL & """ /></Post></HTTP>"
+        Node_DCPType.InnerXml = "<HTTP>" + "<Get><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></Get>" + "<Post><OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" " + "xlink:href=""" & System.Security.SecurityElement.Escape(oData.BasisURL) & """ /></Post></HTTP>"
         NodeGetLegendGraphic.AppendChild(Node_DCPType)
 
         Dim Node_Exception As System.Xml.XmlElement
@@ -508,7 +508,7 @@ Partial Public Class clsMapService
         ' Inside InnerXml, "&amp;" is parsed into a plain "&" in the href. The link is therefore
         ' BasisURL followed directly by "&SERVICE=...", so BasisURL must already carry a query
         ' string for the parameters to be read.
-        Node_Sub.InnerXml = "<Format>image/png</Format>" + "<OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" xlink:Type=""simple"" xlink:href=""" & BasisURL & "&amp;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & Name & "&amp;FORMAT=image/png&amp;STYLE=default"" />"
+        Node_Sub.InnerXml = "<Format>image/png</Format>" + "<OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" xlink:type=""simple"" xlink:href=""" & System.Security.SecurityElement.Escape(BasisURL) & "&amp;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & Name & "&amp;FORMAT=image/png&amp;STYLE=default"" />"
         Node.AppendChild(Node_Sub)
 
     End Sub
