@@ -294,8 +294,8 @@ Public Class clsMappingRegionen
 		End If
 		tmpRes = New List(Of String)
 		' Each step inserts at index 0, so the list runs from the root down to the direct
-		' parent. The loop stops only at an empty or unknown parent or at one of the two fixed
-		' GUIDs.
+		' parent. The loop stops at an empty or unknown parent, at one of the two fixed GUIDs,
+		' or at a parent already in the list, which is then treated like an empty parent.
 		Do
 			Select Case GUID_Parent
 				Case ""
@@ -314,7 +314,11 @@ Public Class clsMappingRegionen
 					If Not tmpRes.Contains("{3BA755D0-0754-4F89-8458-2D0D1FB8636C}") Then tmpRes.Insert(0, "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}")
 					Return tmpRes
 				Case Else
-					If Not tmpRes.Contains(GUID_Parent) Then tmpRes.Insert(0, GUID_Parent)
+					If tmpRes.Contains(GUID_Parent) Then
+						GUID_Parent = ""
+						Continue Do
+					End If
+					tmpRes.Insert(0, GUID_Parent)
 					If _GUID_Ort_Parent.ContainsKey(clsGlobalFunctions.FormatGUID_Std(GUID_Parent)) Then
 						GUID_Parent = _GUID_Ort_Parent(clsGlobalFunctions.FormatGUID_Std(GUID_Parent))
 					Else
