@@ -1955,10 +1955,10 @@ Partial Public Class clsMasterData
             End Try
 
             ' The enum value is used for all default lookups below.
-            Dim UserGroup As clsEnums.eUserGroup
+            Dim UserGroup As clsEnums.eUserGroup = Nothing
             ' Stored groups are the strings "1" to "4". Any other value gives an empty
-            ' Benutzergruppe, and UserGroup is then not assigned for this row before being used
-            ' for the default-rights lookups below.
+            ' Benutzergruppe, and UserGroup then keeps its default value for this row in the
+            ' default-rights lookups below.
             Select Case strUserGroup
               ' "1" maps to Gast.
               Case "1"
