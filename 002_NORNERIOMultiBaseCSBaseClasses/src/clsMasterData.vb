@@ -425,6 +425,7 @@ Partial Public Class clsMasterData
         Case clsEnums.eMasterData.SpezielleArtengruppe_Arten
           ' Without an application no lookup is possible, so the generic name is returned.
           If _App Is Nothing Then Return "SpezielleArtengruppe"
+          If _TypeTag Is Nothing Then Return "SpezielleArtengruppe"
           ' The tag is inserted straight into the DLookup criteria, so it is only used when it is
           ' numeric. Any other tag falls back to the generic name.
           If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_TypeTag.ToString.Trim) Then
