@@ -1185,16 +1185,20 @@ Public Class clsMultiImport
                 ' tblAufnahme is written before tblAufnahmeDetails, whose rows carry the
                 ' GUID_Aufnahme of the survey rows.
                 Success = Success AndAlso Me.Application.NetObjects.Access.SQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, System.Data.SqlClient.SqlConnection), "tblAufnahme", _Bulk_tblAufnahme, Me.CommandTimeOut, CType(Me.Application.Database.OLEDBTransaction, System.Data.SqlClient.SqlTransaction), 0, True)
-                ' Disposed and set to Nothing after writing. The next Add then builds a fresh
+                ' Disposed and set to Nothing once written. The next Add then builds a fresh
                 ' empty table and restarts the ID counter from DMax.
-                _Bulk_tblAufnahme?.Dispose()
-                _Bulk_tblAufnahme = Nothing
+                If Success Then
+                    _Bulk_tblAufnahme?.Dispose()
+                    _Bulk_tblAufnahme = Nothing
+                End If
             End If
 
             If _Bulk_tblAufnahmeDetails IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.SQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, System.Data.SqlClient.SqlConnection), "tblAufnahmeDetails", _Bulk_tblAufnahmeDetails, Me.CommandTimeOut, CType(Me.Application.Database.OLEDBTransaction, System.Data.SqlClient.SqlTransaction), 0, True)
-                _Bulk_tblAufnahmeDetails?.Dispose()
-                _Bulk_tblAufnahmeDetails = Nothing
+                If Success Then
+                    _Bulk_tblAufnahmeDetails?.Dispose()
+                    _Bulk_tblAufnahmeDetails = Nothing
+                End If
             End If
 
         ElseIf TypeOf Me.Application.Database.OLEDBConnection Is Oracle.ManagedDataAccess.Client.OracleConnection Then
@@ -1202,14 +1206,18 @@ Public Class clsMultiImport
 
             If _Bulk_tblAufnahme IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.OracleBulkInsert(Me.Application.Database.OLEDBConnection, "tblAufnahme", _Bulk_tblAufnahme, Me.CommandTimeOut, Me.Application.Database.OLEDBTransaction, 0, True)
-                _Bulk_tblAufnahme?.Dispose()
-                _Bulk_tblAufnahme = Nothing
+                If Success Then
+                    _Bulk_tblAufnahme?.Dispose()
+                    _Bulk_tblAufnahme = Nothing
+                End If
             End If
 
             If _Bulk_tblAufnahmeDetails IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.OracleBulkInsert(Me.Application.Database.OLEDBConnection, "tblAufnahmeDetails", _Bulk_tblAufnahmeDetails, Me.CommandTimeOut, Me.Application.Database.OLEDBTransaction, 0, True)
-                _Bulk_tblAufnahmeDetails?.Dispose()
-                _Bulk_tblAufnahmeDetails = Nothing
+                If Success Then
+                    _Bulk_tblAufnahmeDetails?.Dispose()
+                    _Bulk_tblAufnahmeDetails = Nothing
+                End If
             End If
 
         ElseIf TypeOf Me.Application.Database.OLEDBConnection Is Npgsql.NpgsqlConnection Then
@@ -1219,14 +1227,18 @@ Public Class clsMultiImport
                 ' The PostgreSQL bulk call receives no command timeout and no transaction,
                 ' unlike the SQL Server and Oracle calls above.
                 Success = Success AndAlso Me.Application.NetObjects.Access.PostgreSQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, Npgsql.NpgsqlConnection), "tblAufnahme", _Bulk_tblAufnahme, True)
-                _Bulk_tblAufnahme?.Dispose()
-                _Bulk_tblAufnahme = Nothing
+                If Success Then
+                    _Bulk_tblAufnahme?.Dispose()
+                    _Bulk_tblAufnahme = Nothing
+                End If
             End If
 
             If _Bulk_tblAufnahmeDetails IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.PostgreSQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, Npgsql.NpgsqlConnection), "tblAufnahmeDetails", _Bulk_tblAufnahmeDetails, True)
-                _Bulk_tblAufnahmeDetails?.Dispose()
-                _Bulk_tblAufnahmeDetails = Nothing
+                If Success Then
+                    _Bulk_tblAufnahmeDetails?.Dispose()
+                    _Bulk_tblAufnahmeDetails = Nothing
+                End If
             End If
 
         Else
@@ -1245,10 +1257,10 @@ Public Class clsMultiImport
             Return False
         End If
 
-        ' Returning here also skips tblAufnahmeDetails. Buffered details are only written in a
-        ' call where at least one survey row is pending.
+        ' With no survey rows, only the tblAufnahmeDetails rows still waiting from an earlier
+        ' call are written.
         If _MultiInsert_Aufnahmen.Count = 0 Then
-            Return True
+            Return Flush_AufnahmeDetails_MultiImport()
         End If
 
         Dim Result As Boolean = True
@@ -1326,32 +1338,42 @@ Public Class clsMultiImport
                 Success = Success AndAlso Me.Application.NetObjects.Access.SQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, System.Data.SqlClient.SqlConnection), "tblDaten", _Bulk_tblDaten, Me.CommandTimeOut, CType(Me.Application.Database.OLEDBTransaction, System.Data.SqlClient.SqlTransaction), 0, True)
                 ' As for the survey tables, the next Add recreates this table from the schema
                 ' and reads the ID base again.
-                _Bulk_tblDaten?.Dispose()
-                _Bulk_tblDaten = Nothing
+                If Success Then
+                    _Bulk_tblDaten?.Dispose()
+                    _Bulk_tblDaten = Nothing
+                End If
             End If
 
             If _Bulk_tblDatenZusatz IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.SQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, System.Data.SqlClient.SqlConnection), "tblDatenZusatz", _Bulk_tblDatenZusatz, Me.CommandTimeOut, CType(Me.Application.Database.OLEDBTransaction, System.Data.SqlClient.SqlTransaction), 0, True)
-                _Bulk_tblDatenZusatz?.Dispose()
-                _Bulk_tblDatenZusatz = Nothing
+                If Success Then
+                    _Bulk_tblDatenZusatz?.Dispose()
+                    _Bulk_tblDatenZusatz = Nothing
+                End If
             End If
 
             If _Bulk_tblDetails IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.SQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, System.Data.SqlClient.SqlConnection), "tblDetails", _Bulk_tblDetails, Me.CommandTimeOut, CType(Me.Application.Database.OLEDBTransaction, System.Data.SqlClient.SqlTransaction), 0, True)
-                _Bulk_tblDetails?.Dispose()
-                _Bulk_tblDetails = Nothing
+                If Success Then
+                    _Bulk_tblDetails?.Dispose()
+                    _Bulk_tblDetails = Nothing
+                End If
             End If
 
             If _Bulk_tblDatenAnzahl IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.SQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, System.Data.SqlClient.SqlConnection), "tblDatenAnzahl", _Bulk_tblDatenAnzahl, Me.CommandTimeOut, CType(Me.Application.Database.OLEDBTransaction, System.Data.SqlClient.SqlTransaction), 0, True)
-                _Bulk_tblDatenAnzahl?.Dispose()
-                _Bulk_tblDatenAnzahl = Nothing
+                If Success Then
+                    _Bulk_tblDatenAnzahl?.Dispose()
+                    _Bulk_tblDatenAnzahl = Nothing
+                End If
             End If
 
             If _Bulk_tblLiteraturMapping IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.SQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, System.Data.SqlClient.SqlConnection), "tblLiteraturMapping", _Bulk_tblLiteraturMapping, Me.CommandTimeOut, CType(Me.Application.Database.OLEDBTransaction, System.Data.SqlClient.SqlTransaction), 0, True)
-                _Bulk_tblLiteraturMapping?.Dispose()
-                _Bulk_tblLiteraturMapping = Nothing
+                If Success Then
+                    _Bulk_tblLiteraturMapping?.Dispose()
+                    _Bulk_tblLiteraturMapping = Nothing
+                End If
             End If
 
             ' The place updates run after the bulk copies of all observation tables for this
@@ -1363,32 +1385,42 @@ Public Class clsMultiImport
 
             If _Bulk_tblDaten IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.OracleBulkInsert(Me.Application.Database.OLEDBConnection, "tblDaten", _Bulk_tblDaten, Me.CommandTimeOut, Me.Application.Database.OLEDBTransaction, 0, True)
-                _Bulk_tblDaten?.Dispose()
-                _Bulk_tblDaten = Nothing
+                If Success Then
+                    _Bulk_tblDaten?.Dispose()
+                    _Bulk_tblDaten = Nothing
+                End If
             End If
 
             If _Bulk_tblDatenZusatz IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.OracleBulkInsert(Me.Application.Database.OLEDBConnection, "tblDatenZusatz", _Bulk_tblDatenZusatz, Me.CommandTimeOut, Me.Application.Database.OLEDBTransaction, 0, True)
-                _Bulk_tblDatenZusatz?.Dispose()
-                _Bulk_tblDatenZusatz = Nothing
+                If Success Then
+                    _Bulk_tblDatenZusatz?.Dispose()
+                    _Bulk_tblDatenZusatz = Nothing
+                End If
             End If
 
             If _Bulk_tblDetails IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.OracleBulkInsert(Me.Application.Database.OLEDBConnection, "tblDetails", _Bulk_tblDetails, Me.CommandTimeOut, Me.Application.Database.OLEDBTransaction, 0, True)
-                _Bulk_tblDetails?.Dispose()
-                _Bulk_tblDetails = Nothing
+                If Success Then
+                    _Bulk_tblDetails?.Dispose()
+                    _Bulk_tblDetails = Nothing
+                End If
             End If
 
             If _Bulk_tblDatenAnzahl IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.OracleBulkInsert(Me.Application.Database.OLEDBConnection, "tblDatenAnzahl", _Bulk_tblDatenAnzahl, Me.CommandTimeOut, Me.Application.Database.OLEDBTransaction, 0, True)
-                _Bulk_tblDatenAnzahl?.Dispose()
-                _Bulk_tblDatenAnzahl = Nothing
+                If Success Then
+                    _Bulk_tblDatenAnzahl?.Dispose()
+                    _Bulk_tblDatenAnzahl = Nothing
+                End If
             End If
 
             If _Bulk_tblLiteraturMapping IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.OracleBulkInsert(Me.Application.Database.OLEDBConnection, "tblLiteraturMapping", _Bulk_tblLiteraturMapping, Me.CommandTimeOut, Me.Application.Database.OLEDBTransaction, 0, True)
-                _Bulk_tblLiteraturMapping?.Dispose()
-                _Bulk_tblLiteraturMapping = Nothing
+                If Success Then
+                    _Bulk_tblLiteraturMapping?.Dispose()
+                    _Bulk_tblLiteraturMapping = Nothing
+                End If
             End If
 
             Flush_Update_Ortsdaten()
@@ -1398,32 +1430,42 @@ Public Class clsMultiImport
 
             If _Bulk_tblDaten IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.PostgreSQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, Npgsql.NpgsqlConnection), "tblDaten", _Bulk_tblDaten, True)
-                _Bulk_tblDaten?.Dispose()
-                _Bulk_tblDaten = Nothing
+                If Success Then
+                    _Bulk_tblDaten?.Dispose()
+                    _Bulk_tblDaten = Nothing
+                End If
             End If
 
             If _Bulk_tblDatenZusatz IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.PostgreSQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, Npgsql.NpgsqlConnection), "tblDatenZusatz", _Bulk_tblDatenZusatz, True)
-                _Bulk_tblDatenZusatz?.Dispose()
-                _Bulk_tblDatenZusatz = Nothing
+                If Success Then
+                    _Bulk_tblDatenZusatz?.Dispose()
+                    _Bulk_tblDatenZusatz = Nothing
+                End If
             End If
 
             If _Bulk_tblDetails IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.PostgreSQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, Npgsql.NpgsqlConnection), "tblDetails", _Bulk_tblDetails, True)
-                _Bulk_tblDetails?.Dispose()
-                _Bulk_tblDetails = Nothing
+                If Success Then
+                    _Bulk_tblDetails?.Dispose()
+                    _Bulk_tblDetails = Nothing
+                End If
             End If
 
             If _Bulk_tblDatenAnzahl IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.PostgreSQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, Npgsql.NpgsqlConnection), "tblDatenAnzahl", _Bulk_tblDatenAnzahl, True)
-                _Bulk_tblDatenAnzahl?.Dispose()
-                _Bulk_tblDatenAnzahl = Nothing
+                If Success Then
+                    _Bulk_tblDatenAnzahl?.Dispose()
+                    _Bulk_tblDatenAnzahl = Nothing
+                End If
             End If
 
             If _Bulk_tblLiteraturMapping IsNot Nothing Then
                 Success = Success AndAlso Me.Application.NetObjects.Access.PostgreSQLBulkInsert(CType(Me.Application.Database.OLEDBConnection, Npgsql.NpgsqlConnection), "tblLiteraturMapping", _Bulk_tblLiteraturMapping, True)
-                _Bulk_tblLiteraturMapping?.Dispose()
-                _Bulk_tblLiteraturMapping = Nothing
+                If Success Then
+                    _Bulk_tblLiteraturMapping?.Dispose()
+                    _Bulk_tblLiteraturMapping = Nothing
+                End If
             End If
 
             Flush_Update_Ortsdaten()
@@ -1444,11 +1486,10 @@ Public Class clsMultiImport
             Return False
         End If
 
-        ' Returning here also skips the Zusatz, literature, detail and count lists and the
-        ' place updates. Anything still waiting in those lists is only written by a later call
-        ' that has main rows.
+        ' With no main rows, only the Zusatz, literature, detail and count lists still waiting
+        ' from an earlier call and the place updates are written.
         If _MultiInsert_Beobachtungen.Count = 0 Then
-            Return True
+            Return Flush_Beobachtungen_Zusatz_MultiImport() AndAlso Flush_Literatur_MultiImport() AndAlso Flush_Details_MultiImport() AndAlso Flush_Anzahlen_MultiImport() AndAlso Flush_Update_Ortsdaten()
         End If
 
         Dim Result As Boolean = True
@@ -1681,7 +1722,7 @@ Public Class clsMultiImport
         Me.Application.NetObjects.Query.InitQuery(sb.ToString)
         Me.Application.NetObjects.Query.CommandTimeOut = Me.CommandTimeOut
         ' The list is emptied only after a successful insert. On failure it stays and is
-        ' written again in a later call that has main rows.
+        ' written again in a later call.
         If Me.Application.NetObjects.Query.ExecuteNonQuery > 0 Then
             _MultiInsert_Beobachtungen_Literatur.Clear()
             Result = True
