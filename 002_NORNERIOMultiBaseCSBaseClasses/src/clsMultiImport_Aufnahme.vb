@@ -241,7 +241,7 @@ Public Class clsMultiImport_Aufnahme
         _GUID_Aufnahme = GUID_Aufnahme
     End Sub
     ''' <summary>
-    ''' This resets the record's values but keeps Application and the AufnahmeDetails list.
+    ''' This resets the record's values and empties the AufnahmeDetails list but keeps Application.
     ''' </summary>
     Public Sub ClearData()
         Me._GUID_Aufnahme = ""
@@ -269,6 +269,7 @@ Public Class clsMultiImport_Aufnahme
         Me.xWGS84 = 0
         Me.yWGS84 = 0
 
+        Me.Flag_Service = False
         Me.Flag_B1 = False
         Me.Flag_B2 = False
         Me.Flag_B3 = False
@@ -295,6 +296,8 @@ Public Class clsMultiImport_Aufnahme
         Me.Hoehe_K1 = Nothing
         Me.Hoehe_K2 = Nothing
         Me.Hoehe_M1 = Nothing
+
+        AufnahmeDetails?.Clear()
     End Sub
 
     Public Sub Add_AufnahmeDetail(ID_Zusatzinfo As Integer, ID_Referenz As Integer?, Wert As String)
