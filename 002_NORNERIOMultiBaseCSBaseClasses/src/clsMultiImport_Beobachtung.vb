@@ -877,9 +877,11 @@ Public Class clsMultiImport_Beobachtung
         ID_GenauigkeitDatum = 0
 		ID_FundTyp = 0
 
-        ' Only Details is emptied. Entries added with Add_Anzahl stay in Anzahlen, and
-        ' ID_Nachweissicherheit and ID_Nachweissicherheit_Erst keep their values too.
+        ' Details and Anzahlen are emptied, and both evidence levels are reset.
+        ID_Nachweissicherheit = 0
+        ID_Nachweissicherheit_Erst = 0
         Details?.Clear()
+        Anzahlen?.Clear()
     End Sub
 
     Private Function IsValid_IDArt() As Boolean
