@@ -8,6 +8,9 @@ Imports NORNERIO.MultiBaseCS.Tables
 
 Partial Public Class clsOrt
 
+    ' Date the cached mapping list was loaded for by the region lookups below.
+    Private _Mapping_Regionen_Datum As Date?
+
 #Region "Abgeleitete Properties durch UserRefListing"
 
     ''' <summary>
@@ -18,10 +21,14 @@ Partial Public Class clsOrt
     ''' <remarks></remarks>
     Public ReadOnly Property FirstRegion_Valid(ID_Regiontyp As clsEnums.eRegionTyp) As clsRegionMappingDaten
         Get
-            ' The mapping is loaded with Nothing as date only when no list is cached. A list
-            ' loaded earlier by FirstRegion_Datum for a specific date is reused as it stands.
+            ' The mapping is loaded with Nothing as date when no list is cached or the cached
+            ' list was loaded by FirstRegion_Datum for a specific date.
             ' Parents are loaded as well because the lookup receives both lists.
-            If _Mapping_Regionen Is Nothing Then Call FillMappingRegionen(Nothing)
+            If _Mapping_Regionen Is Nothing OrElse _Mapping_Regionen_Datum.HasValue Then
+                _Mapping_Regionen = Nothing
+                _Mapping_Regionen_Datum = Nothing
+                Call FillMappingRegionen(Nothing)
+            End If
             If _Parents Is Nothing Then Call FillParents()
             If Me.Mapping_Regionen_Count = 0 Then Return Nothing
             Return _App.NetObjects.Functions.GetFirstRegion_Valid(_App, Me.GUID_Ort, ID_Regiontyp, _Mapping_Regionen, _Parents)
@@ -37,11 +44,14 @@ Partial Public Class clsOrt
     ''' <remarks></remarks>
     Public ReadOnly Property FirstRegion_Datum(ID_Regiontyp As clsEnums.eRegionTyp, Datum As Date?) As clsRegionMappingDaten
         Get
-            ' The mapping list is loaded only while none is cached, so Datum reaches the load only
-            ' on the first call. A later call with another date reuses the list loaded then until
-            ' ResetRegionen clears it. Parents are loaded before the count check, so they stay
-            ' cached even when this returns Nothing.
-            If _Mapping_Regionen Is Nothing Then Call FillMappingRegionen(Datum)
+            ' The mapping list is loaded while none is cached or the cached one was loaded for
+            ' another date, so the list always matches Datum. Parents are loaded before the count
+            ' check, so they stay cached even when this returns Nothing.
+            If _Mapping_Regionen Is Nothing OrElse Not Nullable.Equals(_Mapping_Regionen_Datum, Datum) Then
+                _Mapping_Regionen = Nothing
+                _Mapping_Regionen_Datum = Datum
+                Call FillMappingRegionen(Datum)
+            End If
             If _Parents Is Nothing Then Call FillParents()
             If Me.Mapping_Regionen_Count = 0 Then Return Nothing
             Return _App.NetObjects.Functions.GetFirstRegion_Datum(_App, Me.GUID_Ort, ID_Regiontyp, Datum, _Mapping_Regionen, _Parents)
@@ -72,7 +82,7 @@ Partial Public Class clsOrt
 
     Public ReadOnly Property FirstRegion_DatumText(ID_Regiontyp As clsEnums.eRegionTyp, ID_Sprache As clsEnums.eSprache, Datum As Date?) As String
         Get
-            ' The date also determines which mapping list is loaded when none is cached yet.
+            ' The date also determines which mapping list is loaded and used.
             Dim regMappingData As clsRegionMappingDaten = Me.FirstRegion_Datum(ID_Regiontyp, Datum)
 
             If regMappingData Is Nothing Then Return ""
