@@ -256,7 +256,7 @@ Partial Public Class clsOrt
             Return _KastenNummer
         End Get
         Set(value As Nullable(Of Integer))
-            If value <> _KastenNummer Then
+            If Is_Equal(_KastenNummer, value) = False Then
                 _KastenNummer = value
                 _HasChanges = True
             End If
