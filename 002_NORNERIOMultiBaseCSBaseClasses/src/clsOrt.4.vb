@@ -19,7 +19,7 @@ Partial Public Class clsOrt
         Dim URL1 As Double
         Dim strSQL As New StringBuilder
         Dim lstFields As New List(Of String)
-        Dim dsData As DataSet
+        Dim dsData As DataSet = Nothing
         Dim intCount As Integer
         Dim CloseConnection As Boolean = False
         Dim Table As clsTable
@@ -35,6 +35,7 @@ Partial Public Class clsOrt
             CloseConnection = True
             _App.Database.OLEDBConnection.Open()
         End If
+        Try
 
         ' The main query filters on GUID_Ort, so a record known only by ID gets its GUID looked up
         ' first. If that ID has no row, the GUID becomes an empty string.
@@ -237,7 +238,7 @@ Partial Public Class clsOrt
                 End If
                 If _KastenNummer IsNot Nothing Then
                     ' A box number of 0 is treated as no box number.
-                    If NZ(_KastenNummer.Value, "").ToString = "0" Then KastenNummer = Nothing
+                    If NZ(_KastenNummer.Value, "").ToString = "0" Then _KastenNummer = Nothing
                 End If
             End If
         End If
@@ -250,6 +251,10 @@ Partial Public Class clsOrt
         ' Runs after the dataset is disposed, with all loaded values already set.
         If UseAsCopy Then UseItemAsCopy()
         If CloseConnection = True Then _App.Database.OLEDBConnection.Close()
+        Finally
+            If Not dsData Is Nothing Then dsData.Dispose()
+            If CloseConnection = True Then _App.Database.OLEDBConnection.Close()
+        End Try
 
     End Sub
 #End Region
