@@ -117,7 +117,8 @@ Partial Public Class clsOrt
 		' anyone clear.
 		If Me.ID_Owner > 0 And Me.ID_Owner <> Me._App.UserRights.ID_Owner Then Return False
 
-		' With no list loaded there is nothing to clear, so no change is flagged.
+		' The list is loaded first so the stored mappings are cleared as well.
+		If Me._Mapping_Ortstypen Is Nothing Then Me.FillMappingOrtstypen()
 		If Me._Mapping_Ortstypen Is Nothing Then
 			Return True
 		Else
