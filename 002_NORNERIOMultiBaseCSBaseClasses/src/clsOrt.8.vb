@@ -36,8 +36,8 @@ Partial Public Class clsOrt
             _MTBQ = 0
         End If
 
-        ' If no coordinates can be derived, nothing is changed, yet the function still returns
-        ' True below.
+        ' If no coordinates can be derived, nothing is changed and the function returns
+        ' False below.
         If _App.NetObjects.Fundpunkt.HasCoordinates Then
             _xWGS84 = _App.NetObjects.Fundpunkt.X
             _yWGS84 = _App.NetObjects.Fundpunkt.Y
@@ -57,7 +57,7 @@ Partial Public Class clsOrt
             UpdateBBox()
         End If
 
-        Return True
+        Return _App.NetObjects.Fundpunkt.HasCoordinates
 
     End Function
 
@@ -414,9 +414,9 @@ Partial Public Class clsOrt
             ' Must run before the next statement, because its subquery depends on the mapping
             ' rows that the next statement deletes.
             Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "UPDATE tblFiles SET Date_Changed=" & FormatDate(Now, Application.Database.OLEDBConnection, False) & " WHERE GUID_File IN (SELECT GUID_File FROM tblFilesMapping WHERE GUID_Parent=" & FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
-            ' This removes every mapping row of the files linked to this location, including
-            ' their rows for other parents.
-            Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblFilesMapping WHERE GUID_File IN (SELECT GUID_File FROM tblFilesMapping WHERE GUID_Parent=" & FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
+            ' This removes the mapping rows that link files to this location; their rows for
+            ' other parents are kept.
+            Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblFilesMapping WHERE GUID_Parent=" & FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
             Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblKorrekturElemente WHERE GUID_Ort=" & FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
             DeleteAllChilds()
         Else
