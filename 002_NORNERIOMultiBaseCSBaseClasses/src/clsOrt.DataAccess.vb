@@ -628,9 +628,9 @@ Partial Public Class clsOrt
                     sb.Append("SELECT GUID_Ort AS 'GUID_Ort', GUID_Parent AS 'GUID_Parent', Ortsbezeichnung AS 'Ortsbezeichnung', Flag_Group AS 'Flag_Group', Geometrietyp AS 'Geometrietyp', ID_Verwendung AS 'ID_Verwendung' FROM tblGeometrie B ")
                     ' SQL Server removes the excluded parent in the query. The other database
                     ' systems get it filtered out row by row further down.
-                    sb.Append("WHERE Flag_Deleted=0 AND GUID_Parent NOT IN (SELECT DISTINCT GUID_Ort FROM tblGeometrie) AND NOT GUID_Parent IN (" & Standard.Components.clsGlobalFunctions.FormatGUID("0D2CA10C-6EA3-4AE6-8206-83D153A03D1C", _App.Database.OLEDBConnection, ",", True) & ")" & sSQLAddendum & " UNION ")
+                    sb.Append("WHERE Flag_Deleted=0 AND Flag_Visible=1 AND GUID_Parent NOT IN (SELECT DISTINCT GUID_Ort FROM tblGeometrie) AND NOT GUID_Parent IN (" & Standard.Components.clsGlobalFunctions.FormatGUID("0D2CA10C-6EA3-4AE6-8206-83D153A03D1C", _App.Database.OLEDBConnection, ",", True) & ")" & sSQLAddendum & " UNION ")
                     sb.Append("SELECT GUID_Ort AS 'GUID_Ort', GUID_Parent AS 'GUID_Parent', Ortsbezeichnung AS 'Ortsbezeichnung', Flag_Group AS 'Flag_Group', Geometrietyp AS 'Geometrietyp', ID_Verwendung AS 'ID_Verwendung' FROM tblGeometrie C ")
-                    sb.Append("WHERE Flag_Deleted=0 AND GUID_Parent IS NULL" & sSQLAddendum & ") A ")
+                    sb.Append("WHERE Flag_Deleted=0 AND Flag_Visible=1 AND GUID_Parent IS NULL" & sSQLAddendum & ") A ")
                     Standard.Components.clsGlobalFunctions.ReplaceAsStatements(sb, _App.Database.OLEDBConnection)
                     sSQL = sb.ToString
 
