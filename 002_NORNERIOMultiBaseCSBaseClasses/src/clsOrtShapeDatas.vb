@@ -222,6 +222,7 @@ Public Class clsOrtShapeDatas
                 oGeometrieShapeData.Store(True)
             End If
         Next
+        If DeleteOldValues = True Then ReadFromDatabase()
 
     End Sub
 
