@@ -530,7 +530,7 @@ Public Class clsOrte
                     End Select
                 End If
                 sSQL.Append("tblGeometrie.Ortsbezeichnung AS Ortsbezeichnung, tblGeometrie.ID_Ort_FFH_BfN AS ID_Ort_FFH_BfN, tblGeometrie.ID_Ort_FFH_Land AS ID_Ort_FFH_Land, tblGeometrie.ID_Art_FFH_BfN AS ID_Art_FFH_BfN, tblGeometrie.ID_LRT_FFH_BfN AS ID_LRT_FFH_BfN, tblGeometrie.Nummer AS Nummer, ")
-                sSQL.Append("tblGeometrie.Biotop AS Biotop, tblGeometrie.Region AS Region,tblGeometrie.MTB AS MTB, tblGeometrie.Geometrietyp AS Geometrietyp, tblGeometrie.GUID_Ort AS GUID_Ort, tblGeometrie.GUID_Parent AS GUID_Parent, ")
+                sSQL.Append("tblGeometrie.Biotop AS Biotop, tblGeometrie.Region AS Region,tblGeometrie.MTB AS MTB, tblGeometrie.Geometrietyp AS Geometrietyp, tblGeometrie.GUID_Ort AS GUID_Ort, tblGeometrie.GUID_Parent AS GUID_Parent, tblGeometrie.Flag_Group AS Gruppe, ")
                 Select Case Application.Version.AppEdition
                     Case clsEnums.eAppEdition.BirdBase
                         sSQL.Append("tblToleranz.BirdBase AS Toleranz, ")
