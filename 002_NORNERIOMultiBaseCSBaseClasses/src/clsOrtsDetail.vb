@@ -153,7 +153,7 @@ Public Class clsOrtsDetail
                 LastCanStoreErrors.Add("Es wurde kein Feld angegeben.")
             End If
             'Check if double records
-            If Not CanStore Then
+            If CanStore Then
                 ' Removes every other row for the same place and field, leaving only the row with
                 ' this GUID_Detail.
                 If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblGeometrieDetails", "GUID_Detail NOT IN (" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True) & ") AND GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",", True) & " AND ID_Zusatzinfo=" & _ID_Zusatzinfo, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) > 0 Then
