@@ -1456,7 +1456,7 @@ Public Class clsPDFMaps
                             If iSearchPosEnd > 0 Then
                                 text = text.Trim.Substring(iSearchPosStart + 1, iSearchPosEnd - iSearchPosStart - 1)
                             Else
-                                text = text.Trim.Substring(iSearchPosStart + 1, text.Length - iSearchPosStart - 1)
+                                text = text.Trim.Substring(iSearchPosStart + 1, text.Trim.Length - iSearchPosStart - 1)
                             End If
                         End If
                         ' The label is anchored at the child's first coordinate, and the
