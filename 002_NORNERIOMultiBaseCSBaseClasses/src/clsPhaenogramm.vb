@@ -97,6 +97,7 @@ Public Class clsPhaenogramm
 		Dim Y1 As Integer
 		Dim Y2 As Integer
         Dim MonatsCode As Integer
+        Dim LinePen As New Pen(Me.BrushLines, 1)
 
         ' Rows are unique by exact caption, in order of first appearance. GetDrawingMode matches
         ' captions ignoring case and surrounding spaces, so captions that differ only in those get
@@ -119,7 +120,7 @@ Public Class clsPhaenogramm
             X2 = Me.ImageWidth
             Y1 = Row * Me.RowHeight
             Y2 = Row * Me.RowHeight
-            Grafix.DrawLine(New Pen(Me.BrushLines, 1), X1, Y1, X2, Y2)
+            Grafix.DrawLine(LinePen, X1, Y1, X2, Y2)
         Next
 
         ' This is the left edge of the 36 third-columns. With the defaults, 1000 - 36 * 20 = 280
@@ -129,13 +130,13 @@ Public Class clsPhaenogramm
 		X2 = 0
 		Y1 = 0
 		Y2 = (Items.Count + 2) * Me.RowHeight
-		Grafix.DrawLine(New Pen(Me.BrushLines, 1), X1, Y1, X2, Y2)
+		Grafix.DrawLine(LinePen, X1, Y1, X2, Y2)
 
 		X1 = Phaenogramm.Width - 1
 		X2 = Phaenogramm.Width - 1
 		Y1 = 0
 		Y2 = (Items.Count + 2) * Me.RowHeight
-        Grafix.DrawLine(New Pen(Me.BrushLines, 1), X1, Y1, X2, Y2)
+        Grafix.DrawLine(LinePen, X1, Y1, X2, Y2)
 
         ' Month separators are drawn only in the header row. Below it, the third-column lines take
         ' over.
@@ -144,7 +145,7 @@ Public Class clsPhaenogramm
 			X2 = X1
 			Y1 = 0
 			Y2 = Me.RowHeight
-			Grafix.DrawLine(New Pen(Me.BrushLines, 1), X1, Y1, X2, Y2)
+			Grafix.DrawLine(LinePen, X1, Y1, X2, Y2)
 		Next
 
         For i As Integer = 0 To 35
@@ -152,7 +153,7 @@ Public Class clsPhaenogramm
             X2 = X1
             Y1 = Me.RowHeight
             Y2 = (Items.Count + 2) * Me.RowHeight
-            Grafix.DrawLine(New Pen(Me.BrushLines, 1), X1, Y1, X2, Y2)
+            Grafix.DrawLine(LinePen, X1, Y1, X2, Y2)
         Next
 
         SF.Alignment = StringAlignment.Near
@@ -267,6 +268,8 @@ Public Class clsPhaenogramm
 		SF.Alignment = StringAlignment.Near
         Grafix.DrawString("Nebenzeit", Me.TextFontRegular, Me.BrushText, New Rectangle(X1, Y1, X2, Y2), SF)
 
+        LinePen.Dispose()
+        Grafix.Dispose()
         Return Phaenogramm
     End Function
 
@@ -290,6 +293,8 @@ Public Class clsPhaenogramm
                 Else
                     Select Case Mode
                         Case eItemDrawMode.StartSecondaryTime, eItemDrawMode.EndSecondaryTime, eItemDrawMode.SecondaryTime
+                            Mode = eItemDrawMode.SecondaryTime
+                        Case eItemDrawMode.NoFill
                             Mode = eItemDrawMode.SecondaryTime
                     End Select
                 End If
