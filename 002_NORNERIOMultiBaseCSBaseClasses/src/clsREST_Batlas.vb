@@ -38,7 +38,7 @@ Public Class clsREST_Batlas
     ''' Logs in and stores both tokens; returns True only when a non-empty access token came back.
     ''' </summary>
     Public Function CheckLoginData(ByVal Username As String, ByVal Password As String) As Boolean
-        Dim oXml As XmlDocument = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "token", "POST", "{""username"": """ & Username & """, ""password"": """ & Password & """}", 60000, "application/json", Nothing)
+        Dim oXml As XmlDocument = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "token", "POST", "{""username"": " & JsonConvert.ToString(Username) & ", ""password"": " & JsonConvert.ToString(Password) & "}", 60000, "application/json", Nothing)
         If oXml Is Nothing Then Return False
         Dim v As String
         v = clsGlobalFunctions.NZ(oXml.SelectSingleNode("root/access").InnerXml, "")
@@ -220,12 +220,10 @@ Public Class clsREST_Batlas
                 sJSON_Meta.Clear()
                 For Each MetaItem As KeyValuePair(Of String, String) In oBeobachtung.site_meta
                     If sJSON_Meta.Length > 0 Then sJSON_Meta.Append(",")
-                    sJSON_Meta.Append("{")
                     sJSON_Meta.Append("""" & Application.NetObjects.RESTFunctions.GetJSONContent(MetaItem.Key) & """: """ & Application.NetObjects.RESTFunctions.GetJSONContent(MetaItem.Value) & """")
-                    sJSON_Meta.Append("}")
                 Next
                 If sJSON_Meta.Length > 0 Then
-                    sJSON_Sites.Append(", ""meta"": " & sJSON_Meta.ToString & " ")
+                    sJSON_Sites.Append(", ""meta"": {" & sJSON_Meta.ToString & "} ")
                 End If
             End If
             If oBeobachtung.site_mb_habitat > 0 Then sJSON_Sites.Append(", ""mb_habitat"": " & oBeobachtung.site_mb_habitat)
@@ -255,12 +253,10 @@ Public Class clsREST_Batlas
                 sJSON_Meta.Clear()
                 For Each MetaItem As KeyValuePair(Of String, String) In oBeobachtung.meta
                     If sJSON_Meta.Length > 0 Then sJSON_Meta.Append(",")
-                    sJSON_Meta.Append("{")
                     sJSON_Meta.Append("""" & Application.NetObjects.RESTFunctions.GetJSONContent(MetaItem.Key) & """: """ & Application.NetObjects.RESTFunctions.GetJSONContent(MetaItem.Value) & """")
-                    sJSON_Meta.Append("}")
                 Next
                 If sJSON_Meta.Length > 0 Then
-                    sJSON_Counts.Append(", ""meta"": " & sJSON_Meta.ToString & " ")
+                    sJSON_Counts.Append(", ""meta"": {" & sJSON_Meta.ToString & "} ")
                 End If
             End If
             'Individual
@@ -274,7 +270,7 @@ Public Class clsREST_Batlas
                 sJSON_Individual.Clear()
                 If oBeobachtung.individual_ring.Trim <> "" Then
                     If sJSON_Individual.Length > 0 Then sJSON_Individual.Append(", ")
-                    sJSON_Individual.Append("""ring"": """ & oBeobachtung.individual_ring & """")
+                    sJSON_Individual.Append("""ring"": " & JsonConvert.ToString(oBeobachtung.individual_ring))
                 End If
                 Select Case oBeobachtung.individual_sex
                     Case clsREST_Batlas_Beobachtung.eBatlas_Sex.Male
@@ -292,13 +288,11 @@ Public Class clsREST_Batlas
                     sJSON_Meta.Clear()
                     For Each MetaItem As KeyValuePair(Of String, String) In oBeobachtung.individual_meta
                         If sJSON_Meta.Length > 0 Then sJSON_Meta.Append(",")
-                        sJSON_Meta.Append("{")
                         sJSON_Meta.Append("""" & Application.NetObjects.RESTFunctions.GetJSONContent(MetaItem.Key) & """: """ & Application.NetObjects.RESTFunctions.GetJSONContent(MetaItem.Value) & """")
-                        sJSON_Meta.Append("}")
                     Next
                     If sJSON_Meta.Length > 0 Then
                         If sJSON_Individual.Length > 0 Then sJSON_Individual.Append(", ")
-                        sJSON_Individual.Append("""meta"": " & sJSON_Meta.ToString & " ")
+                        sJSON_Individual.Append("""meta"": {" & sJSON_Meta.ToString & "} ")
                     End If
                 End If
                 ' A sex value other than Male or Female can set the flag while writing nothing, so
@@ -321,6 +315,8 @@ Public Class clsREST_Batlas
             If sJSON_Sites.Length > 0 Then sJSON_Header.Append(", ""sites"": [ " & sJSON_Sites.ToString & " ]")
             If sJSON_Counts.Length > 0 Then sJSON_Header.Append(", ""counts"": [ " & sJSON_Counts.ToString & " ]")
             sJSON_Header.Append("}")
+        Else
+            Return 0
         End If
         ' A server-side failure arrives as an exception, while the response body is still written
         ' into sCountsResponse.
