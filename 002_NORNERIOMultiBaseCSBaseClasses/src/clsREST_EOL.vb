@@ -360,6 +360,7 @@ Public Class clsREST_EOL
             .Show(Application.System.MainWindow)
         End With
 
+        Try
         For Each xmlElement As Xml.XmlNode In xmlErgebnis
             ' A cancel click has to be confirmed. "No" clears the flag and goes on, and "Yes"
             ' returns the children collected so far.
@@ -483,6 +484,7 @@ Public Class clsREST_EOL
             ' Lets the progress window repaint and register a cancel click between children.
             System.Windows.Forms.Application.DoEvents()
         Next xmlElement
+        Finally
         ' Reached both after the last child and after a confirmed cancel, so the window is
         ' always closed and disposed.
         If frmProgress IsNot Nothing Then
@@ -490,6 +492,7 @@ Public Class clsREST_EOL
             frmProgress.Dispose()
             frmProgress = Nothing
         End If
+        End Try
 
         Return ConceptList
 
