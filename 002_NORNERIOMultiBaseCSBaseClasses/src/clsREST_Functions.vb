@@ -193,8 +193,12 @@ Public Class clsREST_Functions
             Else
                 If sResponse.IndexOf(",""next"":") > -1 Then
                     'hier steht nun nochmal der komplette next link
-                    requestUrl_next = sResponse.Substring(sResponse.IndexOf(",""next"":") + 9)
-                    requestUrl_next = requestUrl_next.Replace(Chr(34) & "}", "").Replace("\/", "/").Trim
+                    Dim sNext As String = sResponse.Substring(sResponse.IndexOf(",""next"":") + 8).Trim
+                    If sNext.StartsWith("""") AndAlso sNext.IndexOf(Chr(34), 1) > 0 Then
+                        requestUrl_next = sNext.Substring(1, sNext.IndexOf(Chr(34), 1) - 1).Replace("\/", "/").Trim
+                    Else
+                        requestUrl_next = ""
+                    End If
                 End If
 
                 If ParseJSONSubItems = True Then
