@@ -70,9 +70,9 @@ Public Class clsREST_InSax
     Try
 
       Dim Result As DataTable = Application.NetObjects.RESTFunctions.GetResponse_JSON(cBasisURL & "api/multibase/register", "",
-                                                          "POST", "{""username"": """ & eMail &
-                                                             """, ""password"": """ & Password &
-                                                             """, ""clientid"": """ & clientId.ToUpper.Replace("{", "").Replace("}", "") &
+                                                          "POST", "{""username"": " & Newtonsoft.Json.JsonConvert.ToString(If(eMail, "")) &
+                                                             ", ""password"": " & Newtonsoft.Json.JsonConvert.ToString(If(Password, "")) &
+                                                             ", ""clientid"": """ & clientId.ToUpper.Replace("{", "").Replace("}", "") &
                                                              """, ""deviceId"": """ & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Application.GUID_Application) & """}",
                                                           60000, "application/json", Nothing, False)
 
@@ -138,7 +138,11 @@ Public Class clsREST_InSax
 
     If Not IO.File.Exists(TempPath & FileName) Then Return Nothing
 
-    FileContent = New ByteArrayContent(IO.File.ReadAllBytes(TempPath & FileName))
+    Try
+      FileContent = New ByteArrayContent(IO.File.ReadAllBytes(TempPath & FileName))
+    Finally
+      IO.File.Delete(TempPath & FileName)
+    End Try
 
     Dim URL As String = cBasisURL & "api/multibase/import"
 
