@@ -42,6 +42,9 @@ Public Class clsREST_Naturgucker
         ' LogItems list.
         If CheckLoginData(eMail, PasswordMD5.ToLower) = False Then Return 0
         For Each B In Beobachtungen
+            If oProgress IsNot Nothing AndAlso oProgress.IsCancelClicked = True Then
+                Return Anz
+            End If
             ' Progress advances for every sighting, including those skipped below, so one step per
             ' list item keeps the bar in line.
             If oProgress IsNot Nothing Then
@@ -158,7 +161,9 @@ Public Class clsREST_Naturgucker
             End If
         End If
 
+        If Start < 0 Then Return 0
         Ende = Text.IndexOf(",", Start)
+        If Ende < Start + 7 Then Return 0
         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Text.Substring(Start + 7, Ende - Start - 7)) Then
             Return CInt(Text.Substring(Start + 7, Ende - Start - 7))
         End If
