@@ -146,7 +146,10 @@ Public Class clsREST_RoteListe
 
       Node = Node1.SelectSingleNode("values/rlkategorie/value")
 
-      If Node Is Nothing Then Exit For
+      If Node Is Nothing Then
+        oResult.Add(ID, Item)
+        Continue For
+      End If
 
       sKey = Node.InnerText
 
