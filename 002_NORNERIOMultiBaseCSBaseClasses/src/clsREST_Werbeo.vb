@@ -36,7 +36,7 @@ Public Class clsREST_Werbeo
 
         ' The token request body carries the email and password. A missing response yields an
         ' empty string.
-        XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "/security/token", "POST", "{""email"": """ & eMail & """, ""password"": """ & Password & """}", TimeOut, "application/json", Nothing)
+        XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "/security/token", "POST", "{""email"": " & Newtonsoft.Json.JsonConvert.ToString(eMail) & ", ""password"": " & Newtonsoft.Json.JsonConvert.ToString(Password) & "}", TimeOut, "application/json", Nothing)
         If XML Is Nothing Then Return ""
 
         Token = NZ(XML.SelectSingleNode("root/token/access_token").InnerXml, "")
@@ -150,7 +150,7 @@ Public Class clsREST_Werbeo
         If GUID_Empty(GUID_Beobachter) Then
             XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "/" & PortalID & "/people",
                                                                                "POST",
-                                                                               "{""firstName"": """ & FirstName.Trim & """, ""lastName"": """ & LastName.Trim & """ }",
+                                                                               "{""firstName"": " & Newtonsoft.Json.JsonConvert.ToString(FirstName.Trim) & ", ""lastName"": " & Newtonsoft.Json.JsonConvert.ToString(LastName.Trim) & " }",
                                                                                TimeOut,
                                                                                "application/json",
                                                                                Header)
@@ -160,7 +160,7 @@ Public Class clsREST_Werbeo
             ' found again by GUID.
             XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "/" & PortalID & "/people",
                                                                                "POST",
-                                                                               "{""firstName"": """ & FirstName.Trim & """, ""lastName"": """ & LastName.Trim & """, ""externalKey"": """ & FormatGUID_Std(GUID_Beobachter).Replace("{", "").Replace("}", "").Trim.ToLower & """ }",
+                                                                               "{""firstName"": " & Newtonsoft.Json.JsonConvert.ToString(FirstName.Trim) & ", ""lastName"": " & Newtonsoft.Json.JsonConvert.ToString(LastName.Trim) & ", ""externalKey"": """ & FormatGUID_Std(GUID_Beobachter).Replace("{", "").Replace("}", "").Trim.ToLower & """ }",
                                                                                TimeOut,
                                                                                "application/json",
                                                                                Header)
@@ -197,7 +197,7 @@ Public Class clsREST_Werbeo
         ' "tags" key is left out entirely.
         For Each Tag As String In oSurvey.tags
             If TagString.Length > 0 Then TagString.Append(",")
-            TagString.Append("""" & Tag & """")
+            TagString.Append(Newtonsoft.Json.JsonConvert.ToString(Tag))
         Next
         Header.Add("Authorization", SessionToken)
 
@@ -208,14 +208,14 @@ Public Class clsREST_Werbeo
                 If TagString.Length > 0 Then
                     XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "/" & PortalID & "/surveys",
                                                                                        "POST",
-                                                                                       "{""name"": """ & oSurvey.name.Trim & """, ""description"": """ & oSurvey.description.Trim & """, ""availability"": """ & oSurvey.availability.Trim & """, ""tags"": [ " & TagString.ToString & " ] }",
+                                                                                       "{""name"": " & Newtonsoft.Json.JsonConvert.ToString(oSurvey.name.Trim) & ", ""description"": " & Newtonsoft.Json.JsonConvert.ToString(oSurvey.description.Trim) & ", ""availability"": """ & oSurvey.availability.Trim & """, ""tags"": [ " & TagString.ToString & " ] }",
                                                                                        TimeOut,
                                                                                        "application/json",
                                                                                        Header)
                 Else
                     XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "/" & PortalID & "/surveys",
                                                                                        "POST",
-                                                                                       "{""name"": """ & oSurvey.name.Trim & """, ""description"": """ & oSurvey.description.Trim & """, ""availability"": """ & oSurvey.availability.Trim & """ }",
+                                                                                       "{""name"": " & Newtonsoft.Json.JsonConvert.ToString(oSurvey.name.Trim) & ", ""description"": " & Newtonsoft.Json.JsonConvert.ToString(oSurvey.description.Trim) & ", ""availability"": """ & oSurvey.availability.Trim & """ }",
                                                                                        TimeOut,
                                                                                        "application/json",
                                                                                        Header)
@@ -224,14 +224,14 @@ Public Class clsREST_Werbeo
                 If TagString.Length > 0 Then
                     XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "/" & PortalID & "/surveys",
                                                                                        "POST",
-                                                                                       "{""id"": """ & oSurvey.id & """,""name"": """ & oSurvey.name.Trim & """, ""description"": """ & oSurvey.description.Trim & """, ""availability"": """ & oSurvey.availability.Trim & """, ""tags"": [ " & TagString.ToString & " ] }",
+                                                                                       "{""id"": """ & oSurvey.id & """,""name"": " & Newtonsoft.Json.JsonConvert.ToString(oSurvey.name.Trim) & ", ""description"": " & Newtonsoft.Json.JsonConvert.ToString(oSurvey.description.Trim) & ", ""availability"": """ & oSurvey.availability.Trim & """, ""tags"": [ " & TagString.ToString & " ] }",
                                                                                        TimeOut,
                                                                                        "application/json",
                                                                                        Header)
                 Else
                     XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(cBasisURL & "/" & PortalID & "/surveys",
                                                                                        "POST",
-                                                                                       "{""id"": """ & oSurvey.id & """,""name"": """ & oSurvey.name.Trim & """, ""description"": """ & oSurvey.description.Trim & """, ""availability"": """ & oSurvey.availability.Trim & """ }",
+                                                                                       "{""id"": """ & oSurvey.id & """,""name"": " & Newtonsoft.Json.JsonConvert.ToString(oSurvey.name.Trim) & ", ""description"": " & Newtonsoft.Json.JsonConvert.ToString(oSurvey.description.Trim) & ", ""availability"": """ & oSurvey.availability.Trim & """ }",
                                                                                        TimeOut,
                                                                                        "application/json",
                                                                                        Header)
@@ -272,7 +272,7 @@ Public Class clsREST_Werbeo
         htHeader.Add("Authorization", SessionToken)
 
         XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(sbHTML.ToString, "GET", "", TimeOut, "application/json", htHeader)
-        If XML.SelectSingleNode("//amount") Is Nothing Then Return 0
+        If XML Is Nothing OrElse XML.SelectSingleNode("//amount") Is Nothing Then Return 0
 
         Result = XML.SelectSingleNode("//amount").InnerText
         If IsNumber(Result) = True Then
@@ -303,6 +303,7 @@ Public Class clsREST_Werbeo
             htHeader.Clear()
             htHeader.Add("Authorization", SessionToken)
             XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(Url, "GET", "", TimeOut, "application/json", htHeader)
+            If XML Is Nothing Then Return liTaxon
             Nodes = XML.SelectNodes("//taxon")
             For i As Integer = 0 To Nodes.Count - 1
                 ID_Taxon = 0
@@ -403,6 +404,7 @@ Public Class clsREST_Werbeo
             htHeader.Clear()
             htHeader.Add("Authorization", SessionToken)
             XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(Url, "GET", "", TimeOut, "application/json", htHeader)
+            If XML Is Nothing Then Return 0
             Nodes = XML.SelectNodes("//taxon")
             For i As Integer = 0 To Nodes.Count - 1
                 If Nodes.Item(i).Item("name").InnerText.Trim.ToLower = Art_Wissenschaftlich.Trim.ToLower Then
@@ -432,6 +434,7 @@ Public Class clsREST_Werbeo
         Url = cBasisURL & "/" & PortalID & "/taxa/" & taxon_id.ToString
         htHeader.Add("Authorization", SessionToken)
         XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(Url, "GET", "", TimeOut, "application/json", htHeader)
+        If XML Is Nothing Then Return 0
         Nodes = XML.SelectNodes("//taxon")
         If Nodes.Count = 0 Then Return 0
         If Nodes.Item(0).Item("taxaList") Is Nothing Then Return 0
@@ -695,6 +698,7 @@ Public Class clsREST_Werbeo
             ' the UI thread.
             Windows.Forms.Application.DoEvents()
             XML = Application.NetObjects.RESTFunctions.GetResponse_XMLFromJSON(Url.ToString & "&offset=" & Startposition, "GET", "", TimeOut, "application/json", Header)
+            If XML Is Nothing Then Exit While
             XMLBeobachtungen = XML.SelectNodes("//occurrences")
             If XMLBeobachtungen.Count = 0 Then Exit While
             ' The offset grows by the number of records actually received, not by a fixed 25,
