@@ -516,7 +516,18 @@ Public Class clsRangeList
         ' coordinate system for the envelope test.
         _GeometryBundeslandExtent = New Extent(_GeometryBundesland.EnvelopeInternal)
 
+        _WorkState = eWorkState.InProgress
+        RaiseEvent WorkStarted()
+
         DoWorkInt()
+
+        If _WorkState = eWorkState.InProgress Then
+            _WorkState = eWorkState.NoWork
+            RaiseEvent WorkDone()
+        Else
+            _WorkState = eWorkState.NoWork
+            RaiseEvent WorkCanceled()
+        End If
 
         If bCloseProgress Then
             If Not _Progress Is Nothing Then
@@ -907,7 +918,7 @@ Public Class clsRangeList
 
                 ' 0 serves as "not yet set", so the first year seen always becomes the
                 ' minimum.
-                If Jahr < _JahrMin OrElse _JahrMin = 0 Then
+                If Jahr > 0 AndAlso (Jahr < _JahrMin OrElse _JahrMin = 0) Then
                     _JahrMin = Jahr
                 End If
 
