@@ -243,13 +243,13 @@ Public Class clsRefSystemCoords
         End If
         ' CancelRequested is only checked between the two parts and at the start of each batch
         ' pass.
-        If Me.CancelRequested = True Then Return blnReturn
-        If blnReturn = True Then
+        If Me.CancelRequested = True AndAlso blnCreateInternProgress = False Then Return blnReturn
+        If blnReturn = True AndAlso Me.CancelRequested = False Then
             If Me.DoWork_Orte = True AndAlso _IsCanceled = False Then
                 blnReturn = blnReturn AndAlso Me.Work_Orte()
             End If
         End If
-        If Me.CancelRequested = True Then Return blnReturn
+        If Me.CancelRequested = True AndAlso blnCreateInternProgress = False Then Return blnReturn
 
         If blnCreateInternProgress = True Then
             If Me.Progress IsNot Nothing Then Me.Progress.CloseProgress()
@@ -359,7 +359,7 @@ Public Class clsRefSystemCoords
                     strSQL.Append("NOT GUID_Daten IN (SELECT GUID_Daten FROM tblDatenGeometrie WHERE EPSG=" & Me.EPSG & ") AND (xWGS84 <> 0 OR yWGS84 <> 0) ")
                     strSQL.Append("AND xWGS84 BETWEEN " & objExtent.MinX.ToString.Replace(",", ".") & " AND " & objExtent.MaxX.ToString.Replace(",", ".") & " AND yWGS84 BETWEEN " & objExtent.MinY.ToString.Replace(",", ".") & " AND " & objExtent.MaxY.ToString.Replace(",", ".") & " ")
                     If Not strWhereClause.Trim = "" Then strSQL.Append("AND (" & strWhereClause & ")")
-                    strSQL.Append(") ")
+                    strSQL.Append(") A ")
                     strSQL.Append("ORDER BY xWGS84, yWGS84 LIMIT 5000")
 
                 Case Enums.eDBMS.eSQLServerCompact
@@ -522,7 +522,7 @@ Public Class clsRefSystemCoords
                         If Me.Application.NetObjects.CoordSys.HasDecimals Then
                             ' WKT keeps 4 decimals when the system has decimals; otherwise it
                             ' is rounded to whole units.
-                            strWKT_WGS84 = "POINT(" & Format(cProjected.X, "0.0000") & " " & Format(cProjected.Y, "0.0000") & ")"
+                            strWKT_WGS84 = "POINT(" & cProjected.X.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture) & " " & cProjected.Y.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture) & ")"
                         Else
                             strWKT_WGS84 = "POINT(" & Format(cProjected.X, "0") & " " & Format(cProjected.Y, "0") & ")"
                         End If
@@ -717,7 +717,7 @@ Public Class clsRefSystemCoords
                     strSQL.Append("SELECT GUID_Ort AS GUID_Ort,WKB AS WKB,xWGS84 AS xWGS84,yWGS84 AS yWGS84,Geometrietyp AS Geometrietyp FROM tblGeometrie WHERE Flag_Deleted=0 AND NOT GUID_Ort IN ")
                     strSQL.Append("(SELECT DISTINCT GUID_Ort FROM tblGeometrieGeometrie WHERE EPSG=" & Me.EPSG & ") AND (xWGS84 <> 0 OR yWGS84 <> 0) ")
                     strSQL.Append("AND xWGS84 BETWEEN " & objExtent.MinX.ToString.Replace(",", ".") & " AND " & objExtent.MaxX.ToString.Replace(",", ".") & " AND yWGS84 BETWEEN " & objExtent.MinY.ToString.Replace(",", ".") & " AND " & objExtent.MaxY.ToString.Replace(",", ".") & " ")
-                    strSQL.Append("ORDER BY ID_Ort) ")
+                    strSQL.Append("ORDER BY ID_Ort) A ")
                     strSQL.Append(" LIMIT 5000")
 
                 Case Enums.eDBMS.eSQLServerCompact
@@ -791,11 +791,14 @@ Public Class clsRefSystemCoords
                     End If
                 End If
 
-                ' Rows whose projection fails get no row and no progress step.
-                If Application.NetObjects.Projection.ProjectGeometry(objGeometry, 4326, Me.EPSG) = False Then Continue For
-
+                ' Rows whose geometry is missing or whose projection fails are written with
+                ' NULL in sFeature, which keeps them out of later passes.
                 ' SQL-Command um Gebiete in die globale Tabelle einzufügen
-                strWKT_WGS84 = objGeometry.ToString
+                If objGeometry IsNot Nothing AndAlso Application.NetObjects.Projection.ProjectGeometry(objGeometry, 4326, Me.EPSG) = True Then
+                    strWKT_WGS84 = objGeometry.ToString
+                Else
+                    strWKT_WGS84 = ""
+                End If
                 strRasterValue = ""
 
                 ' SQL-Command for single data (Single INSERT into tblGeometrieGeometrie)
