@@ -209,6 +209,11 @@ EXECUTE:
         ' The file is checked again, because a file that could not be deleted would otherwise be
         ' replaced silently.
         If IO.File.Exists(Application.System.LocalRefXFileName) = True Then
+            If _oFrm Is Nothing = False Then
+                _oFrm.CloseProgress()
+                _oFrm.Dispose()
+                _oFrm = Nothing
+            End If
             Return False
         End If
 
@@ -1049,6 +1054,8 @@ EXECUTE:
         ' The ID returned by the service is only checked for 0. It is not written back locally.
         _ID_ArtenImage = SetArtenImage(_ID_ArtenImage, ID_ImageType, ID_Art, ID_Bundesland, "", "", _oImageDatei, ".png")
         If _ID_ArtenImage = 0 Then
+            _oImage.Dispose()
+            _oImage = Nothing
             Return False
         End If
 
@@ -1108,6 +1115,10 @@ EXECUTE:
                         _Image = System.Drawing.Image.FromFile(_FileName)
                         _ImageArr = clsGlobalFunctions.GetImageArray(_Image, System.Drawing.Imaging.ImageFormat.Gif)
                 End Select
+                If Not _Image Is Nothing = True Then
+                    _Image.Dispose()
+                    _Image = Nothing
+                End If
 
 UPLOAD:
                 _ID_ArtenImageReferenz = SetArtenImage(_ID_ArtenImageInput, clsGlobalFunctions.NZ(Row("ID_ImageType"), 0), clsGlobalFunctions.NZ(Row("ID_Art"), 0), clsGlobalFunctions.NZ(Row("ID_Bundesland"), 0), clsGlobalFunctions.NZ(Row("Copyright"), ""), clsGlobalFunctions.NZ(Row("Bemerkungen"), ""), _ImageArr, _Extension)
@@ -1788,23 +1799,23 @@ UPLOAD:
         ' Walks the table in key blocks of _DoCount keys and compares the local sum of ID_Version
         ' per block with the server's sum. Only blocks that differ are examined row by row. For
         ' example, with keys 1 to 5000 and _DoCount 1000, the first block is 0 to 1000 and the
-        ' next is 1001 to 2001.
+        ' next is 1001 to 2000.
         Do
             ' _ID_Version_End starts at -1, so the first block starts at key 0.
             _ID_Version_Start = _ID_Version_End + 1
 
-            ' The block end is the largest of the next _DoCount keys above the start. This query
+            ' The block end is the largest of the next _DoCount keys from the start on. This query
             ' ignores Flag_Deleted, so deleted rows still count towards the block size.
             Select Case Access.DBMS(Connection)
                 Case eDBMS.eOracle
-                    _ID_Version_End = clsGlobalFunctions.NZ(Access.ExecuteScalar(Connection, "SELECT MAX(B." & _Table.KeyFieldName & ") FROM (SELECT A." & _Table.KeyFieldName & " FROM (SELECT " & _Table.KeyFieldName & " FROM " & TableName & " WHERE " & _Table.KeyFieldName & " > " & _ID_Version_Start & " ORDER BY " & _Table.KeyFieldName & ") A WHERE ROWNUM < " & _DoCount + 1 & ") B", CommandTimeOut, Nothing, True), 0)
+                    _ID_Version_End = clsGlobalFunctions.NZ(Access.ExecuteScalar(Connection, "SELECT MAX(B." & _Table.KeyFieldName & ") FROM (SELECT A." & _Table.KeyFieldName & " FROM (SELECT " & _Table.KeyFieldName & " FROM " & TableName & " WHERE " & _Table.KeyFieldName & " >= " & _ID_Version_Start & " ORDER BY " & _Table.KeyFieldName & ") A WHERE ROWNUM < " & _DoCount + 1 & ") B", CommandTimeOut, Nothing, True), 0)
                 Case eDBMS.ePostgreSQL
-                    _ID_Version_End = clsGlobalFunctions.NZ(Access.ExecuteScalar(Connection, "SELECT MAX(A." & _Table.KeyFieldName & ") FROM (SELECT " & _Table.KeyFieldName & " FROM " & TableName & " WHERE " & _Table.KeyFieldName & " > " & _ID_Version_Start & " ORDER BY " & _Table.KeyFieldName & " LIMIT " & _DoCount & ") A", CommandTimeOut, Nothing, True), 0)
+                    _ID_Version_End = clsGlobalFunctions.NZ(Access.ExecuteScalar(Connection, "SELECT MAX(A." & _Table.KeyFieldName & ") FROM (SELECT " & _Table.KeyFieldName & " FROM " & TableName & " WHERE " & _Table.KeyFieldName & " >= " & _ID_Version_Start & " ORDER BY " & _Table.KeyFieldName & " LIMIT " & _DoCount & ") A", CommandTimeOut, Nothing, True), 0)
                 Case Else
-                    _ID_Version_End = clsGlobalFunctions.NZ(Access.ExecuteScalar(Connection, "SELECT MAX(A." & _Table.KeyFieldName & ") FROM (SELECT TOP (" & _DoCount & ") " & _Table.KeyFieldName & " FROM " & TableName & " WHERE " & _Table.KeyFieldName & " > " & _ID_Version_Start & " ORDER BY " & _Table.KeyFieldName & ") A", CommandTimeOut, Nothing, True), 0)
+                    _ID_Version_End = clsGlobalFunctions.NZ(Access.ExecuteScalar(Connection, "SELECT MAX(A." & _Table.KeyFieldName & ") FROM (SELECT TOP (" & _DoCount & ") " & _Table.KeyFieldName & " FROM " & TableName & " WHERE " & _Table.KeyFieldName & " >= " & _ID_Version_Start & " ORDER BY " & _Table.KeyFieldName & ") A", CommandTimeOut, Nothing, True), 0)
             End Select
 
-            ' No key lies above the start, so the scalar came back empty and NZ turned it into 0.
+            ' No key lies at or above the start, so the scalar came back empty and NZ turned it into 0.
             ' This last block takes every key above the start and is not bounded. An empty table
             ' never enters this branch: it checks BETWEEN 0 AND 0 once and then leaves the loop.
             If _ID_Version_Start > 0 And _ID_Version_End = 0 Then
@@ -2300,8 +2311,8 @@ UPLOAD:
 
     ''' <summary>
     ''' Writes one downloaded page and moves the cursor in oData forward after each stored row, so
-    ''' the next GetDataFromIDVersion call continues after the last row written. Returns False only
-    ''' for a missing or empty page or when no columns are known.
+    ''' the next GetDataFromIDVersion call continues after the last row written. Returns False
+    ''' for a missing or empty page, when no columns are known, or when a row cannot be written.
     ''' </summary>
     Private Function DoUpdateData_Store(ByRef oData As clsReferenzTableData, ByVal oDatasetSource As DataSet) As Boolean
 
@@ -2362,7 +2373,7 @@ UPLOAD:
                 End If
                 ' A failed write leaves the cursor at the last row that was stored.
                 If _ReturnValue = False Then
-                    Return True
+                    Return False
                 End If
                 oData.LastIDValue = clsGlobalFunctions.NZ(_Row(oData.IDFieldName), 0)
                 oData.LastIDVersion = clsGlobalFunctions.NZ(_Row("ID_Version"), 0)
@@ -2435,6 +2446,8 @@ UPLOAD:
         If TableNames.Count = 0 Then
             Return True
         End If
+
+        Me._IsCanceled = False
 
         If Me.ShowProgress = True Then
             _Progress = New NORNERIO.Standard.Components.Forms.frmProgress(False, "MultiBaseCS Referenzlistenupdate")
@@ -2754,6 +2767,11 @@ UPLOAD:
                 End If
 
                 _DataSet = _Referenz.GetDataFromIDList(TableName, IDFieldName, _sb.ToString)
+                If _DataSet Is Nothing = True Then
+                    For Each _Item As String In _sb.ToString.Split(","c)
+                        _ID_Values.Remove(CInt(_Item))
+                    Next
+                End If
                 _sb.Clear()
 
 
@@ -2841,8 +2859,11 @@ UPLOAD:
 
         '11. Datensätze löschen, welche die Anfrage nicht mehr erfüllen (Update durch andere Bearbeiter)
         For Each _ID_Value In _ID_Values
+            If _IsCanceled = True Then
+                Exit For
+            End If
             ' Any requested key the service did not return is deleted locally. This also covers
-            ' keys from a batch whose request returned Nothing or no rows. Keys below 1 are still
+            ' keys from a batch whose request returned no rows. Keys below 1 are still
             ' in this list as well and have already been deleted above.
             Access.Execute(Connection, "DELETE FROM " & TableName.Trim.ToLower & " WHERE " & IDFieldName & "=" & _ID_Value, CommandTimeOut, Nothing, True)
         Next
