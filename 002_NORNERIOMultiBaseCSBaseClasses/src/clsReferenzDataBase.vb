@@ -108,6 +108,10 @@ Public Class clsReferenzDataBase
         _DataBasePath = ""
         _ConnectionString = ""
         _IsReferenzDB = False
+        _Trans = Nothing
+        If TypeOf _Cnn Is IDisposable Then
+            DirectCast(_Cnn, IDisposable).Dispose()
+        End If
         _Cnn = Nothing
 
         Dim cnnTemp As Object = Application.NetObjects.Access.ConnectDataBase_ConnectionString(strConnectionString)
@@ -141,6 +145,10 @@ Public Class clsReferenzDataBase
         _DataBasePath = ""
         _ConnectionString = ""
         _IsReferenzDB = False
+        _Trans = Nothing
+        If TypeOf _Cnn Is IDisposable Then
+            DirectCast(_Cnn, IDisposable).Dispose()
+        End If
         _Cnn = Nothing
 
         Dim cnnTemp As Object
@@ -254,12 +262,12 @@ Public Class clsReferenzDataBase
         ' tables and fields are added. Those marked BeforeCheckIndexes are removed before
         ' indexes are rebuilt, and EndCheck entries run last. Any failing step aborts before
         ' tblVersion is written.
-        If Not CheckDataBaseDeletedObjects(oProgress, OldTableVersion, clsDeletedObject.eWorkTime.BeforeTableStrukture) Then Return False
-        If Not CheckTableStructure(oTables, oProgress) Then Return False
-        If Not CheckDataBaseDeletedObjects(oProgress, OldTableVersion, clsDeletedObject.eWorkTime.BeforeCheckIndexes) Then Return False
-        If Not CheckFieldIndexes(oTables, oProgress, IsNewDataBase) Then Return False
+        If Not CheckDataBaseDeletedObjects(oProgress, OldTableVersion, clsDeletedObject.eWorkTime.BeforeTableStrukture) Then oProgress.CloseProgress() : Return False
+        If Not CheckTableStructure(oTables, oProgress) Then oProgress.CloseProgress() : Return False
+        If Not CheckDataBaseDeletedObjects(oProgress, OldTableVersion, clsDeletedObject.eWorkTime.BeforeCheckIndexes) Then oProgress.CloseProgress() : Return False
+        If Not CheckFieldIndexes(oTables, oProgress, IsNewDataBase) Then oProgress.CloseProgress() : Return False
 
-        If Not CheckDataBaseDeletedObjects(oProgress, OldTableVersion, clsDeletedObject.eWorkTime.EndCheck) Then Return False
+        If Not CheckDataBaseDeletedObjects(oProgress, OldTableVersion, clsDeletedObject.eWorkTime.EndCheck) Then oProgress.CloseProgress() : Return False
 
         ' One-time data change for databases stored below version 333. New databases start at
         ' 0, so they get it too.
@@ -609,9 +617,9 @@ Public Class clsReferenzDataBase
 
                 If oTable.GUIDFieldName.Trim.ToLower = oField.FieldName.Trim.ToLower Then Continue For
 
-                ' This is a substring test on the definition text. Any field whose name
-                ' appears anywhere inside it is skipped, not only the exact key columns.
-                If (oTable.PrimaryKeyDefinition.Trim.ToLower.Contains(oField.FieldName.Trim.ToLower)) Then
+                ' The definition text is split into names. Only a field whose name matches
+                ' one of them exactly is skipped.
+                If (Array.IndexOf(System.Text.RegularExpressions.Regex.Split(oTable.PrimaryKeyDefinition.Trim.ToLower, "\W+"), oField.FieldName.Trim.ToLower) >= 0) Then
                     Continue For
                 End If
 
