@@ -381,9 +381,9 @@ Partial Public Class clsReferenzEditor
   End If
 
   If SystemCode.Trim <> "" Then
-   ' Limits the check to taxa whose code starts with the given species' code, that is, this taxon
-   ' and the ones below it.
-   sBuilder.Append(" AND Systemcode LIKE " & FormatValue(SystemCode & "%", True, True))
+   ' Limits the check to taxa whose code equals the given species' code or starts with it followed
+   ' by a dot, that is, this taxon and the ones below it.
+   sBuilder.Append(" AND (Systemcode=" & FormatValue(SystemCode, True, True) & " OR Systemcode LIKE " & FormatValue(SystemCode & ".%", True, True) & ")")
   End If
 
   DS = Access.GetDataSet(DataBase.Connection, "SELECT tblArten.ID_Art AS ID_Art, tblArten.Art_Deutsch AS Art_Deutsch, tblArten.Art_Wissenschaftlich, tblArten.Art_Subgenus AS Art_Subgenus, tblArten.Autor AS Autor, tblArten.ID_ArtenTyp AS ID_ArtenTyp" _
@@ -443,9 +443,9 @@ Partial Public Class clsReferenzEditor
 
    If oList_Namen_ID.ContainsKey(IDArtenTyp & ":" & strTemp.Trim.ToLower) = True Then
 
-    If oList_Namen_ID_Duplikate.ContainsKey(strTemp.Trim) = True Then
-     iDs = oList_Namen_ID_Duplikate.Item(strTemp.Trim)
-     oList_Namen_ID_Duplikate.Remove(strTemp.Trim)
+    If oList_Namen_ID_Duplikate.ContainsKey(IDArtenTyp & ":" & strTemp.Trim) = True Then
+     iDs = oList_Namen_ID_Duplikate.Item(IDArtenTyp & ":" & strTemp.Trim)
+     oList_Namen_ID_Duplikate.Remove(IDArtenTyp & ":" & strTemp.Trim)
     Else
      iDs = oList_Namen_ID.Item(IDArtenTyp & ":" & strTemp.Trim.ToLower)
     End If
@@ -456,7 +456,7 @@ Partial Public Class clsReferenzEditor
     ' The list was removed just above if it was present, so this Add never meets an existing key
     ' (SortedList.Add throws on duplicates). A list taken from oList_Namen_ID is the same
     ' instance, so later matches see every ID gathered so far.
-    oList_Namen_ID_Duplikate.Add(strTemp.Trim, iDs)
+    oList_Namen_ID_Duplikate.Add(IDArtenTyp & ":" & strTemp.Trim, iDs)
 
    Else
     iDs = New List(Of Integer)
@@ -468,9 +468,9 @@ Partial Public Class clsReferenzEditor
 
     If oList_Namen_ID.ContainsKey(IDArtenTyp & ":" & strTemp_Alt2.Trim.ToLower) = True Then
 
-     If oList_Namen_ID_Duplikate.ContainsKey(strTemp_Alt2.Trim) = True Then
-      iDs = oList_Namen_ID_Duplikate.Item(strTemp_Alt2.Trim)
-      oList_Namen_ID_Duplikate.Remove(strTemp_Alt2.Trim)
+     If oList_Namen_ID_Duplikate.ContainsKey(IDArtenTyp & ":" & strTemp_Alt2.Trim) = True Then
+      iDs = oList_Namen_ID_Duplikate.Item(IDArtenTyp & ":" & strTemp_Alt2.Trim)
+      oList_Namen_ID_Duplikate.Remove(IDArtenTyp & ":" & strTemp_Alt2.Trim)
      Else
       iDs = oList_Namen_ID.Item(IDArtenTyp & ":" & strTemp_Alt2.Trim.ToLower)
      End If
@@ -478,7 +478,7 @@ Partial Public Class clsReferenzEditor
      If iDs.Contains(ID_Art) = False Then
       iDs.Add(ID_Art)
      End If
-     oList_Namen_ID_Duplikate.Add(strTemp_Alt2.Trim, iDs)
+     oList_Namen_ID_Duplikate.Add(IDArtenTyp & ":" & strTemp_Alt2.Trim, iDs)
     Else
      iDs = New List(Of Integer)
      iDs.Add(ID_Art)
@@ -491,9 +491,9 @@ Partial Public Class clsReferenzEditor
 
     If oList_Namen_ID.ContainsKey(IDArtenTyp & ":" & strTemp_Alt1.Trim.ToLower) = True Then
 
-     If oList_Namen_ID_Duplikate.ContainsKey(strTemp_Alt1.Trim) = True Then
-      iDs = oList_Namen_ID_Duplikate.Item(strTemp_Alt1.Trim)
-      oList_Namen_ID_Duplikate.Remove(strTemp_Alt1.Trim)
+     If oList_Namen_ID_Duplikate.ContainsKey(IDArtenTyp & ":" & strTemp_Alt1.Trim) = True Then
+      iDs = oList_Namen_ID_Duplikate.Item(IDArtenTyp & ":" & strTemp_Alt1.Trim)
+      oList_Namen_ID_Duplikate.Remove(IDArtenTyp & ":" & strTemp_Alt1.Trim)
      Else
       iDs = oList_Namen_ID.Item(IDArtenTyp & ":" & strTemp_Alt1.Trim.ToLower)
      End If
@@ -501,7 +501,7 @@ Partial Public Class clsReferenzEditor
      If iDs.Contains(ID_Art) = False Then
       iDs.Add(ID_Art)
      End If
-     oList_Namen_ID_Duplikate.Add(strTemp_Alt1.Trim, iDs)
+     oList_Namen_ID_Duplikate.Add(IDArtenTyp & ":" & strTemp_Alt1.Trim, iDs)
 
     Else
      iDs = New List(Of Integer)
@@ -533,7 +533,7 @@ Partial Public Class clsReferenzEditor
    If oList_Namen_ID_Duplikate.Item(strName).Count < 2 Then Continue For
 
    oRow = oDataTable.NewRow
-   oRow.Item("Name") = strName
+   oRow.Item("Name") = strName.Substring(strName.IndexOf(":") + 1)
    oRow.Item("Anzahl") = oList_Namen_ID_Duplikate.Item(strName).Count
    oSortedList_Rank.Clear()
    For Each iD As Integer In oList_Namen_ID_Duplikate.Item(strName)
