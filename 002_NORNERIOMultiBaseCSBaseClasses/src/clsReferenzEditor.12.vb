@@ -54,7 +54,7 @@ Partial Public Class clsReferenzEditor
 		Dim intCounter As Integer = 0
 		Dim lngCounter As Integer = 0
 
-		Dim frmShowTable As frmShowTable
+		Dim frmShowTable As frmShowTable = Nothing
 
 		Try
 			' Cleared so the error list shows only problems from this run.
@@ -356,6 +356,9 @@ Partial Public Class clsReferenzEditor
 			frmProgress?.CloseProgress()
 			frmProgress?.Dispose()
 			frmProgress = Nothing
+
+			frmShowTable?.Dispose()
+			objListsearch?.Dispose()
 
 			Me.Application.BusyEnd("ImportReferenzDataBase")
 		End Try
