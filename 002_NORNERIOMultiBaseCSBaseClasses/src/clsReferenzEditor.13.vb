@@ -80,6 +80,7 @@ Partial Public Class clsReferenzEditor
          If _Counter > 10 Then Exit Do
       Loop
 
+      _Counter = 0
       Me.SetDataTableArten(ID_Kategorie, ID_Gruppe)
 
       _DataSetKategorie = _Access.GetDataSet(DataBase.Connection, "SELECT ID_Gruppe AS ID_Gruppe, ID_Kategorie AS ID_Kategorie FROM tblArtengruppen WHERE Flag_Deleted=0", Application.Database.CommandTimeOut, False, DataBase.Transaction, False, 0)
