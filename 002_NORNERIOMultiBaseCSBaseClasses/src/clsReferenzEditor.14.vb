@@ -322,6 +322,7 @@ Partial Public Class clsReferenzEditor
                     ' therefore always negative.
                     ID_Value = Application.NetObjects.Access.DMin(DataBase.Connection, List_Table.KeyFieldName, List_Table.TableName, "", 0, Nothing, True) - 1
                     If ID_Value > -1 Then ID_Value = -1
+                    _DataRow(oDC.ColumnName) = ID_Value
                     If oSQL_Fields.Length > 0 Then oSQL_Fields.Append(",")
                     oSQL_Fields.Append(oDC.ColumnName)
                     If oSQL_Values.Length > 0 Then oSQL_Values.Append(",")
