@@ -169,9 +169,9 @@ Partial Public Class clsReferenzEditor
         ' Only a positive result from Execute counts as stored. Otherwise False is returned
         ' and the editor is not repositioned.
         If Application.NetObjects.Access.Execute(DataBase.Connection, l_SQLStat, 0, Nothing, True) > 0 Then
-            ' CInt needs a numeric key. After a successful update the editor is set to the
-            ' stored record.
-            Do_SetItem(CInt(l_ID_Value))
+            ' CInt needs a numeric key. After a successful update with a numeric key the
+            ' editor is set to the stored record.
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(l_ID_Value) Then Do_SetItem(CInt(l_ID_Value))
             Return True
         Else
             Return False
