@@ -394,7 +394,7 @@ Public Function Arten_Phaenogramm_Store(ByVal ID_Phaenogramm As Integer,ByVal ID
     Dim sb As New StringBuilder
     ' IDs of 0 and below are left out, so the added "no selection" row with ID 0 cannot clash
     ' with a real entry.
-    sb.Append("SELECT ID_Secundum,Secundum FROM tblArtenSecundum WHERE ID_Secundum > 0 AND NOT Flag_Deleted=1 ORDER BY Secundum")
+    sb.Append("SELECT ID_Secundum,Secundum FROM tblArtenSecundum WHERE ID_Secundum > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL) ORDER BY Secundum")
     Dim ds As DataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, sb.ToString, , , , False)
     Dim dt As DataTable = ds.Tables(0)
 
