@@ -52,7 +52,7 @@ Partial Public Class clsReferenzEditor
             .HasTransaction = True
 
             .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGrid2Farbig
-            .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGridLines
+            .IsShowGridLines = Application.Optionen.AppSettings.IsShowGridLines
             .ListItemSize = Application.Optionen.ViewSettings.ListItemSize
             .ListItemFont = Application.Optionen.ViewSettings.ListItemFont
 
