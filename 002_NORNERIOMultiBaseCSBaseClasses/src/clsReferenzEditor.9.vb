@@ -160,7 +160,7 @@ Partial Public Class clsReferenzEditor
         If _DataSets_Art.ContainsKey(eArtenTables.ArtenMemoData) Then _DataSets_Art.Remove(eArtenTables.ArtenMemoData)
         If _DataSets_Art.ContainsKey(eArtenTables.Arten) Then _DataSets_Art.Remove(eArtenTables.Arten)
       Case eArtenTables.ArtenMemoDataBundesland
-        If Arten_GetValue(eArtenTables.ArtenMemoDataBundesland, "ID_Art", ID_Bundesland).Trim = "" Then
+        If Arten_GetValue(eArtenTables.ArtenMemoDataBundesland, Arten_Table(Table).KeyFieldName, ID_Bundesland).Trim = "" Then
           bResult = Arten_Store_Insert(Table, ID_Bundesland)
         Else
           bResult = Arten_Store_Update(Table, ID_Bundesland)
@@ -325,7 +325,7 @@ Partial Public Class clsReferenzEditor
     strSQL = "INSERT INTO " & Arten_Table(Table).TableName & " (" & sbFields.ToString & ") VALUES (" & sbValues.ToString & ")"
     If Application.NetObjects.Access.Execute(DataBase.Connection, strSQL, 0, Nothing, True) > 0 Then
       ' The stored record is selected again so the editor shows the saved state.
-      Arten_SetItem(intNewID)
+      If Table = eArtenTables.ArtData Then Arten_SetItem(intNewID) Else Arten_SetItem(_ID_Art)
       Return True
     Else
       Return False
@@ -431,7 +431,7 @@ Partial Public Class clsReferenzEditor
 
     strSQL = "UPDATE " & Arten_Table(Table).TableName & " SET " & sbSet.ToString & " WHERE " & Arten_Table(Table).KeyFieldName & "=" & strKey
     If Application.NetObjects.Access.Execute(DataBase.Connection, strSQL, 0, Nothing, True) > 0 Then
-      Arten_SetItem(CInt(strKey))
+      If Table = eArtenTables.ArtenMemoDataBundesland Then Arten_SetItem(_ID_Art) Else Arten_SetItem(CInt(strKey))
       Return True
     Else
       Return False
