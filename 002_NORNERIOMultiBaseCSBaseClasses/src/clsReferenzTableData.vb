@@ -93,7 +93,7 @@ Public Class clsReferenzTableData
         Get
             If _Columns Is Nothing Then
                 'Die Column Werte emitteln ... 
-                Dim l_DataSet As DataSet = Me.Access.GetDataSet(Me.Connection, "SELECT * FROM " & Me.TableName & " WHERE " & Me.IDFieldName & "=0", 0, False, Nothing, True, 0)
+                Dim l_DataSet As DataSet = Me.Access.GetDataSet(Me.Connection, "SELECT * FROM " & Me.TableName & " WHERE " & If(Me.IDFieldName.Trim <> "", Me.IDFieldName & "=0", "1=0"), 0, False, Nothing, True, 0)
                 _Columns = l_DataSet.Tables(0).Columns
             End If
             Return _Columns
