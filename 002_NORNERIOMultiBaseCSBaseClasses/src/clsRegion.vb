@@ -391,7 +391,7 @@ Public Class clsRegion
 	End Property
 	Public ReadOnly Property Date_Insert() As Date
 		Get
-			Return _Date_Insert.Value
+			Return _Date_Insert.GetValueOrDefault()
 		End Get
 	End Property
 	Public Property Region() As String
@@ -1352,8 +1352,7 @@ Public Class clsRegion
 			End If
 		End If
 
-		' Details are removed before the flags are set and stored.
-		_App.NetObjects.Functions.DeleteGUIDRegionDetails(_App, _GUID_Region)
+		' Details are removed only after the flags are set and stored.
 
 		' The property setters are used here, not the fields, so _HasChanges is set and Store
 		' actually writes.
@@ -1362,7 +1361,9 @@ Public Class clsRegion
 
 		'''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 		' Lösche Region
-		Store()
+		If Not Store() Then Return False
+
+		_App.NetObjects.Functions.DeleteGUIDRegionDetails(_App, _GUID_Region)
 
 		_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten)
 		_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten_ListView)
