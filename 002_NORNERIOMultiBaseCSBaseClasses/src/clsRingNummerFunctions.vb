@@ -163,7 +163,7 @@ Public Class clsRingNummerFunctions
 
             Return ""
         Catch ex As Exception
-            Return True
+            Return ""
         End Try
     End Function
 
@@ -669,8 +669,11 @@ Public Class clsRingNummerFunctions
                             Or iLoop = _Ringnummern.Count - 1 Then
 
                             'Update this ringnumbers
-                            UpdateZusatzData_BatBase("Ringnummer IN (" & sbRingnummern.ToString & ")", _
-                                                     False, UpdateChangeDate, Nothing)
+                            If Not UpdateZusatzData_BatBase("Ringnummer IN (" & sbRingnummern.ToString & ")", _
+                                                     False, UpdateChangeDate, Nothing) Then
+                                If ShowProgress Then oProgress.CloseProgress()
+                                Return False
+                            End If
                             ' A batch is sent only once it has grown past MaxQueryLength, so one
                             ' batch can exceed that limit by one quoted number.
                             sbRingnummern.Clear()
@@ -827,7 +830,12 @@ Public Class clsRingNummerFunctions
             End If
             ' The loop below relies on this order. All records of one number must be contiguous
             ' and sorted by date, with the ringing expected as the first record of each number.
-            sbSQL.Append("ORDER BY Ringnummer,Flag_Beringung DESC,Datum")
+            Select Case _App.Database.DBMS
+                Case eDBMS.eAccess
+                    sbSQL.Append("ORDER BY Ringnummer,Flag_Beringung,Datum")
+                Case Else
+                    sbSQL.Append("ORDER BY Ringnummer,Flag_Beringung DESC,Datum")
+            End Select
 
             Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
                 Case eDBMS.eAccess
@@ -1016,7 +1024,7 @@ Public Class clsRingNummerFunctions
                     dFlugstrecke = _App.NetObjects.GISFunctions.GetLengthFromWGS84(dBeringungLongitude, dBeringungLatitude, dWiederfundLongitude, dWiederfundLatitude)
 
                     If Not dtGeburtszeitpunkt.HasValue Then
-                        sLebensalter = CStr(0)
+                        sLebensalter = "000000"
                     Else
                         sLebensalter = GetZeitDifferenz(dtGeburtszeitpunkt.Value, dtDatum.Value)
                     End If
