@@ -106,7 +106,7 @@ Public Class clsRingserie
     End Property
     ReadOnly Property Date_Insert As DateTime
         Get
-            Return _Date_Insert
+            Return _Date_Insert.GetValueOrDefault()
         End Get
     End Property
     Property Flag_Service As Boolean
@@ -290,8 +290,12 @@ Public Class clsRingserie
         If _HasChanges = False Then Return True
         ' A new series gets its GUID here, before CanStore runs. The GUID lookup in CanStore then
         ' finds no row, so the duplicate check is applied.
+        Dim myIsNewGUID As Boolean = (_GUID_Ringserie = "")
         If _GUID_Ringserie = "" Then _GUID_Ringserie = FormatGUID_Std(Guid.NewGuid().ToString())
-        If Not CanStore Then Return False
+        If Not CanStore Then
+            If myIsNewGUID Then _GUID_Ringserie = ""
+            Return False
+        End If
         Dim myToday As String = FormatDate(Now(), Application.Database.OLEDBConnection, False)
         ' The choice between INSERT and UPDATE depends on whether the row exists, not on how the
         ' object was created.
