@@ -208,9 +208,9 @@ Public Class clsRingverwendung
                 ' so GUID_Beobachter_Alt gets the previous observer, not the new one.
                 _SQL.Append("UPDATE tblRinge SET GUID_Beobachter_Alt=GUID_Beobachter, GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter_New, _App.Database.OLEDBConnection, ",", True) & ", ")
                 _SQL.Append("Date_Ausgabe=" & clsGlobalFunctions.FormatDate(Datum, _App.Database.OLEDBConnection, False) & ", Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " ")
-                ' IN (0) does not match a NULL usage value, so in this branch rings with no
-                ' usage value stay with their observer.
-                _SQL.Append("WHERE GUID_Ring IN (" & GUID_Ring & ") AND ID_Ringverwendung IN (0)")
+                ' IN (0) does not match a NULL usage value, so the IS NULL branch lets rings
+                ' with no usage value be handed on as well.
+                _SQL.Append("WHERE GUID_Ring IN (" & GUID_Ring & ") AND (ID_Ringverwendung IN (0) OR ID_Ringverwendung IS NULL)")
                 intResult += _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, _SQL.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
             Next
@@ -222,7 +222,7 @@ Public Class clsRingverwendung
                 _SQL.Clear()
                 _SQL.Append("UPDATE tblRinge SET GUID_Beobachter_Alt=GUID_Beobachter, GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter_New, _App.Database.OLEDBConnection, ",", True) & ", ")
                 _SQL.Append("Date_Ausgabe=" & clsGlobalFunctions.FormatDate(Datum, _App.Database.OLEDBConnection, False) & ", Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " ")
-                _SQL.Append("WHERE GUID_Ring IN (" & GUID_Ring & ") AND ID_Ringverwendung IN (0,522)")
+                _SQL.Append("WHERE GUID_Ring IN (" & GUID_Ring & ") AND (ID_Ringverwendung IN (0,522) OR ID_Ringverwendung IS NULL)")
                 intResult += _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, _SQL.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
                 _SQL.Clear()
@@ -237,7 +237,7 @@ Public Class clsRingverwendung
                 _SQL.Append("INNER JOIN tblRingserien ON tblRinge.GUID_Ringserie = tblRingserien.GUID_Ringserie ")
                 ' The subquery filters on ID_Ringverwendung, which the tblRinge update above
                 ' does not change, so it selects the same rings either way.
-                _SQL.Append("WHERE GUID_Ring IN (" & GUID_Ring & ") AND ID_Ringverwendung IN (0,522)")
+                _SQL.Append("WHERE GUID_Ring IN (" & GUID_Ring & ") AND (ID_Ringverwendung IN (0,522) OR ID_Ringverwendung IS NULL)")
 
                 _SQL.Append(") AND ID_FundTyp=540")
 
