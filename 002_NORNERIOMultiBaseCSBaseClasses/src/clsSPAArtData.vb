@@ -225,11 +225,11 @@ Public Class clsSPAArtData
       SPAMin_D1 = AnzahlMin(1)
       SPAMin_D = AnzahlMinLetzterDurchgang
 
-      ' A zero round-1 total leaves its half at 0. Example: max 10 to 15 gives 1.5, min 4 to 2
+      ' A zero round-1 total counts its half as 100%. Example: max 10 to 15 gives 1.5, min 4 to 2
       ' gives 0.5, so the result is 1.0.
-      If SPAMax_D1 > 0 Then TendenzMax = SPAMax_D / SPAMax_D1
+      If SPAMax_D1 > 0 Then TendenzMax = SPAMax_D / SPAMax_D1 Else TendenzMax = 1
 
-      If SPAMin_D1 > 0 Then TendenzMin = SPAMin_D / SPAMin_D1
+      If SPAMin_D1 > 0 Then TendenzMin = SPAMin_D / SPAMin_D1 Else TendenzMin = 1
 
       Return (TendenzMax + TendenzMin) / 2
 
@@ -256,9 +256,9 @@ Public Class clsSPAArtData
       SPAMin_D = AnzahlMin(Durchgang)
 
       ' Same rule as TendenzLetzterDurchgang, but with carried-forward totals for the given round.
-      If SPAMax_D1 > 0 Then TendenzMax = SPAMax_D / SPAMax_D1
+      If SPAMax_D1 > 0 Then TendenzMax = SPAMax_D / SPAMax_D1 Else TendenzMax = 1
 
-      If SPAMin_D1 > 0 Then TendenzMin = SPAMin_D / SPAMin_D1
+      If SPAMin_D1 > 0 Then TendenzMin = SPAMin_D / SPAMin_D1 Else TendenzMin = 1
 
       Return (TendenzMax + TendenzMin) / 2
 
