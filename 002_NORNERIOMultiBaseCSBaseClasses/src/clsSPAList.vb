@@ -143,6 +143,8 @@ Public Class clsSPAList
             Exit Sub
         End If
 
+        _WorkState = eWorkState.InProgress
+
         If ShowProgress Then
             If _Progress Is Nothing Then
                 _Progress = New frmProgress(False)
@@ -302,6 +304,8 @@ Public Class clsSPAList
             If _Progress IsNot Nothing Then _Progress.CloseProgress()
             _Progress = Nothing
         End If
+
+        _WorkState = eWorkState.NoWork
 
 
     End Sub
