@@ -1210,7 +1210,7 @@ Public Class clsShapeFieldList
                     End If
 
                     If sWhere.ToString.Length > _App.Database.MaxQueryLength Or i = _GUIDs.Count - 1 Then
-                        oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM tblUserRefList WHERE Flag_Visible=1 AND ID_UF=119 AND ID_UF IN (SELECT DISTINCT(ID_AnzahlTyp) FROM tblDatenAnzahl WHERE GUID_Daten IN (" & sWhere.ToString & "))", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
+                        oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM tblUserRefList WHERE Flag_Visible=1 AND ID_UF=119 AND ID_URef IN (SELECT DISTINCT(ID_AnzahlTyp) FROM tblDatenAnzahl WHERE GUID_Daten IN (" & sWhere.ToString & "))", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
                         AddDataset_Anzahlfelder(oDataSet)
 
                         sWhere.Clear()
