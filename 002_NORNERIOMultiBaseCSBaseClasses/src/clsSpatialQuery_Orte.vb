@@ -602,7 +602,7 @@ Public Class clsSpatialQuery_Orte
                                                     If intersection.Length / gericht.Length > 0.9 Then geomValid = True
                                             End Select
                                         Catch ex As Exception
-                                            geomValid = True
+                                            geomValid = False
                                         End Try
                                     End If
                                 End If
