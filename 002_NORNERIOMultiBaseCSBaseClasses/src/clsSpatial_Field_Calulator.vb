@@ -240,6 +240,7 @@ Public Class clsSpatial_Field_Calulator
             Value = ""
           End If
 
+          Dim ShapeValue As String = Value
           If DataBaseField_User.Trim <> "" Then
             ' Existing entries for this user field are always deleted first; MSSQL and Oracle
             ' match the name without regard to case, other databases match it exactly.
@@ -265,7 +266,8 @@ Public Class clsSpatial_Field_Calulator
             End If
           End If
 
-          ' Value here already holds the old user field text if the branch above appended it. Kein
+          Value = ShapeValue
+          ' Value here holds only the shapefile text, without the old user field text. Kein
           ' updates no tblDaten column.
           Select Case DataBaseField
             Case eSpatialCalcDataBaseField.Bemerkung
