@@ -188,6 +188,7 @@ Public Class clsStorage
             ' If the service reports failure, the buffer stays. A later call sends the same
             ' rows again, plus any added since.
             If bSuccess Then _Datasets.Remove(oTable.Table)
+            Return bSuccess
 
         End If
 
