@@ -277,7 +277,7 @@ Public Class clsTextbaustein
     ' Must run before ClearData, because the lookup uses the current letter type and name. Single
     ' quotes in the name are doubled for the SQL literal.
     If _GUID_Textbaustein = "" Then
-      _GUID_Textbaustein = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Textbaustein", "tblTextbausteine", "ID_Brieftyp=" & ID_Brieftyp & " AND Bezeichnung LIKE '" & Replace(Bezeichnung, "'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
+      _GUID_Textbaustein = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Textbaustein", "tblTextbausteine", "ID_Brieftyp=" & ID_Brieftyp & " AND Bezeichnung='" & Replace(Bezeichnung, "'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
     End If
 
 
