@@ -19,8 +19,8 @@ Public Class clsTransponierteOrte
     Private _FeatureSet_Points As FeatureSet = Nothing
     ''' <summary>
     ''' Maps a ShapeFieldName, with the year appended for per-year fields, to the column name
-    ''' actually created. AddFieldsToFeatureSet fills it with Dictionary.Add and nothing in this
-    ''' class clears it, so each key can be added only once per instance.
+    ''' actually created. AddFieldsToFeatureSet fills it with Dictionary.Add and GetFeatureSet
+    ''' clears it first, so each key can be added only once per build.
     ''' </summary>
     Private _FieldNames As New Dictionary(Of String, String)
     Private _Beobachtungen As clsBeobachtungen = Nothing
@@ -308,7 +308,7 @@ Public Class clsTransponierteOrte
                     ' bounds and later rows widen them.
                     If _JahrVon_Daten = 0 Then _JahrVon_Daten = CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0))
                     If _JahrBis_Daten = 0 Then _JahrBis_Daten = CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0))
-                    If CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0)) < _JahrVon_Daten Then _JahrVon_Daten = CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0))
+                    If CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0)) <> 0 AndAlso CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0)) < _JahrVon_Daten Then _JahrVon_Daten = CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0))
                     If CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0)) > _JahrBis_Daten Then _JahrBis_Daten = CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0))
 
                     If CancelQuestioned Then
@@ -337,6 +337,7 @@ Public Class clsTransponierteOrte
         _Orte = New clsOrte(Application)
         _Beobachtungen = New clsBeobachtungen(Application)
         _FeatureSet_Points = New FeatureSet(FeatureType.Point)
+        _FieldNames.Clear()
         ' Columns must exist before any feature is added, and their year range comes from
         ' FillOrte, which therefore has to run first. The result is not checked; a field
         ' without an entry in _FieldNames is skipped by the writers.
@@ -451,9 +452,9 @@ Public Class clsTransponierteOrte
                 If Application.NetObjects.Projection.ProjectPoint(numDblX, numDblY, 4326, EPSG) = False Then Return False
             End If
 
-            ' The feature is added before its attributes are written. The writers swallow
-            ' their errors, so a failing field leaves the feature in place with that writer's
-            ' remaining fields empty.
+            ' The feature is added before its attributes are written. The writers catch
+            ' their errors, so a failing field leaves the feature in place with some of its
+            ' fields empty.
             oPoint = _FeatureSet_Points.AddFeature(Application.NetObjects.CreatePoint(numDblX, numDblY))
             sbGUID_Daten.Clear()
             ' Builds a row filter over this species' records; IDs 12 and 15 give "ID_Daten=12
@@ -493,8 +494,8 @@ Public Class clsTransponierteOrte
     End Function
 
     ''' <summary>
-    ''' Writes the place attributes. Fields without a column in _FieldNames are skipped. Any
-    ''' exception ends the loop silently and leaves the remaining place fields of this feature
+    ''' Writes the place attributes. Fields without a column in _FieldNames are skipped. An
+    ''' exception in one field is logged and leaves only that field of this feature
     ''' empty.
     ''' </summary>
     Private Sub WriteData_Ort(ByVal GUID_Ort As String, ByVal oRow_Ort As DataRow, ByVal iFeature As IFeature, ByVal oGeometry As NetTopologySuite.Geometries.Geometry)
@@ -504,6 +505,7 @@ Public Class clsTransponierteOrte
 
         Try
             For intFld As Integer = 0 To ShapeFieldList.Count - 1
+                Try
                 oShapeField = ShapeFieldList.Item(intFld)
                 If _FieldNames.ContainsKey(oShapeField.ShapeFieldName) = False Then
                     Continue For
@@ -623,6 +625,9 @@ Public Class clsTransponierteOrte
                             End Select
                         End If
                 End Select
+                Catch ex As Exception
+                    RaiseEvent LogError("WriteData_Ort: Fehler: " & ex.Message)
+                End Try
             Next
         Catch
         End Try
