@@ -217,7 +217,9 @@ Public Class clsUpdate
                         IProcess.Start()
                     End Using
                 Catch ex As Exception
-
+                    _HasError = True
+                    _ErrorMsg = ex.Message
+                    Return
                 End Try
 
                 RaiseEvent DoEnd()
