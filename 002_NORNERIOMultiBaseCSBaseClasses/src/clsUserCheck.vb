@@ -469,10 +469,10 @@ Public Class clsUserCheck_SpatialValue
             Geometrie = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(GeometrieText)
 
 
-            ' Shapefile geometries are stored in EPSG 4326, so with the default EPSG of 4326 no
-            ' projection runs. A failed projection skips only that feature.
-            If EPSG <> 4326 Then
-                If Not ProjectionFunc.ProjectGeometry(Geometrie, EPSG, 4326) Then Continue For
+            ' Shapefile geometries are stored in EPSG 3857, like the WKT geometries. A failed
+            ' projection skips only that feature.
+            If EPSG <> 3857 Then
+                If Not ProjectionFunc.ProjectGeometry(Geometrie, EPSG, 3857) Then Continue For
             End If
 
             GeometrieList.Add(Geometrie)
