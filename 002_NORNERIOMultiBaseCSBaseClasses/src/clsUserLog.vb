@@ -172,6 +172,10 @@ Public Class clsUserLog
 
 #Region "Store"
 
+    Private Const cInsertPrefix As String = "INSERT INTO tblUserLog " &
+        "(GUID_UserLog,GUID_User,Tablename,Fieldname,ValueOld,ValueNew,Description,GUID_UserEdit,DomainUser,ChangeDate,LogText) " &
+        "VALUES "
+
     Public Function Store(ByVal Table As eLogTable) As Boolean
         Dim lNext As Boolean = False
         Dim sbSQL As New StringBuilder
@@ -187,15 +191,15 @@ Public Class clsUserLog
         If lNext = False Then Return False
 
         For Each liSQL As String In GetItems(Table)
-            If sbSQL.Length > 0 Then sbSQL.Append(",")
-            sbSQL.Append("(" & liSQL & ")")
-
-            If sbSQL.Length > _App.Database.MaxQueryLength - 100 Then
-                StoreLogs(sbSQL.ToString)
+            If sbSQL.Length > 0 AndAlso cInsertPrefix.Length + sbSQL.Length + liSQL.Length + 3 > _App.Database.MaxQueryLength - 100 Then
+                If StoreLogs(sbSQL.ToString) = False Then Return False
                 sbSQL.Clear()
             End If
+
+            If sbSQL.Length > 0 Then sbSQL.Append(",")
+            sbSQL.Append("(" & liSQL & ")")
         Next
-        If sbSQL.Length > 0 Then StoreLogs(sbSQL.ToString)
+        If sbSQL.Length > 0 AndAlso StoreLogs(sbSQL.ToString) = False Then Return False
 
         ClearLogs(Table)
 
@@ -205,9 +209,7 @@ Public Class clsUserLog
     Private Function StoreLogs(ByVal sLogs As String) As Boolean
         Dim sb As New StringBuilder
         '                                 Guid, Guid,    Tabl,  Fiel,  Valu,  Valu,  Desc,  Guid,  User,  Chan,  LogT
-        sb.Append("INSERT INTO tblUserLog ")
-        sb.Append("(GUID_UserLog,GUID_User,Tablename,Fieldname,ValueOld,ValueNew,Description,GUID_UserEdit,DomainUser,ChangeDate,LogText) ")
-        sb.Append("VALUES ")
+        sb.Append(cInsertPrefix)
         sb.Append(sLogs)
 
         If _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, sb.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) = 0 Then
