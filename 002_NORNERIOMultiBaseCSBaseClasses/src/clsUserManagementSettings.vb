@@ -131,7 +131,7 @@ End Sub
 ''' which returns False. The input is cleared before every attempt.
 ''' </summary>
 Private Function QueryUseLogin(ByVal IsForActivation As Boolean) As Boolean
-    Dim Frm As New frmInputExt(_App.Version.AppTitle,
+    Using Frm As New frmInputExt(_App.Version.AppTitle,
             If(IsForActivation, "Benutzerverwaltung aktivieren", "Benutzerverwaltung deaktivieren"), "")
 
     With Frm
@@ -155,6 +155,7 @@ Private Function QueryUseLogin(ByVal IsForActivation As Boolean) As Boolean
             End If
         End If
     End While
+    End Using
 End Function
 
 #End Region 'Methods
