@@ -312,11 +312,11 @@ Public Class clsUserSQL
   '----------------------------------------------------------------------------------------------------
   Public Function Delete() As Boolean
     ' The database admin group can delete any query by ID. Other users delete only rows whose
-    ' ID_User matches this object's owner.
+    ' ID_User matches the current user.
     If Application.User.UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4 Then
       Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblUserSQL WHERE ID_SQL=" & _ID_SQL, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
     Else
-      Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblUserSQL WHERE ID_SQL=" & _ID_SQL & " AND ID_User=" & _ID_User, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
+      Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblUserSQL WHERE ID_SQL=" & _ID_SQL & " AND ID_User=" & Application.User.ID_User, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
     End If
     Return True
   End Function
