@@ -241,7 +241,7 @@ Public Class clsUserSettings
         Username = Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "UserName", "tblUser", "ID_User=" & Application.User.ID_User, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
         ' The user name from tblUser takes precedence over the one stored with the settings and is
         ' kept trimmed.
-        If Not Username.Trim = Me.Username.Trim Then _Username = Username.Trim
+        If Not Username.Trim = Me.Username.Trim Then _Username = Username.Trim : _HasChanges = True
 
         If HasChanges Then Store()
 
