@@ -179,8 +179,8 @@ Public Class ctlBatBase
         Dim Pos As New Drawing.Point
         Pos = GroupPanel.AutoScrollPosition
 
-        Pos.X = Pos.X
-        Pos.Y = Pos.Y + 50
+        Pos.X = -Pos.X
+        Pos.Y = -Pos.Y - Math.Sign(e.Delta) * 50
 
         GroupPanel.AutoScrollPosition = Pos
 
