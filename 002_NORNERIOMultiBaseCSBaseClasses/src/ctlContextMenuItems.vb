@@ -167,8 +167,8 @@ Public Class ctlContextMenuItems
 
     Private Sub GroupPanel_MouseWheel(sender As Object, e As Windows.Forms.MouseEventArgs) Handles GroupPanel.MouseWheel
         Dim p As Point = Me.GroupPanel.AutoScrollPosition
-        p.X = p.X
-        p.Y = p.Y + 50
+        p.X = -p.X
+        p.Y = -p.Y - Math.Sign(e.Delta) * 50
         Me.GroupPanel.AutoScrollPosition = p
     End Sub
 
