@@ -495,7 +495,7 @@ Public Class ctlDBInfo
             .Refresh()
             System.Windows.Forms.Application.DoEvents()
 
-            Anzahl = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBeobachter", "(ID_Personentyp = 1)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
+            Anzahl = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBeobachter", "Flag_Deleted=0 AND (ID_Personentyp = 1)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
             itmID = .Items.Add("Beringer", Format(Anzahl, "##,##0"), False, cKategorieBatBase, "Anzahl Beringer in der aktuellen Datenbank", True)
             .Items(itmID).DefaultValue = .Items(itmID).Value
             .Refresh()
@@ -808,6 +808,7 @@ Public Class ctlDBInfo
             Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 SQL = "SELECT * FROM USER_TRIGGERS"
                 DS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                If Not DS Is Nothing Then
                 For Each DR As DataRow In DS.Tables(0).Rows
                     triggerName = DR("TRIGGER_NAME").ToString
                     TableName = DR("TABLE_NAME").ToString
@@ -821,6 +822,7 @@ Public Class ctlDBInfo
                     AKPropertyGrid.Refresh()
                     System.Windows.Forms.Application.DoEvents()
                 Next
+                End If
 
         End Select
 
