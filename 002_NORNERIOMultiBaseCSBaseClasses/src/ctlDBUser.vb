@@ -145,6 +145,7 @@ Public Class ctlDBUser
             End If
         End With
 
+        If String.IsNullOrWhiteSpace(Message) Then Exit Sub
         MessageID = Me.Application.Message_Add(_App.Database.DataBaseNameWithInstance(), Message, 30)
         ' The sender's own message is recorded as already shown.
         If MessageID > 0 Then _App.Messages_HasShown.Add(MessageID)
