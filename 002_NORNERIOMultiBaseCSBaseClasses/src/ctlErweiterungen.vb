@@ -136,6 +136,7 @@ Public Class ctlErweiterungen
     Public Sub Store()
         If _HasChanged Then
             _Options.Store()
+            _HasChanged = False
             _ReadSettings = False
             LoadData()
         End If
@@ -264,8 +265,8 @@ Public Class ctlErweiterungen
         Dim myPoint As Point
 
         myPoint = GroupPanel.AutoScrollPosition
-        myPoint.X = myPoint.X
-        myPoint.Y = myPoint.Y + 50
+        myPoint.X = -myPoint.X
+        myPoint.Y = -myPoint.Y - Math.Sign(e.Delta) * 50
 
         GroupPanel.AutoScrollPosition = myPoint
     End Sub
