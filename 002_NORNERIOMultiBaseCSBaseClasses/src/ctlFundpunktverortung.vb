@@ -139,8 +139,8 @@ Public Class ctlFundpunktverortung
         Handles GroupPanel.MouseWheel
         ' Wurde die Maus über einem nicht angezeigten Gruppenfeld gedreht, dann mit dem PC-Rad hochscrollen
         Dim Pos As System.Drawing.Point = GroupPanel.AutoScrollPosition
-        Pos.X = Pos.X
-        Pos.Y = Pos.Y + 50
+        Pos.X = -Pos.X
+        Pos.Y = -Pos.Y - Math.Sign(e.Delta) * 50
         GroupPanel.AutoScrollPosition = Pos
     End Sub
 
