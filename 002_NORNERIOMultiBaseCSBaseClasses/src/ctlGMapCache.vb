@@ -265,6 +265,7 @@ Public Class ctlGMapCache
         ds = _App.NetObjects.Access.GetDataSet(_App.Map.GMap_Cache_Connection, strSQL, 180, False, Nothing, False, 0)
         ' The grid is left unchanged when no DataSet comes back.
         If ds Is Nothing Then
+            Msg = "Die Daten des Kartencaches konnten nicht geladen werden."
             _App.ShowMsgBox_Error(Msg)
             Return False
         End If
