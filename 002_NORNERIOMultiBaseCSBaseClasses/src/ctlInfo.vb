@@ -31,9 +31,9 @@ Public Class ctlInfo
 
     Private Sub picMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles picMain.Resize
 
-        ' Scaled only while both sides stay under 1000 by 667; e.g. 1200 by 500 shows the photo
-        ' centred at its own size.
-        If picMain.Width < 1000 And picMain.Height < 667 Then
+        ' Scaled while either side is under 1000 by 667; only a box at least that large in both
+        ' directions shows the photo centred at its own size.
+        If picMain.Width < 1000 Or picMain.Height < 667 Then
             picMain.SizeMode = PictureBoxSizeMode.Zoom
         Else
             picMain.SizeMode = PictureBoxSizeMode.CenterImage
