@@ -126,8 +126,8 @@ Public Class ctlNewDataPreserveFields
 
     Private Sub GroupPanel_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GroupPanel.MouseWheel
         Dim p As Point = GroupPanel.AutoScrollPosition
-        p.X = p.X
-        p.Y += 50
+        p.X = -p.X
+        p.Y = -p.Y - Math.Sign(e.Delta) * 50
         GroupPanel.AutoScrollPosition = p
     End Sub
 
