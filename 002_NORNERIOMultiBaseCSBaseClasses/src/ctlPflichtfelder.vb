@@ -84,6 +84,7 @@ Public Class ctlPflichtfelder
     ' Without a change since loading, nothing is written to the database.
     If (_HasChanged) Then
       _Options.Store()
+      _HasChanged = False
     End If
   End Sub
 
