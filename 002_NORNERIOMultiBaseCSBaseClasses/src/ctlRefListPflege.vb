@@ -106,7 +106,7 @@ Public Class ctlRefListPflege
         Dim udlData As clsUDLData
         ' The file dialog opens only when the source type is neither IniFileAdminValue nor
         ' ParameterValue. In those two cases only a warning is shown.
-        Select Case Application.Parameter.PicturePath.SourceType
+        Select Case Application.Parameter.ConnectionStringReferenz.SourceType
             Case clsApplication_Parameter.eApplicationParameterType.IniFileAdminValue
                 MessageBox.Show("Die Datenbankverbindung wird durch Einstellungen in der Ini-Datei festgelegt." + vbNewLine + vbNewLine + "Sie können diese Einstellung hier nicht verändern.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Case clsApplication_Parameter.eApplicationParameterType.ParameterValue
