@@ -120,8 +120,8 @@ Public Class ctlSearchFieldsArten
 
   Private Sub GroupPanel_MouseWheel(sender As Object, e As MouseEventArgs) Handles GroupPanel.MouseWheel
     Dim p As Point = GroupPanel.AutoScrollPosition
-    p.X = p.X
-    p.Y = p.Y + 50
+    p.X = -p.X
+    p.Y = -p.Y - Math.Sign(e.Delta) * 50
     GroupPanel.AutoScrollPosition = p
   End Sub
 
