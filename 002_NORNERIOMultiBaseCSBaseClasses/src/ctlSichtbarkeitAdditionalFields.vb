@@ -91,8 +91,8 @@ Public Class ctlSichtbarkeitAdditionalFields
 
     Private Sub GroupPanel_MouseWheel(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles GroupPanel.MouseWheel
         Dim aP As Point = GroupPanel.AutoScrollPosition
-        aP.X = aP.X
-        aP.Y = aP.Y + 50
+        aP.X = -aP.X
+        aP.Y = -aP.Y - Math.Sign(e.Delta) * 50
         GroupPanel.AutoScrollPosition = aP
     End Sub
 
