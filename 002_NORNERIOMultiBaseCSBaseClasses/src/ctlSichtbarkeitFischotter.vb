@@ -85,8 +85,8 @@ Public Class ctlSichtbarkeitFischotter
 
   Private Sub GroupPanel_MouseWheel(sender As Object, e As MouseEventArgs) Handles GroupPanel.MouseWheel
     Dim A As Point = Me.GroupPanel.AutoScrollPosition
-    A.X = A.X
-    A.Y = A.Y + 50
+    A.X = -A.X
+    A.Y = -A.Y - Math.Sign(e.Delta) * 50
     Me.GroupPanel.AutoScrollPosition = A
   End Sub
 
