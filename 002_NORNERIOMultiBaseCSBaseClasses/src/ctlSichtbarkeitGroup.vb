@@ -172,8 +172,8 @@ Public Class ctlSichtbarkeitGroup
 
         p = GroupPanel.AutoScrollPosition
 
-        p.X = p.X 'bleibt gleich
-        p.Y = p.Y + 50
+        p.X = -p.X 'bleibt gleich
+        p.Y = -p.Y - Math.Sign(e.Delta) * 50
 
         GroupPanel.AutoScrollPosition = p
 
