@@ -116,8 +116,8 @@ Public Class ctlSichtbarkeitOrte
 
     Private Sub GroupPanel_MouseWheel(sender As Object, e As MouseEventArgs) Handles GroupPanel.MouseWheel
         Dim point As Point = Me.GroupPanel.AutoScrollPosition
-        point.X = point.X
-        point.Y = point.Y + 50
+        point.X = -point.X
+        point.Y = -point.Y - Math.Sign(e.Delta) * 50
         GroupPanel.AutoScrollPosition = point
     End Sub
 
