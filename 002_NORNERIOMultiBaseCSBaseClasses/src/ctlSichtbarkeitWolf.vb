@@ -101,10 +101,10 @@ Public Class ctlSichtbarkeitWolf
 
     End Sub
     Private Sub GroupPanel_MouseWheel(sender As Object, e As MouseEventArgs) Handles GroupPanel.MouseWheel
-        ' Panel samt Controls in negative Richtung verschieben
+        ' Panel samt Controls in Richtung des Mausrads verschieben
         Dim aktuell As Point = GroupPanel.AutoScrollPosition
-        aktuell.X = aktuell.X
-        aktuell.Y = aktuell.Y + 50
+        aktuell.X = -aktuell.X
+        aktuell.Y = -aktuell.Y - Math.Sign(e.Delta) * 50
         GroupPanel.AutoScrollPosition = aktuell
     End Sub
 
