@@ -85,6 +85,7 @@ Public Class ctlUserAccount
             End If
 
         End While
+        objLogin.Dispose()
         ' Also runs after a cancel, so the field always shows the stored name.
         txtUsername.Value = Application.AuthServer_UserName
     End Sub
