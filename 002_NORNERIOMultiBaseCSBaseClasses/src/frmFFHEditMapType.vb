@@ -70,7 +70,7 @@ Public Class frmFFHEditMapType
                 End With
 
                 For i = 0 To Groups.Count - 1
-                    cboMapType.AddItem(Groups.Values(i).ToString, Groups.Values(i).ToString, "", Nothing)
+                    cboMapType.AddItem(Groups.GetByIndex(i).ToString, Groups.GetByIndex(i).ToString, "", Nothing)
                 Next
         End Select
 
