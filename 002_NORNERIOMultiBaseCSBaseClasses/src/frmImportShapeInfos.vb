@@ -214,7 +214,7 @@ Public Class frmImportShapeInfos
 			.Value = sIndex
 		End With
 		txtShapeField.IsReadOnly = False
-		If (_ShapeFile.Features.Count = 1) Then txtShapeField.IsReadOnly = True
+		If (_ShapeFile.Features.Count = 1 AndAlso sIndex <> "0") Then txtShapeField.IsReadOnly = True
 	End Sub
 
 	Private Sub FormFooter_OKButtonClick() Handles FormFooter.OKButtonClick
