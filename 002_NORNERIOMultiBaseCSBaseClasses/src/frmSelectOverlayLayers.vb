@@ -159,8 +159,8 @@ Public Class frmSelectOverlayLayers
         Dim WMSKey As String = ""
         Dim strScaleHint As String = ""
 
-        Dim frm As New NORNERIO.Standard.Components.Forms.frmInput
         If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
+        Dim frm As New NORNERIO.Standard.Components.Forms.frmInput
         WMSKey = GridGroupingControl.Table.SelectedRecords(0).Record("Key").ToString
         If SetMinValue Then
             ' Scale hints are stored per layer under the lower-cased layer key, so reads and
@@ -200,8 +200,12 @@ Public Class frmSelectOverlayLayers
             .AllowedChars = "0123456789"
             .Value = strScaleHint
         End With
-        If Not frm.ShowDialog(ParentForm) = Windows.Forms.DialogResult.OK Then Exit Sub
+        If Not frm.ShowDialog(ParentForm) = Windows.Forms.DialogResult.OK Then
+            frm.Dispose()
+            Exit Sub
+        End If
         strScaleHint = frm.Value
+        frm.Dispose()
 
         With GridGroupingControl
             ' The prefill came from the first selected row only, but the entered value is written
@@ -245,10 +249,14 @@ Public Class frmSelectOverlayLayers
             .Username = ""
             .Kennwort = ""
             ' Cancelling leaves every service's credentials unchanged.
-            If Not .ShowDialog = Windows.Forms.DialogResult.OK Then Exit Sub
+            If Not .ShowDialog = Windows.Forms.DialogResult.OK Then
+                .Dispose()
+                Exit Sub
+            End If
 
             strUsername = .Username
             strKennwort = .Kennwort
+            .Dispose()
 
         End With
 
@@ -301,7 +309,7 @@ Public Class frmSelectOverlayLayers
                 .Item("Layer") = KeyValuePair.Value.Layer
                 .Item("Key") = KeyValuePair.Key
             End With
-            Scalehint = CDbl(_App.NetObjects.Registry.Get34uFormSetting("WMS-ScaleHints", KeyValuePair.Key.Trim.ToLower, "ScaleHintMin", "-1"))
+            Scalehint = ToScaleHint(_App.NetObjects.Registry.Get34uFormSetting("WMS-ScaleHints", KeyValuePair.Key.Trim.ToLower, "ScaleHintMin", "-1"))
             ' -1 means nothing is saved. In that case the service default is used only if it is
             ' above 0, otherwise the cell stays empty. Example: nothing saved and a default of
             ' 5000 gives 5000; a default of 0 gives an empty cell.
@@ -309,7 +317,7 @@ Public Class frmSelectOverlayLayers
             If Scalehint > -1 Then
                 Row.Item("ScaleHintMin") = Scalehint
             End If
-            Scalehint = CDbl(_App.NetObjects.Registry.Get34uFormSetting("WMS-ScaleHints", KeyValuePair.Key.Trim.ToLower, "ScaleHintMax", "-1"))
+            Scalehint = ToScaleHint(_App.NetObjects.Registry.Get34uFormSetting("WMS-ScaleHints", KeyValuePair.Key.Trim.ToLower, "ScaleHintMax", "-1"))
             If Scalehint = -1 AndAlso KeyValuePair.Value.ScaleHint_Max > 0 Then Scalehint = KeyValuePair.Value.ScaleHint_Max
             If Scalehint > -1 Then
                 Row.Item("ScaleHintMax") = Scalehint
@@ -321,6 +329,11 @@ Public Class frmSelectOverlayLayers
         SimpleFilterBar.SetDataTable(_DataTable, False)
         SimpleFilterBar.SetFocusToFilterText()
     End Sub
+
+    Private Function ToScaleHint(ByVal Value As String) As Double
+        If Value Is Nothing OrElse Value.Trim = "" Then Return -1
+        Return CDbl(Value)
+    End Function
 
     Public Sub RefreshList()
         With GridGroupingControl
