@@ -388,6 +388,7 @@ Namespace BatBase.DevEx
                 ' Returns -1 when there is no dataset or no column matches. Grid names are trimmed
                 ' and lower-cased before being compared with the DBMS field name of the
                 ' lower-cased argument.
+                If _Beringungen Is Nothing Then Return -1
                 If _Beringungen.Dataset Is Nothing Then Return -1
                 For I As Integer = 0 To GridGroupingControl.SpaltenNamen.Count - 1
                     If GridGroupingControl.SpaltenNamen.Item(I).Trim().ToLower() = _Beringungen.Dataset.GetDBMSFieldName(ColumnName.Trim().ToLower()) Then Return I
