@@ -101,7 +101,10 @@ Partial Public Class ctlBatBase
     ' An existing target is deleted first. If it still exists afterwards, the export is abandoned
     ' with a warning rather than written over it.
     If System.IO.File.Exists(mFileName) Then
-      System.IO.File.Delete(mFileName)
+      Try
+        System.IO.File.Delete(mFileName)
+      Catch ex As System.IO.IOException
+      End Try
       If System.IO.File.Exists(mFileName) Then
         clsTaskDialog.ZeigeMeldung(Nothing,
                                    "Wiederfundkarten nicht exportiert",
@@ -669,6 +672,7 @@ Partial Public Class ctlBatBase
       Exit Sub
     End If
 
+    _Beringungen.ResetData()
     UpdateZusatzData()
     FillDataGrid(False)
     RaiseEvent RingnummerChanged()
