@@ -475,7 +475,7 @@ Partial Public Class ctlBatBase
 #Region "Ereignisbehandlung"
 #Region "FilterTextBox"
 
-    Private Sub FilterTextBox_TextboxKeyDown(Sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtRingnummer.ControlKeyDown, txtOrt.ControlKeyDown, txtBeringer.ControlKeyDown, txtGeburtsdatum.ControlKeyDown, txtArtWissenschaftlich.ControlKeyDown,
+    Private Sub FilterTextBox_TextboxKeyDown(Sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtRingnummer.ControlKeyDown, txtOrt.ControlKeyDown, txtBeringer.ControlKeyDown, txtGeburtsdatum.ControlKeyDown, txtArtWissenschaftlich.ControlKeyDown, txtLange5Finger.ControlKeyDown,
                                                                                                                txtArtDeutsch.ControlKeyDown, txtBemerkung.ControlKeyDown, txtUnterarmlaenge.ControlKeyDown, txtMasse.ControlKeyDown, txtZustand.ControlKeyDown,
                                                                                                                txtReproduktion.ControlKeyDown, txtQuartier.ControlKeyDown, txtHabitat.ControlKeyDown, txtBiotop.ControlKeyDown, txtArt.ControlKeyDown,
                                                                                                                txtAlter.ControlKeyDown
