@@ -429,7 +429,7 @@ Namespace BatBase.DevEx
                     Case Else
                         ' Wenn das Feld vom Typ Datumsfeld ist
                         If e.Spaltentyp Is GetType(Date) Then
-                            e.Format = "dd/MM/yyyy hh:mm:ss tt"
+                            e.Format = "dd/MM/yyyy HH:mm:ss"
                         End If
                 End Select
 
