@@ -822,6 +822,11 @@ Partial Public Class frmEditWiederfund
 
             End If
 
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGeschlecht.DataTable, clsComboBoxDatasets.eComboDatasetTyp.cbd_CodeGeschlecht, tmpSelectedValue) Then
+                'Eintragen der Werte in das Bearbeitungsfeld.
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtGeschlecht.DataTable, clsComboBoxDatasets.eComboDatasetTyp.cbd_CodeGeschlecht, tmpSelectedValue)
+            End If
+
             'Anzeigen des angegebenen Geschlechts.
             txtGeschlecht.Refresh()
             txtGeschlecht.Value = tmpSelectedValue
@@ -1668,7 +1673,7 @@ Partial Public Class frmEditWiederfund
             ' "1" is the Ja item and "2" is the Nein item added in the constructor. Any other
             ' value counts as not notified.
             .Zusatz.Flag_Benachrichtigt = txtKarteSended.Value = CStr(1)
-            .Zusatz.Geschlecht = CInt(txtGeschlecht.Value)
+            If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtGeschlecht.Value) Then .Zusatz.Geschlecht = CInt(txtGeschlecht.Value)
             If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtUnklareMeldung.Value) Then .Zusatz.ID_UnklareMeldung = CInt(txtUnklareMeldung.Value)
 
             ' This find type must stay equal to the one passed to ExistOtherBeobachtung above.
