@@ -157,6 +157,7 @@ Partial Public Class ctlBatBase
                         RefreshDetails(False)
                     End If
                 End With
+                frm.Dispose()
 
             Case 200013
                 If Not (GridGroupingControl.Table.SelectedRecords.Count = 1) Then Exit Sub
@@ -353,7 +354,10 @@ Partial Public Class ctlBatBase
             ' Any existing file is deleted first. If it is still there, the export stops with a
             ' message instead of writing the PDF.
             If File.Exists(dateiName) Then
-                File.Delete(dateiName)
+                Try
+                    File.Delete(dateiName)
+                Catch ex As IOException
+                End Try
                 If File.Exists(dateiName) Then
                     MessageBox.Show("Die Wiederfundkarten konnten nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
@@ -499,6 +503,7 @@ Partial Public Class ctlBatBase
                     .SendCopyToSender = _App.Optionen.BatBaseSettings.EMailSendCopyToSender
                     .ShowDialog()
                 End With
+                frm.Dispose()
             Else
                 clsWeb.CreateAndDisplayOutlookMail(betreff, empfaengerAdresse, inhalt, dateiName)
             End If
