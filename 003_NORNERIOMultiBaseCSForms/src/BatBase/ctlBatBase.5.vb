@@ -256,6 +256,8 @@ Partial Public Class ctlBatBase
             Exit Sub
         End If
 
+        _Beringungen.ResetData()
+
         UpdateZusatzData()
         FillDataGrid(False)
 
