@@ -31,7 +31,13 @@ Partial Public Class ctlBatBase
 
         Dim ds As DataSet = _Beringungen.Dataset.Dataset
 
-        If ds Is Nothing Then Exit Sub
+        If ds Is Nothing Then
+            _LoadInProgress = False
+            _SelectionInProgress = False
+            UseWaitCursor = False
+            Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         SetGridOptions()
 
@@ -541,7 +547,7 @@ Partial Public Class ctlBatBase
     ''' missing measurement into an empty text. PageUp and PageDown step to the previous or next
     ''' ringing.
     ''' </summary>
-    Private Sub FilterTextBox_TextboxKeyDown(ByVal Sender As Object, e As KeyEventArgs) Handles txtZustand.ControlKeyDown, txtHabitat.ControlKeyDown, txtQuartier.ControlKeyDown, txtBemerkung.ControlKeyDown, txtReproduktion.ControlKeyDown, txtAlter.ControlKeyDown, txtUnterarmlaenge.ControlKeyDown, txtMasse.ControlKeyDown, txtArt.ControlKeyDown, txtOrt.ControlKeyDown, txtBeringer.ControlKeyDown, txtArtWissenschaftlich.ControlKeyDown, txtArtDeutsch.ControlKeyDown, txtGeburtsdatum.ControlKeyDown, txtRingnummer.ControlKeyDown, txtBiotop.ControlKeyDown
+    Private Sub FilterTextBox_TextboxKeyDown(ByVal Sender As Object, e As KeyEventArgs) Handles txtZustand.ControlKeyDown, txtHabitat.ControlKeyDown, txtQuartier.ControlKeyDown, txtBemerkung.ControlKeyDown, txtReproduktion.ControlKeyDown, txtAlter.ControlKeyDown, txtUnterarmlaenge.ControlKeyDown, txtMasse.ControlKeyDown, txtArt.ControlKeyDown, txtOrt.ControlKeyDown, txtBeringer.ControlKeyDown, txtArtWissenschaftlich.ControlKeyDown, txtArtDeutsch.ControlKeyDown, txtGeburtsdatum.ControlKeyDown, txtRingnummer.ControlKeyDown, txtBiotop.ControlKeyDown, txtLange5Finger.ControlKeyDown
 
         Select Case e.KeyCode
 
