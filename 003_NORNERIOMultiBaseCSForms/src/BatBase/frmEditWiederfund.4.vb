@@ -157,6 +157,9 @@ Partial Public Class frmEditWiederfund
       Else
         _App.NetObjects.ComboBoxDatasets.ClearValues(txtGeschlecht.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Geschlecht)
       End If
+      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(CType(txtGeschlecht.DataTable, System.Data.DataTable), clsComboBoxDatasets.eComboDatasetTyp.Geschlecht, sID) Then
+        _App.NetObjects.ComboBoxDatasets.AddValue(txtGeschlecht.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Geschlecht, sID)
+      End If
       txtGeschlecht.Refresh()
       txtGeschlecht.Value = sID
     End If
