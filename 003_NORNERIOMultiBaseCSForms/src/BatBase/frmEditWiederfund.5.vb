@@ -169,12 +169,12 @@ Partial Public Class frmEditWiederfund
         txtKoerperseite.IsReadOnly = Not CanEdit
         txtAktuellerZustand.IsReadOnly = Not CanEdit
         txtUnklareMeldung.IsReadOnly = Not CanEdit
-        chkKarteSended.Enabled = CanEdit
+        chkKarteSended.Enabled = CanEdit And Not (txtRingnummer.Value.Trim = "")
 
         txtRingnummer.IsButtonEnabled = CanEdit
         txtBeringer.IsButtonEnabled = CanEdit
         txtOrt.IsButtonEnabled = CanEdit
-        cmdBeringungsdatum.Enabled = CanEdit
+        cmdBeringungsdatum.Enabled = CanEdit And Not (txtRingnummer.Value.Trim = "")
         txtArt.IsButtonEnabled = CanEdit
         txtBemerkung.IsButtonEnabled = CanEdit
         txtHabitat.IsButtonEnabled = CanEdit
@@ -212,6 +212,7 @@ Partial Public Class frmEditWiederfund
                 txtBeringungsdatum.Text = mfrmDatePicker.Datum.ToString("dd.MM.yyyy")
             End If
         End With
+        mfrmDatePicker.Dispose()
 
     End Sub
 
@@ -417,9 +418,7 @@ Partial Public Class frmEditWiederfund
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtAlter.Value) Then .ID_Alter = CInt(txtAlter.Value)
 
             .Zusatz.Flag_Benachrichtigt = chkKarteSended.Checked
-            ' Unlike the lookups above, this conversion has no IsNumber guard, so txtGeschlecht
-            ' must hold a number when this runs, or CInt throws.
-            .Zusatz.Geschlecht = CType(CInt(txtGeschlecht.Value), clsEnums.eGeschlecht)
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtGeschlecht.Value) Then .Zusatz.Geschlecht = CType(CInt(txtGeschlecht.Value), clsEnums.eGeschlecht)
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtUnklareMeldung.Value) Then .Zusatz.ID_UnklareMeldung = CType(CInt(txtUnklareMeldung.Value), clsEnums.eUnklareMeldung)
             ' The find type is always Wiederfund here, the same value used in the duplicate check
             ' above.
