@@ -207,7 +207,7 @@ Public Class BirdBase_Art
         ' For example, ID_Art 391 shows the host row and makes it editable when _CanEdit is set;
         ' any other value, including 0, hides it, makes it read-only and drops it from the tab
         ' order.
-        Dim IsKuckuck As Boolean = ID_Art = cID_Art_Kuckuck
+        Dim IsKuckuck As Boolean = ID_Art = cID_Art_Kuckuck OrElse (_CanEdit = False AndAlso _Beobachtung Is Nothing = False AndAlso _Beobachtung.ID_Art = cID_Art_Kuckuck)
 
         Me.itemWirtsvogel.Visibility = IIf(IsKuckuck, DevExpress.XtraLayout.Utils.LayoutVisibility.Always, DevExpress.XtraLayout.Utils.LayoutVisibility.Never)
         Me.txtWirtsvogel.IsReadOnly = (IsKuckuck = False OrElse Me._CanEdit = False)
