@@ -162,10 +162,9 @@ Namespace BirdBase.DevEx
                 ' types get the species range alone.
                 Select Case _Beobachtung.ID_FundTyp
                     Case clsEnums.eFundTyp.Fund_Totfund, clsEnums.eFundTyp.Fund_lebend
-                        ' For a find without a ringing record this leaves without raising
-                        ' FeldFokussiert, so neither the ringing value nor the species range is
-                        ' reported.
-                        If _Beringung Is Nothing Then Exit Sub
+                        ' For a find without a ringing record the ringing value is skipped, and
+                        ' only the species range is reported.
+                        If _Beringung Is Nothing = False Then
 
                         If Sender Is txtTeilfederlaenge Then
                             Temp = _Beringung.TeilfederlaengeText(clsEnums.eSprache.Deutsch)
@@ -188,6 +187,7 @@ Namespace BirdBase.DevEx
                         If Temp.Trim <> "" Then
                             Hilfetext.Append("Wert bei Beringung: ")
                             Hilfetext.Append(Temp)
+                        End If
                         End If
                 End Select
             End If
