@@ -378,7 +378,7 @@ Public Class BirdBase_Status
 
                     If _Beringung IsNot Nothing Then
 
-                        If Sender Is txtQualitaetFund Then sWert = _Beringung.Qualitaet
+                        If Sender Is txtQualitaetFund Then sWert = NZ(_Beringung.Qualitaet, "")
 
                         ' An empty ringing quality is shown as a placeholder text instead of a
                         ' blank.
