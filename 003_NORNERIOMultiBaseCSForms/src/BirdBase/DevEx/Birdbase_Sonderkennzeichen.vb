@@ -270,7 +270,7 @@ Public Class BirdBase_Sonderkennzeichen
 
                     If _Beringung IsNot Nothing Then
                         If Sender Is txtSonderkennzeichen Then
-                            sValue = _Beringung.Sonderkennzeichen
+                            sValue = CStr(NZ(_Beringung.Sonderkennzeichen, ""))
                             bSuppressDefaultText = False
                         End If
                         If Sender Is txtSonderkennzeichenArt Then sValue = _Beringung.SonderkennzeichenArt(eSprache.Deutsch)
