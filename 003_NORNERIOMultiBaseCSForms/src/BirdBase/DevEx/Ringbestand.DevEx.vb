@@ -283,7 +283,7 @@ Namespace BirdBase.DevEx
 		Public Sub AddRinge()
 			' The rights are checked again because this is public and also reachable from the
 			' context menu, which is not disabled by rights.
-			Select Case _Ringserie.ID_AddIn
+			Select Case Ringserie.ID_AddIn
 				Case clsEnums.eAddInType.BirdBase
 					If Not _App.UserRights.AllowEditBirdBaseOrte Then Exit Sub
 
@@ -327,6 +327,15 @@ Namespace BirdBase.DevEx
 			Dim NumToDelete As Integer
 			Dim NumDeleted As Integer
 			Dim S As New Text.StringBuilder
+
+			' The rights are checked here as well because the context menu is not disabled by rights.
+			Select Case Ringserie.ID_AddIn
+				Case clsEnums.eAddInType.BirdBase
+					If Not _App.UserRights.AllowEditBirdBaseOrte Then Exit Sub
+
+				Case clsEnums.eAddInType.BatBase
+					If Not _App.UserRights.AllowEditBatBaseOrte Then Exit Sub
+			End Select
 
 			Select Case GridGroupingEx.AnzahlAusgewaehlt
 				Case 0
