@@ -503,7 +503,7 @@ Namespace BirdBase.DevEx
             ' excepted, even when the key was blank.
             RaiseEvent RingnummerChanged()
 
-            Return True
+            Return strGUID.Trim = ""
         End Function
 
         Private Sub RefreshButtons()
