@@ -263,7 +263,7 @@ Partial Public Class ctlBirdBase
                 End If
             Case 300004 '(Beobachtung)Beringung, Aktenzeichen kopieren
                 System.Windows.Forms.Clipboard.Clear()
-                If Me.Beobachtungen.Beringung IsNot Nothing Then
+                If Me.Beobachtungen.Beringung IsNot Nothing AndAlso NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Me.Beobachtungen.Beringung.Aktenzeichen, "").ToString <> "" Then
                     System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Me.Beobachtungen.Beringung.Aktenzeichen, ""))
                 End If
             Case 300008 '(Beobachtung)Weibchen
