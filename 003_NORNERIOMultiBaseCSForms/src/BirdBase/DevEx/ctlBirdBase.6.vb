@@ -81,9 +81,9 @@ Partial Public Class ctlBirdBase
                               "ARNText='" & SqlText(RNText_Alias) & "' " &
                               "WHERE Zentrale='" & SqlText(Zentrale_Alias) & "' AND Ringserie='" & SqlText(Ringserie_Alias) & "' AND Ringnummer='" & SqlText(Ringnummer_Alias) & "' AND GUID_Daten IN " &
                                 "(SELECT GUID_Daten FROM tblDaten WHERE " &
-                                "Zentrale='" & SqlText(Zentrale_Alias) & "' AND " &
-                                "Ringserie='" & SqlText(Ringserie_Alias) & "' AND " &
-                                "Ringnummer='" & SqlText(Ringnummer_Alias) & "' AND " &
+                                "Zentrale='" & SqlText(Alias_Zentrale) & "' AND " &
+                                "Ringserie='" & SqlText(Alias_Ringserie) & "' AND " &
+                                "Ringnummer='" & SqlText(Alias_Ringnummer) & "' AND " &
                                 "Datum=" & FormatDate(DatumAlias.Value, _App.Database.OLEDBConnection, True) & ")"
         )
 
