@@ -417,6 +417,8 @@ Partial Public Class ctlBirdBase
         ElseIf Beobachtungen.Wiederfunde_Count > 0 And (clsGlobalFunctions.GUID_Empty(GUID_Daten) = False) Then
             RingnummerText = Beobachtungen.Wiederfund_Beobachtung(GUID_Daten).Aktenzeichen
         Else
+            Me.UseWaitCursor = False
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
 
@@ -505,6 +507,8 @@ Partial Public Class ctlBirdBase
         ElseIf Beobachtungen.Wiederfunde_Count > 0 Then
             BriefEditor.GUID_Daten = Beobachtungen.Wiederfund_GUID_Daten(0)
         Else
+            Me.UseWaitCursor = False
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
         BriefEditor.InsertLebensgeschichte = True
