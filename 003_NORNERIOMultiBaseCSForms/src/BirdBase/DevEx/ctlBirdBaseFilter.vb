@@ -1015,6 +1015,8 @@ Public Class ctlBirdBaseFilter
   Private Sub ClearFilters()
     txtZentralenTyp.Value = CStr(eFundtypGrob.Alle)
     FillZentralen()
+    txtRingnummer.Value = ""
+    txtFundtyp.Value = CStr(eFundtypGrob.Alle)
     txtAktenzeichen.Value = ""
     txtReferenzort.Value = "- keine Auswahl -"
     txtReferenzort.Tag = Nothing
