@@ -324,6 +324,7 @@ Public Class frmCreateBrief
                         Me.lstBriefeChecked.SelectedItem = Me.lstBriefeChecked.Items(0)
                     End If
                 End If
+                _GUID_Brief_Selected = GetGUID_Brief()
             Case eType.Gedruckt
                 Me.ZeigeListe(False)
                 Me.lstBriefe.Items.Clear()
@@ -897,7 +898,7 @@ Public Class frmCreateBrief
                         strDateiname = ""
 
                         ' Und zur Brief-Liste hinzufügen
-                        frm.AddDocument(base64, Stream, strDateiname, oBrief, oBeobachter.eMail, strBetreff, strInhalt, udt.FolderPraefix, udt.FolderJahr, udt.Aktenzeichen, oBrief.AdressatText, oBeobachter.AnredeText(oBeobachter.ID_Sprache), chkInsertLebensgeschichte.Checked)
+                        frm.AddDocument(base64, Stream, strDateiname, oBrief, oBeobachter.eMail, strBetreff, strInhalt, udt.FolderPraefix, udt.FolderJahr, udt.Aktenzeichen, oBrief.AdressatText, oBeobachter.AnredeText(oBeobachter.ID_Sprache), config.AddLebensgeschichte)
                     Next
                     ' The print status and the lists are refreshed after the dialog closes,
                     ' whatever the user did in it.
