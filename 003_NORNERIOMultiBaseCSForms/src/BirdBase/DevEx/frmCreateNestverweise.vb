@@ -232,7 +232,7 @@ Public Class frmCreateNestverweise
             If RingnummerStart.Trim() <> RingnummerEnde.Trim() Then
                 If Standard.BaseClasses.clsGlobalFunctions.IsNumber(RingnummerEnde) = False Then
                     clsTaskDialog.ZeigeMeldung(Nothing, "Ungültige letzte Ringnummer", "Bitte geben Sie eine gültige (numerische) letzte Ringnummer an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                    Me.txtRingnummerStart.Focus()
+                    Me.txtRingnummerEnde.Focus()
                     Exit Sub
                 End If
 
