@@ -451,14 +451,14 @@ Namespace BirdBase.DevEx
                     ' The clipboard is cleared even when there is no Beobachtung, so no earlier
                     ' content remains.
                     Clipboard.Clear()
-                    If Not Beobachtung Is Nothing Then
+                    If Not Beobachtung Is Nothing AndAlso CStr(NZ(Beobachtung.GUID_Daten, "")) <> "" Then
                         Clipboard.SetText(NZ(Beobachtung.GUID_Daten, ""))
                     End If
 
                 Case enumContextMenuAktionen.mnuAllg_CopyAktenzeichen
 
                     Clipboard.Clear()
-                    If Not Beobachtung Is Nothing Then
+                    If Not Beobachtung Is Nothing AndAlso CStr(NZ(Beobachtung.Aktenzeichen, "")) <> "" Then
                         Clipboard.SetText(NZ(Beobachtung.Aktenzeichen, ""))
                     End If
 
