@@ -484,9 +484,9 @@ Public Class clsLiteratur
         ' when nothing matches.
         Select Case _App.Database.DBMS
             Case eDBMS.eOracle, eDBMS.ePostGreSQL
-                _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ") AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
+                _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(EscapeLike(Titel.Trim), True, True, "", _App.Database.DBMS, False, False, False) & ") ESCAPE '!' AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
             Case Else
-                _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(Titel)) LIKE " & FormatValue(Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
+                _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(Titel))=" & FormatValue(Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
         End Select
         _GUID_Literatur = ""
         If _ID_Literatur = 0 Then
@@ -572,10 +572,9 @@ Public Class clsLiteratur
             _RefID = NZ(.Item("RefID"), 0)
 
             _Date_Create = NZ(mDs.Tables(0).Rows(0).Item("Date_Create"), Nothing)
-            ' This test matches an unset date only where the current culture prints
-            ' Date.MinValue as "01.01.0001 00:00:00". A missing creation or change date then
+            ' A missing creation or change date is left at Date.MinValue and then
             ' becomes the load time.
-            If _Date_Create.ToString = "01.01.0001 00:00:00" Then
+            If _Date_Create = Date.MinValue Then
                 _Date_Create = Now()
             End If
 
@@ -584,7 +583,7 @@ Public Class clsLiteratur
             If mDs.Tables(0).Columns.Contains("Date_Insert") Then _Date_Insert = DBValueToNullableDate(mDs.Tables(0).Rows(0).Item("Date_Insert"), False)
 
             _Date_Changed = NZ(mDs.Tables(0).Rows(0).Item("Date_Changed"), Nothing)
-            If _Date_Changed.ToString = "01.01.0001 00:00:00" Then
+            If _Date_Changed = Date.MinValue Then
                 _Date_Changed = Now()
             End If
 
@@ -608,6 +607,10 @@ Public Class clsLiteratur
 
 
     End Sub
+
+    Private Shared Function EscapeLike(ByVal Value As String) As String
+        Return Value.Replace("!", "!!").Replace("%", "!%").Replace("_", "!_")
+    End Function
 
     Public ReadOnly Property LastCanStoreErrors() As List(Of String)
         Get
@@ -635,9 +638,9 @@ Public Class clsLiteratur
                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "GUID_Literatur=" & FormatGUID(_GUID_Literatur, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) = 0 Then
                     Select Case _App.Database.DBMS
                         Case eDBMS.eSQLServer
-                            ' In SQL, NOT (NULL=1) is unknown, so rows whose Flag_Deleted is
-                            ' NULL never count as duplicates, the same as deleted rows.
-                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(CAST(Titel AS NVARCHAR(MAX))))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
+                            ' Rows whose Flag_Deleted is NULL count as live, so only rows
+                            ' flagged deleted are skipped.
+                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(CAST(Titel AS NVARCHAR(MAX))))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                 bOK = False
                                 _CanStoreErrors.Add("Der angegebene Literatur-Titel ist bereits vorhanden.")
                             End If
@@ -645,12 +648,12 @@ Public Class clsLiteratur
                             ' On Oracle and PostgreSQL both sides are upper-cased, so titles
                             ' that differ only in case count as duplicates. The other branches
                             ' use = and follow the database collation.
-                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
+                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(EscapeLike(_Titel.Trim), True, True, "", _App.Database.DBMS, False, False, False) & ") ESCAPE '!' AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                 bOK = False
                                 _CanStoreErrors.Add("Der angegebene Literatur-Titel ist bereits vorhanden.")
                             End If
                         Case Else
-                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(Titel))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
+                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(Titel))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                 bOK = False
                                 _CanStoreErrors.Add("Der angegebene Literatur-Titel ist bereits vorhanden.")
                             End If
@@ -663,17 +666,17 @@ Public Class clsLiteratur
                     If nTitel.Trim.ToLower <> _Titel.Trim.ToLower Then
                         Select Case _App.Database.DBMS
                             Case eDBMS.eSQLServer
-                                If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(CAST(Titel AS NVARCHAR(MAX))))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
+                                If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(CAST(Titel AS NVARCHAR(MAX))))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                     bOK = False
                                     _CanStoreErrors.Add("Der angegebene Literatur-Titel ist bereits vorhanden.")
                                 End If
                             Case eDBMS.eOracle, eDBMS.ePostGreSQL
-                                If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
+                                If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(EscapeLike(_Titel.Trim), True, True, "", _App.Database.DBMS, False, False, False) & ") ESCAPE '!' AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                     bOK = False
                                     _CanStoreErrors.Add("Der angegebene Literatur-Titel ist bereits vorhanden.")
                                 End If
                             Case Else
-                                If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(Titel))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
+                                If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(Titel))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                     bOK = False
                                     _CanStoreErrors.Add("Der angegebene Literatur-Titel ist bereits vorhanden.")
                                 End If
