@@ -1197,7 +1197,7 @@ Public Class clsOverviewMapLayerProperties
                                                        ' A year given twice makes Add throw. Text written
                                                        ' by SaveToXML contains each year only once.
                                                        ZeitraumList.Add(CInt(dummy.Trim()), CInt(dummy.Trim()))
-                                                       If ZeitraumList.Count >= 4 Then Exit For
+                                                       If ZeitraumList.Count >= 3 Then Exit For
                                                    End If
                                                Next
 
