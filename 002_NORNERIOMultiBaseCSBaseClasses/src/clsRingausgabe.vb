@@ -529,7 +529,7 @@ Public Class clsRingausgabe
 
                 For Each myRow As System.Data.DataRow In myRingausgabeDataset.Tables(0).Rows
                     myRingnummer = (NORNERIO.Standard.Components.clsGlobalFunctions.NZ(myRow("Ringnummer"), "")).ToString.Trim
-                    myRingnummer = myRingnummer.Replace(myRingserie, "").Trim
+                    If myRingserie <> "" Then myRingnummer = myRingnummer.Replace(myRingserie, "").Trim
                     ' Only rows that are numeric after removing the series text count. CInt
                     ' drops leading zeros, so "AB02345" matches index 2345.
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(myRingnummer) Then
