@@ -432,6 +432,7 @@ Public Class ctlActions
         Dim Pfad As String = ""
         Dim File As System.IO.FileInfo
 
+        Using OpenDialog
         With OpenDialog
             .Filter = "ESRI-Shapedateien (*.shp)|*.shp"
             .FilterIndex = 2
@@ -454,6 +455,7 @@ Public Class ctlActions
             Pfad = .FileName
             If Pfad = "" Then Exit Sub
         End With
+        End Using
 
         If System.IO.File.Exists(Pfad) = False Then Exit Sub
 
@@ -532,8 +534,8 @@ Public Class ctlActions
     'Wheelscrolling im MainPanel hinzufügen
     Private Sub GroupPanel_MouseWheel(sender As Object, e As MouseEventArgs) Handles GroupPanel.MouseWheel
         Dim currentScrollPosition As Point = GroupPanel.AutoScrollPosition
-        currentScrollPosition.X = currentScrollPosition.X
-        currentScrollPosition.Y = currentScrollPosition.Y + 50
+        currentScrollPosition.X = -currentScrollPosition.X
+        currentScrollPosition.Y = -currentScrollPosition.Y - e.Delta
         GroupPanel.AutoScrollPosition = currentScrollPosition
     End Sub
 
