@@ -257,8 +257,8 @@ Partial Public Class ctlFundpunktanzeige
         End If
         Dim s3 As Point
         s3 = GroupPanel.AutoScrollPosition
-        s3.X = s3.X
-        s3.Y = s3.Y + 50
+        s3.X = -s3.X
+        s3.Y = -s3.Y - Math.Sign(e.Delta) * 50
         GroupPanel.AutoScrollPosition = s3
     End Sub
 
