@@ -296,8 +296,10 @@ Public Class ctlOptions
         ' question.
         If mArtenTypMax < mArtenTypMin Then
             Windows.Forms.MessageBox.Show("Bei der gewählten Einstellung würden keine Elemente zur Erfassung zur Verfügung stehen." & vbNewLine & vbNewLine & "Die gewählte Einstellung kann daher nicht verwendet werden.", Me._App.Version.AppTitle, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Warning)
+            Me._NoToDo = True
             Me.cboArtenTypMax.Value = Me._Options.Max_ID_Artentyp
             Me.cboArtenTypMin.Value = Me._Options.Min_ID_Artentyp
+            Me._NoToDo = False
             Exit Sub
         End If
 
@@ -306,8 +308,10 @@ Public Class ctlOptions
         If mArtenTypMin > 140 Or mArtenTypMax < 140 Then
             If Windows.Forms.MessageBox.Show("Bei der gewählten Einstellung würden keine Elemente vom Typ »Art/Taxon« zur Erfassung zur Verfügung stehen." & vbNewLine & vbNewLine & "Möchten Sie diese Einstellung trotzdem übernehmen?", Me._App.Version.AppTitle, Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Else
+                Me._NoToDo = True
                 Me.cboArtenTypMax.Value = Me._Options.Max_ID_Artentyp
                 Me.cboArtenTypMin.Value = Me._Options.Min_ID_Artentyp
+                Me._NoToDo = False
                 Exit Sub
             End If
         End If
@@ -322,8 +326,8 @@ Public Class ctlOptions
 
     Private Sub GroupPanel_MouseWheel(sender As Object, e As MouseEventArgs) Handles GroupPanel.MouseWheel
         Dim loc As Point = Me.GroupPanel.AutoScrollPosition
-        loc.X = loc.X
-        loc.Y += 50
+        loc.X = -loc.X
+        loc.Y = -loc.Y - Math.Sign(e.Delta) * 50
         Me.GroupPanel.AutoScrollPosition = loc
     End Sub
 
