@@ -173,9 +173,9 @@ Public Class ctlSichtbarkeit
     End Sub
 
     Private Sub GroupPanel_MouseWheel(sender As Object, e As MouseEventArgs) Handles GroupPanel.MouseWheel
-        ' Get current autoscroll position, then increase by 50 and re-set it 
-        Dim newLocation As Point = GroupPanel.AutoScrollPosition
-        newLocation.Y += 50
+        ' Get current autoscroll position (read back negative), then move by 50 in the wheel direction and re-set it
+        Dim current As Point = GroupPanel.AutoScrollPosition
+        Dim newLocation As New Point(-current.X, -current.Y - Math.Sign(e.Delta) * 50)
 
         GroupPanel.AutoScrollPosition = newLocation
     End Sub
