@@ -229,11 +229,11 @@ Public Class clsLockItem
                     _Date_Locked = CDate(NZ(dsTemp.Tables(0).Rows(0).Item("Date_Locked"), Nothing))
                     ' Unset lock, create and change dates fall back to Now, while unset service
                     ' dates below fall back to Date.MinValue.
-                    If _Date_Locked.ToString = "01.01.0001 00:00:00" Then
+                    If _Date_Locked = Date.MinValue Then
                         _Date_Locked = Now
                     End If
                     _Date_Create = NZ(dsTemp.Tables(0).Rows(0).Item("Date_Create"), Nothing)
-                    If _Date_Create.ToString = "01.01.0001 00:00:00" Then
+                    If _Date_Create = Date.MinValue Then
                         _Date_Create = Now
                     End If
                     ' Date_Insert is only read when the table has that column. Otherwise it stays
@@ -242,7 +242,7 @@ Public Class clsLockItem
                         _Date_Insert = DBValueToNullableDate(dsTemp.Tables(0).Rows(0).Item("Date_Insert"), False)
                     End If
                     _Date_Changed = NZ(dsTemp.Tables(0).Rows(0).Item("Date_Changed"), Nothing)
-                    If _Date_Changed.ToString = "01.01.0001 00:00:00" Then
+                    If _Date_Changed = Date.MinValue Then
                         _Date_Changed = Now
                     End If
                     _Date_Service_Upload = NZ(dsTemp.Tables(0).Rows(0).Item("Date_Service_Upload"), Nothing)

@@ -446,13 +446,12 @@ Public Class clsAtlas
 			Me._NewID = NZ(.Item("NewID"), 0)
 			Me._RefID = NZ(.Item("RefID"), 0)
 			Me._Date_Create = NZ(ds.Tables(0).Rows(0).Item("Date_Create"), Nothing)
-			' The string test matches Date.MinValue only under a culture that formats dates as
-			' dd.MM.yyyy HH:mm:ss. Missing create and change dates are shown as now, while
-			' missing service dates stay Date.MinValue.
-			If Me._Date_Create.ToString() = "01.01.0001 00:00:00" Then Me._Date_Create = Now
+			' Missing create and change dates are shown as now, while missing service dates stay
+			' Date.MinValue.
+			If Me._Date_Create = Date.MinValue Then Me._Date_Create = Now
 			If ds.Tables(0).Columns.Contains("Date_Insert") Then Me._Date_Insert = Standard.Components.clsGlobalFunctions.DBValueToNullableDate(ds.Tables(0).Rows(0).Item("Date_Insert"), False)
 			Me._Date_Changed = NZ(ds.Tables(0).Rows(0).Item("Date_Changed"), Nothing)
-			If Me._Date_Changed.ToString() = "01.01.0001 00:00:00" Then Me._Date_Changed = Now
+			If Me._Date_Changed = Date.MinValue Then Me._Date_Changed = Now
 			Me._Date_Service_Upload = NZ(ds.Tables(0).Rows(0).Item("Date_Service_Upload"), Nothing)
 			If Me._Date_Service_Upload.ToString() = "01.01.0001 00:00:00" Then Me._Date_Service_Upload = Date.MinValue
 			Me._Date_Service_Download = NZ(ds.Tables(0).Rows(0).Item("Date_Service_Download"), Nothing)

@@ -932,16 +932,16 @@ Public Class clsAufnahme
                _Hoehe_M1 = clsGlobalFunctions.DBValueToDouble(mItems.Tables(0).Rows(0)("Hoehe_M1"))
 
                _Date_Create = clsGlobalFunctions.NZ(mItems.Tables(0).Rows(0)("Date_Create"), Nothing)
-               ' A missing creation date comes back as Date's default. When the current culture
-               ' prints that default in this form, the value falls back to now.
-               If _Date_Create.ToString = "01.01.0001 00:00:00" Then _Date_Create = Now
+               ' A missing creation date comes back as Date's default, and the value then falls
+               ' back to now.
+               If _Date_Create = Date.MinValue Then _Date_Create = Now
 
                ' Only tables that have a Date_Insert column fill this field. Otherwise it stays
                ' Nothing, and reading Date_Insert then throws.
                If mItems.Tables(0).Columns.Contains("Date_Insert") Then _Date_Insert = clsGlobalFunctions.DBValueToNullableDate(mItems.Tables(0).Rows(0)("Date_Insert"), False)
 
                _Date_Changed = clsGlobalFunctions.NZ(mItems.Tables(0).Rows(0)("Date_Changed"), Nothing)
-               If _Date_Changed.ToString = "01.01.0001 00:00:00" Then _Date_Changed = Now
+               If _Date_Changed = Date.MinValue Then _Date_Changed = Now
 
                _Date_Service_Upload = clsGlobalFunctions.NZ(mItems.Tables(0).Rows(0)("Date_Service_Upload"), Nothing)
                ' A missing upload date stays at Date's default (year 1), which the Year > 2000

@@ -252,14 +252,13 @@ Public Class clsDatenbankherkunft
         _ID_DBHerkunft = NZ(tmpRow("ID_Datenbankherkunft"), 0)
         _DBHerkunft = NZ(tmpRow("Datenbankherkunft"), "")
         _Bemerkung = RemoveInvalidChars(NZ(tmpRow("Bemerkung"), ""))
-        ' A missing date comes back as Date's default, which formats as 01.01.0001 00:00:00 in
-        ' the dd.MM.yyyy format checked here. Date_Create and Date_Changed then fall back to
-        ' the current time.
+        ' A missing date comes back as Date's default. Date_Create and Date_Changed then fall
+        ' back to the current time.
         _Date_Create = NZ(tmpDS.Tables(0).Rows(0)("Date_Create"), Nothing)
-        If _Date_Create.ToString = "01.01.0001 00:00:00" Then _Date_Create = Now
+        If _Date_Create = Date.MinValue Then _Date_Create = Now
         If tmpDS.Tables(0).Columns.Contains("Date_Insert") Then _Date_Insert = DBValueToNullableDate(tmpDS.Tables(0).Rows(0)("Date_Insert"), False)
         _Date_Changed = NZ(tmpDS.Tables(0).Rows(0)("Date_Changed"), Nothing)
-        If _Date_Changed.ToString = "01.01.0001 00:00:00" Then _Date_Changed = Now
+        If _Date_Changed = Date.MinValue Then _Date_Changed = Now
         _Date_Service_Upload = NZ(tmpDS.Tables(0).Rows(0)("Date_Service_Upload"), Nothing)
         ' The upload and download dates stay at the default, meaning the record was never
         ' synced. The Flag_Service setter relies on this through its Year > 2000 check.

@@ -450,9 +450,9 @@ Public Class clsFFHBewertung
             _Date_Changed = NZ(iData.Tables(0).Rows(0).Item("Date_Changed"), Nothing)
             ' NZ with Nothing yields the date's default value. Missing change and create dates
             ' fall back to now, while missing service dates stay unset.
-            If _Date_Changed.ToString = "01.01.0001 00:00:00" Then _Date_Changed = Now
+            If _Date_Changed = Date.MinValue Then _Date_Changed = Now
             _Date_Create = NZ(iData.Tables(0).Rows(0).Item("Date_Create"), Nothing)
-            If _Date_Create.ToString = "01.01.0001 00:00:00" Then _Date_Create = Now
+            If _Date_Create = Date.MinValue Then _Date_Create = Now
             _Date_Insert = DBValueToNullableDate(iData.Tables(0).Rows(0).Item("Date_Insert"), False)
             _Date_Service_Upload = NZ(iData.Tables(0).Rows(0).Item("Date_Service_Upload"), Nothing)
             If _Date_Service_Upload.ToString = "01.01.0001 00:00:00" Then _Date_Service_Upload = Nothing

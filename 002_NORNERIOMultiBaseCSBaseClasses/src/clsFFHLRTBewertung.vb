@@ -469,9 +469,9 @@ Public Class clsFFHLRTBewertung
             _Wert = NZ(ds.Tables(0).Rows(0).Item("Wert"), "")
             _Flag_Service = NZ(ds.Tables(0).Rows(0).Item("Flag_Service"), 0)
             _Date_Changed = NZ(ds.Tables(0).Rows(0).Item("Date_Changed"), Nothing)
-            If _Date_Changed.ToString = "01.01.0001 00:00:00" Then _Date_Changed = Now
+            If _Date_Changed = Date.MinValue Then _Date_Changed = Now
             _Date_Create = NZ(ds.Tables(0).Rows(0).Item("Date_Create"), Nothing)
-            If _Date_Create.ToString = "01.01.0001 00:00:00" Then _Date_Create = Now
+            If _Date_Create = Date.MinValue Then _Date_Create = Now
             _Date_Insert = DBValueToNullableDate(ds.Tables(0).Rows(0).Item("Date_Insert"))
 
             _Date_Service_Upload = NZ(ds.Tables(0).Rows(0).Item("Date_Service_Upload"), Nothing)

@@ -173,9 +173,8 @@ Public Class clsOrtTimeLineData
             _Beschreibung = Standard.Components.clsGlobalFunctions.NZ(.Item("Beschreibung"), "").ToString
             _Datum = Standard.Components.clsGlobalFunctions.NZ(DS.Tables(0).Rows(0).Item("Datum"), Nothing)
 
-            ' This matches the default Date value in its dd.MM.yyyy text form, and today's date is
-            ' used in its place.
-            If _Datum.ToString = "01.01.0001 00:00:00" Then _Datum = Now.Date 'oder leeren String
+            ' This matches the default Date value, and today's date is used in its place.
+            If _Datum = Date.MinValue Then _Datum = Now.Date 'oder leeren String
             ' A freshly loaded entry counts as unchanged, so Store skips writing it.
             _HasChanges = False
         End With
