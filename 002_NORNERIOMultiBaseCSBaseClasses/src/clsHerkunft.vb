@@ -121,12 +121,11 @@ Public Class clsHerkunft
     End Property
 
     ''' <summary>
-    ''' Reading this while _Date_Insert is Nothing throws InvalidOperationException. Only read it
-    ''' after a row with a non-NULL Date_Insert was loaded.
+    ''' Reading this while _Date_Insert is Nothing gives Date's default value.
     ''' </summary>
     Public ReadOnly Property Date_Insert As Date
         Get
-            Return _Date_Insert.Value
+            Return _Date_Insert.GetValueOrDefault()
         End Get
     End Property
 
