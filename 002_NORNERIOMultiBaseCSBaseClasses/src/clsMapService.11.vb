@@ -167,13 +167,10 @@ Partial Public Class clsMapService
 
         '###############################################################################################
         'Kartendienst-Layer - LatLonBB 
-        xMinWGS84 = CDbl(oConfigMapServerLayer.xMinWGS84.ToString.Replace(".", ","))
-        ' The configured corner values are turned into text, dots swapped for commas, then parsed
-        ' with CDbl, which follows the current culture; this parse expects a culture that uses a
-        ' comma as decimal separator.
-        yMinWGS84 = CDbl(oConfigMapServerLayer.yMinWGS84.ToString.Replace(".", ","))
-        xMaxWGS84 = CDbl(oConfigMapServerLayer.xMaxWGS84.ToString.Replace(".", ","))
-        yMaxWGS84 = CDbl(oConfigMapServerLayer.yMaxWGS84.ToString.Replace(".", ","))
+        xMinWGS84 = oConfigMapServerLayer.xMinWGS84
+        yMinWGS84 = oConfigMapServerLayer.yMinWGS84
+        xMaxWGS84 = oConfigMapServerLayer.xMaxWGS84
+        yMaxWGS84 = oConfigMapServerLayer.yMaxWGS84
 
         oNode_Sub = oDoc.CreateNode(System.Xml.XmlNodeType.Element, "LatLonBoundingBox", "")
         ' Numbers are written back with the comma swapped for a dot because capabilities
@@ -349,9 +346,9 @@ Partial Public Class clsMapService
             ' The markup is parsed by InnerXml, so the query string must stay escaped: &#063; is
             ' the character reference for the question mark and each &amp; for an ampersand.
             oNode.InnerXml = "<Format>image/png</Format>" &
-                             "<OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" xlink:Type=""simple"" " &
+                             "<OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" xlink:type=""simple"" " &
                              "xlink:href=""" & _
-                             oData.BasisURL & "&#063;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & _
+                             System.Security.SecurityElement.Escape(oData.BasisURL) & "&#063;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & _
                              oConfigMapServerLayer.Name & "_Caption" & _
                              "&amp;FORMAT=image/png&amp;STYLE=default" & _
                              """ />"
@@ -388,9 +385,9 @@ Partial Public Class clsMapService
                 oNode.SetAttribute("height", oConfigMapServerLayer.IconSize)
             End If
             oNode.InnerXml = "<Format>image/png</Format>" &
-                             "<OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" xlink:Type=""simple"" " &
+                             "<OnlineResource xmlns:xlink=""http://www.w3.org/1999/xlink"" xlink:type=""simple"" " &
                              "xlink:href=""" & _
-                             oData.BasisURL & "&#063;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & _
+                             System.Security.SecurityElement.Escape(oData.BasisURL) & "&#063;SERVICE=WMS&amp;VERSION=1.1.1&amp;REQUEST=GetLegendGraphic&amp;LAYER=" & _
                              oConfigMapServerLayer.Name & _
                              "&amp;FORMAT=image/png&amp;STYLE=default" & _
                              """ />"
