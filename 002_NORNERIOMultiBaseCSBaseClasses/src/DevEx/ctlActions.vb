@@ -505,6 +505,7 @@ Namespace DevEx
             Dim ShapeDatei As Vektorsatz
             Dim tKoordinatensystem As clsCoordinateSystem
 
+            Using OPenShapeFiledialog
             With OPenShapeFiledialog
                 .Filter = "ESRI-Shapedateien (*.shp)|*.shp"
                 .FilterIndex = 2
@@ -523,6 +524,7 @@ Namespace DevEx
                 tShapeFile = .FileName
                 If (tShapeFile = "") Then Exit Sub
             End With
+            End Using
 
             If Not System.IO.File.Exists(tShapeFile) Then Exit Sub
             ShapeDatei = Nothing

@@ -354,7 +354,7 @@ Public Class ctlDBInfo
             AnzahlDatensaetze = NZ(App.NetObjects.Access.DCount(App.Database.OLEDBConnection, "*", "tblDaten", "ID_AddIn = 13 AND ID_Fundtyp <> 540", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), 0)
             .AddRow("Wiederfunde", Format(AnzahlDatensaetze, "##,##0"), True, cKategorieBatBase, "Anzahl BatBase-Wiederfunde in der aktuellen Datenbank", True)
             .Refresh() : System.Windows.Forms.Application.DoEvents()
-            AnzahlDatensaetze = NZ(App.NetObjects.Access.DCount(App.Database.OLEDBConnection, "*", "tblBeobachter", "(ID_Personentyp = 1)", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), 0)
+            AnzahlDatensaetze = NZ(App.NetObjects.Access.DCount(App.Database.OLEDBConnection, "*", "tblBeobachter", "Flag_Deleted=0 AND (ID_Personentyp = 1)", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), 0)
             .AddRow("Beringer", Format(AnzahlDatensaetze, "##,##0"), True, cKategorieBatBase, "Anzahl Beringer in der aktuellen Datenbank", True)
             .Refresh() : System.Windows.Forms.Application.DoEvents()
             AnzahlDatensaetze = NZ(App.NetObjects.Access.DCount(App.Database.OLEDBConnection, "*", "tblGeometrieOrtstypen", "ID_Ortstyp = 22", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), 0)
@@ -556,6 +556,7 @@ Public Class ctlDBInfo
                 ' connection.
                 strSQL = "SELECT * FROM USER_TRIGGERS"
                 ds = App.NetObjects.Access.GetDataSet(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, False, App.Database.OLEDBTransaction, True, 0)
+                If ds IsNot Nothing Then
                 For Each Row As DataRow In ds.Tables(0).Rows
                     TriggerName = Row("TRIGGER_NAME").ToString
                     TableName = Row("TABLE_NAME").ToString
@@ -569,6 +570,7 @@ Public Class ctlDBInfo
 
                     AKPropertyGrid.Refresh() : System.Windows.Forms.Application.DoEvents()
                 Next
+                End If
 
         End Select
         Return True

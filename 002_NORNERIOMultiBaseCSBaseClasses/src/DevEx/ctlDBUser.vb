@@ -266,6 +266,7 @@ Public Class ctlDBUser
             End With
         End Using
 
+        If String.IsNullOrWhiteSpace(strMessage) Then Exit Sub
         intID = Application.Message_Add(App.Database.DataBaseNameWithInstance, strMessage, 30)
         If intID > 0 Then
             App.Messages_HasShown.Add(intID)
