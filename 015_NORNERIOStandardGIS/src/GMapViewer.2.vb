@@ -277,7 +277,9 @@ Partial Public Class GMapViewer
          ' The key is trimmed and lower-cased, so keys that differ only in case or surrounding
          ' spaces share one entry. Keys are stored under the fixed "WMS-ScaleHints" section,
          ' not per AppTitle, and the default is -1.
-         Return Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim().ToLower(), "ScaleHintMax", "-1")
+         Dim Wert As String = Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim().ToLower(), "ScaleHintMax", "-1")
+         If Wert.Trim() = "" Then Return -1
+         Return Wert
       End Get
       Set(value As Double)
          ' Dots are replaced by commas, so the stored text always uses a comma as decimal
@@ -289,7 +291,9 @@ Partial Public Class GMapViewer
    End Property
    Public Property ScaleHintMin(Key As String) As Double
       Get
-         Return Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim().ToLower(), "ScaleHintMin", "-1")
+         Dim Wert As String = Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim().ToLower(), "ScaleHintMin", "-1")
+         If Wert.Trim() = "" Then Return -1
+         Return Wert
       End Get
       Set(value As Double)
          Registry.Save34uFormSetting("WMS-ScaleHints", Key.Trim().ToLower(), "ScaleHintMin", value.ToString().Replace(".", ","))

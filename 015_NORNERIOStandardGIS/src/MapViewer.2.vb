@@ -334,7 +334,9 @@ Partial Public Class MapViewer
     ''' </summary>
     Default Public Property ScaleHintMax(ByVal Key As String) As Double
         Get
-            Return CDbl(Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim.ToLower, "ScaleHintMax", "-1"))
+            Dim Wert As String = Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim.ToLower, "ScaleHintMax", "-1")
+            If Wert.Trim = "" Then Return -1
+            Return CDbl(Wert)
         End Get
         Set(value As Double)
             ' The decimal point is written as a comma, for example 2500.5 becomes "2500,5".
@@ -344,7 +346,9 @@ Partial Public Class MapViewer
     End Property
     Public Property ScaleHintMin(ByVal Key As String) As Double
         Get
-            Return CDbl(Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim.ToLower, "ScaleHintMin", "-1"))
+            Dim Wert As String = Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim.ToLower, "ScaleHintMin", "-1")
+            If Wert.Trim = "" Then Return -1
+            Return CDbl(Wert)
         End Get
         Set(value As Double)
             Registry.Save34uFormSetting("WMS-ScaleHints", Key.Trim.ToLower, "ScaleHintMin", value.ToString.Replace(".", ","))
