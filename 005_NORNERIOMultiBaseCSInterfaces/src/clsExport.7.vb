@@ -654,7 +654,7 @@ Partial Public Class clsExport
             .DatasetLogs = ExportStat_Dataset
             .DatasetDetails = ExportStatDetails_Dataset
             .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGrid2Farbig
-            .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGridLines
+            .IsShowGridLines = Application.Optionen.AppSettings.IsShowGridLines
             .ListItemSize = Application.Optionen.ViewSettings.ListItemSize
             .ListItemFont = Application.Optionen.ViewSettings.ListItemFont
             ' The dialog is modal with the main window as owner, so this call does not return
@@ -738,7 +738,7 @@ Partial Public Class clsExport
             .DatasetLogs = ExportStat_Dataset
             .DatasetDetails = ExportStatDetails_Dataset
             .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGrid2Farbig
-            .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGridLines
+            .IsShowGridLines = Application.Optionen.AppSettings.IsShowGridLines
             .ListItemSize = Application.Optionen.ViewSettings.ListItemSize
             .ListItemFont = Application.Optionen.ViewSettings.ListItemFont
             ' The dialog is modal with the main window as owner, and this call returns only after

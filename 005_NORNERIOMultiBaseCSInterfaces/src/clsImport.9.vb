@@ -75,7 +75,7 @@ Partial Public Class clsImport
       .FileName = FileName
       .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGrid2Farbig
 
-      .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGridLines
+      .IsShowGridLines = Application.Optionen.AppSettings.IsShowGridLines
       .ListItemSize = Application.Optionen.ViewSettings.ListItemSize
       .ListItemFont = Application.Optionen.ViewSettings.ListItemFont
 
@@ -103,7 +103,7 @@ Partial Public Class clsImport
 
       .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGrid2Farbig
 
-      .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGridLines
+      .IsShowGridLines = Application.Optionen.AppSettings.IsShowGridLines
       .ListItemSize = Application.Optionen.ViewSettings.ListItemSize
       .ListItemFont = Application.Optionen.ViewSettings.ListItemFont
 
