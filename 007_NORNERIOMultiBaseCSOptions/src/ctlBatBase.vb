@@ -200,8 +200,8 @@ Public Class ctlBatBase
         Try
             Dim p As Point = GroupPanel.AutoScrollPosition
 
-            p.X = p.X
-            p.Y = p.Y + 50
+            p.X = -p.X
+            p.Y = -p.Y - Math.Sign(e.Delta) * 50
 
             GroupPanel.AutoScrollPosition = p
         Catch ex As Exception

@@ -235,8 +235,8 @@ Public Class ctlErweiterungen
         End If
 
         Dim vLocation As Point = Me.GroupPanel.AutoScrollPosition
-        vLocation.X = vLocation.X
-        vLocation.Y = vLocation.Y + 50
+        vLocation.X = -vLocation.X
+        vLocation.Y = -vLocation.Y - Math.Sign(e.Delta) * 50
         Me.GroupPanel.AutoScrollPosition = vLocation
 
     End Sub

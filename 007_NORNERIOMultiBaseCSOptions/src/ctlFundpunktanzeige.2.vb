@@ -307,9 +307,8 @@ Partial Public Class ctlFundpunktanzeige
         ' the shift still applies.
         If Not _App Is Nothing AndAlso _App.Version.AppType = eAnwendungstyp.Kommunalsteuer Then Return
         Dim p As Point = Me.GroupPanel.AutoScrollPosition
-        p.X = p.X
-        ' Each wheel event shifts by a fixed 50, whatever e.Delta holds.
-        p.Y = p.Y + 50
+        p.X = -p.X
+        p.Y = -p.Y - Math.Sign(e.Delta) * 50
         Me.GroupPanel.AutoScrollPosition = p
     End Sub
 

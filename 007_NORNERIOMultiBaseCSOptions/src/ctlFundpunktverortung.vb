@@ -136,8 +136,8 @@ Public Class ctlFundpunktverortung
         Try
             Dim Point As Drawing.Point = GroupPanel.AutoScrollPosition
 
-            Point.X = Point.X
-            Point.Y = Point.Y + 50
+            Point.X = -Point.X
+            Point.Y = -Point.Y - Math.Sign(e.Delta) * 50
             GroupPanel.AutoScrollPosition = Point
         Catch ex As Exception
             MessageBox.Show("Es ist eine Ausnahme aufgetreten." & ControlChars.NewLine & ControlChars.NewLine & "In Prozedur:" & ControlChars.Tab & "GroupPanel_MouseWheel" & ControlChars.NewLine & "Beschreibung:" & ControlChars.Tab & ex.Message, "MultiBaseCS - Ausnahme", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

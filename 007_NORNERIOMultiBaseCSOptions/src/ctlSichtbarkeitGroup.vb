@@ -162,8 +162,8 @@ Public Class ctlSichtbarkeitGroup
     Private Sub GroupPanel_MouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GroupPanel.MouseWheel
         Dim p As Point = Me.GroupPanel.AutoScrollPosition
 
-        p.X = p.X
-        p.Y = p.Y + 50
+        p.X = -p.X
+        p.Y = -p.Y - Math.Sign(e.Delta) * 50
 
         Me.GroupPanel.AutoScrollPosition = p
 
