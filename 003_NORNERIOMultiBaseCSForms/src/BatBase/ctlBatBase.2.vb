@@ -285,6 +285,7 @@ Partial Public Class ctlBatBase
     End Property
     Public ReadOnly Property ColumnIndex(ByVal ColumnName As String) As Integer
         Get
+            If _Beringungen Is Nothing Then Return -1
             If _Beringungen.Dataset Is Nothing Then Return -1
 
             For RCount As Integer = 0 To GridGroupingControl.TableDescriptor.VisibleColumns.Count - 1

@@ -424,10 +424,9 @@ Partial Public Class ctlBatBase
                 Case "Flugstrecke"
                     e.Style.CellValue = _App.NetObjects.Functions.Flugstrecke_Text(e.Style.CellValue.ToString)
                 Case Else
-                    ' Other date columns show the time on a 12-hour clock with an AM/PM designator
-                    ' ("tt").
+                    ' Other date columns show the time on a 24-hour clock.
                     If e.TableCellIdentity.Column.FieldDescriptor.FieldPropertyType Is Type.GetType("System.DateTime") Then
-                        e.Style.Format = "dd/MM/yyyy hh:mm:ss tt"
+                        e.Style.Format = "dd/MM/yyyy HH:mm:ss"
                     End If
             End Select
             e.Style.TextColor = Farbe
