@@ -101,8 +101,8 @@ Namespace BirdBase
 						e.Style.CellValue = _App.NetObjects.Functions.Flugstrecke_Text(sDate)
 					Case Else
 						If e.TableCellIdentity.Column.FieldDescriptor.FieldPropertyType Is Type.GetType("System.DateTime") Then
-							' "hh" with "tt" gives a 12-hour clock with an AM/PM marker.
-							e.Style.Format = "dd/MM/yyyy hh:mm:ss tt"
+							' "HH" gives a 24-hour clock.
+							e.Style.Format = "dd/MM/yyyy HH:mm:ss"
 						End If
 				End Select
 
@@ -129,7 +129,7 @@ Namespace BirdBase
 
 					Case Else
 						If e.TableCellIdentity.Column.FieldDescriptor.FieldPropertyType Is Type.GetType("System.DateTime") Then
-							e.Style.Format = "dd/MM/yyyy hh:mm:ss tt"
+							e.Style.Format = "dd/MM/yyyy HH:mm:ss"
 						End If
 				End Select
 
@@ -156,7 +156,7 @@ Namespace BirdBase
 
 					Case Else
 						If e.TableCellIdentity.Column.FieldDescriptor.FieldPropertyType Is Type.GetType("System.DateTime") Then
-							e.Style.Format = "dd/MM/yyyy hh:mm:ss tt"
+							e.Style.Format = "dd/MM/yyyy HH:mm:ss"
 						End If
 				End Select
 

@@ -865,9 +865,9 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
                         e.Style.Format = "dd/MM/yyyy HH:mm"
                     End If
                 Case Else
-                    ' Any other DateTime column is shown with a 12-hour time and AM/PM.
+                    ' Any other DateTime column is shown with a 24-hour time.
                     If e.TableCellIdentity.Column.FieldDescriptor.FieldPropertyType = Type.GetType("System.DateTime") Then
-                        e.Style.Format = "dd/MM/yyyy" & " " & "hh:mm:ss tt"
+                        e.Style.Format = "dd/MM/yyyy" & " " & "HH:mm:ss"
                     End If
             End Select
 

@@ -314,9 +314,9 @@ Partial Public Class BirdBase_Alias
     End Select
 
 
-    ' All other DateTime columns use a 12-hour clock with AM/PM.
+    ' All other DateTime columns use a 24-hour clock.
     If e.Spaltentyp Is Type.GetType("System.DateTime") Then
-      e.Format = "dd/MM/yyyy hh:mm:ss tt"
+      e.Format = "dd/MM/yyyy HH:mm:ss"
     End If
 
   End Sub

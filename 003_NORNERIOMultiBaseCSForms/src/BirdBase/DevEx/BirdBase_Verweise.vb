@@ -281,8 +281,8 @@ Public Class BirdBase_Verweise
                     e.Format = "dd/MM/yyyy HH:mm"
                 End If
             Case Else
-                ' Every other DateTime column uses a 12-hour clock with seconds and AM/PM.
-                If e.Spaltentyp Is Type.GetType("System.DateTime") Then e.Format = "dd/MM/yyyy hh:mm:ss tt"
+                ' Every other DateTime column uses a 24-hour clock with seconds.
+                If e.Spaltentyp Is Type.GetType("System.DateTime") Then e.Format = "dd/MM/yyyy HH:mm:ss"
         End Select
 
         Select Case e.Spaltenname

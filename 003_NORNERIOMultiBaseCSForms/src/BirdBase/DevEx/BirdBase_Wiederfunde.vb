@@ -324,8 +324,8 @@ Public Class BirdBase_Wiederfunde
                 e.Anzeigewert = _App.NetObjects.Functions.Flugstrecke_Text(e.Anzeigewert.ToString)
 
             Case Else
-                ' Any other date column gets 12-hour time with seconds.
-                If e.Spaltentyp Is GetType(Date) Then e.Format = "dd/MM/yyyy hh:mm:ss tt"
+                ' Any other date column gets 24-hour time with seconds.
+                If e.Spaltentyp Is GetType(Date) Then e.Format = "dd/MM/yyyy HH:mm:ss"
 
         End Select
 

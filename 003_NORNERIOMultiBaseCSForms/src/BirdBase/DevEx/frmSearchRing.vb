@@ -941,9 +941,9 @@ Public Class frmSearchRing
                     e.Format = "dd/MM/yyyy HH:mm"
                 End If
             Case Else
-                ' Other date columns show the time in 12-hour form with AM/PM.
+                ' Other date columns show the time in 24-hour form.
                 If e.Spaltentyp Is System.Type.GetType("System.DateTime") Then
-                    e.Format = "dd/MM/yyyy hh:mm:ss tt"
+                    e.Format = "dd/MM/yyyy HH:mm:ss"
                 End If
         End Select
 
