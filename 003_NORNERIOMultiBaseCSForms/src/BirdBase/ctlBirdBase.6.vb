@@ -264,7 +264,7 @@ Partial Public Class ctlBirdBase
 
                 Case 300004
                     Clipboard.Clear()
-                    If Beobachtungen.Beringung IsNot Nothing Then
+                    If Beobachtungen.Beringung IsNot Nothing AndAlso clsGlobalFunctions.NZ(Beobachtungen.Beringung.Aktenzeichen, "").ToString <> "" Then
                         Clipboard.SetText(clsGlobalFunctions.NZ(Beobachtungen.Beringung.Aktenzeichen, ""))
                     End If
 

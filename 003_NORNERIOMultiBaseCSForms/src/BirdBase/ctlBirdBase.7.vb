@@ -186,7 +186,7 @@ Partial Public Class ctlBirdBase
                               "Alias_Zentrale='" & Zentrale.Replace("'", "''") & "', Alias_Ringserie='" & Ringserie.Replace("'", "''") & "', Alias_Ringnummer='" & Ringnummer.Replace("'", "''") & "', " &
                               "ARNText='" & RNText.Replace("'", "''") & "' " &
                               "WHERE Zentrale='" & Zentrale.Replace("'", "''") & "' AND Ringserie='" & Ringserie.Replace("'", "''") & "' AND Ringnummer='" & Ringnummer.Replace("'", "''") & "' " &
-                              "AND GUID_Daten IN (SELECT GUID_Daten FROM tblDaten WHERE Zentrale='" & Zentrale.Replace("'", "''") & "' AND Ringserie='" & Ringserie.Replace("'", "''") & "' AND Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND Datum=" & FormatDate(Datum.Value, _App.Database.OLEDBConnection, True) & ")")
+                              "AND GUID_Daten IN (SELECT GUID_Daten FROM tblDaten WHERE Zentrale='" & Alias_Zentrale.Replace("'", "''") & "' AND Ringserie='" & Alias_Ringserie.Replace("'", "''") & "' AND Ringnummer='" & Alias_Ringnummer.Replace("'", "''") & "' AND Datum=" & FormatDate(Datum.Value, _App.Database.OLEDBConnection, True) & ")")
 
 
         'Ringnummer neu setzen

@@ -56,6 +56,8 @@ Namespace BirdBase
             ElseIf Beobachtungen.Wiederfunde_Count > 0 Then
                 BriefEditor.GUID_Daten = Beobachtungen.Wiederfund_GUID_Daten(0)
             Else
+                Me.UseWaitCursor = False
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
             BriefEditor.InsertLebensgeschichte = True

@@ -294,11 +294,14 @@ Namespace BirdBase
 		End Function
 		''' <summary>
 		''' Resets the selection fields to their no-selection values: "0", the empty GUID or the
-		''' placeholder text. Ring number, ring series and both checkboxes are left unchanged.
+		''' placeholder text, the ring number to empty and the find type to Alle. Both checkboxes are
+		''' left unchanged.
 		''' </summary>
 		Private Sub ClearFilters()
 			txtZentralenTyp.Value = CStr(eZentralenTyp.Alle)
 			FillZentralen()
+			txtRingnummer.Value = ""
+			txtFundtyp.Value = CStr(eFundtypGrob.Alle)
 			txtAktenzeichen.Value = ""
 			txtReferenzort.Value = "- keine Auswahl -"
 			txtReferenzort.Tag = Nothing

@@ -1081,7 +1081,7 @@ Public Class frmCreateBrief
                     ' The document reaches the dialog as Base64 and as a stream, with no file
                     ' path.
                     FileName = ""
-                    Dialog.AddDocument(Base64, memStream, FileName, Brief, Beobachter.eMail, Betreff, Message, BriefUpdate.FolderPraefix, BriefUpdate.FolderJahr, BriefUpdate.Aktenzeichen, Brief.AdressatText, Beobachter.AnredeText(Beobachter.ID_Sprache), chkInsertLebensgeschichte.Checked)
+                    Dialog.AddDocument(Base64, memStream, FileName, Brief, Beobachter.eMail, Betreff, Message, BriefUpdate.FolderPraefix, BriefUpdate.FolderJahr, BriefUpdate.Aktenzeichen, Brief.AdressatText, Beobachter.AnredeText(Beobachter.ID_Sprache), BriefConfig.AddLebensgeschichte)
 
                 Next
 

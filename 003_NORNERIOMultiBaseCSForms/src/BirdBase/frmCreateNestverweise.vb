@@ -387,7 +387,7 @@ Public Class frmCreateNestverweise
       If Not (RingnummerStart.Trim = RingnummerEnde.Trim) Then
         If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(RingnummerEnde) Then
           MessageBox.Show("Bitte geben Sie eine gültige (numerische) letzte Ringnummer an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
-          txtRingnummerStart.Focus()
+          txtRingnummerEnde.Focus()
           Exit Sub
         ElseIf CInt(RingnummerStart) > CInt(RingnummerEnde) Then
           MessageBox.Show("Bitte geben Sie einen gültigen Ringnummernbereich an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)

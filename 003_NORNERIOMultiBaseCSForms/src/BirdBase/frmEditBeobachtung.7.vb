@@ -44,13 +44,13 @@ Partial Public Class frmEditBeobachtung
                 ' The clipboard is cleared even when no observation is loaded, so an old
                 ' identifier can never be pasted by mistake.
                 Clipboard.Clear()
-                If Beobachtung IsNot Nothing Then
+                If Beobachtung IsNot Nothing AndAlso clsGlobalFunctions.NZ(Beobachtung.GUID_Daten, "").ToString <> "" Then
                     Clipboard.SetText(clsGlobalFunctions.NZ(Beobachtung.GUID_Daten, ""))
                 End If
 
             Case 200001
                 Clipboard.Clear()
-                If Beobachtung IsNot Nothing Then
+                If Beobachtung IsNot Nothing AndAlso clsGlobalFunctions.NZ(Beobachtung.Aktenzeichen, "").ToString <> "" Then
                     Clipboard.SetText(clsGlobalFunctions.NZ(Beobachtung.Aktenzeichen, ""))
                 End If
 

@@ -304,7 +304,7 @@ Public Class frmRingbestand
 
     Public Sub AddRinge()
         '-- check rights -------------------------
-        Select Case _Ringserie.ID_AddIn
+        Select Case Ringserie.ID_AddIn
             ' Only BirdBase and BatBase series are checked against user rights; other add-in types
             ' pass this check.
             Case clsEnums.eAddInType.BirdBase
@@ -351,6 +351,14 @@ Public Class frmRingbestand
 
         Dim iResult As Integer
         Dim sText As String
+
+        ' The rights are checked here as well because the context menu is not disabled by rights.
+        Select Case Ringserie.ID_AddIn
+            Case clsEnums.eAddInType.BirdBase
+                If Not _App.UserRights.AllowEditBirdBaseOrte Then Exit Sub
+            Case clsEnums.eAddInType.BatBase
+                If Not _App.UserRights.AllowEditBatBaseOrte Then Exit Sub
+        End Select
 
         UseWaitCursor = True
         Cursor = Cursors.WaitCursor
