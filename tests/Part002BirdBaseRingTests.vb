@@ -55,4 +55,32 @@ Public Class Part002BirdBaseRingTests
         End Using
     End Sub
 
+    ' Job: a new ring series refused as a duplicate is corrected to another series code in the same object and is
+    ' then stored (the refused store kept its new GUID, which locked the series code against the correction).
+    <Fact>
+    Public Sub RingserieStore_AfterDuplicateRefused_CorrectedSeriesIsStored()
+        Dim App = Part002DataTests.NewSession()
+        Dim First As New clsRingserie(App) With {.Zentrale = "DEW", .Ringserie = "XA", .ID_AddIn = clsEnums.eAddInType.Birdbase}
+        Assert.True(First.Store())
+        Dim S As New clsRingserie(App) With {.Zentrale = "DEW", .Ringserie = "XA", .ID_AddIn = clsEnums.eAddInType.Birdbase}
+        Assert.False(S.Store())
+        S.Ringserie = "XB"
+        Assert.True(S.Store())
+        Assert.Equal("XB", New clsRingserie(App, S.GUID_Ringserie).Ringserie)
+    End Sub
+
+    ' Job: the missing rings of a BatBase ring issue with a plain numeric range and no series letters are computed
+    ' from the ring numbers recorded in the data (an empty series was used as the text to remove and threw).
+    <Fact>
+    Public Sub RingausgabeCheckMissingRings_WithoutSerie_ListsMissingNumbers()
+        Dim App = Part002DataTests.NewSession()
+        Dim B = Guid.NewGuid
+        Exec(App, "INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@p0, 'Beringer', 0, 1);" &
+                  "INSERT INTO tblDaten (GUID_Daten, Ringnummer) VALUES (@p1, '00101')", B, Guid.NewGuid)
+        Dim A As New clsRingausgabe(App, B.ToString, Today, "", "100-102", 0)
+        Assert.True(A.CheckMissingRings())
+        Assert.Equal("00100, 00102", A.FehlendeRinge)
+        Assert.Equal(2, A.FehlendeRinge_Summe)
+    End Sub
+
 End Class

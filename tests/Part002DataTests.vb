@@ -97,4 +97,198 @@ Public Class Part002DataTests
         Assert.Equal("Turdus merula", App.Database.DLookup("Art_BirdBase", "tblArten", "ID_Art=2001"))
     End Sub
 
+    ' Job: a correction item read without a create date on a machine whose culture is not German, then
+    ' deleted by someone else, is not written anew by Store (the empty date was recognised only by its
+    ' German text, so the item counted as never stored and Store inserted it again).
+    <Fact>
+    Public Sub KorrekturElement_NoCreateDateDeletedMeanwhile_IsNotRecreated()
+        Dim App = NewSession()
+        Dim B As New clsBeobachtung(App)
+        B.ID_Art = 1001
+        B.Datum = New DateTime(2024, 5, 1)
+        Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+        Dim G = Guid.NewGuid
+        Using cmd As New NpgsqlCommand("INSERT INTO tblKorrekturElemente (GUID_KorrekturElement, GUID_Daten, ID_Status) VALUES (@g, @d, 0)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("g", G)
+            cmd.Parameters.AddWithValue("d", Guid.Parse(B.GUID_Daten))
+            cmd.ExecuteNonQuery()
+        End Using
+
+        Dim K As clsKorrekturElement
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            K = New clsKorrekturElement(App, G.ToString)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+
+        Using cmd As New NpgsqlCommand("DELETE FROM tblKorrekturElemente WHERE GUID_KorrekturElement=@g", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("g", G)
+            cmd.ExecuteNonQuery()
+        End Using
+        K.Bemerkung = "Art pruefen"
+        Assert.False(K.Store())
+        Assert.True(K.WurdeGeloescht)
+    End Sub
+
+    ' Job: master data > literature, a new entry stored (frmEditLiteratur asks CanStore first): a title that differs from a
+    ' stored one only by an underscore is no duplicate (PostgreSQL's LIKE took "_" for any one character, so the title was
+    ' refused as already present).
+    <Fact>
+    Public Sub Literatur_TitleWithUnderscore_IsNoDuplicateOfOtherTitle()
+        Dim App = NewSession()
+        Using cmd As New NpgsqlCommand("INSERT INTO tblLiteratur (ID_Literatur, GUID_Literatur, Titel, Flag_Deleted) VALUES (1, @g, 'Rote Liste 2020', 0)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("g", Guid.NewGuid)
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim L As New clsLiteratur(App)
+        L.Titel = "Rote_Liste 2020"
+        Assert.True(L.CanStore, String.Join("; ", L.LastCanStoreErrors))
+    End Sub
+
+    ' Job: a box number typed for a place that had none is stored and read back (the setter compared
+    ' the Nullable values with <>, which gives Nothing when one side is empty, so nothing was taken).
+    <Fact>
+    Public Sub Ort_BoxNumberForPlaceWithoutNumber_IsStored()
+        Dim App = NewSession()
+        Dim Ort = Guid.NewGuid
+        Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Kasten am Teich', 0, 0, 0, 1)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("o", Ort)
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim O As New clsOrt(App, Ort.ToString)
+        O.KastenNummer = 17
+        Assert.True(O.Store())
+        Assert.Equal(New Integer?(17), New clsOrt(App, Ort.ToString).KastenNummer)
+    End Sub
+
+    ' Job: the place types are replaced as the place-type wizard does it (clear, add the new ones, store) on a place
+    ' whose types were not read before; the stored type that was left out is gone afterwards.
+    <Fact>
+    Public Sub Ort_PlaceTypesClearedBeforeRead_StoredTypeIsReplaced()
+        Dim App = NewSession()
+        Dim Ort = Guid.NewGuid
+        Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Teich', 0, 0, 0, 1); " &
+                                       "INSERT INTO tblGeometrieOrtstypen (GUID_Ort, ID_Ortstyp) VALUES (@o, 12)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("o", Ort)
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim O As New clsOrt(App, Ort.ToString)
+        Assert.True(O.Mapping_Ortstypen_Clear())
+        Assert.True(O.Mapping_ID_Ortstyp_Add(28))
+        Assert.True(O.Store())
+        Using cmd As New NpgsqlCommand("SELECT ID_Ortstyp FROM tblGeometrieOrtstypen WHERE GUID_Ort = @o", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("o", Ort)
+            Using r = cmd.ExecuteReader()
+                Dim Typen As New List(Of Integer)
+                While r.Read() : Typen.Add(Convert.ToInt32(r(0))) : End While
+                Assert.Equal(28, Assert.Single(Typen))
+            End Using
+        End Using
+    End Sub
+
+    ' Job: a place deleted without replacement loses its own file links only; a file that is also linked to
+    ' another record stays linked there.
+    <Fact>
+    Public Sub Ort_DeletedWithoutReplacement_KeepsFileLinkOfOtherRecord()
+        Dim App = NewSession()
+        Dim Ort = Guid.NewGuid
+        Dim Other = Guid.NewGuid
+        Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Teich', 0, 0, 0, 1); " &
+                                       "INSERT INTO tblFilesMapping (GUID_FileMapping, GUID_Parent, GUID_File) VALUES (@m1, @o, @f), (@m2, @d, @f)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("o", Ort)
+            cmd.Parameters.AddWithValue("d", Other)
+            cmd.Parameters.AddWithValue("f", Guid.NewGuid)
+            cmd.Parameters.AddWithValue("m1", Guid.NewGuid)
+            cmd.Parameters.AddWithValue("m2", Guid.NewGuid)
+            cmd.ExecuteNonQuery()
+        End Using
+        Assert.True(New clsOrt(App, Ort.ToString, False).Delete("", True))
+        Using cmd As New NpgsqlCommand("SELECT (SELECT COUNT(*) FROM tblFilesMapping WHERE GUID_Parent = @d), (SELECT COUNT(*) FROM tblFilesMapping WHERE GUID_Parent = @o)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("o", Ort)
+            cmd.Parameters.AddWithValue("d", Other)
+            Using r = cmd.ExecuteReader()
+                Assert.True(r.Read())
+                Assert.Equal(1L, Convert.ToInt64(r(0)))
+                Assert.Equal(0L, Convert.ToInt64(r(1)))
+            End Using
+        End Using
+    End Sub
+
+    ' Job: the export field list built for chosen records (not for all records) offers the count types those
+    ' records use as fields.
+    <Fact>
+    Public Sub ShapeFieldList_CountTypeOfChosenRecord_BecomesField()
+        Dim App = NewSession()
+        Dim B As New clsBeobachtung(App)
+        B.ID_Art = 1001
+        B.Datum = New DateTime(2024, 5, 1)
+        Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+        Using cmd As New NpgsqlCommand("INSERT INTO tblUserRefList (ID_URef, ID_UF, ItemValue, Flag_Visible, Flag_Deleted) VALUES (98761, 119, 'Jungtiere', 1, 0); " &
+                                       "INSERT INTO tblDatenAnzahl (GUID_DatenAnzahl, GUID_Daten, ID_AnzahlTyp, Anzahl) VALUES (@a, @d, 98761, 3)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("a", Guid.NewGuid)
+            cmd.Parameters.AddWithValue("d", Guid.Parse(B.GUID_Daten))
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim List As New clsShapeFieldList(App) With {.FieldListType = clsShapeFieldList.eFieldListType.Beobachtungen, .IsInsertAnzahlen = True, .UseForAllGUIDs = False}
+        List.Add_GUID(B.GUID_Daten)
+        List.Init()
+        Assert.Contains(Enumerable.Range(0, List.Count).Select(Function(i) List.Item(i)), Function(f) f.DataSourceType = clsShapeField.eDataSourceType.Anzahlen AndAlso f.FieldCaption = "Jungtiere")
+    End Sub
+
+    ' Job: the range list with record years (clsRangeList.DataTableJahre) has one count column per year from the
+    ' earliest to the latest record year. A record with neither date nor year, worked after a dated one, does not
+    ' pull the range down to year 0 (it did: the columns ran from Anzahl_0 to Anzahl_2023).
+    <Fact>
+    Public Sub RangeList_RecordWithoutYear_KeepsYearColumns()
+        Dim App = NewSession()
+        Dim Dated = Guid.NewGuid, Undated = Guid.NewGuid
+        Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (1001, @g, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1);" &
+                                       "INSERT INTO tblDaten (GUID_Daten, ID_Art, ID_Kategorie, Datum, xWGS84, yWGS84) VALUES (@d1, 1001, 1, @t, 13.4, 52.52);" &
+                                       "INSERT INTO tblDaten (GUID_Daten, ID_Art, ID_Kategorie, xWGS84, yWGS84) VALUES (@d2, 1001, 1, 13.4, 52.52)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("g", Guid.NewGuid)
+            cmd.Parameters.AddWithValue("d1", Dated)
+            cmd.Parameters.AddWithValue("d2", Undated)
+            cmd.Parameters.AddWithValue("t", New Date(2023, 5, 1))
+            cmd.ExecuteNonQuery()
+        End Using
+
+        ' One run per record, so the dated record is worked first.
+        Dim R As New clsRangeList(App) With {.IsShowJahre = True, .Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Deutschland}
+        R.GUIDsDaten.Add(Dated.ToString)
+        R.DoWork(False)
+        R.GUIDsDaten.Clear()
+        R.GUIDsDaten.Add(Undated.ToString)
+        R.DoWork(False)
+
+        Dim Table = R.DataTableJahre
+        Assert.True(Table.Columns.Contains("Anzahl_2023"))
+        Assert.False(Table.Columns.Contains("Anzahl_0"))
+        Dim Row = Assert.Single(Table.Rows.Cast(Of DataRow))
+        Assert.Equal(1, CInt(Row("Anzahl_2023")))
+    End Sub
+
+    ' Job: the name check of the reference editor (clsReferenzEditor.Do_CheckNamen) below a taxon looks only at that
+    ' taxon's subtree: a sibling whose code merely starts with the same digits (1.0.0.50 next to 1.0.0.5) is not in it,
+    ' so its name does not count as a duplicate of a name below the taxon (it did: the check ran over "1.0.0.5%").
+    <Fact>
+    Public Sub ReferenzEditor_CheckNamen_LeavesOutSiblingWithLongerCode()
+        Dim App = NewSession()
+        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = CType(App.Database.OLEDBConnection, NpgsqlConnection).Database}.ConnectionString
+        Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS_Referenz (ID INT);" &
+                                       "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, ID_Parent, Art_Wissenschaftlich, ID_Kategorie, ID_ArtenTyp) VALUES " &
+                                       "(5, @g1, '1.0.0.5', 0, 'Hyla', 1, 100), (51, @g2, '1.0.0.5.51', 5, 'Hyla arborea', 1, 140), (50, @g3, '1.0.0.50', 0, 'Hyla arborea', 1, 140)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("g1", Guid.NewGuid)
+            cmd.Parameters.AddWithValue("g2", Guid.NewGuid)
+            cmd.Parameters.AddWithValue("g3", Guid.NewGuid)
+            cmd.ExecuteNonQuery()
+        End Using
+
+        Dim Editor As New clsReferenzEditor(App)
+        Editor.DataBase_SetDataBasePath("Provider=NPGSQL;" & Cs)
+        Dim Table = Editor.Do_CheckNamen(CType(1, clsEnums.eKategorie), 0, 5)
+        Assert.Empty(Table.Rows)
+    End Sub
+
 End Class

@@ -137,4 +137,19 @@ Public Class Part002DatasetTests
         Assert.Equal("tblArten", Table.Name)
         Assert.Contains(Table.Spalten, Function(c) c.Name = "Art_Deutsch")
     End Sub
+
+    ' Job: the master data list of users shows a user's own export right when the user's stored group is none of
+    ' the four groups (here 0): the row took over the group of the user listed before it (the administrator, whose
+    ' group grants export), so it showed the administrator's right.
+    <Fact>
+    Public Sub MasterData_User_UnknownGroupShowsOwnRights()
+        Dim App = Part002DataTests.NewSession()
+        App.User.CreateAdmin(False)
+        Dim U As New clsUser(App) With {.Login = "berg", .UserName = "berg", .UserGroup = clsEnums.eUserGroup.Benutzerverwaltung_0, .Export = False}
+        Dim ErrorText As String = ""
+        Assert.True(U.Store(ErrorText), ErrorText)
+        Dim Rows = New clsMasterData(App, clsEnums.eMasterData.User).Dataset.Tables(0).Rows.Cast(Of DataRow).ToList
+        Assert.True(CBool(Rows.Single(Function(r) r("Login").ToString = "Admin")("Export")))
+        Assert.False(CBool(Rows.Single(Function(r) r("Login").ToString = "berg")("Export")))
+    End Sub
 End Class

@@ -78,4 +78,23 @@ Public Class Part002UiTests
         Assert.Equal("RX", New clsBirdBaseSettings(App).PraefixBeringungHome)
     End Sub
 
+    ' Job: the overlay choice (frmSelectOverlayLayers, filled as the map views fill it) lists each overlay with its
+    ' scale hints; a scale hint cleared in its input box (stored empty) shows the service's own value (CDbl of the
+    ' empty text threw, so the list never opened).
+    <Fact>
+    Public Sub OverlayChoice_ClearedScaleHint_ShowsTheServiceValue()
+        Dim App As New clsApplication
+        Dim Key = "p002overlay_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        App.NetObjects.Registry.Save34uFormSetting("WMS-ScaleHints", Key, "ScaleHintMin", "")
+        Using f As New frmSelectOverlayLayers(App)
+            f.OverlayMaps = New Dictionary(Of String, NORNERIO.Standard.GIS.clsWMSService) From {{Key, New NORNERIO.Standard.GIS.clsWMSService With {.Titel = "Overlay", .Layer = "L1", .ScaleHint_Min = 5000}}}
+            f.OverlayMapsVisible = New Dictionary(Of String, Boolean) From {{Key, True}}
+            f.RefreshData()
+            f.RefreshList()
+            Dim Grid = f.Controls.Find("GridGroupingControl", True).OfType(Of NORNERIO.Standard.Controls.GridGroupingEx).Single
+            Assert.Equal(1, Grid.Table.Records.Count)
+            Assert.Equal(5000.0, CDbl(Grid.Table.Records(0).GetValue("ScaleHintMin")))
+        End Using
+    End Sub
+
 End Class

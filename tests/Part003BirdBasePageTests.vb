@@ -110,4 +110,42 @@ Public Class Part003BirdBasePageTests
         End Try
     End Sub
 
+    ' Job: taking the chosen alias as ring number (alias list menu of the BirdBase page) swaps the alias with the
+    ' ring: the ringing record moves to the alias ring and the alias row then holds the old ring as its alias (the
+    ' alias row was looked up among the records still under the old ring, which had just been moved, so it kept both rings).
+    <Fact>
+    Public Sub BirdBase_SetAliasAsRingnummer_SwapsAliasRow()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Try
+            Main.Show()
+            Dim B As New clsBirdBaseBeobachtung(Main.Application) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345",
+                .ID_Art = 1, .Datum = #5/1/2024#}
+            Assert.NotEqual("", B.AddAlias(New clsBirdBaseRingnummer(Main.Application) With {.Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "67890"}, clsEnums.eAliasTyp.Zusatzring))
+            Assert.True(B.Store(bStoreAlias:=True))
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_BirdBase)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.Forms.BirdBase.ctlBirdBase)(Main.Page)
+            Assert.True(Page.LoadRingnummer("DEW", "X", "12345"))
+            Dim Grid = CType(Page.Controls.Find("GridGroupingControlAlias", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Grid.Table.SelectedRecords.Clear()
+            Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.ToArray)
+            Assert.Equal(1, Grid.Table.SelectedRecords.Count)
+            GetType(NORNERIO.MultiBaseCS.Forms.BirdBase.ctlBirdBase).GetMethod("SetSelectedAliasAsRingnummer", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Page, Nothing)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT Ringnummer, Alias_Ringnummer FROM tblRingnummerAlias", c)
+                    Using r = cmd.ExecuteReader
+                        Assert.True(r.Read)
+                        Assert.Equal("67890", r.GetString(0))
+                        Assert.Equal("12345", r.GetString(1))
+                        Assert.False(r.Read)
+                    End Using
+                End Using
+            End Using
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -122,6 +122,34 @@ Public Class Part005ObservationExportTests
         End Using
     End Sub
 
+    ' Job: menu Export > Webservice, Batlas (local stand-in): a bat with forearm and fifth finger length goes up with both
+    ' measures in its individual's meta (they were written as two objects in a row, no valid JSON, and the upload failed).
+    <Fact>
+    Public Sub BatlasExport_TwoMeasures_ArriveInIndividualMeta()
+        Using Srv As New BatlasServiceStandIn.BatlasServer(8097, New Dictionary(Of String, String) From {{"fm", "geheim"}})
+            Srv.Start()
+            Dim Cs As String = ""
+            Dim App = NewSession(Cs)
+            Dim Exp = NewExport(App, Cs, clsEnums.eExportTypes.REST_Batlas)
+            Dim O As New clsOrt(App, "", False) With {.Ortsbezeichnung = "Kirchturm"}
+            Assert.True(O.Store())
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Gruppe) VALUES (2002, @g, '9.0.0.2002', 'Myotis myotis', 'Großes Mausohr', 4, 69);" &
+                                               "UPDATE tblGeometrie SET xWGS84 = 13.4, yWGS84 = 52.5, MTB = 3446;" &
+                                               "UPDATE tblDaten SET GUID_Ort = @o, Anzahl_Min = 1; UPDATE tblDaten SET ID_Art = 2002, LenUnterarm = 58.5, Len5Finger = 72 WHERE GUID_Daten = @d", c)
+                    cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.Parameters.AddWithValue("o", Guid.Parse(O.GUID_Ort.ToString))
+                    cmd.Parameters.AddWithValue("d", Guid.Parse(Exp.Observations(0).ToString)) : cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Exp.Properties_Export_REST_Batlas.Username = "fm" : Exp.Properties_Export_REST_Batlas.Password = "geheim"
+            Assert.True(Exp.StartExport())
+            Dim Count = Assert.Single(Srv.Counts.Values)
+            Dim Meta = CType(CType(Count("individual"), Dictionary(Of String, Object))("meta"), Dictionary(Of String, Object))
+            Assert.Equal((58.5, 72.0), (Val(CStr(Meta("LenUnterarm"))), Val(CStr(Meta("Len5Finger")))))
+        End Using
+    End Sub
+
     ' Job: places page > export files (MBFiles, places and areas, with timeline entries, as ctlOrteUndGebiete
     ' starts it): a file linked to a timeline entry of the place goes into the .mbfilesx archive with its list.
     ' Also fault: a file loaded from PostgreSQL kept its GUID in the database's text form, so its stored copy was not found.
