@@ -342,6 +342,7 @@ Partial Class frmEditBeobachtung
         ClosePopup()
 
         SchreibeSpaltenanteile()
+        If _App Is Nothing Then Exit Sub
         _App.NetObjects.Controls.SaveFormStatus(Me, _App.Version.AppTitle, cRegistryName)
     End Sub
 
