@@ -292,10 +292,11 @@ Public Class frmEditBrief
         Dim mWbM = AusgewaehlterBaustein
         Dim mContent As String = ""
 
-        ' With no selection the text is cleared but the loaded block stays, so Store can still
-        ' write to it.
+        ' With no selection the text and the loaded block are cleared, so Store writes nothing
+        ' until another block is loaded.
         If mWbM Is Nothing Then
             txtContent.Text = ""
+            _Textbaustein_Loaded = Nothing
         Else
             Select Case ID_Sprache
                 Case BaseClasses.clsEnums.eSprache.German
