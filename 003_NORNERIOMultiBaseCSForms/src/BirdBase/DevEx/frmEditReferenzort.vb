@@ -384,6 +384,7 @@ Public Class frmEditReferenzort
                         End Select
                         ' Results not listed above leave UpdateData unchanged.
                         SetKoordsInt(.xWGS84, .yWGS84)
+                        UpdateData.ID_Toleranz = tmp_Toleranz
                         ReloadDataOrt()
                         Exit Sub
                 End Select
