@@ -618,7 +618,8 @@ Public Class frmSearchRing
             SqlZeilen3.Append(") A ")
             SqlZeilen3.Append("ORDER BY A.Zentrale, A.Ringserie, A.Ringnummer ")
             ds = _App.Database.GetDataset(SqlZeilen3.ToString)
-            If ds Is Nothing OrElse ds.Tables.Count = 0 Then Exit Sub
+            If ds Is Nothing OrElse ds.Tables.Count = 0 Then Me.Cursor = Cursors.Default : Me.UseWaitCursor = False : Exit Sub
+            _LastSearch = eLastSearch.Ringe
 
             With GridGroupingControl
                 .IsUseAlternatingRowColor = _App.Optionen.AppSettings.IsShowGrid2Farbig
@@ -793,7 +794,8 @@ Public Class frmSearchRing
             ' date order. Both halves of the UNION must return the same columns in the same order.
             SqlZeilen3.Append("ORDER BY A.RingnummerText, A.Datum ")
             ds = _App.Database.GetDataset(SqlZeilen3.ToString)
-            If ds Is Nothing OrElse ds.Tables.Count = 0 Then Exit Sub
+            If ds Is Nothing OrElse ds.Tables.Count = 0 Then Me.Cursor = Cursors.Default : Me.UseWaitCursor = False : Exit Sub
+            _LastSearch = eLastSearch.Beobachtungen
 
             With GridGroupingControl
                 .IsUseAlternatingRowColor = _App.Optionen.AppSettings.IsShowGrid2Farbig
