@@ -506,6 +506,7 @@ Public Class frmShowBrief
     Private Sub PrintDocument(ByVal ShowPrintDialog As Boolean)
         If Not SelectedItem.HasValue Then Exit Sub
         If StoreDocumentFile() = False Then Exit Sub
+        RefreshForm()
 
         If ShowPrintDialog Then
             Using oDialog As New PrintDialog
@@ -620,7 +621,6 @@ Public Class frmShowBrief
         Dim sSaveDirectory As String = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
                                                                                   cRegistryName,
                                                                                   "FileDialogSaveRestore_Brief", "")
-        Dim oSaveDialog As New SaveFileDialog
         Dim IsTempFile As Boolean = False
 
         If Not SelectedItem.HasValue Then Exit Sub
@@ -632,18 +632,23 @@ Public Class frmShowBrief
         End If
         If Not File.Exists(sFile) Then Exit Sub
 
-        With oSaveDialog
-            .Filter = "Adobe PDF-Dateien|*.pdf"
-            .FilterIndex = 1
-            .InitialDirectory = sSaveDirectory
-            .DefaultExt = "pdf"
-            .FileName = Path.GetFileName(sFile)
-            .Title = "Speichern unter"
-            .CheckPathExists = True
-            If .ShowDialog(Me) <> DialogResult.OK Then Exit Sub
-            sTargetFileName = .FileName
-            If sTargetFileName = "" Then Exit Sub
-        End With
+        Using oSaveDialog As New SaveFileDialog
+            With oSaveDialog
+                .Filter = "Adobe PDF-Dateien|*.pdf"
+                .FilterIndex = 1
+                .InitialDirectory = sSaveDirectory
+                .DefaultExt = "pdf"
+                .FileName = Path.GetFileName(sFile)
+                .Title = "Speichern unter"
+                .CheckPathExists = True
+                If .ShowDialog(Me) <> DialogResult.OK Then
+                    If IsTempFile Then Standard.Components.clsGlobalFunctions.TryDelete(sFile)
+                    Exit Sub
+                End If
+                sTargetFileName = .FileName
+                If sTargetFileName = "" Then Exit Sub
+            End With
+        End Using
 
         If sTargetFileName.Trim = "" Then Exit Sub
         If sFile.Trim = "" Then Exit Sub
