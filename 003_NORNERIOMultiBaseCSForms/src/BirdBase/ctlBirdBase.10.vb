@@ -348,8 +348,10 @@ Namespace BirdBase
 			' 600 stored gets a distance of 400. Reapplying them on every resize keeps the
 			' right-hand panels at their saved width. Before _App is set no settings can be read,
 			' so resizing leaves the splitters alone.
-			SplitterEingabeLeft.SplitterDistance = SplitterEingabeLeft.Width - _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "SplitterEingabeLeft", 600)
-			SplitterEingabeRight.SplitterDistance = SplitterEingabeRight.Width - _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "SplitterEingabeRight", 300)
+			Dim iMaxLeft As Integer = SplitterEingabeLeft.Width - SplitterEingabeLeft.Panel2MinSize - SplitterEingabeLeft.SplitterWidth
+			If iMaxLeft >= SplitterEingabeLeft.Panel1MinSize Then SplitterEingabeLeft.SplitterDistance = Math.Max(SplitterEingabeLeft.Panel1MinSize, Math.Min(iMaxLeft, CInt(SplitterEingabeLeft.Width - _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "SplitterEingabeLeft", 600))))
+			Dim iMaxRight As Integer = SplitterEingabeRight.Width - SplitterEingabeRight.Panel2MinSize - SplitterEingabeRight.SplitterWidth
+			If iMaxRight >= SplitterEingabeRight.Panel1MinSize Then SplitterEingabeRight.SplitterDistance = Math.Max(SplitterEingabeRight.Panel1MinSize, Math.Min(iMaxRight, CInt(SplitterEingabeRight.Width - _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "SplitterEingabeRight", 300))))
 		End Sub
 
 		Private Sub txtAlter_GotFocusEx(ByVal Sender As Object) Handles txtAlter.GotFocusEx, txtArt.GotFocusEx, txtBemerkung.GotFocusEx, txtBeringer.GotFocusEx, txtBStatus1.GotFocusEx, txtBStatus2.GotFocusEx, txtBStatus3.GotFocusEx, txtBStatus4.GotFocusEx, txtDatum.GotFocusEx, txtFett.GotFocusEx, txtFluegellaenge.GotFocusEx, txtGenauigkeitDatum.GotFocusEx, txtGeschlecht.GotFocusEx, txtGewicht.GotFocusEx, txtHerkunft.GotFocusEx, txtKoordinaten.GotFocusEx, txtMuskel.GotFocusEx, txtOrt.GotFocusEx, txtOrtsbezeichnung.GotFocusEx, txtQualitaet.GotFocusEx, txtRichtungskorrektur.GotFocusEx, txtRingnummer.GotFocusEx, txtSonderkennzeichen.GotFocusEx, txtSonderkennzeichenArt.GotFocusEx, txtSonderkennzeichenInhalt.GotFocusEx, txtTeilfederlaenge.GotFocusEx, txtToleranz.GotFocusEx, txtWirtsvogel.GotFocusEx
