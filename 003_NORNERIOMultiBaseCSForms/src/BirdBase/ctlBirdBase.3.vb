@@ -331,6 +331,7 @@ Namespace BirdBase
                 ' attached after this block.
                 .TableControl.HScrollBar.Enabled = False
             End With
+            RemoveHandler GridGroupingControlAlias.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth_Alias
             AddHandler GridGroupingControlAlias.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth_Alias
 
             With GridGroupingControlVerweise
@@ -357,6 +358,7 @@ Namespace BirdBase
                 .ColumnCaptions_Set("RingnummerText", "Ringnummer")
                 .TableControl.HScrollBar.Enabled = False
             End With
+            RemoveHandler GridGroupingControlVerweise.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth_Verweise
             AddHandler GridGroupingControlVerweise.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth_Verweise
 
             CtlBirdBaseDetails.GMap_StatusBarVisible = False
