@@ -293,6 +293,7 @@ Partial Public Class ctlBirdBase
                 Case 200027
                     ' The copy commands 200026 to 200029 read only the first selected record.
                     ' Because the clipboard is cleared first, a blank value leaves it empty.
+                    If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                     Clipboard.Clear()
                     s = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData("GUID_Daten").ToString)
                     If s.Trim = "" Then Exit Sub
@@ -300,6 +301,7 @@ Partial Public Class ctlBirdBase
                     Clipboard.SetText(clsGlobalFunctions.NZ(s, ""))
 
                 Case 200028
+                    If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                     Clipboard.Clear()
                     s = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData("GUID_Beobachter").ToString)
                     If s.Trim = "" Then Exit Sub
@@ -307,6 +309,7 @@ Partial Public Class ctlBirdBase
                     Clipboard.SetText(clsGlobalFunctions.NZ(s, ""))
 
                 Case 200029
+                    If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                     Clipboard.Clear()
                     s = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData("GUID_Ort").ToString)
                     If s.Trim = "" Then Exit Sub
@@ -314,6 +317,7 @@ Partial Public Class ctlBirdBase
                     Clipboard.SetText(clsGlobalFunctions.NZ(s, ""))
 
                 Case 200026
+                    If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                     Clipboard.Clear()
                     ' Aktenzeichen is copied as trimmed text and is not passed through
                     ' FormatGUID_Std.
