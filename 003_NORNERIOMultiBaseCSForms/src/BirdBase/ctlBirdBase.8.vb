@@ -257,8 +257,9 @@ Namespace BirdBase
                 .IsShowHeader = True
             End With
 
-            If Not frmZuweisung.ShowDialog(Me) = DialogResult.OK Then Return
+            If Not frmZuweisung.ShowDialog(Me) = DialogResult.OK Then frmZuweisung.Dispose() : Return
             EuringLine = frmZuweisung.Value
+            frmZuweisung.Dispose()
             If EuringLine.Trim = "" Then Return
 
             ' A code that cannot be parsed gives Nothing and stops with a warning before any edit
@@ -639,6 +640,7 @@ Namespace BirdBase
                 .GUID_Daten = GUID_Daten
             End With
             frmAddBrief.ShowDialog(Me)
+            frmAddBrief.Dispose()
 
             ErrorInfo = "40"
             ' The grid is reloaded whatever the dialog result, so a letter that was stored shows
