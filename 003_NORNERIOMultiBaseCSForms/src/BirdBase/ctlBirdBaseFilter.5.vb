@@ -362,7 +362,7 @@ Namespace BirdBase
 						e.Handled = True
 					End If
 					If sender Is txtZentrale Then
-						txtBeringer.Value = System.Guid.Empty.ToString
+						txtZentrale.Value = System.Guid.Empty.ToString
 						e.Handled = True
 					End If
 					If sender Is txtSonderkennzeichenArt Then
