@@ -189,6 +189,7 @@ Public Class frmCreateBeobachtung
         Dim strLastRingserie As String
         Dim intLastRingnummer As Integer
         Dim intCounter As Integer
+        Dim strInitRingnummer As String
 
         ' While this flag is set, the ValueChanged handlers do nothing. This is why the centre is
         ' set here first and FillRingserien is then called directly.
@@ -287,6 +288,7 @@ Public Class frmCreateBeobachtung
 
         txtRingserie.Value = Init_GUID_Ringserie
         txtRingnummer.Value = Init_Ringnummer
+        strInitRingnummer = Init_Ringnummer
 
         ' The initial values are cleared once applied, so a later showing of the same instance
         ' does not reapply them.
@@ -295,6 +297,7 @@ Public Class frmCreateBeobachtung
         Init_Ringnummer = ""
 
         RefreshButtons()
+        If strInitRingnummer <> "" AndAlso Not txtRingnummer.IsReadOnly Then txtRingnummer.Value = strInitRingnummer
 
         _IsLoading = False
     End Sub
