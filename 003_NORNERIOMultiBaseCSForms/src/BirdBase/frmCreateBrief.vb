@@ -984,6 +984,7 @@ Public Class frmCreateBrief
 
         'Dialog erzeugen
         Dialog = New frmShowBrief(_App)
+        Try
         ' The first = is an assignment and the second a comparison, so e-mail is allowed only
         ' while chkUseBrief is unchecked.
         Dialog.IsAllowEMail = chkUseBrief.Checked = False
@@ -1190,6 +1191,9 @@ Public Class frmCreateBrief
                     FillData(, ID_Brieftyp_Selected)
                 End If
         End Select
+        Finally
+            Dialog.Dispose()
+        End Try
     End Sub
 
 
