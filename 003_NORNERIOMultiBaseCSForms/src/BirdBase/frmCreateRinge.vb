@@ -170,7 +170,7 @@ Public Class frmCreateRinge
             End If
         End If
 
-        If CType(txtRingmaterial.Value, Integer) < 1 Then
+        If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtRingmaterial.Value) OrElse CType(txtRingmaterial.Value, Integer) < 1 Then
             MessageBox.Show("Bitte wählen Sie ein Ringmaterial aus.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
