@@ -126,7 +126,7 @@ Public Class frmCreateRingliste
                 .Text = _App.Version.AppTitle
                 .Icon = _App.NetObjects.RessourcenFiles.GetIcon(eIcons16.document_pdf)
                 .ShowIcon = True
-                .Show(Me)
+                .Show()
                 .LoadDocument(doc)
             End With
         End If
