@@ -124,6 +124,7 @@ Partial Public Class frmEditBeobachtung
 
             If .ShowDialog(Me) = DialogResult.OK Then strCodes = .Value
         End With
+        frmCodes.Dispose()
         frmCodes = Nothing
 
         ' A cancelled dialog or blank input changes nothing.
@@ -268,6 +269,7 @@ Partial Public Class frmEditBeobachtung
         Dim r As DataRow = Nothing
         Dim dblXWGS84, dblYWGS84 As Double
         Dim sbOrtsbeschreibung As New System.Text.StringBuilder
+        Dim blnDelete As Boolean = False
         Dim strValue As String = ""
         Dim lng_ID As Integer = 0
 
@@ -301,6 +303,7 @@ Partial Public Class frmEditBeobachtung
 
                 If .ShowDialog(Me) = DialogResult.OK Then strGUID_Meldung = .Value
             End With
+            frmGUID.Dispose()
             frmGUID = Nothing
 
             ' Tabs and line breaks that come with pasted text are stripped so IsGUID can accept
@@ -320,26 +323,16 @@ Partial Public Class frmEditBeobachtung
         Select Case _App.NetObjects.Functions.GetStatus_Daten(strGUID_Meldung, _App)
             Case eDataStatus.InTable ' Daten in der Datenbank vorhanden
                 If MessageBox.Show("Diese Meldung ist bereits in der Datenbank vorhanden." & vbCrLf & vbCrLf & "Möchten Sie den bestehenden Datensatz ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                    ' The existing record is deleted before the server is asked below, so if the
-                    ' download then finds nothing, the old record stays deleted.
-                    With New BaseClasses.clsBeobachtung(_App, strGUID_Meldung)
-                        If .Delete(False) = False Then
-                            MessageBox.Show("Die Beobachtung konnte nicht gelöscht werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
-                        End If
-                    End With
+                    ' The existing record is deleted only after the server has returned the
+                    ' report below.
+                    blnDelete = True
                 Else
                     Exit Sub
                 End If
 
             Case eDataStatus.InTrash
                 If MessageBox.Show("Diese Meldung ist bereits in der Datenbank (Papierkorb) vorhanden." & vbCrLf & vbCrLf & "Möchten Sie den bestehenden Datensatz ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                    With New BaseClasses.clsBeobachtung(_App, strGUID_Meldung)
-                        If .Delete(False) = False Then
-                            MessageBox.Show("Die Beobachtung konnte nicht gelöscht werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
-                        End If
-                    End With
+                    blnDelete = True
                 Else
                     Exit Sub
                 End If
@@ -368,6 +361,15 @@ Partial Public Class frmEditBeobachtung
         If ds.Tables(0).Rows.Count = 0 Then
             MessageBox.Show("Es konnten keine passenden Daten auf dem Server gefunden werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
+        End If
+
+        If blnDelete = True Then
+            With New BaseClasses.clsBeobachtung(_App, strGUID_Meldung)
+                If .Delete(False) = False Then
+                    MessageBox.Show("Die Beobachtung konnte nicht gelöscht werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                End If
+            End With
         End If
 
         ' Only the first returned row is imported.
