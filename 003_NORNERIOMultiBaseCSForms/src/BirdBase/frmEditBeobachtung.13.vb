@@ -370,6 +370,7 @@ Partial Public Class frmEditBeobachtung
 
                     Me.DialogResult = DialogResult.OK
                     Me.Close()
+                    Exit Sub
 
                 End If
 
