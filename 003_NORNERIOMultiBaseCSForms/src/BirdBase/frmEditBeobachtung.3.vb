@@ -302,6 +302,12 @@ Namespace BirdBase
             txtFundursacheW.DataTable = Nothing
             txtFundzustandW.DataTable = Nothing
             txtQualitaetW.DataTable = Nothing
+            txtBStatus1B.DataTable = Nothing
+            txtBrutstatusB.DataTable = Nothing
+            txtBStatus3B.DataTable = Nothing
+            txtBStatus4B.DataTable = Nothing
+            txtQualitaetB.DataTable = Nothing
+            txtVerifikationRingnummer.DataTable = Nothing
             txtSonderkennzeichenArt.DataTable = Nothing
             txtSonderkennzeichenInhalt.DataTable = Nothing
             txtBearbeitungsstatus.DataTable = Nothing
