@@ -151,10 +151,17 @@ Namespace BirdBase
                             sHeaderTextAllgemein.Append("sekundengenau")
                         Else
                             _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(Valid_Ort.yWGS84, 0, 0, nDummy, 0)
-                            If sHeaderTextOrt.Length > 0 Then sHeaderTextOrt.Append(System.Environment.NewLine)
-                            sHeaderTextOrt.Append("Der angegebene Ort ist sekundengenau.")
-                            If sHeaderTextAllgemein.Length > 0 Then sHeaderTextAllgemein.Append(", ")
-                            sHeaderTextAllgemein.Append("sekundengenau")
+                            If Not nDummy = 0 Then
+                                If sHeaderTextOrt.Length > 0 Then sHeaderTextOrt.Append(System.Environment.NewLine)
+                                sHeaderTextOrt.Append("Der angegebene Ort ist sekundengenau.")
+                                If sHeaderTextAllgemein.Length > 0 Then sHeaderTextAllgemein.Append(", ")
+                                sHeaderTextAllgemein.Append("sekundengenau")
+                            Else
+                                If sHeaderTextOrt.Length > 0 Then sHeaderTextOrt.Append(System.Environment.NewLine)
+                                sHeaderTextOrt.Append("Der angegebene Ort ist minutengenau.")
+                                If sHeaderTextAllgemein.Length > 0 Then sHeaderTextAllgemein.Append(", ")
+                                sHeaderTextAllgemein.Append("minutengenau")
+                            End If
                         End If
                 End Select
                 ' Assigned even when nothing was appended; the tooltip then becomes empty and the
