@@ -531,7 +531,7 @@ Partial Public Class frmEditBeobachtung
     ''' </summary>
     Private Sub ShowDatePicker()
 
-        Dim frm As New frmDatePicker
+        Using frm As New frmDatePicker
 
         ' txtDatum.Location is treated as a point in Header_Allgemein's coordinates. The picker is
         ' then shifted right by the label width and down by the field height plus 25. Example:
@@ -554,11 +554,12 @@ Partial Public Class frmEditBeobachtung
             End If
 
         End With
+        End Using
     End Sub
 
     Private Sub ShowDatePickerWiedervorlage()
 
-        Dim frm As New frmDatePicker
+        Using frm As New frmDatePicker
 
         Dim Punkt As System.Drawing.Point = Header_Bemerkung.PointToScreen(txtDatumWiedervorlage.Location)
         Punkt.Offset(txtDatumWiedervorlage.LabelWidth, txtDatumWiedervorlage.Height + 25)
@@ -581,6 +582,7 @@ Partial Public Class frmEditBeobachtung
             End If
 
         End With
+        End Using
 
     End Sub
 
