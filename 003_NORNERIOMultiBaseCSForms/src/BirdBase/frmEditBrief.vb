@@ -246,6 +246,7 @@ Public Class frmEditBrief
 
         If lstItems.SelectedItem Is Nothing Then
             txtContent.Text = ""
+            _Textbaustein_Loaded = Nothing
         Else
             If TypeOf lstItems.SelectedItem.tag Is BaseClasses.clsTextbaustein Then
                 nTextbaustein = DirectCast(lstItems.SelectedItem.tag, BaseClasses.clsTextbaustein)
