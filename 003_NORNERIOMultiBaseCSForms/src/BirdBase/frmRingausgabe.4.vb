@@ -297,6 +297,7 @@ Partial Public Class frmRingausgabe
         ' the ringer grid.
         FillGridZentrale(True)
         FillGridBeringer(True)
+        RefreshButtons()
 
     End Sub
 
@@ -320,6 +321,7 @@ Partial Public Class frmRingausgabe
         CreateAndInsertRingliste(frm, GUID_Beobachter, False)
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Public Sub CreateRinglisten()
@@ -339,6 +341,7 @@ Partial Public Class frmRingausgabe
 
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub frmEditRingbestand_Shown(sender As Object, e As EventArgs) Handles Me.Shown
