@@ -271,7 +271,7 @@ Partial Public Class frmRingausgabe
         Dim RegistryType As String = ""
         Dim sFilter As String = ""
 
-        sFilter = SimpleFilterBarZentrale.FilterText
+        sFilter = SimpleFilterBarBeringer.FilterText
 
         If clsGlobalFunctions.GUID_Empty(GUID_Ringserie) Then
 
@@ -340,7 +340,7 @@ Partial Public Class frmRingausgabe
 
                 RefreshPropertiesBeringer()
 
-                SimpleFilterBarZentrale.FilterText = sFilter
+                SimpleFilterBarBeringer.FilterText = sFilter
 
                 RefreshButtons()
 
