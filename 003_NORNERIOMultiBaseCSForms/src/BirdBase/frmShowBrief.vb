@@ -307,9 +307,16 @@ Public Class frmShowBrief
             SelectedItem.Value.PDF_MemoryStream.Position = 0
             PdfViewer.LoadDocument(SelectedItem.Value.PDF_MemoryStream)
         Else
-            ' If neither a stream nor an existing Brief file is present, nothing is loaded and the
-            ' viewer keeps the previous document.
-            If (SelectedItem.Value.Brief IsNot Nothing) Then If (System.IO.File.Exists(SelectedItem.Value.Brief.FilePath)) Then PdfViewer.LoadDocument(SelectedItem.Value.Brief.FilePath)
+            ' Without an existing Brief file the Base64 data is loaded through a stream kept in the
+            ' list; if that is empty too, the viewer keeps the previous document.
+            If (SelectedItem.Value.Brief IsNot Nothing) AndAlso (System.IO.File.Exists(SelectedItem.Value.Brief.FilePath)) Then
+                PdfViewer.LoadDocument(SelectedItem.Value.Brief.FilePath)
+            ElseIf (SelectedItem.Value.PDF_Base64.Trim <> "") Then
+                Dim oDocument As udtDocument = SelectedItem.Value
+                oDocument.PDF_MemoryStream = New System.IO.MemoryStream(Convert.FromBase64String(oDocument.PDF_Base64))
+                _Documents(_SelectedItemIndex) = oDocument
+                PdfViewer.LoadDocument(oDocument.PDF_MemoryStream)
+            End If
         End If
         '
         'MailMenus aktivieren:
@@ -581,7 +588,6 @@ Public Class frmShowBrief
         Dim sFilePath As String = ""
         Dim sFilePath_Target As String = ""
         Dim InitialDirectory As String = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "FileDialogSaveRestore_Brief", "")
-        Dim oDialog As SaveFileDialog = New SaveFileDialog
         Dim bIsTempFile As Boolean = False
         '
         If (SelectedItem Is Nothing) Then Exit Sub
@@ -596,6 +602,8 @@ Public Class frmShowBrief
         End If
         If (System.IO.File.Exists(sFilePath) = False) Then Exit Sub
         '
+        Using oDialog As SaveFileDialog = New SaveFileDialog
+        Try
         With oDialog
             .Filter = "Adobe PDF-Dateien|*.pdf"
             .FilterIndex = 1
@@ -617,8 +625,11 @@ Public Class frmShowBrief
         If (System.IO.File.Exists(sFilePath_Target) = False) Then
             MessageBox.Show("Das Speichern des Briefes war nicht erfolgreich.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
+        Finally
         'Temporäre Datei löschen:
         If (bIsTempFile = True) Then NORNERIO.Standard.Components.clsGlobalFunctions.TryDelete(sFilePath)
+        End Try
+        End Using
         '
     End Sub
 
