@@ -123,7 +123,12 @@ Partial Public Class ctlFFHAnalysis
         ' succeeds for a newly written file. If the delete did not take effect, the export stops
         ' without a message.
         If IO.File.Exists(FileName) Then
-            IO.File.Delete(FileName)
+            Try
+                IO.File.Delete(FileName)
+            Catch ex As IO.IOException
+                clsTaskDialog.ZeigeMeldung(Nothing, "Auswertung nicht exportiert", "Die Auswertung konnte nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                Return
+            End Try
             If IO.File.Exists(FileName) Then Return
         End If
         If TypeOf GridControl.DataSource Is DataTable Then
@@ -216,7 +221,7 @@ Partial Public Class ctlFFHAnalysis
                 .Title = "Daten speichern"
                 .CheckPathExists = True
                 .RestoreDirectory = True
-                .DefaultExt = "*.xls"
+                .DefaultExt = "*.pdf"
                 If .ShowDialog(Me) <> DialogResult.OK Then
                     Return
                 Else
@@ -227,7 +232,12 @@ Partial Public Class ctlFFHAnalysis
             regSettings.Save34uAppSetting(_App.Version.AppTitle, "LastFFHAnalysisExportPDFFile", FileName)
         End If
         If IO.File.Exists(FileName) Then
-            IO.File.Delete(FileName)
+            Try
+                IO.File.Delete(FileName)
+            Catch ex As IO.IOException
+                clsTaskDialog.ZeigeMeldung(Nothing, "Auswertung nicht exportiert", "Die Auswertung konnte nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                Return
+            End Try
             If IO.File.Exists(FileName) Then Return
         End If
 
