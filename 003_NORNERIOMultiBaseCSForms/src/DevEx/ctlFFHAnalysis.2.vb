@@ -537,7 +537,10 @@ Namespace DevEx
 
             oDataset = _App.Database.GetDataset(sSQL.ToString)
             ' With no result the grid keeps its previous content.
-            If oDataset Is Nothing Then Exit Sub
+            If oDataset Is Nothing Then
+                GridControl.EndUpdate(True)
+                Exit Sub
+            End If
 
             For Each oRow As DataRow In oDataset.Tables(0).Rows
                 ' A null group counts as 0, which gives "Zusatzinformationen". Values other than 0
