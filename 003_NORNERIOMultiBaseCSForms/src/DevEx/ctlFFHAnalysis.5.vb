@@ -88,6 +88,8 @@ Namespace DevEx
 
             ' Excluded sites are skipped entirely and add no transitions.
             For Each strGUIDOrt As String In Orte
+                ProgressBar.Position = ProgressBar.Position + (EndJahr - StartJahr + 1) * ProgressBar.Properties.Step
+                ProgressBar.Refresh()
                 If IsUGAusgeschlossen(strGUIDOrt) Then Continue For
 
                 intCount = intCount + 1
@@ -411,8 +413,8 @@ Namespace DevEx
 
                 ' The best rating is the lowest non-zero Bewertung_Total over all years of the
                 ' period, e.g. yearly values 2, 0, 3 give 2; with no rating at all intStandard
-                ' stays 0 and the site falls into the "Ohne Angabe" bucket. SortedList.Add below
-                ' throws if two sites with the same trimmed name land in the same bucket.
+                ' stays 0 and the site falls into the "Ohne Angabe" bucket. Two sites with the same
+                ' trimmed name in the same bucket are listed once by name.
                 For w As Integer = intStartJahr To intEndJahr
                     ' KBS abrufen
                     objKBS = objOrt.get_Standardbewertung(w, eKBSGruppe.GesamtBewertung)
@@ -427,7 +429,7 @@ Namespace DevEx
                 Next
 
                 ' Hinzufügen
-                spsStandard(intStandard).Add(objOrt.Ort.Ortsbezeichnung.Trim, objOrt.Ort.Ortsbezeichnung.Trim)
+                spsStandard(intStandard)(objOrt.Ort.Ortsbezeichnung.Trim) = objOrt.Ort.Ortsbezeichnung.Trim
                 ' Totals count only sites that passed every filter, so percentages refer to the
                 ' filtered set.
                 intUGAnzahl(intStandard) += 1
