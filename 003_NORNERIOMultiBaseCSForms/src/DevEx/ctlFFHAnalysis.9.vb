@@ -405,6 +405,7 @@ Namespace DevEx
             If _App.Database.OLEDBConnection Is Nothing Then Exit Sub
             If EingabenGueltig(eFFHAnalysisTool.Datenqualitaet, Nothing) = False Then Exit Sub
 
+            Me.Analysis_Start()
             Me.SankeyDiagramControl.Visible = False
             Me.GridControl.Visible = True
 
@@ -683,7 +684,11 @@ Namespace DevEx
             ' the new image. If the delete leaves the file in place, the export is abandoned
             ' without a message.
             If System.IO.File.Exists(FileName) = True Then
-                System.IO.File.Delete(FileName)
+                Try
+                    System.IO.File.Delete(FileName)
+                Catch ex As System.IO.IOException
+                    Exit Sub
+                End Try
                 If System.IO.File.Exists(FileName) = True Then Exit Sub
             End If
 
