@@ -60,7 +60,11 @@ Partial Public Class ctlFFHAnalysisLRT
         ' Delete any old file first so that the existence check after the export reflects only
         ' this run. If the delete leaves the file in place, stop without a message.
         If IO.File.Exists(FileName) Then
-            IO.File.Delete(FileName)
+            Try
+                IO.File.Delete(FileName)
+            Catch ex As IOException
+                Exit Sub
+            End Try
             If IO.File.Exists(FileName) Then Exit Sub
         End If
 
@@ -109,7 +113,7 @@ Partial Public Class ctlFFHAnalysisLRT
                 .Title = "Daten speichern"
                 .CheckPathExists = True
                 .RestoreDirectory = True
-                .DefaultExt = "*.xls"
+                .DefaultExt = "*.pdf"
 
                 Select Case .ShowDialog(Me)
                     Case DialogResult.OK
@@ -124,7 +128,11 @@ Partial Public Class ctlFFHAnalysisLRT
         End If
 
         If IO.File.Exists(FileName) Then
-            File.Delete(FileName)
+            Try
+                File.Delete(FileName)
+            Catch ex As IOException
+                Exit Sub
+            End Try
             If IO.File.Exists(FileName) Then Exit Sub
         End If
 
