@@ -270,7 +270,11 @@ Partial Public Class ctlFFHAnalysisLRT
 
         Dim oPKs As DataSet = _App.Database.GetDataset(sbSQL.ToString)
 
-        If oPKs Is Nothing Then Exit Sub
+        If oPKs Is Nothing Then
+            GridControl.EndUpdate(True)
+            Analysis_Stop()
+            Exit Sub
+        End If
 
         For Each oRow As DataRow In oPKs.Tables(0).Rows
 
