@@ -54,7 +54,10 @@ Namespace DevEx
                 lstPeriods.Add(Period)
             Next lngJahr
             ' Fewer than two periods give no transition to draw.
-            If lstPeriods.Count < 2 Then Return
+            If lstPeriods.Count < 2 Then
+                Call Analysis_Stop()
+                Return
+            End If
             With ProgressBar
                 .Position = 0
                 .Properties.Step = 1
@@ -270,10 +273,10 @@ Namespace DevEx
                         End If
                     End If
                 Next
-                ' The arrays are indexed by rating, so only values 0 to 3 fit. SortedList.Add
-                ' throws on a duplicate key, so two sites with the same trimmed name cannot both
-                ' be listed.
-                oReportAnzahlLRTs(intBewertungLRT_Total).Add(oFFHUG.Ort.Ortsbezeichnung.Trim, oFFHUG.Ort.Ortsbezeichnung.Trim)
+                ' The arrays are indexed by rating, so only values 0 to 3 fit. A name already
+                ' listed is not added again, so two sites with the same trimmed name are listed
+                ' once.
+                If oReportAnzahlLRTs(intBewertungLRT_Total).ContainsKey(oFFHUG.Ort.Ortsbezeichnung.Trim) = False Then oReportAnzahlLRTs(intBewertungLRT_Total).Add(oFFHUG.Ort.Ortsbezeichnung.Trim, oFFHUG.Ort.Ortsbezeichnung.Trim)
                 intAnzahlLRTs(intBewertungLRT_Total) = intAnzahlLRTs(intBewertungLRT_Total) + 1
                 '---- LRT Fläche
 
