@@ -213,6 +213,8 @@ Partial Public Class ctlFFHAnalysisLRT
         If _App.Database.OLEDBConnection Is Nothing Then Return
         If Not EingabenGueltig(eFFHLRTAnalysisTool.Auswertung, Nothing) Then Return
 
+        Analysis_Start()
+
         GridControl.Visible = True
         SankeyDiagramControl.Visible = False
         Refresh()
@@ -445,7 +447,11 @@ Partial Public Class ctlFFHAnalysisLRT
         ' An existing file is removed first. If it is still there afterwards, the export stops
         ' without a message.
         If File.Exists(FileName) = True Then
-            File.Delete(FileName)
+            Try
+                File.Delete(FileName)
+            Catch ex As IOException
+                Exit Sub
+            End Try
             If File.Exists(FileName) = True Then Exit Sub
         End If
 
