@@ -455,6 +455,7 @@ Public Class ctlFFHMonitoringArten
             .GUID_Datenbankherkunft = "{51E6A9E7-2EA6-4BF1-B10A-1EF7900C5AD4}"
             .GUID_Beobachter = FfH_Selector.GUID_Beobachter
             .IsNegativnachweis = False
+            .IsNichtKartiert = False
 
             .ShowDialog(Me)
         End With
@@ -581,9 +582,9 @@ Public Class ctlFFHMonitoringArten
 
         FfH_Bewertungen.Store(True)
 
-        ' The type check runs on the assessed place (possibly a sub-area). The ID lookup and the
-        ' export itself use the investigation area GUID_Ort_UG.
-        If Not _App.NetObjects.Functions.Ortstyp_Contains(FfH_Bewertungen.GUID_Ort, _App, (12).ToString) Then
+        ' The type check, the ID lookup and the export itself use the investigation area
+        ' GUID_Ort_UG.
+        If Not _App.NetObjects.Functions.Ortstyp_Contains(FfH_Bewertungen.GUID_Ort_UG, _App, (12).ToString) Then
             _App.ShowMsgBox_Error("Kein FFH-Untersuchungsgebiet", "Der ausgewählte Ort ist kein FFH-Monitoring Untersuchungsgebiet.")
             Exit Sub
         End If
