@@ -464,7 +464,7 @@ Public Class ctlFFHMonitoringLRT
 
         FFHLRT_Bewertungen.Store()
 
-        If Not _App.NetObjects.Functions.Ortstyp_Contains(FFHLRT_Bewertungen.GUID_Ort, _App, CInt(eOrttypen.FFH_UG).ToString) Then
+        If Not _App.NetObjects.Functions.Ortstyp_Contains(FFHLRT_Bewertungen.GUID_Ort_UG, _App, CInt(eOrttypen.FFH_UG).ToString) Then
             _App.ShowMsgBox_Error("Kein FFH-Untersuchungsgebiet", "Der ausgewählte Ort ist kein FFH-Monitoring Untersuchungsgebiet.")
             Exit Sub
         End If
