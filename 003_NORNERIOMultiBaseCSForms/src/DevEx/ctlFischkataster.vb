@@ -1183,6 +1183,7 @@ Public Class ctlFischkataster
         _SearchDataTable = Nothing
 
         Fischkataster.Dispose()
+        MyBase.Dispose()
     End Sub
 
     ''' <summary>
