@@ -298,6 +298,7 @@ Public Class ctlGruppe
 
         ' Clears the cached place dialog so the next EditOrt or SaveOrt constructs it with the
         ' current _App.
+        _EditOrt?.Dispose()
         _EditOrt = Nothing
 
         _IsInit = True
@@ -548,16 +549,15 @@ Public Class ctlGruppe
     End Sub
 
     ''' <summary>
-    ''' GroupStored is raised here only when the details pane exists, so without the pane a store
-    ''' gives no GroupStored from this handler. With no changes, AdditionalFields_Store is still
-    ''' called, with True.
+    ''' With changes GroupStored is raised, also when the details pane does not exist. With no
+    ''' changes, AdditionalFields_Store is still called, with True.
     ''' </summary>
     Private Sub Beobachtung_Stored(HasChanges As Boolean) Handles Gruppenbeobachtung.Stored
         If HasChanges Then
             If Not _Daten_Details Is Nothing Then
                 _Daten_Details.AdditionalFields_Store()
-                RaiseEvent GroupStored()
             End If
+            RaiseEvent GroupStored()
         Else
             If Not _Daten_Details Is Nothing Then
                 _Daten_Details.AdditionalFields_Store(True)
