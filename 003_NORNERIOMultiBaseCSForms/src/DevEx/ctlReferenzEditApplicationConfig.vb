@@ -568,7 +568,7 @@ Public Class ctlReferenzEditApplicationConfig
             .Title = "Anwendungskonfiguration exportieren"
             .CheckPathExists = True
             .RestoreDirectory = True
-            .DefaultExt = "*.xml"
+            .DefaultExt = "xlsx"
             If Not .ShowDialog(Me) = DialogResult.OK Then Exit Sub
             sFileName = .FileName
             If sFileName = "" Then Exit Sub
