@@ -658,8 +658,17 @@ Public Class ctlReferenzEditArtAllgemein
         ' Den Rest kurz abwarten lassen, damit das Menü sicher geschlossen wird...
         System.Windows.Forms.Application.DoEvents()
 
-        ' Runde erst einmal alle Daten speichern
-        Store()
+        ' Runde erst einmal alle Daten speichern; nur das Veröffentlichen braucht den Erfolg
+        If Not Store() AndAlso CType(vTag, Integer) < cCMenu_CancelAll Then
+            clsTaskDialog.ZeigeMeldung(Nothing,
+                                       "Daten nicht gespeichert",
+                                       "Die Daten konnten nicht gespeichert werden.",
+                                       _App.Version.AppTitle,
+                                       MessageBoxButtons.OK,
+                                       MessageBoxIcon.Warning,
+                                       MessageBoxDefaultButton.Button1)
+            Exit Sub
+        End If
 
         ' IDs 1001 to 1004 publish and 2001 to 2004 discard. The three flags select species data,
         ' descriptions and details, in that order.
