@@ -401,7 +401,7 @@ Namespace DevEx
                 If ArtNode.ID_Art < 0 Then
                     clsTaskDialog.ZeigeMeldung(Nothing, "Art noch nicht veröffentlicht", "Die Änderungen können erst veröffentlicht werden, wenn die betreffende Art veröffentlicht wurde.",
                                                _App.Version.AppTitle,
-                                               Windows.Forms.MessageBoxButtons.YesNo,
+                                               Windows.Forms.MessageBoxButtons.OK,
                                                Windows.Forms.MessageBoxIcon.Exclamation,
                                                Windows.Forms.MessageBoxDefaultButton.Button1)
                     Exit Sub
@@ -417,9 +417,9 @@ Namespace DevEx
 
                 ' Do_SetList must run first, because List_Table is read on the next line.
                 ReferenzEditor.Do_SetList(clsTables.eTables.MTB_Arten_Images, 0, 0)
-                ' The filter holds only ID_Art and ID_ImageType, so pending changes of this type
-                ' are sent for every federal state, not just ID_Bundesland.
-                AL_SyncID = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & ID_ImageType)
+                ' The filter holds ID_Art and ID_ImageType, and for the map types also
+                ' ID_Bundesland, so only pending changes of the federal state shown are sent.
+                AL_SyncID = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & ID_ImageType & If(IsAllowMultiImages, "", " AND ID_Bundesland=" & CInt(ID_Bundesland)))
                 For iX = 0 To AL_SyncID.Count - 1
                     SyncID.Add(AL_SyncID(iX))
                 Next
@@ -450,7 +450,7 @@ Namespace DevEx
                 If ArtNode.ID_Art < 0 Then
                     clsTaskDialog.ZeigeMeldung(Nothing, "Art noch nicht veröffentlicht", "Die Änderungen können erst zurückgesetzt werden, wenn die betreffende Art veröffentlicht wurde.",
                                                _App.Version.AppTitle,
-                                               Windows.Forms.MessageBoxButtons.YesNo,
+                                               Windows.Forms.MessageBoxButtons.OK,
                                                Windows.Forms.MessageBoxIcon.Exclamation,
                                                Windows.Forms.MessageBoxDefaultButton.Button1)
                     Exit Sub
@@ -469,7 +469,7 @@ Namespace DevEx
                 ReferenzEditor.Do_SetList(clsTables.eTables.MTB_Arten_Images, 0, 0)
                 ' Same selection as CommitData, but handed to Do_UpdateData instead of
                 ' Do_SendData.
-                AL_SyncID = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & ID_ImageType)
+                AL_SyncID = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & ID_ImageType & If(IsAllowMultiImages, "", " AND ID_Bundesland=" & CInt(ID_Bundesland)))
                 For iX = 0 To AL_SyncID.Count - 1
                     SyncID.Add(AL_SyncID(iX))
                 Next
