@@ -192,7 +192,7 @@ Public Class ctlReferenzEditArtDataIDMapping
   End Sub
 
   Private Sub AddItem(ID_SubSystem As BaseClasses.clsEnums.eSubSystem)
-    If ArtNode.ID_Art < 0 Then Return
+    If ArtNode Is Nothing OrElse ArtNode.ID_Art < 0 Then Return
     If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Return
     ' Positions the editor on this Art; every later call works on that item, so nothing is added
     ' if this fails.
@@ -311,7 +311,7 @@ Public Class ctlReferenzEditArtDataIDMapping
     Dim sTextKPL As String
     Dim sQuestionsKPL As String
 
-    If ArtNode.ID_Art < 0 Then Return
+    If ArtNode Is Nothing OrElse ArtNode.ID_Art < 0 Then Return
     If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Return
     If Not ReferenzEditor.Arten_SetItem(ArtNode.ID_Art) Then Return
 
