@@ -495,7 +495,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         ' Editing needs exactly one selected row, because the values are read from selection index
         ' 0.
         If Me.GridGroupingEx.AnzahlAusgewaehlt <> 1 Then Exit Sub
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.UngueltigeArt Then Exit Sub
+        If ArtNode Is Nothing OrElse ArtNode.ID_TaxaStatus = eTaxaStatus.UngueltigeArt Then Exit Sub
         If ReferenzEditor.Arten_CanEdit(ArtNode, False) = False Then Exit Sub
         If ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) = False Then Exit Sub
 
