@@ -373,7 +373,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
             ' dialog's answer is not used.
             If ArtNode.ID_Art < 0 Then
                 clsTaskDialog.ZeigeMeldung(Nothing, "Art noch nicht veröffentlicht", "Die Änderungen können erst veröffentlicht werden, wenn die betreffende Art veröffentlicht wurde.",
-                                           _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                                           _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
 
@@ -442,7 +442,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
             ' Same rule as in CommitData: resetting needs a published species.
             If ArtNode.ID_Art < 0 Then
                 clsTaskDialog.ZeigeMeldung(Nothing, "Art noch nicht veröffentlicht", "Die Änderungen können erst zurückgesetzt werden, wenn die betreffende Art veröffentlicht wurde.",
-                                           _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                                           _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
 
@@ -536,6 +536,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
                 .ShowDialog(Me)
             End With
         End Using
+        _img.Dispose()
     End Sub
 
     Private Sub SaveImage()
@@ -572,7 +573,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
         ' later.
         _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveImageFile", _newFile)
 
-        Dim _img As Image = ReferenzEditor.Arten_GetPhaenogramm()
+        Using _img As Image = ReferenzEditor.Arten_GetPhaenogramm()
         If _img Is Nothing Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Grafik nicht erzeugt", "Es konnte keine gültige Grafik erzeugt werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
@@ -591,6 +592,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
         If Not IO.File.Exists(_newFile) Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Phänogramm nicht exportiert", "Das Phänogramm konnte nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End If
+        End Using
     End Sub
 
     Private Sub ShowLogsIntern()
