@@ -329,6 +329,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
     Private Sub EditSelectedItems()
 
         If GridGroupingEx.AnzahlAusgewaehlt = 0 Then Exit Sub
+        If ArtNode Is Nothing Then Exit Sub
         If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.Gestrichen Then Exit Sub
         If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Return
         If Not ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) Then Return
@@ -499,7 +500,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             If Not ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) Then Return
 
             If ArtNode.ID_Art < 0 Then
-                clsTaskDialog.ZeigeMeldung(Nothing, "Art noch nicht veröffentlicht", "Die Änderungen können erst zurückgesetzt werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                clsTaskDialog.ZeigeMeldung(Nothing, "Art noch nicht veröffentlicht", "Die Änderungen können erst zurückgesetzt werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
 
@@ -560,18 +561,19 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
                 .ShowDialog(Me)
             End With
         End Using
+        imgOrig.Dispose()
 
     End Sub
 
     Private Sub SaveImage()
 
         Dim imgOrig As System.Drawing.Image
-        Dim SaveFileDialog1 As New SaveFileDialog
         Dim InitialDirectory As String = ""
         ' Spaces are removed from the scientific name. Example: "Bufo bufo" gives
         ' "Verbreitungskarte_Bufobufo.png".
         Dim FileName As String = "Verbreitungskarte_" & ArtNode.Art_Wissenschaftlich.Replace(" ", "") & ".png"
 
+        Using SaveFileDialog1 As New SaveFileDialog
         With SaveFileDialog1
             .Filter = "Portable Network Graphics-Dateien (*.png)|*.png"
             .FilterIndex = 1
@@ -596,6 +598,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             If InitialDirectory = "" Then Exit Sub
 
         End With
+        End Using
 
         ' The path is stored before the map is built, so it is kept even if no map can be made.
         _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSaveImageFile", InitialDirectory)
@@ -606,6 +609,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             Exit Sub
         End If
 
+        Try
         ' The file is deleted first, and nothing is written if it is still there afterwards. The
         ' dialog's default overwrite prompt has already asked the user.
         If File.Exists(InitialDirectory) Then File.Delete(InitialDirectory)
@@ -621,6 +625,9 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
                 clsTaskDialog.ZeigeMeldung(Nothing, "Verbreitungskarte nicht exportiert", "Die Verbreitungskarte konnte nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             End If
         End If
+        Finally
+            imgOrig.Dispose()
+        End Try
 
     End Sub
 
