@@ -175,6 +175,7 @@ Public Class ctlReferenzEditList
 		If _RefEditor Is Nothing Then Exit Sub
 		SimpleFilterBar.HeaderIcon = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.DownloadAdd16)
 		ContextMenu_Init()
+		_frmEditReferenzListItem?.Dispose()
 		_frmEditReferenzListItem = Nothing
 	End Sub
 
@@ -313,6 +314,7 @@ Public Class ctlReferenzEditList
 	End Function
 
 	Public Sub ResetOptionen()
+		_frmEditReferenzListItem?.Dispose()
 		_frmEditReferenzListItem = Nothing
 	End Sub
 
