@@ -213,7 +213,7 @@ Public Class ctlZusatzmodule
                 .ParentRegistryName = cRegistryName
 
                 ' Place files and natural-monument areas restrict the search to their own place
-                ' type. All other types use 0 for both the include and filter sets.
+                ' type. All other types use 0 for the include and filter sets and the chosen type.
                 Select Case Zusatzmodule.AddInType
                     Case BaseClasses.clsEnums.eAddInType.eOrtsakten
                         .Include_ID_Ortstypen_Set(0)
@@ -229,6 +229,7 @@ Public Class ctlZusatzmodule
                         .Include_ID_Ortstypen_Set(0)
                         .Filter_ID_Ortstypen_Set(0)
                         .Filter_Ortstyp_Enabled = True
+                        .Filter_ID_Ortstyp = 0
                 End Select
             End With
 
@@ -353,6 +354,7 @@ Public Class ctlZusatzmodule
         _SearchDataTable?.Dispose()
         _SearchDataTable = Nothing
         Zusatzmodule.Dispose()
+        MyBase.Dispose()
     End Sub
 
     ''' <summary>
@@ -439,6 +441,7 @@ Public Class ctlZusatzmodule
     Private Sub Zusatzmodule_CopyBeobachtung(ByVal GUID_Daten As String, ByVal ID_Kategorie As BaseClasses.clsEnums.eKategorie, ByVal ID_AddInType As BaseClasses.clsEnums.eAddInType, ByVal GUID_Aufnahme As String, ByVal GUID_Herkunft As String, ByVal GUID_Sammlung As String, ByVal GUID_Bestimmer As String) Handles Zusatzmodule.CopyBeobachtung
         Zusatzmodule.SetWaitCursor(True)
         With EditBeobachtung
+            .AddInType = ID_AddInType
             .ID_Kategorie = ID_Kategorie
             .Filter_ID_Gruppe = Zusatzmodule.ID_Gruppe
             .Filter_ID_Art = Zusatzmodule.ID_Arten(ID_AddInType)
@@ -833,6 +836,7 @@ Public Class ctlZusatzmodule
     Private Sub ZwischengespeicherteDialogeFreigeben(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
         _EditBeobachtung?.Dispose()
         _EditOrt?.Dispose()
+        _Timer?.Dispose()
     End Sub
 
 #End Region 'Methods
