@@ -290,10 +290,10 @@ Public Class frmConnection
                         End Using
                     End Using
                 End Using
+                blnConnectionLocalMultiBaseCSPublic = True
             Catch ex As Exception
             End Try
 
-            blnConnectionLocalMultiBaseCSPublic = True
 
             Try
                 Dim srv As Microsoft.SqlServer.Management.Smo.Server = New Microsoft.SqlServer.Management.Smo.Server(Environment.MachineName & "\MultiBaseCS")
@@ -339,7 +339,7 @@ Public Class frmConnection
                     Dim srv As Microsoft.SqlServer.Management.Smo.Server = New Microsoft.SqlServer.Management.Smo.Server(Environment.MachineName & "\MultiBaseCS")
                     With srv
                         .ConnectionContext.LoginSecure = False
-                        .ConnectionContext.Login = "MultiBaseCS_HomeUser"
+                        .ConnectionContext.Login = "sa"
                         .ConnectionContext.Password = "<password>"
                     End With
 
@@ -385,7 +385,7 @@ Public Class frmConnection
             ' The search includes subfolders. The file name without extension becomes both the
             ' display key and Initial Catalog, for example "Sub\Voegel.mdf" gives "Voegel
             ' (LocalDB)". Two files with the same name in different folders give the same key, and
-            ' Add throws outside any Try.
+            ' only the first one found is listed.
             Dim FileSearch As New NORNERIO.Standard.BaseClasses.clsFileSearch(strAppPath, "*.mdf", "*")
             FileSearch.IsSearchInSubDirectorys = True
             FileSearch.Search(New System.IO.DirectoryInfo(strAppPath), "*.mdf", Nothing)
@@ -396,6 +396,7 @@ Public Class frmConnection
                 If IO.Path.GetFileName(File.FullName).Trim.ToLower = "MultiBaseCS_Standard.mdf".ToLower Then
                     Continue For
                 End If
+                If _SortedList.ContainsKey(IO.Path.GetFileNameWithoutExtension(File.FullName) & " (LocalDB)") Then Continue For
                 _SortedList.Add(IO.Path.GetFileNameWithoutExtension(File.FullName) & " (LocalDB)",
                             "Provider=SQLNCLI11.1;Data Source=(LocalDb)\MSSQLLocalDB;Integrated Security=SSPI;Initial Catalog=" & IO.Path.GetFileNameWithoutExtension(File.FullName) & ";AttachDBFilename=" & File.FullName)
 
