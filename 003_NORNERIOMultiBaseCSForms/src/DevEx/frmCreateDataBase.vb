@@ -79,6 +79,7 @@ Namespace DevEx
                 For I = 0 To _SQL_Server_LocalDB.Logins.Count - 1
                     If _SQL_Server_LocalDB.Logins.Item(I).Name.Trim.ToLower = System.Security.Principal.WindowsIdentity.GetCurrent.Name.ToString.Trim.ToLower Then
                         _SQL_Server_LocalDB.Logins.Item(I).Language = "german"
+                        _SQL_Server_LocalDB.Logins.Item(I).Alter()
                     End If
                 Next
 
