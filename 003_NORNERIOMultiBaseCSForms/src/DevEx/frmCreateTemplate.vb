@@ -104,7 +104,7 @@ Public Class frmCreateTemplate
     ''' <param name="ImageFile">Name der zu öffnenden Bilddatei</param>
     ''' <returns>Gibt true zurück, wenn das Auslesen erfolgreich war. Ansonsten false</returns>
     Private Function OpenAndCheckImageFile(ImageFile As String) As Boolean
-        Dim mImage As clsGeoRefImage
+        Dim mImage As clsGeoRefImage = Nothing
 
         Try
             ' An empty or blank name returns before the reset below, so the reference system combo
@@ -192,6 +192,8 @@ Public Class frmCreateTemplate
                                             MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 
             Return False
+        Finally
+            mImage?.Dispose()
         End Try
     End Function
 
