@@ -548,6 +548,7 @@ Public Class frmEditDataFile
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "SaveData", 0, 0, "", False)
             Throw New Exception("Die Daten konnten nicht erfolgreich gespeichert werden.", ex)
         Finally
+            If wait IsNot Nothing Then wait.Finish()
             ' Runs on every exit, including a declined confirmation, so the footer buttons never
             ' stay disabled.
             If IsOnlyOneEditField = False Then
