@@ -28,9 +28,9 @@ Namespace DevEx
 
     Private _GUID_Ort_Locked As List(Of String) = New List(Of String)
 
-    Private _GUID_Ort_GUID_Daten_Locked As List(Of String) = New List(Of String)
+    Private _GUID_Ort_GUID_Daten_Locked As List(Of String) = Nothing
 
-    Private _GUID_Ort_Other_Owner As List(Of String) = New List(Of String)
+    Private _GUID_Ort_Other_Owner As List(Of String) = Nothing
 
     Private _GUID_Ort_NoRight As List(Of String) = New List(Of String)
 
@@ -337,6 +337,7 @@ Namespace DevEx
           Dim value As eEditDataFieldOrte = DirectCast(Ord, eEditDataFieldOrte)
 
           If Not AllowEditField(value) Then Continue For
+          If value = eEditDataFieldOrte.NoSelection Then Continue For
 
           If _MemoModus Then
             If Not IsMemoField(value) Then Continue For
