@@ -31,6 +31,7 @@ Partial Public Class frmEditDataOrt
         Dim _GUID_Ort_UserChanged As String = ""
         Dim _NoSaveDataCount As Integer = 0
         Dim _ReadOnlyInModus As Boolean = False
+        Dim _LocksDisabled As Boolean = False
 
         Try
             _EditField = Me.EditDataField
@@ -240,6 +241,7 @@ Partial Public Class frmEditDataOrt
             If CanDisbaleLockStatus(_EditField) Then
                 'Locks für Orte entfernen
                 _App.Database.BeginTransaction()
+                _LocksDisabled = True
                 _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.GUID_Ort)
                 _App.NetObjects.LockItems.Items(eLockEntity.GUID_Ort) = _GUID_Ort_Locked
                 _App.NetObjects.LockItems.Items_Disable_Lock(eLockEntity.GUID_Ort, False)
@@ -299,6 +301,7 @@ Partial Public Class frmEditDataOrt
                 'Locks für Orte aktivieren
                 _App.NetObjects.LockItems.Items_Enable_Lock(eLockEntity.GUID_Ort, False)
                 _App.Database.CommitTransaction()
+                _LocksDisabled = False
                 _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.GUID_Ort)
                 _GUID_Ort_Locked.Clear()
             End If
@@ -397,6 +400,15 @@ Partial Public Class frmEditDataOrt
             ' The error is logged first and then rethrown wrapped with a general message, keeping
             ' the original as inner exception.
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "SaveData", 0, 0, "", False)
+            If _LocksDisabled Then
+                _LocksDisabled = False
+                Try
+                    _App.NetObjects.LockItems.Items_Enable_Lock(eLockEntity.GUID_Ort, False)
+                Finally
+                    _App.Database.RollbackTransaction()
+                    _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.GUID_Ort)
+                End Try
+            End If
             Throw New Exception("Die Daten konnten nicht erfolgreich gespeichert werden.", ex)
         Finally
             ' BerechnungBeenden runs on every exit, including early returns and paths where no
