@@ -678,7 +678,7 @@ Public Class frmEditDataUser
             If CheckDeleteData(NewValue_Str, False) = False Then Return False
 
           Case clsEnums.eEditDataFieldUser.Flag_Service
-            NewValue_Str = txtWertText.Value
+            NewValue_Str = If(txtWert.Value?.ToString(), "")
 
             If CheckDeleteData(NewValue_Str, True) = False Then Return False
 
