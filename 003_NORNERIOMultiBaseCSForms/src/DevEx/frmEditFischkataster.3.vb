@@ -44,6 +44,13 @@ Partial Public Class frmEditFischkataster
     End Property
 
     Public Property IsWriteProtected As Boolean
+        Get
+            Return _IsWriteProtected
+        End Get
+        Set(ByVal Value As Boolean)
+            _IsWriteProtected = Value
+        End Set
+    End Property
 
 #End Region
 
@@ -111,26 +118,31 @@ Partial Public Class frmEditFischkataster
 
     Private ReadOnly Property Beobachtung As clsBeobachtung
         Get
+            Dim Geladen As Boolean = False
+
             If _Beobachtung Is Nothing Then
                 _Beobachtung = New clsBeobachtung(_App, _GUID_Daten)
+                Geladen = True
             ElseIf Not GUID_Equal(_GUID_Daten, _Beobachtung.GUID_Daten) Then
                 _Beobachtung.GUID_Daten = _GUID_Daten
+                Geladen = True
             End If
 
-            ' Registry defaults are used only while the record is unsaved. Each value is taken
+            ' Registry defaults are used only while the record is unsaved, and only when it is
+            ' loaded, so later reads keep the values chosen since. Each value is taken
             ' only if it is numeric, so a non-numeric entry keeps the current ID.
             If GUID_Empty(_Beobachtung.GUID_Daten) Then
                 _Beobachtung.ID_Kategorie = clsEnums.eKategorie.Fischkataster
 
-                If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0")) Then
+                If Geladen AndAlso IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0")) Then
                     _Beobachtung.ID_Herausgabegenauigkeit = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0"))
                 End If
 
-                If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0")) Then
+                If Geladen AndAlso IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0")) Then
                     _Beobachtung.ID_Verwendung = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0"))
                 End If
 
-                If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0")) Then
+                If Geladen AndAlso IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0")) Then
                     _Beobachtung.ID_Qualitaet = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0"))
                 End If
             End If
