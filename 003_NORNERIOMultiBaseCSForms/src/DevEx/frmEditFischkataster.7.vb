@@ -362,7 +362,7 @@ Namespace DevEx
                 ' An empty selection or "0" counts as missing. It is still accepted for a stored
                 ' record (non-empty GUID) whose saved ID equals the current selection. For
                 ' example, a saved record with ID_Verhalten 0 and the combo on "0" passes.
-                If (Werttext(txtVerhalten).Trim = "" OrElse Werttext(txtVerhalten).Trim = "0") AndAlso (_Beobachtung.GUID_Daten.Trim = "" OrElse Not _Beobachtung.ID_Verhalten = CInt(Werttext(txtVerhalten))) Then
+                If (Werttext(txtVerhalten).Trim = "" OrElse Werttext(txtVerhalten).Trim = "0") AndAlso (_Beobachtung.GUID_Daten.Trim = "" OrElse Not _Beobachtung.ID_Verhalten = CInt(Val(Werttext(txtVerhalten)))) Then
                     Errors.Add("Bitte geben Sie ein Verhalten an.") : CanStore = False
                 End If
             End If
@@ -370,14 +370,14 @@ Namespace DevEx
             If Application.Optionen.RequiredFields.Qualitaet = True Then
                 ' Same rule as above, but checked against the oBeobachtung parameter, not
                 ' _Beobachtung, and the GUID is compared without trimming.
-                If (Werttext(txtQualitaet).Trim = "" OrElse Werttext(txtQualitaet).Trim = "0") AndAlso (oBeobachtung.GUID_Daten = "" OrElse Not oBeobachtung.ID_Qualitaet = CInt(Werttext(txtQualitaet).Trim)) Then
+                If (Werttext(txtQualitaet).Trim = "" OrElse Werttext(txtQualitaet).Trim = "0") AndAlso (oBeobachtung.GUID_Daten = "" OrElse Not oBeobachtung.ID_Qualitaet = CInt(Val(Werttext(txtQualitaet).Trim))) Then
                     Errors.Add("Bitte geben Sie eine Qualität an.") : CanStore = False
                 End If
             End If
 
             If Application.Optionen.RequiredFields.Reproduktion = True Then
                 ' Same rule as for Verhalten, against _Beobachtung.
-                If (Werttext(txtReproduktion).Trim = "" OrElse Werttext(txtReproduktion).Trim = "0") AndAlso (_Beobachtung.GUID_Daten.Trim = "" OrElse Not _Beobachtung.ID_Reproduktion = CInt(Werttext(txtReproduktion))) Then
+                If (Werttext(txtReproduktion).Trim = "" OrElse Werttext(txtReproduktion).Trim = "0") AndAlso (_Beobachtung.GUID_Daten.Trim = "" OrElse Not _Beobachtung.ID_Reproduktion = CInt(Val(Werttext(txtReproduktion)))) Then
                     Errors.Add("Bitte geben Sie eine Reproduktion an.") : CanStore = False
                 End If
             End If
