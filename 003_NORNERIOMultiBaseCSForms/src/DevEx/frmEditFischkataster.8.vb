@@ -78,6 +78,13 @@ Namespace DevEx
 			If Not CanEditBeobachtung Then
 				SetWaitCursor(False)
 				err = "Sie besitzen keine Berechtigung für diese Aktion."
+				clsTaskDialog.ZeigeMeldung(Nothing,
+																		"Beobachtung kann nicht gespeichert werden",
+																		err,
+																	_App.Version.AppTitle,
+																	MessageBoxButtons.OK,
+																	MessageBoxIcon.Exclamation,
+																	MessageBoxDefaultButton.Button1)
 				Return False
 			End If
 
@@ -86,6 +93,13 @@ Namespace DevEx
 			If Not WriteDataToBeobachtung() Then
 				SetWaitCursor(False)
 				err = "Die eingegebenen Daten konnten nicht übernommen werden."
+				clsTaskDialog.ZeigeMeldung(Nothing,
+																		"Beobachtung kann nicht gespeichert werden",
+																		err,
+																	_App.Version.AppTitle,
+																	MessageBoxButtons.OK,
+																	MessageBoxIcon.Exclamation,
+																	MessageBoxDefaultButton.Button1)
 				Return False
 			End If
 
