@@ -120,37 +120,41 @@ Public Class frmEditFischkatasterBeifang
     ''' </summary>
     Private ReadOnly Property Beobachtung As clsBeobachtung
         Get
+            Dim bDefaults As Boolean = False
             If _Beobachtung Is Nothing Then
                 _Beobachtung = New clsBeobachtung(_App, _GUID_Daten)
+                bDefaults = True
             Else
                 ' Keeps the cached object in step with _GUID_Daten on every access. StoreData
                 ' therefore has to copy a newly assigned GUID back, or the next access would reset
                 ' the object to an empty GUID.
-                If Not GUID_Equal(_GUID_Daten, _Beobachtung.GUID_Daten) Then _Beobachtung.GUID_Daten = _GUID_Daten
+                If Not GUID_Equal(_GUID_Daten, _Beobachtung.GUID_Daten) Then
+                    _Beobachtung.GUID_Daten = _GUID_Daten
+                    bDefaults = True
+                End If
             End If
 
             ' This block runs on every access while the record has no GUID. The registry defaults
-            ' for Herausgabe, Verwendung and Qualität are therefore written again each time, not
-            ' only when the object is created. A setting that is not numeric leaves the field as
-            ' it was.
+            ' for Herausgabe, Verwendung and Qualität are written only when the object is created
+            ' or its GUID changes. A setting that is not numeric leaves the field as it was.
             If GUID_Empty(_Beobachtung.GUID_Daten) Then
                 _Beobachtung.ID_Kategorie = _ID_Kategorie
 
-                If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
+                If bDefaults AndAlso IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
                         "UserControls.Fischkataster", "Default_Herausgabe", "0")) Then
                     _Beobachtung.ID_Herausgabegenauigkeit =
                         _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
                             "UserControls.Fischkataster", "Default_Herausgabe", "0")
                 End If
 
-                If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
+                If bDefaults AndAlso IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
                         "UserControls.Fischkataster", "Default_Verwendung", "0")) Then
                     _Beobachtung.ID_Verwendung =
                         _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
                             "UserControls.Fischkataster", "Default_Verwendung", "0")
                 End If
 
-                If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
+                If bDefaults AndAlso IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
                         "UserControls.Fischkataster", "Default_Qualitaet", "0")) Then
                     _Beobachtung.ID_Qualitaet =
                         _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle,
@@ -707,7 +711,7 @@ Public Class frmEditFischkatasterBeifang
             ' field value, for example stored 0 and field "0". A new record, with an empty GUID,
             ' must have a non-zero value.
             If (Werttext(txtEinheit).Trim = "" Or Werttext(txtEinheit).Trim = "0") _
-                And (_Beobachtung.GUID_Daten.Trim = "" Or Not _Beobachtung.ID_Einheit = CInt(Werttext(txtEinheit))) Then
+                And (_Beobachtung.GUID_Daten.Trim = "" Or Not _Beobachtung.ID_Einheit = CInt(Val(Werttext(txtEinheit)))) Then
                 Errors.Add("Bitte geben Sie eine Einheit an.")
 
                 bBack = False
@@ -717,7 +721,7 @@ Public Class frmEditFischkatasterBeifang
         ' Verhalten muss belegt sein
         If Application.Optionen.RequiredFields.Verhalten Then
             If (Werttext(txtVerhalten).Trim = "" Or Werttext(txtVerhalten).Trim = "0") _
-                And (_Beobachtung.GUID_Daten.Trim = "" Or Not _Beobachtung.ID_Verhalten = CInt(Werttext(txtVerhalten))) Then
+                And (_Beobachtung.GUID_Daten.Trim = "" Or Not _Beobachtung.ID_Verhalten = CInt(Val(Werttext(txtVerhalten)))) Then
                 Errors.Add("Bitte geben Sie ein Verhalten an.")
 
                 bBack = False
@@ -729,7 +733,7 @@ Public Class frmEditFischkatasterBeifang
             If (Werttext(txtQualitaet).Trim = "" OrElse Werttext(txtQualitaet).Trim = "0") _
                 AndAlso (oBeobachtung.GUID_Daten = "" OrElse Not oBeobachtung.ID_Qualitaet _
                                  =
-                                 CInt(Werttext(txtQualitaet).Trim)) Then
+                                 CInt(Val(Werttext(txtQualitaet).Trim))) Then
                 Errors.Add("Bitte geben Sie eine Qualität an.")
 
                 bBack = False
@@ -739,7 +743,7 @@ Public Class frmEditFischkatasterBeifang
         ' Reproduktion muss belegt sein
         If Application.Optionen.RequiredFields.Reproduktion Then
             If (Werttext(txtReproduktion).Trim = "" Or Werttext(txtReproduktion).Trim = "0") _
-                And (_Beobachtung.GUID_Daten.Trim = "" Or Not _Beobachtung.ID_Reproduktion = CInt(Werttext(txtReproduktion))) Then
+                And (_Beobachtung.GUID_Daten.Trim = "" Or Not _Beobachtung.ID_Reproduktion = CInt(Val(Werttext(txtReproduktion)))) Then
                 Errors.Add("Bitte geben Sie eine Reproduktion an.")
 
                 bBack = False
