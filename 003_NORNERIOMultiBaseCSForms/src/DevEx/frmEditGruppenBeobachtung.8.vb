@@ -390,7 +390,11 @@ Namespace DevEx
             ' The same two rights are checked here and again in SetNewLockStatus. Edits are stored
             ' before the lock status changes.
             If _App.UserRights.AllowLockItems And _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.eEditLockStatus, "") Then
-                StoreData()
+                Dim ErrorMessage As String = ""
+                If Not StoreData(False, ErrorMessage) Then
+                    clsTaskDialog.ZeigeMeldung(Nothing, "Daten konnten nicht gespeichert werden", ErrorMessage, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                    Exit Sub
+                End If
                 SetNewLockStatus(Not IsLocked)
                 RefreshEnabled()
             End If
