@@ -106,7 +106,7 @@ Partial Public Class frmEditGruppenbeobachtung
             If _Beobachtung.ID_Kategorie = 0 Then Return False
 
             '' bei NEW weder Guid, noch ID vorhanden
-            If GUID_Daten.Trim = "" Then
+            If GUID_Daten Is Nothing OrElse GUID_Daten.Trim = "" Then
                 Return True
             Else
                 Return False
