@@ -105,7 +105,9 @@ Partial Class frmEditGruppenbeobachtung
 
 			' This runs after LoadPreserveDataFromRegistry, which takes its category from the
 			' entry first and uses New_ID_Kategorie only when that is 0.
-			_Beobachtung.ID_Kategorie = New_ID_Kategorie
+			If New_ID_Kategorie > 0 Then
+				_Beobachtung.ID_Kategorie = New_ID_Kategorie
+			End If
 
 			If New_ID_Art > 0 Then
 				_Beobachtung.ID_Art = New_ID_Art
@@ -303,11 +305,10 @@ Partial Class frmEditGruppenbeobachtung
 		End If
 
 		bLoad = False
-		' The species is read from the txtArt control, not from _Beobachtung.ID_Art. RefreshData
-		' only fills txtArt after this method returns, so the check sees what the control shows at
-		' this point. An empty or non-numeric value skips Quartiertyp.
-		If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Werttext(txtArt)) Then
-			bLoad = clsGlobalFunctions.IsFledermaus(CInt(Werttext(txtArt)), _App)
+		' The species is read from _Beobachtung.ID_Art, not from the txtArt control, since
+		' RefreshData only fills txtArt after this method returns. An unset species skips Quartiertyp.
+		If _Beobachtung.ID_Art > 0 Then
+			bLoad = clsGlobalFunctions.IsFledermaus(CInt(_Beobachtung.ID_Art), _App)
 		End If
 		If bLoad Then
 			If Optionen.NewDataPreserveFields.IsPreserveQuartiertyp Then
