@@ -72,7 +72,7 @@ Partial Public Class frmEditGruppenbeobachtung
             If .ShowDialog(_App.System.MainWindow) = DialogResult.OK Then
                 ' Only a species different from the current one counts. Choosing the same species
                 ' or cancelling leaves Init at 0, and the method exits without changes.
-                If .Selected_ID_Art <> Werttext(txtArt) Then
+                If CStr(.Selected_ID_Art) <> Werttext(txtArt) Then
                     Init = .Selected_ID_Art
                 End If
             End If
