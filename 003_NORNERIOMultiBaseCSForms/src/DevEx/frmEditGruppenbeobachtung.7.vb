@@ -274,7 +274,7 @@ Partial Public Class frmEditGruppenbeobachtung
                     End If
                 Case Else
                     If Anzahl.AnzahlMin IsNot Nothing Then
-                        If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(Werttext(txtArt))) Then
+                        If Not _App.NetObjects.Functions.IsNegativNachweis(IDWert(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(IDWert(Werttext(txtArt))) Then
                             ' A count of 0 is rejected unless the species is a Negativnachweis or
                             ' nicht kartiert. Absence is meant to be recorded as a
                             ' Negativnachweis.
@@ -294,7 +294,7 @@ Partial Public Class frmEditGruppenbeobachtung
         ' The Exclude_ flags skip only this required-field check. The range and zero checks above
         ' still run.
         If itemAnzahl.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always AndAlso Optionen.RequiredFields.Anzahl AndAlso Not Exclude_RequiredFields_Anzahl Then
-            If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(Werttext(txtArt))) AndAlso Not _App.NetObjects.Functions.IsNichtKartiert(CInt(Werttext(txtArt))) Then
+            If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Werttext(txtArt)) OrElse (Not _App.NetObjects.Functions.IsNegativNachweis(CInt(Werttext(txtArt))) AndAlso Not _App.NetObjects.Functions.IsNichtKartiert(CInt(Werttext(txtArt)))) Then
                 If Anzahl.AnzahlMin Is Nothing Then
                     Errors.Add("Bitte geben Sie eine Anzahl an.")
                     blnReturn = False
@@ -319,42 +319,42 @@ Partial Public Class frmEditGruppenbeobachtung
             ' only if the entry differs from the stored ID, so old data that already lacks the
             ' value is not blocked. Negativnachweis and nicht kartierte Arten are exempt. Einheit,
             ' Nachweistyp, Verhalten, Qualität and Reproduktion below follow the same rule.
-            If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(Werttext(txtArt))) And (Werttext(txtAnzahlGenauigkeit).Trim = "" Or Werttext(txtAnzahlGenauigkeit).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_GenauigkeitAnzahl <> CInt(Werttext(txtAnzahlGenauigkeit))) Then
+            If Not _App.NetObjects.Functions.IsNegativNachweis(IDWert(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(IDWert(Werttext(txtArt))) And (Werttext(txtAnzahlGenauigkeit).Trim = "" Or Werttext(txtAnzahlGenauigkeit).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_GenauigkeitAnzahl <> IDWert(Werttext(txtAnzahlGenauigkeit))) Then
                 Errors.Add("Bitte geben Sie eine Genauigkeit für das Feld Anzahl an.")
                 blnReturn = False
             End If
         End If
 
         If itemEinheit.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always And Optionen.RequiredFields.Einheit And Not Exclude_RequiredFields_Einheit Then
-            If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(Werttext(txtArt))) And (Werttext(txtEinheit).Trim = "" Or Werttext(txtEinheit).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Einheit <> CInt(Werttext(txtEinheit))) Then
+            If Not _App.NetObjects.Functions.IsNegativNachweis(IDWert(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(IDWert(Werttext(txtArt))) And (Werttext(txtEinheit).Trim = "" Or Werttext(txtEinheit).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Einheit <> IDWert(Werttext(txtEinheit))) Then
                 Errors.Add("Bitte geben Sie eine Einheit an.")
                 blnReturn = False
             End If
         End If
 
         If itemNachweistyp.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always And Optionen.RequiredFields.Nachweistyp Then
-            If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(Werttext(txtArt))) And (Werttext(txtNachweistyp).Trim = "" Or Werttext(txtNachweistyp).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Nachweistyp <> CInt(Werttext(txtNachweistyp))) Then
+            If Not _App.NetObjects.Functions.IsNegativNachweis(IDWert(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(IDWert(Werttext(txtArt))) And (Werttext(txtNachweistyp).Trim = "" Or Werttext(txtNachweistyp).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Nachweistyp <> IDWert(Werttext(txtNachweistyp))) Then
                 Errors.Add("Bitte geben Sie einen Nachweistyp an.")
                 blnReturn = False
             End If
         End If
 
         If itemVerhalten.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always And Optionen.RequiredFields.Verhalten Then
-            If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(Werttext(txtArt))) And (Werttext(txtVerhalten).Trim = "" Or Werttext(txtVerhalten).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Verhalten <> CInt(Werttext(txtVerhalten))) Then
+            If Not _App.NetObjects.Functions.IsNegativNachweis(IDWert(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(IDWert(Werttext(txtArt))) And (Werttext(txtVerhalten).Trim = "" Or Werttext(txtVerhalten).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Verhalten <> IDWert(Werttext(txtVerhalten))) Then
                 Errors.Add("Bitte geben Sie ein Verhalten an.")
                 blnReturn = False
             End If
         End If
 
         If itemQualitaet.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always And Optionen.RequiredFields.Qualitaet Then
-            If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(Werttext(txtArt))) And (Werttext(txtQualitaet).Trim = "" Or Werttext(txtQualitaet).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Qualitaet <> CInt(Werttext(txtQualitaet))) Then
+            If Not _App.NetObjects.Functions.IsNegativNachweis(IDWert(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(IDWert(Werttext(txtArt))) And (Werttext(txtQualitaet).Trim = "" Or Werttext(txtQualitaet).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Qualitaet <> IDWert(Werttext(txtQualitaet))) Then
                 Errors.Add("Bitte geben Sie eine Qualität an.")
                 blnReturn = False
             End If
         End If
 
         If itemReproduktion.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always And Optionen.RequiredFields.Reproduktion Then
-            If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(Werttext(txtArt))) And (Werttext(txtReproduktion).Trim = "" Or Werttext(txtReproduktion).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Reproduktion <> CInt(Werttext(txtReproduktion))) Then
+            If Not _App.NetObjects.Functions.IsNegativNachweis(IDWert(Werttext(txtArt))) And Not _App.NetObjects.Functions.IsNichtKartiert(IDWert(Werttext(txtArt))) And (Werttext(txtReproduktion).Trim = "" Or Werttext(txtReproduktion).Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Reproduktion <> IDWert(Werttext(txtReproduktion))) Then
                 Errors.Add("Bitte geben Sie eine Reproduktion an.")
                 blnReturn = False
             End If
@@ -362,6 +362,12 @@ Partial Public Class frmEditGruppenbeobachtung
 
         Return blnReturn
 
+    End Function
+
+    ' A blank or non-numeric entry counts as ID 0.
+    Private Function IDWert(ByVal strWert As String) As Integer
+        If Standard.BaseClasses.clsGlobalFunctions.IsNumber(strWert) Then Return CInt(strWert)
+        Return 0
     End Function
 
 #End Region
