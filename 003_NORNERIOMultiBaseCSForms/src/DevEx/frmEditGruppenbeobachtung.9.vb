@@ -451,7 +451,9 @@ Partial Public Class frmEditGruppenbeobachtung
 
             If txt Is txtAnzahlGenauigkeit Then
                 ' The count control needs the precision to decide its required fields and design.
-                Anzahl.ID_GenauigkeitAnzahl = CInt(Werttext(txtAnzahlGenauigkeit))
+                If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Werttext(txtAnzahlGenauigkeit)) Then
+                    Anzahl.ID_GenauigkeitAnzahl = CInt(Werttext(txtAnzahlGenauigkeit))
+                End If
 
                 RefreshPflichtfelder()
 
