@@ -37,6 +37,7 @@ Public Class frmEditHerkunft
 	Private _cmdLockStatus As DevExpress.XtraEditors.ButtonsPanelControl.GroupBoxButton = Nothing
 	Private _cmdOffiziell As DevExpress.XtraEditors.ButtonsPanelControl.GroupBoxButton = Nothing
 	Private _SetzeKopfknoepfe As Boolean = False
+	Private _AusgangsBreite As Integer = 0
 
 	Public Property ID_Herkunft As Integer = 0
 
@@ -98,7 +99,10 @@ Public Class frmEditHerkunft
 		Dim NewClientWidth As Integer = If(istHome, cEntwurfsbreiteLinks + AbstandNachLayout, cEntwurfsbreite)
 		' The width is scaled by a ratio so any DPI scaling already in ClientSize is kept. For
 		' example, a width of 931 in Home gives 931 * 482 / 911 ≈ 492.6, which rounds to 493.
-		Me.ClientSize = New System.Drawing.Size(CInt(Me.ClientSize.Width * NewClientWidth / cEntwurfsbreite), Me.ClientSize.Height)
+		If _AusgangsBreite = 0 Then
+			_AusgangsBreite = Me.ClientSize.Width
+		End If
+		Me.ClientSize = New System.Drawing.Size(CInt(_AusgangsBreite * NewClientWidth / cEntwurfsbreite), Me.ClientSize.Height)
 		KuerzelHervorheben(_App.Version.AppEdition = clsEnums.eAppEdition.BirdBase)
 		_cmdDeleteUntersuchungsgebietBild()
 
