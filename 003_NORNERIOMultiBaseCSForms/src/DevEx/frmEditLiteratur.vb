@@ -310,7 +310,7 @@ Public Class frmEditLiteratur
         With _Literatur
             .Dateiname = txtDateiname.Value.Trim
             .Heft = txtHeft.Value.Trim
-            If jahr > 0 Then .Jahr = jahr
+            .Jahr = jahr
             .Jahrgang = txtJahrgang.Value.Trim
             .Schlagwort = txtSchlagwort.Value.Trim
             .Seiten = txtSeiten.Value.Trim
@@ -359,6 +359,7 @@ Public Class frmEditLiteratur
     Private Sub txtDateiname_ButtonClick(Sender As Object) Handles txtDateiname.ButtonClick
         Dim Registry As New NORNERIO.Standard.BaseClasses.clsRegistry
         Dim OpenFile As New OpenFileDialog
+        Using OpenFile
         Dim FI As IO.FileInfo
         Dim Verzeichnis As String = ""
         Dim Datei As String
@@ -401,6 +402,7 @@ Public Class frmEditLiteratur
         If Not IO.File.Exists(Datei) Then Return
 
         txtDateiname.Value = Datei
+        End Using
     End Sub
 End Class
 End Namespace
