@@ -642,7 +642,7 @@ Namespace DevEx
 
                     If lResult <> DialogResult.Yes Then Exit Sub
 
-                Case 2
+                Case Is >= 2
                     ' Wenn einer/Alle gelöscht werden soll/en, muß nachgefragt werden.
 
                     Dim lResult As DialogResult = clsTaskDialog.ZeigeMeldung(Nothing,
@@ -683,6 +683,7 @@ Namespace DevEx
             Dim Registry As New NORNERIO.Standard.BaseClasses.clsRegistry
             Dim Pfad As String
 
+            Using SaveFiledialog
             With SaveFiledialog
                 .Filter = "Microsoft Excel-Dateien (*.xlsx)|*.xlsx"
                 .FilterIndex = 1
@@ -704,6 +705,7 @@ Namespace DevEx
                 Pfad = .FileName
                 If Pfad = "" Then Exit Sub
             End With
+            End Using
 
             ' The path is saved before exporting, so a failed export is still remembered.
             Registry.Save34uFormSetting(Application.Version.AppTitle, cRegistryName, "LastExportXLSFile", Pfad)
@@ -711,7 +713,10 @@ Namespace DevEx
             ' An old file is removed first so that the existence check after the export reflects
             ' this export only.
             If System.IO.File.Exists(Pfad) Then
-                System.IO.File.Delete(Pfad)
+                Try
+                    System.IO.File.Delete(Pfad)
+                Catch ex As System.IO.IOException
+                End Try
                 If System.IO.File.Exists(Pfad) Then
                     Call clsTaskDialog.ZeigeMeldung(Nothing,
                                                     "Literaturliste nicht exportiert",
