@@ -83,11 +83,12 @@ Public Class frmEditLockStatus
             lblAnzahl.Text = Root.Text
             FuelleLockType()
             txtBemerkung.Value = ""
-            Me.Cursor = Cursors.Default
-            Me.UseWaitCursor = False
 
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, " ################ ")
+        Finally
+            Me.Cursor = Cursors.Default
+            Me.UseWaitCursor = False
         End Try
     End Sub
 
@@ -116,6 +117,7 @@ Public Class frmEditLockStatus
             _App.NetObjects.LockItems.Clear_GUID_Items(ID_Entity)
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, NameOf(SaveData))
+            Throw
         End Try
     End Sub
 
@@ -150,13 +152,12 @@ Public Class frmEditLockStatus
                 Exit Sub
             End If
 
-            ' The dialog is closed before saving, so SaveData still reads the reason and remark
-            ' from its controls afterwards. A failed save is only logged; the caller still gets
-            ' OK.
+            ' The locks are saved before the dialog is closed. A failed save keeps the dialog
+            ' open, so the caller does not get OK.
+            SaveData()
             Me.Hide()
             Me.DialogResult = DialogResult.OK
             Me.Close()
-            SaveData()
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, " ################ ")
         End Try
