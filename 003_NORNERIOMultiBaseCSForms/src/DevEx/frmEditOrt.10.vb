@@ -146,6 +146,7 @@ Partial Public Class frmEditOrt
             ' height and tolerance, and empty text for X, Y, LAEA and MTB.
             _NewX = 0
             _NewY = 0
+            _NewGeometry = Nothing
             _OldGeometry = Nothing
             ' _OldFundpunkt must not be Nothing here, since a method is called on it.
             _OldFundpunkt.SetNewFundpunkt(0, 0, 4326)
