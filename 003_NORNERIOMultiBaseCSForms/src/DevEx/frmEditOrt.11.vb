@@ -277,6 +277,10 @@ Private Sub Store(Optional ReloadDetails As Boolean = True)
   ' refreshes.
   If Not _Ort.Store(False) Then
     ZeigeMeldung(Nothing, "Ortsdaten nicht gespeichert", "Die Ortsdaten konnten nicht gespeichert werden.", _App.Version.AppTitle, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation, Windows.Forms.MessageBoxDefaultButton.Button1)
+    If Copied_Ort_Unlocked Then
+      _App.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Locks, False)
+      _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Locks)
+    End If
     Exit Sub
   End If
 
