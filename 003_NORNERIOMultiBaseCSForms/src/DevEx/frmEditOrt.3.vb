@@ -114,6 +114,9 @@ Namespace DevEx
             End Get
             Set
                 _GUID_Ort = Value
+                If _Ort IsNot Nothing Then
+                    _Ort.Dispose()
+                End If
                 _Ort = Nothing
                 _GUID_Ort_Copy = ""
                 LoadData()
@@ -198,7 +201,7 @@ Namespace DevEx
                 ' Without a record object, the check is whether a new site may be added under the
                 ' parent. Both branches leave the reason in _CanEditText.
                 If _Ort Is Nothing Then
-                    If _App.User.HasRights(clsEnums.eUserRights.Add_Ort, GUID_Parent, _CanEditText) = False Then
+                    If _App.User.HasRights(clsEnums.eUserRights.Add_Ort, _GUID_Parent, _CanEditText) = False Then
                         _CanEditText = "Sie besitzen keine Rechte einen neuen Ort anzulegen."
                         Return False
                     End If
