@@ -559,7 +559,7 @@ Namespace DevEx
             Else
                 ' With nothing locked, the command is shown only to users who may switch the lock
                 ' on.
-                _OrtRibbon.GruppeSichtbar(clsOrtRibbon.eOrtRibbon.Gruppe_Aenderungsschutz) = False
+                _OrtRibbon.GruppeSichtbar(clsOrtRibbon.eOrtRibbon.Gruppe_Aenderungsschutz) = bln_KannBearbeiten
                 _OrtRibbon.Angehakt(clsOrtRibbon.eOrtRibbon.Locked_Ort) = False
                 _OrtRibbon.Sichtbar(clsOrtRibbon.eOrtRibbon.Locked_Ort) = False
                 _OrtRibbon.KurzhilfeSymbolSetzen(clsOrtRibbon.eOrtRibbon.Locked_Ort, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.BlockSizeAll))
