@@ -436,7 +436,7 @@ Partial Public Class frmEditOrt
         Gebiete_Details.SetNewGeometry(New Coordinate(ValidFundpunkt.X, ValidFundpunkt.Y), ValidGeometry)
 
         If Application.ShapeInfo.CanGetShapeInfo Then
-            txtShapeInfo.Value = Application.ShapeInfo.GetShapeInfo(X, Y, True)
+            txtShapeInfo.Value = Application.ShapeInfo.GetShapeInfo(WGSLat, WGSLon, True)
         Else
             txtShapeInfo.Value = ""
         End If
