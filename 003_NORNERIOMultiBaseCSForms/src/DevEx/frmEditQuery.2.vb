@@ -823,15 +823,15 @@ Partial Public Class frmEditQuery
                                         If clsGlobalFunctions.IsDateWithTime(Suchwert) Then
                                             Select Case strRelation
                                                 Case "="
-                                                    sbQuery.Append(strOperator & SelectedFilterField.FieldName & " = to_date('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                                                    sbQuery.Append(strOperator & SelectedFilterField.FieldName & " = to_timestamp('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                                                 Case "<"
-                                                    sbQuery.Append(SelectedFilterField.FieldName & " < to_date('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                                                    sbQuery.Append(SelectedFilterField.FieldName & " < to_timestamp('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                                                 Case ">"
-                                                    sbQuery.Append(SelectedFilterField.FieldName & " > to_date('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                                                    sbQuery.Append(SelectedFilterField.FieldName & " > to_timestamp('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                                                 Case "<="
-                                                    sbQuery.Append(SelectedFilterField.FieldName & " <= to_date('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                                                    sbQuery.Append(SelectedFilterField.FieldName & " <= to_timestamp('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                                                 Case ">="
-                                                    sbQuery.Append(SelectedFilterField.FieldName & " >= to_date('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                                                    sbQuery.Append(SelectedFilterField.FieldName & " >= to_timestamp('" & dtmValue.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                                             End Select
                                         Else
                                             Select Case strRelation
