@@ -528,6 +528,7 @@ Partial Public Class frmEditQuery
                         .Type = Eingabe.eType.Textfeld
                         ' Memo values may be up to 2000 characters long.
                         .MaxLength = 2000
+                        .AllowedChars = ""
                         .Value = ""
                         .Enabled = True
                     End With
