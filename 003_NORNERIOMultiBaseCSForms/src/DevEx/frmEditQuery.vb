@@ -153,7 +153,7 @@ Partial Public Class frmEditQuery
     ''' </summary>
     Public ReadOnly Property Suchwert As String
         Get
-            If Not Suchfeld_Valid Then Return ""
+            If Not Suchfeld_Valid OrElse SelectedFilterField Is Nothing Then Return ""
 
             Select Case SelectedFilterField.DataType
                 Case clsEnums.eDataType.Liste
@@ -342,7 +342,7 @@ Partial Public Class frmEditQuery
 
             Case clsEnums.eDataType.String, clsEnums.eDataType.Rating, clsEnums.eDataType.GUID
                 ' The literal NULL counts as no search value here.
-                If Suchwert.Trim = "" Or Suchwert.Trim.ToUpper = "NULL" Then
+                If Suchwerttext.Trim = "" Or Suchwerttext.Trim.ToUpper = "NULL" Then
                     If Not clsTaskDialog.ZeigeMeldung(Nothing, "Ohne Suchwert suchen?", "Sie haben keinen Suchwert ausgewählt." & vbNewLine & vbNewLine &
                                     "Möchten Sie die Suche trotzdem ausführen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
                         Return False
