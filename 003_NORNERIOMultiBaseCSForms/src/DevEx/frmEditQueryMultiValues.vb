@@ -396,7 +396,7 @@ Private Sub cboSuchfeld_SelectedIndexChanged(sender As Object, e As EventArgs) H
             Me._FilterValues.Add(_FilterField.Caption, _FilterValues)
             Exit Function
         Catch ex As Exception
-
+            If _FilterField IsNot Nothing AndAlso _FilterValues IsNot Nothing AndAlso Not Me._FilterValues.ContainsKey(_FilterField.Caption) Then Me._FilterValues.Add(_FilterField.Caption, _FilterValues)
         End Try
         AddFilterValue = False
 
@@ -641,7 +641,7 @@ Private Sub cboSuchfeld_SelectedIndexChanged(sender As Object, e As EventArgs) H
                         For Each Value As String In SelectedFilterValues
                             If Not NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(Value.Trim) Then Continue For
                             ' Values that do not pass the type check are skipped here, and the
-                            ' same applies to the other data types below.
+                            ' same applies to the other data types below, except range values.
                             If _ValueString.ToString.Trim <> "" Then _ValueString.Append(",")
                             _ValueString.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Value.Trim, _App.Database.OLEDBConnection, ",", True))
                         Next
@@ -756,6 +756,9 @@ Private Sub cboSuchfeld_SelectedIndexChanged(sender As Object, e As EventArgs) H
                             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value.Trim) Then
                                 If _ValueString.ToString.Trim <> "" Then _ValueString.Append(",")
                                 _ValueString.Append(Value.Trim)
+                            ElseIf Value.Trim <> "" Then
+                                If _LikeString.ToString.Trim <> "" Then _LikeString.Append(" OR ")
+                                _LikeString.Append("(" & SelectedFilterField.FieldName & " " & Value.Trim & ")")
                             End If
                         Next
 
@@ -896,7 +899,8 @@ Private Sub cboSuchfeld_SelectedIndexChanged(sender As Object, e As EventArgs) H
     End Sub
 
     Private Sub SuchwerteLeeren()
-        ' Requires a selected field, as does SuchwerteEingeben.
+        ' Does nothing without a selected field, as does SuchwerteEingeben.
+        If SelectedFilterField Is Nothing Then Exit Sub
         ClearFilterValues(SelectedFilterField.Caption)
         FillValues()
     End Sub
@@ -904,6 +908,7 @@ Private Sub cboSuchfeld_SelectedIndexChanged(sender As Object, e As EventArgs) H
     Private Sub SuchwerteEingeben()
         Dim _Message As String = ""
         Dim _Caption As String = ""
+        If SelectedFilterField Is Nothing Then Exit Sub
         Select Case SelectedFilterField.DataType
             Case clsEnums.eDataType.db_Guid
                 ' Die Eingabemaske auf dem Parameter fragen
@@ -937,11 +942,11 @@ Private Sub cboSuchfeld_SelectedIndexChanged(sender As Object, e As EventArgs) H
             frmInputExt.IsShowCaption = True
             If frmInputExt.ShowDialog(Me) = DialogResult.OK Then
                 If frmInputExt.Value.Trim <> "" Then
-                    ' The whole input is tried as one value first. Only when that yields nothing
+                    ' Except for text fields, the whole input is tried as one value first. Only when that yields nothing
                     ' is it split at commas and each part added on its own. Example for
                     ' db_twinteger: "> 20, 20 - 50" fails as a whole because "20, 20 - 50" is not
                     ' a number, so it is split into ">20" and ">19 AND <51".
-                    If Not AddFilterValue(frmInputExt.Value.Trim, SelectedFilterField.Caption) Then
+                    If SelectedFilterField.DataType = clsEnums.eDataType.db_String OrElse Not AddFilterValue(frmInputExt.Value.Trim, SelectedFilterField.Caption) Then
                         Dim _SearchStrings As String() = frmInputExt.Value.Trim.Split(Convert.ToChar(","))
                         For Each _SearchString As String In _SearchStrings
                             If _SearchString.Trim = "" Then Continue For
