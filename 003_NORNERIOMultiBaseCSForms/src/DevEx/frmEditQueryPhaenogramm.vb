@@ -317,6 +317,8 @@ Public Class frmEditQueryPhaenogramm
                 strResult.Append("(Zeitraum_Beginn <= " & intBeginn & " AND Zeitraum_Ende >= " & intBeginn & " AND Zeitraum_Beginn < Zeitraum_Ende)")
                 strResult.Append(" OR (Zeitraum_Beginn <= " & intEnde & " AND Zeitraum_Ende >= " & intEnde & " AND Zeitraum_Beginn < Zeitraum_Ende)")
                 strResult.Append(" OR (Zeitraum_Beginn <= " & intEnde & " AND Zeitraum_Ende >= " & intBeginn & " AND Zeitraum_Beginn < Zeitraum_Ende)")
+                strResult.Append(" OR (Zeitraum_Beginn >= " & intBeginn & " AND Zeitraum_Beginn < Zeitraum_Ende)")
+                strResult.Append(" OR (Zeitraum_Ende <= " & intEnde & " AND Zeitraum_Beginn < Zeitraum_Ende)")
                 strResult.Append(" OR (Zeitraum_Beginn <= " & intBeginn & " AND Zeitraum_Beginn > Zeitraum_Ende)")
                 strResult.Append(" OR (Zeitraum_Ende >= " & intEnde & " AND Zeitraum_Beginn > Zeitraum_Ende)")
                 strResult.Append(" OR (Zeitraum_Beginn >= " & intBeginn & " AND Zeitraum_Ende <= " & intEnde & " AND Zeitraum_Beginn > Zeitraum_Ende)")
