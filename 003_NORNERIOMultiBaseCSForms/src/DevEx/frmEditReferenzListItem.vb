@@ -153,6 +153,9 @@ Public Class frmEditReferenzListItem
     End Sub
 
     Private Sub ClearControls()
+        For Each con As Eingabe In _Controls
+            con.Dispose()
+        Next
         _Controls.Clear()
     End Sub
 
