@@ -17,6 +17,7 @@ Public Class frmEditRegion
     Private _DialogResult As DialogResult = System.Windows.Forms.DialogResult.Cancel
     Private _cmdOffiziell As DevExpress.XtraEditors.ButtonsPanelControl.GroupBoxButton = Nothing
     Private _SetzeOffiziell As Boolean = False
+    Private _OwnerGeaendert As Boolean = False
 #End Region
 
 #Region "Souveräne Ereignisse"
@@ -501,6 +502,8 @@ Public Class frmEditRegion
         NeuerDatensatz = oRegion.GUID_Region.Trim = "" Or oRegion.GUID_Region.Trim = Guid.Empty.ToString
         ' A new record is always saved, even if no field was changed.
         If NeuerDatensatz Then DatenzeilenChanged = True
+        ' A changed owner from the header button counts as a change.
+        If _OwnerGeaendert Then DatenzeilenChanged = True
         ' Prüfen, ob Datenänderungen vorhanden sind.
         If Not DatenzeilenChanged And oRegion.Euring.Trim <> txtEuring.Value.Trim Then DatenzeilenChanged = True
         If Not DatenzeilenChanged And Not NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Equal(If(txtZentrale.Value?.ToString(), "").Trim, oRegion.GUID_Zentrale) Then DatenzeilenChanged = True
@@ -639,6 +642,7 @@ Public Class frmEditRegion
     End Sub
 
     Private Sub FormFooter_CancelButtonClick() Handles FormFooter.CancelButtonClick
+        DialogResult = _DialogResult
         Close()
     End Sub
 
@@ -678,15 +682,29 @@ Public Class frmEditRegion
             ' unit of another owner stays unchanged.
             If _Region.ID_Owner = 0 Then
                 _Region.ID_Owner = _App.UserRights.ID_Owner
-                Store()
+                If Not OffiziellSpeichern() Then _Region.ID_Owner = 0
             ElseIf _Region.ID_Owner = _App.UserRights.ID_Owner Then
                 _Region.ID_Owner = 0
-                Store()
+                If Not OffiziellSpeichern() Then _Region.ID_Owner = _App.UserRights.ID_Owner
             End If
 
         End If
         KopfknoepfeNachKlickSetzen()
     End Sub
+
+    Private Function OffiziellSpeichern() As Boolean
+        Dim Erfolg As Boolean
+        _OwnerGeaendert = True
+        Try
+            Erfolg = Store()
+        Finally
+            _OwnerGeaendert = False
+        End Try
+        If Not Erfolg Then
+            clsTaskDialog.ZeigeMeldung(Nothing, "Daten nicht gespeichert", "Die Daten konnten nicht gespeichert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+        End If
+        Return Erfolg
+    End Function
 
     Private Sub KopfknoepfeNachKlickSetzen()
         ' BeginInvoke needs a live window handle, so a disposed form or one without a handle is
