@@ -167,6 +167,8 @@ Public Class frmEditZentrale
             ClearData()
             FuelleLand(Guid.Empty.ToString)
             FuelleStandardliste(txtSprache, clsComboBoxDatasets.eComboDatasetTyp.tlkpSprache, "0")
+            FuelleZentralen(txtAlias, "")
+            FuelleZentralen(txtVerweis, "")
             FuelleStandardliste(txtAdressierung, clsComboBoxDatasets.eComboDatasetTyp.tlkpAdressierung, "0")
             txtGUIDZentrale.Value = "Neuer Eintrag"
             chkIsVisible.Checked = True
