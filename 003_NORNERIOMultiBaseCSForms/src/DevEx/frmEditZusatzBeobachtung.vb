@@ -176,7 +176,7 @@ Namespace DevEx
                     sID_Art = CStr(GetFieldValue(eFields.Art))
                     If IsNumber(sID_Art) Then Return CInt(sID_Art)
                 Else
-                    If _Filter_ID_Art.Count > 1 Then
+                    If _Filter_ID_Art.Count <> 1 Then
                         sID_Art = CStr(GetFieldValue(eFields.Art))
                         If IsNumber(sID_Art) Then Return CInt(sID_Art)
                     Else
@@ -943,7 +943,7 @@ Namespace DevEx
 
             If _App.NetObjects.ComboBoxDatasets.InCache(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(Me.ID_Kategorie)) = False Then
                 oFilterTextBox.ClearDataTable()
-                oFilterTextBox.Tag = ""  'Kategoriebezeichnung zurücksetzen, um den Update zu erzwingen
+                _ArtComboQuery = ""  'Gespeicherte Abfrage zurücksetzen, um den Update zu erzwingen
             End If
 
             'Abfrage erzeugen - Beim Hinzufügen von Bedingungen bitte beachten, darauf zu achten, dass beim Kopieren von Beobachtungen bei temporär oder unbekannt bestimmbaren Arten, auch eine Auswahl in der Combobox des Formulars ermöglicht wird. Hierzu vielleicht vorher die eigentlichen Ergebnisse ermitteln und dann mit den Zusatzarten zusammenlegen.
@@ -1335,7 +1335,13 @@ Namespace DevEx
                     End With
                     Return True
 
-                Case eFields.Anzahl_Min, eFields.Anzahl_Max, eFields.Anzahl_Adult, eFields.Anzahl_Juvenil, eFields.Details, eFields.Bemerkung, eFields.Anzahl_Totfunde_Adult, eFields.Anzahl_Totfunde_Juvenil, eFields.Anzahl_Geschaetzt_Adult, eFields.Anzahl_Geschaetzt_Juvenil, eFields.Anzahl_Geschaetzt_Gesamt, eFields.Anzahl_Maennlich, eFields.Anzahl_Weiblich, eFields.Anzahl_Wiederfunde_Maennlich, eFields.Anzahl_Wiederfunde_Weiblich, eFields.Ringnummer, eFields.Unterarmlaenge, eFields.Laenge_5_Finger, eFields.Daumenlaenge, eFields.Masse, eFields.UF_55, eFields.UF_57, eFields.UF_58, eFields.UF_60, eFields.UF_61, eFields.UF_62, eFields.UF_63, eFields.WeitereBeobachter, eFields.Datum, eFields.Jahr
+                Case eFields.Datum
+                    Dim DateEdit As DateEdit = TryCast(Ctl, DateEdit)
+                    If DateEdit Is Nothing Then Return False
+                    If IsDate(sValue) Then DateEdit.EditValue = CDate(sValue) Else DateEdit.EditValue = Nothing
+                    Return True
+
+                Case eFields.Anzahl_Min, eFields.Anzahl_Max, eFields.Anzahl_Adult, eFields.Anzahl_Juvenil, eFields.Details, eFields.Bemerkung, eFields.Anzahl_Totfunde_Adult, eFields.Anzahl_Totfunde_Juvenil, eFields.Anzahl_Geschaetzt_Adult, eFields.Anzahl_Geschaetzt_Juvenil, eFields.Anzahl_Geschaetzt_Gesamt, eFields.Anzahl_Maennlich, eFields.Anzahl_Weiblich, eFields.Anzahl_Wiederfunde_Maennlich, eFields.Anzahl_Wiederfunde_Weiblich, eFields.Ringnummer, eFields.Unterarmlaenge, eFields.Laenge_5_Finger, eFields.Daumenlaenge, eFields.Masse, eFields.UF_55, eFields.UF_57, eFields.UF_58, eFields.UF_60, eFields.UF_61, eFields.UF_62, eFields.UF_63, eFields.WeitereBeobachter, eFields.Jahr
                     If TypeOf Ctl Is Eingabe = False Then Return False
                     Eingabe = CType(Ctl, Eingabe)
                     Eingabe.Value = sValue
