@@ -150,10 +150,10 @@ Public Class frmLogin
             Value = Me._App.NetObjects.Registry.Get34uFormSetting(Me._App.Version.AppTitle, Me.cRegistryName, "LastUserName", "Admin")
             For Each dtRow As System.Data.DataRow In Me.DatasetUsers.Tables(0).Rows
                 Me.cboUserName.AddItem(NZ(dtRow("Login"), ""), NZ(dtRow("Login"), "").ToString)
-                ' Comparison ignores case and surrounding blanks, but the saved spelling is kept.
-                ' For example, a saved " ADMIN " matches the row "Admin" and is selected as "
-                ' ADMIN ".
-                If NZ(dtRow("Login"), "").ToString.Trim.ToLower = Value.Trim.ToLower Then LastLoginName = Value
+                ' Comparison ignores case and surrounding blanks, and the spelling of the row is used.
+                ' For example, a saved " ADMIN " matches the row "Admin" and is selected as
+                ' "Admin".
+                If NZ(dtRow("Login"), "").ToString.Trim.ToLower = Value.Trim.ToLower Then LastLoginName = NZ(dtRow("Login"), "").ToString
                 If NZ(dtRow("Login"), "").ToString.Trim.ToLower = "admin" Then IsDataBaseAdmin = True
             Next
             ' "Admin" is always offered, even when tblUser has no such row, so the fallback below
