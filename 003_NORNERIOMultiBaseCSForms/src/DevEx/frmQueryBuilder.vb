@@ -417,6 +417,7 @@ Namespace DevEx
                ' least one group produced text. An empty filter stays empty, with no mode
                ' restriction.
                If oResultQuery.ToString.Trim <> "" Then
+                  oResultQuery.Insert(0, "(").Append(")")
                   Select Case BatBaseResultMode
                      Case eBatBaseResultMode.Nur_Beringungen
                         oResultQuery.Append(" AND ID_FundTyp = " & 540)
@@ -465,6 +466,7 @@ Namespace DevEx
                End If
 
                If oResultQuery.ToString.Trim <> "" Then
+                  oResultQuery.Insert(0, "(").Append(")")
                   Select Case BatBaseResultMode
                      Case eBatBaseResultMode.Nur_Beringungen
                         oResultQuery.Append(" AND ID_FundTyp = " & 540)
