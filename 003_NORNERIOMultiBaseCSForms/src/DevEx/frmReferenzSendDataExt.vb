@@ -432,7 +432,7 @@ Partial Public Class frmReferenzSendDataExt
                         ' For example, 250 new IDs go out as 101, 101 and 48. The flush after the
                         ' loop catches the remainder when the last index belongs to the other
                         ' group.
-                        If intIDList(intItem) > 0 Then Continue For
+                        If intIDList(intItem) >= 0 Then Continue For
 
                         ' Add DBID to list of item to send
                         intList.Add(intIDList(intItem))
@@ -566,12 +566,12 @@ Partial Public Class frmReferenzSendDataExt
 
                     ' Verarbeite die NewItems
                     Select Case itmData.TableName.Trim.ToLower
-                        ' For this table, the ticked subset is ignored and every row with
-                        ' Flag_Sync=0 is deleted. Its records do not advance the progress bar.
+                        ' For this table, the ticked rows with Flag_Sync=0 are deleted. Its
+                        ' records do not advance the progress bar.
                         Case "tblDeletedArten".ToLower
-                            ' Alle löschen
+                            ' Ausgewählte löschen
                             _App.NetObjects.Access.Execute(ReferenzEditor.DataBase.Connection,
-                                                           "DELETE FROM tblDeletedArten WHERE Flag_Sync=0",
+                                                           "DELETE FROM tblDeletedArten WHERE Flag_Sync=0 AND " & itmData.IDFieldName & " IN (" & String.Join(",", intIDList) & ")",
                                                            0,
                                                            ReferenzEditor.DataBase.Transaction,
                                                            True)
