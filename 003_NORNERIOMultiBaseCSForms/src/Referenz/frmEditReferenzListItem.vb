@@ -134,7 +134,7 @@ Public Class frmEditReferenzListItem
     End Sub
     Private Sub ClearControls()
         ' This only empties the list. The old controls stay on PanelControls until
-        ' FillControlPanel clears it.
+        ' FillControlPanel disposes them.
         _Controls.Clear()
     End Sub
     Private Sub CreateControls()
@@ -373,7 +373,12 @@ Public Class frmEditReferenzListItem
         Dim nHeight As Integer
         Dim i As Integer
 
+        Dim oOld(PanelControls.Controls.Count - 1) As Control
+        PanelControls.Controls.CopyTo(oOld, 0)
         PanelControls.Controls.Clear()
+        For Each oOldCtl As Control In oOld
+            oOldCtl.Dispose()
+        Next
         ' Panels are added last field first. With Dock = Top, the panel added last is docked at
         ' the top, so the first edit field appears at the top. With three fields, the last one
         ' gets ctlEingabe_3 and TabIndex 3, and the first gets ctlEingabe_1 and TabIndex 1.
@@ -643,8 +648,12 @@ Public Class frmEditReferenzListItem
         x.IsMultiLine = True
         x.Height = 250
         x.Width = 550
-        If x.ShowDialog <> DialogResult.OK Then Exit Sub
+        If x.ShowDialog <> DialogResult.OK Then
+            x.Dispose()
+            Exit Sub
+        End If
         sLog = x.Value.Trim
+        x.Dispose()
         ' A cancelled dialog or blank text adds no log entry.
         If sLog = "" Then Exit Sub
 
