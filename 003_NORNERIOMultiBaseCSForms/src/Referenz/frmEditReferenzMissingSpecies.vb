@@ -139,6 +139,7 @@ Public Class frmEditReferenzMissingSpecies
 
         Dim objfrmListSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Dim strID_SelectedID As String = ""
+        Try
 
         ' The wait cursor covers loading the species table. It is reset before the search dialog
         ' opens.
@@ -175,7 +176,10 @@ Public Class frmEditReferenzMissingSpecies
             txtArt.Value = "ID_Art: " & strID_SelectedID
         End If
 
-        objfrmListSearch = Nothing
+        Finally
+            objfrmListSearch.Dispose()
+            objfrmListSearch = Nothing
+        End Try
 
     End Sub
 
