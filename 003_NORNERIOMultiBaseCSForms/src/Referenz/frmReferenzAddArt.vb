@@ -212,7 +212,7 @@ Public Class frmReferenzAddArt
         End If
 
         ' A taxon type is mandatory, while secundum and status may stay 0.
-        If (txtArtenTyp.Value = 0) Then
+        If (ID_ArtenTyp = 0) Then
             MessageBox.Show("Bitte geben Sie einen Taxon-Typ für das neue Taxon an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Function
         End If
