@@ -211,9 +211,9 @@ Label_02:
                 ' Wenn IDValues>0 (bedeutet: neu angelegt auf Client - senden an Server)
                 NewIDs.Clear()
                 For I As Integer = 0 To IDValues.Count - 1
-                    ' This pass collects only IDs of zero or less. The second pass collects IDs of
+                    ' This pass collects only IDs below zero. The second pass collects IDs of
                     ' zero or more.
-                    If IDValues(I) > 0 Then Continue For
+                    If IDValues(I) >= 0 Then Continue For
                     NewIDs.Add(IDValues(I))
 
                     ProgressBar.PerformStep()
@@ -355,8 +355,8 @@ Label_03:
         Dim TaskRes As clsGlobalFunctions.AKTaskDialogCommonButtons
 
         TaskRes = clsGlobalFunctions.ShowTaskDialog(_App.System.MainWindow, "MultiBaseCS", "Änderungen zurücksetzen?", TaskDialogIcon.Warning, "Möchten Sie die ausgewählten Änderungen wirklich zurücksetzen?", TaskDialogCommonButtons.No Or TaskDialogCommonButtons.Yes, "", 150, "", TaskDialogIcon.Information)
-        ' Only an explicit No cancels the discard.
-        If TaskRes = clsGlobalFunctions.AKTaskDialogCommonButtons.No Then Exit Sub
+        ' Anything other than Yes, including closing the dialog, cancels the discard.
+        If TaskRes <> clsGlobalFunctions.AKTaskDialogCommonButtons.Yes Then Exit Sub
 
         Call CancelData()
         Call RefreshList()
