@@ -234,7 +234,7 @@ Public Class frmReferenzSendDataExt
 
                     cntIDs.Clear()
                     For j = 0 To newIDs.Count - 1
-                        If newIDs(j) > 0 Then Continue For
+                        If newIDs(j) >= 0 Then Continue For
 
                         cntIDs.Add(newIDs(j))
                         ProgressBar.PerformStep()
@@ -343,7 +343,7 @@ Public Class frmReferenzSendDataExt
                     ' löschen, wenn es sich um gelöschte Arten handelt
                     Select Case tmpData.TableName.Trim.ToLower
                         Case "tblDeletedArten".ToLower
-                            _App.NetObjects.Access.Execute(ReferenzEditor.DataBase.Connection, "DELETE FROM tblDeletedArten WHERE Flag_Sync=0", 0, ReferenzEditor.DataBase.Transaction, True)
+                            _App.NetObjects.Access.Execute(ReferenzEditor.DataBase.Connection, "DELETE FROM tblDeletedArten WHERE Flag_Sync=0 AND " & tmpData.IDFieldName & " IN (" & String.Join(",", newIDs.ConvertAll(Function(x) x.ToString).ToArray) & ")", 0, ReferenzEditor.DataBase.Transaction, True)
                         Case Else
                             cntIDs.Clear()
                             For j = 0 To newIDs.Count - 1
@@ -388,11 +388,11 @@ Public Class frmReferenzSendDataExt
     End Sub
 
     Private Sub FormFooter_CancelButtonClick() Handles FormFooter.CancelButtonClick
-        ' Only an explicit No aborts here, whereas publishing below requires an explicit Yes.
+        ' Anything other than Yes, including closing the dialog, aborts here, as for publishing below.
         If clsGlobalFunctions.ShowTaskDialog(_App.System.MainWindow, "MultiBaseCS", "Änderungen zurücksetzen?", Microsoft.Samples.TaskDialogIcon.Warning,
                                       "Möchten Sie die ausgewählten Änderungen wirklich zurücksetzen?",
                                       Microsoft.Samples.TaskDialogCommonButtons.Yes Or Microsoft.Samples.TaskDialogCommonButtons.No,
-                                      "", 150, "", Microsoft.Samples.TaskDialogIcon.Information) = clsGlobalFunctions.AKTaskDialogCommonButtons.No Then Exit Sub
+                                      "", 150, "", Microsoft.Samples.TaskDialogIcon.Information) <> clsGlobalFunctions.AKTaskDialogCommonButtons.Yes Then Exit Sub
         CancelData()
         ' The list is rebuilt from the database so processed entries disappear.
         RefreshList()
