@@ -83,8 +83,9 @@ Public Class clsEditDataOrt
         End Get
         Set(ByVal value As NORNERIO.MultiBaseCS.BaseClasses.clsApplication)
             _App = value
-            ' This drops the cached form, so the next access creates a new one for the new
-            ' application.
+            ' This disposes and drops the cached form, so the next access creates a new one for
+            ' the new application.
+            If Not _frmEditData Is Nothing Then _frmEditData.Dispose()
             _frmEditData = Nothing
         End Set
     End Property
