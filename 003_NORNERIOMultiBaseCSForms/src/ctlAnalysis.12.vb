@@ -248,8 +248,10 @@ Partial Public Class ctlAnalysis
 					myDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, myMiniSB.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
 					' A batch with no result set or no rows adds nothing to the counts.
 					If myDataSet Is Nothing Then
+						If _Progress IsNot Nothing Then _Progress.PerformStep()
 						Continue For
 					ElseIf myDataSet.Tables(0).Rows.Count = 0 Then
+						If _Progress IsNot Nothing Then _Progress.PerformStep()
 						Continue For
 					End If
 
