@@ -170,10 +170,16 @@ Partial Public Class ctlAnalysis
                     ds = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, strSQL.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
 
                     If ds Is Nothing Then
+                        If _Progress IsNot Nothing Then
+                            _Progress.PerformStep()
+                        End If
                         Continue For
                     End If
 
                     If ds.Tables.Item(0).Rows.Count = 0 Then
+                        If _Progress IsNot Nothing Then
+                            _Progress.PerformStep()
+                        End If
                         Continue For
                     End If
 
