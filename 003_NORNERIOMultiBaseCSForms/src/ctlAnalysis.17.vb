@@ -321,6 +321,8 @@ Partial Public Class ctlAnalysis
     End If
 
     If oDataset.Tables(0).Rows.Count = 0 Then
+      If _Progress IsNot Nothing Then _Progress.CloseProgress()
+      _Progress = Nothing
       SetError("Es sind keine Orte für diese Auswertung vorhanden.")
       Return False
     End If
@@ -459,7 +461,6 @@ Partial Public Class ctlAnalysis
         End If
         Continue For
       End If
-      oGUIDs_Daten_Used.Add(strGUID_Daten)
 
 
       xWGS84 = CDbl_DE(NZ(oRow("xWGS84"), 0))
@@ -517,6 +518,7 @@ Partial Public Class ctlAnalysis
 
       ' The area value is trimmed and upper-cased, so " Nord " with ID_Art 12 and "NORD" with
       ' ID_Art 12 both give the key "NORD#12#".
+      oGUIDs_Daten_Used.Add(strGUID_Daten)
       strKey = ShapeFieldValue.Trim.ToUpper & "#" & ID_Art & "#"
 
       If oData.ContainsKey(strKey) = False Then
