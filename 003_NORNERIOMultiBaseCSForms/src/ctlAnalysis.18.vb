@@ -204,6 +204,7 @@ Partial Public Class ctlAnalysis
                     ' On failure the whole analysis stops and no partial result reaches the grid.
                     If _App.NetObjects.Projection.ProjectGeometry(mGeometry, _App.NetObjects.CoordSys.PROJ4String, clsCoordinateSystems.Proj4_WGS84) = False Then
                         SetError("Die Geometriedaten konnten nicht projiziert werden.")
+                        If IsNothing(_Progress) = False Then _Progress.CloseProgress() : _Progress = Nothing
                         _WorkState = eWorkState.NoWork
                         If IsNothing(mShapefile) = False Then mShapefile.Close()
                         mShapefile?.Dispose()
@@ -215,6 +216,7 @@ Partial Public Class ctlAnalysis
                 ' made of several polygons is queried as one unit.
                 If mRasters.AddPolygon(mGeometry, 4326) = False Then
                     SetError("Die Geometriedaten konnten nicht in Raster aufgeteilt werden.")
+                    If IsNothing(_Progress) = False Then _Progress.CloseProgress() : _Progress = Nothing
                     _WorkState = eWorkState.NoWork
                     If IsNothing(mShapefile) = False Then mShapefile.Close()
                     mShapefile?.Dispose()
@@ -274,6 +276,7 @@ Partial Public Class ctlAnalysis
             ' Every selected value gets an entry in the first loop even when no feature matches
             ' it, so this only fires when no element values were selected.
             SetError("Es konnten keine Geometriedaten ermittelt werden.")
+            If IsNothing(_Progress) = False Then _Progress.CloseProgress() : _Progress = Nothing
             _WorkState = eWorkState.NoWork
             If IsNothing(mShapefile) = False Then mShapefile.Close()
             mShapefile?.Dispose()
@@ -401,7 +404,17 @@ Partial Public Class ctlAnalysis
 
                     'Abfragen ausführen wenn Datensätze vorhanden:
                     mQueryResult = _App.Database.GetDataset(mQuery)
-                    If (mQueryResult.Tables(0).Rows.Count = 0) Then Continue For
+                    If (mQueryResult.Tables(0).Rows.Count = 0) Then
+                        If (_WorkState = eWorkState.CancelQuestioned) Then
+                            If IsNothing(_Progress) = False Then _Progress.CloseProgress() : _Progress = Nothing
+                            _WorkState = eWorkState.NoWork
+                            If IsNothing(mShapefile) = False Then mShapefile.Close()
+                            mShapefile?.Dispose()
+                            Return False
+                        End If
+                        If IsNothing(_Progress) = False Then _Progress.PerformStepMaster()
+                        Continue For
+                    End If
                     If Not (_Progress Is Nothing) Then _Progress.MaxValue = mQueryResult.Tables(0).Rows.Count
 
                     'Dataset durchlaufen und hinzufügen:
@@ -499,7 +512,17 @@ Partial Public Class ctlAnalysis
 
                     'Abfragen ausführen wenn Datensätze vorhanden:
                     mQueryResult = _App.Database.GetDataset(mQuery)
-                    If (mQueryResult.Tables(0).Rows.Count = 0) Then Continue For
+                    If (mQueryResult.Tables(0).Rows.Count = 0) Then
+                        If (_WorkState = eWorkState.CancelQuestioned) Then
+                            If IsNothing(_Progress) = False Then _Progress.CloseProgress() : _Progress = Nothing
+                            _WorkState = eWorkState.NoWork
+                            If IsNothing(mShapefile) = False Then mShapefile.Close()
+                            mShapefile?.Dispose()
+                            Return False
+                        End If
+                        If IsNothing(_Progress) = False Then _Progress.PerformStepMaster()
+                        Continue For
+                    End If
                     If Not (_Progress Is Nothing) Then _Progress.MaxValue = mQueryResult.Tables(0).Rows.Count
 
                     'Dataset durchlaufen und hinzufügen:
@@ -618,13 +641,15 @@ Partial Public Class ctlAnalysis
         ' The window is closed before the grid is filled, so it does not stay open over the
         ' result.
         If Not (_Progress Is Nothing) Then _Progress.CloseProgress() : _Progress = Nothing
+        If IsNothing(mShapefile) = False Then mShapefile.Close()
+        mShapefile?.Dispose()
 
         FillGrid(mDataTable, False, False, Nothing)
 
         'Columns einschalten:
         If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Deutsch") Then GridGroupingControl.TableDescriptor.Columns("Art_Deutsch").HeaderText = "Art deutsch"
         If GridGroupingControl.TableDescriptor.Columns.Contains("Art_Wissenschaftlich") Then GridGroupingControl.TableDescriptor.Columns("Art_Wissenschaftlich").HeaderText = "Art wissenschaftlich"
-        If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund") Then GridGroupingControl.TableDescriptor.Columns("Letzter_Fund").HeaderText = "Letzter Fund"
+        If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund_Datum") Then GridGroupingControl.TableDescriptor.Columns("Letzter_Fund_Datum").HeaderText = "Letzter Fund"
         If GridGroupingControl.TableDescriptor.Columns.Contains("Letzter_Fund_Jahr") Then GridGroupingControl.TableDescriptor.Columns("Letzter_Fund_Jahr").HeaderText = "Letzter Fund Jahr"
 
         'für_alle_Spalten:
