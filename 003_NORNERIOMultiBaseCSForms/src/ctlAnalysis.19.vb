@@ -114,8 +114,7 @@ Partial Public Class ctlAnalysis
                 '
                 ' Analyse: Anzahlliste
                 '
-                If Data Is Nothing Then Continue For
-                If Data.Tables(0).Rows.Count = 0 Then Continue For
+                If Data IsNot Nothing AndAlso Data.Tables(0).Rows.Count > 0 Then
                 For Each Data_row In Data.Tables(0).Rows
                     ' Rows without a valid date are dropped entirely. They add no observation and
                     ' no unit column.
@@ -183,6 +182,7 @@ Partial Public Class ctlAnalysis
                     ' updated by this row.
                     Data_Groups.Add(GroupName, Data_Definition)
                 Next
+                End If
             End If
             _Progress?.PerformStep()
         Next
