@@ -85,10 +85,10 @@ Partial Public Class ctlAnalysis
                 ' over the state of the previous record or recovery.
                 If RN.BeringungData.X <> 0 Or RN.BeringungData.Y <> 0 Then BL = SpatialData.GetBundesland(RN.BeringungData.X, RN.BeringungData.Y) Else BL = Nothing
                 If BatBase_Bundeslaender.Contains(BL) Then Found = True
+                If _BatBase_StartJahr > 0 And RN.BeringungData.Jahr < _BatBase_StartJahr Then Found = False
+                If _BatBase_EndJahr > 0 And RN.BeringungData.Jahr > _BatBase_EndJahr Then Found = False
             End If
             If Found Then
-                If _BatBase_StartJahr > 0 And RN.BeringungData.Jahr < _BatBase_StartJahr Then Continue For
-                If _BatBase_EndJahr > 0 And RN.BeringungData.Jahr > _BatBase_EndJahr Then Continue For
                 ' Rows are keyed by year alone, so ringings and recoveries of the same year,
                 ' across all states, share one row.
                 Key = RN.BeringungData.Jahr
@@ -260,6 +260,7 @@ Partial Public Class ctlAnalysis
         End If
         ' Same as the first table: this takes effect only when no ringing matched and MinJahr is
         ' still 0.
+        If MaxJahr = 0 Then MaxJahr = -1
         If _BatBase_StartJahr > 0 AndAlso MinJahr < _BatBase_StartJahr Then MinJahr = _BatBase_StartJahr
         If _BatBase_EndJahr > 0 AndAlso MaxJahr > _BatBase_EndJahr Then MaxJahr = _BatBase_EndJahr
         DataTable = New DataTable
