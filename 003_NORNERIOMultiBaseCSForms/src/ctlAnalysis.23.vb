@@ -136,6 +136,7 @@ Partial Public Class ctlAnalysis
 
         ' Records outside the bounds were already skipped, so this only changes the range when
         ' nothing was found and MinJahr is still 0.
+        If MaxJahr = 0 Then MaxJahr = -1
         If _BatBase_StartJahr > 0 AndAlso MinJahr < _BatBase_StartJahr Then MinJahr = _BatBase_StartJahr
         If _BatBase_EndJahr > 0 AndAlso MaxJahr > _BatBase_EndJahr Then MaxJahr = _BatBase_EndJahr
 
@@ -361,6 +362,7 @@ Partial Public Class ctlAnalysis
             End With
         End If
 
+        If MaxJahr = 0 Then MaxJahr = -1
         If _BatBase_StartJahr > 0 AndAlso MinJahr < _BatBase_StartJahr Then MinJahr = _BatBase_StartJahr
         If _BatBase_EndJahr > 0 AndAlso MaxJahr > _BatBase_EndJahr Then MaxJahr = _BatBase_EndJahr
 
@@ -397,7 +399,7 @@ Partial Public Class ctlAnalysis
             ResultRow("Art Wissenschaftlich") = GetArtDataFromBatBaseKuerzel(Ansprechberinger).Art_Wissenschaftlich_Autor
             ResultRow("Art Deutsch") = GetArtDataFromBatBaseKuerzel(Ansprechberinger).Art_Deutsch
 
-            Ansprechberinger = SortedLine("Zeitraum")
+            Ansprechberinger = CStr(NZ(SortedLine("Zeitraum"), ""))
             ResultRow("Zeitraum") = Ansprechberinger
 
             Ansprechberinger = CStr(NZ(SortedLine("Anzahl_Beringungen"), 0))
