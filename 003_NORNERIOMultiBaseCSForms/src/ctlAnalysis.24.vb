@@ -181,6 +181,7 @@ Partial Public Class ctlAnalysis
 
         '------------------------------------------------
         '-- Zeit-Raum bestimmen
+        If vYearMax = 0 Then vYearMax = -1
         If Me._BatBase_StartJahr > 0 Then
             If vYearMin < Me._BatBase_StartJahr Then vYearMin = Me._BatBase_StartJahr
         End If
@@ -235,7 +236,7 @@ Partial Public Class ctlAnalysis
 
             '------------------------------------------------
             '-- Zeitraum
-            vBeringer = CStr(DR("Zeitraum"))
+            vBeringer = CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DR("Zeitraum"), ""))
             vDataRow("Zeitraum") = vBeringer
 
             '------------------------------------------------
