@@ -118,6 +118,7 @@ Partial Public Class ctlAnalysis
 
         ' A limit of 0 means no bound. With a range of 2010 to 2020 and bandings only in 2013 and
         ' 2017, the columns run from 2013 to 2017 and include the empty years between them.
+        If EndJahr = 0 Then EndJahr = -1
         If _BatBase_StartJahr > 0 AndAlso StartJahr < _BatBase_StartJahr Then StartJahr = _BatBase_StartJahr
         If _BatBase_EndJahr > 0 AndAlso EndJahr > _BatBase_EndJahr Then EndJahr = _BatBase_EndJahr
 
@@ -289,6 +290,7 @@ Partial Public Class ctlAnalysis
 
         End If
 
+        If EndJahr = 0 Then EndJahr = -1
         If _BatBase_StartJahr > 0 AndAlso StartJahr < _BatBase_StartJahr Then StartJahr = _BatBase_StartJahr
         If _BatBase_EndJahr > 0 AndAlso EndJahr > _BatBase_EndJahr Then EndJahr = _BatBase_EndJahr
 
