@@ -90,10 +90,9 @@ Partial Public Class ctlAnalysis
                     Else
 
                         ' Whether the contact ringer or the observer GUID is used follows the
-                        ' ringing record, not the observation. All recaptures of one animal are
-                        ' therefore keyed the same way as its ringing. The key itself is still
-                        ' built from the observation's ringer and species.
-                        If BatBase_UseAnsprechberinger AndAlso Tierdata.BeringungData.Ansprechberinger.Trim <> "" Then
+                        ' observation itself, in the same way as the ringing is keyed above. The
+                        ' key is built from the observation's ringer and species.
+                        If BatBase_UseAnsprechberinger AndAlso Beobachtung.Ansprechberinger.Trim <> "" Then
                             Beringer = Beobachtung.Ansprechberinger & "_" & CStr(Beobachtung.ID_Art)
                         Else
                             Beringer = Beobachtung.GUID_Beobachter & "_" & CStr(Beobachtung.ID_Art)
