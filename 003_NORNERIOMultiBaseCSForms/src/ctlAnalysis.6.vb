@@ -395,7 +395,8 @@ Partial Public Class ctlAnalysis
 
         oDia.Document = ChartControl.PrintDocument
         oDia.PrinterSettings = ChartControl.PrintDocument.PrinterSettings
-        If oDia.ShowDialog = DialogResult.OK Then ChartControl.PrintDocument.PrinterSettings = oDia.PrinterSettings
+        If oDia.ShowDialog <> DialogResult.OK Then Return False
+        ChartControl.PrintDocument.PrinterSettings = oDia.PrinterSettings
 
         Return True
 
