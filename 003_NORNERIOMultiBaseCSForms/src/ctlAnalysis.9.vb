@@ -143,9 +143,9 @@ Partial Public Class ctlAnalysis
               tmpValueH = clsGlobalFunctions.NZ(vrec.Item("Hoehe"), -9999)
               tmpValueA = clsGlobalFunctions.NZ(vrec.Item("Anzahl"), 0)
               _WorkedItems += tmpValueA
-              ' Here a height of 0 also counts as "keine Angabe". The all-records path below
-              ' treats only NULL (read as -9999) that way.
-              If tmpValueH = -9999 Or tmpValueH = 0 Then
+              ' Only NULL (read as -9999) counts as "keine Angabe", as in the all-records path
+              ' below.
+              If tmpValueH = -9999 Then
                 tmpNoValue += tmpValueA
               Else
                 If tmpValueH < _MinHeight Then
