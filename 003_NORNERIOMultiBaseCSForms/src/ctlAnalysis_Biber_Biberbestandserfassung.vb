@@ -123,6 +123,8 @@ Partial Public Class ctlAnalysis
 
         If DV_Gesamt.Rows.Count = 0 Then
             Analysis_Biberbestandserfassung_Close()
+            Call _Progress?.CloseProgress()
+            _Progress = Nothing
             Call SetError("Es sind keine Orte für diese Auswertung vorhanden.")
             Return False
         End If
@@ -193,11 +195,12 @@ Partial Public Class ctlAnalysis
                 If NZ(NeueZeileB(0)("ID_Besatz"), 0) > besatz Then besatz = NZ(NeueZeileB(0)("ID_Besatz"), 0)
                 If NZ(NeueZeileB(0)("AnzahlAdult"), 0) > adult Then adult = NZ(NeueZeileB(0)("AnzahlAdult"), 0)
                 If NZ(NeueZeileB(0)("AnzahlJuvenil"), 0) > juvenil Then juvenil = NZ(NeueZeileB(0)("AnzahlJuvenil"), 0)
-                ' A sub-site status replaces the own status only if it is positive and lower.
+                ' A sub-site status replaces the own status only if it is positive and either
+                ' lower or the own status is missing (0).
                 ' A null sub-site status becomes 0 through NZ and must not win the lower-value
                 ' rule.
                 If NZ(NeueZeileB(0)("ID_Revierstatus"), 0) > 0 Then
-                    If NZ(NeueZeileB(0)("ID_Revierstatus"), 0) < status Then status = NZ(NeueZeileB(0)("ID_Revierstatus"), 0)
+                    If NZ(NeueZeileB(0)("ID_Revierstatus"), 0) < status Or status = 0 Then status = NZ(NeueZeileB(0)("ID_Revierstatus"), 0)
                 End If
                 If NZ(NeueZeileB(0)("Jahr"), 0) > gjahr Then gjahr = NZ(NeueZeileB(0)("Jahr"), 0)
             End If
@@ -228,6 +231,7 @@ Partial Public Class ctlAnalysis
             ' The area name is both the key and a column value, so each area has exactly one
             ' row and that row carries its own name.
             mATT_BKrit.SetValue(tempString, COL_ORTSTEIL, tempString)
+            If gjahr > 0 Then mATT_BKrit.SetValue(tempString, "MaxJahr", CInt(DV_Gesamt.Compute("MAX(Jahr)", COL_ORTSTEIL & " = '" & tempString.Replace("'", "''") & "'")))
 
             mATT_BKrit.AddValue(tempString, "Reviere", 1)
             mATT_BKrit.AddValue(tempString, "TiereAdult", adult)
@@ -393,9 +397,8 @@ Partial Public Class ctlAnalysis
 
             key = NZ(DR_Row("ReviereBesiedelt"), "")
             If IsNumber(key) = False Then key = "0"
-            reviere = CInt(key)
-            NeueZeile("besiedelte") = reviere
-            If Biber_ExtendedList Then NeueZeile("Adult") = besiedelteReviere - juvExtendedMax
+            AddProzent(NeueZeile, "besiedelte", reviere, CInt(key), 0, True)
+            If Biber_ExtendedList Then NeueZeile("Adult") = NZ(DR_Row("TiereAdult"), 0)
             If Biber_ExtendedList Then NeueZeile("Juvenil") = juvExtendedMax
             If besiedelteReviere > 0 Then
                 ' Both ratios are per territory with a known Besatz. Example: 4 such
