@@ -319,7 +319,7 @@ Public Class ctlEtiketten
 		' The path is remembered before the export runs, so it is stored even when the export
 		' fails.
 		_App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastExportXMLFile", SaveDir)
-		If _Etiketten.SaveToXML(SaveDir) = True Then
+		If Etiketten.SaveToXML(SaveDir) = True Then
 			MessageBox.Show("Die Etiketten wurden exportiert.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 		Else
 			MessageBox.Show("Die Etiketten konnten nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -394,12 +394,12 @@ Public Class ctlEtiketten
 		End With
 		_App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSavePDFFile", SaveDir)
 
-		_Etiketten.Etikett_SizeMode = CInt(cboSizeMode.Value)
-		_Etiketten.Etikett_RowsMode = CInt(cboRowMode.Value)
-		_Etiketten.Etikett_Ausrichtung = CInt(cboAusrichtung.Value)
+		Etiketten.Etikett_SizeMode = CInt(cboSizeMode.Value)
+		Etiketten.Etikett_RowsMode = CInt(cboRowMode.Value)
+		Etiketten.Etikett_Ausrichtung = CInt(cboAusrichtung.Value)
 		' A non-numeric width leaves Etikett_Width at its previous value.
-		If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtBreite.Value) = True Then _Etiketten.Etikett_Width = CInt(txtBreite.Value)
-		If _Etiketten.SaveToPDF(SaveDir) = True Then
+		If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtBreite.Value) = True Then Etiketten.Etikett_Width = CInt(txtBreite.Value)
+		If Etiketten.SaveToPDF(SaveDir) = True Then
 			MessageBox.Show("Die Etiketten wurden exportiert.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             MessageBox.Show("Die Etiketten konnten nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
