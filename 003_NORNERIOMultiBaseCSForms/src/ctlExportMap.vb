@@ -160,13 +160,17 @@ Public Class ctlExportMap
         ' Only a confirmed template is opened in the editor.
         Dim dr = frmE.ShowDialog(_App.System.MainWindow)
 
-        If dr <> DialogResult.OK Then Exit Sub
+        If dr <> DialogResult.OK Then
+            frmE?.Dispose()
+            Exit Sub
+        End If
 
         Dim frmA As New frmAssiExportMap(_App)
         frmA.Init_XMLTemplateFile = frmE.XML_TemplateFile
         frmA.Modus = frmAssiExportMap.eModus.EditTemplate
         frmA.ShowDialog()
         frmA?.Dispose()
+        frmE?.Dispose()
     End Sub
 
     Public Sub ImportTemplateFile()
