@@ -329,6 +329,7 @@ Partial Public Class ctlFFHAnalysis
 
             ' Any other database system yields no result.
             Case Else
+                Analysis_Stop()
                 Return
         End Select
 
@@ -350,7 +351,11 @@ Partial Public Class ctlFFHAnalysis
 
 		Dim buffer As DataSet = _App.Database.GetDataset(SQL.ToString())
 
-        If buffer Is Nothing Then Return
+        If buffer Is Nothing Then
+            Me.GridControl.EndUpdate(True)
+            Analysis_Stop()
+            Return
+        End If
 
         For Each row As DataRow In buffer.Tables(0).Rows
             ' Gruppe comes back from the query as an empty column and is filled here from
