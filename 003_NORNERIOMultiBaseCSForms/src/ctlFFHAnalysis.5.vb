@@ -316,9 +316,8 @@ Partial Public Class ctlFFHAnalysis
                         Next
 
                         ' iBewertung must lie between 0 and 3 to index these arrays.
-                        ' SortedList.Add throws if two sites in the same bucket share a trimmed
-                        ' name.
-                        UGs(iBewertung).Add(KMon_Ort.Ort.Ortsbezeichnung.Trim, KMon_Ort.Ort.Ortsbezeichnung.Trim)
+                        ' A trimmed name shared by two sites in the same bucket is listed once.
+                        If Not UGs(iBewertung).ContainsKey(KMon_Ort.Ort.Ortsbezeichnung.Trim) Then UGs(iBewertung).Add(KMon_Ort.Ort.Ortsbezeichnung.Trim, KMon_Ort.Ort.Ortsbezeichnung.Trim)
                         Anzahl_FFH_UG(iBewertung) += 1
                         Flaeche_FFH_UG(iBewertung) += KMon_Ort.Ort.Area
                         Flaeche_Gesamt += KMon_Ort.Ort.Area
