@@ -37,8 +37,8 @@ Partial Public Class ctlFFHAnalysis
     Private Sub Analysis_Start()
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
-        System.Windows.Forms.Application.DoEvents()
         _DoWork = True
+        System.Windows.Forms.Application.DoEvents()
         PanelProgress.Visible = True
         ProgressBar.Value = 0
 
@@ -114,6 +114,7 @@ Partial Public Class ctlFFHAnalysis
         End If
 
         Analysis_Start()
+        Try
 
         SankeyDiagramControl.Visible = False
         GridControl.Visible = True
@@ -278,11 +279,10 @@ Partial Public Class ctlFFHAnalysis
                         'if habitatfläche is number so take this instead of Größe des Ortes
                         s = o_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Zusatzinfo_Habitat_Flaeche).Wert
                         If IsNumber(s.Trim) Then
-                            ' CInt rounds a fractional value to the nearest integer, with
-                            ' halves going to the even neighbour (12.5 gives 12). It throws
-                            ' OverflowException outside the Int32 range, even though the
-                            ' column is Int64.
-                            .Item(i2 & ": Habitatfläche") = CInt(s.Trim)
+                            ' CLng rounds a fractional value to the nearest integer, with
+                            ' halves going to the even neighbour (12.5 gives 12), and fits the
+                            ' Int64 column.
+                            .Item(i2 & ": Habitatfläche") = CLng(s.Trim)
                         Else
                             .Item(i2 & ": Habitatfläche") = o_Ort.Ort.Area
                         End If
@@ -356,7 +356,7 @@ Partial Public Class ctlFFHAnalysis
                                     'habitatfläche
                                     s = o_Teil_Ort.Standardbewertung(i2, clsEnums.eKBSGruppe.Zusatzinfo_Habitat_Flaeche).Wert
                                     If IsNumber(s.Trim) Then
-                                        .Item(i2 & ": Habitatfläche") = CInt(s.Trim)
+                                        .Item(i2 & ": Habitatfläche") = CLng(s.Trim)
                                     Else
                                         .Item(i2 & ": Habitatfläche") = o_Teil_Ort.Ort.Area
 
@@ -432,7 +432,9 @@ Partial Public Class ctlFFHAnalysis
         GridControl.EndUpdate(True)
         GridControl.Refresh()
 
-        Analysis_Stop()
+        Finally
+            Analysis_Stop()
+        End Try
 
     End Sub
 
