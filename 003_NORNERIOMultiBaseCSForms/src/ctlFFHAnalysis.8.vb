@@ -393,6 +393,8 @@ Partial Public Class ctlFFHAnalysis
             Exit Sub
         End If
 
+        Analysis_Start()
+
         ' The grid is shown and the Sankey chart hidden before the checks run, as in the other
         ' tools.
         SankeyDiagramControl.Visible = False
