@@ -55,7 +55,11 @@ Partial Public Class ctlFFHAnalysis
         ' this run wrote it. If the file is still there after deleting, the export stops without a
         ' message.
         If File.Exists(FileName) Then
-            File.Delete(FileName)
+            Try
+                File.Delete(FileName)
+            Catch ex As IOException
+                Exit Sub
+            End Try
             If File.Exists(FileName) Then Exit Sub
         End If
 
@@ -95,13 +99,16 @@ Partial Public Class ctlFFHAnalysis
         End If
 
         If File.Exists(FileName) Then
-            File.Delete(FileName)
+            Try
+                File.Delete(FileName)
+            Catch ex As IOException
+                Exit Sub
+            End Try
             If File.Exists(FileName) Then Exit Sub
         End If
 
         Dim cnv As New GroupingGridExcelConverterControl
         With cnv
-            .GroupingGridToExcel(Me.GridControl, FileName, Syncfusion.GridExcelConverter.ConverterOptions.Default)
             .ExportBorders = False
             .ExportGroupPlusMinus = False
             .ExportPreviewRows = False
@@ -109,6 +116,7 @@ Partial Public Class ctlFFHAnalysis
             .ExportStyle = False
             .ExportCaptionSummary = False
             .HeaderBackColor = Color.Transparent
+            .GroupingGridToExcel(Me.GridControl, FileName, Syncfusion.GridExcelConverter.ConverterOptions.Default)
         End With
 
 
@@ -153,7 +161,11 @@ Partial Public Class ctlFFHAnalysis
             reg.Save34uAppSetting(_App.Version.AppTitle, "LastFFHAnalysisExportXLSXFile", FileName)
         End If
         If File.Exists(FileName) Then
-            File.Delete(FileName)
+            Try
+                File.Delete(FileName)
+            Catch ex As IOException
+                Exit Sub
+            End Try
             If File.Exists(FileName) Then Exit Sub
         End If
         If TypeOf Me.GridControl.DataSource Is DataTable Then
@@ -247,7 +259,7 @@ Partial Public Class ctlFFHAnalysis
                 .Title = "Daten speichern"
                 .CheckPathExists = True
                 .RestoreDirectory = True
-                .DefaultExt = "*.xls"
+                .DefaultExt = "*.pdf"
                 If .ShowDialog(Me) <> DialogResult.OK Then Exit Sub
                 FileName = .FileName
                 If FileName = "" Then Exit Sub
@@ -256,7 +268,11 @@ Partial Public Class ctlFFHAnalysis
         End If
 
         If File.Exists(FileName) Then
-            File.Delete(FileName)
+            Try
+                File.Delete(FileName)
+            Catch ex As IOException
+                Exit Sub
+            End Try
             If File.Exists(FileName) Then Exit Sub
         End If
 
