@@ -405,6 +405,7 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
                 strSQL.Append("ORDER BY tblFFHLRT.Bezeichnung, Jahr, Ortsbezeichnung, ID_KBSLRTGruppe")
             ' For any other DBMS the method leaves before the grid is touched.
             Case Else
+                Me.Analysis_Stop()
                 Exit Sub
         End Select
 
@@ -428,6 +429,8 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
 
         Dim objDataset As DataSet = _App.Database.GetDataset(strSQL.ToString)
         If objDataset Is Nothing Then
+            GridControl.EndUpdate(True)
+            Me.Analysis_Stop()
             Exit Sub
         End If
 
