@@ -66,7 +66,7 @@ Partial Public Class ctlFFHAnalysisLRT
             Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 sbSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
             Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
-                sbSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
+                sbSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS TEXT)='1')")
             Case Else
                 sbSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
         End Select
@@ -202,7 +202,7 @@ Partial Public Class ctlFFHAnalysisLRT
             With dr
                 ' The site code is appended in upper case unless it is blank or the name already
                 ' equals it.
-                If task.Ortsbezeichnung.Trim.ToUpper <> task.ID_Ort_FFH_BfN AndAlso task.ID_Ort_FFH_BfN.Trim <> "" Then
+                If task.Ortsbezeichnung.Trim.ToUpper <> Trim(task.ID_Ort_FFH_BfN).ToUpper AndAlso task.ID_Ort_FFH_BfN.Trim <> "" Then
                     dr("Untersuchungsgebiet") = task.Ortsbezeichnung & " (" & task.ID_Ort_FFH_BfN.Trim.ToUpper & ")"
                 Else
                     dr("Untersuchungsgebiet") = task.Ortsbezeichnung
