@@ -53,7 +53,10 @@ Partial Public Class ctlFFHAnalysisLRT
             BewertungsNummern.Add(BewertungNr)
         Next iYear
         ' A flow needs at least two periods to compare.
-        If BewertungsNummern.Count < 2 Then Exit Sub
+        If BewertungsNummern.Count < 2 Then
+            Analysis_Stop()
+            Exit Sub
+        End If
         With Me.ProgressBar
             .Value = 0
             .Step = 1
@@ -308,9 +311,9 @@ Partial Public Class ctlFFHAnalysisLRT
             Next j
 
 
-            ' Names are sorted alphabetically for output. SortedList.Add raises an
-            ' ArgumentException if two sites with the same trimmed name fall into the same rating.
-            dictSorted(lngBewertung).Add(mLRTO.Ort.Ortsbezeichnung.Trim, mLRTO.Ort.Ortsbezeichnung.Trim)
+            ' Names are sorted alphabetically for output. Two sites with the same trimmed name in
+            ' the same rating are listed once.
+            dictSorted(lngBewertung)(mLRTO.Ort.Ortsbezeichnung.Trim) = mLRTO.Ort.Ortsbezeichnung.Trim
             dictAnzahl(lngBewertung) = dictAnzahl(lngBewertung) + 1
 
             ' Uses the habitat-type area for Me.Jahr. A result of 0 falls back to the whole site
