@@ -247,6 +247,7 @@ Partial Public Class ctlFFHAnalysisLRT
 
         Dim xOrt As clsFFHLRTMonitoringOrt
 
+        Analysis_Start()
         GridControl.Visible = True
         SankeyDiagramControl.Visible = False
         Refresh()
@@ -510,13 +511,16 @@ Partial Public Class ctlFFHAnalysisLRT
         ' An existing file is deleted first. If it is still there afterwards, the export stops
         ' without a message.
         If System.IO.File.Exists(FileName) Then
-            System.IO.File.Delete(FileName)
+            Try
+                System.IO.File.Delete(FileName)
+            Catch ex As System.IO.IOException
+                Exit Sub
+            End Try
             If System.IO.File.Exists(FileName) Then Exit Sub
         End If
 
         Dim xGroupGridExcelConverter As New GroupingGridExcelConverterControl
         With xGroupGridExcelConverter
-            .GroupingGridToExcel(GridControl, FileName, Syncfusion.GridExcelConverter.ConverterOptions.Default)
             .ExportBorders = False
             .ExportGroupPlusMinus = False
             .ExportPreviewRows = False
@@ -525,6 +529,7 @@ Partial Public Class ctlFFHAnalysisLRT
 
             .ExportCaptionSummary = False
             .HeaderBackColor = Color.Transparent
+            .GroupingGridToExcel(GridControl, FileName, Syncfusion.GridExcelConverter.ConverterOptions.Default)
         End With
 
         ' This existence check is the only success test. It is only meaningful because any
