@@ -65,7 +65,11 @@ Partial Public Class ctlFFHAnalysisLRT
     ' first, or a failed export would look successful. If it cannot be removed, the export stops
     ' without a message.
     If System.IO.File.Exists([FileName]) = True Then
-      System.IO.File.Delete([FileName])
+      Try
+        System.IO.File.Delete([FileName])
+      Catch ex As System.IO.IOException
+        Exit Sub
+      End Try
       If System.IO.File.Exists([FileName]) = True Then Exit Sub
     End If
 
@@ -187,7 +191,11 @@ Partial Public Class ctlFFHAnalysisLRT
     End If ' ([FileName].Trim = "")
 
     If System.IO.File.Exists([FileName]) Then
-      System.IO.File.Delete([FileName])
+      Try
+        System.IO.File.Delete([FileName])
+      Catch ex As System.IO.IOException
+        Exit Sub
+      End Try
       If System.IO.File.Exists([FileName]) Then Exit Sub
     End If
 
@@ -228,7 +236,7 @@ Partial Public Class ctlFFHAnalysisLRT
         .Title = "Daten speichern"
         .CheckPathExists = True
         .RestoreDirectory = True
-        .DefaultExt = "*.xls"
+        .DefaultExt = "*.pdf"
 
         If .ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         [FileName] = .FileName
@@ -242,7 +250,11 @@ Partial Public Class ctlFFHAnalysisLRT
 
     ' An old file is removed so that the existence check below reflects only this export.
     If System.IO.File.Exists([FileName]) = True Then
-      System.IO.File.Delete([FileName])
+      Try
+        System.IO.File.Delete([FileName])
+      Catch ex As System.IO.IOException
+        Exit Sub
+      End Try
       If System.IO.File.Exists([FileName]) = True Then Exit Sub
     End If
 
