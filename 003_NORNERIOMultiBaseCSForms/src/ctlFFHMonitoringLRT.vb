@@ -298,8 +298,11 @@ Public Class ctlFFHMonitoringLRT
             .IsShowHeader = True
         End With
 
-        If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            sNewOrtsbezeichnung = frm.Value
+        Dim dlgResult As DialogResult = frm.ShowDialog(Me)
+        If dlgResult = Windows.Forms.DialogResult.OK Then sNewOrtsbezeichnung = frm.Value
+        frm.Dispose()
+
+        If dlgResult = Windows.Forms.DialogResult.OK Then
             ' Blank or whitespace-only input cancels without a message.
             If sNewOrtsbezeichnung.Trim = "" Then Exit Sub
             Ort = New clsOrt(_App, "")
@@ -308,8 +311,8 @@ Public Class ctlFFHMonitoringLRT
                 ' The parent is always the study area from the selector, even when a part area is
                 ' selected.
                 .GUID_Parent = FFHLRT_Selector.GUID_Ort_UG
-                ' Every part area created here gets Ortstyp 13. ExportXML instead requires Ortstyp
-                ' 12 on the ratings place.
+                ' Every part area created here gets Ortstyp 13. ExportXML exports its study area
+                ' (Ortstyp 12).
                 .Mapping_ID_Ortstyp_Add(13)
             End With
             ' The place is stored before the editor opens. On failure no editor is shown and
@@ -370,7 +373,7 @@ Public Class ctlFFHMonitoringLRT
         ' Pending edits are stored before any checks or lookups.
         FFHLRT_Bewertungen.Store()
 
-        If Not _App.NetObjects.Functions.Ortstyp_Contains(FFHLRT_Bewertungen.GUID_Ort, _App, "12") Then
+        If Not _App.NetObjects.Functions.Ortstyp_Contains(FFHLRT_Bewertungen.GUID_Ort_UG, _App, "12") Then
             _App.ShowMsgBox_Error("Der ausgewählte Ort ist kein FFH-Monitoring Untersuchungsgebiet.")
             Exit Sub
         End If
