@@ -271,6 +271,7 @@ Public Class ctlGruppe
 
         ' Dropping the cached location form makes the next edit build a new one with the current
         ' application object.
+        _EditOrt?.Dispose()
         _EditOrt = Nothing
 
         _IsInit = True
@@ -562,9 +563,9 @@ Public Class ctlGruppe
         If HasChanges Then
             If Not _Daten_Details Is Nothing Then
                 _Daten_Details.AdditionalFields_Store(False, "")
-
-                RaiseEvent GroupStored()
             End If
+
+            RaiseEvent GroupStored()
         Else
             If Not _Daten_Details Is Nothing Then
                 _Daten_Details.AdditionalFields_Store(True, "")
@@ -774,10 +775,13 @@ Public Class ctlGruppe
 
                     System.Windows.Forms.Application.DoEvents()
 
+                    .Dispose()
                     Exit Sub
                 End If
 
             End With
+
+            frmEditLock.Dispose()
 
         Else
             ' The wait cursor is cleared before the question, so the prompt shows a normal cursor.
