@@ -1526,7 +1526,7 @@ Public Class ctlListe
             If NZ(.Rows(0).Item("Zentrale"), "").ToString.Trim = "" Then Exit Sub
             If NZ(.Rows(0).Item("Ringnummer"), "").ToString.Trim = "" Then Exit Sub
 
-            _BirdBaseBeobachtungen.SetNewRingnummer(NZ(.Rows(0).Item("Zentrale"), ""), CBool(NZ(.Rows(0).Item("Ringserie"), "")), NZ(.Rows(0).Item("Ringnummer"), ""), False, False)
+            _BirdBaseBeobachtungen.SetNewRingnummer(NZ(.Rows(0).Item("Zentrale"), ""), NZ(.Rows(0).Item("Ringserie"), ""), NZ(.Rows(0).Item("Ringnummer"), ""), False)
         End With
 
         Dim BirdBeob As clsBirdBaseBeobachtung
@@ -1706,7 +1706,7 @@ Public Class ctlListe
     End Sub
 
     Private Sub Beobachtungen_List_DeleteItems() Handles Beobachtungen_List.DeleteItems
-        Dim frmAssi As New Assistents.frmAssiDeleteBeobachtungen(_App)
+        Using frmAssi As New Assistents.frmAssiDeleteBeobachtungen(_App)
         Dim GUIDs_Daten As List(Of clsBeobachtungData)
         Dim CanDeleteGUID As New List(Of String)
         Dim frm As frmProgress = Nothing
@@ -1788,6 +1788,7 @@ Public Class ctlListe
         Me.Cursor = Cursors.Default
         Me.UseWaitCursor = False
         _App.BusyEnd("DeleteBeobachtungen")
+        End Using
     End Sub
 
     Private Sub DeleteBeobachtungen(ByVal sGUIDs_Daten As List(Of String))
