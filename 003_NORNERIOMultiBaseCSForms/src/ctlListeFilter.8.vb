@@ -224,7 +224,7 @@ Partial Public Class ctlListeFilter
                                 ' table of the database, not from tblDaten.
                                 oQuery.AddQuery(Me.Application.Database.FilterTable & ".Flag_Filter=1")
                             Case Else
-                                oQuery.AddQuery("tblDaten.Flag_Filter IN (1-1)")
+                                oQuery.AddQuery("tblDaten.Flag_Filter=1")
                         End Select
 
                 End Select
@@ -239,7 +239,7 @@ Partial Public Class ctlListeFilter
             ' removing the operator is not a number, nothing is added.
             stText = txtAnzahl_Min.Value.Trim
             stRel = GetRelation(stText)
-            stText = stText.Trim.Replace(stRel, "")
+            stText = stText.Trim.Replace("=<", "<=").Replace("=>", ">=").Replace(stRel, "")
 
             If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.Anzahl_Min" & stRel & stText)
@@ -250,7 +250,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Anzahl_Max) Then
             stText = txtAnzahl_Max.Value.Trim
             stRel = GetRelation(stText)
-            stText = stText.Trim.Replace(stRel, "")
+            stText = stText.Trim.Replace("=<", "<=").Replace("=>", ">=").Replace(stRel, "")
 
             If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.Anzahl_Max" & stRel & stText)
@@ -261,7 +261,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Anzahl_Maennlich) Then
             stText = txtAnzahl_Maennlich.Value.Trim
             stRel = GetRelation(stText)
-            stText = stText.Trim.Replace(stRel, "")
+            stText = stText.Trim.Replace("=<", "<=").Replace("=>", ">=").Replace(stRel, "")
 
             If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.AnzahlMaennl" & stRel & stText)
@@ -272,7 +272,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Anzahl_Weiblich) Then
             stText = txtAnzahl_Weiblich.Value.Trim
             stRel = GetRelation(stText)
-            stText = stText.Trim.Replace(stRel, "")
+            stText = stText.Trim.Replace("=<", "<=").Replace("=>", ">=").Replace(stRel, "")
 
             If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.AnzahlWeibl" & stRel & stText)
@@ -283,7 +283,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Anzahl_Bluehend) Then
             stText = txtAnzahl_Bluehend.Value.Trim
             stRel = GetRelation(stText)
-            stText = stText.Trim.Replace(stRel, "")
+            stText = stText.Trim.Replace("=<", "<=").Replace("=>", ">=").Replace(stRel, "")
 
             If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.AnzahlBluehend" & stRel & stText)
@@ -294,7 +294,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Anzahl_NichtBluehend) Then
             stText = txtAnzahl_NichtBluehend.Value.Trim
             stRel = GetRelation(stText)
-            stText = stText.Trim.Replace(stRel, "")
+            stText = stText.Trim.Replace("=<", "<=").Replace("=>", ">=").Replace(stRel, "")
 
             If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.AnzahlNichtBluehend" & stRel & stText)
