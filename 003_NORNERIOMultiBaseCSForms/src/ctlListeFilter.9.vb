@@ -137,7 +137,7 @@ Partial Public Class ctlListeFilter
             txtAnzahl_Bluehend.ControlKeyDown, txtGeschlecht.ControlKeyDown, txtAnzahl_Weiblich.ControlKeyDown, txtAnzahl_Maennlich.ControlKeyDown, txtAnzahl_Max.ControlKeyDown, txtAnzahl_Min.ControlKeyDown,
             txtQuartier.ControlKeyDown, txtBiotop.ControlKeyDown, txtRegion.ControlKeyDown, txtMTB.ControlKeyDown, txtToleranz.ControlKeyDown,
              txtSammlung.ControlKeyDown, txtQuelle.ControlKeyDown, txtVerwendung.ControlKeyDown, txtHerausgabe.ControlKeyDown, txtVerhalten.ControlKeyDown, txtReproduktion.ControlKeyDown, txtWeitereBeobachter.ControlKeyDown,
-            txtBemerkung.ControlKeyDown, txtBeobachter.ControlKeyDown, txtGeprueftVon.ControlKeyDown, txtBestimmer.ControlKeyDown
+            txtBemerkung.ControlKeyDown, txtBeobachter.ControlKeyDown, txtGeprueftVon.ControlKeyDown, txtBestimmer.ControlKeyDown, txtJahr.ControlKeyDown
 
         Select Case e.KeyCode
             ' Plain Enter is ignored here. Only Ctrl+Enter applies the filter.
@@ -259,6 +259,21 @@ Partial Public Class ctlListeFilter
                 End If
                 If sender Is txtGeprueftInfo Then
                     txtGeprueftInfo.Value = ""
+                End If
+                If sender Is txtJahr Then
+                    txtJahr.Value = ""
+                End If
+                If sender Is txtOrtsbezeichnung Then
+                    txtOrtsbezeichnung.Value = ""
+                End If
+                If sender Is txtZusatzmodul Then
+                    txtZusatzmodul.Value = "0"
+                End If
+                If sender Is txtMTB Then
+                    txtMTB.Value = ""
+                End If
+                If sender Is txtWeitereBeobachter Then
+                    txtWeitereBeobachter.Value = ""
                 End If
         End Select
     End Sub
