@@ -225,6 +225,7 @@ Partial Public Class ctlMasterData
 
             .ShowDialog(Me)
         End With
+        frmEdit.Dispose()
 
         Me.Invalidate()
     End Sub
