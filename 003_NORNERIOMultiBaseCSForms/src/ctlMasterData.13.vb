@@ -483,6 +483,13 @@ Partial Public Class ctlMasterData
                 End If
             Catch ex As Exception
                 ' Any exception inside the Try block ends the export with False and no message.
+                Cursor.Current = Cursors.Default
+                If xmlDoc IsNot Nothing Then
+                    Try
+                        xmlDoc.Close()
+                    Catch
+                    End Try
+                End If
                 Return False
             End Try
 
