@@ -110,12 +110,13 @@ Partial Public Class ctlMasterData
 					If pItemList_SQL.Length > 0 Then pItemList_SQL.Append(",")
 
 					pItemList_SQL.Append(pID_GeographicItem)
+				End If
 
 					' IDs are sent in batches so no IN list grows far past MaxQueryLength. The
 					' check follows the append, so a batch can overshoot by one ID. With a limit
 					' of 10, "1234,56789" (10 chars) is kept and appending ",42" (13 chars) sends
 					' it.
-					If pItemList_SQL.Length > _App.Database.MaxQueryLength OrElse i = GridGroupingEx.Table.SelectedRecords.Count - 1 Then
+					If pItemList_SQL.Length > 0 AndAlso (pItemList_SQL.Length > _App.Database.MaxQueryLength OrElse i = GridGroupingEx.Table.SelectedRecords.Count - 1) Then
 						' Daten laden und zu Shapefile-Objekt hinzufügen
 						Dim pDataSet As System.Data.DataSet
 						' The LEFT OUTER JOIN keeps items without a matching group entry. Their
@@ -150,7 +151,6 @@ Partial Public Class ctlMasterData
 						' queried again.
 						pItemList_SQL.Clear()
 					End If
-				End If
 			Next
 
 			.Features.ResumeEvents()
