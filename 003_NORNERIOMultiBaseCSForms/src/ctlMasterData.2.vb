@@ -287,7 +287,7 @@ Partial Public Class ctlMasterData
         If IsShowSQLFilter Then
             SplitContainer.IsSplitterFixed = False
             SplitContainer.FixedPanel = FixedPanel.Panel2
-            Dim pos = Me.Height - 130
+            Dim pos = 130
             ' The saved "SplitterBottom" value is a distance from the bottom edge, so the splitter
             ' sits at the control height minus it.
             pos = CInt(reg.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "SplitterBottom", CStr(pos)))
