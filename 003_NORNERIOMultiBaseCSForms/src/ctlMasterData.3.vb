@@ -486,10 +486,13 @@ Partial Public Class ctlMasterData
 
 		If Not mfrm.ShowDialog() = Windows.Forms.DialogResult.OK Then
 			System.Windows.Forms.Cursor.Current = Cursors.Default
+			mfrm.Dispose()
 			Return udtResult
 		ElseIf Not mfrm.SelectedValues.Count > 0 Then
+			mfrm.Dispose()
 			Return udtResult
 		ElseIf Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(mfrm.SelectedValue) Then
+			mfrm.Dispose()
 			Return udtResult
 		Else
 			udtResult.SystemCode = CStr(mfrm.SelectedValue("SystemCode"))
