@@ -24,7 +24,7 @@ Partial Public Class ctlMasterData
         ' Without data or a first table, visibility and bar settings stay unchanged.
         If Me.Data Is Nothing Then Exit Sub
         If Me.Data.Dataset Is Nothing Then Exit Sub
-        If Me.Data.Dataset.Tables(0) Is Nothing Then Exit Sub
+        If Me.Data.Dataset.Tables.Count = 0 OrElse Me.Data.Dataset.Tables(0) Is Nothing Then Exit Sub
 
         ' The simple bar is used unless the SQL filter is switched on, and even then the data can
         ' still ask for the simple bar.
