@@ -133,6 +133,7 @@ Weiter:
                             tmpFrm.WebBrowser.DocumentText = tmpXML
                             RecordFound = True
                             tmpFrm.ShowDialog(Me)
+                            tmpFrm.Dispose()
                             Exit For
                         End If
 notValid_WMS:
@@ -201,6 +202,7 @@ notValid_WMS:
                             End If
                             RecordFound = True
                             tmpFrm.ShowDialog(Me)
+                            tmpFrm.Dispose()
                             Exit For
                         End If
 notValid_WMS:
@@ -279,8 +281,9 @@ notValid_WMS:
         End With
 
         ' A cancelled dialog leaves the registry unchanged.
-        If Not ff.ShowDialog(Me.ParentForm) = DialogResult.OK Then Exit Sub
+        If Not ff.ShowDialog(Me.ParentForm) = DialogResult.OK Then ff.Dispose() : Exit Sub
         tmpScaleHint = CStr(ff.Value)
+        ff.Dispose()
         ' The same value is written for every selected record.
         For i As Integer = Me.GridGroupingEx.Table.SelectedRecords.Count - 1 To 0 Step -1
             tmpURL = Me.GridGroupingEx.Table.SelectedRecords(i).Record(Me.GridGroupingEx.Column_DataBaseFieldName("BasisURL")).ToString
@@ -324,10 +327,11 @@ notValid_WMS:
                     .Kennwort = ""
                 End With
                 ' A cancelled dialog changes no service.
-                If Not ff.ShowDialog = DialogResult.OK Then Exit Sub
+                If Not ff.ShowDialog = DialogResult.OK Then ff.Dispose() : Exit Sub
 
                 tmpUsername = ff.Username
                 tmpKennwort = ff.Kennwort
+                ff.Dispose()
 
 
                 For i As Integer = Me.GridGroupingEx.Table.SelectedRecords.Count - 1 To 0 Step -1
@@ -367,10 +371,11 @@ notValid_WMS:
                     .Username = ""
                     .Kennwort = ""
                 End With
-                If Not ff.ShowDialog = DialogResult.OK Then Exit Sub
+                If Not ff.ShowDialog = DialogResult.OK Then ff.Dispose() : Exit Sub
 
                 tmpUsername = ff.Username
                 tmpKennwort = ff.Kennwort
+                ff.Dispose()
 
                 Dim tmpMapProvider As GMap.NET.MapProviders.GMapProvider
 
