@@ -18,7 +18,7 @@ Partial Public Class ctlMasterData
     Public Sub DeleteSelectedItems()
         ' The replacement dialog is built for every branch. Only the observer, atlas, origin and
         ' collection branches queue items in it, so CountDeleteItems stays zero elsewhere.
-        Dim oFrm As New Assistents.frmAssiDeleteItem(Me._App)
+        Using oFrm As New Assistents.frmAssiDeleteItem(Me._App)
         Dim oList As New List(Of String)
         ' These counters are shared by all branches; each branch reports only its own.
         Dim oLockCount As Integer = 0
@@ -192,6 +192,7 @@ Partial Public Class ctlMasterData
                         Else
                             ' Queued observers are deleted only if the dialog below is confirmed.
                             oFrm.AddDeleteItem(oItem)
+                            oList.Add(sGUID)
                         End If
                     End If
                 Next
@@ -200,13 +201,13 @@ Partial Public Class ctlMasterData
                 ' force choice apply to every queued item.
                 If oFrm.CountDeleteItems > 0 Then
                     If oFrm.ShowDialog = DialogResult.OK Then
-                        ' Second pass over whatever is still selected after the first pass. Each
-                        ' record is deleted with the one replacement GUID and force flag chosen in
-                        ' the dialog. The first pass has already removed the unused observers from
+                        ' Second pass over the observers queued in the first pass. Each record is
+                        ' deleted with the one replacement GUID and force flag chosen in the
+                        ' dialog. The first pass has already removed the unused observers from
                         ' the grid.
                         For i As Integer = Me.GridGroupingEx.Table.SelectedRecords.Count - 1 To 0 Step -1
                             Dim sGUID As String = Me.GridGroupingEx.Table.SelectedRecords(i).Record(GridGroupingEx.Column_DataBaseFieldName("GUID_Beobachter")).ToString
-                            If sGUID.Trim = "" Then
+                            If sGUID.Trim = "" OrElse Not oList.Contains(sGUID) Then
                                 Continue For
                             End If
                             oItem = New clsBeobachter(Me._App, sGUID)
@@ -788,9 +789,11 @@ Partial Public Class ctlMasterData
 
                 ' Cancel leaves all data unchanged.
                 If oFrmInput.ShowDialog(Me) <> DialogResult.OK Then
+                    oFrmInput.Dispose()
                     Exit Sub
                 End If
                 sNew = oFrmInput.Value
+                oFrmInput.Dispose()
 
                 For i As Integer = Me.GridGroupingEx.Table.SelectedRecords.Count - 1 To 0 Step -1
                     ' The WHERE clause matches the old text, so every row carrying that region
@@ -857,9 +860,11 @@ Partial Public Class ctlMasterData
                 End With
 
                 If oFrmInput.ShowDialog(Me) <> DialogResult.OK Then
+                    oFrmInput.Dispose()
                     Exit Sub
                 End If
                 sNew = oFrmInput.Value
+                oFrmInput.Dispose()
 
                 For i As Integer = Me.GridGroupingEx.Table.SelectedRecords.Count - 1 To 0 Step -1
                     ' Source values are updated only in tblDaten. This gives one statement per
@@ -915,9 +920,11 @@ Partial Public Class ctlMasterData
                 End With
 
                 If oFrmInput.ShowDialog(Me) <> DialogResult.OK Then
+                    oFrmInput.Dispose()
                     Exit Sub
                 End If
                 sNew = oFrmInput.Value
+                oFrmInput.Dispose()
 
                 For i As Integer = Me.GridGroupingEx.Table.SelectedRecords.Count - 1 To 0 Step -1
                     ' Water values are updated only in tblGeometrie. They are read from the grid
@@ -975,6 +982,7 @@ Partial Public Class ctlMasterData
 
                 Me.RefreshGrid(True, True)
         End Select
+        End Using
     End Sub
 
 #End Region
