@@ -89,6 +89,7 @@ Partial Public Class ctlMasterData
 				Next
 			End If
 		Catch ex As Exception
+			MessageBox.Show(strField & ": " & ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 		End Try
 
 	End Sub
@@ -257,12 +258,12 @@ Partial Public Class ctlMasterData
 		Dim ID_Art As Integer = 0
 		Dim frmInput As Standard.Components.Forms.frmInput
 
-		frmInput = New Standard.Components.Forms.frmInput
 		If GridGroupingEx.Table.SelectedRecords.Count <> 1 Then Exit Sub
 		If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(GridGroupingEx.Table.SelectedRecords(0).Record.GetValue(GridGroupingEx.Column_DataBaseFieldName("ID_Art"))) = False Then Exit Sub
 		ID_Art = CInt(GridGroupingEx.Table.SelectedRecords(0).Record.GetValue(GridGroupingEx.Column_DataBaseFieldName("ID_Art")))
 		If ID_Art = 0 Then Exit Sub
 		strArtUser = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Art_User", "tblArten", "ID_Art=" & ID_Art, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), "")
+		frmInput = New Standard.Components.Forms.frmInput
 		With frmInput
 			.Type = 1
 			.IsHeaderVisible = True
@@ -312,6 +313,7 @@ Partial Public Class ctlMasterData
 			End If
 
 		End With
+		frmInput.Dispose()
 	End Sub
 	Public Sub EditSelectedItemsBulk()
 		Dim enumMasterData As eMasterData
