@@ -450,6 +450,7 @@ Partial Public Class ctlMasterData
                     Cursor.Current = Cursors.Default
                     If .ShowDialog() <> DialogResult.OK Then
                         Cursor.Current = Cursors.Default
+                        Exit Sub
                     End If
                 End With
                 ' An empty name ends the add without creating a group.
