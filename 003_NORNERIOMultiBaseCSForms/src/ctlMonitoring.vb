@@ -148,6 +148,7 @@ Partial Public Class ctlMonitoring
 
         Monitoring.Application = _App
 
+        If _EditOrt IsNot Nothing Then _EditOrt.Dispose()
         _EditOrt = Nothing
 
         _IsInit = True
