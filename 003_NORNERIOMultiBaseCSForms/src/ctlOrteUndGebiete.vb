@@ -911,7 +911,10 @@ Public Class ctlOrteUndGebiete
         Me.Cursor = Cursors.WaitCursor
         Items = MyFrm.GeometryItems
         ' An empty import returns before any progress window exists.
-        If Items.Count = 0 Then Exit Sub
+        If Items.Count = 0 Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         _Progress = New frmProgress
 
@@ -969,7 +972,10 @@ Public Class ctlOrteUndGebiete
 
         Me.Cursor = Cursors.WaitCursor
         Items = MyFrm.GeometryItems
-        If Items.Count = 0 Then Exit Sub
+        If Items.Count = 0 Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         _Progress = New frmProgress
 
@@ -1071,6 +1077,8 @@ Public Class ctlOrteUndGebiete
 
         If ShpSet.NumRows = 0 Then
             _App.ShowMsgBox_Error("Die Importdatei enthält keine Elemente.")
+            ShpSet.Close()
+            ShpSet.Dispose()
             Exit Sub
         End If
 
@@ -1184,7 +1192,7 @@ Public Class ctlOrteUndGebiete
                         End If
                     End If
 
-                    If CInt(Assi.EPSG) <> 4326 Then
+                    If CInt(Assi.EPSG) <> 4326 AndAlso (X <> 0 OrElse Y <> 0) Then
                         If Not _App.NetObjects.Projection.ProjectPoint(X, Y, CInt(Assi.EPSG), 4326) Then
                             X = 0
                             Y = 0
@@ -1271,6 +1279,7 @@ Public Class ctlOrteUndGebiete
                     Query.Append("Flag_Deleted=0 AND GUID_Parent IN (" & SB.ToString() & ") AND (" & InString.ToString().Trim() & ")")
 
                     DS = _App.Database.GetDataset(Query.ToString().Trim())
+                    SB.Clear()
 
                     For Each Row As DataRow In DS.Tables(0).Rows
                         Flag_IsUpdated = False
@@ -1912,8 +1921,8 @@ Public Class ctlOrteUndGebiete
                     .AllowUserDrawPolygons = (FilterType = clsFilterFields.eFilterType.Orte_Spatial_Geometry)
                     .AllowUserDrawRects = (FilterType = clsFilterFields.eFilterType.Orte_Spatial_Rect)
                     .AllowUserDrawOnlyOne = (FilterType = clsFilterFields.eFilterType.Orte_Spatial_Rect)
-                    If Not .ShowDialog() Then Exit Sub
-                    If SelectMap.UserGeometries.Count = 0 Then Exit Sub
+                    If Not .ShowDialog() Then Exit Select
+                    If SelectMap.UserGeometries.Count = 0 Then Exit Select
 
                     For i As Integer = 0 To SelectMap.UserGeometries.Count - 1
                         ' User-drawn shapes are in WGS84, so they are added with EPSG 4326.
@@ -1932,7 +1941,7 @@ Public Class ctlOrteUndGebiete
                     If .ShowDialog() = DialogResult.OK Then GUID_Region = .Selected_GUID_Region
                 End With
 
-                If GUID_Empty(GUID_Region) Then Exit Sub
+                If GUID_Empty(GUID_Region) Then Exit Select
                 Region = New clsRegion(_App, GUID_Region)
                 ' Covers the places of the region and of all its child regions. They are flagged
                 ' in the filter table, and the filter is added only when EditData reports success.
