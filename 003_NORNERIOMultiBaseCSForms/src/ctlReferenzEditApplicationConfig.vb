@@ -198,6 +198,7 @@ Public Class ctlReferenzEditApplicationConfig
             ' order and selection are kept.
             GridGroupingControl.Table.SelectedRecords(0).Record.SetValue(GridGroupingControl.Column_DataBaseFieldName("ConfigValue"), sValue)
         End If
+        frmEingabe.Dispose()
 
     End Sub
 
@@ -505,7 +506,7 @@ Public Class ctlReferenzEditApplicationConfig
             .Title = "Anwendungskonfiguration exportieren"
             .CheckPathExists = True
             .RestoreDirectory = True
-            .DefaultExt = "*.xml"
+            .DefaultExt = "xlsx"
 
             If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 sExportDatei = .FileName
