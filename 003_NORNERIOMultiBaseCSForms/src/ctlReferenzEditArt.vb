@@ -643,7 +643,7 @@ Public Class ctlReferenzEditArt
         If _ArtNode Is Nothing Then Return False
         If _ArtNode.ID_Art = 0 Then Return False
 
-        Dim Frm As New Standard.Components.Forms.frmInputExt
+        Using Frm As New Standard.Components.Forms.frmInputExt
 
         With Frm
             .Text = _App.Version.AppTitle
@@ -659,6 +659,7 @@ Public Class ctlReferenzEditArt
             If .Value.Trim = "" Then Return False
             Return ReferenzEditor.Server_AddSystemLogArt(_ArtNode.ID_Art, .Value)
         End With
+        End Using
 
     End Function
 
