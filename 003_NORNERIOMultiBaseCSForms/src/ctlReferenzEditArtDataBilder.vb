@@ -199,7 +199,17 @@ Public Class ctlReferenzEditArtDataBilder
             PanelBilder.SuspendLayout()
             ' The panel is cleared before the null check, so a failed load never leaves the
             ' previous species' pictures visible.
+            Dim tmpOldControls(PanelBilder.Controls.Count - 1) As Control
+            PanelBilder.Controls.CopyTo(tmpOldControls, 0)
             PanelBilder.Controls.Clear()
+            ' Disposal is deferred, because RefreshData also runs from a child's own SaveData or
+            ' DeleteData event.
+            Dim tmpDisposeOld As New Action(Sub()
+                                                For Each tmpOldControl As Control In tmpOldControls
+                                                    tmpOldControl.Dispose()
+                                                Next
+                                            End Sub)
+            If Me.IsHandleCreated Then Me.BeginInvoke(tmpDisposeOld) Else tmpDisposeOld.Invoke()
             ' Returning inside Try still runs Finally, so layout resumes and RefreshButtons is
             ' raised.
             If tmpdata Is Nothing Then Return False
@@ -420,7 +430,7 @@ Public Class ctlReferenzEditArtDataBilder
             ' A negative ID_Art marks a species that is not yet published; its pictures cannot be
             ' published before it.
             If ArtNode.ID_Art < 0 Then
-                MessageBox.Show("Die Änderungen können erst veröffentlicht werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
+                MessageBox.Show("Die Änderungen können erst veröffentlicht werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
 
@@ -442,9 +452,8 @@ Public Class ctlReferenzEditArtDataBilder
             ReferenzEditor.Do_SetList(clsTables.eTables.tblArtenImages, 0, 0)
 
             '-- Liste erstellen
-            tmp_SyncID_Values = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & CInt(ID_ImageType))
-            ' The filter has no state condition, so entries of this image type from every state
-            ' for this species are sent, not only the shown state.
+            tmp_SyncID_Values = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & CInt(ID_ImageType) & If(IsAllowMultiImages, "", " AND ID_Bundesland=" & CInt(ID_Bundesland)))
+            ' Map types are filtered by the shown state, so other states' entries are not sent.
             For i As Integer = 0 To tmp_SyncID_Values.Count - 1
                 tmpList_SyncTypeID.Add(tmp_SyncID_Values(i))
             Next
@@ -484,7 +493,7 @@ Public Class ctlReferenzEditArtDataBilder
             '      UPDATE hintereibander geschaltet wurde. 
 
             If ArtNode.ID_Art < 0 Then
-                MessageBox.Show("Die Änderungen können erst zurückgesetzt werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
+                MessageBox.Show("Die Änderungen können erst zurückgesetzt werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
 
@@ -501,7 +510,7 @@ Public Class ctlReferenzEditArtDataBilder
             ReferenzEditor.Do_SetList(clsTables.eTables.tblArtenImages, 0, 0)
 
             '-- Liste erstellen
-            tmp_SyncID_Values = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & CInt(ID_ImageType))
+            tmp_SyncID_Values = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_ImageType=" & CInt(ID_ImageType) & If(IsAllowMultiImages, "", " AND ID_Bundesland=" & CInt(ID_Bundesland)))
             For i As Integer = 0 To tmp_SyncID_Values.Count - 1
                 tmpList_SyncTypeID.Add(tmp_SyncID_Values(i))
             Next
