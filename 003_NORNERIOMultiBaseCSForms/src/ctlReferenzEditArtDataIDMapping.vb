@@ -240,7 +240,7 @@ Public Class ctlReferenzEditArtDataIDMapping
     Private Sub AddItem(ID_SubSystem As clsEnums.eSubSystem)
 
         ' The same three checks guard removing; failing any of them ends without a message.
-        If Me.ArtNode.ID_Art < 0 Then Exit Sub
+        If Me.ArtNode Is Nothing OrElse Me.ArtNode.ID_Art < 0 Then Exit Sub
         If Not Me.ReferenzEditor.Arten_CanEdit(Me.ArtNode, False) Then Exit Sub
         ' Arten_AddIDMapping takes no Art ID and so works on the item selected here; this call
         ' must succeed before any mapping is added.
@@ -257,7 +257,7 @@ Public Class ctlReferenzEditArtDataIDMapping
                 ' converted to text, e.g. ID_Art 4711 gives "4711".
                 iSubSystemArt = Me.ArtNode.ID_Art '--> ist Identisch, da neue Art angelegt wurde und über alle Systeme hinweg konsistent sein soll!!
             Case Else
-                Dim oFrm As New NORNERIO.Standard.Components.Forms.frmInputExt(Me._App.Version.AppTitle, "Neuen Mappiung Eintrag hinzufügen", "")
+                Using oFrm As New NORNERIO.Standard.Components.Forms.frmInputExt(Me._App.Version.AppTitle, "Neuen Mappiung Eintrag hinzufügen", "")
                 With oFrm
                     .IsShowHeader = True
                     .HeaderText = "Neuen Mappiung Eintrag hinzufügen"
@@ -272,6 +272,7 @@ Public Class ctlReferenzEditArtDataIDMapping
                 ' Cancelling the dialog adds nothing.
                 If oFrm.ShowDialog <> DialogResult.OK Then Exit Sub
                 iSubSystemArt = oFrm.Value
+                End Using
         End Select
 
         Me.ReferenzEditor.Arten_AddIDMapping(ID_SubSystem, iSubSystemArt)
@@ -449,7 +450,7 @@ Public Class ctlReferenzEditArtDataIDMapping
     ' ------------------------------------------------------------------------------------------------------------
     Private Sub RemoveSelectedItems()
 
-        If ArtNode.ID_Art < 0 Then Exit Sub
+        If ArtNode Is Nothing OrElse ArtNode.ID_Art < 0 Then Exit Sub
         If Not Me.ReferenzEditor.Arten_CanEdit(Me.ArtNode, False) Then Exit Sub
         If Not Me.ReferenzEditor.Arten_SetItem(ArtNode.ID_Art) Then Exit Sub
 
