@@ -301,7 +301,8 @@ Public Class ctlReferenzEditArtDataSynonyme
         If ReferenzEditor.Arten_CanEdit(ArtNode, False) = False Then Return
         If ReferenzEditor.Arten_SetItem(ArtNode.ID_Art) = False Then Return
 
-        With New frmInputExt
+        Using frmInput As New frmInputExt
+        With frmInput
             .Text = _App.Version.AppTitle
             .HeaderText = "Neue Schreibweise hinzufügen"
             .Caption = "Bitte geben Sie die neue Schreibweise ein."
@@ -333,6 +334,7 @@ Public Class ctlReferenzEditArtDataSynonyme
             RefreshData()
             RaiseEvent RefreshButtons()
         End With
+        End Using
     End Sub
 
     Private Sub EditSelectedItem()
@@ -344,7 +346,8 @@ Public Class ctlReferenzEditArtDataSynonyme
         Dim mySyns As List(Of String)
         Dim strSyn As String = GridGroupingEx.SelectedValues("Synonym", "|", False)
 
-        With New frmInputExt
+        Using frmInput As New frmInputExt
+        With frmInput
             .Text = _App.Version.AppTitle
             .HeaderText = "Schreibweise bearbeiten"
             .Caption = "Bearbeiten Sie die angegebene Schreibweise ein"
@@ -373,6 +376,7 @@ Public Class ctlReferenzEditArtDataSynonyme
             RefreshData()
             RaiseEvent RefreshButtons()
         End With
+        End Using
     End Sub
 
     Private Sub RemoveSelectedItems()
