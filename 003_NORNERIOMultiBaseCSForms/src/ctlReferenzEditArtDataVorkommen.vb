@@ -252,6 +252,10 @@ Public Class ctlReferenzEditArtDataVorkommen
 
 	End Sub
 
+	Private Sub ctlReferenzEditArtDataVorkommen_DisposeContextMenu(sender As Object, e As EventArgs) Handles Me.Disposed
+		Me._ContextMenu_List.Dispose()
+	End Sub
+
 	Private Sub _ContextMenu_List_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles _ContextMenu_List.Opening
 
 		Dim enable As Boolean = True
