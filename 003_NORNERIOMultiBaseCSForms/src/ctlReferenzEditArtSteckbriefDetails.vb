@@ -108,6 +108,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         Set(ByVal value As Integer)
             ' Clears the cached add menu so it is rebuilt for the new group.
             _ID_ArtenDetailGruppe = value
+            If _ContextMenu_Add IsNot Nothing Then _ContextMenu_Add.Dispose()
             _ContextMenu_Add = Nothing
         End Set
         End Property
@@ -120,6 +121,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         Set(ByVal value As eBundeslaender)
             ' Clears the cached add menu so it is rebuilt for the new state.
             _ID_Bundesland = value
+            If _ContextMenu_Add IsNot Nothing Then _ContextMenu_Add.Dispose()
             _ContextMenu_Add = Nothing
         End Set
     End Property
@@ -131,6 +133,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         End Get
         Set(ByVal value As clsArtNodeData)
             _ArtNode = value
+            If _ContextMenu_Add IsNot Nothing Then _ContextMenu_Add.Dispose()
             _ContextMenu_Add = Nothing
         End Set
     End Property
@@ -144,6 +147,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
             ' Nothing is ignored and the previous application is kept.
             If value Is Nothing Then Exit Property
             _App = value
+            If _ContextMenu_Add IsNot Nothing Then _ContextMenu_Add.Dispose()
             _ContextMenu_Add = Nothing
             ' InitControl only runs through once both application and editor are set, so the two
             ' can be assigned in either order.
@@ -160,6 +164,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
             ' Nothing is ignored and the previous editor is kept.
             If value Is Nothing Then Exit Property
             _RefEditor = value
+            If _ContextMenu_Add IsNot Nothing Then _ContextMenu_Add.Dispose()
             _ContextMenu_Add = Nothing
             InitControl()
         End Set
@@ -386,6 +391,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
 
         ' Dispatches on the field's value type; any other type opens no dialog and only refreshes
         ' the grid. Cancelling a dialog exits without a refresh.
+        Try
         Select Case Standard.Components.clsGlobalFunctions.NZ(Row("ID_ValueTyp"), 0)
             Case 1 'Boolean ja/nein
                 ' A new yes/no entry starts as "Nein".
@@ -474,6 +480,11 @@ Public Class ctlReferenzEditArtSteckbriefDetails
                 End With
 
         End Select
+        Finally
+            If Input IsNot Nothing Then Input.Dispose()
+            If InputExt IsNot Nothing Then InputExt.Dispose()
+            If ListSearch IsNot Nothing Then ListSearch.Dispose()
+        End Try
 
         RefreshData()
     End Sub
@@ -499,7 +510,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         ' Editing needs exactly one selected row; with several selected nothing happens.
         If GridGroupingEx.Table.SelectedRecords.Count <> 1 Then Exit Sub
 
-        If ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Exit Sub
+        If ArtNode Is Nothing OrElse ArtNode.ID_TaxaStatus = eTaxaStatus.TaxaUngueltig Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEdit(ArtNode) = False Then Exit Sub
         If Me.ReferenzEditor.Arten_CanEditBundesland(Me.ID_Bundesland) = False Then Exit Sub
 
