@@ -79,6 +79,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
         Set(value As clsArtNodeData)
             _ArtNode = value
             ' Dropping the cached menu forces the type list to be read again for the new species.
+            If _ContextMenu_Add IsNot Nothing Then _ContextMenu_Add.Dispose()
             _ContextMenu_Add = Nothing
         End Set
         Get
@@ -353,7 +354,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
             ' for it.
             If ArtNode.ID_Art < 0 Then
                 MessageBox.Show("Die Änderungen können erst veröffentlicht werden, wenn die betreffende Art veröffentlicht wurde.",
-                                _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
+                                _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
 
@@ -422,7 +423,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
             ' has a non-negative ID_Art.
             If ArtNode.ID_Art < 0 Then
                 MessageBox.Show("Die Änderungen können erst zurückgesetzt werden, wenn die betreffende Art veröffentlicht wurde.",
-                                _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
+                                _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
             If MessageBox.Show("Möchten Sie Ihre Änderungen wirklich zurücksetzen?",
@@ -648,6 +649,8 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
             .Size = oFormSize
             .ShowDialog()
         End With
+        frmBild.Dispose()
+        oDataImage.Dispose()
     End Sub
 
     Private Sub cmdSaveImage_Click(sender As Object, e As EventArgs) Handles cmdSaveImage.Click
@@ -705,10 +708,12 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
         If System.IO.File.Exists(DefaultFileName) Then
             MessageBox.Show("Das Phänogramm konnte nicht exportiert werden.",
                             _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            oDataImage.Dispose()
             Exit Sub
         End If
 
         oDataImage.Save(DefaultFileName)
+        oDataImage.Dispose()
 
         ' The save counts as successful only if the file exists afterwards.
         If Not System.IO.File.Exists(DefaultFileName) Then
