@@ -324,6 +324,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
     Private Sub EditSelectedItems()
         'Add- oder Edit-Funktion für den oder die ausgewählten Einträge
         If GridGroupingEx.Table.SelectedRecords.Count = 0 Then Exit Sub
+        If ArtNode Is Nothing Then Exit Sub
         If ArtNode.ID_TaxaStatus = clsEnums.eTaxaStatus.TaxaUngueltig Then Exit Sub
         If Not ReferenzEditor.Arten_CanEdit(ArtNode, False) Then Exit Sub
         If Not ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) Then Exit Sub
@@ -423,7 +424,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             ' A negative ID_Art marks a species that is not yet published; its occurrences cannot
             ' be published before it is.
             If ArtNode.ID_Art < 0 Then
-                MessageBox.Show("Die Änderungen können erst veröffentlicht werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
+                MessageBox.Show("Die Änderungen können erst veröffentlicht werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
 
@@ -499,7 +500,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             If Not ReferenzEditor.Arten_CanEditBundesland(ID_Bundesland) Then Exit Sub
 
             If ArtNode.ID_Art < 0 Then
-                MessageBox.Show("Die Änderungen können erst zurückgesetzt werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
+                MessageBox.Show("Die Änderungen können erst zurückgesetzt werden, wenn die betreffende Art veröffentlicht wurde.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
 
@@ -573,8 +574,9 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             .Image = oImage
             .Size = oSize
             .ShowDialog()
-
+            .Dispose()
         End With
+        oImage.Dispose()
     End Sub
 
     Private Sub cmdSaveImage_Click(sender As Object, e As EventArgs) Handles cmdSaveImage.Click
@@ -605,8 +607,10 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
             .RestoreDirectory = True
             .DefaultExt = "*.png"
 
-            If .ShowDialog() <> DialogResult.OK Then Exit Sub
+            Dim eResult As DialogResult = .ShowDialog()
             sPath = .FileName
+            .Dispose()
+            If eResult <> DialogResult.OK Then Exit Sub
 
             If sPath = "" Then Exit Sub
         End With
@@ -633,6 +637,7 @@ Public Class ctlReferenzEditArtSteckbriefVorkommenskarte
                 MessageBox.Show("Die Verbreitungskarte konnte nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         End If
+        oImage.Dispose()
     End Sub
 
     Private Sub cmdShowLogs_Click(sender As Object, e As EventArgs) Handles cmdShowLogs.Click
