@@ -230,6 +230,7 @@ Namespace BirdBase
                 .Value = Data
             End With
             fInput.ShowDialog(Me)
+            fInput.Dispose()
         End Sub
 
         Public Sub ShowCode_Euring(GUID_Daten As String)
@@ -252,6 +253,7 @@ Namespace BirdBase
                 .Value = Data
             End With
             fInput.ShowDialog(Me)
+            fInput.Dispose()
         End Sub
 
         Public Sub ShowInMap_Wiederfund(GUID_Daten As String)
