@@ -436,6 +436,7 @@ Partial Public Class frmEditBeobachtung
     ''' </summary>
     Private Sub EditOrt()
 
+        If _EditOrt IsNot Nothing Then _EditOrt.Dispose()
         _EditOrt = New frmEditOrt(_App)
         _EditOrt.Ort = Valid_Ort
 
