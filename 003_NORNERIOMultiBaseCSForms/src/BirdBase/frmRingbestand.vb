@@ -324,6 +324,7 @@ Public Class frmRingbestand
                 Call FillGrid()
             End If
         End With
+        Dlg.Dispose()
     End Sub
 
     Public Sub CheckVerwendung()
