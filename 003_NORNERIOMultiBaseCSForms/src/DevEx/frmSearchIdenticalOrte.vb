@@ -678,6 +678,8 @@ Public Class frmSearchIdenticalOrte
 
         Dim oErrorList As New System.Text.StringBuilder
         Dim NumOfSchritte As Integer = 0
+        ' A pair found in both directions (A-B and B-A) must not act on a place already replaced.
+        Dim Bearbeitet As New HashSet(Of String)
 
         _Num_Deleted = 0
         _Num_NoRights = 0
@@ -709,6 +711,7 @@ Public Class frmSearchIdenticalOrte
                 If Not (NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(CStr(drow("GUID_Ort"))) AndAlso NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(CStr(drow("GUID_Ort_Identical")))) Then
                     Continue For
                 End If
+                If Bearbeitet.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(CStr(drow("GUID_Ort")))) OrElse Not Bearbeitet.Add(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(CStr(drow("GUID_Ort_Identical")))) Then Continue For
 
                 Select Case NORNERIO.Standard.Components.clsGlobalFunctions.NZ(drow("UseItem"), "").ToString.Trim.ToLower
                     Case "Verschieben".ToLower
