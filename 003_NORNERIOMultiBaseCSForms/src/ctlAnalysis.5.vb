@@ -256,6 +256,7 @@ Partial Public Class ctlAnalysis
             ' Shown modally, so the menu action returns only after the dialog closes.
             .ShowDialog()
         End With
+        f.Dispose()
     End Sub
     ''' <summary>
     ''' Runs one analysis and switches to chart or grid on success. nArt is passed only to the chart
