@@ -245,9 +245,9 @@ Partial Public Class ctlBirdBase
                         Else
                             _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(Me.Beobachtungen.Beringung.Ort.yWGS84, Nothing, Nothing, ERG, Nothing)
                             If Info.Length > 0 Then Info.Append(Constants.vbNewLine)
-                            Info.Append("Der angegebene Ort ist sekundengenau.")
+                            Info.Append(If(ERG <> 0, "Der angegebene Ort ist sekundengenau.", "Der angegebene Ort ist minutengenau."))
                             If TooTipText.Length > 0 Then TooTipText.Append(", ")
-                            TooTipText.Append("sekundengenau")
+                            TooTipText.Append(If(ERG <> 0, "sekundengenau", "minutengenau"))
                         End If
                 End Select
 

@@ -540,6 +540,7 @@ Partial Public Class frmEditBeobachtung
     Private Sub frmEditBeobachtung_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' The popup is closed before the form state is saved.
         ClosePopup()
+        If _App Is Nothing Then Exit Sub
         _App.NetObjects.Controls.SaveFormStatus(Me, _App.Version.AppTitle, cRegistryName)
     End Sub
 

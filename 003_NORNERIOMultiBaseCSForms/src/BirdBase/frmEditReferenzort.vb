@@ -314,6 +314,7 @@ Public Class frmEditReferenzort
 						End Select
 
 						SetKoordsInt(.xWGS84, .yWGS84)
+						UpdateData.ID_Toleranz = eToleranz
 
 						ReloadDataOrt()
 				End Select

@@ -341,6 +341,7 @@ Public Class frmCreateBeobachtung
 
         txtRingserie.Value = Init_GUID_Ringserie
         txtRingnummer.Value = Init_Ringnummer
+        Dim InitRingnummer As String = Init_Ringnummer
 
         ' The init values are consumed once, so showing this instance again does not reuse an old
         ' preset.
@@ -349,6 +350,7 @@ Public Class frmCreateBeobachtung
         Init_Ringnummer = ""
 
         Call RefreshButtons()
+        If InitRingnummer <> "" AndAlso Not txtRingnummer.IsReadOnly Then txtRingnummer.Value = InitRingnummer
 
         _IsLoading = False
     End Sub

@@ -143,7 +143,7 @@ Public Class frmCreateRinge
             End If
             ' Shown presets the material to the placeholder "0", so a dialog where no material was
             ' picked stops here.
-            If CInt(txtRingmaterial.Value) < 1 Then
+            If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtRingmaterial.Value) OrElse CInt(txtRingmaterial.Value) < 1 Then
                 clsTaskDialog.ZeigeMeldung(Nothing, "Kein Ringmaterial ausgewählt", "Bitte wählen Sie ein Ringmaterial aus.", Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If

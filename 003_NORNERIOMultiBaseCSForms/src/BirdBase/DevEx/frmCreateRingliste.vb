@@ -121,7 +121,7 @@ Public Class frmCreateRingliste
                 .Text = _App.Version.AppTitle
                 .Icon = _App.NetObjects.RessourcenFiles.GetIcon(Standard.RessourcenFiles.eIcons16.fa_chart_bar)
                 .ShowIcon = True
-                .Show(Me)
+                .Show()
                 .LoadDocument(PDFriengliste.ToStreamWithBasisContent())
             End With
         End If

@@ -95,6 +95,7 @@ Partial Public Class frmEditBeobachtung
         Dim myMeldung As DataSet = Nothing
         Dim myCloud As clsCloudBirdBase = Nothing
         Dim sGUID As String = ""
+        Dim bDelete As Boolean = False
 
         Using frmInput As New Global.NORNERIO.Standard.Components.Forms.DevEx.frmInputExt
 
@@ -163,25 +164,14 @@ Partial Public Class frmEditBeobachtung
             Select Case _App.NetObjects.Functions.GetStatus_Daten(sGUID, _App)
                 Case eDataStatus.Vorhanden
                     If clsTaskDialog.ZeigeMeldung(Nothing, "Meldung bereits vorhanden", "Diese Meldung ist bereits in der Datenbank vorhanden." & vbNewLine & vbNewLine & "Möchten Sie den bestehenden Datensatz ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
-
-                        Dim myBeobachtung As New clsBeobachtung(_App, sGUID)
-                        If Not myBeobachtung.Delete(False) Then
-                            clsTaskDialog.ZeigeMeldung(Nothing, "Beobachtung nicht gelöscht", "Die Beobachtung konnte nicht gelöscht werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                            Exit Sub
-                        End If
-
+                        bDelete = True
                     Else
                         Exit Sub
                     End If
 
                 Case eDataStatus.Papierkorb
                     If clsTaskDialog.ZeigeMeldung(Nothing, "Meldung im Papierkorb vorhanden", "Diese Meldung ist bereits in der Datenbank (Papierkorb) vorhanden." & vbNewLine & vbNewLine & "Möchten Sie den bestehenden Datensatz ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
-
-                        Dim myBeobachtung As New clsBeobachtung(_App, sGUID)
-                        If Not myBeobachtung.Delete(False) Then
-                            clsTaskDialog.ZeigeMeldung(Nothing, "Beobachtung nicht gelöscht", "Die Beobachtung konnte nicht gelöscht werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                            Exit Sub
-                        End If
+                        bDelete = True
                     Else
                         Exit Sub
                     End If
@@ -206,6 +196,14 @@ Partial Public Class frmEditBeobachtung
             If myMeldung.Tables(0).Rows.Count = 0 Then
                 clsTaskDialog.ZeigeMeldung(Nothing, "Keine Daten auf dem Server", "Es konnten keine passenden Daten auf dem Server gefunden werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 Exit Sub
+            End If
+
+            If bDelete Then
+                Dim myBeobachtung As New clsBeobachtung(_App, sGUID)
+                If Not myBeobachtung.Delete(False) Then
+                    clsTaskDialog.ZeigeMeldung(Nothing, "Beobachtung nicht gelöscht", "Die Beobachtung konnte nicht gelöscht werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                    Exit Sub
+                End If
             End If
 
             myRow = myMeldung.Tables(0).Rows.Item(0)

@@ -1128,6 +1128,7 @@ Public Class frmRingausgabe
     If _IsLoading Then Exit Sub
     FillGridZentrale(True)
     FillGridBeringer(True)
+    RefreshButtons()
   End Sub
 
   ''' <summary>
@@ -1179,6 +1180,7 @@ Public Class frmRingausgabe
       oShowBrief.Dispose()
     Else
       oShowBrief.ShowDialog(Me)
+      oShowBrief.Dispose()
     End If
 
   End Sub
