@@ -209,7 +209,7 @@ Partial Public Class ctlFFHAnalysis
             newRow = DT_Errors.NewRow
             With newRow
                 'Den Code nur anhängen, wenn er vorhanden ist und sich vom Namen des Ortes unterscheidet
-                If udtError.Ortsbezeichnung.Trim.ToUpper <> udtError.ID_Ort_FFH_BfN AndAlso udtError.ID_Ort_FFH_BfN.Trim <> "" Then
+                If udtError.Ortsbezeichnung.Trim.ToUpper <> Trim(udtError.ID_Ort_FFH_BfN).ToUpper AndAlso udtError.ID_Ort_FFH_BfN.Trim <> "" Then
                     .Item("Untersuchungsgebiet") = udtError.Ortsbezeichnung & " (" & udtError.ID_Ort_FFH_BfN.Trim.ToUpper & ")"
                 Else
                     .Item("Untersuchungsgebiet") = udtError.Ortsbezeichnung

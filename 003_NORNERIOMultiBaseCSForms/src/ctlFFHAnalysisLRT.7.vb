@@ -342,9 +342,8 @@ Private Sub Analysis_Start()
 
     UseWaitCursor = True
     Cursor = Cursors.WaitCursor
-    System.Windows.Forms.Application.DoEvents()
-
     _DoWork = True
+    System.Windows.Forms.Application.DoEvents()
 
     PanelProgress.Visible = True
     ProgressBar.Value = 0

@@ -412,6 +412,7 @@ Public Class ctlFFHMonitoringArten
             .GUID_Datenbankherkunft = "{51E6A9E7-2EA6-4BF1-B10A-1EF7900C5AD4}"
             .GUID_Beobachter = FfH_Selector.GUID_Beobachter
             .IsNegativnachweis = False
+            .IsNichtKartiert = False
             .ShowDialog()
         End With
     End Sub
@@ -463,9 +464,11 @@ Public Class ctlFFHMonitoringArten
             .IsShowHeader = True
         End With
 
-        If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            sTemp = frm.Value
+        Dim dlgResult As DialogResult = frm.ShowDialog(Me)
+        If dlgResult = Windows.Forms.DialogResult.OK Then sTemp = frm.Value
+        frm.Dispose()
 
+        If dlgResult = Windows.Forms.DialogResult.OK Then
             ' Empty or whitespace-only input creates nothing.
             If sTemp.Trim = "" Then Exit Sub
 
@@ -534,7 +537,7 @@ Public Class ctlFFHMonitoringArten
         ' Pending edits are stored first so the export reads saved data.
         FfH_Bewertungen.Store(True)
 
-        If _App.NetObjects.Functions.Ortstyp_Contains(FfH_Bewertungen.GUID_Ort, _App, 12.ToString) = False Then
+        If _App.NetObjects.Functions.Ortstyp_Contains(FfH_Bewertungen.GUID_Ort_UG, _App, 12.ToString) = False Then
             _App.ShowMsgBox_Error("Der ausgewählte Ort ist kein FFH-Monitoring Untersuchungsgebiet.")
             Exit Sub
         End If
