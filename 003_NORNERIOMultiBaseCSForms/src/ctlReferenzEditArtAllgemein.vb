@@ -709,8 +709,11 @@ Public Class ctlReferenzEditArtAllgemein
 		System.Windows.Forms.Application.DoEvents()
 
 		' Pending field edits are stored first so that publishing includes them. A discard then
-		' resets them together with the other unpublished changes.
-		Store()
+		' resets them together with the other unpublished changes. A failed store stops publishing.
+		If Store() = False AndAlso CInt(myTag) < cCMenu_CancelAll Then
+			MessageBox.Show("Die Daten konnten nicht gespeichert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+			Exit Sub
+		End If
 
 		Select Case CInt(myTag)
 			Case cCMenu_SendAll

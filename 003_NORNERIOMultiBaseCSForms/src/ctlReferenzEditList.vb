@@ -142,6 +142,7 @@ Public Class ctlReferenzEditList
         If _App Is Nothing Then Exit Sub
         If _RefEditor Is Nothing Then Exit Sub
         Me.ContextMenu_Init()
+        _frmEditReferenzListItem?.Dispose()
         _frmEditReferenzListItem = Nothing
     End Sub
 
@@ -288,6 +289,7 @@ Public Class ctlReferenzEditList
 
     Public Sub ResetOptionen()
         ' Dropping the cached form makes the next add or edit build it anew.
+        Me._frmEditReferenzListItem?.Dispose()
         Me._frmEditReferenzListItem = Nothing
     End Sub
 
