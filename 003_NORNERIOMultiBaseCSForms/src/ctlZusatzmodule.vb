@@ -342,6 +342,7 @@ Public Class ctlZusatzmodule
         _SearchDataTable = Nothing
 
         Zusatzmodule.Dispose()
+        MyBase.Dispose()
     End Sub
 
     ''' <summary>Zugriff auf die AdditionalFields_Store-Methode der Details</summary>
@@ -407,6 +408,7 @@ Public Class ctlZusatzmodule
     Private Sub Zusatzmodule_CopyBeobachtung(GUID_Daten As String, ID_Kategorie As clsEnums.eKategorie, ID_AddInType As clsEnums.eAddInType, GUID_Aufnahme As String, GUID_Herkunft As String, GUID_Sammlung As String, GUID_Bestimmer As String) Handles Zusatzmodule.CopyBeobachtung
         Zusatzmodule.SetWaitCursor(True)
         With EditBeobachtung
+            .AddInType = ID_AddInType
             .ID_Kategorie = ID_Kategorie
             .Filter_ID_Gruppe = Zusatzmodule.ID_Gruppe
             .Filter_ID_Art = Zusatzmodule.ID_Arten(ID_AddInType)

@@ -446,13 +446,13 @@ Public Class frmConnection
 				' The standard database is skipped here because it is listed once under its own
 				' name below.
 				If String.Equals(IO.Path.GetFileName(oFilename.FullName).Trim, "MultiBaseCS_Standard.mdf", StringComparison.OrdinalIgnoreCase) Then Continue For
+				' Two files with the same name in different subfolders give the same key; only the first
+				' one found is listed.
+				If _SortedList.ContainsKey(IO.Path.GetFileNameWithoutExtension(oFilename.FullName) & " (LocalDB)") Then Continue For
 
 				txtConnectionString.AddItem("Provider=SQLNCLI11.1;Data Source=(LocalDb)\MSSQLLocalDB;Integrated Security=SSPI;Initial Catalog=" & IO.Path.GetFileNameWithoutExtension(oFilename.FullName) & ";AttachDBFilename=" & oFilename.FullName,
 											IO.Path.GetFileNameWithoutExtension(oFilename.FullName), "LocalDB", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Database_general_2B_16x16_72))
 
-				' SortedList.Add throws on a duplicate key. Files are searched in subdirectories
-				' too, so two .mdf files with the same name collide here, and nothing in Init
-				' catches the exception.
 				_SortedList.Add(IO.Path.GetFileNameWithoutExtension(oFilename.FullName) & " (LocalDB)", "Provider=SQLNCLI11.1;Data Source=(LocalDb)\MSSQLLocalDB;Integrated Security=SSPI;Initial Catalog=" & IO.Path.GetFileNameWithoutExtension(oFilename.FullName) & ";AttachDBFilename=" & oFilename.FullName)
 
 				optConnectionString.Enabled = True

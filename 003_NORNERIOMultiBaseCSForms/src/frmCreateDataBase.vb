@@ -85,6 +85,7 @@ Public Class frmCreateDataBase
             For Index1 = 0 To _SQL_Server_LocalDB.Logins.Count - 1
                 If _SQL_Server_LocalDB.Logins(Index1).Name.Trim.ToLower = Security.Principal.WindowsIdentity.GetCurrent().Name.ToString().Trim.ToLower Then
                     _SQL_Server_LocalDB.Logins(Index1).Language = "german"
+                    _SQL_Server_LocalDB.Logins(Index1).Alter()
                 End If
             Next Index1
 

@@ -111,10 +111,9 @@ Public Class frmCreateTemplate
     End Sub
 
     Private Function OpenAndCheckImageFile(ByVal ImageFile As String) As Boolean
+        Dim GeorefImage As Standard.GIS.clsGeoRefImage = Nothing
         Try
             If ImageFile.Trim = "" Then Return False
-
-            Dim GeorefImage As Standard.GIS.clsGeoRefImage = Nothing
 
             ' The EPSG choice is reset and locked before any check. Every rejecting return leaves
             ' it Unknown and disabled, and only a fully accepted image re-enables it.
@@ -178,6 +177,8 @@ Public Class frmCreateTemplate
             ' Any failure, including file access inside the georeference reader, is rethrown
             ' wrapped, with the original as inner exception.
             Throw New System.Exception("Das Öffnen und Prüfen der Bilddatei war nicht erfolgreich.", ex)
+        Finally
+            If GeorefImage IsNot Nothing Then GeorefImage.Dispose()
         End Try
     End Function
 

@@ -793,6 +793,7 @@ Partial Public Class frmEditDataFile
             ' so the caller must handle it. Finally still re-enables the footer buttons.
             Throw New Exception("Die Daten konnten nicht erfolgreich gespeichert werden.", ex)
         Finally
+            If Not X1 Is Nothing Then X1.CloseProgress()
             If blnIsExternSaving = False Then
                 FormFooter.ApplyButtonEnabled = True
                 FormFooter.OKButtonEnabled = True

@@ -1171,6 +1171,7 @@ Public Class frmEditDataOrt
         Dim Value As String = ""
         Dim CountItems As Integer = 0
         Dim HasNumericValue As Boolean = False
+        Dim LocksDisabled As Boolean = False
 
         Try
 
@@ -1294,6 +1295,7 @@ Public Class frmEditDataOrt
 
             If CanDisbaleLockStatus(eField) Then
                 _App.Database.BeginTransaction()
+                LocksDisabled = True
                 _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.OrteUndGebiete)
                 _App.NetObjects.LockItems.Items(clsEnums.eLockEntity.OrteUndGebiete) = _GUID_Ort_Locked
                 _App.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.OrteUndGebiete, False)
@@ -1329,6 +1331,7 @@ Public Class frmEditDataOrt
             If CanDisbaleLockStatus(eField) Then
                 _App.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.OrteUndGebiete, False)
                 _App.Database.CommitTransaction()
+                LocksDisabled = False
                 _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.OrteUndGebiete)
                 _GUID_Ort_Locked.Clear()
             End If
@@ -1410,8 +1413,14 @@ Public Class frmEditDataOrt
 
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "SaveData", 0, 0, "", False)
+            ' The rollback undoes the lifted locks along with the partial writes.
+            If LocksDisabled Then
+                _App.Database.RollbackTransaction()
+                _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.OrteUndGebiete)
+            End If
             Throw New Exception("Die Daten konnten nicht erfolgreich gespeichert werden.", ex)
         Finally
+            If Not frmProgressInfo Is Nothing Then frmProgressInfo.CloseProgress()
             If CalledFromExtern = False Then
                 FormFooter.ApplyButtonEnabled = True
                 FormFooter.OKButtonEnabled = True

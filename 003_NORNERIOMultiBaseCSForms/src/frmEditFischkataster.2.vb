@@ -90,22 +90,26 @@ Partial Public Class frmEditFischkataster
         Get
             ' Created lazily. If _GUID_Daten has changed since, the same object is kept and
             ' pointed at the new GUID.
+            Dim Loaded As Boolean = False
             If _Beobachtung Is Nothing Then
                 _Beobachtung = New clsBeobachtung(_App, _GUID_Daten)
+                Loaded = True
             ElseIf Not NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Equal(_GUID_Daten, _Beobachtung.GUID_Daten) Then
                 _Beobachtung.GUID_Daten = _GUID_Daten
+                Loaded = True
             End If
             ' Defaults apply only while the adult record has no GUID, which means it has not been
-            ' saved yet. This runs on every access until then.
+            ' saved yet. The registry defaults are set only when the record is loaded, so later
+            ' reads keep the values chosen since.
             If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(_Beobachtung.GUID_Daten) Then
                 _Beobachtung.ID_Kategorie = eKategorie.Fische
                 ' A setting is used only if it reads as a number. A missing setting yields "0". A
                 ' non-numeric value leaves the record's current value as it is.
-                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0")) Then _
+                If Loaded AndAlso NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0")) Then _
                     _Beobachtung.ID_Herausgabegenauigkeit = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0"))
-                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0")) Then _
+                If Loaded AndAlso NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0")) Then _
                     _Beobachtung.ID_Verwendung = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0"))
-                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0")) Then _
+                If Loaded AndAlso NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0")) Then _
                     _Beobachtung.ID_Qualitaet = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0"))
             End If
             Return _Beobachtung

@@ -352,7 +352,7 @@ Partial Public Class frmEditFischkataster
                 ' stored ID equals the value in the box. A new record, or a change to 0, fails.
                 ' The CInt comparison runs only when the GUID is not blank.
                 If (.txtVerhalten.Value.Trim = "" OrElse .txtVerhalten.Value.Trim = "0") AndAlso
-               (_Beobachtung.GUID_Daten.Trim = "" OrElse Not (_Beobachtung.ID_Verhalten = CInt(.txtVerhalten.Value))) Then
+               (_Beobachtung.GUID_Daten.Trim = "" OrElse Not (_Beobachtung.ID_Verhalten = CInt(Val(.txtVerhalten.Value)))) Then
                     Errors.Add("Bitte geben Sie ein Verhalten an.")
                     result = False
                 End If
@@ -363,7 +363,7 @@ Partial Public Class frmEditFischkataster
                 ' This rule compares against the oBeobachtung argument, while the behaviour and
                 ' reproduction rules compare against _Beobachtung.
                 If (.txtQualitaet.Value.Trim = "" OrElse .txtQualitaet.Value.Trim = "0") AndAlso
-                    (oBeobachtung.GUID_Daten = "" OrElse Not (oBeobachtung.ID_Qualitaet = CInt(.txtQualitaet.Value.Trim))) Then
+                    (oBeobachtung.GUID_Daten = "" OrElse Not (oBeobachtung.ID_Qualitaet = CInt(Val(.txtQualitaet.Value.Trim)))) Then
                     Errors.Add("Bitte geben Sie eine Qualität an.")
                     result = False
                 End If
@@ -371,7 +371,7 @@ Partial Public Class frmEditFischkataster
 
             If Application.Optionen.RequiredFields.Reproduktion Then
                 If (.txtReproduktion.Value.Trim = "" OrElse .txtReproduktion.Value.Trim = "0") AndAlso
-               (_Beobachtung.GUID_Daten.Trim = "" OrElse Not (_Beobachtung.ID_Reproduktion = CInt(.txtReproduktion.Value))) Then
+               (_Beobachtung.GUID_Daten.Trim = "" OrElse Not (_Beobachtung.ID_Reproduktion = CInt(Val(.txtReproduktion.Value)))) Then
                     Errors.Add("Bitte geben Sie eine Reproduktion an.")
                     result = False
                 End If

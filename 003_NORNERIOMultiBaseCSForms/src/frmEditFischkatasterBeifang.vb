@@ -79,26 +79,31 @@ Public Class frmEditFischkatasterBeifang
 
     ''' <summary>
     ''' Lazily creates the observation for _GUID_Daten and keeps its GUID in step with SetData.
-    ''' While the GUID is empty, every read sets the category and reloads the three registry
-    ''' defaults, so these fields on an unsaved observation go back to the defaults on each access.
-    ''' A non-numeric registry value leaves the field unchanged.
+    ''' While the GUID is empty, every read sets the category. The three registry defaults are
+    ''' loaded only when the observation is created or its GUID changes, so values chosen since
+    ''' are kept. A non-numeric registry value leaves the field unchanged.
     ''' </summary>
     Private ReadOnly Property Beobachtung As clsBeobachtung
         Get
+            Dim bDefaults As Boolean = False
             If _Beobachtung Is Nothing Then
                 _Beobachtung = New clsBeobachtung(_App, _GUID_Daten)
+                bDefaults = True
             Else
-                If GUID_Equal(_GUID_Daten, _Beobachtung.GUID_Daten) = False Then _Beobachtung.GUID_Daten = _GUID_Daten
+                If GUID_Equal(_GUID_Daten, _Beobachtung.GUID_Daten) = False Then
+                    _Beobachtung.GUID_Daten = _GUID_Daten
+                    bDefaults = True
+                End If
             End If
             If GUID_Empty(_Beobachtung.GUID_Daten) = True Then
                 _Beobachtung.ID_Kategorie = _ID_Kategorie
-                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0")) = True Then
+                If bDefaults AndAlso NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0")) = True Then
                     _Beobachtung.ID_Herausgabegenauigkeit = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Herausgabe", "0"))
                 End If
-                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0")) = True Then
+                If bDefaults AndAlso NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0")) = True Then
                     _Beobachtung.ID_Verwendung = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Verwendung", "0"))
                 End If
-                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0")) = True Then
+                If bDefaults AndAlso NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0")) = True Then
                     _Beobachtung.ID_Qualitaet = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0"))
                 End If
             End If
@@ -539,14 +544,14 @@ Public Class frmEditFischkatasterBeifang
             ' A required combo fails only when it is empty or "0" and the observation is new or
             ' its stored ID differs from the box. Example: an existing record with stored
             ' ID_Einheit 0 and the box at "0" passes.
-            If (txtEinheit.Value.Trim = "" Or txtEinheit.Value.Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Einheit <> CInt(txtEinheit.Value)) Then
+            If (txtEinheit.Value.Trim = "" Or txtEinheit.Value.Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Einheit <> CInt(Val(txtEinheit.Value))) Then
                 Errors.Add("Bitte geben Sie eine Einheit an.")
                 bResult = False
             End If
         End If
 
         If Application.Optionen.RequiredFields.Verhalten = True Then
-            If (txtVerhalten.Value.Trim = "" Or txtVerhalten.Value.Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Verhalten <> CInt(txtVerhalten.Value)) Then
+            If (txtVerhalten.Value.Trim = "" Or txtVerhalten.Value.Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Verhalten <> CInt(Val(txtVerhalten.Value))) Then
                 Errors.Add("Bitte geben Sie ein Verhalten an.")
                 bResult = False
             End If
@@ -556,14 +561,14 @@ Public Class frmEditFischkatasterBeifang
             ' Reads oBeobachtung where the other checks read _Beobachtung. From StoreData both are
             ' the same object.
             If (txtQualitaet.Value.Trim = "" OrElse txtQualitaet.Value.Trim = "0") AndAlso
-               (oBeobachtung.GUID_Daten = "" OrElse oBeobachtung.ID_Qualitaet <> CInt(txtQualitaet.Value.Trim)) Then
+               (oBeobachtung.GUID_Daten = "" OrElse oBeobachtung.ID_Qualitaet <> CInt(Val(txtQualitaet.Value.Trim))) Then
                 Errors.Add("Bitte geben Sie eine Qualität an.")
                 bResult = False
             End If
         End If
 
         If Application.Optionen.RequiredFields.Reproduktion = True Then
-            If (txtReproduktion.Value.Trim = "" Or txtReproduktion.Value.Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Reproduktion <> CInt(txtReproduktion.Value)) Then
+            If (txtReproduktion.Value.Trim = "" Or txtReproduktion.Value.Trim = "0") And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Reproduktion <> CInt(Val(txtReproduktion.Value))) Then
                 Errors.Add("Bitte geben Sie eine Reproduktion an.")
                 bResult = False
             End If

@@ -225,10 +225,12 @@ Public Class frmEditLiteratur
         With _Literatur
             .Dateiname = txtDateiname.Value.Trim
             .Heft = txtHeft.Value.Trim
-            ' .Jahr is only assigned when the trimmed text is numeric, so an empty or non-numeric
-            ' field leaves the loaded value in place.
+            ' .Jahr is assigned when the trimmed text is numeric, and an empty field removes the
+            ' year. A non-numeric field leaves the loaded value in place.
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtJahr.Value.Trim) Then
                 .Jahr = CInt(txtJahr.Value.Trim)
+            ElseIf txtJahr.Value.Trim = "" Then
+                .Jahr = 0
             End If
             .Jahrgang = txtJahrgang.Value.Trim
             .Schlagwort = txtSchlagwort.Value.Trim

@@ -503,7 +503,10 @@ Public Class frmEditLiteraturMapping
         ' An existing file is deleted first. If it is still there afterwards, for example because
         ' it is open elsewhere, the export stops before the converter runs.
         If IO.File.Exists(strFileFullName) Then
-            IO.File.Delete(strFileFullName)
+            Try
+                IO.File.Delete(strFileFullName)
+            Catch ex As IO.IOException
+            End Try
             If IO.File.Exists(strFileFullName) Then
                 MessageBox.Show("Die Literaturliste konnte nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub

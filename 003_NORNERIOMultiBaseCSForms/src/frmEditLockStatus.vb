@@ -65,10 +65,10 @@ Public Class frmEditLockStatus
 
             Me.CheckCombo(cboLockType, 0)
             txtBemerkung.Value = ""
-
-            Me.Cursor = Cursors.Default : Me.UseWaitCursor = False
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, " ################ ", 0, 0, "", False)
+        Finally
+            Me.Cursor = Cursors.Default : Me.UseWaitCursor = False
         End Try
     End Sub
 
@@ -100,7 +100,9 @@ Public Class frmEditLockStatus
 
             _App.NetObjects.LockItems.Items_Add_Lock(_ID_Entity, Me.cboLockType.Value, Me.txtBemerkung.Value.Trim)
             _App.NetObjects.LockItems.Clear_GUID_Items(Me.ID_Entity) 'auch lock-Item vorhanden? so wird das normale Lesen wieder möglich
-        Catch
+        Catch ex As Exception
+            _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "SaveData", 0, 0, "", False)
+            Throw
         End Try
     End Sub
 
@@ -127,13 +129,13 @@ Public Class frmEditLockStatus
                 Exit Sub
             End If
 
-            ' The dialog is hidden and closed before saving, so the caller already has the OK
-            ' result when SaveData runs, and that result stays OK whatever SaveData does.
+            ' The locks are saved before the dialog is closed. A failed save keeps the dialog
+            ' open, so the caller does not get OK.
+            SaveData()
+
             Me.Hide()
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
-
-            SaveData()
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, " ################ ", 0, 0, "", False)
         End Try

@@ -88,10 +88,10 @@ Public Class frmLogin
             For Each Row As DataRow In DatasetUsers.Tables(0).Rows
                 With Row
                     cboUserName.AddItem(NZ(.Item("Login"), ""), CType(NZ(.Item("Login"), ""), String), "", Nothing)
-                    ' The match ignores case and surrounding blanks. LastUserFound keeps the saved
-                    ' spelling, not the spelling of the row.
+                    ' The match ignores case and surrounding blanks. LastUserFound takes the
+                    ' spelling of the row, so it names a list entry.
                     If NZ(.Item("Login"), "").ToString.Trim.ToLower = LastUser.Trim.ToLower Then
-                        LastUserFound = LastUser
+                        LastUserFound = NZ(.Item("Login"), "").ToString
                     End If
                     If NZ(.Item("Login"), "").ToString.Trim.ToLower = "Admin".ToLower Then
                         IsAdminInList = True
