@@ -287,6 +287,10 @@ Partial Public Class frmEditOrt
             ' If storing fails, no event is raised and no detail rows are written.
             If .Store = False Then
                 MessageBox.Show("Die Ortsdaten konnten nicht gespeichert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                If HasUnlockChildCorrections Then
+                    _App.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Beobachtungen)
+                    _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachtungen)
+                End If
                 Exit Sub
             End If
 

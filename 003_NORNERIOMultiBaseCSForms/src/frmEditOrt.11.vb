@@ -703,7 +703,7 @@ Partial Public Class frmEditOrt
         Me.Gebiete_Details.SetNewGeometry(New Coordinate(Me.ValidFundpunkt.X, Me.ValidFundpunkt.Y), Me.ValidGeometry)
 
         If Me.Application.ShapeInfo.CanGetShapeInfo Then
-            Me.txtShapeInfo.Value = Me.Application.ShapeInfo.GetShapeInfo(dx, dy, True)
+            Me.txtShapeInfo.Value = Me.Application.ShapeInfo.GetShapeInfo(dxOriginal, dyOriginal, True)
         Else
             Me.txtShapeInfo.Value = ""
         End If

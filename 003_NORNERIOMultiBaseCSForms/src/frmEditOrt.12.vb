@@ -689,6 +689,7 @@ Partial Public Class frmEditOrt
             ' on.
             _NewX = 0
             _NewY = 0
+            _NewGeometry = Nothing
             _OldGeometry = Nothing
             ' The stored point is reset to 0,0 in EPSG 4326, so _OldFundpunkt itself still holds
             ' an object.

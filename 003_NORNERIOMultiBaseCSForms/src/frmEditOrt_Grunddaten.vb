@@ -335,6 +335,7 @@ Partial Public Class frmEditOrt
                     btn.TextLine2 = "nicht aktiv"
                     btn.ToolTipBody = "Hier klicken um den Änderungsschutz für den Ort einzuschalten."
                     btn.Visible = True
+                    Grp.Visible = True
                 End If
             End If
         End If

@@ -769,6 +769,7 @@ Public Class frmEditQuery
                 .Type = Eingabe.eType.Textbox
                 ' Memo fields allow longer search text than the 255 of the default case.
                 .MaxLength = 2000
+                .AllowedChars = ""
                 .Value = ""
                 .Enabled = True
               End With
@@ -931,7 +932,7 @@ Public Class frmEditQuery
           Case eDataType.eAuswahlText, eDataType.eAuswahlID, eDataType.eAuswahlGUID
             ' For reference fields, empty or the text NULL counts as no selection. Answering Yes
             ' lets the search run with it.
-            If Suchwert.Trim = "" Or Suchwert.Trim.ToUpper = "NULL" Then
+            If txtSuchwert.Value.Trim = "" Or txtSuchwert.Value.Trim.ToUpper = "NULL" Then
               If Not MessageBox.Show("Sie haben keinen Suchwert ausgewählt." & vbCrLf & vbCrLf & "Möchten Sie die Suche trotzdem ausführen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 Return False
               End If
@@ -1690,15 +1691,15 @@ Public Class frmEditQuery
                       If NORNERIO.Standard.Components.clsGlobalFunctions.IsDateWithTime(Suchwert) Then
                         Select Case sRelation
                           Case "="
-                            SB.Append(sNot & SelectedFilterField.FieldName & " = to_date('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                            SB.Append(sNot & SelectedFilterField.FieldName & " = to_timestamp('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                           Case "<"
-                            SB.Append(SelectedFilterField.FieldName & " < to_date('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                            SB.Append(SelectedFilterField.FieldName & " < to_timestamp('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                           Case ">"
-                            SB.Append(SelectedFilterField.FieldName & " > to_date('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                            SB.Append(SelectedFilterField.FieldName & " > to_timestamp('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                           Case "<="
-                            SB.Append(SelectedFilterField.FieldName & " <= to_date('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                            SB.Append(SelectedFilterField.FieldName & " <= to_timestamp('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                           Case ">="
-                            SB.Append(SelectedFilterField.FieldName & " >= to_date('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
+                            SB.Append(SelectedFilterField.FieldName & " >= to_timestamp('" & Datum.ToString("dd.MM.yyyy HH:mm") & "','dd.mm.yyyy HH24:MI')")
                         End Select
                       Else
                         Select Case sRelation

@@ -214,6 +214,8 @@ Public Class frmEditQueryMultiValues
 
 #Region "Filterwerteverwaltung"
     Private Function AddFilterValue(Value As String, Caption As String) As Boolean
+        Dim FilterField As clsFilterField = Nothing
+        Dim SearchValues As List(Of String) = Nothing
         Try
             Dim dr As DataRow() = Nothing
             Dim FilterValue As String = ""
@@ -221,10 +223,9 @@ Public Class frmEditQueryMultiValues
 
             AddFilterValue = False
 
-            Dim FilterField As clsFilterField = Me(Caption)
+            FilterField = Me(Caption)
             If FilterField Is Nothing Then Exit Function
 
-            Dim SearchValues As List(Of String)
             If _FilterValues.ContainsKey(FilterField.Caption) Then
                 SearchValues = _FilterValues.Item(FilterField.Caption)
                 ' The entry is taken out of the dictionary now and added again at the end of the
@@ -355,6 +356,7 @@ Public Class frmEditQueryMultiValues
             _FilterValues.Add(FilterField.Caption, SearchValues)
 
         Catch ex As Exception
+            If FilterField IsNot Nothing AndAlso SearchValues IsNot Nothing AndAlso Not _FilterValues.ContainsKey(FilterField.Caption) Then _FilterValues.Add(FilterField.Caption, SearchValues)
             AddFilterValue = False
         End Try
     End Function
@@ -694,6 +696,9 @@ Public Class frmEditQueryMultiValues
                         If clsGlobalFunctions.IsNumber(FilterValue.Trim) Then
                             If ListValues.ToString.Trim <> "" Then ListValues.Append(",")
                             ListValues.Append(FilterValue.Trim)
+                        ElseIf FilterValue.Trim <> "" Then
+                            If RelationValues.ToString.Trim <> "" Then RelationValues.Append(" OR ")
+                            RelationValues.Append("(" & SelectedFilterField.FieldName & " " & FilterValue.Trim & ")")
                         End If
                     Next
             End Select
@@ -894,9 +899,9 @@ Public Class frmEditQueryMultiValues
             If IE.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If IE.Value.Trim = "" Then Exit Sub
 
-                ' The whole input is tried as a single value first. Only when that adds nothing is
+                ' Except for text fields, the whole input is tried as a single value first. Only when that adds nothing is
                 ' it split on commas, and then each non-empty part is added on its own.
-                If Not AddFilterValue(IE.Value.Trim, SelectedFilterField.Caption) Then
+                If SelectedFilterField.DataType = eDataType.eText OrElse Not AddFilterValue(IE.Value.Trim, SelectedFilterField.Caption) Then
                     Dim sp As String() = IE.Value.Trim.Split(","c)
                     For Each Item In sp
                         If Item.Trim = "" Then

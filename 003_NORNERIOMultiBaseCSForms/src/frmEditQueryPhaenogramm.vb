@@ -235,6 +235,8 @@ Public Class frmEditQueryPhaenogramm
                 stbQuery.Append("(Zeitraum_Beginn <= " & Beginn & " AND Zeitraum_Ende >= " & Beginn & " AND Zeitraum_Beginn < Zeitraum_Ende)")
                 stbQuery.Append(" OR (Zeitraum_Beginn <= " & Ende & " AND Zeitraum_Ende >= " & Ende & " AND Zeitraum_Beginn < Zeitraum_Ende)")
                 stbQuery.Append(" OR (Zeitraum_Beginn <= " & Ende & " AND Zeitraum_Ende >= " & Beginn & " AND Zeitraum_Beginn < Zeitraum_Ende)")
+                stbQuery.Append(" OR (Zeitraum_Beginn >= " & Beginn & " AND Zeitraum_Beginn < Zeitraum_Ende)")
+                stbQuery.Append(" OR (Zeitraum_Ende <= " & Ende & " AND Zeitraum_Beginn < Zeitraum_Ende)")
                 stbQuery.Append(" OR (Zeitraum_Beginn <= " & Beginn & " AND Zeitraum_Beginn > Zeitraum_Ende)")
                 stbQuery.Append(" OR (Zeitraum_Ende >= " & Ende & " AND Zeitraum_Beginn > Zeitraum_Ende)")
                 stbQuery.Append(" OR (Zeitraum_Beginn >= " & Beginn & " AND Zeitraum_Ende <= " & Ende & " AND Zeitraum_Beginn > Zeitraum_Ende)")

@@ -24,6 +24,7 @@ Public Class frmEditRegion
 
     Private _CanEditText As String = ""
     Private _DialogResult As DialogResult = Windows.Forms.DialogResult.Cancel
+    Private _OwnerGeaendert As Boolean = False
 
     Public Event Region_Edit(ByVal GUID_Region As String)
     Public Event Region_AddNew(ByVal GUID_Region As String, ByVal GUID_Parent As String)
@@ -340,6 +341,9 @@ Public Class frmEditRegion
         Dim ctr As Object
         Dim cbx As FilterTextBox
 
+        ' The form is reused, so a save of this showing must not carry over to the next one.
+        _DialogResult = Windows.Forms.DialogResult.Cancel
+
         For Each ctr In Controls
             If TypeOf ctr Is FilterTextBox Then
                 cbx = ctr
@@ -433,6 +437,8 @@ Public Class frmEditRegion
         End If
 
         If flgIsNew = True Then HasChanges = True
+        ' A changed owner from the official button counts as a change.
+        If _OwnerGeaendert Then HasChanges = True
 
         ' Text fields are compared trimmed, so added spaces alone never count as a change. Each
         ' check runs only while no difference has been found yet.
@@ -650,6 +656,7 @@ Public Class frmEditRegion
 
     End Sub
     Private Sub FormFooter_CancelButtonClick() Handles FormFooter.CancelButtonClick
+        Me.DialogResult = _DialogResult
         Me.Close()
     End Sub
     Private Sub FormFooter_OKButtonClick() Handles FormFooter.OKButtonClick
@@ -680,11 +687,11 @@ Public Class frmEditRegion
         If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, , , "") = True Then
             If _Region.ID_Owner = 0 Then
                 _Region.ID_Owner = _App.UserRights.ID_Owner
-                Store()
+                If Not OffiziellSpeichern() Then _Region.ID_Owner = 0
             Else
                 If _Region.ID_Owner = _App.UserRights.ID_Owner Then
                     _Region.ID_Owner = 0
-                    Store()
+                    If Not OffiziellSpeichern() Then _Region.ID_Owner = _App.UserRights.ID_Owner
                 End If
             End If
         End If
@@ -692,6 +699,18 @@ Public Class frmEditRegion
 
         RefreshButtons()
     End Sub
+
+    Private Function OffiziellSpeichern() As Boolean
+        Dim Erfolg As Boolean
+        _OwnerGeaendert = True
+        Try
+            Erfolg = Store()
+        Finally
+            _OwnerGeaendert = False
+        End Try
+        If Not Erfolg Then MessageBox.Show("Die Daten konnten nicht gespeichert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Return Erfolg
+    End Function
 
 
 End Class

@@ -190,6 +190,8 @@ Public Class frmEditZentrale
             ClearData()
             CheckCombo(txtLand, Guid.Empty.ToString)
             CheckCombo(txtSprache, "0")
+            CheckCombo(txtAlias, "")
+            CheckCombo(txtVerweis, "")
             CheckCombo(txtAdressierung, "0")
             ' Set after ClearData, which blanks this field. It marks a record that has no GUID
             ' yet.

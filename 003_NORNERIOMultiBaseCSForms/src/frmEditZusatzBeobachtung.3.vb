@@ -154,11 +154,11 @@ Partial Public Class frmEditZusatzBeobachtung
     Private Sub CheckCombo_Art(ByVal oFilterTextBox As FilterTextBox, ByVal sValue As String)
         Dim sb As New System.Text.StringBuilder, sbLast As New System.Text.StringBuilder, sDisplayMember As String = "", VisibleColumns As New List(Of String)
 
-        ' When the dataset for this category is no longer cached, the box's table and tag are
+        ' When the dataset for this category is no longer cached, the box's table and the stored query are
         ' reset before the list is built.
         If Not _App.NetObjects.ComboBoxDatasets.InCache(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(Me.ID_Kategorie)) Then
             oFilterTextBox.ClearDataTable()
-            oFilterTextBox.Tag = ""
+            _ArtComboQuery = ""
         End If
 
         sb = New StringBuilder

@@ -235,7 +235,7 @@ Partial Public Class frmEditZusatzBeobachtung
         End Get
     End Property
     ''' <summary>
-    ''' With no filter, or a filter of two or more species, the value comes from the Art field if it
+    ''' With no filter, or a filter of zero or several species, the value comes from the Art field if it
     ''' is numeric, otherwise 0. A filter of exactly one species always returns that entry.
     ''' </summary>
     Private ReadOnly Property ID_Art As Integer
@@ -244,7 +244,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 Dim xField_Val As String = GetFieldValue(eFields.Art)
                 If IsNumber(xField_Val) Then Return xField_Val
             Else
-                If Filter_ID_Art.Count > 1 Then
+                If Filter_ID_Art.Count <> 1 Then
                     Dim xField_Val As String = GetFieldValue(eFields.Art)
                     If IsNumber(xField_Val) Then Return xField_Val
                 Else

@@ -999,6 +999,8 @@ NextOrt:
         Dim sMeldung As New StringBuilder
 
         Dim iNumRows As Integer = 0
+        ' A pair found in both directions (A-B and B-A) must not act on a place already replaced.
+        Dim Bearbeitet As New HashSet(Of String)
 
         ' The counters are reset on every click because MoveOrt and DeleteOrt add to these fields.
         _Num_Deleted = 0
@@ -1045,6 +1047,7 @@ NextOrt:
             If Not NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(CStr(item.GetData.Item("GUID_Ort"))) Then Continue For
 
             If Not NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(CStr(item.GetData.Item("GUID_Ort_Identical"))) Then Continue For
+            If Bearbeitet.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(CStr(item.GetData.Item("GUID_Ort")))) OrElse Not Bearbeitet.Add(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(CStr(item.GetData.Item("GUID_Ort_Identical")))) Then Continue For
 
             ' The found Ort (GUID_Ort_Identical) is always the one acted on. The search Ort
             ' (GUID_Ort) is the new parent when moving and the replacement when deleting.

@@ -110,7 +110,8 @@ Partial Public Class frmEditGruppenbeobachtung
             Case 200007 ' Menu_Edit_Data_Lock_Unlock
                 If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus) Then
                     ' Data speichern
-                    StoreData(False)
+                    Dim m As String = ""
+                    If Not StoreData(False, m) Then Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Nothing, "Daten konnten nicht gespeichert werden", m, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1) : Exit Sub
                     SetNewLockStatus(False)
                     RefreshEnabled()
                 End If
@@ -120,7 +121,8 @@ Partial Public Class frmEditGruppenbeobachtung
             Case 200006 ' Menu_Edit_Data_Lock_Lock
                 If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus) Then
                     ' Data speichern
-                    StoreData(False)
+                    Dim m As String = ""
+                    If Not StoreData(False, m) Then Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Nothing, "Daten konnten nicht gespeichert werden", m, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1) : Exit Sub
                     SetNewLockStatus(True)
                     RefreshEnabled()
                 End If
