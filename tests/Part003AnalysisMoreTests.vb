@@ -152,4 +152,20 @@ Public Class Part003AnalysisMoreTests
             End Sub)
     End Sub
 
+    ' Job: the elevation chart (Orogramm) of selected records counts a record at 0 m in the band below the lowest
+    ' height, as the run over the whole database does; only a record without a height goes to "keine Angabe".
+    <Fact>
+    Public Sub Orogramm_RecordAtHeightZero_IsCountedBelowTheLowestBand()
+        OnAnalysisPage(
+            Sub(Page, Cs)
+                Dim Ids = {Guid.NewGuid, Guid.NewGuid}
+                Execute(Cs, "INSERT INTO tblDaten (ID_Daten, GUID_Daten, Hoehe) VALUES (1, @p0, 0), (2, @p1, NULL)", Ids(0), Ids(1))
+                For Each Id In Ids : Page.AddGUID(Id.ToString) : Next
+                Assert.True(Page.DoAnalysis(clsEnums.eAnalysisType.Orogramm, 0), Page.LastErrorMsg)
+                Dim Series = Assert.Single(Page.ChartControl.Series)
+                ' Default bands: "keine Angabe" first, then "unter 100 m".
+                Assert.Equal({1.0, 1.0}, Series.Points.Select(Function(p) p.YValues(0)).Take(2))
+            End Sub)
+    End Sub
+
 End Class

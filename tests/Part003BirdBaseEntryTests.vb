@@ -64,4 +64,45 @@ Public Class Part003BirdBaseEntryTests
         Assert.Equal(Ort.ToString.ToUpper, R.GUID_Ort.Trim("{"c, "}"c).ToUpper)
     End Sub
 
+    ' Job: BirdBase "Daten aus Ringmeldung übernehmen" for a report that is already in the database: the user agrees
+    ' to replace it, but the server returns nothing (no connection) - the existing record stays in the database.
+    <Fact>
+    Public Sub GetDataFromWeb_ReplaceExisting_ServerReturnsNothing_RecordStays()
+        Dim App = CType(GetType(Part003BirdBaseTests).GetMethod("NewSession", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, Nothing), clsApplication)
+        Dim Ringer = Guid.NewGuid, Ort = Guid.NewGuid
+        Exec(App, "INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@p0, 'Beringer', 0, 1)", Ringer)
+        Exec(App, "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@p0, 1, 'Teich', 0, 0, 0, 1, 8.5, 52.1)", Ort)
+        Dim E As New clsBirdBaseBeobachtung(App) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345",
+            .ID_Art = 1, .Datum = #5/1/2024#, .GUID_Beobachter = Ringer.ToString, .GUID_Ort = Ort.ToString}
+        Assert.True(E.Store())
+        Dim GUID_Meldung = E.GUID_Daten.Trim("{"c, "}"c)
+        Assert.Equal(clsEnums.eDataStatus.InTable, App.NetObjects.Functions.GetStatus_Daten(GUID_Meldung, App))
+
+        Dim Seen As New List(Of String)
+        Using frm As New NORNERIO.MultiBaseCS.Forms.BirdBase.frmEditBeobachtung(App)
+            frm.Beobachtung = New clsBirdBaseBeobachtung(App) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12346"}
+            frm.IsWriteProtected = False
+            frm.RefreshForm(False)
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            ' The report's GUID is taken from the clipboard; each message box is answered with its Yes button, else closed.
+            Clipboard.SetText(GUID_Meldung)
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each m In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox) AndAlso x.Visible).ToList()
+                                           Seen.Add(CStr(m.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(m)))
+                                           Dim Yes = m.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse {"YES", "JA"}.Contains(b.Text.Replace("&", "").ToUpper))
+                                           If Yes IsNot Nothing Then Yes.PerformClick() Else m.Close()
+                                       Next
+                                   End Sub
+                T.Start()
+                frm.GetType.GetMethod("GetDataFromWeb", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, Nothing)
+            End Using
+        End Using
+        Assert.True(Seen.Count = 2, String.Join(" | ", Seen))
+        Assert.Contains("bereits in der Datenbank vorhanden", Seen(0))
+        Assert.Contains("keine passenden Daten", Seen(1))
+        Assert.Equal(clsEnums.eDataStatus.InTable, App.NetObjects.Functions.GetStatus_Daten(GUID_Meldung, App))
+    End Sub
+
 End Class

@@ -148,4 +148,33 @@ Public Class Part003BirdBasePageTests
         End Try
     End Sub
 
+    ' Job: the copy commands of the recovery grid's menu (GUID_Daten, observer, place, file number) with no row selected
+    ' do nothing; they read the first selected row without checking that there is one (ArgumentOutOfRangeException).
+    <Fact>
+    Public Sub BirdBase_CopyCommands_NoRowSelected_DoNothing()
+        Dim Main = Start()
+        Try
+            Main.Show()
+            Dim B As New clsBirdBaseBeobachtung(Main.Application) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345",
+                .ID_Art = 1, .Datum = #5/1/2024#}
+            Assert.True(B.Store())
+            Dim W As New clsBirdBaseBeobachtung(Main.Application) With {.ID_FundTyp = clsEnums.eFundTyp.Wiederfund, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345",
+                .ID_Art = 1, .Datum = #6/1/2025#}
+            Assert.True(W.Store())
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_BirdBase)
+            Dim Page = Assert.IsType(Of NORNERIO.MultiBaseCS.Forms.BirdBase.ctlBirdBase)(Main.Page)
+            Assert.True(Page.LoadRingnummer("DEW", "X", "12345"))
+            Dim Grid = CType(GetType(NORNERIO.MultiBaseCS.Forms.BirdBase.ctlBirdBase).GetProperty("GridGroupingControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Page), NORNERIO.Standard.Controls.GridGroupingEx)
+            Grid.Table.SelectedRecords.Clear()
+            Assert.Equal(0, Grid.Table.SelectedRecords.Count)
+            Dim Clicked = GetType(NORNERIO.MultiBaseCS.Forms.BirdBase.ctlBirdBase).GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            For Each MenuID In {200026, 200027, 200028, 200029}
+                Clicked.Invoke(Page, {New ToolStripMenuItem With {.Tag = MenuID}, EventArgs.Empty})
+            Next
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -111,4 +111,34 @@ Public Class Part003BirdBaseTests
         End Using
     End Sub
 
+    ' Job: adding rings to a series (frmCreateRinge) with the ring material picker left empty warns that a ring material
+    ' must be chosen and creates no ring (the empty value was converted to a number unchecked: InvalidCastException).
+    <Fact>
+    Public Sub CreateRinge_NoRingmaterial_WarnsAndCreatesNoRing()
+        Dim App = NewSession()
+        Dim S = NewRingserie(App, clsEnums.eAddInType.Birdbase)
+        Dim Seen As New List(Of String)
+        Using frm As New BirdBase.frmCreateRinge
+            frm.Application = App
+            frm.GUID_Ringserie = S.GUID_Ringserie
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Field(frm, "txtRingnummerStart").Value = "101"
+            Field(frm, "txtRingmaterial").Value = ""
+            Using T As New System.Windows.Forms.Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each m In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox) AndAlso x.Visible).ToList()
+                                           Seen.Add(CStr(m.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m))) : m.Close()
+                                       Next
+                                   End Sub
+                T.Start()
+                frm.GetType.GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {})
+            End Using
+        End Using
+        Assert.Contains("Ringmaterial", Assert.Single(Seen))
+        Using cmd As New NpgsqlCommand("SELECT COUNT(*) FROM tblRinge", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            Assert.Equal(0L, CLng(cmd.ExecuteScalar))
+        End Using
+    End Sub
+
 End Class

@@ -164,6 +164,42 @@ Public Class Part003FFHMonitoringTests
         End Try
     End Sub
 
+    ' Job: two survey areas of the species that share a name and a conservation status are both counted by
+    ' "Anzahl UG Flächen"; the name is listed once instead of the analysis failing.
+    <Fact>
+    Public Sub FFHMonitoringModule_AnalysisAnzahlUG_SameNameTwice_CountsBoth()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        AddSurveyArea(Cs)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, ID_Art_FFH_BfN, ID_Ort_FFH_BfN, Flag_FFHZeitraum_5) VALUES (@o, 2, 'Kammmolch-Gewässer', 0, 0, 0, 1, 1001, 'DE1234-302', 1);" &
+                                           "INSERT INTO tblGeometrieOrtstypen (GUID_Ort, ID_Ortstyp) VALUES (@o, 12)", c)
+                cmd.Parameters.AddWithValue("o", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Try
+            Dim Arten = Member(Of ctlFFHMonitoringArten)(OpenModule(Main), "FFHMonitoringArten")
+            Arten.SelectedPage = ctlFFHMonitoringArten.ePages_FFHMonitoring.Auswertungen
+            Dim Analysis = Member(Of ctlFFHAnalysis)(Arten, "CtlFFHAnalysis")
+            With Analysis
+                .ID_Art = 1001
+                .Jahr = 2020
+                .Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Uninitialized
+                .Ratings = New List(Of String) From {"A", "B", "C", "Ohne Angabe"}
+                .BioGeoReg = New List(Of String) From {"atlantisch", "kontinental", "alpin"}
+                .DoTool_Anzahl_UG_Flaechen()
+            End With
+            Dim Result = CType(Member(Of Object)(Analysis, "GridControl").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToList
+            Assert.Contains(Result, Function(r) r.StartsWith("Anzahl der Untersuchungsgebiete: 2 von 2"))
+            Assert.Single(Result.Where(Function(r) r = " - Kammmolch-Gewässer"))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job: a habitat type's assessment at a survey area opens on the module's habitat (LRT) view, which shows the
     ' habitat type and the site.
     <Fact>
@@ -188,6 +224,49 @@ Public Class Part003FFHMonitoringTests
             Assert.Equal("Natürliche eutrophe Seen", Page.HeaderText())
             Assert.Equal("Großer See (DE2345-302)", Page.HeaderAdditionalText())
             ' The type is kept in the user settings: back to the species view for the next start.
+            Page.MonitoringType = ctlFFHMonitoring.eMonitoringType.Arten
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: the habitat Sankey analysis over years of a single period draws nothing, and the analysis run next on the
+    ' habitat Auswertung page ("Anzahl UG Flächen") still lists the survey area.
+    <Fact>
+    Public Sub FFHMonitoringModule_LRTSankeyOnePeriod_NextAnalysisStillRuns()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Dim Place = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblFFHLRT (ID_LRT, Bezeichnung, CodeFFH) VALUES (3150, 'Natürliche eutrophe Seen', '3150');" &
+                                           "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, ID_LRT_FFH_BfN, ID_Ort_FFH_BfN, Flag_FFHZeitraum_5) VALUES (@o, 1, 'Großer See', 0, 0, 0, 1, 3150, 'DE2345-302', 1);" &
+                                           "INSERT INTO tblGeometrieOrtstypen (GUID_Ort, ID_Ortstyp) VALUES (@o, 12)", c)
+                cmd.Parameters.AddWithValue("o", Place)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Try
+            Dim Page = OpenModule(Main)
+            Page.LoadFFHData(0, 3150, Place.ToString, 2020)
+            Dim Lrt = Member(Of ctlFFHMonitoringLRT)(Page, "FFHMonitoringLRT")
+            Lrt.SelectedPage = ctlFFHMonitoringLRT.ePages_FFHLRTMonitoring.Auswertungen
+            Dim Analysis = Member(Of ctlFFHAnalysisLRT)(Lrt, "CtlFFHAnalysisLRT")
+            With Analysis
+                .ID_LRT = 3150
+                .Jahr = 2020
+                .StartJahr = 2020
+                .EndJahr = 2020
+                .Orte = New List(Of String) From {Place.ToString}
+                .DoTool_Sankey()
+                .Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Uninitialized
+                .Ratings = New List(Of String) From {"A", "B", "C", "Ohne Angabe"}
+                .BioGeoReg = New List(Of String) From {"atlantisch", "kontinental", "alpin"}
+                .DoTool_Anzahl_UG_Flaechen()
+            End With
+            Dim Result = CType(Member(Of Object)(Analysis, "GridControl").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToList
+            Assert.Contains(" - Großer See", Result)
             Page.MonitoringType = ctlFFHMonitoring.eMonitoringType.Arten
         Finally
             Main.Close()

@@ -204,4 +204,64 @@ Public Class Part003FischkatasterTests
         End Try
     End Sub
 
+    ' Job: the quality chosen in the catch form for a new record of a fishing is stored (each read of the record set the
+    ' quality back to the default of the settings, so the chosen one was lost when stored).
+    <Fact>
+    Public Sub Fischkataster_CatchWithChosenQuality_StoresThatQuality()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Try
+            Main.Show()
+            Dim Fischer = Guid.NewGuid, Bach = Guid.NewGuid
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@b, 'Befischer', 0, 1);" &
+                                               "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@o, 1, 'Mühlenbach', 0, 0, 0, 1, 8.5, 52.1);" &
+                                               "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (2001, @g, '2.0.0.2001', 'Salmo trutta', 'Bachforelle', 2)", c)
+                    cmd.Parameters.AddWithValue("b", Fischer) : cmd.Parameters.AddWithValue("o", Bach) : cmd.Parameters.AddWithValue("g", Guid.NewGuid)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Fischkataster)
+            Dim Page = Assert.IsType(Of ctlFischkataster)(Main.Page)
+            Dim Kataster = Find(Of NORNERIO.MultiBaseCS.UserControls.Fischkataster)(Page, "Fischkataster")
+            Page.AddNewAufnahme()
+            Kataster.Set_GUID_Ort(Bach.ToString)
+            Find(Of NORNERIO.Standard.Controls.Eingabe)(Kataster, "txtDatumBefischung").Value = "01.05.2024"
+            Find(Of NORNERIO.Standard.Controls.FilterTextBox)(Kataster, "txtBefischer").Value = Fischer.ToString
+            Find(Of NORNERIO.Standard.Controls.Eingabe)(Kataster, "txtAbschnitt").Value = "Abschnitt 3"
+            Find(Of NORNERIO.Standard.Controls.Eingabe)(Kataster, "txtDatumGenehmigung").Value = "01.04.2024"
+            Dim Fehler As String = ""
+            Assert.True(Page.Store(True, Fehler), Fehler)
+            Dim Stored = Kataster.GUID_Aufnahme
+
+            ' A quality other than the default that the settings give a new record.
+            Dim Vorgabe = Main.Application.NetObjects.Registry.Get34uFormSetting(Main.Application.Version.AppTitle, "UserControls.Fischkataster", "Default_Qualitaet", "0")
+            Dim Qualitaet = If(Vorgabe.Trim = "5", 6, 5)
+            Using Frm As New frmEditFischkataster With {.Application = Main.Application}
+                Frm.IsWriteProtected = False
+                Frm.Aufnahme = Kataster.Aufnahme
+                Frm.SetData(2001)
+                Frm.RefreshForm(False)
+                Frm.Show()
+                Find(Of NORNERIO.Standard.Controls.Eingabe)(Frm, "txtGrenzlaenge").Value = "10"
+                Find(Of NORNERIO.Standard.Controls.Eingabe)(Frm, "txtAnzahl_12").Value = "2"
+                Find(Of NORNERIO.Standard.Controls.FilterTextBox)(Frm, "txtQualitaet").Value = CStr(Qualitaet)
+                GetType(frmEditFischkataster).GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Frm, Nothing)
+                Assert.Equal(DialogResult.OK, Frm.DialogResult)
+            End Using
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT ID_Qualitaet FROM tblDaten WHERE GUID_Group=@a AND ID_Art=2001 AND ID_AddIn=24", c)
+                    cmd.Parameters.AddWithValue("a", Guid.Parse(Stored))
+                    Assert.Equal(Qualitaet, CInt(cmd.ExecuteScalar()))
+                End Using
+            End Using
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -204,6 +204,76 @@ Public Class Part003ListeTests
         End Try
     End Sub
 
+    ' Fault: a count typed in the filter panel with the equals sign first ("=<5") kept the operator in the number, so
+    ' the condition was dropped without a word and every observation stayed in the list.
+    <Fact>
+    Public Sub FilterPanel_CountWithEqualsSignFirst_KeepsSmallCounts()
+        Dim Main As frmMain = Nothing
+        Dim Section = "Forms.ctlListeFilter", Saved As Dictionary(Of String, String) = Nothing
+        ' A message the filter shows is closed, so a fault fails the test instead of holding it.
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                        f.Close()
+                                    Next
+                                End Sub
+        Try
+            Dim Page = OpenListe(Main, (1, Nothing), (2, Nothing))
+            ' The field's visibility and the values the panel stores are put back afterwards.
+            Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
+            Saved = Registry.Get34uFormSettingKeys(Title, Section).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Section, k, ""))
+            Main.Application.Database.Execute("UPDATE tblDaten SET Anzahl_Min = 3 WHERE ID_Art = 1")
+            Main.Application.Database.Execute("UPDATE tblDaten SET Anzahl_Min = 8 WHERE ID_Art = 2")
+            Dim Filter = FilterPanel(Page)
+            Filter.IsVisible(ctlListeFilter.eFilterFields.Anzahl_Min) = True   ' as chosen in the panel's field menu
+            CType(Filter.Controls.Find("txtAnzahl_Min", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "=<5"
+            Closer.Start()
+            CType(Filter.Controls.Find("cmdSetFilter2", True)(0), Button).PerformClick()
+            Assert.Equal(1, Page.NumRows)
+        Finally
+            Closer.Dispose()
+            If Saved IsNot Nothing Then
+                Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
+                For Each Key In Registry.Get34uFormSettingKeys(Title, Section)
+                    If Saved.ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Section, Key, Saved(Key)) Else Registry.Delete34uFormSetting(Title, Section, Key)
+                Next
+            End If
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
+    ' Fault: opening a BirdBase observation from the list turned its ring series (a text such as "X") into a Boolean and
+    ' threw, and handed False on as the record's GUID; the BirdBase edit dialog never opened.
+    <Fact>
+    Public Sub EditBirdBaseItem_RingWithSeries_OpensEditDialog()
+        Dim Cs As String = Nothing
+        Dim Main = StartMain(Cs)
+        Dim Seen As New List(Of String)
+        Dim Closer As New Timer With {.Interval = 200}
+        AddHandler Closer.Tick, Sub()
+                                    For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
+                                        Seen.Add(f.GetType.Name) : f.Close()
+                                    Next
+                                End Sub
+        Try
+            Main.Show()
+            Dim B As New clsBirdBaseBeobachtung(Main.Application) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345",
+                .ID_Art = 1, .Datum = #5/1/2024#}
+            Assert.True(B.Store())
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Liste)
+            Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+            CountDone(Page)
+            Closer.Start()
+            GetType(ctlListe).GetMethod("EditBirdBaseItem", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Page, {B.GUID_Daten})
+            Assert.Contains("frmEditBeobachtung", Seen)
+        Finally
+            Closer.Dispose()
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     Private Shared Iterator Function FindAll(C As Control) As IEnumerable(Of Control)
         For Each Child As Control In C.Controls
             Yield Child

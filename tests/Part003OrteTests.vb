@@ -97,6 +97,56 @@ Public Class Part003OrteTests
         End Try
     End Sub
 
+    ' Job: two identical places both searched give the pairs A-B and B-A; "Löschen" on every row deletes one place and
+    ' replaces it by the other, it does not delete the other too (the second row used to delete the place kept by the first).
+    <Fact>
+    Public Sub SearchIdenticalOrte_DeleteBothDirections_KeepsOnePlace()
+        Dim Cs As String = Nothing
+        Dim Main = StartMain(Cs)
+        Try
+            Dim App = Main.Application
+            App.User.UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4   ' a guest may delete no place
+            Dim Wkt As New NetTopologySuite.IO.WKTReader
+            Dim Store = Function(Name As String, Poly As String)
+                            Dim O As New clsOrt(App, "", False)
+                            O.Ortsbezeichnung = Name
+                            O.SetNewGeometry(Wkt.Read(Poly), 4326)
+                            Assert.True(O.Store())
+                            Return O.GUID_Ort
+                        End Function
+            Dim Square = "POLYGON((10 50, 10.01 50, 10.01 50.01, 10 50.01, 10 50))"
+            Dim A = Store("Teich A", Square)
+            Dim B = Store("Teich B", Square)
+            Using F As New NORNERIO.MultiBaseCS.Forms.frmSearchIdenticalOrte(App)
+                F.GUIDs_Ort = New List(Of String) From {A, B}
+                Assert.True(F.SearchOrte(clsEnums.eSearchSpatialOrte.Identical))
+                Dim Grid = CType(F.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+                Dim Rows = Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).ToList
+                Assert.Equal(2, Rows.Count)
+                For Each r In Rows : r.SetValue("UseItem", "Löschen") : Next   ' as the menu's action "Löschen" on all rows
+                Using t As New Timer With {.Interval = 200}
+                    AddHandler t.Tick, Sub()
+                                           For Each m In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox)).ToList()
+                                               m.Close()
+                                           Next
+                                       End Sub
+                    t.Start()
+                    GetType(NORNERIO.MultiBaseCS.Forms.frmSearchIdenticalOrte).GetMethod("FormFooterStyle_OKButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, Nothing)
+                End Using
+            End Using
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT COUNT(*) FROM tblGeometrie WHERE GUID_Ort IN (@a, @b) AND Flag_Deleted=0", c)
+                    cmd.Parameters.AddWithValue("a", Guid.Parse(A)) : cmd.Parameters.AddWithValue("b", Guid.Parse(B))
+                    Assert.Equal(1L, CLng(cmd.ExecuteScalar()))
+                End Using
+            End Using
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job (issue 80 item 2): Orte, a place's menu, Geometrie, "Geometrie zuordnen (Geo-Datei)" with a polygon shapefile
     ' (Name, Nr): Attributfeld lists the file's columns and Attributwert the chosen column's values; the place gets the
     ' polygon of the value picked there (both were plain text boxes that opened no list); before that, the same with a

@@ -158,6 +158,61 @@ Public Class Part039ReferenzTests
         End Using
     End Sub
 
+    ' Rule: in the add-taxon dialog (EintragNeu in Referenzlistenpflege) a cleared taxon type field is answered with the
+    ' "Taxon-Typ" message and adds nothing; OK does not fail on the empty field.
+    <Fact>
+    Public Sub EintragNeu_EmptyTaxonType_AsksForTypeWithoutError()
+        Dim Cs = NewDatabase()
+        Using Server As New ReferenzServiceStandIn.ReferenzServer
+            Server.Start()
+            Server.AddUser("ref-admin", New ReferenzServiceStandIn.ReferenzServer.UserRights With {.IsAdmin = True})
+            SetServiceUrl(Server.ServiceUrl)
+            Dim Main = Start(Cs)
+            Dim App = Main.Application
+            Dim Errors As New List(Of Exception)
+            Try
+                Exec(Cs, "CREATE TABLE MultiBaseCS_Referenz (ID INT); INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel'); INSERT INTO tblArtengruppen (ID_Gruppe, ID_Kategorie, Gruppe, Gruppe_wiss) VALUES (1, 4, 'Drosseln', 'Turdidae'); INSERT INTO tblArtenTyp (ID_ArtenTyp, ID_Sort, Artentyp) VALUES (140, 140, 'Art')")
+                App.Optionen.RefListPflege.UseConnectionStringDataBase = True
+                App.Optionen.RefListPflege.ConnectionStringReferenz = "Provider=NPGSQL;" & Cs
+                App.AuthServer_AccessToken = "ref-admin"
+                Main.Show()
+                Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.ReferenzPflege)
+                System.Windows.Forms.Application.DoEvents()
+                Dim Page = Assert.IsType(Of ctlReferenzEditor)(Main.Page)
+                Assert.True(Page.IsReferenzDB)
+                Dim Tree = Find(Of TreeView)(Find(Of ctlReferenzEditArten)(Page, "ctlReferenzEditArten"), "trvArten")
+                Dim Kategorie = Assert.Single(Tree.Nodes.Cast(Of TreeNode))
+                Kategorie.Expand()
+                Tree.SelectedNode = Assert.Single(Kategorie.Nodes.Cast(Of TreeNode))
+                ' The name is given, the taxon type field is emptied, then OK (posted, as the message it opens is modal).
+                Using Steps As New Answers(Sub(f)
+                                               Find(Of NORNERIO.Standard.Controls.DevEx.Eingabe)(f, "txtArtWissenschaftlich").Value = "Turdus merula"
+                                               Find(Of Control)(f, "txtArtenTyp").GetType.GetProperty("Value").SetValue(Find(Of Control)(f, "txtArtenTyp"), "")
+                                               f.BeginInvoke(Sub()
+                                                                 Try
+                                                                     f.GetType.GetMethod("FormFooter_OKButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                                                                 Catch ex As Exception
+                                                                     Errors.Add(ex)
+                                                                 Finally
+                                                                     f.Close()
+                                                                 End Try
+                                                             End Sub)
+                                           End Sub)
+                    Main.RunRibbonCommand(clsEnums.eMenuConstants.cMenu_Stammdaten_EintragNeu)
+                    Assert.Empty(Errors)
+                    Assert.Equal(2, Steps.Seen.Count)
+                    Assert.StartsWith("frmReferenzAddArt", Steps.Seen(0))
+                    Assert.StartsWith("MessageBoxForm", Steps.Seen(1)) ' "Bitte geben Sie einen Taxon-Typ für das neue Taxon an."
+                End Using
+                Assert.Equal(0L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblArten WHERE Art_Wissenschaftlich='Turdus merula'")))
+            Finally
+                App.AuthServer_AccessToken = ""
+                Main.Close()
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
     ' Job (issue 37.9): Hilfe > "Fehlende Art anlegen" sends the report to the reference service, where Referenzlistenpflege
     ' reads it (GetMissingSpeciesData). The dialog's OK runs outside the answering timer's tick (posted), because the
     ' "Artmeldung gesendet" box it opens is modal and Mono does not tick a timer again while its own tick is running.
