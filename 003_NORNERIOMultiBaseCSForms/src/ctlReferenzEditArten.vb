@@ -838,8 +838,11 @@ Public Class ctlReferenzEditArten
                oDataTarget = _RefEditor.Arten_ArtenNode(ID_ParentTarget)
             End If
 
-            _RefEditor.Arten_SetNewParent(oArtNodeData, oDataTarget)
-            iUpdate += 1
+            If _RefEditor.Arten_SetNewParent(oArtNodeData, oDataTarget) Then
+               iUpdate += 1
+            Else
+               iError += 1
+            End If
 
          Else
             iError += 1
@@ -1104,6 +1107,7 @@ Public Class ctlReferenzEditArten
          End If
          .ShowDialog(_App.System.MainWindow)
       End With
+      frm.Dispose()
    End Sub
 
    ''' <summary>
@@ -1657,7 +1661,7 @@ Public Class ctlReferenzEditArten
    Private Sub CheckNamen(oNode As TreeNode)
       Dim dt As DataTable = Nothing
       Dim oData As clsArtNodeData
-      Dim frm As frmShowTable
+      Dim frm As frmShowTable = Nothing
       Try
          If oNode Is Nothing Then Exit Sub
          If oNode.Tag Is Nothing Then Exit Sub
@@ -1703,6 +1707,8 @@ Public Class ctlReferenzEditArten
       Finally
          If Not dt Is Nothing Then dt.Dispose()
          dt = Nothing
+         If Not frm Is Nothing Then frm.Dispose()
+         frm = Nothing
       End Try
    End Sub
 
