@@ -169,15 +169,17 @@ Public Class ctlReferenzEditBild
 
         With Me.PictureBox
             .SizeMode = PictureBoxSizeMode.Zoom
+            Dim oOldImage As Image = .Image
             .Image = oImage
             .Refresh()
+            If oOldImage IsNot Nothing Then oOldImage.Dispose()
         End With
 
     End Sub
 
     Private Function OpenNewFile() As Boolean
-        Dim oDlg As New OpenFileDialog
         Dim sFile As String
+        Using oDlg As New OpenFileDialog
 
         With oDlg
             .Filter = "Portable Network Graphics-Dateien (*.png)|*.png|Graphics Interchange Format (*.gif)|*.gif|JPEG File Interchange Format (*.jpg)|*.jpg|Alle unterstützten Bildformate|*.png;*.gif;*.jpg"
@@ -201,6 +203,7 @@ Public Class ctlReferenzEditBild
 
             sFile = .FileName
         End With
+        End Using
 
         If sFile = "" Then Return False
 
@@ -276,7 +279,9 @@ Public Class ctlReferenzEditBild
             .Image = oImage
             .Size = oSize
             .ShowDialog()
+            .Dispose()
         End With
+        oImage.Dispose()
 
         Me.UseWaitCursor = False
         Me.Cursor = Cursors.Default
