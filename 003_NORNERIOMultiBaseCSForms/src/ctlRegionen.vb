@@ -74,7 +74,9 @@ Public Class ctlRegionen
                     End With
                 End If
             Catch ex As Exception
-
+                _ListSearch?.Dispose()
+                _ListSearch = Nothing
+                Throw
             End Try
             Return _ListSearch
         End Get
@@ -117,6 +119,7 @@ Public Class ctlRegionen
             Me.Regionen_Tree.Application = _App
             Me.Regionen_Details.Application = _App
 
+            _EditRegion?.Dispose()
             _EditRegion = Nothing
             _TreeInit = False
         End Set
@@ -172,6 +175,7 @@ Public Class ctlRegionen
     ''' UpdateList.
     ''' </summary>
     Public Sub Init(Optional Force As Boolean = False)
+        If (_App Is Nothing) Then Return
         If (_App.Database.OLEDBConnection Is Nothing) Then Return
 
 
@@ -247,7 +251,10 @@ Public Class ctlRegionen
         Dim Region As New clsRegion(_App, GUID_Region)
         Dim Message As String = ""
 
-        If (GUID_Region.Trim = "") Then Return
+        If (GUID_Region.Trim = "") Then
+            frmAssi.Dispose()
+            Return
+        End If
 
         Me.Cursor = Cursors.WaitCursor
         Me.UseWaitCursor = True
@@ -257,6 +264,7 @@ Public Class ctlRegionen
             ' The wait cursor has to be restored before this early return.
             Me.Cursor = Cursors.Default
             Me.UseWaitCursor = False
+            frmAssi.Dispose()
             Return
         End If
 
@@ -282,6 +290,7 @@ Public Class ctlRegionen
                 End If
             End With
         End If
+        frmAssi.Dispose()
 
         Me.Cursor = Cursors.Default
         Me.UseWaitCursor = False
@@ -296,6 +305,11 @@ Public Class ctlRegionen
         _EditRegion = Nothing
 
         Regionen_Tree?.Dispose()
+
+        _ListSearch?.Dispose()
+        _ListSearch = Nothing
+
+        MyBase.Dispose()
     End Sub
 #End Region
 
