@@ -665,6 +665,7 @@ Public Class frmAddFFHBeobachtung
                 txtMonat.Value = frm.Datum.Month & "/" & frm.Datum.Year
             End If
         End With
+        frm.Dispose()
     End Sub
 
     Private Sub FormFooter_CancelButtonClick() Handles FormFooter.CancelButtonClick
