@@ -288,7 +288,7 @@ Public Class frmCreateBiberrevierkarte
     End Sub
 
     Private Sub ShowDatePicker()
-        Dim frmDatePicker As New NORNERIO.Standard.Components.Forms.frmDatePicker()
+        Using frmDatePicker As New NORNERIO.Standard.Components.Forms.frmDatePicker()
         Dim control_screen As Point = Me.panData1.PointToScreen(Me.txtDatumHistory.Location)
         ' Places the picker directly below the date field, shifted one pixel left and up so it
         ' overlaps the field's border.
@@ -303,6 +303,7 @@ Public Class frmCreateBiberrevierkarte
                 Me.txtDatumHistory.Value = frmDatePicker.Datum.ToString("dd.MM.yyyy")
             End If
         End With
+        End Using
     End Sub
 
     Private Sub CreateBiberrevierkarte()
