@@ -267,6 +267,9 @@ Public Class frmCreateFFHMonitoringMap
             sOrtsbezeichnung = _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ortsbezeichnung", "tblGeometrie", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
             ' A slash would act as a path separator in the file name built below.
             sOrtsbezeichnung = sOrtsbezeichnung.Replace("/", "-")
+            For Each cInvalid As Char In System.IO.Path.GetInvalidFileNameChars()
+                sOrtsbezeichnung = sOrtsbezeichnung.Replace(cInvalid, "-"c)
+            Next
 
             sOrtsbezeichnungGek = sOrtsbezeichnung
             ' Shortens names over 24 characters for the progress text only: the first 12 and last
@@ -285,8 +288,15 @@ Public Class frmCreateFFHMonitoringMap
 
                 ' The document is saved and disposed before the next site, so only one is held at
                 ' a time.
-                Doc.PDFDocumentIntern.Save(sDestinationPath & sOrtsbezeichnung.Trim & ".pdf")
-                Doc.PDFDocumentIntern.Dispose()
+                Try
+                    Doc.PDFDocumentIntern.Save(sDestinationPath & sOrtsbezeichnung.Trim & ".pdf")
+                Catch
+                    progress?.CloseProgress()
+                    progress?.Dispose()
+                    Throw
+                Finally
+                    Doc.PDFDocumentIntern.Dispose()
+                End Try
                 iCount += 1
             End If
 
