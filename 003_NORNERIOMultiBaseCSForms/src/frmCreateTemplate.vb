@@ -208,7 +208,7 @@ Public Class frmCreateTemplate
 
         ' Checked again because the recursive delete can leave the folder in place.
         If System.IO.Directory.Exists(_App.System.TemplateDataFolder & "\" & sFolderName) = True Then
-            MessageBox.Show("Die vorhandene Kartenvorlage konnte nicht gelöscht werden.", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Hand)
+            MessageBox.Show("Die vorhandene Kartenvorlage konnte nicht gelöscht werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Return False
         End If
 
