@@ -290,6 +290,7 @@ Partial Public Class frmEditBeobachter
         ' it to the caller, so a lock change still reports OK if the form is closed another way.
         If .ShowDialog() = DialogResult.OK Then _DialogResult = DialogResult.OK
       End With
+      f.Dispose()
 
     Else
 
@@ -385,10 +386,17 @@ Partial Public Class frmEditBeobachter
 
     ' Only a new record (ID 0) can be filled from the directory; an existing record is never
     ' overwritten.
-    If _ID_Beobachter <> 0 Then Exit Sub
-    If f.ShowDialog <> DialogResult.OK Then Exit Sub
+    If _ID_Beobachter <> 0 Then
+      f.Dispose()
+      Exit Sub
+    End If
+    If f.ShowDialog <> DialogResult.OK Then
+      f.Dispose()
+      Exit Sub
+    End If
 
     nd = f.BeobachterData
+    f.Dispose()
     ' No data comes back if the search dialog did not pick an observer.
     If nd Is Nothing Then Exit Sub
 
