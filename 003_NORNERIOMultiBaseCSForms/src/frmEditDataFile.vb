@@ -263,7 +263,7 @@ Partial Public Class frmEditDataFile
             For Each intField As Integer In [Enum].GetValues(GetType(BaseClasses.clsEnums.eEditDataFieldFile))
 
                 ' Fields the user may not edit never reach the combo box.
-                If Not AllowEditField(intField) Then Continue For
+                If intField = BaseClasses.clsEnums.eEditDataFieldFile.None OrElse Not AllowEditField(intField) Then Continue For
 
                 .AddItem(intField, EditDataFieldCaption(intField), "", Nothing)
             Next
@@ -788,6 +788,8 @@ Partial Public Class frmEditDataFile
 
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "SaveData", 0, 0, "", False)
+
+            FormFooter.ProgressVisible = False
 
             ' The error is logged, then rethrown wrapped with the original as inner exception,
             ' so the caller must handle it. Finally still re-enables the footer buttons.
