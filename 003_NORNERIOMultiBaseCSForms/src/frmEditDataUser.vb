@@ -220,6 +220,7 @@ Public Class frmEditDataUser
             ' Only fields that AllowEditField permits are offered.
             For Each iField As Integer In CType([Enum].GetValues(GetType(clsEnums.eEditDataFieldUser)), Integer())
                 If AllowEditField(CType(iField, clsEnums.eEditDataFieldUser)) = False Then Continue For
+                If iField = CInt(clsEnums.eEditDataFieldUser.NONE) Then Continue For
                 .AddItem(iField, EditDataFieldCaption(CType(iField, clsEnums.eEditDataFieldUser)), "", Nothing)
             Next
             .AddItem(CInt(clsEnums.eEditDataFieldUser.NONE), "- Feld auswählen -", "", Nothing)
@@ -835,6 +836,7 @@ Public Class frmEditDataUser
         Finally
             ' Finally also runs after the validation exits further down. Every early Exit Function
             ' therefore re-enables the buttons that were disabled just below.
+            If Not PGBHeader Is Nothing Then PGBHeader.CloseProgress()
             If mIsIntern = False Then
                 FormFooter.ApplyButtonEnabled = True
                 FormFooter.OKButtonEnabled = True
