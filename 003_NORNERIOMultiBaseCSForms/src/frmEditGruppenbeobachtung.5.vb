@@ -105,8 +105,10 @@ Partial Public Class frmEditGruppenbeobachtung
 			sWhere.Append(Optionen.Options.ID_Artentyp_Where_Clause)
 			If Optionen.Options.IsOnlyBundeslandArten Then
 				sBundesland = CInt(_App.System.Bundesland).ToString
-				' Example: region 5 adds " AND BL5=True" and sets sBundesland to "5".
-				sWhere.Append(" AND BL" & CInt(_App.System.Bundesland) & "=True")
+				' Example: region 5 adds "BL5=True", joined with " AND " when the option clause is
+				' not empty, and sets sBundesland to "5".
+				If sWhere.Length > 0 Then sWhere.Append(" AND ")
+				sWhere.Append("BL" & CInt(_App.System.Bundesland) & "=True")
 			Else
 				' sBundesland only feeds the cache key. A fixed token is used here, so switching
 				' the region restriction on or off changes the key and forces a rebuild.
