@@ -278,10 +278,10 @@ Partial Public Class frmEditGruppenbeobachtung
         End If
 
         ForceSusseDatenAllgemein = False
-        ' Quartiertyp is preserved only if the species in txtArt is a bat. The control's value is
-        ' read here, not _Beobachtung.ID_Art, and a non-numeric value leaves Quartiertyp unset.
-        If IsNumber(txtArt.Value) Then
-            ForceSusseDatenAllgemein = IsFledermaus(CInt(txtArt.Value), _App)
+        ' Quartiertyp is preserved only if the record's species is a bat. _Beobachtung.ID_Art is
+        ' read here, not the control's value, and a non-numeric value leaves Quartiertyp unset.
+        If IsNumber(_Beobachtung.ID_Art) Then
+            ForceSusseDatenAllgemein = IsFledermaus(CInt(_Beobachtung.ID_Art), _App)
         End If
 
         If ForceSusseDatenAllgemein Then
