@@ -275,7 +275,7 @@ Partial Public Class frmEditGruppenbeobachtung
             End Select
         End If
         ' Only the minimum is tested here; a single count is kept in AnzahlMin.
-        If PanelAnzahl.Visible AndAlso Optionen.RequiredFields.Anzahl AndAlso Not Exclude_RequiredFields_Anzahl Then
+        If PanelAnzahl.Visible AndAlso Optionen.RequiredFields.Anzahl AndAlso Not Exclude_RequiredFields_Anzahl AndAlso clsGlobalFunctions.IsNumber(txtArt.Value) Then
             If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(txtArt.Value)) AndAlso Not _App.NetObjects.Functions.IsNichtKartiert(CInt(txtArt.Value)) Then
                 'If Nicht Negativnachweis und nicht Nichtkartiert
                 If Not Anzahl.AnzahlMin.HasValue Then
@@ -301,7 +301,7 @@ Partial Public Class frmEditGruppenbeobachtung
             ' since they carry no real sighting.
             If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(txtArt.Value)) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(txtArt.Value)) And
                     (txtAnzahlGenauigkeit.Value.Trim = "" Or txtAnzahlGenauigkeit.Value.Trim = "0") And
-                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_GenauigkeitAnzahl <> CInt(txtAnzahlGenauigkeit.Value)) Then
+                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_GenauigkeitAnzahl <> CInt(Val(txtAnzahlGenauigkeit.Value))) Then
                 Errors.Add("Bitte geben Sie eine Genauigkeit für das Feld Anzahl an.")
                 CanStore = False
             End If
@@ -309,7 +309,7 @@ Partial Public Class frmEditGruppenbeobachtung
         If PanelEinheit.Visible And Optionen.RequiredFields.Einheit And Not Exclude_RequiredFields_Einheit Then
             If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(txtArt.Value)) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(txtArt.Value)) And
                     (txtEinheit.Value.Trim = "" Or txtEinheit.Value.Trim = "0") And
-                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Einheit <> CInt(txtEinheit.Value)) Then
+                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Einheit <> CInt(Val(txtEinheit.Value))) Then
                 Errors.Add("Bitte geben Sie eine Einheit an.")
                 CanStore = False
             End If
@@ -317,7 +317,7 @@ Partial Public Class frmEditGruppenbeobachtung
         If PanelNachweistyp.Visible And Optionen.RequiredFields.Nachweistyp Then
             If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(txtArt.Value)) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(txtArt.Value)) And
                     (txtNachweistyp.Value.Trim = "" Or txtNachweistyp.Value.Trim = "0") And
-                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Nachweistyp <> CInt(txtNachweistyp.Value)) Then
+                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Nachweistyp <> CInt(Val(txtNachweistyp.Value))) Then
                 Errors.Add("Bitte geben Sie einen Nachweistyp an.")
                 CanStore = False
             End If
@@ -326,7 +326,7 @@ Partial Public Class frmEditGruppenbeobachtung
         If PanelVerhalten.Visible And Optionen.RequiredFields.Verhalten Then
             If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(txtArt.Value)) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(txtArt.Value)) And
                     (txtVerhalten.Value.Trim = "" Or txtVerhalten.Value.Trim = "0") And
-                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Verhalten <> CInt(txtVerhalten.Value)) Then
+                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Verhalten <> CInt(Val(txtVerhalten.Value))) Then
                 Errors.Add("Bitte geben Sie ein Verhalten an.")
                 CanStore = False
             End If
@@ -334,7 +334,7 @@ Partial Public Class frmEditGruppenbeobachtung
         If PanelQualitaet.Visible And Optionen.RequiredFields.Qualitaet Then
             If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(txtArt.Value)) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(txtArt.Value)) And
                     (txtQualitaet.Value.Trim = "" Or txtQualitaet.Value.Trim = "0") And
-                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Qualitaet <> CInt(txtQualitaet.Value)) Then
+                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Qualitaet <> CInt(Val(txtQualitaet.Value))) Then
                 Errors.Add("Bitte geben Sie eine Qualität an.")
                 CanStore = False
             End If
@@ -343,7 +343,7 @@ Partial Public Class frmEditGruppenbeobachtung
         If PanelReproduktion.Visible And Optionen.RequiredFields.Reproduktion Then
             If Not _App.NetObjects.Functions.IsNegativNachweis(CInt(txtArt.Value)) And Not _App.NetObjects.Functions.IsNichtKartiert(CInt(txtArt.Value)) And
                     (txtReproduktion.Value.Trim = "" Or txtReproduktion.Value.Trim = "0") And
-                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Reproduktion <> CInt(txtReproduktion.Value)) Then
+                (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Reproduktion <> CInt(Val(txtReproduktion.Value))) Then
                 Errors.Add("Bitte geben Sie eine Reproduktion an.")
                 CanStore = False
             End If
