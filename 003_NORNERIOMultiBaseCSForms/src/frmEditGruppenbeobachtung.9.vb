@@ -317,7 +317,12 @@ Partial Public Class frmEditGruppenbeobachtung
     Private Sub cmdLock_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdLock.Click
         If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.LockWrite, "", "", "") Then
             Const cDoReloadData As Boolean = False
-            StoreData(cDoReloadData)
+            Dim ErrorMessage As String = ""
+            If Not StoreData(cDoReloadData, ErrorMessage) Then
+                If ErrorMessage = "" Then ErrorMessage = "Die Beobachtung konnte nicht gespeichert werden."
+                MessageBox.Show(ErrorMessage, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
 
             SetNewLockStatus(Not IsLocked)
             RefreshEnabled()
@@ -348,11 +353,13 @@ Partial Public Class frmEditGruppenbeobachtung
                 .GUID_Add(Beobachtung.GUID_Daten)
 
                 If .ShowDialog <> Windows.Forms.DialogResult.OK Then
+                    .Dispose()
                     Me.UseWaitCursor = False
                     Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
             End With
+            NewForm.Dispose()
         Else 'Unlock
             Dim msg As String = "Möchten Sie den Änderungsschutz für diesen Datensatz wirklich ausschalten?"
             If System.Windows.Forms.MessageBox.Show(msg, _App.Version.AppTitle, System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
