@@ -117,9 +117,7 @@ Public Class frmEditHerkunft
             Dim lstStrings As New List(Of String)
 
             ' Panel2 is collapsed in this app type, so its method combo is never filled.
-            If _App.Version.AppType = clsEnums.eAppType.OhneKarte Then
-                  Exit Sub
-            End If
+            If _App.Version.AppType <> clsEnums.eAppType.OhneKarte Then
 
             ' In Access, empty strings are filtered out as well as NULLs. Other DBMS only filter
             ' out NULLs.
@@ -132,6 +130,7 @@ Public Class frmEditHerkunft
             dss = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
                                              strSQL, , False)
             cboErfassungsmethodik.SetDataSource(dss.Tables(0), "Erfassungsmethodik", "Erfassungsmethodik")
+            End If
 
 
 
@@ -419,6 +418,7 @@ Public Class frmEditHerkunft
                   .Kuerzel = txtKuerzel.Value.Trim
 
                   .Flag_Service = CBool(txtSynchronisation.Value)
+                  .Flag_OnlineAuskunft = chkOnlineAuskunft.Checked
 
 
                   If _App.Version.AppType > clsEnums.eAppType.OhneKarte Then
@@ -432,7 +432,6 @@ Public Class frmEditHerkunft
                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtAnzahl.Value.Trim) Then
                               .Anzahl = CInt(txtAnzahl.Value.Trim)
                         End If
-                        .Flag_OnlineAuskunft = chkOnlineAuskunft.Checked
 
                         ' Converts the placeholder back to an empty value, the reverse of
                         ' RefreshData.
