@@ -529,7 +529,7 @@ Partial Class frmEditIniFile
         Me.txtDefaultConnectionString.Label = "Connection-String (Datenbank)"
         Me.txtDefaultConnectionString.LabelWidth = 230
         Me.txtDefaultConnectionString.Location = New System.Drawing.Point(12, 28)
-        Me.txtDefaultConnectionString.MaxLength = 10
+        Me.txtDefaultConnectionString.MaxLength = 255
         Me.txtDefaultConnectionString.MinimumSize = New System.Drawing.Size(0, 21)
         Me.txtDefaultConnectionString.Name = "txtDefaultConnectionString"
         Me.txtDefaultConnectionString.OLEDBConnection = Nothing
@@ -1152,9 +1152,9 @@ Partial Class frmEditIniFile
         Me.tlpAdmin.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
         Me.tlpAdmin.Controls.Add(Me.chkNoLastDataBaseList, 2, 1)
         Me.tlpAdmin.Controls.Add(Me.chkNoBrowserConnection, 1, 1)
-        Me.tlpAdmin.Controls.Add(Me.chkNoShowUserList, 3, 0)
-        Me.tlpAdmin.Controls.Add(Me.chkNoDataBaseConnectionDialog, 1, 0)
-        Me.tlpAdmin.Controls.Add(Me.chkNoShowServerName, 2, 0)
+        Me.tlpAdmin.Controls.Add(Me.chkNoShowUserList, 0, 1)
+        Me.tlpAdmin.Controls.Add(Me.chkNoDataBaseConnectionDialog, 2, 0)
+        Me.tlpAdmin.Controls.Add(Me.chkNoShowServerName, 3, 0)
         Me.tlpAdmin.Controls.Add(Me.chkNoAutoCheckUpdate, 0, 0)
         Me.tlpAdmin.Controls.Add(Me.chkNoSplashScreen, 1, 0)
         Me.tlpAdmin.Dock = System.Windows.Forms.DockStyle.Fill
