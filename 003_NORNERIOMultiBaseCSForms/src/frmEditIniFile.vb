@@ -188,6 +188,7 @@ Public Class frmEditIniFile
         UDL = New clsUDLData
 
         Nr = 0
+        lstDataBase.Items.Clear()
         ' Keys are read as 1, 2, 3 and so on. Reading stops at the first missing or blank number,
         ' so entries after a gap are never loaded.
         Do
@@ -285,6 +286,7 @@ Public Class frmEditIniFile
 
         ' The handler is attached to the inner ListBox, because the double-click is raised there
         ' rather than on the Krypton wrapper.
+        RemoveHandler lstDataBase.ListBox.DoubleClick, AddressOf lstDataBase_DoubleClick
         AddHandler lstDataBase.ListBox.DoubleClick, AddressOf lstDataBase_DoubleClick
 
     End Sub
