@@ -27,6 +27,7 @@ Public Class frmEditIniFileConnectionItem
         If frmConnStr.ShowDialog(Me) Then
             Me.txtConnectionString.Value = frmConnStr.ConnectionString
         End If
+        frmConnStr.Dispose()
     End Sub
 
     Private Sub FormFooter_OKButtonClick() Handles FormFooter.OKButtonClick
