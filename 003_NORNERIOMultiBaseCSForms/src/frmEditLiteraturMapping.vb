@@ -364,7 +364,7 @@ Public Class frmEditLiteraturMapping
 
         ' The button is already disabled without CanEdit. This guard also stops the handler when
         ' it is reached another way.
-        If Not CanEdit Then Exit Sub
+        If Not CanEdit Then objList.Dispose() : Exit Sub
 
         ' All rows of tblLiteratur are loaded. Only four columns are shown, but IndexColumn needs
         ' GUID_Literatur in the table.
@@ -402,6 +402,7 @@ Public Class frmEditLiteraturMapping
                 RefreshGrid()
             End If
         End With
+        objList.Dispose()
     End Sub
 
     Private Sub InfoBar_Resize(sender As Object, e As System.EventArgs) Handles InfoBar.Resize
