@@ -142,6 +142,8 @@ Public Class frmEditLizenz
 
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "ShowDatePicker", 0, 0, "", False)
+        Finally
+            frm.Dispose()
         End Try
 
     End Sub
