@@ -259,6 +259,8 @@ Partial Public Class frmEditOrt
 
         End If
 
+        oForm.Dispose()
+
     End Sub
 
     ''' <summary>
