@@ -464,6 +464,7 @@ Partial Public Class frmEditOrt
 
     If Ort.CanEdit(Reason) = False Then
       MessageBox.Show(_App.System.MainWindow, Reason, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+      RefreshButtons()
     Else
 
       System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -543,6 +544,8 @@ Partial Public Class frmEditOrt
 
         _App.NetObjects.LockItems.Item_Delete(_GUID_Ort)
       Else
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+        RefreshButtons()
         Exit Sub
       End If
 
