@@ -89,7 +89,7 @@ Partial Public Class frmEditOrt
 
         ' The species is checked before the habitat type, so a set species decides the list even
         ' when a habitat type is also set.
-        If CInt(txtIDArtFFHBFN.Value) > 0 Then
+        If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtIDArtFFHBFN.Value) AndAlso CInt(txtIDArtFFHBFN.Value) > 0 Then
             Select Case _App.Database.DBMS
                 ' The Access query only filters out NULL IDs. The PostgreSQL and default queries
                 ' also drop empty-string IDs, so empty IDs can appear in the list only under
@@ -114,7 +114,7 @@ Partial Public Class frmEditOrt
                 MessageBox.Show("Es sind keine anderen Orte in der Datenbank mit der Zuordnung zu dieser FFH-Art und einer Ortskennung BfN vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
-        ElseIf CInt(txtIDLRTFFHBFN.Value) > 0 Then
+        ElseIf Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtIDLRTFFHBFN.Value) AndAlso CInt(txtIDLRTFFHBFN.Value) > 0 Then
             Select Case _App.Database.DBMS
                 Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
@@ -175,6 +175,7 @@ Partial Public Class frmEditOrt
             ' not a GUID.
             txtKennungErsatzflaeche.Value = CStr(frmSearch.SelectedValue("Ortskennung"))
         End If
+        frmSearch.Dispose()
     End Sub
 
     ''' <summary>
@@ -189,7 +190,7 @@ Partial Public Class frmEditOrt
 
         ' As in the replacement-site picker, the species wins over the habitat type, and the
         ' Access query keeps empty-string IDs that the other queries exclude.
-        If CInt(txtIDArtFFHBFN.Value) > 0 Then
+        If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtIDArtFFHBFN.Value) AndAlso CInt(txtIDArtFFHBFN.Value) > 0 Then
             Select Case _App.Database.DBMS
                 Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
@@ -214,7 +215,7 @@ Partial Public Class frmEditOrt
                 MessageBox.Show("Es sind keine anderen Orte in der Datenbank mit der Zuordnung zu dieser FFH-Art und einer Ortskennung BfN vorhanden, die mit dem Status [Auftrennung in mehrere Untersuchungsgebiete] gekennzeichnet sind.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
-        ElseIf CInt(txtIDLRTFFHBFN.Value) > 0 Then
+        ElseIf Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtIDLRTFFHBFN.Value) AndAlso CInt(txtIDLRTFFHBFN.Value) > 0 Then
             Select Case _App.Database.DBMS
                 Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
@@ -267,6 +268,7 @@ Partial Public Class frmEditOrt
         If frmSearch.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             txtKennungUrsprungsflaeche.Value = CStr(frmSearch.SelectedValue("Ortskennung"))
         End If
+        frmSearch.Dispose()
     End Sub
 
     ''' <summary>
