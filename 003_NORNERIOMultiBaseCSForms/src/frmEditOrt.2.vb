@@ -243,6 +243,9 @@ Partial Public Class frmEditOrt
             _GUID_Ort = value
 
             ' Clearing the site makes the next read of Ort load it again for the new GUID.
+            If Not _Ort Is Nothing Then
+                _Ort.Dispose()
+            End If
             _Ort = Nothing
             _GUID_Ort_Copy = ""
             LoadData()
