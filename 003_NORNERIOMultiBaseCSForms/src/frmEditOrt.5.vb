@@ -584,7 +584,7 @@ Partial Public Class frmEditOrt
     ''' </summary>
     Private Sub ShowDatePicker(Control As Object)
 
-        Dim frm As New frmDatePicker
+        Using frm As New frmDatePicker
 
         If Control Is Me.txtGueltigAb Then
             ' Location is relative to the field's parent, so the field must sit directly on the
@@ -659,6 +659,7 @@ Partial Public Class frmEditOrt
 
 
         End If
+        End Using
 
     End Sub
 
