@@ -255,10 +255,12 @@ Partial Public Class frmEditOrt
         frmInputEx.Height = 150
         ' If the input dialog is not confirmed with OK, the text box keeps its previous value.
         If Not frmInputEx.ShowDialog = Windows.Forms.DialogResult.OK Then
+            frmInputEx.Dispose()
             Exit Sub
         End If
 
         txtIDOrtFFHBFN.Value = frmInputEx.Value.Trim
+        frmInputEx.Dispose()
     End Sub
 
 #Region "Ort"
