@@ -86,7 +86,7 @@ Partial Public Class frmEditOrt
                 If Not retValue AndAlso Not Me.Ort.Details.GetWert(120).Trim = Me.txtHerkunftsbezeichnung.Value.Trim Then retValue = True
                 If Not retValue AndAlso Not Me.Ort.ID_Art_Habitat = CInt(Me.txtArt.Tag) Then retValue = True
                 If Not retValue AndAlso Not GUID_Equal(Me.Ort.GUID_Bearbeiter, Me.txtBearbeiter.Value) Then retValue = True
-                If Not retValue AndAlso Not Me.Ort.Details.GetWert(119) = Me.txtDatum.Value.Trim Then retValue = True
+                If Not retValue AndAlso Not Me.Ort.Details.GetWert(119).Trim = Me.txtDatum.Value.Trim Then retValue = True
                 ' CInt needs integer text here; an empty box cannot be converted. The reference
                 ' boxes in this group must therefore hold a number whenever this runs.
                 If Not retValue AndAlso Not Me.Ort.Details.GetIDReferenz(118) = CInt(Me.txtPflanzengesellschaft.Value.Trim) Then retValue = True
