@@ -241,12 +241,12 @@ Public Class frmEditSammlung
             If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus) Then
                 If _Sammlung.ID_Owner = 0 Then
                     _Sammlung.ID_Owner = _App.UserRights.ID_Owner
-                    Store()
+                    If Store() = False Then _Sammlung.ID_Owner = 0
                 Else
                     ' A mark set by another owner is left unchanged.
                     If _Sammlung.ID_Owner = _App.UserRights.ID_Owner Then
                         _Sammlung.ID_Owner = 0
-                        Store()
+                        If Store() = False Then _Sammlung.ID_Owner = _App.UserRights.ID_Owner
                     End If
                 End If
             End If
