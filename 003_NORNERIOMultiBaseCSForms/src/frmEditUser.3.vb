@@ -226,7 +226,7 @@ Partial Public Class frmEditUser
 
         ' ID_Owner 1511 is what the directory import below assigns. Such users get a read-only
         ' name, and the OK handler does not write the name for them.
-        txtUserName.IsReadOnly = (User.ID_Owner = 1511)
+        txtUserName.IsReadOnly = (User.ID_Owner = 1511) OrElse User.Login.Trim.ToLower = "admin"
 
         If User.ID_Owner > 0 Then
 
@@ -479,7 +479,7 @@ Partial Public Class frmEditUser
 #Region "Herkunftsorte"
     Private Sub cmdHerkunftAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHerkunftAdd.Click
 
-        Dim frmDialog As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
+        Using frmDialog As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
         Dim lstColumns As New List(Of String)
         Dim EmptyHerkunftText As String = ""
 
@@ -543,6 +543,8 @@ Partial Public Class frmEditUser
             Next
 
         End If
+
+        End Using
 
         ' Also runs after a cancelled dialog.
         RefreshHerkuenfte()
