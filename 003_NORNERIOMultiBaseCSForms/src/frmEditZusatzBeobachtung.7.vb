@@ -573,8 +573,7 @@ Partial Public Class frmEditZusatzBeobachtung
     Private Sub cmdLock_Click(sender As System.Object, e As System.EventArgs) Handles cmdLock.Click
         If _App.UserRights.AllowLockItems And
            _App.User.HasRights(eUserRights.eEditLockStatus) Then
-            StoreData()
-            SetNewLockStatus(Not IsLocked)
+            If StoreData() Then SetNewLockStatus(Not IsLocked)
             RefreshEnabled()
         End If
     End Sub
