@@ -87,8 +87,8 @@ Class clsFFHArten
     End Property
 
     ''' <summary>
-    ''' IDArt_SDB and IDArt_Altnachweis must not be Nothing. FillArten splits them before its Try
-    ''' block, so the constructor would throw.
+    ''' IDArt_SDB and IDArt_Altnachweis may be Nothing. FillArten then treats them as empty
+    ''' lists.
     ''' </summary>
     Public Sub New(ByVal Application As clsApplication, _
                    ByVal SummaryIDs As clsFFHSummaryIDs, _
@@ -155,8 +155,8 @@ Class clsFFHArten
 
     ''' <summary>
     ''' Appends the direct children of every place in GUIDs to GUIDs itself. Returns True only when
-    ''' at least one new GUID was added, so each call goes one level deeper. Any error returns False
-    ''' and keeps what was gathered so far.
+    ''' at least one new GUID was added, so each call goes one level deeper. Any error is passed on
+    ''' to the caller.
     ''' </summary>
     Private Function AddChilds(ByRef GUIDs As String) As Boolean
         Try
@@ -180,7 +180,7 @@ Class clsFFHArten
                 Return False
             End If
         Catch ex As Exception
-            Return False
+            Throw
         End Try
     End Function
 
@@ -215,7 +215,7 @@ Class clsFFHArten
 
     ''' <summary>
     ''' Returns the formatted start GUID, plus all its descendants when IsSearchInSubAreas is set.
-    ''' On an error the unformatted input is returned.
+    ''' Errors are passed on to the caller.
     ''' </summary>
     Private Function GetOrtsFilter(ByVal GUIDOrt As String) As String
         Try
@@ -231,7 +231,7 @@ Class clsFFHArten
             End If
             Return retValue
         Catch ex As Exception
-            Return GUIDOrt
+            Throw
         End Try
     End Function
 
@@ -255,16 +255,16 @@ Class clsFFHArten
         Dim SDBIDs As String
         Dim AltnachweisIDs As String
 
-        ' Raw split strings, used only to set IsInSDB and HasAltNachweis. An entry with spaces,
-        ' such as " 12", still reaches the SQL through ToIDList but does not match here.
-        Dim ID_Art_IsInSDB() As String = IDArt_SDB.Split(",")
-        Dim ID_Art_HasAltnachweis() As String = IDArt_Altnachweis.Split(",")
+        ' Split strings, used only to set IsInSDB and HasAltNachweis. They pass through ToIDList
+        ' like the SQL lists, so an entry with spaces, such as " 12", matches here too.
+        Dim ID_Art_IsInSDB() As String = ToIDList(IDArt_SDB).Split(","c)
+        Dim ID_Art_HasAltnachweis() As String = ToIDList(IDArt_Altnachweis).Split(","c)
 
         Dim y As Integer
         Dim i As Integer
 
-        ' Any error ends filling silently. Species already added stay in the list; the one being
-        ' built is dropped.
+        ' Any error ends filling and is passed on to the caller, so the constructor throws and no
+        ' partial list is kept.
         Try
             'Liste der Arten neu aufbauen
             _Arten.Clear()
@@ -356,9 +356,9 @@ Class clsFFHArten
                 End If
 
                 ' The grouping loop needs the rows of one species to be adjacent. Ordering by
-                ' Art_Deutsch gives that only while no two species in the same pass share FFH
+                ' ID_Art after Art_Deutsch gives that even when species in the same pass share FFH
                 ' value and German name. Years come in ascending order within a species.
-                sqlStr = "SELECT * FROM (" & sqlStr & ") A ORDER BY A.FFH,A.Art_Deutsch,A.Jahr,A.Monat,A.Datum"
+                sqlStr = "SELECT * FROM (" & sqlStr & ") A ORDER BY A.FFH,A.Art_Deutsch,A.ID_Art,A.Jahr,A.Monat,A.Datum"
 
                 dbResult = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, sqlStr, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction)
 
@@ -480,6 +480,7 @@ Class clsFFHArten
             Next y
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
