@@ -250,9 +250,9 @@ Friend Class clsFFHBegehungen
                 ' the first one with a given date and observer wins.
                 _Begehnungen.Add(Begehung, sKey)
             Else
-                ' An undated visit is only checked against other undated keys, so repeats of one
-                ' month-year-observer collapse to one entry.
-                If Not _Begehnungen.Contains(sSearchKey) Then
+                ' An undated visit is checked against undated keys and dated entries, so repeats of
+                ' one month-year-observer collapse to one entry.
+                If Not _Begehnungen.Contains(sSearchKey) And Not HasDatedBegehung(Begehung) Then
                     _Begehnungen.Add(Begehung, sSearchKey)
                 End If
             End If
@@ -262,6 +262,15 @@ Friend Class clsFFHBegehungen
         End Try
 
     End Sub
+
+    Private Function HasDatedBegehung(ByVal Begehung As clsFFHBegehung) As Boolean
+        For Each objItem As clsFFHBegehung In _Begehnungen
+            If objItem.Datum > #1/1/1900# And objItem.Monat = Begehung.Monat And objItem.Jahr = Begehung.Jahr And objItem.Beobachter = Begehung.Beobachter Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
 End Class
 
