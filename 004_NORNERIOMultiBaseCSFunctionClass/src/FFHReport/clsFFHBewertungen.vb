@@ -146,9 +146,9 @@ Friend Class clsFFHBewertungen
     Public ReadOnly Property Gesamtbewertung() As Integer
         Get
             Try
-                ' This reads the overall rating without a Flag_Zeitraum filter. A missing row or a
-                ' lookup error gives 0.
-                Gesamtbewertung = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Bewertung", "tblFFHBewertung", "GUID_Ort=" & FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True) & "  AND Jahr=" & _Jahr & " AND ID_Art=" & _IDArt & " AND ID_KBS=" & _SummaryIDs.ID_KBS_Gesamtbewertung, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
+                ' This reads the overall rating filtered by Flag_Zeitraum for a period or a single
+                ' year. A missing row or a lookup error gives 0.
+                Gesamtbewertung = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Bewertung", "tblFFHBewertung", "GUID_Ort=" & FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True) & "  AND Jahr=" & _Jahr & " AND " & If(_IsForPeriod, "(Flag_Zeitraum=1 OR Flag_Zeitraum=-1)", "(Flag_Zeitraum=0)") & " AND ID_Art=" & _IDArt & " AND ID_KBS=" & _SummaryIDs.ID_KBS_Gesamtbewertung, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
 
             Catch ex As Exception
                 Gesamtbewertung = 0
@@ -313,7 +313,7 @@ Friend Class clsFFHBewertungen
                             JahrBis = NZ(DS.Tables(0).Rows(Zaehler).Item("JahrBis"), 0)
                             Kriterium = NZ(DS.Tables(0).Rows(Zaehler).Item("Kriterium"), "")
                             ID_KBSGruppe = NZ(DS.Tables(0).Rows(Zaehler).Item("ID_KBSGruppe"), 0)
-                            If ID_KBSGruppe > 0 Then
+                            If ID_KBSGruppe > 0 And ((JahrVon = 0 And JahrBis = 0) Or (JahrVon <= _Jahr And JahrBis = 0) Or (JahrVon <= _Jahr And JahrBis >= _Jahr) Or (JahrVon = 0 And JahrBis >= _Jahr)) Then
 
                                 Bewertung = New clsFFHBewertung
 
