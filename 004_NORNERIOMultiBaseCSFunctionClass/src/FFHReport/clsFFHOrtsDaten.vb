@@ -601,7 +601,7 @@ Namespace FFHReport
                     _Hoehe = objOrt.Hoehe.ToString
                 End If
 
-                _KastenNummer = objOrt.KastenNummer
+                _KastenNummer = objOrt.KastenNummer.ToString
 
                 _Region = objOrt.Region
                 ' Reset so the loop below starts a fresh list. Two types "A" and "B" give "A, B";
@@ -617,7 +617,7 @@ Namespace FFHReport
                 Next
 
             Catch ex As Exception
-
+                Throw
             End Try
         End Sub
 
@@ -630,7 +630,7 @@ Namespace FFHReport
 
         ''' <summary>
         ''' Fills _GUID_Ort_Childs with the GUIDs below this site, without the site itself. Returns
-        ''' False when an error stops the search.
+        ''' True; an error stops the search, clears the list and is passed on to the caller.
         ''' </summary>
         Private Function SetChilds() As Boolean
             Dim GUIDs() As String
@@ -663,13 +663,14 @@ Namespace FFHReport
 
                 Return True
             Catch ex As Exception
-                Return False
+                _GUID_Ort_Childs = Nothing
+                Throw
             End Try
         End Function
 
         ''' <summary>
         ''' Appends to the ByRef list every child GUID not yet in it. Returns True only if something
-        ''' was appended. A failed query returns False, which ends the caller's loop.
+        ''' was appended. A failed query is passed on to the caller.
         ''' </summary>
         Private Function AddChilds(ByRef GUIDs As String) As Boolean
             Dim ds As Data.DataSet
@@ -697,7 +698,7 @@ Namespace FFHReport
                     Return False
                 End If
             Catch ex As Exception
-                Return False
+                Throw
             End Try
         End Function
 
