@@ -249,7 +249,7 @@ Friend Class clsFFHOrtsDetails
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
