@@ -30,6 +30,7 @@ Public Class clsBatBaseKarten
     Private _PDF As clsBatBasePDF = Nothing
     Private _Doc As Document = Nothing
     Private _Writer As PdfWriter = Nothing
+    Private _Stream As IO.FileStream = Nothing
 
     Private _PageNum As Integer = 0 'PageNummer
     ''' <summary>
@@ -190,13 +191,13 @@ Public Class clsBatBaseKarten
 
         Try
 
-            ' Init PDF
-            If Not StartPDF() Then Return False
-
             Dim strTemp As String = oReg.Get34uAppSetting(_App.Version.AppTitle, "BatBaseDruckStapel", "")
             Dim strArray() As String = strTemp.Split("|"c)
 
-            If strArray.Length = 0 Then Return False
+            If strTemp.Trim = "" OrElse strArray.Length = 0 Then Return False
+
+            ' Init PDF
+            If Not StartPDF() Then Return False
 
             ' First Page
             AddPage()
@@ -214,6 +215,7 @@ Public Class clsBatBaseKarten
             Return CBool(StopPDF())
 
         Catch ex As Exception
+            If Not _Doc Is Nothing Then StopPDF()
             Return False
         End Try
 
@@ -244,6 +246,7 @@ Public Class clsBatBaseKarten
             Return CBool(StopPDF())
 
         Catch ex As Exception
+            If Not _Doc Is Nothing Then StopPDF()
             Return False
         End Try
 
@@ -601,7 +604,7 @@ Public Class clsBatBaseKarten
             End If
 
         Catch ex As Exception
-
+            If oBeringung Is Nothing Then Throw
         End Try
 
     End Sub
@@ -628,6 +631,7 @@ Public Class clsBatBaseKarten
             Return True
 
         Catch ex As Exception
+            _PosNum += 1
             Return False
         End Try
 
@@ -654,7 +658,8 @@ Public Class clsBatBaseKarten
             ' 842 × 595 points is A4 in landscape. The card offsets 148 and 105 match half of
             ' 297 × 210 mm.
             _Doc = New Document(New iTextSharp.text.Rectangle(842, 595))
-            _Writer = PdfWriter.GetInstance(_Doc, New IO.FileStream(_FileName, IO.FileMode.Create))
+            _Stream = New IO.FileStream(_FileName, IO.FileMode.Create)
+            _Writer = PdfWriter.GetInstance(_Doc, _Stream)
             _Writer.Open()
             _Doc.Open()
 
@@ -685,6 +690,8 @@ Public Class clsBatBaseKarten
         Catch ex As Exception
             Return False
         Finally
+            If Not _Stream Is Nothing Then _Stream.Close()
+            _Stream = Nothing
             _PDF = Nothing
             _Doc = Nothing
             _Writer = Nothing
