@@ -91,6 +91,10 @@ Public Class clsBenchmark
 
             Return Erg
         Catch ex As Exception
+            If _Progress IsNot Nothing Then
+                _Progress.CloseProgress()
+                _Progress = Nothing
+            End If
             Return False
         End Try
     End Function
