@@ -123,9 +123,9 @@ Public Class clsFFHMonitoringOrt
 
             Try
                 sSQL = "SELECT Wert FROM tblFFHDaten WHERE ID_Zusatzinfo=2080 AND ID_Art=" & _ID_Art & " AND GUID_Ort=" & FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True) & " AND Jahr=" & _Year
-                ' A missing row or a null value becomes "0", which is numeric. So a site with
-                ' no stored area reports 0, not its geometry area.
-                sTmp = NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, sSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), "0")
+                ' A missing row or a null value becomes "", which is not numeric. So a site with
+                ' no stored area reports its geometry area.
+                sTmp = NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, sSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), "")
 
                 ' The stored value is text. Spaces are removed and points become commas, so "1
                 ' 234.5" becomes "1234,5" and is read with a comma as the decimal separator.
@@ -250,9 +250,8 @@ Public Class clsFFHMonitoringOrt
                     Return ""
                 End If
 
-                ' The highest ranking is used as the ID_Reproduktion key, so the text returned
-                ' is the row whose key equals that ranking.
-                Return CStr(NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT Reproduktion FROM tblReproduktion WHERE ID_Reproduktion=" & WertIndex, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), ""))
+                ' The text returned is the row whose ranking equals the highest ranking.
+                Return CStr(NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT Reproduktion FROM tblReproduktion WHERE ID_Wertigkeit=" & WertIndex, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), ""))
             Catch ex As Exception
                 Return ""
             End Try
@@ -277,6 +276,7 @@ Public Class clsFFHMonitoringOrt
                         Index = 1091
                 End Select
                 If IsForPeriod = True Then
+                    Dim FFHFunctions As New BaseClasses.clsFunctions
                     ' Flag_Zeitraum of 1 or -1 marks a period rating; -1 is the Access value
                     ' for True. A row whose flag is null matches neither branch, because NOT
                     ' with a null IN result is not true.
@@ -284,7 +284,7 @@ Public Class clsFFHMonitoringOrt
                                         "WHERE GUID_Ort=" & FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True) &
                                            " AND ID_Art=" & _ID_Art &
                                            " AND ID_KBS=" & Index &
-                                           " AND Jahr=" & _Year &
+                                           " AND Jahr=" & FFHFunctions.GetFFHDataPeriodEndJahr(_Year) &
                                            " AND Flag_Zeitraum IN (1,-1)"
 
                 Else
