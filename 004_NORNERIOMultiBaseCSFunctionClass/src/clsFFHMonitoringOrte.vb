@@ -40,9 +40,8 @@ Public Class clsFFHMonitoringOrte
         End Get
         Set(ByVal value As Integer)
             _Year = value
-            ' The year appears in no query, but changing it still empties the list until the
-            ' next re-read.
-            ClearData()
+            ' The year appears in no query, but changing it still re-reads the list.
+            ReadFromDatabase()
         End Set
     End Property
     Public Property IsOnlyArtUGs() As Boolean
