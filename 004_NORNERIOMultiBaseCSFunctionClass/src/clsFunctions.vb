@@ -71,8 +71,9 @@ Public Class clsFunctions
 
     Public Function GetFreeMemoryInMB() As Single
         Try
-            Dim Performancecounter As New System.Diagnostics.PerformanceCounter("Memory", "Available Bytes")
-            Return Performancecounter.NextValue
+            Using Performancecounter As New System.Diagnostics.PerformanceCounter("Memory", "Available Bytes")
+                Return Performancecounter.NextValue / (1024.0F * 1024.0F)
+            End Using
         Catch ex As Exception
             ' A result of -1 means the performance counter could not be read.
             Return -1
