@@ -364,9 +364,8 @@ Public Class clsGroupList
                     If Me._GroupListFields.Schutzstatus = True Then .Item("BNatSchG") = Me.Item_BNatSchG
                     .Item("Anzahl") = Me.Item_Anzahl
                     ' When the species has no valid date, Item_LetzterFund_Datum returns the
-                    ' default Date, and this column receives that date's short form instead of
-                    ' an empty text.
-                    If Me._GroupListFields.LetzterFund = True Then .Item("Letzter_Fund") = Me.Item_LetzterFund_Datum.ToShortDateString
+                    ' default Date, and this column then receives an empty text.
+                    If Me._GroupListFields.LetzterFund = True Then .Item("Letzter_Fund") = If(Me.Item_LetzterFund_Datum = Date.MinValue, "", Me.Item_LetzterFund_Datum.ToShortDateString)
                     If Me._GroupListFields.LetzterFund = True Then .Item("Letzter_Fund_Jahr") = Me.Item_LetzterFund_Jahr
                     If Me._GroupListFields.Nachweisjahre = True Then .Item("Nachweisjahre") = Me.Item_Nachweisjahre
                     If Me._GroupListFields.Beobachter = True Then .Item("Beobachter") = Me.Item_Beobachter
@@ -459,7 +458,7 @@ Public Class clsGroupList
             End With
 
             'Arbeit verrichten...
-            DoWorkInt(True)
+            Dim oFailed As Boolean = Not DoWorkInt(True)
 
             'Wenn Fertig:
             'Progressbar schliessen
@@ -467,6 +466,7 @@ Public Class clsGroupList
                 Me._ProgressStyle.CloseProgress()
                 Me._ProgressStyle = Nothing
             End If
+            If oFailed Then MessageBox.Show("Bei der Auswertung ist ein Fehler aufgetreten. Die Liste ist möglicherweise unvollständig.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As Exception
             'Nicht darstellen
         End Try
@@ -641,6 +641,7 @@ Public Class clsGroupList
                 If Me._WorkState = eWorkState.CancelQuestioned Then
                     Me._WorkState = eWorkState.NoWork
                     RaiseEvent WorkCanceled()
+                    Throw New OperationCanceledException()
                 End If
 
                 '-------------------------------------
@@ -780,7 +781,7 @@ Public Class clsGroupList
                 Me._GroupListItems.Add(oGroupListItem, oArtID.ToString)
             Next
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -845,6 +846,8 @@ Public Class clsGroupList
             'Beendet
             Me._WorkState = eWorkState.NoWork
             RaiseEvent WorkDone()
+        Catch ex As OperationCanceledException
+            'Abbruch wurde bereits gemeldet
         Catch ex As Exception
             Me._WorkState = eWorkState.NoWork
             RaiseEvent WorkCanceled()
@@ -867,9 +870,9 @@ Public Class clsGroupList
     ''' <returns>Boolean, je nach Erfolg</returns>
     Public Function SetItem(ByVal Index As Integer) As Boolean
         Try
-            ' Selecting the index that is already selected returns without reading the
-            ' collection again, so _Item stays as it was.
-            If Me._ItemIndex = Index Then Return True
+            ' Selecting the index that is already selected keeps _Item as it was while the
+            ' collection still holds the same entry at that position.
+            If Me._ItemIndex = Index AndAlso Me._Item Is Me.GroupListItem(Index + 1) Then Return True
             If Index < 0 Then
                 Me._ItemIndex = -1
                 Return False
