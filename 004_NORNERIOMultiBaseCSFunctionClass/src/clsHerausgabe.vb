@@ -347,7 +347,7 @@ Public Class clsHerausgabe
                 i += 1
                 If i > 5000 Then
                     oFeatureSetTemp = GetFeatureSetBeobachtungen(sbSQL.ToString)
-                    AddFeatureSetToShape(oFeatureSetTemp, oFeatureSet)
+                    If AddFeatureSetToShape(oFeatureSetTemp, oFeatureSet) = False Then Return False
                     sbSQL.Clear()
                     i = 0
                 End If
@@ -356,7 +356,7 @@ Public Class clsHerausgabe
             ' This queries the batch left over after the loop. AddFeatureSetToShape returns
             ' without changes when this gives Nothing.
             oFeatureSetTemp = GetFeatureSetBeobachtungen(sbSQL.ToString)
-            AddFeatureSetToShape(oFeatureSetTemp, oFeatureSet)
+            If AddFeatureSetToShape(oFeatureSetTemp, oFeatureSet) = False AndAlso sbSQL.Length > 0 Then Return False
 
             If oFeatureSet Is Nothing = False Then
                 oFeatureSet.SaveAs(sFileName, True)
@@ -406,7 +406,7 @@ Public Class clsHerausgabe
     End Function
 
     Public Function CreateZipFile() As Boolean
-        Dim oZip As ZipFile
+        Dim oZip As ZipFile = Nothing
         Dim sFile As String
         Dim sFileWork As String
         Dim sExt As String
@@ -460,6 +460,12 @@ Public Class clsHerausgabe
 
             Return True
         Catch ex As Exception
+            If oZip IsNot Nothing Then
+                Try
+                    oZip.Close()
+                Catch
+                End Try
+            End If
             Return False
         End Try
 
@@ -484,7 +490,10 @@ Public Class clsHerausgabe
             Else
                 If File.Exists(_AssiHerausgabe.ShapeFile) = False Then Return False
                 oPolygonFeatureSet = FeatureSet.Open(_AssiHerausgabe.ShapeFile)
-                If oPolygonFeatureSet.FeatureType <> FeatureType.Polygon Then Return False
+                If oPolygonFeatureSet.FeatureType <> FeatureType.Polygon Then
+                    oPolygonFeatureSet.Close()
+                    Return False
+                End If
 
                 'Projektion auslesen
                 oCS.EPSG = _AssiHerausgabe.ShapeEPSG
@@ -621,9 +630,9 @@ Public Class clsHerausgabe
                         End If
                     Next
                 Case eArtenFilterModus.SchutzStatus
-                    ' Each status item is parsed by splitting on the first letter of its
-                    ' prefix. For example, "RL: 2" splits on R into "", "L: 2", which gives
-                    ' "RL<Bundesland> LIKE '2'". Single quotes are doubled so the value stays
+                    ' Each status item is parsed by taking the text after its prefix. For
+                    ' example, "RL: 2" gives "RL<Bundesland> LIKE '2'". Single quotes are
+                    ' doubled so the value stays
                     ' inside the SQL literal. sSchutzstatus is overwritten by each matching
                     ' branch, so later Contains checks test the stripped value, not the
                     ' original item.
@@ -647,7 +656,7 @@ Public Class clsHerausgabe
                             arrFilter = sSchutzstatus.Split("F"c)
                             If arrFilter.Length > 1 Then
 
-                                sSchutzstatus = arrFilter(1).Replace("FH:", "").Trim.Replace("'", "''")
+                                sSchutzstatus = sSchutzstatus.Substring(sSchutzstatus.IndexOf("FFH:") + 4).Trim.Replace("'", "''")
                                 If sbFilter.ToString = "" Then
                                     sbFilter.Append("FFH LIKE '%" & sSchutzstatus & "%'")
                                 Else
@@ -660,7 +669,7 @@ Public Class clsHerausgabe
                             arrFilter = sSchutzstatus.Split("R"c)
                             If arrFilter.Length > 1 Then
 
-                                sSchutzstatus = arrFilter(1).Replace("L:", "").Trim.Replace("'", "''")
+                                sSchutzstatus = sSchutzstatus.Substring(sSchutzstatus.IndexOf("RL:") + 3).Trim.Replace("'", "''")
                                 If sbFilter.ToString = "" Then
                                     sbFilter.Append("RL" & CInt(_App.System.Bundesland) & " LIKE '" & sSchutzstatus & "'")
                                 Else
@@ -2228,7 +2237,7 @@ Public Class clsHerausgabe
 
             End With
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
