@@ -198,7 +198,7 @@ Public Class clsSpatialQuery
             ' DoSpatialQuery then returns False until geometries are added.
             _SearchGeometries.Clear()
 
-            Dim frmSQ As New frmAssiSpatialQuery(_App)
+            Using frmSQ As New frmAssiSpatialQuery(_App)
 
             With frmSQ
                 .FilterType = _SpatialQueryType
@@ -214,6 +214,7 @@ Public Class clsSpatialQuery
                     Return True
                 End If
             End With
+            End Using
             Return False
 
         Catch ex As Exception
