@@ -18,7 +18,7 @@ Public Class clsUserManagement
 #Region "Constructor"
 
     Public Sub New()
-
+        oForm = New Standard.frmUserManagement()
     End Sub
 
 #End Region
