@@ -137,7 +137,7 @@ Public Class frmShowFFHExportErrors
                 ' The site code is appended in upper case, e.g. "Nordheide" with code "ab12" shows
                 ' "Nordheide (AB12)". It is left out when the code is blank or the trimmed,
                 ' upper-cased name already equals it.
-                If Fehler.Ortsbezeichnung.Trim.ToUpper <> Fehler.ID_Ort_FFH_BfN AndAlso Fehler.ID_Ort_FFH_BfN.Trim <> "" Then
+                If Fehler.Ortsbezeichnung.Trim.ToUpper <> Fehler.ID_Ort_FFH_BfN.Trim.ToUpper AndAlso Fehler.ID_Ort_FFH_BfN.Trim <> "" Then
                     NewRow.Item("Untersuchungsgebiet") = Fehler.Ortsbezeichnung & " (" & Fehler.ID_Ort_FFH_BfN.Trim.ToUpper & ")"
                 Else
                     NewRow.Item("Untersuchungsgebiet") = Fehler.Ortsbezeichnung
@@ -328,7 +328,10 @@ Public Class frmShowFFHExportErrors
         If File.Exists(FileName) Then
             ' Deleting first means the existence check after the export can only find a file that
             ' was newly written. Otherwise an old file would be reported as a successful save.
-            File.Delete(FileName)
+            Try
+                File.Delete(FileName)
+            Catch ex As IOException
+            End Try
         End If
         ' If the old file is still there after the delete, nothing is exported.
         If File.Exists(FileName) Then
