@@ -133,7 +133,7 @@ Partial Public Class MBCSService
                 End If
             End If
             If time_start.Length > 1 AndAlso clsGlobalFunctions.IsNumber(time_start(1)) Then
-                If CInt(time_start(1)) >= 0 And CInt(time_start(1)) < 59 Then
+                If CInt(time_start(1)) >= 0 And CInt(time_start(1)) < 60 Then
                     ' Minute überschreiben
                     tmp_Minute_Start = CInt(time_start(1))
                 End If
@@ -148,7 +148,7 @@ Partial Public Class MBCSService
                 End If
             End If
             If time_end.Length > 1 AndAlso clsGlobalFunctions.IsNumber(time_end(1)) Then
-                If CInt(time_end(1)) >= 0 And CInt(time_end(1)) < 59 Then
+                If CInt(time_end(1)) >= 0 And CInt(time_end(1)) < 60 Then
                     ' Minute überschreiben
                     tmp_Minute_End = CInt(time_end(1))
                 End If
@@ -466,10 +466,14 @@ Partial Public Class MBCSService
                         End If
 
 
-                        ' The mail is sent through the Application of _ServiceItem. After the
-                        ' loop, that field still holds the last item the loop reached, so that
-                        ' item's Application object sends the mail for the whole run.
-                        If _ServiceItem.Application.SendMailExtended("vertrieb@absender.example", "MultiBaseCS Service", _EMailList, New List(Of String), New List(Of String), "Fehlerprotokoll MultiBaseCS-Service", _MailContent.ToString(), _AttachmentFilename, _AttachmentFileArray) = True Then
+                        ' The mail is sent through the Application of the last item in the
+                        ' list that has an Application object; that object sends the mail for
+                        ' the whole run.
+                        Dim _MailItem = _ServiceItem
+                        For Each tmp_MailItem In _ServiceItems.ServiceItems
+                            If tmp_MailItem IsNot Nothing AndAlso tmp_MailItem.Application IsNot Nothing Then _MailItem = tmp_MailItem
+                        Next
+                        If _MailItem IsNot Nothing AndAlso _MailItem.Application IsNot Nothing AndAlso _MailItem.Application.SendMailExtended("vertrieb@absender.example", "MultiBaseCS Service", _EMailList, New List(Of String), New List(Of String), "Fehlerprotokoll MultiBaseCS-Service", _MailContent.ToString(), _AttachmentFilename, _AttachmentFileArray) = True Then
                             AddLog("E-Mail wurde versendet", True)
                         Else
                             AddLog("E-Mail konnte nicht versendet werden", True)
