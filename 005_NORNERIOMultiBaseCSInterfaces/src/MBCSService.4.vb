@@ -256,6 +256,7 @@ Partial Public Class MBCSService
     Dim blnPraefix As Boolean = False
     Dim lngLastVersionDBError As Integer = 0
     Dim lngHasUpdates As Integer = 0
+    Dim oOpenApp As clsApplication = Nothing
 
     Try
 
@@ -358,6 +359,7 @@ Partial Public Class MBCSService
           AddLog("Verbindung zur Datenbank nicht möglich: " & strLastConnectionWarning, True, False)
           AddLog("Error: Verbindung zur Datenbank nicht möglich: " & strLastConnectionWarning, True, True)
         Else
+          oOpenApp = oApp
 
           ' The admin user is loaded before any maintenance step runs on this database.
           oApp.User.LoadAdmin()
@@ -424,6 +426,7 @@ Partial Public Class MBCSService
                 Else
                   oReferenz.DoCheckData()
                 End If
+                _DataMaintenance?.Dispose()
                 _DataMaintenance = New clsDataMaintenance(oApp)
                 _DataMaintenance.DoWorkAfterReferenzUpdate()
                 AddLog("CheckRefLists: Referenzlisten wurden aktualisiert", True, False)
@@ -439,6 +442,7 @@ Partial Public Class MBCSService
 
             AddLog("DoWork: Datenpflege", True, False)
 
+            _DataMaintenance?.Dispose()
             _DataMaintenance = New clsDataMaintenance(oApp)
 
             With _DataMaintenance
@@ -470,6 +474,7 @@ Partial Public Class MBCSService
 
             AddLog("DoWork: Datenpflege (Indizes prüfen)", True, False)
 
+            _DataMaintenance?.Dispose()
             _DataMaintenance = New clsDataMaintenance(oApp)
 
             With _DataMaintenance
@@ -496,6 +501,7 @@ Partial Public Class MBCSService
 
             AddLog("DoWork: Datenpflege (Transferprotokoll verkleinern)", True, False)
 
+            _DataMaintenance?.Dispose()
             _DataMaintenance = New clsDataMaintenance(oApp)
 
             With _DataMaintenance
@@ -520,6 +526,7 @@ Partial Public Class MBCSService
             ' database is opened.
             oApp.Database.DisposeConnection()
             oApp = Nothing
+            oOpenApp = Nothing
           End If
         End If
       Next
@@ -531,6 +538,7 @@ Partial Public Class MBCSService
       ' after an exception.
       _DataMaintenance?.Dispose()
       _DataMaintenance = Nothing
+      If Not oOpenApp Is Nothing Then oOpenApp.Database.DisposeConnection()
     End Try
 
   End Sub
