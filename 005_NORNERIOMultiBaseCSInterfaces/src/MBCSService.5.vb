@@ -102,10 +102,11 @@ Partial Public Class MBCSService
 				End If
 			End If
 
-			' The second pass reloads each item again and does not recheck ID_Status.
+			' The second pass reloads each item again and skips items no longer queued.
 			For Each GUID In l_GUIDs
 
 				_WorkerItem = New clsWorkerItem(oServiceItem.Application, GUID)
+				If _WorkerItem.ID_Status >= 1 Then Continue For
 
 				Select Case _WorkerItem.ID_WorkerTyp
 
@@ -527,6 +528,7 @@ Partial Public Class MBCSService
 						If Not ex.InnerException Is Nothing Then
 							_WorkerItem.AddLogErrorItem(ex.InnerException.Message)
 						End If
+						_WorkerItem.ID_Status = eWorkerItemStatus.HasError
 						bError = True
 					End Try
 					' The item is stored after every outcome, including an exception from
@@ -551,7 +553,7 @@ Partial Public Class MBCSService
 		Finally
 			' This runs on every exit, including the early returns at the top, so the session
 			' is logged off after each pass.
-			oServiceItem.Application.Session_LogOff()
+			If Not oServiceItem.Application Is Nothing Then oServiceItem.Application.Session_LogOff()
 		End Try
 
 	End Sub
