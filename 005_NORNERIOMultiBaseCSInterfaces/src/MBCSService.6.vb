@@ -211,7 +211,7 @@ Partial Public Class MBCSService
   Private Sub DoWork_DatenTransferTransponiert(oServiceItem As clsMBCSServiceItem)
     Dim oShapeFieldList As clsShapeFieldList
     Dim FeatureSet_Transponiert As FeatureSet = Nothing
-    Dim conn As Object
+    Dim conn As Object = Nothing
     Dim Schemaname As String = ""
     Try
       If _CancelRequested Then Exit Sub
@@ -295,6 +295,7 @@ Partial Public Class MBCSService
             ' applies.
             oServiceItem.Application.NetObjects.Functions.TransferFeatureSet(oServiceItem.Application, FeatureSet_Transponiert, conn, oServiceItem.DatenTransferTransponiert_TableName.Trim, Schemaname.Trim, "", eBasisDataTypes.Unknown, oServiceItem.DatenTransferTransponiert_EPSG)
             oServiceItem.Application.NetObjects.Access.CloseConnection(conn, True)
+            conn = Nothing
             AddLog("DoWorkFinished: DatenTransferTransponiert", True, False)
           Else
             AddLog("DoWork_DatenTransferTransponiert: Kein Tabellenname für die Ziel-Tabelle angegeben", True, False)
@@ -308,6 +309,10 @@ Partial Public Class MBCSService
     Catch ex As Exception
       AddLog("Error: DoWork_DatenTransferTransponiert: " & ex.Message, True, True)
     Finally
+      If conn IsNot Nothing Then
+        oServiceItem.Application.NetObjects.Access.CloseConnection(conn, True)
+        conn = Nothing
+      End If
       If _TransponierteOrte IsNot Nothing Then
         _TransponierteOrte.Dispose()
         _TransponierteOrte = Nothing
