@@ -274,6 +274,14 @@ Partial Public Class MBCSService
       Catch ex As Exception
 
           AddLog($"Error: _Timer_Elapsed: {ex.Message}", True, True)
+
+          If _Timer.Interval <> cInterval Then _Timer.Interval = cInterval
+
+          _IsInWork = False
+
+          ' startet wieder den Timer
+          _Timer.Enabled = True
+          _Timer.Start()
       End Try
   End Sub
 
