@@ -668,8 +668,8 @@ Public Class clsMapping_EURing
 		Try
 
 			If _Mapping_Geschlecht Is Nothing Then Return ""
-			' An enum value with no mapping, including Undefiniert, gives "" here rather than "U".
-			If _Mapping_Geschlecht.ContainsValue(ID_Geschlecht) = False Then Return ""
+			' An enum value with no mapping, including Undefiniert, gives "U".
+			If _Mapping_Geschlecht.ContainsValue(ID_Geschlecht) = False Then Return "U"
 
 			For Each kvp As KeyValuePair(Of String, clsEnums.eGeschlecht) In _Mapping_Geschlecht
 
