@@ -198,7 +198,8 @@ Partial Public Class clsCheck_MBCS
         mWorkIDs.Clear()
         '-----------------------------------------------
         _Counter = 0
-        For i = 0 To mWorkList.Count - 1
+        Dim i As Integer = 0
+        Do While i < mWorkList.Count
           If Not _Progress Is Nothing Then
             _Progress.PerformStep()
           End If
@@ -211,11 +212,11 @@ Partial Public Class clsCheck_MBCS
 
           Select Case _WorkState
             Case clsEnums.eExportState.NoWork
-              Exit For
+              Exit Do
             Case clsEnums.eExportState.CancelQuestioned
               _WorkState = clsEnums.eExportState.NoWork
               RaiseEvent WorkCanceled()
-              Exit For
+              Exit Do
           End Select
           '-----------------------------------------------
 
@@ -275,7 +276,8 @@ Partial Public Class clsCheck_MBCS
           Else
             '--> Weitersammeln
           End If
-        Next
+          i += 1
+        Loop
 
         '---------------------------------------------------------------------------------------------------------------------------------------------------
 
