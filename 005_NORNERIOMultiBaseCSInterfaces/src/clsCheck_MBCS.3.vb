@@ -17,7 +17,7 @@ Partial Public Class clsCheck_MBCS
     ''' </summary>
     Public Function ShowAssistent() As Boolean
         Me.Application.BusyStart("CheckDataBaseAssistent")
-        Dim myAsstent As New frmAssiCheckMBCS(Me.Application)
+        Using myAsstent As New frmAssiCheckMBCS(Me.Application)
 
         With myAsstent
             .IsCheckInternDataBase = Me.IsCheckInternDataBase
@@ -57,6 +57,7 @@ Partial Public Class clsCheck_MBCS
                 Return False
             End If
         End With
+        End Using
     End Function
 #End Region
 
@@ -162,6 +163,7 @@ Partial Public Class clsCheck_MBCS
             ' parent's children.
             myHTBez = ""
             myGUID_HT = ""
+            Dim myHTFound As Boolean = False
             For Each htrow As DataRow In HTRows
                 ' Reset per child, so a record found for one habitat never counts for the
                 ' next.
@@ -178,6 +180,7 @@ Partial Public Class clsCheck_MBCS
 
                 Dim mySecondPart As String = myHTBez.Substring((myUGBez.ToUpper & "_UG_").Length)
                 If mySecondPart.ToUpper.Contains("_HT_") = False Then Continue For
+                myHTFound = True
 
                 ' A null habitat species becomes 0. That is reported, and the record and
                 ' site-type checks for this child are skipped.
@@ -298,10 +301,9 @@ Partial Public Class clsCheck_MBCS
 
             Next
 
-            ' myHTBez is set for every child row read, before the name filters, so this
-            ' reports only when the parent has no child row with a non-blank name, even if
-            ' none of them matched the habitat pattern.
-            If myHTBez.Trim = "" Then
+            ' myHTFound is set only for children that pass both name filters, so this
+            ' reports when none of the parent's children matched the habitat pattern.
+            If myHTFound = False Then
                 'Es wurde kein Habitat gefunden
                 _Errors.Add(New clsCheck_MBCS_Item With {
                                      .ErrorMsg = "Der Ort besitzt kein untergeordnetes Habitat.",
@@ -485,7 +487,7 @@ Partial Public Class clsCheck_MBCS
                                         .ErrorFieldValue = "",
                                         .ErrorMsgShort = "Geometrie unverändert",
                                         .KeyFieldName = "GUID_Ort",
-                                        .KeyValue = myGUID_Ort,
+                                        .KeyValue = mySecondUGGUID,
                                         .KorrekturInfo = "Das Untersuchungsgebiet [" & mySecondUGBez & "] hat die gleiche Geometrie wie das vorherige Untersuchungsgebiet [" & myLastOrtBez & "]. Untersuchungsgebiete dürfen nur neu erfasst werden, wenn sich die Geometrie zum vorherigen Untersuchungsgebiet geändert hat.",
                                         .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eCheckMBCSItemType.UserChecks_Orte
                                   })
