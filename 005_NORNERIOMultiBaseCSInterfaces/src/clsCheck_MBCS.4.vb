@@ -158,6 +158,7 @@ Partial Public Class clsCheck_MBCS
 			Exit Sub
 		End If
 
+		Try
 		' When _con stays Nothing, every query below runs against the application's own
 		' database.
 		If Check_CompareDBExtern Then
@@ -481,6 +482,11 @@ Partial Public Class clsCheck_MBCS
 				End If
 			Next
 		End If
+
+		Finally
+			' --> Verbindung zur externen DB schließen
+			If TypeOf _con Is System.Data.IDbConnection Then DirectCast(_con, System.Data.IDbConnection).Close()
+		End Try
 
 	End Sub
 
