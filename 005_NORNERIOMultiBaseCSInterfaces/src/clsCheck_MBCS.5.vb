@@ -10,11 +10,11 @@ Partial Public Class clsCheck_MBCS
 
     Public Function Do_CheckData() As Boolean
 
-        Application.BusyStart("CheckDataBase")
-
         ' A second call while a check is running returns False here. The state is set back to
-        ' NoWork only by cancel handling, as in AddGUIDsToGUIDCollection.
+        ' NoWork by cancel handling, as in AddGUIDsToGUIDCollection, and after a completed check.
         If _WorkState <> clsEnums.eExportState.NoWork Then Return False
+
+        Application.BusyStart("CheckDataBase")
 
         _WorkState = clsEnums.eExportState.InProgress
 
@@ -144,7 +144,7 @@ Partial Public Class clsCheck_MBCS
         PerformStepMaster()
         ' After every step, NoWork means the user cancelled inside that step, so the remaining
         ' steps are skipped.
-        If _WorkState = clsEnums.eExportState.NoWork Then Return False
+        If _WorkState = clsEnums.eExportState.NoWork Then Return Do_CheckData_Cancelled()
 
         _Bundesland_Geom = Nothing
         If Check_LocationInBundesland = True Then
@@ -183,35 +183,35 @@ Partial Public Class clsCheck_MBCS
         Do_CheckBeobachtungen()
 
         PerformStepMaster()
-        If _WorkState = clsEnums.eExportState.NoWork Then Return False
+        If _WorkState = clsEnums.eExportState.NoWork Then Return Do_CheckData_Cancelled()
 
         Do_CheckOrte()
 
         PerformStepMaster()
-        If _WorkState = clsEnums.eExportState.NoWork Then Return False
+        If _WorkState = clsEnums.eExportState.NoWork Then Return Do_CheckData_Cancelled()
 
         Do_CheckUpdateItems()
 
         PerformStepMaster()
-        If _WorkState = clsEnums.eExportState.NoWork Then Return False
+        If _WorkState = clsEnums.eExportState.NoWork Then Return Do_CheckData_Cancelled()
 
         Do_CheckFiles()
 
         PerformStepMaster()
-        If _WorkState = clsEnums.eExportState.NoWork Then Return False
+        If _WorkState = clsEnums.eExportState.NoWork Then Return Do_CheckData_Cancelled()
 
         Do_CheckCompareDB()
 
         PerformStepMaster()
-        If _WorkState = clsEnums.eExportState.NoWork Then Return False
+        If _WorkState = clsEnums.eExportState.NoWork Then Return Do_CheckData_Cancelled()
 
         ' The detail table is built first; the grouped table reads the same Errors collection
         ' independently.
         Call SetErrorsTable()
-        If _WorkState = clsEnums.eExportState.NoWork Then Return False
+        If _WorkState = clsEnums.eExportState.NoWork Then Return Do_CheckData_Cancelled()
 
         Call SetJoinedErrorsTable()
-        If _WorkState = clsEnums.eExportState.NoWork Then Return False
+        If _WorkState = clsEnums.eExportState.NoWork Then Return Do_CheckData_Cancelled()
 
         _Progress?.CloseProgress()
         _Progress?.Dispose()
@@ -222,7 +222,24 @@ Partial Public Class clsCheck_MBCS
 
         Application.BusyEnd("CheckDataBase")
 
+        _WorkState = clsEnums.eExportState.NoWork
+
         Return True
+
+    End Function
+
+    Private Function Do_CheckData_Cancelled() As Boolean
+
+        _Progress?.CloseProgress()
+        _Progress?.Dispose()
+        _Progress = Nothing
+
+        _Dataset?.Dispose()
+        _Dataset = Nothing
+
+        Application.BusyEnd("CheckDataBase")
+
+        Return False
 
     End Function
 
