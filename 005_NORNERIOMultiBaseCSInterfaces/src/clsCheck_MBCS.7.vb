@@ -214,10 +214,9 @@ Partial Public Class clsCheck_MBCS
                     If Not oDataRows_Target Is Nothing Then
                         For Each oDataRow_Find In oDataRows_Target
                             Value_Name = GetDetailsRowValue(oTable, oDataRow_Find)
-                            ' SortedList.Add throws ArgumentException on a duplicate key. Two
-                            ' detail rows of one record whose texts differ only in case, or
-                            ' are both empty, stop the check here.
-                            SortedList_DetailsValue_Table.Add(Value_Name.ToUpper, Value_Name)
+                            ' Two detail rows of one record whose texts differ only in case,
+                            ' or are both empty, share one entry.
+                            SortedList_DetailsValue_Table(Value_Name.ToUpper) = Value_Name
                         Next
                     End If
 
@@ -229,7 +228,7 @@ Partial Public Class clsCheck_MBCS
 
                     For Each oDataRow_Find In oDataRows_UpdTarget
                         Value_Name = GetDetailsRowValue(oTable, oDataRow_Find)
-                        SortedList_DetailsValue_Captured.Add(Value_Name.ToUpper, Value_Name)
+                        SortedList_DetailsValue_Captured(Value_Name.ToUpper) = Value_Name
                     Next
                 End If
 
@@ -248,13 +247,13 @@ Partial Public Class clsCheck_MBCS
                 ' Entries left only in the database copy are missing from the imported data
                 ' and are reported as deleted. The value goes before the arrow: old value, no
                 ' new value.
-                For Each Value_Name In SortedList_DetailsValue_Captured.Keys
+                For Each Value_Name In SortedList_DetailsValue_Captured.Values
                     _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = TableName_IntendedChange & " gelöscht", .TableName = oTable.TableName, .ErrorFieldName = "", .ErrorFieldValue = Value_Name & " -> ", .KeyFieldName = GUIDFieldName, .KeyValue = GUID_Daten, .Type = clsEnums.eCheckMBCSItemType.ChangedItems})
                 Next
 
                 ' Entries left only in the imported data are reported as added, with the value
                 ' after the arrow. Both kinds are Info items, not structure errors.
-                For Each Value_Name In SortedList_DetailsValue_Table.Keys
+                For Each Value_Name In SortedList_DetailsValue_Table.Values
                     _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = TableName_IntendedChange & " hinzugefügt", .TableName = oTable.TableName, .ErrorFieldName = "", .ErrorFieldValue = " -> " & Value_Name, .KeyFieldName = GUIDFieldName, .KeyValue = GUID_Daten, .Type = clsEnums.eCheckMBCSItemType.ChangedItems})
                 Next
 
