@@ -77,7 +77,7 @@ Partial Public Class clsCheck_MBCS
         strRead = NZ(oRow("yWGS84"), "").ToString.Trim
         If IsNumber(strRead) Then
             ltWGS84_Value = CDbl_DE(strRead)
-            If ltWGS84_Value < -180 Or ltWGS84_Value > 180 Then
+            If ltWGS84_Value < -90 Or ltWGS84_Value > 90 Then
                 _Errors.Add(New clsCheck_MBCS_Item With {.ErrorMsg = "Keine gültige Angabe für yWGS84 vorhanden.",
                                                          .TableName = "tblGeometrie",
                                                          .ErrorFieldName = "yWGS84",
@@ -95,10 +95,10 @@ Partial Public Class clsCheck_MBCS
             oGeom = GIS.clsFunctions.BinaryToGeometry(oRow("WKB"))
         End If
 
-        ' Stored WKB takes precedence over the coordinates. A pair of exactly 0/0, which is also
-        ' the value left when a field is empty or not numeric, produces no point, so the state and
+        ' Stored WKB takes precedence over the coordinates. A pair of exactly 0/0, or a coordinate
+        ' that is empty, not numeric or out of range, produces no point, so the state and
         ' user checks get Nothing.
-        If oGeom Is Nothing And (lnWGS84_Value <> 0 Or ltWGS84_Value <> 0) Then oGeom = Application.NetObjects.CreatePoint(lnWGS84_Value, ltWGS84_Value)
+        If oGeom Is Nothing And bLn_WGS84 And bLt_WGS84 And (lnWGS84_Value <> 0 Or ltWGS84_Value <> 0) Then oGeom = Application.NetObjects.CreatePoint(lnWGS84_Value, ltWGS84_Value)
 
 
         ' *** Prüfung: Liegt die Koordinate im Bundesland? (für Custom Versionen falls gewünscht)
