@@ -391,8 +391,8 @@ Partial Public Class clsCheck_MBCS
         sValue = Components.clsGlobalFunctions.NZ(oRow.Item("yWGS84"), "").ToString.Trim
         If clsGlobalFunctions.IsNumber(sValue) = True Then
             dY_WGS84 = clsGlobalFunctions.CDbl_DE(sValue)
-            ' yWGS84 uses the same -180..180 bounds as xWGS84.
-            If dY_WGS84 < -180 Or dY_WGS84 > 180 Then
+            ' yWGS84 is a latitude and must lie within -90..90.
+            If dY_WGS84 < -90 Or dY_WGS84 > 90 Then
                 _Errors.Add(New clsCheck_MBCS_Item With {
                     .ErrorMsg = "Keine gültige Angabe für yWGS84 vorhanden.",
                     .TableName = "tblDaten",
