@@ -518,9 +518,9 @@ Partial Public Class clsConverter_BirdBase
 
                 ' The "F:" tag is matched case-insensitively and the last valid entry wins.
                 ' The same range was already copied into the note above.
-                If sValue.ToUpper.StartsWith("F:") Then
+                If sValue.Trim.ToUpper.StartsWith("F:") Then
 
-                    sValue = sValue.Substring(2)
+                    sValue = sValue.Trim.Substring(2)
 
                     If IsNumber(sValue) Then oBeobachtung.Fluegellaenge = CDbl_DE(sValue)
 
@@ -599,7 +599,7 @@ Partial Public Class clsConverter_BirdBase
                 Case Else
             End Select
 
-            oTempClass = sValue.Split(" ")
+            oTempClass = sValue.Trim.Split(" ")
 
             If oTempClass.Length < 2 Then Continue For
             oRingnummer = New clsBirdBaseRingnummer(Application)
@@ -703,7 +703,7 @@ Partial Public Class clsConverter_BirdBase
                 ' A numeric ring series at the front of the value is cut off before
                 ' formatting; otherwise CInt drops leading zeros.
                 If IsNumber(sRingserie) AndAlso sValue.Trim.StartsWith(sRingserie) Then
-                    sStart = sValue.Substring(sRingserie.Length)
+                    sStart = sValue.Trim.Substring(sRingserie.Length)
                 Else
                     sStart = CInt(sValue.Trim).ToString
                 End If
