@@ -95,10 +95,10 @@ Partial Public Class clsConverter_BirdBase
 
                     iPositionBis = sAnmerkung.ToUpper.IndexOf(";", iPositionVon)
 
-                    ' Text starts two characters after the marker's position and ends before
+                    ' Text starts right after the marker and ends before
                     ' the first semicolon after it. For "N: AB123;" that is Substring(2, 6) =
                     ' " AB123".
-                    sNestverweise = sAnmerkung.Substring(iPositionVon + 2, (iPositionBis - iPositionVon) - 2)
+                    sNestverweise = sAnmerkung.Substring(iPositionVon + sNV_Marker.Length, (iPositionBis - iPositionVon) - sNV_Marker.Length)
                     Dim lstNVs As List(Of String) = GetNestverweise(sNestverweise, oBeobachtung.Ringserie, oBeobachtung.Ringnummer)
                     ' More than 100 ring numbers counts as an invalid entry. It is reported,
                     ' and nothing is attached, not even the observation's own ring.
@@ -129,7 +129,7 @@ Partial Public Class clsConverter_BirdBase
 
                     iPositionBis = sAnmerkung.ToUpper.IndexOf(";", iPositionVon)
 
-                    sNestverweise = sAnmerkung.Substring(iPositionVon + 2, (iPositionBis - iPositionVon) - 2)
+                    sNestverweise = sAnmerkung.Substring(iPositionVon + sNV_Marker.Length, (iPositionBis - iPositionVon) - sNV_Marker.Length)
                     Dim lstNVs As List(Of String) = GetNestverweise(sNestverweise, oBeobachtung.Ringserie, oBeobachtung.Ringnummer)
                     If lstNVs.Count > 100 Then
                         AddError("Keine gültige Angabe für Nestverweise vorhanden.", "Nestverweise: " & sNestverweise.Trim, True, "")
@@ -162,7 +162,7 @@ Partial Public Class clsConverter_BirdBase
 
                     iPositionBis = sAnmerkung.ToUpper.IndexOf(";", iPositionVon)
 
-                    sNestverweise = sAnmerkung.Substring(iPositionVon + 2, (iPositionBis - iPositionVon) - 2)
+                    sNestverweise = sAnmerkung.Substring(iPositionVon + sNV_Marker.Length, (iPositionBis - iPositionVon) - sNV_Marker.Length)
                     Dim lstNVs As List(Of String) = GetNestverweise(sNestverweise, oBeobachtung.Ringserie, oBeobachtung.Ringnummer)
                     If lstNVs.Count > 100 Then
                         AddError("Keine gültige Angabe für Nestverweise vorhanden.", "Nestverweise: " & sNestverweise.Trim, True, "")
@@ -191,7 +191,7 @@ Partial Public Class clsConverter_BirdBase
 
                     iPositionBis = sAnmerkung.ToUpper.IndexOf(";", iPositionVon)
 
-                    sNestverweise = sAnmerkung.Substring(iPositionVon + 2, (iPositionBis - iPositionVon) - 2)
+                    sNestverweise = sAnmerkung.Substring(iPositionVon + sNV_Marker.Length, (iPositionBis - iPositionVon) - sNV_Marker.Length)
                     Dim lstNVs As List(Of String) = GetNestverweise(sNestverweise, oBeobachtung.Ringserie, oBeobachtung.Ringnummer)
                     If lstNVs.Count > 100 Then
                         AddError("Keine gültige Angabe für Nestverweise vorhanden.", "Nestverweise: " & sNestverweise.Trim, True, "")
