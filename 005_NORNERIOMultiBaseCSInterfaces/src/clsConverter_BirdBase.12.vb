@@ -525,9 +525,9 @@ Partial Public Class clsConverter_BirdBase
             End If
         Else
             If xLänge = 0.0 And yBreite = 0.0 Then
-                ' Without a direction field Vektor_Grad stays 0.0, which passes this test, so the
-                ' point is then offset towards 0 degrees.
-                If Vektor_KM > 0 And Vektor_Grad > -180 Then
+                ' Without a direction field Vektor_Grad_Name stays empty, so the site's reference
+                ' point is used instead of an offset point.
+                If Vektor_KM > 0 And Vektor_Grad > -180 And Vektor_Grad_Name.Trim <> "" Then
                     ' No coordinates in the file: the point is placed at the given distance and
                     ' direction from the site's reference point. For example, 12 km is passed as
                     ' 12000 m.
