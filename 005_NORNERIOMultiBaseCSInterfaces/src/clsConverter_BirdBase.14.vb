@@ -56,9 +56,9 @@ Partial Public Class clsConverter_BirdBase
             Case clsEnums.eTypeBirdBaseSDF.GreifswalderOie_Wiederfunde
                 sRingNummer = clsGlobalFunctions.GetLineText(sLine, 4, 8)
             Case clsEnums.eTypeBirdBaseSDF.EURING_2000_Plus
-                ' In EURING lines the ring field may use dots as filler. They become spaces before
-                ' the series lookup, and those spaces are not trimmed.
-                sRingNummer = clsGlobalFunctions.GetLineText(sLine, 6, 10).Replace(".", " ")
+                ' In EURING lines the ring field may use dots as filler. Dots and spaces are removed
+                ' before the series lookup.
+                sRingNummer = clsGlobalFunctions.GetLineText(sLine, 6, 10).Replace(".", "").Replace(" ", "")
         End Select
 
         Dim oRingnummer As clsBirdBaseRingnummer
