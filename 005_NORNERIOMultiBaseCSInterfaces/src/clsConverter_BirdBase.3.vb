@@ -115,7 +115,7 @@ Partial Public Class clsConverter_BirdBase
             Return False
         End If
 
-        Ringnummer = sRingnummer.ToUpper.Replace(Ringserie, "").Trim
+        Ringnummer = sRingnummer.ToUpper.Replace(Ringserie.ToUpper, "").Trim
 
         If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Ringnummer) Then
             Ringnummer = CLng(Ringnummer).ToString
@@ -212,8 +212,7 @@ Partial Public Class clsConverter_BirdBase
                     If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Ringnummer) Then
                         Ringnummer = CLng(Ringnummer).ToString
                     End If
-                End If
-                If Ringnummer.StartsWith("9") Then
+                ElseIf Ringnummer.StartsWith("9") Then
                     Ringserie = "09"
                     Ringnummer = Ringnummer.Substring(1)
                     If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Ringnummer) Then
@@ -419,7 +418,7 @@ Partial Public Class clsConverter_BirdBase
 
             oRingnummer = New clsBirdBaseRingnummer(Me.Application)
 
-            oRingnummer.SetDataWithZentrale(Zentrale_alt, Ringnummer_alt, Ringnummer_alt)
+            oRingnummer.SetDataWithZentrale(Zentrale_alt, Ringserie_alt, Ringnummer_alt)
             oBeobachtung.ID_FundTyp = BaseClasses.clsEnums.eFundTyp.Umberingung
             oBeobachtung.AddAlias(oRingnummer, BaseClasses.clsEnums.eAliasTyp.Vorberingung)
 
