@@ -95,6 +95,10 @@ Partial Public Class clsConverter_BirdBase
             s_Jahr = s_Col.Substring(0, 2)
             s_Monat = s_Col.Substring(2, 2)
             s_Tag = s_Col.Substring(4, 2)
+            If Not Integer.TryParse(s_Jahr, i_Temp) Then
+                Me.AddError("Kein gültiges Datum vorhanden (wird übersprungen).", "Datum: " & s_Col, True, "Zeile: " & LineNumber & ", Ringnummer: " & oBeobachtung.Beobachtung.ReferenzNr)
+                Return Nothing
+            End If
 
             ' The century pivots on the current year. In 2024, "25" becomes 1925 and "24" becomes
             ' 2024.
@@ -258,12 +262,12 @@ Partial Public Class clsConverter_BirdBase
         ' letter. Latitude is positive with N and negative otherwise. Longitude is positive with E
         ' or O and negative otherwise.
         s_Col = ""
-        Dim d_GeoX As Double = 0
-        Dim d_GeoY As Double = 0
+        Dim d_GeoX As Double = Double.NaN
+        Dim d_GeoY As Double = Double.NaN
         If oRow.Table.Columns.Contains("Coordinates") Then s_Col = s_Col & NZ(oRow("Coordinates"), "").ToString.Trim
         If s_Col.Trim <> "" Then
             a_Temp = s_Col.Split("/"c)
-            If a_Temp.Length = 2 Then
+            If a_Temp.Length = 2 AndAlso a_Temp(0).Trim.Length >= 4 AndAlso a_Temp(1).Trim.Length >= 4 Then
                 s_Coords = a_Temp(0).Trim.ToUpper
                 s_Subspecies = a_Temp(1).Trim.ToUpper
 
@@ -291,7 +295,7 @@ Partial Public Class clsConverter_BirdBase
         End If
 
         ' A result of exactly 0/0 is treated as having no coordinates.
-        If d_GeoX <> 0 OrElse d_GeoY <> 0 Then
+        If Not Double.IsNaN(d_GeoX) AndAlso Not Double.IsNaN(d_GeoY) AndAlso (d_GeoX <> 0 OrElse d_GeoY <> 0) Then
             ' The row is snapped to the nearest reference place. Its own position is kept only
             ' when it lies more than 30 m from that place, stored with distance and bearing.
             ' Within 30 m the reference place's coordinates are used with a zero vector.
