@@ -263,6 +263,8 @@ Partial Public Class clsConverter_BirdBase
                 oBeobachtung.ID_Fundursache = clsEnums.eFundursache.Vom_Ring_entfernt
         End Select
 
+        oBeobachtung.Bemerkung = sbBemerkung.ToString
+
 
         If blnItemOK = True OrElse Force = True Then
             Return oBeobachtung
@@ -418,7 +420,7 @@ Partial Public Class clsConverter_BirdBase
                 End Select
 
                 intLenFarbring -= 1
-                If intLenFarbring = 0 Then
+                If intLenFarbring <= 0 Then
                     Exit Do
                 End If
             Loop
