@@ -74,7 +74,7 @@ Partial Public Class clsConverter_BirdBase
         ' A first reference number is built from the raw centre and ring text, so errors logged
         ' before the ring is parsed can still name the row. "B|" marks ringing and "W|" marks
         ' resighting. It is rebuilt after parsing.
-        If sEuringMeldenummer.Trim <> "" Then
+        If sEuringMeldenummer.Trim = "" Then
             If ID_Fundtyp = eFundTyp.Beringung Then
                 oBeobachtung.Beobachtung.ReferenzNr = "B|" & sEuringZentrale & "|" & sEuringRingnummer & "|0"
             Else
@@ -133,7 +133,7 @@ Partial Public Class clsConverter_BirdBase
                     End If
                     ' Rebuilt from the parsed ring so the reference number follows the formatted
                     ' ring text rather than the raw input.
-                    If sEuringMeldenummer.Trim <> "" Then
+                    If sEuringMeldenummer.Trim = "" Then
                         If ID_Fundtyp = eFundTyp.Beringung Then
                             oBeobachtung.Beobachtung.ReferenzNr = "B|" & oBeobachtung.RingnummerText(True, False, "") & "|0"
                         Else
