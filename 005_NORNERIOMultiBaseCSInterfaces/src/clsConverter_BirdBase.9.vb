@@ -52,7 +52,7 @@ Partial Public Class clsConverter_BirdBase
 
         ' Kein Metallring
         sValue = NZ(oRow("Metallring_R"), "").ToString.Trim.ToLower
-        If sValue = "no metal" OrElse sValue = "unknown" OrElse sValue = "" OrElse sValue = "number?" OrElse sValue = "0.0" Then
+        If Not (sValue = "no metal" OrElse sValue = "unknown" OrElse sValue = "" OrElse sValue = "number?" OrElse sValue = "0.0") Then
 
         Else
             AddError("Kein Metallring vorhanden. Die Beobachtung wird übersprungen.", "", True, "crar_id: " & sBC)
