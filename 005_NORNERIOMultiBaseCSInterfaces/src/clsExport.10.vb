@@ -98,6 +98,8 @@ Partial Public Class clsExport
 
         End If
 
+        Try
+
         rst = _App.NetObjects.Access.GetDataSet(DBConn, "SELECT GUID_Daten FROM tblDaten", 0, False, Nothing, True, 0)
 
         For Each row As DataRow In rst.Tables(0).Rows
@@ -150,6 +152,12 @@ Partial Public Class clsExport
         Next
 
         Return True
+
+        Finally
+
+            DBConn.Dispose()
+
+        End Try
 
     End Function
 
