@@ -352,8 +352,9 @@ Partial Public Class clsExport
 					If _Export_BFN_Monitoring_Shape Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Shape.NumToWork
 				Case eExportTypes.Shape_BFN_Monitoring_LRT
 					If _Export_BFN_Monitoring_Shape Is Nothing Then Return 0 Else Return _Export_BFN_Monitoring_Shape.NumToWork
-				' MDB_Bundeslandvorkommen has no Case in this block, so it lands here and
-				' reads 0, even though WorkState forwards to _Export_MDB_Bundeslandvorkommen.
+				Case eExportTypes.MDB_Bundeslandvorkommen
+					If _Export_MDB_Bundeslandvorkommen Is Nothing Then Return 0 Else Return _Export_MDB_Bundeslandvorkommen.NumToWork
+				' Any type without a Case in this block lands here and reads 0.
 				Case Else
 					Return 0
 			End Select
