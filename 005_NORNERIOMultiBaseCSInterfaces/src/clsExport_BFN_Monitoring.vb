@@ -124,7 +124,7 @@ Friend Class clsExport_BFN_Monitoring
             .WriteStartDocument()
 
             .WriteStartElement("Arten_DB")
-            .WriteAttributeString("xmlns:xsi", "https://www.w3.org/2001/XMLSchema-instance")
+            .WriteAttributeString("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance")
             .WriteAttributeString("xsi:noNamespaceSchemaLocation", "Art-DB-Schema.xsd")
         End With
 
@@ -135,6 +135,7 @@ Friend Class clsExport_BFN_Monitoring
 
         If _NumToWork = 0 Then
             MessageBox.Show("Es sind keine Daten zum Exportieren vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            StopExport()
             Return False
         End If
 
@@ -462,7 +463,7 @@ Friend Class clsExport_BFN_Monitoring
         With _XMLObj
             .WriteStartElement("Daten_Arten")
             WriteElement("Kartierungsjahr", Jahr)
-            WriteElement("Berichtszeitraum", GetBFNBerichtszeitraumCode(Jahr))
+            WriteElement("Berichtszeitraum", GetBFNBerichtszeitraumCode(_App.NetObjects.Functions.GetFFHDataPeriodEndJahr(Jahr)))
             WriteElement("Kartiererin", _Properties.ID_Bearbeiter_Kartierer)
             WriteElement("Bearbeiterin", _Properties.ID_Bearbeiter_Flaeche)
             WriteElement("Habitatgroesse", Math.Round(oOrt.Area, 0))
@@ -504,7 +505,7 @@ Friend Class clsExport_BFN_Monitoring
                         Else
                             .WriteStartElement("Daten_Arten_Param_Jahr")
                             WriteElement("ParamID", NZ(dr("ID_Mapping"), "0"))
-                            WriteElement("Berichtszeitraum", GetBFNBerichtszeitraumCode(_Properties.Year))
+                            WriteElement("Berichtszeitraum", GetBFNBerichtszeitraumCode(_App.NetObjects.Functions.GetFFHDataPeriodEndJahr(_Properties.Year)))
                             WriteElement("Wert", strValue)
 
                             Select Case NZ(dr("ID_DataType"), 0)
@@ -518,16 +519,16 @@ Friend Class clsExport_BFN_Monitoring
                                 Case clsEnums.eFFHDataType.double
                                     strValue = NZ(dr("Wert_Double"), "")
                                     If IsNumber(strValue) Then
-                                        ' CDbl and ToString use the current culture. The replace
-                                        ' makes "2.5" parse as 2,5 under a culture that uses a
-                                        ' comma as the decimal separator.
-                                        dNumber = CDbl(strValue.Replace(".", ","))
-                                        WriteElement("Grund", dNumber.ToString)
+                                        ' Parse and ToString use the invariant culture. The replace
+                                        ' makes "2,5" parse as 2.5 when the value was formatted
+                                        ' with a comma as the decimal separator.
+                                        dNumber = Double.Parse(strValue.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
+                                        WriteElement("Grund", dNumber.ToString(System.Globalization.CultureInfo.InvariantCulture))
                                     End If
                                 Case clsEnums.eFFHDataType.Percent
                                     strValue = NZ(dr("Wert_Double"), "")
                                     If IsNumber(strValue) Then
-                                        dNumber = CDbl(strValue.Replace(".", ","))
+                                        dNumber = Double.Parse(strValue.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
                                         ' Values above 1 are treated as percentages and then
                                         ' clamped to 0..1. For example, 45 becomes 0.45, 150
                                         ' becomes 1.5 and then 1, and -3 becomes 0. A value of
@@ -535,7 +536,7 @@ Friend Class clsExport_BFN_Monitoring
                                         If dNumber > 1 Then dNumber = dNumber / 100
                                         If dNumber > 1 Then dNumber = 1
                                         If dNumber < 0 Then dNumber = 0
-                                        WriteElement("Grund", dNumber.ToString)
+                                        WriteElement("Grund", dNumber.ToString(System.Globalization.CultureInfo.InvariantCulture))
                                     End If
                                 Case Else
                                     WriteElement("Grund", NZ(dr("Wert"), ""))
