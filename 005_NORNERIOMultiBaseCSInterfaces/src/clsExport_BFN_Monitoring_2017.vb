@@ -285,6 +285,7 @@ Class clsExport_BFN_Monitoring_2017
         ' This message also appears when the selection query failed, not only when it found
         ' nothing.
         MessageBox.Show("Es sind keine Daten zum Exportieren vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        StopExport(True)
         Return False
       End If
 
@@ -295,6 +296,7 @@ Class clsExport_BFN_Monitoring_2017
       ' --- Check if works to do ---
       If _NumToWork = 0 Then
         MessageBox.Show("Es sind keine Daten zum Exportieren vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        StopExport(True)
         Return False
       End If
 
@@ -414,6 +416,12 @@ Class clsExport_BFN_Monitoring_2017
           ' file.
           If Not Ok Then Exit For
 
+          _NumWorkDone += 1
+          If Not _Progress Is Nothing Then
+            _Progress.Value = _NumWorkDone
+            System.Windows.Forms.Application.DoEvents()
+          End If
+
         Next
 
         _XMLobj.WriteEndElement()
@@ -427,6 +435,8 @@ Class clsExport_BFN_Monitoring_2017
         ' WorkDone are skipped.
         _WorkState = eExportState.NoWork
         RaiseEvent WorkDone()
+      Else
+        StopExport(True)
       End If
 
       Return Ok
@@ -434,6 +444,7 @@ Class clsExport_BFN_Monitoring_2017
     Catch ex As Exception
 
       _App.AddErrorLog(ex.Message, cRegistryName, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, "", False)
+      StopExport(True)
 
       Return False
     End Try
