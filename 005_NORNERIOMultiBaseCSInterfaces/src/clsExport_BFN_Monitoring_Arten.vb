@@ -189,6 +189,7 @@ Public Class clsExport_BFN_Monitoring_Arten
             If Not _App.TestLauf Then
                 MessageBox.Show(cMsgNoDataForExport, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
+            StopExport(True)
             Return False
         Else
             Return True
@@ -252,6 +253,7 @@ Public Class clsExport_BFN_Monitoring_Arten
         fShowFFHExportErrors.Heading = "Es wurden Fehler festgestellt. Möchten Sie den Export trotzdem fortsetzen?"
 
         Dim Rslt As DialogResult = fShowFFHExportErrors.ShowDialog(_App.System.MainWindow)
+        fShowFFHExportErrors.Dispose()
         If Rslt <> DialogResult.OK Then
         Else
             Return True
@@ -311,6 +313,7 @@ Public Class clsExport_BFN_Monitoring_Arten
             For I As Integer = 0 To Places.Count - 1
                 AddOrtSuccess = Me.Add_Untersuchungsflaeche(Places.Item(I))
                 If Not AddOrtSuccess Then Return False
+                _NumWorkDone += 1
             Next
 
             _XMLobj.WriteEndElement()
