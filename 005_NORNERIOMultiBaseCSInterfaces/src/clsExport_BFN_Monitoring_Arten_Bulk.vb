@@ -238,11 +238,15 @@ Public Class clsExport_BFN_Monitoring_Arten_Bulk
     _NumToWork = _ExportData.Count
     _NumWorkDone = 0
     _HasErrors = False
+    FFHExportErrors.Clear()
 
     ' With no groups, a warning is shown except in a test run, and False is returned so DoExport
     ' is not called.
     If NumToWork = 0 Then
       If Not _App.TestLauf Then MessageBox.Show(cMsgNoDataForExport, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+      With Microsoft.WindowsAPICodePack.Taskbar.TaskbarManager.Instance
+        .SetProgressState(Microsoft.WindowsAPICodePack.Taskbar.TaskbarProgressBarState.NoProgress, _App.System.MainWindow.Handle)
+      End With
       Return False
     End If
 
@@ -335,6 +339,9 @@ Public Class clsExport_BFN_Monitoring_Arten_Bulk
         ' checked after each group's check.
         If _WorkState = clsEnums.eExportState.CancelQuestioned Then
           _WorkState = clsEnums.eExportState.NoWork
+          If _Progress IsNot Nothing Then _Progress.Dispose()
+          _Progress = Nothing
+          Microsoft.WindowsAPICodePack.Taskbar.TaskbarManager.Instance.SetProgressState(Microsoft.WindowsAPICodePack.Taskbar.TaskbarProgressBarState.NoProgress, _App.System.MainWindow.Handle)
           RaiseEvent WorkCanceled()
           Return False
         End If
@@ -351,6 +358,8 @@ Public Class clsExport_BFN_Monitoring_Arten_Bulk
       ' This replaces the exporter's error list with the errors of all groups, so the form shows
       ' them together.
       _Export_BFN_Monitoring_Arten.FFHExportErrors = allErrors
+      _HasErrors = True
+      FFHExportErrors.AddRange(allErrors)
       'gefundene Fehler ausgeben
       If _Export_BFN_Monitoring_Arten.ShowFFHExportErrorsForm(True) = False Then
         PrintExportProtocol = False
@@ -372,6 +381,9 @@ Public Class clsExport_BFN_Monitoring_Arten_Bulk
         ' In the second pass, cancel is checked before each group. Files already written remain.
         If _WorkState = clsEnums.eExportState.CancelQuestioned Then
           _WorkState = clsEnums.eExportState.NoWork
+          If _Progress IsNot Nothing Then _Progress.Dispose()
+          _Progress = Nothing
+          Microsoft.WindowsAPICodePack.Taskbar.TaskbarManager.Instance.SetProgressState(Microsoft.WindowsAPICodePack.Taskbar.TaskbarProgressBarState.NoProgress, _App.System.MainWindow.Handle)
           RaiseEvent WorkCanceled()
           Return False
         End If
@@ -411,7 +423,7 @@ Public Class clsExport_BFN_Monitoring_Arten_Bulk
           Try
             System.IO.File.Delete(FileName.ToString)
           Catch ex As Exception
-
+            _HasErrors = True
           End Try
         End If
 
@@ -508,12 +520,12 @@ Public Class clsExport_BFN_Monitoring_Arten_Bulk
       System.Windows.Forms.Application.DoEvents()
 
       ' === Abbruch
+    Else
+      'Taskleiste - Fortschritt
+      With Microsoft.WindowsAPICodePack.Taskbar.TaskbarManager.Instance
+        .SetProgressState(Microsoft.WindowsAPICodePack.Taskbar.TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
+      End With
     End If
-
-    'Taskleiste - Fortschritt
-    With Microsoft.WindowsAPICodePack.Taskbar.TaskbarManager.Instance
-      .SetProgressState(Microsoft.WindowsAPICodePack.Taskbar.TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
-    End With
 
   End Sub 'Progress_CancelClicked
 
