@@ -579,6 +579,12 @@ Public Class clsExport_BFN_Monitoring_Arten_Verbreitung
             Return True
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cRegistryName, "clsExport_BFN_Monitoring_Arten_Verbreitung", "DoExport", 0, 0, "", False)
+            If _Progress IsNot Nothing Then
+                _Progress.CloseProgress()
+            End If
+            _Progress = Nothing
+            _WorkState = clsEnums.eExportState.NoWork
+            RaiseEvent WorkCanceled()
             Return False
         Finally
             ' Runs on every exit, including cancel and error, so the taskbar never keeps a
