@@ -127,7 +127,7 @@ Public Class clsExport_BFN_Monitoring_LRT
     ''' <summary>
     ''' Returns False unless the state is NoWork. It opens the file and writes the root element,
     ''' which StopExport closes. It returns False when there is nothing to export; the writer is
-    ''' left open in that case.
+    ''' closed and the file deleted in that case.
     ''' </summary>
     Public Function StartExport() As Boolean
         If _WorkState <> clsEnums.eExportState.NoWork Then Return False
@@ -161,6 +161,7 @@ Public Class clsExport_BFN_Monitoring_LRT
         If _NumToWork = 0 Then
             ' The message box is suppressed in test runs.
             If Not _App.TestLauf Then System.Windows.Forms.MessageBox.Show(cMsgNoDataForExport, _App.Version.AppTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
+            StopExport(True)
             Return False
         Else
             Return True
@@ -207,6 +208,7 @@ Public Class clsExport_BFN_Monitoring_LRT
         End With
         NewForm.Heading = "Es wurden Fehler festgestellt. Möchten Sie den Export trotzdem fortsetzen?"
         FormAnswer = NewForm.ShowDialog(_App.System.MainWindow)
+        NewForm.Dispose()
         If FormAnswer <> System.Windows.Forms.DialogResult.OK Then
         Else
             Return True
@@ -253,6 +255,7 @@ Public Class clsExport_BFN_Monitoring_LRT
                 ' A failing place ends the export immediately, without closing the file or
                 ' raising WorkDone.
                 If Not IsExportOK Then Return False
+                _NumWorkDone += 1
             Next
 
             _XMLobj.WriteEndElement() '   </ListeUntersuchungsflaeche>
