@@ -239,6 +239,7 @@ Public Class clsExport_BFN_Monitoring_LRT_Bulk
             Else
                 MessageBox.Show(cMsgNoDataForExport, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
+            TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.NoProgress, _App.System.MainWindow.Handle)
             Return False
         End If
 
@@ -329,7 +330,10 @@ Public Class clsExport_BFN_Monitoring_LRT_Bulk
         Next
 
         'Wenn Fehler in Fehlerdialog anzeigen und nachfragen ob weitergemacht werden soll
+        FFHExportErrors.Clear()
         If tmpFFHExportErrors.Count > 0 Then
+            FFHExportErrors.AddRange(tmpFFHExportErrors)
+            _HasErrors = True
             _Export_BFN_Monitoring_LRT.FFHExportErrors = tmpFFHExportErrors
             ' If the error dialog is not confirmed, no file is written and WorkCanceled is raised.
             If Not _Export_BFN_Monitoring_LRT.ShowFFHExportErrorsForm(True) Then DoExportFiles = False
@@ -383,12 +387,13 @@ Public Class clsExport_BFN_Monitoring_LRT_Bulk
                 tmp_FullFilePath.Append(Properties.Jahr)
                 tmp_FullFilePath.Append(".xml")
 
-                ' A failed delete is ignored. The next check then skips this group, so no file is
-                ' written and no error is reported.
+                ' A failed delete sets HasErrors. The next check then skips this group, so no file
+                ' is written.
                 If IO.File.Exists(tmp_FullFilePath.ToString) Then
                     Try
                         IO.File.Delete(tmp_FullFilePath.ToString)
                     Catch err As Exception
+                        _HasErrors = True
                     End Try
                 End If
 
@@ -453,8 +458,9 @@ Public Class clsExport_BFN_Monitoring_LRT_Bulk
             _Progress.CloseProgress()
             TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.NoProgress, _App.System.MainWindow.Handle)
             System.Windows.Forms.Application.DoEvents()
+        Else
+            TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
         End If
-        TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
     End Sub
 
     Private Sub _Progress_Progress(ByVal value As Single) Handles _Progress.Progress
