@@ -123,6 +123,11 @@ Public Class clsExport_BFN_Monitoring_Shape
             Return False
         End If
 
+        If _FileName.Trim = "" Then
+            MessageBox.Show("Es wurde keine Exportdatei angegeben.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return False
+        End If
+
         ' Shapefile exports first remove any suffixed files from an earlier run. A run that now
         ' writes only the plain name would otherwise leave stale _LIN/_PKT/_PLY files beside it.
         Select Case IO.Path.GetExtension(FileName).Trim.ToLower
@@ -140,11 +145,6 @@ Public Class clsExport_BFN_Monitoring_Shape
                     Return False
                 End If
         End Select
-
-        If _FileName.Trim = "" Then
-            MessageBox.Show("Es wurde keine Exportdatei angegeben.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Return False
-        End If
 
         If Path.GetExtension(_FileName.Trim).Trim.ToLower = ".gpkg" Then
             If Properties.LayerName.Trim = "" Then
@@ -479,6 +479,7 @@ Public Class clsExport_BFN_Monitoring_Shape
         JahrBis = Application.NetObjects.Functions.GetFFHDataPeriodEndJahr(Properties.Jahr)
 
         If Properties.CheckFFHData Then
+            _NumWorkDone = 0
             If _ShowProgress Then
                 _Progress.Value = 0
                 _Progress.InfoText = "FFH-Bewertungen werden geprüft... Bitte warten..."
@@ -576,6 +577,7 @@ Public Class clsExport_BFN_Monitoring_Shape
                 Next
         End Select
 
+        _NumWorkDone = 0
         If _ShowProgress Then
             _Progress.Value = 0
             _Progress.InfoText = "FFH-Untersuchungsgebiete werden exportiert... Bitte warten..."
@@ -779,8 +781,9 @@ Public Class clsExport_BFN_Monitoring_Shape
             _Progress.CloseProgress()
             TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.NoProgress, _App.System.MainWindow.Handle)
             System.Windows.Forms.Application.DoEvents()
+        Else
+            TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
         End If
-        TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
     End Sub
 
     ''' <summary>
