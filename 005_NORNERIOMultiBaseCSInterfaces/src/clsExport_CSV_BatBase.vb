@@ -458,8 +458,8 @@ Friend Class clsExport_CSV_BatBase
                     .Item("Ortsbezeichnung") = NZ(drwData("Ortsbezeichnung"), "")
                     .Item("Reproduktion") = NZ(drwData("Reproduktion"), "")
                     .Item("AktuellerZustand") = NZ(drwData("AktuellerZustand"), "")
-                    .Item("xWGS84") = NZ(drwData("xWGS84"), "")
-                    .Item("yWGS84") = NZ(drwData("yWGS84"), "")
+                    .Item("xWGS84") = drwData("xWGS84")
+                    .Item("yWGS84") = drwData("yWGS84")
 
                     .Item("BatBaseZeitraum_Jahr") = ztBatBaseZeitraum.Jahr
                     .Item("BatBaseZeitraum_Zeitraum") = CInt(ztBatBaseZeitraum.BatBaseZeitraum)
@@ -1003,7 +1003,7 @@ Friend Class clsExport_CSV_BatBase
         For Each ID_UF As Integer In Properties.CoFaktoren_ID_UF
             objDetailField = New clsDetailField(Me.Application, ID_UF)
 
-            If _CoFaktoren.ContainsKey(objDetailField.UserField.Trim.ToUpper) Then
+            If _CoFaktoren.ContainsKey(objDetailField.UserField.Trim) Then
             Else
                 _CoFaktoren.Add(objDetailField.UserField.Trim, objDetailField)
             End If
@@ -1014,7 +1014,7 @@ Friend Class clsExport_CSV_BatBase
         For Each strUserItem In Properties.CoFaktoren_UserItem
             objDetailField = New clsDetailField(Me.Application, strUserItem)
 
-            If _CoFaktoren.ContainsKey(objDetailField.UserField.Trim.ToUpper) Then
+            If _CoFaktoren.ContainsKey(objDetailField.UserField.Trim) Then
             Else
                 _CoFaktoren.Add(objDetailField.UserField.Trim, objDetailField)
             End If
