@@ -182,7 +182,6 @@ Public Class clsExport_CSV_KBS
             SQL.Append("CASE tblFFHKBS.ID_KBSGruppe WHEN 1 THEN 'Zustand der Population' WHEN 2 THEN 'Habitatqualität' WHEN 3 THEN 'Beeinträchtigungen' END AS RBPA_PARAM_TYP, ")
         End Select
 
-        SQL.Append("tblFFHKBS.Kriterium AS RBPA_PARAM_NAME, ")
 
         SQL.Append("tblFFHKBS.Kriterium AS RBPA_PARAM_NAME, ")
         SQL.Append("tblFFHKBS.Kriterium_Info AS RBPA_PARAM_MESSGROESSE, ")
@@ -242,6 +241,8 @@ Public Class clsExport_CSV_KBS
 
     Catch exeption As Exception
       ' On any error, the message is shown, False is returned and WorkDone is not raised.
+      StopExport()
+      _WorkState = clsEnums.eExportState.NoWork
       _App.ShowErrorMessage(exeption, "", True)
       Return False
     End Try
