@@ -430,6 +430,8 @@ Partial Public Class clsExport_CSV_Wolf
 
         Catch ex As Exception
             ' Any error is shown to the user and the method returns False.
+            StopExport()
+            _WorkState = clsEnums.eExportState.NoWork
             _App.ShowErrorMessage(ex, "", True)
             Return False
         End Try
