@@ -148,6 +148,15 @@ Public Class clsExport_Cloud
       Return (False)
     End If
 
+    If _CloudService Is Nothing Then
+      _CloudService = New clsCloudService(Me.Application)
+      With _CloudService
+        .IsForSync = False
+        .IsQueryLogin = False
+        .IsCheckWebConnection = True
+      End With
+    End If
+
     _CloudService.Username = Properties.Username.Trim
     _CloudService.Password = Properties.Password
 
@@ -318,6 +327,7 @@ Public Class clsExport_Cloud
   Private Sub InsertParentsBeobachter(ByVal oBeobachter As clsGUIDCollection)
 
     Dim oParentBeobachter As New clsGUIDCollection(Application)
+    Dim nCount As Integer = 0
     Dim DB_DataSet As DataSet = Nothing
 
     For Each sQuery As String In oBeobachter.Querys
@@ -330,8 +340,9 @@ Public Class clsExport_Cloud
 
         For Each dr As DataRow In DB_DataSet.Tables(0).Rows
           If GUID_Empty(NZ(dr("GUID_Ansprechberinger"), "").ToString) = True Then Continue For
-          oParentBeobachter.Add(NZ(dr("GUID_Ansprechberinger"), "").ToString)
+          nCount = _GUID_Beobachter.Count
           _GUID_Beobachter.Add(NZ(dr("GUID_Ansprechberinger"), "").ToString)
+          If _GUID_Beobachter.Count > nCount Then oParentBeobachter.Add(NZ(dr("GUID_Ansprechberinger"), "").ToString)
         Next
 
         DisposeDataset(DB_DataSet)
@@ -342,8 +353,9 @@ Public Class clsExport_Cloud
 
           For Each dr As DataRow In DB_DataSet.Tables(0).Rows
             If GUID_Empty(NZ(dr("GUID_VerweisBeobachter"), "").ToString) = True Then Continue For
-            oParentBeobachter.Add(NZ(dr("GUID_VerweisBeobachter"), "").ToString)
+            nCount = _GUID_Beobachter.Count
             _GUID_Beobachter.Add(NZ(dr("GUID_VerweisBeobachter"), "").ToString)
+            If _GUID_Beobachter.Count > nCount Then oParentBeobachter.Add(NZ(dr("GUID_VerweisBeobachter"), "").ToString)
           Next
 
         End If
@@ -444,25 +456,27 @@ Public Class clsExport_Cloud
           If GUID_Empty(NZ(DB_Row("GUID_File"), "").ToString) = True Then Continue For
           _GUID_Files.Add(NZ(DB_Row("GUID_File"), "").ToString)
         Next
+      End If
 
-        DisposeDataset(DB_DataSet)
-        DB_DataSet = Application.Database.GetDataset("SELECT DISTINCT GUID_File AS GUID_File FROM tblFilesMapping WHERE GUID_Parent IN (SELECT DISTINCT GUID_GeometrieTimeLine FROM tblGeometrieTimeLine WHERE GUID_Ort IN (" & sQuery & "))")
-        If DB_DataSet Is Nothing Then Continue For
-        If DB_DataSet.Tables(0).Rows.Count = 0 Then Continue For
-        For Each DB_Row As DataRow In DB_DataSet.Tables(0).Rows
-          If GUID_Empty(NZ(DB_Row("GUID_File"), "").ToString) = True Then Continue For
-          _GUID_Files.Add(NZ(DB_Row("GUID_File"), "").ToString)
-        Next
-
-        DisposeDataset(DB_DataSet)
-        DB_DataSet = Application.Database.GetDataset("SELECT DISTINCT GUID_File AS GUID_File FROM tblFilesMapping WHERE GUID_Parent IN (SELECT DISTINCT GUID_GeometrieJournal FROM tblGeometrieJournal WHERE GUID_Ort IN (" & sQuery & "))")
-        If DB_DataSet Is Nothing Then Continue For
-        If DB_DataSet.Tables(0).Rows.Count = 0 Then Continue For
+      DisposeDataset(DB_DataSet)
+      DB_DataSet = Application.Database.GetDataset("SELECT DISTINCT GUID_File AS GUID_File FROM tblFilesMapping WHERE GUID_Parent IN (SELECT DISTINCT GUID_GeometrieTimeLine FROM tblGeometrieTimeLine WHERE GUID_Ort IN (" & sQuery & "))")
+      If DB_DataSet Is Nothing Then
+      ElseIf DB_DataSet.Tables(0).Rows.Count = 0 Then
+      Else
         For Each DB_Row As DataRow In DB_DataSet.Tables(0).Rows
           If GUID_Empty(NZ(DB_Row("GUID_File"), "").ToString) = True Then Continue For
           _GUID_Files.Add(NZ(DB_Row("GUID_File"), "").ToString)
         Next
       End If
+
+      DisposeDataset(DB_DataSet)
+      DB_DataSet = Application.Database.GetDataset("SELECT DISTINCT GUID_File AS GUID_File FROM tblFilesMapping WHERE GUID_Parent IN (SELECT DISTINCT GUID_GeometrieJournal FROM tblGeometrieJournal WHERE GUID_Ort IN (" & sQuery & "))")
+      If DB_DataSet Is Nothing Then Continue For
+      If DB_DataSet.Tables(0).Rows.Count = 0 Then Continue For
+      For Each DB_Row As DataRow In DB_DataSet.Tables(0).Rows
+        If GUID_Empty(NZ(DB_Row("GUID_File"), "").ToString) = True Then Continue For
+        _GUID_Files.Add(NZ(DB_Row("GUID_File"), "").ToString)
+      Next
 
     Next
 
@@ -472,7 +486,8 @@ Public Class clsExport_Cloud
 
   ''' <summary>
   ''' Uploads the rows for one table, piece by piece, then their dependent tables. Returns -1 when
-  ''' finished and 0 when canceled; a cancel has already stopped the export and raised WorkCanceled.
+  ''' finished and 0 when canceled or when an upload returned no dataset; a cancel has already
+  ''' stopped the export and raised WorkCanceled.
   ''' </summary>
   Private Function ExportTable(ByVal nTable As clsCloudTables.eCloudTables, ByVal GUID_Collection As clsGUIDCollection) As Integer
 
@@ -483,6 +498,7 @@ Public Class clsExport_Cloud
     Dim sDependentDeleteSQL As String = ""
 
     Dim nWorkErrors As Integer = 0
+    Dim bUploadFailed As Boolean = False
     Dim oCloudTable As New clsCloudTable(Application, nTable)
 
     If _Progress IsNot Nothing Then
@@ -611,6 +627,7 @@ Public Class clsExport_Cloud
       ' these returned rows, not from the local ones.
       DB_DataSet = _CloudService.DatenToServer(DB_DataSet, oCloudTable.TableName, oCloudTable.GUID_FieldName, oCloudTable.ID_FieldName)
       If DB_DataSet Is Nothing Then
+        bUploadFailed = True
         Continue For
       ElseIf DB_DataSet.Tables(0).Rows.Count = 0 Then
         Continue For
@@ -678,11 +695,12 @@ Public Class clsExport_Cloud
 
     Select Case nTable
       Case eCloudTables.tblDaten
-        ' Reached only when the table was not canceled. It records every GUID in the collection,
-        ' not only those the service returned.
-        Application.NetObjects.Functions.AddGUIDsDatenToExport(Application, GUID_Collection.GUIDs, _GUID_Export)
+        ' Runs only when the table was not canceled and every upload returned a dataset. It records
+        ' every GUID in the collection, not only those the service returned.
+        If bUploadFailed = False Then Application.NetObjects.Functions.AddGUIDsDatenToExport(Application, GUID_Collection.GUIDs, _GUID_Export)
     End Select
 
+    If bUploadFailed Then Return 0
     Return -1
 
   End Function
