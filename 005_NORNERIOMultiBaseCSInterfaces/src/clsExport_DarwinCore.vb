@@ -195,6 +195,7 @@ Public Class clsExport_DarwinCore
            ' UTF-8 without a byte order mark.
            Dim oEncoding As System.Text.Encoding = New System.Text.UTF8Encoding(False)
            Dim oWriter As XmlTextWriter = New XmlTextWriter(sFileName_EML, oEncoding)
+           Try
 
            With oWriter
                .Formatting = Formatting.Indented
@@ -442,7 +443,9 @@ Public Class clsExport_DarwinCore
            oWriter.WriteEndElement()
            oWriter.WriteEndElement()
            oWriter.WriteEndElement()
-           oWriter.Close()
+           Finally
+               oWriter.Close()
+           End Try
 
        End Sub
 
@@ -451,6 +454,7 @@ Public Class clsExport_DarwinCore
            ' UTF-8 without a byte order mark, as declared in the core encoding attribute.
            Dim oEncoding As System.Text.Encoding = New System.Text.UTF8Encoding(False)
            Dim oWriter As XmlTextWriter = New XmlTextWriter(sFileName_Meta, oEncoding)
+           Try
 
            With oWriter
                .Formatting = Formatting.Indented
@@ -648,7 +652,9 @@ Public Class clsExport_DarwinCore
            oWriter.WriteEndElement()
            oWriter.WriteEndElement()
 
-           oWriter.Close()
+           Finally
+               oWriter.Close()
+           End Try
 
        End Sub
 
@@ -659,6 +665,7 @@ Public Class clsExport_DarwinCore
            Dim sFileName_EML As String
 
            Dim oZip As ZipFile = ZipFile.Create(_FileName)
+           Try
            oZip.BeginUpdate()
 
            ' The three working files go next to the zip under fixed names. Any existing
@@ -692,7 +699,9 @@ Public Class clsExport_DarwinCore
            WriteMetaXML(sFileName_Meta)
            oZip.Add(sFileName_Meta, Path.GetFileName(sFileName_Meta))
            oZip.CommitUpdate()
-           oZip.Close()
+           Finally
+               oZip.Close()
+           End Try
 
 
            System.Windows.Forms.Application.DoEvents()
@@ -734,7 +743,7 @@ Public Class clsExport_DarwinCore
                    WriteFiles()
                End If
 
-               _Progress.CloseProgress()
+               _Progress?.CloseProgress()
                _Progress = Nothing
 
                System.Windows.Forms.Application.DoEvents()
@@ -790,8 +799,9 @@ Public Class clsExport_DarwinCore
 
        ''' <summary>
        ''' Requires the WorkState set up by StartExport. It returns True on success and also when
-       ''' the user cancelled during the row loop. It returns False when a row could not be built
-       ''' or when a cancel arrived during writing. Other errors are rethrown wrapped.
+       ''' the user cancelled during the row loop. It returns False when a row could not be built,
+       ''' when the archive could not be written, or when a cancel arrived during writing. Other
+       ''' errors are rethrown wrapped.
        ''' </summary>
        Public Function DoExport() As Boolean
 
@@ -895,11 +905,17 @@ Public Class clsExport_DarwinCore
                    System.Windows.Forms.Application.DoEvents()
                End If
 
+               ' Writes and packs the files. If that fails, the archive is removed and the
+               ' export is reported as cancelled with a False result.
+               If Me.StopExport(False) = False Then
+                   Me.StopExport(DeleteFile:=True)
+                   _WorkState = clsEnums.eExportState.NoWork
+                   RaiseEvent WorkCanceled()
+                   Return False
+               End If
+
                ' Stores the GUIDs of all exported rows under GUID_Export.
                _App.NetObjects.Functions.AddGUIDsDatenToExport(_App, oGUIDIDCollection, _GUID_Export)
-
-               ' Writes and packs the files. Its return value is not checked here.
-               Me.StopExport(False)
 
                ' A cancel confirmed while the files were being written is reported as cancelled.
                ' The archive has already been written by then.
@@ -1083,7 +1099,7 @@ Public Class clsExport_DarwinCore
            Dim dY As Double
            Dim oRowFamily() As DataRow
            Dim bInGermany As Boolean = True
-           Dim iDistanceGermany As Integer = 0
+           Dim iDistanceGermany As Double = 0
 
            Try
 
@@ -1148,9 +1164,11 @@ Public Class clsExport_DarwinCore
                Else
                    sOrt = NZ(oRow.Item("Ortsbezeichnung"), "")
                    ' Tabs would split the locality into extra columns, so they become "->". CR LF
-                   ' pairs are removed to keep the record on one line.
+                   ' pairs and single CR or LF characters are removed to keep the record on one line.
                    sOrt = sOrt.Replace(vbTab, "->")
                    sOrt = sOrt.Replace(vbNewLine, "")
+                   sOrt = sOrt.Replace(vbCr, "")
+                   sOrt = sOrt.Replace(vbLf, "")
                    _SB.Append(sOrt & vbTab)                                            '   locality
                End If
                ' Rounded to 4 decimals. ToString follows the current culture, and under German
@@ -1272,13 +1290,12 @@ Public Class clsExport_DarwinCore
                        ' lookup below.
                        iDistanceGermany = 9999
                        If TypeOf _GeometryGermany Is NetTopologySuite.Geometries.Polygon Then
-                           ' CInt rounds to the nearest integer with ties to even, so any
-                           ' distance up to 0.5 becomes 0 and counts as inside. For example, 0.4
-                           ' and 0.5 both give 0, while 0.6 gives 1.
-                           iDistanceGermany = CInt(CType(_GeometryGermany, NetTopologySuite.Geometries.Polygon).Distance(_App.NetObjects.Factory.CreatePoint(New NetTopologySuite.Geometries.Coordinate(dX, dY))))
+                           ' The distance is kept unrounded, so only a point on or inside the
+                           ' geometry gives 0 and counts as inside.
+                           iDistanceGermany = CType(_GeometryGermany, NetTopologySuite.Geometries.Polygon).Distance(_App.NetObjects.Factory.CreatePoint(New NetTopologySuite.Geometries.Coordinate(dX, dY)))
                        End If
                        If TypeOf _GeometryGermany Is NetTopologySuite.Geometries.MultiPolygon Then
-                           iDistanceGermany = CInt(CType(_GeometryGermany, NetTopologySuite.Geometries.MultiPolygon).Distance(_App.NetObjects.Factory.CreatePoint(New NetTopologySuite.Geometries.Coordinate(dX, dY))))
+                           iDistanceGermany = CType(_GeometryGermany, NetTopologySuite.Geometries.MultiPolygon).Distance(_App.NetObjects.Factory.CreatePoint(New NetTopologySuite.Geometries.Coordinate(dX, dY)))
                        End If
                        If iDistanceGermany = 0 Then
                            bInGermany = True
