@@ -328,6 +328,7 @@ Friend Class clsExport_Excel_Beobachtungen
                     Dim oODS As New clsODS
                     oODS.DataTableToODS(_DataTable_OSD, FileName, cTablename, Nothing)
             End Select
+            If DeleteFile AndAlso IO.File.Exists(FileName) Then IO.File.Delete(FileName)
             If Not _Progress Is Nothing Then _Progress.CloseProgress()
             _Progress = Nothing
             If ShowProgress Then _
@@ -507,11 +508,11 @@ Friend Class clsExport_Excel_Beobachtungen
                 oDataRow_Excel.AppendChild(cell)
 
             End If
-            ' Written only when the table has a column named after Field.FieldName. The ODS
+            ' Written only when the table has a column named after Field.ExcelFieldName. The ODS
             ' columns were created from ExcelFieldName in AddFieldsToExcelSheet.
             If oDataRow_ODS IsNot Nothing Then
-                If oDataRow_ODS.Table.Columns.Contains(Field.FieldName) Then
-                    oDataRow_ODS.Item(Field.FieldName) = CellText
+                If oDataRow_ODS.Table.Columns.Contains(Field.ExcelFieldName) Then
+                    oDataRow_ODS.Item(Field.ExcelFieldName) = CellText
                 End If
             End If
         Catch ex As Exception
@@ -718,6 +719,7 @@ Friend Class clsExport_Excel_Beobachtungen
                     If Not Properties.ShapeFieldList.Item(iField).IsStandardField AndAlso
                            Not Properties.ShapeFieldList.Item(iField).IsVisible Then Continue For
                     oField = Properties.ShapeFieldList.Item(iField)
+                    Dim iCellsBefore As Integer = If(oDataRow_Excel IsNot Nothing, oDataRow_Excel.Elements(Of Cell)().Count, 0)
 
                     Select Case oField.DataSourceType
 
@@ -1169,6 +1171,8 @@ Friend Class clsExport_Excel_Beobachtungen
                             End Select
 
                     End Select
+                    If oDataRow_Excel IsNot Nothing AndAlso oDataRow_Excel.Elements(Of Cell)().Count = iCellsBefore Then _
+                    oDataRow_Excel.AppendChild(New Cell() With {.DataType = CellValues.String, .CellValue = New CellValue("")})
                 Next
 
                 ' The row index and the cell references are set only after every field has
@@ -1223,6 +1227,7 @@ Friend Class clsExport_Excel_Beobachtungen
 
             For i As Integer = 0 To _Observations.Count - 1
                 If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+                    Call StopExport(True)
                     _WorkState = clsEnums.eExportState.NoWork
                     RaiseEvent WorkCanceled()
                     Return False
@@ -1239,7 +1244,13 @@ Friend Class clsExport_Excel_Beobachtungen
                     ' AddDatasetToExcelSheet reuse one dataset across consecutive records.
                     oObservations.OrderClause = "tblDaten.GUID_Ort"
                     oObservations.DatasetTyp = _DatasetType
-                    If Not AddDatasetToExcelSheet(oObservations, sError) Then Return False
+                    If Not AddDatasetToExcelSheet(oObservations, sError) Then
+                        If _WorkState = clsEnums.eExportState.InProgress Then
+                            Call StopExport(True)
+                            _WorkState = clsEnums.eExportState.NoWork
+                        End If
+                        Return False
+                    End If
                     sCurrentGUID.Clear()
                 End If
                 ' The first of the two progress steps per record.
@@ -1265,6 +1276,11 @@ Friend Class clsExport_Excel_Beobachtungen
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cRegistryName, "clsExport_Excel_Beobachtungen", "DoExport", 0, 0, "", False)
             sError = ex.Message
+            Try
+                Call StopExport(True)
+            Catch
+            End Try
+            _WorkState = clsEnums.eExportState.NoWork
             Return False
         Finally
             If ShowProgress Then
