@@ -237,7 +237,7 @@ Public Class clsExport_FFH_Excel
     ''' cancel deletes the file, raises WorkCanceled and returns True.
     ''' </summary>
     Public Function DoExport() As Boolean
-        Dim success As Boolean = True
+        Dim success As Boolean = False
 
         'Datameldung
         Dim dtFFH As DataTable
@@ -579,7 +579,7 @@ Public Class clsExport_FFH_Excel
                     If Not NZ(drData("Wert"), "").ToString.Trim = "" Then
                         drFFH("Bemerkung") = NZ(drData("Wert_String"), "").ToString.Trim & ", " & NZ(drData("Wert"), "").ToString.Trim
                     Else
-                        drFFH("Bemerkung") = NZ(drData("Wert"), "").ToString.Trim
+                        drFFH("Bemerkung") = NZ(drData("Wert_String"), "").ToString.Trim
                     End If
                 Else
                     drFFH("Bemerkung") = drData("Wert")
@@ -660,8 +660,9 @@ Public Class clsExport_FFH_Excel
             _Progress.CloseProgress()
             TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.NoProgress, _App.System.MainWindow.Handle)
             System.Windows.Forms.Application.DoEvents()
+        Else
+            TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
         End If
-        TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
     End Sub
 
     Private Sub _Progress_Progress(ByVal value As Single) Handles _Progress.Progress
