@@ -153,7 +153,7 @@ Friend Class clsExport_FlorWin
 				.WriteStartDocument()
 
 				.WriteStartElement("VFPData")
-				.WriteAttributeString("xmlns:xsi", "https://www.w3.org/2001/XMLSchema-instance")
+				.WriteAttributeString("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance")
 				.WriteAttributeString("xsi:schemaLocation", "https://static.schema-host.example/Florwin/XML/v1.2/schema.xsd")
 
 				.WriteStartElement("Beobachtungen")
@@ -321,6 +321,8 @@ Friend Class clsExport_FlorWin
 			Return bReady
 
 		Catch ex As Exception
+			StopExport(True)
+			_WorkState = clsEnums.eExportState.NoWork
 			Me._App.ShowErrorMessage(ex, "", True)
 			Return False
 		End Try
