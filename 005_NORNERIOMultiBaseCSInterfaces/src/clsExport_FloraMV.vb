@@ -159,7 +159,7 @@ Friend Class clsExport_FloraMV
                 .WriteStartDocument()
 
                 .WriteStartElement("bioDataExchange")
-                .WriteAttributeString("xmlns:xsi", "https://www.w3.org/2001/XMLSchema-instance")
+                .WriteAttributeString("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance")
                 .WriteAttributeString("xsi:schemaLocation", "https://static.schemas.example/FloraMV/XML/v1.1/schema.xsd")
 
                 ' metaData stays open here. The persons element is written inside it, and
@@ -246,7 +246,7 @@ Friend Class clsExport_FloraMV
     ''' <summary>
     ''' Splits the selection into grouped records (one entry per group), standalone records, and
     ''' every observer and determiner GUID. Group IDs are only found through selected records.
-    ''' Any exception leaves the lists partly filled.
+    ''' Any exception is passed on to StartExport.
     ''' </summary>
     Private Sub FillGUIDList()
         Try
@@ -355,7 +355,7 @@ Friend Class clsExport_FloraMV
                         For Each oRow As DataRow In oDataSet.Tables(0).Rows
                             ' Determiners go into the same list as observers, so each gets a
                             ' person id that the determiners element can refer to.
-                            If (_GUID_Beobachter.Contains(NZ(oRow("GUID_Bestimmer"), "").ToString()) = False) Then _GUID_Beobachter.Add(NZ(oRow("GUID_Bestimmer"), "").ToString())
+                            If (NZ(oRow("GUID_Bestimmer"), "").ToString().Trim() <> "" AndAlso _GUID_Beobachter.Contains(NZ(oRow("GUID_Bestimmer"), "").ToString()) = False) Then _GUID_Beobachter.Add(NZ(oRow("GUID_Bestimmer"), "").ToString())
                         Next
                     End If
 
@@ -366,6 +366,7 @@ Friend Class clsExport_FloraMV
             Next
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 #End Region
@@ -856,6 +857,16 @@ Friend Class clsExport_FloraMV
 
         Catch ex As Exception
             Return False
+        Finally
+            If (_WorkState = clsEnums.eExportState.InProgress) Then
+                Try
+                    _XMLobj?.Close()
+                    _Progress?.CloseProgress()
+                    _Progress = Nothing
+                Catch ex As Exception
+                End Try
+                _WorkState = clsEnums.eExportState.NoWork
+            End If
         End Try
     End Function
 
