@@ -334,6 +334,8 @@ Friend Class clsExport_Insectis
 		
 		If CreateDatabase() = False Then
 			
+			If _Cnn_MDB Is Nothing = False Then _Cnn_MDB.Close()
+			_Cnn_MDB = Nothing
 			MessageBox.Show("Die Exportdatei konnte nicht erstellt werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Return False
 			
@@ -414,6 +416,7 @@ Friend Class clsExport_Insectis
 			
 			If _WorkState = clsEnums.eExportState.CancelQuestioned Then
 				
+				StopExport(True)
 				_WorkState = clsEnums.eExportState.NoWork
 				RaiseEvent WorkCanceled()
 				Return False
@@ -474,7 +477,7 @@ Friend Class clsExport_Insectis
 				
 				oBeobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 				
-				DoWork_Datasets(oBeobachtungen.Dataset)
+				If DoWork_Datasets(oBeobachtungen.Dataset) = False AndAlso _WorkState = clsEnums.eExportState.NoWork Then Return False
 				Fields = ""
 				' The grouped dataset can return fewer rows than GUIDs were sent. Example: 10
 				' GUIDs and 8 rows give 10 + 8 + 2 = 20 steps, which is two per observation.
@@ -487,7 +490,7 @@ Friend Class clsExport_Insectis
 			
 		Next
 		
-		_NumWorkDone = _NumToWork
+		_NumWorkDone = _NumToWork * 2
 		If Not _Progress Is Nothing Then
 			_Progress.Value = _NumWorkDone
 			System.Windows.Forms.Application.DoEvents()
@@ -747,8 +750,8 @@ Friend Class clsExport_Insectis
 							
 							' Single quotes are doubled so that the text cannot end the SQL
 							' string literal early.
-							ValueS = ValueS.Replace("'", "''")
 							If ColumnMap.Column_Size > 0 And ValueS.Length > ColumnMap.Column_Size Then ValueS = ValueS.Substring(0, ColumnMap.Column_Size)
+							ValueS = ValueS.Replace("'", "''")
 							
 							ValueS = "'" & ValueS & "'"
 							
@@ -797,9 +800,11 @@ Friend Class clsExport_Insectis
 			
 			System.Windows.Forms.Application.DoEvents()
 			
+		Else
+			
+			TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
+			
 		End If
-		
-		TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Normal, _App.System.MainWindow.Handle)
 		
 	End Sub
 	
