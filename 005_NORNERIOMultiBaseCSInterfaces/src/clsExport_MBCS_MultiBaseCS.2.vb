@@ -86,6 +86,9 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
           _Progress.CloseProgress()
           _Progress = Nothing
         End If
+        If ShowProgress = True Then
+          Microsoft.WindowsAPICodePack.Taskbar.TaskbarManager.Instance.SetProgressState(Microsoft.WindowsAPICodePack.Taskbar.TaskbarProgressBarState.NoProgress, _App.System.MainWindow.Handle)
+        End If
         MessageBox.Show("Der Export konnte nicht gestartet werden." & ControlChars.NewLine & ControlChars.NewLine & "Ggf. ist das Limit für die Anzahl der Datenpakete oder der Datensätze in dem Online-Speicher erreicht.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Return False
       End If
@@ -234,15 +237,20 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
           End If
           ' The database file is packed into a password-protected archive at _FileName, and the
           ' uncompressed file is deleted afterwards.
-          Dim Zip As ICSharpCode.SharpZipLib.Zip.ZipFile = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(_FileName)
-          ' The password is set before the entry is added so that the entry is written protected.
-          Zip.Password = "R56W8K3M"
-          Zip.BeginUpdate()
-          Zip.Add(CStr(DataBaseFileName), IO.Path.GetFileName(CStr(DataBaseFileName)))
-          Zip.CommitUpdate()
-          Zip.Close()
-          If IO.File.Exists(CStr(DataBaseFileName)) Then
-            IO.File.Delete(CStr(DataBaseFileName))
+          If DeleteFile = False Then
+            Dim Zip As ICSharpCode.SharpZipLib.Zip.ZipFile = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(_FileName)
+            Try
+              ' The password is set before the entry is added so that the entry is written protected.
+              Zip.Password = "R56W8K3M"
+              Zip.BeginUpdate()
+              Zip.Add(CStr(DataBaseFileName), IO.Path.GetFileName(CStr(DataBaseFileName)))
+              Zip.CommitUpdate()
+            Finally
+              Zip.Close()
+            End Try
+            If IO.File.Exists(CStr(DataBaseFileName)) Then
+              IO.File.Delete(CStr(DataBaseFileName))
+            End If
           End If
 
         Case Else
@@ -597,9 +605,8 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
         Case eExportType.ONLINE
           ' With asynchronous sending, this loop waits until the service has completed at least as
-          ' many records as were sent. It polls every 50 ms and keeps the window responsive. The
-          ' wait happens only when a progress window exists; otherwise ExportComplete follows at
-          ' once.
+          ' many records as were sent. It polls every 50 ms and keeps the window responsive. A
+          ' progress window, if present, shows the progress of the wait.
           If Properties.MBCSStorage_SendDataAsync = True Then
             If _Progress IsNot Nothing Then
               With _Progress
@@ -610,15 +617,17 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                 .MaxValue = _Storage.Dataset_Sended
                 .Refresh()
               End With
-              Do
-                Threading.Thread.Sleep(50)
-                ' The maximum is read again on every pass, so the bar follows the current sent
-                ' count.
+            End If
+            Do
+              Threading.Thread.Sleep(50)
+              ' The maximum is read again on every pass, so the bar follows the current sent
+              ' count.
+              If _Progress IsNot Nothing Then
                 _Progress.MaxValue = _Storage.Dataset_Sended
                 _Progress.Value = _Storage.Dataset_Completed
-                Windows.Forms.Application.DoEvents()
-              Loop Until _Storage.Dataset_Sended <= _Storage.Dataset_Completed
-            End If
+              End If
+              Windows.Forms.Application.DoEvents()
+            Loop Until _Storage.Dataset_Sended <= _Storage.Dataset_Completed
           End If
           ' Marks the online package as complete using the stored ID and password.
           Storage.ExportComplete(Me.Properties.MBCSStorage_ID_Storage, Me.Properties.MBCSStorage_OnlinePassword)
@@ -648,6 +657,11 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
       Return True
     Catch ex As Exception
       ' The inner exception is kept. Finally still resets the taskbar.
+      _WorkState = eExportState.NoWork
+      If _Progress IsNot Nothing Then
+        _Progress.CloseProgress()
+        _Progress = Nothing
+      End If
       Throw New Exception("Daten konnten nicht erfolgreich exportiert werden.", ex)
     Finally
       If ShowProgress = True Then
