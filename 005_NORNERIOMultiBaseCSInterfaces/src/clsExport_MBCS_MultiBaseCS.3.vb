@@ -555,7 +555,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                         _GUIDs_Orte.Add(_Value)
                     Next
                     If _GUIDs_Orte.Count > 0 Then
-                        InsertGUIDsParent(_GUIDs_Orte, _GUIDs_ExportTMP_Total)
+                        InsertGUIDsParent_Regionen(_GUIDs_Orte, _GUIDs_ExportTMP_Total)
                     End If
                 End If
 
@@ -619,6 +619,32 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
         Catch ex As Exception
             Throw New Exception($"Elternelemente (Orte & Gebiete) konnten nicht erfolgreich gesammelt werden.", ex)
         End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Adds the tblRegionen ancestors of GUIDs_Regionen_New to GUIDs_Regionen_TMP, recursing upward
+    ''' until no new parent appears.
+    ''' </summary>
+    Private Sub InsertGUIDsParent_Regionen(GUIDs_Regionen_New As List(Of String), GUIDs_Regionen_TMP As clsGUIDCollection)
+        Dim _DS As DataSet
+        Dim _Value As String
+        Dim _GUIDs_Next As New List(Of String)
+
+        For Each _GUID_Region As String In GUIDs_Regionen_New
+            _DS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT DISTINCT GUID_Parent AS GUID_Parent FROM tblRegionen WHERE tblRegionen.GUID_Region=" & clsGlobalFunctions.FormatGUID(_GUID_Region, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+            For Each _DR As DataRow In _DS.Tables(0).Rows
+                _Value = clsGlobalFunctions.NZ(_DR.Item("GUID_Parent").ToString, "")
+                If _Value.Trim = "" OrElse clsGlobalFunctions.GUID_Equal(_Value, "{E4C99D0E-4CFE-4AB8-A7C5-9D17F0A01685}") OrElse GUIDs_Regionen_TMP.Contains(_Value) Then
+                    Continue For
+                End If
+                GUIDs_Regionen_TMP.Add(_Value)
+                _GUIDs_Next.Add(_Value)
+            Next
+        Next
+        If _GUIDs_Next.Count > 0 Then
+            InsertGUIDsParent_Regionen(_GUIDs_Next, GUIDs_Regionen_TMP)
+        End If
 
     End Sub
 
