@@ -219,13 +219,14 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
             DS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM tblDaten WHERE tblDaten.ID_Daten IN (" & IDsINSQL.Trim & ")" & tWhere, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
             ' Rebuilds the ID list from the rows that survived the usage filter, so later calls
             ' that reuse IDsINSQL select only those sightings. With no surviving row the list
-            ' becomes an empty string.
+            ' becomes NULL, which matches no row.
             If Properties.IsUseVerwendung Then
               sb.Clear()
               For Each row As DataRow In DS.Tables(0).Rows
                 If sb.Length > 0 Then sb.Append(",")
                 sb.Append(NZ(row("ID_Daten"), 0))
               Next
+              If sb.Length = 0 Then sb.Append("NULL")
               ' Overwrites the caller's variable through ByRef.
               IDsINSQL = sb.ToString
             End If
@@ -248,6 +249,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                 If sb.Length > 0 Then sb.Append(",")
                 sb.Append(FormatGUID(NZ(row("GUID_Daten"), "").ToString, _App.Database.OLEDBConnection, ",", True))
               Next
+              If sb.Length = 0 Then sb.Append("NULL")
               ' Overwrites the caller's variable through ByRef.
               GUIDsINSQL = sb.ToString
             End If
