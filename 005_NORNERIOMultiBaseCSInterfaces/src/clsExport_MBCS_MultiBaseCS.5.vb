@@ -576,7 +576,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                         strIDs.Append("tblFFHBewertung.Jahr > " & Properties.FFH_Zeitraum_Start - 1)
 
                         If strIDs_Other.Length > 0 Then strIDs_Other.Append(" AND ")
-                        strIDs_Other.Append("tblDaten.Jahr > " & Properties.FFH_Zeitraum_Start - 2)
+                        strIDs_Other.Append("tblDaten.Jahr > " & Properties.FFH_Zeitraum_Start - 1)
                     End If
 
                     ' ZEITRAUM ENDE
@@ -1489,7 +1489,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
                                         ' Export LockStatus for tblBeobachter
                                         If Properties.LockStatus_Beobachter Then
-                                            ExportTableEx(clsTables.eTables.tblLockStatus, strID_Data, , , 3)
+                                            ExportTableEx(clsTables.eTables.tblLockStatus, strIDs.ToString, , , 3)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
@@ -1512,7 +1512,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
                                         ' Export LockStatus for tblHerkunft
                                         If Properties.LockStatus_Herkunft Then
-                                            ExportTableEx(clsTables.eTables.tblLockStatus, strID_Data, , , 4)
+                                            ExportTableEx(clsTables.eTables.tblLockStatus, strIDs.ToString, , , 4)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
