@@ -125,10 +125,10 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
             ElseIf rowcount > 250 Then
 
                 'Datenmenge senden
-                Me.SendDataRowsToServer(Table)
+                If Me.SendDataRowsToServer(Table) = False Then Return False
                 ' Once the buffer holds more than 250 rows (251 or more), it is sent and then
-                ' cleared so the next batch starts empty. The send result is not checked before
-                ' clearing.
+                ' cleared so the next batch starts empty. The buffer is cleared only after a
+                ' successful send.
                 Me.Storage.ClearDataset(Table)
 
             End If
@@ -182,10 +182,12 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                             End If
 
                             'Nullvalue
-                            If oDataset.Tables(0).Columns.Contains(oResultSet_SqlServerCe.GetName(FieldPosition)) = False Then
-                                val = "##NULLVALUE##"
-                            ElseIf oRow.Item(oResultSet_SqlServerCe.GetName(FieldPosition)) Is DBNull.Value Then
-                                val = "##NULLVALUE##"
+                            If val = "" Then
+                                If oDataset.Tables(0).Columns.Contains(oResultSet_SqlServerCe.GetName(FieldPosition)) = False Then
+                                    val = "##NULLVALUE##"
+                                ElseIf oRow.Item(oResultSet_SqlServerCe.GetName(FieldPosition)) Is DBNull.Value Then
+                                    val = "##NULLVALUE##"
+                                End If
                             End If
 
                         End If
