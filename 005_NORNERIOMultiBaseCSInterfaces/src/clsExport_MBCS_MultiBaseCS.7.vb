@@ -1684,7 +1684,9 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                         'Kopier-Ergebnis protokollieren:
                         '-------------------------------------------
 
-                        Counter_Add(Table, 1)
+                        If bProceed = True Then
+                            Counter_Add(Table, 1)
+                        End If
 
                         'Fortschritt:
                         If PerformProgressSteps = True Then
