@@ -576,11 +576,15 @@ Public Class ctlZusatzmodule
             .ColumnWidths.Add("Datum", 120)
             .MultiSelect = False
         End With
-        If frmSearch.ShowDialog() = DialogResult.OK Then
-            ' With no selection, the current survey stays unchanged.
-            If frmSearch.SelectedValues.Count = 0 Then Exit Sub
-            Me.GUID_Aufnahme = frmSearch.SelectedValue.ToString
-        End If
+        Try
+            If frmSearch.ShowDialog() = DialogResult.OK Then
+                ' With no selection, the current survey stays unchanged.
+                If frmSearch.SelectedValues.Count = 0 Then Exit Sub
+                Me.GUID_Aufnahme = frmSearch.SelectedValue.ToString
+            End If
+        Finally
+            frmSearch.Dispose()
+        End Try
     End Sub
 
     Public Sub SearchOrt()
