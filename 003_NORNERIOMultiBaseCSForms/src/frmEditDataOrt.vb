@@ -357,6 +357,7 @@ Public Class frmEditDataOrt
             .Clear()
             For Each Item As BaseClasses.clsEnums.eEditDataFieldOrte In [Enum].GetValues(GetType(BaseClasses.clsEnums.eEditDataFieldOrte))
                 If AllowEditField(Item) = False Then Continue For
+                If Item = BaseClasses.clsEnums.eEditDataFieldOrte.None Then Continue For
                 If MemoModus <> IsMemoField(Item) Then Continue For
                 .AddItem(CType(Item, Integer), EditDataFieldCaption(Item), "", Nothing)
             Next
@@ -493,6 +494,7 @@ Public Class frmEditDataOrt
                     txtWertText.IsButtonVisible = False
                     txtWert.Visible = False
                     txtWertText.IsReadOnly = False
+                    txtWertText.Value = Value
                 Case Else
                     txtWertText.Visible = False
                     txtWert.Visible = True
