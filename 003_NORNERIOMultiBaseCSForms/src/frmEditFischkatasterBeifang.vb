@@ -534,7 +534,7 @@ Public Class frmEditFischkatasterBeifang
         If Errors Is Nothing = True Then Errors = New List(Of String)
 
         If Application.Optionen.RequiredFields.Anzahl = True Then
-            If Beobachtung.AnzahlMin Is Nothing = True Then
+            If Beobachtung.AnzahlMin Is Nothing = True OrElse NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtAnzahlGesamt.Value) = False Then
                 Errors.Add("Bitte geben Sie eine Anzahl an.")
                 bResult = False
             End If
