@@ -41,15 +41,16 @@ Public Class frmEditLiteratur
         'A-Combo
         cboAutor.AddItem("- keine Auswahl -", "- keine Auswahl -", "", Nothing)
         ' There is no DISTINCT, so one row is read per stored reference, and each non-blank value
-        ' is added as an item.
+        ' not yet in the list is added as an item.
         Dim sSQL = "SELECT Autor FROM tblLiteratur"
         Dim ds As DataSet = Application.NetObjects.Access.GetDataSet(_Literatur.Application.Database.OLEDBConnection, sSQL, 0, False, Nothing, True, 0)
         Dim sText As String
+        Dim oSeen As New HashSet(Of String) From {"- keine Auswahl -"}
         For Each oRow As DataRow In ds.Tables(0).Rows
             ' NZ turns a database null into "", so null and whitespace-only values are skipped by
             ' the check below.
             sText = CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow("Autor"), ""))
-            If sText.Trim <> "" Then cboAutor.AddItem(sText, sText, "", Nothing)
+            If sText.Trim <> "" AndAlso oSeen.Add(sText) Then cboAutor.AddItem(sText, sText, "", Nothing)
         Next
 
         'D-Combo
@@ -65,20 +66,22 @@ Public Class frmEditLiteratur
         cboDokumententyp.AddItem("Zeitschriftenaufsatz", "Zeitschriftenaufsatz", "", Nothing)
         cboDokumententyp.AddItem("Sonstiges", "Sonstiges", "", Nothing)
 
+        oSeen = New HashSet(Of String) From {"- keine Auswahl -", "Buch", "Bericht", "Gutachten", "Kapitel in einem Buch", "Diplomarbeit", "Dissertation/ Habilitation", "Unveröffentlichtes Manuskript", "Webangebot", "Zeitschriftenaufsatz", "Sonstiges"}
         sSQL = "SELECT Dokumententyp FROM tblLiteratur"
         ds = Application.NetObjects.Access.GetDataSet(_Literatur.Application.Database.OLEDBConnection, sSQL, _Literatur.Application.Database.CommandTimeOut, False, _Literatur.Application.Database.OLEDBTransaction, True, 0)
         For Each oRow As DataRow In ds.Tables(0).Rows
             sText = CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow("Dokumententyp"), ""))
-            If sText.Trim <> "" Then cboDokumententyp.AddItem(sText, sText, "", Nothing)
+            If sText.Trim <> "" AndAlso oSeen.Add(sText) Then cboDokumententyp.AddItem(sText, sText, "", Nothing)
         Next
 
         'Z-Combo
         cboZeitschrift.AddItem("- keine Auswahl -", "- keine Auswahl -", "", Nothing)
+        oSeen = New HashSet(Of String) From {"- keine Auswahl -"}
         sSQL = "SELECT Zeitschrift FROM tblLiteratur"
         ds = Application.NetObjects.Access.GetDataSet(_Literatur.Application.Database.OLEDBConnection, sSQL, _Literatur.Application.Database.CommandTimeOut, False, _Literatur.Application.Database.OLEDBTransaction, True, 0)
         For Each oRow As DataRow In ds.Tables(0).Rows
             sText = CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow("Zeitschrift"), ""))
-            If sText.Trim <> "" Then cboZeitschrift.AddItem(sText, sText, "", Nothing)
+            If sText.Trim <> "" AndAlso oSeen.Add(sText) Then cboZeitschrift.AddItem(sText, sText, "", Nothing)
         Next
 
         'V-Combo
@@ -88,11 +91,12 @@ Public Class frmEditLiteratur
         cboVorhanden.AddItem("Fotokopie", "Fotokopie", "", Nothing)
         cboVorhanden.AddItem("Digitales Dokument", "Digitales Dokument", "", Nothing)
         cboVorhanden.AddItem("sonstiges", "sonstiges", "", Nothing)
+        oSeen = New HashSet(Of String) From {"- keine Auswahl -", "Abschrift", "Original", "Fotokopie", "Digitales Dokument", "sonstiges"}
         sSQL = "SELECT Vorhanden FROM tblLiteratur"
         ds = Application.NetObjects.Access.GetDataSet(_Literatur.Application.Database.OLEDBConnection, sSQL, _Literatur.Application.Database.CommandTimeOut, False, _Literatur.Application.Database.OLEDBTransaction, True, 0)
         For Each oRow As DataRow In ds.Tables(0).Rows
             sText = CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow("Vorhanden"), ""))
-            If sText.Trim <> "" Then cboVorhanden.AddItem(sText, sText, "", Nothing)
+            If sText.Trim <> "" AndAlso oSeen.Add(sText) Then cboVorhanden.AddItem(sText, sText, "", Nothing)
         Next
 
     End Sub
@@ -298,9 +302,9 @@ Public Class frmEditLiteratur
     Private Sub txtDateiname_ButtonClick() Handles txtDateiname.ButtonClick
         Dim oReg As New NORNERIO.Standard.BaseClasses.clsRegistry
         Dim sFile As String = ""
-        Dim oFileDialog As New OpenFileDialog
         Dim oFI As IO.FileInfo
 
+        Using oFileDialog As New OpenFileDialog
         With oFileDialog
             .Filter = "Alle Dateien (*.*)|*.*"
             .FilterIndex = 1
@@ -327,6 +331,7 @@ Public Class frmEditLiteratur
                 Exit Sub
             End If
         End With
+        End Using
 
         ' Without an existing file the field keeps its old value, since txtDateiname is read-only
         ' and only this handler sets it.
