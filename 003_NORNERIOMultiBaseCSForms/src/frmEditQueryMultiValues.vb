@@ -201,7 +201,7 @@ Public Class frmEditQueryMultiValues
                 ' FieldName and is also the caption used as the key, so the restored values are
                 ' found again.
                 If _FilterValues.ContainsKey(_QueryBuilderItem.FieldName) Then _FilterValues.Remove(_QueryBuilderItem.FieldName)
-                _FilterValues.Add(_QueryBuilderItem.FieldName, _QueryBuilderItem.SearchValues)
+                _FilterValues.Add(_QueryBuilderItem.FieldName, New List(Of String)(_QueryBuilderItem.SearchValues))
             End If
 
             FillValues()
@@ -779,7 +779,7 @@ Public Class frmEditQueryMultiValues
 
 #Region "Button Click"
     Private Sub cmdSearch_Click(sender As Object, e As EventArgs) Handles cmdSearchItems.Click
-        Dim SearchForm As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
+        Using SearchForm As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 
         Try
             If SelectedFilterField Is Nothing Then Exit Sub
@@ -826,6 +826,7 @@ Public Class frmEditQueryMultiValues
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
         End Try
+        End Using
     End Sub
 #End Region
 
@@ -895,7 +896,7 @@ Public Class frmEditQueryMultiValues
                                "Die einzelnen Werte müssen kommasepariert eingegeben werden."
             End Select
 
-            Dim IE As New Standard.Components.Forms.frmInputExt(TitleText, InfoText, "")
+            Using IE As New Standard.Components.Forms.frmInputExt(TitleText, InfoText, "")
             If IE.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If IE.Value.Trim = "" Then Exit Sub
 
@@ -914,6 +915,7 @@ Public Class frmEditQueryMultiValues
 
                 FillValues()
             End If
+            End Using
 
         Catch ex As Exception
 
