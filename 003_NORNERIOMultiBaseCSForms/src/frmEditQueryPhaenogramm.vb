@@ -188,6 +188,7 @@ Public Class frmEditQueryPhaenogramm
             End With
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, cErrorModul, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
