@@ -644,7 +644,7 @@ Public Class frmEditRegion
         ' Parent and type are captured before GUID_Region is cleared. The GUID_Parent getter reads
         ' from oRegion, which is rebuilt empty once the GUID is reset.
         sGUID_Parent = GUID_Parent
-        i = CInt(Me.txtRegionstyp.Value)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Trim(Me.txtRegionstyp.Value)) Then i = CInt(Trim(Me.txtRegionstyp.Value))
 
         _DialogResult = Windows.Forms.DialogResult.OK
         ' Clearing the GUID drops the saved region and reloads a blank one. This is what the "save
