@@ -560,7 +560,6 @@ Public Class frmSearchIdenticalOrte
                 ' vertex count and matching coordinates. Area and Length are compared exactly,
                 ' without tolerance.
                 If oQuellOrt.Geometry.OgcGeometryType <> oIdentiserOrt.Geometry.OgcGeometryType Then
-                    If Not _Progress Is Nothing Then _Progress.PerformStep()
                     System.Windows.Forms.Application.DoEvents()
 
                     Continue For
@@ -574,7 +573,6 @@ Public Class frmSearchIdenticalOrte
                         Case OgcGeometryType.MultiPolygon, OgcGeometryType.Polygon
 
                             If oQuellOrt.Geometry.Area <> oIdentiserOrt.Geometry.Area Then
-                                If Not _Progress Is Nothing Then _Progress.PerformStep()
                                 System.Windows.Forms.Application.DoEvents()
 
                                 Continue For
@@ -583,7 +581,6 @@ Public Class frmSearchIdenticalOrte
                         Case OgcGeometryType.LineString, OgcGeometryType.MultiLineString
 
                             If oQuellOrt.Geometry.Length <> oIdentiserOrt.Geometry.Length Then
-                                If Not _Progress Is Nothing Then _Progress.PerformStep()
                                 System.Windows.Forms.Application.DoEvents()
 
                                 Continue For
@@ -594,7 +591,6 @@ Public Class frmSearchIdenticalOrte
                     ' This must come before the coordinate loop, which indexes Coordinates of both
                     ' geometries up to the source's vertex count.
                     If oQuellOrt.Geometry.NumPoints <> oIdentiserOrt.Geometry.NumPoints Then
-                        If Not _Progress Is Nothing Then _Progress.PerformStep()
                         System.Windows.Forms.Application.DoEvents()
 
                         Continue For
@@ -608,14 +604,12 @@ Public Class frmSearchIdenticalOrte
                     For iPoint As Integer = 0 To oQuellOrt.Geometry.NumPoints - 1
 
                         If Math.Round(oQuellOrt.Geometry.Coordinates(iPoint).X, 4) <> Math.Round(oIdentiserOrt.Geometry.Coordinates(iPoint).X, 4) Then
-                            If Not _Progress Is Nothing Then _Progress.PerformStep()
                             System.Windows.Forms.Application.DoEvents()
 
                             GoTo NextOrt
                         End If
 
                         If Math.Round(oQuellOrt.Geometry.Coordinates(iPoint).Y, 4) <> Math.Round(oIdentiserOrt.Geometry.Coordinates(iPoint).Y, 4) Then
-                            If Not _Progress Is Nothing Then _Progress.PerformStep()
                             System.Windows.Forms.Application.DoEvents()
 
                             GoTo NextOrt
