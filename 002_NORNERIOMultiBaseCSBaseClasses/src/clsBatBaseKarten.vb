@@ -146,15 +146,21 @@ Public Class clsBatBaseKarten
     _arrStapel = strStapel.Split("|")
     If _arrStapel.Length = 0 Then Return False
 
-    AddPage()
-    For Each _Eintrag In _arrStapel
-      oBeringungen.Load_GUID_Daten(_Eintrag)
-      ' AddBeringung always returns True, so each entry leaves the queue as soon as its card is
-      ' drawn, before StopPDF writes the file. If closing then fails, those entries are already
-      ' gone. The loop walks the array read above, so removing entries while looping does not
-      ' disturb it.
-      If AddBeringung(oBeringungen, _Eintrag) Then RemoveFromStapel(_Eintrag)
-    Next
+    Try
+      AddPage()
+      For Each _Eintrag In _arrStapel
+        oBeringungen.Load_GUID_Daten(_Eintrag)
+        ' AddBeringung always returns True, so each entry leaves the queue as soon as its card is
+        ' drawn, before StopPDF writes the file. If closing then fails, those entries are already
+        ' gone. The loop walks the array read above, so removing entries while looping does not
+        ' disturb it.
+        If AddBeringung(oBeringungen, _Eintrag) Then RemoveFromStapel(_Eintrag)
+      Next
+    Catch ex As Exception
+      ' A card that fails still closes the document, so the file is not left open and locked.
+      StopPDF()
+      Throw
+    End Try
 
     Return StopPDF()
   End Function
@@ -164,9 +170,14 @@ Public Class clsBatBaseKarten
     If StartPDF() = False Then Return False
 
     ' A single card always goes to position 1 of a fresh page, and the queue is not changed.
-    AddPage()
-    oBeringungen.Load_GUID_Daten(GUID_Daten)
-    AddBeringung(oBeringungen, GUID_Daten)
+    Try
+      AddPage()
+      oBeringungen.Load_GUID_Daten(GUID_Daten)
+      AddBeringung(oBeringungen, GUID_Daten)
+    Catch ex As Exception
+      StopPDF()
+      Throw
+    End Try
 
     Return StopPDF()
   End Function

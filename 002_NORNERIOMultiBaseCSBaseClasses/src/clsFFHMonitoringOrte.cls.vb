@@ -112,9 +112,8 @@ Public Class clsFFHMonitoringOrt
             If Anz = 0 Then
                 Return ""
             Else
-                ' The maximum ID_Wertigkeit itself is the key passed to the Reproduktion
-                ' lookup, and the German text is returned.
-                Return _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Reproduktion, CStr(Anz), clsEnums.eSprache.German)
+                ' The text returned is the row whose ranking equals the highest ranking.
+                Return CStr(clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Reproduktion", "tblReproduktion", "ID_Wertigkeit=" & Anz, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), ""))
             End If
         End Get
     End Property

@@ -470,6 +470,8 @@ Public Class clsHerausgabe
     ''' </summary>
     Private Function CreateZipFile() As Boolean
 
+        Dim sFileZIP As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
+
         Try
 
             If File.Exists(_AssiHerausgabe.AusgabePfad) Then
@@ -479,7 +481,7 @@ Public Class clsHerausgabe
             ' If the old output could not be removed, nothing is written.
             If File.Exists(_AssiHerausgabe.AusgabePfad) = True Then Return False
 
-            Dim sFileZIP As ICSharpCode.SharpZipLib.Zip.ZipFile = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(_AssiHerausgabe.AusgabePfad)
+            sFileZIP = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(_AssiHerausgabe.AusgabePfad)
 
             ' Entries are collected and written only at CommitUpdate.
             sFileZIP.BeginUpdate()
@@ -547,6 +549,8 @@ Public Class clsHerausgabe
 
         Catch ex As Exception
 
+            ' A file that cannot be added still closes the archive, so its file is not left open.
+            If sFileZIP IsNot Nothing Then sFileZIP.Close()
             Return False
 
         End Try
@@ -582,7 +586,10 @@ Public Class clsHerausgabe
                 'Projektion
                 If File.Exists(_AssiHerausgabe.ShapeFile) = False Then Return False
                 oShape = FeatureSet.Open(_AssiHerausgabe.ShapeFile)
-                If oShape.FeatureType <> FeatureType.Polygon Then Return False
+                If oShape.FeatureType <> FeatureType.Polygon Then
+                    oShape.Close()
+                    Return False
+                End If
                 oCoord.FromEPSG(_AssiHerausgabe.ShapeEPSG)
 
                 For Each oFeature As Feature In oShape.Features
