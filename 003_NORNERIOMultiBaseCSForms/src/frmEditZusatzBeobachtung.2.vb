@@ -540,15 +540,13 @@ Partial Public Class frmEditZusatzBeobachtung
                 If Me._App.UserRights.AllowLockItems And Me._App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                     ' Pending edits are saved first, so they are not lost when the record is
                     ' refreshed after the lock change.
-                    Me.StoreData()
-                    Me.SetNewLockStatus(False)
+                    If Me.StoreData() Then Me.SetNewLockStatus(False)
                     Me.RefreshEnabled()
                 End If
 
             Case cMenu_Allgemein_Lock_Enable
                 If Me._App.UserRights.AllowLockItems And Me._App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
-                    Me.StoreData()
-                    Me.SetNewLockStatus(True)
+                    If Me.StoreData() Then Me.SetNewLockStatus(True)
                     Me.RefreshEnabled()
                 End If
 

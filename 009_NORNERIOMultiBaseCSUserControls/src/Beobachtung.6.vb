@@ -230,9 +230,9 @@ Partial Public Class Beobachtung
         End Select
 
         Dim check_IsFledermaus = False
-        ' Whether the species is a bat comes from txtArt's current value, not from ID_Art restored
-        ' above. A non-numeric value counts as not a bat.
-        If IsNumber(txtArt.Value) Then check_IsFledermaus = BaseClasses.clsGlobalFunctions.IsFledermaus(CInt(txtArt.Value), _App)
+        ' Whether the species is a bat comes from the record's ID_Art restored above, not from
+        ' txtArt, which still shows the previous record. A non-numeric value counts as not a bat.
+        If IsNumber(_Beobachtung.ID_Art) Then check_IsFledermaus = BaseClasses.clsGlobalFunctions.IsFledermaus(CInt(_Beobachtung.ID_Art), _App)
         If check_IsFledermaus Then
             If Optionen.NewDataPreserveFields.IsPreserveQuartiertyp Then
                 If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Quartiertyp, ID_Kategorie)) Then _Beobachtung.ID_Quartiertyp = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Quartiertyp, _Beobachtung.ID_Kategorie)

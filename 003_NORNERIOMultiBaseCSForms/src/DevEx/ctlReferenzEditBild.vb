@@ -244,15 +244,17 @@ Public Class ctlReferenzEditBild : Inherits NORNERIO.Standard.Controls.DevEx.ctl
 
       With picBild
          .Properties.SizeMode = DevExpress.XtraEditors.Controls.PictureSizeMode.Zoom
+         Dim AltesBild As Image = .Image
          .Image = Bild
 
          .Refresh()
+         AltesBild?.Dispose()
       End With
    End Sub
 
    Private Function OpenNewFile() As Boolean
-      Dim fs As New OpenFileDialog
       Dim DateiAdresse As String
+      Using fs As New OpenFileDialog
       With fs
          .Filter = "Portable Network Graphics-Dateien (*.png)|*.png|Graphics Interchange Format (*.gif)|*.gif|JPEG File Interchange Format (*.jpg)|*.jpg|Alle unterstützten Bildformate|*.png;*.gif;*.jpg"
          ' Index 4 is the combined filter, because filter indexes start at 1.
@@ -276,6 +278,7 @@ Public Class ctlReferenzEditBild : Inherits NORNERIO.Standard.Controls.DevEx.ctl
          If DateiAdresse = "" Then Return False
          _App.NetObjects.Registry.Save34uFormSetting(Application.Version.AppTitle, cRegistryName, "LastOpenImageFile", DateiAdresse)
       End With
+      End Using
 
       ' The file may have disappeared after the dialog closed.
       If Not IO.File.Exists(DateiAdresse) Then Return False
@@ -364,6 +367,7 @@ Public Class ctlReferenzEditBild : Inherits NORNERIO.Standard.Controls.DevEx.ctl
             .ShowDialog(Me)
          End With
       End Using
+      Bild.Dispose()
 
    End Sub
 #End Region

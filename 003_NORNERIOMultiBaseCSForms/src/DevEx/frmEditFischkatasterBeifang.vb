@@ -696,9 +696,9 @@ Public Class frmEditFischkatasterBeifang
 
         ' Anzahl muss gefüllt sein
         If Application.Optionen.RequiredFields.Anzahl Then
-            ' This checks the object, not the text box, so WriteDataToBeobachtung must have run
-            ' before CanStore.
-            If Not Beobachtung.AnzahlMin.HasValue Then
+            ' WriteDataToBeobachtung must have run before CanStore. The box is checked too, as an
+            ' empty box is written to the object as 0.
+            If Not Beobachtung.AnzahlMin.HasValue OrElse Not IsNumber(txtAnzahlGesamt.Value) Then
                 Errors.Add("Bitte geben Sie eine Anzahl an.")
 
                 bBack = False

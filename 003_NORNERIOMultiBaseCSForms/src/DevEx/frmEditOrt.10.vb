@@ -530,8 +530,8 @@ Partial Public Class frmEditOrt
 
             If Not MyChanges Then
                 ' This detail holds a date as text, so it is compared against the editor's
-                ' dd.MM.yyyy text. Unlike the neighbouring checks, the stored side is not trimmed.
-                If Not Ort.Details.GetWert(119) = DatumText(txtDatum).Trim Then
+                ' dd.MM.yyyy text.
+                If Not Ort.Details.GetWert(119).Trim = DatumText(txtDatum).Trim Then
                     MyChanges = True
                 End If
             End If

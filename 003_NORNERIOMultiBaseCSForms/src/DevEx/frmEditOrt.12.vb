@@ -264,6 +264,7 @@ Partial Public Class frmEditOrt
         _OrtRibbon(clsOrtRibbon.eOrtRibbon.Offiziell_Ort) = False
         If Not Me.Ort.CanEdit(Msg) Then
             clsTaskDialog.ZeigeMeldung(_App.System.MainWindow, "Bearbeitung nicht möglich", Msg, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            RefreshButtons()
             Exit Sub
         End If
 
@@ -324,9 +325,9 @@ Partial Public Class frmEditOrt
                 End With
             End Using
         Else
-            ' Declining returns at once, so no grid refresh, no LockStatusChanged event and no
-            ' cursor reset take place.
-            If clsTaskDialog.ZeigeMeldung(Me, "Änderungsschutz ausschalten?", "Möchten Sie den Änderungsschutz für diesen Ort wirklich ausschalten?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
+            ' Declining resets the cursor and the buttons and returns, so no grid refresh and no
+            ' LockStatusChanged event take place.
+            If clsTaskDialog.ZeigeMeldung(Me, "Änderungsschutz ausschalten?", "Möchten Sie den Änderungsschutz für diesen Ort wirklich ausschalten?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Cursor.Current = Cursors.Default : RefreshButtons() : Return
             _App.NetObjects.LockItems.Item_Delete(_GUID_Ort)
         End If
 

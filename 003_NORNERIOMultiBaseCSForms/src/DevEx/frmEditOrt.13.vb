@@ -92,7 +92,7 @@ Partial Public Class frmEditOrt
 
         ' Prüfung 1 : FFH-Art festgelegt?
 
-        If CInt(Wert(txtIDArtFFHBFN)) > 0 Then
+        If IsNumber(Wert(txtIDArtFFHBFN)) AndAlso CInt(Wert(txtIDArtFFHBFN)) > 0 Then
             Select Case _App.Database.DBMS
                 Case eDBMS.Access_Jet_4
                     ' The Jet query filters only NULL identifiers, so sites with an empty-string
@@ -124,7 +124,7 @@ Partial Public Class frmEditOrt
                 ZeigeMeldung(Nothing, "Keine passenden Orte vorhanden", "Es sind keine anderen Orte in der Datenbank mit der Zuordnung zu dieser FFH-Art und einer Ortskennung BfN vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
             End If
-        ElseIf CInt(Wert(txtIDLRTFFHBFN)) > 0 Then
+        ElseIf IsNumber(Wert(txtIDLRTFFHBFN)) AndAlso CInt(Wert(txtIDLRTFFHBFN)) > 0 Then
             ' Prüfung 1 : Ausgewählter Lebensraumtyp?
 
             Select Case _App.Database.DBMS
@@ -212,7 +212,7 @@ Partial Public Class frmEditOrt
 
         ' Prüfung 1 : FFH-Art festgelegt?
 
-        If CInt(Wert(txtIDArtFFHBFN)) > 0 Then
+        If IsNumber(Wert(txtIDArtFFHBFN)) AndAlso CInt(Wert(txtIDArtFFHBFN)) > 0 Then
             Select Case _App.Database.DBMS
                 Case eDBMS.Access_Jet_4
                     ' As in the replacement picker, the Jet branch excludes only NULL identifiers,
@@ -239,7 +239,7 @@ Partial Public Class frmEditOrt
                 ZeigeMeldung(Nothing, "Keine passenden Orte vorhanden", "Es sind keine anderen Orte in der Datenbank mit der Zuordnung zu dieser FFH-Art und einer Ortskennung BfN vorhanden, die mit dem Status [Auftrennung in mehrere Untersuchungsgebiete] gekennzeichnet sind.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
             End If
-        ElseIf CInt(Wert(txtIDLRTFFHBFN)) > 0 Then
+        ElseIf IsNumber(Wert(txtIDLRTFFHBFN)) AndAlso CInt(Wert(txtIDLRTFFHBFN)) > 0 Then
             ' Prüfung 1 : Ausgewählter Lebensraumtyp?
 
             Select Case _App.Database.DBMS

@@ -253,10 +253,9 @@ Private Sub cboSuchfeld_SelectedIndexChanged(sender As Object, e As EventArgs) H
         If _QueryBuilderItem IsNot Nothing Then
             If _FilterValues.ContainsKey(_QueryBuilderItem.FieldName) Then _FilterValues.Remove(_QueryBuilderItem.FieldName)
             ' The dictionary is keyed by the field caption. FieldName was taken from the caption
-            ' text when the item was built, so it finds the same entry. The item's own list object
-            ' is stored, so adding or removing values in the dialog changes the item's
-            ' SearchValues as well.
-            _FilterValues.Add(_QueryBuilderItem.FieldName, _QueryBuilderItem.SearchValues)
+            ' text when the item was built, so it finds the same entry. A copy of the item's list
+            ' is stored, so a cancelled dialog leaves the item's SearchValues unchanged.
+            _FilterValues.Add(_QueryBuilderItem.FieldName, New List(Of String)(_QueryBuilderItem.SearchValues))
         End If
         FillValues()
 

@@ -633,7 +633,7 @@ Public Class frmEditRegion
             ' Parent and type are read before GUID_Region is cleared, because clearing loads an
             ' empty unit and refills the fields. Both are then carried over to the next new unit.
             Region = GUID_Parent
-            Typ = CInt(txtRegionstyp.Value)
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(If(txtRegionstyp.Value?.ToString(), "").Trim) Then Typ = CInt(If(txtRegionstyp.Value?.ToString(), "").Trim)
             _DialogResult = System.Windows.Forms.DialogResult.OK
             GUID_Region = ""
             GUID_Parent = Region

@@ -656,8 +656,7 @@ Namespace DevEx
                 ' Pending edits are saved before the lock changes, since a locked record can no
                 ' longer be edited in this dialog. These saves remain even if the dialog is
                 ' cancelled later.
-                StoreData()
-                SetNewLockStatus(Not IsLocked)
+                If StoreData() Then SetNewLockStatus(Not IsLocked)
                 RefreshEnabled()
             End If
 
@@ -868,15 +867,13 @@ Namespace DevEx
                 Case cMenu_Allgemein_Lock_Disable
                     ' The rights are checked here and again inside SetNewLockStatus.
                     If _App.UserRights.AllowLockItems And _App.User.HasRights(eUserRights.DatenloeschbarkeitEinschraenken, "", "", "") Then
-                        StoreData()
-                        SetNewLockStatus(False)
+                        If StoreData() Then SetNewLockStatus(False)
                         RefreshEnabled()
                     End If
 
                 Case cMenu_Allgemein_Lock_Enable
                     If _App.UserRights.AllowLockItems And _App.User.HasRights(eUserRights.DatenloeschbarkeitEinschraenken, "", "", "") Then
-                        StoreData()
-                        SetNewLockStatus(True)
+                        If StoreData() Then SetNewLockStatus(True)
                         RefreshEnabled()
                     End If
 
