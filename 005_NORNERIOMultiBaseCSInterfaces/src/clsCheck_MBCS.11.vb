@@ -640,7 +640,7 @@ Partial Public Class clsCheck_MBCS
 				Value = NZ(aRows(0)("yWGS84"), "").ToString.Trim
 				If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Value) = True Then
 					yWGS84 = CDbl_DE(Value)
-					If yWGS84 < -180 Or yWGS84 > 180 Then yWGS84 = 0
+					If yWGS84 < -90 Or yWGS84 > 90 Then yWGS84 = 0
 				End If
 
 				If xWGS84 <> 0 OrElse yWGS84 <> 0 Then

@@ -200,6 +200,10 @@ Partial Public Class clsExport
                     If _Export_Table Is Nothing = True Then Return 0
                     Return _Export_Table.NumWorkDone
 
+                Case clsEnums.eExportTypes.MDB_Bundeslandvorkommen
+                    If _Export_MDB_Bundeslandvorkommen Is Nothing = True Then Return 0
+                    Return _Export_MDB_Bundeslandvorkommen.NumWorkDone
+
                 ' Both upload-file types read the single BFN monitoring shape exporter. If one of
                 ' them is changed, the other branch needs the same change.
                 ' set aside: eExportTypes declares no BFN_Monitoring_All_Uploaded_Files_As_ZIP (another version): Case clsEnums.eExportTypes.BFN_Monitoring_All_Uploaded_Files_As_ZIP
@@ -296,8 +300,8 @@ Partial Public Class clsExport
     End Property
 
     ''' <summary>
-    ''' Settings for the Bundeslandvorkommen database export. No exporter field or NumWorkDone
-    ''' branch in this file refers to this format.
+    ''' Settings for the Bundeslandvorkommen database export. No exporter field in this file
+    ''' refers to this format.
     ''' </summary>
     Public Property Properties_Export_MDB_Bundeslandvorkommen() As clsExport_MDB_Bundeslandvorkommen_Properties
         Get

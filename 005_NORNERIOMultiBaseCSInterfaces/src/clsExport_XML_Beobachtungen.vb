@@ -216,7 +216,7 @@ Friend Class clsExport_XML_Beobachtungen
                         .WriteStartElement("xml")
                         .WriteAttributeString("AppVersion", _App.Version.Version)
                         .WriteAttributeString("AppEdition", _App.Version.AppType)
-                        .WriteAttributeString("xmlns:xsi", "https://www.w3.org/2001/XMLSchema-instance")
+                        .WriteAttributeString("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance")
                         .WriteAttributeString("xsi:schemaLocation", "https://static.species-app.example/schema/XML/v1.1/schema.xsd")
                     End With
 
@@ -224,7 +224,7 @@ Friend Class clsExport_XML_Beobachtungen
 
                     With _XMLobj
                         .WriteStartElement("ogr:FeatureCollection")
-                        .WriteAttributeString("xmlns:xsi", "https://www.w3.org/2001/XMLSchema-instance")
+                        .WriteAttributeString("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance")
                         .WriteAttributeString("xmlns:ogr", "http://ogr.maptools.org/")
                         .WriteAttributeString("xmlns:gml", "http://www.opengis.net/gml")
                     End With
@@ -269,7 +269,7 @@ Friend Class clsExport_XML_Beobachtungen
                         .WriteStartElement("gpx")
                         .WriteAttributeString("xmlns", "http://www.topografix.com/GPX/1/1")
                         .WriteAttributeString("creator", "https://www.species-app.example")
-                        .WriteAttributeString("xmlns:xsi", "https://www.w3.org/2001/XMLSchema-instance")
+                        .WriteAttributeString("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance")
                         .WriteAttributeString("xsi:schemaLocation", "http://www.garmin.com/xmlschemas/GpxExtensions/v3 http://www.garmin.com/xmlschemas/GpxExtensions/v3/GpxExtensionsv3.xsd http://www.topografix.com/GPX/1/1 http://www.topografix.com/GPX/1/1/gpx.xsd")
                     End With
 

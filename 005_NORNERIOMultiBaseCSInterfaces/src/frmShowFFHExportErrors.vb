@@ -101,7 +101,7 @@ Public Class frmShowFFHExportErrors
             With Row
                 ' The site ID is appended only when it is non-empty and differs from the
                 ' upper-cased name, for example "Moor" with "DE01" gives "Moor (DE01)".
-                If Not Err.Ortsbezeichnung.Trim.ToUpper() = Err.ID_Ort_FFH_BfN AndAlso Not Err.ID_Ort_FFH_BfN.Trim = "" Then
+                If Not Err.Ortsbezeichnung.Trim.ToUpper() = Err.ID_Ort_FFH_BfN.Trim.ToUpper() AndAlso Not Err.ID_Ort_FFH_BfN.Trim = "" Then
                     .Item("Untersuchungsgebiet") = Err.Ortsbezeichnung & " (" & Err.ID_Ort_FFH_BfN.Trim.ToUpper() & ")"
                 Else
                     .Item("Untersuchungsgebiet") = Err.Ortsbezeichnung
@@ -288,7 +288,10 @@ Public Class frmShowFFHExportErrors
         ' Success is judged below only by the file existing. An old file left in place would be
         ' reported as a successful save.
         If File.Exists(sFullFilename) Then
-            File.Delete(sFullFilename)
+            Try
+                File.Delete(sFullFilename)
+            Catch ex As IOException
+            End Try
         End If
         If File.Exists(sFullFilename) Then
             MessageBox.Show("Die Excel-Datei konnte nicht gespeichert werden, da die bereits vorhandene Excel-Datei nicht gelöscht werden konnte.", _AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
