@@ -136,6 +136,30 @@ Public Class Part003PlacesEditTests
         End Try
     End Sub
 
+    ' Job: the batch edit of places (frmEditDataOrt) opened on a text field (here the number) shows the places' current
+    ' value in its text box, the box it saves from.
+    <Fact>
+    Public Sub EditDataOrt_TextField_ShowsCurrentValue()
+        Dim Main As frmMain = Nothing, Cs As String = Nothing
+        Try
+            OpenPlaces(Main, Cs, "Teich am Wald")
+            Dim G As Guid
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("UPDATE tblGeometrie SET Nummer='N7'", c) : cmd.ExecuteNonQuery() : End Using
+                Using cmd As New NpgsqlCommand("SELECT GUID_Ort FROM tblGeometrie", c) : G = CType(cmd.ExecuteScalar, Guid) : End Using
+            End Using
+            Using F As New frmEditDataOrt With {.Application = Main.Application, .Init_EditDataField = clsEnums.eEditDataFieldOrte.Nummer}
+                F.Add_GUID_Ort("{" & G.ToString & "}")
+                F.Show()
+                Call_(F, "FillFields")
+                Assert.Equal("N7", CType(F.Controls.Find("txtWertText", True)(0), NORNERIO.Standard.Controls.Eingabe).Value)
+            End Using
+        Finally
+            Main?.Close() : Main?.Dispose()
+        End Try
+    End Sub
+
     ' Job: a template created with frmCreateTemplate from a georeferenced image is listed by the map export wizard.
     <Fact>
     Public Sub CreateTemplate_IsListedByMapExport()

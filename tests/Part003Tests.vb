@@ -270,6 +270,24 @@ Public Class Part003Tests
         End Try
     End Sub
 
+    ' Job: the plain INI editor, given its application once more after it was made, lists each saved connection
+    ' once (it listed, and so saved, each one twice).
+    <Fact>
+    Public Sub EditIniFile_ApplicationAssignedAgain_ListsEachConnectionOnce()
+        Dim App As New clsApplication
+        Dim IniFile = App.Version.INIFile_Folder_CommonDocuments & "MultiBaseCS.ini"
+        Dim Saved As String = If(IO.File.Exists(IniFile), IO.File.ReadAllText(IniFile), Nothing)
+        Try
+            IO.File.WriteAllText(IniFile, "[ConnectionStrings]" & vbCrLf & "1=Erste|Provider=NPGSQL;Host=127.0.0.1;Database=mbcs_a" & vbCrLf & "2=Zweite|Provider=NPGSQL;Host=127.0.0.1;Database=mbcs_b" & vbCrLf)
+            Using frm As New NORNERIO.MultiBaseCS.Forms.frmEditIniFile(App)
+                frm.Application = App
+                Assert.Equal(2, CType(Field(frm, "lstDataBase"), ComponentFactory.Krypton.Toolkit.KryptonListBox).Items.Count)
+            End Using
+        Finally
+            If Saved Is Nothing Then IO.File.Delete(IniFile) Else IO.File.WriteAllText(IniFile, Saved)
+        End Try
+    End Sub
+
     ' Job: user management: frmEditUser refuses two different passwords, then creates the user, who can log in.
     <Fact>
     Public Sub EditUser_NewUser_IsStoredAndCanLogIn()

@@ -53,4 +53,36 @@ Public Class Part004Tests
         Assert.Contains("Hasenwiese", Text.ToString)
         Assert.Contains("Kammmolch", Text.ToString)
     End Sub
+
+    ' Job: two FFH species sharing German name and FFH value, with records in interleaved years, are listed once each.
+    <Fact>
+    Public Sub FFHReport_SpeciesSharingGermanName_AreListedOnceEach()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Ort = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Hasenwiese', 0, 0, 0, 1); " &
+                                           "INSERT INTO tblArten (GUID_Art, ID_Art, Art_Deutsch, Art_Wissenschaftlich, FFH) VALUES (@a1, 4711, 'Kammmolch', 'Triturus cristatus', 'II, IV'), (@a2, 4712, 'Kammmolch', 'Triturus carnifex', 'II, IV'); " &
+                                           "INSERT INTO tblDaten (GUID_Daten, ID_Daten, GUID_Ort, ID_Art, Jahr, Monat, Datum) VALUES (@d1, 1, @o, 4711, 2018, 5, '2018-05-12'), (@d2, 2, @o, 4712, 2019, 5, '2019-05-12'), (@d3, 3, @o, 4711, 2020, 5, '2020-05-12')", c)
+                cmd.Parameters.AddWithValue("o", Ort) : cmd.Parameters.AddWithValue("a1", Guid.NewGuid) : cmd.Parameters.AddWithValue("a2", Guid.NewGuid)
+                cmd.Parameters.AddWithValue("d1", Guid.NewGuid) : cmd.Parameters.AddWithValue("d2", Guid.NewGuid) : cmd.Parameters.AddWithValue("d3", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "ffh_" & Guid.NewGuid.ToString("N") & ".pdf")
+        Dim Report As New clsFFHPDFExport With {.Application = App, .GUID_Ort = Ort.ToString, .Jahr = 2020, .PDFFileName = FileName,
+            .IsExportOrtsImages = False, .IsExportBeobachtungen = clsFFHPDFExport.eExportBeobachtungen.Uebersicht, .IsExportBewertungen = clsFFHPDFExport.eExportBewertungen.KeinExport}
+        Assert.True(Report.SavePDFFile())
+        Dim Content As New Text.StringBuilder
+        Dim Reader As New iTextSharp.text.pdf.PdfReader(FileName)
+        For p = 1 To Reader.NumberOfPages
+            Content.Append(System.Text.Encoding.GetEncoding(1252).GetString(Reader.GetPageContent(p)))
+        Next
+        Reader.Close()
+        IO.File.Delete(FileName)
+        ' The overview has one row per species entry; split rows would list Triturus cristatus twice.
+        Assert.Equal(1, System.Text.RegularExpressions.Regex.Matches(Content.ToString, "Triturus cristatus").Count)
+        Assert.Equal(1, System.Text.RegularExpressions.Regex.Matches(Content.ToString, "Triturus carnifex").Count)
+    End Sub
 End Class

@@ -63,6 +63,30 @@ Public Class Part005BatBaseExportTests
         Assert.Contains(Lines, Function(l) l.Contains("H12345"))
     End Sub
 
+    ' A ringing whose stored coordinates are empty (no xWGS84/yWGS84) is still written to the BatBase CSV file.
+    <Fact>
+    Public Sub CsvBatBaseExport_RingingWithoutCoordinates_IsWrittenToFile()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.CSV_BatBase, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
+        AddRinging(App, Cs, Exp)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("UPDATE tblDaten SET xWGS84=NULL, yWGS84=NULL", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        With Exp.Properties_Export_CSV_BatBase
+            .StartJahr = 2020 : .EndJahr = 2025
+            .ModusCSVAusgabe = clsEnums.eBatBaseModusCSVAusgabe.Datenausgabe
+            .ModusZeitraumWinterquartier = clsEnums.eBatBaseZeitraumModusWinterquartier.Starre_Daten
+        End With
+        Exp.FileName = IO.Path.Combine(IO.Path.GetTempPath(), "batbase_" & Guid.NewGuid.ToString("N") & ".csv")
+        Dim sError As String = ""
+        Assert.True(Exp.StartExport(sError), sError)
+        Dim Lines = IO.File.ReadAllLines(Exp.FileName).Where(Function(l) Not l.StartsWith("#")).ToList
+        IO.File.Delete(Exp.FileName)
+        Assert.Contains(Lines, Function(l) l.Contains("H12345"))
+    End Sub
+
     ' Job: menu Export > BatBase Shape: the settings the shape wizard hands to clsExport (single places) write a
     ' point shapefile whose feature carries the ringing's ring number at the ringing place.
     <Fact>

@@ -65,6 +65,30 @@ Public Class Part005CheckTests
         End Try
     End Sub
 
+    ' Job: the data check reports the observation whose latitude (yWGS84) lies beyond 90 degrees, and not the one
+    ' without coordinates.
+    <Fact>
+    Public Sub CheckDatabase_ReportsObservationWithLatitudeBeyond90()
+        Dim Args As Object() = {""}
+        Dim Main = CType(Navigation("Start", Args), frmMain)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Dim Saved = CType(Navigation("SaveObservations", {Main, Args(0), 2}), List(Of String))
+            Execute(CStr(Args(0)), "UPDATE tblDaten SET yWGS84=95 WHERE GUID_Daten=@g", Saved(1))
+
+            Dim Page = RunCheck(Main)
+            Dim Keys = Page.ErrorsTable.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("ErrorFieldName")) = "yWGS84").Select(Function(r) CStr(r("KeyValue")).ToLower).ToList
+            Assert.Contains(Saved(1).ToLower, Keys)
+            Assert.DoesNotContain(Saved(0).ToLower, Keys)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
     ' Job: the check report (Prüfbericht, clsCheck_DataPDF) of the Auswertung page opens in the PDF viewer.
     <Fact>
     Public Sub CheckReport_OpensInPdfViewer()

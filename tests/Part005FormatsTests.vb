@@ -146,4 +146,62 @@ Public Class Part005FormatsTests
         IO.Directory.Delete(Dir, True)
     End Sub
 
+    ' Job: menu Export > Excel-Datei as .ods: the value of a field whose column header differs from its field name
+    ' (Art_Deutsch under "Artbezeichnung_deutsch") is written under that header.
+    <Fact>
+    Public Sub OdsExport_FieldWithCaption_ValueUnderItsHeader()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = App, .Type = clsEnums.eExportTypes.Excel_Beobachtungen, .ShowProgress = False, .EPSG = 4326, .IsShowExportResultMsgBox = False}
+        AddObservations(App, Exp)
+        Dim List As New clsShapeFieldList(App) With {.FieldListType = clsShapeFieldList.eFieldListType.Excel, .UseForAllGUIDs = True}
+        List.Init()
+        Exp.Properties_Export_Excel_Beobachtungen.ShapeFieldList = List
+        Exp.FileName = IO.Path.Combine(IO.Path.GetTempPath(), "beob_" & Guid.NewGuid.ToString("N") & ".ods")
+        Dim sError As String = ""
+        Assert.True(Exp.StartExport(sError), sError)
+        Dim Header As String = ""
+        For i = 0 To List.Count - 1 : If List.Item(i).FieldName = "Art_Deutsch" Then Header = List.Item(i).ExcelFieldName
+        Next
+        Assert.NotEqual("Art_Deutsch", Header)
+        Dim Ods As New NORNERIO.Standard.Controls.clsODS
+        Dim Sheet = Ods.ODSToDataTable(Exp.FileName, "Beobachtungen")
+        IO.File.Delete(Exp.FileName)
+        Assert.Equal(2, Sheet.Rows.Count)
+        For Each r As DataRow In Sheet.Rows
+            Assert.Equal("Amsel", r(Header).ToString)
+        Next
+    End Sub
+
+    ' Job: menu Export > Darwin Core: a place name with a lone line feed stays on its record's line of
+    ' occurrence.txt (header plus one record).
+    <Fact>
+    Public Sub DarwinCoreExport_PlaceNameWithLineFeed_StaysOneRecord()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1)}
+        Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("UPDATE tblDaten SET xWGS84 = 13.4, yWGS84 = 52.5, Ortsbezeichnung = @o", c)
+                cmd.Parameters.AddWithValue("o", "Am" & vbLf & "Teich") : cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim Dir = IO.Path.Combine(IO.Path.GetTempPath(), "dwclf_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Dir)
+        Dim Export As New NORNERIO.MultiBaseCS.Interfaces.clsExport_DarwinCore(App) With {.FileName = IO.Path.Combine(Dir, "dwc.zip"), .ShowProgress = False, .Properties = New NORNERIO.MultiBaseCS.Interfaces.clsExport_DarwinCore_Properties With {.MetaData_Titel = "Test", .MetaData_Nachname = "Muster"}}
+        Export.Observations.Add(B.GUID_Daten)
+        Assert.True(Export.StartExport() AndAlso Export.DoExport())
+        Dim Occurrence As String
+        Using Zip = IO.Compression.ZipFile.OpenRead(Export.FileName)
+            Using r As New IO.StreamReader(Zip.GetEntry("occurrence.txt").Open())
+                Occurrence = r.ReadToEnd()
+            End Using
+        End Using
+        IO.Directory.Delete(Dir, True)
+        Dim Lines = Occurrence.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal(2, Lines.Length)
+        Assert.Contains(vbTab & "AmTeich" & vbTab, Lines(1))
+    End Sub
+
 End Class

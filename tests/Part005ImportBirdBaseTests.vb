@@ -178,4 +178,32 @@ Public Class Part005ImportBirdBaseTests
             End Sub)
     End Sub
 
+    ' Rule: an iCORA row whose metal ring column holds a ring gets past the metal ring check (this one then stops at
+    ' its too coarse coordinate), while a row marked "no metal" is skipped for having no metal ring.
+    <Fact>
+    Public Sub ConvertICoraRow_MetalRingGiven_IsNotSkippedAsMissing()
+        Run(Sub(Cs, App, Main, Basis)
+                Dim Converter As New P005.clsConverter_BirdBase(Main.Application)
+                Dim Table As New DataTable
+                For Each c In {"crar_id", "Metallring_R", "Genauigkeit_Koordinaten"} : Table.Columns.Add(c) : Next
+                Assert.Null(Converter.DataRowItemToBeobachtung(Table.Rows.Add("1", "AB 12345", "5"), P005.clsEnums.eTypeBirdBaseSDF.ICora_CSV, False, 1))
+                Assert.Equal("Die Koordinate ist zu ungenau. Die Beobachtung wird übersprungen.", Assert.Single(Converter.LastErrors).Message)
+                Assert.Null(Converter.DataRowItemToBeobachtung(Table.Rows.Add("2", "no metal", "5"), P005.clsEnums.eTypeBirdBaseSDF.ICora_CSV, False, 2))
+                Assert.Equal("Kein Metallring vorhanden. Die Beobachtung wird übersprungen.", Assert.Single(Converter.LastErrors).Message)
+            End Sub)
+    End Sub
+
+    ' Rule: the reference number that names a resighting row of the small gulls' list ends with the row's report
+    ' number (here in the error for the missing centre).
+    <Fact>
+    Public Sub ConvertLarusKleinRow_ReportNumber_EndsReferenceNumber()
+        Run(Sub(Cs, App, Main, Basis)
+                Dim Converter As New P005.clsConverter_BirdBase(Main.Application) With {.ID_Fundtyp = clsEnums.eFundTyp.Wiederfund}
+                Dim Table As New DataTable
+                For Each c In {"Ringnummer", "Zentrale", "Wiederfund_Nachweisnummer"} : Table.Columns.Add(c) : Next
+                Assert.Null(Converter.DataRowItemToBeobachtung(Table.Rows.Add("123456", "", "17"), P005.clsEnums.eTypeBirdBaseSDF.Larus_Klein_Wiederfunde_CSV, False, 1))
+                Assert.Equal("ID: W||123456|17", Assert.Single(Converter.LastErrors).ReferenzNummer)
+            End Sub)
+    End Sub
+
 End Class

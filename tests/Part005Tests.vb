@@ -56,6 +56,24 @@ Public Class Part005Tests
         Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eExportState.NoWork, Export.WorkState)
     End Sub
 
+    ' Job: the KBS criteria of the species go to a CSV file with the criterion name in one column only.
+    <Fact>
+    Public Sub KBSExport_Species_WritesCriterionNameOnce()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, BfN_Code) VALUES " &
+                    "(3001, '" & Guid.NewGuid.ToString & "', '3.0.0.3001', 'Lutra lutra', 'Fischotter', 3, '1355')")
+        Execute(Cs, "INSERT INTO tblFFHKBS (ID_KBS, ID_Art, ID_KBSGruppe, Kriterium, ID_Projekt, ID_Mapping, JahrBis) VALUES (1, 3001, 1, 'Anzahl Reviere', 1, 4711, NULL)")
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "kbs_" & Guid.NewGuid.ToString("N") & ".csv")
+        Dim Export As New clsExport_CSV_KBS(App) With {.FileName = FileName, .IsExportArten = True}
+        Assert.True(Export.StartExport())
+        Assert.True(Export.DoExport())
+        Dim Lines = IO.File.ReadAllLines(FileName)
+        IO.File.Delete(FileName)
+        Assert.Single(Lines(0).ToLower.Split(","c), Function(f) f.Trim(""""c).StartsWith("rbpa_param_name"))
+        Assert.Contains(Lines, Function(l) l.Contains("""Anzahl Reviere"""))
+    End Sub
+
     ' Job: the Werbeo import checks its login data before any request; without an e-mail address it stops with Cancel and logs why.
     <Fact>
     Public Sub WerbeoImport_WithoutEMail_CancelsAndLogsError()

@@ -212,6 +212,22 @@ Public Class Part009AreasTests
         Assert.Equal("Landkreis Neu", New clsRegion(App, Region.ToString).Region)
     End Sub
 
+    ' Job: "save and new" in the spatial unit dialog with the type box left empty stores the unit and goes on to a new one.
+    <Fact>
+    Public Sub EditRegion_SaveAndNewWithoutType_StoresUnit()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Region = Guid.NewGuid
+        App.NetObjects.Access.Execute(App.Database.OLEDBConnection, "INSERT INTO tblRegionen (GUID_Region, ID_Region, GUID_Parent, Region, Flag_Group, Flag_Valid, Flag_Deleted, Flag_Visible, ID_Regiontyp, ID_Owner) VALUES ('" & Region.ToString & "', 1, 'E4C99D0E-4CFE-4AB8-A7C5-9D17F0A01685', 'Landkreis Alt', 0, 1, 0, 1, 5, 0)", App.Database.CommandTimeOut, App.Database.OLEDBTransaction)
+        Using F As New NORNERIO.MultiBaseCS.Forms.frmEditRegion(App, Region.ToString)
+            F.Show()
+            CType(F.Controls.Find("txtRegion", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "Landkreis Neu"
+            CType(F.Controls.Find("txtRegionstyp", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = ""
+            GetType(NORNERIO.MultiBaseCS.Forms.frmEditRegion).GetMethod("FormFooter_ApplyButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Nothing)
+        End Using
+        Assert.Equal("Landkreis Neu", New clsRegion(App, Region.ToString).Region)
+    End Sub
+
     ''' <summary>Starts the main program on a new PostgreSQL database the way Part003Tests does (admin ini, no dialogs).</summary>
     Private Shared Function StartMain() As NORNERIO.MultiBaseCS.Forms.frmMain
         Dim Cs As String = Nothing
