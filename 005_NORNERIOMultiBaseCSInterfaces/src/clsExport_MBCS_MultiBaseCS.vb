@@ -125,8 +125,10 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                 _CE_Target_ResultSet?.Dispose()                         'immer löschen, wegen Zuordnung.
                 Me._CE_Target_ResultSet = Nothing                       'Löschen
             End If
+            _CE_Target_Command?.Dispose()
+            _CE_Target_Command = CE_Cnn_Target.CreateCommand
 
-            With CE_Cnn_Target.CreateCommand
+            With _CE_Target_Command
                 ' With TableDirect the command text is the bare table name, not a SQL
                 ' statement, and the Updatable result set lets rows be inserted straight into
                 ' that table.
@@ -385,6 +387,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
     Private _App As BaseClasses.clsApplication
     Private _CE_Cnn_Target As SqlServerCe.SqlCeConnection = Nothing
     Private _CE_Target_ResultSet As SqlServerCe.SqlCeResultSet = Nothing
+    Private _CE_Target_Command As SqlServerCe.SqlCeCommand = Nothing
     Private _XMLDatasets As BaseClasses.clsDataBaseDataset
     Private _MaxID_Table As New Dictionary(Of String, Integer)
     Private _Properties As clsExport_MBCS_MultiBaseCS_Properties = Nothing
@@ -443,6 +446,12 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
     End Sub
     Private Sub ClearResultSets()
+        _CE_Target_ResultSet?.Close()
+        _CE_Target_ResultSet?.Dispose()
+        _CE_Target_ResultSet = Nothing
+        _CE_Target_Command?.Dispose()
+        _CE_Target_Command = Nothing
+
         ' The connection is set to Nothing so the next CE_Cnn_Target read opens a new one from
         ' the current DataBaseFileName.
         _CE_Cnn_Target?.Close()
