@@ -119,9 +119,11 @@ Friend Class clsExport_MBFiles
             Dim GUIDsZeit As clsGUIDCollection
             Dim GUIDsJournal As clsGUIDCollection
 
-            ' Only starts from NoWork; a running export or pending cancel makes this return
-            ' False.
-            If _WorkState <> clsEnums.eExportState.NoWork Then Return False
+            ' A running export makes this return False; a pending cancel from an earlier start
+            ' is dropped.
+            If _WorkState = clsEnums.eExportState.InProgress Then Return False
+
+            _WorkState = clsEnums.eExportState.NoWork
 
             _NumToWork = 0
             _NumWorkDone = 0
@@ -266,6 +268,17 @@ Friend Class clsExport_MBFiles
 
         Try
 
+            If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+
+                ' The progress window was already closed by the cancel.
+                _Progress = Nothing
+                _WorkState = clsEnums.eExportState.NoWork
+                RaiseEvent WorkCanceled()
+
+                Return False
+
+            End If
+
             _WorkState = clsEnums.eExportState.InProgress
 
             If _Progress Is Nothing = False Then
@@ -300,6 +313,11 @@ Friend Class clsExport_MBFiles
             Return True
 
         Catch ex As Exception
+            If _WorkState = clsEnums.eExportState.InProgress Then
+                StopExport(True)
+                _WorkState = clsEnums.eExportState.NoWork
+                RaiseEvent WorkCanceled()
+            End If
             Return False
         End Try
 
