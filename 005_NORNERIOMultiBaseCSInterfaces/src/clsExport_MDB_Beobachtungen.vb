@@ -360,7 +360,11 @@ Friend Class clsExport_MDB_Beobachtungen
 
 		ds = oBeobachtungen.Dataset
 
-		If ds Is Nothing Then Return False
+		If ds Is Nothing Then
+			StopExport(True)
+			Me.WorkState = clsEnums.eExportState.NoWork
+			Return False
+		End If
 
 		'Prepare Raster for export
 		Application.NetObjects.Functions.CheckDatasetRasters(ds, _Check_TK25, _Check_LAEA, _Check_LAEA1)
@@ -1007,6 +1011,7 @@ Friend Class clsExport_MDB_Beobachtungen
 		For i As Integer = 0 To Me.Observations.Count - 1
 			'If the Process was canceled return on this Place
 			If Me.WorkState = clsEnums.eExportState.CancelQuestioned Then
+				StopExport(True)
 				Me.WorkState = clsEnums.eExportState.NoWork
 				RaiseEvent WorkCanceled()
 				Return False
