@@ -164,6 +164,7 @@ Public Class clsExport_MDB_Bundeslandvorkommen
                 System.Windows.Forms.Application.DoEvents()
             End If
 
+            StopExport(False)
             MessageBox.Show("Die Exportdatei konnte nicht erstellt werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
 
@@ -181,7 +182,11 @@ Public Class clsExport_MDB_Bundeslandvorkommen
         ' An existing file is replaced. If it could not be deleted, the second check fails the
         ' export instead of writing into old data.
         If System.IO.File.Exists(_FileName) Then
-            System.IO.File.Delete(_FileName)
+            Try
+                System.IO.File.Delete(_FileName)
+            Catch ex As System.IO.IOException
+            Catch ex As UnauthorizedAccessException
+            End Try
         End If
         If System.IO.File.Exists(_FileName) Then
             Return False
