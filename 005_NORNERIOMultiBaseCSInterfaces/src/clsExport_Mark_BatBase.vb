@@ -167,6 +167,7 @@ Friend Class clsExport_Mark_BatBase
             If _NumToWork = 0 Then
                 _Progress?.PerformStep()
                 System.Windows.Forms.Application.DoEvents()
+                StopExport()
                 MessageBox.Show("Es sind keine Daten zum Exportieren vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
             End If
@@ -309,7 +310,7 @@ Friend Class clsExport_Mark_BatBase
 
         If Properties.UseHalbjahre = True Then
             _Writer.WriteLine("/*Mark (Beginn: " & CStr(Properties.StartJahr) & ", Ende: " & CStr(Properties.EndJahr) & ", Ausgabe in Halbjahren)  {2.0//" & Now.ToString("dd.MM.yyyy") & "//" & _App.User.UserName & "}  */")
-            _Writer.WriteLine("/* Ringnummer Alter   Jahre   AltersgruppeAD AltersgruppeJU */")
+            _Writer.WriteLine("/* Ringnummer Alter Geschlecht   Jahre   AltersgruppeAD AltersgruppeJU */")
         Else
             _Writer.WriteLine("/*Mark (Beginn: " & CStr(Properties.StartJahr) & ", Ende: " & CStr(Properties.EndJahr) & ", Ausgabe in Volljahren)  {2.0//" & Now.ToString("dd.MM.yyyy") & "//" & _App.User.UserName & "}  */")
             _Writer.WriteLine("/* Ringnummer Alter Geschlecht   Jahre   AltersgruppeAD AltersgruppeJU */")
