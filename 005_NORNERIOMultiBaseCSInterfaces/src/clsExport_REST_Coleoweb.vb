@@ -421,6 +421,8 @@ Friend Class clsExport_REST_Coleoweb
 
                     ' Wurde während des Exports der Abbruch verlangt? 
                     If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+                        ' Marks the records of the batches already sent; this batch is not sent.
+                        _App.NetObjects.Functions.AddGUIDsDatenToExport(_App, ExportGUIDs.GetRange(0, ExportGUIDs.Count - Observations.Count), _GUID_Export)
                         StopExport()
                         _WorkState = clsEnums.eExportState.NoWork
                         RaiseEvent WorkCanceled()
@@ -443,6 +445,8 @@ Friend Class clsExport_REST_Coleoweb
 
                 ' Wurde während des Exports der Abbruch verlangt? 
                 If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+                    ' Marks the records of the batches already sent with the export key.
+                    _App.NetObjects.Functions.AddGUIDsDatenToExport(_App, ExportGUIDs, _GUID_Export)
                     StopExport()
                     _WorkState = clsEnums.eExportState.NoWork
                     RaiseEvent WorkCanceled()
@@ -466,6 +470,8 @@ Friend Class clsExport_REST_Coleoweb
 
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cRegistryName, "clsExport_REST_Coleoweb", "DoExport", 0, 0, "", False)
+            StopExport()
+            _WorkState = clsEnums.eExportState.NoWork
             Return False
         End Try
 
