@@ -233,6 +233,7 @@ Public Class clsExport_REST_InSax
 
         Try
             _WorkState = clsEnums.eExportState.InProgress
+            _DataTable_Export = Nothing
 
             ' GUID_Daten
             For Each GUIDs_Where As String In _Observations.Querys
@@ -246,7 +247,7 @@ Public Class clsExport_REST_InSax
                 SQL.Append("tblDaten.Hoehe, tblDaten.ID_Toleranz, tblDaten.Anzahl_Min, tblDaten.Anzahl_Max, ")
                 SQL.Append("tblDaten.ID_GenauigkeitAnzahl, tblDaten.AnzahlMaennl, tblDaten.AnzahlWeibl, tblDaten.ID_Einheit, ")
                 SQL.Append("tblDaten.ID_Nachweistyp, tblDaten.ID_Verhalten, tblDaten.ID_Qualitaet, tblDaten.Geprueft_Info, tblDaten.Datum_GeprueftAm,  ")
-                SQL.Append("tblDaten.GUID_GeprueftVon, tblDaten.ID_Reproduktion, tblDaten.Bemerkung, ")
+                SQL.Append("tblDaten.GUID_GeprueftVon, tblDaten.ID_Reproduktion, tblDaten.Bemerkung, tblDaten.ID_Art_Negativnachweis, ")
                 SQL.Append("tblDatenZusatz.WeitereBeobachter AS WeitereBeobachter, ")
                 SQL.Append("tblBeobachter.Beobachter AS Beobachter, ")
                 SQL.Append("tblBestimmer.Beobachter AS Bestimmer, ")
@@ -420,16 +421,22 @@ Public Class clsExport_REST_InSax
                 System.Windows.Forms.Application.DoEvents()
             End If
 
-            ' This runs before the upload, so the accepted records are registered under
-            ' GUID_Export even when UploadData later returns Nothing.
-            _App.NetObjects.Functions.AddGUIDsDatenToExport(_App, GUIDs_Daten, _GUID_Export)
             DisposeDataset(DS)
+
+            If _DataTable_Export Is Nothing Then
+                _NumWorkDone = 0
+                _WorkState = clsEnums.eExportState.NoWork
+                RaiseEvent WorkDone()
+                Return True
+            End If
 
             RaiseEvent ShowWaitBar("Die Daten werden zum Portal hochgeladen und geprüft.")
             ' From here on NumWorkDone counts only the rows actually sent, not the rows checked.
             ' Rejected rows were counted during the loop but never added to the table.
             _NumWorkDone = _DataTable_Export.Rows.Count
 
+            ' ID_Art_Negativnachweis is read only for negative records above and is not uploaded.
+            _DataTable_Export.Columns.Remove("ID_Art_Negativnachweis")
             ' This uses the field and not the REST property. It relies on StartExport having
             ' created the client through CheckLoginData, so StartExport must succeed before
             ' DoExport is called.
@@ -437,9 +444,14 @@ Public Class clsExport_REST_InSax
 
             If DT Is Nothing Then
                 RaiseEvent CloseWaitBar()
+                _WorkState = clsEnums.eExportState.NoWork
                 Application.ShowMsgBox_Error("Der Export zum Portal " & Properties.PortalName & " war nicht erfolgreich.")
                 Return False
             End If
+
+            ' This runs after the upload, so the accepted records are registered under
+            ' GUID_Export only when UploadData returned a result.
+            _App.NetObjects.Functions.AddGUIDsDatenToExport(_App, GUIDs_Daten, _GUID_Export)
 
             ' One result row can set several error flags. Each flag adds its own log entry, but
             ' the row adds only one to NumWorkError. Null flags count as no error.
@@ -480,6 +492,9 @@ Public Class clsExport_REST_InSax
 
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cRegistryName, "clsExport_REST_InSax", "DoExport", 0, 0, "", False)
+            StopExport()
+            RaiseEvent CloseWaitBar()
+            _WorkState = clsEnums.eExportState.NoWork
             Return False
         End Try
 
