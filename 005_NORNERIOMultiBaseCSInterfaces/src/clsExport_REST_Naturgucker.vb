@@ -337,6 +337,8 @@ Friend Class clsExport_REST_Naturgucker
                   ' A cancel noticed here returns before this chunk is sent. The rows queued from
                   ' it are dropped.
                   If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+                     ' Marks the records of the chunks already sent.
+                     _App.NetObjects.Functions.AddGUIDsDatenToExport(_App, Daten_CurrentPart.GetRange(0, Daten_CurrentPart.Count - REST_Beobachtungen.Count), _GUID_Export)
                      StopExport()
                      _WorkState = clsEnums.eExportState.NoWork
                      RaiseEvent WorkCanceled()
@@ -360,9 +362,9 @@ Friend Class clsExport_REST_Naturgucker
             ' Cleared so the next chunk does not send these records again.
             REST_Beobachtungen.Clear()
 
-            ' A cancel after a send returns before the marking step, so records from chunks
-            ' already sent stay unmarked.
+            ' A cancel after a send marks the records of the chunks already sent, then returns.
             If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+               _App.NetObjects.Functions.AddGUIDsDatenToExport(_App, Daten_CurrentPart, _GUID_Export)
                StopExport()
                _WorkState = clsEnums.eExportState.NoWork
                RaiseEvent WorkCanceled()
@@ -384,6 +386,9 @@ Friend Class clsExport_REST_Naturgucker
 
       Catch ex As Exception
          _App.AddErrorLog(ex.Message, cRegistryName, "clsExport_REST_Naturgucker", "DoExport", 0, 0, "", False)
+
+         StopExport()
+         _WorkState = clsEnums.eExportState.NoWork
 
          Return False
       End Try
