@@ -470,9 +470,11 @@ Friend Class clsExport_REST_Ornitho
               'Wird nicht mit geschlechtsbezogenen Zahlen gearbeitet
               If NZ(oRow.Item("AnzahlMaennl"), 0) > 0 Then
                 REST_Beobachtung.Details_Add(CInt(NZ(oRow.Item("AnzahlMaennl"), 0)), "M", sAge)
-              ElseIf NZ(oRow.Item("AnzahlWeibl"), 0) > 0 Then
+              End If
+              If NZ(oRow.Item("AnzahlWeibl"), 0) > 0 Then
                 REST_Beobachtung.Details_Add(CInt(NZ(oRow.Item("AnzahlWeibl"), 0)), "F", sAge)
-              Else
+              End If
+              If Not NZ(oRow.Item("AnzahlMaennl"), 0) > 0 AndAlso Not NZ(oRow.Item("AnzahlWeibl"), 0) > 0 Then
                 REST_Beobachtung.Details_Add(CInt(NZ(oRow.Item("Anzahl_Min"), 0)), "U", sAge)
               End If
             Else
