@@ -389,6 +389,7 @@ Public Class clsExport_REST_Werbeo
                 _Sample = New clsREST_Werbeo_Sample
 
                 For Each _Query In _GuidsGroups.Querys
+                    If _Sample Is Nothing Then _Sample = New clsREST_Werbeo_Sample
                     ' Data to export
                     _sSQL.Clear()
                     _sSQL.Append(_SQL)
@@ -456,7 +457,7 @@ Public Class clsExport_REST_Werbeo
                                 ' items, a generic error is added so the failure does not pass
                                 ' silently.
                                 If _NumExported = 0 AndAlso _ExportLogItems.Count = 0 Then
-                                    _ExportErrors.Add(New clsLogItem(FormatGUID_Std(NZ(_Row.Item("GUID_Daten"), "").ToString()), "", "", "Beobachtung konnte nicht exportiert werden.", 0, True))
+                                    _ExportErrors.Add(New clsLogItem(FormatGUID_Std(_GUID_Exports(_GUID_Exports.Count - 2)), "", "", "Beobachtung konnte nicht exportiert werden.", 0, True))
                                 End If
 
                                 For Each _ExportLogItem In _ExportLogItems
@@ -503,7 +504,7 @@ Public Class clsExport_REST_Werbeo
 
 
                     ' Set data from last Sample
-                    If _Beobachtung IsNot Nothing AndAlso _Sample IsNot Nothing Then
+                    If _Sample IsNot Nothing Then
                         ' After the last row of a batch the open sample is still unsent; it is
                         ' sent here.
                         If GUID_Empty(_Sample.guid) = False Then
@@ -515,7 +516,7 @@ Public Class clsExport_REST_Werbeo
 
 
                             If _NumExported = 0 AndAlso _ExportLogItems.Count = 0 Then
-                                _ExportErrors.Add(New clsLogItem(FormatGUID_Std(_Beobachtung.guid), "", "", "Beobachtung konnte nicht exportiert werden.", 0, True))
+                                _ExportErrors.Add(New clsLogItem(FormatGUID_Std(_GUID_Exports(_GUID_Exports.Count - 1)), "", "", "Beobachtung konnte nicht exportiert werden.", 0, True))
                             End If
 
                             For Each _ExportLogItem In _ExportLogItems
