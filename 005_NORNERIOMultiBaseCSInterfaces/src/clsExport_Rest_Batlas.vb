@@ -346,7 +346,7 @@ Public Class clsExport_REST_Batlas
       SQL.Append("SELECT tblDaten.GUID_Daten AS GUID_Daten, tblDaten.GUID_Ort AS GUID_Ort, tblDaten.Datum AS Datum, tblDaten.ID_Art AS ID_Art, ")
       SQL.Append("tblDaten.Anzahl_Min AS Anzahl_Min, tblDaten.ID_Habitat AS ID_Habitat, tblDaten.ID_Quartiertyp AS ID_Quartiertyp, tblDaten.Ringnummer AS Ringnummer, ")
       SQL.Append("tblDaten.LenUnterarm AS LenUnterarm, tblDaten.Len5Finger AS Len5Finger, tblDaten.LenDaumen AS LenDaumen, tblDaten.Masse AS Masse, ")
-      SQL.Append("tblDatenZusatz.ID_Geschlecht AS ID_Geschlecht, tblDaten.ID_AddIn AS ID_AddIn, tblDaten.Ringnummer AS Ringnummer, ")
+      SQL.Append("tblDatenZusatz.ID_Geschlecht AS ID_Geschlecht, tblDaten.ID_AddIn AS ID_AddIn, ")
       SQL.Append("tblArten.Art_Wissenschaftlich AS Art_Wissenschaftlich, tblArten.ID_Gruppe AS ID_Gruppe, ")
       SQL.Append("tblGeometrie.xWGS84 AS xWGS84, tblGeometrie.yWGS84 AS yWGS84, tblGeometrie.MTB AS MTB, tblGeometrie.Ortsbezeichnung AS Ortsbezeichnung ")
       SQL.Append("FROM tblDaten ")
@@ -479,6 +479,8 @@ Public Class clsExport_REST_Batlas
                                                                          _App.Database.OLEDBTransaction,
                                                                          False,
                                                                          0)
+
+    If DS_Data Is Nothing OrElse DS_DeletedRecords Is Nothing Then Exit Sub
 
     If ShowProgress Then
 
