@@ -118,7 +118,7 @@ Friend Class clsExport_SAMSON
             .WriteStartDocument()
 
             .WriteStartElement("data")
-            .WriteAttributeString("xmlns:xsi", "https://www.w3.org/2001/XMLSchema-instance")
+            .WriteAttributeString("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance")
             .WriteAttributeString("xsi:schemaLocation", "https://static.example/Samson/XML/v1.1/schema.xsd")
         End With
 
@@ -138,6 +138,7 @@ Friend Class clsExport_SAMSON
         ' meant to be called.
         If _NumToWork = 0 Then
             MessageBox.Show("Es sind keine Daten zum Exportieren vorhanden.", Application.Version.AppTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
+            StopExport(True)
             Return False
         End If
 
@@ -437,8 +438,8 @@ Friend Class clsExport_SAMSON
                         WriteElement("BiogeographicalRegion", "ALP")
                     End If
                     If Not EPSG = 4326 Then Me.Application.NetObjects.Projection.ProjectPoint(DBLongitude, DBLatitude, 4326, EPSG)
-                    WriteElement("X", DBLongitude.ToString)
-                    WriteElement("Y", DBLatitude.ToString)
+                    WriteElement("X", DBLongitude.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                    WriteElement("Y", DBLatitude.ToString(System.Globalization.CultureInfo.InvariantCulture))
                     Has_Geometry = True
                 End If
 
@@ -581,8 +582,8 @@ Friend Class clsExport_SAMSON
 
                         If Not DBLongitude = 0 Or Not DBLatitude = 0 Then
                             If Not EPSG = 4326 Then Me.Application.NetObjects.Projection.ProjectPoint(DBLongitude, DBLatitude, 4326, EPSG)
-                            WriteElement("X", DBLongitude.ToString)
-                            WriteElement("Y", DBLatitude.ToString)
+                            WriteElement("X", DBLongitude.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                            WriteElement("Y", DBLatitude.ToString(System.Globalization.CultureInfo.InvariantCulture))
                             WriteElement("EPSG", EPSG.ToString)
                         End If
                         If IsNumber(oBeobachtung.MTB) Then WriteElement("MTB", oBeobachtung.MTB.Value)
