@@ -210,7 +210,8 @@ Friend Class clsExport_Shape_BatBase
 
                 If _Progress IsNot Nothing Then
 
-                    _Progress?.PerformStep()
+                    _Progress?.CloseProgress()
+                    _Progress?.Dispose() : _Progress = Nothing
                     Windows.Forms.Application.DoEvents()
 
                 End If
@@ -413,6 +414,7 @@ Friend Class clsExport_Shape_BatBase
             If _FeatureSet_Lines.Features.Count > 0 Then
 
                 SaveFeatureSet(_FeatureSet_Lines, FileName, DeleteFile)
+                _FeatureSet_Lines = Nothing
 
             End If
 
@@ -423,6 +425,7 @@ Friend Class clsExport_Shape_BatBase
             If _FeatureSet_Points.Features.Count > 0 Then
 
                 SaveFeatureSet(_FeatureSet_Points, FileName, DeleteFile)
+                _FeatureSet_Points = Nothing
 
             End If
 
