@@ -305,9 +305,12 @@ Friend Class clsExport_Shape_Beobachtungen
 	Private Sub SaveFeatureSetToGeoPackage(ByVal oFeatureSet As DotSpatial.Data.FeatureSet, ByVal sFileName As String, ByVal sLayerName As String)
 
 		_GeoPackage = New clsGeoPackage(sFileName)
-		_GeoPackage.AddFeatureSet(oFeatureSet, EPSG, sLayerName, _Progress, "")
-		_GeoPackage.Dispose()
-		_GeoPackage = Nothing
+		Try
+			_GeoPackage.AddFeatureSet(oFeatureSet, EPSG, sLayerName, _Progress, "")
+		Finally
+			_GeoPackage.Dispose()
+			_GeoPackage = Nothing
+		End Try
 
 		If oFeatureSet IsNot Nothing Then
 			oFeatureSet.Close()
@@ -405,7 +408,9 @@ Friend Class clsExport_Shape_Beobachtungen
 		If _FeatureSet_Points.Features.Count > 0 Then
 			Select Case Path.GetExtension(FileName).Trim.ToLower
 				Case ".gpkg"
-					SaveFeatureSetToGeoPackage(_FeatureSet_Points, FileName, Properties.Geopackage_LayerName)
+					If DeleteFile = False Then
+						SaveFeatureSetToGeoPackage(_FeatureSet_Points, FileName, Properties.Geopackage_LayerName)
+					End If
 				Case Else
 					SaveFeatureSetToShape(_FeatureSet_Points, FileName, DeleteFile)
 			End Select
@@ -1345,6 +1350,11 @@ Friend Class clsExport_Shape_Beobachtungen
 					' A False result means the dataset could not be read, and the export
 					' stops.
 					If AddDatasetToFeatureSet(oBeobachtungen, sError) = False Then
+						If _Progress IsNot Nothing Then
+							_Progress.CloseProgress()
+							_Progress = Nothing
+						End If
+						WorkState = clsEnums.eExportState.NoWork
 						Return False
 					End If
 
@@ -1379,6 +1389,11 @@ Friend Class clsExport_Shape_Beobachtungen
 
 		Catch ex As Exception
 			sError = ex.Message
+			WorkState = clsEnums.eExportState.NoWork
+			If _Progress IsNot Nothing Then
+				_Progress.CloseProgress()
+				_Progress = Nothing
+			End If
 			Throw New Exception("DoExport war nicht erfolgreich.", ex)
 		Finally
 			' The taskbar progress is cleared on every exit, including errors and cancels.
@@ -1403,6 +1418,7 @@ Friend Class clsExport_Shape_Beobachtungen
 			If _Progress IsNot Nothing Then
 				_Progress.CloseProgress()
 				_Progress.Dispose()
+				_Progress = Nothing
 			End If
 
 			System.Windows.Forms.Application.DoEvents()
