@@ -211,6 +211,10 @@ Friend Class clsExport_Shape_Orte_Transponiert
 
         Catch ex As Exception
 
+            If _Progress IsNot Nothing Then
+                _Progress.CloseProgress()
+                _Progress = Nothing
+            End If
             Return False
 
         End Try
@@ -306,6 +310,10 @@ Friend Class clsExport_Shape_Orte_Transponiert
 
         Catch ex As Exception
 
+            If _Progress IsNot Nothing Then
+                _Progress.CloseProgress()
+                _Progress = Nothing
+            End If
             StopExport = False
 
         End Try
@@ -326,7 +334,11 @@ Friend Class clsExport_Shape_Orte_Transponiert
             RaiseEvent WorkCanceled()
             Return False
         Else
-            StopExport()
+            If StopExport() = False Then
+                _WorkState = clsEnums.eExportState.NoWork
+                RaiseEvent WorkCanceled()
+                Return False
+            End If
             _WorkState = clsEnums.eExportState.NoWork
             RaiseEvent WorkDone()
             Return True
