@@ -355,6 +355,8 @@ Friend Class clsExport_Shape_Raster
             If _RasterData.DoWork = False Then Return False
 
             If _RasterData.Count = 0 Then Return False
+            _NumToWork = _RasterData.Count
+            _NumWorkDone = 0
 
 
             If _ShowProgress = True Then
@@ -526,6 +528,13 @@ Friend Class clsExport_Shape_Raster
             Return True
 
         Catch ex As Exception
+            _RasterData = Nothing
+            _Progress?.CloseProgress()
+            _Progress = Nothing
+            _FeatureSet_Points?.Dispose()
+            _FeatureSet_Points = Nothing
+            _FeatureSet_Polygons?.Dispose()
+            _FeatureSet_Polygons = Nothing
             Throw New Exception("Der Export von Daten war nicht erfolgreich.", ex)
 
 
