@@ -223,7 +223,7 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
                 SaveFeatureSet(_FeatureSet_Polygons, FileName, DeleteFile)
             End If
 
-            _Progress.CloseProgress()
+            If _Progress IsNot Nothing Then _Progress.CloseProgress()
             _Progress = Nothing
 
             System.Windows.Forms.Application.DoEvents()
@@ -234,6 +234,16 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
         End Try
     End Function
     
+    Private Sub ResetExport()
+        Try
+            If _Progress IsNot Nothing Then _Progress.CloseProgress()
+        Catch ex As Exception
+
+        End Try
+        _Progress = Nothing
+        _WorkState = clsEnums.eExportState.NoWork
+    End Sub
+
     Private Sub AddShapeFileFields()
 
         Dim functions As New NORNERIO.Standard.GIS.clsFunctions
@@ -289,6 +299,7 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
                     Data = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT xWGS84,yWGS84 FROM tblDaten WHERE GUID_Daten IN (" & GUIDList.ToString & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                     If Data IsNot Nothing Then
                         If Not AddDatasetToPointList(Data) Then
+                            ResetExport()
                             Return False
                         End If
                     End If
@@ -307,6 +318,7 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
             ' With no usable coordinates, the method returns False before any file is written and
             ' before WorkDone is raised.
             If _Points.Count = 0 Then
+                ResetExport()
                 Return False
             End If
 
@@ -372,14 +384,22 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
             Next
 
             ' The export always holds a single feature: the union of all buffers.
+            If oActPolygonFeature Is Nothing Then
+                ResetExport()
+                Return False
+            End If
             newFeature = _FeatureSet_Polygons.AddFeature(oActPolygonFeature)
 
-            StopExport(False)
+            If Not StopExport(False) Then
+                ResetExport()
+                Return False
+            End If
 
             _WorkState = clsEnums.eExportState.NoWork
             RaiseEvent WorkDone()
             Return True
         Catch ex As Exception
+            ResetExport()
             Return False
         End Try
     End Function
