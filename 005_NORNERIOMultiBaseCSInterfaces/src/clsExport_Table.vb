@@ -123,6 +123,7 @@ Public Class clsExport_Table
 
 		' An empty ID from CreateStorage means the storage entry could not be created.
 		If sResult.Trim() = "" Then
+			StopExport()
 			MessageBox.Show("Der Export kann nicht gestartet werden.", Application.Version.AppTitle,
 							MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Return False
@@ -186,6 +187,8 @@ Public Class clsExport_Table
 					Storage.SendDataRows(Properties.Storage_ID_Storage, tank.TableName, tank.KeyFieldName, dtSend)
 					dtSend.Rows.Clear()
 				End If
+
+				_NumWorkDone += 1
 
 				If _Progress IsNot Nothing Then
 					_Progress?.PerformStep()
