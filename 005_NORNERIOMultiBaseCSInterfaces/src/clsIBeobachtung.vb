@@ -106,7 +106,7 @@ Public Class clsRingnummernData
       Dim mSortedJahre As New SortedList(Of Integer, Integer)
       Dim Data As clsRingnummernDataBeobachtung
 
-      If Not mSortedJahre.ContainsKey(_BeringungData.Jahr) Then
+      If Not _BeringungData Is Nothing AndAlso Not mSortedJahre.ContainsKey(_BeringungData.Jahr) Then
         mSortedJahre.Add(_BeringungData.Jahr, _BeringungData.Jahr)
       End If
 
@@ -343,7 +343,7 @@ Public Class clsRingnummernDataBeobachtung
       If VglTxt = "Saarland".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Saarland
       If VglTxt = "Schleswig Holstein".Trim.ToLower OrElse VglTxt = "Schleswig-Holstein".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Schleswig_Holstein
 
-      If VglTxt = "Deutschland" Then Return Standard.BaseClasses.Enums.eBundeslaender.Deutschland
+      If VglTxt = "Deutschland".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Deutschland
 
       ' Empty or unrecognised regions, including foreign ones, end up here.
       Return Standard.BaseClasses.Enums.eBundeslaender.None
