@@ -550,22 +550,30 @@ Partial Public Class clsImport
 					End Select
 
 					If Properties_Import_Artenfinder.OnlyWithCoords = True Then
-						sbLogAction.Append(", ")
+						If sbLogAction.Length > 0 Then
+							sbLogAction.Append(", ")
+						End If
 						sbLogAction.Append("nur gültige Koordinaten")
 					End If
 
 					If Properties_Import_Artenfinder.OnlyArten = True Then
-						sbLogAction.Append(", ")
+						If sbLogAction.Length > 0 Then
+							sbLogAction.Append(", ")
+						End If
 						sbLogAction.Append("nur gültige Arten")
 					End If
 
 					If Properties_Import_Artenfinder.OnlyProtectedArten = True Then
-						sbLogAction.Append(", ")
+						If sbLogAction.Length > 0 Then
+							sbLogAction.Append(", ")
+						End If
 						sbLogAction.Append("nur geschütze Arten")
 					End If
 
 					If OverwriteData = True Then
-						sbLogAction.Append(", ")
+						If sbLogAction.Length > 0 Then
+							sbLogAction.Append(", ")
+						End If
 						sbLogAction.Append("geänderte Beobachtungen")
 					End If
 			End Select
@@ -1247,6 +1255,12 @@ Partial Public Class clsImport
 			RollBack()
 
 			RaiseEvent CloseWaitBar()
+
+			If objFrmProgress IsNot Nothing Then
+				objFrmProgress.CloseProgress()
+				objFrmProgress.Dispose()
+				objFrmProgress = Nothing
+			End If
 
 			' Only these three REST importers have their progress closed here.
 			If Me._Import_REST_Naturgucker IsNot Nothing Then
