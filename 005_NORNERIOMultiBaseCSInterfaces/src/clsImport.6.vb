@@ -477,6 +477,12 @@ Partial Public Class clsImport
                     End If
                     Return _Import_File_Beobachtungen.WorkState
 
+                Case eImportTypes.DarwinCore
+                    If _Import_DarwinCore Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_DarwinCore.WorkState
+
 
             End Select
 
@@ -629,6 +635,11 @@ Partial Public Class clsImport
                 Case eImportTypes.FILE_Beobachtungen
                     If _Import_File_Beobachtungen IsNot Nothing Then
                         _Import_File_Beobachtungen.WorkState = value
+                    End If
+
+                Case eImportTypes.DarwinCore
+                    If _Import_DarwinCore IsNot Nothing Then
+                        _Import_DarwinCore.WorkState = value
                     End If
             End Select
         End Set
@@ -786,6 +797,12 @@ Partial Public Class clsImport
                         Return 0
                     End If
                     Return _Import_File_Beobachtungen.NumToWork
+
+                Case eImportTypes.DarwinCore
+                    If _Import_DarwinCore Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_DarwinCore.NumToWork
 
                 ' Covers every type without a case here, including the MultiBaseCS types.
                 Case Else
@@ -951,6 +968,12 @@ Partial Public Class clsImport
                         Return 0
                     End If
                     Return _Import_File_Beobachtungen.NumWorkDone
+
+                Case eImportTypes.DarwinCore
+                    If _Import_DarwinCore Is Nothing Then
+                        Return 0
+                    End If
+                    Return _Import_DarwinCore.NumWorkDone
 
                 ' The cloud importer's own NumWorkDone is not read here. The done count is
                 ' summed from its table counters instead.
