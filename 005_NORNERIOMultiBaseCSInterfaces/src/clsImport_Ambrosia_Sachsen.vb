@@ -166,6 +166,7 @@ Public Class clsImport_Ambrosia_Sachsen
             FileStream = New IO.StreamReader(FilePath, System.Text.Encoding.Default)
 
             FileContents = FileStream.ReadToEnd
+            FileStream.Close()
 
             ' Bug im Export korrigieren:
             FileContents = FileContents.Replace("<form>", "<Form>")
@@ -563,6 +564,7 @@ Public Class clsImport_Ambrosia_Sachsen
                 FileStream = New IO.StreamReader(FP, System.Text.Encoding.Default)
 
                 FileContents = FileStream.ReadToEnd
+                FileStream.Close()
 
                 ' Bug im Export korrigieren:
                 FileContents = FileContents.Replace("<form>", "<Form>")
