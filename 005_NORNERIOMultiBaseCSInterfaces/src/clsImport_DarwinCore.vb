@@ -165,6 +165,7 @@ Public Class clsImport_DarwinCore
             ' returns Successful; WorkDone and WorkCanceled tell them apart.
             Return clsEnums.eImportResult.Successful
         Catch ex As Exception
+            ImportErrors.Add(New clsLogItem(0, "", "", If(ex.InnerException IsNot Nothing, ex.Message & " " & ex.InnerException.Message, ex.Message), 0, True))
             Return (clsEnums.eImportResult.Cancel)
         Finally
             ' ImportData may already have closed and cleared the window, hence the null checks.
@@ -244,8 +245,9 @@ Public Class clsImport_DarwinCore
             'Datensätze abarbeiten:
             For Each oRow As DataRow In Properties.DataTable_Occurrence.Rows
                 ' Cancel is only seen between rows. The flag is set by the cancel handler while
-                ' DoEvents runs. This path returns without calling Flush.
+                ' DoEvents runs. This path writes the rows already buffered before returning.
                 If _WorkState = clsEnums.eImportState.CancelQuestioned Then
+                    MultiImport.Flush()
                     _WorkState = clsEnums.eImportState.NoImport
                     _Progress?.CloseProgress()
                     _Progress?.Dispose()
@@ -660,8 +662,8 @@ Public Class clsImport_DarwinCore
                     If sValue.Trim() = "" Then Continue For
 
                     sTemp = sFieldName.Trim()
-                    If sTemp.Trim().ToUpper().StartsWith("BENUTZER_") Then sFieldName = sFieldName.Substring(9)
-                    If sTemp.Trim().ToUpper().StartsWith("DETAIL_") Then sFieldName = sFieldName.Substring(7)
+                    If sTemp.Trim().ToUpper().StartsWith("BENUTZER_") Then sTemp = sTemp.Substring(9)
+                    If sTemp.Trim().ToUpper().StartsWith("DETAIL_") Then sTemp = sTemp.Substring(7)
 
                     ' Underscores become spaces, e.g. column "habitat_notes" with value "meadow"
                     ' gives detail "Darwin Core: habitat notes" = "meadow". Empty values are not
