@@ -665,7 +665,7 @@ Public Class clsImport_Excel_BatBase
 							Else
 								Select Case _App.Database.DBMS
 									Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
-										lVerletzung = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "UPPER(ItemValue) LIKE RTRIM(LTRIM(UPPER('" & sTypBeringung.Trim.Replace("'", "''") & "'))) AND ID_UF=46", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
+										lVerletzung = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER('" & sTypBeringung.Trim.Replace("'", "''") & "') AND ID_UF=46", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
 									Case Else
 										lVerletzung = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(ItemValue)) LIKE '" & sTypBeringung.Trim.Replace("'", "''") & "' AND ID_UF=46", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
 								End Select
