@@ -273,7 +273,9 @@ Public Class clsImport_Excel_Beobachtungen
             If (sTemp.ToLower.Trim.StartsWith("benutzer_") = True) Then sTemp = sTemp.Substring(9)
             If (sTemp.ToLower.Trim.StartsWith("detail_") = True) Then sTemp = sTemp.Substring(7)
             ID_UF = Application.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.Detailfelder, sTemp)
-            If (ID_UF > 0) Then
+            If (_DetailFieldsUF.Exists(Function(f) f.ID_UF = ID_UF) Or _DetailFields.Exists(Function(s) String.Equals(s, sTemp, StringComparison.OrdinalIgnoreCase))) Then
+               'Bereits erfasst (Benutzer_ und Detail_ mit gleichem Namen)
+            ElseIf (ID_UF > 0) Then
                oUF = New BaseClasses.clsDetailField(Application, ID_UF)
                _DetailFieldsUF.Add(oUF)
                Select Case oUF.ID_DT
@@ -467,7 +469,7 @@ Public Class clsImport_Excel_Beobachtungen
                'Art
                If (Temp.Trim = "") Then
                   'Error
-                  Me.AddImportError(oRow, lID_Art, "Art", ID_Art, "Es ist keine Artangabe vorhanden.")
+                  Me.AddImportError(oRow, lID_Art, "Art", Temp, "Es ist keine Artangabe vorhanden.")
                   HasRowError = True
                Else
                   ID_Art = GetIDArt(Temp)
@@ -1565,8 +1567,11 @@ Public Class clsImport_Excel_Beobachtungen
    ''' </summary>
    Private Function ImportData() As Boolean
       Try
-         If (Application.Database.OLEDBConnection Is Nothing) Then Return False
-         If (Application.Database.OLEDBTransaction Is Nothing) Then Return False
+         If (Application.Database.OLEDBConnection Is Nothing Or Application.Database.OLEDBTransaction Is Nothing) Then
+            _Progress?.CloseProgress()
+            _Progress = Nothing
+            Return False
+         End If
          _ImportState.NumToWork = _Dataset.Tables(0).Rows.Count
          _ImportState.NumDone = 0
          _WorkState = clsEnums.eImportState.InProgress
