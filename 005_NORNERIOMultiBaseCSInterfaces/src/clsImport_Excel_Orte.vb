@@ -202,6 +202,7 @@ Public Class clsImport_Excel_Orte
 			Call Me.GetDetailFields(_Dataset.Tables(0))
 
 			For i As Integer = 0 To _Dataset.Tables(0).Rows.Count - 1
+				If _WorkState = clsEnums.eImportState.CancelQuestioned Then Exit For
 				oRow = _Dataset.Tables(0).Rows(i)
 				GUID_Ort = ""
 				If clsGlobalFunctions.ColumnContains(_Dataset.Tables(0), "GUID_Ort") Then GUID_Ort = CType(clsGlobalFunctions.NZ(oRow("GUID_Ort"), ""), String)
@@ -484,10 +485,10 @@ Public Class clsImport_Excel_Orte
 					If tmpValue.Trim <> "" Then oOrt.Region = tmpValue.Trim
 				End If
 				If clsGlobalFunctions.ColumnContains(_Dataset.Tables(0), "Hoehe") Then
-					tmpValue = clsGlobalFunctions.NZ(oRow("Hoehe"), "").ToString.Trim.Replace(",", ".")
+					tmpValue = clsGlobalFunctions.NZ(oRow("Hoehe"), "").ToString.Trim.Replace(".", ",")
 					If tmpValue.Trim <> "" Then
 						If IsNumber(tmpValue) Then
-							oOrt.Hoehe = CInt(tmpValue)
+							oOrt.Hoehe = CInt(CDbl_DE(tmpValue))
 						Else
 							_ImportErrors.Add(New clsLogItem(i + 2, "Hoehe", CType(clsGlobalFunctions.NZ(oRow("Hoehe"), ""), String), "Kein nummerischer Wert vorhanden.", 0, True))
 						End If
@@ -852,7 +853,12 @@ Public Class clsImport_Excel_Orte
 
 			' The state is reset to NoImport so StartImport can run again, and the progress form
 			' is closed before WorkDone is raised.
-			If _WorkState <> clsEnums.eImportState.NoImport Then
+			If _WorkState = clsEnums.eImportState.CancelQuestioned Then
+				_WorkState = clsEnums.eImportState.NoImport
+				If _Progress IsNot Nothing Then _Progress.CloseProgress()
+				_Progress = Nothing
+				RaiseEvent WorkCanceled()
+			ElseIf _WorkState <> clsEnums.eImportState.NoImport Then
 				_WorkState = clsEnums.eImportState.NoImport
 				If _Progress IsNot Nothing Then _Progress.CloseProgress()
 				_Progress = Nothing
