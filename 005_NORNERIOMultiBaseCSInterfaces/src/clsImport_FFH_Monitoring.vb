@@ -368,6 +368,7 @@ Public Class clsImport_FFH_Monitoring
 
             ' Initialisierung
             _XMLDoc = Nothing
+            _Orte.Clear()
             ' When UseTransaction is off, any open transaction is committed before the import
             ' starts writing.
             If _ImportState.UseTransaction = False Then _App.Database.CommitTransaction()
@@ -420,7 +421,11 @@ Public Class clsImport_FFH_Monitoring
                     If Not System.IO.File.Exists(Datei) Then Continue For
 
                     ' XML Daten laden
-                    SetXMLData(Datei)
+                    Try
+                        SetXMLData(Datei)
+                    Catch exXml As System.Xml.XmlException
+                        Continue For
+                    End Try
 
                     ' Prüfen ob Import der gewählten Datei möglich
                     If _XMLDoc Is Nothing Then Continue For
@@ -496,10 +501,12 @@ Public Class clsImport_FFH_Monitoring
                     End With
 
                     If FormFavs.ShowDialog(Application.System.MainWindow) <> DialogResult.OK Then
+                        FormFavs.Dispose()
                         Return eImportResult.Cancel
                     Else
                         _GUID_Ort_Parent = FormFavs.SelectedValue
                     End If
+                    FormFavs.Dispose()
                 End If
             End If
 
@@ -573,7 +580,11 @@ Public Class clsImport_FFH_Monitoring
                 If Not System.IO.File.Exists(Datei) Then Continue For
 
                 ' XML Daten laden
-                SetXMLData(Datei)
+                Try
+                    SetXMLData(Datei)
+                Catch exXml As System.Xml.XmlException
+                    Continue For
+                End Try
 
                 ' Prüfen ob Import der gewählten Datei möglich
                 If _XMLDoc Is Nothing Then Continue For
@@ -587,6 +598,7 @@ Public Class clsImport_FFH_Monitoring
                 ElseIf _Nodes_Arten.Count > 0 Then
                     ImportData_Arten()
                 End If
+                If _WorkState = eImportState.NoImport Then Exit For
             Next
 
             ' DataTable freigeben
@@ -1993,7 +2005,13 @@ Public Class clsImport_FFH_Monitoring
                             If RSLRTArten Is Nothing Then
                                 _ImportState.AddExtendedInformation(IDOrtFFHBfN & ": " & Jahr, "Keine gültige Artenliste vorhanden (" & IDParamID & ").")
                                 ' Without a species list the value is skipped right here. It
-                                ' is not stored and its GUID is not added to Guids.
+                                ' is not stored; an existing rating is kept in Guids and the step is counted.
+                                If Not GUID_Empty(GUID_Bewertung) Then
+                                    If Guids.Length > 0 Then Guids.Append(",")
+                                    Guids.Append(FormatGUID(GUID_Bewertung, _App.Database.OLEDBConnection, ",", True))
+                                End If
+                                _ImportState.WorkStep(False, False)
+                                If Not _Progress Is Nothing Then _Progress.Value = _ImportState.NumDone
                                 Continue For
                             End If
 
@@ -2023,7 +2041,7 @@ Public Class clsImport_FFH_Monitoring
                                 End If
 
                                 ' Prüfen, ob der BfN_Code neu zuzuordnen ist
-                                If _Other_BFN_Codes.ContainsKey(BfNCodeArt) Then BfNCodeArt = _Other_BFN_Codes(BfNCodeArt)
+                                If _Other_BFN_Codes.ContainsKey(BfNCodeArt.ToUpper) Then BfNCodeArt = _Other_BFN_Codes(BfNCodeArt.ToUpper)
 
                                 ' Die ID der Art über den BfN_Code von dem ID_LRTArt aus tblFFHLRTArtenliste holen
                                 DRsArt = RSLRTArten.Select("BfN_Code='" & BfNCodeArt & "'")
