@@ -87,9 +87,11 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             End With
 
             If Not frmSelect.ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                frmSelect.Dispose()
                 Return False
             Else
                 strGUIDOrdner = CStr(frmSelect.SelectedValue)
+                frmSelect.Dispose()
 
                 For Each strID As String In IDs_FehlendeOrte
                     ' Single quotes are doubled so that the ID stays one SQL string literal.
@@ -97,11 +99,11 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                     dt = _App.NetObjects.Access.GetDataSet(_Cnn_Source, "SELECT * FROM Referenz_Untersuchungsflaechen_LRT WHERE ID='" & strID.Replace("'", "''") & "'", 0, False, Nothing, False, 0).Tables(0)
                     ' An ID without a source row only advances the progress bar.
                     If dt.Rows.Count = 0 Then
-                        _Progress.PerformStep()
+                        If _Progress IsNot Nothing Then _Progress.PerformStep()
                     Else
                         ' Cancel is only checked for IDs that have a source row. Answering No
                         ' clears the flag, so the question is not asked again on the next ID.
-                        If _Progress.IsCancelClicked Then
+                        If _Progress IsNot Nothing AndAlso _Progress.IsCancelClicked Then
                             If MessageBox.Show("Möchten Sie die Verarbeitung wirklich abbrechen?", _Progress.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                                 blnResult = False
                                 Exit For
@@ -266,7 +268,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                             End If
                         End With
 
-                        If objOrt.ID_LRT_FFH_BfN <> 0 Then
+                        If _Progress IsNot Nothing Then
                             _Progress.PerformStep()
                         End If
                     End If
