@@ -95,8 +95,9 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
         ' Closing the folder dialog without OK ends the function with False, even after the user
         ' chose to create the sites.
         XX = (frmLS.ShowDialog(Application.System.MainWindow) = Windows.Forms.DialogResult.OK)
-        If XX = False Then Return False
+        If XX = False Then frmLS.Dispose() : Return False
         GUID_Parent = frmLS.SelectedValue
+        frmLS.Dispose()
 
 
         For Each ID In IDs_FehlendeOrte
@@ -107,11 +108,11 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             ' IDs no longer found in the source table still advance the progress by one step, so
             ' it can reach MaxValue.
             If dt.Rows.Count = 0 Then
-                _Progress.PerformStep()
+                If Not _Progress Is Nothing Then _Progress.PerformStep()
                 Continue For
             End If
 
-            If _Progress.IsCancelClicked Then
+            If Not _Progress Is Nothing AndAlso _Progress.IsCancelClicked Then
                 Msg = "Möchten Sie die Verarbeitung wirklich abbrechen?"
                 ' Answering No clears the cancel flag, so the loop goes on and does not ask again
                 ' on the next ID.
@@ -144,6 +145,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                 If .ID_Art_FFH_BfN = 0 Then
                     ' No site is created for an ID without a species match; it is only logged.
                     ImportStat.AddInformation("Keine gültige Artenzuordnung vorhanden; ID: " & ID)
+                    If Not _Progress Is Nothing Then _Progress.PerformStep()
                     Continue For
                 End If
 
@@ -272,7 +274,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                 .Store()
                 ImportStat.AddInformation("FFH-Monitoring Ort neu angelegt; ID: " & ID)
             End With
-            _Progress.PerformStep()
+            If Not _Progress Is Nothing Then _Progress.PerformStep()
         Next
 
 
