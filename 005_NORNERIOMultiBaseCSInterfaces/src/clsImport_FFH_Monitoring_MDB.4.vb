@@ -90,7 +90,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                 ' keeps the bar in step with MaxValue, which is set to the number of IDs.
                 If tblQuellprojekt.Rows.Count = 0 Then
                     ' Nicht vorhanden
-                    _Progress.PerformStep()
+                    If Not _Progress Is Nothing Then _Progress.PerformStep()
                     Continue For
                 Else
 
@@ -104,13 +104,13 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
 
                         ' nicht hinzugefügt
 
-                        _Progress.PerformStep()
+                        If Not _Progress Is Nothing Then _Progress.PerformStep()
 
                         Continue For
                     Else
 
                         ' verarbeiten
-                        If _Progress.IsCancelClicked Then
+                        If Not _Progress Is Nothing AndAlso _Progress.IsCancelClicked Then
 
                             If System.Windows.Forms.MessageBox.Show("Möchten Sie die Verarbeitung wirklich abbrechen?" _
                                                                     , _Progress.Title, System.Windows.Forms.MessageBoxButtons.YesNo _
@@ -257,7 +257,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
 
                         End With
 
-                        _Progress.PerformStep()
+                        If Not _Progress Is Nothing Then _Progress.PerformStep()
 
                     End If
 
@@ -352,7 +352,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                 ' Each skip still steps the progress bar, so it ends at MaxValue.
                 If tblQuellprojekt.Rows.Count = 0 Then
                     ' Nicht vorhanden
-                    _Progress.PerformStep()
+                    If Not _Progress Is Nothing Then _Progress.PerformStep()
                     Continue For
                 Else
 
@@ -365,13 +365,13 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
 
                         ' nicht hinzugefügt
 
-                        _Progress.PerformStep()
+                        If Not _Progress Is Nothing Then _Progress.PerformStep()
 
                         Continue For
                     Else
 
                         ' verarbeiten
-                        If _Progress.IsCancelClicked Then
+                        If Not _Progress Is Nothing AndAlso _Progress.IsCancelClicked Then
 
                             If System.Windows.Forms.MessageBox.Show("Möchten Sie die Verarbeitung wirklich abbrechen?" _
                                                                     , _Progress.Title, System.Windows.Forms.MessageBoxButtons.YesNo _
@@ -507,7 +507,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
 
                         End With
 
-                        _Progress.PerformStep()
+                        If Not _Progress Is Nothing Then _Progress.PerformStep()
 
                     End If
 
