@@ -183,6 +183,12 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             ' The species code is the part before the first hyphen, e.g. "1166-DE01" gives
             ' "1166".
             Dim iPos As Integer = sID.IndexOf("-")
+            If iPos < 0 Then
+                ImportStat.AddInformation("Keine gültige Artenzuordnung vorhanden; ID: " & sID)
+                _ImportState.WorkStep(False, False)
+                If _Progress IsNot Nothing Then _Progress.Value = _ImportState.NumDone
+                Continue For
+            End If
             Dim sSpecCODE As String = sID.Substring(0, iPos)
 
             ' The federal state is derived from the complete ID, not from the species code.
