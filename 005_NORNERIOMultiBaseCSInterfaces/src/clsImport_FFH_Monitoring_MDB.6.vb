@@ -456,8 +456,8 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             End If
             LandID = NZ(data_rowLRT("LandID"), "").ToString.Trim
             AI_ABC = CStr(NZ(data_rowLRT("Arteninventar_ABC"), ""))
-            If tblDaten.Columns.Contains("Arteninventar_ABC") Then
-                AIAktuell_ABC = CStr(NZ(data_rowLRT("Arteninventar_ABC"), ""))
+            If tblDaten.Columns.Contains("Arteninventar_ABC_Auto") Then
+                AIAktuell_ABC = CStr(NZ(data_rowLRT("Arteninventar_ABC_Auto"), ""))
             End If
             AIAktuell_ABC_Grund = CStr(NZ(data_rowLRT("Grund_Arteninventar_ABC"), ""))
             Habitat_ABC = CStr(NZ(data_rowLRT("Habitat_ABC"), ""))
@@ -922,14 +922,14 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                             Taxtyp = NZ(data_row_arten("Taxtyp"), "").ToString.Trim
 
                             ' Pads Taxtyp to four characters before "_". Taxtyp "AB" with Art
-                            ' "X1" gives "AB   _X1", and three characters get one space. One
+                            ' "X1" gives "AB  _X1", and three characters get one space. One
                             ' character, or four or more, get no padding. The keys in
                             ' Dict_ALT_ID_BFN_BfN_Code must follow the same format.
                             Select Case Taxtyp.Trim.Length
                                 Case 3
                                     BfN_Code = Taxtyp.Trim.ToUpper & " _" & Art_BFN.Trim.ToUpper
                                 Case 2
-                                    BfN_Code = Taxtyp.Trim.ToUpper & "   _" & Art_BFN.Trim.ToUpper
+                                    BfN_Code = Taxtyp.Trim.ToUpper & "  _" & Art_BFN.Trim.ToUpper
                                 Case Else
                                     BfN_Code = Taxtyp.Trim.ToUpper & "_" & Art_BFN.Trim.ToUpper
                             End Select
@@ -1056,6 +1056,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                                     If Not ProtokollBuffer_Bundesland.Contains("Art für LRT nicht vorhanden (Bundesland); BfN_Code: " & BfN_Code.Trim.ToUpper & "; ID_LRT: " & ID_LRT_FFH & "; ID_LRTArtenliste: " & ID_LRTArtenliste & "; ID_Art: " & ID_Art_BFN & "; Bundesland: " & CInt(Bundesland)) Then
                                         ProtokollBuffer_Bundesland.Add("Art für LRT nicht vorhanden (Bundesland); BfN_Code: " & BfN_Code.Trim.ToUpper & "; ID_LRT: " & ID_LRT_FFH & "; ID_LRTArtenliste: " & ID_LRTArtenliste & "; ID_Art: " & ID_Art_BFN & "; Bundesland: " & CInt(Bundesland))
                                     End If
+                                    Continue For
                                 End If
 
                                 If Not ProtokollBuffer_Sonstige.Contains("Art für LRT nicht vorhanden (anderer Grund); BfN_Code: " & BfN_Code.Trim.ToUpper & "; ID_LRT: " & ID_LRT_FFH & "; ID_LRTArtenliste: " & ID_LRTArtenliste & "; ID_Art: " & ID_Art_BFN) Then
