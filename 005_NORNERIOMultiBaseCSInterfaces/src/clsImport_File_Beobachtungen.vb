@@ -231,10 +231,11 @@ Public Class clsImport_File_Beobachtungen
 
 
 			'Import der Daten
-			ImportData()
+			If Not ImportData() Then Return clsEnums.eImportResult.Cancel
 
 			Return clsEnums.eImportResult.Successful
 		Catch ex As Exception
+			AddImportError(Nothing, 0, "", "", ex.Message & If(ex.InnerException IsNot Nothing, " (" & ex.InnerException.Message & ")", ""))
 			Return clsEnums.eImportResult.Cancel
 		Finally
 			_Progress?.CloseProgress()
