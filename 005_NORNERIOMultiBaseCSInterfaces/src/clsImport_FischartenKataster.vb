@@ -245,6 +245,8 @@ Public Class clsImport_FischartenKataster
     Catch ex As Exception
       MessageBox.Show("Es ist ein Fehler aufgetreten:" & vbNewLine & vbNewLine & ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
       StartImport = clsEnums.eImportResult.Cancel
+    Finally
+      If _CnnFische IsNot Nothing Then _CnnFische.Close()
     End Try
   End Function
 #End Region
@@ -826,6 +828,7 @@ Public Class clsImport_FischartenKataster
     mySQL.Append("WHERE fpProbestelle = " & ID_Probestelle)
 
     myFischkat = _App.NetObjects.Access.GetDataSet(_CnnFische, mySQL.ToString, 0, False, Nothing, True, 0)
+    If myFischkat Is Nothing Then Return False
 
     For Each Row As DataRow In myFischkat.Tables(0).Rows
       ID_Fischart = NZ(Row("fpFischart"), 0)
