@@ -553,10 +553,11 @@ Public Class clsImport_FlorWin
                     _ImportState.IndexDaten_Current += 1
                     Continue While
                 ElseIf (_ImportState.IndexDaten_Current > _ImportState.IndexDaten_End) Then
-                    Exit Sub
+                    Exit While
                 End If
                 '-----------------------------------------------------------
                 If (_WorkState = clsEnums.eImportState.CancelQuestioned) Then
+                    _MultiImport.Flush()
                     _WorkState = clsEnums.eImportState.NoImport
                     If (_Progress Is Nothing = False) Then
                         _Progress.CloseProgress()
@@ -582,7 +583,7 @@ Public Class clsImport_FlorWin
                 ' A record without any GUID cannot be matched, so it is counted as done and not
                 ' stored.
                 If (GUID_Daten.Trim = "") Then
-                    _ImportState.WorkStep(False, False)
+                    _ImportState.WorkStep(False, True)
                     If (_Progress Is Nothing = False) Then _Progress.Value = _ImportState.NumDone
                     Continue While
                 End If
@@ -590,7 +591,7 @@ Public Class clsImport_FlorWin
                 GUID_Daten = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
                 '-----------------------------------------------------------
                 If (_GUID_Daten_Import.Contains(GUID_Daten) = True) Then
-                    _ImportState.WorkStep(False, False)
+                    _ImportState.WorkStep(False, True)
                     If (_Progress Is Nothing = False) Then _Progress.Value = _ImportState.NumDone
                     Continue While
                 End If
@@ -602,12 +603,12 @@ Public Class clsImport_FlorWin
                 Dim Status As BaseClasses.clsEnums.eDataStatus = _App.NetObjects.Functions.GetStatus_Daten(GUID_Daten, _App)
                 Select Case Status
                     Case BaseClasses.clsEnums.eDataStatus.InTrash, BaseClasses.clsEnums.eDataStatus.Deleted
-                        _ImportState.WorkStep(False, False)
+                        _ImportState.WorkStep(False, True)
                         If (_Progress Is Nothing = False) Then _Progress.Value = _ImportState.NumDone
                         Continue While
                     Case BaseClasses.clsEnums.eDataStatus.InTable
                         If (_OverwriteData = False) Then
-                            _ImportState.WorkStep(False, False)
+                            _ImportState.WorkStep(False, True)
                             If (_Progress Is Nothing = False) Then _Progress.Value = _ImportState.NumDone
                             Continue While
                         End If
@@ -799,6 +800,7 @@ Public Class clsImport_FlorWin
 #End Region
 
 #Region "Fundpunkt"
+                Fundpunkt = 0
                 If (_XmlNI.Current.SelectSingleNode(_NameSpace & "ID_Toleranz", _NameMrg) Is Nothing = False) Then
                     If (IsNumber(_XmlNI.Current.SelectSingleNode(_NameSpace & "ID_Toleranz", _NameMrg).InnerXml) = True) Then
                         Fundpunkt = _XmlNI.Current.SelectSingleNode(_NameSpace & "ID_Toleranz", _NameMrg).InnerXml
@@ -857,7 +859,7 @@ Public Class clsImport_FlorWin
                     If (_XmlNI.Current.SelectSingleNode(_NameSpace & "Raster", _NameMrg) Is Nothing = False) Then
                         ' The value goes through CInt before being stored as text, so "024"
                         ' becomes "24". Its length, here 2, later sets the tolerance.
-                        strRaster = CInt(_XmlNI.Current.SelectSingleNode(_NameSpace & "Raster", _NameMrg).InnerXml)
+                        If (IsNumber(_XmlNI.Current.SelectSingleNode(_NameSpace & "Raster", _NameMrg).InnerXml) = True) Then strRaster = CInt(_XmlNI.Current.SelectSingleNode(_NameSpace & "Raster", _NameMrg).InnerXml)
                     End If
 
                     If (_MultiImport_Beobachtung Is Nothing = False) Then
@@ -969,8 +971,8 @@ Public Class clsImport_FlorWin
                 _ImportState.WorkStep(True, True)
                 If (_Progress Is Nothing = False) Then _Progress.Value = _ImportState.NumDone
             End While
-            ' Flush writes the bulk records still queued; leaving the loop without it leaves them
-            ' unwritten.
+            ' Flush writes the bulk records still queued; the range end leaves the loop through
+            ' here, and a cancel flushes before its exit.
             _MultiImport.Flush()
             '-----------------------------------------------------------
             If (_WorkState <> clsEnums.eImportState.NoImport) Then
