@@ -90,7 +90,7 @@ Public Class clsImport_FloraMV
     ''' <summary>
     ''' Caches for TK25 lookups, kept for the lifetime of the instance.
     ''' </summary>
-    Private _MemoryTable_MTB_Coords As New Dictionary(Of Integer, NetTopologySuite.Geometries.Coordinate)
+    Private _MemoryTable_MTB_Coords As New Dictionary(Of String, NetTopologySuite.Geometries.Coordinate)
     Private _MemoryTable_Coords_Raster As New Dictionary(Of String, Integer)
     Private _MemoryTable_Coords_MTB As New Dictionary(Of String, Integer)
 
@@ -427,16 +427,16 @@ Public Class clsImport_FloraMV
                 End If
 
                 If _XmlNI.Current.SelectSingleNode(_NameSpace & "lastName", _NameMrg) IsNot Nothing Then
-                    LastName = _XmlNI.Current.SelectSingleNode(_NameSpace & "lastName", _NameMrg).InnerXml.Trim
+                    LastName = _XmlNI.Current.SelectSingleNode(_NameSpace & "lastName", _NameMrg).Value.Trim
                 End If
 
                 If _XmlNI.Current.SelectSingleNode(_NameSpace & "firstName", _NameMrg) IsNot Nothing Then
-                    FirstName = _XmlNI.Current.SelectSingleNode(_NameSpace & "firstName", _NameMrg).InnerXml.Trim
+                    FirstName = _XmlNI.Current.SelectSingleNode(_NameSpace & "firstName", _NameMrg).Value.Trim
                 End If
 
-                ' InnerXml keeps markup escapes, so an ampersand arrives as "&amp;" and is removed
-                ' here. The other replacements turn UTF-8 byte pairs read as single-byte
-                ' characters back into ü and ö. No other characters are repaired.
+                ' Any literal "&amp;" text is removed here. The other replacements turn UTF-8 byte
+                ' pairs read as single-byte characters back into ü and ö. No other characters are
+                ' repaired.
                 LastName = LastName.Replace("Ã¼", "ü")
                 FirstName = FirstName.Replace("Ã¼", "ü")
                 LastName = LastName.Replace("Ã¶", "ö")
@@ -488,6 +488,10 @@ Public Class clsImport_FloraMV
 
         Catch ex As Exception
             _WorkState = clsEnums.eImportState.NoImport
+            If _Progress IsNot Nothing Then
+                _Progress.CloseProgress()
+                _Progress = Nothing
+            End If
             MessageBox.Show("Es ist ein Fehler aufgetreten:" & vbNewLine & vbNewLine & ex.Message,
                                                _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
@@ -605,6 +609,7 @@ Public Class clsImport_FloraMV
         Dim ThreadWorker As Integer = 0
         Dim bFirstBeo As Boolean = False
         Dim MTBString As String = ""
+        Dim SampleIndex As Integer = 0
 
         Try
             _StoreCounter = 0
@@ -632,16 +637,17 @@ Public Class clsImport_FloraMV
                 If _ImportState.IndexDaten_Current > _ImportState.IndexDaten_End Then
                     Return True
                 End If
+                SampleIndex = _ImportState.IndexDaten_Current
 
                 If ThreadTicker = 0 Then
                     ThreadTicker = Now.Ticks
                     ThreadWorker = 0
                 End If
 
-                ' Cancel is checked once per sample. Returning with NoImport makes ImportData skip
-                ' the final flush, so only tables already passed to SQLBulkInsert at a threshold
-                ' flush have been sent.
+                ' Cancel is checked once per sample. The rows gathered so far are sent here, and
+                ' returning with NoImport makes ImportData skip its final flush.
                 If _WorkState = clsEnums.eImportState.CancelQuestioned Then
+                    StoreBulkTables(True)
                     _WorkState = clsEnums.eImportState.NoImport
                     If _Progress IsNot Nothing Then
                         _Progress.CloseProgress()
@@ -659,7 +665,7 @@ Public Class clsImport_FloraMV
                 End If
 
                 If _XmlNI.Current.SelectSingleNode(_NameSpace & "comment", _NameMrg) IsNot Nothing Then
-                    tItem.Bemerkung = _XmlNI.Current.SelectSingleNode(_NameSpace & "comment", _NameMrg).InnerXml.Trim
+                    tItem.Bemerkung = _XmlNI.Current.SelectSingleNode(_NameSpace & "comment", _NameMrg).Value.Trim
                 End If
 
                 ' Short and long project codes map to the same Quelle text; unknown codes are kept
@@ -708,16 +714,21 @@ Public Class clsImport_FloraMV
                                 tItem.Jahr = AttValue
                             End If
 
-                        ' The first part is taken as the month: "05-1998" gives Monat 5 and Jahr
-                        ' 1998.
+                        ' The first part is taken as the month unless it exceeds 12: "05-1998"
+                        ' gives Monat 5 and Jahr 1998.
                         Case "O".Trim.ToLower   '== Y-M - Formate: Monat-Jahr, Jahr-Monat!
                             AttValue = _XmlNI.Current.SelectSingleNode(_NameSpace & "date", _NameMrg).InnerXml.Trim
                             sKey = AttValue.Split("-")
                             If sKey.Length > 1 Then
                                 If Standard.BaseClasses.clsGlobalFunctions.IsNumber(sKey(0)) And Standard.BaseClasses.clsGlobalFunctions.IsNumber(sKey(1)) Then
                                     'Wenn 4 >12 dann sKey(0) = Jahr sonst sKey(1) = Jahr, wir nehmen an das alle unter 12 Monate sind
-                                    tItem.Monat = sKey(0)
-                                    tItem.Jahr = sKey(1)
+                                    If CInt(sKey(0)) > 12 Then
+                                        tItem.Jahr = sKey(0)
+                                        tItem.Monat = sKey(1)
+                                    Else
+                                        tItem.Monat = sKey(0)
+                                        tItem.Jahr = sKey(1)
+                                    End If
                                 End If
                             End If
 
@@ -806,6 +817,9 @@ Public Class clsImport_FloraMV
                                                             tItem.X = StringValue1
                                                             tItem.Y = StringValue2
                                                         End If
+                                                    Else
+                                                        tItem.X = StringValue1
+                                                        tItem.Y = StringValue2
                                                     End If
                                                 End If
                                             End If
@@ -882,7 +896,7 @@ Public Class clsImport_FloraMV
                 End If
 
                 If _XmlNI.Current.SelectSingleNode(_NameSpace & "position/" & _NameSpace & "description", _NameMrg) IsNot Nothing Then
-                    tItem.Ortsbezeichnung = _XmlNI.Current.SelectSingleNode(_NameSpace & "position/" & _NameSpace & "description", _NameMrg).InnerXml.Trim
+                    tItem.Ortsbezeichnung = _XmlNI.Current.SelectSingleNode(_NameSpace & "position/" & _NameSpace & "description", _NameMrg).Value.Trim
                 End If
 
                 ' Only codes with system MVBIO-GISCODE are kept, compared case-insensitively.
@@ -902,13 +916,16 @@ Public Class clsImport_FloraMV
                 xPNI = _XmlNI.Current.Select(_NameSpace & "occurrences/" & _NameSpace & "occurrence", _NameMrg)
                 ' One sample can hold several occurrences, and each becomes its own observation.
                 ' All of them share the sample's date, place, observers and uuid (as GUID_Group).
-                ' Only Erfassungsname, ID_Art and GUID_Daten are reset per occurrence. DummyArt,
-                ' Merkmal, ID_Kategorie or GUID_Bestimmer set by an earlier occurrence of the same
-                ' sample stay unless overwritten.
+                ' Erfassungsname, ID_Art, GUID_Daten, DummyArt, Merkmal, ID_Kategorie and
+                ' GUID_Bestimmer are reset per occurrence.
                 Do While xPNI.MoveNext()
                     tItem.Erfassungsname = ""
                     tItem.ID_Art = 0
                     tItem.GUID_Daten = ""
+                    tItem.DummyArt = ""
+                    tItem.Merkmal = ""
+                    tItem.ID_Kategorie = BaseClasses.clsEnums.eKategorie.NotKartiert
+                    tItem.GUID_Bestimmer = ""
 
                     If xPNI.Current.SelectSingleNode(_NameSpace & "uuid", _NameMrg) IsNot Nothing Then
                         tItem.GUID_Daten = xPNI.Current.SelectSingleNode(_NameSpace & "uuid", _NameMrg).InnerXml.Trim
@@ -981,7 +998,7 @@ Public Class clsImport_FloraMV
                             'Already founded Arten
                             If _Mapping_Arten_Founded.ContainsKey(AttValue.Trim.ToLower) Then tItem.ID_Art = _Mapping_Arten_Founded.Item(AttValue.Trim.ToLower)
                         End If
-                        If _Mapping_Arten_Founded.ContainsKey(tItem.Erfassungsname.Trim.ToLower) Then tItem.ID_Art = _Mapping_Arten_Founded.Item(tItem.Erfassungsname.Trim.ToLower)
+                        If tItem.Erfassungsname.Trim <> "" AndAlso _Mapping_Arten_Founded.ContainsKey(tItem.Erfassungsname.Trim.ToLower) Then tItem.ID_Art = _Mapping_Arten_Founded.Item(tItem.Erfassungsname.Trim.ToLower)
                     End If
 
                     ' First name search, as an ordinary taxon. A hit is cached under both keys so
@@ -1078,6 +1095,7 @@ Public Class clsImport_FloraMV
                     ImportBeobachtung(tItem, bFirstBeo)
                     bFirstBeo = False
                 Loop
+                _ImportState.IndexDaten_Current = SampleIndex + 1
 
             Loop
 
@@ -1085,6 +1103,10 @@ Public Class clsImport_FloraMV
 
         Catch ex As Exception
             _WorkState = clsEnums.eImportState.NoImport
+            If _Progress IsNot Nothing Then
+                _Progress.CloseProgress()
+                _Progress = Nothing
+            End If
             MessageBox.Show("Es ist ein Fehler aufgetreten:" & vbNewLine & vbNewLine & ex.Message,
                                               _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
@@ -1095,9 +1117,9 @@ Public Class clsImport_FloraMV
     ''' Completes a record from one of two sources. With coordinates but no sheet, the TK25 sheet
     ''' and raster value are looked up and cached per coordinate rounded to six decimals, and a
     ''' point outside any sheet caches 0 for both. With a sheet but no coordinates, the WGS84 center
-    ''' from GetRasterCenter is cached under the MTB number. Any other combination, including both
-    ''' set or neither, clears all four values. Errors are swallowed and leave the values as they
-    ''' were.
+    ''' from GetRasterCenter is cached under the MTB number and raster value. Any other
+    ''' combination, including both set or neither, clears all four values. Errors are swallowed
+    ''' and leave the values as they were.
     ''' </summary>
     Private Sub UpdateCoords(ByRef Data As FloraMVItem)
         Dim sKey As String = ""
@@ -1124,17 +1146,18 @@ Public Class clsImport_FloraMV
                 Data.Raster = _MemoryTable_Coords_Raster.Item(sKey)
 
             ElseIf Data.X = 0 And Data.Y = 0 And Data.MTB > 0 Then
-                If _MemoryTable_MTB_Coords.ContainsKey(Data.MTB) = False Then
+                sKey = Data.MTB & "/" & Data.Raster
+                If _MemoryTable_MTB_Coords.ContainsKey(sKey) = False Then
                     rItem = _App.NetObjects.GISFunctions.GetTK25Item(Data.MTB)
                     If rItem IsNot Nothing Then
                         Dim D As NetTopologySuite.Geometries.Coordinate = rItem.GetRasterCenter(Data.Raster, cPROJ4WGS84)
-                        _MemoryTable_MTB_Coords.Add(Data.MTB, D)
+                        _MemoryTable_MTB_Coords.Add(sKey, D)
                     Else
-                        _MemoryTable_MTB_Coords.Add(Data.MTB, New NetTopologySuite.Geometries.Coordinate(0, 0))
+                        _MemoryTable_MTB_Coords.Add(sKey, New NetTopologySuite.Geometries.Coordinate(0, 0))
                     End If
                 End If
-                Data.X = _MemoryTable_MTB_Coords.Item(Data.MTB).X
-                Data.Y = _MemoryTable_MTB_Coords.Item(Data.MTB).Y
+                Data.X = _MemoryTable_MTB_Coords.Item(sKey).X
+                Data.Y = _MemoryTable_MTB_Coords.Item(sKey).Y
             Else
                 Data.X = 0
                 Data.Y = 0
@@ -1484,7 +1507,7 @@ Public Class clsImport_FloraMV
             If WorkState = clsEnums.eImportState.InProgress Then ImportBeobachtungen()
 
             'Flushing restliche Daten
-            If WorkState = clsEnums.eImportState.InProgress Then StoreBulkTables(True)
+            If WorkState = clsEnums.eImportState.InProgress AndAlso StoreBulkTables(True) = False Then Throw New Exception("Die Daten konnten nicht vollständig gespeichert werden.")
 
             ' WorkDone is raised only when cancel or error did not already reset the state to
             ' NoImport.
