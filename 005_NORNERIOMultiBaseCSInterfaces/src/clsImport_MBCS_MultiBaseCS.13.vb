@@ -301,6 +301,16 @@ Public Class clsImport_MBFiles
 
             Throw New Exception("Der Import der Dokumenten-Datei war nicht erfolgreich.", ex)
 
+        Finally
+
+            ' Releases the archive once no import is running any more.
+            If Me._WorkState = clsEnums.eImportState.NoImport Then
+
+                _ZipFile?.Close()
+                _ZipFile = Nothing
+
+            End If
+
         End Try
 
 
@@ -342,7 +352,7 @@ Public Class clsImport_MBFiles
 
                 If e.IsFile Then
 
-                    If e.Name = "mbfiles.dat" Then
+                    If e.Name.Trim.ToLower = "mbfiles.dat" Then
 
                         ' The list is not a document, so it is taken out of the count. This must
                         ' happen before StartImport sets the progress maximum from NumToWork.
