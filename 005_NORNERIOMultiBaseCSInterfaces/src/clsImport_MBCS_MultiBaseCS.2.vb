@@ -43,7 +43,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                 If dtSort Is Nothing Then
                     dtSort = New DataTable
 
-                    dtSort.Columns.Add(New DataColumn() With {.ColumnName = "GUIDFieldName", .DataType = System.Type.GetType("System.Guid")})
+                    dtSort.Columns.Add(New DataColumn() With {.ColumnName = GUIDFieldName, .DataType = System.Type.GetType("System.Guid")})
 
                 End If
 
