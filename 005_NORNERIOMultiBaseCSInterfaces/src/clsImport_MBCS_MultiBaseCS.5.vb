@@ -292,6 +292,10 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     Functions.ReplaceImportGUIDs(oTable, oRow, _GUIDs_Replace, Properties.NoChangedGUIDHerkunft)
                 Next
 
+                If strWhereStandard.Length = 0 Then
+                    Continue For
+                End If
+
                 ' The read passes the open transaction, so it sees local changes made earlier
                 ' in this import.
                 oDatasource_Actual = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection,
