@@ -413,6 +413,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
 
 						If lb_SkipInsert = False Then
+							If rowTarget Is Nothing Then Continue For
 							lb_EqualToInsert = False
 							lb_EqualToUpdate = True
 
