@@ -163,6 +163,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                             If oZipEntry.IsFile Then
                                 Select Case oZipEntry.Name.Trim.ToLower
                                     Case "MBRefX.xml".ToLower
+                                        oFileStream?.Dispose()
                                         oFileStream = oZipFile.GetInputStream(oZipEntry)
 
                                         ' Datei kopieren
@@ -170,6 +171,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                                             StreamUtils.Copy(oFileStream, str, oBuffer)
                                         End Using
                                     Case "MBRefX.xsd".ToLower
+                                        oFileStream?.Dispose()
                                         oFileStream = oZipFile.GetInputStream(oZipEntry)
 
                                         ' Datei kopieren
@@ -309,6 +311,11 @@ Public Class clsImport_MBRef_Referenzlistenupdate
             ' The message is shown first, and the exception is still rethrown, so callers must
             ' handle it too.
             Throw New Exception("Der Import des Referenzlisten-Updates war nicht erfolgreich.", E)
+        Finally
+            oFileStream?.Dispose()
+            oFileStream = Nothing
+            oZipFile?.Close()
+            oZipFile = Nothing
         End Try
     End Function
 
@@ -421,12 +428,12 @@ Public Class clsImport_MBRef_Referenzlistenupdate
         For Each oTable As clsTable In _Work_Tables
 
             SetProgressText("Leere Tabelle: " & oTable.TableName & "... Bitte warten...")
-            If _Progress.IsWithMaster Then
+            If _Progress?.IsWithMaster Then
                 _Progress?.PerformStepMaster()
-                _Progress.Refresh()
+                _Progress?.Refresh()
             Else
                 _Progress?.PerformStep()
-                _Progress.Refresh()
+                _Progress?.Refresh()
             End If
             System.Windows.Forms.Application.DoEvents()
             System.Windows.Forms.Application.DoEvents()
@@ -482,12 +489,12 @@ Public Class clsImport_MBRef_Referenzlistenupdate
         _Art_User = New Dictionary(Of Integer, String)
 
         SetProgressText("Speichere Benutzer Artbezeichnungen")
-        If _Progress.IsWithMaster Then
+        If _Progress?.IsWithMaster Then
             _Progress?.PerformStepMaster()
-            _Progress.Refresh()
+            _Progress?.Refresh()
         Else
             _Progress?.PerformStep()
-            _Progress.Refresh()
+            _Progress?.Refresh()
         End If
         Dim sSQL As String = "SELECT ID_Art AS ID_Art, Art_User AS Art_User FROM tblArten WHERE NOT Art_User IS NULL AND Art_User <> ''"
         oDataSet = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, sSQL, Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
@@ -513,12 +520,12 @@ Public Class clsImport_MBRef_Referenzlistenupdate
 
         For Each oTable As clsTable In _Work_Tables
             SetProgressText("Speichere Sichtbarkeitsstatus Tabelle: " & oTable.TableName)
-            If _Progress.IsWithMaster Then
+            If _Progress?.IsWithMaster Then
                 _Progress?.PerformStepMaster()
-                _Progress.Refresh()
+                _Progress?.Refresh()
             Else
                 _Progress?.PerformStep()
-                _Progress.Refresh()
+                _Progress?.Refresh()
             End If
 
             If oTable.HasFlagVisible Then
@@ -549,12 +556,12 @@ Public Class clsImport_MBRef_Referenzlistenupdate
         Dim oSb As New Text.StringBuilder
 
         SetProgressText("Importiere Tabelle: " & oTable.TableName)
-        If _Progress.IsWithMaster Then
+        If _Progress?.IsWithMaster Then
             _Progress?.PerformStepMaster()
-            _Progress.Refresh()
+            _Progress?.Refresh()
         Else
             _Progress?.PerformStep()
-            _Progress.Refresh()
+            _Progress?.Refresh()
         End If
         System.Windows.Forms.Application.DoEvents()
 
@@ -573,15 +580,15 @@ Public Class clsImport_MBRef_Referenzlistenupdate
         If oTableData Is Nothing Then Return True
 
         ' The inner bar is rescaled to this table's row count, starting at 0.
-        If _Progress.IsWithMaster Then SetProgressValues(oTableData.Rows.Count, 0)
+        If _Progress?.IsWithMaster Then SetProgressValues(oTableData.Rows.Count, 0)
 
         Select Case Application.Database.DBMS
             Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle
                 ' Multi-row statements are only built for SQL Server and Oracle. Every other DBMS
                 ' gets one INSERT per row.
-                InsertDataset_Insert(oTable, oTableData, True, _Progress.IsWithMaster)
+                InsertDataset_Insert(oTable, oTableData, True, _Progress IsNot Nothing AndAlso _Progress.IsWithMaster)
             Case Else
-                InsertDataset_Insert(oTable, oTableData, False, _Progress.IsWithMaster)
+                InsertDataset_Insert(oTable, oTableData, False, _Progress IsNot Nothing AndAlso _Progress.IsWithMaster)
         End Select
 
         If oDataSet IsNot Nothing Then
@@ -610,12 +617,12 @@ Public Class clsImport_MBRef_Referenzlistenupdate
         Dim sKeyValue As String = ""
 
         SetProgressText("Verarbeite Tabelle: " & oTable.TableName & "... Bitte warten...")
-        If _Progress.IsWithMaster Then
+        If _Progress?.IsWithMaster Then
             _Progress?.PerformStepMaster()
-            _Progress.Refresh()
+            _Progress?.Refresh()
         Else
             _Progress?.PerformStep()
-            _Progress.Refresh()
+            _Progress?.Refresh()
         End If
         System.Windows.Forms.Application.DoEvents()
 
@@ -633,7 +640,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
         'LeererReferenztable
         oTableDataBulk = Application.NetObjects.Access.GetEmptyDataTable(Application.Database.OLEDBConnection, oTable.TableName, 0, Application.Database.OLEDBTransaction)
 
-        If _Progress.IsWithMaster Then SetProgressValues(oTableRef.Rows.Count, 0)
+        If _Progress?.IsWithMaster Then SetProgressValues(oTableRef.Rows.Count, 0)
 
         For lRowRefIndex As Integer = 0 To oTableRef.Rows.Count - 1
             oRowSource = oTableRef.Rows(lRowRefIndex)
@@ -912,8 +919,8 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                 Else
                     oBufferValuesSQL.Append("," & sValue)
                 End If
-                ImportStat.WorkStep(True, False)
             Next
+            ImportStat.WorkStep(True, False)
 
             If UseMultiInsert = False Then
                 oBufferSQL.Clear()
@@ -984,7 +991,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
 
     Private Sub SetProgressText(ByVal Text As String)
         If ShowProgress And _Progress IsNot Nothing Then _Progress.InfoText = Text
-        _Progress.Refresh()
+        _Progress?.Refresh()
         System.Windows.Forms.Application.DoEvents()
         System.Windows.Forms.Application.DoEvents()
     End Sub
