@@ -217,6 +217,7 @@ Public Class clsImport_REST_Artenfinder
 			If Not _Progress Is Nothing Then _Progress.CloseProgress()
 			If Not _Progress Is Nothing Then _Progress.Dispose()
 			_Progress = Nothing
+			WorkState = clsEnums.eImportState.NoImport
 			Return clsEnums.eImportResult.Cancel
 		End If
 
@@ -304,6 +305,8 @@ Public Class clsImport_REST_Artenfinder
 						' Refreshes the observer combo box data so the new observer appears in
 						' selection lists.
 						Application.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
+					Else
+						Return ""
 					End If
 				End With
 			Else
@@ -443,6 +446,7 @@ Public Class clsImport_REST_Artenfinder
 			' Cancellation is honoured only between records; a record already being processed
 			' is finished first.
 			If WorkState = clsEnums.eImportState.CancelQuestioned Then
+				MultiImport.Flush()
 				WorkState = clsEnums.eImportState.NoImport
 				If Not _Progress Is Nothing Then _Progress.CloseProgress()
 				If Not _Progress Is Nothing Then _Progress = Nothing
@@ -633,6 +637,10 @@ Public Class clsImport_REST_Artenfinder
 				Continue For
 			End If
 
+			ID_Einheit = 0
+			ID_Nachweistyp = 0
+			ID_Reproduktion = 0
+			ID_Verhalten = 0
 			Call GetMappingValues(Beobachtung.id_stadium, Beobachtung.id_aktivitaet, Beobachtung.stadium, Beobachtung.aktivitaet, ID_Einheit, ID_Nachweistyp, ID_Reproduktion, ID_Verhalten)
 
 			If Beobachtung.stadium.Trim <> "" Then Details.Add("AF: Stadium", Beobachtung.stadium.Trim)
@@ -722,11 +730,11 @@ Public Class clsImport_REST_Artenfinder
 					End If
 					If IsNumber(Beobachtung.anzahl) Then
 						.AnzahlMin = CInt(Beobachtung.anzahl)
-						.Einheit = 22
+						.ID_Einheit = 22
 					Else
 						.AnzahlDetails = Beobachtung.anzahl
 					End If
-					.ID_Einheit = ID_Einheit
+					If ID_Einheit > 0 OrElse Not IsNumber(Beobachtung.anzahl) Then .ID_Einheit = ID_Einheit
 					.ID_Nachweistyp = ID_Nachweistyp
 					.ID_Reproduktion = ID_Reproduktion
 					.ID_Verhalten = ID_Verhalten
@@ -797,7 +805,7 @@ Public Class clsImport_REST_Artenfinder
 					Else
 						.AnzahlDetails = Beobachtung.anzahl
 					End If
-					.ID_Einheit = ID_Einheit
+					If ID_Einheit > 0 OrElse Not IsNumber(Beobachtung.anzahl) Then .ID_Einheit = ID_Einheit
 					.ID_Nachweistyp = ID_Nachweistyp
 					.ID_Reproduktion = ID_Reproduktion
 					.ID_Verhalten = ID_Verhalten
