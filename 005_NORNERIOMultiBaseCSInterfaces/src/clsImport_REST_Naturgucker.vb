@@ -274,6 +274,7 @@ Public Class clsImport_REST_Naturgucker
 					_Progress.CloseProgress()
 					_Progress = Nothing
 				End If
+				MultiImport.Flush()
 				RaiseEvent WorkCanceled()
 				Exit Sub
 			End If
