@@ -377,8 +377,10 @@ Public Class clsImport_REST_Ornitho
 
             For Each Beobachtung As clsREST_Ornitho_Beobachtung In Beobachtungen
                 ' Cancel is checked only at the top of each record, so a record already
-                ' started is finished first. This exit also skips the Flush after the loop.
+                ' started is finished first. The inserts queued so far are written before the
+                ' exit.
                 If WorkState = clsEnums.eImportState.CancelQuestioned Then
+                    MultiImport.Flush()
                     WorkState = clsEnums.eImportState.NoImport
                     _Progress?.CloseProgress()
                     _Progress = Nothing
@@ -723,6 +725,7 @@ Public Class clsImport_REST_Ornitho
                 ID_Art_Use = ID_Art
                 ID_Art_Negativnachweis = 0
                 Datum = Beobachtung.observers_datum
+                Jahr = 0
                 If Beobachtung.observers_datum.HasValue Then
                     Jahr = Beobachtung.observers_datum.Value.Year
                 End If
@@ -981,8 +984,8 @@ Public Class clsImport_REST_Ornitho
 
             Next
 
-            ' Flush writes the inserts queued since the last batch. It is reached only when
-            ' the loop runs to the end.
+            ' Flush writes the inserts queued since the last batch. It is reached when the
+            ' loop runs to the end; a cancel flushes in the loop.
             MultiImport.Flush()
 
         Catch ex As Exception
@@ -1012,9 +1015,9 @@ Public Class clsImport_REST_Ornitho
 
         If Beobachter.Trim.Contains(" ") = True Then
             values = Beobachter.Trim.Split(" "c)
-            If values.Count = 2 Then
-                strVor = values(0)
-                strNach = values(1)
+            If values.Count >= 2 Then
+                strVor = String.Join(" ", values, 0, values.Length - 1).Trim
+                strNach = values(values.Length - 1)
             End If
             If strVor.Trim <> "" Then
                 tmpBeobachter = strNach.Trim & ", " & strVor.Trim
