@@ -334,6 +334,7 @@ Public Class clsImport_REST_Werbeo
             ' while DoEvents runs, and the next pass sees it here. Records already stored stay as
             ' they are.
             If WorkState = clsEnums.eImportState.CancelQuestioned Then
+                MultiImport.Flush()
                 WorkState = clsEnums.eImportState.NoImport
                 If _Progress IsNot Nothing Then
                     _Progress.CloseProgress()
@@ -569,13 +570,13 @@ Public Class clsImport_REST_Werbeo
                     End If
                     '------------------------------- Beobachtungsname ermitteln ------------------------------
                     Ortsbezeichnung = ObsWerbeo.sample_locality_locality.Trim()
+                    ' This is the key of the place-name cache: both coordinates rounded to
+                    ' five decimals. Example: 8.6821267 and 50.1109221 give
+                    ' "8.68213-50.11092", with the decimal separator of the current culture.
+                    ' Observations at the same point then need only one GetNameFromCoords
+                    ' call.
+                    Key = (Math.Round(Long_Stamm, 5).ToString("0.00000") & "-" & Math.Round(Lat_Stamm, 5).ToString("0.00000"))
                     If Ortsbezeichnung.Trim() = "" Then
-                        ' This is the key of the place-name cache: both coordinates rounded to
-                        ' five decimals. Example: 8.6821267 and 50.1109221 give
-                        ' "8.68213-50.11092", with the decimal separator of the current culture.
-                        ' Observations at the same point then need only one GetNameFromCoords
-                        ' call.
-                        Key = (Math.Round(Long_Stamm, 5).ToString("0.00000") & "-" & Math.Round(Lat_Stamm, 5).ToString("0.00000"))
                         If Me._Mapping_Ortsbezeichnung.ContainsKey(Key) Then
                             Ortsbezeichnung = Me._Mapping_Ortsbezeichnung(Key)
                         Else
@@ -742,23 +743,23 @@ Public Class clsImport_REST_Werbeo
                                             .AnzahlMin = 6
                                             .AnzahlMax = 25
                                             .GenauigkeitAnzahl = 319
-                                        Case "TWENTYSIX".ToLower
+                                        Case "TWENTYSIX_TO_FIFTY".ToLower
                                             .AnzahlMin = 26
                                             .AnzahlMax = 50
                                             .GenauigkeitAnzahl = 319
-                                        Case "FIFTY".ToLower
+                                        Case "MORE_THAN_FIFTY".ToLower
                                             .AnzahlMin = 50
                                             .AnzahlMax = Nothing
                                             .GenauigkeitAnzahl = 257
-                                        Case "HUNDRED".ToLower
+                                        Case "MORE_THAN_HUNDRED".ToLower
                                             .AnzahlMin = 100
                                             .AnzahlMax = Nothing
                                             .GenauigkeitAnzahl = 257
-                                        Case "THOUSAND".ToLower
+                                        Case "MORE_THAN_THOUSAND".ToLower
                                             .AnzahlMin = 1000
                                             .AnzahlMax = Nothing
                                             .GenauigkeitAnzahl = 257
-                                        Case "TENTHOUSAND".ToLower
+                                        Case "MORE_THAN_TENTHOUSAND".ToLower
                                             .AnzahlMin = 10000
                                             .AnzahlMax = Nothing
                                             .GenauigkeitAnzahl = 257
@@ -1114,7 +1115,7 @@ Public Class clsImport_REST_Werbeo
                                     .ID_Art = ID_Art
                                     .ID_Kategorie = Application.NetObjects.ArtData.ArtData(ID_Art).ID_Kategorie
                                 Else
-                                    .SetDummyArt(BaseClasses.clsEnums.eKategorie.Sonstiges, ObsWerbeo.taxon_name.Trim())
+                                    .SetDummyArt(Kategorie, ObsWerbeo.taxon_name.Trim())
                                 End If
                                 If ObsWerbeo.amount.Trim <> "" Then
 
@@ -1154,23 +1155,23 @@ Public Class clsImport_REST_Werbeo
                                             .AnzahlMin = 6
                                             .AnzahlMax = 25
                                             .GenauigkeitAnzahl = 319
-                                        Case "TWENTYSIX".ToLower
+                                        Case "TWENTYSIX_TO_FIFTY".ToLower
                                             .AnzahlMin = 26
                                             .AnzahlMax = 50
                                             .GenauigkeitAnzahl = 319
-                                        Case "FIFTY".ToLower
+                                        Case "MORE_THAN_FIFTY".ToLower
                                             .AnzahlMin = 50
                                             .AnzahlMax = Nothing
                                             .GenauigkeitAnzahl = 257
-                                        Case "HUNDRED".ToLower
+                                        Case "MORE_THAN_HUNDRED".ToLower
                                             .AnzahlMin = 100
                                             .AnzahlMax = Nothing
                                             .GenauigkeitAnzahl = 257
-                                        Case "THOUSAND".ToLower
+                                        Case "MORE_THAN_THOUSAND".ToLower
                                             .AnzahlMin = 1000
                                             .AnzahlMax = Nothing
                                             .GenauigkeitAnzahl = 257
-                                        Case "TENTHOUSAND".ToLower
+                                        Case "MORE_THAN_TENTHOUSAND".ToLower
                                             .AnzahlMin = 10000
                                             .AnzahlMax = Nothing
                                             .GenauigkeitAnzahl = 257
