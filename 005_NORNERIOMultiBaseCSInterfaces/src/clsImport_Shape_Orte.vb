@@ -15,6 +15,7 @@ Public Class clsImport_Shape_Orte
     Private _FeatureSet As FeatureSet = Nothing
     Private _GUID_User As String = ""
     Private _GUID_Import As String = ""
+    Private _ImportFailed As Boolean = False
 
 
 #Region " Declarations "
@@ -150,6 +151,7 @@ Public Class clsImport_Shape_Orte
 
         If ImportStat.NumToWork = 0 Then
             MessageBox.Show("Es ist ein Fehler aufgetreten:" & vbNewLine & vbNewLine & "Es sind keine Daten zum Importieren vorhanden.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            If _DeleteFileName.Trim() <> "" Then clsGlobalFunctions.DeleteShapeFile(_DeleteFileName)
             Return clsEnums.eImportResult.Cancel
         End If
 
@@ -168,10 +170,12 @@ Public Class clsImport_Shape_Orte
             End With
         End If
 
+        _ImportFailed = False
         ImportData()
 
         If _DeleteFileName.Trim() <> "" Then clsGlobalFunctions.DeleteShapeFile(_DeleteFileName)
 
+        If _ImportFailed Then Return clsEnums.eImportResult.Cancel
         Return clsEnums.eImportResult.Successful
     End Function
 
@@ -313,6 +317,7 @@ Public Class clsImport_Shape_Orte
             Exit Sub
 
         Catch ex As Exception
+            _ImportFailed = True
             clsGlobalFunctions.DeleteShapeFile(_DeleteFileName)
 
             WorkState = clsEnums.eImportState.NoImport
