@@ -165,12 +165,14 @@ Public Class clsImport_Shape_Orte_Transponiert
             Me._ImportState.NumDone = 0
             If Me._ImportState.NumToWork = 0 Then
                 MessageBox.Show("Es ist ein Fehler aufgetreten:" & vbCrLf & vbCrLf & "Es sind keine Daten zum Importieren vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Standard.Components.clsGlobalFunctions.DeleteShapeFile(Me._DeleteFileName)
                 Return clsEnums.eImportResult.Cancel
             End If
             ' At least one of the three site columns must exist so every row can be matched by ID
             ' or name.
             If Me._ShapeFile.DataTable.Columns.Contains("GUID_Ort") = False And Me._ShapeFile.DataTable.Columns.Contains("Ort") = False And Me._ShapeFile.DataTable.Columns.Contains("Ortsname") = False Then
                 MessageBox.Show("Es ist ein Fehler aufgetreten:" & vbCrLf & vbCrLf & "Die Felder GUID_Ort, Ort oder Ortsname sind in der Importdatei nicht vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Standard.Components.clsGlobalFunctions.DeleteShapeFile(Me._DeleteFileName)
                 Return clsEnums.eImportResult.Cancel
             End If
             Me._Jahre.Clear()
@@ -184,10 +186,10 @@ Public Class clsImport_Shape_Orte_Transponiert
                         If Me._ShapeFile.DataTable.Columns.Contains("Status_" & i) Then
                             Me._Jahre.Add(i)
                         End If
-                        If Me._ShapeFile.DataTable.Columns.Contains("Status" & i) Then
+                        If Me._ShapeFile.DataTable.Columns.Contains("Status" & i) And Me._Jahre.Contains(i) = False Then
                             Me._Jahre.Add(i)
                         End If
-                        If Me._ShapeFile.DataTable.Columns.Contains("Repro" & i) Then
+                        If Me._ShapeFile.DataTable.Columns.Contains("Repro" & i) And Me._Jahre.Contains(i) = False Then
                             Me._Jahre.Add(i)
                         End If
                     End If
@@ -197,10 +199,10 @@ Public Class clsImport_Shape_Orte_Transponiert
                     If Me._ShapeFile.DataTable.Columns.Contains("Status_" & i) Then
                         Me._Jahre.Add(i)
                     End If
-                    If Me._ShapeFile.DataTable.Columns.Contains("Status" & i) Then
+                    If Me._ShapeFile.DataTable.Columns.Contains("Status" & i) And Me._Jahre.Contains(i) = False Then
                         Me._Jahre.Add(i)
                     End If
-                    If Me._ShapeFile.DataTable.Columns.Contains("Repro" & i) Then
+                    If Me._ShapeFile.DataTable.Columns.Contains("Repro" & i) And Me._Jahre.Contains(i) = False Then
                         Me._Jahre.Add(i)
                     End If
                 Next i
@@ -210,6 +212,7 @@ Public Class clsImport_Shape_Orte_Transponiert
             ' before the progress dialog opens.
             If Me._Jahre.Count = 0 Then
                 MessageBox.Show("Es ist ein Fehler aufgetreten:" & vbCrLf & vbCrLf & "Es sind keine Statusfelder oder Reproduktionsfelder in der Importdatei vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Standard.Components.clsGlobalFunctions.DeleteShapeFile(Me._DeleteFileName)
                 Return clsEnums.eImportResult.Cancel
             End If
 
@@ -412,6 +415,8 @@ Public Class clsImport_Shape_Orte_Transponiert
 
                 For Each Jahr As Integer In Me._Jahre
                     Status = ""
+                    ID_Reproduktion = 0
+                    ID_Einheit = 0
                     Reproduktion = ""
                     Einheit = ""
                     AnzahlDezimal = ""
