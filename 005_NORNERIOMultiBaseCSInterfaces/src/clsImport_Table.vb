@@ -59,6 +59,9 @@ Public Class clsImport_Table
   ''' </summary>
   Public Property WorkState() As clsEnums.eImportState = clsEnums.eImportState.NoImport
 
+  ' Set when ImportData leaves through its cancel path.
+  Private _Canceled As Boolean = False
+
   Public Function StartImport() As clsEnums.eImportResult
     Try
       ' A second call while an import is still running returns Cancel instead of starting a
@@ -82,7 +85,7 @@ Public Class clsImport_Table
       End If
 
       ' ##### Anzahl Zieldatensätze bestimmen #####
-      Me._NumToWork = Me.Storage.GetCountDataForTableType(Me.Properties.Storage_ID_Storage, Me.Properties.Table_Type)
+      Me._NumToWork = Me.Storage.GetCountDataForTableType(Me.Properties.Storage_ID_Storage.Trim, Me.Properties.Table_Type)
       ' NumToWork from the store becomes the progress bar maximum.
       Me._NumWorkDone = 0
 
@@ -105,12 +108,15 @@ Public Class clsImport_Table
       End If
 
       ' ##### start Work #####
+      Me._Canceled = False
       Me.ImportData()
+      If Me._Canceled Then Return clsEnums.eImportResult.Cancel
 
       Return clsEnums.eImportResult.Successful
     Catch ex As Exception
       ' ImportData wraps its errors in an exception, so any failure, including one inside
-      ' ImportData, is reported here only as Cancel.
+      ' ImportData, is shown to the user and reported here as Cancel.
+      MessageBox.Show(ex.Message & If(ex.InnerException Is Nothing, "", Environment.NewLine & ex.InnerException.Message), Me.Application.Version.AppTitle, System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Error)
       Return clsEnums.eImportResult.Cancel
     Finally
       Me._Progress?.CloseProgress()
@@ -207,6 +213,7 @@ Public Class clsImport_Table
 
       For Each oTable As clsTableStorageTable In oTables
         Dim oDataset As New DataSet
+        sLastGUID_Data = ""
 
         If TypeOf (Me.Application.Database.OLEDBConnection) Is SqlClient.SqlConnection Then
           ' WHERE 1=0 loads only the table schema, so the dataset starts empty. The command
@@ -235,12 +242,19 @@ Public Class clsImport_Table
         Dim oDataSourceSet As DataSet
         Do
           ' Fetches pages of 100 rows, using the last key seen as the continuation point. The
-          ' loop ends on a null or empty page.
-          oDataSourceSet = Me.Storage.GetData(Me.Properties.Storage_ID_Storage, oTable.TableName, oTable.ImportWhereClause, oTable.KeyFieldName, 100, sLastGUID_Data)
+          ' loop ends on a null or empty page or after a confirmed cancel.
+          oDataSourceSet = Me.Storage.GetData(Me.Properties.Storage_ID_Storage.Trim, oTable.TableName, oTable.ImportWhereClause, oTable.KeyFieldName, 100, sLastGUID_Data)
           If oDataSourceSet Is Nothing Then Exit Do
           If oDataSourceSet.Tables(0).Rows.Count = 0 Then Exit Do
 
           For Each oDataRow_Source As DataRow In oDataSourceSet.Tables(0).Rows
+
+            ' ##### show progression #####
+            Me._NumWorkDone += 1
+            If Not Me._Progress Is Nothing Then
+              Me._Progress.Value = Me.NumWorkDone
+              System.Windows.Forms.Application.DoEvents()
+            End If
 
             ' Rows without a key are skipped and do not move the continuation point.
             If clsGlobalFunctions.GUID_Empty(clsGlobalFunctions.NZ(oDataRow_Source(oTable.KeyFieldName), "").ToString) Then
@@ -267,7 +281,8 @@ Public Class clsImport_Table
 
           Next
 
-        Loop
+        Loop Until Me.WorkState = clsEnums.eImportState.CancelQuestioned
+        If Me.WorkState = clsEnums.eImportState.CancelQuestioned Then Exit For
 
       Next
 
@@ -275,6 +290,7 @@ Public Class clsImport_Table
       ' instead of WorkDone.
       If WorkState = clsEnums.eImportState.CancelQuestioned Then
         Me.WorkState = clsEnums.eImportState.NoImport
+        Me._Canceled = True
         Me._Progress?.CloseProgress()
         Me._Progress = Nothing
         RaiseEvent WorkCanceled()
@@ -282,7 +298,6 @@ Public Class clsImport_Table
       End If
 
       ' ##### show progression #####
-      Me._NumWorkDone += 1
       If Not Me._Progress Is Nothing Then
         Me._Progress.Value = Me.NumWorkDone
         System.Windows.Forms.Application.DoEvents()
