@@ -280,7 +280,8 @@ Public Class clsImport_WinArt
 
         For Each Row As DataRow In _DataTable.Rows
             If _WorkState = clsEnums.eImportState.CancelQuestioned Then
-                'Daten werden nicht importiert
+                'Bereits übernommene Daten schreiben, die restlichen Daten werden nicht importiert
+                MultiImport.Flush()
                 _WorkState = clsEnums.eImportState.NoImport
 
                 If _Progress Is Nothing = False Then
@@ -836,6 +837,7 @@ Public Class clsImport_WinArt
             End If
         End If
 
+        If _Mapping_Literatur_Founded.ContainsKey(ID_Literatur) = False Then Return ""
         Return _Mapping_Literatur_Founded.Item(ID_Literatur)
     End Function
 
@@ -903,6 +905,7 @@ Public Class clsImport_WinArt
             End If
         End If
 
+        If _Mapping_Beobachter_Founded.ContainsKey(BeobachterName.Trim.ToLower) = False Then Return ""
         Return _Mapping_Beobachter_Founded.Item(BeobachterName.Trim.ToLower)
     End Function
 
@@ -941,6 +944,7 @@ Public Class clsImport_WinArt
             End If
         End If
 
+        If _Mapping_Sammlung_Founded.ContainsKey(SammlungName.Trim.ToLower) = False Then Return ""
         Return _Mapping_Sammlung_Founded.Item(SammlungName.Trim.ToLower)
     End Function
 
