@@ -266,6 +266,10 @@ Public Class clsMapping
 
 		oData = Application.Database.GetDataset("SELECT ID_InterfaceValue AS ID_InterfaceValue FROM tblInterfaceMapping WHERE ID_MappingType=" & ID_MappingType)
 
+		If oData Is Nothing Then
+			Return oreturn
+		End If
+
 		' Zero and null codes are skipped; duplicates are kept.
 		For Each oRow As DataRow In oData.Tables(0).Rows
 			If NZ(oRow("ID_InterfaceValue"), 0) = 0 Then
@@ -287,6 +291,10 @@ Public Class clsMapping
 		Dim oData As DataSet
 
 		oData = Application.Database.GetDataset("SELECT Key_InterfaceValue AS Key_InterfaceValue FROM tblInterfaceMapping WHERE ID_MappingType=" & ID_MappingType)
+
+		If oData Is Nothing Then
+			Return oreturn
+		End If
 
 		' Values come from the database, so they are trimmed but not upper-cased like the
 		' cached keys.
@@ -327,7 +335,7 @@ Public Class clsMapping
 		If oMapping Is Nothing Then
 			' Code 0 is treated as absent and leaves no remark.
 			If ID_InterfaceValue <> 0 Then
-				oData.AddMappingBemerkung(Key_InterfaceValue & ": " & ID_InterfaceValue)
+				oData.AddMappingBemerkung(Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.MappingType, ID_MappingType, BaseClasses.clsEnums.eSprache.GIS) & ": " & ID_InterfaceValue)
 			End If
 			Return False
 		End If
