@@ -215,9 +215,8 @@ Public Class clsMapping_BirdBase
 
     If GUID_Beobachter.Trim = "" Then Return ""
     If _Mapping_Beobachter Is Nothing Then Return ""
-    ' ContainsValue needs an exact match with the stored standard-form GUID; a GUID written
-    ' another way misses the cache and goes to the database.
-    If _Mapping_Beobachter.ContainsValue(GUID_Beobachter) = True Then
+    ' The cache holds standard-form GUIDs, so the argument is normalised before ContainsValue.
+    If _Mapping_Beobachter.ContainsValue(FormatGUID_Std(GUID_Beobachter)) = True Then
       For Each Item As KeyValuePair(Of String, String) In _Mapping_Beobachter
         If GUID_Equal(Item.Value, GUID_Beobachter) = True Then
           Return Item.Key
@@ -229,7 +228,7 @@ Public Class clsMapping_BirdBase
     Beringer = CStr(NZ(_App.Database.ExecuteScalar("SELECT Code_Beringer FROM tblBeobachter WHERE GUID_Beobachter=" & FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True)), ""))
     If Beringer.Trim = "" Then Return ""
 
-    _Mapping_Beobachter.Add(Beringer, FormatGUID_Std(GUID_Beobachter))
+    If _Mapping_Beobachter.ContainsKey(Beringer) = False Then _Mapping_Beobachter.Add(Beringer, FormatGUID_Std(GUID_Beobachter))
 
     Return Beringer
   End Function
@@ -255,12 +254,12 @@ Public Class clsMapping_BirdBase
     If Ortsbezeichnung.Trim = "" Then Return GUIDs
     If _Mapping_Referenzort Is Nothing Then Return GUIDs
 
-    If _Mapping_Referenzort.ContainsKey(Kreisschluessel.ToUpper & "|" & Ortsbezeichnung.ToUpper) = False Then AddMappingReferenzortFromName(Kreisschluessel, Ortsbezeichnung)
+    If _Mapping_Referenzort.ContainsKey(Kreisschluessel.Trim.ToUpper & "|" & Ortsbezeichnung.Trim.ToUpper) = False Then AddMappingReferenzortFromName(Kreisschluessel.Trim, Ortsbezeichnung.Trim)
 
-    If _Mapping_Referenzort.ContainsKey(Kreisschluessel.ToUpper & "|" & Ortsbezeichnung.ToUpper) = True Then
+    If _Mapping_Referenzort.ContainsKey(Kreisschluessel.Trim.ToUpper & "|" & Ortsbezeichnung.Trim.ToUpper) = True Then
       ' Returns the cached list itself, not a copy; adding to or removing from it changes what
       ' later calls return.
-      Return _Mapping_Referenzort(Kreisschluessel.ToUpper & "|" & Ortsbezeichnung.ToUpper)
+      Return _Mapping_Referenzort(Kreisschluessel.Trim.ToUpper & "|" & Ortsbezeichnung.Trim.ToUpper)
     Else
       Return GUIDs
     End If
@@ -431,7 +430,7 @@ Public Class clsMapping_BirdBase
 
     If GUID_Herkunft.Trim = "" Then Return ""
     If _Mapping_Herkunft Is Nothing Then Return ""
-    If _Mapping_Herkunft.ContainsValue(GUID_Herkunft) = True Then
+    If _Mapping_Herkunft.ContainsValue(FormatGUID_Std(GUID_Herkunft)) = True Then
       For Each Item As KeyValuePair(Of String, String) In _Mapping_Herkunft
         If GUID_Equal(Item.Value, GUID_Herkunft) = True Then
           Return Item.Key
@@ -443,7 +442,7 @@ Public Class clsMapping_BirdBase
     Kuerzel = CStr(NZ(_App.Database.ExecuteScalar("SELECT Kuerzel FROM tblHerkunft WHERE GUID_Herkunft=" & FormatGUID(GUID_Herkunft, _App.Database.OLEDBConnection, ",", True)), ""))
     If Kuerzel.Trim = "" Then Return ""
 
-    _Mapping_Herkunft.Add(Kuerzel, FormatGUID_Std(GUID_Herkunft))
+    If _Mapping_Herkunft.ContainsKey(Kuerzel) = False Then _Mapping_Herkunft.Add(Kuerzel, FormatGUID_Std(GUID_Herkunft))
 
     Return Kuerzel
   End Function
