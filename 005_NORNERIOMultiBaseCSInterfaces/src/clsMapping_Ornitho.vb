@@ -63,7 +63,7 @@ Public Class clsMapping_Ornitho
         'Prüfen, ob Value in Table vorhanden ist (ID entspricht MBCS_ID_Art)
 
 
-        If (_Mapping_Arten.ContainsValue(MBCS_ID_Art)) Then
+        If (MBCS_ID_Art <> 0 AndAlso _Mapping_Arten.ContainsValue(MBCS_ID_Art)) Then
 
             ' Reverse lookup is a linear scan over all species entries.
             Dim Arten_Enumerator As System.Collections.IDictionaryEnumerator = _Mapping_Arten.GetEnumerator
@@ -75,8 +75,7 @@ Public Class clsMapping_Ornitho
                 ' Value is an Object, so this comparison is late-bound and relies on Option Strict
                 ' Off. Hashtable enumeration follows hash buckets, not the order of the Add calls.
                 ' When several keys share a value, the one returned is not fixed by the Init
-                ' order. An argument of 0 matches every species entry mapped to 0, so it yields
-                ' one of those Ornitho IDs rather than 0.
+                ' order. An argument of 0 never reaches this loop, so it yields 0.
                 If (Current_Entry.Value = MBCS_ID_Art) Then
                     Return (Current_Entry.Key)
                 End If
