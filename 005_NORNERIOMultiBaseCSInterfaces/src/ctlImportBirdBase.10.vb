@@ -449,9 +449,13 @@ Partial Public Class ctlImportBirdBase
             End If
 
         Catch ex As Exception
-            ' do nothing
+            MessageBox.Show("Fehler beim Prüfen der Dateien:" & vbNewLine & ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Try
+                RefreshFilesList()
+            Catch
+            End Try
         Finally
-            ' Runs on every exit, including swallowed exceptions, so the panel hides and
+            ' Runs on every exit, including caught exceptions, so the panel hides and
             ' _IsDoWork is cleared.
             PanelProgress.Visible = False
             _IsDoWork = False
