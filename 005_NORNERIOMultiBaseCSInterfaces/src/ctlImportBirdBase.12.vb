@@ -601,9 +601,10 @@ Partial Public Class ctlImportBirdBase
 
 
         SicherungFile = Dateipfad & ".bak"
-        ' File.Move throws if a file with the .bak name already exists, and nothing here catches
-        ' that exception. From this point the original path is empty until the writer below
+        ' File.Move throws if a file with the .bak name already exists, so a .bak file left by an
+        ' earlier run is deleted first. From this point the original path is empty until the writer below
         ' creates it, so every early return leaves the data only in the .bak file.
+        If IO.File.Exists(SicherungFile) Then IO.File.Delete(SicherungFile)
         IO.File.Move(Dateipfad, SicherungFile)
         If Not IO.File.Exists(SicherungFile) Then Return False
 
