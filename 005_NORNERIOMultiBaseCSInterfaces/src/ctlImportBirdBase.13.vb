@@ -396,7 +396,7 @@ Partial Public Class ctlImportBirdBase
         AKnr = GetAktenzeichen(oBeobachtung, clsEnums.eTypeBirdBaseSDF.XML_Online)
 
         ' For the XML feed, an existing ringing is logged and the check goes on. An existing
-        ' recovery is logged and leaves the method at once with True, so no further corrections
+        ' recovery is logged and leaves the method at once with False, so no further corrections
         ' are checked or logged for it.
         If AKnr.Trim <> "" Then
             Select Case oBeobachtung.ID_FundTyp
@@ -404,7 +404,7 @@ Partial Public Class ctlImportBirdBase
                     AddErrorLog(LineNumber, "", "Die Beringung ist bereits in der Datenbank vorhanden und wird aktualisiert. (Aktenzeichen: " & AKnr & ")", True)
                 Case Else
                     AddErrorLog(LineNumber, "", "Der Wiederfund ist bereits in der Datenbank vorhanden und wird überprungen. (Aktenzeichen: " & AKnr & ")", True)
-                    Return True
+                    Return False
 
             End Select
             ret = ret And Result
