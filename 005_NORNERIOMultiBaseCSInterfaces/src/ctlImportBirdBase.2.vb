@@ -66,17 +66,16 @@ Partial Public Class ctlImportBirdBase
                     Return 0
                 End If
 
-                ' Substring(34, 7) needs a line of at least 41 characters. A shorter line,
-                ' including an empty one, throws, and the Catch returns 0. So detection stops at
-                ' the first short line instead of skipping it.
-                aTestChars = aFirstChars.Substring(34, 7)
+                ' Each probe only reads its columns when the line is long enough. A shorter line,
+                ' including an empty one, skips that probe and goes on to the remaining ones.
+                aTestChars = If(aFirstChars.Length >= 41, aFirstChars.Substring(34, 7), " ")
                 If Not aTestChars.StartsWith(" ") Then
                     If _App.NetObjects.BirdBaseMapping.Get_ID_Art(aTestChars) > 0 Then
                         Return clsEnums.eTypeBirdBaseSDF.BeriHidd_Wiederfunde
                     End If
                 End If
 
-                aTestChars = aFirstChars.Substring(32, 7)
+                aTestChars = If(aFirstChars.Length >= 39, aFirstChars.Substring(32, 7), " ")
                 If Not aTestChars.StartsWith(" ") Then
                     If _App.NetObjects.BirdBaseMapping.Get_ID_Art(aTestChars) > 0 Then
                         ' A match at column 32 only counts for .sd4 files. Any other file falls
@@ -87,7 +86,7 @@ Partial Public Class ctlImportBirdBase
                     End If
                 End If
 
-                aTestChars = aFirstChars.Substring(13, 7)
+                aTestChars = If(aFirstChars.Length >= 20, aFirstChars.Substring(13, 7), " ")
                 If Not aTestChars.StartsWith(" ") Then
                     If _App.NetObjects.BirdBaseMapping.Get_ID_Art(aTestChars) > 0 Then
                         ' The suffix tests ignore case but require the .SDF extension. An .sd4
@@ -105,7 +104,7 @@ Partial Public Class ctlImportBirdBase
                         End If
                     End If
                 End If
-                aTestChars = aFirstChars.Substring(31, 7)
+                aTestChars = If(aFirstChars.Length >= 38, aFirstChars.Substring(31, 7), " ")
                 If Not aTestChars.StartsWith(" ") Then
                     If _App.NetObjects.BirdBaseMapping.Get_ID_Art(aTestChars) > 0 Then
                         Return clsEnums.eTypeBirdBaseSDF.BeriHidd_Wiederfunde_DOS
@@ -320,6 +319,7 @@ Partial Public Class ctlImportBirdBase
                     ' Works on every selected record, unlike the single-file actions.
                     For I As Integer = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
                         aFileName = GridGroupingControl.Table.SelectedRecords(I).Record.GetData.Item("Dateiname").ToString
+                        Try
                         ' The .log and .checksum files next to the data file are deleted first.
                         ' This way a file moved back to unchecked carries no result of an earlier
                         ' check.
@@ -328,6 +328,9 @@ Partial Public Class ctlImportBirdBase
                         aFilePath = GetFolderPath(_FolderMode) & IO.Path.GetFileNameWithoutExtension(aFileName) & ".checksum"
                         If IO.File.Exists(aFilePath) Then IO.File.Delete(aFilePath)
                         MoveFiles(aFileName, _FolderMode, clsEnums.eTypeBirdBaseStatus.Ungeprueft)
+                        Catch exMove As Exception
+                            MessageBox.Show("Die Datei konnte nicht verschoben werden." & vbCrLf & vbCrLf & aFileName & vbCrLf & exMove.Message, "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        End Try
                     Next
                     ' The list is refreshed once after all selected files have been moved, not per
                     ' file.
