@@ -409,12 +409,13 @@ Partial Public Class ctlImportBirdBase
             End Select
 
             ' These events are raised only on the success path. The Catch ends the refresh
-            ' silently, without telling the status bar or buttons.
+            ' with a message box, without telling the status bar or buttons.
             RaiseEvent RefreshStatusBar()
             RaiseEvent RefreshButtons()
 
         Catch ex As Exception
 
+            MessageBox.Show(ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
 
         Finally
@@ -556,10 +557,10 @@ Partial Public Class ctlImportBirdBase
                 TempString = TempString.Substring(1)
             End If
             If TempString.ToUpper.EndsWith(".SDF") Then
-                TempString = TempString.Substring(0, FileName.Length - 4)
+                TempString = TempString.Substring(0, TempString.Length - 4)
             End If
             If TempString.ToUpper.EndsWith(".SD4") Then
-                TempString = TempString.Substring(0, FileName.Length - 4)
+                TempString = TempString.Substring(0, TempString.Length - 4)
             End If
             TempString = TempString.Substring(4)
             ' If the remaining text is not a number, the result stays 0.
@@ -650,11 +651,11 @@ Partial Public Class ctlImportBirdBase
                     NewValue = NewValue.Substring(1)
                 End If
                 If NewValue.ToUpper.EndsWith(".SDF") Then
-                    NewValue = NewValue.Substring(0, FileName.Length - 4)
+                    NewValue = NewValue.Substring(0, NewValue.Length - 4)
                 End If
 
                 If NewValue.ToUpper.EndsWith(".SD4") Then
-                    NewValue = NewValue.Substring(0, FileName.Length - 4)
+                    NewValue = NewValue.Substring(0, NewValue.Length - 4)
                 End If
 
                 ' Names of four characters or fewer are returned whole.
