@@ -248,6 +248,11 @@ Partial Public Class ctlImportBirdBase
             MessageBox.Show(sb.ToString, Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
+            If frmProgress IsNot Nothing Then
+                frmProgress.CloseProgress()
+                frmProgress = Nothing
+            End If
+            MessageBox.Show("Beim Import ist ein Fehler aufgetreten:" & vbNewLine & vbNewLine & ex.Message, Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             ' Runs on every exit after the try starts, including the early Exit Sub cases. The
