@@ -36,6 +36,15 @@ Partial Public Class ctlImportBirdBase
 
     Dim sb_SQL As New Text.StringBuilder
 
+    Dim Count_tblDaten As Integer = GetRowCount(_Bulk_tblDaten)
+    Dim Count_tblDatenZusatz As Integer = GetRowCount(_Bulk_tblDatenZusatz)
+    Dim Count_tblDetails As Integer = GetRowCount(_Bulk_tblDetails)
+    Dim Count_tblRingnummerAlias As Integer = GetRowCount(_Bulk_tblRingnummerAlias)
+    Dim Count_tblNestverweise As Integer = GetRowCount(_Bulk_tblNestverweise)
+    Dim Count_tblDatenLog As Integer = GetRowCount(_Bulk_tblDatenLog)
+    Dim Count_UpdateSQLs As Integer = _Update_SQLs.Count
+    Dim Count_ListDaten As Integer = If(_ImportNestverweiseWithBeobachtung, _ListDaten.Count, 0)
+
     Try
 
       If oBeobachtung Is Nothing Then Return False
@@ -647,8 +656,8 @@ Partial Public Class ctlImportBirdBase
 
       End If
 
-      ' Dictionary.Add throws if this GUID_Daten is already listed. That ends in the catch with
-      ' the rows above already staged.
+      ' Dictionary.Add throws if this GUID_Daten is already listed. That ends in the catch, which
+      ' takes the rows staged above back out.
       oKontrolllisteItem = oBeobachtung.KontrolllisteItem
 
       oKontrolllisteItem.GUID_Daten = clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
@@ -659,13 +668,40 @@ Partial Public Class ctlImportBirdBase
 
     Catch ex As Exception
 
+      RemoveRowsFrom(_Bulk_tblDaten, Count_tblDaten)
+      RemoveRowsFrom(_Bulk_tblDatenZusatz, Count_tblDatenZusatz)
+      RemoveRowsFrom(_Bulk_tblDetails, Count_tblDetails)
+      RemoveRowsFrom(_Bulk_tblRingnummerAlias, Count_tblRingnummerAlias)
+      RemoveRowsFrom(_Bulk_tblNestverweise, Count_tblNestverweise)
+      RemoveRowsFrom(_Bulk_tblDatenLog, Count_tblDatenLog)
+
+      While _Update_SQLs.Count > Count_UpdateSQLs
+        _Update_SQLs.RemoveAt(_Update_SQLs.Count - 1)
+      End While
+
+      If _ImportNestverweiseWithBeobachtung AndAlso _ListDaten.Count > Count_ListDaten Then _ListDaten.Remove(oBeobachtung.Datum.Value.ToString("dd.MM.yyyy") & ":" & oBeobachtung.RingnummerText(True))
+
+      System.Diagnostics.Trace.TraceError(ex.ToString)
+
     End Try
 
-    ' Any exception is swallowed. Rows already added to the staging tables and queued SQL
-    ' statements remain.
+    ' On any exception the rows and queued SQL statements staged by this call are removed again
+    ' and the error is traced.
     Return False
 
   End Function
+
+  Private Function GetRowCount(ByVal oTable As DataTable) As Integer
+    If oTable Is Nothing Then Return 0
+    Return oTable.Rows.Count
+  End Function
+
+  Private Sub RemoveRowsFrom(ByVal oTable As DataTable, ByVal Count As Integer)
+    If oTable Is Nothing Then Return
+    While oTable.Rows.Count > Count
+      oTable.Rows.RemoveAt(oTable.Rows.Count - 1)
+    End While
+  End Sub
 
 #End Region
 
