@@ -248,8 +248,9 @@ Public Class frmShowFFHExportErrors
         Dim Reg As New Standard.BaseClasses.clsRegistry
 
         ' There is no table when ErrorItems was never assigned.
-        If _ErrorDataset Is Nothing Then Exit Sub
+        If _ErrorDataset Is Nothing Then SaveFileDialog.Dispose() : Exit Sub
 
+        Using SaveFileDialog
         With SaveFileDialog
             .Filter = "Microsoft Excel-Arbeitsmappe (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods"
             .FilterIndex = 1
@@ -278,6 +279,7 @@ Public Class frmShowFFHExportErrors
                 Exit Sub
             End If
         End With
+        End Using
 
         With Reg
             ' The path is stored before writing, so it is remembered even if the export then
