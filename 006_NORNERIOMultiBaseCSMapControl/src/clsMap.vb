@@ -1340,10 +1340,11 @@ Public Class clsMap
                 If Options.LocalizationSettings.GMap_MaxKachelAge > 0 And Me.Application.Map.GMap_UseDataMaintenance Then
                     strSqL = "DELETE FROM Tiles" & _
                              " WHERE cachetime" & _
-                             " IN (SELECT TOP 2500 (cachetime)" & _
+                             " IN (SELECT cachetime" & _
                              " FROM Tiles" & _
                              " WHERE STRFTIME('%s','now') - STRFTIME('%s',cachetime) > " & Options.LocalizationSettings.GMap_MaxKachelAge * 24 * 60 * 60 & _
                              " ORDER BY cachetime" & _
+                             " LIMIT 2500" & _
                              ")"
 
                     Me._App.ErrorDebugInfo = strSqL
