@@ -56,7 +56,13 @@ Partial Public Class frmGMapEditor
                 ' "Integrated Security=True" is rewritten before opening.
                 _OLEDBConnectionGMAP.ConnectionString = "Provider=SQLOLEDB.1;Persist Security Info=False;" & _
                                                         Application.Parameter.ConnectionStringWebTileServer.Value.Replace("Integrated Security=True", "Integrated Security=SSPI")
-                _OLEDBConnectionGMAP.Open()
+                Try
+                    _OLEDBConnectionGMAP.Open()
+                Catch ex As System.Exception
+                    _OLEDBConnectionGMAP.Dispose()
+                    _OLEDBConnectionGMAP = Nothing
+                    ShowStatus(ex.Message)
+                End Try
             Else
                 _OLEDBConnectionGMAP = Nothing
             End If
@@ -150,7 +156,6 @@ Partial Public Class frmGMapEditor
                 Exit Sub
             End If
 
-            PropertyGrid.SuspendLayout()
             _PropertyItems.Clear()
 
             '=========================================================================================================
@@ -218,6 +223,8 @@ Partial Public Class frmGMapEditor
             PropertyGrid.ResumeLayout()
             PropertyGrid.Refresh()
         Catch ex As System.Exception
+            PropertyGrid.ResumeLayout()
+            ShowStatus(ex.Message)
         End Try
     End Sub
 
