@@ -232,8 +232,8 @@ Partial Public Class frmGMapEditor
     End Function
 
     ''' <summary>
-    ''' Writes one Tile element per cached row to the open writer. Exceptions are swallowed, so the
-    ''' caller gets no sign that a batch failed.
+    ''' Writes one Tile element per cached row to the open writer. Exceptions are passed on to the
+    ''' caller, so a failed batch is not silently dropped.
     ''' </summary>
     Private Sub AddTilesToXML(ByVal Type As Integer, ByVal ZoomStep As Integer, ByRef TilesList As List(Of String), ByRef oXMLobj As XmlTextWriter)
         Dim oDBobj As DataSet
@@ -285,6 +285,7 @@ Partial Public Class frmGMapEditor
             ShowStatus("Kartendaten werden exportiert... Bitte warten... Verarbeite Zoomstufe " & ZoomStep)
             TilesList.Clear()
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
