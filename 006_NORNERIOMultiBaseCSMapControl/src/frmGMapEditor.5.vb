@@ -19,7 +19,7 @@ Partial Public Class frmGMapEditor
     ''' per query, polling for cancel after each row.
     ''' </summary>
     Private Sub ImportData()
-        Dim Connection As SqlCeConnection
+        Dim Connection As SqlCeConnection = Nothing
         Dim DataSet As DataSet
         Dim File As String = Me.txtImportFile.Value
 
@@ -137,18 +137,19 @@ Partial Public Class frmGMapEditor
                     If IsNumeric(DataRow("X")) Then
                         X = CInt(DataRow("X"))
                     Else
-                        X = 0
+                        X = -1
                     End If
 
                     If IsNumeric(DataRow("Y")) Then
                         Y = CInt(DataRow("Y"))
                     Else
-                        Y = 0
+                        Y = -1
                     End If
 
-                    ' Non-numeric fields were set to 0 above, so such rows land here and are not
-                    ' imported. A row is imported only when all four values are above 0.
-                    If Zoom > 0 And MapType > 0 And X > 0 And Y > 0 Then
+                    ' Non-numeric fields were set to 0 (X and Y to -1) above, so such rows land here
+                    ' and are not imported. A row is imported only when Zoom and Type are above 0
+                    ' and X and Y are 0 or above.
+                    If Zoom > 0 And MapType > 0 And X >= 0 And Y >= 0 Then
                         Tile = NORNERIO.Standard.Components.clsGlobalFunctions.StringToByteArray(DataRow("Tile"))
                         Me.ImportTileToDB(MapType, Zoom, X, Y, Tile, InsertDate, True)
                     End If
@@ -164,6 +165,7 @@ Partial Public Class frmGMapEditor
             Me.ShowStatus("")
             MessageBox.Show("Der Import wurde mit einem Fehler beendet.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            If Connection IsNot Nothing Then Connection.Dispose()
             ' Finally also runs after the Exit Sub statements inside Try, so the controls are
             ' reset on every path, including success, error and cancel.
             Me.pgrStatus.Visible = False
@@ -350,6 +352,14 @@ Partial Public Class frmGMapEditor
                              " AND X <= " & Point2.X & " AND Y >= " & Point1.Y & " AND Y <= " & Point2.Y & ") AND Type=" & GMapProvider.DbId & _
                              " AND Zoom=" & Zoom & " AND STRFTIME('%s','now') - STRFTIME('%s',cachetime) <= " & CDbl(Me.txtMaxAlterKachel.Value) * 24 * 60 * 60)
                     Else
+                        Me.cmdExportData.Enabled = True
+                        Me.cmdImportData.Enabled = True
+                        Me.cmdLoadData.Enabled = True
+                        Me.cmdLoadData_Cancel.Visible = False
+                        Me.cmdLoadData.Visible = True
+                        Me.pgrStatus.Visible = False
+                        Me.ShowStatus("")
+                        Me._WorkStatus = eWorkStatus.NoWork
                         Exit Sub
                     End If
 
@@ -368,6 +378,14 @@ Partial Public Class frmGMapEditor
                              " AND X <= " & Point2.X & " AND Y >= " & Point1.Y & " AND Y <= " & Point2.Y & ") AND Type=" & GMapProvider.DbId & _
                              " AND Zoom=" & Zoom)
                     Else
+                        Me.cmdExportData.Enabled = True
+                        Me.cmdImportData.Enabled = True
+                        Me.cmdLoadData.Enabled = True
+                        Me.cmdLoadData_Cancel.Visible = False
+                        Me.cmdLoadData.Visible = True
+                        Me.pgrStatus.Visible = False
+                        Me.ShowStatus("")
+                        Me._WorkStatus = eWorkStatus.NoWork
                         Exit Sub
                     End If
 
@@ -419,13 +437,14 @@ Partial Public Class frmGMapEditor
                             ' A tile that cannot be fetched is passed over without a message, and
                             ' the loop continues.
                             If Image Is Nothing Then Continue For
-                            If Image.Data Is Nothing Then Continue For
+                            If Image.Data Is Nothing Then Image.Dispose() : Continue For
 
                             If Not _OLEDBConnectionGMAP Is Nothing Then
                                 Me.ImportTileToDB(GMapProvider.DbId, Zoom, X, Y, Image.Data.ToArray, Now, True)
                             ElseIf Not _SQLiteConnection Is Nothing Then
                                 Me.ImportTileToDB(GMapProvider.DbId, Zoom, X, Y, Image.Data.ToArray, Now, False)
                             End If
+                            Image.Dispose()
                         End If
                     Next
                 Next
