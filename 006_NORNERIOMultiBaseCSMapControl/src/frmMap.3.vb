@@ -90,11 +90,13 @@ Partial Public Class frmMap
          Try
             _Geom_Polygons = value
 
-            ' Only the polygon features are removed here; the zoom extents keep growing across
-            ' repeated calls.
+            ' The polygon features and their centre markers are removed here; the zoom extents
+            ' keep growing across repeated calls.
             _FeatureSet_Polygons.Features.Clear()
+            _FeatureSet_Polygon_Points.Features.Clear()
 
             For i = 0 To _Geom_Polygons.Count - 1
+               Try
 
                Dim Geometry = _Geom_Polygons.Item(i)
 
@@ -174,6 +176,8 @@ Partial Public Class frmMap
 
                Dim CenterFeature As IFeature = _Layer_Polygons_Points.DataSet.AddFeature(New NetTopologySuite.Geometries.Point(p.X, p.Y))
                _Layer_Polygons_Points.SetShapeSymbolizer(_Layer_Polygons_Points.DataSet.NumRows - 1, oPointSymbolizer)
+               Catch exItem As Exception
+               End Try
             Next
 
          Catch ex As Exception
@@ -193,8 +197,10 @@ Partial Public Class frmMap
             _Geom_Lines = value
 
             _FeatureSet_PolyLines.Features.Clear()
+            _FeatureSet_PolyLine_Points.Features.Clear()
 
             For i = 0 To _Geom_Lines.Count - 1
+               Try
 
                Dim Geometry = _Geom_Lines.Item(i)
 
@@ -246,6 +252,8 @@ Partial Public Class frmMap
 
                Dim PointFeature As IFeature = _Layer_PolyLines_Points.DataSet.AddFeature(New NetTopologySuite.Geometries.Point(p.X, p.Y))
                _Layer_PolyLines_Points.SetShapeSymbolizer(_Layer_PolyLines_Points.DataSet.NumRows - 1, oPointSymbolizer)
+               Catch exItem As Exception
+               End Try
             Next
 
          Catch ex As Exception
@@ -265,6 +273,7 @@ Partial Public Class frmMap
             _FeatureSet_Points.Features.Clear()
 
             For i = 0 To _Geom_Points.Count - 1
+               Try
 
                Dim Geometry = _Geom_Points.Item(i)
 
@@ -299,6 +308,8 @@ Partial Public Class frmMap
                Else
                   ExpandExtent(_Geom_ZoomExtent_All, Geometry.Geometry)
                End If
+               Catch exItem As Exception
+               End Try
             Next
 
          Catch ex As Exception
@@ -328,7 +339,7 @@ Partial Public Class frmMap
       Get
          Dim _Geoms As New List(Of Geometry)
          Dim _wkt As String
-         Dim _compare As Boolean = True
+         Dim _compare As Boolean = False
          Dim _Geom As Geometry
 
          _App.NetObjects.CoordSys.FromPROJ4String(_MapPROJ4)
@@ -586,7 +597,7 @@ Partial Public Class frmMap
    End Sub
 
    ''' <summary>
-   ''' This disposes the owned frmPMF window and hides the wait window.
+   ''' This disposes the owned frmPMF window, the wait window and the form itself.
    ''' </summary>
    Public Overloads Sub Dispose()
 
@@ -597,7 +608,11 @@ Partial Public Class frmMap
 
       If _frmWait IsNot Nothing Then
          _frmWait.Visible = False
+         _frmWait.Dispose()
+         _frmWait = Nothing
       End If
+
+      MyBase.Dispose()
 
       GC.Collect()
 
