@@ -189,6 +189,7 @@ Partial Public Class frmMap
                 End If
             End With
         Catch ex As Exception
+            MessageBox.Show("Es ist ein Fehler aufgetreten: " + vbCrLf + vbCrLf + If(ex.InnerException, ex).ToString, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -370,7 +371,7 @@ Partial Public Class frmMap
                                 MessageBox.Show("Die ArcReader Kartenanzeige kann nicht geladen werden. Das ArcReader-Dokument besitzt kein gültiges Referenzsystem.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
                             Case -99 ' SCHWERER FEHLER
-                                If _frmPMF.LoadError <> "" Then
+                                If _frmPMF IsNot Nothing AndAlso _frmPMF.LoadError <> "" Then
                                     MessageBox.Show("Die ArcReader Kartenanzeige kann nicht geladen werden. Es ist ein Fehler beim Initialisieren des ArcReader-Dokumentes aufgetreten." + vbCrLf + vbCrLf + _frmPMF.LoadError, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                 Else
                                     MessageBox.Show("Die ArcReader Kartenanzeige kann nicht geladen werden. Es ist ein Fehler beim Initialisieren des ArcReader-Dokumentes aufgetreten.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -535,9 +536,8 @@ Partial Public Class frmMap
                         cboMapType.Visible = False
                     End If
 
-                    ' Needs _Bundesland. When it is Nothing, the exception is caught and the
-                    ' remaining label updates and UpdateStatusBar are skipped.
-                    stlRegion.Text = _Bundesland.Name
+                    ' When _Bundesland is Nothing, the region's name is shown instead.
+                    stlRegion.Text = If(_Bundesland IsNot Nothing, _Bundesland.Name, If(_RegionFile IsNot Nothing, _RegionFile.RegionName, ""))
                     stlRasterItem.Text = ""
                     stlCoordinates.Text = ""
 
@@ -560,8 +560,8 @@ Partial Public Class frmMap
                     ' _IsShowBundeslaender is set.
                     cboBundeslaender.Visible = _IsShowBundeslaender
 
-                    stlReferenzsystem.Text = _Bundesland.Raster.RasterFeaturesName
-                    stlRegion.Text = _Bundesland.Name
+                    stlReferenzsystem.Text = If(_Bundesland IsNot Nothing, _Bundesland.Raster.RasterFeaturesName, "")
+                    stlRegion.Text = If(_Bundesland IsNot Nothing, _Bundesland.Name, If(_RegionFile IsNot Nothing, _RegionFile.RegionName, ""))
                     stlRasterItem.Text = ""
                     stlCoordinates.Text = ""
             End Select
