@@ -334,6 +334,11 @@ Partial Public Class frmMap
                     Select Case _MapFunction
                         Case clsMap.eMapFunction.DrawRect
                             'Polygon erzeugen
+                            If e.X = _User_Point_Start.X Or e.Y = _User_Point_Start.Y Then
+                                _User_Drawing = False
+                                Map.Invalidate()
+                                Return
+                            End If
                             Dim vPointList(5 - 1) As Coordinate
                             vPointList(0) = Map.PixelToProj(New System.Drawing.Point(_User_Point_Start.X, _User_Point_Start.Y))
                             vPointList(1) = Map.PixelToProj(New System.Drawing.Point(_User_Point_Start.X, e.Y))
@@ -514,7 +519,7 @@ Partial Public Class frmMap
     End Sub
 
     Private Sub ExportPicture(ByVal Filename As String, Optional ByVal NewWidth As Integer = 0)
-        Dim vImage As Image = Map.SnapShot
+        Dim vImage As Image = Nothing
         Try
             Me.UseWaitCursor = True
             Me.Cursor = Cursors.WaitCursor
@@ -552,6 +557,7 @@ Partial Public Class frmMap
             ' boxes.
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
+            If vImage IsNot Nothing Then vImage.Dispose()
         End Try
     End Sub
 
@@ -612,6 +618,8 @@ Partial Public Class frmMap
                 End If
             End With
         Catch ex As Exception
+        Finally
+            frmSaveWidth.Dispose()
         End Try
 
     End Sub
