@@ -187,6 +187,7 @@ Partial Public Class frmMapGMap
                 OL_Polygons.Polygons.Clear()
                 OL_Polygons.Markers.Clear()
                 For i As Integer = 0 To value.Count - 1
+                    Try
                     Dim g As clsGeometry = value(i)
                     ' IsEqual compares against the PROJ4String set just above, so any geometry not
                     ' already in WGS84 is projected before its coordinates are read. The caller's
@@ -263,6 +264,8 @@ Partial Public Class frmMapGMap
                         OL_Polygons.Markers.Add(marker)
                     End If
 
+                    Catch exItem As Exception
+                    End Try
                 Next
             Catch ex As Exception
             End Try
@@ -281,6 +284,7 @@ Partial Public Class frmMapGMap
                 OL_Lines.Routes.Clear()
                 OL_Lines.Markers.Clear()
                 For i As Integer = 0 To value.Count - 1
+                    Try
                     Dim g As clsGeometry = value(i)
                     If _App.NetObjects.CoordSys.IsEqual(g.PROJ4) = False Then
                         'Project the geometry
@@ -344,6 +348,8 @@ Partial Public Class frmMapGMap
                         OL_Lines.Markers.Add(marker)
                     End If
 
+                    Catch exItem As Exception
+                    End Try
                 Next
             Catch ex As Exception
             End Try
@@ -360,6 +366,7 @@ Partial Public Class frmMapGMap
                 _App.NetObjects.CoordSys.FromPROJ4String(Proj4WGS)
                 OL_Points.Markers.Clear()
                 For i As Integer = 0 To value.Count - 1
+                    Try
                     Dim g As clsGeometry = value(i)
                     If _App.NetObjects.CoordSys.IsEqual(g.PROJ4) = False Then
                         'Project the geometry
@@ -397,6 +404,8 @@ Partial Public Class frmMapGMap
                             OL_Points.Markers.Add(marker)
                         Next
                     End If
+                    Catch exItem As Exception
+                    End Try
                 Next
 
             Catch ex As Exception
