@@ -245,6 +245,8 @@ Partial Public Class frmMapGMap
 				Me.Cursor = Cursors.WaitCursor
 				Me.GMapControl.Cursor = Cursors.WaitCursor
 
+				Try
+
 				If Not Me._RegionFile Is Nothing Then
 					Me.SearchPlaces.LoadData(Me._RegionFile.DataFilePath)
 				Else
@@ -255,8 +257,10 @@ Partial Public Class frmMapGMap
 				Me.SearchPlaces.PROJ4 = Me.Proj4WGS
 				Me.SearchPlaces.Application = Me._App
 
+				Finally
 				Me.Cursor = OldCursor
 				Me.GMapControl.Cursor = OldCursor_GMap
+				End Try
 			End If
 
 			' The panel is toggled after loading, so the search panel never opens before its data
