@@ -288,7 +288,8 @@ Partial Public Class frmMapGMap
                     End If
             End Select
         Catch ex As Exception
-
+            clsLog.LogError(System.Reflection.Assembly.GetExecutingAssembly, System.Reflection.MethodInfo.GetCurrentMethod(), System.Reflection.MethodInfo.GetCurrentMethod.Name(), ex)
+            MessageBox.Show("Die Daten konnten nicht übernommen werden.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub
@@ -425,6 +426,7 @@ Partial Public Class frmMapGMap
         With frmEditor
             .Application = _App
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -514,7 +516,11 @@ Partial Public Class frmMapGMap
             ' An existing target file is deleted first. If it cannot be removed, a warning is
             ' shown but the export is still attempted.
             If File.Exists(path) = True Then
-                File.Delete(path)
+                Try
+                    File.Delete(path)
+                Catch exIo As IOException
+                Catch exAccess As UnauthorizedAccessException
+                End Try
 
                 If File.Exists(path) = True Then
                     MessageBox.Show("Das Kartenbild konnte nicht exportiert werden.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -536,6 +542,8 @@ Partial Public Class frmMapGMap
                 MessageBox.Show("Das Kartenbild konnte nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Catch ex As Exception
+            clsLog.LogError(System.Reflection.Assembly.GetExecutingAssembly, System.Reflection.MethodInfo.GetCurrentMethod(), System.Reflection.MethodInfo.GetCurrentMethod.Name(), ex)
+            MessageBox.Show("Das Kartenbild konnte nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
         Finally
             ' Both the captured image and the georeferenced wrapper are disposed on every path,
