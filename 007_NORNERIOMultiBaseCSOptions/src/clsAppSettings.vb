@@ -305,47 +305,76 @@ Public Class clsAppSettings
 
     ''' <summary>
     ''' Each value is read through its property, with the current value passed as the fallback. The
-    ''' first read or conversion that fails ends the load. Keys read before it keep their new values
-    ''' and the rest keep their old ones, and the result is False.
+    ''' first read that fails ends the load. Keys read before it keep their new values and the rest
+    ''' keep their old ones, and the result is False. A stored value that cannot be converted keeps
+    ''' only its own key at the current value.
     ''' </summary>
     Private Function LoadData() As Boolean
         Try
             ' CStr of a Boolean gives "True" or "False", which CBool reads back. Any other text
-            ' throws and stops the load.
-            IsShowFilterRow = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowFilterRow", CStr(IsShowFilterRow)))
-            IsShowZusatzinfo = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowZusatzinfo", CStr(IsShowZusatzinfo)))
-            IsShowZusatzfelder = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowZusatzfelder", CStr(IsShowZusatzfelder)))
-            IsShowFilterSQL = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowFilterSQL", CStr(IsShowFilterSQL)))
-            IsShowTK25Gitter = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowTK25Gitter", CStr(IsShowTK25Gitter)))
-            IsShowGridLines = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowGridLines", CStr(IsShowGridLines)))
-            IsShowGrid2Farbig = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowGrid2Farbig", CStr(IsShowGrid2Farbig)))
-            IsShowBatBaseDetails = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowBatBaseDetails", CStr(IsShowBatBaseDetails)))
-            IsShowOrteDetails = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowOrteDetails", CStr(IsShowOrteDetails)))
+            ' keeps the current value of that key.
+            IsShowFilterRow = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowFilterRow", CStr(IsShowFilterRow)), IsShowFilterRow)
+            IsShowZusatzinfo = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowZusatzinfo", CStr(IsShowZusatzinfo)), IsShowZusatzinfo)
+            IsShowZusatzfelder = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowZusatzfelder", CStr(IsShowZusatzfelder)), IsShowZusatzfelder)
+            IsShowFilterSQL = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowFilterSQL", CStr(IsShowFilterSQL)), IsShowFilterSQL)
+            IsShowTK25Gitter = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowTK25Gitter", CStr(IsShowTK25Gitter)), IsShowTK25Gitter)
+            IsShowGridLines = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowGridLines", CStr(IsShowGridLines)), IsShowGridLines)
+            IsShowGrid2Farbig = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowGrid2Farbig", CStr(IsShowGrid2Farbig)), IsShowGrid2Farbig)
+            IsShowBatBaseDetails = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowBatBaseDetails", CStr(IsShowBatBaseDetails)), IsShowBatBaseDetails)
+            IsShowOrteDetails = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsShowOrteDetails", CStr(IsShowOrteDetails)), IsShowOrteDetails)
 
-            IsToggleArt = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsToggleArt", CStr(IsToggleArt)))
-            IsToggleNachweistyp = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsToggleNachweistyp", CStr(IsToggleNachweistyp)))
+            IsToggleArt = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsToggleArt", CStr(IsToggleArt)), IsToggleArt)
+            IsToggleNachweistyp = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsToggleNachweistyp", CStr(IsToggleNachweistyp)), IsToggleNachweistyp)
 
             LastLoadedUserMaps = _App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "LastLoadedUserMaps", LastLoadedUserMaps)
             ' CStr and CDbl both use the current culture, so 0.5 is written as "0,5" under German
             ' settings. The value reads back only while the culture is the same.
-            EingabeSplitterPos = CDbl(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "EingabeSplitterPos", CStr(EingabeSplitterPos)))
+            EingabeSplitterPos = ToDbl(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "EingabeSplitterPos", CStr(EingabeSplitterPos)), EingabeSplitterPos)
             ' The row height is taken as read, without a range check.
-            GridRowHeight = CInt(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "GridRowHeight", CStr(GridRowHeight)))
+            GridRowHeight = ToInt(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "GridRowHeight", CStr(GridRowHeight)), GridRowHeight)
 
-            SQLStatementFont_FontBold = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatementFont_FontBold", CStr(SQLStatementFont_FontBold)))
-            SQLStatementFont_FontColor = CInt(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatementFont_FontColor", CStr(SQLStatementFont_FontColor)))
-            SQLStatementFont_FontItalic = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatementFont_FontItalic", CStr(SQLStatementFont_FontItalic)))
+            SQLStatementFont_FontBold = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatementFont_FontBold", CStr(SQLStatementFont_FontBold)), SQLStatementFont_FontBold)
+            SQLStatementFont_FontColor = ToInt(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatementFont_FontColor", CStr(SQLStatementFont_FontColor)), SQLStatementFont_FontColor)
+            SQLStatementFont_FontItalic = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatementFont_FontItalic", CStr(SQLStatementFont_FontItalic)), SQLStatementFont_FontItalic)
             ' The name is taken as stored, without conversion. A blank entry is caught by the
             ' property's Arial fallback.
             SQLStatementFont_FontName = _App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatementFont_FontName", SQLStatementFont_FontName)
-            SQLStatementFont_FontSize = CInt(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatementFont_FontSize", CStr(SQLStatementFont_FontSize)))
-            SQLStatement_Synatxkorrektur = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatement_Synatxkorrektur", CStr(SQLStatement_Synatxkorrektur)))
+            SQLStatementFont_FontSize = ToInt(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatementFont_FontSize", CStr(SQLStatementFont_FontSize)), SQLStatementFont_FontSize)
+            SQLStatement_Synatxkorrektur = ToBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "SQLStatement_Synatxkorrektur", CStr(SQLStatement_Synatxkorrektur)), SQLStatement_Synatxkorrektur)
 
-            OrteDisplayType = CInt(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "OrteDisplayType", CStr(OrteDisplayType)))
+            OrteDisplayType = ToInt(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "OrteDisplayType", CStr(OrteDisplayType)), OrteDisplayType)
 
             Return True
         Catch ex As Exception
             Return False
+        End Try
+    End Function
+
+    Private Function ToBool(ByVal value As String, ByVal current As Boolean) As Boolean
+        Try
+            Return CBool(value)
+        Catch ex As InvalidCastException
+            Return current
+        End Try
+    End Function
+
+    Private Function ToInt(ByVal value As String, ByVal current As Integer) As Integer
+        Try
+            Return CInt(value)
+        Catch ex As InvalidCastException
+            Return current
+        Catch ex As OverflowException
+            Return current
+        End Try
+    End Function
+
+    Private Function ToDbl(ByVal value As String, ByVal current As Double) As Double
+        Try
+            Return CDbl(value)
+        Catch ex As InvalidCastException
+            Return current
+        Catch ex As OverflowException
+            Return current
         End Try
     End Function
 
