@@ -21,6 +21,7 @@ Public Class clsUserManagementSettings
     Private _UseLogin As Boolean = False
     Private _SimulateMouseCursor As Boolean = False
     Private _AppTimeOut As Integer = 0
+    Private _LoadFailed As Boolean = False
 
     Property Application() As NORNERIO.MultiBaseCS.BaseClasses.clsApplication
         Get
@@ -77,6 +78,7 @@ Public Class clsUserManagementSettings
         '
         Try
             '
+            _LoadFailed = False
             If _App Is Nothing Then Return False
             ' Without an application or a connection nothing is read, and the fields keep their
             ' current values.
@@ -94,6 +96,7 @@ Public Class clsUserManagementSettings
         Catch ex As Exception
             ' A failure partway leaves earlier fields loaded. For example, AppTimeOut may be set
             ' while UseLogin is not.
+            _LoadFailed = True
             Return False
         End Try
     End Function
@@ -109,6 +112,7 @@ Public Class clsUserManagementSettings
             If _App Is Nothing Then Return False
             If _App.Database.OLEDBConnection Is Nothing Then Return False
             '
+            If _LoadFailed Then Return False
             strSQL = "UPDATE tblSysParameter SET AppTimeOut = " & AppTimeOut & " WHERE ID = 1"
             lResult = _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
             ' Zero affected rows means row ID 1 is missing. It is then created with a new GUID_DB,
