@@ -73,8 +73,7 @@ Public Class ctlActions
       ' FillCombos must run first: it creates the True/False items of cboDefaultFlagService that
       ' ReadSettings selects by CStr of the stored Boolean.
       Call FillCombos()
-      Call ReadSettings()
-      Return True
+      Return ReadSettings()
     Catch ex As Exception
       Return False
     End Try
