@@ -87,7 +87,7 @@ Public Class ctlDBInfo
     ''' <summary>
     ''' Builds every row of the grid on the UI thread. Each database call blocks, and the Refresh
     ''' and DoEvents after each row let the rows appear one by one. Returns False when no
-    ''' Application is set or when any step throws. Rows added before a failure stay in the grid.
+    ''' Application is set or when any step throws. After a failure the grid is emptied and the error is shown.
     ''' </summary>
     Private Function FillGrid() As Boolean
         Dim i As Integer = 0
@@ -99,8 +99,8 @@ Public Class ctlDBInfo
         Dim sText As New StringBuilder
 
         ' This guard is the only thing that stops a rebuild. Once the grid holds more than 20
-        ' items, later LoadData calls keep the existing rows. That also applies to a partial fill
-        ' that stopped after its twenty-first item. Changes to ShowServerName or Application made
+        ' items, later LoadData calls keep the existing rows. A failed fill leaves the grid empty, so
+        ' the next call rebuilds it. Changes to ShowServerName or Application made
         ' after that point are not shown.
         If AKPropertyGrid.Items.Count > 20 Then
             Return True
@@ -594,6 +594,9 @@ Public Class ctlDBInfo
             Return True
 
         Catch ex As Exception
+            AKPropertyGrid.Items.Clear()
+            AKPropertyGrid.Refresh()
+            MessageBox.Show(ex.Message, "Datenbankinformationen", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         Finally
             ' This runs on every exit path, including the early return when no Application is set,
