@@ -43,16 +43,16 @@ Public Class ctlInfo
 
     Private Sub picMain_Resize(sender As Object, e As EventArgs) Handles picMain.Resize
 
-        ' Zoom applies only while the box is both narrower than 1000 and lower than 667 pixels.
+        ' Zoom applies while the box is narrower than 1000 or lower than 667 pixels.
         Try
 
             ' Größe zu klein
-            If picMain.Width < 1000 And picMain.Height < 667 Then
+            If picMain.Width < 1000 Or picMain.Height < 667 Then
 
                 ' Optimale Anzeigegröße setzen
                 picMain.SizeMode = PictureBoxSizeMode.Zoom
             Else
-                picMain.SizeMode = CType(7, PictureBoxSizeMode)
+                picMain.SizeMode = PictureBoxSizeMode.CenterImage
             End If
 
         Catch ex As Exception
