@@ -350,8 +350,11 @@ Public Class ctlListenspalten
 
     Private Sub lstSpalten_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lstSpalten.ItemCheck
         Try
-            ' Set before the tag is examined, so any check event marks the panel changed, even one
-            ' whose tag matches no Case.
+            ' Checks set while LoadData fills the list only mirror the stored values.
+            If _NoToDo Then Exit Sub
+
+            ' Set before the tag is examined, so any check event outside a fill marks the panel
+            ' changed, even one whose tag matches no Case.
             _HasChanged = True
 
             ' The item is found by e.Index and matched by its Tag rather than by its position, so
