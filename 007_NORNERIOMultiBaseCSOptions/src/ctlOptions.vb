@@ -205,7 +205,7 @@ Public Class ctlOptions
             _Options.Bundesland = cboBundesland.Bundesland
 
             ' Besides the state, the current icon selection is copied as well.
-            Dim item As ImageComboBoxItem = Nothing
+            Dim item As KryptonListItem = Nothing
             With cboIcon
                 item = .SelectedItem
             End With
