@@ -152,8 +152,13 @@ Public Class ctlSubKarten
       Me.cmdReadMapDir.Enabled = False
       Application.DoEvents()
       RaiseEvent ReadMapDir()
-      Me.cmdReadMapDir.Enabled = True
     Catch ex As Exception
+      MessageBox.Show("Es ist eine Ausnahme aufgetreten." & vbNewLine & vbNewLine & _
+        "In Prozedur:" & vbTab & "cmdReadMapDir_Click" & vbNewLine & _
+        "Beschreibung:" & vbTab & "" & ex.Message, _
+        "MultiBaseCS - Ausnahme", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+    Finally
+      Me.cmdReadMapDir.Enabled = True
     End Try
   End Sub
 #End Region
