@@ -101,7 +101,7 @@ Partial Public Class frmOptions
     ''' <summary>
     ''' Stores only the panels that were created, in this fixed order. ctlDBUser, ctlLicense,
     ''' ctlInfo and CtlDBInfo have no Store call here. If one Store throws, the remaining ones are
-    ''' skipped and no message is shown.
+    ''' skipped, a message is shown and the dialog stays open.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Try
@@ -150,7 +150,8 @@ Partial Public Class frmOptions
             ' Close runs only after every Store call has returned without an exception.
             Me.Close()
         Catch ex As Exception
-
+            Me.DialogResult = System.Windows.Forms.DialogResult.None
+            MessageBox.Show("Es ist eine Ausnahme aufgetreten." & vbNewLine & vbNewLine & "In Prozedur:" & vbTab & "cmdOK_Click" & vbNewLine & "Beschreibung:" & vbTab & ex.Message, "MultiBaseCS - Ausnahme", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
 
@@ -229,6 +230,7 @@ Partial Public Class frmOptions
             ' The items come from the oApplication setter, so each is a KryptonListItem whose Tag
             ' is an eOptionSection number.
             oListitem = CType(lstMain.SelectedItem, ComponentFactory.Krypton.Toolkit.KryptonListItem)
+            If oListitem Is Nothing Then Return
             If Not (Me.ctlInfo Is Nothing) Then Me.ctlInfo.Visible = False
             If Not (Me.ctlProxy Is Nothing) Then Me.ctlProxy.Visible = False
             If (Not Me.ctlDBUser Is Nothing) Then Me.ctlDBUser.Visible = False
