@@ -1052,8 +1052,8 @@ Namespace NORNERIO.MultiBaseCS.Tables
                     _Fields.Add(New clsField(_Table.TableName, "DBMS", "DBMS", GetType(String)) With {.ExcludeIndex = True})
                     _Fields.Add(New clsField(_Table.TableName, "AppVersion", "AppVersion", GetType(String)) With {.ExcludeIndex = True})
                     _Fields.Add(New clsField(_Table.TableName, "ErrNumber", "ErrNumber", GetType(Integer)) With {.ExcludeIndex = True})
-                    _Fields.Add(New clsField(_Table.TableName, "ErrDescription", "DBMS", GetType(String)) With {.ExcludeIndex = True})
-                    _Fields.Add(New clsField(_Table.TableName, "ErrSource", "DBMS", GetType(String)) With {.ExcludeIndex = True})
+                    _Fields.Add(New clsField(_Table.TableName, "ErrDescription", "ErrDescription", GetType(String)) With {.ExcludeIndex = True})
+                    _Fields.Add(New clsField(_Table.TableName, "ErrSource", "ErrSource", GetType(String)) With {.ExcludeIndex = True})
                     _Fields.Add(New clsField(_Table.TableName, "DBUser", "DBUser", GetType(String)) With {.ExcludeIndex = True})
                     _Fields.Add(New clsField(_Table.TableName, "OSUser", "OSUser", GetType(String)) With {.ExcludeIndex = True})
                     _Fields.Add(New clsField(_Table.TableName, "Computername", "Computername", GetType(String)) With {.ExcludeIndex = True})
@@ -1227,7 +1227,7 @@ Namespace NORNERIO.MultiBaseCS.Tables
                     AddField_GUID("GUID_Bewertung", False, False, False, False, "", "")
                     ' Same shape as tblFFHBewertung, keyed to ID_LRT and ID_KBSLRT.
                     _Fields.Add(New clsField(_Table.TableName, "ID_Bewertung", "ID_Bewertung", GetType(Integer)) With {.AllowNull = False, .IsUniqueIndex = True})
-                    _Fields.Add(New clsField(_Table.TableName, "ID_LRT", "ID_Art", GetType(Integer)))
+                    _Fields.Add(New clsField(_Table.TableName, "ID_LRT", "ID_LRT", GetType(Integer)))
                     _Fields.Add(New clsField(_Table.TableName, "ID_KBSLRT", "ID_KBSLRT", GetType(Integer)))
                     AddField_GUID("GUID_Ort", False, False, False, False, "", "")
                     _Fields.Add(New clsField(_Table.TableName, "Jahr", "Jahr", GetType(Integer)))
@@ -2206,7 +2206,7 @@ Namespace NORNERIO.MultiBaseCS.Tables
                     _Fields.Add(New clsField(_Table.TableName, "ChangePassword", "ChangePassword", GetType(Object)) With {.SQLField = False, .FieldSQLType = "LONGBINARY", .ExcludeIndex = True})
                     _Fields.Add(New clsField(_Table.TableName, "CloudUser", "CloudUser", GetType(Object)) With {.SQLField = False, .FieldSQLType = "LONGBINARY", .ExcludeIndex = True})
                     _Fields.Add(New clsField(_Table.TableName, "DomainUser", "DomainUser", GetType(Object)) With {.SQLField = False, .FieldSQLType = "LONGBINARY", .ExcludeIndex = True})
-                    _Fields.Add(New clsField(_Table.TableName, "DomainUserHash", "UserPasswordHash", GetType(String)))
+                    _Fields.Add(New clsField(_Table.TableName, "DomainUserHash", "DomainUserHash", GetType(String)))
                     _Fields.Add(New clsField(_Table.TableName, "NoFalse", "NoFalse", GetType(Object)) With {.SQLField = False, .FieldSQLType = "LONGBINARY", .ExcludeIndex = True})
                     ' UserSQL is limited to 4000 characters.
                     _Fields.Add(New clsField(_Table.TableName, "UserSQL", "UserSQL", GetType(String)) With {.ExcludeIndex = True, .FieldLength = 4000})
