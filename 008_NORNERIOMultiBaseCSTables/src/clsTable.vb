@@ -2429,11 +2429,11 @@ Public Class clsTable
             ' list.
             If oFields.Count = 0 Then Return ""
 
-            ' A schema without a dot gets one appended, so "dbo" and "dbo." both give
+            ' A schema not ending in a dot gets one appended, so "dbo" and "dbo." both give
             ' "dbo.tblAlter.ID_Alter". A blank schema is left as is, and the column is then
             ' qualified by table name only, e.g. "tblAlter.ID_Alter".
             If Schema.Trim <> "" Then
-                If Schema.Contains(".") = False Then Schema += "."
+                If Schema.EndsWith(".") = False Then Schema += "."
             End If
 
             For n As Int32 = 0 To Fields.Count - 1
