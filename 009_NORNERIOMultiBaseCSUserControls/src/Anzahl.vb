@@ -203,13 +203,14 @@ Public Class Anzahl
     End Sub
 
     ''' <summary>
-    ''' Enter raises the same quick-entry request as the button and is gated only by
-    ''' IsButtonEnabled.
+    ''' Enter raises the same quick-entry request as the button and is gated by
+    ''' IsButtonEnabled and IsReadOnly.
     ''' </summary>
     Private Sub txtAnzahlMin_ControlKeyDown(Sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtAnzahlMin.ControlKeyDown
         Select Case e.KeyCode
             Case System.Windows.Forms.Keys.Enter
                 If Not IsButtonEnabled = True Then Exit Sub
+                If _IsReadOnly = True Then Exit Sub
                 RaiseEvent ShowInputAnzahl()
         End Select
     End Sub
