@@ -252,14 +252,15 @@ Public Class BatBase_Details
     End Sub
 
     ''' <summary>
-    ''' Resets the ring number and drops the collection, but _GUID_Daten and _HasGeometry keep their
-    ''' last values. Overlays are always removed. DoRefreshMap also re-centres the empty map.
+    ''' Resets the ring number, drops the collection and clears _HasGeometry, but _GUID_Daten keeps its
+    ''' last value. Overlays are always removed. DoRefreshMap also re-centres the empty map.
     ''' </summary>
     Public Sub Clear(ByVal DoRefreshMap As Boolean)
         If _Ringnummer.Trim = "" = False Then
             _Ringnummer = ""
         End If
         _Beringungen = Nothing
+        _HasGeometry = False
 
         PropertyGridEx.Items.Clear()
         PropertyGridEx.Refresh()
