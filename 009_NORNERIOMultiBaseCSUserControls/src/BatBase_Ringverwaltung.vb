@@ -87,6 +87,7 @@ Public Class BatBase_Ringverwaltung
 #Region "Loaddata"
     Public Sub LoadData(ByVal GUID_Beobachter As String)
       Try
+         If GUID_Beobachter <> _GUID_Beobachter Then _Data = Nothing
          _GUID_Beobachter = GUID_Beobachter
          FillData()
       Catch ex As Exception
@@ -121,7 +122,8 @@ Public Class BatBase_Ringverwaltung
                 Me.GridGroupingControl.DataSource = Nothing
             End If
 
-            ' The dataset object is created only on the first load, and later calls reuse it.
+            ' The dataset object is created on the first load and for each new observer, and
+            ' later calls reuse it.
             If _Data Is Nothing Then _Data = New clsRingausgabeDataset(_App, _GUID_Beobachter)
 
             Me.Cursor = Cursors.WaitCursor
@@ -224,6 +226,7 @@ Public Class BatBase_Ringverwaltung
 
             ' A new strip is built on every load. WithEvents moves the Opening handler to the new
             ' instance.
+            If _ContextMenu IsNot Nothing Then _ContextMenu.Dispose()
             _ContextMenu = New ContextMenuStrip
             With _ContextMenu
                 .Items.Clear()
@@ -261,7 +264,7 @@ Public Class BatBase_Ringverwaltung
             'Prüfen ob Spalten hinzugefügt wurden
             For i = 0 To Me.GridGroupingControl.TableDescriptor.VisibleColumns.Count - 1
                 FieldName = Me.GridGroupingControl.TableDescriptor.VisibleColumns(i).Name
-                If Not ColumnsPositionString.Contains(FieldName & "|") Then
+                If Not ("|" & ColumnsPositionString).Contains("|" & FieldName & "|") Then
                     NotFound_ColumnsCount += 1
                     NotFound_ColumnsName.Append(FieldName & "|")
                 End If
@@ -386,11 +389,16 @@ Public Class BatBase_Ringverwaltung
                 If MessageBox.Show("Möchten Sie die ausgewählten Ringausgaben wirklich löschen?", Me.Application.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) <> Windows.Forms.DialogResult.Yes Then Exit Sub
             End If
             Dim apacs_rings As clsRingausgabe
-            ' Records are deleted one by one. If one Delete throws, the remaining GUIDs and the
-            ' reload are skipped.
+            Dim Fehler As New StringBuilder
+            ' Records are deleted one by one. If one Delete throws, its message is collected and
+            ' the remaining GUIDs are still processed.
             For Each sGUID_Ausgabe As String In sGUIDs
-                apacs_rings = New clsRingausgabe(Me._App, sGUID_Ausgabe)
-                apacs_rings.Delete()
+                Try
+                    apacs_rings = New clsRingausgabe(Me._App, sGUID_Ausgabe)
+                    apacs_rings.Delete()
+                Catch exDel As Exception
+                    Fehler.AppendLine(exDel.Message)
+                End Try
             Next
 
             ' The dataset is reset before FillData, so the grid is rebuilt from the data after
@@ -398,6 +406,7 @@ Public Class BatBase_Ringverwaltung
             Me._Data.ResetDataset()
 
             FillData()
+            If Fehler.Length > 0 Then MessageBox.Show(Fehler.ToString, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
 
         End Try
