@@ -277,6 +277,15 @@ Partial Public Class Beobachtung
                     ' A restore goes through Set_GUID_Ort with the current base flag and Force
                     ' False, so it does nothing when the observation cannot be edited.
                     Me.Set_GUID_Ort(CStr(tmpItem), Me.Flag_Basisort, False)
+                Case "Flag_Basisort"
+                    ' The base flag is stored right after the GUID, so the GUID item below it is
+                    ' taken as well and both are restored together.
+                    Dim tmpGuidCTRL As Object = Nothing
+                    Dim tmpGuidTag As Object = Nothing
+                    Dim tmpGuidItem As Object = _UnDo.GetAndRemoveUnDoItem(cRegistryName, tmpGuidCTRL, tmpGuidTag)
+                    If tmpGuidCTRL IsNot Nothing AndAlso tmpGuidCTRL.ToString() = "GUID_Ort" Then
+                        Me.Set_GUID_Ort(CStr(tmpGuidItem), CBool(tmpItem), False)
+                    End If
             End Select
 
         End If
