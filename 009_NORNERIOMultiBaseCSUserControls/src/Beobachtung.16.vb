@@ -252,7 +252,7 @@ Partial Public Class Beobachtung
         ' An empty date mask still holds its dots, so text made only of dots and spaces counts as
         ' empty.
         If txtDatum.Value.Replace(".", "").Trim() <> "" Then
-            Call txtDatum_Validating(Nothing, Nothing)
+            Call txtDatum_Validating(sender, New CancelEventArgs)
             Exit Sub
         Else
             sMonat = txtMonat.Value.Trim()
