@@ -929,7 +929,7 @@ Partial Class Beobachtung
         Me.tlpOrt.Controls.Add(Me.lblOrtsbezeichnung, 0, 0)
         Me.tlpOrt.Controls.Add(Me.lblToleranz, 0, 3)
         Me.tlpOrt.Controls.Add(Me.lblLAEA, 0, 2)
-        Me.tlpOrt.Controls.Add(Me.txtRegion, 1, 4)
+        Me.tlpOrt.Controls.Add(Me.txtRegion, 3, 3)
         Me.tlpOrt.Controls.Add(Me.lblMTB, 0, 1)
         Me.tlpOrt.Controls.Add(Me.lblRegion, 2, 3)
         Me.tlpOrt.Dock = System.Windows.Forms.DockStyle.Fill
