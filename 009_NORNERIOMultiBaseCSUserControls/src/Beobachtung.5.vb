@@ -213,7 +213,7 @@ Partial Public Class Beobachtung
                 ' empty GUID or an unmatched AddIn, the clipboard is left empty rather than
                 ' holding an older value.
                 Clipboard.Clear()
-                If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Daten, "")))
+                If _Beobachtung IsNot Nothing AndAlso CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Daten, "")) <> "" Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Daten, "")))
 
             Case cMenu_Allgemein_CopyIDDaten
                 Clipboard.Clear()
@@ -226,9 +226,9 @@ Partial Public Class Beobachtung
                     ' AddIn copies nothing.
                     Select Case _Beobachtung.AddIn
                         Case eAddInType.Birdbase
-                            Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.Ringnummer, "")))
+                            If CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.Ringnummer, "")) <> "" Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.Ringnummer, "")))
                         Case eAddInType.BatBase
-                            Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.RingnummerText, "")))
+                            If CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.RingnummerText, "")) <> "" Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.RingnummerText, "")))
                     End Select
 
                 End If
@@ -501,6 +501,7 @@ Partial Public Class Beobachtung
                 Me.txtMonat.Value = frmDate.Datum.Month & "/" & frmDate.Datum.Year
             End If
         End With
+        frmDate.Dispose()
     End Sub
 #End Region
 
