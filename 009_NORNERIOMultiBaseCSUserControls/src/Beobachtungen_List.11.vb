@@ -155,6 +155,7 @@ Partial Public Class Beobachtungen_List
 
 			Return oListGUID
 		Catch oEx As Exception
+			MessageBox.Show("Die Orte konnten nicht vollständig zusammengestellt werden." & vbCrLf & oEx.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			oListGUID = New List(Of String)(oGUIDsAdded)
 			Return oListGUID
 		Finally
@@ -216,7 +217,11 @@ Partial Public Class Beobachtungen_List
 
 		' An existing file is replaced; if it still exists afterwards, nothing is exported and an
 		' error is shown.
-		If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+		Try
+			If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+		Catch oEx As IO.IOException
+			' The file is still in use; the check below reports it.
+		End Try
 
 		If IO.File.Exists(FileName) Then
 			Cursor.Current = Cursors.Default
