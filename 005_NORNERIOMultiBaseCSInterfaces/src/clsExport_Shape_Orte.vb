@@ -211,9 +211,12 @@ Friend Class clsExport_Shape_Orte
     Private Sub SaveFeatureSetToGeoPackage(ByVal oFeatureSet As FeatureSet, ByVal sFileName As String, ByVal sLayerName As String, ByVal ProgressInfoText As String)
 
         _GeoPackage = New clsGeoPackage(sFileName)
-        _GeoPackage.AddFeatureSet(oFeatureSet, EPSG, sLayerName, _Progress, ProgressInfoText)
-        _GeoPackage.Dispose()
-        _GeoPackage = Nothing
+        Try
+            _GeoPackage.AddFeatureSet(oFeatureSet, EPSG, sLayerName, _Progress, ProgressInfoText)
+        Finally
+            _GeoPackage.Dispose()
+            _GeoPackage = Nothing
+        End Try
 
         If oFeatureSet IsNot Nothing Then
             oFeatureSet.Close()
@@ -338,7 +341,7 @@ Friend Class clsExport_Shape_Orte
             End Select
         End If
 
-        If _FeatureSet_Lines.Features.Count > 0 Then
+        If _WorkState <> clsEnums.eExportState.CancelQuestioned AndAlso _FeatureSet_Lines.Features.Count > 0 Then
             Select Case Path.GetExtension(FileName).Trim.ToLower
                 Case ".gpkg"
 
@@ -359,7 +362,7 @@ Friend Class clsExport_Shape_Orte
             End Select
         End If
 
-        If _FeatureSet_Polygons.Features.Count > 0 Then
+        If _WorkState <> clsEnums.eExportState.CancelQuestioned AndAlso _FeatureSet_Polygons.Features.Count > 0 Then
             Select Case Path.GetExtension(FileName).Trim.ToLower
                 Case ".gpkg"
 
@@ -686,7 +689,7 @@ Friend Class clsExport_Shape_Orte
 
                                                         Case "Length".ToLower
                                                             If NZ(oRow.Item(oShpField.FieldName), DBNull.Value) Is DBNull.Value Then
-                                                                If AreaValue > -1 Then
+                                                                If LengthValue > -1 Then
                                                                     oFeature.DataRow(GeoFieldName) = LengthValue
                                                                 Else
                                                                     oFeature.DataRow(GeoFieldName) = DBNull.Value
@@ -942,7 +945,22 @@ Friend Class clsExport_Shape_Orte
             End If
         Next
 
+        ' A cancel confirmed on the last row, or while StopExport writes a GeoPackage layer,
+        ' is reported as WorkCanceled.
+        If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+            StopExport(True)
+            _WorkState = clsEnums.eExportState.NoWork
+            RaiseEvent WorkCanceled()
+            Return True
+        End If
+
         StopExport()
+
+        If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+            _WorkState = clsEnums.eExportState.NoWork
+            RaiseEvent WorkCanceled()
+            Return True
+        End If
 
         Me._WorkState = clsEnums.eExportState.NoWork
         RaiseEvent WorkDone()
@@ -974,6 +992,7 @@ Friend Class clsExport_Shape_Orte
             _Progress.CloseProgress()
             _Progress?.CloseProgress()
             _Progress?.Dispose()
+            _Progress = Nothing
             System.Windows.Forms.Application.DoEvents()
         End If
 
