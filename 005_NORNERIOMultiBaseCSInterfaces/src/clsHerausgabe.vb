@@ -657,7 +657,7 @@ Public Class clsHerausgabe
 
                 Dim oGeom As Geometry = oFeature.Geometry
 
-                If oGeom.Distance(_App.NetObjects.CreatePoint(xWGS84, yWGS84)) > 0 Then Return False
+                If oGeom.Distance(_App.NetObjects.CreatePoint(xWGS84, yWGS84)) > 0 Then Continue For
                 If oGeom.Contains(_App.NetObjects.CreatePoint(xWGS84, yWGS84)) = True Then Return True
 
             Next
