@@ -173,10 +173,10 @@ Partial Public Class frmMap
 
         Try
 
-            ' An existing catalog is kept only while its UserName matches the system user name;
-            ' otherwise it is rebuilt.
+            ' An existing catalog is kept only while its UserName matches the application user
+            ' name it was built with; otherwise it is rebuilt.
             If Not _ImageCatalog Is Nothing Then
-                If _ImageCatalog.UserName = Application.System.UserName Then
+                If _ImageCatalog.UserName = _App.User.UserName Then
                     Exit Sub
                 End If
             End If
