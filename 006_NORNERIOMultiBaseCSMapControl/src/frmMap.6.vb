@@ -241,17 +241,20 @@ Partial Public Class frmMap
                 Dim mapCursor As Cursor = Map.Cursor
                 Cursor = Cursors.WaitCursor
                 Map.Cursor = Cursors.WaitCursor
-                If Not (_RegionFile Is Nothing) Then
-                    SearchPlaces.LoadData(_RegionFile.DataFilePath)
-                Else
-                    ' Without a region file an empty path is passed on.
-                    SearchPlaces.LoadData("")
-                End If
-                SearchPlaces.PROJ4 = ""
-                SearchPlaces.Proxy = _Optionen.ProxySettings.Proxy
-                SearchPlaces.Application = _App
-                Me.Cursor = orgCursor
-                Map.Cursor = mapCursor
+                Try
+                    If Not (_RegionFile Is Nothing) Then
+                        SearchPlaces.LoadData(_RegionFile.DataFilePath)
+                    Else
+                        ' Without a region file an empty path is passed on.
+                        SearchPlaces.LoadData("")
+                    End If
+                    SearchPlaces.PROJ4 = ""
+                    SearchPlaces.Proxy = _Optionen.ProxySettings.Proxy
+                    SearchPlaces.Application = _App
+                Finally
+                    Me.Cursor = orgCursor
+                    Map.Cursor = mapCursor
+                End Try
             End If
             ' The panel is toggled only after loading, so the search view is filled before it
             ' becomes visible.
@@ -262,7 +265,7 @@ Partial Public Class frmMap
             If Not KryptonSplitContainer.Panel1Collapsed Then SearchPlaces.SetFocus()
 
         Catch ex As Exception
-
+            clsLog.LogError(Assembly.GetExecutingAssembly, MethodBase.GetCurrentMethod, MethodBase.GetCurrentMethod.Name, ex, clsLog.eLogType.Error, "", "")
         End Try
     End Sub
 
