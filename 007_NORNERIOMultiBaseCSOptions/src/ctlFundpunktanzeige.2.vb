@@ -334,7 +334,7 @@ Partial Public Class ctlFundpunktanzeige
             _Options.Zeitraum_Jahr_1 = CInt(txtZeitraum2.Value)
 
         Catch ex As Exception
-            txtZeitraum4.Value = ""
+            txtZeitraum1.Value = ""
         End Try
     End Sub
 
