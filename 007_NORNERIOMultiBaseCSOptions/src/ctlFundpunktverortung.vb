@@ -205,7 +205,7 @@ Public Class ctlFundpunktverortung
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show("Es ist eine Ausnahme aufgetreten." & ControlChars.NewLine & ControlChars.NewLine & "In Prozedur:" & ControlChars.Tab & "cmdAddFile_Click" & ControlChars.NewLine & "Beschreibung:" & ControlChars.Tab & ex.Message, "MultiBaseCS - Ausnahme", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -319,6 +319,7 @@ Public Class ctlFundpunktverortung
             ' Any other save mode leaves bResult False, so the failure message is shown.
             If Not bResult Then MessageBox.Show("Das Einlesen des Kartenverzeichnisses war nicht erfolgreich.", "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As Exception
+            MessageBox.Show("Es ist eine Ausnahme aufgetreten." & ControlChars.NewLine & ControlChars.NewLine & "In Prozedur:" & ControlChars.Tab & "ctlSubKarten_ReadMapDir" & ControlChars.NewLine & "Beschreibung:" & ControlChars.Tab & ex.Message, "MultiBaseCS - Ausnahme", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
