@@ -1616,7 +1616,8 @@ Friend Class clsExport_Shape_BatBase
 
         End Select
 
-        If aIsOK = False Then
+        ' A cancel confirmed during the last item's DoEvents is not seen by the loops.
+        If aIsOK = False OrElse WorkState = clsEnums.eExportState.CancelQuestioned Then
 
             StopExport(True)
             WorkState = clsEnums.eExportState.NoWork

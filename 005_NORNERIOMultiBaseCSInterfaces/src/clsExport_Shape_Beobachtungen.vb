@@ -1371,7 +1371,7 @@ Friend Class clsExport_Shape_Beobachtungen
 				System.Windows.Forms.Application.DoEvents()
 			End If
 
-			Call StopExport(False)
+			Call StopExport(WorkState = clsEnums.eExportState.CancelQuestioned)
 
 			' A cancel confirmed while StopExport was writing, for example during the
 			' GeoPackage AddFeatureSet, is reported as WorkCanceled rather than WorkDone.

@@ -519,6 +519,14 @@ Friend Class clsExport_Shape_Raster
 
             Next i
 
+            ' A cancel confirmed during the last cell's DoEvents is not seen by the loop.
+            If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+                StopExport(True)
+                _WorkState = clsEnums.eExportState.NoWork
+                RaiseEvent WorkCanceled()
+                Return True
+            End If
+
             StopExport()
 
             _WorkState = clsEnums.eExportState.NoWork

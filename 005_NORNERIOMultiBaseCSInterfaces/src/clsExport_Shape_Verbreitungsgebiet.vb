@@ -383,6 +383,14 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
                 End If
             Next
 
+            ' A cancel confirmed during the last point's DoEvents is not seen by the loop.
+            If _WorkState = clsEnums.eExportState.CancelQuestioned Then
+                _WorkState = clsEnums.eExportState.NoWork
+
+                RaiseEvent WorkCanceled()
+                Return False
+            End If
+
             ' The export always holds a single feature: the union of all buffers.
             If oActPolygonFeature Is Nothing Then
                 ResetExport()

@@ -521,6 +521,7 @@ Friend Class clsExport_XML_Beobachtungen
                 ' Checked once per GUID. Cancelling from inside AddDatasetToXML is handled there.
                 If _WorkState = eExportState.CancelQuestioned Then
 
+                    StopExport(True)
                     _WorkState = eExportState.NoWork
                     RaiseEvent WorkCanceled()
 
@@ -559,6 +560,10 @@ Friend Class clsExport_XML_Beobachtungen
 
                     If Not AddDatasetToXML(oBeobachtungen) Then
 
+                        If _WorkState = eExportState.InProgress Then
+                            StopExport(True)
+                            _WorkState = eExportState.NoWork
+                        End If
                         Return False
                     End If
 

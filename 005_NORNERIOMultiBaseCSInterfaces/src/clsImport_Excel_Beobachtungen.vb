@@ -345,9 +345,10 @@ Public Class clsImport_Excel_Beobachtungen
       GetDetailFields(_Dataset.Tables(0))
       For i As Integer = 0 To _Dataset.Tables(0).Rows.Count - 1
          HasRowError = False
-         ' The cancel flag is polled once per row. Leaving here skips the MultiImport.Flush call
-         ' at the end of the loop and does not raise WorkDone.
+         ' The cancel flag is polled once per row. The inserts queued so far are written before
+         ' leaving here; WorkDone is not raised.
          If (_WorkState = clsEnums.eImportState.CancelQuestioned) Then
+            MultiImport.Flush()
             _WorkState = clsEnums.eImportState.NoImport
             _Progress?.CloseProgress()
             _Progress = Nothing
@@ -1548,9 +1549,9 @@ Public Class clsImport_Excel_Beobachtungen
 
          'Höhe
          If (Standard.Components.clsGlobalFunctions.ColumnContains(_Dataset.Tables(0), "Hoehe") = True) Then
-            Fundort = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Hoehe"), "").ToString.Trim.Replace(",", ".")
+            Fundort = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Hoehe"), "").ToString.Trim.Replace(".", ",")
             If (Fundort.Trim <> "") Then
-               If (Standard.BaseClasses.clsGlobalFunctions.IsNumber(Fundort) = True) Then Ret.Hoehe = CInt(Fundort)
+               If (Standard.BaseClasses.clsGlobalFunctions.IsNumber(Fundort) = True) Then Ret.Hoehe = CInt(Standard.BaseClasses.clsGlobalFunctions.CDbl_DE(Fundort))
             End If
          End If
 

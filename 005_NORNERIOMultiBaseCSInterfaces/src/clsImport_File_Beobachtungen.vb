@@ -1089,6 +1089,7 @@ Public Class clsImport_File_Beobachtungen
 			' WorkState is changed by the cancel handler while DoEvents runs. It is checked
 			' only at the start of each row, so the current row always finishes.
 			If _WorkState = clsEnums.eImportState.CancelQuestioned Then
+				MultiImport.Flush()
 				_WorkState = clsEnums.eImportState.NoImport
 
 				_Progress?.CloseProgress()
@@ -1214,8 +1215,8 @@ Public Class clsImport_File_Beobachtungen
 					System.Windows.Forms.Application.DoEvents()
 				End If
 			Else
-				' Rows are only handed to MultiImport here. The final Flush after the loop is
-				' skipped when the loop is left by cancelling.
+				' Rows are only handed to MultiImport here. The Flush after the loop, or the one
+				' at a cancel, writes them.
 				If MultiImport.Add_Beobachtung(oActData) Then
 					ImportStat.WorkStep(True, False)
 					If Not _Progress Is Nothing Then
@@ -1256,6 +1257,7 @@ Public Class clsImport_File_Beobachtungen
 
 		For Each oRow As System.Data.DataRow In Properties.Import_DataTable.Rows
 			If _WorkState = clsEnums.eImportState.CancelQuestioned Then
+				MultiImport.Flush()
 				_WorkState = clsEnums.eImportState.NoImport
 
 				_Progress?.CloseProgress()
@@ -2068,10 +2070,10 @@ Public Class clsImport_File_Beobachtungen
 			End If
 
 			If clsGlobalFunctions.ColumnContains(oFeature.DataRow.Table, Properties.FieldName_Hoehe) Then
-				sTemp = CStr(NZ(oFeature.DataRow(Properties.FieldName_Hoehe), "")).Trim.Replace(",", ".")
+				sTemp = CStr(NZ(oFeature.DataRow(Properties.FieldName_Hoehe), "")).Trim.Replace(".", ",")
 				If sTemp.Trim <> "" Then
 					If IsNumber(sTemp) Then
-						udtCoords.Hoehe = CInt(sTemp)
+						udtCoords.Hoehe = CInt(CDbl_DE(sTemp))
 					End If
 				End If
 			End If
@@ -2477,10 +2479,10 @@ Public Class clsImport_File_Beobachtungen
 			End If
 
 			If clsGlobalFunctions.ColumnContains(oRow.Table, Properties.FieldName_Hoehe) Then
-				sTemp = CStr(NZ(oRow.Item(Properties.FieldName_Hoehe), "")).Trim.Replace(",", ".")
+				sTemp = CStr(NZ(oRow.Item(Properties.FieldName_Hoehe), "")).Trim.Replace(".", ",")
 				If sTemp.Trim <> "" Then
 					If IsNumber(sTemp) Then
-						udtCoords.Hoehe = CInt(sTemp)
+						udtCoords.Hoehe = CInt(CDbl_DE(sTemp))
 					End If
 				End If
 			End If

@@ -267,6 +267,7 @@ Public Class clsImport_REST_InSax
 
       For Each Row As DataRow In _DataTable_Import.Rows
         If (_WorkState = eImportState.CancelQuestioned) Then
+          MultiImport.Flush()
           _WorkState = eImportState.NoImport
           If (_Progress IsNot Nothing) Then
             _Progress.CloseProgress()

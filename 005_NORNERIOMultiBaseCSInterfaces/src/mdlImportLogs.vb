@@ -72,13 +72,13 @@ Public Module mdlImportLogs
         End Property
 
         ''' <summary>
-        ''' BeringungData must be set first, or reading this throws. Years from several periods
+        ''' Without BeringungData only the recovery years are listed. Years from several periods
         ''' of the same year collapse into one entry.
         ''' </summary>
         Public ReadOnly Property AlleJahre As SortedList(Of Integer, Integer)
             Get
                 Dim lTemp As New SortedList(Of Integer, Integer)
-                If Not lTemp.ContainsKey(_BeringungData.Jahr) Then lTemp.Add(_BeringungData.Jahr, _BeringungData.Jahr)
+                If _BeringungData IsNot Nothing AndAlso Not lTemp.ContainsKey(_BeringungData.Jahr) Then lTemp.Add(_BeringungData.Jahr, _BeringungData.Jahr)
                 For Each clsTemp As clsRingnummernDataBeobachtung In _WiederfundData
                     If Not lTemp.ContainsKey(clsTemp.Jahr) Then lTemp.Add(clsTemp.Jahr, clsTemp.Jahr)
                 Next
