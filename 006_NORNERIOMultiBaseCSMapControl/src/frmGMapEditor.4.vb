@@ -385,9 +385,9 @@ Partial Public Class frmGMapEditor
 
         Try
 
-            ' Only positive layer, zoom, X and Y values are processed. A tile in row or column 0
-            ' is ignored.
-            If Type > 0 And Zoom > 0 And X > 0 And Y > 0 Then
+            ' Only positive layer and zoom values are processed. X and Y start at 0, so a tile in
+            ' row or column 0 is processed as well.
+            If Type > 0 And Zoom > 0 And X >= 0 And Y >= 0 Then
                 '[DB-Connection prüfen]
                 '.............................................................
                 If Not _OLEDBConnectionGMAP Is Nothing Then

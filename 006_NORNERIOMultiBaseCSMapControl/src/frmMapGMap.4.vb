@@ -213,6 +213,7 @@ Partial Public Class frmMapGMap
 
     Public Overloads Sub Dispose()
         Me.GMapControl.Dispose()
+        MyBase.Dispose()
     End Sub
 
 

@@ -342,6 +342,12 @@ Partial Public Class frmMapGMap
                 Case Windows.Forms.MouseButtons.Left
                     Select Case _MapFunction
                         Case clsMap.eMapFunction.DrawRect
+                            ' A click without dragging gives no area, so no rectangle is added.
+                            If e.X = _User_Point_Start.X Or e.Y = _User_Point_Start.Y Then
+                                _User_Drawing = False
+                                GMapControl.Invalidate()
+                                Return
+                            End If
                             ' The corners are start, (start.X, e.Y), end, (e.X, start.Y), and then
                             ' start again to close the ring. Pixels are converted at the current
                             ' view.

@@ -331,6 +331,8 @@ Partial Public Class frmMap
 
         End If
 
+        sysImage.Dispose()
+
     End Sub
 
     Private Sub SavePicture()

@@ -302,7 +302,7 @@ Partial Public Class frmMap
     Public Function GetUserGeometries() As List(Of Geometry)
         Dim Geoms As New List(Of Geometry)
         Dim Geom As Geometry
-        Dim ProjectGeom As Boolean = True
+        Dim ProjectGeom As Boolean = False
 
         ' The EPSG code parsed from _Geom_PROJ4 is the source system for every projection below.
         _App.NetObjects.CoordSys.FromPROJ4String(_Geom_PROJ4)
@@ -454,6 +454,8 @@ Partial Public Class frmMap
             _User_Points.Clear()
 
             CloseWaitBar()
+
+            MyBase.Dispose()
 
         Catch ex As Exception
 

@@ -134,12 +134,12 @@ Partial Public Class frmMap
     End Sub
 
     ''' <summary>
-    ''' An existing catalog is reused while its user name matches the current system user.
-    ''' Otherwise a new one is built.
+    ''' An existing catalog is reused while its user name matches the current application user
+    ''' it was built with. Otherwise a new one is built.
     ''' </summary>
     Private Sub InitImageCatalog()
         If Not _ImageCatalog Is Nothing Then
-            If _ImageCatalog.UserName = Application.System.UserName Then Exit Sub
+            If _ImageCatalog.UserName = _App.User.UserName Then Exit Sub
         End If
 
         ' The Lokal option and any unlisted value fall through to the database-backed catalog.

@@ -469,6 +469,14 @@ Partial Public Class frmMap
                             End If
                         End If
 
+                        ' A click without dragging gives no area, so no rectangle is added.
+                        If e.X = _User_Point_Start.X Or e.Y = _User_Point_Start.Y Then
+                            _User_Drawing = False
+                            _User_Points.Clear()
+                            Map.Invalidate()
+                            Return
+                        End If
+
                         ' There are five corners because the last repeats the first to close the
                         ' ring. The order is start, (start.X, e.Y), release point, (e.X, start.Y),
                         ' start.

@@ -116,6 +116,8 @@ Partial Public Class frmMapGMap
                 Me.GMapControl.Dispose()
             End If
 
+            MyBase.Dispose()
+
         Catch ex As Exception
 
         End Try

@@ -34,6 +34,12 @@ Partial Public Class frmMapGMap
                                 Exit Sub
                             End If
                         End If
+                        ' A click without dragging gives no area, so no rectangle is added.
+                        If e.X = _User_Point_Start.X Or e.Y = _User_Point_Start.Y Then
+                            _User_Drawing = False
+                            GMapControl.Invalidate()
+                            Exit Sub
+                        End If
                         Dim XPoints As New List(Of PointLatLng)
                         ' The rectangle is built as a closed ring of five points, with the start
                         ' corner repeated at the end. For example, a drag from (10,20) to (110,80)

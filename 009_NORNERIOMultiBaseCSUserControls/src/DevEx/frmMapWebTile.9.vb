@@ -38,6 +38,12 @@ Namespace DevEx
                 End If
               End If
 
+              ' A click without dragging gives no area, so no rectangle is added.
+              If e.X = Me._User_Point_Start.X Or e.Y = Me._User_Point_Start.Y Then
+                Me._User_Drawing = False
+                Exit Sub
+              End If
+
               Dim lpa As New List(Of WebTile.Geometrie.PunktLatLng)
               lpa.Add(Me.MapControl.NachKoordinate(Me._User_Point_Start.X, Me._User_Point_Start.Y))
               lpa.Add(Me.MapControl.NachKoordinate(Me._User_Point_Start.X, e.Y))
