@@ -71,13 +71,11 @@ Public Class ctlActions
 
     ''' <summary>
     ''' FillCombos must run before ReadSettings, because ReadSettings assigns values that must match
-    ''' the list items FillCombos creates. This always returns True, even when ReadSettings returns
-    ''' False.
+    ''' the list items FillCombos creates. The result is that of ReadSettings.
     ''' </summary>
     Public Function LoadData() As Boolean
         FillCombos()
-        ReadSettings()
-        Return True
+        Return ReadSettings()
     End Function
 
     Public Sub Store()

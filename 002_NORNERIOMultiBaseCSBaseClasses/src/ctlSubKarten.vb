@@ -165,9 +165,11 @@ Public Class ctlSubKarten
         cmdReadMapDir.Enabled = False
         Call Application.DoEvents()
 
-        RaiseEvent ReadMapDir()
-
-        cmdReadMapDir.Enabled = True
+        Try
+            RaiseEvent ReadMapDir()
+        Finally
+            cmdReadMapDir.Enabled = True
+        End Try
 
     End Sub
 

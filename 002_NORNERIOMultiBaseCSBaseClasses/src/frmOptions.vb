@@ -489,6 +489,7 @@ Public Class frmOptions
 
         ' Every item the Application setter adds is a KryptonListItem with an Integer Tag.
         Dim x As ComponentFactory.Krypton.Toolkit.KryptonListItem = DirectCast(lstMain.SelectedItem, ComponentFactory.Krypton.Toolkit.KryptonListItem)
+        If x Is Nothing Then Exit Sub
 
         ' All existing pages are hidden first so that only the selected one ends up visible in
         ' OptionGroup.
