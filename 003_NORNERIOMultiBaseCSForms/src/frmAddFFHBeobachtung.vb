@@ -851,7 +851,7 @@ Public Class frmAddFFHBeobachtung
         ' month field from the date, so month/year cannot drift from the date. The mask leaves "
         ' .  ." when empty, which is why the dots are stripped before the empty check.
         If Not txtDatum.Text.Replace(".", "").Trim = "" And Not IsNegativnachweis And Not IsNichtKartiert Then
-            txtDatum_Validating(Nothing, Nothing)
+            txtDatum_Validating(Nothing, New System.ComponentModel.CancelEventArgs)
             Exit Sub
         End If
 

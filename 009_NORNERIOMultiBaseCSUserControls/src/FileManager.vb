@@ -457,7 +457,11 @@ Public Class FileManager
 
 		' An existing target file is removed first. The export stops with a warning if the file is
 		' still there afterwards.
-		If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+		Try
+			If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+		Catch oEx As IO.IOException
+			' The file is still in use; the check below reports it.
+		End Try
 
 		If IO.File.Exists(FileName) Then
 			MessageBox.Show("Die Dateiinformationen konnte nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)

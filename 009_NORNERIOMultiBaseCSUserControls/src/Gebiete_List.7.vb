@@ -195,7 +195,8 @@ Partial Public Class Gebiete_List
             Return oOrteGUIDs
 
         Catch ex As Exception
-            ' On an error, the GUIDs gathered so far are returned instead of throwing.
+            ' On an error, the user is told and the GUIDs gathered so far are returned instead of throwing.
+            MessageBox.Show("Die Orte konnten nicht vollständig zusammengestellt werden." & vbCrLf & ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return oOrteGUIDs
         Finally
             ' Runs on success and on error, so the wait cursor and wait bar never stay open.

@@ -76,7 +76,8 @@ Partial Public Class Gebiete_Tree
 
             Return New List(Of String)(tmpGUIDs_Orte)
         Catch ex As Exception
-            ' Any exception yields the identifiers gathered so far instead of an error.
+            ' Any exception is reported, and the identifiers gathered so far are returned.
+            System.Windows.Forms.MessageBox.Show("Die Orte konnten nicht vollständig zusammengestellt werden." & vbCrLf & ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return New List(Of String)(tmpGUIDs_Orte)
         Finally
             UseWaitCursor = False

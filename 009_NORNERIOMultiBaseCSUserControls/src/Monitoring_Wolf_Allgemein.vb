@@ -811,7 +811,7 @@ Public Class Monitoring_Wolf_Allgemein
     If txtDatum.Value.Replace(".", "").Trim <> "" Then
       ' When a full date is present, the date wins: the month field is rebuilt from the date
       ' rather than parsed from its own text.
-      txtDatum_Validating(Nothing, Nothing)
+      txtDatum_Validating(Nothing, New System.ComponentModel.CancelEventArgs)
     Else
 
       Dim sMonat As String = txtMonat.Value.Trim

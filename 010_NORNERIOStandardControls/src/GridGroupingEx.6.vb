@@ -653,7 +653,11 @@ Partial Public Class GridGroupingEx
 
         ' An existing file is removed first. If it is still there afterwards, the export stops
         ' before any data is written.
-        If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+        Try
+            If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+        Catch oEx As IO.IOException
+            ' The file is still in use; the check below reports it.
+        End Try
         If IO.File.Exists(FileName) Then
             _LastErrorMessage = "Die bereits vorhandene Datei konnte nicht gelöscht werden."
             Return False
@@ -719,7 +723,11 @@ Partial Public Class GridGroupingEx
 
         ' An empty file name returns False without setting _LastErrorMessage.
         If FileName.Trim = "" Then Return False
-        If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+        Try
+            If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+        Catch oEx As IO.IOException
+            ' The file is still in use; the check below reports it.
+        End Try
         If IO.File.Exists(FileName) Then
             _LastErrorMessage = "Die bereits vorhandene Datei konnte nicht gelöscht werden."
             Return False

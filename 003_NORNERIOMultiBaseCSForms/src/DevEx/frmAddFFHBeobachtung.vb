@@ -833,7 +833,7 @@ Public Class frmAddFFHBeobachtung
         Dim Jahr As Integer
 
         If txtDatum.EditValue IsNot Nothing And Not IsNegativnachweis And Not IsNichtKartiert Then
-            Call txtDatum_Validating(Nothing, Nothing)
+            Call txtDatum_Validating(Nothing, New CancelEventArgs)
 
         Else
             Dim sValue As String = txtMonat.Value.Trim

@@ -242,6 +242,7 @@ Public Class Anzahl : Inherits Standard.Controls.DevEx.ctlBase
                 ' Unlike the button, Enter opens quick entry even when the field already has a
                 ' value.
                 If Not IsButtonEnabled Then Exit Sub
+                If _IsReadOnly Then Exit Sub
                 RaiseEvent ShowInputAnzahl()
         End Select
     End Sub

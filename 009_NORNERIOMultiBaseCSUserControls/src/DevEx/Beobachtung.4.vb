@@ -181,7 +181,7 @@ Namespace DevEx
                 ' clipboard stays empty instead of keeping an older value.
                 Case 500002
                     Clipboard.Clear()
-                    If _Beobachtung IsNot Nothing Then Clipboard.SetText(NZ(_Beobachtung.GUID_Daten, ""))
+                    If _Beobachtung IsNot Nothing AndAlso NZ(_Beobachtung.GUID_Daten, "") <> "" Then Clipboard.SetText(NZ(_Beobachtung.GUID_Daten, ""))
                 Case 500001
                     Clipboard.Clear()
                     If _Beobachtung IsNot Nothing Then Clipboard.SetText(NZ(_Beobachtung.ID_Daten, ""))

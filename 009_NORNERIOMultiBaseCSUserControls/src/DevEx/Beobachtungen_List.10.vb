@@ -176,8 +176,9 @@ Partial Public Class Beobachtungen_List
 
         Catch ex As Exception
 
-            ' On any error the places collected so far are returned instead of failing, so the
+            ' On any error the user is told, and the places collected so far are returned, so the
             ' result may be incomplete.
+            clsTaskDialog.ZeigeMeldung(Nothing, "Orte unvollständig", "Die Orte konnten nicht vollständig zusammengestellt werden." & vbCrLf & ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Return New List(Of String)(hs)
 
         Finally

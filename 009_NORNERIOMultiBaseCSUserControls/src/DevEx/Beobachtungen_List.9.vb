@@ -527,7 +527,11 @@ Partial Public Class Beobachtungen_List
 
 		' An existing file is deleted first. If it still exists afterwards, for example because it
 		' is open elsewhere, the export stops with a warning instead of writing.
-		If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+		Try
+			If IO.File.Exists(FileName) Then IO.File.Delete(FileName)
+		Catch oEx As IO.IOException
+			' The file is still in use; the check below reports it.
+		End Try
 
 		If IO.File.Exists(FileName) Then
 			Cursor.Current = Cursors.Default
