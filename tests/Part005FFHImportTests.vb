@@ -110,4 +110,44 @@ Public Class Part005FFHImportTests
         Assert.Equal("Lutra lutra", CStr(App.Database.DLookup("Art_Wissenschaftlich", "tblArten", "ID_Art=3001")))
     End Sub
 
+    ' Job: two FFH files are imported together (clsImport, type XML_FFH_Monitoring, as the Import menu sets several files)
+    ' and the first is not well-formed XML: that file is skipped and the assessment of the other file arrives.
+    <Fact>
+    Public Sub ImportTwoFiles_FirstNotWellFormed_ImportsAssessmentOfSecond()
+        Dim UG = Guid.NewGuid
+        Dim CsA As String = "", CsB As String = ""
+        Dim AppA = NewSession(UG, 7, CsA)
+        Dim Export As New NORNERIO.MultiBaseCS.Interfaces.clsExport_BFN_Monitoring_Arten(AppA)
+        Export.Places.Add(UG.ToString)
+        Export.Properties = New NORNERIO.MultiBaseCS.Interfaces.clsExport_XML_BFN_Monitoring_Art_Properties With {.ID_Art = 3001, .Jahr = 2020, .Bundesland = Sachsen,
+                                                                                   .BioReg = clsEnums.eBioGeogrRegion.Kontinental, .Personenkennzeichen = "P123"}
+        Export.FileName = IO.Path.Combine(IO.Path.GetTempPath, "p005ffhi_" & Guid.NewGuid.ToString("N") & ".xml")
+        Assert.True(Export.StartExport())
+        Assert.True(Export.DoExport(False))
+        Dim Broken = IO.Path.Combine(IO.Path.GetTempPath, "p005ffhi_" & Guid.NewGuid.ToString("N") & ".xml")
+        IO.File.WriteAllText(Broken, "<FFH_Monitoring_Arten><ListeUntersuchungsflaeche>")
+
+        Dim AppB = NewSession(UG, Nothing, CsB)
+        Using Main As New Form, t As New Timer With {.Interval = 200}
+            AppB.System.MainWindow = Main
+            AddHandler t.Tick, Sub()
+                                   For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                       m.DialogResult = DialogResult.No
+                                   Next
+                               End Sub
+            t.Start()
+            Try
+                Dim Import As New NORNERIO.MultiBaseCS.Interfaces.clsImport With {.Application = AppB, .Type = clsEnums.eImportTypes.XML_FFH_Monitoring, .ShowProgress = False,
+                                                                                  .ShowImportResultMsgBox = False, .FileNames = {Broken, Export.FileName}}
+                Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+            Finally
+                t.Stop()
+                IO.File.Delete(Export.FileName)
+                IO.File.Delete(Broken)
+            End Try
+        End Using
+        Dim Row = AppB.Database.GetDataset("SELECT Wert_Long FROM tblFFHBewertung WHERE ID_KBS=1 AND ID_Art=3001").Tables(0).Rows.Cast(Of DataRow).Single()
+        Assert.Equal("7", CStr(Row(0)))
+    End Sub
+
 End Class

@@ -204,4 +204,30 @@ Public Class Part005FormatsTests
         Assert.Contains(vbTab & "AmTeich" & vbTab, Lines(1))
     End Sub
 
+    ' Job: Excel import of places (sheet "MultiBaseCS-Fundorte") under the German locale: a height written with a
+    ' decimal comma, "312,4", is stored as 312 m, not read with the dot as thousands separator (3124).
+    <Fact>
+    Public Sub ExcelOrteImport_HeightWithDecimalComma_StoredAsWholeMetres()
+        Dim Kultur = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE") ' the program's locale
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("INSERT INTO tblToleranz (ID_Toleranz, Toleranz) VALUES (1, 'genau')", c)
+            c.Open() : cmd.ExecuteNonQuery() ' the default tolerance of a place without one
+        End Using
+        Dim Dt As New DataTable("MultiBaseCS-Fundorte")
+        For Each Col In {"Ortsbezeichnung", "X", "Y", "EPSG", "Hoehe"} : Dt.Columns.Add(Col, GetType(String)) : Next
+        Dt.Rows.Add("Teich", "13,4", "52,5", "4326", "312,4")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "orte_" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Dt, Datei, "MultiBaseCS-Fundorte"))
+        Dim Imp As New NORNERIO.MultiBaseCS.Interfaces.clsImport With {.Application = App, .Type = clsEnums.eImportTypes.Excel_Orte, .FileName = Datei, .ShowProgress = False}
+        Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Imp.StartImport())
+        Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("SELECT Hoehe FROM tblGeometrie WHERE Ortsbezeichnung = 'Teich'", c)
+            c.Open()
+            Assert.Equal(312, Convert.ToInt32(cmd.ExecuteScalar()))
+        End Using
+        IO.File.Delete(Datei)
+        Threading.Thread.CurrentThread.CurrentCulture = Kultur
+    End Sub
+
 End Class

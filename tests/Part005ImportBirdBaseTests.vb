@@ -206,4 +206,29 @@ Public Class Part005ImportBirdBaseTests
             End Sub)
     End Sub
 
+    ' Rule: a ringing file whose first line is empty is still recognised by the lines after it (the type probes skip
+    ' a line too short for them), so it is checked without errors like the same file without the empty line.
+    <Fact>
+    Public Sub CheckFile_SdfRingingFileWithEmptyFirstLine_IsCheckedOk()
+        Run(Sub(Cs, App, Main, Basis)
+                CheckFile(Cs, App, Main, Basis, "BAB12001.sdf", vbCrLf & RingingLine("AB12"), {Guid.NewGuid, Guid.NewGuid})
+                Assert.True(IO.File.Exists(IO.Path.Combine(Basis, "geprüft", "BAB12001.sdf")), String.Join(vbLf, IO.Directory.GetFiles(Basis, "*.log", IO.SearchOption.AllDirectories).Select(Function(f) IO.File.ReadAllText(f))))
+                Assert.True(IO.File.Exists(IO.Path.Combine(Basis, "geprüft", "BAB12001.checksum")))
+            End Sub)
+    End Sub
+
+    ' Rule: "SDF-Datei aktualisieren" can be run on the same file a second time; the backup of the first run is
+    ' replaced by the new one instead of stopping the update.
+    <Fact>
+    Public Sub UpdateSdfFile_SecondTime_IsUpdatedAgain()
+        Run(Sub(Cs, App, Main, Basis)
+                Dim Page = CheckFile(Cs, App, Main, Basis, "BAB12001.sdf", RingingLine("AB12"), {Guid.NewGuid, Guid.NewGuid})
+                Dim FilePath = IO.Path.Combine(Basis, "geprüft", "BAB12001.sdf")
+                Assert.True(Page.DoUpdateFile(FilePath))
+                Assert.True(Page.DoUpdateFile(FilePath))
+                Assert.True(IO.File.Exists(FilePath))
+                Assert.True(IO.File.Exists(FilePath & ".bak"))
+            End Sub)
+    End Sub
+
 End Class

@@ -73,6 +73,44 @@ Public Class Part005ImportFormatsTests
         Assert.Equal(1L, Scalar(Cs, "SELECT COUNT(*) FROM tblDetails WHERE GUID_Daten = '" & G.ToString & "' AND UserItem = 'Revisor' AND Wert = 'Rita Revis'"))
     End Sub
 
+    ' Job: a FlorWIN file with two records is imported with the record range dialog ending at index 0; the first
+    ' record is stored, the second is left out.
+    <Fact>
+    Public Sub FlorWinImport_RangeEndingBeforeLastRecord_StoresRecordInRange()
+        Dim Kultur = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim G1 = Guid.NewGuid, G2 = Guid.NewGuid
+        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "florwin_" & G1.ToString("N") & ".xml")
+        Dim Rec = Function(G As Guid) "<Beobachtung><GUID_Daten>{" & G.ToString & "}</GUID_Daten><Art_Wissenschaftlich>Bellis perennis</Art_Wissenschaftlich><Datum>14.06.2019</Datum><MTB>3546</MTB><Raster>2</Raster></Beobachtung>"
+        IO.File.WriteAllText(File, "<FlorWin>" & Rec(G1) & Rec(G2) & "</FlorWin>")
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                    If f Is Nothing Then Exit Sub
+                                    If TypeOf f Is NORNERIO.MultiBaseCS.Interfaces.frmXMLSplitter Then
+                                        Dim EndBox As Object = f.Controls.Find("txtIndexEnd", True).First()
+                                        If CStr(EndBox.Value) = "" Then Exit Sub ' the dialog fills its boxes when shown
+                                        EndBox.Value = "0"
+                                        f.DialogResult = DialogResult.OK
+                                    Else
+                                        f.Close()
+                                    End If
+                                End Sub
+        Try
+            Answer.Start()
+            Dim Imp As New NORNERIO.MultiBaseCS.Interfaces.clsImport With {.Application = App, .Type = clsEnums.eImportTypes.XML_FlorWin, .FileName = File, .ShowProgress = False}
+            Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Imp.StartImport())
+        Finally
+            Answer.Stop()
+            Threading.Thread.CurrentThread.CurrentCulture = Kultur
+            IO.File.Delete(File)
+        End Try
+        Assert.Equal(1L, Scalar(Cs, "SELECT COUNT(*) FROM tblDaten WHERE GUID_Daten = '" & G1.ToString & "' AND ID_Art = 3001"))
+        Assert.Equal(0L, Scalar(Cs, "SELECT COUNT(*) FROM tblDaten WHERE GUID_Daten = '" & G2.ToString & "'"))
+    End Sub
+
     ' Job: a WinArt observation table (.xlsx, sheet "WinArt", as clsWinArtFile reads it) is added in the WinArt wizard
     ' and imported as type WinArt with what the wizard hands on; species, date and place come in, TOLERANZ as a detail.
     <Fact>

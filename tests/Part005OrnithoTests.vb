@@ -90,4 +90,20 @@ Public Class Part005OrnithoTests
         Assert.Equal({"3001", "3", "Berg, Anna", "ornitho.abe"}, {CStr(Row(0)), CStr(Row(1)), CStr(Row(2)), CStr(Row(3))})
     End Sub
 
+    ' Job: a sightings file whose observer has a three-part name ("Anna Maria Berg") creates the observer as
+    ' "Nachname, Vorname" with both first names, not as a blank observer.
+    <Fact>
+    Public Sub OrnithoFileImport_ThreePartObserverName_CreatesObserverWithBothFirstNames()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs, Guid.NewGuid.ToString)
+        Dim G = Guid.NewGuid.ToString
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "ornitho_" & Guid.NewGuid.ToString("N") & ".json")
+        IO.File.WriteAllText(FileName, "{""count"":1,""sightings"":[{""observer"":{""guid"":""" & G & """,""name"":""Anna Maria Berg"",""code"":""amb"",""datum"":""2024-06-02"",""xWGS84"":13.4,""yWGS84"":52.5,""count"":3,""id_sighting"":8},""species"":{""id"":128,""latinname"":""Ciconia ciconia"",""name"":""Weißstorch""},""place"":{""name"":""Wiese""}}]}")
+        Dim Import As New NORNERIO.MultiBaseCS.Interfaces.clsImport With {.Application = App, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.XML_Ornitho, .ShowProgress = False, .ShowImportResultMsgBox = False, .FileName = FileName}
+        Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+        IO.File.Delete(FileName)
+        Dim Row = App.Database.GetDataset("SELECT b.Beobachter, b.ExternalKey FROM tblDaten d INNER JOIN tblBeobachter b ON d.GUID_Beobachter = b.GUID_Beobachter WHERE d.GUID_Daten = '" & G & "'").Tables(0).Rows.Cast(Of DataRow).Single()
+        Assert.Equal({"Berg, Anna Maria", "ornitho.amb"}, {CStr(Row(0)), CStr(Row(1))})
+    End Sub
+
 End Class

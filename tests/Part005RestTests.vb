@@ -129,4 +129,26 @@ Public Class Part005RestTests
         End Using
     End Sub
 
+    ' Job: a "no finding" record for the beetle Carabus auratus goes to InSax as the absent species with count 0.
+    <Fact>
+    Public Sub InSaxExport_NegativeRecord_UploadsAbsentSpeciesWithCountZero()
+        Using Srv As New InsectPortalsServiceStandIn.InsectPortalsServer(8094)
+            Srv.InSaxClients("5D0C2B7A-1E4F-4C3B-9A8D-2F6E7B1C0A93") = "Insekten Sachsen"
+            Srv.InSaxAccounts("is@example.org") = "geheim"
+            Srv.InSaxTaxa.Add("Carabus auratus")
+            Srv.Start()
+            Dim Cs As String = ""
+            Dim App = NewSession(Cs)
+            Dim G = AddBeetle(App, Cs, "Erika Muster")
+            Exec(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (10000005, '" & Guid.NewGuid.ToString & "', '5.0.0.10000005', 'Kein Nachweis', 'Kein Nachweis', 5)")
+            Exec(Cs, "UPDATE tblDaten SET ID_Art = 10000005, ID_Art_Negativnachweis = 2002 WHERE GUID_Daten = '" & Guid.Parse(G).ToString & "'")
+            Dim Export As New clsExport_REST_InSax(App) With {.ShowProgress = False, .Properties = New clsExport_REST_InSax_Properties With {
+                .EMailAdresse = "is@example.org", .Password = "geheim", .ClientID = "{5d0c2b7a-1e4f-4c3b-9a8d-2f6e7b1c0a93}", .PortalName = "Insekten Sachsen"}}
+            Export.Observations.Add(G)
+            Assert.True(Export.StartExport() AndAlso Export.DoExport())
+            Dim R = Srv.InSaxRecords.Single()
+            Assert.Equal({"2002", "Carabus auratus", "0"}, {CStr(R("ID_Art")), CStr(R("Art_Wissenschaftlich")), CStr(R("Anzahl_Min"))})
+        End Using
+    End Sub
+
 End Class

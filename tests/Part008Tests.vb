@@ -128,4 +128,12 @@ Public Class Part008Tests
         Assert.Contains(",dbo.tblAlter.Beschreibung AS ""Beschreibung"",", table.FieldsSQL("dbo", True, True, eDBMS.eOracle))
     End Sub
 
+    ' Job: a schema given with its database ("mydb.dbo") qualifies each column of the select list (the dot before the
+    ' table name was left out because the schema already held a dot, giving "mydb.dbotblAlter.ID_Alter").
+    <Fact>
+    Public Sub SelectListForSchemaWithDatabase_SeparatesSchemaAndTable()
+        Dim table = (New clsTables).Table(clsTables.eTables.tblAlter)
+        Assert.StartsWith("mydb.dbo.tblAlter.ID_Alter AS [ID_Alter],", table.FieldsSQL("mydb.dbo", True, True, eDBMS.eSQLServer))
+    End Sub
+
 End Class
