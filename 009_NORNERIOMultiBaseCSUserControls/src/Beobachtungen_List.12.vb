@@ -43,6 +43,8 @@ Partial Public Class Beobachtungen_List
             .Refresh()
         End With
 
+        Try
+
         For Each sGUID_Daten As String In sGUIDs_Daten
 
             If pProgressBarForm.IsCancelClicked = True Then
@@ -50,6 +52,9 @@ Partial Public Class Beobachtungen_List
                     If pProgressBarForm IsNot Nothing Then
                         pProgressBarForm.CloseProgress()
                     End If
+                    Me.Cursor = Cursors.Default
+                    Me.UseWaitCursor = False
+                    _App.BusyEnd("PapierkorbDeleteBeobachtungen")
                     Exit Sub
                 Else
                     ' A "No" answer clears the flag, so the question returns only on a new cancel
@@ -69,6 +74,16 @@ Partial Public Class Beobachtungen_List
 
             pProgressBarForm?.PerformStep()
         Next
+
+        Catch
+            ' A failed Delete releases the progress, the cursor and the busy state before the
+            ' error goes on.
+            pProgressBarForm?.CloseProgress()
+            Me.Cursor = Cursors.Default
+            Me.UseWaitCursor = False
+            _App.BusyEnd("PapierkorbDeleteBeobachtungen")
+            Throw
+        End Try
 
         If pProgressBarForm IsNot Nothing Then
             pProgressBarForm.CloseProgress()
