@@ -110,8 +110,8 @@ Partial Public Class Beobachtungen_List
 
             End If
 
-            ' The BatBase flag is only set in this branch. With simple syntax help on, it
-            ' keeps whatever value it had from the previous run.
+            ' With simple syntax help on, no ringing entries are added and the BatBase flag is
+            ' set to False.
             If Not IsUseSimpleSyntaxHelp Then
                 ' Ringing entries appear only when the BatBase module is shown and the edition
                 ' is not Exchange. _FilterBar_HasBatBaseItems records which case applied to
@@ -145,7 +145,7 @@ Partial Public Class Beobachtungen_List
                             .SyntaxItems.AddItem("Verletzung: Körperseite", "tblDatenZusatz.ID_Koerperseite IN (SELECT ID_URef FROM tblUserRefList WHERE ID_UF=45 AND UPPER(ItemValue) LIKE UPPER('links'))", True)
                             .SyntaxItems.AddItem("Verletzung: Aktueller Zustand", "tblDatenZusatz.ID_AktuellerZustand IN (SELECT ID_URef FROM tblUserRefList WHERE ID_UF=47 AND UPPER(ItemValue) LIKE UPPER('verheilte Wunde, trocken'))", True)
                             .SyntaxItems.AddItem("Wiederfund", "tblDaten.ID_Fundtyp = 542", True)
-                            .SyntaxItems.AddItem("Zeitdifferenz", "UPPER(tblDatenZusatz.Zeitdifferenz) LIKE UPPER('10*')", True)
+                            .SyntaxItems.AddItem("Zeitdifferenz", "UPPER(tblDatenZusatz.Zeitdifferenz) LIKE UPPER('10%')", True)
                         Case Else
                             .SyntaxItems.AddItem("Aktenzeichen", "tblDatenZusatz.Aktenzeichen LIKE 'B 132'", True)
                             .SyntaxItems.AddItem("Alter", "tblDaten.ID_Alter IN (SELECT ID_Alter FROM tblAlter WHERE Altersdefinition LIKE 'adultus')", True)
@@ -175,6 +175,8 @@ Partial Public Class Beobachtungen_List
                 Else
                     _FilterBar_HasBatBaseItems = False
                 End If
+            Else
+                _FilterBar_HasBatBaseItems = False
             End If
 
         End With
