@@ -172,6 +172,7 @@ Partial Public Class Beobachtungen_List
 
                             twMBCS.CtlFrameSQL.Visible = _App.User.ShowSQL
                             twMBCS.ShowDialog()
+                            twMBCS.Dispose()
                     End Select
                     SetFilter = False
 
