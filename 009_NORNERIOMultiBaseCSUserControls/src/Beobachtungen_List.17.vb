@@ -21,6 +21,7 @@ Partial Public Class Beobachtungen_List
         Dim ResultDataSet As DataSet
         Dim ErrorMessage As String
         Dim IsUpdateSQL As Boolean = False
+        Dim OwnsTransaction As Boolean = False
 
         Try
 
@@ -141,6 +142,7 @@ Partial Public Class Beobachtungen_List
                         ' The statement runs inside a transaction so that the affected row
                         ' count can be shown before anything is made permanent.
                         _App.Database.BeginTransaction()
+                        OwnsTransaction = True
 
                         i = _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, Command, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
@@ -197,9 +199,9 @@ Partial Public Class Beobachtungen_List
                                             TaskDialogIcon.Information)
             End With
 
-            ' Rolls back on any exception, so a failed Execute never leaves its transaction
-            ' open.
-            _App.Database.RollbackTransaction()
+            ' Rolls back only the transaction started here, so a failed Execute never leaves
+            ' its transaction open.
+            If OwnsTransaction = True AndAlso _App.Database.HasTransaction = True Then _App.Database.RollbackTransaction()
         Finally
             ' Runs on every exit, including the early Exit Sub paths, so the wait cursor never
             ' stays on.
@@ -211,7 +213,7 @@ Partial Public Class Beobachtungen_List
 
     Private Sub FilterBar_FontChanged(sender As Object, e As EventArgs) Handles _FilterBar.FontChanged
         ' The font setting is stored immediately on every change.
-        Optionen.AppSettings.SQLStatementFont_Font = Font
+        Optionen.AppSettings.SQLStatementFont_Font = _FilterBar.Font
         Optionen.AppSettings.Store()
     End Sub
 
