@@ -205,6 +205,7 @@ Partial Public Class Beobachtungen_List
             ' the new application. A Nothing value is ignored and keeps the old application.
             _Beobachtungen = Nothing
             _ColSelection = Nothing
+            _IsInit = False
 
             InitControl(True)
             RefreshDesign()
@@ -445,7 +446,7 @@ Partial Public Class Beobachtungen_List
 
     Public Sub InitControl(ByVal bReset As Boolean)
         If _App Is Nothing Then Return
-        ' Initialisation runs at most once per control. _IsInit is set only at the very end, so if
+        ' Initialisation runs at most once per assigned application. _IsInit is set only at the very end, so if
         ' a step throws, the next call starts again from the top.
         If _IsInit Then Return
 
@@ -620,7 +621,7 @@ Partial Public Class Beobachtungen_List
         ' source.
         GridGroupingControl.DataSource = Nothing
 
-        Beobachtungen?.Dataset?.Dispose()
+        _Beobachtungen?.Dataset?.Dispose()
         _Beobachtungen = Nothing
     End Sub
 
