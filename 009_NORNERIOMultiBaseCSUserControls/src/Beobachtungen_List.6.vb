@@ -73,7 +73,7 @@ Partial Public Class Beobachtungen_List
             .AddAutoReplaceTrigger("tblgeometrieregionmapping", "tblGeometrieRegionMapping")
             .AddAutoReplaceTrigger("tblgeometrieshapedata", "tblGeometrieShapeData")
             .AddAutoReplaceTrigger("tblgeometrietimeline", "tblGeometrieTimeLine")
-            .AddAutoReplaceTrigger("tblgeometriejournal", "tblgeometrieJournal")
+            .AddAutoReplaceTrigger("tblgeometriejournal", "tblGeometrieJournal")
             .AddAutoReplaceTrigger("tblgeometriezusatzinfo", "tblGeometrieZusatzinfo")
             .AddAutoReplaceTrigger("tblherkunft", "tblHerkunft")
 
