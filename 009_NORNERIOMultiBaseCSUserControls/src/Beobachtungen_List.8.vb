@@ -159,7 +159,9 @@ Partial Public Class Beobachtungen_List
             End If
         Next
 
-        Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(valstring.ToString, "")))
+        If valstring.Length > 0 Then
+            Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(valstring.ToString, "")))
+        End If
     End Sub
 
 End Class
