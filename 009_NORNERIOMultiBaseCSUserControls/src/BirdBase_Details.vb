@@ -417,13 +417,13 @@ Public Class BirdBase_Details
             Exit Sub
         End If
 
-        PropertyGridEx.Items.Clear()
-
-        If Beobachtungen Is Nothing Then Exit Sub
-
         If PropertyGridEx.SelectedGridItem IsNot Nothing Then
             oSelected = PropertyGridEx.SelectedGridItem
         End If
+
+        PropertyGridEx.Items.Clear()
+
+        If Beobachtungen Is Nothing Then Exit Sub
 
         PropertyGridEx.Font = _App.Optionen.ViewSettings.ListFont
 
@@ -603,9 +603,10 @@ Public Class BirdBase_Details
 
         bFound = False
         If oSelected IsNot Nothing Then
-            For Each oItem In PropertyGridEx.Items
-                If oItem Is oSelected Then
-                    PropertyGridEx.SelectedGridItem = oItem
+            For Each oItem As Object In PropertyGridEx.Items
+                Dim oSelProperty As CustomProperty = TryCast(oItem, CustomProperty)
+                If oSelProperty IsNot Nothing AndAlso oSelProperty.Name = oSelected.Label Then
+                    PropertyGridEx.SelectPropertyGridItem(oSelProperty.Name)
                     bFound = True
                     Exit For
                 End If
