@@ -51,6 +51,7 @@ Public Class Combo_Artengruppe
         Dim strSQLUnion As New System.Text.StringBuilder
         'SETZEN DE VALUE
         _IsLoading = True
+        Me.cboArtengruppe.DataSource = Nothing
         Me.cboArtengruppe.Items.Clear()
         ' Without a connection the list stays empty.
         If Application.Database.OLEDBConnection Is Nothing Then
