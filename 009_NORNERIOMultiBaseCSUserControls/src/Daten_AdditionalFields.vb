@@ -321,6 +321,8 @@ Public Class Daten_AdditionalFields
 
         End With
 
+        frmPicker.Dispose()
+
     End Sub
 
     Private Sub Clear()
@@ -372,16 +374,16 @@ Public Class Daten_AdditionalFields
                 Me.txtMerkmal.Value = .Merkmal
 
                 Me.txtLen5Finger.Value = ""
-                If .Len5Finger.HasValue Then Me.txtLen5Finger.Value = .Len5Finger.Value.ToString.Replace(".", ".")
+                If .Len5Finger.HasValue Then Me.txtLen5Finger.Value = .Len5Finger.Value.ToString.Replace(".", ",")
 
                 Me.txtLenDaumen.Value = ""
-                If .LenDaumen.HasValue Then Me.txtLenDaumen.Value = .LenDaumen.Value.ToString.Replace(".", ".")
+                If .LenDaumen.HasValue Then Me.txtLenDaumen.Value = .LenDaumen.Value.ToString.Replace(".", ",")
 
                 Me.txtLenUnterarm.Value = ""
-                If .LenUnterarm.HasValue Then Me.txtLenUnterarm.Value = .LenUnterarm.Value.ToString.Replace(".", ".")
+                If .LenUnterarm.HasValue Then Me.txtLenUnterarm.Value = .LenUnterarm.Value.ToString.Replace(".", ",")
 
                 Me.txtMasse.Value = ""
-                If .Masse.HasValue Then Me.txtMasse.Value = .Masse.Value.ToString.Replace(".", ".")
+                If .Masse.HasValue Then Me.txtMasse.Value = .Masse.Value.ToString.Replace(".", ",")
 
             End With
         End If
