@@ -187,12 +187,14 @@ Public Class Daten_Info
 
         ' An empty GUID leaves the grid cleared.
         If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Daten) = True Then
+            _Beobachtung = Nothing
+            PropertyGridEx.ResumeLayout()
             Exit Sub
         End If
         _Beobachtung = New clsBeobachtung(Application, GUID_Daten)
 
-        If _Beobachtung Is Nothing = True Then Exit Sub
-        If _Beobachtung.GUID_Daten.Trim = "" Then Exit Sub
+        If _Beobachtung Is Nothing = True Then PropertyGridEx.ResumeLayout() : Exit Sub
+        If _Beobachtung.GUID_Daten.Trim = "" Then PropertyGridEx.ResumeLayout() : Exit Sub
 
         ' The letter prefixes of the categories keep the groups in A to G order when the grid
         ' orders categories by name.
