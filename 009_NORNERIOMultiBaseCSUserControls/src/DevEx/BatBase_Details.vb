@@ -328,6 +328,8 @@ Namespace DevEx
                 End If
             Else
                 _Beringungen = Nothing
+                _Ringnummer = ""
+                _GUID_Daten = ""
             End If
 
             ' Computed once here; SetNewGeometryFromOrt relies on it to know that _Beringungen is
@@ -342,8 +344,13 @@ Namespace DevEx
             _Beringungen = Nothing
             _HasGeometry = False
 
-            PropertyGridEx.ClearRows()
-            PropertyGridEx.Refresh()
+            _IsBuildingGrid = True
+            Try
+                PropertyGridEx.ClearRows()
+                PropertyGridEx.Refresh()
+            Finally
+                _IsBuildingGrid = False
+            End Try
             ClearGeometries()
             If DoRefreshMap Then RefreshMap()
 
