@@ -449,7 +449,7 @@ Namespace DevEx
                     ' The stored tolerance sets how many raster digits are shown. 8 and 9 show
                     ' none, 6 and 7 show one, 5 shows two, 4 shows three, 3 shows four, and every
                     ' other value shows five.
-                    Select Case CInt(Ort.Toleranz)
+                    Select Case If(IsNumber(Ort.Toleranz.Trim), CInt(Ort.Toleranz.Trim), 0)
                         Case 8, 9
                             .Raster = ""
                         Case 6, 7
