@@ -228,6 +228,10 @@ Partial Public Class Beobachtung
                 If Not Functions.Exist_tblGeometrie_GUID_Ort(_App, New_GUID_Ort) Then
                     ' nein, die Geometrie existiert nicht --> auf nichts verwiesen
                     _GUID_Ort = ""
+                Else
+                    ' Linked on the record itself, because RefreshData below takes the
+                    ' form's place from the record.
+                    _Beobachtung.Set_GUID_Ort(New_GUID_Ort, False)
                 End If
             Else
                 ' keine GUID_Ort vorgegeben
