@@ -382,7 +382,7 @@ Partial Public Class Beobachtung
 
             ' For a negative or not-mapped record, the species stored in ArtExtended decides the
             ' category.
-            If Functions.IsNichtKartiert(Me.Art.ID_Art) Or Functions.IsNegativNachweis(Me.Art.ID_Art) Then
+            If (Functions.IsNichtKartiert(Me.Art.ID_Art) Or Functions.IsNegativNachweis(Me.Art.ID_Art)) AndAlso IsNumber(Me.Art.ArtExtended) Then
                 ID_Art_Target = Me.Art.ArtExtended
             Else
                 ID_Art_Target = Me.Art.ID_Art
