@@ -151,14 +151,13 @@ Partial Public Class Beobachtung_Art
                 .Reset_Detail_DummyArt()
             End If
             If .IsNegativnachweis Then
-                ' CInt needs a numeric entry in txtArtExtended. An empty or non-numeric value
-                ' throws here rather than storing 0.
-                .Set_Negativnachweis(.ID_Kategorie, CInt(txtArtExtended.Value))
+                ' An empty or non-numeric value in txtArtExtended is stored as 0.
+                .Set_Negativnachweis(.ID_Kategorie, If(clsGlobalFunctions.IsNumber(txtArtExtended.Value), CInt(txtArtExtended.Value), 0))
             Else
                 .ID_Art_Negativnachweis = 0
             End If
             If .IsNichtKartiert Then
-                .Set_NichtKartiert(.ID_Kategorie, CInt(txtArtExtended.Value))
+                .Set_NichtKartiert(.ID_Kategorie, If(clsGlobalFunctions.IsNumber(txtArtExtended.Value), CInt(txtArtExtended.Value), 0))
             Else
                 .ID_Art_NichtKartiert = 0
             End If
