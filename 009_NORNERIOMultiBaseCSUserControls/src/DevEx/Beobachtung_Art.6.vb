@@ -184,7 +184,8 @@ Partial Public Class Beobachtung_Art
 
         If IsNumber(txtArt.Value) = False Then
             Errors.Add("Bitte geben Sie einen Artnamen an.")
-            bReturn = False
+            ' The checks below read the species as a number, so without one the check ends here.
+            Return False
         Else
             If CInt(txtArt.Value) = 0 Then
                 Errors.Add("Bitte geben Sie einen Artnamen an.")
