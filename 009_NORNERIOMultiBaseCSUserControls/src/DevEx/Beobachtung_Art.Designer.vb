@@ -329,6 +329,8 @@ Partial Class Beobachtung_Art
             .SizeType = System.Windows.Forms.SizeType.AutoSize
         }, New DevExpress.XtraLayout.RowDefinition() With {
             .SizeType = System.Windows.Forms.SizeType.AutoSize
+        }, New DevExpress.XtraLayout.RowDefinition() With {
+            .SizeType = System.Windows.Forms.SizeType.AutoSize
         }})
         Root.Padding = New DevExpress.XtraLayout.Utils.Padding(10, 10, 6, 8)
         Root.Size = New System.Drawing.Size(518, 345)
@@ -425,7 +427,7 @@ Partial Class Beobachtung_Art
         itemAllochthonie.Location = New System.Drawing.Point(259, 96)
         itemAllochthonie.Name = "itemAllochthonie"
         itemAllochthonie.OptionsTableLayoutItem.ColumnIndex = 1
-        itemAllochthonie.OptionsTableLayoutItem.RowIndex = 3
+        itemAllochthonie.OptionsTableLayoutItem.RowIndex = 4
         itemAllochthonie.Padding = New DevExpress.XtraLayout.Utils.Padding(12, 2, 2, 2)
         itemAllochthonie.Size = New System.Drawing.Size(259, 24)
         itemAllochthonie.Text = "Allochthonie"
@@ -436,7 +438,7 @@ Partial Class Beobachtung_Art
         itemSubstrat.Location = New System.Drawing.Point(0, 120)
         itemSubstrat.Name = "itemSubstrat"
         itemSubstrat.OptionsTableLayoutItem.ColumnIndex = 0
-        itemSubstrat.OptionsTableLayoutItem.RowIndex = 4
+        itemSubstrat.OptionsTableLayoutItem.RowIndex = 5
         itemSubstrat.Size = New System.Drawing.Size(259, 24)
         itemSubstrat.Text = "Substrat"
         ' 
@@ -446,7 +448,7 @@ Partial Class Beobachtung_Art
         itemSubstratzustand.Location = New System.Drawing.Point(259, 120)
         itemSubstratzustand.Name = "itemSubstratzustand"
         itemSubstratzustand.OptionsTableLayoutItem.ColumnIndex = 1
-        itemSubstratzustand.OptionsTableLayoutItem.RowIndex = 4
+        itemSubstratzustand.OptionsTableLayoutItem.RowIndex = 5
         itemSubstratzustand.Padding = New DevExpress.XtraLayout.Utils.Padding(12, 2, 2, 2)
         itemSubstratzustand.Size = New System.Drawing.Size(259, 24)
         itemSubstratzustand.Text = "Substratzustand"
@@ -457,7 +459,7 @@ Partial Class Beobachtung_Art
         itemTraegerbaum.Location = New System.Drawing.Point(0, 144)
         itemTraegerbaum.Name = "itemTraegerbaum"
         itemTraegerbaum.OptionsTableLayoutItem.ColumnIndex = 0
-        itemTraegerbaum.OptionsTableLayoutItem.RowIndex = 5
+        itemTraegerbaum.OptionsTableLayoutItem.RowIndex = 6
         itemTraegerbaum.Size = New System.Drawing.Size(259, 24)
         itemTraegerbaum.Text = "Trägerbaum"
         ' 
@@ -467,7 +469,7 @@ Partial Class Beobachtung_Art
         itemDeckungsgrad.Location = New System.Drawing.Point(259, 144)
         itemDeckungsgrad.Name = "itemDeckungsgrad"
         itemDeckungsgrad.OptionsTableLayoutItem.ColumnIndex = 1
-        itemDeckungsgrad.OptionsTableLayoutItem.RowIndex = 5
+        itemDeckungsgrad.OptionsTableLayoutItem.RowIndex = 6
         itemDeckungsgrad.Padding = New DevExpress.XtraLayout.Utils.Padding(12, 2, 2, 2)
         itemDeckungsgrad.Size = New System.Drawing.Size(259, 24)
         itemDeckungsgrad.Text = "Deckungsgrad"
@@ -478,7 +480,7 @@ Partial Class Beobachtung_Art
         itemGenauigkeitAnzahl.Location = New System.Drawing.Point(0, 168)
         itemGenauigkeitAnzahl.Name = "itemGenauigkeitAnzahl"
         itemGenauigkeitAnzahl.OptionsTableLayoutItem.ColumnIndex = 0
-        itemGenauigkeitAnzahl.OptionsTableLayoutItem.RowIndex = 6
+        itemGenauigkeitAnzahl.OptionsTableLayoutItem.RowIndex = 7
         itemGenauigkeitAnzahl.Size = New System.Drawing.Size(259, 24)
         itemGenauigkeitAnzahl.Text = "Genauigkeit"
         ' 
@@ -488,7 +490,7 @@ Partial Class Beobachtung_Art
         itemAnzahl.Location = New System.Drawing.Point(259, 168)
         itemAnzahl.Name = "itemAnzahl"
         itemAnzahl.OptionsTableLayoutItem.ColumnIndex = 1
-        itemAnzahl.OptionsTableLayoutItem.RowIndex = 6
+        itemAnzahl.OptionsTableLayoutItem.RowIndex = 7
         itemAnzahl.Padding = New DevExpress.XtraLayout.Utils.Padding(12, 2, 2, 2)
         itemAnzahl.Size = New System.Drawing.Size(259, 24)
         itemAnzahl.Text = "Anzahl"
@@ -499,7 +501,7 @@ Partial Class Beobachtung_Art
         itemEinheit.Location = New System.Drawing.Point(0, 192)
         itemEinheit.Name = "itemEinheit"
         itemEinheit.OptionsTableLayoutItem.ColumnIndex = 0
-        itemEinheit.OptionsTableLayoutItem.RowIndex = 7
+        itemEinheit.OptionsTableLayoutItem.RowIndex = 8
         itemEinheit.Size = New System.Drawing.Size(259, 24)
         itemEinheit.Text = "Einheit"
         ' 
@@ -509,7 +511,7 @@ Partial Class Beobachtung_Art
         itemNachweissicherheit.Location = New System.Drawing.Point(259, 192)
         itemNachweissicherheit.Name = "itemNachweissicherheit"
         itemNachweissicherheit.OptionsTableLayoutItem.ColumnIndex = 1
-        itemNachweissicherheit.OptionsTableLayoutItem.RowIndex = 7
+        itemNachweissicherheit.OptionsTableLayoutItem.RowIndex = 8
         itemNachweissicherheit.Padding = New DevExpress.XtraLayout.Utils.Padding(12, 2, 2, 2)
         itemNachweissicherheit.Size = New System.Drawing.Size(259, 24)
         itemNachweissicherheit.Text = "Nachweissicherheit"
@@ -520,7 +522,7 @@ Partial Class Beobachtung_Art
         itemAnzahlMaennlich.Location = New System.Drawing.Point(0, 216)
         itemAnzahlMaennlich.Name = "itemAnzahlMaennlich"
         itemAnzahlMaennlich.OptionsTableLayoutItem.ColumnIndex = 0
-        itemAnzahlMaennlich.OptionsTableLayoutItem.RowIndex = 8
+        itemAnzahlMaennlich.OptionsTableLayoutItem.RowIndex = 9
         itemAnzahlMaennlich.Size = New System.Drawing.Size(259, 24)
         itemAnzahlMaennlich.Text = "Anzahl männlich"
         ' 
@@ -530,7 +532,7 @@ Partial Class Beobachtung_Art
         itemAnzahlWeiblich.Location = New System.Drawing.Point(259, 216)
         itemAnzahlWeiblich.Name = "itemAnzahlWeiblich"
         itemAnzahlWeiblich.OptionsTableLayoutItem.ColumnIndex = 1
-        itemAnzahlWeiblich.OptionsTableLayoutItem.RowIndex = 8
+        itemAnzahlWeiblich.OptionsTableLayoutItem.RowIndex = 9
         itemAnzahlWeiblich.Padding = New DevExpress.XtraLayout.Utils.Padding(12, 2, 2, 2)
         itemAnzahlWeiblich.Size = New System.Drawing.Size(259, 24)
         itemAnzahlWeiblich.Text = "Anzahl weiblich"
@@ -542,7 +544,7 @@ Partial Class Beobachtung_Art
         itemDetails.Name = "itemDetails"
         itemDetails.OptionsTableLayoutItem.ColumnIndex = 0
         itemDetails.OptionsTableLayoutItem.ColumnSpan = 2
-        itemDetails.OptionsTableLayoutItem.RowIndex = 9
+        itemDetails.OptionsTableLayoutItem.RowIndex = 10
         itemDetails.Size = New System.Drawing.Size(518, 24)
         itemDetails.Text = "Details zur Anzahl"
         ' 
