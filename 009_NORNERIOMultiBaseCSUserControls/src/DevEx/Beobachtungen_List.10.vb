@@ -246,7 +246,12 @@ Partial Public Class Beobachtungen_List
         ' Delete first and check again: if the old file is locked and still exists, stop here,
         ' because the existence check after writing would otherwise report the stale file as a
         ' successful export.
-        If File.Exists(FileName) Then File.Delete(FileName)
+        If File.Exists(FileName) Then
+            Try
+                File.Delete(FileName)
+            Catch ex As IOException
+            End Try
+        End If
         If File.Exists(FileName) Then
             Cursor.Current = Cursors.Default
             clsTaskDialog.ZeigeMeldung(Nothing, "Daten nicht exportiert", "Die Daten konnten nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
