@@ -294,6 +294,8 @@ Namespace DevEx
             Me.Cursor = Cursors.WaitCursor
             _App.BusyStart("PapierkorbDeleteBeobachtungen")
 
+            Try
+
             oTask = ProgressService.Start(New clsProgressInfo() With {.AllowCancel = True, .Title = _App.Version.AppTitle,
                         .MinValue = 0,
                         .MaxValue = sGUIDs_Daten.Count,
@@ -323,6 +325,14 @@ Namespace DevEx
                 End If
                 If oTask IsNot Nothing Then oTask.PerformStep()
             Next
+
+            Catch
+                If oTask IsNot Nothing Then oTask.Finish()
+                Me.Cursor = Cursors.Default
+                Me.UseWaitCursor = False
+                _App.BusyEnd("PapierkorbDeleteBeobachtungen")
+                Throw
+            End Try
 
             If oTask IsNot Nothing Then oTask.Finish()
             oTask = Nothing
