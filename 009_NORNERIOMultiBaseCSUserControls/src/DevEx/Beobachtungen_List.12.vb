@@ -155,7 +155,7 @@ Partial Public Class Beobachtungen_List
                                 .SyntaxItems.AddItem("Verletzung: Körperseite", "tblDatenZusatz.ID_Koerperseite IN (SELECT ID_URef FROM tblUserRefList WHERE ID_UF=45 AND UPPER(ItemValue) LIKE UPPER('links'))", True)
                                 .SyntaxItems.AddItem("Verletzung: Aktueller Zustand", "tblDatenZusatz.ID_AktuellerZustand IN (SELECT ID_URef FROM tblUserRefList WHERE ID_UF=47 AND UPPER(ItemValue) LIKE UPPER('verheilte Wunde, trocken'))", True)
                                 .SyntaxItems.AddItem("Wiederfund", "tblDaten.ID_Fundtyp = 542", True)
-                                .SyntaxItems.AddItem("Zeitdifferenz", "UPPER(tblDatenZusatz.Zeitdifferenz) LIKE UPPER('10*')", True)
+                                .SyntaxItems.AddItem("Zeitdifferenz", "UPPER(tblDatenZusatz.Zeitdifferenz) LIKE UPPER('10%')", True)
                             Case Else
 
                                 .SyntaxItems.AddItem("Aktenzeichen", "tblDatenZusatz.Aktenzeichen LIKE 'B 132'", True)
@@ -183,7 +183,7 @@ Partial Public Class Beobachtungen_List
                         End Select
 
                         ' This flag records whether the bat-banding entries are currently in the
-                        ' list. In simple help mode it is not touched and keeps its earlier value.
+                        ' list. In simple help mode it is set to False.
                         _FilterBar_HasBatBaseItems = True
                     Else
                         _FilterBar_HasBatBaseItems = False
@@ -191,6 +191,8 @@ Partial Public Class Beobachtungen_List
                 Else
                     _FilterBar_HasBatBaseItems = False
                 End If
+            Else
+                _FilterBar_HasBatBaseItems = False
             End If
         End With
 
