@@ -473,6 +473,8 @@ Namespace DevEx
 
             ' If no DataSet comes back, the grid keeps its previous content.
             If result Is Nothing Then
+                Me.UseWaitCursor = False
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
@@ -517,6 +519,8 @@ Namespace DevEx
             Dim dt = _App.NetObjects.Functions.GetDataTableTableFields(_App, TableName)
             ' If no field table comes back, the grid keeps its previous content.
             If dt Is Nothing Then
+                Me.UseWaitCursor = False
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
