@@ -21,6 +21,7 @@ Partial Public Class Beobachtungen_List
         Dim iAffected As Integer
         Dim ErrorText As String
         Dim IsUpdateSQL As Boolean = False
+        Dim OwnsTransaction As Boolean = False
 
         Try
             ' An empty or whitespace-only command is ignored without a message.
@@ -123,6 +124,7 @@ Partial Public Class Beobachtungen_List
                     ' Execute. The affected-row count can then be shown while nothing is committed
                     ' yet.
                     _App.Database.BeginTransaction()
+                    OwnsTransaction = True
                     iAffected = _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, Command, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                     Me.UseWaitCursor = False
                     Me.Cursor = Cursors.Default
@@ -160,10 +162,9 @@ Partial Public Class Beobachtungen_List
             ErrorText = _App.NetObjects.Access.TranslateOracleError(ex.Message)
             ShowTaskDialog(_App.System.MainWindow, "MultiBaseCS", "SQL-Befehl nicht erfolgreich", TaskDialogIcon.Warning, "Bei der Verarbeitung der Abfrage ist ein Fehler aufgetreten." & vbNewLine & vbNewLine &
                          "Ursache: " & vbNewLine & ErrorText, TaskDialogCommonButtons.Ok, "Bitte ändern Sie Ihre Abfrage-Parameter so, dass die Abfrage fehlerfrei ausgeführt werden kann.", &HC8, "", TaskDialogIcon.Information)
-            ' Every exception ends here with a rollback, also on the Run path, where no
-            ' transaction is begun in this method. The rollback runs after the error dialog has
-            ' been closed.
-            _App.Database.RollbackTransaction()
+            ' Only the transaction begun in this method is rolled back, after the error dialog
+            ' has been closed.
+            If OwnsTransaction AndAlso _App.Database.HasTransaction Then _App.Database.RollbackTransaction()
         Finally
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
@@ -172,7 +173,7 @@ Partial Public Class Beobachtungen_List
 
     Private Sub FilterBar_FontChanged(sender As Object, e As EventArgs) Handles _FilterBar.FontChanged
         ' Font changes are persisted at once, not on closing.
-        Optionen.AppSettings.SQLStatementFont_Font = Me.Font
+        Optionen.AppSettings.SQLStatementFont_Font = _FilterBar.Font
         Optionen.AppSettings.Store()
     End Sub
 
