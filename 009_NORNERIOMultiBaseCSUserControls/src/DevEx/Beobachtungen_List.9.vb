@@ -52,6 +52,7 @@ Partial Public Class Beobachtungen_List
         Dim GUIDs_List As New List(Of String)
         Dim MyID_Duplikat As Integer = 0
         Dim DuplIDs As New List(Of Integer)
+        Dim SkipGroup As Boolean = False
 
 		'Validierung der Benutzerberechtigung ********************************
 
@@ -67,6 +68,7 @@ Partial Public Class Beobachtungen_List
 		For Each query In oGUIDs.Querys
 
 			qry.Clear()
+			MyID_Duplikat = 0
 
 			' The inner SELECT widens the batch to whole groups, so the kept first row of each
 			' group is seen even when only another member was passed in.
@@ -87,8 +89,9 @@ Partial Public Class Beobachtungen_List
 				If CInt(NZ(row("ID_Duplikat"), 0)) = 0 Then
 				ElseIf MyID_Duplikat <> CInt(NZ(row("ID_Duplikat"), 0)) Then
 					MyID_Duplikat = CInt(NZ(row("ID_Duplikat"), 0))
-                    DuplIDs.Add(MyID_Duplikat)
-                Else
+                    SkipGroup = DuplIDs.Contains(MyID_Duplikat)
+                    If Not SkipGroup Then DuplIDs.Add(MyID_Duplikat)
+                ElseIf Not SkipGroup Then
                     GUIDs_List.Add(FormatGUID_Std(NZ(row("GUID_Daten"), "").ToString))
                 End If
 
