@@ -127,14 +127,14 @@ Public Class BirdBase_Ringdaten
         _IsBuildingGrid = True
 
         Try
+            Dim lFocusedRowKey As String = Nothing
+            If PropertyGridEx.FocusedRow IsNot Nothing Then lFocusedRowKey = RowKey(PropertyGridEx.FocusedRow)
+
             PropertyGridEx.ClearRows()
 
             ' Leaving here still runs Finally, so the flag is reset. The grid stays empty and the
             ' final Refresh is skipped.
             If Beobachtungen Is Nothing Then Exit Sub
-
-            Dim lBaseRowFocused As BaseRow = Nothing
-            If PropertyGridEx.FocusedRow IsNot Nothing Then lBaseRowFocused = PropertyGridEx.FocusedRow
 
             ' Schriftart einstellen
             PropertyGridEx.Font = _App.Optionen.ViewSettings.ListFont
@@ -357,9 +357,9 @@ Public Class BirdBase_Ringdaten
             ' Vorherige selektion wieder einstellen
             Dim lRowSet As Boolean = False
 
-            If Not lBaseRowFocused Is Nothing Then
+            If Not lFocusedRowKey Is Nothing Then
                 For Each lRow As BaseRow In PropertyGridEx.ValueRows
-                    If lRow Is lBaseRowFocused Then
+                    If RowKey(lRow) = lFocusedRowKey Then
                         PropertyGridEx.FocusedRow = lRow
                         lRowSet = True
                         Exit For
@@ -385,6 +385,11 @@ Public Class BirdBase_Ringdaten
         ' Skipped when the method left early inside the Try block.
         PropertyGridEx.Refresh()
     End Sub
+
+    Private Function RowKey(aRow As BaseRow) As String
+        If aRow.ParentRow Is Nothing Then Return aRow.Properties.Caption
+        Return aRow.ParentRow.Properties.Caption & "|" & aRow.Properties.Caption
+    End Function
 
 #End Region
 
