@@ -261,6 +261,12 @@ Public Class Briefe_List
         GridGroupingControl.DataSource = Nothing
         _BriefeList?.Dataset?.Dispose()
         _BriefeList = Nothing
+        MyBase.Dispose()
+    End Sub
+
+    Private Sub Briefe_List_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+        _BriefeList?.Dataset?.Dispose()
+        _BriefeList = Nothing
     End Sub
 
 
@@ -335,12 +341,12 @@ Public Class Briefe_List
             .IsUseGridLines = _App.Optionen.AppSettings.IsShowGridLines
         End With
 
+        If BriefeList.Dataset Is Nothing Then
+            Me.Cursor = Cursors.Default
+            Me.UseWaitCursor = False
+            Exit Sub
+        End If
         If Me.IsShowSimpleFilterBar Then
-            If BriefeList.Dataset Is Nothing Then
-                Me.Cursor = Cursors.Default
-                Me.UseWaitCursor = False
-                Exit Sub
-            End If
             SimpleFilterBar.SetDataTable(BriefeList.Dataset.Tables(0), False)
             SimpleFilterBar.SetFocusToFilterText()
         End If
