@@ -767,9 +767,11 @@ Namespace DevEx
                 Beobachtung = New clsBeobachtung(_App, GUID_Daten)
             Else
                 ' Reusing the instance bypasses the Beobachtung setter. The fields are handed on
-                ' again by hand, and _IstArtAuswahlGesetzt and _IstFundpunktGesetzt keep their
-                ' current values.
+                ' again by hand, and _IstArtAuswahlGesetzt and _IstFundpunktGesetzt are reset as
+                ' in the setter.
                 Beobachtung.GUID_Daten = GUID_Daten
+                _IstArtAuswahlGesetzt = False
+                _IstFundpunktGesetzt = False
                 Daten_AdditionalFields.Beobachtung = Beobachtung
                 KorrekturElemente.Beobachtung = Beobachtung
                 RefreshButtons()
@@ -1121,6 +1123,8 @@ Namespace DevEx
             ' This local hides the IsShowDetails property. Here it only records whether any user
             ' field row exists, and SelectedType below is chosen from it.
             Dim IsShowDetails As Boolean = False
+
+            If Details Is Nothing Then Return
 
             If _ColSelection Is Nothing Then
                 _ColSelection = New frmColumnSelection()
