@@ -301,6 +301,7 @@ Public Class Daten_Info
             .ClearRows()
             .Font = _App.Optionen.ViewSettings.ListFont
         End With
+        _Beobachtung = Nothing
 
         Try
             ' Exit Sub still passes through Finally, so layout is always resumed.
