@@ -575,6 +575,7 @@ Public Class FFHLRT_Analysis_Selector
             ' called directly here.
             _IsLoading = True
             cboTool.Value = CStr(value)
+            cboModus.IsReadOnly = (value = eFFHLRTAnalysisTool.Doppelte_Bewertungen OrElse value = eFFHLRTAnalysisTool.XML_Export_Errors)
             DisplayParameter()
             ' Cleared after the new page is shown, so a place preselected for the previous tool
             ' does not carry over. UGVorbelegen must therefore be called after the tool is set.
