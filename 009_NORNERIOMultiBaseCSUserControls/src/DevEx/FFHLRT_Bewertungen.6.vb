@@ -340,7 +340,7 @@ Namespace DevEx
 			' called from elsewhere.
 			If Not CanEdit Then Exit Sub
 
-			GUID_Group = DataGrid_Bewertungen.Wert(Zeilennummer, "GUID_Bewertung")
+			GUID_Group = clsGlobalFunctions.NZ(DataGrid_Bewertungen.Wert(Zeilennummer, "GUID_Bewertung"), "").ToString
 			If clsGlobalFunctions.GUID_Empty(GUID_Group) Then Exit Sub
 
 			If clsTaskDialog.ZeigeMeldung(Nothing,
@@ -475,8 +475,8 @@ Namespace DevEx
 			Dim QueryArten As String = ""
 			Dim BioGeoRegion As clsEnums.eBioGeogrRegion = Nothing
 
-			ID_LRTArtenliste = clsGlobalFunctions.NZ(DataGrid_Bewertungen.Wert(Zeilennummer, "ID_LRTArtenliste"), "")
-			ID_LRTItem = clsGlobalFunctions.NZ(DataGrid_Bewertungen.Wert(Zeilennummer, "ID_KBSLRT"), "")
+			ID_LRTArtenliste = clsGlobalFunctions.NZ(DataGrid_Bewertungen.Wert(Zeilennummer, "ID_LRTArtenliste"), 0)
+			ID_LRTItem = clsGlobalFunctions.NZ(DataGrid_Bewertungen.Wert(Zeilennummer, "ID_KBSLRT"), 0)
 
 			' Both the species list and the criterion are required to open the editor.
 			If ID_LRTArtenliste = 0 Then Exit Sub
