@@ -476,7 +476,7 @@ Partial Public Class FFHLRT_Bewertungen
             Case ("Bewertung_Gutachterlich_Text")
                 ' A, B and C map to 1, 2 and 3. Anything else, including an empty cell, maps to 0,
                 ' and a 0 blocks editing of the justification.
-                Select Case CStr(DataGrid_Gesamtbewertung.Wert(e.Zeilennummer, "Bewertung_Gutachterlich_Text"))
+                Select Case clsGlobalFunctions.NZ(DataGrid_Gesamtbewertung.Wert(e.Zeilennummer, "Bewertung_Gutachterlich_Text"), "").ToString
                     Case "A"
                         DataGrid_Gesamtbewertung.Wert(e.Zeilennummer, "Bewertung_Gutachterlich_Grid") = 1
                     Case "B"
