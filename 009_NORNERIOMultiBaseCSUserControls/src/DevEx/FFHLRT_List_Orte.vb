@@ -96,7 +96,7 @@ Public Class FFHLRT_List_Orte
         Dim da As DataSet
         Dim myLC As ListItem
         Dim sb As New System.Text.StringBuilder
-        Dim _WhereGiven As Boolean = False
+        Dim _WhereGiven As Boolean = True
         Dim _whereI As String
         Dim sText As String
         Dim ShowItem As Boolean
@@ -119,7 +119,7 @@ Public Class FFHLRT_List_Orte
         sb.Append("FROM tblGeometrie WHERE ")
         sb.Append("Flag_Deleted=0 ")
         If FFH_IsShowUGs OrElse FFH_IsShowTF Then
-            sb.Append("AND ")
+            sb.Append("AND (")
             If FFH_IsShowUGs Then
                 ' Brackets keep the OR between both site groups from binding against
                 ' Flag_Deleted=0.
@@ -144,14 +144,18 @@ Public Class FFHLRT_List_Orte
                 If FFH_IsShowTF Then sb.Append(") OR (")
             End If
 
-            If FFH_IsShowTF AndAlso Mode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring Then
-                If FFH_IDLRT > 0 Then
+            If FFH_IsShowTF Then
+                ' TF sites exist only in FFHMonitoring mode; in any other mode the TF group is empty.
+                If Mode <> BaseClasses.clsEnums.eFFHMode.FFHMonitoring Then
+                    sb.Append("(1=0) ")
+                ElseIf FFH_IDLRT > 0 Then
                     sb.Append("(ID_LRT_FFH_BfN=" & FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(13) & ")) ")
                 Else
                     sb.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(13) & ")) ")
                 End If
                 If FFH_IsShowUGs Then sb.Append(")")
             End If
+            sb.Append(") ")
 
         Else
             ' The parent and site-type filters only apply when both show flags are False.
