@@ -787,6 +787,7 @@ Public Class FFHLRT_Selector
         ' Cache löschen
         _App.NetObjects.ComboBoxDatasets.Refresh(eComboDatasetTyp.eFFHLRT_Selector_LRT)
         _App.NetObjects.ComboBoxDatasets.Refresh(eComboDatasetTyp.eFFHLRT_Selector_Jahr)
+        _App.NetObjects.ComboBoxDatasets.Refresh(eComboDatasetTyp.eFFHLRT_Selector_UG)
         _App.NetObjects.ComboBoxDatasets.Refresh(eComboDatasetTyp.eFFHLRT_Selector_TG)
         _App.NetObjects.ComboBoxDatasets.Refresh(eComboDatasetTyp.eBenutzer)
 
