@@ -111,6 +111,7 @@ Public Class FFHLRT_Summary
         Dim tmpOrte As New Dictionary(Of String, List(Of Integer))
         Dim tmpWerte As New Dictionary(Of String, Integer)
         Dim tmpBezeichnung As New Dictionary(Of String, String)
+        Dim UpdateGestartet As Boolean = False
 
         ' _DoWork prevents a second summary from starting while one is being built. It is set back
         ' only at the end of this method.
@@ -121,6 +122,7 @@ Public Class FFHLRT_Summary
         grpInhalt.Text = "Zusammenfassung wird erstellt... Bitte warten..."
         grpInhalt.Refresh()
         _DoWork = True
+        Try
 
         ' With no year set, the range runs from the end year of period 3 to the end year of the
         ' current period. Otherwise it covers only the period containing _Jahr.
@@ -146,6 +148,7 @@ Public Class FFHLRT_Summary
         ' BeginUpdate here is matched by the EndUpdate after all nodes have been added.
         With TreeListView
             .BeginUpdate()
+            UpdateGestartet = True
             .Nodes.Clear()
             .Columns.Clear()
             Call SpalteAnlegen("Ortsbezeichnung", 400, Nothing)
@@ -259,11 +262,13 @@ Public Class FFHLRT_Summary
             End If
             If Not Jahre(ID_LRT).Contains(GUID_Ort) Then Jahre(ID_LRT).Add(GUID_Ort)
 
-            If Not tmpOrte.ContainsKey(GUID_Ort) Then
+            ' Years and counts are keyed by habitat type and site, so a site assessed for two types
+            ' keeps each type's own values.
+            If Not tmpOrte.ContainsKey(ID_LRT & "-" & GUID_Ort) Then
                 tmpJahre2 = New List(Of Integer)
-                tmpOrte.Add(GUID_Ort, tmpJahre2)
+                tmpOrte.Add(ID_LRT & "-" & GUID_Ort, tmpJahre2)
             End If
-            If Not tmpOrte(GUID_Ort).Contains(Jahr) Then tmpOrte(GUID_Ort).Add(Jahr)
+            If Not tmpOrte(ID_LRT & "-" & GUID_Ort).Contains(Jahr) Then tmpOrte(ID_LRT & "-" & GUID_Ort).Add(Jahr)
 
             If Not tmpBezeichnung.ContainsKey(GUID_Ort) Then
                 ' When the site name differs from the BfN site ID, the label reads "ID (Name)";
@@ -275,8 +280,8 @@ Public Class FFHLRT_Summary
                 End If
             End If
 
-            If Not tmpWerte.ContainsKey(GUID_Ort & "-" & Jahr) Then
-                tmpWerte.Add(GUID_Ort & "-" & Jahr, Anzahl)
+            If Not tmpWerte.ContainsKey(ID_LRT & "-" & GUID_Ort & "-" & Jahr) Then
+                tmpWerte.Add(ID_LRT & "-" & GUID_Ort & "-" & Jahr, Anzahl)
             End If
 
         Next
@@ -311,8 +316,8 @@ Public Class FFHLRT_Summary
                 oRow("GUID_Ort") = FormatGUID_Std(GUID_Ort)
                 oRow("Ortsbezeichnung") = tmpBezeichnung(GUID_Ort)
                 For Each Jahr In tmpJahre
-                    If tmpOrte(GUID_Ort).Contains(Jahr) Then
-                        oRow(Jahr.ToString) = tmpWerte(GUID_Ort & "-" & Jahr)
+                    If tmpOrte(ID_LRT & "-" & GUID_Ort).Contains(Jahr) Then
+                        oRow(Jahr.ToString) = tmpWerte(ID_LRT & "-" & GUID_Ort & "-" & Jahr)
                     Else
                         oRow(Jahr.ToString) = 0
                     End If
@@ -323,13 +328,15 @@ Public Class FFHLRT_Summary
             Call Me.AddDatasetToList(oDataset2, ID_LRT, strID_LRT, tmpJahre)
         Next
 
-        TreeListView.EndUpdate()
+        Finally
+            If UpdateGestartet Then TreeListView.EndUpdate()
 
-        MyBase.UseWaitCursor = False
-        Me.Cursor = Cursors.Default
-        grpInhalt.Text = "Zusammenfassung (Anzahl der Bewertungen pro Untersuchungsgebiet und Berichtszeitraum)"
-        grpInhalt.Refresh()
-        _DoWork = False
+            MyBase.UseWaitCursor = False
+            Me.Cursor = Cursors.Default
+            grpInhalt.Text = "Zusammenfassung (Anzahl der Bewertungen pro Untersuchungsgebiet und Berichtszeitraum)"
+            grpInhalt.Refresh()
+            _DoWork = False
+        End Try
 
     End Sub
     ''' <summary>
