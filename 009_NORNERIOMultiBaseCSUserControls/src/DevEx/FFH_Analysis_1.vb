@@ -127,7 +127,7 @@ Public Class FFH_Analysis_1
 	End Property
 
 	''' <summary>
-	''' Only zero or negative values are returned, so "-3" gives -3 here.
+	''' Special groups are listed with negative values; "-3" gives 3 here, the group's own ID.
 	''' </summary>
 	Public ReadOnly Property ID_SpezielleGruppe As Integer
 		Get
@@ -137,7 +137,7 @@ Public Class FFH_Analysis_1
 				If CType(Me.txtArtengruppe.Value, Integer) > 0 Then
 					Return 0
 				Else
-					Return CType(Me.txtArtengruppe.Value, Integer)
+					Return CType(Me.txtArtengruppe.Value, Integer) * -1
 				End If
 			End If
 		End Get
@@ -312,7 +312,7 @@ Public Class FFH_Analysis_1
 	''' Picking a species resets the group to 0. These two handlers also run during LoadData.
 	''' </summary>
 	Friend Sub txtArt_ValueChanged(Sender As Object) Handles txtArt.ValueChanged
-		If CType(Me.txtArt.Value, Double) > 0 Then
+		If Me.ID_Art > 0 Then
 			Me.txtArtengruppe.Value = CStr(0)
 		End If
 	End Sub
