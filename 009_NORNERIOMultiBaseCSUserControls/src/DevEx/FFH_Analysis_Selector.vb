@@ -381,6 +381,7 @@ Public Class FFH_Analysis_Selector
             ' why DisplayParameter is called directly here.
             _IsLoading = True
             cboTool.Value = CStr(value)
+            cboModus.IsReadOnly = (value = clsEnums.eFFHAnalysisTool.Doppelte_Bewertungen OrElse value = clsEnums.eFFHAnalysisTool.XML_Export_Errors)
             DisplayParameter()
             ' The preset site is cleared on every change of tool. UGVorbelegen therefore has to be
             ' called after SelectedTool is set.
