@@ -93,9 +93,9 @@ Namespace DevEx
                         End Select
                 End Select
 
-                ' Each remaining row contributes its expert rating under its ID list, group and
-                ' category.
-                oFFHAggregation.AddBewertung(sIDs, iID_KBSGruppe, iID_Kategorie, iID_KBS_Parameter, iBewertung_Gutachterlich)
+                ' Each remaining row contributes its row and expert rating under its ID list, group
+                ' and data type.
+                oFFHAggregation.AddBewertung(sIDs, iID_KBSGruppe, iID_Mapping, iBewertung, iBewertung_Gutachterlich)
 ' Only the overall-rating case jumps here, bypassing AddBewertung for that row.
 Weiter:
             Next i
@@ -116,6 +116,7 @@ Weiter:
                 .RefreshGrid()
                 .ShowDialog(Me)
             End With
+            oForm.Dispose()
         End Sub
 #End Region
 
