@@ -196,9 +196,9 @@ Partial Public Class FFH_Bewertungen
                             End If
                         Case eFFHDataType.Bewertung_Anzahl_Prozent, eFFHDataType.Prozent, eFFHDataType.Prozent_Ein_Stellen, eFFHDataType.Deckung_Dezimal_Ein_Stellen, eFFHDataType.Deckung_Prozent_Ein_Stellen, eFFHDataType.Bewertung_Anzahl_Prozent_Ein_Stellen
                             If IsNumber(.Wert_Double) Then
-                                ' The fraction is shown as a whole percent, e.g. 0.45 gives "45
-                                ' %". Any decimal places are rounded away by CInt.
-                                DataGrid_Bewertungen.Wert(i, "Wert_DB") = CInt(.Wert_Double * 100) & " %"
+                                ' The fraction is shown as a percent, e.g. 0.45 gives "45
+                                ' %". It is rounded to one decimal place, written with a comma.
+                                DataGrid_Bewertungen.Wert(i, "Wert_DB") = Math.Round(.Wert_Double * 100, 1).ToString.Replace(".", ",") & " %"
                             End If
                         Case eFFHDataType.Bewertung_Anzahl, eFFHDataType.Cm, eFFHDataType.Dm, eFFHDataType.m, eFFHDataType.Anzahl, eFFHDataType.Bewertung_Anzahl_Integer
                             If IsNumber(.Wert_Long) Then
