@@ -427,7 +427,7 @@ Namespace DevEx
 
             If Not (CanEdit) Then Exit Sub
 
-            pGUID = CStr(Me.DataGrid_Bewertungen.Wert(Zeilennummer, "GUID_Bewertung"))
+            pGUID = CStr(clsGlobalFunctions.NZ(Me.DataGrid_Bewertungen.Wert(Zeilennummer, "GUID_Bewertung"), ""))
 
             If clsGlobalFunctions.GUID_Empty(pGUID) Then Exit Sub
 
