@@ -148,7 +148,7 @@ Partial Public Class FFH_Bewertungen
                     Select Case e.Spaltenname
                         Case "Wert_Grid"
                             [readonly] = False
-                            If .ZellEditor(e.Zeilennummer, "Wert_Grid") = "" OrElse .ZellEditor(e.Zeilennummer, "Wert_Grid").StartsWith("Text|") Then
+                            If .ZellEditor(e.Zeilennummer, "Wert_Grid") = "" OrElse .ZellEditor(e.Zeilennummer, "Wert_Grid").StartsWith("Text|") OrElse CInt(NZ(e.Wert("ID_DataType"), 0)) = eFFHDataType.Wertung Then
                                 Dim DT As eFFHDataType = CInt(NZ(e.Wert("ID_DataType"), 0))
                                 Select Case DT
                                     Case = eFFHDataType.Laenge, eFFHDataType.Flaeche, eFFHDataType.Naturraum
@@ -237,7 +237,7 @@ Partial Public Class FFH_Bewertungen
             Case "Bewertung_Gutachterlich_Text"
                 ' Maps the expert rating to a grade: A is 1, B is 2, C is 3. Any other text,
                 ' including empty, is 0.
-                Select Case CStr(DataGrid_Gesamtbewertung.Wert(e.Zeilennummer, "Bewertung_Gutachterlich_Text"))
+                Select Case CStr(NZ(DataGrid_Gesamtbewertung.Wert(e.Zeilennummer, "Bewertung_Gutachterlich_Text"), ""))
                     Case "A"
                         DataGrid_Gesamtbewertung.Wert(e.Zeilennummer, "Bewertung_Gutachterlich_Grid") = 1
                     Case "B"
