@@ -491,7 +491,7 @@ Partial Public Class FFH_Bewertungen
 
         End Using
 
-        If Functions.Exist_tblFFHBewertung(_App, ID_Art, GUID_Ort, lJahr) Then
+        If Functions.Exist_tblFFHBewertung(_App, ID_Art, GUID_Ort, _Jahr) Then
             If NORNERIO.Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Nothing, "Vorhandene Daten ersetzen?", "Für das angegebene Jahr sind bereits Daten in der Datenbank enthalten." & vbNewLine & vbNewLine &
                                                                      "Möchten Sie diese Daten wirklich ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) <> DialogResult.Yes Then Exit Sub
         End If
