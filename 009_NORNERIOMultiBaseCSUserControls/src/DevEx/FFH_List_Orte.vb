@@ -128,7 +128,7 @@ Public Class FFH_List_Orte
         ' If neither flag is set, the parent and type filters are used instead of the species and
         ' site-type filter.
         If FFH_IsShowUGs OrElse FFH_IsShowTF Then
-            strSQL.Append("AND ")
+            strSQL.Append("AND (")
             If FFH_IsShowUGs Then
                 If FFH_IsShowTF Then strSQL.Append("(")
                 If FFH_IDArt > 0 Then
@@ -156,9 +156,12 @@ Public Class FFH_List_Orte
                     Else
                         strSQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(13) & ")) ")
                     End If
-                    If FFH_IsShowUGs Then strSQL.Append(")")
+                Else
+                    strSQL.Append("(1=0) ")
                 End If
+                If FFH_IsShowUGs Then strSQL.Append(")")
             End If
+            strSQL.Append(") ")
         Else
             If _GUIDParent <> "" Then
                 If Not bolAppend Then
