@@ -114,6 +114,7 @@ Public Class FFH_Summary
         Dim listJahr As New Dictionary(Of String, List(Of Integer))
         Dim listOrtsbez As New Dictionary(Of String, String)
         Dim listWerte As New Dictionary(Of String, Integer)
+        Dim blnUpdate As Boolean = False
 
         ' Re-entry guard: a call made while a summary is being built returns at once.
         If DoWork Then Return
@@ -123,6 +124,7 @@ Public Class FFH_Summary
         grpInhalt.Text = "Zusammenfassung wird erstellt... Bitte warten..."
         grpInhalt.Refresh()
         _DoWork = True
+        Try
 
         'Wenn kein Jahr vorgegeben ist Zeitraum anhand der Referenzierungen ermitteln
         If _Jahr = 0 Then
@@ -146,6 +148,7 @@ Public Class FFH_Summary
         With TreeListView
             ' Pairs with EndUpdate after all nodes are added, so the tree redraws once.
             .BeginUpdate()
+            blnUpdate = True
             .Nodes.Clear()
             .Columns.Clear()
             ' The label column has Tag Nothing; the year columns carry their year as Tag.
@@ -268,13 +271,13 @@ Public Class FFH_Summary
             End If
 
             'Jahrliste zum Ort
-            If Not listJahr.ContainsKey(aktGUID) Then
+            If Not listJahr.ContainsKey(aktArtID & "-" & aktGUID) Then
                 Dim listLocal As New List(Of Integer)
-                listJahr.Add(aktGUID, listLocal)
+                listJahr.Add(aktArtID & "-" & aktGUID, listLocal)
             End If
 
-            If Not listJahr(aktGUID).Contains(aktJahr) Then
-                listJahr(aktGUID).Add(aktJahr)
+            If Not listJahr(aktArtID & "-" & aktGUID).Contains(aktJahr) Then
+                listJahr(aktArtID & "-" & aktGUID).Add(aktJahr)
             End If
 
             'Ortsbezeichnung/Kennung korrekt belegen
@@ -292,8 +295,8 @@ Public Class FFH_Summary
                 End If
             End If
 
-            If Not listWerte.ContainsKey(aktGUID & "-" & aktJahr) Then
-                listWerte.Add(aktGUID & "-" & aktJahr, Anzahl)
+            If Not listWerte.ContainsKey(aktArtID & "-" & aktGUID & "-" & aktJahr) Then
+                listWerte.Add(aktArtID & "-" & aktGUID & "-" & aktJahr, Anzahl)
             End If
         Next
         dsResult?.Dispose()
@@ -331,8 +334,8 @@ Public Class FFH_Summary
                 newRow.Item("Ortsbezeichnung") = listOrtsbez(aktGUID)
 
                 For aktJahr = MinJahr To MaxJahr
-                    If listJahr(aktGUID).Contains(aktJahr) Then
-                        newRow.Item(aktJahr.ToString) = listWerte(aktGUID & "-" & aktJahr)
+                    If listJahr(aktArtID & "-" & aktGUID).Contains(aktJahr) Then
+                        newRow.Item(aktJahr.ToString) = listWerte(aktArtID & "-" & aktGUID & "-" & aktJahr)
                     Else
                         ' Years without a count show 0 rather than an empty cell.
                         newRow.Item(aktJahr.ToString) = 0
@@ -345,14 +348,16 @@ Public Class FFH_Summary
 
         Next
 
-        With TreeListView
-            .EndUpdate()
-        End With
+        Finally
+        If blnUpdate Then
+            TreeListView.EndUpdate()
+        End If
         Me.UseWaitCursor = False
         Me.Cursor = Cursors.Default
         grpInhalt.Text = "Zusammenfassung (Anzahl der Bewertungen pro Untersuchungsgebiet und Jahr)"
         grpInhalt.Refresh()
         _DoWork = False
+        End Try
     End Sub
 
 #End Region 'Public Methods
