@@ -534,6 +534,7 @@ Partial Public Class Fischkataster
       'Simple Up/Down-Navigation
       _NavigationInProgress = True
 
+      Try
       Select Case Direction
          Case clsEnums.eNavigation.FirstItem
             GUID = GetGUID_Aufnahme_First(GUID_Ort)
@@ -562,7 +563,9 @@ Partial Public Class Fischkataster
          Genehmigung.FokusErstesFeld()
       End If
 
-      _NavigationInProgress = False
+      Finally
+         _NavigationInProgress = False
+      End Try
       Return True
 
    End Function
@@ -1552,6 +1555,8 @@ Partial Public Class Fischkataster
       Fangprotokoll.Aufraeumen()
       _Aufnahme = Nothing
       _AddInDataList = Nothing
+
+      MyBase.Dispose()
    End Sub
 
    ''' <summary>
