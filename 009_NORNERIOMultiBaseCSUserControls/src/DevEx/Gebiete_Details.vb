@@ -1112,7 +1112,7 @@ Public Class Gebiete_Details
             End If
 
             ' --- Raum suchen, prüfen und ggf. anlegen ---
-            If Not lstTemp.Contains(sRaum) Then
+            If Not lstTemp.Contains(sSubRegion) Then
                 lstTemp.Add(sSubRegion)
             End If
 
@@ -1393,6 +1393,9 @@ Public Class Gebiete_Details
                     ' The start point is the first coordinate and the end point below is the last
                     ' one. Both are projected only when the view's EPSG is not WGS84.
                     oCoord = New NetTopologySuite.Geometries.Coordinate(Ort.Geometry.Coordinate.X, Ort.Geometry.Coordinate.Y)
+                    If oCoordSystem Is Nothing Then
+                        oCoordSystem = New NORNERIO.Standard.GIS.clsCoordinateSystem(CInt(Application.Optionen.ViewSettings.EPSG))
+                    End If
                     If Application.Optionen.ViewSettings.EPSG <> clsEnums.eEPSG.WGS84_Dezimalgrad Then
                         _App.NetObjects.Projection.ProjectPoint(oCoord, CInt(clsEnums.eEPSG.WGS84_Dezimalgrad), CInt(Application.Optionen.ViewSettings.EPSG))
                     End If
