@@ -462,7 +462,7 @@ Partial Public Class Gruppenbeobachtung
             If (CType(txtToleranz.Value, String).Trim() = "" Or
                 CType(txtToleranz.Value, String).Trim() = "0") And
                    (_BeobachtungGroupBasis.GUID_Daten.Trim() = "" Or
-                    _BeobachtungGroupBasis.ID_Toleranz <> CInt(txtToleranz.Value)) Then
+                    _BeobachtungGroupBasis.ID_Toleranz <> If(IsNumber(CType(txtToleranz.Value, String).Trim()), CInt(txtToleranz.Value), 0)) Then
                 Errors.Add("Bitte geben Sie eine Toleranz an.")
                 pCanStore = False
             End If
