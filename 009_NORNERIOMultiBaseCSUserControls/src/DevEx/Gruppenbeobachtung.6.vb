@@ -382,11 +382,11 @@ Partial Public Class Gruppenbeobachtung
                 .xWGS84 = _Fundpunkt.X
                 .yWGS84 = _Fundpunkt.Y
 
-                ' CInt throws on a non-numeric value, so txtToleranz must hold a tolerance number
-                ' before the assistant opens. The current tolerance picks the raster cell size
+                ' A blank or non-numeric tolerance counts as 0, as in the other actions. The
+                ' current tolerance picks the raster cell size
                 ' shown first: none for eRU and eVL, 1000 for e1u2P and eBEL, 500 for eHGL, 100
                 ' for eBiotop, and 10 for any other value.
-                Select Case CInt(txtToleranz.Value)
+                Select Case If(NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(CStr(txtToleranz.Value).Trim), CInt(CStr(txtToleranz.Value).Trim), 0)
                     Case clsEnums.eToleranz.eRU, clsEnums.eToleranz.eVL
                         .Raster = ""
                     Case clsEnums.eToleranz.e1u2P, clsEnums.eToleranz.eBEL
