@@ -143,6 +143,7 @@ Public Class Importe_List
             If Value Is Nothing Then Exit Property
             _App = Value
             _ImporteList = Nothing
+            _Func = Nothing
             _IsInit = False
             InitControl()
         End Set
