@@ -734,6 +734,9 @@ Public Class KorrekturElemente_List
     Public Overloads Sub Dispose()
         _KorrekturElementeList?.Reset()
         _KorrekturElementeList = Nothing
+        _ImageList?.Dispose()
+        _ImageList = Nothing
+        MyBase.Dispose()
     End Sub
 
     Private Sub GridGroupingControl_ZeilenkopfSymbol(e As ZeilenkopfSymbolEventArgs) Handles GridGroupingControl.ZeilenkopfSymbol
