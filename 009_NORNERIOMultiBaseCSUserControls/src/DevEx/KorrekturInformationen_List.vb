@@ -21,6 +21,7 @@ Public Class KorrekturInformationen_List : Inherits ctlBase
     Private _KorrekturInformationenList As clsKorrekturInformationenList = Nothing
     Private _IsInit As Boolean = False
     Private _RegistryType As String = ""
+    Private _IsShowSimpleFilterBar As Boolean = True
 #End Region
 
 #Region "Kontextmenü"
@@ -46,6 +47,7 @@ Public Class KorrekturInformationen_List : Inherits ctlBase
         ' This call is required by the designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
+        _IsShowSimpleFilterBar = SimpleFilterBar.Visible
     End Sub
 
 #Region "Properties"
@@ -67,9 +69,10 @@ Public Class KorrekturInformationen_List : Inherits ctlBase
 
     Public Property IsShowSimpleFilterBar As Boolean
         Get
-            Return SimpleFilterBar.Visible
+            Return _IsShowSimpleFilterBar
         End Get
         Set(value As Boolean)
+            _IsShowSimpleFilterBar = value
             SimpleFilterBar.Visible = value
         End Set
     End Property
