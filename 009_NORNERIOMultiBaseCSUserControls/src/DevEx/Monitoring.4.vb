@@ -351,7 +351,7 @@ Partial Public Class Monitoring
             Case 1
                 Me.grpDaten.Text = "Monitoring-Daten (1 Element)"
             Case Else
-                Me.grpDaten.Text = "Monitoring-Daten (" & _MonitoringDaten.Count & " Elemente)"
+                Me.grpDaten.Text = "Monitoring-Daten (" & _DataTable.Rows.Count & " Elemente)"
         End Select
     End Sub
 
