@@ -404,7 +404,7 @@ Partial Public Class Monitoring
         If Errors Is Nothing Then Errors = New List(Of String)
 
         ' Datum
-        If Optionen.RequiredFields.Datum Then
+        If Optionen.RequiredFields.Datum And Not Allgemein.HatDatum Then
             ' A missing date only fails when the record is new (empty GUID_Daten) or the stored
             ' record already has a date. An existing record saved without a date may stay without
             ' one.
