@@ -165,6 +165,7 @@ Public Class Monitoring_Wolf_Anzahl
 
         _Table?.Dispose()
         _Table = Nothing
+        If _Beobachtung IsNot Nothing Then
         MonitoringDaten.Reset()
         _Table = MonitoringDaten.DataTable
 
@@ -191,6 +192,7 @@ Public Class Monitoring_Wolf_Anzahl
                     txtGeschlechtUnbekannt.Value = NZ(oRow("Wert_Long"), "")
             End Select
         Next
+        End If
 
         RefreshButtons()
         RefreshPflichtfelder()
@@ -211,11 +213,11 @@ Public Class Monitoring_Wolf_Anzahl
         If Errors Is Nothing Then Errors = New List(Of String)
 
         If Optionen.RequiredFields.Anzahl Then
-            Dim AnzahlMin_alt = If(_Beobachtung.AnzahlMin.HasValue, _Beobachtung.AnzahlMin.Value.ToString(), "")
+            Dim AnzahlMin_alt = If(_Beobachtung IsNot Nothing AndAlso _Beobachtung.AnzahlMin.HasValue, _Beobachtung.AnzahlMin.Value.ToString(), "")
             ' Zero counts as empty. An empty or zero total is an error only for a new record or
             ' when it differs from the stored AnzahlMin, so an existing record already saved
             ' without a total passes.
-            If (txtAnzahl.Value.Trim = "" OrElse txtAnzahl.Value = "0") AndAlso (Beobachtung.GUID_Daten.Trim = "" OrElse AnzahlMin_alt <> txtAnzahl.Value.Trim) Then
+            If (txtAnzahl.Value.Trim = "" OrElse txtAnzahl.Value = "0") AndAlso (Beobachtung Is Nothing OrElse Beobachtung.GUID_Daten.Trim = "" OrElse AnzahlMin_alt <> txtAnzahl.Value.Trim) Then
                 Errors.Add("Bitte geben Sie eine Anzahl an.")
                 bReturn = False
             End If
@@ -226,7 +228,7 @@ Public Class Monitoring_Wolf_Anzahl
             ' AndAlso binds tighter than OrElse, so this is true for a new record (empty
             ' GUID_Daten) or when a numeric unit differs from the stored ID_Einheit. An existing
             ' record that already stores 0 and still shows "0" raises no error.
-            Dim Einheit_Change = Beobachtung.GUID_Daten.Trim = "" OrElse IsNumber(sEinheit) AndAlso Beobachtung.ID_Einheit <> CInt(sEinheit)
+            Dim Einheit_Change = Beobachtung Is Nothing OrElse Beobachtung.GUID_Daten.Trim = "" OrElse IsNumber(sEinheit) AndAlso Beobachtung.ID_Einheit <> CInt(sEinheit)
             If Einheit_Leer AndAlso Einheit_Change Then
                 Errors.Add("Bitte geben Sie eine Einheit an.")
                 bReturn = False
