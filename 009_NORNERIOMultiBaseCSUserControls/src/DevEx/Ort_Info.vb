@@ -208,21 +208,22 @@ Public Class Ort_Info
             ' whenever the list selection moves.
             .Font = _App.Optionen.ViewSettings.ListFont
         End With
+        _Ort = Nothing
 
         '-- Geometrietyp ermitteln
         Dim oItem As ListItem = TryCast(lstObjects.SelectedItem, ListItem)
 
-        If oItem Is Nothing Then Exit Sub
-        If oItem.Tag Is Nothing Then Exit Sub
+        If oItem Is Nothing Then GoTo Anzeigen
+        If oItem.Tag Is Nothing Then GoTo Anzeigen
 
         'Prüfen, ob Item ein Wert ist
-        If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(oItem.Tag.ToString) Then Exit Sub
+        If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(oItem.Tag.ToString) Then GoTo Anzeigen
         iPos = CInt(oItem.Tag.ToString)
 
-        If iPos < 0 Then Exit Sub
+        If iPos < 0 Then GoTo Anzeigen
         ' Items can be replaced through its setter without refreshing the list, so a stale index
         ' is ignored here.
-        If iPos >= Items.Count Then Exit Sub
+        If iPos >= Items.Count Then GoTo Anzeigen
 
         If TypeOf Items(iPos).Item Is Vieleck Then
             oVieleck = CType(Items(iPos).Item, Vieleck)
@@ -241,7 +242,7 @@ Public Class Ort_Info
             _Ort = New BaseClasses.clsOrt(Application, sGUID_Ort, False)
 
             '-- Ortdaten in Eigenschaftsfenster anzeigen
-            If _Ort.GUID_Ort.Trim = "" Then Exit Sub
+            If _Ort.GUID_Ort.Trim = "" Then GoTo Anzeigen
 
             PropertyGridEx.AddRow("Ortsbezeichnung", _Ort.Ortsbezeichnung, True, "Ortsinformationen", "", True)
             PropertyGridEx.AddRow("Synonyme", _Ort.Synonyme, True, "Ortsinformationen", "", True)
@@ -296,12 +297,13 @@ Public Class Ort_Info
                 End If
             End If
 
-            With PropertyGridEx
-                .ResumeLayout()
-                .Refresh()
-            End With
-
         End If
+
+Anzeigen:
+        With PropertyGridEx
+            .ResumeLayout()
+            .Refresh()
+        End With
 
         '-- Oberflächenobjekt anzeigen.
         If oVieleck IsNot Nothing Then
