@@ -315,7 +315,7 @@ Public Class OverViewMap
     Public ReadOnly Property LayerKey(Index As Integer) As String
         Get
             If Index < 0 Then Return ""
-            If Index > _MapLayers.Count Then Return ""
+            If Index >= _MapLayers.Count Then Return ""
             Return _MapLayers.Keys(Index)
         End Get
     End Property
@@ -703,7 +703,7 @@ Public Class OverViewMap
                 PerformProgressStep()
             End If
 
-            tmp = tmp AndAlso OverviewMap.Add_Beobachtung(LayerKey, tmpData.GUID_Daten, tmpData.xWGS84, tmpData.yWGS84, tmpData.ID_Toleranz, tmpData.ID_Art, tmpData.ID_Nachweissicherheit, tmpData.ID_Qualitaet, tmpData.Jahr, tmpData.MTB, tmpData.Raster, tmpData.LAEACellCode, tmpData.LAEARaster)
+            tmp = OverviewMap.Add_Beobachtung(LayerKey, tmpData.GUID_Daten, tmpData.xWGS84, tmpData.yWGS84, tmpData.ID_Toleranz, tmpData.ID_Art, tmpData.ID_Nachweissicherheit, tmpData.ID_Qualitaet, tmpData.Jahr, tmpData.MTB, tmpData.Raster, tmpData.LAEACellCode, tmpData.LAEARaster) AndAlso tmp
         Next
 
         nArt = tmpArt
@@ -1020,7 +1020,7 @@ Public Class OverViewMap
                 Return _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.MarkierungKlein_Kreis_fehlt)
             Case clsEnums.eMapType.Fundpunktkarte
                 If IO.File.Exists(LayerProperties(LayerKey).Icon_File) Then
-                    Dim tmp As Image = Image.FromFile(LayerProperties(LayerKey).Icon_File)
+                    Using tmp As Image = Image.FromFile(LayerProperties(LayerKey).Icon_File)
                     ' The layer symbol is drawn at 13×13 with a 2 px offset into a 16×16 bitmap,
                     ' so it fits with the 16 px menu icons.
                     Dim tmpOut As New Bitmap(16, 16)
@@ -1029,6 +1029,7 @@ Public Class OverViewMap
                         g.DrawImage(tmp, 2, 2, 13, 13)
                     End Using
                     Return tmpOut
+                    End Using
                 Else
                     Dim tmp As Image = Me._App.NetObjects.RessourcenFiles.GetImage(LayerProperties(LayerKey).Icon_Farbe, RessourcenFiles.eFundpunkteSize.Size_10, LayerProperties(LayerKey).Icon_Verlauf)
                     Dim tmpOut As New Bitmap(16, 16)
@@ -1351,6 +1352,10 @@ Public Class OverViewMap
                 Map.Kartenbild = Nothing
                 If _Ebene_Raster IsNot Nothing Then Map.Ebenen.Remove(_Ebene_Raster)
                 _Ebene_Raster = Nothing
+                If _Raster_FeatureSet IsNot Nothing Then
+                    _Raster_FeatureSet.Dispose()
+                    _Raster_FeatureSet = Nothing
+                End If
             Else
                 System.Threading.Thread.Sleep(2000)
                 Return False
@@ -1621,7 +1626,9 @@ Public Class OverViewMap
             Case eMapModus.Map, eMapModus.UserRect
                 If OverviewMap IsNot Nothing Then
                     If Caption_Text.Trim <> "" Then
-                        e.Graphics.DrawString(Caption_Text, _Caption_Font, New SolidBrush(_Caption_Color), ImKartenbild(_Caption_Position, CaptionMasse()))
+                        Using tmpPinsel = New SolidBrush(_Caption_Color)
+                            e.Graphics.DrawString(Caption_Text, _Caption_Font, tmpPinsel, ImKartenbild(_Caption_Position, CaptionMasse()))
+                        End Using
                     End If
 
                 End If
@@ -1842,8 +1849,8 @@ Public Class OverViewMap
                     tmpImage.Save(tmpFileName)
                     If IO.File.Exists(tmpFileName) Then
                         Me.UseWaitCursor = False
-                        ' The add call sits on the right of AndAlso, so once one record fails, the
-                        ' remaining records are no longer passed to the overview map at all. The
+                        ' The add call sits on the left of AndAlso, so a failed record does not
+                        ' stop the remaining records from being passed to the overview map. The
                         ' loop still runs to the end and still updates the species check and the
                         ' progress bar.
                         Me.Cursor = Cursors.Default
@@ -1938,7 +1945,8 @@ Public Class OverViewMap
                 Return False
             End If
 
-            Dim grafik As Graphics = Graphics.FromImage(tmpBild)
+            Using tmpBild
+            Using grafik As Graphics = Graphics.FromImage(tmpBild)
             Dim tmpBildflaeche As Rectangle = Map.Bildflaeche
 
             Dim Faktor As Double = 1
@@ -1985,6 +1993,8 @@ Public Class OverViewMap
             Me.Cursor = Cursors.Default
             Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Nothing, "Fundpunktkarte nicht gespeichert", "Die Fundpunktkarte konnte nicht gespeichert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Return False
+            End Using
+            End Using
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "Save", 0, 0, "", False)
             Me.UseWaitCursor = False
