@@ -201,6 +201,9 @@ Public Class SearchPlaces
         ' Single quotes are doubled so that a name like O'Brien stays inside the LIKE string
         ' literal.
         Dim mFilterText As String = FilterText.Replace("'", "''")
+        ' MySQL treats a backslash as an escape character both in string literals and in LIKE
+        ' patterns, so each backslash becomes four to match one literal backslash.
+        If _App.Database.DBMS = Standard.BaseClasses.Enums.eDBMS.eMySQL Then mFilterText = mFilterText.Replace("\", "\\\\")
 
         '** Where-Statement aufbauen
 
