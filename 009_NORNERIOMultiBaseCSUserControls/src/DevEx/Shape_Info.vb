@@ -323,6 +323,7 @@ Public Class Shape_Info
         ' Stays hidden on every early exit below, so no data from the previous object is left
         ' visible.
         Me.GridGroupingControl.Visible = False
+        Me.txtItem.Visible = False
 
         Dim OLI As NORNERIO.Standard.Controls.DevEx.ListItem = TryCast(Me.lstObjects.SelectedItem, NORNERIO.Standard.Controls.DevEx.ListItem)
         If OLI Is Nothing OrElse
