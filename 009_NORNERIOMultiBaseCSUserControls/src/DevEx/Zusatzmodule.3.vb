@@ -101,9 +101,10 @@ Partial Public Class Zusatzmodule
         Return Nothing
       End Get
       Set(value As clsOrt)
-        ' Nothing only reloads and raises SelectionChanged. It leaves _Ort and the survey's site
-        ' as they are.
+        ' Nothing clears _Ort outside survey mode, reloads and raises SelectionChanged. It leaves
+        ' the survey's site as it is.
         If value Is Nothing Then
+          If Not Me.IsUseAufnahme Then Me._Ort = Nothing
           Me.RefreshData(True)
           RaiseEvent SelectionChanged()
         Else
@@ -284,8 +285,8 @@ Partial Public Class Zusatzmodule
         Kopfschaltflaechen.Freigeben(Me.grpOrt, cKnopf_OrtSearch, True)
       End If
 
-      ' The OrtEdit state chosen here is overridden below. In the end OrtEdit depends only on
-      ' CanEditFileDataBase.
+      ' The OrtEdit state chosen here is overridden below. In the end OrtEdit needs both a site
+      ' and CanEditFileDataBase.
       If Me.Ort Is Nothing Then
         Kopfschaltflaechen.Freigeben(Me.grpOrt, cKnopf_OrtEdit, False)
         Kopfschaltflaechen.Freigeben(Me.grpOrt, cKnopf_OrtShowMap, False)
@@ -298,7 +299,7 @@ Partial Public Class Zusatzmodule
       Kopfschaltflaechen.Freigeben(Me.grpOrt, cKnopf_OrtEdit, False)
 
       If Not Me._App Is Nothing Then
-        If Me._App.CanEditFileDataBase Then
+        If Me._App.CanEditFileDataBase AndAlso Not Me.Ort Is Nothing Then
           Kopfschaltflaechen.Freigeben(Me.grpOrt, cKnopf_OrtEdit, True)
         End If
       End If
