@@ -91,7 +91,11 @@ Partial Public Class Zusatzmodule
         If _Aufnahme IsNot Nothing Then
             Select Case AddInType
                 Case clsEnums.eAddInType.Gewoelle
-                    If Not Zusatzmodule_Daten_Gewoelle.Store(True, "") Then Exit Sub
+                    If Not Zusatzmodule_Daten_Gewoelle.Store(True, "") Then
+                        UseWaitCursor = False
+                        Cursor = System.Windows.Forms.Cursors.Default
+                        Exit Sub
+                    End If
                     _Aufnahme.GUID_Aufnahme = ""
             End Select
         Else
