@@ -362,7 +362,8 @@ Public Class Zusatzmodule_Daten_Gewoelle
     ''' <summary>
     ''' Saves the sample and copies the shared values to its first linked observation. It returns
     ''' True without saving when the user may not edit, so a read-only record never raises a
-    ''' warning. It returns False with ErrorMsg unchanged when the sample's own Store fails.
+    ''' warning. It returns False with ErrorMsg unchanged when the sample's own Store or that of its
+    ''' linked observation fails.
     ''' </summary>
     Public Function Store(DeleteIfNoBeobachtungen As Boolean, ByRef ErrorMsg As String) As Boolean
         Dim GUID As String = ""
@@ -413,7 +414,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 .GUID_Bestimmer = GUID_Bestimmer
                 .GUID_Sammlung = GUID_Sammlung
                 .ID_AddIn = _Aufnahme.ID_Aufnahmetyp
-                .Store(True)
+                If .Store(True) = False Then Return False
             End With
 
 
