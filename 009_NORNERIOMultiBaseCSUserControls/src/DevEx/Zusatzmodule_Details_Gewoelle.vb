@@ -116,7 +116,7 @@ Public Class Zusatzmodule_Details_Gewoelle
             Dim aID_Art As Integer = NZ(aRow.Item("ID_Art"), 0)
             Dim aArt_Name As String = _App.NetObjects.ArtData.ArtData(aID_Art).DisplayText
             ' An empty count counts as zero prey.
-            If aValue.Trim = "" Then aAnzahl = 0
+            aAnzahl = 0
             If IsNumber(aValue.Trim) Then aAnzahl = CInt(aValue.Trim)
 
             Anzahl_ges = Anzahl_ges + aAnzahl
