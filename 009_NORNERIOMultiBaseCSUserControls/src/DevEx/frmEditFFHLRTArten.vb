@@ -258,9 +258,9 @@ Public Class frmEditFFHLRTArten
         FormFooter.CancelButtonText = If(CanEdit, "&Abbrechen", "&Schließen")
 
         ' Symbolleiste bzw. Kopfknöpfe einstellen (nicht bei Lesemodus anzeigen)
-        cmdAddArt.Visible = CanEdit
-        cmdClearArten.Visible = CanEdit
-        cmdRemoveArt.Visible = CanEdit
+        cmdAddArt.Visible = CanEdit AndAlso Not IsShowCheckboxes
+        cmdClearArten.Visible = CanEdit AndAlso Not IsShowCheckboxes
+        cmdRemoveArt.Visible = CanEdit AndAlso Not IsShowCheckboxes
 
         cmdAddArtenFromLastBZ.Visible = CanEdit
 
@@ -756,6 +756,7 @@ Public Class frmEditFFHLRTArten
             Case Keys.Space
 
                 If CanEdit = False Then Exit Sub
+                If Not IsShowCheckboxes Then Exit Sub
 
                 ' Tabellendaten prüfen
                 ' -----------------------------------------------------------------------------------
@@ -939,7 +940,11 @@ Public Class frmEditFFHLRTArten
 
         ' Bestehende Datei löschen
         ' -----------------------------------------------------------------------------
-        If IO.File.Exists(sFileFullName) = True Then IO.File.Delete(sFileFullName)
+        Try
+            If IO.File.Exists(sFileFullName) = True Then IO.File.Delete(sFileFullName)
+        Catch ex As IO.IOException
+        Catch ex As UnauthorizedAccessException
+        End Try
 
 
         ' Keine Datei löschbar?
