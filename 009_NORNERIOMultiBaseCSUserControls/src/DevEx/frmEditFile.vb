@@ -17,7 +17,7 @@ Public Class frmEditFile
             Return _GUID_File
         End Get
         Set(value As String)
-            File = Nothing
+            _File = Nothing
             _GUID_File = value
         End Set
     End Property
