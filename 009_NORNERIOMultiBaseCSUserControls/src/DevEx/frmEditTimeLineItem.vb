@@ -64,7 +64,7 @@ Public Class frmEditTimeLineItem
             _OrtTimeLineData = Nothing
             FileViewer.Application = _App
 
-            InitForm()
+            If _App IsNot Nothing Then InitForm()
 
         End Set
     End Property
