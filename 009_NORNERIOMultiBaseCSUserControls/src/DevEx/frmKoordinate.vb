@@ -111,7 +111,7 @@ Public Class frmKoordinate
         ' X is checked first, so only the first invalid entry is reported and focused; returning
         ' keeps the dialog open.
         If Not IstZahl(Me.txtX.Value) Then
-            clsTaskDialog.ZeigeMeldung(Nothing, "Kein X-Wert angegeben", "Bitte geben Sie für X einen Rechtswert oder eine geographische Länge an.", Me._App.Version.AppTitle, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
+            clsTaskDialog.ZeigeMeldung(Nothing, "Kein X-Wert angegeben", "Bitte geben Sie für X einen Rechtswert oder eine geographische Länge an.", If(Me._App Is Nothing, "", Me._App.Version.AppTitle), Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
 
             Me.txtX.Focus()
 
@@ -119,7 +119,7 @@ Public Class frmKoordinate
         End If
 
         If Not IstZahl(Me.txtY.Value) Then
-            clsTaskDialog.ZeigeMeldung(Nothing, "Kein Y-Wert angegeben", "Bitte geben Sie für Y einen Hochwert oder eine geographische Breite an.", Me._App.Version.AppTitle, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
+            clsTaskDialog.ZeigeMeldung(Nothing, "Kein Y-Wert angegeben", "Bitte geben Sie für Y einen Hochwert oder eine geographische Breite an.", If(Me._App Is Nothing, "", Me._App.Version.AppTitle), Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
 
             Me.txtY.Focus()
 
