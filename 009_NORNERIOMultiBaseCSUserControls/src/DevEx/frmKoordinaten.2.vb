@@ -175,8 +175,11 @@ Partial Public Class frmKoordinaten
 
             Select Case CStr(cboEingabeTyp.Value)
                 Case 1
+                    Value = Value.Replace(".", ",")
                     If IsNumber(Value) = False Then Return -9999
-                    Return CDbl_DE(Value)
+                    Teil1 = CDbl_DE(Value)
+                    If Teil1 < -90 Or Teil1 > 90 Then Return -9999
+                    Return Teil1
                 Case 2
                     'DM: DD° MM.MMMMMMMMMM'
                     Value = Value.Replace(".", ",")
@@ -333,8 +336,11 @@ Partial Public Class frmKoordinaten
 
             Select Case CStr(cboEingabeTyp.Value)
                 Case 1
+                    Value = Value.Replace(".", ",")
                     If IsNumber(Value) = False Then Return -9999
-                    Return CDbl_DE(Value)
+                    Teil1 = CDbl_DE(Value)
+                    If Teil1 < -180 Or Teil1 > 180 Then Return -9999
+                    Return Teil1
                 Case 2
                     'DM: DD° MM.MMMMMMMMMM'
                     Value = Value.Replace(".", ",")
