@@ -342,6 +342,12 @@ Partial Public Class frmKoordinaten
                                        cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
           End If
+        Else
+          clsTaskDialog.ZeigeMeldung(Nothing, "Kein gültiger Fundpunkt",
+           "Aus den angegebenen Daten konnte kein gültiger Fundpunkt ermittelt werden. " &
+           "Bitte prüfen Sie die eingegebenen Rasterwerte.",
+                                     cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+          Exit Sub
         End If
 
       End If
@@ -354,6 +360,9 @@ Partial Public Class frmKoordinaten
       Me.Close()
 
     Catch ex As Exception
+      clsTaskDialog.ZeigeMeldung(Nothing, "Fehler",
+       "Beim Übernehmen der Angaben ist ein Fehler aufgetreten." & vbNewLine & vbNewLine & ex.Message,
+                                 cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
       _Result = Result_frmAssiKoordinaten.Cancel
       Me.DialogResult = DialogResult.Cancel
       Me.Close()
@@ -505,13 +514,13 @@ Partial Public Class frmKoordinaten
 
         ' The degree and minute searches start one character after the caret, so a sign directly
         ' at the caret is skipped.
-        lNext = lText.Text.IndexOf("°", lPos + 1)
+        lNext = lText.Text.IndexOf("°", Math.Min(lPos + 1, lText.Text.Length))
         If lNext > -1 Then
           lText.SelectionStart = lNext + 1
           Exit Sub
         End If
 
-        lNext = lText.Text.IndexOf("'", lPos + 1)
+        lNext = lText.Text.IndexOf("'", Math.Min(lPos + 1, lText.Text.Length))
         If lNext > -1 Then
           lText.SelectionStart = lNext + 1
           Exit Sub
