@@ -181,7 +181,7 @@ Namespace DevEx
                 Case CStr(eSystem.MapCodeGermany)
                     Dim ptemp As Coordinate
 
-                    ptemp = _App.NetObjects.GISFunctions.MapCode_Decode(txtWert.Value.Trim, "GER", _App.Proxy.Proxy)
+                    ptemp = _App.NetObjects.GISFunctions.MapCode_Decode(txtWert.Value.Trim, "DEU", _App.Proxy.Proxy)
 
                     If (ptemp Is Nothing) Then
                         Return False
