@@ -180,9 +180,8 @@ Public Class frmLockedItems
         ' entry (40 + 41 + 41 = 122 characters).
         For i = 0 To GUIDsEntity.Count - 1
           If GUIDsEntity.Item(i).Trim = "" Then
-            Continue For
-          End If
-          If StrTrenner.ToString.Trim = "" Then
+            If i < GUIDsEntity.Count - 1 OrElse StrTrenner.Length = 0 Then Continue For
+          ElseIf StrTrenner.ToString.Trim = "" Then
             StrTrenner.Append(clsGlobalFunctions.FormatGUID(GUIDsEntity.Item(i), Application.Database.OLEDBConnection, ",", True))
           Else
             StrTrenner.Append("," & clsGlobalFunctions.FormatGUID(GUIDsEntity.Item(i), Application.Database.OLEDBConnection, ",", True))
