@@ -221,6 +221,7 @@ Public Class frmMapLayerProperties
         Dim XMLFileDialog As New OpenFileDialog
         Dim DefaultDirectory As String
 
+        Using XMLFileDialog
         With XMLFileDialog
             .Filter = "XML-Dateien (*.xml)|*.xml"
             .FilterIndex = 1
@@ -248,6 +249,7 @@ Public Class frmMapLayerProperties
             ' be invalid.
             oRegistry.Save34uFormSetting(cAppTitle, cRegistryName, "LastOpenXMLFile", DefaultDirectory)
         End With
+        End Using
 
         If _LayerProperties IsNot Nothing Then
             If Not _LayerProperties.LoadFromXML(DefaultDirectory) Then
@@ -269,6 +271,7 @@ Public Class frmMapLayerProperties
         Dim XMLFileDialog As New SaveFileDialog
         Dim DefaultDirectory As String
 
+        Using XMLFileDialog
         With XMLFileDialog
             .Filter = "XML-Dateien (*.xml)|*.xml"
             .FilterIndex = 1
@@ -295,6 +298,7 @@ Public Class frmMapLayerProperties
             ' export fails.
             oRegistry.Save34uFormSetting(cAppTitle, cRegistryName, "LastSaveXMLFile", DefaultDirectory)
         End With
+        End Using
 
         If _LayerProperties IsNot Nothing Then
             If _LayerProperties.SaveToXML(DefaultDirectory) Then
