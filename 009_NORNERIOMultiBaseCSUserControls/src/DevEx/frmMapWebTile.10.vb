@@ -278,6 +278,7 @@ Partial Public Class frmMapWebTile
 
 		RefreshStatus()
 		RefreshOverlaysVisible()
+		MapControl.ResumeLayout()
 		Me.ResumeLayout()
         ' Set before DienstwahlAnstossen, which runs last.
         _IsLoaded = True
