@@ -173,7 +173,7 @@ Namespace DevEx
 
         Private Sub Statusleiste_Clicked(sender As Object, e As ItemClickEventArgs)
             Select Case clsBars.GetId(e)
-                Case eBars.Copyright
+                Case eBars.Copyright, eBars.Map
                     ' A URL that is empty or only whitespace opens nothing.
                     If _CopyRightURL.Trim <> "" Then
                         clsProzess.Oeffnen(_CopyRightURL.Trim())
