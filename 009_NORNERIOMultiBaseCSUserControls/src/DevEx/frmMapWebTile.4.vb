@@ -104,7 +104,7 @@ Partial Public Class frmMapWebTile
         If Not MapControl.Size.Width = Width OrElse
            Not MapControl.Size.Height = Height Then MapControl.Size = Size
 
-        MapControl.NeuLaden()
+        If DoReloadMap Then MapControl.NeuLaden()
         MapControl.Refresh()
     End Sub
 
