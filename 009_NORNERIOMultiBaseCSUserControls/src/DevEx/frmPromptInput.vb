@@ -125,7 +125,9 @@ Public Class frmPromptInput
     Private Sub pnlFooter_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles pnlFooter.Paint
         ' Draws a one-pixel separator along the top edge of the footer, above the info lines and
         ' button.
-        e.Graphics.DrawLine(New Pen(New SolidBrush(SystemColors.ControlDarkDark), 1), New Point(0, 0), New Point(Me.Width, 0))
+        Using br As New SolidBrush(SystemColors.ControlDarkDark), p As New Pen(br, 1)
+            e.Graphics.DrawLine(p, New Point(0, 0), New Point(Me.Width, 0))
+        End Using
     End Sub
 End Class
 End Namespace
