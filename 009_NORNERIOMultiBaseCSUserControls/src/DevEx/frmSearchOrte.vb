@@ -1202,6 +1202,8 @@ Public Class frmSearchOrte
         _SpatialFilterOrte = 0
         _SpatialFilterItemGeometryWKT = ""
         Orte.OnlyFilteredItems = False
+        FilterOrt.ClearFilterTable()
+        FilterOrt.ClearGeometrys()
         'Liste refreshen
         RefreshData()
     End Sub
@@ -1286,6 +1288,7 @@ Public Class frmSearchOrte
         '--------------------------------------------------------------------------
         FilterOrt.ClearFilterTable()
 
+        FilterOrt.ClearGeometrys()
         If FilterOrt.AddGeometry(Geometry, 4326, 0) = True Then
             _SpatialFilterItems += 1
             ' Only the first 50 characters of the WKT are kept; they serve as the label in
