@@ -295,7 +295,9 @@ Namespace DevEx
         Knoten.Bildstellen_Vergessen()
 
         With trvRegionen
+          Dim AlteBildliste = TryCast(.SelectImageList, System.Windows.Forms.ImageList)
           .SelectImageList = ImageList
+          AlteBildliste?.Dispose()
           .Appearance.Row.Font = Application.Optionen.ViewSettings.ListFont
           .Appearance.Row.Options.UseFont = True
         End With
@@ -648,6 +650,7 @@ Namespace DevEx
           Me.DisplayType = eDisplayType.Tree
         Case cKnopf_Aktualisieren
           ' Reloads the list data from the database and rebuilds the tree from its roots.
+          _ListInit = False
           RefreshList(True)
           InitTree()
       End Select
