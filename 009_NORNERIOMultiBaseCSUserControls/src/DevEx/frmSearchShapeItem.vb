@@ -748,6 +748,7 @@ Public Class frmSearchShapeItem
                         Return False
                     End If
 
+                    _ShapeFilePath = ShapeFile.Trim
                     txtShapeFile.Value = ShapeFile
 
                     ' prüfen, ob in der Shape-Datei Objekte vorhanden sind
@@ -762,7 +763,15 @@ Public Class frmSearchShapeItem
                                                        MessageBoxDefaultButton.Button1)
                         End If
 
+                        _ShapeFile.Schliessen()
+                        _ShapeFile.Dispose()
                         _ShapeFile = Nothing
+
+                        ' Prüfen, ob die temporäre Datei wieder gelöscht werden kann.
+                        If System.IO.File.Exists(_TempShapeFilePath) Then
+                            clsGlobalFunctions.DeleteShapeFile(_TempShapeFilePath)
+                        End If
+
                         _ShapeFilePath = ""
                         txtShapeFile.Value = ""
 
@@ -909,6 +918,7 @@ Public Class frmSearchShapeItem
                         _GeoPackage = New clsGeoPackage(Datei)
                         _GeoPackagePath = ShapeFile.Trim
 
+                        _ShapeFilePath = ShapeFile.Trim
                         txtShapeFile.Value = ShapeFile
 
                     End If
@@ -1342,6 +1352,11 @@ Public Class frmSearchShapeItem
     Private Sub frmSearchShapeItem_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         If Not _GeoPackage Is Nothing Then _GeoPackage.Dispose()
         _GeoPackage = Nothing
+
+        ' Lokale temporäre Kopie löschen
+        If System.IO.File.Exists(_TempGeoPackagePath) Then
+            System.IO.File.Delete(_TempGeoPackagePath)
+        End If
 
         If Not _ShapeFile Is Nothing Then _ShapeFile.Dispose()
         _ShapeFile = Nothing
