@@ -40,6 +40,7 @@ Public Class frmSearchUserAccount
     Public ReadOnly Property BeobachterData As udtBeobachterData?
         Get
             Dim lngRetVal As udtBeobachterData?
+            If _BeobachterData.GUID_Beobachter Is Nothing Then Return Nothing
             lngRetVal = _BeobachterData
             Return lngRetVal
         End Get
