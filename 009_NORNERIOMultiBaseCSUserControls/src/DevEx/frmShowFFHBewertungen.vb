@@ -299,6 +299,8 @@ Public Class frmShowFFHBewertungen
         '
         'Jahre einlesen
         '
+        cboSelection.Clear()
+
         For Each DR As DataRow In ds.Tables(0).Rows
             Select Case CInt(clsGlobalFunctions.NZ(DR("ID_Projekt"), 0))
                 Case eFFHProjects.EHYD
@@ -352,7 +354,13 @@ Public Class frmShowFFHBewertungen
         _DataTable?.Dispose()
         _DataTable = Nothing
         ' Without both a year and a project nothing is loaded.
-        If Jahr = 0 OrElse ID_Projekt = 0 Then Exit Sub
+        If Jahr = 0 OrElse ID_Projekt = 0 Then
+            _DataTable = New DataTable
+            DataGrid_Bewertungen.SetDataSource(_DataTable, False, False)
+            Call RefreshStatusBar()
+            _LoadingInProgress = False
+            Exit Sub
+        End If
 
         '
         'Dataset mit den Bewertungen einlesen
