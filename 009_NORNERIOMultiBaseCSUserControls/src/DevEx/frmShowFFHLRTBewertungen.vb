@@ -252,6 +252,7 @@ Public Class frmShowFFHLRTBewertungen
     
     strSQL.Append("ORDER BY tblFFHLRTBewertung.Jahr")
 
+    Me.cboSelection.Clear()
     DS = _App.Database.GetDataset(strSQL.ToString)
     For Each row As DataRow In DS.Tables(0).Rows
       ' The item value and text are both the year. A NULL year becomes 0, which RefreshList treats
@@ -285,7 +286,13 @@ Public Class frmShowFFHLRTBewertungen
     _DataTable?.Dispose()
     _DataTable = Nothing
 
-    If Jahr = 0 Then Return
+    If Jahr = 0 Then
+      IDs_LRTArten.Clear()
+      DataGrid_Bewertungen.SetDataSource(New DataTable, False, False)
+      Call RefreshStatusBar()
+      _LoadingInProgress = False
+      Return
+    End If
     
     Dim DS As DataSet = _
       Application.NetObjects.Functions.GetFFHLRTBewertungenDataset( _
