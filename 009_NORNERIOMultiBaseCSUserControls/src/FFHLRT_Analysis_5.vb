@@ -156,6 +156,10 @@ Public Class FFHLRT_Analysis_5
             Me._App.NetObjects.Registry.Save34uAppSetting(Me._App.Version.AppTitle, "FFHLRT_Analysis_5_Jahr", cboJahr.Value)
 
         End If
+        ' The area list filters by the period flag of the year, so it is reloaded only for a year of
+        ' a listed period; a partly typed year such as "20" names no flag column.
+        Dim iPeriode As Integer = _App.NetObjects.Functions.GetFFHDataPeriodNumber(Jahr)
+        If iPeriode >= 3 AndAlso iPeriode <= _App.NetObjects.Functions.GetFFHDataPeriodNumber(Now.Year) Then ReloadOrte()
     End Sub
     Private Sub cboLRT_LRTChanged()
         ReloadOrte()
