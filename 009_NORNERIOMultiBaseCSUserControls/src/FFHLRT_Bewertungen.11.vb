@@ -93,13 +93,19 @@ Partial Public Class FFHLRT_Bewertungen
                     ' Rows without ID_RequiredGroup get no line, because null counts as 0.
                     ' Otherwise a 3 px line is drawn on the left edge of the cell.
                     If NZ(DataGrid_Bewertungen.Rows.Item(e.RowIndex).Cells("ID_RequiredGroup").Value, 0) > 0 Then
+                        e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                         ' The grey depends on IsNumberGerade of the group ID: 160,160,160 when
                         ' true, the darker 110,110,110 otherwise.
                         If IsNumberGerade(CLng(NZ(DataGrid_Bewertungen.Rows.Item(e.RowIndex).Cells("ID_RequiredGroup").Value, 0))) Then
-                            e.Graphics.DrawLine(New Pen(New SolidBrush(Color.FromArgb(160, 160, 160)), 3), e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                            Using br As New SolidBrush(Color.FromArgb(160, 160, 160)), p As New Pen(br, 3)
+                                e.Graphics.DrawLine(p, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                            End Using
                         Else
-                            e.Graphics.DrawLine(New Pen(New SolidBrush(Color.FromArgb(110, 110, 110)), 3), e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                            Using br As New SolidBrush(Color.FromArgb(110, 110, 110)), p As New Pen(br, 3)
+                                e.Graphics.DrawLine(p, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                            End Using
                         End If
+                        e.Handled = True
                     End If
                 End If
         End Select
