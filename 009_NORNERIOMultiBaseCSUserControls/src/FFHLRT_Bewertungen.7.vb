@@ -446,8 +446,8 @@ Partial Public Class FFHLRT_Bewertungen
         Dim frmEdit As frmEditFFHLRTArten
         Dim BioGeoRegion As eBioGeogrRegion = eBioGeogrRegion.Nicht_Erkannt
 
-        iID_LRTArtenliste = CInt(NZ(oRow.Cells("ID_LRTArtenliste").Value, ""))
-        iID_KBSLRT = CInt(NZ(oRow.Cells("ID_KBSLRT").Value, ""))
+        iID_LRTArtenliste = CInt(NZ(oRow.Cells("ID_LRTArtenliste").Value, 0))
+        iID_KBSLRT = CInt(NZ(oRow.Cells("ID_KBSLRT").Value, 0))
 
         ' Rows without a species list or without a criterion are ignored.
         If iID_LRTArtenliste = 0 Then Exit Sub
