@@ -32,6 +32,8 @@ Partial Public Class FFHLRT_Bewertungen
             RefreshRowStyle(False)
             RefreshStatusBar()
         End If
+
+        oForm.Dispose()
     End Sub
 #End Region
 #Region "Public Methods"
