@@ -89,9 +89,9 @@ Partial Class FFHLRT_Bewertungen
                             ' Only 0 to 100 inclusive is kept; anything outside goes back to the
                             ' stored value. A kept value is shown with the sign, so "45" becomes
                             ' "45 %".
-                            If CInt(xRow.Cells("Wert_Grid").Value) > 100 Then
+                            If CDbl(xRow.Cells("Wert_Grid").Value) > 100 Then
                                 xRow.Cells("Wert_Grid").Value = xRow.Cells("Wert_DB").Value
-                            ElseIf CInt(xRow.Cells("Wert_Grid").Value) < 0 Then
+                            ElseIf CDbl(xRow.Cells("Wert_Grid").Value) < 0 Then
                                 xRow.Cells("Wert_Grid").Value = xRow.Cells("Wert_DB").Value
                             Else
                                 xRow.Cells("Wert_Grid").Value = xRow.Cells("Wert_Grid").Value & " %"
@@ -109,9 +109,9 @@ Partial Class FFHLRT_Bewertungen
                         ElseIf xRow.Cells("Wert_Grid").Value.ToString.Trim = "" Then
                             ' muss hier kein wert eingegeben werden
                         Else
-                            If CInt(xRow.Cells("Wert_Grid").Value) > 100 Then
+                            If CDbl(xRow.Cells("Wert_Grid").Value) > 100 Then
                                 xRow.Cells("Wert_Grid").Value = xRow.Cells("Wert_DB").Value
-                            ElseIf CInt(xRow.Cells("Wert_Grid").Value) < 0 Then
+                            ElseIf CDbl(xRow.Cells("Wert_Grid").Value) < 0 Then
                                 xRow.Cells("Wert_Grid").Value = xRow.Cells("Wert_DB").Value
                             Else
                                 xRow.Cells("Wert_Grid").Value = xRow.Cells("Wert_Grid").Value & " %"
@@ -218,12 +218,15 @@ Partial Class FFHLRT_Bewertungen
                     iTemp = g.MeasureString(_item, cbo.Font).ToSize.Width
                     If iTemp > iMaxWidth Then iMaxWidth = iTemp
                 Next
+                g.Dispose()
 
                 ' Width of the widest item in pixels: items measuring 80 and 140 give 140.
                 cbo.DropDownWidth = iMaxWidth
 
             End If
             ' Wheel and keys must not change a closed list's selection while scrolling the grid.
+            RemoveHandler cbo.MouseWheel, AddressOf ComboBoxEditingControl_MouseWheel
+            RemoveHandler cbo.KeyDown, AddressOf ComboBoxEditingControl_KeyDown
             AddHandler cbo.MouseWheel, AddressOf ComboBoxEditingControl_MouseWheel
             AddHandler cbo.KeyDown, AddressOf ComboBoxEditingControl_KeyDown
 
@@ -233,6 +236,7 @@ Partial Class FFHLRT_Bewertungen
             Dim tb As DataGridViewTextBoxEditingControl
             tb = CType(e.Control, DataGridViewTextBoxEditingControl)
 
+            RemoveHandler tb.KeyPress, AddressOf TextBoxEditingControl_KeyPress
             AddHandler tb.KeyPress, AddressOf TextBoxEditingControl_KeyPress
             ' The row's unit travels on the text box, so the key filter can recognise date cells
             ' through sender.Tag.
