@@ -127,7 +127,7 @@ Partial Public Class FFHLRT_List_Orte
 		Dim _Item As ComponentFactory.Krypton.Toolkit.KryptonListItem
 		Dim _Text As String
 		Dim _SQL As New System.Text.StringBuilder
-		Dim _IsFirst As Boolean = False
+		Dim _IsFirst As Boolean = True
 
 
 		Me.CheckedListBox.Items.Clear()
@@ -140,7 +140,9 @@ Partial Public Class FFHLRT_List_Orte
         ' Site-type filters apply only when at least one of the two flags is set. Otherwise the
         ' parent and ID-list filters below are used.
         If Me.FFH_IsShowUGs = True OrElse Me.FFH_IsShowTF = True Then
-            _SQL.Append("AND ")
+            ' The outer brackets keep an OR between both site groups from binding against
+            ' Flag_Deleted=0.
+            _SQL.Append("AND (")
             If Me.FFH_IsShowUGs = True Then
 
                 If Me.FFH_IsShowTF = True Then
@@ -182,7 +184,13 @@ Partial Public Class FFHLRT_List_Orte
                 If Me.FFH_IsShowUGs = True Then
                     _SQL.Append(")")
                 End If
+            ElseIf Me.FFH_IsShowTF = True Then
+                _SQL.Append("(1=0) ")
+                If Me.FFH_IsShowUGs = True Then
+                    _SQL.Append(")")
+                End If
             End If
+            _SQL.Append(") ")
         Else
             ' Parent and site-type filters are applied only when neither UGs nor TF are shown.
             If _GUIDParent <> "" Then
@@ -197,7 +205,7 @@ Partial Public Class FFHLRT_List_Orte
                 If _Text <> "" Then
                     _SQL.Append("(GUID_Ort IN (" & _Text & ")) ")
                 Else
-                    _SQL.Append("(GUID_Ort IN (" & _Text & ")) ")
+                    _SQL.Append("(1=0) ")
 
                 End If
             End If
