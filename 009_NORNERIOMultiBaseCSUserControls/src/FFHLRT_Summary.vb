@@ -94,6 +94,7 @@ Public Class FFHLRT_Summary
         Dim strID_Ort_FFH_BfN As String = ""
         Dim intAnzahl As Integer = 0
         Dim intJahrEnde As Integer = 0
+        Dim intID_LRT As Integer = 0
 
         Dim intJahre As New SortedSet(Of Integer)
         Dim intID_LRT_Filter As New SortedSet(Of Integer)
@@ -114,6 +115,7 @@ Public Class FFHLRT_Summary
         HeaderOrtsdaten.Text = "Zusammenfassung wird erstellt... Bitte warten..."
         HeaderOrtsdaten.Refresh()
         _DoWork = True
+        Try
         ' A Jahr of 0 covers every period from the one returned for 3 up to the current one. Any
         ' other value limits the summary to the period that contains that year.
         If _Jahr = 0 Then
@@ -187,7 +189,7 @@ Public Class FFHLRT_Summary
                 ' when they are neither null nor -1.
                 strSQL.Append("AND (ISNULL(Bewertung,0) > 0 OR ISNULL(Bewertung_Gutachterlich,0) > 0 OR ISNULL(Wert_String,'') <> '' OR ISNULL(CAST(Wert AS VARCHAR(MAX)),'') <> '' OR ISNULL(Wert_Long,-1) <> -1 OR ISNULL(Wert_Double,-1) <> -1) ")
             Case eDBMS.eOracle
-                strSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String <> '' OR Wert <> '' OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
+                strSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String IS NOT NULL OR DBMS_LOB.GETLENGTH(Wert) > 0 OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
             Case eDBMS.ePostGreSQL
                 strSQL.Append("AND (COALESCE(Bewertung,0) > 0 OR COALESCE(Bewertung_Gutachterlich,0) > 0 OR COALESCE(Wert_String,'') <> '' OR COALESCE(Wert,'') <> '' OR COALESCE(Wert_Long,-1) <> -1 OR COALESCE(Wert_Double,-1) <> -1) ")
         End Select
@@ -208,37 +210,37 @@ Public Class FFHLRT_Summary
         strSQL.Append("ORDER BY tblFFHLRT.CodeFFH, tblGeometrie.Ortsbezeichnung, Jahr")
         oDataset = _App.Database.GetDataset(strSQL.ToString)
         For Each oRow As DataRow In oDataset.Tables(0).Rows
-            Jahr = NZ(oRow("Jahr"), 0)
-            ID_LRT = NZ(oRow("ID_LRT"), 0)
+            intJahr = NZ(oRow("Jahr"), 0)
+            intID_LRT = NZ(oRow("ID_LRT"), 0)
             intAnzahl = NZ(oRow("Anzahl"), 0)
             strGUID_Ort = FormatGUID_Std(NZ(oRow("GUID_Ort"), "").ToString)
             strOrtsbezeichnung = NZ(oRow("Ortsbezeichnung"), "")
             strID_Ort_FFH_BfN = NZ(oRow("ID_Ort_FFH_BfN"), "").ToString.Trim.ToUpper
-            intJahrEnde = _App.NetObjects.Functions.GetFFHDataPeriodEndJahr(Jahr)
+            intJahrEnde = _App.NetObjects.Functions.GetFFHDataPeriodEndJahr(intJahr)
             ' Only assessments dated in a period end year are counted. Rows from other years are
             ' dropped.
-            If Jahr <> intJahrEnde Then Continue For
-            If intID_LRT_Filter.Count > 0 AndAlso intID_LRT_Filter.Contains(ID_LRT) = False Then Continue For
-            If intJahre.Count > 0 AndAlso intJahre.Contains(Jahr) = False Then Continue For
-            If intJahr_Min = 0 Or Jahr < intJahr_Min Then intJahr_Min = Jahr
-            If intJahr_Max = 0 Or Jahr > intJahr_Max Then intJahr_Max = Jahr
+            If intJahr <> intJahrEnde Then Continue For
+            If intID_LRT_Filter.Count > 0 AndAlso intID_LRT_Filter.Contains(intID_LRT) = False Then Continue For
+            If intJahre.Count > 0 AndAlso intJahre.Contains(intJahr) = False Then Continue For
+            If intJahr_Min = 0 Or intJahr < intJahr_Min Then intJahr_Min = intJahr
+            If intJahr_Max = 0 Or intJahr > intJahr_Max Then intJahr_Max = intJahr
             ' Types are keyed by their display text, so the tree is sorted by "[Code] Name". Two
             ' types with the same text would make Add throw.
             If strLRTs.ContainsValue(NZ(oRow("ID_LRT"), 0)) = False Then
                 strLRT = "[" & NZ(oRow("CodeFFH"), "") & "] " & NZ(oRow("Bezeichnung"), "")
                 strLRTs.Add(strLRT, NZ(oRow("ID_LRT"), 0))
             End If
-            If strOrteProLRT.ContainsKey(ID_LRT) = False Then
+            If strOrteProLRT.ContainsKey(intID_LRT) = False Then
                 strOrte = New List(Of String)
-                strOrteProLRT.Add(ID_LRT, strOrte)
+                strOrteProLRT.Add(intID_LRT, strOrte)
             End If
             ' Sites are kept once per type, and the first row seen fixes their position.
-            If strOrteProLRT(ID_LRT).Contains(strGUID_Ort) = False Then strOrteProLRT(ID_LRT).Add(strGUID_Ort)
-            If htOrte_Jahre_Nutzung.ContainsKey(strGUID_Ort) = False Then
+            If strOrteProLRT(intID_LRT).Contains(strGUID_Ort) = False Then strOrteProLRT(intID_LRT).Add(strGUID_Ort)
+            If htOrte_Jahre_Nutzung.ContainsKey(intID_LRT & "-" & strGUID_Ort) = False Then
                 intJahre_GUID_Ort = New List(Of Integer)
-                htOrte_Jahre_Nutzung.Add(strGUID_Ort, intJahre_GUID_Ort)
+                htOrte_Jahre_Nutzung.Add(intID_LRT & "-" & strGUID_Ort, intJahre_GUID_Ort)
             End If
-            If htOrte_Jahre_Nutzung(strGUID_Ort).Contains(Jahr) = False Then htOrte_Jahre_Nutzung(strGUID_Ort).Add(Jahr)
+            If htOrte_Jahre_Nutzung(intID_LRT & "-" & strGUID_Ort).Contains(intJahr) = False Then htOrte_Jahre_Nutzung(intID_LRT & "-" & strGUID_Ort).Add(intJahr)
             If htOrtsbezeichnung.ContainsKey(strGUID_Ort) = False Then
                 ' The label is the site ID, uppercased, with the name in brackets when the two
                 ' differ. When they match, the label is the ID alone.
@@ -248,12 +250,12 @@ Public Class FFHLRT_Summary
                     htOrtsbezeichnung.Add(strGUID_Ort, strID_Ort_FFH_BfN.Trim.ToUpper)
                 End If
             End If
-            ' The key is site GUID plus "-" plus year. Only the first count for a key is kept.
-            If htAnzahl.ContainsKey(strGUID_Ort & "-" & Jahr) = False Then htAnzahl.Add(strGUID_Ort & "-" & Jahr, intAnzahl)
+            ' The key is type ID plus "-" plus site GUID plus "-" plus year. Only the first count for a key is kept.
+            If htAnzahl.ContainsKey(intID_LRT & "-" & strGUID_Ort & "-" & intJahr) = False Then htAnzahl.Add(intID_LRT & "-" & strGUID_Ort & "-" & intJahr, intAnzahl)
         Next
         ' One top-level node is built per habitat type.
         For Each strLRT In strLRTs.Keys
-            ID_LRT = strLRTs(strLRT)
+            intID_LRT = strLRTs(strLRT)
             ' The previous type's table and set are released before building the next one.
             If Not oDT Is Nothing Then
                 oDT.Dispose()
@@ -277,23 +279,24 @@ Public Class FFHLRT_Summary
 
             ' Every type in strLRTs has an entry here because both are filled in the same loop
             ' pass.
-            For Each strGUID_Ort In strOrteProLRT(ID_LRT)
+            For Each strGUID_Ort In strOrteProLRT(intID_LRT)
                 oRow_New = oDT.NewRow
                 oRow_New("GUID_Ort") = FormatGUID_Std(strGUID_Ort)
                 oRow_New("Ortsbezeichnung") = htOrtsbezeichnung(strGUID_Ort)
                 For Each intJahrNutzung As Integer In intJahre
                     ' The count lookup cannot miss, because a year is added to a site's list
                     ' together with its count key.
-                    If htOrte_Jahre_Nutzung(strGUID_Ort).Contains(intJahrNutzung) = True Then
-                        oRow_New(intJahrNutzung.ToString) = htAnzahl(strGUID_Ort & "-" & intJahrNutzung)
+                    If htOrte_Jahre_Nutzung(intID_LRT & "-" & strGUID_Ort).Contains(intJahrNutzung) = True Then
+                        oRow_New(intJahrNutzung.ToString) = htAnzahl(intID_LRT & "-" & strGUID_Ort & "-" & intJahrNutzung)
                     Else
                         oRow_New(intJahrNutzung.ToString) = 0
                     End If
                 Next
                 oDT.Rows.Add(oRow_New)
             Next
-            AddDatasetToList(oDS, ID_LRT, strLRT, intJahre)
+            AddDatasetToList(oDS, intID_LRT, strLRT, intJahre)
         Next
+        Finally
         With TreeListView
             .EndUpdate()
         End With
@@ -302,6 +305,7 @@ Public Class FFHLRT_Summary
         HeaderOrtsdaten.Text = "Zusammenfassung  (Anzahl der Bewertungen pro Untersuchungsgebiet und Berichtszeitraum)"
         HeaderOrtsdaten.Refresh()
         _DoWork = False
+        End Try
     End Sub
 
     Private Sub AddDatasetToList(ByVal oDataset As DataSet, ByVal ID_LRT As Integer, ByVal Bezeichnung As String, ByVal Jahre As SortedSet(Of Integer))
