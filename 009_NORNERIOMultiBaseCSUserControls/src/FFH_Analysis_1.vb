@@ -127,7 +127,7 @@ Public Class FFH_Analysis_1
                 If CInt(txtArtengruppe.Value) > 0 Then
                     Return Nothing
                 Else
-                    Return CInt(txtArtengruppe.Value)
+                    Return CInt(txtArtengruppe.Value) * -1
                 End If
             End If
         End Get
@@ -269,7 +269,7 @@ Public Class FFH_Analysis_1
     End Sub
 
     Private Sub txtArt_ValueChanged(Sender As Object) Handles txtArt.ValueChanged
-        If txtArt.Value > 0 Then
+        If Me.ID_Art > 0 Then
             Me.txtArtengruppe.Value = 0
         End If
     End Sub
