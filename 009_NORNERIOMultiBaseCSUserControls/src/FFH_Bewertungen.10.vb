@@ -62,10 +62,11 @@ Partial Public Class FFH_Bewertungen
         ' This preselects the highest year in the list.
         _Input.Value = Exist(Exist.Count - 1)
 
-        If _Input.ShowDialog(_App.System.MainWindow) <> DialogResult.OK Then Exit Sub
+        If _Input.ShowDialog(_App.System.MainWindow) <> DialogResult.OK Then _Input.Dispose() : Exit Sub
         Jahr = CInt(_Input.Value)
+        _Input.Dispose()
 
-        If Functions.Exist_tblFFHBewertung(_App, ID_Art, GUID_Ort, Jahr) Then
+        If Functions.Exist_tblFFHBewertung(_App, ID_Art, GUID_Ort, _Jahr) Then
             If MessageBox.Show("Für das angegebene Jahr sind bereits Daten in der Datenbank enthalten." & vbNewLine & vbNewLine & "Möchten Sie diese Daten wirklich ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then Exit Sub
 
         End If
@@ -238,11 +239,17 @@ Partial Public Class FFH_Bewertungen
                         ' group numbers use different greys, so neighbouring groups can be told
                         ' apart.
                         If NZ(DataGrid_Bewertungen.Rows(e.RowIndex).Cells("ID_RequiredGroup").Value, 0) > 0 Then
+                            e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             If IsNumberGerade(NZ(DataGrid_Bewertungen.Rows(e.RowIndex).Cells("ID_RequiredGroup").Value, 0)) Then
-                                e.Graphics.DrawLine(New Pen(New SolidBrush(Color.FromArgb(160, 160, 160)), 3), e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                                Using P As New Pen(Color.FromArgb(160, 160, 160), 3)
+                                    e.Graphics.DrawLine(P, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                                End Using
                             Else
-                                e.Graphics.DrawLine(New Pen(New SolidBrush(Color.FromArgb(110, 110, 110)), 3), e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                                Using P As New Pen(Color.FromArgb(110, 110, 110), 3)
+                                    e.Graphics.DrawLine(P, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                                End Using
                             End If
+                            e.Handled = True
                         End If
                 End Select
 
