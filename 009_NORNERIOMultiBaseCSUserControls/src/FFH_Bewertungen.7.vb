@@ -373,6 +373,7 @@ Partial Public Class FFH_Bewertungen
         End With
 
         oForm.ShowDialog()
+        oForm.Dispose()
 
 
     End Sub
@@ -383,7 +384,7 @@ Partial Public Class FFH_Bewertungen
         If Me.CanEdit = False Then Exit Sub
         Dim sGUID_Bewertung As String
 
-        sGUID_Bewertung = CType(oRow.Cells("GUID_Bewertung").Value, String)
+        sGUID_Bewertung = CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("GUID_Bewertung").Value, ""), String)
 
         If BaseClasses.clsGlobalFunctions.GUID_Empty(sGUID_Bewertung) Then
             Exit Sub
