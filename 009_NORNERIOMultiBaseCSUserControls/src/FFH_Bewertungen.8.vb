@@ -230,11 +230,11 @@ Partial Public Class FFH_Bewertungen
                         ElseIf Row.Cells("Wert_Grid").Value.ToString.Trim = "" Then
                             Row.Cells("Bewertung_Grid").Value = 0
                         Else
-                            ' CInt rounds before the range check, so a value that rounds to 100
-                            ' passes while its unrounded text is kept.
-                            If CInt(Row.Cells("Wert_Grid").Value) > 100 Then
+                            ' The unrounded value is range-checked, and its text is kept as
+                            ' entered.
+                            If CDbl(Row.Cells("Wert_Grid").Value) > 100 Then
                                 Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
-                            ElseIf CInt(Row.Cells("Wert_Grid").Value) < 0 Then
+                            ElseIf CDbl(Row.Cells("Wert_Grid").Value) < 0 Then
                                 Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
                             Else
                                 Row.Cells("Wert_Grid").Value = Row.Cells("Wert_Grid").Value & " %"
@@ -248,9 +248,9 @@ Partial Public Class FFH_Bewertungen
                         If Not BaseClasses.clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
                         ElseIf Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
-                            If CInt(Row.Cells("Wert_Grid").Value) > 100 Then
+                            If CDbl(Row.Cells("Wert_Grid").Value) > 100 Then
                                 Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
-                            ElseIf CInt(Row.Cells("Wert_Grid").Value) < 0 Then
+                            ElseIf CDbl(Row.Cells("Wert_Grid").Value) < 0 Then
                                 Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
                             Else
                                 Row.Cells("Wert_Grid").Value = Row.Cells("Wert_Grid").Value & " %"
@@ -337,13 +337,17 @@ Partial Public Class FFH_Bewertungen
                         maxWid = tmp
                     End If
                 Next
+                g.Dispose()
                 Box.DropDownWidth = maxWid
             End If
 
+            RemoveHandler Box.MouseWheel, AddressOf ComboBoxEditingControl_MouseWheel
+            RemoveHandler Box.KeyDown, AddressOf ComboBoxEditingControl_KeyDown
             AddHandler Box.MouseWheel, New MouseEventHandler(AddressOf ComboBoxEditingControl_MouseWheel)
             AddHandler Box.KeyDown, New KeyEventHandler(AddressOf ComboBoxEditingControl_KeyDown)
         ElseIf TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             Dim Box As DataGridViewTextBoxEditingControl = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler Box.KeyPress, AddressOf TextBoxEditingControl_KeyPress
             AddHandler Box.KeyPress, New KeyPressEventHandler(AddressOf TextBoxEditingControl_KeyPress)
             ' The row's unit is stored on the editor so the key filter can tell date fields apart.
             Box.Tag = DataGrid_Bewertungen.Rows(DataGrid_Bewertungen.CurrentCell.RowIndex).Cells("Einheit").Value?.ToString
