@@ -361,6 +361,7 @@ Partial Public Class FFH_Bewertungen
       End If
 
       .ShowDialog(Me)
+      .Dispose()
 
     End With
 
