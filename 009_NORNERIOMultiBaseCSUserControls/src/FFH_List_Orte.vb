@@ -108,12 +108,12 @@ Public Class FFH_List_Orte
 
         ' When either FFH flag is set, GUIDParent and SQLIN_IDOrtstyp are ignored entirely.
         If Me.FFH_IsShowUGs Or Me.FFH_IsShowTF Then
-            lSQL.Append("AND ")
+            lSQL.Append("AND (")
             'FFH-Packages und Plangebiete
             'FFH-Packages
             If Me.FFH_IsShowUGs Then
-                ' With both flags set the two site groups are joined as "(UG clause) OR (TF
-                ' clause)" after a single AND, so the OR stays inside the base WHERE.
+                ' With both flags set the two site groups are joined as "((UG clause) OR (TF
+                ' clause))" after a single AND, so the OR stays inside the base WHERE.
                 If Me.FFH_IsShowTF = True Then lSQL.Append("(")
 
                 ' A negative species ID passes the zero check in ReloadData but drops the species
@@ -145,9 +145,12 @@ Public Class FFH_List_Orte
                         Else
                             lSQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & 13 & ")) ")
                         End If
-                        If Me.FFH_IsShowUGs Then lSQL.Append(")")
+                    Case Else
+                        lSQL.Append("(1=0) ")
                 End Select
+                If Me.FFH_IsShowUGs Then lSQL.Append(")")
             End If
+            lSQL.Append(") ")
         Else
             'Normale Geometrieabfrage
             If Me._GUIDParent <> "" Then
@@ -164,7 +167,7 @@ Public Class FFH_List_Orte
                 If lSQLExtract <> "" Then
                     lSQL.Append("(GUID_Ort IN (" & lSQLExtract & ")) ")
                 Else
-                    lSQL.Append("(GUID_Ort IN (" & lSQLExtract & ")) ")
+                    lSQL.Append("(1=0) ")
                 End If
             End If
             'GebietsTyp
