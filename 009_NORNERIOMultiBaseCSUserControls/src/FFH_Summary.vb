@@ -117,6 +117,7 @@ Public Class FFH_Summary
         HeaderOrtsdaten.Refresh()
 
         _DoWork = True
+        Try
 
         ' With no year set, the range runs from GetFFHDataPeriodStartJahrByPeriod(3) to the end of
         ' the current period. Otherwise it is the period containing _Jahr.
@@ -191,7 +192,7 @@ Public Class FFH_Summary
             Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 oSQL.Append("AND (ISNULL(Bewertung,0) > 0 OR ISNULL(Bewertung_Gutachterlich,0) > 0 OR ISNULL(Wert_String,'') <> '' OR ISNULL(CAST(Wert AS VARCHAR(MAX)),'') <> ''  OR ISNULL(Wert_Long,-1) <> -1 OR ISNULL(Wert_Double,-1) <> -1) ")
             Case Standard.BaseClasses.Enums.eDBMS.eOracle
-                oSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String <> '' OR Wert <> '' OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
+                oSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String IS NOT NULL OR DBMS_LOB.GETLENGTH(Wert) > 0 OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
             Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 oSQL.Append("AND (COALESCE(Bewertung,0) > 0 OR COALESCE(Bewertung_Gutachterlich,0) > 0 OR COALESCE(Wert_String,'') <> '' OR COALESCE(Wert,'') <> '' OR COALESCE(Wert_Long,-1) <> -1 OR COALESCE(Wert_Double,-1) <> -1) ")
         End Select
@@ -258,6 +259,7 @@ Public Class FFH_Summary
 
                 'sArtbezeichnung ist nicht eindeutig, kann doppelt sein
 
+                If SortedArtenBezeichnungen.ContainsKey(sArtbezeichnung) Then sArtbezeichnung &= " [" & CStr(iID_Art) & "]"
                 SortedArtenBezeichnungen.Add(sArtbezeichnung, Standard.Components.clsGlobalFunctions.NZ(oRow("ID_Art"), 0))
             End If
 
@@ -290,9 +292,9 @@ Public Class FFH_Summary
 
             End If
 
-            'GUID & Jahr - Wert
-            If Not DictVergleichswerte.ContainsKey(sGUID_Ort & "-" & CStr(iJahr)) Then
-                DictVergleichswerte.Add(sGUID_Ort & "-" & CStr(iJahr), iAnzahl)
+            'Art & GUID & Jahr - Wert
+            If Not DictVergleichswerte.ContainsKey(CStr(iID_Art) & "-" & sGUID_Ort & "-" & CStr(iJahr)) Then
+                DictVergleichswerte.Add(CStr(iID_Art) & "-" & sGUID_Ort & "-" & CStr(iJahr), iAnzahl)
             End If
 
         Next
@@ -329,8 +331,8 @@ Public Class FFH_Summary
                 oRow("Ortsbezeichnung") = DictOrtsBezeichnoung(sGUID_Ort)
                 For iJahr = iMinJahr To iMaxJahr
                     ' Years without assessments are filled with 0, so every cell shows a number.
-                    If DataOrt_Jahr(sGUID_Ort).Contains(iJahr) Then
-                        oRow(iJahr.ToString) = DictVergleichswerte(sGUID_Ort & "-" & CStr(iJahr))
+                    If DictVergleichswerte.ContainsKey(CStr(iID_Art) & "-" & sGUID_Ort & "-" & CStr(iJahr)) Then
+                        oRow(iJahr.ToString) = DictVergleichswerte(CStr(iID_Art) & "-" & sGUID_Ort & "-" & CStr(iJahr))
                     Else
                         oRow(iJahr.ToString) = 0
                     End If
@@ -344,6 +346,7 @@ Public Class FFH_Summary
 
         Next
 
+        Finally
         ' Pairs with BeginUpdate above. The tree redraws only once everything has been added.
         TreeListView.EndUpdate()
         Me.UseWaitCursor = False
@@ -353,6 +356,7 @@ Public Class FFH_Summary
 
 
         _DoWork = False
+        End Try
     End Sub
 
     ''' <summary>
