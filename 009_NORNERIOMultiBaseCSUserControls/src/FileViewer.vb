@@ -206,7 +206,7 @@ Public Class FileViewer
     Public Function SetGUIDParent(ByVal GUID_Parent As String, ByVal CanEdit As Boolean) As Boolean
 
         _GUID_Parent = GUID_Parent
-        _CanEdit = CanEdit
+        Me.CanEdit = CanEdit
 
         ' An empty GUID clears the collection instead of loading files for it.
         If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Parent) Then
@@ -248,8 +248,9 @@ Public Class FileViewer
 
         Select Case DisplayMode
             Case eDisplayMode.ImagesAndFiles
-                ' In this mode the strip is only shown when there are images. FilesList visibility
-                ' is left as it was.
+                ' In this mode the strip is only shown when there are images. FilesList is always
+                ' shown.
+                FilesList.Visible = True
                 If HasImages = False Then
                     ImageFilmStrip.Visible = False
                 Else
