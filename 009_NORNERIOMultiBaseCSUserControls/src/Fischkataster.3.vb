@@ -533,9 +533,9 @@ Partial Public Class Fischkataster
 
         ' A find point with either coordinate non-zero takes the place of the site's WGS84 point,
         ' while the site's geometry is still drawn. With neither, 0/0 is passed.
-        If _Fundpunkt.X <> 0 Or _Fundpunkt.Y <> 0 Then
-            X = _Fundpunkt.X
-            Y = _Fundpunkt.Y
+        If Fundpunkt.X <> 0 Or Fundpunkt.Y <> 0 Then
+            X = Fundpunkt.X
+            Y = Fundpunkt.Y
         End If
         GMapViewer.AddBeobachtung(X, Y, "", Geometry)
 
