@@ -305,6 +305,8 @@ Partial Public Class Fischkataster
 
         SetWaitCursor(True)
 
+        If _Fundpunkt Is Nothing Then _Fundpunkt = New clsFundpunkt
+
         With Fenster
             .Application = _App
             .xWGS84 = _Fundpunkt.X
@@ -322,6 +324,8 @@ Partial Public Class Fischkataster
             End If
 
         End With
+
+        Fenster.Dispose()
 
         SetWaitCursor(False)
 
@@ -454,6 +458,8 @@ Partial Public Class Fischkataster
             If .ShowDialog(Me) = DialogResult.OK Then txtDatumGenehmigung.Value = Fenster.Datum.ToString("dd.MM.yyyy")
         End With
 
+        Fenster.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -470,6 +476,8 @@ Partial Public Class Fischkataster
             If IsDate(txtDatumBefischung.Value) Then .Datum = CDate(txtDatumBefischung.Value)
             If .ShowDialog(Me) = DialogResult.OK Then txtDatumBefischung.Value = Fenster.Datum.ToString("dd.MM.yyyy")
         End With
+
+        Fenster.Dispose()
 
     End Sub
 
