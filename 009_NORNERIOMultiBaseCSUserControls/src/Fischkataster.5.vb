@@ -404,7 +404,11 @@ Partial Public Class Fischkataster
             ID = Aufnahme.Details.GetIDReferenz(120)
             ' The saved default for Erfassungstyp is applied only to new records whose detail 120
             ' is still 0.
-            If ID = 0 AndAlso Aufnahme_IsNew Then ID = CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Default_Erfassungstyp", "0"))
+            If ID = 0 AndAlso Aufnahme_IsNew Then
+                Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Default_Erfassungstyp", "0")
+                If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) Then Value = "0"
+                ID = CInt(Value)
+            End If
             CheckCombo(txtErfassungstyp, CStr(ID))
 
             txtBemerkungen.Value = Aufnahme.Bemerkung.Trim
