@@ -389,9 +389,9 @@ Partial Public Class Fischkataster
                 End If
             End If
 
-            ' The placeholder's year is 1, so it is still rejected here whenever IsDate accepts
-            ' it.
-            If CDate(txtDatumBefischung.Value).Year < 1753 Then
+            ' The placeholder's year is 1, so it is rejected here only for a new record, which
+            ' needs a date. An existing record keeps it as "no date".
+            If CDate(txtDatumBefischung.Value).Year < 1753 AndAlso (Aufnahme_IsNew OrElse txtDatumBefischung.Value.ToString <> "01.01.0001 00:00:00") Then
                 Errors.Add("Bitte geben Sie ein gültiges Datum für die Befischung an." & vbNewLine & "Hinweis: Das Beobachtungsdatum darf nicht vor 1753 liegen.")
                 CanStore = False
             End If
@@ -558,6 +558,7 @@ Partial Public Class Fischkataster
 
         _NavigationInProgress = True
 
+        Try
         Select Case Direction
             Case eNavigation.FirstItem
                 New_GUID_Aufnahme = GetGUID_Aufnahme_First(GUID_Ort)
@@ -587,7 +588,9 @@ Partial Public Class Fischkataster
             txtObereFischereibehoerde.Focus()
         End If
 
-        _NavigationInProgress = False
+        Finally
+            _NavigationInProgress = False
+        End Try
         Return True
     End Function
     ''' <summary>
