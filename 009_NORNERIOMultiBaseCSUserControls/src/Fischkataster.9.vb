@@ -322,7 +322,7 @@ Partial Public Class Fischkataster
 
         ' Reached only for rows that are not header or filter rows. A non-record element gives
         ' Nothing and is left unformatted.
-        vRecordRow = vCellIdentity.DisplayElement
+        vRecordRow = TryCast(vCellIdentity.DisplayElement, Syncfusion.Windows.Forms.Grid.Grouping.GridRecordRow)
         If vRecordRow Is Nothing Then Exit Sub
 
         If Not vCellIdentity.Column Is Nothing Then
