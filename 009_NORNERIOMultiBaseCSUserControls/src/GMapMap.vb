@@ -541,9 +541,11 @@ Public Class GMapMap
                 Dim LayerImage As Image = New Bitmap(16, 16)
                 Using g As Graphics = Graphics.FromImage(LayerImage)
                     g.Clear(Color.White)
-                    g.DrawLine(New Pen(LayerProperties(LayerKey).LineColor, 3), New Point(1, 11), New Point(6, 4))
-                    g.DrawLine(New Pen(LayerProperties(LayerKey).LineColor, 3), New Point(6, 4), New Point(9, 11))
-                    g.DrawLine(New Pen(LayerProperties(LayerKey).LineColor, 3), New Point(9, 11), New Point(15, 4))
+                    Using oPen As New Pen(LayerProperties(LayerKey).LineColor, 3)
+                        g.DrawLine(oPen, New Point(1, 11), New Point(6, 4))
+                        g.DrawLine(oPen, New Point(6, 4), New Point(9, 11))
+                        g.DrawLine(oPen, New Point(9, 11), New Point(15, 4))
+                    End Using
                 End Using
 
                 Return LayerImage
@@ -566,8 +568,10 @@ Public Class GMapMap
 
                 Using g As Graphics = Graphics.FromImage(LayerImage)
                     g.Clear(Color.Transparent)
-                    g.FillRectangle(New SolidBrush(ColorFill), 1, 2, 14, 12)
-                    g.DrawRectangle(New Pen(LayerProperties(LayerKey).LineColor, 2), 1, 2, 14, 12)
+                    Using oBrush As New SolidBrush(ColorFill), oPen As New Pen(LayerProperties(LayerKey).LineColor, 2)
+                        g.FillRectangle(oBrush, 1, 2, 14, 12)
+                        g.DrawRectangle(oPen, 1, 2, 14, 12)
+                    End Using
                 End Using
 
                 Return LayerImage
@@ -1170,6 +1174,8 @@ Public Class GMapMap
 
         If oShape.NumRows = 0 Then
             MessageBox.Show("Die angegebene Shape-Datei enthält keine Elemente.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            oShape.Close()
+            oShape.Dispose()
             Return False
         End If
 
@@ -1181,6 +1187,8 @@ Public Class GMapMap
         ' geometries could not be projected.
         If CoordinateSystem = 0 Then
 
+            oShape.Close()
+            oShape.Dispose()
             MessageBox.Show("Das Referenzsystem konnte für die angegebene Shape-Datei nicht ermittelt werden." & vbNewLine &
                             "Bitte prüfen Sie, ob zu der angegebenen Shape-Datei eine *.prj Datei vorhanden ist.",
                             _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation
@@ -1489,6 +1497,9 @@ Public Class GMapMap
                 GMapViewer.Overlay(IO.Path.GetFileName(LayerKey)).Caption = LayersAdd(LayerKey)
 
             Catch ex As Exception
+            Finally
+                oShape?.Close()
+                oShape?.Dispose()
 
 
             End Try
@@ -1618,6 +1629,7 @@ Public Class GMapMap
             ' If a layer has more than one place, all of them share one unique key built from the
             ' stored caption, or from "Orte und Gebiete" when there is none. A single place
             ' instead gets its own key from its Ortsbezeichnung, further down.
+            GeometrietypMax = 0
             If _Layer_GUID_Ort(Layer).Count > 1 Then
                 If Me._Layer_Caption.ContainsKey(Layer) Then
                     LayerKey = GMapViewer.GetUniqueLayerKey(_Layer_Caption(Layer), False)
@@ -1690,9 +1702,9 @@ Public Class GMapMap
 
                         Add_Ort(LayerKey, NZ(oDR("GUID_Ort"), "").ToString, CInt(NZ(oDR("ID_Ort"), 0)), oGeometry, Ortsbezeichnung, False)
 
-                        ' GeometrietypMax only increases and is never reset between rows or
-                        ' layers. Once any row with a type above 3 has been seen, every later
-                        ' place layer is coloured red.
+                        ' GeometrietypMax only increases within a layer and is reset for each
+                        ' layer. Once a row with a type above 3 has been seen, the rest of that
+                        ' layer is coloured red.
                         If GeometrietypMax <= 3 Then
                             GMapViewer.Overlay(LayerKey).LineColor = Color.Blue
                             GMapViewer.Overlay(LayerKey).FillColor = Color.Blue
