@@ -348,6 +348,7 @@ Public Class Gebiete_Data
       ' which set the flag. Clearing it earlier would make a freshly loaded site count as edited.
       _Has_Changes = False
     Catch ex As Exception
+      MessageBox.Show(ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Try
   End Sub
 
@@ -638,7 +639,10 @@ Public Class Gebiete_Data
         Refresh_Ortstypen()
       End If
     Catch ex As Exception
-
+      Me.Cursor = Cursors.Default
+      MessageBox.Show(ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+    Finally
+      Form.Dispose()
     End Try
   End Sub
 
