@@ -736,6 +736,7 @@ Public Class Gebiete_Details
 
         _Ort = Nothing
         _Geometry_For_Map = Nothing
+        _Point_For_Map = Nothing
 
         RefreshGrid(ReloadDetails:=True)
 
@@ -1342,7 +1343,7 @@ Public Class Gebiete_Details
                 If Ort.xWGS84 <> 0 OrElse Ort.yWGS84 <> 0 Then
 
                     ' cs is Nothing until GetCoordinate fills it. The line start and end output
-                    ' further down also reads cs, so it relies on this branch having run.
+                    ' further down also reads cs and fills it there when this branch did not run.
                     PointWGS84 = Ort.Fundpunkt.GetCoordinate(Application.Optionen.ViewSettings.EPSG, cs)
                     ' Systems with decimals show 5 places plus the degree text, e.g. 49.1234567
                     ' becomes 49.12346. Other systems round to whole units.
@@ -1363,7 +1364,7 @@ Public Class Gebiete_Details
 
                 'Geometrie
                 '***********
-                strPraefix_Geometrie = strPraefix_Geometrie
+                strPraefix_Geometrie = GetPraefix("Geometrie")
                 strWert = Ort.Geometrietyp_Text
                 If strWert.Trim <> "" Then
                     PropertyGridEx.Items.Add("Geometrietyp", Ort.Geometrietyp_Text, True, strPraefix_Geometrie, "", True)
@@ -1423,6 +1424,7 @@ Public Class Gebiete_Details
                             ' NumPoints - 1). For a MultiLineString these are the first point of
                             ' the first part and the last point of the last part.
                             PointWGS84 = New Coordinate(Ort.Geometry.Coordinates(0).X, Ort.Geometry.Coordinates(0).Y)
+                            If cs Is Nothing Then cs = New NORNERIO.Standard.GIS.clsCoordinateSystem(Application.Optionen.ViewSettings.EPSG)
 							'Transform to view coordinate system
 							If _App.Optionen.ViewSettings.EPSG <> 4326 Then
 								' Projected only when the view system differs from WGS84.
@@ -1459,7 +1461,7 @@ Public Class Gebiete_Details
 
                 'Bemerkung
                 '*********
-                strPraefix_Bemerkung = strPraefix_Bemerkung
+                strPraefix_Bemerkung = GetPraefix("Bemerkung")
                 strWert = Ort.Bemerkung
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Bemerkung", Ort.Bemerkung, True, strPraefix_Bemerkung, "", True)
 
@@ -1837,7 +1839,7 @@ Public Class Gebiete_Details
 
 		Dim strKategorie As String = ""
 		Dim iID_Zusatzinfo As Integer = 0
-		Dim frm As New frmEditOrtDetail
+		Dim frm As frmEditOrtDetail = Nothing
 
         If IsShowOrtsDetails = False Then Return
         If CanEdit(True) = False Then Return
@@ -1857,6 +1859,7 @@ Public Class Gebiete_Details
 		End If
 
 		'Select
+		frm = New frmEditOrtDetail
 		With frm
 			.Application = _App
 			.Add_GUID_Ort(GUID_Ort)
@@ -1869,6 +1872,7 @@ Public Class Gebiete_Details
 				RefreshGrid(ReloadDetails:=True)
 			End If
 		End With
+		frm.Dispose()
 
 		Me.UseWaitCursor = False
 		Me.Cursor = Cursors.Default
@@ -2014,6 +2018,7 @@ Public Class Gebiete_Details
                 KorrekturElemente.RefreshGrid()
             End If
         End With
+        frm.Dispose()
 
     End Sub
 
