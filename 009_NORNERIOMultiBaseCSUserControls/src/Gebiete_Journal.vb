@@ -289,6 +289,8 @@ Public Class Gebiete_Journal
             fEdit = Nothing
             '
             RaiseEvent ItemAdded()
+        Else
+            fEdit.Dispose()
         End If
     End Sub
 
@@ -307,6 +309,7 @@ Public Class Gebiete_Journal
         If (fEdit.ShowDialog(Me) = DialogResult.OK) Then
             RefreshGrid()
         End If
+        fEdit.Dispose()
     End Sub
 
     Private Sub DeleteData(sGUID As String)
