@@ -78,7 +78,7 @@ Partial Public Class Gebiete_List
                     e.Handled = True
 
                 Case "Length".ToLower, "Width".ToLower, "Height".ToLower, "Perimeter".ToLower, "Hoehe".ToLower
-                    dMeters = CDbl_DE(NZ(rowData.ParentRecord(styleInfoID.Column.Name), 0))
+                    dMeters = CDbl_DE(NZ(rowData.ParentRecord(sColumn), 0))
                     ' Null becomes 0, so missing, zero and negative values all show as an empty
                     ' cell instead of "0 m".
                     If dMeters > 0 Then
@@ -91,7 +91,7 @@ Partial Public Class Gebiete_List
                         e.Handled = True
                     End If
                 Case "Area".ToLower
-                    dMeters = CDbl_DE(NZ(rowData.ParentRecord(styleInfoID.Column.Name), 0))
+                    dMeters = CDbl_DE(NZ(rowData.ParentRecord(sColumn), 0))
                     If dMeters > 0 Then
                         e.Text = dMeters.ToString("#,###0", CultureInfo.CreateSpecificCulture("de-DE")) & " m²"
                         e.Handled = True
