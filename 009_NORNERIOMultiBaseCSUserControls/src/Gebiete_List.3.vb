@@ -112,8 +112,8 @@ Partial Public Class Gebiete_List
 
     Private ReadOnly Property FirstVisibleField As String
         Get
-            ' Returns "" when the grid has no columns at all.
-            If GridGroupingControl.TableDescriptor.Columns.Count = 0 Then
+            ' Returns "" when the grid has no visible columns.
+            If GridGroupingControl.TableDescriptor.VisibleColumns.Count = 0 Then
                 Return ""
             Else
                 Return GridGroupingControl.TableDescriptor.VisibleColumns.Item(0).Name
