@@ -77,9 +77,9 @@ Partial Public Class Gebiete_List
       End Select
 
     Catch ex As Exception
+      MessageBox.Show(ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
     Finally
-      ' Runs on every exit, so the wait cursor is cleared even when the empty Catch swallows an
-      ' exception.
+      ' Runs on every exit, so the wait cursor is cleared even when an exception is caught.
       Me.UseWaitCursor = False
       Me.Cursor = Cursors.Default
     End Try
@@ -110,6 +110,7 @@ Partial Public Class Gebiete_List
       End With
 
     Catch ex As Exception
+      MessageBox.Show(ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Try
 
   End Sub
