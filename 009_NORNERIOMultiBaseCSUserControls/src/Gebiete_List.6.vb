@@ -81,8 +81,8 @@ Partial Public Class Gebiete_List
 
             Case cCMenu_List_CopyValue
                 ' Copies the cell value under the context-menu click, not the selection.
-                ' Clipboard.SetText throws on an empty string, so a blank cell raises an exception
-                ' here.
+                ' Clipboard.SetText throws on an empty string; _ContextMenu_Opening disables this
+                ' entry for a blank cell, so it is never reached with one.
                 Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
 
             Case cCMenu_List_CopyKeyValues_GUID_Ort
@@ -233,6 +233,7 @@ Partial Public Class Gebiete_List
                             s.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString))
                     End Select
                 Next
+                Me.Cursor = Cursors.Default
                 RaiseEvent EditItems(s, eEditDataModeOrte.Texte, "", Nothing, False)
 
             Case cCMenu_List_EditFilesAdd
@@ -258,6 +259,7 @@ Partial Public Class Gebiete_List
                             s.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString))
                     End Select
                 Next
+                Me.Cursor = Cursors.Default
                 FilesAdd(s)
 
             Case cCMenu_List_EditFilesSelect
@@ -283,6 +285,7 @@ Partial Public Class Gebiete_List
                             s.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString))
                     End Select
                 Next
+                Me.Cursor = Cursors.Default
                 FilesSelect(s)
 
             Case cCMenu_List_EditOrtstyp
