@@ -285,7 +285,9 @@ Partial Public Class Gebiete_List
             If _App Is Nothing Then Return
             If _App.Database.OLEDBConnection Is Nothing Then Return
 
-            GUID_Ort_LastSelected = GUID_Ort_LastSelected
+            If GridGroupingControl.Table.SelectedRecords.Count > 0 AndAlso GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Ort") Then
+                GUID_Ort_LastSelected = GridGroupingControl.Table.SelectedRecords(0).Record.GetData()("GUID_Ort").ToString()
+            End If
 
             ' Reset forces the dataset to be read again instead of reusing the cached one.
             If ReloadDataset Then Me.Orte.Reset()
@@ -355,7 +357,7 @@ Partial Public Class Gebiete_List
             RaiseEvent ListLoaded()
 
         Catch ex As Exception
-
+            MessageBox.Show("Das Abzeigen der Ortsliste war nicht erfolgreich." & vbNewLine & ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
 
             GridGroupingControl.EndUpdate(True)
