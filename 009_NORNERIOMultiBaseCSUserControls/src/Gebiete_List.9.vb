@@ -20,6 +20,7 @@ Partial Public Class Gebiete_List
     Private Sub FilterBar_ExecuteSQLCommand(CommandType As FilterBar.eCommandType, Command As String) Handles FilterBar.ExecuteSQLCommand
         Dim DSet As DataSet
         Dim i As Integer = 0
+        Dim OwnTransaction As Boolean = False
 
         Try
             If Command.Trim = "" Then
@@ -105,6 +106,7 @@ Partial Public Class Gebiete_List
                     ' The transaction is opened before Execute so the affected row count can be
                     ' shown and the change still discarded.
                     _App.Database.BeginTransaction()
+                    OwnTransaction = True
                     i = _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, Command, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
                     ' i is the affected row count. Zero rolls back without asking. One and any
@@ -135,9 +137,9 @@ Partial Public Class Gebiete_List
             ' Any failure is rethrown with a German message; the cause is kept as InnerException.
             Throw New Exception("Das Ausführen der SQL-Anweisung war nicht erfolgreich.", ex)
         Finally
-            ' Runs on every exit, including the permission refusals, the Recordset path and after
-            ' a commit.
-            _App.Database.RollbackTransaction()
+            ' Only a transaction begun by this method is rolled back here, including after a
+            ' commit.
+            If OwnTransaction Then _App.Database.RollbackTransaction()
 
             ' The cursor is also reset here because the early Exit Sub paths skip the resets
             ' above.
@@ -329,6 +331,7 @@ Partial Public Class Gebiete_List
 
                         DataSet = .Dataset
                     End With
+                    sWhereClause.Clear()
 
                     If DataSet Is Nothing Then Continue For
                     If DataSet.Tables(0).Rows.Count = 0 Then Continue For
