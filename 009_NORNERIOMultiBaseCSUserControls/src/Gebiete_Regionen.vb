@@ -12,6 +12,8 @@ Public Class Gebiete_Regionen
     Private _App As clsApplication = Nothing
     Private _IsInit As Boolean = False
     Private WithEvents _ContextMenu_Regionen As ContextMenuStrip = Nothing
+    Private _FontBold As System.Drawing.Font = Nothing
+    Private _FontRegular As System.Drawing.Font = Nothing
 
 
     Public Event EditRegion(GUID_Region As String)
@@ -277,8 +279,10 @@ Public Class Gebiete_Regionen
         If e.RowIndex < 0 Then Exit Sub
         If e.RowIndex >= cDGV.Rows.Count Then Exit Sub
 
-        Dim oFontBold As System.Drawing.Font = New System.Drawing.Font(DataGrid_Regionen.Font, Drawing.FontStyle.Bold)
-        Dim oFontRegular As System.Drawing.Font = New System.Drawing.Font(DataGrid_Regionen.Font, Drawing.FontStyle.Regular)
+        If _FontBold Is Nothing Then _FontBold = New System.Drawing.Font(DataGrid_Regionen.Font, Drawing.FontStyle.Bold)
+        If _FontRegular Is Nothing Then _FontRegular = New System.Drawing.Font(DataGrid_Regionen.Font, Drawing.FontStyle.Regular)
+        Dim oFontBold As System.Drawing.Font = _FontBold
+        Dim oFontRegular As System.Drawing.Font = _FontRegular
 
         Select Case cDGV.Rows(e.RowIndex).Cells("Regiontyp").Value.ToString.Trim.ToLower
 
@@ -480,5 +484,12 @@ Public Class Gebiete_Regionen
 
     Private Sub cmdEdit_Datum_Click(sender As Object, e As EventArgs) Handles cmdEdit_Datum.Click
         EditSelectedRegionDatum()
+    End Sub
+
+    Private Sub Gebiete_Regionen_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If Not _FontBold Is Nothing Then _FontBold.Dispose()
+        If Not _FontRegular Is Nothing Then _FontRegular.Dispose()
+        _FontBold = Nothing
+        _FontRegular = Nothing
     End Sub
 End Class
