@@ -34,6 +34,8 @@ Public Class Gebiete_ShapeData
         Dim shapeData As DataSet = Ort.ShapeData
         If shapeData IsNot Nothing Then
             _DataTable_ShapeData = shapeData.Tables(0)
+        Else
+            _DataTable_ShapeData = Nothing
         End If
 
         Refresh_ShapeData()
@@ -63,6 +65,7 @@ Public Class Gebiete_ShapeData
 
         ' Clearing the source first makes the grid rebuild its columns from the new table.
         DataGrid_ShapeData.DataSource = Nothing
+        If _DataTable_ShapeData Is Nothing Then Return
 
         With DataGrid_ShapeData
 
