@@ -63,7 +63,7 @@ Partial Public Class Gebiete_Tree
                 tmpList.Add(FormatGUID_Std(tmpGuid))
             Next
 
-            tmpChilds = _App.NetObjects.Functions.GetChildParentsOrteList(GUIDs_Ort, _App, "", IncludeDisabled, False, True)
+            tmpChilds = _App.NetObjects.Functions.GetChildParentsOrteList(tmpList, _App, "", IncludeDisabled, False, True)
             For Each tmpGuid In tmpChilds
                 tmpGUIDs_Orte.Add(FormatGUID_Std(tmpGuid))
             Next
