@@ -335,6 +335,7 @@ Partial Public Class Gebiete_Tree
         Dim aktCount_NoPermission As Integer = 0
         Dim aktCount_NoZuordnung As Integer = 0
         Dim ds As DataSet
+        Dim IsCancelled As Boolean = False
 
         'Aktuellen Ort + alle darunterliegenden Orte ermitteln
         sGUIDs_Ort.Add(GUID_Ort)
@@ -370,8 +371,9 @@ Partial Public Class Gebiete_Tree
                 For Each row As DataRow In ds.Tables(0).Rows
                     If fmProgress.IsCancelClicked Then
                         If MessageBox.Show("Möchten Sie die Verarbeitung wirklich abbrechen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                            ' This leaves only the row loop of the current batch. The outer loop
-                            ' goes on with the next batch.
+                            ' This leaves the row loop of the current batch. The flag then also
+                            ' ends the outer loop, so no later batch is processed.
+                            IsCancelled = True
                             Exit For
                         Else
                             fmProgress.IsCancelClicked = False
@@ -459,6 +461,7 @@ Partial Public Class Gebiete_Tree
                     End If
                 Next
                 sb.Clear()
+                If IsCancelled Then Exit For
             End If
         Next
 
