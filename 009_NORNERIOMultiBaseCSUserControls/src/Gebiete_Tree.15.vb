@@ -52,7 +52,7 @@ Partial Public Class Gebiete_Tree
             ' DisplayElements is indexed with the raw grid row, unlike the MouseDown handler,
             ' which offsets row and column.
             rec = GridGroupingControl.TableControl.Table.DisplayElements(RowIndex).ParentRecord
-            If CBool(rec("Flag_Group")) = True Then
+            If rec IsNot Nothing AndAlso CBool(rec("Flag_Group")) = True Then
                 ''Wenn ein Ort hier fallen gelassen wird dann..
                 e.Effect = DragDropEffects.Move
 
@@ -128,7 +128,7 @@ Partial Public Class Gebiete_Tree
             Else
                 rec = GridGroupingControl.TableControl.Table.DisplayElements(RowIndex).ParentRecord
 
-                If CBool(rec("Flag_Group")) = True Then
+                If rec IsNot Nothing AndAlso CBool(rec("Flag_Group")) = True Then
                     ''Wenn ein Ort hier fallen gelassen wird dann..
 
                     GUID_Ort = NZ(rec("GUID_Ort"), "").ToString
