@@ -40,7 +40,7 @@ Partial Public Class Gebiete_Tree
         If KeyCode >= Keys.A And KeyCode <= Keys.Z Then
             If GridGroupingControl.Table.Records.Count > 0 Then
 
-                Dim ItemIndex As Integer
+                Dim ItemIndex As Integer = GridGroupingControl.Table.Records.Count - 1
 
                 If GridGroupingControl.Table.SelectedRecords.Count > 0 Then
                     ItemIndex = GridGroupingControl.Table.SelectedRecords(0).Record.GetRowIndex - 2
