@@ -100,7 +100,7 @@ Partial Public Class Gebiete_Tree
       D.DropDownItems(cCMenu_Tree_ExportGeoPackageWithChilds.ToString()).Enabled = trvGebiete.SelectedNode IsNot Nothing
     End If
 
-    D = DirectCast(_ContextMenu_List.Items(cCMenu_Tree_SubMenu_ExportMarkierung.ToString()), ToolStripMenuItem)
+    D = DirectCast(_ContextMenu_Tree.Items(cCMenu_Tree_SubMenu_ExportMarkierung.ToString()), ToolStripMenuItem)
     If D IsNot Nothing Then
       D.DropDownItems(cCMenu_Tree_AddForExport.ToString()).Enabled = trvGebiete.SelectedNode IsNot Nothing
       D.DropDownItems(cCMenu_Tree_RemoveForExport.ToString()).Enabled = trvGebiete.SelectedNode IsNot Nothing
