@@ -138,8 +138,8 @@ Partial Public Class Gebiete_Tree
 
                             e.CancelEdit = True
                         Else
-                            ListView_UpdatePath(FormatGUID_Std(sGUID_ParentItem_EditedNode))
                             RaiseEvent OrtRenamed(FormatGUID_Std(sGUID_ParentItem_EditedNode))
+                            ListView_UpdatePath(FormatGUID_Std(sGUID_ParentItem_EditedNode))
                         End If
                     End If
             End Select
@@ -148,6 +148,9 @@ Partial Public Class Gebiete_Tree
             ' on again.
             trvGebiete.LabelEdit = False
         Catch ex As Exception
+            trvGebiete.LabelEdit = False
+            trvGebiete.ResumeLayout()
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -396,8 +399,9 @@ Partial Public Class Gebiete_Tree
         NavigationView.Bars.Clear()
 
         For i = 0 To oOrt.Parents - 1
-            oNewBar = New Bar(oOrt.Ortsbezeichnung)
-            oNewBar.Tag = FormatGUID_Std(oOrt.GUID_Ort)
+            ' ParentData lists the ancestors from the root (index 0) down to the direct parent.
+            oNewBar = New Bar(oOrt.ParentData(i).Ortsbezeichnung)
+            oNewBar.Tag = FormatGUID_Std(oOrt.ParentData(i).GUID_Ort)
             oBar = oNewBar
             If NavigationView.Bars.Count = 0 Then
                 NavigationView.Bars.Add(oBar)
@@ -411,9 +415,12 @@ Partial Public Class Gebiete_Tree
         oNewBar = New Bar(oOrt.Ortsbezeichnung)
         oNewBar.Tag = FormatGUID_Std(oOrt.GUID_Ort)
         oBar = oNewBar
-        ' This needs at least one bar from the loop as its parent; with Parents at 0, oParentBar
-        ' is still Nothing here.
-        oParentBar.Bars.Add(oBar)
+        ' With Parents at 0, oParentBar is still Nothing here, so the bar becomes the first one.
+        If oParentBar Is Nothing Then
+            NavigationView.Bars.Add(oBar)
+        Else
+            oParentBar.Bars.Add(oBar)
+        End If
 
         ' The flag is set only while the selection is made here, so code that checks it can tell
         ' this selection from one made by the user.
