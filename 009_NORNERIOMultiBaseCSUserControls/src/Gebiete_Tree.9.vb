@@ -264,9 +264,9 @@ Partial Public Class Gebiete_Tree
             Next
         End If
 
-ExitSub:
         GridGroupingControl.TableControl.TopRowIndex = CurrentRowIndex
         GridGroupingControl.EndUpdate(True)
+ExitSub:
 
         _EscapeEvents = False
 
@@ -360,8 +360,10 @@ ExitSub:
 
 Exitfunc:
         Catch ex As Exception
+            MessageBox.Show(ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If ProgressBar IsNot Nothing Then ProgressBar.CloseProgress()
+            frm.Dispose()
             Me.Cursor = Cursors.Default
         End Try
     End Sub
