@@ -98,10 +98,10 @@ Partial Public Class Gruppenbeobachtung
             .GUID_Herkunft = txtHerkunft.Value
 
             .Zusatz_WeitereBeobachter = txtWeitereBeobachter.Value
-            ' CInt throws on blank or non-numeric text, so these three fields must hold a number
-            ' here.
-            .ID_Herausgabegenauigkeit = CInt(txtHerausgabe.Value)
-            .ID_Verwendung = CInt(txtVerwendung.Value)
+            ' Blank Herausgabe or Verwendung text counts as 0. CInt throws on non-numeric text, so
+            ' these three fields must otherwise hold a number here.
+            .ID_Herausgabegenauigkeit = If(txtHerausgabe.Value.Trim = "", 0, CInt(txtHerausgabe.Value))
+            .ID_Verwendung = If(txtVerwendung.Value.Trim = "", 0, CInt(txtVerwendung.Value))
 
             .ID_GenauigkeitDatum = CInt(txtGenauigkeitDatum.Value)
 
