@@ -32,7 +32,7 @@ Partial Public Class Gruppenbeobachtung
             ' The current tolerance sets how deep the grid square passed to the assistant is.
             ' ungenau and Raster (MTB) pass no square, and each finer level passes a deeper
             ' TK25 depth from 1 to 5.
-            Select Case CInt(txtToleranz.Value)
+            Select Case If(NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtToleranz.Value.Trim), CInt(txtToleranz.Value.Trim), 0)
 
                 Case clsEnums.eToleranz.ungenau, clsEnums.eToleranz.Raster_MTB
                     .Raster = ""
@@ -105,6 +105,8 @@ Partial Public Class Gruppenbeobachtung
             End If
 
         End With
+
+        newfrmRaster.Dispose()
 
         Me.UseWaitCursor = False
         Me.Cursor = Cursors.Default
@@ -356,6 +358,8 @@ Partial Public Class Gruppenbeobachtung
             End If
 
         End With
+
+        f.Dispose()
 
     End Sub
 
