@@ -106,7 +106,7 @@ Public Class Importe_List
     Private ReadOnly Property Functions As NORNERIO.MultiBaseCS.BaseClasses.clsBirdBaseFunctions
         Get
             ' Created on first use with the _App current at that moment. The Application setter
-            ' does not clear it.
+            ' clears it.
             If _Func Is Nothing Then
                 _Func = New NORNERIO.MultiBaseCS.BaseClasses.clsBirdBaseFunctions(_App)
             End If
@@ -175,6 +175,7 @@ Public Class Importe_List
 
             _App = value
             _ImporteList = Nothing
+            _Func = Nothing
             _IsInit = False
 
             InitControl()
@@ -1143,11 +1144,14 @@ Public Class Importe_List
         'Aliqoutservice: BusyIndicator...
         _App.BusyStart("DoWorkBirdBase")
 
+        Dim Progress As NORNERIO.Standard.Components.Forms.frmProgress = Nothing
+        Try
+
         Import = New NORNERIO.MultiBaseCS.BaseClasses.clsImport(_App, GUID_Import)
         Dim GUIDs_Daten As List(Of String) = Import.GetGUIDs_Daten
 
         'Fortschritt anzeigen...
-        Dim Progress As NORNERIO.Standard.Components.Forms.frmProgress = New NORNERIO.Standard.Components.Forms.frmProgress(False)
+        Progress = New NORNERIO.Standard.Components.Forms.frmProgress(False)
 
         With Progress
             .AllowCancel = True
@@ -1214,16 +1218,19 @@ Public Class Importe_List
             End If
         Next
 
-        If Not Progress Is Nothing Then
-            Progress.CloseProgress()
-        End If
-        Progress = Nothing
+        Finally
+            If Not Progress Is Nothing Then
+                Progress.CloseProgress()
+                Progress.Dispose()
+            End If
+            Progress = Nothing
 
-        Me.UseWaitCursor = False
-        Me.Cursor = Cursors.Default
+            Me.UseWaitCursor = False
+            Me.Cursor = Cursors.Default
 
-        'Aliqoutservice: BusyIndicator...
-        _App.BusyEnd("DoWorkBirdBase")
+            'Aliqoutservice: BusyIndicator...
+            _App.BusyEnd("DoWorkBirdBase")
+        End Try
     End Sub
 #End Region
 
