@@ -1117,6 +1117,7 @@ Public Class FileManager
 		Dim File As BaseClasses.clsFile
 
 		If GUID_File = "" Then
+			_SelectedImageFileExists = True
 			Me.PictureBox.Image = Nothing
 			Me.PictureBox.Refresh()
 
@@ -1209,13 +1210,14 @@ Public Class FileManager
 			.RestoreDirectory = True
 			.Multiselect = False
 
-			If .ShowDialog(Me) <> DialogResult.OK Then Return
-			If .FileName = "" Then Return
+			If .ShowDialog(Me) <> DialogResult.OK Then .Dispose() : Return
+			If .FileName = "" Then .Dispose() : Return
 
 			' Files without a known MIME type are refused with a message here. AddNewFiles skips
 			' them silently instead.
 			If Standard.Components.clsGlobalFunctions.GetMimeType(OpenFileDiaLoag.FileName).Trim = "" Then
 				_App.ShowMsgBox_Info("Dateien mit diesem Dateityp können nicht hinzugefügt werden.")
+				.Dispose()
 				Return
 			End If
 
@@ -1260,8 +1262,8 @@ Public Class FileManager
 			.RestoreDirectory = True
 			.Multiselect = True
 
-			If .ShowDialog(Me) <> DialogResult.OK Then Return
-			If .FileNames.Length = 0 Then Return
+			If .ShowDialog(Me) <> DialogResult.OK Then .Dispose() : Return
+			If .FileNames.Length = 0 Then .Dispose() : Return
 
 			For Each FilePath In .FileNames
 				If Standard.Components.clsGlobalFunctions.GetMimeType(FilePath).Trim = "" Then
@@ -1369,7 +1371,7 @@ Public Class FileManager
 		cellInfoIdentity = TryCast(e.Style.CellIdentity, GridTableCellViewStyleInfoIdentity)
 		If cellInfoIdentity Is Nothing Then Return
 
-		recordrow = CType(cellInfoIdentity.DisplayElement, GridRecordRow)
+		recordrow = TryCast(cellInfoIdentity.DisplayElement, GridRecordRow)
 		If recordrow Is Nothing Then Return
 
 		If Not cellInfoIdentity.Column Is Nothing Then
