@@ -320,8 +320,10 @@ Public Class BatBase_Details
             IsSelected = False
             If Not FirstGridItem Is Nothing Then
                 For Each gritem As Object In .Items
-                    If gritem Is FirstGridItem Then
-                        .SelectedGridItem = gritem
+                    ' The new items are CustomProperty objects, never the old GridItem, so they
+                    ' are matched by name.
+                    If TypeOf gritem Is NORNERIO.Standard.PropertyGridEx.CustomProperty AndAlso CType(gritem, NORNERIO.Standard.PropertyGridEx.CustomProperty).Name = FirstGridItem.Label Then
+                        .SelectPropertyGridItem(FirstGridItem.Label)
                         IsSelected = True
                         Exit For
                     End If

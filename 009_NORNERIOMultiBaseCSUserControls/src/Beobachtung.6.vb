@@ -15,7 +15,7 @@ Partial Public Class Beobachtung
         Dim FRMAssistent = New DevEx.frmKoordinaten With {.Application = _App, .xWGS84 = _Fundpunkt.X, .yWGS84 = _Fundpunkt.Y}
         ' Maps the current tolerance to the raster depth the assistant starts from. 9 and 8 give
         ' no raster, 7 and 6 give depth 1, 3 gives depth 4, and any other value gives depth 5.
-        Select Case CInt(txtToleranz.Value)
+        Select Case If(IsNumber(txtToleranz.Value.Trim), CInt(txtToleranz.Value.Trim), 0)
             Case 9, 8
                 FRMAssistent.Raster = ""
             Case 7, 6

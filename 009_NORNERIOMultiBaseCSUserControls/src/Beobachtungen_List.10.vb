@@ -35,6 +35,7 @@ Partial Public Class Beobachtungen_List
         Dim oDataset As DataSet
         Dim iID_Duplikat As Integer = 0
         Dim lID_Duplikate As New List(Of Integer)
+        Dim bSkipGroup As Boolean = False
         Dim sMessage As String
         Dim oUser As clsUser
         Dim sList_Daten As String
@@ -51,6 +52,7 @@ Partial Public Class Beobachtungen_List
         For Each sList_Daten In oGUIDs.Querys
 
             sQuery.Clear()
+            iID_Duplikat = 0
             ' The inner SELECT finds the groups that touch the marked records, and the outer one
             ' returns every member of those groups for the current user, so unmarked members are
             ' handled too. The ORDER BY keeps each group's rows together, but which row of a group
@@ -72,8 +74,11 @@ Partial Public Class Beobachtungen_List
                     ' The first row of each duplicate group only records the group ID and is not
                     ' collected, so one member per group stays while the others go to the bin.
                     ' Example: rows (7,A),(7,B),(9,C),(9,D) collect B and D.
-                    lID_Duplikate.Add(iID_Duplikat)
-                Else
+                    ' A group already met in an earlier batch is skipped as a whole, so its kept
+                    ' row is not collected there.
+                    bSkipGroup = lID_Duplikate.Contains(iID_Duplikat)
+                    If Not bSkipGroup Then lID_Duplikate.Add(iID_Duplikat)
+                ElseIf Not bSkipGroup Then
                     ' aktuelles Duplikat
                     sList_Duplikate.Add(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(CurRow("GUID_Daten"), "").ToString))
                 End If
@@ -532,7 +537,11 @@ Partial Public Class Beobachtungen_List
         Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
 
         ' delete file, if it exists
-        If System.IO.File.Exists(FileName) = True Then System.IO.File.Delete(FileName)
+        Try
+            If System.IO.File.Exists(FileName) = True Then System.IO.File.Delete(FileName)
+        Catch ex As System.IO.IOException
+            ' The file is still in use; the check below reports it.
+        End Try
 
         ' export data
         If System.IO.File.Exists(FileName) = True Then

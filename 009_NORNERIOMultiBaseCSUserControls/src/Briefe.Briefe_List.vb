@@ -32,6 +32,9 @@ Public Class Briefe_List
 
     Private _RegistryType As String = ""
     Private _DruckIconsField As String = ""
+    ' Kept apart from SimpleFilterBar.Visible, which reads False while the list sits on a hidden
+    ' page or an unshown form.
+    Private _IsShowSimpleFilterBar As Boolean = True
 
     Private WithEvents _ContextMenu As ContextMenuStrip = Nothing
     ''' <summary>
@@ -75,9 +78,10 @@ Public Class Briefe_List
 
     Property IsShowSimpleFilterBar() As Boolean
         Get
-            Return SimpleFilterBar.Visible
+            Return _IsShowSimpleFilterBar
         End Get
         Set(ByVal value As Boolean)
+            _IsShowSimpleFilterBar = value
             SimpleFilterBar.Visible = value
         End Set
     End Property

@@ -192,6 +192,10 @@ Public Class FFH_Analysis_5
         If (clsGlobalFunctions.IsNumber(txtJahr.Value)) Then
             Application.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, "FFH_Analysis_5_Jahr", txtJahr.Value)
         End If
+        ' The area list filters by the period flag of the year, so it is reloaded only for a year of
+        ' a listed period; a partly typed year such as "20" names no flag column.
+        Dim iPeriode As Integer = _App.NetObjects.Functions.GetFFHDataPeriodNumber(Jahr)
+        If iPeriode >= 3 AndAlso iPeriode <= _App.NetObjects.Functions.GetFFHDataPeriodNumber(Now.Year) Then ReloadOrte()
 
     End Sub
 

@@ -1047,8 +1047,8 @@ Partial Public Class Gebiete_Tree
 
             Case 200022
                 ' Copies _LastContextMenuValue as it was set before the menu opened, independent
-                ' of the current selection.
-                Clipboard.SetText(_LastContextMenuValue)
+                ' of the current selection. An empty cell copies nothing, as SetText throws on "".
+                If _LastContextMenuValue <> "" Then Clipboard.SetText(_LastContextMenuValue)
 
             Case 200070
                 ' 200070 and 200071 share CopyFieldValues and differ only in the column name they

@@ -20,6 +20,9 @@ Public Class KorrekturInformationen_List
 
     Private _IsInit As Boolean = False
     Private _RegistryType As String = ""
+    ' Kept apart from SimpleFilterBar.Visible, which reads False while the list sits on a hidden
+    ' page or an unshown form.
+    Private _IsShowSimpleFilterBar As Boolean = True
     Private WithEvents _ContextMenu As ContextMenuStrip = Nothing
 
     Public Event RefreshStatusBar()
@@ -46,10 +49,11 @@ Public Class KorrekturInformationen_List
 
     Public Property IsShowSimpleFilterBar As Boolean
         Get
-            Return SimpleFilterBar.Visible
+            Return _IsShowSimpleFilterBar
         End Get
 
         Set(value As Boolean)
+            _IsShowSimpleFilterBar = value
             SimpleFilterBar.Visible = value
         End Set
     End Property

@@ -47,7 +47,7 @@ Partial Public Class Monitoring
                     _Beobachtung.ID_AddIn = eAddInType.Fischotter_Monitoring
                 End Select
 
-                If Optionen.RequiredFields.Datum Then
+                If Optionen.RequiredFields.Datum And Not IsDate(Monitoring_Fischotter_Allgemein.txtDatum.Value) Then
                     'Prüfen
                     If Not IsDate(Monitoring_Fischotter_Allgemein.txtDatum.Value) And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.Datum.HasValue) Then
                         ' Both branches add the same message, and the outer condition
@@ -168,7 +168,7 @@ Partial Public Class Monitoring
             ' Every add-in type other than Monitoring_Fischotter is validated against the wolf
             ' controls. This branch writes no species or add-in type to _Beobachtung.
             Case Else
-                If Optionen.RequiredFields.Datum Then
+                If Optionen.RequiredFields.Datum And Not IsDate(Monitoring_Wolf_Allgemein.txtDatum.Value) Then
                     'Prüfen
                     If Not IsDate(Monitoring_Wolf_Allgemein.txtDatum.Value) And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.Datum.HasValue) Then
                         If _Beobachtung.GUID_Daten.Trim = "" Then

@@ -283,6 +283,8 @@ Partial Public Class Monitoring
             Dim combo As DataGridViewComboBoxEditingControl = e.Control
             ' Mouse wheel and arrow keys must not change a closed combo box's value while the user
             ' scrolls or navigates the grid.
+            RemoveHandler combo.MouseWheel, AddressOf ComboBoxEditingControl_MouseWheel
+            RemoveHandler combo.KeyDown, AddressOf ComboBoxEditingControl_KeyDown
             AddHandler combo.MouseWheel, AddressOf ComboBoxEditingControl_MouseWheel
             AddHandler combo.KeyDown, AddressOf ComboBoxEditingControl_KeyDown
         End If
@@ -298,11 +300,14 @@ Partial Public Class Monitoring
         '-------------------------------------------------------------------------------------------->
         If TypeOf (e.Control) Is DataGridViewComboBoxEditingControl Then
             tCombo = e.Control
+            RemoveHandler tCombo.MouseWheel, AddressOf ComboBoxEditingControl_MouseWheel
+            RemoveHandler tCombo.KeyDown, AddressOf ComboBoxEditingControl_KeyDown
             AddHandler tCombo.MouseWheel, AddressOf ComboBoxEditingControl_MouseWheel
             AddHandler tCombo.KeyDown, AddressOf ComboBoxEditingControl_KeyDown
 
         ElseIf TypeOf (e.Control) Is DataGridViewTextBoxEditingControl Then
             tTextBoxCtrl = e.Control
+            RemoveHandler tTextBoxCtrl.KeyPress, AddressOf TextBoxEditingControl_KeyPress
             AddHandler tTextBoxCtrl.KeyPress, AddressOf TextBoxEditingControl_KeyPress
 
             Select Case DataGridMonitoring.Columns(DataGridMonitoring.CurrentCell.ColumnIndex).Name.Trim.ToLower

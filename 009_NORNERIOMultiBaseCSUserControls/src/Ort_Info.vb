@@ -133,19 +133,20 @@ Public Class Ort_Info
             .Items.Clear()
             .Font = _App.Optionen.ViewSettings.ListFont
         End With
+        _Ort = Nothing
 
         ' The grid has already been cleared, so an empty or invalid selection leaves it empty.
-        If Me.lstObjects.SelectedItem Is Nothing Then Exit Sub
-        If Not TypeOf (Me.lstObjects.SelectedItem) Is ComponentFactory.Krypton.Toolkit.KryptonListItem Then Exit Sub
-        If CType(Me.lstObjects.SelectedItem, ComponentFactory.Krypton.Toolkit.KryptonListItem).Tag Is Nothing Then Exit Sub
-        If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(CType(Me.lstObjects.SelectedItem, ComponentFactory.Krypton.Toolkit.KryptonListItem).Tag.ToString) Then Exit Sub
+        If Me.lstObjects.SelectedItem Is Nothing Then GoTo Anzeigen
+        If Not TypeOf (Me.lstObjects.SelectedItem) Is ComponentFactory.Krypton.Toolkit.KryptonListItem Then GoTo Anzeigen
+        If CType(Me.lstObjects.SelectedItem, ComponentFactory.Krypton.Toolkit.KryptonListItem).Tag Is Nothing Then GoTo Anzeigen
+        If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(CType(Me.lstObjects.SelectedItem, ComponentFactory.Krypton.Toolkit.KryptonListItem).Tag.ToString) Then GoTo Anzeigen
 
         lIndex = CInt(CType(Me.lstObjects.SelectedItem, ComponentFactory.Krypton.Toolkit.KryptonListItem).Tag.ToString)
 
         ' Items can be replaced through its setter after the list was built, so the stored index
         ' is checked against the current count.
-        If lIndex < 0 Then Exit Sub
-        If Not lIndex < Items.Count Then Exit Sub
+        If lIndex < 0 Then GoTo Anzeigen
+        If Not lIndex < Items.Count Then GoTo Anzeigen
 
         If TypeOf (Items(lIndex).Item) Is GMap.NET.WindowsForms.GMapPolygon Then
             oPolygon = Items(lIndex).Item
@@ -165,8 +166,8 @@ Public Class Ort_Info
             ' _Ort is the site that EditOrt and ShowFFHData refer to through GUID_Ort.
             _Ort = New clsOrt(Me.Application, sGUID, False)
 
-            If _Ort Is Nothing Then Exit Sub
-            If _Ort.GUID_Ort.Trim = "" Then Exit Sub
+            If _Ort Is Nothing Then GoTo Anzeigen
+            If _Ort.GUID_Ort.Trim = "" Then GoTo Anzeigen
 
             PropertyGridEx.Items.Add("Ortsbezeichnung", _Ort.Ortsbezeichnung, True, "A: Ortsinformationen", "", True)
             PropertyGridEx.Items.Add("Synonyme", _Ort.Synonyme, True, "A: Ortsinformationen", "", True)
@@ -224,14 +225,16 @@ Public Class Ort_Info
                 End If
             End If
 
-            With PropertyGridEx
-                .ShowCustomProperties = True
-                .ResumeLayout()
-                .Refresh()
-            End With
-
-            Me.ResumeLayout()
         End If
+
+Anzeigen:
+        With PropertyGridEx
+            .ShowCustomProperties = True
+            .ResumeLayout()
+            .Refresh()
+        End With
+
+        Me.ResumeLayout()
 
         ' ShowItem is raised whether or not a site was loaded, so the map can highlight the
         ' selected object.

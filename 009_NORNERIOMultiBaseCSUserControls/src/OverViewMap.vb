@@ -362,7 +362,7 @@ Public Class OverViewMap
             ' Index runs over the entries of _MapLayers in their enumeration order, not over
             ' OverviewMap.LayerKeys. The two lists match only when every key has been built.
             If Index < 0 Then Return ""
-            If Index > _MapLayers.Count Then Return ""
+            If Index >= _MapLayers.Count Then Return ""
 
             Return _MapLayers.Keys(Index)
         End Get
@@ -1385,6 +1385,12 @@ ExitPoit:
                     If Map.Layers.Contains(_MapLayer_Raster) Then Map.Layers.Remove(_MapLayer_Raster)
                 End If
                 _MapLayer_Raster = Nothing
+
+                If Not _Raster_FeatureSet Is Nothing Then
+                    If _Raster_FeatureSet.IsDisposeLocked Then _Raster_FeatureSet.UnlockDispose()
+                    _Raster_FeatureSet.Dispose()
+                    _Raster_FeatureSet = Nothing
+                End If
             Else
                 System.Threading.Thread.Sleep(2000)
                 Return False

@@ -182,9 +182,11 @@ Public Class Regionen_Details
         If selGridItem IsNot Nothing Then
             ' Item im neuen Grid suchen
             For Each itm1 In Me.PropertyGridEx.Items
-                If itm1 Is selGridItem Then
+                ' The new items are CustomProperty objects, never the old GridItem, so they are
+                ' matched by name.
+                If TypeOf itm1 Is CustomProperty AndAlso CType(itm1, CustomProperty).Name = selGridItem.Label Then
                     ' Item gefunden, selektieren
-                    Me.PropertyGridEx.SelectedGridItem = CType(itm1, GridItem)
+                    Me.PropertyGridEx.SelectPropertyGridItem(selGridItem.Label)
                     itemFound = True
                     Exit For
                 End If

@@ -506,7 +506,8 @@ Partial Public Class Regionen_Tree
         Me.NavigationView.Bars.Clear()
 
         For iParent As Integer = 0 To oRegion.Parents - 1
-            oBar = New Bar(oRegion.Region) With {.Tag = FormatGUID_Std(oRegion.GUID_Region)}
+            ' ParentData lists the ancestors from the root (index 0) down to the direct parent.
+            oBar = New Bar(oRegion.ParentData(iParent).Region) With {.Tag = FormatGUID_Std(oRegion.ParentData(iParent).GUID_Region)}
             If Me.NavigationView.Bars.Count = 0 Then
                 Me.NavigationView.Bars.Add(oBar)
                 oBarParent = oBar
@@ -517,7 +518,12 @@ Partial Public Class Regionen_Tree
         Next
 
         oBar = New Bar(oRegion.Region) With {.Tag = FormatGUID_Std(oRegion.GUID_Region)}
-        oBarParent.Bars.Add(oBar)
+        ' Without parents there is no bar to nest under, so the bar becomes the first one.
+        If oBarParent Is Nothing Then
+            Me.NavigationView.Bars.Add(oBar)
+        Else
+            oBarParent.Bars.Add(oBar)
+        End If
 
         ' The flag marks this as a programmatic bar selection for code that checks
         ' _BarSelectionInProgress.

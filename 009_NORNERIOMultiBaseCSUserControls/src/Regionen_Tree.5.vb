@@ -213,7 +213,7 @@ Partial Public Class Regionen_Tree
 
             Case 200001
                 '1. Text des Selektierten Menüpunktes in das Clipboard kopieren
-                Clipboard.SetText(_LastContextMenuValue)
+                If _LastContextMenuValue <> "" Then Clipboard.SetText(_LastContextMenuValue)
 
             Case 200002
 

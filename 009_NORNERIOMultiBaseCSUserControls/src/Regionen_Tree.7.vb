@@ -101,8 +101,9 @@ Partial Public Class Regionen_Tree
                 ' selected record, runs to the end, then wraps to the top.
                 If KeyCode > 64 And KeyCode < 91 Then
                     ' The grid row index counts the header row and the filter row, so 2 is taken
-                    ' off. For example, row 5 is record 3.
-                    Dim Index_Selektierte As Int32 = GridGroupingControl.Table.SelectedRecords(0).Record.GetRowIndex - 2
+                    ' off. For example, row 5 is record 3. Without a selection all records are searched.
+                    Dim Index_Selektierte As Int32 = GridGroupingControl.Table.Records.Count() - 1
+                    If GridGroupingControl.Table.SelectedRecords.Count > 0 Then Index_Selektierte = GridGroupingControl.Table.SelectedRecords(0).Record.GetRowIndex - 2
                     For i As Int32 = Index_Selektierte + 1 To GridGroupingControl.Table.Records.Count() - 1
                         If NZ(GridGroupingControl.Table.Records(i).Item("Region"), "").ToString.Trim.ToUpper.StartsWith(Chr(KeyCode)) Then
                             ' The flag covers only the Clear. The Add that follows runs as an

@@ -104,6 +104,9 @@ Public Class SearchPlaces
     ''' </summary>
     Private Sub SetDataSet_Ortssuche(Optional FilterText As String = "")
         Dim SQLFilter As String = ""
+        ' MySQL treats a backslash as an escape character both in string literals and in LIKE
+        ' patterns, so each backslash becomes four to match one literal backslash.
+        If _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL Then FilterText = FilterText.Replace("\", "\\\\")
 
         Select Case _SearchType
             Case eSearchType.Bundesland

@@ -164,8 +164,9 @@ Public Property Items() As List(Of udtIdentifyItem)
         Dim sText As String = ""
         Dim oCol As DataColumn
 
-        ' The grid stays hidden on every early exit below.
+        ' The grid and the text box stay hidden on every early exit below.
         GridGroupingControl.Visible = False
+        txtItem.Visible = False
 
         If lstObjects.SelectedItem Is Nothing Then Exit Sub
         If TypeOf lstObjects.SelectedItem IsNot KryptonListItem Then Exit Sub

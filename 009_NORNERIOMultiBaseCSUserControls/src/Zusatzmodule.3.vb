@@ -416,10 +416,10 @@ Partial Public Class Zusatzmodule
         End If
         'komplett inaktiv
         cmdOrtEdit.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
-        ' The final state of cmdOrtEdit depends only on CanEditFileDataBase. It overrides the
-        ' site-based state set just above.
+        ' The final state of cmdOrtEdit needs both a site and CanEditFileDataBase. It overrides
+        ' the site-based state set just above.
         If Not _App Is Nothing Then
-            If _App.CanEditFileDataBase Then cmdOrtEdit.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.True
+            If _App.CanEditFileDataBase AndAlso Ort IsNot Nothing Then cmdOrtEdit.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.True
         End If
 
         ' Disabled by default. Only the owl pellet module can turn it back on.

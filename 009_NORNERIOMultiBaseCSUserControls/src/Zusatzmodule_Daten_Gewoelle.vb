@@ -351,8 +351,9 @@ Public Class Zusatzmodule_Daten_Gewoelle
 
     ''' <summary>
     ''' Returns True without storing anything when CanEdit is False, so a read-only panel counts as
-    ''' success. ErrorMsg is filled only when CanStore fails. When _Aufnahme.Store fails, it returns
-    ''' False with ErrorMsg untouched, and the callers then show their generic message.
+    ''' success. ErrorMsg is filled only when CanStore fails. When _Aufnahme.Store or the store of the
+    ''' linked observation fails, it returns False with ErrorMsg untouched, and the callers then show
+    ''' their generic message.
     ''' </summary>
     Public Function Store(ByVal DeleteIfNoBeobachtungen As Boolean, ByRef ErrorMsg As String) As Boolean
         Dim sGUID_Daten As String = ""
@@ -388,7 +389,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                     .GUID_Bestimmer = Me.GUID_Bestimmer
                     .GUID_Sammlung = Me.GUID_Sammlung
                     .ID_AddIn = _Aufnahme.ID_Aufnahmetyp
-                    .Store(True)
+                    If .Store(True) = False Then Return False
                 End With
             Else
                 ' With no observation left, the stored Aufnahme is deleted and the object becomes

@@ -200,12 +200,11 @@ Public Class frmEditFFHLRTArten
             cmdRemoveArt.Visible = True
             cmdClearArten.Visible = True
         End If
-        ' These CanEdit assignments replace the visibility set just above. The final state of add,
-        ' remove and clear follows CanEdit alone.
+        ' Add, remove and clear stay hidden in checkbox mode and in read-only mode.
         FormFooter.OKButtonVisible = CanEdit
-        cmdAddArt.Visible = CanEdit
-        cmdClearArten.Visible = CanEdit
-        cmdRemoveArt.Visible = CanEdit
+        cmdAddArt.Visible = CanEdit AndAlso Not Me.IsShowCheckboxes
+        cmdClearArten.Visible = CanEdit AndAlso Not Me.IsShowCheckboxes
+        cmdRemoveArt.Visible = CanEdit AndAlso Not Me.IsShowCheckboxes
         cmdAddArtenFromLastBZ.Visible = CanEdit
 
         RefreshList()
@@ -497,6 +496,8 @@ Public Class frmEditFFHLRTArten
         Select Case e.Inner.KeyCode
             Case Keys.Space
                 If CanEdit = False Then Exit Sub
+                ' Flag_Use exists only in checkbox mode.
+                If Not Me.IsShowCheckboxes Then Exit Sub
 
                 ' Only the first selected record is toggled, even when several are selected.
                 Dim rowIndex As Integer = GridGroupingEx.Table.SelectedRecords.Item(0).Record.GetRowIndex()
@@ -617,7 +618,11 @@ Public Class frmEditFFHLRTArten
 
         ' An existing file is deleted first. If it is still there, for example because it is open
         ' elsewhere, the export stops.
-        If IO.File.Exists(sExcel) Then IO.File.Delete(sExcel)
+        Try
+            If IO.File.Exists(sExcel) Then IO.File.Delete(sExcel)
+        Catch ex As IO.IOException
+        Catch ex As UnauthorizedAccessException
+        End Try
 
         If IO.File.Exists(sExcel) Then
             Application.ShowMsgBox_Error("Die Ausgabedatei konnte nicht überschrieben werden.")

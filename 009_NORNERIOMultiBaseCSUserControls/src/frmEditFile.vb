@@ -32,7 +32,7 @@ Public Class frmEditFile
             Return _GUID_File
         End Get
         Set(ByVal Value As String)
-            Me.File = Nothing
+            _File = Nothing
             _GUID_File = Value
         End Set
     End Property

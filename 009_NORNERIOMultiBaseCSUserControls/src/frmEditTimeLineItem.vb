@@ -36,8 +36,8 @@ Public Class frmEditTimeLineItem
             _OrtTimeLineData = Nothing
             FileViewer.Application = _App
 
-            ' InitForm reads resources from _App, so it must not be Nothing here.
-            InitForm()
+            ' InitForm reads resources from _App, so it runs only once an application is set.
+            If _App IsNot Nothing Then InitForm()
         End Set
     End Property
 

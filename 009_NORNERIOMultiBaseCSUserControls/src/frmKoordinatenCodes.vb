@@ -124,7 +124,7 @@ Public Class frmKoordinatenCodes
                 End If
 
             Case eSystem.MapCodeGermany
-                c = _App.NetObjects.GISFunctions.MapCode_Decode(txtWert.Value.Trim, "GER", _App.Proxy.Proxy)
+                c = _App.NetObjects.GISFunctions.MapCode_Decode(txtWert.Value.Trim, "DEU", _App.Proxy.Proxy)
                 If c Is Nothing OrElse (c.X = 0 AndAlso c.Y = 0) Then
                     Return False
                 Else

@@ -91,8 +91,10 @@ Public Class frmLockedItems
 
                 For i = 0 To sLocationList.Count - 1
                     sLocation = sLocationList(i)
-                    If sLocation.Trim = "" Then Continue For
-                    If sb.ToString.Trim = "" Then
+                    If sLocation.Trim = "" Then
+                        ' A blank last entry still sends the batch collected before it.
+                        If i < sLocationList.Count - 1 OrElse sb.Length = 0 Then Continue For
+                    ElseIf sb.ToString.Trim = "" Then
                         sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sLocationList(i), Application.Database.OLEDBConnection, ",", True))
                     Else
                         sb.Append("," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sLocationList(i), Application.Database.OLEDBConnection, ",", True))

@@ -158,14 +158,16 @@ Partial Public Class frmSearchOrte
     End Sub
 
     Private Sub ClearSpatialFilter()
-        ' Only the counters and OnlyFilteredItems are reset here. The geometries held by FilterOrt
-        ' remain, and NewSpatialFilter passes them to the map again. Returning early avoids a
+        ' The geometries held by FilterOrt are cleared too, so a later DoSpatialFilter (for example
+        ' after a buffer change) does not bring the removed filter back. Returning early avoids a
         ' reload when no spatial filter is active.
         If _SpatialFilterItems = 0 Then Exit Sub
         _SpatialFilterItems = 0
         _SpatialFilterOrte = 0
         _SpatialFilterItemGeometryWKT = ""
         Orte.OnlyFilteredItems = False
+        FilterOrt.ClearFilterTable()
+        FilterOrt.ClearGeometrys()
         RefreshData()
     End Sub
     Private Sub NewSpatialFilerRect()
@@ -234,6 +236,7 @@ Partial Public Class frmSearchOrte
         _SpatialFilterItemGeometryWKT = ""
 
         FilterOrt.ClearFilterTable()
+        FilterOrt.ClearGeometrys()
         If FilterOrt.AddGeometry(aCurrentGeometry, 4326, 0) Then
             _SpatialFilterItems += 1
             ' The text is kept only when the geometry was accepted.

@@ -256,7 +256,9 @@ Public Class frmSearchRegion
 
         With Me.trvRegionen
             .Nodes.Clear()
+            Dim OldImgList As ImageList = .ImageList
             .ImageList = ImgList
+            OldImgList?.Dispose()
             .ImageKey = "Folder"
             .SelectedImageKey = "Folder"
             .ShowLines = False
@@ -654,7 +656,9 @@ Public Class frmSearchRegion
     End Sub
 
     Private Sub cmdRefreshData_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdRefreshData.Click
-        ' Reloads the list, which is skipped in tree view, and rebuilds the tree from its roots.
+        ' Reloads the list, which is skipped in tree view (then the next switch to the list reloads
+        ' it), and rebuilds the tree from its roots.
+        _ListInit = False
         RefreshList(True)
         InitTree()
     End Sub

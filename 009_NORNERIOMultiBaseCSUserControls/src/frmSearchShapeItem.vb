@@ -402,11 +402,16 @@ Public Class frmSearchShapeItem
                         txtShapeFile.Value = ""
                         Return False
                     Else
+                        ' Set before the text box, so the ValueChanged it raises sees the file as already open.
+                        _ShapeFilePath = ShapeFile.Trim
                         txtShapeFile.Value = ShapeFile
                     End If
                     '2. Prüfung (Anzahl der Elemente)
                     If _ShapeFile.NumRows = 0 Then
                         If ShowMsg Then MessageBox.Show("Die gewählte Shape-Datei enthält keine Elemente.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        _ShapeFile.Close()
+                        _ShapeFile.Dispose()
+                        If IO.File.Exists(_TempShapeFilePath) Then NORNERIO.Standard.Components.clsGlobalFunctions.DeleteShapeFile(_TempShapeFilePath)
                         _ShapeFile = Nothing
                         _ShapeFilePath = ""
                         txtShapeFile.Value = ""
@@ -507,6 +512,7 @@ Public Class frmSearchShapeItem
                     End If
                     _GeoPackage = New NORNERIO.Standard.GIS.clsGeoPackage(sShapeFile)
                     _GeoPackagePath = ShapeFile.Trim
+                    _ShapeFilePath = ShapeFile.Trim
                     txtShapeFile.Value = ShapeFile
                     '------------------------------
                     With txtLayerName
@@ -766,6 +772,7 @@ Public Class frmSearchShapeItem
     Private Sub frmSearchShapeItem_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
         If _GeoPackage IsNot Nothing Then _GeoPackage.Dispose()
         _GeoPackage = Nothing
+        If IO.File.Exists(_TempGeoPackagePath) Then System.IO.File.Delete(_TempGeoPackagePath)
         If _ShapeFile IsNot Nothing Then _ShapeFile.Dispose()
         _ShapeFile = Nothing
     End Sub

@@ -591,12 +591,18 @@ Public Class frmShowFFHBewertungen
                 ' IsNumberGerade chooses between grey 160 and grey 110, so neighbouring group
                 ' numbers get different shades.
                 If NZ(DataGrid_Bewertungen.Rows(e.RowIndex).Cells("ID_RequiredGroup").Value, 0) > 0 Then
+                    e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                     If IsNumberGerade(NZ(DataGrid_Bewertungen.Rows(e.RowIndex).Cells("ID_RequiredGroup").Value, 0)) Then
-                        e.Graphics.DrawLine(New Pen(New SolidBrush(Color.FromArgb(160, 160, 160)), 3), e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                        Using P As New Pen(Color.FromArgb(160, 160, 160), 3)
+                            e.Graphics.DrawLine(P, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                        End Using
                     Else
-                        e.Graphics.DrawLine(New Pen(New SolidBrush(Color.FromArgb(110, 110, 110)), 3), e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                        Using P As New Pen(Color.FromArgb(110, 110, 110), 3)
+                            e.Graphics.DrawLine(P, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                        End Using
 
                     End If
+                    e.Handled = True
                 End If
         End Select
     End Sub

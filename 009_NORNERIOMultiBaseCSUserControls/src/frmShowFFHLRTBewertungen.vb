@@ -629,11 +629,17 @@ Public Class frmShowFFHLRTBewertungen
                 ' Rows belonging to a required group get a 3-pixel line on the left edge. Even and
                 ' odd group IDs get different shades of grey.
                 If NZ(DataGrid_Bewertungen.Rows(e.RowIndex).Cells("ID_RequiredGroup").Value, 0) > 0 Then
+                    e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                     If IsNumberGerade(CLng(NZ(DataGrid_Bewertungen.Rows(e.RowIndex).Cells("ID_RequiredGroup").Value, 0))) = True Then
-                        e.Graphics.DrawLine(New Pen(New SolidBrush(Color.FromArgb(160, 160, 160)), 3), e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                        Using P As New Pen(Color.FromArgb(160, 160, 160), 3)
+                            e.Graphics.DrawLine(P, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                        End Using
                     Else
-                        e.Graphics.DrawLine(New Pen(New SolidBrush(Color.FromArgb(110, 110, 110)), 3), e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                        Using P As New Pen(Color.FromArgb(110, 110, 110), 3)
+                            e.Graphics.DrawLine(P, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
+                        End Using
                     End If
+                    e.Handled = True
                 End If
         End Select
 

@@ -212,7 +212,9 @@ Partial Public Class Beobachtungen_List
             End If
         Next
 
-        Clipboard.SetText(NZ(zText.ToString, ""))
+        ' Clipboard.SetText throws on an empty string, so nothing is set when every value was
+        ' blank.
+        If zText.Length > 0 Then Clipboard.SetText(NZ(zText.ToString, ""))
 
     End Sub
 

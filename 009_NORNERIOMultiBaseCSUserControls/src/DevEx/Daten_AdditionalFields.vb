@@ -405,16 +405,16 @@ Public Class Daten_AdditionalFields
         txtMerkmal.Value = .Merkmal
 
         txtLen5Finger.Value = ""
-        If .Len5Finger.HasValue Then txtLen5Finger.Value = .Len5Finger.Value.ToString().Replace(".", ".")
+        If .Len5Finger.HasValue Then txtLen5Finger.Value = .Len5Finger.Value.ToString().Replace(".", ",")
 
         txtLenDaumen.Value = ""
-        If .LenDaumen.HasValue Then txtLenDaumen.Value = .LenDaumen.Value.ToString().Replace(".", ".")
+        If .LenDaumen.HasValue Then txtLenDaumen.Value = .LenDaumen.Value.ToString().Replace(".", ",")
 
         txtLenUnterarm.Value = ""
-        If .LenUnterarm.HasValue Then txtLenUnterarm.Value = .LenUnterarm.Value.ToString().Replace(".", ".")
+        If .LenUnterarm.HasValue Then txtLenUnterarm.Value = .LenUnterarm.Value.ToString().Replace(".", ",")
 
         txtMasse.Value = ""
-        If .Masse.HasValue Then txtMasse.Value = .Masse.Value.ToString().Replace(".", ".")
+        If .Masse.HasValue Then txtMasse.Value = .Masse.Value.ToString().Replace(".", ",")
 
       End With
 

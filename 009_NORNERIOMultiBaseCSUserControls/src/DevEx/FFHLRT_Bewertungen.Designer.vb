@@ -56,9 +56,9 @@ Namespace DevEx
                             ElseIf DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid").ToString.Trim = "" Then
                                 DataGrid_Bewertungen.Wert(e.Zeilennummer, "Bewertung_Grid") = 0
                             Else
-                                If CInt(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) > 100 Then
+                                If CDbl(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) > 100 Then
                                     DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
-                                ElseIf CInt(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) < 0 Then
+                                ElseIf CDbl(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) < 0 Then
                                     DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
                                 Else
                                     DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = CStr(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) & " %"
@@ -70,9 +70,9 @@ Namespace DevEx
                             If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) AndAlso Not DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid").ToString.Trim = "" Then
                                 DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
                             ElseIf Not DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid").ToString.Trim = "" Then
-                                If CInt(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) > 100 Then
+                                If CDbl(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) > 100 Then
                                     DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
-                                ElseIf CInt(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) < 0 Then
+                                ElseIf CDbl(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) < 0 Then
                                     DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
                                 Else
                                     DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = CStr(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid")) & " %"

@@ -101,11 +101,11 @@ Namespace DevEx
                                     ' Leer, Bewertung löschen
                                     DataGrid_Bewertungen.Wert(e.Zeilennummer, "Bewertung_Grid") = 0
                                 Else
-                                    If CType(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid"), Integer) > 100 Then
+                                    If CType(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid"), Double) > 100 Then
                                         ' Zu groß, ignorieren
                                         DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
                                     Else
-                                        If CType(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid"), Integer) < 0 Then
+                                        If CType(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid"), Double) < 0 Then
                                             ' Auch zu klein, ignorieren
                                             DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
                                         Else
@@ -125,11 +125,11 @@ Namespace DevEx
                                 DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
                             Else
                                 If DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid").ToString.Trim <> "" Then
-                                    If CType(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid"), Integer) > 100 Then
+                                    If CType(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid"), Double) > 100 Then
                                         ' Zu groß, ignorieren
                                         DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
                                     Else
-                                        If CType(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid"), Integer) < 0 Then
+                                        If CType(DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid"), Double) < 0 Then
                                             ' Auch zu klein, ignorieren
                                             DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_Grid") = DataGrid_Bewertungen.Wert(e.Zeilennummer, "Wert_DB")
                                         Else

@@ -49,6 +49,8 @@ Public Class Gebiete_ShapeData
         If (Not dataSet Is Nothing) Then
             ' Only the first table of the shape data set is shown.
             _DataTable_ShapeData = dataSet.Tables(0)
+        Else
+            _DataTable_ShapeData = Nothing
         End If
 
         Refresh_ShapeData()

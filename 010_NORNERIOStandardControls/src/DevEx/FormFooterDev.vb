@@ -319,7 +319,9 @@ Public Class FormFooterDev
 
     Private Sub FormFooter_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Draws a 1 px separator in LineColor along the top edge across the full width.
-        e.Graphics.DrawLine(New Pen(New SolidBrush(LineColor), 1), New Point(0, 0), New Point(Me.Width, 0))
+        Using br As New SolidBrush(LineColor), p As New Pen(br, 1)
+            e.Graphics.DrawLine(p, New Point(0, 0), New Point(Me.Width, 0))
+        End Using
     End Sub
 
     ''' <summary>
