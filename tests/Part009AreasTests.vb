@@ -72,6 +72,26 @@ Public Class Part009AreasTests
         End Using
     End Sub
 
+    ' Job: refreshing the places list keeps the place the user had selected instead of jumping to the first one.
+    <Fact>
+    Public Sub GebieteList_Refresh_KeepsSelectedPlace()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        AddPlaces(Cs, "Teich", "Wiese")
+        Using F As New Form, L As New Gebiete_List With {.Dock = DockStyle.Fill}
+            F.Controls.Add(L)
+            L.Application = App
+            F.Show()
+            L.RefreshList()
+            Assert.True(L.NumRows > 1)
+            L.SelectRow(L.NumRows - 1)
+            Dim Chosen = L.GUID_Ort_Selected
+            Assert.NotEqual("", Chosen)
+            L.RefreshList()
+            Assert.Equal(Chosen, L.GUID_Ort_Selected)
+        End Using
+    End Sub
+
     ' Job: the place tree (Gebiete_Tree) of the Orte page lists the places below the folder "Orte und Gebiete".
     <Fact>
     Public Sub GebieteTree_ListsPlacesOfRootFolder()
@@ -147,6 +167,38 @@ Public Class Part009AreasTests
             c.Open()
             cmd.Parameters.AddWithValue("o", Folder)
             Assert.Equal("Gebiet Nord", CStr(cmd.ExecuteScalar))
+        End Using
+    End Sub
+
+    ' Job: a folder renamed in the place tree shows its path from the root folder "Orte und Gebiete" in the
+    ' breadcrumb above the list.
+    <Fact>
+    Public Sub GebieteTree_RenameFolderInTree_BreadcrumbShowsPathFromRoot()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Folder = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each r In {({Folder, New Guid("0D2CA10C-6EA3-4AE6-8206-83D153A03D1C"), "Gebiet", 1, 1}), ({Guid.NewGuid, Folder, "Teich", 0, 2})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, GUID_Parent, Ortsbezeichnung, Flag_Deleted, Flag_Visible, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, @i, @p, @n, 0, 1, 0, @g, 1)", c)
+                    cmd.Parameters.AddWithValue("o", r(0)) : cmd.Parameters.AddWithValue("p", r(1)) : cmd.Parameters.AddWithValue("n", r(2)) : cmd.Parameters.AddWithValue("g", r(3)) : cmd.Parameters.AddWithValue("i", r(4))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using F As New Form, T As New Gebiete_Tree With {.Dock = DockStyle.Fill}
+            F.Controls.Add(T)
+            F.Show()
+            T.Application = App
+            T.TreeView_Init()
+            Dim Tree = CType(T.Controls.Find("trvGebiete", True)(0), TreeView)
+            Dim Root = Tree.Nodes.Find("{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}", False)(0)
+            Root.Expand()
+            Dim Node = Root.Nodes.Find("{" & Folder.ToString.ToUpper & "}", False)(0)
+            Tree.SelectedNode = Node
+            GetType(Gebiete_Tree).GetMethod("trvGebiete_AfterLabelEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(T, {Tree, New NodeLabelEditEventArgs(Node, "Gebiet Nord")})
+            Dim Nav = CType(T.Controls.Find("NavigationView", True)(0), Syncfusion.Windows.Forms.Tools.NavigationView)
+            Assert.Equal({"Orte und Gebiete", "Gebiet Nord"}, Nav.SelectedPath().Select(Function(b) b.Text).ToArray)
         End Using
     End Sub
 
@@ -226,6 +278,26 @@ Public Class Part009AreasTests
             GetType(NORNERIO.MultiBaseCS.Forms.frmEditRegion).GetMethod("FormFooter_ApplyButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Nothing)
         End Using
         Assert.Equal("Landkreis Neu", New clsRegion(App, Region.ToString).Region)
+    End Sub
+
+    ' Job (place data view "Ortsdaten"): a place with a line but no stored point (0/0) lists the line's start and end
+    ' point under "Geometrie" (building the view stopped with an error: the coordinate system was set only for a point).
+    <Fact>
+    Public Sub GebieteDetails_LinePlaceWithoutPoint_ListsStartAndEndUnderGeometrie()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        App.Optionen.ViewSettings.EPSG = 4326   ' WGS84, so the points need no projection
+        Dim O As New clsOrt(App, "", False)
+        O.SetNewGeometry(New NetTopologySuite.IO.WKTReader().Read("LINESTRING (10 50, 10.01 50.01)"), 4326, False)
+        Assert.Equal(0.0, O.xWGS84)
+        Using D As New Gebiete_Details
+            D.LoadOrt(O)
+            GetType(Gebiete_Details).GetMethod("AddStandardDataToGrid", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(D, Nothing)
+            Dim Rows = CType(D.Controls.Find("PropertyGridEx", True)(0), NORNERIO.Standard.PropertyGridEx.PropertyGridEx).Items.Cast(Of NORNERIO.Standard.PropertyGridEx.CustomProperty).
+                           Where(Function(p) p.Name.StartsWith("Punkt (")).ToList
+            Assert.Equal(4, Rows.Count)
+            Assert.All(Rows, Sub(p) Assert.Equal("C:  Geometrie", p.Category))
+        End Using
     End Sub
 
     ''' <summary>Starts the main program on a new PostgreSQL database the way Part003Tests does (admin ini, no dialogs).</summary>

@@ -88,6 +88,21 @@ Public Class Part009DevExTests
         End Using
     End Sub
 
+    ' Job: observation entry (species part) - a count entered while the species is still empty is refused with
+    ' the species message by the check before saving.
+    <Fact>
+    Public Sub BeobachtungArt_CountWithoutSpecies_IsRefusedWithSpeciesMessage()
+        Dim App = NewSession()
+        Using ctl As New Beobachtung_Art()
+            ctl.Application = App
+            ctl.Beobachtung = New NORNERIO.MultiBaseCS.BaseClasses.clsBeobachtung(App)
+            ctl.CheckAnzahl(3, Nothing, 0)
+            Dim Errors As New List(Of String)
+            Assert.False(ctl.CanStore(Errors))
+            Assert.Contains("Bitte geben Sie einen Artnamen an.", Errors)
+        End Using
+    End Sub
+
     ' Job: overview map - the observations given to a layer become map points with their data and markers
     ' drawn with the layer's properties; a point without position is kept by GUID only, and a layer beyond
     ' MaxLayers pushes out the oldest one.
@@ -126,6 +141,24 @@ Public Class Part009DevExTests
             Dim Grid = DirectCast(GetType(Daten_Info).GetField("_PropertyGridEx", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ctl), NORNERIO.Standard.Controls.DevEx.PropertyGrid)
             Assert.Equal("01.05.2024", CStr(Grid.GetRowValue(Grid.FindRow("Datum"))))
             Assert.Equal("am Teich", CStr(Grid.GetRowValue(Grid.FindRow("Bemerkung"))))
+        End Using
+    End Sub
+
+    ' Job: observation info (map identify) - once the GUID is set to empty, no observation stays behind for
+    ' the open button.
+    <Fact>
+    Public Sub DatenInfo_GuidSetEmpty_LeavesNoObservation()
+        Dim App = NewSession()
+        Dim B As New NORNERIO.MultiBaseCS.BaseClasses.clsBeobachtung(App)
+        B.ID_Art = 1001
+        B.Datum = New DateTime(2024, 5, 1)
+        Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+        Using ctl As New Daten_Info()
+            ctl.Application = App
+            ctl.GUID_Daten = B.GUID_Daten
+            Assert.Equal(B.GUID_Daten, ctl.GUID_Daten)
+            ctl.GUID_Daten = ""
+            Assert.Equal("", ctl.GUID_Daten)
         End Using
     End Sub
 

@@ -205,6 +205,131 @@ Public Class Part009FFHTests
         End Using
     End Sub
 
+    ' Job: the summary (FFH_Summary) shows each species' own count when two species are assessed in the same study
+    ' area and year (one assessment of 3001, two of 3002).
+    <Fact>
+    Public Sub Summary_CountsEachSpeciesOwnAssessmentsInSharedStudyArea()
+        Dim Cs As String = Nothing, UG As Guid
+        Dim App = NewSession(Cs, UG)
+        AddAssessment(Cs, UG, 2020, 4)
+        Execute(Cs, "INSERT INTO tblFFHKBS (ID_KBS, ID_Art, ID_KBSGruppe, Kriterium, ID_DataType, Flag_Visible, ID_Projekt, Flag_" & CInt(Sachsen) & ") VALUES " &
+                    "(2, 3002, 5, 'Anzahl Reviere', " & CInt(clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung) & ", 1, 1, 1), " &
+                    "(3, 3002, 5, 'Anzahl Nester', " & CInt(clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung) & ", 1, 1, 1)")
+        Execute(Cs, "INSERT INTO tblFFHBewertung (GUID_Bewertung, ID_KBS, ID_Art, GUID_Ort, Jahr, Wert_Long) VALUES " &
+                    "('" & Guid.NewGuid.ToString & "', 2, 3002, '" & UG.ToString & "', 2020, 5), " &
+                    "('" & Guid.NewGuid.ToString & "', 3, 3002, '" & UG.ToString & "', 2020, 6)")
+        Using F As New Form, S As New FFH_Summary With {.Dock = DockStyle.Fill}
+            F.Controls.Add(S)
+            F.Show()
+            S.Application = App
+            S.DoSummary()
+            Dim Tree = CType(S.Controls.Find("TreeListView", True)(0), WinControls.ListView.TreeListView)
+            Dim Col = Tree.Columns.Cast(Of ColumnHeader).ToList.FindIndex(Function(c) c.Text = "2020")
+            Dim Otter = Tree.Nodes.Single(Function(n) n.Text.Contains("Lutra")).Nodes.Single()
+            Dim Amsel = Tree.Nodes.Single(Function(n) n.Text.Contains("Turdus")).Nodes.Single()
+            Assert.Equal("1", Otter.SubItems(Col - 1).Text)
+            Assert.Equal("2", Amsel.SubItems(Col - 1).Text)
+        End Using
+    End Sub
+
+    ' Job: the habitat summary (FFHLRT_Summary) shows each habitat type's own count when two types are assessed in the
+    ' same study area and reporting period (one assessment of 6510, two of 6520, all in 2024).
+    <Fact>
+    Public Sub HabitatSummary_CountsEachTypeOwnAssessmentsInSharedStudyArea()
+        Dim Cs As String = Nothing, UG As Guid
+        Dim App = NewSession(Cs, UG)
+        Dim LRTUG = AddHabitatType(Cs)
+        Execute(Cs, "INSERT INTO tblFFHLRT (ID_LRT, Bezeichnung, CodeFFH) VALUES (2, 'Berg-Mähwiesen', '6520')")
+        Execute(Cs, "INSERT INTO tblFFHKBSLRT (ID_KBSLRT, ID_LRT, ID_KBSLRTGruppe, Kriterium, ID_DataType, Flag_Visible, Flag_" & CInt(Sachsen) & ") VALUES " &
+                    "(2, 2, 2, 'Anzahl Kennarten', " & CInt(clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung) & ", 1, 1), " &
+                    "(3, 2, 2, 'Anzahl Störzeiger', " & CInt(clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung) & ", 1, 1)")
+        Execute(Cs, "INSERT INTO tblFFHLRTBewertung (GUID_Bewertung, ID_KBSLRT, ID_LRT, GUID_Ort, Jahr, Wert_Long) VALUES " &
+                    "('" & Guid.NewGuid.ToString & "', 1, 1, '" & LRTUG.ToString & "', 2024, 12), " &
+                    "('" & Guid.NewGuid.ToString & "', 2, 2, '" & LRTUG.ToString & "', 2024, 8), " &
+                    "('" & Guid.NewGuid.ToString & "', 3, 2, '" & LRTUG.ToString & "', 2024, 3)")
+        Using F As New Form, S As New FFHLRT_Summary With {.Dock = DockStyle.Fill}
+            F.Controls.Add(S)
+            F.Show()
+            S.Application = App
+            S.DoSummary()
+            Dim Tree = CType(S.Controls.Find("TreeListView", True)(0), WinControls.ListView.TreeListView)
+            ' The period 2019-2024 is headed "2020 - 2025".
+            Dim Col = Tree.Columns.Cast(Of ColumnHeader).ToList.FindIndex(Function(c) c.Text = "2020 - 2025")
+            Dim Typ6510 = Tree.Nodes.Single(Function(n) n.Text.StartsWith("[6510]")).Nodes.Single()
+            Dim Typ6520 = Tree.Nodes.Single(Function(n) n.Text.StartsWith("[6520]")).Nodes.Single()
+            Assert.Equal("1", Typ6510.SubItems(Col - 1).Text)
+            Assert.Equal("2", Typ6520.SubItems(Col - 1).Text)
+        End Using
+    End Sub
+
+    ' Job: the assessment control (FFH_Bewertungen) keeps the percentage of a value-only criterion within 0 to 100:
+    ' "100,4" typed into the value cell is put back to the stored (empty) value, not kept as "100,4 %".
+    <Fact>
+    Public Sub Bewertungen_PercentAbove100_IsPutBack()
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim Cs As String = Nothing, UG As Guid
+            Dim App = NewSession(Cs, UG)
+            App.User.FFHMonitoring = True
+            Execute(Cs, "INSERT INTO tblFFHKBS (ID_KBS, ID_Art, ID_KBSGruppe, Kriterium, ID_DataType, Flag_Visible, ID_Projekt, Flag_" & CInt(Sachsen) & ") VALUES (2, 3001, 5, 'Deckung Röhricht', " & CInt(clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung) & ", 1, 1, 1)")
+            Using F As New Form, B As New FFH_Bewertungen With {.Dock = DockStyle.Fill}
+                F.Controls.Add(B)
+                F.Show()
+                B.Application = App
+                B.GUID_Ort = UG.ToString
+                B.ID_Art = 3001
+                B.Jahr = 2020
+                B.ReloadData()
+                Dim Grid = CType(B.Controls.Find("DataGrid_Bewertungen", True)(0), DataGridView)
+                Dim Row = Grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("ID_KBS").Value) = 2)
+                Row.Cells("Wert_Grid").Value = "100,4"
+                GetType(FFH_Bewertungen).GetMethod("DataGrid_Bewertungen_CellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B, New Object() {Grid, New DataGridViewCellEventArgs(Row.Cells("Wert_Grid").ColumnIndex, Row.Index)})
+                Assert.Equal("", CStr(NZ(Row.Cells("Wert_Grid").Value, "")))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
+    ' Job: the species analysis "Datenausgabe" (DevEx.FFH_Analysis_5) offers the study areas flagged for the period of
+    ' the chosen year; choosing a year of another period lists that period's areas (here none) instead of the old ones.
+    <Fact>
+    Public Sub AnalysisAreaList_FollowsChosenYear()
+        Dim Cs As String = Nothing, UG As Guid
+        Dim App = NewSession(Cs, UG)
+        Execute(Cs, "UPDATE tblGeometrie SET Flag_FFHZeitraum_3=0")
+        Using F As New Form, P As New NORNERIO.MultiBaseCS.UserControls.DevEx.FFH_Analysis_5 With {.Dock = DockStyle.Fill}
+            F.Controls.Add(P)
+            F.Show()
+            P.Application = App
+            P.LoadData()
+            P.Jahr = 2020
+            CType(P.Controls.Find("txtArt", True)(0), NORNERIO.Standard.Controls.DevEx.FilterTextBox).Value = "3001"
+            P.ReloadOrte()
+            Assert.Equal(UG, Guid.Parse(P.GUID_Ort))
+            P.Jahr = 2010
+            Assert.Equal("", If(P.GUID_Ort, ""))
+        End Using
+    End Sub
+
+    ' Job: the species analysis selector (DevEx.FFH_Analysis_Selector, tool "Art/Jahr/Zeitraum") passes a chosen special
+    ' species group (listed with its ID negated) to the analysis as that group's own ID, which the analysis needs above 0.
+    <Fact>
+    Public Sub AnalysisSelector_PassesSpecialSpeciesGroupOn()
+        Dim Cs As String = Nothing, UG As Guid
+        Dim App = NewSession(Cs, UG)
+        Using F As New Form, S As New NORNERIO.MultiBaseCS.UserControls.DevEx.FFH_Analysis_Selector With {.Dock = DockStyle.Fill}
+            F.Controls.Add(S)
+            F.Show()
+            S.Application = App
+            S.SelectedTool = clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
+            CType(S.Controls.Find("txtArtengruppe", True)(0), NORNERIO.Standard.Controls.DevEx.FilterTextBox).Value = "-7"
+            Assert.Equal(0, S.ID_Artengruppe)
+            Assert.Equal(7, S.ID_SpezielleGruppe)
+        End Using
+    End Sub
+
     Private Shared Function NZ(V As Object, D As Object) As Object
         Return If(V Is Nothing OrElse IsDBNull(V), D, V)
     End Function

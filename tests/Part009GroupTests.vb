@@ -104,4 +104,36 @@ Public Class Part009GroupTests
         End Using
     End Sub
 
+    ' Job: a group whose release (Herausgabe) and use (Verwendung) fields are left blank is stored; the blank fields
+    ' count as 0 ("nothing chosen"), as HasData treats them.
+    <Fact>
+    Public Sub GroupControl_BlankReleaseAndUse_IsStored()
+        Dim Observer, Place As Guid
+        Dim App = NewSession(Observer, Place)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Using Host As New Form, G As New Gruppenbeobachtung With {.Dock = DockStyle.Fill}
+                Host.Controls.Add(G)
+                G.Application = App
+                Host.Show()
+                G.Group_AddNew()
+                Field(Of NORNERIO.Standard.Controls.FilterTextBox)(G, "txtBeobachter").Value = Observer.ToString
+                Field(Of NORNERIO.Standard.Controls.Eingabe)(G, "txtDatum").Value = "01.05.2024"
+                G.Set_GUID_Ort(Place.ToString, False, False)
+                G.BeobachtungGroupBasis.ID_Kategorie = clsEnums.eKategorie.Amphibien_Reptilien
+                G.BeobachtungGroupBasis.ID_Art = 1001
+                Field(Of NORNERIO.Standard.Controls.FilterTextBox)(G, "txtHerausgabe").Value = ""
+                Field(Of NORNERIO.Standard.Controls.FilterTextBox)(G, "txtVerwendung").Value = ""
+                Dim ErrorMsg As String = ""
+                Assert.True(G.Group_Store(False, ErrorMsg), ErrorMsg)
+                Dim Stored = New clsBeobachtung(App, G.GUID_Daten_BeobachtungGroupBasis)
+                Assert.Equal(0, Stored.ID_Herausgabegenauigkeit)
+                Assert.Equal(0, Stored.ID_Verwendung)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
 End Class

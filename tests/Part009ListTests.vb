@@ -75,6 +75,43 @@ Public Class Part009ListTests
         End Using
     End Sub
 
+    ' Job (list menu "Duplikate löschen"): a selection sent to the database in several batches keeps one record of each
+    ' duplicate group (a group met by two batches had its kept record moved to the recycle bin too).
+    <Fact>
+    Public Sub DuplikateDelete_SelectionInSeveralBatches_KeepsOneRecordOfGroup()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Group = {Guid.NewGuid, Guid.NewGuid}
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each g In Group
+                Using cmd As New NpgsqlCommand("INSERT INTO tblDatenDuplikate (GUID_Daten, ID_User, ID_Duplikat) VALUES (@g, @u, 7)", c)
+                    cmd.Parameters.AddWithValue("g", g) : cmd.Parameters.AddWithValue("u", App.User.ID_User) : cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim Moved As New List(Of String)
+        Using F As New Form, L As New Beobachtungen_List With {.Dock = DockStyle.Fill}
+            F.Controls.Add(L)
+            L.Application = App
+            AddHandler L.MoveItemsToBasket, Sub(GUIDs As List(Of String)) Moved.AddRange(GUIDs)
+            ' MaxQueryLength 1 sends each selected record in a batch of its own.
+            Dim Selection As New NORNERIO.ZalveLia.BaseClasses.clsGUIDCollection(App, Group.Select(Function(g) g.ToString).ToList) With {.MaxQueryLength = 1}
+            ' The question "... in den Papierkorb verschieben?" is answered with Yes.
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each m In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox) AndAlso x.Visible).ToList()
+                                           Dim Yes = m.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse {"YES", "JA"}.Contains(b.Text.Replace("&", "").ToUpper))
+                                           If Yes IsNot Nothing Then Yes.PerformClick() Else m.Close()
+                                       Next
+                                   End Sub
+                T.Start()
+                GetType(Beobachtungen_List).GetMethod("Duplikate_Delete", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(L, {Selection})
+            End Using
+        End Using
+        Assert.Equal(1, Moved.Count)
+    End Sub
+
     ' Job: the module selection "file manager" in the main window shows the file manager page with the files of the database.
     <Fact>
     Public Sub MainWindow_ModuleFileManager_ListsFilesOfDatabase()

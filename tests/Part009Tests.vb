@@ -144,6 +144,57 @@ Public Class Part009Tests
             Assert.Equal({Spa.ToString.ToUpper}, L.Items.Select(Function(x) x.Trim("{"c, "}"c).ToUpper).ToArray)
         End Using
     End Sub
+
+    ' Job: with site groups switched off (FFH_IsShowUGs False) both habitat place lists (DevEx and plain) offer the
+    ' places of the site types in SQLIN_IDOrtstyp.
+    <Fact>
+    Public Sub FFHLRTListOrte_WithoutSiteGroups_ListsPlacesOfSiteType()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Wanted = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each r In {({Wanted, 12, "Moorwiese"}), ({Guid.NewGuid, 44, "Anderer Ort"})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung) VALUES (@o, @n, 0, 0); INSERT INTO tblGeometrieOrtstypen (GUID_Ort, ID_Ortstyp) VALUES (@o, @t)", c)
+                    cmd.Parameters.AddWithValue("o", r(0)) : cmd.Parameters.AddWithValue("t", r(1)) : cmd.Parameters.AddWithValue("n", r(2))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using L As New NORNERIO.MultiBaseCS.UserControls.DevEx.FFHLRT_List_Orte With {.Application = App, .FFH_IDLRT = 1, .FFH_IsShowUGs = False, .SQLIN_IDOrtstyp = "12"}
+            L.ReloadData()
+            Assert.Equal({Wanted.ToString.ToUpper}, L.Items.Select(Function(x) x.Trim("{"c, "}"c).ToUpper).ToArray)
+        End Using
+        Using L As New FFHLRT_List_Orte With {.Application = App, .FFH_IDLRT = 1, .FFH_IsShowUGs = False, .SQLIN_IDOrtstyp = "12"}
+            L.ReloadData()
+            Assert.Equal({Wanted.ToString.ToUpper}, L.Items.Select(Function(x) x.Trim("{"c, "}"c).ToUpper).ToArray)
+        End Using
+    End Sub
+
+    ' Job: the FFH place list (DevEx) showing study areas and sub-areas together (FFH_IsShowUGs and FFH_IsShowTF)
+    ' offers no deleted place.
+    <Fact>
+    Public Sub FFHListOrte_StudyAreasAndSubAreas_ListsNoDeletedPlace()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim UG = Guid.NewGuid, TF = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each r In {({UG, 44, "Untersuchungsgebiet"}), ({TF, 13, "Teilfläche"})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, ID_Art_FFH_BfN) VALUES (@o, @n, 0, 0, 5); INSERT INTO tblGeometrieOrtstypen (GUID_Ort, ID_Ortstyp) VALUES (@o, @t)", c)
+                    cmd.Parameters.AddWithValue("o", r(0)) : cmd.Parameters.AddWithValue("t", r(1)) : cmd.Parameters.AddWithValue("n", r(2))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+            Using cmd As New NpgsqlCommand("UPDATE tblGeometrie SET Flag_Deleted=1 WHERE GUID_Ort=@o", c)
+                cmd.Parameters.AddWithValue("o", TF) : cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Using L As New NORNERIO.MultiBaseCS.UserControls.DevEx.FFH_List_Orte With {.Application = App, .Mode = clsEnums.eFFHMode.FFHMonitoring, .FFH_IDArt = 5, .FFH_IsShowUGs = True, .FFH_IsShowTF = True}
+            L.ReloadData()
+            Assert.Equal({UG.ToString.ToUpper}, L.Items.Select(Function(x) x.Trim("{"c, "}"c).ToUpper).ToArray)
+        End Using
+    End Sub
     Private Shared Function NewPlace(Cs As String, Name As String) As Guid
         Dim Ort = Guid.NewGuid
         Using c As New NpgsqlConnection(Cs)
