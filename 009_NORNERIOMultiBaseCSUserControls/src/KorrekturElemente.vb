@@ -429,11 +429,10 @@ Public Class KorrekturElemente
 
         If e.TableCellIdentity.Column Is Nothing Then Exit Sub
 
-        ' Only preview cells get past this point. Field cells leave after receiving the owner
-        ' tooltip above.
+        ' Only field cells get past this point. Other cells leave here.
         Select Case e.TableCellIdentity.TableCellType
 
-            Case GridTableCellType.RecordPreviewCell, GridTableCellType.AlternateRecordPreviewCell
+            Case GridTableCellType.RecordFieldCell, GridTableCellType.AlternateRecordFieldCell
                 'ok
 
             Case Else
