@@ -28,9 +28,9 @@ Public Class KorrekturElemente_List
             Dim tmp_List As List(Of String)
 
             tmp_List = GridGroupingControl.SelectedValuesList(GridGroupingControl.Column_DataBaseFieldName("GUID_Daten"))
-            ' List.Remove drops only the first empty entry. Rows without a linked observation must
+            ' RemoveAll drops every empty entry. Rows without a linked observation must
             ' not be passed on to SearchBeobachtungen.
-            If tmp_List.Contains("") Then tmp_List.Remove("")
+            tmp_List.RemoveAll(Function(s) s = "")
 
             GUIDs_Daten = tmp_List
         End Get
@@ -41,9 +41,9 @@ Public Class KorrekturElemente_List
             Dim tmp_List As List(Of String)
 
             tmp_List = GridGroupingControl.SelectedValuesList(GridGroupingControl.Column_DataBaseFieldName("GUID_Ort"))
-            ' Rows without a linked location are left out in the same way, removing the first
+            ' Rows without a linked location are left out in the same way, removing every
             ' empty entry.
-            If tmp_List.Contains("") Then tmp_List.Remove("")
+            tmp_List.RemoveAll(Function(s) s = "")
 
             GUIDs_Ort = tmp_List
         End Get
@@ -451,7 +451,7 @@ Public Class KorrekturElemente_List
                     End If
                 Next
 
-                If ProgBar IsNot Nothing Then
+                If ProgBar IsNot Nothing AndAlso (Cancel OrElse i = (GUIDs_KorrekturElement.Count - 1)) Then
                     ProgBar.CloseProgress()
                     ProgBar.Dispose()
                     ProgBar = Nothing
