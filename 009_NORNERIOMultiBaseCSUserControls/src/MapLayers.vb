@@ -302,12 +302,14 @@ Public Class MapLayers
                     ' from the bottom. This flips the index between the two orders, so with 5
                     ' layers an index of 1 becomes 3, and Down then sends 2 while Up sends 4.
                     idx = pm.Count - 1 - idx
+                    If idx <= 0 Then Exit Sub
                     RaiseEvent Layer_ChangePosition(_ContextMenuLayerKey, idx - 1)
 
                 Case cMenu_Layer_Up
                     If _ContextMenuLayerKey.Trim = "" Then Exit Sub
                     Dim idx As Integer = pm.PositionIndex(_ContextMenuLayerKey)
                     idx = pm.Count - 1 - idx
+                    If idx >= pm.Count - 1 Then Exit Sub
                     RaiseEvent Layer_ChangePosition(_ContextMenuLayerKey, idx + 1)
 
                 Case cMenu_Layer_Properties
