@@ -313,6 +313,7 @@ Partial Public Class MapView
   ''' </summary>
   Public Sub InitControl()
     Me._Beobachtungen = Nothing
+    Me._Orte = Nothing
     Me.Daten_Info.Application = Me._App
     Me.Ort_Info.Application = Me._App
     Me.Shape_Info.Application = Me._App
