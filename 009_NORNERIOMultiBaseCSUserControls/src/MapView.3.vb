@@ -502,6 +502,10 @@ Partial Public Class MapView
             End If
             clsTaskDialog.ZeigeMeldung(Me, "Kartenkacheln nicht geladen", "Beim Laden der Kartenkacheln ist ein Fehler aufgetreten." & Environment.NewLine & "Möglicherweise ist der Kartendienst nicht erreichbar oder unterstützt diese Zoomstufe nicht." & Environment.NewLine & Environment.NewLine & Ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
+        Catch Ex As Exception
+            If Not oTask Is Nothing Then oTask.Finish()
+            clsTaskDialog.ZeigeMeldung(Me, "Kartenkacheln nicht geladen", "Beim Laden der Kartenkacheln ist ein Fehler aufgetreten." & Environment.NewLine & Environment.NewLine & Ex.Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            Exit Sub
         End Try
 
 
