@@ -728,6 +728,7 @@ Partial Public Class MapView
         Next
         Bestand.Schliessen()
         Bestand.Dispose()
+        Bestand = Nothing
 
         ' Bei Abbrechen eine halbfertige Shape-Datei wieder löschen.
         If CancelImport Then
@@ -748,6 +749,10 @@ Partial Public Class MapView
         Else
           Bestand.Dispose()
         End If
+        Bestand = Nothing
+        MapViewer.RemoveOverlay(Schluessel)
+        MapViewer.EndUpdate(False)
+        Throw
       End Try
     Next
 
