@@ -230,7 +230,7 @@ Partial Public Class Monitoring
 
             ' The value being edited is committed and passed through the normal end-edit handler
             ' before the grid is reloaded.
-            If .CurrentCell.IsInEditMode Then
+            If .CurrentCell IsNot Nothing AndAlso .CurrentCell.IsInEditMode Then
                 .EndEdit()
                 DataGridMonitoring_CellEndEdit(DataGridMonitoring, New DataGridViewCellEventArgs(.CurrentCell.ColumnIndex, .CurrentCell.RowIndex)) 'Manueller Aufruf, um Änderungen zu forcieren
             End If
