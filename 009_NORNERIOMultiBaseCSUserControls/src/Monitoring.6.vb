@@ -57,7 +57,7 @@ Partial Public Class Monitoring
         Dim Raster As clsEnums.eToleranz
         Dim RasterLength As Integer = 0
 
-        If CanEditOrtData = False Then Exit Sub
+        If CanEditOrtData = False Then f.Dispose() : Exit Sub
 
         Me.UseWaitCursor = True
         Me.Cursor = Windows.Forms.Cursors.WaitCursor
@@ -102,6 +102,8 @@ Partial Public Class Monitoring
                 End Select
             End If
         End With
+
+        f.Dispose()
 
         Me.UseWaitCursor = False
         Me.Cursor = Windows.Forms.Cursors.Default
