@@ -84,7 +84,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.tlpAllgemein.Controls.Add(Me.txtWeitereBeobachter, 1, 6)
         Me.tlpAllgemein.Controls.Add(Me.lblWeitereBeobachter, 0, 6)
         Me.tlpAllgemein.Controls.Add(Me.txtMonat, 3, 1)
-        Me.tlpAllgemein.Controls.Add(Me.txtVerwendung, 4, 5)
+        Me.tlpAllgemein.Controls.Add(Me.txtVerwendung, 3, 5)
         Me.tlpAllgemein.Controls.Add(Me.txtHerausgabe, 1, 5)
         Me.tlpAllgemein.Controls.Add(Me.lblVerwendung, 2, 5)
         Me.tlpAllgemein.Controls.Add(Me.lblHerausgabe, 0, 5)
