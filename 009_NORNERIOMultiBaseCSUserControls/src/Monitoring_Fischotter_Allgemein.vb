@@ -485,7 +485,8 @@ Public Class Monitoring_Fischotter_Allgemein
         txtDatum.TextBackColor = If(bRequiredFieldsVisible And Optionen.RequiredFields.Datum,
                                     _App.System.EingabeRequiredFieldColor, Color.White)
 
-        txtMonat.TextBackColor = _App.System.EingabeRequiredFieldColor
+        txtMonat.TextBackColor = If(bRequiredFieldsVisible And Optionen.RequiredFields.Jahr,
+                                    _App.System.EingabeRequiredFieldColor, Color.White)
 
         'Aktiver Farbe setzen
         txtArtDerBeobachtung.IsShowActiveBackColor = bRequiredFieldActive
@@ -566,6 +567,8 @@ Public Class Monitoring_Fischotter_Allgemein
             End If
 
         End With
+
+        frm.Dispose()
 
     End Sub
 
