@@ -73,9 +73,9 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.tlpAnzahl.Controls.Add(Me.txtGeschlechtUnbekannt, 1, 4)
         Me.tlpAnzahl.Controls.Add(Me.KryptonLabel2, 0, 4)
         Me.tlpAnzahl.Controls.Add(Me.txtSubAdultMaennlich, 1, 3)
-        Me.tlpAnzahl.Controls.Add(Me.txtSubAdultWeiblich, 3, 2)
+        Me.tlpAnzahl.Controls.Add(Me.txtSubAdultWeiblich, 3, 3)
         Me.tlpAnzahl.Controls.Add(Me.txtAdultMaennlich, 1, 2)
-        Me.tlpAnzahl.Controls.Add(Me.txtAdultWeiblich, 3, 3)
+        Me.tlpAnzahl.Controls.Add(Me.txtAdultWeiblich, 3, 2)
         Me.tlpAnzahl.Controls.Add(Me.KryptonLabel3, 0, 2)
         Me.tlpAnzahl.Controls.Add(Me.KryptonLabel1, 0, 3)
         Me.tlpAnzahl.Controls.Add(Me.txtSubAdult, 2, 1)
@@ -209,7 +209,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtSubAdultWeiblich.SelectOnFocus = True
         Me.txtSubAdultWeiblich.SelectSQL = ""
         Me.txtSubAdultWeiblich.Size = New System.Drawing.Size(200, 21)
-        Me.txtSubAdultWeiblich.TabIndex = 7
+        Me.txtSubAdultWeiblich.TabIndex = 9
         Me.txtSubAdultWeiblich.TextActiveBackColor = System.Drawing.Color.White
         Me.txtSubAdultWeiblich.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtSubAdultWeiblich.TextBackColor = System.Drawing.SystemColors.Window
@@ -323,7 +323,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAdultWeiblich.SelectOnFocus = True
         Me.txtAdultWeiblich.SelectSQL = ""
         Me.txtAdultWeiblich.Size = New System.Drawing.Size(200, 21)
-        Me.txtAdultWeiblich.TabIndex = 9
+        Me.txtAdultWeiblich.TabIndex = 7
         Me.txtAdultWeiblich.TextActiveBackColor = System.Drawing.Color.White
         Me.txtAdultWeiblich.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtAdultWeiblich.TextBackColor = System.Drawing.SystemColors.Window
