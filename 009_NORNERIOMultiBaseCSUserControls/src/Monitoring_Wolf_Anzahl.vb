@@ -263,10 +263,10 @@ Public Class Monitoring_Wolf_Anzahl
 
         If Optionen.RequiredFields.Einheit Then
             ' CheckCombo writes "0" for an empty or non-numeric unit, so "0" is how this control
-            ' means no unit. CInt on the right side is evaluated even when the left side is
-            ' already false, because And does not short-circuit.
-            If (txtEinheit.Value.Trim = "" Or txtEinheit.Value.Trim = "0") _
-                And (_Beobachtung.GUID_Daten.Trim = "" Or _Beobachtung.ID_Einheit <> CInt(txtEinheit.Value)) Then
+            ' means no unit. An empty text counts as "0" (Val), so clearing the combo does not
+            ' throw, and a stored record whose unit is already empty is not flagged again.
+            If (txtEinheit.Value.Trim = "" OrElse txtEinheit.Value.Trim = "0") _
+                AndAlso (_Beobachtung.GUID_Daten.Trim = "" OrElse _Beobachtung.ID_Einheit <> CInt(Val(txtEinheit.Value))) Then
                 Errors.Add("Bitte geben Sie eine Einheit an.")
                 bOK = False
             End If
