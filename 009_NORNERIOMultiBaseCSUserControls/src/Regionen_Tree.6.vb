@@ -60,7 +60,7 @@ Partial Public Class Regionen_Tree
         For Each Item As String In oGUIDs.Querys
             ' Only regions flagged for the service get their upload date cleared, which marks them
             ' for upload again.
-            _App.Database.Execute("UPDATE tblRegionen SET Date_Service_Upload=NULL WHERE Flag_Service=1 AND GUID_Region IN (" & Item & ")")
+            _App.Database.Execute("UPDATE tblRegionen SET Date_Service_Upload=NULL WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " AND GUID_Region IN (" & Item & ")")
         Next
 
         Call UpdateList()
@@ -127,9 +127,9 @@ Partial Public Class Regionen_Tree
                 RaiseEvent DeleteRegion(clsGlobalFunctions.FormatGUID_Std(GUIDs(0)))
                 Call UpdateList()
 
-                ' This refreshes the tree node of the region whose children the list shows. That
-                ' node must exist in the tree, because element 0 is taken without a check.
-                Call TreeView_UpdateNodeChilds(Me.trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0))
+                ' This refreshes the tree node of the region whose children the list shows, when
+                ' that node exists in the tree.
+                If Me.trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0 Then Call TreeView_UpdateNodeChilds(Me.trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0))
             End If
         Else
             If MessageBox.Show("Möchten Sie die ausgewählten Einträge wirklich löschen?" & vbNewLine & vbNewLine & "Hinweis:" & vbNewLine & "Räumliche Einheiten werden von dieser Funktion nur dann gelöscht, wenn sie keine untergeordneten Elemente enthalten.", Application.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
@@ -138,7 +138,7 @@ Partial Public Class Regionen_Tree
                 Call DeleteRegionen(GUIDs)
                 Call UpdateList()
 
-                Call TreeView_UpdateNodeChilds(Me.trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0))
+                If Me.trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0 Then Call TreeView_UpdateNodeChilds(Me.trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0))
             End If
         End If
     End Sub
@@ -218,7 +218,10 @@ Partial Public Class Regionen_Tree
             End If
 
         Catch ex As Exception
-
+            Me.trvGebiete.SelectedNode = Nothing
+            Me.GridGroupingControl.Focus()
+            _TreeView_NoSelectionLoad = False
+            Exit Sub
         End Try
 #End Region
 
