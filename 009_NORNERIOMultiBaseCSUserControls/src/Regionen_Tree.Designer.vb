@@ -177,6 +177,7 @@ Partial Class Regionen_Tree
 
         GridGroupingControl.Visible = True
         GridGroupingControl.AllowOptimizeLoadTime = True
+        RemoveHandler GridGroupingControl.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth
         AddHandler GridGroupingControl.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth
 
         With SimpleFilterBar
