@@ -379,6 +379,7 @@ Public Class SearchPlaces
                 ' Empty text clears the worldwide grid without calling the online service.
                 If Value.Trim = "" Then
                     DataGridViewWorld.DataSource = _DataTable_Orte_Weltweit
+                    DataGridViewWorld.ResumeLayout()
                     stlOrte.Text = ""
                     StatusStrip.Refresh()
                 Else
@@ -392,6 +393,8 @@ Public Class SearchPlaces
                     ' A Nothing result and an empty list are both reported as no hits. The cursor
                     ' is reset before leaving early.
                     If GeoData Is Nothing Then
+                        DataGridViewWorld.DataSource = _DataTable_Orte_Weltweit
+                        DataGridViewWorld.ResumeLayout()
                         stlOrte.Text = "keine Treffer"
                         StatusStrip.Refresh()
                         Me.Cursor = Cursors.Default
@@ -399,6 +402,8 @@ Public Class SearchPlaces
                         Exit Sub
                     Else
                         If GeoData.Count = 0 Then
+                            DataGridViewWorld.DataSource = _DataTable_Orte_Weltweit
+                            DataGridViewWorld.ResumeLayout()
                             stlOrte.Text = "keine Treffer"
                             StatusStrip.Refresh()
                             Me.Cursor = Cursors.Default
