@@ -39,7 +39,7 @@ Partial Public Class ShortcutBar
         DT = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ArtengruppenSuche, False, ID_Kategorie, eAddInType.Unbekannt, "", "")
         IndexColumn = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ArtengruppenSuche)
         If DT Is Nothing Then Exit Sub
-        Dim F As New frmListSearch("", "")
+        Using F As New frmListSearch("", "")
         Me.Application.NetObjects.Functions.SetStyle_ListSearch(F, Me.Application)
         With F
             .Datatable = DT
@@ -121,6 +121,7 @@ Partial Public Class ShortcutBar
         Else
             Exit Sub
         End If
+        End Using
 
     End Sub
 
