@@ -159,7 +159,8 @@ Partial Public Class ShortcutBar
     Private Sub Navigator_SelectedItemChanging(ByVal NewSelectedKey As String, ByRef bCancel As Boolean) Handles Navigator.SelectedItemChanging
 
         ' NewSelectedKey must be the integer text of an eModule value. CInt throws on an empty or
-        ' non-numeric key, and unlike the changed handler this one has no guard.
+        ' non-numeric key, so an empty or blank key is skipped as in the changed handler.
+        If NewSelectedKey Is Nothing OrElse NewSelectedKey.Trim = "" Then Exit Sub
         If Not _DisableSelectionEvents Then RaiseEvent SelectedChanging(CInt(NewSelectedKey), bCancel)
 
     End Sub
