@@ -122,7 +122,11 @@ Public Class ShortcutBarButtons
                         Case ""
                             Return 10
                         Case Else
-                            Return CInt(cboSize.Value)
+                            ' The box value is the item key. It is mapped to the size shown for that item.
+                            Dim nKey As Integer = CInt(cboSize.Value)
+                            Dim Sizes() As Integer = {8, 10, 12, 14, 16, 18, 20, 24, 28, 32, 36}
+                            If nKey >= 0 AndAlso nKey < Sizes.Length Then Return Sizes(nKey)
+                            Return nKey
 
                     End Select
             End Select
@@ -304,9 +308,10 @@ Public Class ShortcutBarButtons
                     .AddItem(8, "28", "", Nothing)
                     .AddItem(9, "32", "", Nothing)
                     .AddItem(10, "36", "", Nothing)
-                    .Value = Val(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Fundpunktgroesse", 0))
-                    ' A missing or zero saved size is replaced by 1.
-                    If .Value = "" Or CDbl(.Value) = 0 Or .Value = "0" Then .Value = 1
+                    .Value = Val(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Fundpunktgroesse", 1))
+                    ' A missing saved size reads as 1 (size 10). One that matches no item is replaced by
+                    ' the first item; the box is empty only when it has no items.
+                    If .Value = "" Then .Value = 1
                     .Visible = True
                 End With
         End Select
@@ -344,6 +349,7 @@ Public Class ShortcutBarButtons
         ' Changes made while the box is hidden come from RefreshButtons, not the user, and are not
         ' saved.
         If Not cboSize.Visible Then Exit Sub
+        If cboSize.Value = "" Then Exit Sub
         Select Case Zielmodul
             Case Else
                 _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "Fundpunktgroesse", CInt(cboSize.Value))
