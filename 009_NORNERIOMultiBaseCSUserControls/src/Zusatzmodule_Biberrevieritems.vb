@@ -487,6 +487,7 @@ Public Class Zusatzmodule_Biberrevieritems
 
     Private Sub GridGroupingControl_CellDoubleClick(Button As MouseButtons, RowIndex As Integer, ColumnIndex As Integer, CellValue As Object) Handles GridGroupingControl.CellDoubleClick
         Dim GUID_Ort As String
+        If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
         ' Uses the first selected record, not the double-clicked row index.
         GUID_Ort = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
 
