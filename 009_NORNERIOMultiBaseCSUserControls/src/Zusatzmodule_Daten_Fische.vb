@@ -126,7 +126,7 @@ Public Class Zusatzmodule_Daten_Fische
         txtErfassungskategorie.Value = Aufnahme.Details.Item_Wert(eViewFields.Bemerkung3)
       End If
     Catch ex As Exception
-
+      System.Windows.Forms.MessageBox.Show(ex.Message, cRegistryName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
     Finally
       Me.ResumeLayout()
     End Try
