@@ -171,6 +171,10 @@ Public Class Zusatzmodule_Daten_Gewoelle
     Private _App As clsApplication = Nothing
     Private _Aufnahme As clsAufnahme = Nothing
     Private _IsLoading As Boolean = False
+    ''' <summary>
+    ''' True when the Aufnahme had a full date when it was last loaded or stored.
+    ''' </summary>
+    Private _HadDatum As Boolean = False
 
     ''' <summary>
     ''' Empty means not loaded yet; RefreshData fills them from tblDaten only then.
@@ -215,7 +219,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 Errors.Add("Bitte wählen Sie ein Beobachtungsdatum aus.")
                 Value = False
             Else
-                If _Aufnahme.Datum.HasValue = True Then
+                If _HadDatum = True Then
                     Errors.Add("Bitte wählen Sie ein Beobachtungsdatum aus.")
                     Value = False
                 End If
@@ -297,6 +301,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 txtDatum.Value = oForm.Datum.ToString("dd.MM.yyyy")
             End If
         End With
+        oForm.Dispose()
     End Sub
 
     Private Sub CreateContextMenu()
@@ -376,6 +381,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         If _Aufnahme.Store = False Then
             Return False
         Else
+            _HadDatum = _Aufnahme.Datum.HasValue
             ' Only the first observation of the group is updated with place, date, collector and
             ' the three extra GUIDs.
             sGUID_Daten = _App.NetObjects.Functions.GetFirstGUID_Daten_From_GUID_Group(_App, _Aufnahme.GUID_Aufnahme)
@@ -476,6 +482,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
 
         ' Blocks WriteDataToAufnahme until loading ends; the early exit below must reset it too.
         _IsLoading = True
+        _HadDatum = _Aufnahme IsNot Nothing AndAlso _Aufnahme.Datum.HasValue
 
         ClearForm()
         RefreshEnabled()
