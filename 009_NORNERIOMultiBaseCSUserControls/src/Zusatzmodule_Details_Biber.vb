@@ -171,13 +171,13 @@ Public Class Zusatzmodule_Details_Biber
     Private Sub EditDetails()
         Dim strWert As String = ""
         Dim intZusatzinfo As Integer = 0
-        Dim oEditDetail As New frmEditOrtDetail
+        Dim oEditDetail As frmEditOrtDetail
 
         ' Both checks run before the wait cursor is set, so a refused edit leaves the cursor
         ' untouched.
         If IsWriteProtected Then Exit Sub
 
-        If Not Ort.CanEdit(True) Then Exit Sub
+        If Ort Is Nothing OrElse Not Ort.CanEdit(True) Then Exit Sub
 
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
@@ -195,6 +195,7 @@ Public Class Zusatzmodule_Details_Biber
 
         End If
 
+        oEditDetail = New frmEditOrtDetail
         With oEditDetail
             .Application = _App
             .Add_GUID_Ort(GUID_Ort)
@@ -210,6 +211,7 @@ Public Class Zusatzmodule_Details_Biber
                 ResetDataset()
                 RefreshData()
             End If
+            .Dispose()
         End With
 
         ' Runs after OK and after cancel alike.
