@@ -170,7 +170,7 @@ Public Class Zusatzmodule_Details_Fische
             PropertyGridEx.ShowCustomProperties = True '12.02.2016
             PropertyGridEx.Refresh()
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 #End Region 'Public Methoden
