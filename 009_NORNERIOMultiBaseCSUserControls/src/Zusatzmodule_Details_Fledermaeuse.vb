@@ -172,13 +172,13 @@ Public Class Zusatzmodule_Details_Fledermaeuse
     Private Sub EditDetails()
         Dim strWert As String = ""
         Dim intZusatzinfo As Integer = 0
-        Dim oEditDetail As New frmEditOrtDetail
+        Dim oEditDetail As frmEditOrtDetail = Nothing
 
         ' Both checks run before the wait cursor is set, so a refused edit leaves the cursor
         ' untouched.
         If IsWriteProtected Then Exit Sub
 
-        If Not Ort.CanEdit(True) Then Exit Sub
+        If Ort Is Nothing OrElse Not Ort.CanEdit(True) Then Exit Sub
 
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
@@ -196,6 +196,8 @@ Public Class Zusatzmodule_Details_Fledermaeuse
 
         End If
 
+        oEditDetail = New frmEditOrtDetail
+        Using oEditDetail
         With oEditDetail
             .Application = _App
             .Add_GUID_Ort(GUID_Ort)
@@ -212,6 +214,7 @@ Public Class Zusatzmodule_Details_Fledermaeuse
                 RefreshData()
             End If
         End With
+        End Using
 
         ' Runs after OK and after cancel alike.
         Me.UseWaitCursor = False
