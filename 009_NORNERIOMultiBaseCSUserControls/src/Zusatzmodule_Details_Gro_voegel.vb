@@ -1,4 +1,5 @@
 Imports System.Text
+Imports System.Windows.Forms
 Imports NORNERIO.Standard
 Imports NORNERIO.Standard.BaseClasses.Enums
 Imports NORNERIO.Standard.Components.clsGlobalFunctions
@@ -151,9 +152,9 @@ Public Class Zusatzmodule_Details_Großvoegel
 
             _DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, SBSQL.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction)
         Catch ex As Exception
-            ' A failed query leaves no DataSet. RefreshData then fails inside its Try, and the
-            ' grid stays empty.
+            ' A failed query leaves no DataSet, and the error is passed on to the caller.
             _DataSet = Nothing
+            Throw
         End Try
     End Sub
 
@@ -195,7 +196,7 @@ Public Class Zusatzmodule_Details_Großvoegel
             PropertyGridEx.ShowCustomProperties = True 'bleibt
             PropertyGridEx.Refresh()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, cRegistryName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
