@@ -90,13 +90,13 @@ Public Class Zusatzmodule_Details_Grossvoegel
 
         strSQL.Append("SELECT tblGeometrieZusatzinfo.Kriterium AS Kriterium, tblGeometrieZusatzinfo.ID_Datentyp AS ID_Datentyp, tblGeometrieZusatzinfo.Kriterium_Info AS Kriterium_Info, ")
         strSQL.Append("tblGeometrieZusatzinfo.Kategorie AS Kategorie, tblGeometrieReferenzen.Wert AS Wert_Referenz, tblGeometrieDetails.GUID_Detail AS GUID_Detail, tblGeometrieDetails.Wert AS Wert_Details, tblGeometrieZusatzinfo.ID_Zusatzinfo AS ID_Zusatzinfo ")
-        strSQL.Append("FROM tblGeometrieZusatzinfo ")
+        strSQL.Append("FROM (tblGeometrieZusatzinfo ")
         ' The place filter sits inside the subquery, not in the WHERE clause. This way every
         ' visible attribute in the ID list still returns a row, with empty values, even when this
         ' place has no detail stored.
-        strSQL.Append("LEFT OUTER JOIN (SELECT * FROM tblGeometrieDetails WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_Ort.GUID_Ort, _App.Database.OLEDBConnection, ","c, True) & ") tblGeometrieDetails ON tblGeometrieZusatzinfo.ID_Zusatzinfo=tblGeometrieDetails.ID_Zusatzinfo ")
+        strSQL.Append("LEFT OUTER JOIN (SELECT * FROM tblGeometrieDetails WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_Ort.GUID_Ort, _App.Database.OLEDBConnection, ","c, True) & ") tblGeometrieDetails ON tblGeometrieZusatzinfo.ID_Zusatzinfo=tblGeometrieDetails.ID_Zusatzinfo) ")
         strSQL.Append("LEFT OUTER JOIN tblGeometrieReferenzen ON tblGeometrieDetails.ID_Referenz = tblGeometrieReferenzen.ID_Referenz ")
-        strSQL.Append("WHERE tblGeometrieZusatzinfo.Flag_Visible=1 AND ")
+        strSQL.Append("WHERE tblGeometrieZusatzinfo.Flag_Visible<>0 AND ")
         strSQL.Append("tblGeometrieZusatzinfo.ID_Zusatzinfo IN (30,31,32,33,34,35,36,37,38,39,53,54,55,56,57,58,59,60)")
 
         _DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, strSQL.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
@@ -154,7 +154,7 @@ Public Class Zusatzmodule_Details_Grossvoegel
 
         ' Nothing is shown when the control is write-protected or the place refuses editing.
         If Me.IsWriteProtected = True Then Exit Sub
-        If Me.Ort.CanEdit(True) = False Then Exit Sub
+        If Me.Ort Is Nothing OrElse Me.Ort.CanEdit(True) = False Then Exit Sub
 
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
@@ -187,6 +187,7 @@ Public Class Zusatzmodule_Details_Grossvoegel
                 RefreshData()
             End If
         End With
+        l_dlgEditDetail.Dispose()
 
         Me.UseWaitCursor = False
         Me.Cursor = Cursors.Default
