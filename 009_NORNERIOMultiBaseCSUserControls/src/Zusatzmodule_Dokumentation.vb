@@ -342,6 +342,8 @@ Public Class Zusatzmodule_Dokumentation
         ' the context menu.
         If IsWriteProtected = True Then Return
 
+        If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
+
         ' Uses the first selected record rather than the clicked row.
         GUID = BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_GeometrieTimeLine").ToString)
 
