@@ -472,7 +472,7 @@ Public Class Zusatzmodule_Journal
 
                 Dim recordRow As Grouping.GridRecordRow = CType(cellIdentity.DisplayElement, Grouping.GridRecordRow)
                 If recordRow Is Nothing Then Exit Sub
-                If recordRow.Kind = Syncfusion.Grouping.DisplayElementKind.Record Then Exit Sub
+                If recordRow.Kind <> Syncfusion.Grouping.DisplayElementKind.Record Then Exit Sub
 
                 If Not cellIdentity.Column Is Nothing Then strColName = cellIdentity.Column.Name.Trim.ToLower
 
