@@ -547,6 +547,7 @@ Public Class clsMap
                     _frmMap = New frmMap(Application, _MapControlModus)
                 Else
                     If Not _frmMap.MapType = eMapTypes.Images Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(Application, _MapControlModus)
                     Else
                         _frmMap.InitMapData()
@@ -596,6 +597,7 @@ Public Class clsMap
                     _frmMap = New frmMap(Application, _MapControlModus)
                 Else
                     If Not _frmMap.MapType = eMapTypes.WMS Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(Application, _MapControlModus)
                     Else
                         _frmMap.InitMapData()
@@ -736,7 +738,7 @@ Public Class clsMap
                 If _frmMap Is Nothing Then
                     _frmMap = New frmMap(Application, _MapControlModus)
                 Else
-                    If Not _frmMap.MapType = eMapTypes.Images Then _frmMap = New frmMap(Application, _MapControlModus)
+                    If Not _frmMap.MapType = eMapTypes.Images Then _frmMap.Dispose() : _frmMap = New frmMap(Application, _MapControlModus)
                 End If
 
                 With _frmMap
@@ -763,7 +765,7 @@ Public Class clsMap
                 If _frmMap Is Nothing Then
                     _frmMap = New frmMap(Application, _MapControlModus)
                 Else
-                    If Not _frmMap.MapType = eMapTypes.WMS Then _frmMap = New frmMap(Application, _MapControlModus)
+                    If Not _frmMap.MapType = eMapTypes.WMS Then _frmMap.Dispose() : _frmMap = New frmMap(Application, _MapControlModus)
                 End If
 
                 With _frmMap
