@@ -54,9 +54,9 @@ Public Class frmColumnSelection
             StoreSelectedValues()
             'Alle Typen durchlaufen und die Spalten prüfen ob sie ausgewählt sind
             For Each MyType As ColumnType In _Types
-                ' Or evaluates every operand. With the combo hidden, or OnlySelectedType False,
+                ' Or evaluates every operand. With the combo empty, or OnlySelectedType False,
                 ' every type is included.
-                If MyType.Tag = SelectedType Or cboTypes.Visible = False Or OnlySelectedType = False Then
+                If MyType.Tag = SelectedType Or cboTypes.Items.Count = 0 Or OnlySelectedType = False Then
                     For Each Col As ColumnSelect In MyType.Columns
                         If Col.IsSelected = True Then
                             List.Add(Col.Tag)
@@ -83,7 +83,7 @@ Public Class frmColumnSelection
             For Each MyType As ColumnType In _Types
                 ' Same filter as CheckedItems, so both lists together cover each included column
                 ' once.
-                If MyType.Tag = SelectedType Or cboTypes.Visible = False Or OnlySelectedType = False Then
+                If MyType.Tag = SelectedType Or cboTypes.Items.Count = 0 Or OnlySelectedType = False Then
                     For Each Col As ColumnSelect In MyType.Columns
                         If Col.IsSelected = False Then
                             List.Add(Col.Tag)
@@ -121,7 +121,8 @@ Public Class frmColumnSelection
 
 #Region "ClearTypes"
     Public Sub ClearTypes()
-        ' The combo is not cleared here. On the next Shown the count check refills it.
+        ' The combo is cleared too, so on the next Shown the count check refills it.
+        cboTypes.Items.Clear()
         _Types.Clear()
     End Sub
 #End Region
@@ -314,6 +315,7 @@ Public Class frmColumnSelection
 
             Case Keys.Up
                 ' A row must be selected, or SelectedRows(0) throws.
+                If DataGridView.SelectedRows.Count = 0 Then Exit Sub
                 Dim PrevSelectedRow As Integer = DataGridView.SelectedRows(0).Index
                 Dim NewSelectedRow As Integer = PrevSelectedRow - 1
                 If NewSelectedRow < 0 Then NewSelectedRow = 0
@@ -324,6 +326,7 @@ Public Class frmColumnSelection
                 End If
 
             Case Keys.Down
+                If DataGridView.SelectedRows.Count = 0 Then Exit Sub
                 Dim PrevSelectedRow As Integer = DataGridView.SelectedRows(0).Index
                 Dim NewSelectedRow As Integer = PrevSelectedRow + 1
                 If NewSelectedRow > DataGridView.Rows.Count - 1 Then NewSelectedRow = DataGridView.Rows.Count - 1
@@ -337,6 +340,7 @@ Public Class frmColumnSelection
             ' Keys.A to Keys.Z equal the ASCII codes of the capital letters, so Chr(KeyCode) gives
             ' the letter.
             Case 65 To 90
+                If DataGridView.SelectedRows.Count = 0 Then Exit Sub
                 Dim PrevSelectedRow As Integer = DataGridView.SelectedRows(0).Index
                 Dim NewSelectedRow As Integer = PrevSelectedRow
 
@@ -428,6 +432,7 @@ Public Class frmColumnSelection
 
 #Region "CellMouseClick of DataGridView"
     Private Sub DataGridView_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView.CellMouseClick
+        If e.RowIndex < 0 Then Exit Sub
         Select Case e.ColumnIndex
             ' Column 0 is Sichtbar because FillGrid adds it to the table first.
             Case 0
@@ -454,6 +459,7 @@ Public Class frmColumnSelection
     ''' </summary>
     Private Sub FormFooter_CancelButtonClick() Handles FormFooter.CancelButtonClick
         _IsShown = False
+        FillGrid(cboTypes.Text)
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
