@@ -881,7 +881,7 @@ Partial Class frmEditFile
         '
         'txtMotiv
         '
-        Me.txtMotiv.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.txtMotiv.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtMotiv.ButtonTabStop = False
         Me.txtMotiv.ButtonToolTip = ""
@@ -942,7 +942,7 @@ Partial Class frmEditFile
         '
         'txtFreigabe
         '
-        Me.txtFreigabe.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.txtFreigabe.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtFreigabe.ButtonTabStop = False
         Me.txtFreigabe.ButtonToolTip = ""
