@@ -317,6 +317,7 @@ Public Class frmEditJournalItem
                 txtDatum.Value = frmDatum.Datum.ToString("dd.MM.yyyy")
             End If
         End With
+        frmDatum.Dispose()
     End Sub
 
     Private Sub ShowDatePickerEnde()
@@ -339,6 +340,7 @@ Public Class frmEditJournalItem
                 txtDatumEnde.Value = frmDatum.Datum.ToString("dd.MM.yyyy")
             End If
         End With
+        frmDatum.Dispose()
 
     End Sub
 
