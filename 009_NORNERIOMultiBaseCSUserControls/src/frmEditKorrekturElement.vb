@@ -356,8 +356,8 @@ Public Class frmEditKorrekturElement
             Return False
         End If
 
-        ' The status defaults to "0" and must hold a number here, because CInt is applied without
-        ' a check.
+        ' The status defaults to "0". It is checked only when it holds a number, as in Store.
+        If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtStatus.Value.Trim) Then
         Select Case CInt(txtStatus.Value.Trim)
             Case BaseClasses.clsEnums.eKorrekturElementStatus.Abgeschlossen
                 ' Only the owner may set the completed status. Entries without an owner (ID_Owner
@@ -369,6 +369,7 @@ Public Class frmEditKorrekturElement
                     End If
                 End If
         End Select
+        End If
 
         Return True
     End Function
