@@ -659,6 +659,7 @@ Public Class frmLockedItems
     Private Sub CreateContextMenu()
         Dim clsControls As New NORNERIO.Standard.Components.clsControls
 
+        If _ContextMenu IsNot Nothing Then _ContextMenu.Dispose()
         _ContextMenu = New ContextMenuStrip
 
         With _ContextMenu
@@ -775,7 +776,7 @@ Public Class frmLockedItems
             Case cCMenu_CopyValue
                 'Kopieren
 
-                If _LastContextMenuValue.Length = 0 Then Exit Sub
+                If String.IsNullOrEmpty(_LastContextMenuValue) Then Exit Sub
                 Clipboard.SetText(_LastContextMenuValue)
 
             ' The list is taken out and put back later, because Hashtable.Add raises on an
