@@ -340,6 +340,7 @@ Partial Public Class frmMap
         Dim sysFileDialog As SaveFileDialog = New SaveFileDialog
         Dim strLastSaveFile As String
 
+        Using sysFileDialog
         With sysFileDialog
             .Filter = "Portable Network Graphics-Dateien (*.png)|*.png|Graphics Interchange Format (*.gif)|*.gif|Tagged Image File Format (*.tif)|*.tif|JPEG File Interchange Format (*.jpg)|*.jpg"
             .FilterIndex = 1
@@ -374,6 +375,7 @@ Partial Public Class frmMap
             End If
 
         End With
+        End Using
 
         ' The path is stored before the export, so it is kept even if the export fails.
         _App.NetObjects.Registry.Save34uFormSetting(Application.Version.AppTitle, cRegistryName, "LastSavePictureFile", strLastSaveFile)
@@ -559,6 +561,7 @@ Partial Public Class frmMap
 
         Dim sysBaseFormInputExt As NORNERIO.Standard.Components.Forms.frmInputExt = New NORNERIO.Standard.Components.Forms.frmInputExt
 
+        Using sysBaseFormInputExt
         ' Blank service info opens no dialog.
         If _WMSService.InfoText.Trim = "" Then Exit Sub
 
@@ -574,6 +577,7 @@ Partial Public Class frmMap
             .ShowDialog()
 
         End With
+        End Using
 
     End Sub
 
@@ -581,6 +585,7 @@ Partial Public Class frmMap
 
         Dim objForm As NORNERIO.Standard.Components.Forms.frmInputExt = New NORNERIO.Standard.Components.Forms.frmInputExt
 
+        Using objForm
         ' Before any URL has been called, nothing is shown.
         If _LastURL = "" Then Exit Sub
 
@@ -596,6 +601,7 @@ Partial Public Class frmMap
             .ShowDialog()
 
         End With
+        End Using
 
     End Sub
 
