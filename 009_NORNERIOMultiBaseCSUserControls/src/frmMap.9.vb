@@ -198,19 +198,24 @@ Partial Public Class frmMap
 
                             Dim objFeature As Feature
                             Dim objPoints As List(Of Coordinate)
+                            Dim intPointIndex As Integer = _User_Edit_Points.Item(_User_Edit_Point_Index).Point_Index
                             ' Only polygon and line vertices can be deleted. A selected point
                             ' vertex matches no case, and the selection is just cleared below.
                             Select Case _User_Edit_Points.Item(_User_Edit_Point_Index).Feature_Type
                                 Case FeatureType.Polygon
                                     objFeature = CType(_FeatureSet_User_Polygons.Features(_User_Edit_Points.Item(_User_Edit_Point_Index).Feature_Index), Feature)
                                     objPoints = objFeature.Geometry.Coordinates.ToList
-                                    If _User_Edit_Point_Index >= objPoints.Count Then _User_Edit_Point_Index = objPoints.Count - 1
-                                    If _User_Edit_Point_Index < 0 Then _User_Edit_Point_Index = 0
+                                    If intPointIndex >= objPoints.Count Then intPointIndex = objPoints.Count - 1
+                                    If intPointIndex < 0 Then intPointIndex = 0
 
-                                    objPoints.RemoveAt(_User_Edit_Point_Index)
+                                    ' A triangle with its closing point stays; deleting vertex 0 also drops the closing copy.
+                                    If objPoints.Count > 4 Then
+                                        If intPointIndex = 0 Then objPoints.RemoveAt(objPoints.Count - 1)
+                                        objPoints.RemoveAt(intPointIndex)
 
-                                    _App.NetObjects.GISFunctions.CheckCoordinatesForPolygon(objPoints)
-                                    objFeature.Geometry = _App.NetObjects.Factory.CreatePolygon(objPoints.ToArray)
+                                        _App.NetObjects.GISFunctions.CheckCoordinatesForPolygon(objPoints)
+                                        objFeature.Geometry = _App.NetObjects.Factory.CreatePolygon(objPoints.ToArray)
+                                    End If
 
                                     _FeatureSet_User_Polygons.Features(_User_Edit_Points.Item(_User_Edit_Point_Index).Feature_Index) = objFeature
 
@@ -220,12 +225,14 @@ Partial Public Class frmMap
                                     objFeature = CType(_FeatureSet_User_Lines.Features(_User_Edit_Points.Item(_User_Edit_Point_Index).Feature_Index), Feature)
                                     objPoints = objFeature.Geometry.Coordinates.ToList
 
-                                    If _User_Edit_Point_Index >= objPoints.Count Then _User_Edit_Point_Index = objPoints.Count - 1
-                                    If _User_Edit_Point_Index < 0 Then _User_Edit_Point_Index = 0
+                                    If intPointIndex >= objPoints.Count Then intPointIndex = objPoints.Count - 1
+                                    If intPointIndex < 0 Then intPointIndex = 0
 
 
-                                    objPoints.RemoveAt(_User_Edit_Point_Index)
-                                    objFeature.Geometry = _App.NetObjects.Factory.CreateLineString(objPoints.ToArray)
+                                    If objPoints.Count > 2 Then
+                                        objPoints.RemoveAt(intPointIndex)
+                                        objFeature.Geometry = _App.NetObjects.Factory.CreateLineString(objPoints.ToArray)
+                                    End If
 
                                     _FeatureSet_User_Lines.Features(_User_Edit_Points.Item(_User_Edit_Point_Index).Feature_Index) = objFeature
 
