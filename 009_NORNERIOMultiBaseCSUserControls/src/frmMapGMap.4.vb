@@ -290,7 +290,7 @@ Partial Public Class frmMapGMap
         End If
 
         ' Now refresh the Map here
-        GMapControl.ReloadMap()
+        If DoReloadMap = True Then GMapControl.ReloadMap()
         GMapControl.Refresh()
 
     End Sub
