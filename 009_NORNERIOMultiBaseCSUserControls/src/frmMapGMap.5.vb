@@ -362,17 +362,19 @@ Partial Public Class frmMapGMap
 
     ''' <summary>
     ''' Compares the polygon at CheckIndex with each earlier polygon, nearest first, and folds it
-    ''' into the first one it touches. The polygon at CheckIndex is then removed, so the list
-    ''' shrinks by at most one per call. Index 0 has nothing before it and is left alone. Every item
-    ''' read here is cast to Polygon.
+    ''' into the first one it touches whose union is still a single polygon. The polygon at
+    ''' CheckIndex is then removed, so the list shrinks by at most one per call. Index 0 has nothing
+    ''' before it and is left alone. Items that are not polygons are left alone.
     ''' </summary>
     Private Sub CheckGeometryListItem(ByRef oList As List(Of Geometry), CheckIndex As Integer)
         If CheckIndex = 0 Then Exit Sub
         If CheckIndex >= oList.Count Then Exit Sub
+        If Not TypeOf oList(CheckIndex) Is NetTopologySuite.Geometries.Polygon Then Exit Sub
         Dim oRemovePoly As NetTopologySuite.Geometries.Polygon = oList(CheckIndex)
         Dim oPoly As NetTopologySuite.Geometries.Polygon
 
         For i As Integer = CheckIndex - 1 To 0 Step -1
+            If Not TypeOf oList(i) Is NetTopologySuite.Geometries.Polygon Then Continue For
             oPoly = oList(i)
             ' An earlier polygon that fully contains the later one gets it cut out as a hole, so
             ' drawing inside a polygon subtracts area.
@@ -385,9 +387,12 @@ Partial Public Class frmMapGMap
                 oList.RemoveAt(CheckIndex)
                 Exit For
             ElseIf oPoly.Intersects(oRemovePoly) = True Then
-                oList(i) = oPoly.Union(oRemovePoly)
-                oList.RemoveAt(CheckIndex)
-                Exit For
+                Dim oUnion As Geometry = oPoly.Union(oRemovePoly)
+                If TypeOf oUnion Is NetTopologySuite.Geometries.Polygon Then
+                    oList(i) = oUnion
+                    oList.RemoveAt(CheckIndex)
+                    Exit For
+                End If
             End If
         Next
 
