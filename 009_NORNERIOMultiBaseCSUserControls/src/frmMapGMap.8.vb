@@ -376,7 +376,9 @@ Partial Public Class frmMapGMap
                                         ' one, so deleting either end must close the ring again.
                                         ' For example, deleting index 0 from A,B,C,D,A gives
                                         ' B,C,D,A, and the last point becomes B.
-                                        If _User_Edit_Points(_User_Edit_Point_Index).Point_Index = 0 Then
+                                        If Polygon.Points.Count <= 4 Then
+                                            'Dreieck mit Schlusspunkt bleibt erhalten
+                                        ElseIf _User_Edit_Points(_User_Edit_Point_Index).Point_Index = 0 Then
                                             Polygon.Points.RemoveAt(_User_Edit_Points(_User_Edit_Point_Index).Point_Index)
 
                                             'Letzter Punkt ist auch der erste Punkt
@@ -563,7 +565,7 @@ Partial Public Class frmMapGMap
 
                         ' "Less than 4" accepts distances up to 3 pixels, the same tolerance used
                         ' for inserting. The first edit point in list order wins.
-                        If Math.Abs(_User_Edit_Points(i).Point.X - _User_Point_Current.X) < 4 And Math.Abs(_User_Edit_Points(i).Point.Y - _User_Point_Current.Y) < 4 Then
+                        If Math.Abs(_User_Edit_Points(i).Point.X - e.X) < 4 And Math.Abs(_User_Edit_Points(i).Point.Y - e.Y) < 4 Then
                             'Fangpunkt wurde gefunden
                             _User_Edit_Point_Index = i
                             Exit For
@@ -604,7 +606,7 @@ Partial Public Class frmMapGMap
 
                 GMapControl.Invalidate()
 
-            Case clsMap.eMapFunction.DrawLine, clsMap.eMapFunction.DrawPolygon, clsMap.eMapFunction.DrawPoint
+            Case clsMap.eMapFunction.DrawLine, clsMap.eMapFunction.DrawPolygon, clsMap.eMapFunction.DrawPoint, clsMap.eMapFunction.EditFeatures
 
                 _User_Point_Current = e.Location
                 GMapControl.Invalidate()
