@@ -214,7 +214,7 @@ Public Class frmMapLayerProperties
     Private Sub cmdLoad_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         Dim oRegistry As New clsRegistry
-        Dim LoadFileDialog As New OpenFileDialog
+        Using LoadFileDialog As New OpenFileDialog
         Dim XmlPfad As String
 
         With LoadFileDialog
@@ -248,6 +248,7 @@ Public Class frmMapLayerProperties
                 End If
             End If
         End With
+        End Using
 
     End Sub
 #End Region
@@ -257,7 +258,7 @@ Public Class frmMapLayerProperties
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         Dim oRegistry As New clsRegistry
-        Dim SaveFileDialog As New SaveFileDialog
+        Using SaveFileDialog As New SaveFileDialog
         Dim XmlPfad As String = ""
 
         With SaveFileDialog
@@ -290,6 +291,7 @@ Public Class frmMapLayerProperties
                 End If
             End If
         End With
+        End Using
 
     End Sub
 
