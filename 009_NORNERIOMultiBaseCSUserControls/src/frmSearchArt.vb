@@ -91,6 +91,12 @@ Public Class frmSearchArt
     Public Overloads Sub Dispose()
         ClearData()
         If Not _DataTable Is Nothing Then _DataTable.Dispose()
+        If Not _Timer Is Nothing Then
+            _Timer.Stop()
+            _Timer.Dispose()
+        End If
+        MyBase.Dispose()
+        If Not _ImageList_KategorieIcons Is Nothing Then _ImageList_KategorieIcons.Dispose()
     End Sub
 
 #End Region
