@@ -118,6 +118,7 @@ Public Class frmSearchArtenWerbeo
             _DataTable_ArtSearch.Dispose()
             _DataTable_ArtSearch = Nothing
         End If
+        MyBase.Dispose()
     End Sub
 
     ''' <summary>
