@@ -296,7 +296,7 @@ Partial Public Class frmSearchOrte
             Case System.Windows.Forms.Keys.Escape
                 FormFooter_CancelButtonClick()
             Case Keys.Up
-                If GridGroupingControl.Table.Records.Count > 1 Then
+                If GridGroupingControl.Table.Records.Count > 1 AndAlso GridGroupingControl.Table.SelectedRecords.Count > 0 Then
                     ' GetRowIndex counts the header rows, so subtracting 2 gives the record index.
                     ' The same offset is used for double-click. With the second record selected
                     ' (row 3), neuIndex is 1: record 1 is deselected and record 0 selected. At the
@@ -313,7 +313,7 @@ Partial Public Class frmSearchOrte
                 ' caret.
                 e.Handled = True
             Case Keys.Down
-                If GridGroupingControl.Table.Records.Count > 1 Then
+                If GridGroupingControl.Table.Records.Count > 1 AndAlso GridGroupingControl.Table.SelectedRecords.Count > 0 Then
                     ' The same row-to-record offset applies here. The selection moves to neuIndex
                     ' + 1 only while neuIndex is below the last record index, so Down stops at the
                     ' last record.
