@@ -164,7 +164,7 @@ Partial Public Class frmSearchOrte
         ' column name.
         If TypeOf e.Style.CellIdentity Is GridTableCellViewStyleInfoIdentity Then
             styleInfoIdentity = CType(e.Style.CellIdentity, GridTableCellViewStyleInfoIdentity)
-            row = CType(styleInfoIdentity.DisplayElement, GridRecordRow)
+            row = TryCast(styleInfoIdentity.DisplayElement, GridRecordRow)
 
             If row Is Nothing Then Exit Sub
 
@@ -177,7 +177,7 @@ Partial Public Class frmSearchOrte
 
         If TypeOf e.Style.CellIdentity Is GridTableCellStyleInfoIdentity Then
             styleInfoIdentity2 = CType(e.Style.CellIdentity, GridTableCellStyleInfoIdentity)
-            row = CType(styleInfoIdentity2.DisplayElement, GridRecordRow)
+            row = TryCast(styleInfoIdentity2.DisplayElement, GridRecordRow)
 
             If row Is Nothing Then Exit Sub
 
