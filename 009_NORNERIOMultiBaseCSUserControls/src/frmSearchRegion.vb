@@ -84,10 +84,13 @@ Public Class frmSearchRegion
     End Sub
 
     ''' <summary>
-    ''' This overload only releases the selection, binding and table.
+    ''' This overload releases the selection, binding and table, then the timer, the context menu and the form itself.
     ''' </summary>
     Public Overloads Sub Dispose()
         ClearData()
+        If Not _Timer Is Nothing Then _Timer.Dispose()
+        If Not _ContextMenuList Is Nothing Then _ContextMenuList.Dispose()
+        MyBase.Dispose()
     End Sub
 
     Private Sub ClearData()
