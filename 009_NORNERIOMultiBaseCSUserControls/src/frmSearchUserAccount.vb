@@ -91,10 +91,13 @@ Public Class frmSearchUserAccount
 #Region " Destroyer "
 
     ''' <summary>
-    ''' Only clears the search text, selection, table and result.
+    ''' Clears the search text, selection, table and result, then releases the account and the form.
     ''' </summary>
     Public Overloads Sub Dispose()
         ClearData()
+        _UserAccount?.Dispose()
+        _UserAccount = Nothing
+        MyBase.Dispose()
     End Sub
 
 #End Region
