@@ -248,8 +248,8 @@ Public Class ButtonBar
             Case eStyle.KontaktManager
                 cmdFirst.Values.Image = My.Resources.Resources.navigate_beginning
                 cmdLast.Values.Image = My.Resources.Resources.navigate_end
-                cmdLinkNext.Values.Image = My.Resources.Resources.navigate_right
-                cmdLinkPrevius.Values.Image = My.Resources.Resources.navigate_left
+                cmdNext.Values.Image = My.Resources.Resources.navigate_right
+                cmdPrevius.Values.Image = My.Resources.Resources.navigate_left
                 cmdNew.Values.Image = My.Resources.Resources.navigate_plus
             Case eStyle.MultiBaseCS
                 cmdFirst.Values.Image = My.Resources.Resources.GoToFirstRecord
