@@ -133,8 +133,11 @@ Public Class ButtonLeiste
 
     Public Sub ClearChecked()
         Dim Cb As ComponentFactory.Krypton.Toolkit.KryptonCheckButton
-        For Each Be As ButtonItem In _ButtonItems
+        Dim Be As ButtonItem
+        For Pos As Integer = 0 To _ButtonItems.Count - 1
+            Be = _ButtonItems(Pos)
             Be.Checked = False
+            _ButtonItems(Pos) = Be
             Cb = CheckButton(Be.Key)
             If Cb IsNot Nothing Then Cb.Checked = False
         Next
@@ -259,7 +262,12 @@ Public Class ButtonLeiste
 
         ' All old buttons are discarded and rebuilt, so each button's checked state comes from the
         ' stored Checked value.
+        Dim OldControls(KryptonPanel.Controls.Count - 1) As Control
+        KryptonPanel.Controls.CopyTo(OldControls, 0)
         KryptonPanel.Controls.Clear()
+        For Each OldControl As Control In OldControls
+            OldControl.Dispose()
+        Next
         If IsVertical Then
             Me.MinimumSize = New Drawing.Size(27, 40)
         Else
@@ -323,6 +331,15 @@ Public Class ButtonLeiste
             ' Everything is unchecked before the sender is checked, so only one button shows as
             ' checked.
             Me.ClearChecked()
+            Dim Be As ButtonItem
+            For Pos As Integer = 0 To _ButtonItems.Count - 1
+                If _ButtonItems(Pos).Key = Cb.Name Then
+                    Be = _ButtonItems(Pos)
+                    Be.Checked = True
+                    _ButtonItems(Pos) = Be
+                    Exit For
+                End If
+            Next
             Cb.Checked = True
             RaiseEvent ButtonItemClick(Cb.Text, Cb.Tag)
         End If
