@@ -56,6 +56,7 @@ Public Class ButtonLeisteStyle
             Dim Element As ButtonItem = Me.Item(Key)
             If Element.Key <> "" Then
                 _ButtonItems.Remove(Element)
+                Me.Refresh()
                 Return True
             End If
 
@@ -98,8 +99,10 @@ Public Class ButtonLeisteStyle
 
     Public Sub ClearChecked()
         Try
-            For Each Element As ButtonItem In _ButtonItems
+            For i As Integer = 0 To _ButtonItems.Count - 1
+                Dim Element As ButtonItem = _ButtonItems(i)
                 Element.Checked = False
+                _ButtonItems(i) = Element
                 Dim CheckButton As KryptonCheckButton = Me.CheckButton(Element.Key)
                 If CheckButton IsNot Nothing Then
                     CheckButton.Checked = False
@@ -118,6 +121,14 @@ Public Class ButtonLeisteStyle
                 ' checked.
                 Me.ClearChecked()
                 sendingItem.Checked = True
+                For i As Integer = 0 To _ButtonItems.Count - 1
+                    If _ButtonItems(i).Key = sendingItem.Name Then
+                        Dim ButtonItemVar As ButtonItem = _ButtonItems(i)
+                        ButtonItemVar.Checked = True
+                        _ButtonItems(i) = ButtonItemVar
+                        Exit For
+                    End If
+                Next
                 RaiseEvent ButtonItemClick(sendingItem.Text, sendingItem.Tag)
             End If
         Catch ex As Exception
@@ -207,7 +218,9 @@ Public Class ButtonLeisteStyle
         Dim Width As Integer = 0
 
         Try
-            Me.KryptonPanel.Controls.Clear()
+            Do While Me.KryptonPanel.Controls.Count > 0
+                Me.KryptonPanel.Controls(0).Dispose()
+            Loop
             For Each Element As ButtonItem In _ButtonItems
                 If Element.Visible = False Then Continue For
 
