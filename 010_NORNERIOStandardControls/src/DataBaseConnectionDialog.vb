@@ -239,7 +239,7 @@ Public Class DataBaseConnectionDialog
         Dim stmp As ComponentFactory.Krypton.Toolkit.KryptonComboBox = sender
         If Not stmp Is Nothing Then
             ' Choosing the search entry starts a network search instead of naming a server.
-            If CStr(stmp.SelectedItem.ToString) = cSuche Then
+            If stmp.SelectedItem IsNot Nothing AndAlso CStr(stmp.SelectedItem.ToString) = cSuche Then
                 GetInstances()
                 cboDataBases.Items.Clear()
                 cboDataBases.Text = ""
@@ -283,6 +283,7 @@ Public Class DataBaseConnectionDialog
 
 
     Public Function CheckConnection(Optional ByVal ShowMessage As Boolean = False) As Boolean
+        Dim ceConn As SqlServerCe.SqlCeConnection = Nothing
         Try
             If optSQLServerSTD.Checked = True Then
                 ' A typed name with no selected item is accepted.
@@ -333,6 +334,7 @@ Public Class DataBaseConnectionDialog
 
 
                 Dim SQLConnection As New SqlServerCe.SqlCeConnection("datasource = " & txtSDFDatabase.Text.Trim)
+                ceConn = SQLConnection
                 SQLConnection.Open()
 
                 'Tabelle anlegen, sofern sie nicht vorhanden ist
@@ -366,6 +368,7 @@ Public Class DataBaseConnectionDialog
         Catch ex As Exception
             ' Every failure, including a failed Open, ends here and returns False; with
             ' ShowMessage False it is silent.
+            If ceConn IsNot Nothing Then ceConn.Dispose()
             If ShowMessage Then MessageBox.Show(ex.Message, "Datenbankverbindungsfehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
 
@@ -430,6 +433,11 @@ Public Class DataBaseConnectionDialog
         If Not cboServer.SelectedItem Is Nothing Or cboServer.Text.ToString <> "" Then
             cboDataBases.Items.Clear()
             Dim srv As New Server(cboServer.Text.ToString)
+            If cboAuth.SelectedIndex = 1 Then
+                srv.ConnectionContext.LoginSecure = False
+                srv.ConnectionContext.Login = txtUserName.Text
+                srv.ConnectionContext.Password = txtPassword.Text
+            End If
 
             Try
                 For Each AktDB As Database In srv.Databases
@@ -513,8 +521,8 @@ Public Class DataBaseConnectionDialog
             btnSelectFile.Enabled = False
             cboAuth.Enabled = True
             cboServer.Enabled = True
-            txtPassword.Enabled = True
-            txtUserName.Enabled = True
+            txtPassword.Enabled = cboAuth.SelectedIndex = 1
+            txtUserName.Enabled = cboAuth.SelectedIndex = 1
             cboDataBases.Enabled = True
 
         End If
