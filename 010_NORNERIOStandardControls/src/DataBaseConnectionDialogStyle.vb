@@ -204,10 +204,10 @@ Public Class DataBaseConnectionDialogStyle
             SavePassword = value.SavePassword
             UserID = value.UserID
             SDFFile = value.AttachDBFilename
-            ' SDFFile is read through its getter, which yields an empty string while the standard
-            ' option is checked. File.Exists then returns False and standard mode stays. Compact
+            ' The file name is read from the text box, since the SDFFile getter yields an empty
+            ' string while the standard option is checked. Compact
             ' mode is chosen only when the file exists and compact is allowed.
-            If IO.File.Exists(SDFFile) = True And AllowSDFDatabase = True Then
+            If IO.File.Exists(txtSDFDatabase.Text) = True And AllowSDFDatabase = True Then
                 optSQLServerCE.Checked = True
             Else
                 optSQLServerSTD.Checked = True
@@ -223,7 +223,7 @@ Public Class DataBaseConnectionDialogStyle
         Dim s As ComboBox = sender
         ' The search placeholder starts enumeration. Any server change empties the database list
         ' and marks it for reloading.
-        If s.SelectedItem.ToString = cSuche Then
+        If s.SelectedItem IsNot Nothing AndAlso s.SelectedItem.ToString = cSuche Then
             'Instanzen auflisten
             GetInstances()
         End If
@@ -305,8 +305,12 @@ Public Class DataBaseConnectionDialogStyle
                 If IO.File.Exists(txtSDFDatabase.Text.Trim) = False Then
                     Dim engine As SqlServerCe.SqlCeEngine
                     engine = New SqlServerCe.SqlCeEngine
-                    engine.LocalConnectionString = "datasource = " + txtSDFDatabase.Text.Trim
-                    engine.CreateDatabase()
+                    Try
+                        engine.LocalConnectionString = "datasource = " + txtSDFDatabase.Text.Trim
+                        engine.CreateDatabase()
+                    Finally
+                        engine.Dispose()
+                    End Try
                     engine = Nothing
                 End If
                 ' Checked again because CreateDatabase may leave no file behind.
@@ -316,7 +320,7 @@ Public Class DataBaseConnectionDialogStyle
                     End If
                     Return False
                 End If
-                Dim _cn As New SqlServerCe.SqlCeConnection("datasource = " + txtSDFDatabase.Text.Trim)
+                Using _cn As New SqlServerCe.SqlCeConnection("datasource = " + txtSDFDatabase.Text.Trim)
                 _cn.Open()
                 Dim command = New SqlCeCommand("SELECT COUNT(*) FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME=@TableName", _cn)
                 command.Parameters.AddWithValue("@TableName", mSDFInitTableName)
@@ -345,6 +349,7 @@ Public Class DataBaseConnectionDialogStyle
                     _cn.Close()
                     Return False
                 End If
+                End Using
             End If
         Catch ex As Exception
             If ShowMessage = True Then
@@ -382,8 +387,11 @@ Public Class DataBaseConnectionDialogStyle
                 cboServer.Items.Add(sout)
             Next
             System.Windows.Forms.Cursor.Current = Cursors.Default
-        Catch
+        Catch ex As Exception
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            cboServer.Items.Clear()
+            cboServer.Items.Add(cSuche)
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Fehler beim Suchen der SQL-Server...")
         End Try
         ' Resets the cursor on every path, including when the enumeration throws.
         System.Windows.Forms.Cursor.Current = Cursors.Default
@@ -395,9 +403,14 @@ Public Class DataBaseConnectionDialogStyle
         ' Typed server names count as well as picked ones.
         If Not cboServer.SelectedItem Is Nothing Or Not cboServer.Text.ToString = "" Then
             cboDataBases.Items.Clear()
-            ' A Server built from only a name connects with Windows authentication. The login
-            ' chosen in this panel is not used for listing databases.
+            ' A Server built from only a name connects with Windows authentication. With SQL
+            ' Server authentication, the login chosen in this panel is used for listing databases.
             srv = New Server(cboServer.Text.ToString)
+            If cboAuth.SelectedIndex = 1 Then
+                srv.ConnectionContext.LoginSecure = False
+                srv.ConnectionContext.Login = txtUserName.Text
+                srv.ConnectionContext.Password = txtPassword.Text
+            End If
             Try
                 For Each db In srv.Databases
                     If db.IsAccessible Then
@@ -473,7 +486,7 @@ Public Class DataBaseConnectionDialogStyle
     ''' Datei-Auswahldialog für die SDF-Datenbank aufrufen
     ''' </summary>
     Private Sub btnSelectFile_Click(sender As System.Object, e As System.EventArgs) Handles btnSelectFile.Click
-        Dim browser As New OpenFileDialog()
+        Using browser As New OpenFileDialog()
         Dim ret As String = ""
         Dim buffer As StringBuilder = New System.Text.StringBuilder()
         With browser
@@ -492,5 +505,6 @@ Public Class DataBaseConnectionDialogStyle
             If ret = "" Then Exit Sub
         End With
         txtSDFDatabase.Text = ret
+        End Using
     End Sub
 End Class
