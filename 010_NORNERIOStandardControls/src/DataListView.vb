@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.ComponentModel
+Imports System.Collections
 
 Public Class DataListView
 
@@ -79,7 +80,11 @@ Public Class DataListView
         Dim ds As DataSet
         Dim dt As DataTable
 
+        If Not (cm Is Nothing) Then
+            RemoveHandler cm.CurrentChanged, AddressOf cm_CurrentChanged
+        End If
         Items.Clear()
+        Columns.Clear()
         If TypeOf source Is DataSet Then
             ds = CType(source, DataSet)
             ' Only the first table of a DataSet is shown, and DataMember names one of its
@@ -102,7 +107,9 @@ Public Class DataListView
                 Next
                 ' The items and the DataView are both sorted ascending on the same column, so
                 ' item index and currency position point to the same row.
+                ListViewItemSorter = New RowComparer(Me)
                 Sorting = SortOrder.Ascending
+                Sort()
 
                 ' The header text is the DataMember, so a member "Name" gives the sort "Name
                 ' ASC".
@@ -126,7 +133,9 @@ Public Class DataListView
                     lvi.Tag = dr
                     Items.Add(lvi)
                 Next
+                ListViewItemSorter = New RowComparer(Me)
                 Sorting = SortOrder.Ascending
+                Sort()
 
                 dv.Sort = Columns(0).Text & " ASC"
             End If
@@ -158,10 +167,37 @@ Public Class DataListView
             Sorting = SortOrder.Descending
             dv.Sort = Columns(0).Text & " DESC"
         End If
+        Sort()
     End Sub
 
     Private Sub cm_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs)
+        SelectedItems.Clear()
         Items(cm.Position).Selected = True
     End Sub
+
+    Private Class RowComparer
+        Implements IComparer
+
+        Private ReadOnly owner As DataListView
+
+        Public Sub New(ByVal owner As DataListView)
+            Me.owner = owner
+        End Sub
+
+        Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
+            Dim a As Object = CType(CType(x, ListViewItem).Tag, DataRow)(owner.DataMember)
+            Dim b As Object = CType(CType(y, ListViewItem).Tag, DataRow)(owner.DataMember)
+            Dim result As Integer
+            If a Is DBNull.Value Then
+                If b Is DBNull.Value Then result = 0 Else result = -1
+            ElseIf b Is DBNull.Value Then
+                result = 1
+            Else
+                result = System.Collections.Comparer.Default.Compare(a, b)
+            End If
+            If owner.Sorting = SortOrder.Descending Then result = -result
+            Return result
+        End Function
+    End Class
 
 End Class
