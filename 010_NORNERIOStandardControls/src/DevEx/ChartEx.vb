@@ -729,7 +729,7 @@ Partial Public Class ChartEx
         If el.Axis Is Nothing Then Return
 
         ' *** Naheliegende Angaben auslesen
-        Dim IsWaagerecht As Boolean = TypeOf el.Axis Is AxisX
+        Dim IsWaagerecht As Boolean = TypeOf el.Axis Is AxisX OrElse TypeOf el.Axis Is SecondaryAxisX
         ' Only the secondary axis types count as non-primary.
         Dim IstPrimaer As Boolean = Not (TypeOf el.Axis Is SecondaryAxisX OrElse TypeOf el.Axis Is SecondaryAxisY)
 
