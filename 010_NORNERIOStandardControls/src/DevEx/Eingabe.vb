@@ -2859,14 +2859,14 @@ Public Class Eingabe
             ' text, ignoring case. Without a match it picks the first entry at all. Empty text
             ' therefore always takes the first entry.
             If If(LItm.ShortText, "").ToLower().StartsWith(Value.Trim().ToLower()) Then
-                _Value = LItm.ShortText
+                _Value = TagText(LItm.Tag)
                 SelectValue()
                 Exit Sub
             End If
         Next
 
         If _Items.Count > 0 Then
-            _Value = _Items(0).ShortText
+            _Value = TagText(_Items(0).Tag)
             SelectValue()
         End If
 
