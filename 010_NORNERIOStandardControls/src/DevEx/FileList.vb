@@ -344,7 +344,7 @@ Public Class FileList
                 .Tag = FilePath
                 .FilePath = FilePath
                 .FileName = IO.Path.GetFileName(FilePath)
-                .FileDate = FileInfo.CreationTime
+                .FileDate = FileInfo.LastWriteTime
                 .FileSize = CInt(FileInfo.Length)
             End With
 
