@@ -120,6 +120,7 @@ Public Class FilterBarEx
     ''' </summary>
     Private _IsReturnHandled As Boolean = False
     Private _IsUseEditControl As Boolean = False
+    Private _IsLoadSaveVisible As Boolean = True
     Private _IsUseFontForEditorControl As Boolean = False
     ''' <summary>
     ''' Turns on keyword upper-casing in txtFilter_TextChanged, and only for the plain editor.
@@ -177,6 +178,7 @@ Public Class FilterBarEx
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
+        _IsLoadSaveVisible = cmdLoad.Visible
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         Dim ClsRes As New clsRessourcen
@@ -381,7 +383,7 @@ Public Class FilterBarEx
         ' A leading WHERE is dropped so the handler receives only the condition, e.g. "WHERE a =
         ' 1" gives "a = 1".
         If sFilter.Trim.ToUpper.StartsWith("WHERE") Then
-            sFilter = sFilter.Substring(5)
+            sFilter = sFilter.Trim.Substring(5)
             sFilter = sFilter.Trim
         End If
 
@@ -399,6 +401,11 @@ Public Class FilterBarEx
 
         Dim _Index As Integer = Me.cboSyntaxhilfe.Properties.Items.IndexOf(Me.cboSyntaxhilfe.EditValue)
         If _Index < 0 Then Exit Sub
+        If _Index = 0 Then Exit Sub
+        If Me.cboSyntaxhilfe.Properties.Items(_Index).ToString = cTrennlinie Then
+            Me.cboSyntaxhilfe.EditValue = Me.cboSyntaxhilfe.Properties.Items(0)
+            Exit Sub
+        End If
 
         _cbItem = TryCast(Me.cboSyntaxhilfe.Properties.Items(_Index), ComboBoxItem)
         Me.cboSyntaxhilfe.ClosePopup()
@@ -572,9 +579,10 @@ Public Class FilterBarEx
             Dim SelectionLength As Integer = txtFilter.SelectionLength
 
             ' Every replacement keeps the text length, so the saved selection still points at the
-            ' same characters afterwards.
+            ' same characters afterwards. Quoted literals are kept as they are, and a letter at either
+            ' end of an entry must not touch another letter.
             For Each item As String In _List
-                _Text = Regex.Replace(_Text, item, item.ToUpper, RegexOptions.IgnoreCase)
+                _Text = Regex.Replace(_Text, "'[^']*(?:'|$)|" & If(Char.IsLetter(item(0)), "(?<!\w)", "") & item & If(Char.IsLetter(item(item.Length - 1)), "(?!\w)", ""), Function(m As Match) If(m.Value.StartsWith("'"), m.Value, item.ToUpper), RegexOptions.IgnoreCase)
             Next
 
             txtFilter.Text = _Text
@@ -870,7 +878,7 @@ Public Class FilterBarEx
             .Language("Comment").Font = New Font(.Language("Comment").Font.FontFamily, _Size, .Language("Comment").Font.Style, .Language("Comment").Font.Unit, .Language("Comment").Font.GdiCharSet, .Language("Comment").Font.GdiVerticalFont)
             .Language("SelectedText").Font = New Font(.Language("SelectedText").Font.FontFamily, _Size, .Language("SelectedText").Font.Style, .Language("SelectedText").Font.Unit, .Language("SelectedText").Font.GdiCharSet, .Language("SelectedText").Font.GdiVerticalFont)
             .Language("CollapsedText").Font = New Font(.Language("CollapsedText").Font.FontFamily, _Size, .Language("CollapsedText").Font.Style, .Language("CollapsedText").Font.Unit, .Language("CollapsedText").Font.GdiCharSet, .Language("CollapsedText").Font.GdiVerticalFont)
-            .ApplyConfiguration(KnownLanguages.TestLanguage)
+            .ApplyConfiguration("SQL")
         End With
 
         With Me.txtFilter.Properties
@@ -993,10 +1001,11 @@ Public Class FilterBarEx
 
     Public Property IsLoadSaveVisible As Boolean
         Get
-            ' Control.Visible also reads False while this control or one of its parents is hidden.
-            Return cmdLoad.Visible
+            ' Returns the last value set, also while this control or one of its parents is hidden.
+            Return _IsLoadSaveVisible
         End Get
         Set(value As Boolean)
+            _IsLoadSaveVisible = value
             cmdLoad.Visible = value
             cmdSave.Visible = value
             RefreshWindow()
@@ -1114,7 +1123,7 @@ Public Class FilterBarEx
         End If
 
         If sFilter.Trim.ToUpper.StartsWith("WHERE") Then
-            sFilter = sFilter.Substring(5)
+            sFilter = sFilter.Trim.Substring(5)
             sFilter = sFilter.Trim
         End If
 
