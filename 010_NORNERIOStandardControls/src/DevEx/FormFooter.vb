@@ -151,6 +151,7 @@ Public Class FormFooter
       Set(value As Boolean)
         _ProgressVisible = value
         RefreshDesign()
+        ApplyMetrics()
       End Set
     End Property
     Public Property HelpButtonVisible As Boolean
@@ -160,6 +161,7 @@ Public Class FormFooter
     Set(value As Boolean)
       _HelpButtonVisible = value
       RefreshDesign()
+      ApplyMetrics()
     End Set
   End Property
     Public Property HelpButtonEnabled As Boolean
@@ -185,6 +187,7 @@ Public Class FormFooter
     Set(value As Boolean)
       _ExtraButtonVisible = value
       RefreshDesign()
+      ApplyMetrics()
     End Set
   End Property
     Public Property ExtraButtonEnabled As Boolean
@@ -216,6 +219,7 @@ Public Class FormFooter
         Set(value As Boolean)
             _OKButtonVisible = value
             RefreshDesign()
+            ApplyMetrics()
         End Set
     End Property
     Public Property OKButtonText As String
@@ -241,6 +245,7 @@ Public Class FormFooter
     Set(value As Boolean)
       _CancelButtonVisible = value
       RefreshDesign()
+      ApplyMetrics()
     End Set
   End Property
   Public Property CancelButtonText As String
@@ -266,6 +271,7 @@ Public Class FormFooter
     Set(value As Boolean)
       _ApplyButtonVisible = value
       RefreshDesign()
+      ApplyMetrics()
     End Set
   End Property
   Public Property ApplyButtonEnabled As Boolean
@@ -562,7 +568,7 @@ Public Class FormFooter
     Private Sub cmdExtra_Click(sender As Object, e As EventArgs) Handles cmdExtra.Click
         RaiseEvent ExtraButtonClick()
     End Sub
-  Private Sub Button_TextChanged(sender As Object, e As EventArgs) Handles cmdOK.TextChanged, cmdCancel.TextChanged, cmdExtra.TextChanged, cmdApply.TextChanged
+  Private Sub Button_TextChanged(sender As Object, e As EventArgs) Handles cmdOK.TextChanged, cmdCancel.TextChanged, cmdExtra.TextChanged, cmdApply.TextChanged, cmdHelp.TextChanged
     ' A new text changes the button widths and with them the minimum width.
     ApplyMetrics()
     RefreshDesign()
