@@ -677,6 +677,7 @@ Partial Public Class GridEx
             If _ViewDev Is Nothing Then Return
             Dim Handle As Integer = ZeilennummerZuHandle(value)
             If Handle < 0 Then Return
+            Dim Unterdrueckt As Boolean = _SelectionInProgress
             Try
 
                 _SelectionInProgress = True
@@ -684,7 +685,7 @@ Partial Public Class GridEx
 
             Finally
 
-                _SelectionInProgress = False
+                _SelectionInProgress = Unterdrueckt
 
             End Try
 
