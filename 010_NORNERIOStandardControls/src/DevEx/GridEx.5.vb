@@ -306,8 +306,8 @@ Namespace DevEx
 			' The horizontal scroll position is taken before columns are rebuilt. It is restored
 			' in Finally only when it was past 0.
 			Dim aLeftCoord As Integer = _ViewDev.LeftCoord
+			If _LoadingInProgress Then Return False
 			Try
-				If _LoadingInProgress Then Return False
 				_LoadingInProgress = True
 				If LockUpdate Then _ViewDev.BeginUpdate()
 				ZellzustaendeLeeren()
