@@ -746,11 +746,26 @@ Namespace DevEx
             If Zellformat.TextfarbeGesetzt Then e.Appearance.ForeColor = Zellformat.Textfarbe
             If Zellformat.HintergrundGesetzt Then e.Appearance.BackColor = Zellformat.Hintergrund
             ' The font style is changed only if the cell already has a font to base it on.
-            If Zellformat.SchriftschnittGesetzt AndAlso e.Appearance.Font IsNot Nothing Then e.Appearance.Font = New Font(e.Appearance.Font, Zellformat.Schriftschnitt)
+            If Zellformat.SchriftschnittGesetzt AndAlso e.Appearance.Font IsNot Nothing Then e.Appearance.Font = DevSchriftHolen(e.Appearance.Font, Zellformat.Schriftschnitt)
             If Zellformat.AusrichtungGesetzt Then e.Appearance.TextOptions.HAlignment = AusrichtungDevExpress(Zellformat.Ausrichtung)
             If Zellformat.UmbrechenGesetzt Then e.Appearance.TextOptions.WordWrap = If(Zellformat.Umbrechen, DevExpress.Utils.WordWrap.Wrap, DevExpress.Utils.WordWrap.NoWrap)
 
         End Sub
+
+        Private ReadOnly _DevSchriftCache As New Dictionary(Of Tuple(Of Font, FontStyle), Font)
+
+        ''' <summary>
+        ''' Liefert eine Schrift mit dem gewünschten Schnitt und verwendet sie für gleiche Anfragen wieder.
+        ''' </summary>
+        Private Function DevSchriftHolen(ByVal Basis As Font, ByVal Schnitt As FontStyle) As Font
+            Dim Schluessel As Tuple(Of Font, FontStyle) = Tuple.Create(Basis, Schnitt)
+            Dim Schrift As Font = Nothing
+            If Not _DevSchriftCache.TryGetValue(Schluessel, Schrift) Then
+                Schrift = New Font(Basis, Schnitt)
+                _DevSchriftCache.Add(Schluessel, Schrift)
+            End If
+            Return Schrift
+        End Function
 
 
     End Class
