@@ -665,9 +665,9 @@ Namespace DevEx
                 Inhalt = CStr(Fenster.Value)
             End Using
 
-            Val = Registry.Get34uFormSetting(AppTitle, RegistryName, KeyNameInt("ColumnsCaptions"), "").ToUpper
+            Val = Registry.Get34uFormSetting(AppTitle, RegistryName, KeyNameInt("ColumnsCaptions"), "")
 
-            T = StringToHashTable(Val, True)
+            T = StringToHashTable(Val, False)
 
             ' Wenn die Spalte bereits existiert, ihren bisherigen Text ersetzen oder löschen
             For Each KeyName As String In T.Keys
