@@ -358,6 +358,12 @@ Namespace DevEx
             If _DevEditoren.ContainsKey(name_) Then
                 Dim alter_editor = _DevEditoren(name_)
                 _DevEditoren.Remove(name_)
+                ' Columns using the old editor are switched to the new one.
+                If _ViewDev IsNot Nothing Then
+                    For Each col As GridColumn In _ViewDev.Columns
+                        If col.ColumnEdit Is alter_editor Then col.ColumnEdit = Editor
+                    Next
+                End If
                 If _GridDev IsNot Nothing AndAlso
                     _GridDev.RepositoryItems.Contains(alter_editor) Then _GridDev.RepositoryItems.Remove(alter_editor)
                 alter_editor.Dispose()
