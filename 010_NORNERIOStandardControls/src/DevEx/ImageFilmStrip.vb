@@ -334,6 +334,10 @@ Public Partial Class ImageFilmStrip
                     GalleryGroup.Items.Remove(Item)
                 End If
                 _Images.RemoveAt(i)
+                For Each Entry As GalleryItem In GalleryGroup.Items
+                    If Entry.Value IsNot Nothing AndAlso CInt(Entry.Value) > i Then Entry.Value = CInt(Entry.Value) - 1
+                Next
+                If _SelectedImageID > i Then _SelectedImageID -= 1
                 Exit For
             End If
         Next
@@ -342,6 +346,8 @@ Public Partial Class ImageFilmStrip
 
     Public Sub Clear()
         _Images.Clear()
+        _SelectedImage = Nothing
+        _SelectedImageID = -1
         DisposeGalleryImages()
     End Sub
 
@@ -386,6 +392,18 @@ Public Partial Class ImageFilmStrip
                 Item.AccessibleDescription = "Vorschaubild im Bildstreifen. Auswählen mit der Eingabetaste, öffnen mit Doppelklick."
                 GalleryGroup.Items.Add(Item)
             Next
+
+            If _SelectedImageID > -1 Then
+                Dim SelectedItem As GalleryItem = FindItem(_SelectedImageID)
+                If SelectedItem IsNot Nothing Then
+                    _IsInternalCheck = True
+                    Try
+                        GalleryControl.Gallery.SetItemCheck(SelectedItem, True)
+                    Finally
+                        _IsInternalCheck = False
+                    End Try
+                End If
+            End If
         Finally
             Gallery.EndUpdate()
         End Try
