@@ -73,6 +73,9 @@ Public Class PropertyGrid
     ' Interne Kopien der hinzugefügten Zeilen
     Private ReadOnly _Rows As New List(Of EditorRow)
 
+    ' Für die Zeilen erzeugte Repositoryitems
+    Private ReadOnly _Editoren As New List(Of RepositoryItem)
+
     ' Datentabelle das die Wertspalten enthält, eine Zeile und n Spalten
     Private ReadOnly _Data As New DataTable("PropertyGridValues")
 
@@ -305,6 +308,11 @@ Public Class PropertyGrid
         ' Row 0 is added again at the end so that value access by index stays valid. The chosen
         ' value width is kept, so refilling keeps the current split.
         Rows.Clear()
+        For Each Editor As RepositoryItem In _Editoren
+            RepositoryItems.Remove(Editor)
+            Editor.Dispose()
+        Next
+        _Editoren.Clear()
         _Rows.Clear()
         _Categories.Clear()
         _Data.Rows.Clear()
@@ -823,6 +831,8 @@ Public Class PropertyGrid
                 If e.Control Then
                     CopyValueToClipboard()
                     e.Handled = True
+                ElseIf Not e.Alt AndAlso FocusRowByPrefix(ChrW(e.KeyCode)) Then
+                    e.Handled = True
                 End If
 
             ' Multiply and Divide are the numeric keypad keys * and /.
@@ -864,7 +874,7 @@ Public Class PropertyGrid
         Dim Jetzt As Integer = Environment.TickCount
         ' A pause of more than 1000 ms starts a new prefix. The first key always does, because the
         ' tick counter starts at 0.
-        If Jetzt - _SearchPrefixTick > 1000 Then _SearchPrefix = ""
+        If ((CLng(Jetzt) - _SearchPrefixTick) And &HFFFFFFFFL) > 1000 Then _SearchPrefix = ""
         _SearchPrefixTick = Jetzt
         _SearchPrefix &= Character
 
@@ -961,6 +971,7 @@ Public Class PropertyGrid
         ' Best fit counts as the user's own choice and ends the automatic split.
         _HeaderWidthAutomatisch = False
         BestFit()
+        _RecordWidthGewuenscht = RecordWidth
     End Sub
 
     Private Sub Handler_CellValueChanged(ByVal sender As Object, ByVal e As CellValueChangedEventArgs)
@@ -1118,7 +1129,10 @@ Public Class PropertyGrid
         End Select
 
         ' Registering the item with the grid makes the grid responsible for freeing it.
-        If Item IsNot Nothing Then RepositoryItems.Add(Item)
+        If Item IsNot Nothing Then
+            RepositoryItems.Add(Item)
+            _Editoren.Add(Item)
+        End If
         Return Item
     End Function
 
@@ -1193,6 +1207,7 @@ Public Class PropertyGrid
             ' An explicit width ends the automatic split.
             _HeaderWidthAutomatisch = False
             RowHeaderWidth = value
+            _RecordWidthGewuenscht = RecordWidth
         End Set
     End Property
 
