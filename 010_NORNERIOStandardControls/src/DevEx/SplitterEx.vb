@@ -304,7 +304,7 @@ Namespace DevEx
             ' throws.
             If Not moLinienfarbe.IsEmpty Then Return moLinienfarbe
             Try
-                Return DevExpress.LookAndFeel.LookAndFeelHelper.GetSystemColor(MyBase.LookAndFeel, Drawing.SystemColors.ScrollBar)
+                Return DevExpress.LookAndFeel.LookAndFeelHelper.GetSystemColor(MyBase.LookAndFeel, Drawing.SystemColors.ControlDark)
             Catch ex As Exception
                 Return Drawing.SystemColors.ControlDark
             End Try
