@@ -264,10 +264,10 @@ Public Class SqlZerleger
             End If
 
             ' Zahl – ein führender Punkt gehört nur dazu, wenn davor kein Wert steht.
-            If Char.IsDigit(Zeichen) OrElse (Zeichen = "."c AndAlso Stelle + 1 < Text.Length AndAlso Char.IsDigit(Text(Stelle + 1))) AndAlso Not VorZeichenIstWert(Ergebnis) Then
+            If Char.IsDigit(Zeichen) OrElse (Zeichen = "."c AndAlso Stelle + 1 < Text.Length AndAlso Char.IsDigit(Text(Stelle + 1))) AndAlso (Not VorZeichenIstWert(Ergebnis) OrElse Char.IsWhiteSpace(Text(Stelle - 1))) Then
                 ' AndAlso binds tighter than OrElse. A digit always starts a number; only the ".5"
                 ' form depends on the previous lexeme. Whitespace is stored as Normal, so a dot
-                ' after a space also stays an operator. Digits inside a word never reach here,
+                ' after a space is checked against the text itself. Digits inside a word never reach here,
                 ' because the word loop has already consumed them.
                 Stelle = ZahlLesen(Text, Stelle)
                 Ablegen(Ergebnis, Anfang, Stelle, eSqlLexem.Zahl)
