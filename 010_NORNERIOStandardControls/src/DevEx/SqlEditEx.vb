@@ -324,6 +324,12 @@ Namespace DevEx
             Dim Anfangsmarke = Feld.SelectionStart
             Dim Laenge = Feld.SelectionLength
 
+            ' Without a window handle nothing can be posted, so the correction is applied directly.
+            If Not Feld.IsHandleCreated Then
+                SchreibweiseNachholen(Anfangsmarke)
+                Return
+            End If
+
             _KorrekturLaeuft = True
             ' The correction is posted rather than applied inside TextChanged. The flag is set
             ' first, so the TextChanged raised by the posted assignment returns at the guard
@@ -331,6 +337,8 @@ Namespace DevEx
             Feld.BeginInvoke(New Action(Sub()
                                             Try
                                                 If Not FeldLebt Then Return
+                                                ' A newer text set in the meantime is kept as it is.
+                                                If Not String.Equals(Feld.Text, Text, StringComparison.Ordinal) Then Return
 
                                                 Dim Eingabe = Feld.SelectionStart
                                                 ' If the caret moved between TextChanged and this
@@ -485,8 +493,15 @@ Namespace DevEx
             If Feld Is Nothing Then Return
 
             Feld.Font = Font
-            _Schriften.Clear()
+            SchriftenFreigeben()
             Neuzeichnen()
+        End Sub
+
+        Private Sub SchriftenFreigeben()
+            For Each Schrift In _Schriften.Values
+                Schrift.Dispose()
+            Next
+            _Schriften.Clear()
         End Sub
 
         Public Shadows Function Focus() As Boolean
@@ -796,6 +811,7 @@ Namespace DevEx
         Private Sub ZwischengespeicherteDialogeFreigeben(sender As Object, e As EventArgs) Handles Me.Disposed
             ' The help window is not a child control, so it is disposed here explicitly.
             _Hilfe?.Dispose()
+            SchriftenFreigeben()
         End Sub
     End Class
 End Namespace
