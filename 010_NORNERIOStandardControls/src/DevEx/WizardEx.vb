@@ -267,6 +267,8 @@ Namespace DevEx
         Private ReadOnly _Verlauf As Stack(Of BaseWizardPage)
         Private _Startseite As BaseWizardPage
         Private _ZeigtSeiteVonHand As Boolean
+        Private _ZurueckGesperrt As BaseWizardPage
+        Private _Kopfbild As Bitmap
 
         Public Sub SeiteZeigen(ByVal Seite As BaseWizardPage)
             If Seite Is Nothing Then Exit Sub
@@ -289,6 +291,8 @@ Namespace DevEx
             If Symbol Is Nothing Then
                 Me.HeaderImageOptions.Image = Nothing
                 Me.ShowHeaderImage = False
+                If _Kopfbild IsNot Nothing Then _Kopfbild.Dispose()
+                _Kopfbild = Nothing
                 Exit Sub
             End If
             ' At 200 % scaling the 61-pixel edge becomes 122 device pixels.
@@ -315,8 +319,11 @@ Namespace DevEx
                     g.DrawImage(Symbol, (CD - AnzBreite) \ 2, (CD - AnzHoehe) \ 2, AnzBreite, AnzHoehe)
                 End If
             End Using
+            Dim AltesBild = _Kopfbild
             Me.HeaderImageOptions.Image = SDB
+            _Kopfbild = SDB
             Me.ShowHeaderImage = True
+            If AltesBild IsNot Nothing Then AltesBild.Dispose()
         End Sub
 
         Private _MeldetSeitenwechsel As Boolean
@@ -399,6 +406,11 @@ Namespace DevEx
         Private Sub ZurueckkennzeichenNachziehen()
             ' Back is switched off only on the start page set by SeiteZeigen, and only while there
             ' is no history to return to.
+            If _ZurueckGesperrt IsNot Nothing AndAlso (_ZurueckGesperrt IsNot _Startseite OrElse _Verlauf.Count > 0) Then
+                _ZurueckGesperrt.AllowBack = True
+                _ZurueckGesperrt = Nothing
+                SchaltflaechenNachziehen()
+            End If
             If _Startseite Is Nothing Then Exit Sub
             If Me.SelectedPage Is Nothing Then Exit Sub
             If Me.SelectedPage IsNot _Startseite Then Exit Sub
@@ -406,6 +418,7 @@ Namespace DevEx
             If Not Me.SelectedPage.AllowBack Then Exit Sub
 
             Me.SelectedPage.AllowBack = False
+            _ZurueckGesperrt = Me.SelectedPage
             SchaltflaechenNachziehen()
         End Sub
 
