@@ -172,7 +172,10 @@ Namespace DevEx
         ' On repeated calls with the same height, the placeholder stays and no new bitmap is
         ' created.
         If IstPlatzhalter(eKopfbild.Image) AndAlso eKopfbild.Image.Height = iHoehe Then Return
-        eKopfbild.Image = New Drawing.Bitmap(1, iHoehe)
+        Dim oAltesBild As Drawing.Image = eKopfbild.Image
+        eKopfbild.Image = New Drawing.Bitmap(1, iHoehe) With {.Tag = GetType(clsLayoutZeilen)}
+        ' Only a placeholder made here is freed. One set by a caller may be cached and set again there.
+        If oAltesBild IsNot Nothing AndAlso Object.Equals(oAltesBild.Tag, GetType(clsLayoutZeilen)) Then oAltesBild.Dispose()
         ' The left padding of -1 takes back the pixel the placeholder occupies.
         eKopfbild.Padding = New Padding(-1, 0, 0, 0)
       End If
