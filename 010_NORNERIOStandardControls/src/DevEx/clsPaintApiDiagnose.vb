@@ -531,7 +531,7 @@ Namespace DevEx
         ' This output reaches clsAusgabeFaenger through Trace, which skips it because of the
         ' prefix.
         Trace.WriteLine("[PaintApiDiagnose] " & Message)
-        Trace.WriteLine(Environment.StackTrace)
+        Trace.WriteLine("[PaintApiDiagnose] " & Environment.StackTrace)
 
         If _MitDebuggerHalt AndAlso Debugger.IsAttached Then Debugger.Break()
       End Sub
