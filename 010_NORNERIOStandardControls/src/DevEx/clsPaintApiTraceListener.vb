@@ -12,6 +12,11 @@ Namespace DevEx
     Private ReadOnly _Filter As String = "InvalidLookUpEditValueType"
     Private ReadOnly _MitDebuggerHalt As Boolean = False
 
+    ''' <summary>
+    ''' Set while this thread is writing a report, so the listener's own output is not reported again.
+    ''' </summary>
+    <ThreadStatic()> Private Shared _ImMelden As Boolean
+
     Public Sub New()
     End Sub
 
@@ -47,12 +52,17 @@ Namespace DevEx
     ''' Prüft den Filter und meldet die Stackspur. Optional hält der Debugger an.
     ''' </summary>
     Private Sub Melde(ByVal Message As String)
-      If Message Is Nothing Then Return
+      If Message Is Nothing OrElse _ImMelden Then Return
       ' The filter matches anywhere in the message and ignores case.
       If _Filter <> "" AndAlso Message.IndexOf(_Filter, StringComparison.OrdinalIgnoreCase) < 0 Then Return
 
-      Trace.WriteLine("[PaintApiDiagnose/Config] " & Message)
-      Trace.WriteLine(Environment.StackTrace)
+      _ImMelden = True
+      Try
+        Trace.WriteLine("[PaintApiDiagnose/Config] " & Message)
+        Trace.WriteLine("[PaintApiDiagnose/Config] " & Environment.StackTrace)
+      Finally
+        _ImMelden = False
+      End Try
       ' The break happens only when a debugger is attached, so running without one is unaffected.
       If _MitDebuggerHalt AndAlso Debugger.IsAttached Then Debugger.Break()
     End Sub
