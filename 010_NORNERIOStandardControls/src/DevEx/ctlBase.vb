@@ -218,10 +218,10 @@ Namespace DevEx
       ' Es gibt keinen Zuschnitt, wenn kein Element im Layot-Control ist
       If oZuschnitt.Width <= 0 OrElse oZuschnitt.Height <= 0 Then Return
       ' Die Differenz kann ungleich Null sein, Rahmen usw.
-      Dim iRandBreite = ClientSize.Width - oLay.Width
-      ' Example: ClientSize 400x300 with a LayoutControl of 380x290 gives borders of 20x10. A
+      Dim iRandBreite = Width - oLay.Width
+      ' Example: an outer size of 400x300 with a LayoutControl of 380x290 gives borders of 20x10. A
       ' preferred size of 350x250 then gives MinimumSize 370x260.
-      Dim iRandHoehe = ClientSize.Height - oLay.Height
+      Dim iRandHoehe = Height - oLay.Height
       MinimumSize = New Drawing.Size(oZuschnitt.Width + iRandBreite,
         oZuschnitt.Height + iRandHoehe)
 
