@@ -119,10 +119,10 @@ Partial Public Class frmColumnSelection
             ' part of the result.
             Me.StoreSelectedValues()
             For Each iType As ColumnType In Me._Types
-                ' The table is included if it is the chosen one, or if the table combo is hidden
-                ' (only one table), or if all tables are wanted. Or is used, so all three parts
+                ' The table is included if it is the chosen one, or if there is only one table,
+                ' or if all tables are wanted. Or is used, so all three parts
                 ' are always evaluated.
-                If Object.Equals(iType.Tag, Me.SelectedType) Or (Not Me.cboTypes.Visible) Or (Not OnlySelectedType) Then
+                If Object.Equals(iType.Tag, Me.SelectedType) Or (Me._Types.Count < 2) Or (Not OnlySelectedType) Then
                     For Each oColumn As ColumnSelect In iType.Columns
                         If oColumn.IsSelected Then
                             oList.Add(CStr(oColumn.Tag))
@@ -446,7 +446,7 @@ Partial Public Class frmColumnSelection
             Me.LayoutMain.EndUpdate()
         End Try
 
-        ' CheckedItems reads this visibility to decide whether only one table exists.
+        ' The combo is visible only for two or more tables.
         Me.cboTypes.Visible = Anzeigen
     End Sub
 #End Region
@@ -638,6 +638,12 @@ Partial Public Class frmColumnSelection
         ' Nothing is stored here. Grid edits since the last store are dropped. Ticks already saved
         ' by a table switch or by Apply stay in the tables.
         Me._IsShown = False
+        ' The grid is refilled from the tables, so the dropped edits are not read later.
+        If Me.cboTypes.Properties.Items.Count > 0 Then
+            Me.FillGrid(Me.cboTypes.Text)
+        ElseIf Me._Types.Count > 0 Then
+            Me.FillGrid(Me._Types.Item(0).TypeName)
+        End If
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
