@@ -769,6 +769,7 @@ Public Class EingabeStyle
         Catch ex As Exception
 
         Finally
+            Me.cboEingabe.ResumeLayout()
             _IsLoading = False
             ' Runs after _IsLoading is cleared, so the selection handlers see this selection.
             SetFirstValue()
@@ -844,6 +845,7 @@ Public Class EingabeStyle
             Me.cboEingabe.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.CustomSource
             Me.cboEingabe.AutoCompleteMode = _AutoCompleteMode
             Me.cboEingabe.AutoCompleteCustomSource = _AutoCompleteSource
+            Return True
 
         Catch ex As Exception
             _IsLoading = False
@@ -920,7 +922,7 @@ Public Class EingabeStyle
             Select Case _Type
                 Case eType.Textbox
                     txtEingabe.Text = DisplayText
-                    txtEingabe.Select(Position - CInt(IsRemoved), 0)
+                    txtEingabe.Select(Position + CInt(IsRemoved), 0)
 
                 Case eType.Datum
                     ' Day part: two characters forming 1 to 31 get a dot appended, so "31" becomes
@@ -973,10 +975,10 @@ Public Class EingabeStyle
                     ' one: "31.." becomes "31.".
                     DisplayText = DisplayText.Replace("..", ".")
                     txtDatum.Text = DisplayText
-                    txtDatum.Select(Position - CInt(IsRemoved), 0)
+                    txtDatum.Select(Position + CInt(IsRemoved), 0)
                 Case eType.DropDown
                     cboEingabe.Text = DisplayText
-                    cboEingabe.Select(Position - CInt(IsRemoved), 0)
+                    cboEingabe.Select(Position + CInt(IsRemoved), 0)
             End Select
 
             IsOK = Not IsRemoved
@@ -1547,6 +1549,7 @@ Public Class EingabeStyle
                 Case EingabeStyle.eDialogType.OpenSaveDialog
                     Dim myOpenFileDialog As New System.Windows.Forms.SaveFileDialog
                     With myOpenFileDialog
+                        .InitialDirectory = ""
 
                         If Not DialogText.Trim = "" Then
                             Dim FI As New System.IO.FileInfo(DialogText)
@@ -1557,7 +1560,6 @@ Public Class EingabeStyle
                         End If
                         .Filter = DialogFilter
                         .FilterIndex = DialogFilterIndex
-                        .InitialDirectory = ""
                         .Title = DialogTitle
                         .CheckPathExists = True
                         .RestoreDirectory = True
@@ -1599,7 +1601,7 @@ Public Class EingabeStyle
             ' Der Maximalwert, der für die Breite verwendet werden kann
             Dim MaxWidth As Integer = senderComboBox.DropDownWidth
             ' Graphics-Objekt für die Messung
-            Dim g As Graphics = senderComboBox.CreateGraphics()
+            Using g As Graphics = senderComboBox.CreateGraphics()
             ' Aktuelle Schriftart der ComboBox
             Dim f As Font = senderComboBox.Font
 
@@ -1626,6 +1628,7 @@ Public Class EingabeStyle
                     MaxWidth = newWidth
                 End If
             Next
+            End Using
 
             senderComboBox.DropDownWidth = MaxWidth
         Catch ex As Exception
@@ -2229,7 +2232,7 @@ Public Class EingabeStyle
                         End If
                     End If
                 Case eType.DropDownList
-                    If (Asc(e.KeyChar) > 64 And Asc(e.KeyChar)) < 91 Or (Asc(e.KeyChar) > 96 And Asc(e.KeyChar)) < 121 Then
+                    If (Asc(e.KeyChar) > 64 And Asc(e.KeyChar) < 91) Or (Asc(e.KeyChar) > 96 And Asc(e.KeyChar) < 123) Then
                         If sTextNew.Trim = "" Then
                             If Not Me.ListStartsWith(e.KeyChar.ToString) Then
                                 e.Handled = True
