@@ -356,9 +356,9 @@ Public Class FilterBar
         End If
 
         ' Substring(5) drops the word WHERE so the host gets the bare condition. An empty box
-        ' therefore yields "": "WHERE " becomes " ", and Trim turns that into "".
+        ' therefore yields "": "WHERE " is trimmed to "WHERE", and Substring(5) leaves "".
         If FilterText.Trim.ToUpper.StartsWith("WHERE") Then
-            FilterText = FilterText.Substring(5)
+            FilterText = FilterText.Trim.Substring(5)
             FilterText = FilterText.Trim
         End If
 
@@ -681,7 +681,7 @@ Public Class FilterBar
         If FilterText.Trim.ToUpper.StartsWith("SELECT") Then Exit Sub
 
         If FilterText.Trim.ToUpper.StartsWith("WHERE") Then
-            FilterText = FilterText.Substring(5)
+            FilterText = FilterText.Trim.Substring(5)
             FilterText = FilterText.Trim
         End If
 
@@ -875,8 +875,10 @@ Public Class FilterBar
 
             For Each lity As String In li
                 ' The list entries contain no regex metacharacters, so each pattern matches
-                ' literally and case-insensitively.
-                FilterText = System.Text.RegularExpressions.Regex.Replace(FilterText, lity, lity.ToUpper, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                ' literally and case-insensitively. Quoted literals are matched first and kept
+                ' as they are, and a letter at either end of an entry must not touch another letter.
+                Dim Pattern As String = "'[^']*'?|" & If(Char.IsLetter(lity(0)), "(?<!\w)", "") & lity & If(Char.IsLetter(lity(lity.Length - 1)), "(?!\w)", "")
+                FilterText = System.Text.RegularExpressions.Regex.Replace(FilterText, Pattern, Function(m As System.Text.RegularExpressions.Match) If(m.Value.StartsWith("'"), m.Value, m.Value.ToUpper), System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             Next
 
             txt_Filter.Text = FilterText
