@@ -219,7 +219,7 @@ Public Class FilterBarStyle
             ' Hosts receive only the condition. "WHERE a=1" gives "a=1", and an empty box,
             ' rewritten to "WHERE ", gives "".
             If sSQL.Trim.ToUpper.StartsWith("WHERE") Then
-                sSQL = sSQL.Substring(5)
+                sSQL = sSQL.Trim.Substring(5)
                 sSQL = sSQL.Trim
             End If
 
@@ -254,7 +254,8 @@ Public Class FilterBarStyle
             End With
             _FontDialog = Nothing
         Catch ex As Exception
-
+            If _FontDialog IsNot Nothing Then _FontDialog.Dispose() : _FontDialog = Nothing
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -376,7 +377,7 @@ Public Class FilterBarStyle
 
 
             If sSQL.Trim.ToUpper.StartsWith("WHERE") Then
-                sSQL = sSQL.Substring(5)
+                sSQL = sSQL.Trim.Substring(5)
                 sSQL = sSQL.Trim
             End If
 
