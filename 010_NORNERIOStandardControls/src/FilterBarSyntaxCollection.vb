@@ -233,7 +233,7 @@ Public Class FilterBarSyntaxItem
                 Else
                     Dim LVI As System.Windows.Forms.ListViewItem = TryCast(_ComboBox.Items.Item(_Index), System.Windows.Forms.ListViewItem)
                     If LVI IsNot Nothing Then
-                        Return LVI.Tag.ToString
+                        Return If(LVI.Tag Is Nothing, "", LVI.Tag.ToString)
                     Else
                         Return ""
                     End If
@@ -245,7 +245,7 @@ Public Class FilterBarSyntaxItem
                     Else
                         Dim LVI As System.Windows.Forms.ListViewItem = TryCast(_ComboBoxStyle.Items.Item(_Index), System.Windows.Forms.ListViewItem)
                         If LVI IsNot Nothing Then
-                            Return LVI.Tag.ToString
+                            Return If(LVI.Tag Is Nothing, "", LVI.Tag.ToString)
                         Else
                             Return ""
                         End If
