@@ -347,6 +347,7 @@ Partial Public Class GridGroupingEx
                 Me.TableControl.CurrentCell.ScrollInView()
                 ' SelectionChanged is raised here only when a matching record was found.
                 RaiseEvent SelectionChanged()
+                Return True
             End If
             Return False
         Catch ex As Exception
