@@ -346,8 +346,8 @@ Partial Public Class GridGroupingEx
     Public Function Column_Descriptor(ColumnName As String) As GridColumnDescriptor
 
         For Each oColumn As GridColumnDescriptor In Me.TableDescriptor.Columns
-            ' Ignores case but not surrounding spaces. Returns Nothing when no column matches.
-            If oColumn.Name.ToUpper = ColumnName.ToUpper Then
+            ' Ignores case and surrounding spaces. Returns Nothing when no column matches.
+            If oColumn.Name.Trim.ToUpper = ColumnName.Trim.ToUpper Then
                 Return oColumn
             End If
         Next
@@ -416,11 +416,11 @@ Partial Public Class GridGroupingEx
 
     Private Function SetDataSourceInt(ByVal oDataSource As Object, Optional ByVal LockUpdate As Boolean = True, Optional UseRegistryValues As Boolean = True, Optional DisposeExistsDataSource As Boolean = False) As Boolean
 
-        Try
-            ' Reentrancy guard: a call made while a bind is already running returns False and
-            ' binds nothing.
-            If Me._LoadingInProgress Then Exit Function
+        ' Reentrancy guard: a call made while a bind is already running returns False and
+        ' binds nothing.
+        If Me._LoadingInProgress Then Exit Function
 
+        Try
             Me._LoadingInProgress = True
 
             If LockUpdate Then Me.BeginUpdate()
