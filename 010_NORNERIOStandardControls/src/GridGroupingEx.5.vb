@@ -266,7 +266,7 @@ Partial Public Class GridGroupingEx
             ' A MaxColumnWidth of zero or less means no cap. With 600, a column fitted to 850
             ' pixels is set back to 600, while one fitted to 120 keeps 120.
             If MaxColumnWidth > 0 Then
-                For ColumnIndex As Integer = 0 To TableModel.ColCount - 1
+                For ColumnIndex As Integer = 0 To TableModel.ColCount
                     If TableModel.ColWidths(ColumnIndex) > MaxColumnWidth Then
                         TableModel.ColWidths(ColumnIndex) = MaxColumnWidth
                     End If
@@ -298,7 +298,7 @@ Partial Public Class GridGroupingEx
                                              GridResizeToFitOptions.IncludeHeaders Or GridResizeToFitOptions.IncludeCellsWithinCoveredRange)
 
             If MaxColumnWidth > 0 Then
-                For ColumnIndex As Integer = 0 To TableModel.ColCount - 1
+                For ColumnIndex As Integer = 0 To TableModel.ColCount
                     If TableModel.ColWidths(ColumnIndex) > MaxColumnWidth Then
                         TableModel.ColWidths(ColumnIndex) = MaxColumnWidth
                     End If
@@ -403,9 +403,11 @@ Partial Public Class GridGroupingEx
         End With
 
         Dim DialogResult1 = frm.ShowDialog()
+        Dim FormValue As String = frm.Value
+        frm.Dispose()
 
         If DialogResult1 = System.Windows.Forms.DialogResult.OK Then
-            Dim CaptionInput As String = frm.Value
+            Dim CaptionInput As String = FormValue
 
             Dim hs As Hashtable
             Dim bExists As Boolean = False
@@ -413,7 +415,7 @@ Partial Public Class GridGroupingEx
             ' All user captions live in a single setting string. It is read, changed and written
             ' back as a whole, so any change to it must go through this read-modify-write.
             Dim stringData As String = Registry.Get34uFormSetting(AppTitle, RegistryName, KeyNameInt("ColumnsCaptions"), "")
-            hs = StringToHashTable(stringData, True)
+            hs = StringToHashTable(stringData, False)
             ' Match the stored key ignoring case and surrounding spaces. Exit For is needed
             ' because setting or removing a Hashtable entry while enumerating its Keys makes the
             ' next loop step throw.
