@@ -254,17 +254,10 @@ Partial Public Class GridGroupingEx
                             e.Style.TextColor = _CellStyles(I).FontColor.Value
                         End If
                         If _CellStyles(I).FontStyle.HasValue Then
-                            Select Case _CellStyles(I).FontStyle.Value
-                                Case FontStyle.Bold
-                                    e.Style.Font.Bold = True
-                                Case FontStyle.Italic
-                                    e.Style.Font.Italic = True
-                                Case FontStyle.Strikeout
-                                    e.Style.Font.Strikeout = True
-                                Case FontStyle.Underline
-                                    e.Style.Font.Underline = True
-                                Case FontStyle.Bold + FontStyle.Italic
-                            End Select
+                            If (_CellStyles(I).FontStyle.Value And FontStyle.Bold) = FontStyle.Bold Then e.Style.Font.Bold = True
+                            If (_CellStyles(I).FontStyle.Value And FontStyle.Italic) = FontStyle.Italic Then e.Style.Font.Italic = True
+                            If (_CellStyles(I).FontStyle.Value And FontStyle.Strikeout) = FontStyle.Strikeout Then e.Style.Font.Strikeout = True
+                            If (_CellStyles(I).FontStyle.Value And FontStyle.Underline) = FontStyle.Underline Then e.Style.Font.Underline = True
                         End If
                         ' The first matching style entry wins, and later entries are not applied
                         ' to this cell.
@@ -469,7 +462,10 @@ Partial Public Class GridGroupingEx
 
                 ' A converted index of -1 is not a data column, so the drag keeps the grid's
                 ' width.
-                If ColIndexStart = -1 Or ColIndexEnd = -1 Then Exit Sub
+                If ColIndexStart = -1 Or ColIndexEnd = -1 Then
+                    _LoadingInProgress = False
+                    Exit Sub
+                End If
 
                 ColWidth = e.Inner.Width
 
@@ -545,9 +541,11 @@ Partial Public Class GridGroupingEx
         ' Empty cells never show a tooltip.
         If Value.Trim = "" Then Exit Sub
 
-        ' The tooltip subtracts only one leading column and does not use
-        ' TableModelIndex2TableIndex.
+        ' The tooltip subtracts one leading column, and one more when columns are grouped; it does
+        ' not use TableModelIndex2TableIndex.
         ColIndex = e.Inner.ColIndex - 1
+        If TableDescriptor.GroupedColumns.Count > 0 Then ColIndex -= 1
+        If ColIndex < 0 Then Exit Sub
 
         Record = e.TableControl.Table.DisplayElements(e.Inner.RowIndex).ParentRecord
 
