@@ -65,7 +65,7 @@ Partial Public Class GridGroupingEx
 				.Title = "Daten exportieren"
 				.CheckPathExists = True
 				.RestoreDirectory = True
-				.DefaultExt = "*.xls"
+				.DefaultExt = "pdf"
 				If .ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
 					Return False
 				Else
@@ -85,7 +85,11 @@ Partial Public Class GridGroupingEx
 		' An existing file is deleted first so that the existence check after the export
 		' reports on this export, not on a file left from an earlier run.
 		If System.IO.File.Exists(FileName) Then
-			System.IO.File.Delete(FileName)
+			Try
+				System.IO.File.Delete(FileName)
+			Catch ex As IOException
+			Catch ex As UnauthorizedAccessException
+			End Try
 			If System.IO.File.Exists(FileName) Then
 				_LastErrorMessage = "Die bereits vorhandene Datei konnte nicht gelöscht werden."
 				Return False
@@ -106,10 +110,12 @@ Partial Public Class GridGroupingEx
 			.Margins.Bottom = 25
 		End With
 
-		cvt.ExportToPdf(FileName, TableControl)
-
-		UseWaitCursor = False
-		Cursor = Cursors.Default
+		Try
+			cvt.ExportToPdf(FileName, TableControl)
+		Finally
+			UseWaitCursor = False
+			Cursor = Cursors.Default
+		End Try
 
 		If System.IO.File.Exists(FileName) Then
 			Return True
@@ -408,8 +414,8 @@ Partial Public Class GridGroupingEx
 
 	''' <summary>
 	''' Lists schema names that hold a Columns value. Returns an empty list when AppTitle or
-	''' RegistryName is blank. With a RegistryType set, only subkeys ending in that type are
-	''' considered.
+	''' RegistryName is blank. With a RegistryType set, only subkeys ending in "_" and that type
+	''' are considered, and they are listed without that suffix.
 	''' </summary>
 	Public Function GetColumnSchemas() As List(Of String)
 		Dim lst As New List(Of String)
@@ -420,12 +426,13 @@ Partial Public Class GridGroupingEx
 
 		sl = Registry.Get34uFormSettingSubKeys(AppTitle, RegistryName & "\ColumnSchema")
 		For Each s In sl
+			Dim sKey As String = s
 			If RegistryType.Trim <> "" Then
-				If s.EndsWith(RegistryType) = False Then Continue For
-				s = s & "_" & RegistryType
+				If s.EndsWith("_" & RegistryType) = False Then Continue For
+				s = s.Substring(0, s.Length - RegistryType.Length - 1)
 			End If
 
-			sl2 = Registry.Get34uFormSettingKeys(AppTitle, RegistryName & "\ColumnSchema\" & s)
+			sl2 = Registry.Get34uFormSettingKeys(AppTitle, RegistryName & "\ColumnSchema\" & sKey)
 			If sl2.Contains("Columns") = False Then Continue For
 
 			lst.Add(s)
@@ -645,8 +652,8 @@ Partial Public Class GridGroupingEx
 
 		obj = Me.DataSource
 
-		If obj IsNot Nothing Then
-			obj.dispose()
+		If TypeOf obj Is IDisposable Then
+			DirectCast(obj, IDisposable).Dispose()
 		End If
 		Me.DataSource = Nothing
 
