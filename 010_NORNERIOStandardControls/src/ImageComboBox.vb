@@ -60,6 +60,7 @@ Public Class ImageComboBox
         Dim oItem As New ImageComboBoxItem
         Dim Imagen As New System.Drawing.Size
         Dim Rect As New Rectangle
+        Dim oBrush As New SolidBrush(e.ForeColor)
 
         Imagen = ListaImg1.ImageSize
         Rect = e.Bounds
@@ -73,16 +74,18 @@ Public Class ImageComboBox
                 ImageList.Draw(e.Graphics, Rect.Left, Rect.Top, oItem.ImageIndex)
                 ' Text starts one image width to the right, so 16-pixel images shift it by 16
                 ' pixels.
-                e.Graphics.DrawString(oItem.Text, e.Font, New SolidBrush(e.ForeColor), Rect.Left + Imagen.Width, Rect.Top)
+                e.Graphics.DrawString(oItem.Text, e.Font, oBrush, Rect.Left + Imagen.Width, Rect.Top)
             Else
-                e.Graphics.DrawString(oItem.Text, e.Font, New SolidBrush(e.ForeColor), Rect.Left, Rect.Top)
+                e.Graphics.DrawString(oItem.Text, e.Font, oBrush, Rect.Left, Rect.Top)
             End If
         Catch ex As Exception
             If e.Index <> -1 Then
-                e.Graphics.DrawString(Me.Items(e.Index).ToString, e.Font, New SolidBrush(e.ForeColor), Rect.Left, Rect.Top)
+                e.Graphics.DrawString(Me.Items(e.Index).ToString, e.Font, oBrush, Rect.Left, Rect.Top)
             Else
-                e.Graphics.DrawString(Me.Text, e.Font, New SolidBrush(e.ForeColor), Rect.Left, Rect.Top)
+                e.Graphics.DrawString(Me.Text, e.Font, oBrush, Rect.Left, Rect.Top)
             End If
+        Finally
+            oBrush.Dispose()
         End Try
 
         MyBase.OnDrawItem(e)
