@@ -18,6 +18,7 @@ Public Class ImageComboBoxStyle
     Public Sub New()
         ' Owner drawing makes every item the same fixed height.
         ComboBox.DrawMode = DrawMode.OwnerDrawFixed
+        AddHandler ComboBox.DrawItem, Sub(s As Object, ev As DrawItemEventArgs) OnDrawItem(ev)
     End Sub
     Protected Sub OnDrawItem(ByVal e As DrawItemEventArgs)
         e.DrawBackground()
@@ -27,25 +28,28 @@ Public Class ImageComboBoxStyle
         mSize = ListaImg1.ImageSize
         Dim Rect = New System.Drawing.Rectangle
         Rect = e.Bounds
+        Dim oBrush As New SolidBrush(e.ForeColor)
         Try
             item = CType(Items(e.Index), ImageComboBoxItem)
             If item.ImageIndex <> -1 Then
                 ' Draw the image.
                 ImageList.Draw(e.Graphics, Rect.Left, Rect.Top, item.ImageIndex)
                 ' Draw the text.
-                e.Graphics.DrawString(item.Text, e.Font, New SolidBrush(e.ForeColor), Rect.Left + mSize.Width, Rect.Top)
+                e.Graphics.DrawString(item.Text, e.Font, oBrush, Rect.Left + mSize.Width, Rect.Top)
             Else
                 ' Draw the text.
-                e.Graphics.DrawString(item.Text, e.Font, New SolidBrush(e.ForeColor), Rect.Left, Rect.Top)
+                e.Graphics.DrawString(item.Text, e.Font, oBrush, Rect.Left, Rect.Top)
             End If
         Catch ex As Exception
             ' Items that are not ImageComboBoxItem fall back to their ToString text; index -1
             ' means no item, so the control's Text is drawn.
             If e.Index <> -1 Then
-                e.Graphics.DrawString(Items(e.Index).ToString(), e.Font, New SolidBrush(e.ForeColor), Rect.Left, Rect.Top)
+                e.Graphics.DrawString(Items(e.Index).ToString(), e.Font, oBrush, Rect.Left, Rect.Top)
             Else
-                e.Graphics.DrawString(Text, e.Font, New SolidBrush(e.ForeColor), Rect.Left, Rect.Top)
+                e.Graphics.DrawString(Text, e.Font, oBrush, Rect.Left, Rect.Top)
             End If
+        Finally
+            oBrush.Dispose()
         End Try
     End Sub
     Private Sub ComboBox_AddPicture(ByVal oPictureBox As PictureBox)
@@ -70,7 +74,7 @@ Public Class ImageComboBoxStyle
         Dim iComboBoxItem As ImageComboBoxItem = TryCast(Me.SelectedItem, ImageComboBoxItem)
         ' Selections that are not ImageComboBoxItem or have no image leave the previous picture in
         ' place.
-        If iComboBoxItem Is Nothing = False AndAlso iComboBoxItem.ImageIndex <> -1 Then
+        If iComboBoxItem Is Nothing = False AndAlso iComboBoxItem.ImageIndex <> -1 AndAlso iComboBoxItem.ImageIndex < ListaImg1.Images.Count Then
             PictureBox1.Image = ListaImg1.Images.Item(iComboBoxItem.ImageIndex)
             ComboBox_AddPicture(PictureBox1)
         End If
