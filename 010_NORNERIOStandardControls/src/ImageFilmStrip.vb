@@ -131,6 +131,8 @@ Public Class ImageFilmStrip
         Dim vPictureBox As PictureBox = Nothing
 
         _Images.Clear()
+        _SelectedImage = Nothing
+        _SelectedImageID = -1
         panThumbnails.SuspendLayout()
 
         For Each vPanel As Panel In panThumbnails.Controls
@@ -319,7 +321,19 @@ Public Class ImageFilmStrip
             iMax = NumImages - 1
         End If
 
+        Dim vOldPanels(panThumbnails.Controls.Count - 1) As Control
+        panThumbnails.Controls.CopyTo(vOldPanels, 0)
         panThumbnails.Controls.Clear()
+        For Each vOldPanel As Control In vOldPanels
+            For Each vOldChild As Control In vOldPanel.Controls
+                Dim vOldBox As PictureBox = TryCast(vOldChild, PictureBox)
+                If vOldBox IsNot Nothing AndAlso vOldBox.Image IsNot Nothing AndAlso vOldBox.Image IsNot vOldBox.Tag Then
+                    vOldBox.Image.Dispose()
+                    vOldBox.Image = Nothing
+                End If
+            Next
+            vOldPanel.Dispose()
+        Next
         tLeft = 3
         tTop = 2
         tImageHeigth = panThumbnails.Height - 4
@@ -438,7 +452,9 @@ Public Class ImageFilmStrip
             Return
         End If
         ClearSelection()
-        _ContextMenu.Show(Control.MousePosition)
+        If IsShowContextMenu Then
+            _ContextMenu.Show(Control.MousePosition)
+        End If
     End Sub
     Private Sub PictureBox_MouseClick(sender As Object, e As MouseEventArgs)
         Dim Name As String
@@ -575,6 +591,13 @@ Public Class ImageFilmStrip
                 End If
                 panThumbnails.Controls.Remove(Control)
                 _Images.RemoveAt(i)
+                If _SelectedImageID > i Then
+                    _SelectedImageID -= 1
+                End If
+                GenerateThumbs()
+                If _SelectedImageID > -1 Then
+                    SelectImage(_SelectedImageID)
+                End If
                 Exit For
             End If
         Next
