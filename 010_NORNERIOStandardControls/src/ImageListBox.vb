@@ -38,30 +38,32 @@ Public Class ImageListBox
             Dim ItemBounds As Rectangle
             ItemBounds = e.Bounds
             Dim ImageSize As System.Drawing.Size
-            ' Needs an assigned ImageList. Without one this throws, and the outer Catch stops
-            ' drawing after the background and focus rectangle.
-            ImageSize = _myImageList.ImageSize
+            ' Without an assigned ImageList the size stays empty and items are drawn as text
+            ' only.
+            If _myImageList IsNot Nothing Then ImageSize = _myImageList.ImageSize
+            Using textBrush As New SolidBrush(e.ForeColor)
             Try
                 ' Entries that are not ImageListBoxItem fail this cast and are drawn by the Catch
                 ' using ToString. Index -1, as for an empty list, draws the control's Text.
                 item = CType(Items.Item(e.Index), ImageListBoxItem)
-                If item.ImageIndex <> -1 Then
+                If item.ImageIndex <> -1 AndAlso _myImageList IsNot Nothing Then
                     ImageList.Draw(e.Graphics, ItemBounds.Left, ItemBounds.Top, item.ImageIndex)
                     ' The text starts one image width to the right so it does not overlap the
                     ' icon.
-                    e.Graphics.DrawString(item.Text, e.Font, New SolidBrush(e.ForeColor), ItemBounds.Left + ImageSize.Width, ItemBounds.Top)
+                    e.Graphics.DrawString(item.Text, e.Font, textBrush, ItemBounds.Left + ImageSize.Width, ItemBounds.Top)
 
                 Else
-                    e.Graphics.DrawString(item.Text, e.Font, New SolidBrush(e.ForeColor), ItemBounds.Left, ItemBounds.Top)
+                    e.Graphics.DrawString(item.Text, e.Font, textBrush, ItemBounds.Left, ItemBounds.Top)
                 End If
             Catch
                 If e.Index <> -1 Then
-                    e.Graphics.DrawString(Items(e.Index).ToString, e.Font, New SolidBrush(e.ForeColor), ItemBounds.Left, ItemBounds.Top)
+                    e.Graphics.DrawString(Items(e.Index).ToString, e.Font, textBrush, ItemBounds.Left, ItemBounds.Top)
                 Else
-                    e.Graphics.DrawString(Me.Text, e.Font, New SolidBrush(e.ForeColor), ItemBounds.Left, ItemBounds.Top)
+                    e.Graphics.DrawString(Me.Text, e.Font, textBrush, ItemBounds.Left, ItemBounds.Top)
                 End If
 
             End Try
+            End Using
 
 
             MyBase.OnDrawItem(e)
