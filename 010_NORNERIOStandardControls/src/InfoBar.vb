@@ -105,9 +105,7 @@ Public Class InfoBar
         If Row < 0 Or Row > 2 Then Exit Sub
         If Col < 0 Or Col > 2 Then Exit Sub
         Caption = Caption.Replace("&&", "&")
-        Caption = Caption.Replace("&", "&&")
         Text = Text.Replace("&&", "&")
-        Text = Text.Replace("&", "&&")
 
         LabelArray(Row, Col).Text1 = Caption & " "
         LabelArray(Row, Col).Text2 = Text & " "
