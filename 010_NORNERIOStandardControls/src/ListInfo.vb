@@ -101,10 +101,11 @@ Public Class ListInfo
             Return False
         End If
 
-        ' The row is added first and then filled. Assigning ItemArray converts each text field
+        ' The row is filled first and then added. Assigning ItemArray converts each text field
         ' to the DataType of its column.
-        _Row = DataTable.Rows.Add
+        _Row = DataTable.NewRow
         _Row.ItemArray = _values
+        DataTable.Rows.Add(_Row)
 
         ' A row that is still new is removed entirely by Delete. AddItem still returns True in
         ' that case.
@@ -127,12 +128,12 @@ Public Class ListInfo
 
         Dim converter As Syncfusion.GroupingGridExcelConverter.GroupingGridExcelConverterControl = New Syncfusion.GroupingGridExcelConverter.GroupingGridExcelConverterControl()
         With converter
-            .GroupingGridToExcel(Me.GridControl, FileName, Syncfusion.GridExcelConverter.ConverterOptions.Default)
             .ExportBorders = False
             .ExportGroupPlusMinus = False
             .ExportPreviewRows = False
             .ExportRecordPlusMinus = False
             .ExportStyle = False
+            .GroupingGridToExcel(Me.GridControl, FileName, Syncfusion.GridExcelConverter.ConverterOptions.Default)
         End With
         If File.Exists(FileName) Then
             Return True
