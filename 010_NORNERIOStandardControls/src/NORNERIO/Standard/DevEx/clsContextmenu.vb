@@ -55,6 +55,7 @@ Namespace Global.NORNERIO.Standard.DevEx
         If ShortcutKeys <> 0 Then .Shortcut = ShortcutKeys
         .ImageOptions.Image = _Res.GetImage(ImageEnum16)
         .Visible = Visible
+        .Enabled = Enabled
         .BeginGroup = Separator
       End With
       If ClickHandler IsNot Nothing Then AddHandler mI.Click, ClickHandler
