@@ -82,6 +82,7 @@ Public Class OutlookBar
 #Region "Member"
 
     Private _Items As New List(Of OutlookBarItem)
+    Private _ToolTip As New ToolTip()
 
     Private _ItemHeigt As Integer = 25
     Private _SelectedItemKey As String = ""
@@ -438,6 +439,24 @@ Public Class OutlookBar
 #Region "Public Methods"
 
     Public Sub Clear()
+        For Each rItem As OutlookBarItem In _Items
+            Dim oButton As ComponentFactory.Krypton.Toolkit.KryptonCheckButton = GetButton(rItem.Key)
+            If oButton IsNot Nothing Then
+                Panel_Buttons.Controls.Remove(oButton)
+                oButton.Dispose()
+            End If
+            Dim oMinButton As ComponentFactory.Krypton.Toolkit.KryptonCheckButton = GetMinimizedButton(rItem.Key)
+            If oMinButton IsNot Nothing Then
+                _ToolTip.SetToolTip(oMinButton, Nothing)
+                Panel_Minimized.Controls.Remove(oMinButton)
+                oMinButton.Dispose()
+            End If
+            Dim oPanel As ComponentFactory.Krypton.Toolkit.KryptonPanel = GetPanel(rItem.Key)
+            If oPanel IsNot Nothing Then
+                Panel_Panels.Controls.Remove(oPanel)
+                oPanel.Dispose()
+            End If
+        Next
         _Items.Clear()
     End Sub
 
@@ -451,7 +470,7 @@ Public Class OutlookBar
         Dim oButton As ComponentFactory.Krypton.Toolkit.KryptonCheckButton
         Dim oMinButton As ComponentFactory.Krypton.Toolkit.KryptonCheckButton
         Dim oPanel As ComponentFactory.Krypton.Toolkit.KryptonPanel
-        Dim ToolTip1 As New ToolTip()
+        Dim ToolTip1 As ToolTip = _ToolTip
         If GetItem(Key) Is Nothing Then
 
             NewItem = New OutlookBarItem(Key, Caption, Image)
@@ -644,6 +663,7 @@ Public Class OutlookBar
     Sub New()
 
         InitializeComponent()
+        AddHandler Me.Disposed, Sub(s As Object, e As EventArgs) _ToolTip.Dispose()
         ' Same border color as the module buttons in SetButtonStyle.
         Panel_Bottons_Ex.BorderColor = System.Drawing.Color.FromArgb(CType(CType(133, Byte), Integer), CType(CType(158, Byte), Integer), CType(CType(191, Byte), Integer))
 
