@@ -27,7 +27,9 @@ Public Class PanelEx
 
         ' Create a pen that is custom color with a 2 pixel width and draw
         ' a rectangle to represent the border of the panel.
-        e.Graphics.DrawRectangle(New Pen(New SolidBrush(colorBorder), 2), e.ClipRectangle)
+        Using borderPen As New Pen(colorBorder, 2)
+            e.Graphics.DrawRectangle(borderPen, Me.ClientRectangle)
+        End Using
 
     End Sub
 
