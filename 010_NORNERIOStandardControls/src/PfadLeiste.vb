@@ -34,7 +34,7 @@ Public Class PfadLeiste
         End Get
         Set(ByVal value As String)
             ' Setting Path always rebuilds from the string, replacing any item-mode display.
-            _Path = value
+            _Path = If(value, "")
             InitPath(True)
         End Set
     End Property
@@ -82,7 +82,15 @@ Public Class PfadLeiste
         Dim Complete As String = ""
         Dim Width As Integer = 0
         Try
+            Dim OldControls(Panel_Buttons.Controls.Count - 1) As Control
+            Panel_Buttons.Controls.CopyTo(OldControls, 0)
             Panel_Buttons.Controls.Clear()
+            For Each OldControl As Control In OldControls
+                For Each Child As Control In OldControl.Controls
+                    If TypeOf Child Is PictureBox AndAlso CType(Child, PictureBox).Image IsNot Nothing Then CType(Child, PictureBox).Image.Dispose()
+                Next
+                OldControl.Dispose()
+            Next
             txt_Path.Text = ""
             If UsePathString Then
                 txt_Path.Text = _Path.Trim
@@ -210,7 +218,7 @@ Public Class PfadLeiste
                 txt_Path.Text = Complete
             End If
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -283,6 +291,7 @@ Public Class PfadLeiste
             End If
 
         Catch ex As Exception
+            Throw
 
         End Try
     End Sub
