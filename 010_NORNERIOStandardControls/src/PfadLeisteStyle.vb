@@ -41,7 +41,7 @@ Public Class PfadLeisteStyle
             Return _Path
         End Get
         Set(value As String)
-            _Path = value
+            _Path = If(value, "")
             InitPath(True)
         End Set
     End Property
@@ -100,6 +100,12 @@ Public Class PfadLeisteStyle
 
         Try
 
+            While Panel_Buttons.Controls.Count > 0
+                For Each C As Control In Panel_Buttons.Controls(0).Controls
+                    If TypeOf C Is PictureBox AndAlso DirectCast(C, PictureBox).Image IsNot Nothing Then DirectCast(C, PictureBox).Image.Dispose()
+                Next
+                Panel_Buttons.Controls(0).Dispose()
+            End While
             Panel_Buttons.Controls.Clear()
             txt_Path.Text = ""
 
@@ -252,7 +258,7 @@ Public Class PfadLeisteStyle
             txt_Path.Text = CurrentPath
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
@@ -328,6 +334,7 @@ Public Class PfadLeisteStyle
                 RaiseEvent PathItemClick(Button.Tag)
             End If
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
