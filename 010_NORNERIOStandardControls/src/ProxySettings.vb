@@ -189,12 +189,13 @@ Public Class ProxySettings
             request.Proxy = Proxy.Proxy
             ' In milliseconds: 10000 is 10 seconds.
             request.Timeout = 10000
-            Dim response As Net.HttpWebResponse = request.GetResponse()
-            If response.StatusCode = Net.HttpStatusCode.OK Then
-                MessageBox.Show("Die Einstellungen sind gültig.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Else
-                MessageBox.Show("Die Einstellungen sind nicht gültig." & vbNewLine & vbNewLine & "HTTP-StatusCode: " & response.StatusCode, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            End If
+            Using response As Net.HttpWebResponse = request.GetResponse()
+                If response.StatusCode = Net.HttpStatusCode.OK Then
+                    MessageBox.Show("Die Einstellungen sind gültig.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Else
+                    MessageBox.Show("Die Einstellungen sind nicht gültig." & vbNewLine & vbNewLine & "HTTP-StatusCode: " & response.StatusCode, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                End If
+            End Using
         Catch ex As Exception
             MessageBox.Show("Die Einstellungen sind nicht gültig." & vbNewLine & vbNewLine & "Fehlermeldung: " & ex.Message, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
