@@ -743,7 +743,7 @@ Public Class SimpleFilterBar
                                         If WhereClause.Length > 0 Then
                                             WhereClause.Append(" OR ")
                                         End If
-                                        WhereClause.Append("(" & LeftClauseBracket & GetWhereClauseColumnName(_DataTable.Columns(Column).ColumnName, IsUseForDataBase) & RightClauseBracket & " >= " & Searchtexts(0) & " AND " & LeftClauseBracket & _DataTable.Columns(Column).ColumnName & RightClauseBracket & " <= " & Searchtexts(1) & ")")
+                                        WhereClause.Append("(" & LeftClauseBracket & GetWhereClauseColumnName(_DataTable.Columns(Column).ColumnName, IsUseForDataBase) & RightClauseBracket & " >= " & Searchtexts(0) & " AND " & LeftClauseBracket & GetWhereClauseColumnName(_DataTable.Columns(Column).ColumnName, IsUseForDataBase) & RightClauseBracket & " <= " & Searchtexts(1) & ")")
                                     End If
                             End Select
                         End If
@@ -798,6 +798,8 @@ Public Class SimpleFilterBar
                                     End If
                                 End If
                             End If
+                        Case GetType(Byte()).ToString
+                            ' Binary columns cannot be compared with LIKE.
                         Case Else
                             If Not IsColDate(_DataTable.Columns(Column)) Then
                                 If IsUseForDataBase Then
@@ -843,16 +845,17 @@ Public Class SimpleFilterBar
                                     End Select
                                 Else
                                     ' DataView LIKE with '%' wildcards. Case handling follows
-                                    ' DataTable.CaseSensitive.
+                                    ' DataTable.CaseSensitive. Typed wildcards and brackets are taken literally.
+                                    Dim sLikeText As String = sFilterText.Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
                                     Select Case _WildCardModus
                                         Case eWildCardModus.Keine
-                                            OperandValue = " LIKE '" & sFilterText & "'"
+                                            OperandValue = " LIKE '" & sLikeText & "'"
                                         Case eWildCardModus.Hinten
-                                            OperandValue = " LIKE '" & sFilterText & "%'"
+                                            OperandValue = " LIKE '" & sLikeText & "%'"
                                         Case eWildCardModus.Vorn
-                                            OperandValue = " LIKE '%" & sFilterText & "'"
+                                            OperandValue = " LIKE '%" & sLikeText & "'"
                                         Case Else
-                                            OperandValue = " LIKE '%" & sFilterText & "%'"
+                                            OperandValue = " LIKE '%" & sLikeText & "%'"
                                     End Select
                                     If WhereClause.ToString = "" Then
                                         WhereClause.Append(LeftClauseBracket & GetWhereClauseColumnName(_DataTable.Columns(Column).ColumnName, IsUseForDataBase) & RightClauseBracket & OperandValue)
@@ -922,7 +925,7 @@ Public Class SimpleFilterBar
                                     If WhereClause.Length > 0 Then
                                         WhereClause.Append(" OR ")
                                     End If
-                                    WhereClause.Append("(" & LeftClauseBracket & GetWhereClauseColumnName(sFilterField, IsUseForDataBase) & RightClauseBracket & " >= " & Searchtexts(0) & " AND " & LeftClauseBracket & sFilterField & RightClauseBracket & " <= " & Searchtexts(1) & ")")
+                                    WhereClause.Append("(" & LeftClauseBracket & GetWhereClauseColumnName(sFilterField, IsUseForDataBase) & RightClauseBracket & " >= " & Searchtexts(0) & " AND " & LeftClauseBracket & GetWhereClauseColumnName(sFilterField, IsUseForDataBase) & RightClauseBracket & " <= " & Searchtexts(1) & ")")
                                 End If
                         End Select
                     End If
@@ -935,14 +938,14 @@ Public Class SimpleFilterBar
                 Select Case _DataTable.Columns(sFilterField).DataType.ToString
                     Case GetType(Boolean).ToString
                         Select Case sFilterText.ToLower.Trim
-                            Case "ja", "true", "wahr"
+                            Case "ja", "true", "wahr", "1"
                                 OperandValue = "1"
-                            Case "nein", "false", "falsch"
+                            Case "nein", "false", "falsch", "0"
                                 OperandValue = "0"
                             Case Else
                                 OperandValue = ""
                         End Select
-                        If IsUseForDataBase Then
+                        If IsUseForDataBase And OperandValue <> "" Then
                             OperandValue = CStr(FormatBoolean(OperandValue))
                         End If
                         If OperandValue <> "" Then
@@ -957,6 +960,8 @@ Public Class SimpleFilterBar
                             End If
                             WhereClause.Append(LeftClauseBracket & GetWhereClauseColumnName(_DataTable.Columns(sFilterField).ColumnName, IsUseForDataBase) & RightClauseBracket & " = " & OperandValue)
                         End If
+                    Case GetType(Byte()).ToString
+                        ' Binary columns cannot be compared with LIKE.
                     Case Else
                         '########################################################################
                         ' Binding erstellen
@@ -990,15 +995,16 @@ Public Class SimpleFilterBar
                                         WhereClause.Append(GetWhereClauseColumnName(_DataTable.Columns(sFilterField).ColumnName, IsUseForDataBase) & OperandValue)
                                 End Select
                             Else
+                                Dim sLikeText As String = sFilterText.Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
                                 Select Case _WildCardModus
                                     Case eWildCardModus.Keine
-                                        OperandValue = " LIKE '" & sFilterText & "'"
+                                        OperandValue = " LIKE '" & sLikeText & "'"
                                     Case eWildCardModus.Hinten
-                                        OperandValue = " LIKE '" & sFilterText & "%'"
+                                        OperandValue = " LIKE '" & sLikeText & "%'"
                                     Case eWildCardModus.Vorn
-                                        OperandValue = " LIKE '%" & sFilterText & "'"
+                                        OperandValue = " LIKE '%" & sLikeText & "'"
                                     Case Else
-                                        OperandValue = " LIKE '%" & sFilterText & "%'"
+                                        OperandValue = " LIKE '%" & sLikeText & "%'"
                                 End Select
                                 WhereClause.Append(LeftClauseBracket & GetWhereClauseColumnName(_DataTable.Columns(sFilterField).ColumnName, IsUseForDataBase) & RightClauseBracket & OperandValue)
                             End If
