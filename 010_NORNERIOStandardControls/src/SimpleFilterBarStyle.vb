@@ -185,8 +185,8 @@ Public Class SimpleFilterBarStyle
         ' Keyed by column name, so the selector lists fields in column name order, not caption
         ' order.
         Dim FieldCollection As New SortedList
-        ' Read before the list is cleared so the previous choice can be restored; it is compared
-        ' with column names, so it is restored only when the shown text equals a column name.
+        ' Read before the list is cleared so the previous choice can be restored; a caption is
+        ' mapped back to its column name before it is compared with the column names.
         Dim strWhere As String = Me.cboSuchfeld.Text.Trim
         Dim IsValidField As Boolean = False
 
@@ -201,9 +201,9 @@ Public Class SimpleFilterBarStyle
         ' below, and must stay identical in all of them.
         Me.cboSuchfeld.Items.Add("- Alle Felder -")
 
-        If Me._DataTable Is Nothing Then Exit Sub
-
         Try
+            If Me._DataTable Is Nothing Then Exit Sub
+
             For Each column As DataColumn In Me._DataTable.Columns
                 'Don´t Show Date Fields...
 
@@ -215,7 +215,7 @@ Public Class SimpleFilterBarStyle
                             FieldCollection.Add(column.ColumnName, column.ColumnName)
                         End If
 
-                        If column.ColumnName.ToLower.Trim = strWhere.ToLower.Trim Then
+                        If column.ColumnName.ToLower.Trim = GetFieldName(strWhere).ToLower.Trim Then
                             IsValidField = True
                         End If
                     End If
@@ -259,6 +259,12 @@ Public Class SimpleFilterBarStyle
 
         End Try
     End Sub
+    Private Function GetFieldName(ByVal sFieldText As String) As String
+        If Me._FieldCaptions.ContainsValue(sFieldText) Then
+            Return Me._FieldCaptions.Keys(Me._FieldCaptions.IndexOfValue(sFieldText))
+        End If
+        Return sFieldText
+    End Function
     Public Sub SetFocusToFilterText()
         Me.txtSuchtext.Focus()
     End Sub
@@ -301,7 +307,7 @@ Public Class SimpleFilterBarStyle
 
             Try
                 If Not Me.cboSuchfeld.Text.Trim = "- Alle Felder -" Then
-                    strFilterField = Me.cboSuchfeld.Text.Trim
+                    strFilterField = GetFieldName(Me.cboSuchfeld.Text.Trim)
                 End If
 
                 ' Each read builds a new BindingSource and disposes the one handed out by the
@@ -323,7 +329,7 @@ Public Class SimpleFilterBarStyle
 
             Try
                 If Not Me.cboSuchfeld.Text.Trim = "- Alle Felder -" Then
-                    strFilterField = Me.cboSuchfeld.Text.Trim
+                    strFilterField = GetFieldName(Me.cboSuchfeld.Text.Trim)
                 End If
 
                 ' The database form: bare column names, DBMS-specific Boolean values and GUIDs
@@ -344,7 +350,7 @@ Public Class SimpleFilterBarStyle
 
         Try
             If Not Me.cboSuchfeld.Text.Trim = "- Alle Felder -" Then
-                strFilterField = Me.cboSuchfeld.Text.Trim
+                strFilterField = GetFieldName(Me.cboSuchfeld.Text.Trim)
             End If
 
             If SetBindingSource(Me.txtSuchtext.Text, strFilterField) = True Then
@@ -378,9 +384,9 @@ Public Class SimpleFilterBarStyle
                         ' is inserted unquoted.
                         If IsNumeric(sFilterText) Then
                             If strReturn.ToString = "" Then
-                                strReturn.Append(pGChar + Me._DataTable.Columns(i).ColumnName + pDChar & " = " & sFilterText)
+                                strReturn.Append(pGChar + Me._DataTable.Columns(i).ColumnName + pDChar & " = " & CDec(sFilterText).ToString(System.Globalization.CultureInfo.InvariantCulture))
                             Else
-                                strReturn.Append(" OR " + pGChar + Me._DataTable.Columns(i).ColumnName + pDChar & " = " & sFilterText)
+                                strReturn.Append(" OR " + pGChar + Me._DataTable.Columns(i).ColumnName + pDChar & " = " & CDec(sFilterText).ToString(System.Globalization.CultureInfo.InvariantCulture))
                             End If
                         End If
                     Else
@@ -457,7 +463,7 @@ Public Class SimpleFilterBarStyle
                     'Filtert das eingegebene Feld
                     If Me.IsColNumeric(Me._DataTable.Columns(sFilterField)) Then
                         If IsNumeric(sFilterText) Then
-                            strReturn.Append(pGChar + sFilterField + pDChar & " = " & Me.FilterText)
+                            strReturn.Append(pGChar + sFilterField + pDChar & " = " & CDec(sFilterText).ToString(System.Globalization.CultureInfo.InvariantCulture))
                         End If
                     Else
                         Select Case Me._DataTable.Columns(sFilterField).DataType.ToString
@@ -574,7 +580,7 @@ Public Class SimpleFilterBarStyle
                 Dim strFilterField As String = ""
 
                 If Not Me.cboSuchfeld.Text.Trim = "- Alle Felder -" Then
-                    strFilterField = Me.cboSuchfeld.Text.Trim
+                    strFilterField = GetFieldName(Me.cboSuchfeld.Text.Trim)
                 End If
 
                 ' With AllowKlammern False, braces are stripped from the text passed in the event,
@@ -599,7 +605,7 @@ Public Class SimpleFilterBarStyle
                 Dim strFilterField As String = ""
 
                 If Not Me.cboSuchfeld.Text.Trim = "- Alle Felder -" Then
-                    strFilterField = Me.cboSuchfeld.Text.Trim
+                    strFilterField = GetFieldName(Me.cboSuchfeld.Text.Trim)
                 End If
 
                 If Me._AllowKlammern Then
