@@ -184,6 +184,7 @@ Public Class clsFunctions
                 DropDownWidth = itemWidth
             End If
         Next
+        g.Dispose()
 
         If ComboBox1 IsNot Nothing Then
             ComboBox1.DropDownWidth = DropDownWidth
