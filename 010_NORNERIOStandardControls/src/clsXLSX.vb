@@ -189,7 +189,7 @@ Public Class clsXLSX
             Dim cellValue As String = GetCellValue(oWorkbook, cell)
             ' The header text becomes the column name, so two equal headers throw and an empty one
             ' gets a generated name such as "Column1".
-            dt.Columns.Add(cellValue)
+            cellValue = dt.Columns.Add(cellValue).ColumnName
 
             ' Without a cell reference, the position among stored cells is used. This matches only
             ' when no cells were left out.
@@ -334,10 +334,17 @@ Public Class clsXLSX
         Return bOK
     End Function
     Public Function DataTableToExcel(oDataTable As DataTable, FileName As String, Optional TableName As String = "", Optional BindingSource As BindingSource = Nothing) As Boolean
-        ' TableName must not be Nothing. A blank one falls back to the DataTable's own name.
+        ' TableName must not be Nothing. A blank one falls back to the DataTable's own name, then to
+        ' "Tabelle1" as in clsODS.
         Dim isEmpty As Boolean = (TableName.Trim() = "")
         If isEmpty Then
             TableName = oDataTable.TableName
+        End If
+        If TableName Is Nothing OrElse TableName.Trim() = "" Then
+            TableName = "Tabelle1"
+        End If
+        If BindingSource IsNot Nothing AndAlso Not TypeOf BindingSource.List Is DataView Then
+            Return False
         End If
 
         Dim isNew As Boolean = Not File.Exists(FileName)
