@@ -431,7 +431,9 @@ Public Class ctlProgress
 
         ' CInt rounds half to even. With Min 0, Max 8 and Value 1, the result is 12.5, which shows
         ' as 12.
-        ProzForm = CInt(100 * (ProgressBarMaster.Value - ProgressBarMaster.Minimum) / (ProgressBarMaster.Maximum - ProgressBarMaster.Minimum))
+        If ProgressBarMaster.Maximum <> ProgressBarMaster.Minimum Then
+            ProzForm = CInt(100 * (ProgressBarMaster.Value - ProgressBarMaster.Minimum) / (ProgressBarMaster.Maximum - ProgressBarMaster.Minimum))
+        End If
         If ProzForm < 0 Then ProzForm = 0
         If ProzForm > 100 Then ProzForm = 100
         If ProzForm > _LastPercentMaster Or _CountStepMaster > 100 Then Application.DoEvents()
@@ -558,7 +560,9 @@ Public Class ctlProgress
             ' The grid scrolls so the new row is the last one shown. With row index 20 and 10
             ' displayed rows, the first shown row is 11.
             displayed = GridViewLogs.DisplayedRowCount(False)
+            If displayed < 1 Then displayed = 1
             newRow = newRow - displayed + 1
+            If newRow < 0 Then newRow = 0
             Me.GridViewLogs.FirstDisplayedCell = GridViewLogs.Rows(newRow).Cells(0)
             GridViewLogs.Refresh()
             Application.DoEvents()
@@ -602,15 +606,17 @@ Public Class ctlProgress
             Text = Text & GridViewLogs.Rows(i).Cells.Item("Type").Value.ToString & " "
             Text = Text & GridViewLogs.Rows(i).Cells.Item("Log").Value.ToString & vbNewLine
             If System.IO.File.Exists(Title) Then
-                Dim writeFile As New System.IO.FileStream(Title, System.IO.FileMode.Append)
-                Dim myByte() As Byte = (New System.Text.UTF8Encoding).GetBytes(Text)
-                writeFile.Write(myByte, 0, myByte.Length)
-                writeFile.Close()
+                Using writeFile As New System.IO.FileStream(Title, System.IO.FileMode.Append)
+                    Dim myByte() As Byte = (New System.Text.UTF8Encoding).GetBytes(Text)
+                    writeFile.Write(myByte, 0, myByte.Length)
+                    writeFile.Close()
+                End Using
             Else
-                Dim writeFile As New System.IO.FileStream(Title, System.IO.FileMode.OpenOrCreate)
-                Dim myByte() As Byte = (New System.Text.UTF8Encoding).GetBytes(Text)
-                writeFile.Write(myByte, 0, myByte.Length)
-                writeFile.Close()
+                Using writeFile As New System.IO.FileStream(Title, System.IO.FileMode.OpenOrCreate)
+                    Dim myByte() As Byte = (New System.Text.UTF8Encoding).GetBytes(Text)
+                    writeFile.Write(myByte, 0, myByte.Length)
+                    writeFile.Close()
+                End Using
             End If
 
         Next i
