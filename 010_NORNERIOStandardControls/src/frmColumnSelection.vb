@@ -271,6 +271,7 @@ Public Class frmColumnSelection
             Case System.Windows.Forms.Keys.Escape
                 FormFooter_CancelButtonClick()
             Case System.Windows.Forms.Keys.Up
+                If DataGridView.SelectedRows.Count = 0 Then Exit Sub
                 Dim StartRow As Integer = DataGridView.SelectedRows(0).Index
                 Dim NewRow As Integer = StartRow - 1
                 ' Clamped at the first row, so Up on row 0 keeps row 0 selected.
@@ -280,6 +281,7 @@ Public Class frmColumnSelection
                 If Not DataGridView.Rows(NewRow).Displayed Then DataGridView.FirstDisplayedScrollingRowIndex = NewRow
 
             Case System.Windows.Forms.Keys.Down
+                If DataGridView.SelectedRows.Count = 0 Then Exit Sub
                 Dim StartRow As Integer = DataGridView.SelectedRows(0).Index
                 Dim NewRow As Integer = StartRow + 1
                 ' Clamped at the last row. Scrolling moves one row at a time, which keeps the new
@@ -289,6 +291,7 @@ Public Class frmColumnSelection
                 DataGridView.Rows(NewRow).Selected = True
                 If Not DataGridView.Rows(NewRow).Displayed Then DataGridView.FirstDisplayedScrollingRowIndex = DataGridView.FirstDisplayedScrollingRowIndex + 1
             Case Keys.A To Keys.Z
+                If DataGridView.SelectedRows.Count = 0 Then Exit Sub
                 Dim StartRow As Integer = DataGridView.SelectedRows(0).Index
                 Dim FoundIdx As Integer = StartRow
                 Dim i As Integer
@@ -345,6 +348,7 @@ Public Class frmColumnSelection
     End Sub
 
     Private Sub DataGridView_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView.CellMouseClick
+        If e.RowIndex < 0 Then Exit Sub
         Select Case e.ColumnIndex
             ' Column 0 is "Sichtbar" because FillGrid adds it first.
             Case 0
