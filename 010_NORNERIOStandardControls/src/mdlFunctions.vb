@@ -414,9 +414,9 @@ Module mdlFunctions
             ' For example, 1536 bytes gives 1536 / 1024 = 1.5, shown as "1.50 KB".
             Case 1024 To 1048575 : Return Format(FileSize / 1024, "###0.00") & " KB"
 
-            Case 1048576 To 1043741824 : Return Format(FileSize / 1048576, "###0.00") & " MB"
+            Case 1048576 To 1073741823 : Return Format(FileSize / 1048576, "###0.00") & " MB"
 
-            Case Is > 1043741824 : Return Format(FileSize / 1073741824, "###0.00") & " GB"
+            Case Is > 1073741823 : Return Format(FileSize / 1073741824, "###0.00") & " GB"
 
             ' Only negative sizes reach this branch, and they are returned as a bare number with
             ' no unit.
