@@ -127,8 +127,8 @@ Public Class clsDataOrte
                 Dim Name As String = iter.Current.GetAttribute("OrtName", "")
                 ' A missing attribute yields "", which fails the string-to-Double conversion; the
                 ' loop then stops, but rows already added remain.
-                x = iter.Current.GetAttribute("OrtRW", "")
-                y = iter.Current.GetAttribute("OrtHW", "")
+                x = Double.Parse(iter.Current.GetAttribute("OrtRW", ""), System.Globalization.CultureInfo.InvariantCulture)
+                y = Double.Parse(iter.Current.GetAttribute("OrtHW", ""), System.Globalization.CultureInfo.InvariantCulture)
                 ' IDs restart at 1 on every call, so a second load without Clear fails at the
                 ' first row.
                 count = count + 1
