@@ -282,13 +282,18 @@ Public Class frmMain
 
 
         Catch ex As Exception
-
+            LogData("Fehler aufgetreten - " & ex.Message)
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             RefreshButtons()
         End Try
     End Sub
 
     Private Sub RefreshButtons()
+        If InvokeRequired Then
+            BeginInvoke(New MethodInvoker(AddressOf RefreshButtons))
+            Exit Sub
+        End If
 
         _Ribbon.GetRibbonGroupButtonFromTag(KryptonRibbon, clsEnums.eMenuConstants.cMenu_Functions_StartDownload).Visible = Not _DoWork
         _Ribbon.GetRibbonGroupButtonFromTag(KryptonRibbon, clsEnums.eMenuConstants.cMenu_Functions_StopDownload).Visible = _DoWork
@@ -371,10 +376,10 @@ Public Class frmMain
             Case 1024 To 1048575
                 Return Format(CDbl(Size / 1024), "###0.00") & " KB"
 
-            Case 1048576 To 1043741824
+            Case 1048576 To 1073741823
                 Return Format(CDbl(Size / 1048576), "###0.00") & " MB"
 
-            Case Is > 1043741824
+            Case Is > 1073741823
                 Return Format(CDbl(Size / 1073741824), "###0.00") & " GB"
 
         End Select
@@ -395,9 +400,11 @@ Public Class frmMain
         If rkApp Is Nothing Then Return False
 
         rkUp = rkApp.OpenSubKey("melrevik GmbH")
+        rkApp.Close()
         If rkUp Is Nothing Then Return False
 
         rkProd = rkUp.OpenSubKey("UpdateManager")
+        rkUp.Close()
         If rkProd Is Nothing Then Return False
 
         aValues = rkProd.GetSubKeyNames
@@ -415,9 +422,11 @@ Public Class frmMain
                 End If
                 .ID = _Coll.Count
             End With
+            rkUp.Close()
             _Coll.Add(Down)
 
         Next
+        rkProd.Close()
 
         Return True
 
@@ -606,6 +615,8 @@ Public Class frmMain
     Private Function DownloadFile() As Boolean
         Dim cnt As Integer = 0
         Dim WebUri As String = _Download.HostName & _Download.WebPath & _Download.WebFile
+        Dim fs As FileStream = Nothing
+        Dim FtpResp As FtpWebResponse = Nothing
 
         Try
             If Not _ftp Is Nothing Then _ftp.Abort()
@@ -674,12 +685,12 @@ Public Class frmMain
 
                 LogData("FTP wird geöffnet")
                 Dim FtpWResp As System.Net.WebResponse = _ftp.GetResponse()
-                Dim FtpResp As FtpWebResponse = CType(FtpWResp, System.Net.FtpWebResponse)
+                FtpResp = CType(FtpWResp, System.Net.FtpWebResponse)
 
                 Dim ftpStream As Stream = FtpResp.GetResponseStream()
                 LogData("FTP Stream geöffnet - Position: " & _Download.LocalFileSize.ToString)
 
-                Dim fs As New FileStream(_Download.LocalTempFile, FileMode.Append)
+                fs = New FileStream(_Download.LocalTempFile, FileMode.Append)
 
                 Dim Buffer As Byte() = New Byte(2047) {}
                 Dim length As Integer = 0
@@ -749,6 +760,11 @@ Public Class frmMain
             Return True
         Catch ex As Exception
             LogData("Fehler aufgetreten - " & ex.Message)
+            If fs IsNot Nothing Then fs.Close()
+            Try
+                If FtpResp IsNot Nothing Then FtpResp.Close()
+            Catch
+            End Try
             If Not _ftp Is Nothing Then _ftp.Abort()
             Return False
         Finally
@@ -833,6 +849,7 @@ Public Class frmMain
     Private Sub StartDownload()
 
         Try
+            If _BW IsNot Nothing AndAlso _BW.IsBusy Then Exit Sub
             _BW = New BackgroundWorker()
             Dim handler As DoWorkEventHandler
             _BW.WorkerSupportsCancellation = True
@@ -867,7 +884,7 @@ Public Class frmMain
                 ' Cancel the asynchronous operation.
                 _BW.CancelAsync()
 
-                While _BW.IsBusy And i < 10
+                While _BW.IsBusy And IsHandleCreated And Not InvokeRequired
                     _BW.CancelAsync()
                     Application.DoEvents()
 
@@ -1018,7 +1035,8 @@ Public Class frmMain
 
 
         Catch ex As Exception
-
+            LogData("Fehler aufgetreten - " & ex.Message)
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             UseWaitCursor = False
@@ -1035,6 +1053,10 @@ Public Class frmMain
     End Sub
 
     Private Sub UpdateRow(Optional ByVal oDownload As clsDownload = Nothing)
+        If InvokeRequired Then
+            Invoke(New Action(Of clsDownload)(AddressOf UpdateRow), oDownload)
+            Exit Sub
+        End If
         Dim iPerc As Integer
         Dim SelID As Integer = -1
         If oDownload Is Nothing Then oDownload = _Download
@@ -1067,6 +1089,10 @@ Public Class frmMain
     End Sub
 
     Private Sub UpdateStatus()
+        If InvokeRequired Then
+            Invoke(New MethodInvoker(AddressOf UpdateStatus))
+            Exit Sub
+        End If
 
         If DataGridView.SelectedRows.Count = 0 Then
             lblStatus.Text = ""
@@ -1092,6 +1118,10 @@ Public Class frmMain
     End Sub
 
     Private Sub UpdateNotifyStatus()
+        If InvokeRequired Then
+            Invoke(New MethodInvoker(AddressOf UpdateNotifyStatus))
+            Exit Sub
+        End If
         Dim Down As clsDownload
         Dim iAnz As Integer = 0
         Dim iWebSize As Integer = 0
@@ -1273,6 +1303,7 @@ Public Class frmMain
                 req.Timeout = 500
                 Dim resp As HttpWebResponse = req.GetResponse()
                 If resp.StatusCode = System.Net.HttpStatusCode.OK Then bRet = True
+                resp.Close()
             End If
         Catch ex As Exception
 
