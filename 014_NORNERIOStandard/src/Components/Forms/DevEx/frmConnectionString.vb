@@ -177,8 +177,8 @@ Public Class frmConnectionString
 
         Select Case Me.DBMS
 
-            ' User name and password are not touched here; for SQL Server their enabled state
-            ' follows cboCredentials_ValueChanged.
+            ' User name and password keep their values here; for SQL Server their enabled state
+            ' follows the selected credentials mode.
             Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 LayoutControlItemHost.Text = "Server- und Instanzname"
                 LayoutControlItemDB.Text = "Datenbankname"
@@ -188,6 +188,9 @@ Public Class frmConnectionString
                 txtDatasource.Value = ""
                 txtInitialCatalog.Value = ""
                 LayoutControlItemAuthTyp.Enabled = True
+                Dim bSqlAuth As Boolean = (CStr(cboCredentials.Value) = CInt(eCredentialsMode.SQLServerAuthentifizierung).ToString)
+                LayoutControlItemPassword.Enabled = bSqlAuth
+                LayoutControlItemUserName.Enabled = bSqlAuth
 
             Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 LayoutControlItemHost.Text = "Servername"
