@@ -138,15 +138,19 @@ Public Class frmDatePicker
 
     Private Sub frmDatePicker_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Activated
         Timer.Interval = 100
-        ' Any nonzero state, including a press since the previous call, closes the form.
+        ' Only a key that is currently held down closes the form.
         Timer.Enabled = True
 
         ' From now on a calendar commit closes the form. Setting Datum before this does not.
         _IstAngezeigt = True
     End Sub
 
+    Private Sub frmDatePicker_Deactivate(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Deactivate
+        Timer.Enabled = False
+    End Sub
+
     Private Sub Timer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer.Tick
-        If GetAsyncKeyState(VK_ESCAPE) <> 0 Then
+        If (GetAsyncKeyState(VK_ESCAPE) And &H8000) <> 0 Then
             DialogResult = System.Windows.Forms.DialogResult.Cancel
             Close()
         End If
