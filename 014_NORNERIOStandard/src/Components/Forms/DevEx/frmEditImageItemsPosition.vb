@@ -255,12 +255,12 @@ Public Class frmEditImageItemsPosition
 
                 ' The font is scaled by the same factor as the image so text keeps its size
                 ' relative to the picture.
-                Dim F As New Font(Item.Font.FontFamily, Item.Font.Size * Me.SV, Item.Font.Style, Item.Font.Unit)
+                Using F As New Font(Item.Font.FontFamily, Item.Font.Size * Me.SV, Item.Font.Style, Item.Font.Unit), B As New SolidBrush(Item.Color)
                 ' The item being dragged is drawn at the mouse position with a red frame; the
                 ' others stay at their stored position.
                 If Item IsNot Me._Edit_Item Then
                     '- draw Text
-                    e.Graphics.DrawString(Item.Text, F, New SolidBrush(Item.Color), Item.Position)
+                    e.Graphics.DrawString(Item.Text, F, B, Item.Position)
                     '- draw Rectangle
                     Dim P As New Point(Item.Position.X - 3, Item.Position.Y - 3)
                     e.Graphics.DrawRectangle(Pens.Black, P.X, P.Y, 7, 7)
@@ -270,7 +270,7 @@ Public Class frmEditImageItemsPosition
                     '- draw Rectangle
                     e.Graphics.DrawRectangle(Pens.Red, New Rectangle(Me._Edit_Position, S.ToSize))
                     '- draw Text
-                    e.Graphics.DrawString(Item.Text, F, New SolidBrush(Item.Color), Me._Edit_Position)
+                    e.Graphics.DrawString(Item.Text, F, B, Me._Edit_Position)
                     '- draw Rectangle
                     Dim P As New Point(Me._Edit_Position.X - 3, Me._Edit_Position.Y - 3)
                     Dim R As New Rectangle(Me._Edit_Position.X, Me._Edit_Position.Y, 7, 7)
@@ -278,6 +278,7 @@ Public Class frmEditImageItemsPosition
                     '- set Size
                     Item.Size = S.ToSize
                 End If
+                End Using
 
             Next
 
