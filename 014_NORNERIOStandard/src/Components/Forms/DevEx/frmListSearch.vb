@@ -661,7 +661,7 @@ Public Class frmListSearch
 
         If Me.SortedColumn.Trim <> "" Then
             If Me.Column_DataBaseFieldName(Me.SortedColumn).Trim <> "" Then
-                Me.DataGridView.Columns(Me.SortedColumn).SortOrder = DevExpress.Data.ColumnSortOrder.Ascending
+                Me.DataGridView.Columns(Me.Column_DataBaseFieldName(Me.SortedColumn)).SortOrder = DevExpress.Data.ColumnSortOrder.Ascending
             End If
         End If
 
@@ -1102,8 +1102,8 @@ Public Class frmListSearch
     ''' Resolves a caption or field name to the Datatable column name. First, a ColumnCaptions value
     ''' (ignoring case) maps to its key. Then Datatable is searched, then the grid column names, and
     ''' "" is returned if nothing matches. Example: with ColumnCaptions("PLZ") = "Postleitzahl",
-    ''' "postleitzahl" returns "PLZ". A caption produced only by clsFunctions.GetColumnHeader is not
-    ''' mapped back. Datatable must be set.
+    ''' "postleitzahl" returns "PLZ". A caption produced only by clsFunctions.GetColumnHeader is
+    ''' mapped back through the Datatable columns. Datatable must be set.
     ''' </summary>
     Public Function Column_DataBaseFieldName(ByVal ColumnName As String) As String
         For Each strColumnName As String In Me.ColumnCaptions.Keys
@@ -1116,6 +1116,12 @@ Public Class frmListSearch
         'Datetable prüfen...
         For Each column As DataColumn In Me.Datatable.Columns
             If column.ColumnName.Trim.ToUpper = ColumnName.Trim.ToUpper Then
+                Return column.ColumnName
+            End If
+        Next
+
+        For Each column As DataColumn In Me.Datatable.Columns
+            If Me.GetColumnHeaderText(column.ColumnName).Trim.ToUpper = ColumnName.Trim.ToUpper Then
                 Return column.ColumnName
             End If
         Next
