@@ -673,6 +673,7 @@ Namespace Components.Forms.DevEx
                     clsTaskDialog.ZeigeMeldung(Nothing, "Log-Datei bereits vorhanden",
                                             "Die Log Datei konnte nicht gespeichert werden, da bereits eine Datei mit diesem Namen vorhanden ist.",
                                             Title, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                    Exit Sub
                 End If
             End If
 
