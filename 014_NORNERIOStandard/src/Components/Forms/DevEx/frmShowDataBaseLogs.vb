@@ -307,7 +307,7 @@ Public Class frmShowDataBaseLogs
             End Select
             ' Date and time come from the same Date value and are split into two columns. CDate
             ' throws if Date is DBNull.
-            dr("Datum") = CDate(ds.Tables(0).Rows(z)("Date")).ToString("dd.MM.yyyy")
+            dr("Datum") = CDate(ds.Tables(0).Rows(z)("Date")).Date
             dr("Uhrzeit") = CDate(ds.Tables(0).Rows(z)("Date")).ToString("HH:mm:ss")
             ' DBNull.ToString returns an empty string, so missing text values become "".
             dr("User") = ds.Tables(0).Rows(z)("Username").ToString.Trim
