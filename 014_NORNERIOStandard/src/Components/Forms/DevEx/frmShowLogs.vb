@@ -352,7 +352,11 @@ Public Class frmShowLogs
         ' An existing file is removed first. If it is still there afterwards, for example because
         ' it is open elsewhere, the save stops before anything is written.
         If IO.File.Exists(FName) Then
-            IO.File.Delete(FName)
+            Try
+                IO.File.Delete(FName)
+            Catch ex As IO.IOException
+            Catch ex As UnauthorizedAccessException
+            End Try
         End If
 
         ' Prüfen, ob die Datei gelöscht wurde
