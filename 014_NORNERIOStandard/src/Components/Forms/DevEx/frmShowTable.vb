@@ -146,7 +146,7 @@ Partial Public Class frmShowTable
 
   Private Sub ExportExcel()
     Dim DateiName As String
-    Dim SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
+    Using SaveFileDialog1 As New System.Windows.Forms.SaveFileDialog()
     With SaveFileDialog1
       .Filter = "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods"
       .FilterIndex = 1
@@ -161,6 +161,7 @@ Partial Public Class frmShowTable
       If DateiName = "" Then Exit Sub
 
     End With
+    End Using
 
     GridGroupingEx.ExportToXLSX(DateiName, "Tabelle1")
   End Sub
