@@ -65,8 +65,8 @@ Public Class frmUserManagement
             If mSplitStr.Length < 2 Then
                 Return New Collection
             Else
-                ' Domain results are prefixed with this location name and "\", while local and
-                ' workgroup results are returned without a prefix.
+                ' Results are returned as stored, since the names already carry their location
+                ' prefix.
                 mComputer = mSplitStr(0).ToString.Trim
                 mDomain = mSplitStr(1).ToString.Replace(")", "").Trim.ToUpper
             End If
@@ -78,11 +78,11 @@ Public Class frmUserManagement
                         ' And evaluates both operands, so both cells are read for every selected
                         ' row.
                         If CBool(DataGridView.AusgewaehlterWert(Index, "DomainUser")) And CBool(DataGridView.AusgewaehlterWert(Index, "Group").ToString) Then
-                            mRet.Add(mComputer & "\" & DataGridView.AusgewaehlterWert(Index, "User").ToString.Trim)
+                            mRet.Add(DataGridView.AusgewaehlterWert(Index, "User").ToString.Trim)
                         End If
                     Case eUserType.DomainUsers
                         If CBool(DataGridView.AusgewaehlterWert(Index, "DomainUser")) And Not CBool(DataGridView.AusgewaehlterWert(Index, "Group").ToString) Then
-                            mRet.Add(mComputer & "\" & DataGridView.AusgewaehlterWert(Index, "User").ToString.Trim)
+                            mRet.Add(DataGridView.AusgewaehlterWert(Index, "User").ToString.Trim)
                         End If
                     Case eUserType.Groups
                         If Not CBool(DataGridView.AusgewaehlterWert(Index, "DomainUser")) And CBool(DataGridView.AusgewaehlterWert(Index, "Group").ToString) Then
@@ -131,14 +131,14 @@ Public Class frmUserManagement
         Get
             'Die ausgewerteten Benutzer abfragen
             For Index As Integer = 0 To DataGridView.AnzahlAusgewaehlt - 1
-                If DataGridView.AusgewaehlterWert(Index, "Group").ToString = "0" Then 'Normaler Benutzer
-                    If DataGridView.AusgewaehlterWert(Index, "Domainuser").ToString = "0" Then 'Normaler Dialog-Benutzer
+                If DataGridView.AusgewaehlterWert(Index, "Group").ToString = "False" Then 'Normaler Benutzer
+                    If DataGridView.AusgewaehlterWert(Index, "Domainuser").ToString = "False" Then 'Normaler Dialog-Benutzer
                         Return eUserType.Users
                     Else
                         Return eUserType.DomainUsers
                     End If
                 Else
-                    If DataGridView.AusgewaehlterWert(Index, "Domainuser").ToString = "0" Then 'Normale Dialog-Gruppe
+                    If DataGridView.AusgewaehlterWert(Index, "Domainuser").ToString = "False" Then 'Normale Dialog-Gruppe
                         Return eUserType.Groups
                     Else
                         Return eUserType.DomainGroups
