@@ -10,6 +10,8 @@ Public Class clsWaitingForm
 
   Private waitSplash As Form
   Private waitLocation As Point
+  Private closeRequested As Boolean
+  Private ReadOnly closeLock As New Object
   '---------------------------------------------------------------------------
   Public Sub New(ByVal theWaitingForm As Form, Optional ByVal x As Integer = 0, Optional ByVal y As Integer = 0)
     Me.waitSplash = theWaitingForm
@@ -32,11 +34,14 @@ Public Class clsWaitingForm
     If Me.waitSplash.IsDisposed Then
       Return
     End If
-    ' Invoke needs a window handle. If the worker thread has not created it yet, Dispose returns
-    ' without closing the form.
-    If Not Me.waitSplash.IsHandleCreated Then
-      Return
-    End If
+    ' Invoke needs a window handle. If the worker thread has not created it yet, the close is
+    ' recorded and carried out on the form's thread once the handle exists.
+    SyncLock Me.closeLock
+      If Not Me.waitSplash.IsHandleCreated Then
+        Me.closeRequested = True
+        Return
+      End If
+    End SyncLock
     ' This runs stopThread on the form's own thread and waits for it to finish. Closing the form
     ' there ends Application.Run.
     Me.waitSplash.Invoke(New MethodInvoker(AddressOf Me.stopThread))
@@ -52,15 +57,25 @@ Public Class clsWaitingForm
     End Try
   End Sub
   '----------------------------------------------------------------------------
+  Private Sub splashHandleCreated(ByVal sender As Object, ByVal e As EventArgs)
+    SyncLock Me.closeLock
+      If Me.closeRequested Then
+        Me.waitSplash.BeginInvoke(New MethodInvoker(AddressOf Me.stopThread))
+      End If
+    End SyncLock
+  End Sub
+  '----------------------------------------------------------------------------
   Private Sub workerThread()
     Try
       If Me.waitSplash IsNot Nothing Then
         With Me.waitSplash
+          AddHandler .HandleCreated, AddressOf Me.splashHandleCreated
           ' A location of (0, 0) means no position was given, and the form is centred on the
           ' screen instead.
           If Me.waitLocation = New Point(0, 0) Then
             .StartPosition = FormStartPosition.CenterScreen
           Else
+            .StartPosition = FormStartPosition.Manual
             .Location = Me.waitLocation
           End If
         End With
