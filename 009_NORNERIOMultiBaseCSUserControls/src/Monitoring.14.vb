@@ -99,8 +99,12 @@ Partial Public Class Monitoring
     End Sub
 
     Private Sub DataGridMonitoring_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridMonitoring.CellContentClick
-        Dim tRow As DataGridViewRow = DataGridMonitoring.Rows(e.RowIndex)
+        Dim tRow As DataGridViewRow
         Dim tTag As String
+
+        ' A click on the header text comes with row index -1 and has no row.
+        If e.RowIndex < 0 Then Exit Sub
+        tRow = DataGridMonitoring.Rows(e.RowIndex)
 
         If TypeOf tRow.Cells(e.ColumnIndex) Is DataGridViewButtonCell Then
             If CanEditBeobachtung Then
@@ -120,8 +124,12 @@ Partial Public Class Monitoring
         End If
     End Sub
     Private Sub DataGridMonitoringExtended_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridMonitoringExtended.CellContentClick
-        Dim tRow As DataGridViewRow = DataGridMonitoringExtended.Rows(e.RowIndex)
+        Dim tRow As DataGridViewRow
         Dim tTag As String
+
+        ' A click on the header text comes with row index -1 and has no row.
+        If e.RowIndex < 0 Then Exit Sub
+        tRow = DataGridMonitoringExtended.Rows(e.RowIndex)
 
         If TypeOf tRow.Cells(e.ColumnIndex) Is DataGridViewButtonCell Then
             If CanEditBeobachtung Then
