@@ -683,10 +683,6 @@ Public Class Monitoring_Wolf_Allgemein
       txtDatum.TextBackColor = System.Drawing.Color.White
     End If
 
-    ' The month/year field always gets the required-field colour here, whatever the Jahr setting
-    ' decided above.
-    txtMonat.TextBackColor = _App.System.EingabeRequiredFieldColor
-
     'Enable Active Backcolor
     txtDatum.IsShowActiveBackColor = bMarkActiveFields
     ' The active colour is set on every field even when active marking is off, so switching the
@@ -752,6 +748,8 @@ Public Class Monitoring_Wolf_Allgemein
         txtMonat.Value = frmDP.Datum.Month & "/" & frmDP.Datum.Year
       End If
     End With
+
+    frmDP.Dispose()
 
   End Sub
 
