@@ -359,12 +359,12 @@ Public Class OverViewMap
 
     Public ReadOnly Property LayerKey(ByVal Index As Integer) As String
         Get
-            ' Index runs over the entries of _MapLayers in their enumeration order, not over
-            ' OverviewMap.LayerKeys. The two lists match only when every key has been built.
+            ' Index runs over OverviewMap.LayerKeys, the same keys that LayerCount counts, whether
+            ' or not a map layer has been built for them.
             If Index < 0 Then Return ""
-            If Index >= _MapLayers.Count Then Return ""
+            If Index >= LayerCount Then Return ""
 
-            Return _MapLayers.Keys(Index)
+            Return OverviewMap.LayerKeys(Index)
         End Get
     End Property
 
@@ -581,7 +581,7 @@ ExitPoit:
     Public ReadOnly Property Raster_FeatureSet() As FeatureSet
         Get
             ' Built once per base map from _Bundesland and Map_PROJ4, so a region must already be
-            ' loaded. Only Load_Bundesland drops the cached set; RasterType is read only when the
+            ' loaded. Only the load routines drop the cached set; RasterType is read only when the
             ' set is built.
             If _Raster_FeatureSet Is Nothing Then
                 Select Case RasterType
@@ -1080,6 +1080,7 @@ ExitPoit:
                         ' and bottom.
                         oGraphics.DrawImage(oImage, 2, 2, 13, 13)
                     End Using
+                    oImage.Dispose()
                     Return oBitmap
                 End If
 
@@ -1196,9 +1197,10 @@ ExitPoit:
             nIndex += 1
         End If
 
-        ' Every key returned here must have an entry in _MapLayers. A key that was never built
-        ' into a map layer makes the indexer throw.
+        ' Keys that were never built into a map layer have no entry in _MapLayers and are
+        ' skipped.
         For Each sLayerKey As String In OverviewMap.LayerKeysSortedPositions
+            If Not _MapLayers.ContainsKey(sLayerKey) Then Continue For
             oLayers(nIndex) = _MapLayers(sLayerKey)
             nIndex += 1
         Next
@@ -1752,6 +1754,9 @@ ExitPoit:
 
             Next
 
+            oFont.Dispose()
+            oBrush.Dispose()
+
         Next
 
         If _MapModus = eMapModus.UserRect Then
@@ -1763,7 +1768,11 @@ ExitPoit:
         Select Case _MapModus
             Case eMapModus.Map, eMapModus.UserRect
                 If Not OverviewMap Is Nothing Then
-                    If Caption_Text.Trim <> "" Then e.Graphics.DrawString(Caption_Text, _Caption_Font, New SolidBrush(_Caption_Color), _Caption_Position)
+                    If Caption_Text.Trim <> "" Then
+                        Using oCaptionBrush As New SolidBrush(_Caption_Color)
+                            e.Graphics.DrawString(Caption_Text, _Caption_Font, oCaptionBrush, _Caption_Position)
+                        End Using
+                    End If
                 End If
 
                 ' The legend appears on screen only when the IsAutoMapLegend option is on.
@@ -1776,7 +1785,9 @@ ExitPoit:
                         ' In positioning mode the caption follows the cursor inside a red frame of
                         ' its measured size and is fixed on mouse-up.
                         e.Graphics.DrawRectangle(Pens.Red, New Rectangle(_Temp_Position, oSize.ToSize))
-                        e.Graphics.DrawString(Caption_Text, _Caption_Font, New SolidBrush(_Caption_Color), _Temp_Position)
+                        Using oCaptionBrush As New SolidBrush(_Caption_Color)
+                            e.Graphics.DrawString(Caption_Text, _Caption_Font, oCaptionBrush, _Temp_Position)
+                        End Using
                     End If
                 End If
 
@@ -1784,7 +1795,11 @@ ExitPoit:
 
             Case eMapModus.LegendPosition
                 If Not OverviewMap Is Nothing Then
-                    If Caption_Text.Trim <> "" Then e.Graphics.DrawString(Caption_Text, _Caption_Font, New SolidBrush(_Caption_Color), _Caption_Position)
+                    If Caption_Text.Trim <> "" Then
+                        Using oCaptionBrush As New SolidBrush(_Caption_Color)
+                            e.Graphics.DrawString(Caption_Text, _Caption_Font, oCaptionBrush, _Caption_Position)
+                        End Using
+                    End If
                 End If
 
                 If Not _Legend Is Nothing And _App.Optionen.MapViewSettings.IsAutoMapLegend Then
@@ -2047,6 +2062,8 @@ ExitPoit:
         Dim oPoint As NetTopologySuite.Geometries.Point
         Dim oPixelPosition As Point
         Dim sText As String = ""
+        Dim oBitmap As Bitmap = Nothing
+        Dim oGraphic As Graphics = Nothing
 
         Try
 
@@ -2101,12 +2118,16 @@ ExitPoit:
             ' The hover highlight is hidden for the snapshot and shown again right after, so it
             ' stays out of the saved image.
             If Not _MapLayer_Raster_Selection Is Nothing Then _MapLayer_Raster_Selection.IsVisible = False
-            Dim oBitmap As Bitmap = Map.SnapShot
-            Dim oGraphic As Graphics = Graphics.FromImage(oBitmap)
+            oBitmap = Map.SnapShot
+            oGraphic = Graphics.FromImage(oBitmap)
 
             If Not _MapLayer_Raster_Selection Is Nothing Then _MapLayer_Raster_Selection.IsVisible = True
 
-            If Caption_Text.Trim <> "" Then oGraphic.DrawString(Caption_Text, _Caption_Font, New SolidBrush(_Caption_Color), _Caption_Position)
+            If Caption_Text.Trim <> "" Then
+                Using oCaptionBrush As New SolidBrush(_Caption_Color)
+                    oGraphic.DrawString(Caption_Text, _Caption_Font, oCaptionBrush, _Caption_Position)
+                End Using
+            End If
 
             ' Unlike Map_Paint, this draws the legend whenever one exists, regardless of the
             ' IsAutoMapLegend option.
@@ -2146,6 +2167,9 @@ ExitPoit:
 
                 Next
 
+                oFont.Dispose()
+                oBrush.Dispose()
+
             Next
 
             ' Stored with the current view extent and the map's PROJ4, so the saved image keeps
@@ -2179,6 +2203,8 @@ ExitPoit:
         Finally
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
+            If Not oGraphic Is Nothing Then oGraphic.Dispose()
+            If Not oBitmap Is Nothing Then oBitmap.Dispose()
         End Try
 
     End Function
