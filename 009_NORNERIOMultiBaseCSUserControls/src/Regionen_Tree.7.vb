@@ -83,7 +83,8 @@ Partial Public Class Regionen_Tree
                 ListView_DeleteSelected()
             Case System.Windows.Forms.Keys.Return, System.Windows.Forms.Keys.Right
                 ListView_OpenSelectedItem()
-            Case Keys.A
+            Case If(Control, Keys.A, Keys.None)
+                ' Only Ctrl+A selects all; A alone goes on to the letter search below.
                 If Control = True Then
                     SelectAll()
                 End If
