@@ -383,7 +383,7 @@ Public Class frmEditFFHLRTArten
     Private Sub cmdAddArt_Click(sender As Object, e As EventArgs) Handles cmdAddArt.Click
         If CanEdit = False Then Exit Sub
 
-        Dim oListSearch As New frmListSearch("", "")
+        Using oListSearch As New frmListSearch("", "")
 
         _App.NetObjects.Functions.SetStyle_ListSearch(oListSearch, _App)
 
@@ -423,6 +423,7 @@ Public Class frmEditFFHLRTArten
                 End If
             Next
         End If
+        End Using
         RefreshList()
         RefreshStatusStrip()
     End Sub
@@ -496,8 +497,8 @@ Public Class frmEditFFHLRTArten
         Select Case e.Inner.KeyCode
             Case Keys.Space
                 If CanEdit = False Then Exit Sub
-                ' Flag_Use exists only in checkbox mode.
-                If Not Me.IsShowCheckboxes Then Exit Sub
+                ' Flag_Use exists only in checkbox mode, and a record must be selected.
+                If Not Me.IsShowCheckboxes OrElse GridGroupingEx.Table.SelectedRecords.Count = 0 Then Exit Sub
 
                 ' Only the first selected record is toggled, even when several are selected.
                 Dim rowIndex As Integer = GridGroupingEx.Table.SelectedRecords.Item(0).Record.GetRowIndex()
