@@ -204,6 +204,9 @@ Public Class frmShowFFHBewertungen
 
         lobjDataset = _App.Database.GetDataset(mstrSql.ToString)
 
+        ' The years of the previous species, site or state are removed first.
+        cboSelection.Clear()
+
         For Each lobjDataRow As DataRow In lobjDataset.Tables(0).Rows
             ' Project 2 and project 3 get their own labels. Any other value, including a null
             ' project read as 0, is labelled BfN-Standard.
@@ -257,6 +260,7 @@ Public Class frmShowFFHBewertungen
 
         If lintID_Jahr = 0 OrElse lintID_Projekt = 0 Then
             DataGrid_Bewertungen.DataSource = Nothing
+            _LoadingInProgress = False
         Else
             lobjDataset = Application.NetObjects.Functions.GetFFHBewertungenDataset(Application,
                                                                                     ID_Art,
@@ -559,22 +563,22 @@ Public Class frmShowFFHBewertungen
 
     Private Sub DataGrid_Bewertungen_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles DataGrid_Bewertungen.CellPainting
 
-        ' A RowIndex of -1 is the header row. For the two icon columns, only the focus part is
-        ' painted and a 16-pixel icon is drawn at offset 12,4. Handled stops the default header
-        ' painting.
+        ' A RowIndex of -1 is the header row. For the two icon columns, background and border are
+        ' painted (no caption) and a 16-pixel icon is drawn at offset 12,4. Handled stops the
+        ' default header painting.
         If e.RowIndex = -1 Then
 
             ' Column names are compared in lower case, so the case labels are lowered as well.
             Select Case DataGrid_Bewertungen.Columns.Item(e.ColumnIndex).Name.Trim.ToLower
 
                 Case "Img_Gutachterlich_Begruendung".ToLower
-                    e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                    e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
                     Me.DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
                     e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(eIcons16.ie_feld_BV), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                     e.Handled = True
 
                 Case "Img_Bemerkung".ToLower
-                    e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                    e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
                     Me.DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
                     e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(eIcons16.ie_BV_Bemerkung), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                     e.Handled = True
