@@ -220,6 +220,9 @@ Public Class frmShowFFHLRTBewertungen
 
         lvds = _App.Database.GetDataset(SQL.ToString)
 
+        ' The years of the previous site, habitat type or state are removed first.
+        cboSelection.Clear()
+
         For Each zg As DataRow In lvds.Tables(0).Rows
             ' Each year is both the value and the display text. A null year becomes 0.
             cboSelection.AddItem(CInt(NZ(zg("Jahr"), 0)), CStr(CInt(NZ(zg("Jahr"), 0))), "", Nothing)
@@ -261,6 +264,7 @@ Public Class frmShowFFHLRTBewertungen
 
         If Jahr = 0 Then
             DataGrid_Bewertungen.DataSource = Nothing
+            _LoadingInProgress = False
         Else
             ds = Application.NetObjects.Functions.GetFFHLRTBewertungenDataset(Application, ID_LRT, GUID_Ort, Jahr, Bundesland, False, True, True, False)
             ' The dataset is disposed only after the display table has been built from it.
@@ -609,13 +613,13 @@ Public Class frmShowFFHLRTBewertungen
             ColTmp = DataGrid_Bewertungen.Columns(e.ColumnIndex).Name.Trim.ToLower
             Select Case ColTmp
                 Case "Img_Gutachterlich_Begruendung".ToLower
-                    e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                    e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
                     DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
                     e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Clipboard), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                     ' Handled stops the grid from painting the default header over the icon.
                     e.Handled = True
                 Case "Img_Bemerkung".ToLower
-                    e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                    e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
                     DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
                     e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Bemerkung), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                     e.Handled = True
