@@ -17,6 +17,8 @@ Public Class FormFooterDev
     Private _ProgressVisible As Boolean = False
     Private _LabelVisible As Boolean = False
     Public Property LineColor As Color = SystemColors.ControlDarkDark
+    ' One tooltip for all buttons, so a second call replaces the text instead of adding a tooltip.
+    Private ReadOnly _ToolTip As New System.Windows.Forms.ToolTip()
 
 
 #Region "Eigenschaften"
@@ -301,19 +303,19 @@ Public Class FormFooterDev
     End Sub
 
     Public Sub SetTooltip_OK(ByVal ToolTip As String)
-        Dim ttp As New System.Windows.Forms.ToolTip()
+        Dim ttp As System.Windows.Forms.ToolTip = _ToolTip
         ttp.SetToolTip(cmdOK, ToolTip)
     End Sub
     Public Sub SetTooltip_Cancel(ByVal ToolTip As String)
-        Dim ttp As New System.Windows.Forms.ToolTip()
+        Dim ttp As System.Windows.Forms.ToolTip = _ToolTip
         ttp.SetToolTip(cmdCancel, ToolTip)
     End Sub
     Public Sub SetTooltip_Apply(ByVal ToolTip As String)
-        Dim ttp As New System.Windows.Forms.ToolTip()
+        Dim ttp As System.Windows.Forms.ToolTip = _ToolTip
         ttp.SetToolTip(cmdApply, ToolTip)
     End Sub
     Public Sub SetTooltip_Help(ByVal ToolTip As String)
-        Dim ttp As New System.Windows.Forms.ToolTip()
+        Dim ttp As System.Windows.Forms.ToolTip = _ToolTip
         ttp.SetToolTip(cmdHelp, ToolTip)
     End Sub
 
@@ -338,6 +340,9 @@ Public Class FormFooterDev
     ''' </summary>
     Private Sub FormFooter_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         RefreshDesign()
+    End Sub
+    Private Sub FormFooter_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        _ToolTip.Dispose()
     End Sub
 End Class
 End Namespace
