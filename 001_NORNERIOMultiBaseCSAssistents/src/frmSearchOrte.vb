@@ -865,7 +865,7 @@ Public Class frmSearchOrte
                 btnAbbrechen_Click()
 
             Case Keys.Up
-                If GridGroupingControl.Table.Records.Count > 1 Then
+                If GridGroupingControl.Table.Records.Count > 1 AndAlso GridGroupingControl.Table.SelectedRecords.Count > 0 Then
                     ' A grid row index becomes a record index by subtracting 2; for example, row 5
                     ' is record 3. The double-click handler uses the same offset, so both places
                     ' must change together if header rows are added or removed.
@@ -882,7 +882,7 @@ Public Class frmSearchOrte
                 e.Handled = True
 
             Case Keys.Down
-                If GridGroupingControl.Table.Records.Count > 1 Then
+                If GridGroupingControl.Table.Records.Count > 1 AndAlso GridGroupingControl.Table.SelectedRecords.Count > 0 Then
                     Value = GridGroupingControl.Table.SelectedRecords(0).Record.GetRowIndex - 2
                     ' Value + 1 must stay below Records.Count, so on the last record nothing
                     ' happens. Down clears all selections before selecting the next one.

@@ -537,6 +537,7 @@ Public Class clsMap
                     If _frmMap Is Nothing Then
                         _frmMap = New frmMap(_App, _MapControlModus)
                     ElseIf _frmMap.MapType <> clsEnums.eMapTypes.ArcGIS Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(_App, _MapControlModus)
                     Else
                         _frmMap.InitMapData()
@@ -593,6 +594,7 @@ Public Class clsMap
                     If _frmMap Is Nothing Then
                         _frmMap = New frmMap(_App, _MapControlModus)
                     ElseIf _frmMap.MapType <> clsEnums.eMapTypes.MagicMaps Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(_App, _MapControlModus)
                     Else
                         _frmMap.InitMapData()
@@ -650,6 +652,7 @@ Public Class clsMap
                     If _frmMap Is Nothing Then
                         _frmMap = New frmMap(_App, _MapControlModus)
                     ElseIf _frmMap.MapType <> clsEnums.eMapTypes.PMF Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(_App, _MapControlModus)
                     Else
                         _frmMap.InitMapData()
@@ -704,6 +707,7 @@ Public Class clsMap
                     If _frmMap Is Nothing Then
                         _frmMap = New frmMap(_App, _MapControlModus)
                     ElseIf _frmMap.MapType <> clsEnums.eMapTypes.WMS Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(_App, _MapControlModus)
                     Else
                         _frmMap.InitMapData()
@@ -880,6 +884,7 @@ Public Class clsMap
                     If _frmMap Is Nothing Then
                         _frmMap = New frmMap(Application, _MapControlModus)
                     ElseIf _frmMap.MapType <> clsEnums.eMapTypes.ArcGIS Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(Application, _MapControlModus)
                     End If
 
@@ -911,6 +916,7 @@ Public Class clsMap
                     If _frmMap Is Nothing Then
                         _frmMap = New frmMap(Application, _MapControlModus)
                     ElseIf _frmMap.MapType <> clsEnums.eMapTypes.MagicMaps Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(Application, _MapControlModus)
                     End If
 
@@ -945,6 +951,7 @@ Public Class clsMap
                     If _frmMap Is Nothing Then
                         _frmMap = New frmMap(Application, _MapControlModus)
                     ElseIf _frmMap.MapType <> clsEnums.eMapTypes.PMF Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(Application, _MapControlModus)
                     End If
 
@@ -979,6 +986,7 @@ Public Class clsMap
                     If _frmMap Is Nothing Then
                         _frmMap = New frmMap(Application, _MapControlModus)
                     ElseIf _frmMap.MapType <> clsEnums.eMapTypes.WMS Then
+                        _frmMap.Dispose()
                         _frmMap = New frmMap(Application, _MapControlModus)
                     End If
 

@@ -331,7 +331,7 @@ Partial Class Beobachtung
         Me.tlpAllgemein.Controls.Add(Me.txtWeitereBeobachter, 1, 5)
         Me.tlpAllgemein.Controls.Add(Me.lblWeitereBeobachter, 0, 5)
         Me.tlpAllgemein.Controls.Add(Me.txtMonat, 3, 0)
-        Me.tlpAllgemein.Controls.Add(Me.txtVerwendung, 4, 4)
+        Me.tlpAllgemein.Controls.Add(Me.txtVerwendung, 3, 4)
         Me.tlpAllgemein.Controls.Add(Me.txtHerausgabe, 1, 4)
         Me.tlpAllgemein.Controls.Add(Me.lblVerwendung, 2, 4)
         Me.tlpAllgemein.Controls.Add(Me.lblHerausgabe, 0, 4)

@@ -67,9 +67,9 @@ Partial Public Class FFHLRT_Bewertungen
             Case -1
                 Select Case DataGrid_Bewertungen.Columns(e.ColumnIndex).Name.Trim.ToLower
                     Case "Img_Gutachterlich_Begruendung".ToLower
-                        ' Only the focus part is painted here, so the header caption does not show
-                        ' under the icon.
-                        e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                        ' Background and border are painted but not the content, so the header
+                        ' caption does not show under the icon.
+                        e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
 
                         Me.DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.[Single]
                         ' The icon sits 12 px right of and 4 px below the top-left corner of the
@@ -78,7 +78,7 @@ Partial Public Class FFHLRT_Bewertungen
                         e.Handled = True
 
                     Case "Img_Bemerkung".ToLower
-                        e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                        e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
 
                         Me.DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.[Single]
                         e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.PinBoard), e.CellBounds.X + 12, e.CellBounds.Y + 4)
@@ -122,7 +122,7 @@ Partial Public Class FFHLRT_Bewertungen
             Case -1
                 Select Case DataGrid_Gesamtbewertung.Columns(e.ColumnIndex).Name.Trim.ToLower
                     Case "Img_Gutachterlich_Begruendung".ToLower
-                        e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                        e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
 
                         Me.DataGrid_Gesamtbewertung.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.[Single]
                         e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Document_Plain_Edit), e.CellBounds.X + 12, e.CellBounds.Y + 4)

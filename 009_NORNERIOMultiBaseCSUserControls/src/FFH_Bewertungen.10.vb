@@ -214,18 +214,18 @@ Partial Public Class FFH_Bewertungen
 
     Private Sub DataGrid_Bewertungen_CellPainting(sender As System.Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles DataGrid_Bewertungen.CellPainting
         Select Case e.RowIndex
-            ' In header cells of the image columns, only the focus part is painted and an icon is
-            ' drawn 12 px right and 4 px down. Handled = True stops the grid from painting the
+            ' In header cells of the image columns, background and border are painted (no caption)
+            ' and an icon is drawn 12 px right and 4 px down. Handled = True stops the grid from painting the
             ' header text over it.
             Case -1
                 Select Case DataGrid_Bewertungen.Columns(e.ColumnIndex).Name.Trim.ToLower
                     Case "Img_Gutachterlich_Begruendung".ToLower
-                        e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                        e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
                         DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
                         e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(eIcons16.speech_add), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                         e.Handled = True
                     Case "Img_Bemerkung".ToLower
-                        e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                        e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
                         DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
                         e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(eIcons16.comments), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                         e.Handled = True
@@ -262,7 +262,7 @@ Partial Public Class FFH_Bewertungen
             Case -1
                 Select Case DataGrid_Gesamtbewertung.Columns(e.ColumnIndex).Name.Trim.ToLower
                     Case "Img_Gutachterlich_Begruendung".ToLower
-                        e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
+                        e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.Focus)
                         DataGrid_Gesamtbewertung.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
                         e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(eIcons16.speech_add), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                         e.Handled = True

@@ -163,6 +163,7 @@ Partial Public Class frmMapGMap
         Dim XImage As Image = Nothing
         Dim XRefImage As NORNERIO.Standard.GIS.clsGeoRefImage = Nothing
         '--- Bild speichern ---
+        Using XFileDialogPicture
         With XFileDialogPicture
             '--- Filter für die Speicherung von Dateien definieren ---
             .Filter = "Portable Network Graphics-Dateien (*.png)|*.png|Graphics Interchange Format (*.gif)|*.gif|Tagged Image File Format (*.tif)|*.tif|JPEG File Interchange Format (*.jpg)|*.jpg"
@@ -191,6 +192,7 @@ Partial Public Class frmMapGMap
             End If
 
         End With
+        End Using
 
         _App.NetObjects.Registry.Save34uFormSetting(Application.Version.AppTitle, cRegistryName, "LastSavePictureFile", XFilePicture)
         ' This processes pending messages so the map area under the closed dialog is repainted

@@ -241,7 +241,7 @@ Public Class FileList
         .Tag = FilePath
         .FilePath = FilePath
         .FileName = System.IO.Path.GetFileName(FilePath)
-        .FileDate = fi.CreationTime
+        .FileDate = fi.LastWriteTime
         .FileSize = CInt(fi.Length)
       End With
 

@@ -19,6 +19,8 @@ Public Class FormFooter
     Dim _ProgressVisible As Boolean = False
     Dim _LabelVisible As Boolean = False
     Dim _ExtendedButtonVisible As Boolean = False
+    ' One tooltip for all buttons, so a second call replaces the text instead of adding a tooltip.
+    Private ReadOnly _ToolTip As New ToolTip()
 
     Public Property LabelText As String
         Get
@@ -353,28 +355,28 @@ Public Class FormFooter
     End Sub
 
     Public Sub SetTooltip_Extened(ToolTip As String)
-        Dim myToolTip = New ToolTip()
+        Dim myToolTip = _ToolTip
 
         myToolTip.SetToolTip(Me.cmdExtended, ToolTip)
     End Sub
 
     Public Sub SetTooltip_OK(ToolTip As String)
-        Dim myToolTip = New ToolTip()
+        Dim myToolTip = _ToolTip
 
         myToolTip.SetToolTip(Me.cmdOK, ToolTip)
     End Sub
     Public Sub SetTooltip_Cancel(ToolTip As String)
-        Dim myToolTip = New ToolTip()
+        Dim myToolTip = _ToolTip
 
         myToolTip.SetToolTip(Me.cmdCancel, ToolTip)
     End Sub
     Public Sub SetTooltip_Apply(ToolTip As String)
-        Dim myToolTip = New ToolTip()
+        Dim myToolTip = _ToolTip
 
         myToolTip.SetToolTip(Me.cmdApply, ToolTip)
     End Sub
     Public Sub SetTooltip_Help(ToolTip As String)
-        Dim myToolTip = New ToolTip()
+        Dim myToolTip = _ToolTip
 
         myToolTip.SetToolTip(Me.cmdHelp, ToolTip)
     End Sub
@@ -401,5 +403,9 @@ Public Class FormFooter
 
     Private Sub FormFooter_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
         RefreshDesign()
+    End Sub
+
+    Private Sub FormFooter_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        _ToolTip.Dispose()
     End Sub
 End Class

@@ -50,16 +50,19 @@ Public Class frmDatePickerStyle
         Me.MonthCalendar.MaxDate = Now
         Me.MonthCalendar.MinDate = New Date(1900, 1, 1)
     End Sub
+    Private Sub frmDatePickerStyle_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
+        Me.Timer.Enabled = False
+    End Sub
     ''' <summary>
     ''' Prüft, ob die Escape- beziehungsweise Enter-Taste gedrückt wurde und schließt den Datepicker, sofern ja.
     ''' </summary>
     Private Sub Timer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer.Tick
-        ' Any nonzero key state counts as pressed. Escape is tested first, so with both keys down
-        ' the result is Cancel.
-        If GetAsyncKeyState(VK_ESCAPE) Then
+        ' Only a key that is currently held down counts as pressed. Escape is tested first, so with
+        ' both keys down the result is Cancel.
+        If (GetAsyncKeyState(VK_ESCAPE) And &H8000) <> 0 Then
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Me.Close()
-        ElseIf GetAsyncKeyState(VK_RETURN) Then
+        ElseIf (GetAsyncKeyState(VK_RETURN) And &H8000) <> 0 Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If

@@ -210,14 +210,14 @@ Partial Public Class frmEditImageItemsPosition
 
             For Each Item In _ImageItemsText
                 ' Font size is scaled and rounded to a whole number, so 12 at SV 0.25 becomes 3.
-                Dim Font As New Font(Item.Font.FontFamily, CInt(Item.Font.Size * SV), Item.Font.Style, Item.Font.Unit)
+                Using Font As New Font(Item.Font.FontFamily, CInt(Item.Font.Size * SV), Item.Font.Style, Item.Font.Unit), TextBrush As New SolidBrush(Item.Color)
                 Dim _Point As Point
                 ' The dragged item is drawn at the live mouse position, not at its stored
                 ' Position.
                 If Item IsNot _Edit_Item Then
 
 
-                    e.Graphics.DrawString(Item.Text, Font, New SolidBrush(Item.Color), Item.Position)
+                    e.Graphics.DrawString(Item.Text, Font, TextBrush, Item.Position)
 
                     _Point = New Point(Item.Position.X - 3, Item.Position.Y - 3)
                     e.Graphics.DrawRectangle(Pens.Black, _Point.X, _Point.Y, 7, 7)
@@ -228,7 +228,7 @@ Partial Public Class frmEditImageItemsPosition
 
                     e.Graphics.DrawRectangle(Pens.Red, New Rectangle(_Edit_Position, Rect))
 
-                    e.Graphics.DrawString(Item.Text, Font, New SolidBrush(Item.Color), _Edit_Position)
+                    e.Graphics.DrawString(Item.Text, Font, TextBrush, _Edit_Position)
 
                     _Point = New Point(_Edit_Position.X - 3, _Edit_Position.Y - 3)
                     Dim r As New Rectangle(_Edit_Position.X, _Edit_Position.Y, 7, 7)
@@ -238,6 +238,7 @@ Partial Public Class frmEditImageItemsPosition
 
 
                 End If
+                End Using
 
             Next
             For Each Item In _ImageItemsImage

@@ -292,6 +292,8 @@ Public Class frmProgress
             End Select
         End With
         DispRowCount = GridViewLogs.DisplayedRowCount(False)
+        ' With no row displayed (form not yet shown) the new row itself is the first one shown.
+        If DispRowCount < 1 Then DispRowCount = 1
         ' Scrolls so that the new row is the last one shown. For example, row 20 with 10 rows
         ' visible makes row 11 the first displayed.
         RowIndexFirstVisible = RowIndex - DispRowCount + 1

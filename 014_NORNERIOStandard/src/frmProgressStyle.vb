@@ -460,7 +460,9 @@ Public Class frmProgressStyle
 
         ' Only message pumping follows from this percentage; no label shows it. Example: Minimum
         ' 0, Maximum 3, Value 1 gives 33.33, and CInt makes it 33.
-        tmpPercent = CInt((100 * (ProgressBarMaster.Value - ProgressBarMaster.Minimum)) / (ProgressBarMaster.Maximum - ProgressBarMaster.Minimum))
+        If ProgressBarMaster.Maximum <> ProgressBarMaster.Minimum Then
+            tmpPercent = CInt((100 * (ProgressBarMaster.Value - ProgressBarMaster.Minimum)) / (ProgressBarMaster.Maximum - ProgressBarMaster.Minimum))
+        End If
 
         If tmpPercent < 0 Then tmpPercent = 0
         If tmpPercent > 100 Then tmpPercent = 100
@@ -621,10 +623,12 @@ Public Class frmProgressStyle
             End Select
 
             Dim DisplayedCount As Integer = GridViewLogs.DisplayedRowCount(False)
+            If DisplayedCount < 1 Then DisplayedCount = 1
 
             ' This scrolls so the new row is the last one visible. Example: new row 20 with 10
             ' rows displayed makes row 11 the first displayed. DisplayedCount never exceeds the
-            ' row count, so tmpRow stays at 0 or above.
+            ' row count, so tmpRow stays at 0 or above; with no row displayed (form not yet
+            ' shown) it counts as 1, so tmpRow stays a valid row.
             tmpRow = tmpCount - DisplayedCount + 1
 
             GridViewLogs.FirstDisplayedCell = GridViewLogs.Rows(tmpRow).Cells(0)

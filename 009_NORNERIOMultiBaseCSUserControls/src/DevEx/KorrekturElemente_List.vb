@@ -50,9 +50,9 @@ Public Class KorrekturElemente_List
             Dim L1 As List(Of String)
 
             L1 = GridGroupingControl.SelectedValuesList(GridGroupingControl.Column_DataBaseFieldName("GUID_Daten"))
-            ' Rows without an observation give an empty value, which is removed before the list is
-            ' used.
-            If L1.Contains("") Then L1.Remove("")
+            ' Rows without an observation give an empty value; every such value is removed before
+            ' the list is used.
+            L1.RemoveAll(Function(s) s = "")
 
             Return L1
         End Get
@@ -63,7 +63,7 @@ Public Class KorrekturElemente_List
             Dim L1 As List(Of String)
 
             L1 = GridGroupingControl.SelectedValuesList(GridGroupingControl.Column_DataBaseFieldName("GUID_Ort"))
-            If L1.Contains("") Then L1.Remove("")
+            L1.RemoveAll(Function(s) s = "")
 
             Return L1
         End Get

@@ -33,7 +33,7 @@ Partial Public Class Monitoring
         Dim RasterL As Integer = 0
         Dim tmpKoordinaten As New frmKoordinaten
 
-        If Not Me.CanEditOrtData Then Exit Sub
+        If Not Me.CanEditOrtData Then tmpKoordinaten.Dispose() : Exit Sub
 
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor

@@ -315,8 +315,8 @@ Public Class OverViewMap
     Public ReadOnly Property LayerKey(Index As Integer) As String
         Get
             If Index < 0 Then Return ""
-            If Index >= _MapLayers.Count Then Return ""
-            Return _MapLayers.Keys(Index)
+            If Index >= LayerCount Then Return ""
+            Return OverviewMap.LayerKeys(Index)
         End Get
     End Property
 
@@ -1644,7 +1644,9 @@ Public Class OverViewMap
                     If Caption_Text.Trim <> "" Then
                         Dim tmpSize = e.Graphics.MeasureString(Caption_Text, _Caption_Font)
                         e.Graphics.DrawRectangle(Pens.Red, New Rectangle(_Temp_Position, tmpSize.ToSize))
-                        e.Graphics.DrawString(Caption_Text, _Caption_Font, New SolidBrush(_Caption_Color), _Temp_Position)
+                        Using tmpPinsel = New SolidBrush(_Caption_Color)
+                            e.Graphics.DrawString(Caption_Text, _Caption_Font, tmpPinsel, _Temp_Position)
+                        End Using
                     End If
                 End If
                 If _Legend IsNot Nothing And _App.Optionen.MapViewSettings.IsAutoMapLegend Then
@@ -1653,7 +1655,9 @@ Public Class OverViewMap
             Case eMapModus.LegendPosition
                 If OverviewMap IsNot Nothing Then
                     If Caption_Text.Trim <> "" Then
-                        e.Graphics.DrawString(Caption_Text, _Caption_Font, New SolidBrush(_Caption_Color), ImKartenbild(_Caption_Position, CaptionMasse()))
+                        Using tmpPinsel = New SolidBrush(_Caption_Color)
+                            e.Graphics.DrawString(Caption_Text, _Caption_Font, tmpPinsel, ImKartenbild(_Caption_Position, CaptionMasse()))
+                        End Using
                     End If
                 End If
                 If _Legend IsNot Nothing And _App.Optionen.MapViewSettings.IsAutoMapLegend Then

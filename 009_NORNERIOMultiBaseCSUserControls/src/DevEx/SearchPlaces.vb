@@ -448,6 +448,7 @@ Public Class SearchPlaces
                 Dim mList As List(Of NORNERIO.ZalveLia.BaseClasses.clsZalveLiaAPI.udtGeoItemData) = _App.NetObjects.MultiBaseCSAPI.GeocodingPlaces_GetCoordsFromName(Value, 30)
 
                 If (mList Is Nothing) OrElse (mList.Count = 0) Then
+                    DataGridViewWorld.SetDataSource(_DataTable_Orte_Weltweit)
                     Call TrefferMelden(DataGridViewWorld, "keine Treffer")
                     DataGridViewWorld.EndUpdate(True)
                     Me.Cursor = Cursors.Default

@@ -30,6 +30,10 @@ Public Class Zusatzmodule_Daten_Gewoelle
     ''' </summary>
     Private _IsLoading As Boolean = False
     ''' <summary>
+    ''' True when the sample had a full date when it was last loaded or stored.
+    ''' </summary>
+    Private _HadDatum As Boolean = False
+    ''' <summary>
     ''' Values held back until Store, where they go to the first linked observation and not to the
     ''' sample.
     ''' </summary>
@@ -297,7 +301,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 Errors.Add("Bitte wählen Sie ein Beobachtungsdatum aus.")
                 erg = False
             Else
-                If _Aufnahme.Datum.HasValue = True Then
+                If _HadDatum = True Then
                     Errors.Add("Bitte wählen Sie ein Beobachtungsdatum aus.")
                     erg = False
                 End If
@@ -391,6 +395,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         ' already held.
         WriteDataToAufnahme()
         If _Aufnahme.Store = False Then Return False
+        _HadDatum = _Aufnahme.Datum.HasValue
 
         'Suche ersten datensatz in der Gewölle-Kette
         GUID = _App.NetObjects.Functions.GetFirstGUID_Daten_From_GUID_Group(_App, _Aufnahme.GUID_Aufnahme)
@@ -512,6 +517,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         Dim lngTemp2 As Integer
 
         _IsLoading = True
+        _HadDatum = _Aufnahme IsNot Nothing AndAlso _Aufnahme.Datum.HasValue
 
         ClearForm()
         RefreshEnabled()

@@ -134,8 +134,8 @@ Partial Public Class frmMapWebTile
         If CheckIndex = 0 Then Exit Sub
         If CheckIndex >= oList.Count Then Exit Sub
 
-        ' Entries are converted to Polygon, so the item at CheckIndex and every earlier item must
-        ' be polygons or the conversion throws.
+        ' Only polygons are merged; points, lines and other entries are left alone.
+        If Not TypeOf oList(CheckIndex) Is NetTopologySuite.Geometries.Polygon Then Exit Sub
         Dim oItemCheck As NetTopologySuite.Geometries.Polygon = oList(CheckIndex)
         Dim oItemCheck2 As NetTopologySuite.Geometries.Polygon
 
@@ -144,6 +144,7 @@ Partial Public Class frmMapWebTile
         ' merge happens per call. For example, with an outer area at index 0 and an inner area at
         ' index 1, index 0 becomes the outer area with a hole and the list shrinks to one entry.
         For i As Integer = CheckIndex - 1 To 0 Step -1
+            If Not TypeOf oList(i) Is NetTopologySuite.Geometries.Polygon Then Continue For
             oItemCheck2 = oList(i)
             If oItemCheck2.Contains(oItemCheck) Then
                 oList(i) = oItemCheck2.Difference(oItemCheck)
@@ -158,9 +159,13 @@ Partial Public Class frmMapWebTile
                 Exit For
             End If
             If oItemCheck2.Intersects(oItemCheck) Then
-                oList(i) = oItemCheck2.Union(oItemCheck)
-                oList.RemoveAt(CheckIndex)
-                Exit For
+                ' Polygons touching only at a point give no single polygon and stay apart.
+                Dim oUnion As NetTopologySuite.Geometries.Geometry = oItemCheck2.Union(oItemCheck)
+                If TypeOf oUnion Is NetTopologySuite.Geometries.Polygon Then
+                    oList(i) = oUnion
+                    oList.RemoveAt(CheckIndex)
+                    Exit For
+                End If
             End If
         Next
 

@@ -265,8 +265,10 @@ Namespace DevEx
                                             ' This polygon ring is closed, so its first and last
                                             ' entries are the same point. Removing index 0 means
                                             ' the last entry must be reset to the new first.
-                                            ' Example: A,B,C,A becomes B,C,A and then B,C,B.
-                                            If _User_Edit_Points(_User_Edit_Point_Index).Point_Index = 0 Then
+                                            ' Example: A,B,C,D,A becomes B,C,D,A and then B,C,D,B.
+                                            ' A triangle with its closing point stays.
+                                            If iVieleck.Punkte.Count <= 4 Then
+                                            ElseIf _User_Edit_Points(_User_Edit_Point_Index).Point_Index = 0 Then
                                                 iVieleck.Punkte.RemoveAt(_User_Edit_Points(_User_Edit_Point_Index).Point_Index)
                                                 iVieleck.Punkte(iVieleck.Punkte.Count - 1) = iVieleck.Punkte(0)
                                             ElseIf _User_Edit_Points(_User_Edit_Point_Index).Point_Index = iVieleck.Punkte.Count - 1 Then

@@ -395,7 +395,9 @@ Namespace DevEx
 
     Private Sub SavePicture()
       Dim dlg As New SaveFileDialog
+      Dim strFileName As String = ""
 
+      Using dlg
       With dlg
         .Filter = "Portable Network Graphics-Dateien (*.png)|*.png|Graphics Interchange Format (*.gif)|*.gif|Tagged Image File Format (*.tif)|*.tif|JPEG File Interchange Format (*.jpg)|*.jpg"
         .FilterIndex = 1
@@ -419,7 +421,8 @@ Namespace DevEx
         If strFile = "" Then Exit Sub
       End With
 
-      Dim strFileName As String = dlg.FileName
+      strFileName = dlg.FileName
+      End Using
 
       Me._App.NetObjects.Registry.Save34uFormSetting(Me.Application.Version.AppTitle, cRegistryName, "LastSavePictureFile", strFileName)
 

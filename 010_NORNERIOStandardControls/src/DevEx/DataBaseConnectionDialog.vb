@@ -406,6 +406,12 @@ Public Class DataBaseConnectionDialog
         If (cboServer.SelectedItem IsNot Nothing) Or cboServer.Text.ToString <> "" Then
             cboDataBases.Properties.Items.Clear()
             Dim s As Microsoft.SqlServer.Management.Smo.Server = New Microsoft.SqlServer.Management.Smo.Server(cboServer.Text.ToString)
+            ' With SQL Server authentication the databases are listed with the chosen login.
+            If cboAuth.SelectedIndex = cAuthSQLServer Then
+                s.ConnectionContext.LoginSecure = False
+                s.ConnectionContext.Login = txtUserName.Text
+                s.ConnectionContext.Password = txtPassword.Text
+            End If
             Dim db As Microsoft.SqlServer.Management.Smo.Database
             Dim DBName As String
 

@@ -958,6 +958,7 @@ Public Class EingabeDev
         If _DisplayMember.Trim <> "" Then cboEingabe.Properties.DisplayMember = _DisplayMember
         If _ValueMember.Trim <> "" Then cboEingabe.Properties.ValueMember = _ValueMember
 
+        Me.cboEingabe.ResumeLayout()
         _IsLoading = False
         SetFirstValue()
     End Sub
@@ -1947,7 +1948,6 @@ Public Class EingabeDev
                     End If
                     .Filter = sFileFilter
                     .FilterIndex = nFilterIndex
-                    .InitialDirectory = ""
                     .Title = sTitle
                     .CheckPathExists = True
                     .RestoreDirectory = True
@@ -2340,7 +2340,7 @@ Public Class EingabeDev
                     If ListContains(StartText) Then e.Handled = True
                 End If
             Case eType.DropDownList
-                If (Asc(e.KeyChar) > 64 And Asc(e.KeyChar)) < 91 Or (Asc(e.KeyChar) > 96 And Asc(e.KeyChar)) < 121 Then
+                If (Asc(e.KeyChar) > 64 And Asc(e.KeyChar) < 91) Or (Asc(e.KeyChar) > 96 And Asc(e.KeyChar) < 123) Then
                     If NewText.Trim = "" Then
                         If Not ListStartsWith(e.KeyChar.ToString) Then e.Handled = True
                     Else

@@ -338,6 +338,10 @@ Namespace DevEx
           Return sSpaltenName & " = '" & clsFunctions.EscapeFilterValue(sFilterText) & "'"
         End If
 
+      Case GetType(Byte()).ToString
+        ' Binary columns cannot be compared with LIKE.
+        Return ""
+
       Case Else
         ' Date columns never get a condition.
         If IsColDate(oColumn) Then Return ""

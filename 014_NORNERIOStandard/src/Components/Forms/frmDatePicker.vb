@@ -62,12 +62,17 @@ Public Class frmDatePicker
         Me.MonthCalendar.MinDate = _MinDate
     End Sub
 
+    Private Sub frmDatePicker_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
+        Me.Timer.Enabled = False
+    End Sub
+
     ''' <summary>
     ''' Escape is polled every 100 ms because keys pressed while the calendar has focus do not raise
     ''' this form's KeyDown.
     ''' </summary>
     Private Sub Timer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer.Tick
-        If GetAsyncKeyState(VK_ESCAPE) <> 0 Then
+        ' Only a key that is currently held down closes the form.
+        If (GetAsyncKeyState(VK_ESCAPE) And &H8000) <> 0 Then
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
             Me.Close()
         End If

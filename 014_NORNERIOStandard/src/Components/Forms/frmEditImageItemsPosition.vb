@@ -209,15 +209,15 @@ Public Class frmEditImageItemsPosition
             For Each _Text In Me._ImageItemsText
                 ' The font size is scaled by SV so the text matches the zoomed picture. CInt
                 ' rounds it to a whole size.
-                Dim f As New drawing.font(_Text.Font.FontFamily, CInt(_Text.Font.Size * SV), _Text.Font.Style, _Text.Font.Unit)
+                Using f As New drawing.font(_Text.Font.FontFamily, CInt(_Text.Font.Size * SV), _Text.Font.Style, _Text.Font.Unit), b As New Drawing.SolidBrush(_Text.Color)
                 If _Text IsNot _Edit_Item Then
-                    e.Graphics.DrawString(_Text.Text, f, New drawing.solidbrush(_Text.Color), _Text.Position)
+                    e.Graphics.DrawString(_Text.Text, f, b, _Text.Position)
                     Dim textpos As New Drawing.Point(_Text.Position.X - 3, _Text.Position.Y - 3)
                     e.Graphics.DrawRectangle(Pens.Black, textpos.X, textpos.Y, 7, 7)
                 Else
                     Dim _Size As Drawing.SizeF = e.Graphics.MeasureString(_Text.Text, f)
                     e.Graphics.DrawRectangle(Drawing.Pens.Red, New Drawing.Rectangle(Me._Edit_Position, _Size.ToSize))
-                    e.Graphics.DrawString(_Text.Text, f, New drawing.solidbrush(_Text.Color), New Drawing.Point(_Edit_Position.X, _Edit_Position.Y))
+                    e.Graphics.DrawString(_Text.Text, f, b, New Drawing.Point(_Edit_Position.X, _Edit_Position.Y))
                     Dim textpos As New Drawing.Point(_Edit_Position.X - 3, _Edit_Position.Y - 3)
                     Dim rect_position As New Drawing.Rectangle(Me._Edit_Position.X, _Edit_Position.Y, 7, 7)
                     e.Graphics.FillRectangle(Brushes.Red, rect_position)
@@ -225,6 +225,7 @@ Public Class frmEditImageItemsPosition
                     ' dragging.
                     _Text.Size = _Size.ToSize
                 End If
+                End Using
             Next
             For Each _Image In Me._ImageItemsImage
                 If _Image IsNot _Edit_Item Then

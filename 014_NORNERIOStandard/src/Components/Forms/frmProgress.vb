@@ -486,7 +486,9 @@ Public Class frmProgress
 
         _CountStepMaster += 1
         ' CInt rounds half to even. For example, range 8 with 1 done gives 12.5, shown as 12.
-        int = CInt(100 * (ProgressBarMaster.Value - ProgressBarMaster.Minimum) / (ProgressBarMaster.Maximum - ProgressBarMaster.Minimum))
+        If ProgressBarMaster.Maximum <> ProgressBarMaster.Minimum Then
+            int = CInt(100 * (ProgressBarMaster.Value - ProgressBarMaster.Minimum) / (ProgressBarMaster.Maximum - ProgressBarMaster.Minimum))
+        End If
 
         If int < 0 Then int = 0
         If int > 100 Then int = 100
@@ -613,9 +615,11 @@ Public Class frmProgress
             End Select
 
             rNumberOfChangedRows = GridViewLogs.DisplayedRowCount(False)
+            If rNumberOfChangedRows < 1 Then rNumberOfChangedRows = 1
             ' This scrolls so that the new row is the last fully visible one. For example, a new
             ' row at index 20 with 10 rows displayed puts row 11 at the top. The displayed count
-            ' never exceeds index + 1, so the result is never negative.
+            ' never exceeds index + 1, so the result is never negative; no displayed row (form
+            ' not yet shown) counts as 1, so the result is never past the new row.
             intRowIndex = intRowIndex - rNumberOfChangedRows + 1
             GridViewLogs.FirstDisplayedCell = GridViewLogs.Rows(intRowIndex).Cells(0)
             GridViewLogs.Refresh()

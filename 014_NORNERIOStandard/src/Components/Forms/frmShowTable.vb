@@ -107,7 +107,7 @@ Public Class frmShowTable
         Dim datStartDatum As Date = Now
 
         'schreibe die Inhalte als xlsx
-        Dim saveFileDialog1 As New SaveFileDialog()
+        Using saveFileDialog1 As New SaveFileDialog()
 
         With saveFileDialog1
             .Filter = "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods"
@@ -129,6 +129,7 @@ Public Class frmShowTable
                 Exit Sub
             End If
         End With
+        End Using
 
         ' The data is written to a sheet named "Tabelle1".
         Me.GridGroupingEx.ExportToXLSX(dateiname, "Tabelle1")
