@@ -230,6 +230,55 @@ Public Class Part003ZusatzmoduleTests
         End Try
     End Sub
 
+    ' Rule: a stored Gewölle survey with a full date is not stored once its date is cleared; the page reports the
+    ' missing date and the stored date stays.
+    <Fact>
+    Public Sub Erweiterungen_StoredSurvey_ClearedDate_IsRefused()
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim Cs As String = "", App As clsApplication = Nothing
+        Dim Main = Start(Cs, App)
+        Dim Place = Guid.NewGuid, Survey = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Scheune Hof Meyer', 0, 0, 0, 1);" &
+                                           "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (3001, @a, '3.0.0.3001', 'Microtus arvalis', 'Feldmaus', 3);" &
+                                           "INSERT INTO tblAufnahme (GUID_Aufnahme, ID_Aufnahme, ID_Aufnahmetyp, GUID_Ort, Datum) VALUES (@s, 1, 5, @o, '2024-04-12');" &
+                                           "INSERT INTO tblDaten (GUID_Daten, GUID_Ort, GUID_Group, ID_Art, ID_AddIn, ID_Kategorie, Anzahl_Min) VALUES (@d, @o, @s, 3001, 5, 3, 7)", c)
+                cmd.Parameters.AddWithValue("o", Place) : cmd.Parameters.AddWithValue("a", Guid.NewGuid)
+                cmd.Parameters.AddWithValue("s", Survey) : cmd.Parameters.AddWithValue("d", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Try
+            Main.Show()
+            Main.ShowModule(ShortcutBar.eModule.Erweiterungen)
+            Dim Page = FindControl(Of ctlZusatzmodule)(Main)
+            Page.AddInType = clsEnums.eAddInType.Gewoelle
+            Page.GUID_Ort = Place.ToString
+            Assert.Equal(Survey, New Guid(Page.GUID_Aufnahme))
+            Dim Datum = CType(FindControl(Of Zusatzmodule_Daten_Gewoelle)(Page).Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe)
+            Assert.Equal("12.04.2024", Datum.Value)
+            Datum.Value = ""
+            Dim ErrMsg As String = ""
+            Assert.False(Page.Aufnahme_Store(ErrMsg))
+            Assert.Contains("Beobachtungsdatum", ErrMsg)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT Datum FROM tblAufnahme WHERE GUID_Aufnahme=@s", c)
+                    cmd.Parameters.AddWithValue("s", Survey)
+                    Assert.Equal(New Date(2024, 4, 12), CDate(cmd.ExecuteScalar()).Date)
+                End Using
+            End Using
+            ' The date is typed again, so leaving the page stores without a message.
+            Datum.Value = "12.04.2024"
+        Finally
+            Main.Close()
+            Main.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
     ' The page's next-record command steps to the next place holding records of the chosen add-on (beaver),
     ' skipping places without them.
     <Fact>

@@ -237,6 +237,29 @@ Public Class Part009DevExTests
         End Using
     End Sub
 
+    ' Job: overview map (DevEx) - a layer switched off before the first refresh has no map layer yet, but still
+    ' appears in the layer list (so it can be switched on again), and no layer without a key is made up.
+    <Fact>
+    Public Sub OverViewMap_LayerHiddenBeforeRefresh_IsStillListed()
+        Dim App = NewSession()
+        Using F As New Form, M As New OverViewMap
+            F.Controls.Add(M)
+            M.Application = App
+            M.MaxLayers = 2
+            M.IsShowRaster = False
+            M.User_Bundesland = New NORNERIO.Standard.GIS.clsBundesland(eBundeslaender.Brandenburg)
+            Assert.True(M.Add_Beobachtung("A", Guid.NewGuid.ToString, 13.4, 52.5, 1001, 1, 0, 2001, 3446, 0, 0, 0, 1))
+            Assert.True(M.Add_Beobachtung("B", Guid.NewGuid.ToString, 13.1, 52.4, 1002, 1, 0, 2005, 3544, 0, 0, 0, 1))
+            M.LayerVisible("B") = False
+            Assert.True(M.RefreshMap(True))
+            Dim Layers = M.MapLayers
+            Assert.Equal(2, Layers.Count)
+            Assert.NotNull(Layers("A"))
+            Assert.NotNull(Layers("B"))
+            Assert.False(Layers("B").IsVisible)
+        End Using
+    End Sub
+
     ' Job: find point of an observation (DevEx) - Beobachtung_Fundpunkt shows the observation's point as the
     ' marker of the overview map.
     <Fact>

@@ -147,6 +147,31 @@ Public Class Part009FFHTests
         End Using
     End Sub
 
+    ' Job: frmShowFFHBewertungen, moved to another study area of the species, lists only that area's years and shows
+    ' the assessment of its first year, not a year left over from the previous area.
+    <Fact>
+    Public Sub ShowFFHBewertungen_OtherArea_ListsOnlyItsYears()
+        Dim Cs As String = Nothing, UG As Guid
+        Dim App = NewSession(Cs, UG)
+        Dim UG2 = Guid.NewGuid
+        Execute(Cs, "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, ID_Art_FFH_BfN, ID_Ort_FFH_BfN, Flag_FFHZeitraum_5) VALUES ('" & UG2.ToString & "', 'Elsteraue', 0, 0, 0, 3, 3001, 'DE-4640-SN-303', 1); " &
+                    "INSERT INTO tblGeometrieOrtstypen (GUID_Ort, ID_Ortstyp) VALUES ('" & UG2.ToString & "', 12)")
+        AddAssessment(Cs, UG, 2019, 5)
+        AddAssessment(Cs, UG2, 2021, 7)
+        Using Frm As New frmShowFFHBewertungen
+            Frm.Application = App
+            Frm.Bundesland = Sachsen
+            Frm.GUID_Ort = UG.ToString
+            Frm.ID_Art = 3001
+            Frm.Show()
+            Frm.GUID_Ort = UG2.ToString
+            Dim Grid = CType(Frm.Controls.Find("DataGrid_Bewertungen", True)(0), DataGridView)
+            Dim Row = Grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("ID_KBS").Value) = 1)
+            Assert.StartsWith("7", CStr(Row.Cells("Wert_Grid").Value))
+            Frm.Close()
+        End Using
+    End Sub
+
     ''' <summary>Adds the habitat type 1 (6510) with one criterion (ID_KBSLRT 1) and its study area; returns the area's GUID.</summary>
     Private Shared Function AddHabitatType(Cs As String) As Guid
         Dim UG = Guid.NewGuid

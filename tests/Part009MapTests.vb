@@ -49,6 +49,29 @@ Public Class Part009MapTests
         End Try
     End Sub
 
+    ' Job: a point and a polygon drawn together in the web map window are both handed back; the pass that merges
+    ' overlapping polygons leaves the point alone.
+    <Fact>
+    Public Sub UserGeometries_PointBesidePolygon_BothAreReturned()
+        Dim GUID_Ort = Guid.NewGuid
+        Dim Map As New NORNERIO.MultiBaseCS.UserControls.clsMap With {.Application = NewSession(GUID_Ort)}
+        Map.Application.Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.WebTileServer
+        Try
+            Assert.True(Map.AddGeometrie(GUID_Ort.ToString("B"), Color.Red, Color.Red, 1, 30, True))
+            Assert.True(Map.Show())
+            Dim Form = Application.OpenForms.OfType(Of NORNERIO.MultiBaseCS.UserControls.frmMapGMap).Single()
+            Form.AllowUserDrawOnlyOne = False
+            Dim Wkt As New NetTopologySuite.IO.WKTReader()
+            Form.SetUserGeometrys(New List(Of NetTopologySuite.Geometries.Geometry) From {Wkt.Read("POINT (10 52)"), Wkt.Read("POLYGON ((11 52, 12 52, 11 53, 11 52))")})
+            Dim Result = Form.GetUserGeometries()
+            Assert.Equal(2, Result.Count)
+            Assert.Contains(Result, Function(g) TypeOf g Is NetTopologySuite.Geometries.Point)
+            Assert.Contains(Result, Function(g) TypeOf g Is NetTopologySuite.Geometries.Polygon)
+        Finally
+            Map.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>The main program on a new database (admin INI beside it, no splash or connection dialog) with one place (its GUID in the item list "p009").</summary>
     Private Shared Function StartMain(GUID_Ort As Guid, ByRef Folder As String) As NORNERIO.MultiBaseCS.Forms.frmMain
         Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = "mbcs_p009k_" & Guid.NewGuid.ToString("N").Substring(0, 8)}

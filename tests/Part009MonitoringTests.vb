@@ -120,6 +120,30 @@ Public Class Part009MonitoringTests
         Assert.Empty(StoredCounts(Cs, Nothing))
     End Sub
 
+    ' Rule: with the unit a required field, clearing the unit of a stored wolf count record is reported as a
+    ' missing unit (the empty unit text is not converted to a number).
+    <Fact>
+    Public Sub WolfAnzahl_ClearedRequiredUnit_IsReported()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim B As New clsBeobachtung(App) With {.ID_Art = 146, .ID_AddIn = clsEnums.eAddInType.Wolf_Anzahl, .Datum = New DateTime(2024, 5, 1)}
+        Dim Msg As String = ""
+        Assert.True(Store(App, B, "5", "2", "3", Msg), Msg)
+        Dim Loaded As New clsBeobachtung(App, B.GUID_Daten)
+        Loaded.ID_Einheit = 3
+        App.Optionen.RequiredFields.Einheit = True
+        Using ctl As New Monitoring_Wolf_Anzahl()
+            ctl.Application = App
+            ctl.Beobachtung = Loaded
+            ctl.CanEdit = True
+            ctl.RefreshData()
+            CType(ctl.Controls.Find("txtEinheit", True)(0), FilterTextBox).Value = ""
+            Dim Errors As List(Of String) = Nothing
+            Assert.False(ctl.CanStore(Errors))
+            Assert.Contains("Bitte geben Sie eine Einheit an.", Errors)
+        End Using
+    End Sub
+
     ' Rule: the monitoring page opens an otter monitoring record in the otter panel, filled with its data, and then a
     ' wolf record in the wolf panel (the page takes the record's type before it fills the panels).
     <Fact>
@@ -146,6 +170,19 @@ Public Class Part009MonitoringTests
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Culture
         End Try
+    End Sub
+
+    ' Rule: wolf count - each female count stands in the row of its age class, beside the male count of that class
+    ' (adult female in the adult row, subadult female in the subadult row); they were swapped, so a count typed into
+    ' the adult row was stored as subadult and the other way round.
+    <Fact>
+    Public Sub WolfAnzahl_FemaleCounts_StandInTheRowOfTheirAgeClass()
+        Using ctl As New Monitoring_Wolf_Anzahl()
+            Dim Table = CType(ctl.Controls.Find("tlpAnzahl", True)(0), TableLayoutPanel)
+            Dim Row = Function(Name As String) Table.GetRow(ctl.Controls.Find(Name, True)(0))
+            Assert.Equal(Row("txtAdultMaennlich"), Row("txtAdultWeiblich"))
+            Assert.Equal(Row("txtSubAdultMaennlich"), Row("txtSubAdultWeiblich"))
+        End Using
     End Sub
 
 End Class

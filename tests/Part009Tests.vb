@@ -434,4 +434,21 @@ Public Class Part009Tests
         End Using
     End Sub
 
+    ' Job: in the column dialog a click on the column header (for example to sort it) is no row click: the dialog stays usable
+    ' and the ticks stay as they were.
+    <Fact>
+    Public Sub ColumnSelection_HeaderClick_KeepsTicks()
+        Using F As New frmColumnSelection
+            F.AddType("Spalten", Nothing)
+            F.AddTypeColumn("Spalten", "Art", "ART", True)
+            F.AddTypeColumn("Spalten", "Datum", "DATUM", False)
+            F.Show()
+            Application.DoEvents()
+            Dim Grid = F.Controls.Find("DataGridView", True)(0)
+            Dim Click = GetType(frmColumnSelection).GetMethod("DataGridView_CellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Click.Invoke(F, {Grid, New DataGridViewCellMouseEventArgs(0, -1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))})
+            Assert.Equal({"ART"}, F.CheckedItems(False).ToArray)
+        End Using
+    End Sub
+
 End Class

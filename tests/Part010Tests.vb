@@ -67,6 +67,23 @@ Public Class Part010Tests
         End Using
     End Sub
 
+    ' Rule: with CheckListItemsMode UseFirst, a typed text that is not an entry picks the first entry starting with it,
+    ' and the value becomes that entry's value (it was set to the entry's text, which matched no value, so the field
+    ' kept the typed text instead of "Schwarzmilan").
+    <Fact>
+    Public Sub Eingabe_UseFirst_TypedStartTakesValueOfMatchingEntry()
+        Dim cbo As New DevEx.Eingabe With {.Type = DevEx.Eingabe.eType.DropDown, .IsCheckForListItems = True,
+                                           .CheckListItemsMode = DevEx.Eingabe.eCheckListItemsMode.UseFirst}
+        Using f = Auf(cbo)
+            cbo.AddItem(7, "Rotmilan")
+            cbo.AddItem(9, "Schwarzmilan")
+            Dim combo = DirectCast(Mitglied(cbo, "_Combo"), DevExpress.XtraEditors.ComboBoxEdit)
+            combo.Text = "schw"
+            GetType(DevEx.Eingabe).GetMethod("Combo_Validating", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(cbo, {combo, New System.ComponentModel.CancelEventArgs})
+            Assert.Equal("9", cbo.Value)
+        End Using
+    End Sub
+
     ' Job: the caption set by the forms stands left of the field, which moves right by LabelWidth.
     <Fact>
     Public Sub Eingabe_LabelVisible_PutsFieldBehindCaption()
@@ -238,6 +255,45 @@ Public Class Part010Tests
             x.ColumnCaptions_Add("Name", "Bezeichnung")
             Assert.True(x.DataTableToExcel(dt, datei, "T"))
             Assert.Equal(New List(Of String) From {"Bezeichnung"}, x.GetExcelSheetColumnNames(datei, "T"))
+        Finally
+            If File.Exists(datei) Then File.Delete(datei)
+        End Try
+    End Sub
+
+    ' Rule: a table without a name is written to a sheet named "Tabelle1" (as the .ods export does), since a
+    ' sheet without a name makes a workbook that spreadsheet programs reject.
+    <Fact>
+    Public Sub Xlsx_UnnamedTable_SheetGetsName()
+        Dim dt As New DataTable()
+        dt.Columns.Add("Art", GetType(String))
+        dt.Rows.Add("Rotmilan")
+        Dim datei = Path.Combine(Path.GetTempPath(), "p010_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Try
+            Dim x As New clsXLSX
+            Assert.True(x.DataTableToExcel(dt, datei))
+            Assert.Equal(New List(Of String) From {"Tabelle1"}, x.GetExcelSheetNames(datei))
+            Assert.Equal("Rotmilan", x.ExcelToDataTable(datei, "Tabelle1").Rows(0)("Art").ToString())
+        Finally
+            If File.Exists(datei) Then File.Delete(datei)
+        End Try
+    End Sub
+
+    ' Rule: a header cell without text gets a generated column name and its values are still read.
+    <Fact>
+    Public Sub Xlsx_EmptyHeaderCell_ColumnIsRead()
+        Dim dt As New DataTable("T")
+        dt.Columns.Add("Art", GetType(String))
+        dt.Columns.Add("Bemerkung", GetType(String))
+        dt.Rows.Add("Uhu", "Teich")
+        Dim datei = Path.Combine(Path.GetTempPath(), "p010_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Try
+            Dim x As New clsXLSX
+            x.ColumnCaptions_Add("Bemerkung", "")
+            Assert.True(x.DataTableToExcel(dt, datei, "T"))
+            Dim gelesen = x.ExcelToDataTable(datei, "T")
+            Assert.NotNull(gelesen)
+            Assert.Equal(2, gelesen.Columns.Count)
+            Assert.Equal("Teich", gelesen.Rows(0)(1).ToString())
         Finally
             If File.Exists(datei) Then File.Delete(datei)
         End Try
@@ -770,6 +826,174 @@ Public Class Part010Tests
         Finally
             Directory.Delete(wurzel, True)
         End Try
+    End Sub
+
+    ' Job: after the film strip is cleared and filled with new images, a click on the thumbnail at the place selected before
+    ' selects the new image there.
+    <Fact>
+    Public Sub ImageFilmStrip_ClearAndReload_ClickSelectsNewImage()
+        Dim strip As New NORNERIO.Standard.Controls.DevEx.ImageFilmStrip With {.Size = New System.Drawing.Size(400, 120)}
+        Dim f = Auf(strip)
+        Try
+            strip.AddImage(New System.Drawing.Bitmap(40, 30), "Alt 1")
+            strip.AddImage(New System.Drawing.Bitmap(30, 40), "Alt 2")
+            strip.GenerateThumbs()
+            strip.SelectImage(1)
+            strip.Clear()
+            Dim neu As New System.Drawing.Bitmap(20, 20)
+            strip.AddImage(New System.Drawing.Bitmap(40, 30), "Neu 1")
+            strip.AddImage(neu, "Neu 2")
+            strip.GenerateThumbs()
+            Dim gemeldet As System.Drawing.Image = Nothing
+            AddHandler strip.ImageSelected, Sub(b) gemeldet = b
+            Dim gc = CType(Mitglied(strip, "GalleryControl"), DevExpress.XtraBars.Ribbon.GalleryControl)
+            gc.Gallery.PerformItemClick(gc.Gallery.Groups(0).Items.First(Function(i) CInt(i.Value) = 1))
+            Assert.Same(neu, gemeldet)
+            Assert.Same(neu, strip.SelectedImage)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job: renaming one list column keeps the captions the user gave other columns as written, small letters included.
+    <Fact>
+    Public Sub GridEx_RenameColumn_KeepsOtherCaptionsAsWritten()
+        Dim reg As New NORNERIO.Standard.BaseClasses.clsRegistry
+        Dim titel = "MultiBaseCS.Tests"
+        Dim name = "GridEx_" & Guid.NewGuid().ToString("N")
+        reg.Save34uFormSetting(titel, name, "ColumnsCaptions", "NAME#Vogelname")
+        Dim dt As New DataTable
+        dt.Columns.Add("ID", GetType(Integer))
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add(1, "Amsel")
+        Dim grid As New DevEx.GridEx With {.Size = New System.Drawing.Size(400, 300), .AppTitle = titel, .RegistryName = name}
+        Try
+            Using f = Auf(grid)
+                Assert.True(grid.SetDataSource(dt, False, False))
+                Application.DoEvents()
+                Using t As New Timer With {.Interval = 300}
+                    AddHandler t.Tick, Sub()
+                                           Dim dlg = Application.OpenForms.OfType(Of DevEx.frmInput)().FirstOrDefault()
+                                           If dlg Is Nothing Then Return
+                                           t.Stop()
+                                           dlg.Value = "Nummer"
+                                           DirectCast(Mitglied(DirectCast(Mitglied(dlg, "FormFooter"), Control), "cmdOK"), Button).PerformClick()
+                                       End Sub
+                    t.Start()
+                    Assert.True(grid.RenameColumn("ID"))
+                End Using
+            End Using
+            Dim gespeichert = reg.Get34uFormSetting(titel, name, "ColumnsCaptions", "")
+            Assert.Contains("NAME#Vogelname|", gespeichert)
+            Assert.Contains("ID#Nummer|", gespeichert)
+        Finally
+            reg.Delete34uFormSetting(titel, name, "ColumnsCaptions")
+        End Try
+    End Sub
+
+    ' Fault: a pick in the syntax list of the DevEx filter bar set the list back to its heading, and that reset ran the
+    ' heading as a pick of its own; the separator went to the host as syntax too. Filled as the observation list fills
+    ' it, only the picked entries reach the host.
+    <Fact>
+    Public Sub FilterBarEx_SyntaxPick_PassesOnlyPickedEntries()
+        Dim fb As New DevEx.FilterBarEx
+        Using f = Auf(fb)
+            With fb.SyntaxItems
+                .Clear()
+                .AddItem("Syntaxhilfe", "", True)
+                .AddItem("Filter-Assistent", 7, True)
+                .AddSeparator()
+                .AddItem("UND Verknüpfung", "AND", True)
+            End With
+            Dim geklickt As New List(Of Object), eingefuegt As New List(Of String)
+            AddHandler fb.SyntaxClicked, Sub(t, v) geklickt.Add(v)
+            AddHandler fb.SyntaxAdded, Sub(t, v) eingefuegt.Add(t)
+            Dim cbo = DirectCast(Mitglied(fb, "cboSyntaxhilfe"), DevExpress.XtraEditors.ComboBoxEdit)
+            For Each i In {1, 2, 3}
+                cbo.SelectedIndex = i
+                Application.DoEvents()
+            Next
+            Assert.Equal({CObj(7)}, geklickt.ToArray)
+            Assert.Equal({"UND Verknüpfung"}, eingefuegt.ToArray)
+        End Using
+    End Sub
+
+    ' Fault: with spaces before WHERE, Substring(5) cut the untrimmed text, so the host got "RE Jahr = 2000".
+    <Fact>
+    Public Sub FilterBarEx_ApplyWithLeadingSpaces_SendsBareCondition()
+        Dim fb As New DevEx.FilterBarEx
+        Using f = Auf(fb)
+            Dim angewendet As String = Nothing
+            AddHandler fb.ApplyFilterClicked, Sub(t) angewendet = t
+            fb.FilterText = "  WHERE Jahr = 2000"
+            GetType(DevEx.FilterBarEx).GetMethod("cmd_Apply_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(fb, {Nothing, EventArgs.Empty})
+            Assert.Equal("Jahr = 2000", angewendet)
+        End Using
+    End Sub
+
+    ' Fault: the syntax correction of the filter bar upper-cased keywords inside quoted values too, so the filter
+    ' compared against "Sand AND Kies" instead of the typed value.
+    <Fact>
+    Public Sub FilterBar_SyntaxCorrection_KeepsQuotedValue()
+        Dim fb As New FilterBar With {.IsSyntaxCorrection = True}
+        Using f = Auf(fb)
+            fb.FilterText = "Name = 'Sand and Kies' and Jahr = 2000"
+            Application.DoEvents()
+            Assert.Equal("Name = 'Sand and Kies' AND Jahr = 2000", fb.FilterText)
+        End Using
+    End Sub
+
+    ' Fault: with an empty master range (minimum equal to maximum, no items) a master step divided 0 by 0, and CInt of
+    ' NaN threw an overflow; the main bar already guarded that case.
+    <Fact>
+    Public Sub CtlProgress_EmptyMasterRange_StepsWithoutError()
+        Using p As New ctlProgress(False)
+            p.IsWithMaster = True
+            p.MinValueMaster = 0
+            p.MaxValueMaster = 0
+            p.PerformStepMaster()
+            p.ValueMaster = 0
+            Assert.Equal(0, p.ValueMaster)
+        End Using
+    End Sub
+
+    ' Job: the simple filter bar (Controls) searches all text columns for the typed text; an asterisk or a bracket in
+    ' it is taken literally instead of breaking the filter.
+    <Fact>
+    Public Sub SimpleFilterBar_AllFields_TakesAsteriskAndBracketLiterally()
+        Dim dt As New DataTable
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add("Art*1 [x]")
+        dt.Rows.Add("Art 1 x")
+        Dim bar As New NORNERIO.Standard.Controls.SimpleFilterBar
+        Using f = Auf(bar)
+            bar.SetDataTable(dt, False)
+            bar.FilterText = "t*1 [x"
+            Dim bs = bar.BindingSource
+            Assert.NotNull(bs)
+            Assert.Equal(1, bs.Count)
+            Assert.Equal("Art*1 [x]", CType(bs(0), DataRowView)("Name"))
+        End Using
+    End Sub
+
+    ' Job: selecting a row of a GridGroupingEx by a column value selects the matching row and reports success; a value
+    ' no row holds reports failure.
+    <Fact>
+    Public Sub GridGroupingEx_SelectRowByValue_ReportsFound()
+        Dim dt As New DataTable
+        dt.Columns.Add("ID", GetType(Integer))
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add(1, "Amsel")
+        dt.Rows.Add(2, "Buchfink")
+        dt.Rows.Add(3, "Drossel")
+        Dim grid As New GridGroupingEx With {.Size = New System.Drawing.Size(400, 300)}
+        Using f = Auf(grid)
+            Assert.True(grid.SetDataSource(dt, False, False))
+            Application.DoEvents()
+            Assert.True(grid.SelectRow("Name", "Drossel"))
+            Assert.Equal("Drossel", grid.SelectedValues("Name"))
+            Assert.False(grid.SelectRow("Name", "Zaunkönig"))
+        End Using
     End Sub
 
 End Class
