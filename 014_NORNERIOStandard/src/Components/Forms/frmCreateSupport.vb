@@ -322,15 +322,20 @@ Public Class frmCreateSupport
             With txtBereich
                 .Clear()
 
-                ' If this call throws, control jumps to the Catch. That skips restoring the saved
-                ' contact details and setting the button icons.
-                Dim oRet As DataSet = _CreateSupport.GetSupportGroups(SupportSoftware)
-
                 .AddItem("", "- keine Auswahl -", "", Nothing)
-                For Each oRow As DataRow In oRet.Tables(0).Rows
-                    ' A null ID becomes "0" and a null name becomes "".
-                    .AddItem(clsGlobalFunctions.NZ(oRow.Item("ID_SupportGroup"), 0).ToString(), clsGlobalFunctions.NZ(oRow.Item("SupportGroup"), "").ToString(), "", Nothing)
-                Next
+
+                ' If this call throws, the user is told and the list keeps only the empty entry.
+                ' The saved contact details and the button icons are still applied.
+                Try
+                    Dim oRet As DataSet = _CreateSupport.GetSupportGroups(SupportSoftware)
+
+                    For Each oRow As DataRow In oRet.Tables(0).Rows
+                        ' A null ID becomes "0" and a null name becomes "".
+                        .AddItem(clsGlobalFunctions.NZ(oRow.Item("ID_SupportGroup"), 0).ToString(), clsGlobalFunctions.NZ(oRow.Item("SupportGroup"), "").ToString(), "", Nothing)
+                    Next
+                Catch ex As Exception
+                    MessageBox.Show("Die Bereiche konnten nicht geladen werden.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                End Try
                 .IsSorted = True
                 .Value = ""
                 .Refresh()
@@ -380,13 +385,15 @@ Public Class frmCreateSupport
                     Select Case FileList.AddFile(sFile)
                         Case NORNERIO.Standard.Controls.FileList.eAddFileResult.FileSizeReached
                             MessageBox.Show("Die maximale Dateigröße für die Anlagen wurde erreicht.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                            Exit Sub
+                            Exit For
                     End Select
                 Next
 
                 FileList.RefreshGrid()
             End With
         Catch ex As Exception
+        Finally
+            oDlg.Dispose()
         End Try
     End Sub
 
