@@ -196,7 +196,9 @@ Public Class frmEditUser
 
         ' Items(0) always exists because the new-user entry is appended even when the table is
         ' empty; selecting it raises SelectedIndexChanged and loads that entry.
-        lst_User.Items.Item(0).Selected = True
+        If lst_User.SelectedItems.Count = 0 Then
+            lst_User.Items.Item(0).Selected = True
+        End If
 
         Me.Cursor = Cursors.Default
     End Sub
@@ -207,10 +209,12 @@ Public Class frmEditUser
         lst_User.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
 
-        ' The rights list is rebuilt with every box unchecked before any user's rights are
-        ' applied.
-        lstUserRights.Clear()
-        FillUserRights()
+        ' For another user or the new-user entry, the rights list is rebuilt with every box
+        ' unchecked before that user's rights are applied.
+        If IDUser = 0 OrElse IDUser <> mIDUser Then
+            lstUserRights.Clear()
+            FillUserRights()
+        End If
         System.Windows.Forms.Application.DoEvents()
 
         Dim oRessource As NORNERIO.Standard.RessourcenFiles.clsRessourcen = New NORNERIO.Standard.RessourcenFiles.clsRessourcen()
@@ -472,9 +476,6 @@ Public Class frmEditUser
                 Exit Sub
             End If
 
-            ' The list is rebuilt so the new user appears; UpdateListItem below finds it by
-            ' IDUser.
-            FillUsers(oDBUser.IDUser)
         Else
             With oDBUser
                 .LoadUser(mIDUser)
@@ -505,6 +506,12 @@ Public Class frmEditUser
                 End If
             End If
         Next
+
+        ' The list is rebuilt so the new user appears; UpdateListItem below finds it by
+        ' IDUser.
+        If mIDUser = 0 Then
+            FillUsers(oDBUser.IDUser)
+        End If
 
         UpdateListItem(oDBUser)
         Me.Cursor = Cursors.Default
@@ -547,7 +554,7 @@ Public Class frmEditUser
     '--------------------------- CLICK -------------------------------------------
     '-------------------------------------------------------------------------------
     Private Sub btnSearchUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchUser.Click
-        Dim oForm As New Forms.frmUserManagement(mAppHelpPath, mHelpTopicIdSearchUser)
+        Using oForm As New Forms.frmUserManagement(mAppHelpPath, mHelpTopicIdSearchUser)
         Dim oColl As Collection
 
         With oForm
@@ -588,6 +595,7 @@ Public Class frmEditUser
                 End If
             End If
         End With
+        End Using
     End Sub
 
     Private Sub btnCheckUserName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckUserName.Click
