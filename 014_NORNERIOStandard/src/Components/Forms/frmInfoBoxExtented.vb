@@ -9,6 +9,7 @@ Public Class frmInfoBoxExtented
     ''' </summary>
     Private _FormHeight As Integer = 330
     Private _InformationHeight As Integer = 95
+    Private _HeadlineBaseHeight As Integer = 0
     Public Property FormHeight() As Integer
         Get
             Return _FormHeight
@@ -142,7 +143,8 @@ Public Class frmInfoBoxExtented
 
     Private Sub frmInfoBoxExtented_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         'Label fix
-        Me.lblHeadline.Height = Me.lblHeadline.Height + 10
+        If _HeadlineBaseHeight = 0 Then _HeadlineBaseHeight = Me.lblHeadline.Height
+        Me.lblHeadline.Height = _HeadlineBaseHeight + 10
     End Sub
 End Class
 End Namespace
