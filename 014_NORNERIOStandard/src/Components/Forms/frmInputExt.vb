@@ -216,6 +216,7 @@ Public Class frmInputExt
         Dim ZielText As String
         Dim Zeichen As String
         Dim iStart As Integer
+        Dim iRemoved As Integer = 0
         Dim dummy As Boolean = False
 
         ' If nur prüfen, wenn wirklich was abgeprüft werden muss
@@ -236,13 +237,14 @@ Public Class frmInputExt
                     ' still read QuelleText, which is never changed.
                     ZielText = ZielText.Replace(Zeichen, String.Empty)
                     dummy = True
+                    If i < iStart Then iRemoved += 1
                 End If
             Next
 
             ' Neuen Zieltext zurückschreiben
             txtInputText.Text = ZielText
-            ' Puts the caret back at its old index instead of letting the rewrite move it.
-            txtInputText.Select(iStart, 0)
+            ' Puts the caret back at its old index, less the characters removed before it, instead of letting the rewrite move it.
+            txtInputText.Select(iStart - iRemoved, 0)
 
             Return Not dummy
         Catch ex As Exception
