@@ -263,6 +263,9 @@ Public Class frmSendMail
 
             MessageBox.Show("Die E-Mail konnte nicht gesendet werden.", _AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+        Finally
+            objSMTPMail.Dispose()
+            SMTPUse.Dispose()
         End Try
     End Sub
 End Class
