@@ -53,12 +53,16 @@ Public Class frmShowLogsSimple
             lstItems.Items.Clear()
 
             For Each strLine As String In _Logs
-                lstItems.Items.Add(strLine)
+                Try
+                    lstItems.Items.Add(strLine)
+                Catch exItem As Exception
+                    System.Diagnostics.Debug.WriteLine(exItem.ToString())
+                End Try
             Next
-            _IsShown = True
         Catch ex As Exception
-
+            System.Diagnostics.Debug.WriteLine(ex.ToString())
         Finally
+            _IsShown = True
             lstItems.EndUpdate()
         End Try
 
@@ -88,7 +92,7 @@ Public Class frmShowLogsSimple
 
 
         Catch ex As Exception
-
+            Throw
         End Try
 
 
