@@ -180,6 +180,7 @@ Public Class frmUserLogin
         End If
         ' A failed Windows login leaves User as Nothing. If the table has no Windows logins, no
         ' message is shown.
+        Me.Cursor = Cursors.Default
         mUser = Nothing
         Return False
 
