@@ -34,11 +34,11 @@ Partial Public Class frmUserManagement
       Dim tmp As New Collection
       Dim Computer As String
 
-      ' The text must look like "Name (Art)", as written by FillAllComputers or the Shown handler.
+      ' The text looks like "Name (Art)", as written by FillAllComputers or the Shown handler.
       ' For "SRV01 (Domäne)", Computer is "SRV01".
       Dim tmpAry() As String = Split(cboComputer.Text.ToString.Trim, "(", -1, CompareMethod.Binary)
       Computer = tmpAry(0).ToString.Trim
-      Dim ComputerTyp As String = tmpAry(1).ToString.Replace(")", "").Trim.ToUpper
+      Dim ComputerTyp As String = If(tmpAry.Length > 1, tmpAry(1).ToString.Replace(")", "").Trim.ToUpper, "")
 
       ' Domain kinds get "Location\" in front of the name, local kinds do not. Any other UserType
       ' returns every selected row whatever its kind.
@@ -243,7 +243,11 @@ Partial Public Class frmUserManagement
     mDatatable.Rows.Clear()
 
     'Ungültige Eingaben
-    If mDomaene = "" Then Exit Sub
+    If mDomaene = "" Then
+      DataGridView.Visible = True
+      Me.Cursor = Cursors.Default
+      Exit Sub
+    End If
     Select Case mDomaeneType
       Case eDomainType.LocalComputer
         tmp = UserMngt.GetAllLocalUsers(BaseClasses.Enums.eWindowsUserType.Users Or BaseClasses.Enums.eWindowsUserType.Groups)
@@ -297,6 +301,8 @@ Partial Public Class frmUserManagement
 
       Catch ex As Exception
 
+      Finally
+        If tmpDE Is Nothing = False Then tmpDE.Dispose()
       End Try
     Next
 
@@ -350,7 +356,7 @@ Partial Public Class frmUserManagement
           End If
         Next
 
-        If found = False Then
+        If found = False AndAlso cboComputer.Items.Count > 0 Then
           cboComputer.SelectedItem = cboComputer.Items(0)
         End If
       End If
@@ -459,7 +465,8 @@ Partial Public Class frmUserManagement
   End Sub
 
   Private Sub SetFilterText()
-    Dim bs As New BindingSource
+    Dim bs As BindingSource = TryCast(DataGridView.DataSource, BindingSource)
+    If bs Is Nothing Then bs = New BindingSource
     Dim strFilter As String = ""
     Dim SearchText As String = txtSearch.Text.Trim
 
