@@ -59,7 +59,7 @@ Public Class frmWait
 
   Public Sub ShowAsChild(ByVal hWndOwner As Integer)
     Try
-      Dim objChild As IWin32Window = Control.FromHandle(_hWndOwner)
+      Dim objChild As IWin32Window = Control.FromHandle(hWndOwner)
       Me.Show(objChild)
     Catch ex As Exception
 
