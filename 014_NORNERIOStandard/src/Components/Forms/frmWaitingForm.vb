@@ -95,5 +95,13 @@ Public Class frmWaitingForm
     End If
   End Sub
 
+  Private Sub frmWaitingForm_FormClosed(sender As Object, e As EventArgs) Handles Me.FormClosed, Me.Disposed
+    If _Timer IsNot Nothing Then
+      _Timer.Stop()
+      _Timer.Dispose()
+    End If
+    _Timer = Nothing
+  End Sub
+
 End Class
 End Namespace
