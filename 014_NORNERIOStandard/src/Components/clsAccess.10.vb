@@ -87,11 +87,13 @@ Namespace Components
                                     ' ServiceController caches the status it read, so a new
                                     ' instance is created to get the state after the start attempt
                                     ' instead of the stale Stopped value.
+                                    ServiceController.Dispose()
                                     ServiceController = New System.ServiceProcess.ServiceController(UDL.SQLServiceName)
                                     Select Case ServiceController.Status
                                         Case ServiceControllerStatus.PausePending, ServiceControllerStatus.Stopped, ServiceControllerStatus.StopPending, ServiceControllerStatus.Paused
                                             blnIsStarted = False
                                     End Select
+                                    ServiceController.Dispose()
 
                                     ' This also throws when the user answered No, because the
                                     ' service is then still stopped; StartPending counts as
@@ -103,6 +105,7 @@ Namespace Components
                                     End If
 
                                 End If
+                                ServiceController.Dispose()
 
                             End If
 
@@ -858,6 +861,7 @@ Namespace Components
                             clsGlobalFunctions.StartService(ServiceController.ServiceName)
                         End If
                     End If
+                    ServiceController.Dispose()
                 End If
             End If
 
