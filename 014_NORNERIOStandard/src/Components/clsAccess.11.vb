@@ -269,7 +269,7 @@ Partial Public Class clsAccess
             Criteria = "1=1"
         End If
 
-        Dim rows() As DataRow = Dataset.Tables(0).Select(Criteria, Expr & " ASC")
+        Dim rows() As DataRow = Dataset.Tables(0).Select(Criteria, Expr & " ASC").Where(Function(r) Not r.IsNull(Expr)).ToArray()
 
         If rows.Length = 0 Then
             Return Nothing
@@ -285,7 +285,7 @@ Partial Public Class clsAccess
             Criteria = "1=1"
         End If
 
-        Dim rows() As DataRow = DataTable.Select(Criteria, Expr & " ASC")
+        Dim rows() As DataRow = DataTable.Select(Criteria, Expr & " ASC").Where(Function(r) Not r.IsNull(Expr)).ToArray()
 
         If rows.Length = 0 Then
             Return Nothing
