@@ -531,9 +531,9 @@ Partial Public Class clsAccess
             Dim cTransaction As System.Data.SQLite.SQLiteTransaction = CType(Transaction, System.Data.SQLite.SQLiteTransaction)
             If cConnection.State = ConnectionState.Closed Then cConnection.Open()
             ' This matches the CREATE TABLE text. Only constraints written with the CONSTRAINT
-            ' keyword are found. The name matches as a substring, so "FK_A" also hits "FK_AB". "_"
-            ' and "%" in the name act as LIKE wildcards.
-            sSQL = $"SELECT COUNT(*) FROM sqlite_master WHERE type='table' AND UPPER(tbl_name) = UPPER('{sTableName.Replace("'", "''")}') AND UPPER(sql) LIKE UPPER('%constraint {sConstraintName.Replace("'", "''")}%')"
+            ' keyword are found. The name must be followed by a character that cannot belong to an
+            ' unquoted name, and GLOB special characters in it are matched literally.
+            sSQL = $"SELECT COUNT(*) FROM sqlite_master WHERE type='table' AND UPPER(tbl_name) = UPPER('{sTableName.Replace("'", "''")}') AND UPPER(sql) GLOB UPPER('*constraint {sConstraintName.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("?", "[?]")}[^A-Za-z0-9_$]*')"
             If CType(ExecuteScalar(cConnection, sSQL, 0, cTransaction), Integer) > 0 Then
                 Return True
             Else
