@@ -170,7 +170,7 @@ Partial Public Class clsAccess
                 Conn.Open()
             End If
 
-            sSQL = "SELECT COUNT(*) FROM sqlite_master WHERE type='trigger' AND UPPER(name)=UPPER('" & sTriggerName.Replace("'", "''") & "') AND UPPER(tbl_name)=UPPER('" & sTableName.Replace("'", "''") & "')"
+            sSQL = "SELECT COUNT(*) FROM sqlite_master WHERE UPPER(type)='TRIGGER' AND UPPER(name)=UPPER('" & sTriggerName.Replace("'", "''") & "') AND UPPER(tbl_name)=UPPER('" & sTableName.Replace("'", "''") & "')"
             sSQL = sSQL.ToUpper
 
             If CInt(ExecuteScalar(Conn, sSQL, 0, Trans, True)) > 0 Then
@@ -448,8 +448,8 @@ Partial Public Class clsAccess
                 End If
 
                 ' A temp table is checked in two stages. The tempdb catalog lookup comes first and
-                ' its answer is final. Only if that lookup throws does the code fall back to
-                ' selecting from the table itself.
+                ' a match there is final. If that lookup finds nothing or throws, the code falls
+                ' back to selecting from the table itself.
                 If IsTempTable Then
                     ' Unlike the non-temp query below, this lookup wraps both sides in UPPER, so
                     ' "#Work" and "#WORK" are treated as the same name.
@@ -461,7 +461,6 @@ Partial Public Class clsAccess
                             Exit Function
                         Else
                             ExistTable = False
-                            Exit Function
                         End If
                     Catch ex As Exception
                         'Ignorieren und mit der nächsten Bedingung weitermachen: Tabellen in der Struktur "tempdb.dbo." können nicht abgefragt werden, in SQL-Server 2019
