@@ -435,7 +435,7 @@ Namespace Components
                 Dim oCon As SqlCeConnection = Connection
                 If oCon.State = ConnectionState.Closed Then oCon.Open()
                 '---------------------------------------------------------------------------------------------------
-                Dim CMD As New SqlCeCommand("SELECT COUNT(*) AS Anzahl" &
+                Using CMD As New SqlCeCommand("SELECT COUNT(*) AS Anzahl" &
                     " FROM INFORMATION_SCHEMA.INDEXES" &
                     " WHERE TABLE_NAME='" & sTableName.Replace("'", "''") & "'" &
                     " AND INDEX_NAME='" & sIndexName.Replace("'", "''") & "'", oCon)
@@ -449,6 +449,7 @@ Namespace Components
                 Else
                     If CInt(vRetVal) > 0 Then Return True Else Return False
                 End If
+                End Using
             ElseIf (TypeOf Connection Is OracleConnection) Then
                 Dim oCon As OracleConnection = Connection
                 Dim oTran As OracleTransaction = Transaction
@@ -491,7 +492,7 @@ Namespace Components
                             " FROM pg_catalog.pg_indexes" &
                             " WHERE UPPER(pg_indexes.tablename)='" & sTableName.ToUpper.Trim.Replace("'", "''") & "'" &
                             " AND UPPER(pg_indexes.indexname)='" & sIndexName.ToUpper.Trim.Replace("'", "''") & "'" &
-                            " AND UPPER(pg_indexes.schemaname)=current_schema()"
+                            " AND UPPER(pg_indexes.schemaname)=UPPER(current_schema())"
                     nCount = NZ(ExecuteScalar(oCon, sql, nCommandTimeout, oTran, False), 0)
                     If nCount > 0 Then
                         Return True
