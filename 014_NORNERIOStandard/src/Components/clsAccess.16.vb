@@ -184,7 +184,7 @@ Namespace Components
                 ' sqlite_master keeps the CREATE statement of each table and index, and the field
                 ' is matched as text inside that statement. Indexes SQLite creates itself for
                 ' UNIQUE or PRIMARY KEY have NULL SQL and never match.
-                Dim Cmd As New System.Data.SQLite.SQLiteCommand("SELECT name FROM sqlite_master WHERE UPPER(SQL) LIKE '%' || @FieldName || '%' AND UPPER(tbl_name)=UPPER(@TableName)", Cn)
+                Dim Cmd As New System.Data.SQLite.SQLiteCommand("SELECT name FROM sqlite_master WHERE type='index' AND UPPER(SQL) LIKE '%' || @FieldName || '%' AND UPPER(tbl_name)=UPPER(@TableName)", Cn)
                 ' sFieldName must not be Nothing here, but sTableName may be.
                 Cmd.Parameters.AddWithValue("@FieldName", sFieldName.Trim.ToUpper)
                 Cmd.Parameters.AddWithValue("@TableName", If(sTableName, ""))
