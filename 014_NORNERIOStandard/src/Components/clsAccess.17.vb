@@ -254,56 +254,57 @@ Partial Public Class clsAccess
             Select Case dc.DataType.Name.Trim.ToLower
                 Case "int16"
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), Int16?)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(row.Item(dc.ColumnName), Int16?))).ToArray
                     SourceDbType2 = System.Data.DbType.Int16
                 Case "int32"
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), Int32?)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(row.Item(dc.ColumnName), Int32?))).ToArray
                     SourceDbType2 = System.Data.DbType.Int32
                 Case "int64"
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), Int64?)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(row.Item(dc.ColumnName), Int64?))).ToArray
                     SourceDbType2 = System.Data.DbType.Int64
-                Case "bit"
+                Case "boolean"
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), Int16?)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(If(CBool(row.Item(dc.ColumnName)), 1S, 0S), Int16?))).ToArray
                     SourceDbType2 = System.Data.DbType.Int16
                 Case "datetime"
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), DateTime?)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(row.Item(dc.ColumnName), DateTime?))).ToArray
                     SourceDbType2 = System.Data.DbType.Date
                 Case "date"
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), DateTime?)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(row.Item(dc.ColumnName), DateTime?))).ToArray
                     SourceDbType2 = System.Data.DbType.Date
                 Case "decimal"
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), Decimal?)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(row.Item(dc.ColumnName), Decimal?))).ToArray
                     SourceDbType2 = System.Data.DbType.Decimal
                 Case "double"
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), Double?)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(row.Item(dc.ColumnName), Double?))).ToArray
                     SourceDbType2 = System.Data.DbType.Double
                 Case "string"
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), String)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(row.Item(dc.ColumnName), String))).ToArray
                     Select Case NZ(Fieldrow(0)("DATA_TYPE"), "").ToString.Trim.ToUpper
                         Case "VARCHAR2"
                             SourceDbType2 = System.Data.DbType.AnsiString
                         Case "NVARCHAR2"
                             SourceDbType2 = System.Data.DbType.String
                     End Select
-                    For Each entry In valueList
-                        If entry Is Nothing Then
+                    For idx As Integer = 0 To valueList.Length - 1
+                        Dim cellValue As Object = valueList.GetValue(idx)
+                        If cellValue Is Nothing OrElse Not NZ(Fieldrow(0)("DATA_TYPE"), "").ToString.Trim.ToUpper.EndsWith("VARCHAR2") Then
                         Else
-                            If entry.ToString.Length > OracleLenght Then
-                                entry = entry.ToString.Substring(0, OracleLenght)
+                            If cellValue.ToString.Length > OracleLenght Then
+                                valueList.SetValue(cellValue.ToString.Substring(0, OracleLenght), idx)
                             End If
                         End If
                     Next
                 Case Else
                     valueList = (From row As DataRow In DataTable
-                    Select CType(row.Item(dc.ColumnName), String)).ToArray
+                    Select If(row.IsNull(dc.ColumnName), Nothing, CType(row.Item(dc.ColumnName), String))).ToArray
                     SourceDbType2 = System.Data.DbType.String
             End Select
 
@@ -321,6 +322,7 @@ Partial Public Class clsAccess
 
         col = 0
         Command = Connection.CreateCommand()
+        Using Command
         With Command
             .ArrayBindCount = Count
             'append sql fields and params
@@ -342,6 +344,7 @@ Partial Public Class clsAccess
             'execute query
             .ExecuteNonQuery()
         End With
+        End Using
 
     End Function
 
