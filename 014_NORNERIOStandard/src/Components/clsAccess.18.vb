@@ -51,11 +51,12 @@ Partial Public Class clsAccess
         If SorceReader IsNot Nothing Then
 
             Dim SqlBulkCopy As SqlBulkCopy = New SqlBulkCopy(TargetConnection, SqlBulkCopyOptions.CheckConstraints Or SqlBulkCopyOptions.TableLock Or SqlBulkCopyOptions.KeepNulls Or SqlBulkCopyOptions.FireTriggers, Nothing)
+            Try
             With SqlBulkCopy
-                .DestinationTableName = "dbo.Table_1"
+                .DestinationTableName = TableName
                 .WriteToServer(SorceReader)
             End With
-
+            Finally
 
             If SorceReader Is Nothing Then
             Else
@@ -63,6 +64,7 @@ Partial Public Class clsAccess
             End If
 
             If SqlBulkCopy IsNot Nothing Then SqlBulkCopy.Close()
+            End Try
 
             Return True
 
@@ -72,6 +74,10 @@ Partial Public Class clsAccess
 
         End If
 
+    End Function
+
+    Private Function NeedsComma(i As Integer, Fields As Collection, IdentityColumn As String) As Boolean
+        Return i < Fields.Count - 1 OrElse (i = Fields.Count - 1 AndAlso IdentityColumn.Trim.ToUpper <> Fields(Fields.Count).ToString.Trim.ToUpper)
     End Function
 
     ''' <summary>
@@ -106,7 +112,7 @@ Partial Public Class clsAccess
             For i = 1 To Fields.Count
                 If IdentityColumn.Trim.ToUpper <> Fields(i).ToString.Trim.ToUpper Then
                     sqlcommand.Append(Fields(i))
-                    If i < Fields.Count Then
+                    If NeedsComma(i, Fields, IdentityColumn) Then
                         sqlcommand.Append(",")
                     End If
                 Else
@@ -121,13 +127,13 @@ Partial Public Class clsAccess
                     NewValue = ""
                     For X As Integer = 1 To ReplaceValues.Count
                         'spilt ReplaceValue in der Form 'Adresse=Wert'
-                        Dim arr() As String = ReplaceValues(X).ToString.Split("=")
+                        Dim arr() As String = ReplaceValues(X).ToString.Split(New Char() {"="c}, 2)
 
                         'prüfen ob unter ReplaceValues ein Key mitgegeben wird
                         OldValue = arr(0).Trim
                         If OldValue = Fields(i).ToString.Trim Then
                             NewValue = arr(1).Trim
-                            If NewValue.Substring(0, 1) <> "'" Then
+                            If Not NewValue.StartsWith("'") Then
                                 NewValue = "'" & NewValue & "'"
                             End If
                             Exit For
@@ -142,7 +148,7 @@ Partial Public Class clsAccess
                         sqlcommand.Append(NewValue)
                     End If
 
-                    If i < Fields.Count Then
+                    If NeedsComma(i, Fields, IdentityColumn) Then
                         sqlcommand.Append(",")
                     End If
                 End If
@@ -168,7 +174,7 @@ Partial Public Class clsAccess
             For i As Integer = 1 To Fields.Count
                 If IdentityColumn.Trim.ToUpper <> Fields(i).ToString.Trim.ToUpper Then
                     sqlcommand.Append(Fields(i))
-                    If i < Fields.Count Then
+                    If NeedsComma(i, Fields, IdentityColumn) Then
                         sqlcommand.Append(",")
                     End If
                 Else
@@ -183,13 +189,13 @@ Partial Public Class clsAccess
                     NewValue = ""
                     For X As Integer = 1 To ReplaceValues.Count
                         'spilt ReplaceValue in der Form 'Adresse=Wert'
-                        Dim arr() As String = ReplaceValues(X).ToString.Split("=")
+                        Dim arr() As String = ReplaceValues(X).ToString.Split(New Char() {"="c}, 2)
 
                         'prüfen ob unter ReplaceValues ein Key mitgegeben wird
                         OldValue = arr(0).Trim
                         If OldValue = Fields(i).ToString.Trim Then
                             NewValue = arr(1).Trim
-                            If NewValue.Substring(0, 1) <> "'" Then
+                            If Not NewValue.StartsWith("'") Then
                                 NewValue = "'" & NewValue & "'"
                             End If
                             Exit For
@@ -204,7 +210,7 @@ Partial Public Class clsAccess
                         sqlcommand.Append(NewValue)
                     End If
 
-                    If i < Fields.Count Then
+                    If NeedsComma(i, Fields, IdentityColumn) Then
                         sqlcommand.Append(",")
                     End If
                 End If
@@ -225,7 +231,7 @@ Partial Public Class clsAccess
             For i As Integer = 1 To Fields.Count
                 If IdentityColumn.Trim.ToUpper <> Fields(i).ToString.Trim.ToUpper Then
                     sqlcommand.Append(Fields(i))
-                    If i < Fields.Count Then
+                    If NeedsComma(i, Fields, IdentityColumn) Then
                         sqlcommand.Append(",")
                     End If
                 Else
@@ -240,13 +246,13 @@ Partial Public Class clsAccess
                     NewValue = ""
                     For X As Integer = 1 To ReplaceValues.Count
                         'spilt ReplaceValue in der Form 'Adresse=Wert'
-                        Dim arr() As String = ReplaceValues(X).ToString.Split("=")
+                        Dim arr() As String = ReplaceValues(X).ToString.Split(New Char() {"="c}, 2)
 
                         'prüfen ob unter ReplaceValues ein Key mitgegeben wird
                         OldValue = arr(0).Trim
                         If OldValue = Fields(i).ToString.Trim Then
                             NewValue = arr(1).Trim
-                            If NewValue.Substring(0, 1) <> "'" Then
+                            If Not NewValue.StartsWith("'") Then
                                 NewValue = "'" & NewValue & "'"
                             End If
                             Exit For
@@ -261,7 +267,7 @@ Partial Public Class clsAccess
                         sqlcommand.Append(NewValue)
                     End If
 
-                    If i < Fields.Count Then
+                    If NeedsComma(i, Fields, IdentityColumn) Then
                         sqlcommand.Append(",")
                     End If
                 End If
@@ -282,7 +288,7 @@ Partial Public Class clsAccess
             For i As Integer = 1 To Fields.Count
                 If IdentityColumn.Trim.ToUpper <> Fields(i).ToString.Trim.ToUpper Then
                     sqlcommand.Append(Fields(i))
-                    If i < Fields.Count Then
+                    If NeedsComma(i, Fields, IdentityColumn) Then
                         sqlcommand.Append(",")
                     End If
                 Else
@@ -297,13 +303,13 @@ Partial Public Class clsAccess
                     NewValue = ""
                     For X As Integer = 1 To ReplaceValues.Count
                         'spilt ReplaceValue in der Form 'Adresse=Wert'
-                        Dim arr() As String = ReplaceValues(X).ToString.Split("=")
+                        Dim arr() As String = ReplaceValues(X).ToString.Split(New Char() {"="c}, 2)
 
                         'prüfen ob unter ReplaceValues ein Key mitgegeben wird
                         OldValue = arr(0).Trim
                         If OldValue = Fields(i).ToString.Trim Then
                             NewValue = arr(1).Trim
-                            If NewValue.Substring(0, 1) <> "'" Then
+                            If Not NewValue.StartsWith("'") Then
                                 NewValue = "'" & NewValue & "'"
                             End If
                             Exit For
@@ -318,7 +324,7 @@ Partial Public Class clsAccess
                         sqlcommand.Append(NewValue)
                     End If
 
-                    If i < Fields.Count Then
+                    If NeedsComma(i, Fields, IdentityColumn) Then
                         sqlcommand.Append(",")
                     End If
                 End If
@@ -620,7 +626,9 @@ Partial Public Class clsAccess
 
         If System.IO.File.Exists(Path) Then Return False
 
-        Path = Path.Replace(".udl", ".txt")
+        Dim UdlPath As String = Path
+        Path = System.IO.Path.ChangeExtension(Path, ".txt")
+        If System.IO.File.Exists(Path) Then System.IO.File.Delete(Path)
 
         'Speicherort bestimmen und Datei öffnen. Falls Datei nicht existiert wird sie neu erstellt.
         FileOpen(1, Path, OpenMode.Binary, OpenAccess.Write)
@@ -660,9 +668,9 @@ Partial Public Class clsAccess
         BuffArray = System.Text.Encoding.Unicode.GetBytes(sContent)
         FilePut(1, BuffArray)
         FileClose(1)
-        System.IO.File.Copy(Path, Path.Replace(".txt", ".udl"))
+        System.IO.File.Copy(Path, UdlPath)
         System.IO.File.Delete(Path)
-        If System.IO.File.Exists(Path.Replace(".txt", ".udl")) Then
+        If System.IO.File.Exists(UdlPath) Then
             Return True
         Else
             Return False
