@@ -121,7 +121,7 @@ Partial Public Class clsAccess
 #Region "Indexe"
 
     ''' <summary>
-    ''' Only an OleDb connection to SQL Server does anything. True means the index list was read and
+    ''' Only an OleDb connection to SQL Server or a SqlClient connection does anything. True means the index list was read and
     ''' every listed index rebuilt, even when the list was empty. False means no statement was run.
     ''' </summary>
     Public Function EnableIndexes(ByVal Connection As Object, ByVal TableName As String, Optional nCommandTimeout As Integer = 0, Optional ByVal Transaction As Object = Nothing) As Boolean _
@@ -164,6 +164,24 @@ Partial Public Class clsAccess
                 Case Else
                     Return False
             End Select
+        ElseIf TypeOf Connection Is System.Data.SqlClient.SqlConnection Then
+            Dim conn As System.Data.SqlClient.SqlConnection = TryCast(Connection, System.Data.SqlClient.SqlConnection)
+            Dim transaction1 As System.Data.SqlClient.SqlTransaction = TryCast(Transaction, System.Data.SqlClient.SqlTransaction)
+
+            If conn.State <> ConnectionState.Open Then conn.Open()
+
+            Dim SQL As String = "SELECT i.name FROM SYS.INDEXES AS i WITH (NOLOCK)" &
+                                " INNER JOIN SYS.TABLES AS t WITH (NOLOCK) ON i.[object_id] = t.[object_id]" &
+                                " INNER JOIN SYS.INDEX_COLUMNS AS ic WITH (NOLOCK) ON i.[object_id] = ic.[object_id] AND i.index_id = ic.index_id" &
+                                " INNER JOIN SYS.columns AS c WITH (NOLOCK) ON i.[object_id] = c.[object_id] AND ic.column_id = c.column_id" &
+                                " WHERE t.name = '" & Replace(TableName, "'", "''") & "' and i.is_primary_key = 0 and i.is_unique_constraint = 0"
+
+            Dim dset As DataSet = Me.GetDataSet(conn, SQL, nCommandTimeout, False, transaction1, False, 0)
+            For Each rw As System.Data.DataRow In dset.Tables(0).Rows
+                SQL = "ALTER INDEX [" & rw("name").ToString.Replace("]", "]]") & "] ON [" & Replace(TableName, "]", "]]") & "] REBUILD PARTITION = ALL WITH (PAD_INDEX = OFF, STATISTICS_NORECOMPUTE = OFF, SORT_IN_TEMPDB = OFF, ONLINE = OFF, ALLOW_ROW_LOCKS = ON, ALLOW_PAGE_LOCKS = ON)"
+                Me.Execute(conn, SQL, nCommandTimeout, transaction1, False)
+            Next
+            Return True
         Else
             Return False
         End If
@@ -244,7 +262,7 @@ Partial Public Class clsAccess
                                         " INNER JOIN SYS.TABLES AS t WITH (NOLOCK) ON i.[object_id] = t.[object_id]" &
                                         " INNER JOIN SYS.INDEX_COLUMNS AS ic WITH (NOLOCK) ON i.[object_id] = ic.[object_id] AND i.index_id = ic.index_id" &
                                         " INNER JOIN SYS.columns AS c WITH (NOLOCK) ON i.[object_id] = c.[object_id] AND ic.column_id = c.column_id" &
-                                        " WHERE t.name = '" & Replace(TableName, "'", "''") & "' and i.is_primary_key = 0 and i.is_unique_constraint = 0"
+                                        " WHERE t.name = '" & Replace(TableName, "'", "''") & "' and i.is_primary_key = 0 and i.is_unique_constraint = 0 and i.type <> 1"
 
                     ' Unlike EnableIndexes, CloseConnection is passed on to GetDataSet here,
                     ' before the ALTER statements run on the same connection.
@@ -267,7 +285,7 @@ Partial Public Class clsAccess
                                 " INNER JOIN SYS.TABLES AS t WITH (NOLOCK) ON i.[object_id] = t.[object_id]" &
                                 " INNER JOIN SYS.INDEX_COLUMNS AS ic WITH (NOLOCK) ON i.[object_id] = ic.[object_id] AND i.index_id = ic.index_id" &
                                 " INNER JOIN SYS.columns AS c WITH (NOLOCK) ON i.[object_id] = c.[object_id] AND ic.column_id = c.column_id" &
-                                " WHERE t.name = '" & Replace(TableName, "'", "''") & "' and i.is_primary_key = 0 and i.is_unique_constraint = 0"
+                                " WHERE t.name = '" & Replace(TableName, "'", "''") & "' and i.is_primary_key = 0 and i.is_unique_constraint = 0 and i.type <> 1"
 
             Dim dset As DataSet = Me.GetDataSet(conn, SQL, nCommandTimeout, CloseConnection, transaction1, False, 0)
             For Each rw As System.Data.DataRow In dset.Tables(0).Rows
