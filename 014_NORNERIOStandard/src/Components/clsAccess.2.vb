@@ -82,6 +82,7 @@ Partial Public Class clsAccess
 		End If
 
 
+		Try
 		If TypeOf Connection Is OleDbConnection Then
 			Dim oConnection As OleDbConnection = DirectCast(Connection, OleDbConnection)
 			' DirectCast of Nothing yields Nothing, so an omitted Transaction runs each insert
@@ -148,7 +149,7 @@ Partial Public Class clsAccess
 
 			Using oCmd As New SqlCommand
 				With oCmd
-					.CommandText = "INSERT INTO " & Tablename & " (" & sbSQLInsert.ToString & ") VALUES (" & sbSQLValues.ToString & ")"
+					.CommandText = "INSERT INTO " & Tablename & " (" & sbSQLInsert.ToString & ") VALUES (@" & sbSQLInsert.ToString.Replace(",", ",@") & ")"
 					.Connection = oConnection
 					.Transaction = oTransaction
 				End With
@@ -277,7 +278,7 @@ Partial Public Class clsAccess
 
 			Using oCmd As New Npgsql.NpgsqlCommand
 				With oCmd
-					.CommandText = "INSERT INTO " & Tablename & " (" & sbSQLInsert.ToString & ") VALUES (" & sbSQLValues.ToString & ")"
+					.CommandText = "INSERT INTO " & Tablename & " (" & sbSQLInsert.ToString & ") VALUES (@" & sbSQLInsert.ToString.Replace(",", ",@") & ")"
 					.Connection = oConnection
 					.Transaction = oTransaction
 				End With
@@ -365,7 +366,7 @@ Partial Public Class clsAccess
 
 			Using oCmd As New Oracle.ManagedDataAccess.Client.OracleCommand
 				With oCmd
-					.CommandText = "INSERT INTO " & Tablename & " (" & sbSQLInsert.ToString & ") VALUES (" & sbSQLValues.ToString & ")"
+					.CommandText = "INSERT INTO " & Tablename & " (" & sbSQLInsert.ToString & ") VALUES (:" & sbSQLInsert.ToString.Replace(",", ",:") & ")"
 					.Connection = oConnection
 					.Transaction = oTransaction
 				End With
@@ -391,7 +392,7 @@ Partial Public Class clsAccess
 						If ExcludeColumns IsNot Nothing AndAlso ExcludeColumns.Contains(col.ColumnName) Then
 							Continue For
 						End If
-						oCmd.Parameters.Add(New Oracle.ManagedDataAccess.Client.OracleParameter("@" & col.ColumnName, row.Item(col)))
+						oCmd.Parameters.Add(New Oracle.ManagedDataAccess.Client.OracleParameter(col.ColumnName, row.Item(col)))
 					Next
 					oCmd.ExecuteNonQuery()
 				Next
@@ -406,6 +407,9 @@ Partial Public Class clsAccess
 			Return False
 
 		End If
+		Finally
+			If blnCloseConnection Then DirectCast(Connection, IDbConnection).Close()
+		End Try
 
 	End Function
 
