@@ -24,6 +24,7 @@ Partial Public Class clsAccess
         Dim nAffectedRows As Integer = 0
         Dim SQL_Lock As String = ""
         Dim nUpdatedRows As Integer = 0
+        Dim nRowsStart As Integer = 0
 
         Try
 
@@ -45,6 +46,7 @@ Partial Public Class clsAccess
                     Return 0
                 Else
 
+                    nRowsStart = nRowsTotal
                     nRowsTotal = CInt(Math.Floor(nRowsTotal / MaxRowsPerQuery)) + 1
 
                     Dim oCommand_OleDb As OleDbCommand
@@ -95,6 +97,7 @@ Partial Public Class clsAccess
                     'Commandtimeout anpassen, wenn die Zeit zu kurz ist, um vernünftig arbeiten zu können
                     If nCommandTimeout > 0 Then oCommand_OleDb.CommandTimeout = nCommandTimeout
 
+                    Try
                     Do
 
                         nRowsForLoop = DCount(oConnection, "*", TableName, Criteria, nCommandTimeout, oTransaction, True)
@@ -105,15 +108,22 @@ Partial Public Class clsAccess
 
                         If nAffectedRows = 0 AndAlso nRowsForLoop < MaxRowsPerQuery Then Exit Do
 
-                        If MaxRowsPerQuery = 0 Then Exit Do
+                        If MaxRowsPerQuery = 0 Then
+                            nUpdatedRows += nAffectedRows
+                            Exit Do
+                        End If
 
                         If nRowsTotal > 0 Then If Not oProgress Is Nothing Then oProgress.PerformStep()
 
                         nUpdatedRows += nRowsForLoop
 
+                        If nUpdatedRows >= nRowsStart Then Exit Do
+
                     Loop
 
+                    Finally
                     If Not oCommand_OleDb Is Nothing Then oCommand_OleDb.Dispose()
+                    End Try
 
                     If Not oProgress Is Nothing Then
                         oProgress.AllowCancel = AllowCancel
@@ -133,7 +143,7 @@ Partial Public Class clsAccess
                 If nRowsTotal = 0 Then
                     Return 0
                 Else
-                    nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
+                    If MaxRowsPerQuery > 0 Then nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
 
                     If Not oProgress Is Nothing Then
                         With oProgress
@@ -171,11 +181,13 @@ Partial Public Class clsAccess
 
                                 If nUpdatedRows = 0 Then Exit Do
 
-                                If MaxRowsPerQuery = 0 Then Exit Do
-
                                 If nRowsTotal > 0 Then If Not oProgress Is Nothing Then oProgress.PerformStep()
 
                                 nRowAffected += nUpdatedRows
+
+                                If MaxRowsPerQuery = 0 Then Exit Do
+
+                                If nRowAffected >= nRowsForLoop Then Exit Do
 
                             Loop
 
@@ -201,7 +213,7 @@ Partial Public Class clsAccess
 
                 Else
 
-                    nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
+                    If MaxRowsPerQuery > 0 Then nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
 
                     Dim oCommand_SqlCe As SqlCeCommand
 
@@ -228,23 +240,26 @@ Partial Public Class clsAccess
                         oCommand_SqlCe = New SqlCeCommand(SQL.ToString, oConnection, oTransaction)
                     End If
 
+                    Try
                     Do
 
                         nRowsForLoop = DCount(oConnection, "*", TableName, Criteria, nCommandTimeout, oTransaction, True)
                         If nRowsForLoop = 0 Then Exit Do
                         If nRowsForLoop > MaxRowsPerQuery Then nRowsForLoop = MaxRowsPerQuery
 
-                        oCommand_SqlCe.ExecuteNonQuery()
-
-                        If MaxRowsPerQuery = 0 Then Exit Do
+                        nRowsForLoop = oCommand_SqlCe.ExecuteNonQuery()
 
                         If nRowsTotal > 0 Then If Not oProgress Is Nothing Then oProgress.PerformStep()
 
                         nUpdatedRows += nRowsForLoop
 
+                        Exit Do
+
                     Loop
 
+                    Finally
                     If Not oCommand_SqlCe Is Nothing Then oCommand_SqlCe.Dispose()
+                    End Try
 
                     If Not oProgress Is Nothing Then
                         oProgress.AllowCancel = AllowCancel
@@ -264,7 +279,7 @@ Partial Public Class clsAccess
 
                 Else
 
-                    nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
+                    If MaxRowsPerQuery > 0 Then nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
 
                     Dim oCommand_MySql As MySql.Data.MySqlClient.MySqlCommand
 
@@ -291,23 +306,26 @@ Partial Public Class clsAccess
                         oCommand_MySql = New MySql.Data.MySqlClient.MySqlCommand(SQL.ToString, oConnection, oTransaction)
                     End If
 
+                    Try
                     Do
 
                         nRowsForLoop = DCount(oConnection, "*", TableName, Criteria, nCommandTimeout, oTransaction, True)
                         If nRowsForLoop = 0 Then Exit Do
                         If nRowsForLoop > MaxRowsPerQuery Then nRowsForLoop = MaxRowsPerQuery
 
-                        oCommand_MySql.ExecuteNonQuery()
-
-                        If MaxRowsPerQuery = 0 Then Exit Do
+                        nRowsForLoop = oCommand_MySql.ExecuteNonQuery()
 
                         If nRowsTotal > 0 Then If Not oProgress Is Nothing Then oProgress.PerformStep()
 
                         nUpdatedRows += nRowsForLoop
 
+                        Exit Do
+
                     Loop
 
+                    Finally
                     If Not oCommand_MySql Is Nothing Then oCommand_MySql.Dispose()
+                    End Try
 
                     If Not oProgress Is Nothing Then
                         oProgress.AllowCancel = AllowCancel
@@ -329,6 +347,7 @@ Partial Public Class clsAccess
 
                 Else
 
+                    nRowsStart = nRowsTotal
                     nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
 
                     Dim oCommand_Npgsql As Npgsql.NpgsqlCommand
@@ -365,6 +384,7 @@ Partial Public Class clsAccess
                         oCommand_Npgsql.CommandTimeout = nCommandTimeout
                     End If
 
+                    Try
                     Do
 
                         nRowsForLoop = DCount(oConnection, "*", TableName, Criteria, nCommandTimeout, oTransaction, True)
@@ -379,9 +399,13 @@ Partial Public Class clsAccess
 
                         nUpdatedRows += nRowsForLoop
 
+                        If nUpdatedRows >= nRowsStart Then Exit Do
+
                     Loop
 
+                    Finally
                     If Not oCommand_Npgsql Is Nothing Then oCommand_Npgsql.Dispose()
+                    End Try
 
                     If Not oProgress Is Nothing Then
                         oProgress.AllowCancel = AllowCancel
@@ -402,7 +426,7 @@ Partial Public Class clsAccess
 
                 Else
 
-                    nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
+                    If MaxRowsPerQuery > 0 Then nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
 
                     Dim oCommand_Sqlite As System.Data.SQLite.SQLiteCommand
 
@@ -434,23 +458,26 @@ Partial Public Class clsAccess
                         oCommand_Sqlite.CommandTimeout = nCommandTimeout
                     End If
 
+                    Try
                     Do
 
                         nRowsForLoop = DCount(oConnection, "*", TableName, Criteria, nCommandTimeout, oTransaction, True)
                         If nRowsForLoop = 0 Then Exit Do
                         If nRowsForLoop > MaxRowsPerQuery Then nRowsForLoop = MaxRowsPerQuery
 
-                        oCommand_Sqlite.ExecuteNonQuery()
-
-                        If MaxRowsPerQuery = 0 Then Exit Do
+                        nRowsForLoop = oCommand_Sqlite.ExecuteNonQuery()
 
                         If nRowsTotal > 0 Then If Not oProgress Is Nothing Then oProgress.PerformStep()
 
                         nUpdatedRows += nRowsForLoop
 
+                        Exit Do
+
                     Loop
 
+                    Finally
                     If Not oCommand_Sqlite Is Nothing Then oCommand_Sqlite.Dispose()
+                    End Try
 
                     If Not oProgress Is Nothing Then
                         oProgress.AllowCancel = AllowCancel
@@ -471,6 +498,7 @@ Partial Public Class clsAccess
 
                 Else
 
+                    nRowsStart = nRowsTotal
                     nRowsTotal = CInt(nRowsTotal / MaxRowsPerQuery)
 
                     Dim oCommand_Oracle As Oracle.ManagedDataAccess.Client.OracleCommand
@@ -501,6 +529,7 @@ Partial Public Class clsAccess
                     oCommand_Oracle = New Oracle.ManagedDataAccess.Client.OracleCommand(SQL.ToString, oConnection)
                     If Not oTransaction Is Nothing Then oCommand_Oracle.Transaction = oTransaction
 
+                    Try
                     Do
 
                         nRowsForLoop = DCount(oConnection, "*", TableName, Criteria, nCommandTimeout, oTransaction, True)
@@ -515,9 +544,13 @@ Partial Public Class clsAccess
 
                         nUpdatedRows += nRowsForLoop
 
+                        If nUpdatedRows >= nRowsStart Then Exit Do
+
                     Loop
 
+                    Finally
                     If Not oCommand_Oracle Is Nothing Then oCommand_Oracle.Dispose()
+                    End Try
 
                     If Not oProgress Is Nothing Then
                         oProgress.AllowCancel = AllowCancel
