@@ -116,6 +116,7 @@ Partial Public Class clsAccess
                     oResultList.Add(clsGlobalFunctions.FormatGUID_Std(dr.GetValue(0).ToString))
                 End While
             End Using
+            cmd.Dispose()
 
         ElseIf TypeOf Connection Is Oracle.ManagedDataAccess.Client.OracleConnection Then
             Dim cn As Oracle.ManagedDataAccess.Client.OracleConnection = TryCast(Connection, Oracle.ManagedDataAccess.Client.OracleConnection)
@@ -199,11 +200,12 @@ Partial Public Class clsAccess
 
             ' SQL Server Compact returns the raw value, and the formatting happens on the client
             ' in FormatGUID_Std.
-            Dim cmd As New SqlServerCe.SqlCeCommand("SELECT " & GUIDFieldName & " FROM " & TableName, cn, trans)
-            Using dr As SqlCeDataReader = cmd.ExecuteReader()
-                While dr.Read
-                    oResultList.Add(clsGlobalFunctions.FormatGUID_Std(dr.GetValue(0).ToString))
-                End While
+            Using cmd As New SqlServerCe.SqlCeCommand("SELECT " & GUIDFieldName & " FROM " & TableName, cn, trans)
+                Using dr As SqlCeDataReader = cmd.ExecuteReader()
+                    While dr.Read
+                        oResultList.Add(clsGlobalFunctions.FormatGUID_Std(dr.GetValue(0).ToString))
+                    End While
+                End Using
             End Using
 
         ElseIf TypeOf Connection Is Oracle.ManagedDataAccess.Client.OracleConnection Then
@@ -287,7 +289,7 @@ Partial Public Class clsAccess
                     ' quotes are doubled so the name stays inside the string literal. ALL_TABLES
                     ' lists tables only, so inclViews has no effect here.
                     sSQL = "SELECT TABLE_NAME FROM ALL_TABLES WHERE OWNER='" & SchemaName.ToUpper.Replace("'", "''") & "' ORDER BY TABLE_NAME"
-                    rstResult = GetDataSet(cnn, sSQL, 0, False, Nothing, True, 0)
+                    rstResult = GetDataSet(cnn, sSQL, 0, False, Trans, True, 0)
                     For Each dr As DataRow In (rstResult.Tables(0)).Rows
                         oResultCollection.Add(dr("TABLE_NAME").ToString)
                     Next
