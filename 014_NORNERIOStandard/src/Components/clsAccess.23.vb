@@ -223,7 +223,7 @@ Partial Public Class clsAccess
 
             ' Reading dba_segments needs access to that view. Any failure is caught below and
             ' yields an empty list, which looks the same as having no indexes to rebuild.
-            sSQL = "SELECT all_indexes.index_name AS IndexName, all_indexes.TABLE_NAME AS TableName, dba_segments.extents AS Extents, all_indexes.Owner AS Owner FROM dba_segments INNER JOIN all_indexes ON dba_segments.segment_name=all_indexes.index_name where dba_segments.OWNER=:sOwner AND dba_segments.SEGMENT_TYPE='INDEX' AND dba_segments.extents > 10"
+            sSQL = "SELECT all_indexes.index_name AS IndexName, all_indexes.TABLE_NAME AS TableName, dba_segments.extents AS Extents, all_indexes.Owner AS Owner FROM dba_segments INNER JOIN all_indexes ON dba_segments.segment_name=all_indexes.index_name AND dba_segments.owner=all_indexes.owner where dba_segments.OWNER=:sOwner AND dba_segments.SEGMENT_TYPE='INDEX' AND dba_segments.extents > 10"
             Dim oCommand As New Oracle.ManagedDataAccess.Client.OracleCommand(sSQL, oConSQL)
             ' With only one bind variable, positional binding still matches :sOwner.
             oCommand.Parameters.Add(New Oracle.ManagedDataAccess.Client.OracleParameter("sOwner", sOwner))
