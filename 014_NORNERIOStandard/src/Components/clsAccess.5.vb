@@ -94,6 +94,7 @@ Partial Public Class clsAccess
         'Verbindung zur Datenbank erzeugen
         oConnection = ConnectDataBase_File(sFileName, "", False, False)
         OpenConnection(oConnection)
+        Try
 
         'Tabelle existiert?
         bTableExist = ExistTable(oConnection, sTableName, Nothing, False)
@@ -174,7 +175,7 @@ Partial Public Class clsAccess
                 If sSQL1.Length > 0 Then
                     sSQL1.Append(", ")
                 End If
-                sSQL1.Append(iCol.ColumnName + " ")
+                sSQL1.Append("[" + iCol.ColumnName + "] ")
 
                 ' Types are matched on the lower-cased .NET type name: Int32 and Int64 map to INT,
                 ' Double and Decimal to DOUBLE, DateTime to DATE and Guid to GUID. Every other
@@ -227,7 +228,7 @@ Partial Public Class clsAccess
                             End If
                     End Select
 
-                    Execute(oConnection, "ALTER TABLE " + sTableName + " ADD COLUMN " + iCol.ColumnName + " " + sSQL1.ToString, 0, Nothing, False)
+                    Execute(oConnection, "ALTER TABLE " + sTableName + " ADD COLUMN [" + iCol.ColumnName + "] " + sSQL1.ToString, 0, Nothing, False)
                 End If
             Next
         End If
@@ -245,7 +246,7 @@ Partial Public Class clsAccess
             If sSQL1.Length > 0 Then
                 sSQL1.Append(", ")
             End If
-            sSQL1.Append(iCol.ColumnName)
+            sSQL1.Append("[" + iCol.ColumnName + "]")
         Next
 
         'Zeilen anfügen
@@ -258,7 +259,7 @@ Partial Public Class clsAccess
                 End If
                 ' DBNull is written as NULL for every type. Date and GUID values that fail their
                 ' checks also become NULL.
-                If iRow(iCol.ColumnName) Is DBNull.Value Then
+                If iRow(iCol.ColumnName) Is DBNull.Value OrElse BaseClasses.clsGlobalFunctions.Contains(ExcludeColumns, iCol.ColumnName, True) Then
                     sSQL2.Append("NULL")
                 Else
                     Select Case iCol.DataType.Name.Trim.ToLower
@@ -302,9 +303,11 @@ Partial Public Class clsAccess
             'Datensatz anfügen
             Execute(oConnection, "INSERT INTO " + sTableName + " (" + sSQL1.ToString + ") VALUES (" + sSQL2.ToString + ")", 0, Nothing, False)
         Next
+        Finally
         ' The connection is closed before the local file is moved to the network target, so the
         ' file is no longer held open.
         CloseConnection(oConnection, True)
+        End Try
 
         'Wenn der Dateiname ein Pfad auf ein Netzlaufwerk ist, dann kopieren
         If sStartFolder.Trim <> "" Then
@@ -359,6 +362,7 @@ Partial Public Class clsAccess
                     If IsColumnNumeric(oDataTable.Columns(i)) Then
                         oStreamWriter.Write(sValue.Replace(",", "."))
                     Else
+                        If Textbegrenzung <> "" Then sValue = sValue.Replace(Textbegrenzung, Textbegrenzung + Textbegrenzung)
                         oStreamWriter.Write(Textbegrenzung)
                         oStreamWriter.Write(sValue)
                         oStreamWriter.Write(Textbegrenzung)
