@@ -466,6 +466,7 @@ Partial Public Class clsAccess
         ' The Jet 4.0 provider with Excel 8.0 reads .xls workbooks. Sheets are addressed by name
         ' with a trailing "$".
         Conn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Extended Properties=Excel 8.0;Data Source=" & sFileName & ";")
+        Try
         Conn.Open()
 
         ' The SQL_SERVER case writes the row limit as TOP (2); every other system uses TOP 2.
@@ -502,8 +503,10 @@ Partial Public Class clsAccess
         End If
 
 
+        DS.Clear()
         DA.Fill(DS)
 
+        Finally
         If Conn Is Nothing = True Then
         Else
             ' The connection is closed before it is disposed.
@@ -512,6 +515,7 @@ Partial Public Class clsAccess
 
         Conn?.Dispose()
         Conn = Nothing
+        End Try
 
         '--- Entfernen aller leeren Zeilen
         RemoveEmptyRows(DS)
