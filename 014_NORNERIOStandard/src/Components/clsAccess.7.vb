@@ -134,12 +134,10 @@ Namespace Components
 
                 ' The same command is run again and again. Each run removes the next batch of
                 ' matching rows, until a run affects 0.
+                Try
                 Do
                     affectedRowCount = oCmd.ExecuteNonQuery()
                     If affectedRowCount = 0 Then Exit Do
-                    ' Without a row limit the first run already removed all matching rows, so the
-                    ' loop stops here.
-                    If MaxRowsPerQuery = 0 Then Exit Do
                     If nCount > 0 AndAlso oProgress IsNot Nothing Then
                         If UseProgressMaster Then
                             oProgress.ValueMaster += affectedRowCount
@@ -152,9 +150,13 @@ Namespace Components
                         End If
                     End If
                     totalRowCount += affectedRowCount
+                    ' Without a row limit the first run already removed all matching rows, so the
+                    ' loop stops here.
+                    If MaxRowsPerQuery = 0 Then Exit Do
                 Loop
-
-                If oCmd IsNot Nothing Then oCmd.Dispose()
+                Finally
+                    If oCmd IsNot Nothing Then oCmd.Dispose()
+                End Try
 
                 Return totalRowCount
 
@@ -255,6 +257,7 @@ Namespace Components
                     oCmd = New SqlServerCe.SqlCeCommand(sbSQL.ToString, oCon, oTran)
                 End If
 
+                Try
                 Do
                     affectedRowCount = oCmd.ExecuteNonQuery()
                     If affectedRowCount = 0 Then Exit Do
@@ -269,6 +272,9 @@ Namespace Components
                     End If
                     totalRowCount += affectedRowCount
                 Loop
+                Finally
+                    oCmd.Dispose()
+                End Try
 
                 Return totalRowCount
 
@@ -312,14 +318,15 @@ Namespace Components
                     oCmd = New MySql.Data.MySqlClient.MySqlCommand(sbSQL.ToString, oCon, oTran)
                 End If
 
+                Try
                 Do
                     affectedRowCount = oCmd.ExecuteNonQuery()
                     If affectedRowCount = 0 Then Exit Do
                     If nCount > 0 AndAlso oProgress IsNot Nothing Then
                         If UseProgressMaster Then
-                            ' On the master bar this branch calls PerformStepMaster once per
-                            ' batch, whatever the batch size, against a maximum of nCount rows.
-                            oProgress.PerformStepMaster()
+                            ' The master bar advances by the rows each batch removed, against a
+                            ' maximum of nCount rows.
+                            oProgress.ValueMaster += affectedRowCount
                             Application.DoEvents()
                         Else
                             oProgress.Value += affectedRowCount
@@ -328,6 +335,9 @@ Namespace Components
                     End If
                     totalRowCount += affectedRowCount
                 Loop
+                Finally
+                    oCmd.Dispose()
+                End Try
 
                 Return totalRowCount
 
@@ -366,9 +376,10 @@ Namespace Components
                 sbSQL.Append("FROM " & TableName & " WHERE ctid IN (")
                 sbSQL.Append("SELECT ctid FROM " & TableName & " ")
                 If Criteria.Trim <> "" Then sbSQL.Append("WHERE (" & Criteria & ") ")
-                ' MaxRowsPerQuery must be above zero on this path. LIMIT 0 selects no rows, so the
-                ' first run affects none and nothing is deleted.
-                sbSQL.Append("LIMIT " & MaxRowsPerQuery & ")")
+                ' Without a row limit the subquery selects every matching row, so the first run
+                ' removes them all.
+                If MaxRowsPerQuery > 0 Then sbSQL.Append("LIMIT " & MaxRowsPerQuery)
+                sbSQL.Append(")")
 
                 Dim oCmd As Npgsql.NpgsqlCommand
                 If Transaction Is Nothing Then
@@ -377,6 +388,7 @@ Namespace Components
                     oCmd = New Npgsql.NpgsqlCommand(sbSQL.ToString, oCon, oTran)
                 End If
 
+                Try
                 Do
                     affectedRowCount = oCmd.ExecuteNonQuery()
                     If affectedRowCount = 0 Then Exit Do
@@ -391,6 +403,9 @@ Namespace Components
                     End If
                     totalRowCount += affectedRowCount
                 Loop
+                Finally
+                    oCmd.Dispose()
+                End Try
 
                 Return totalRowCount
 
@@ -442,14 +457,13 @@ Namespace Components
                 Dim oCmd As New Oracle.ManagedDataAccess.Client.OracleCommand(sbSQL.ToString, oCon)
                 If oTran IsNot Nothing Then oCmd.Transaction = oTran
 
+                Try
                 Do
                     affectedRowCount = oCmd.ExecuteNonQuery()
                     If affectedRowCount = 0 Then Exit Do
                     If nCount > 0 AndAlso oProgress IsNot Nothing Then
                         If UseProgressMaster Then
-                            ' On the master bar this branch calls PerformStepMaster once per
-                            ' batch, whatever the batch size, against a maximum of nCount rows.
-                            oProgress.PerformStepMaster()
+                            oProgress.ValueMaster += affectedRowCount
                             Application.DoEvents()
                         Else
                             oProgress.Value += affectedRowCount
@@ -458,6 +472,9 @@ Namespace Components
                     End If
                     totalRowCount += affectedRowCount
                 Loop
+                Finally
+                    oCmd.Dispose()
+                End Try
 
                 Return totalRowCount
 
