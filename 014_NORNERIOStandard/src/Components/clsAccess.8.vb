@@ -93,7 +93,7 @@ Namespace Components
                 Dim cn As NpgsqlConnection = CType(Connection, NpgsqlConnection)
                 Dim t As NpgsqlTransaction = TryCast(Transaction, NpgsqlTransaction)
                 If cn.State <> 1 Then cn.Open()
-                strSQL = "DROP TRIGGER IF EXISTS " & TriggerName
+                strSQL = "DO $$ DECLARE r RECORD; BEGIN FOR r IN SELECT tgrelid::regclass AS tbl FROM pg_trigger WHERE NOT tgisinternal AND tgname = '" & TriggerName.ToLower & "' LOOP EXECUTE 'DROP TRIGGER IF EXISTS " & TriggerName & " ON ' || r.tbl::text; END LOOP; END $$"
                 Execute(cn, strSQL, nCommandTimeout, t, True)
                 Return True
             ElseIf TypeOf Connection Is SQLiteConnection Then
@@ -311,7 +311,7 @@ Namespace Components
                 Dim t As MySqlTransaction = TryCast(Transaction, MySqlTransaction)
                 If cn.State <> 1 Then cn.Open()
                 For Each Name As String In GetPrimaryKeys(cn, TableName, nCommandTimeout, t)
-                    strSQL = "ALTER TABLE " & TableName & " DROP CONSTRAINT IF EXISTS " & Name
+                    strSQL = "ALTER TABLE " & TableName & " DROP PRIMARY KEY"
                     Execute(cn, strSQL, nCommandTimeout, t, True)
                 Next
                 Return True
