@@ -282,6 +282,7 @@ Partial Public Class clsAccess
 
             If CheckForTable.Trim <> "" Then
                 If Not Me.ExistTable(Connection, CheckForTable, Nothing, False) Then
+                    If TypeOf Connection Is IDisposable Then CType(Connection, IDisposable).Dispose()
                     Connection = Nothing
                 End If
             End If
@@ -320,6 +321,7 @@ Partial Public Class clsAccess
 
                 If CheckForTable.Trim <> "" Then
                     If Not Me.ExistTable(Connection, CheckForTable, Nothing, False) Then
+                        If TypeOf Connection Is IDisposable Then CType(Connection, IDisposable).Dispose()
                         Connection = Nothing
                     End If
                 End If
@@ -367,6 +369,7 @@ Partial Public Class clsAccess
 
                         If CheckForTable.Trim <> "" Then
                             If Not Me.ExistTable(Connection, CheckForTable, Nothing, False) Then
+                                If TypeOf Connection Is IDisposable Then CType(Connection, IDisposable).Dispose()
                                 Connection = Nothing
                             End If
                         End If
@@ -389,6 +392,7 @@ Partial Public Class clsAccess
                     ' Cancel ends the search with False. Connection keeps whatever value it held
                     ' before the dialog.
                     .Close()
+                    .Dispose()
 
                     Return False
                 End If
@@ -399,6 +403,7 @@ Partial Public Class clsAccess
         ' reached.
         If bContinue = True Then
             frmNewConnection.Close()
+            frmNewConnection.Dispose()
 
             Return True
         Else
