@@ -284,7 +284,7 @@ Partial Public Class clsAccess
                     da.SelectCommand = cmd
 
                     da.Fill(ds)
-                    RecordCount = ds.Tables(0).Rows.Count
+                    If ds.Tables.Count > 0 Then RecordCount = ds.Tables(0).Rows.Count
                     ds?.Clear()
                     ds?.Dispose()
                     Return ""
@@ -309,7 +309,7 @@ Partial Public Class clsAccess
                             da.Fill(ds)
                         End Using
                     End Using
-                    RecordCount = ds.Tables(0).Rows.Count
+                    If ds.Tables.Count > 0 Then RecordCount = ds.Tables(0).Rows.Count
                     ds?.Clear()
                     ds?.Dispose()
                     Return ""
@@ -333,7 +333,7 @@ Partial Public Class clsAccess
 
                     da.Fill(ds)
                     da?.Dispose()
-                    RecordCount = ds.Tables(0).Rows.Count
+                    If ds.Tables.Count > 0 Then RecordCount = ds.Tables(0).Rows.Count
 
                     ds?.Clear()
                     ds?.Dispose()
@@ -356,7 +356,7 @@ Partial Public Class clsAccess
 
                     da.Fill(ds)
                     da?.Dispose()
-                    RecordCount = ds.Tables(0).Rows.Count
+                    If ds.Tables.Count > 0 Then RecordCount = ds.Tables(0).Rows.Count
 
                     ds?.Clear()
                     ds?.Dispose()
@@ -384,7 +384,7 @@ Partial Public Class clsAccess
 
                     nda.Fill(ds)
                     nda?.Dispose()
-                    RecordCount = ds.Tables(0).Rows.Count
+                    If ds.Tables.Count > 0 Then RecordCount = ds.Tables(0).Rows.Count
 
                     ds?.Clear()
                     ds?.Dispose()
@@ -405,7 +405,7 @@ Partial Public Class clsAccess
                     da.SelectCommand = SQLiteCommand
                     da.Fill(ds)
                     da?.Dispose()
-                    RecordCount = ds.Tables(0).Rows.Count
+                    If ds.Tables.Count > 0 Then RecordCount = ds.Tables(0).Rows.Count
                     ds?.Clear()
                     ds?.Dispose()
                     Return ""
