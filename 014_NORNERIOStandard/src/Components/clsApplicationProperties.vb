@@ -27,7 +27,7 @@ Public Class clsApplicationProperties
         End Set
     End Property
     ''' <summary>
-    ''' Any failure is swallowed, and the table holds only the entries parsed up to that point. A
+    ''' Any failure is passed on to the caller, so no partial table is returned. A
     ''' missing or undecodable file gives an empty table.
     ''' </summary>
     Private Function GetPropertyTable(ByVal ForCurrentUser As Boolean) As Hashtable
@@ -61,8 +61,8 @@ Public Class clsApplicationProperties
                             For j As Integer = 0 To Arr.Count - 1
                                 If Arr(j).ToString.Trim <> "" Then
                                     KeyValue = Arr(j).ToString.Trim.Split(CChar("#"))
-                                    ' An entry without "#" or a repeated key throws, and the
-                                    ' entries after it are not loaded.
+                                    ' An entry without "#" or a repeated key throws, and no
+                                    ' table is returned.
                                     ProTab.Add(KeyValue(0), KeyValue(1))
                                 End If
                             Next
@@ -71,6 +71,7 @@ Public Class clsApplicationProperties
                 End If
             End If
         Catch ex As Exception
+            Throw
         End Try
         Return ProTab
     End Function
@@ -98,8 +99,8 @@ Public Class clsApplicationProperties
                 If System.IO.File.Exists(Pfad) = True Then Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(Pfad)
             End If
             If Table.Count = 0 Then Return True
-            For j As Integer = 0 To Table.Keys.Count - 1
-                ProStr = ProStr & Table.Keys(j).ToString & "#" & Table.Item(Table.Keys(j)).ToString & "|"
+            For Each PropKey As Object In Table.Keys
+                ProStr = ProStr & PropKey.ToString & "#" & Table.Item(PropKey).ToString & "|"
             Next
             ' This drops the trailing "|": "A#1|B#2|" becomes "A#1|B#2".
             ProStr = ProStr.Substring(0, ProStr.Length - 1)
