@@ -17,6 +17,7 @@ Public Class clsCSV
                                ByVal FileName As String,
                                Optional ByVal IncludeColumnNames As Boolean = True,
                                Optional ByVal Seperator As String = ",") As Boolean
+        Dim strWriter As StreamWriter = Nothing
         Try
             ' Tries two delete routes. If the file is still there, it returns False before
             ' anything is written.
@@ -27,7 +28,6 @@ Public Class clsCSV
             End If
 
             '  Write the data to the file
-            Dim strWriter As StreamWriter
             ' Code page 1252 is Windows Western European, so characters outside it are replaced by
             ' the encoder's fallback.
             strWriter = New StreamWriter(FileName, False, Encoding.GetEncoding(1252))
@@ -46,18 +46,20 @@ Public Class clsCSV
                         If i < (DataGridView.Columns.Count - 1) Then strBuilder.Append(Seperator)
                     End If
                 Next
+                If DataGridView.Columns.Count > 0 AndAlso Not DataGridView.Columns(DataGridView.Columns.Count - 1).Visible AndAlso strBuilder.Length >= Seperator.Length Then strBuilder.Length -= Seperator.Length
                 strWriter.WriteLine(strBuilder.ToString)
             End If
 
             ' Put teh Data in File
             For j = 0 To DataGridView.Rows.Count - 1
+                If DataGridView.Rows(j).IsNewRow Then Continue For
                 strBuilder = New StringBuilder
                 For i = 0 To DataGridView.Columns.Count - 1
                     If DataGridView.Columns(i).Visible Then
                         IsText = False
                         ' Only these three type names get quotes. Numbers, dates and booleans come
                         ' from ToString in the current culture.
-                        Select Case DataGridView.Columns(i).ValueType.Name
+                        Select Case If(DataGridView.Columns(i).ValueType Is Nothing, "", DataGridView.Columns(i).ValueType.Name)
                             Case "String"
                                 IsText = True
                             Case "Char"
@@ -66,11 +68,12 @@ Public Class clsCSV
                                 IsText = True
                         End Select
                         If IsText Then strBuilder.Append(Chr(34))
-                        strBuilder.Append(DataGridView.Rows(j).Cells(i).Value.ToString)
+                        strBuilder.Append(System.Convert.ToString(DataGridView.Rows(j).Cells(i).Value))
                         If IsText Then strBuilder.Append(Chr(34))
                         If i < (DataGridView.Columns.Count - 1) Then strBuilder.Append(Seperator)
                     End If
                 Next
+                If DataGridView.Columns.Count > 0 AndAlso Not DataGridView.Columns(DataGridView.Columns.Count - 1).Visible AndAlso strBuilder.Length >= Seperator.Length Then strBuilder.Length -= Seperator.Length
 
                 strWriter.WriteLine(strBuilder.ToString)
             Next
@@ -82,6 +85,7 @@ Public Class clsCSV
             ' default False.
             If File.Exists(FileName) Then Return True
         Catch ex As Exception
+            If strWriter IsNot Nothing Then strWriter.Close()
             Return False
         End Try
     End Function
@@ -336,12 +340,12 @@ Public Class clsCSV
                             End If
 
                         ElseIf BooleanFields.Contains(DT.Columns(j).ColumnName.Trim.ToLower) Then
-                            ' Only values accepted by IsNumber are converted. CBool maps 0 to
-                            ' False and any other number to True.
+                            ' Numbers go through CBool, which maps 0 to False and any other number
+                            ' to True. Other text is True only when it reads True.
                             If clsGlobalFunctions.IsNumber(sTempString) Then
                                 DR.Item(j) = CBool(sTempString)
                             Else
-                                DR.Item(j) = False
+                                DR.Item(j) = Boolean.TrueString.Equals(sTempString.Trim, StringComparison.OrdinalIgnoreCase)
                             End If
                         Else
                             DR.Item(j) = sTempString
@@ -421,14 +425,14 @@ Public Class clsCSV
     End Function
 
     ''' <summary>
-    ''' Splits on the first character of Seperator only, which is why an empty Seperator throws
-    ''' before the Try. Pieces from an opening quote to a piece ending in a quote are rejoined. For
+    ''' Splits on the whole Seperator string, before the Try. Pieces from an opening quote to a
+    ''' piece ending in a quote are rejoined. For
     ''' example, a,"x,y",b gives a | "x,y" | b, with the quotes kept.
     ''' </summary>
     Private Function GetRowArray(ByVal sLine As String, ByVal Seperator As String) As ArrayList
         Dim sTempString As String
         Dim RowArray As ArrayList = New ArrayList
-        Dim SplitArray() As String = sLine.Split(CType(Seperator, Char))
+        Dim SplitArray() As String = sLine.Split(New String() {Seperator}, StringSplitOptions.None)
         Try
             For b As Integer = 0 To SplitArray.Length - 1
                 sTempString = SplitArray(b)
