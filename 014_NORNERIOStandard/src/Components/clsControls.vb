@@ -865,6 +865,8 @@ Partial Public Class clsControls
       ' The returned collection belongs to the new tree node and becomes the parent for this
       ' node's children.
       newparentnode = Me.AddNodeToTree(node, parentnode)
+      ' Without AddAttributesAsNodes, the attribute nodes just added under the new node are removed again.
+      If Not AddAttributesAsNodes AndAlso Not newparentnode Is Nothing AndAlso Not newparentnode Is parentnode Then newparentnode.Clear()
 
       For Each objChildNode As XmlNode In node.ChildNodes
         ' Recursion depth follows the XML depth. An exception anywhere is swallowed and leaves the
@@ -899,7 +901,7 @@ Partial Public Class clsControls
         parentnode.Add(objTreeNode)
         ' Attributes are added as child nodes before the element children are filled in, so they
         ' appear first under the node.
-        If node.Attributes.Count > 0 Then
+        If Not node.Attributes Is Nothing AndAlso node.Attributes.Count > 0 Then
           Dim objAttributeTreeNode As TreeNode
           For intC As Integer = 0 To node.Attributes.Count - 1
             ' Each attribute becomes one node with the text "name: value". id="7" shows as "id:
@@ -1047,7 +1049,7 @@ Partial Public Class clsControls
     Try
       ' The key is opened writable because DeleteValue needs it. If the key does not exist yet,
       ' OpenSubKey returns Nothing, the next line throws, and the function returns False.
-      Dim dialogKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(keyName, True)
+      Using dialogKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(keyName, True)
 
       ' GetValueNames returns a separate array, so deleting values inside the loop does not
       ' disturb the enumeration.
@@ -1057,6 +1059,7 @@ Partial Public Class clsControls
         ' such as "AppX", because "zennoDex_AppX_..." starts with "zennoDex_App".
         If val.StartsWith("zennoDex_" & AppTitle) Then dialogKey.DeleteValue(val)
       Next val
+      End Using
 
       Return True
     Catch ex As Exception
@@ -1194,9 +1197,10 @@ Partial Public Class clsControls
         oRegistry.Save34uFormSetting(AppTitle, FormName, "FormPosY", intVal.ToString)
         oRegistry.Save34uFormSetting(AppTitle, FormName, "FormStartPos", CStr(Form.StartPosition))
       End If
-      ' The window state is always written, even when size and position were skipped. A maximized
+      ' The window state is written even when size and position were skipped, except for a minimized
+      ' form, which keeps the last saved state. A maximized
       ' form therefore restores maximized over the last saved normal bounds.
-      oRegistry.Save34uFormSetting(AppTitle, FormName, "FormWindowState", CStr(Form.WindowState))
+      If Not Form.WindowState = FormWindowState.Minimized Then oRegistry.Save34uFormSetting(AppTitle, FormName, "FormWindowState", CStr(Form.WindowState))
       ' The monitor count is written on every save. RestoreFormStatus compares it with the current
       ' screens.
       oRegistry.Save34uFormSetting(AppTitle, FormName, "MonitorCount", Screen.AllScreens().Count.ToString)
@@ -1284,8 +1288,7 @@ Partial Public Class clsControls
       Size.Height = CType(oRegistry.Get34uFormSetting(AppTitle, FormName, "FormHeight", InitHeight.ToString), Integer)
       Point.X = CType(oRegistry.Get34uFormSetting(AppTitle, FormName, "FormPosX", InitPosX.ToString), Integer)
       Point.Y = CType(oRegistry.Get34uFormSetting(AppTitle, FormName, "FormPosY", InitPosY.ToString), Integer)
-      ' A missing MonitorCount counts as one monitor, so the first screen is used for the size
-      ' checks below.
+      ' A missing MonitorCount counts as one monitor.
       intMonitorCount = CType(oRegistry.Get34uFormSetting(AppTitle, FormName, "MonitorCount", "1"), Integer)
 
       '#####################################################################################################
@@ -1304,9 +1307,8 @@ Partial Public Class clsControls
         Form.StartPosition = FormStartPosition.CenterScreen
         Return True
       End If
-      ' The stored monitor count picks the screen by index. A count of 2 checks Screens(1). A
-      ' stored count of 0 gives index -1, which throws and makes the function return False.
-      oScreen = Screens(intMonitorCount - 1)
+      ' The screen that holds the stored position, or the nearest one, is used for the size checks.
+      oScreen = Screen.FromPoint(Point)
       ' A saved size wider or taller than that screen's working area would not fit, so the form is
       ' centred. The saved size has already been applied above.
       If oScreen.WorkingArea.Width < Size.Width Then
@@ -1438,6 +1440,8 @@ Partial Public Class clsControls
       'Calculate Rows 
       TextBoxHeight += CType((Math.Floor(textSize.Width / oTextBox.Width) + 1), Integer)
     Next
+    grafik.Dispose()
+    bmpPic.Dispose()
 
     ' Rows times font height plus 10 px. Three rows with Font.Height 15 give 3 * 15 + 10 = 55.
     ZeilenHoeheKorrigiert = CType(TextBoxHeight * oTextBox.Font.Height + 10, Integer)
