@@ -464,9 +464,11 @@ Namespace Components
                 End Select
                 If Access.Execute(_Connection, SQL.ToString, 0, Nothing, True) = 0 Then Return 0
 
-                ' The new ID is read back by database name and message text, compared in upper
-                ' case and with the same quote doubling as the insert.
-                Dim ID_Message As Integer = NZ(Access.DLookup(_Connection, "ID_Message", "tblMessages", "UPPER(DataBaseName)='" & DataBaseName.Replace("'", "''").Trim.ToUpper & "' AND UPPER(Message)='" & Message.Replace("'", "''").Trim.ToUpper & "'", 0, Nothing, True), 0)
+                ' The new ID is read back as the highest ID matching database name and message text,
+                ' compared in upper case and with the same quote doubling as the insert.
+                Dim ID_Message As Integer = 0
+                Dim ds As DataSet = Access.GetDataSet(_Connection, "SELECT MAX(ID_Message) AS ID_Message FROM tblMessages WHERE UPPER(DataBaseName)='" & DataBaseName.Replace("'", "''").Trim.ToUpper & "' AND UPPER(Message)='" & Message.Replace("'", "''").Trim.ToUpper & "'", 0, False, Nothing, True, 0)
+                If ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then ID_Message = NZ(ds.Tables(0).Rows(0)("ID_Message"), 0)
                 Return ID_Message
             Catch ex As Exception
                 RaiseEvent AddErrorLog(ex.Message, "", "clsDataBaseLicense", "Message_Add", 0, 0, "DataBaseName: " & DataBaseName)
