@@ -243,7 +243,12 @@ Public Class clsDataGridView
                 ' Einstellungen lesen
                 Dim rslt As String = mr.Get34uFormSetting(AppTitle, FormName, CStr("FIELDS_" & GridTitle).Trim.ToUpper(), "")
                 ' Einstellungen schreiben
-                rslt = rslt.Replace(GridViewField.ToUpper.Trim & "|", "")
+                Dim key As String = "|" & GridViewField.ToUpper.Trim & "|"
+                rslt = "|" & rslt
+                While rslt.Contains(key)
+                    rslt = rslt.Replace(key, "|")
+                End While
+                rslt = rslt.Substring(1)
                 mr.Save34uFormSetting(AppTitle, FormName, CStr("FIELDS_" & GridTitle).Trim.ToUpper(), rslt)
             End If
 
@@ -265,7 +270,7 @@ Public Class clsDataGridView
                 ' Einstellungen lesen
                 Dim rslt As String = mr.Get34uFormSetting(AppTitle, FormName, CStr("FIELDS_" & GridTitle).Trim.ToUpper(), "")
                 ' Einstellungen prüfen
-                Return rslt.Contains(GridViewField.ToUpper.Trim & "|")
+                Return ("|" & rslt).Contains("|" & GridViewField.ToUpper.Trim & "|")
             End If
 
         Catch ex As Exception
@@ -293,12 +298,12 @@ Public Class clsDataGridView
                 ' Einstellungen schreiben
                 For idx As Integer = GridViewFields.Count - 1 To 0 Step -1
                     ' is field to be visible?
-                    key = GridViewFields.Item(idx).ToString.ToUpper.Trim & "|"
+                    key = "|" & GridViewFields.Item(idx).ToString.ToUpper.Trim & "|"
                     ' When nothing is stored, rslt is empty and every field is moved, so
                     ' InitGridViewFields must run first. The loop runs backwards so RemoveAt does
                     ' not shift entries not yet visited, which leaves EmptyFields in reverse
                     ' order.
-                    If Not rslt.Contains(key) Then
+                    If Not ("|" & rslt).Contains(key) Then
                         EmptyFields.Add(GridViewFields.Item(idx).ToString)
                         GridViewFields.RemoveAt(idx)
                     End If
@@ -408,7 +413,7 @@ Public Class clsDataGridView
                 If DataGridFilterExtender.DataGridView.Columns.Item(idx).Name.ToUpper.Trim = Fieldname.ToUpper.Trim Then
                     ' Prefix match on the text form of the value, e.g. City and "O'Ne" give
                     ' Convert([City], 'System.String') LIKE 'O''Ne*'.
-                    flts(idx) = "Convert([" & Fieldname & "], 'System.String') LIKE '" & Replace(Value, "'", "''") & "*'"
+                    flts(idx) = "Convert([" & Fieldname & "], 'System.String') LIKE '" & Replace(EscapeLikeValue(Value), "'", "''") & "*'"
                     Exit For
                 End If
             Next
@@ -420,6 +425,20 @@ Public Class clsDataGridView
         Catch ex As Exception
             Return False
         End Try
+    End Function
+
+    Private Function EscapeLikeValue(ByVal Value As String) As String
+        If Value Is Nothing Then Return ""
+        Dim sb As New Text.StringBuilder
+        For Each c As Char In Value
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[" & c & "]")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString
     End Function
 
     Public Function RemoveGridViewFilter(ByRef DataGridFilterExtender As GridViewExtensions.DataGridFilterExtender, ByVal Fieldname As String) As Boolean
