@@ -67,6 +67,7 @@ Namespace Components
         ''' </summary>
         Public Function AddQuery(ByVal Query As String, Optional ByVal ID_TransactionGroup As Integer = 0) As Boolean
             Try
+                SyncLock _TransactionGroups
                 Dim TmpQueryList As List(Of Query)
                 If _TransactionGroups.ContainsKey(ID_TransactionGroup) Then
                     TmpQueryList = _TransactionGroups(ID_TransactionGroup)
@@ -84,6 +85,7 @@ Namespace Components
 
                 _TransactionGroups(ID_TransactionGroup) = TmpQueryList
                 Return True
+                End SyncLock
             Catch ex As Exception
 
             End Try
@@ -99,7 +101,7 @@ Namespace Components
 
         ''' <summary>
         ''' A call made while a run is in progress returns True without starting another one. Groups
-        ''' are never removed, so each run executes every queued statement again.
+        ''' are never removed, but statements already executed successfully are skipped on later runs.
         ''' </summary>
         Public Function DoWork() As Boolean
             Try
@@ -131,20 +133,33 @@ Namespace Components
 
                 ' Iterates over a snapshot of the keys, because assigning an entry in the loop
                 ' changes the SortedList and would break a live enumeration.
-                For Each TransactionGroup As Integer In _TransactionGroups.Keys.ToList()
-                    TmpQueryList = _TransactionGroups(TransactionGroup)
+                Dim Keys As List(Of Integer)
+                SyncLock _TransactionGroups
+                    Keys = _TransactionGroups.Keys.ToList()
+                End SyncLock
+                For Each TransactionGroup As Integer In Keys
+                    SyncLock _TransactionGroups
+                        TmpQueryList = _TransactionGroups(TransactionGroup).ToList()
+                    End SyncLock
                     Transaction = Access.BeginTransaction(_Connection)
-                    For Each Quer As Query In TmpQueryList
-                        If Quer.ID_TransactionGroup = TransactionGroup Then
+                    For i As Integer = 0 To TmpQueryList.Count - 1
+                        Dim Quer As Query = TmpQueryList(i)
+                        If Quer.ID_TransactionGroup = TransactionGroup AndAlso Not Quer.IsDone Then
                             If Access.Execute(_Connection, Quer.v, 0, Transaction, True) > -1 Then
                                 Quer.IsDone = True
+                                TmpQueryList(i) = Quer
                             End If
                         End If
                     Next
                     ' The commit happens whatever the individual Execute results were.
                     Access.Commit(Transaction)
 
-                    _TransactionGroups(TransactionGroup) = TmpQueryList
+                    SyncLock _TransactionGroups
+                        Dim LiveList As List(Of Query) = _TransactionGroups(TransactionGroup)
+                        For i As Integer = 0 To TmpQueryList.Count - 1
+                            LiveList(i) = TmpQueryList(i)
+                        Next
+                    End SyncLock
                 Next
 
                 _IsDoWork = False
