@@ -145,7 +145,8 @@ Public Class clsEtiketten
     End Function
 
     Public Function ShowAssistent() As Boolean
-        With New Forms.frmCreateEtiketten
+        Using frm As New Forms.frmCreateEtiketten
+        With frm
             .AppTitle = AppTitle
             .FileName = FileName
             .Breite = Width
@@ -176,6 +177,7 @@ Public Class clsEtiketten
             FontSize = .FontSize
             Return True
         End With
+        End Using
     End Function
     Public Function SavePDFDocument() As Boolean
         If (FileName.Trim = "") Then Return False
@@ -193,6 +195,7 @@ Public Class clsEtiketten
 
         Dim f As Syncfusion.Pdf.Graphics.PdfFont = New Syncfusion.Pdf.Graphics.PdfStandardFont(Syncfusion.Pdf.Graphics.PdfFontFamily.Helvetica, CType(FontSize, Single), Syncfusion.Pdf.Graphics.PdfFontStyle.Regular)
         ' The queued texts are kept after saving. Call ClearItems before building another sheet.
+        Dim Drawn As Integer = 0
         For Each TextX In _Items
             Dim x, y As Integer
             ' Text position is the cell origin plus padding. For example, MarginLeft 10, Width 70,
@@ -218,6 +221,7 @@ Public Class clsEtiketten
             PDFx.DrawRect(rx, ry, Width, Height, Color.White, 0, Color.White)
 
             PDFx.DrawText(TextX, f, FontColor, x, y)
+            Drawn += 1
 
             ColumnIndex += 1
             ' After each label the cursor moves one column right and wraps to column 0 of the next
@@ -227,10 +231,10 @@ Public Class clsEtiketten
                 ColumnIndex = 0
                 RowIndex += 1
             End If
-            ' A new page starts once the row passes NumRows, and the cursor resets to the top left
-            ' cell. This check runs after every label, including the last one.
+            ' A new page starts once the row passes NumRows and labels remain, and the cursor resets
+            ' to the top left cell. This check runs after every label, including the last one.
             If (RowIndex + 1 > NumRows) Then
-                PDFx.NewPage()
+                If (Drawn < _Items.Count) Then PDFx.NewPage()
                 ColumnIndex = 0
                 RowIndex = 0
             End If
