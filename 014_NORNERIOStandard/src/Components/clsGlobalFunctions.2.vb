@@ -24,13 +24,15 @@ Partial Public Class clsGlobalFunctions
                 .Verb = "runas" ' only this raises the dialog
             End With
 
-            Dim p As New Process
+            Using p As New Process
 
-            With p
-                .EnableRaisingEvents = True
-                .StartInfo = sps
-                .Start()
-            End With
+                With p
+                    .EnableRaisingEvents = True
+                    .StartInfo = sps
+                    .Start()
+                End With
+
+            End Using
 
             ' The waits, with message pumping in between, give sc.exe time to run. The result only
             ' reports that sc.exe was launched; the service state is not read here.
@@ -520,6 +522,7 @@ Partial Public Class clsGlobalFunctions
     Public Shared Function CheckFilePath(FilePath As String) As Boolean
 
         'Prüft, ob es der Pfad existier und ob der Dateiname OK ist.
+        If Not IsValidFileNameOrPath(FilePath) Then Return False
         If Not IO.Directory.Exists(IO.Path.GetDirectoryName(FilePath)) Then Return False
         ' True only for an absolute path already in normal form. A relative path or one containing
         ' ".." differs from its full path and gives False.
@@ -530,6 +533,7 @@ Partial Public Class clsGlobalFunctions
     Public Shared Function CheckFileName(FileName As String) As Boolean
 
         'Prüft, ob es der Dateiname gültigem Datateinamen entspricht
+        If Not IsValidFileNameOrPath(FileName) Then Return False
         Return (IO.Path.GetFileName(IO.Path.GetFullPath(FileName)) = FileName)
 
 
@@ -551,8 +555,10 @@ Partial Public Class clsGlobalFunctions
 
         If sPath.Trim = "" Then
             Return False
-        ElseIf sPath.Trim.Substring(0, 2) = "\\" Then
+        ElseIf sPath.Trim.StartsWith("\\") Then
             Return True
+        ElseIf Not IsValidString(sPath.Trim.Substring(0, 1).ToUpperInvariant, "ABCDEFGHIJKLMNOPQRSTUVWXYZ") Then
+            Return False
         ElseIf GetDriveType(sPath.Trim.Substring(0, 1)) = DriveType.Network Then
             Return True
         Else
