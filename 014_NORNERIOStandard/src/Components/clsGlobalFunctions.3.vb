@@ -499,10 +499,10 @@ Partial Public Class clsGlobalFunctions
 
 			Select Case qTeile(0).Trim.ToLower
 				Case "name" : FontName = qTeile(1).Trim
-				' Size was written with a point. It is turned back into a comma before the
-				' implicit conversion to Single, which follows the current culture. Example:
-				' "11.25" becomes "11,25", which is read as 11.25 under a German culture.
-				Case "size" : FontSize = qTeile(1).Trim.Replace(".", ",")
+				' Size was written with a point. It is parsed with the invariant culture, so
+				' the conversion to Single does not depend on the current culture. Example:
+				' "11.25" is read as 11.25 under any culture.
+				Case "size" : FontSize = Single.Parse(qTeile(1).Trim, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture)
 				' All values rely on implicit conversion. Units is stored as the enum's number,
 				' and "1"/"0" as well as "True"/"False" become Booleans. A value that does not
 				' convert throws.
