@@ -465,11 +465,13 @@ Partial Public Class clsGlobalFunctions
             If Not URL.Trim = "https://www.google.de" Then NET_req.Timeout = 3000 Else NET_req.Timeout = 1000
 
             ' GetResponse throws on 4xx and 5xx responses. The Catch below turns that into False.
-            Dim HTTPResponse As HttpWebResponse = NET_req.GetResponse
+            Using HTTPResponse As HttpWebResponse = NET_req.GetResponse
 
-            If HTTPResponse.StatusCode = HttpStatusCode.OK Then
-                Return True
-            End If
+                If HTTPResponse.StatusCode = HttpStatusCode.OK Then
+                    Return True
+                End If
+
+            End Using
 
         Catch ex As Exception
 
