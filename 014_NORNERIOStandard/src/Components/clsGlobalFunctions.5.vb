@@ -88,7 +88,7 @@ Namespace Components
                 '⇒ Code....
                 For Each lvi As Object In ListBox.Items
                     Dim oItem As ListViewItem = TryCast(lvi, ListViewItem)
-                    If oItem IsNot Nothing Then
+                    If oItem IsNot Nothing AndAlso oItem.Tag IsNot Nothing Then
                         If oItem.Tag.ToString.Trim.ToLower = Tag.Trim.ToLower Then
                             Return True
                         End If
@@ -108,7 +108,7 @@ Namespace Components
                 '⇒ Code....
                 For Each lvi As Object In ListBox.Items
                     Dim oItem As ListViewItem = TryCast(lvi, ListViewItem)
-                    If oItem IsNot Nothing Then
+                    If oItem IsNot Nothing AndAlso oItem.Tag IsNot Nothing Then
                         If oItem.Tag.ToString.Trim.ToLower = Tag.Trim.ToLower Then
                             Return True
                         End If
@@ -169,7 +169,7 @@ Namespace Components
 
 
         Public Shared Function IsUpdateSQL(ByVal sQuery As String) As Boolean
-            If sQuery.ToUpper.Contains("INSERT ") = True Then
+            If sQuery.ToUpper.Replace("DATE_INSERT ", "DATE_INSERT_").Contains("INSERT ") = True Then
                 Return True
             ElseIf sQuery.ToUpper.Contains("UPDATE ") = True Then
                 Return True
@@ -185,7 +185,7 @@ Namespace Components
                 Return True
             ElseIf sQuery.ToUpper.Contains("TRUNCATE ") = True Then
                 Return True
-            ElseIf sQuery.ToUpper.Contains("CREATE ") = True Then
+            ElseIf sQuery.ToUpper.Replace("DATE_CREATE ", "DATE_CREATE_").Contains("CREATE ") = True Then
                 Return True
             ElseIf sQuery.ToUpper.Contains("EXECUTE ") = True Then
                 Return True
@@ -195,7 +195,7 @@ Namespace Components
                 Return True
             ElseIf sQuery.ToUpper.Contains("EXEC ") = True Then
                 Return True
-            ElseIf sQuery.ToUpper.Contains("MODIFY") = True Then
+            ElseIf sQuery.ToUpper.Contains("MODIFY ") = True Then
                 Return True
             Else
                 Return False
