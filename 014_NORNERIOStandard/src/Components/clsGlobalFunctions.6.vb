@@ -479,7 +479,10 @@ Partial Public Class clsGlobalFunctions
             ' least one character.
             iLastEnd = sSQL.IndexOf("'", iStart + 5)
 
-            If iLastEnd < 0 Then Exit Do
+            If iLastEnd < 0 Then
+                iLastEnd = iStart - 1
+                Exit Do
+            End If
 
             ' Found Text contains "AS '....'"
             sFound = sSQL.Substring(iStart, iLastEnd - iStart).Trim
@@ -601,7 +604,7 @@ Partial Public Class clsGlobalFunctions
 
         ' Seconds since the Unix epoch. A result beyond Integer.MaxValue seconds makes CInt throw
         ' OverflowException.
-        Return CInt(Math.Abs(FromDateTime.Subtract(RefDate).TotalSeconds))
+        Return CInt(FromDateTime.Subtract(RefDate).TotalSeconds)
 
     End Function
 
@@ -809,9 +812,9 @@ Partial Public Class clsGlobalFunctions
 
     Public Shared Function DateToDBString(ByVal Datum As Date) As String
 
-        ' Only these two renderings of the empty Date become an unquoted NULL. Any other value is
+        ' Only the empty Date becomes an unquoted NULL. Any other value is
         ' quoted in the current culture's format.
-        If Datum.ToString = "#12:00:00 AM#" Or Datum.ToString = "01.01.0001 00:00:00" Then
+        If Datum = Date.MinValue Then
             Return "NULL"
         Else
             Return "'" & Datum.ToString & "'"
