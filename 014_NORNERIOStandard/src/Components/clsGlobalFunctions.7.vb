@@ -232,6 +232,7 @@ End Class
             Dim rect As New Rectangle(0, 0, width, height)
 
             g.DrawImage(oImg, rect)
+            g.Dispose()
 
             ' ByRef contract: the caller's original image is disposed and replaced by the new
             ' bitmap. Any other reference to the old image must not be used afterwards.
@@ -300,6 +301,7 @@ End Class
                 Case Else
                     Dim bmpimage As New Bitmap(oImg)
                     oImg = RotateImageInt(bmpimage, Rotation)
+                    bmpimage.Dispose()
             End Select
         End Sub
 
@@ -322,7 +324,7 @@ End Class
 
             bmp = New Bitmap(px, py, pixelFormat)
             graphic = Graphics.FromImage(bmp)
-            graphic.DrawImageUnscaled(bmpimage, 1, 1)
+            graphic.DrawImageUnscaled(bmpimage, 0, 0)
             graphic.Dispose()
 
             Dim skew_img_path As New System.Drawing.Drawing2D.GraphicsPath
