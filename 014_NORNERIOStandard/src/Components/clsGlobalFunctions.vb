@@ -36,6 +36,7 @@ Partial Public Class clsGlobalFunctions
                 Return False
             End If
             vv = key.GetSubKeyNames
+            key.Close()
             For Each v As String In vv
                 key = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server Local DB\Installed Versions\" + v, False)
                 Try
