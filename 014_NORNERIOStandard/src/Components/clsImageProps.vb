@@ -32,10 +32,9 @@ Public Class clsImageProps
 		ElseIf _Directories.Count = 0 Then
 			Return ""
 		End If
-		' Only the first directory of an EXIF type is searched. MetadataExtractor spreads EXIF
-		' tags over several directories derived from ExifDirectoryBase, so a tag held in a later
-		' one yields "".
-		Dim directory = _Directories.OfType(Of ExifDirectoryBase)().FirstOrDefault
+		' MetadataExtractor spreads EXIF tags over several directories derived from
+		' ExifDirectoryBase, so the first non-GPS one that holds the tag is used.
+		Dim directory = _Directories.OfType(Of ExifDirectoryBase)().FirstOrDefault(Function(d) Not TypeOf d Is GpsDirectory AndAlso d.ContainsTag(ItemID))
 		If directory Is Nothing Then
 			Return ""
 		End If
