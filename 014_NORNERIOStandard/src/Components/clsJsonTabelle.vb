@@ -181,7 +181,7 @@ Namespace Components
                     ' The first occurrence of a key fixes the column type. A null there makes a
                     ' String column, so {"n":null} followed by {"n":5} stores "5" as text. A first
                     ' value 2 makes an Int64 column, into which a later 2.5 does not fit.
-                    If (Not oTabelle.Columns.Contains(oPaar.Key)) Then oTabelle.Columns.Add(oPaar.Key, Spaltentyp(oPaar.Value))
+                    If (Not SpalteVorhanden(oTabelle, oPaar.Key)) Then oTabelle.Columns.Add(oPaar.Key, Spaltentyp(oPaar.Value))
                 Next
 
                 ' Zeilen eintragen
@@ -269,6 +269,17 @@ Namespace Components
 #End Region
 
 #Region "Hilfen Einlesen"
+        ''' <summary>Prüft, ob die Tabelle eine Spalte mit genau diesem Namen (Groß-/Kleinschreibung beachtet) hat.</summary>
+        ''' <param name="Tabelle">Die Tabelle.</param>
+        ''' <param name="Name">Der Spaltenname.</param>
+        ''' <returns><b>True</b>, wenn die Spalte vorhanden ist.</returns>
+        Private Shared Function SpalteVorhanden(ByVal Tabelle As DataTable, ByVal Name As String) As Boolean
+            For Each oSpalte As DataColumn In Tabelle.Columns
+                If String.Equals(oSpalte.ColumnName, Name, StringComparison.Ordinal) Then Return True
+            Next
+            Return False
+        End Function
+
         ''' <summary>Prüft, ob der Text einen Zeitpunkt im ISO-Format darstellt.</summary>
         ''' <param name="Text">Der zu prüfende Text</param>
         ''' <param name="Zeitpunkt">Gibt den Text als Zeitpunkt zurück, sofern er sich dazu eignet.</param>
