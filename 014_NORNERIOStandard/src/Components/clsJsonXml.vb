@@ -3,6 +3,7 @@ Option Explicit On
 Option Infer Off
 
 Imports System.Globalization
+Imports System.Numerics
 Imports System.Text.Json
 Imports System.Text.Json.Nodes
 Imports System.Xml
@@ -180,18 +181,29 @@ Namespace Components
         ''' <param name="Roh">Der Text.</param>
         ''' <returns>Der gegebenenfalls geänderte Text.</returns>
         Private Shared Function Zahltext(ByVal Roh As String) As String
-            Dim oLang As Int64, oKommazahl As Double
+            Dim oLang As Int64, oKommazahl As Double, oGross As BigInteger
             ' "42" stays "42" and "-0" becomes "0". "1.0" fails here and becomes "1" below, "1.50"
             ' becomes "1.5" and "1e3" becomes "1000".
             If (Int64.TryParse(Roh, NumberStyles.Integer, CultureInfo.InvariantCulture, oLang)) Then
                 Return oLang.ToString(CultureInfo.InvariantCulture)
+            ElseIf (BigInteger.TryParse(Roh, NumberStyles.Integer, CultureInfo.InvariantCulture, oGross)) Then
+                Return oGross.ToString(CultureInfo.InvariantCulture)
             Else
                 If (Double.TryParse(Roh, NumberStyles.Float, CultureInfo.InvariantCulture, oKommazahl)) Then
-                    Return oKommazahl.ToString("R", CultureInfo.InvariantCulture)
+                    Dim oText As String = oKommazahl.ToString("R", CultureInfo.InvariantCulture)
+                    If (Ziffern(oText) = Ziffern(Roh)) Then Return oText
                 End If
             End If
-            ' Text that neither type accepts is kept as it was.
+            ' Text that no type accepts, or whose digits a double would change, is kept as it was.
             Return Roh
+        End Function
+
+        ''' <summary>Liefert die gültigen Ziffern einer Zahl ohne Vorzeichen, Punkt, Exponent und Randnullen.</summary>
+        ''' <param name="Text">Die Zahl als Text.</param>
+        ''' <returns>Die Ziffernfolge.</returns>
+        Private Shared Function Ziffern(ByVal Text As String) As String
+            Dim oMantisse As String = Text.Split("e"c, "E"c)(0)
+            Return oMantisse.Replace("-", "").Replace("+", "").Replace(".", "").Trim("0"c)
         End Function
 #End Region
 
