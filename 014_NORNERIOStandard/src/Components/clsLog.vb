@@ -56,10 +56,12 @@ Public Class clsLog
 				' Argument order must match the service method's parameters. The call only starts
 				' the request and does not wait for the reply.
 				cs.SendStartLogAsync(Application, "", "", UserName, OSName, ComputerRam, CpuTakt, CPUCount, ApplicationVersion, Edition, Aktiviert, CDKey, Domain, TimeLeft, DSAnzahl, CPUID, SWID, Bundesland, RefVersion)
+				Return True
 			End If
 		Catch ex As Exception
 
 		End Try
+		Return False
 	End Function
 
 	Public Sub New()
