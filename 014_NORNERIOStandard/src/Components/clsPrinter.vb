@@ -20,14 +20,17 @@ Public Class clsPrinter
 		Const WmiNamespace As String = "ROOT\CIMV2"
 		Const WmiQuery As String = "Select * from Win32_Printer"
 		' Create Selection Query
-		Dim printerQuery As New ManagementObjectSearcher(WmiNamespace, WmiQuery)
+		Using printerQuery As New ManagementObjectSearcher(WmiNamespace, WmiQuery)
 		' Execute Query
-		Using pQuery = printerQuery.Get().GetEnumerator()
+		Using results = printerQuery.Get()
+		Using pQuery = results.GetEnumerator()
 		  While pQuery.MoveNext()
 				Dim mObj As ManagementObject = CType(pQuery.Current, ManagementObject)
 				Dim name As String = CType(mObj.GetPropertyValue("Name"), String)
 				returnCollection.Add(name)
 		  End While
+		End Using
+		End Using
 		End Using
 		Return returnCollection
 	End Function
@@ -40,8 +43,9 @@ Public Class clsPrinter
 
 		Try
 			'from win32_printer get printer 
-			Dim SearchQuery As New ManagementObjectSearcher(WmiNamespace, WMIQuery)
-			Using SearchPrinters = SearchQuery.Get().GetEnumerator()
+			Using SearchQuery As New ManagementObjectSearcher(WmiNamespace, WMIQuery)
+			Using results = SearchQuery.Get()
+			Using SearchPrinters = results.GetEnumerator()
 				While SearchPrinters.MoveNext()
 					Dim Printers As ManagementObject = CType(SearchPrinters.Current, ManagementObject)
 					'if given printer is there then put it to default
@@ -58,6 +62,8 @@ Public Class clsPrinter
 						End If
 					End If
 				End While
+			End Using
+			End Using
 			End Using
 		Catch exp As Exception
 
@@ -96,9 +102,10 @@ Public Class clsPrinter
 			' Quotes keep a printer name with spaces as one argument. The file type needs a
 			' registered PrintTo verb, else Process.Start throws and nothing is printed.
 			pri.Arguments = """" & PrinterName & """"
-			Process.Start(pri)
+			Using proc As Process = Process.Start(pri)
+			End Using
 		Catch
-
+			Throw
 		End Try
 	End Sub
 
@@ -114,9 +121,10 @@ Public Class clsPrinter
 			pri.Verb = "print"
 			pri.WindowStyle = ProcessWindowStyle.Hidden
 			pri.FileName = FileName
-			Process.Start(pri)
+			Using proc As Process = Process.Start(pri)
+			End Using
 		Catch
-
+			Throw
 		End Try
 	End Sub
 
@@ -140,15 +148,18 @@ Public Class clsPrinter
 			Else
 				TempPrinterName = ""
 			End If
-			PrintFile(FileName)
-			' Process.Start returns at once, so the new default is kept for 3000 ms while the
-			' started application prints, then the old one is restored.
-			Thread.Sleep(3000)
-			If TempPrinterName <> "" Then
-				ChangePrinter(TempPrinterName)
-			End If
+			Try
+				PrintFile(FileName)
+				' Process.Start returns at once, so the new default is kept for 3000 ms while the
+				' started application prints, then the old one is restored.
+				Thread.Sleep(3000)
+			Finally
+				If TempPrinterName <> "" Then
+					ChangePrinter(TempPrinterName)
+				End If
+			End Try
 		Catch ex As Exception
-
+			Throw
 		End Try
 	End Sub
 End Class
