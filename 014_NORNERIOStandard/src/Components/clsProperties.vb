@@ -167,10 +167,11 @@ Namespace Components
                                 ' The binary value goes in as a parameter because byte data cannot
                                 ' be inlined into the SQL text.
                                 sSql = "INSERT INTO tblSystemParameter (ID,ID_Property,Property,PropertyUser) VALUES (" & lngID.ToString & "," & nProperties & ",@Property,'" & Replace(sUserName, "'", "''") & "')"
-                                Dim Cmd As New OleDb.OleDbCommand(sSql, cn)
-                                Cmd.Parameters.Add("@Property", OleDb.OleDbType.Binary, Integer.MaxValue - 1)
-                                Cmd.Parameters("@Property").Value = vData
-                                Cmd.ExecuteNonQuery()
+                                Using Cmd As New OleDb.OleDbCommand(sSql, cn)
+                                    Cmd.Parameters.Add("@Property", OleDb.OleDbType.Binary, Integer.MaxValue - 1)
+                                    Cmd.Parameters("@Property").Value = vData
+                                    Cmd.ExecuteNonQuery()
+                                End Using
                             ElseIf TypeOf oConn Is SqlClient.SqlConnection Then
                                 Dim cn As SqlClient.SqlConnection = DirectCast(oConn, SqlClient.SqlConnection)
                                 Dim eState As ConnectionState = cn.State
@@ -186,33 +187,37 @@ Namespace Components
                             ElseIf TypeOf oConn Is SqlServerCe.SqlCeConnection Then
                                 Dim cn As SqlServerCe.SqlCeConnection = CType(oConn, SqlServerCe.SqlCeConnection)
                                 sSql = "INSERT INTO tblSystemParameter (ID,ID_Property,Property,PropertyUser) VALUES (" & lngID.ToString & "," & nProperties & ",@Property,'" & Replace(sUserName, "'", "''") & "')"
-                                Dim Cmd As New SqlServerCe.SqlCeCommand(sSql, cn)
-                                Cmd.Parameters.Add("@Property", SqlDbType.Image, Integer.MaxValue - 1)
-                                Cmd.Parameters("@Property").Value = vData
-                                Cmd.ExecuteNonQuery()
+                                Using Cmd As New SqlServerCe.SqlCeCommand(sSql, cn)
+                                    Cmd.Parameters.Add("@Property", SqlDbType.Image, Integer.MaxValue - 1)
+                                    Cmd.Parameters("@Property").Value = vData
+                                    Cmd.ExecuteNonQuery()
+                                End Using
                             End If
                         Else
                             If TypeOf oConn Is OleDb.OleDbConnection Then
                                 Dim cn As OleDb.OleDbConnection = DirectCast(oConn, OleDb.OleDbConnection)
                                 sSql = "UPDATE tblSystemParameter SET Property=@Property WHERE ID=" & lngID.ToString
-                                Dim Cmd As New OleDb.OleDbCommand(sSql, cn)
-                                Cmd.Parameters.Add("@Property", OleDb.OleDbType.Binary, Integer.MaxValue - 1)
-                                Cmd.Parameters("@Property").Value = vData
-                                Cmd.ExecuteNonQuery()
+                                Using Cmd As New OleDb.OleDbCommand(sSql, cn)
+                                    Cmd.Parameters.Add("@Property", OleDb.OleDbType.Binary, Integer.MaxValue - 1)
+                                    Cmd.Parameters("@Property").Value = vData
+                                    Cmd.ExecuteNonQuery()
+                                End Using
                             ElseIf TypeOf oConn Is SqlClient.SqlConnection Then
                                 Dim cn As SqlClient.SqlConnection = DirectCast(oConn, SqlClient.SqlConnection)
                                 sSql = "UPDATE tblSystemParameter SET Property=@Property WHERE ID=" & lngID.ToString
-                                Dim Cmd As New SqlClient.SqlCommand(sSql, cn)
-                                Cmd.Parameters.Add("@Property", SqlDbType.Image, Integer.MaxValue - 1)
-                                Cmd.Parameters("@Property").Value = vData
-                                Cmd.ExecuteNonQuery()
+                                Using Cmd As New SqlClient.SqlCommand(sSql, cn)
+                                    Cmd.Parameters.Add("@Property", SqlDbType.Image, Integer.MaxValue - 1)
+                                    Cmd.Parameters("@Property").Value = vData
+                                    Cmd.ExecuteNonQuery()
+                                End Using
                             ElseIf TypeOf oConn Is SqlServerCe.SqlCeConnection Then
                                 Dim cn As SqlServerCe.SqlCeConnection = CType(oConn, SqlServerCe.SqlCeConnection)
                                 sSql = "UPDATE tblSystemParameter SET Property=@Property WHERE ID=" & lngID.ToString
-                                Dim Cmd As New SqlServerCe.SqlCeCommand(sSql, cn)
-                                Cmd.Parameters.Add("@Property", SqlDbType.Image, Integer.MaxValue - 1)
-                                Cmd.Parameters("@Property").Value = vData
-                                Cmd.ExecuteNonQuery()
+                                Using Cmd As New SqlServerCe.SqlCeCommand(sSql, cn)
+                                    Cmd.Parameters.Add("@Property", SqlDbType.Image, Integer.MaxValue - 1)
+                                    Cmd.Parameters("@Property").Value = vData
+                                    Cmd.ExecuteNonQuery()
+                                End Using
                             End If
                         End If
                         Return True
