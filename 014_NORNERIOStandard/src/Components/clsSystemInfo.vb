@@ -60,6 +60,7 @@ Public Class clsSystemInfo
     Public ReadOnly Property Is64BitOS() As Boolean
         Get
             Dim blnIsWow64 As Boolean
+            If IntPtr.Size = 8 Then Return True
             ' The API is only called on version 5.1 or later. Earlier versions report False
             ' without calling it.
             If (System.Environment.OSVersion.Version.Major = 5 AndAlso System.Environment.OSVersion.Version.Minor >= 1) OrElse System.Environment.OSVersion.Version.Major >= 6 Then
@@ -83,7 +84,7 @@ Public Class clsSystemInfo
     ''' </summary>
     Public ReadOnly Property RestartPending() As Boolean
         Get
-            Dim regMicrosoftUpdates As RegistryKey
+            Dim regMicrosoftUpdates As RegistryKey = Nothing
             Dim sUp As String
             Dim arr() As String
             Dim RenameRequired As Boolean
@@ -95,6 +96,8 @@ Public Class clsSystemInfo
                 sUp = CStr(regMicrosoftUpdates.GetValue("UpdateExeVolatile", 0))
             Catch ex As Exception
                 sUp = "0"
+            Finally
+                If regMicrosoftUpdates IsNot Nothing Then regMicrosoftUpdates.Close()
             End Try
             Try
                 regMicrosoftUpdates = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Session Manager")
@@ -107,6 +110,8 @@ Public Class clsSystemInfo
                 End If
             Catch ex As Exception
                 arr = Nothing
+            Finally
+                If regMicrosoftUpdates IsNot Nothing Then regMicrosoftUpdates.Close()
             End Try
             Dim Reboot As Integer = 0
             ' A value that is not numeric is treated as 0.
@@ -254,7 +259,7 @@ Public Class clsSystemInfo
     ''' <remarks></remarks>
     Public ReadOnly Property CPUTakt() As String
         Get
-            Dim CPUKey As Microsoft.Win32.RegistryKey
+            Dim CPUKey As Microsoft.Win32.RegistryKey = Nothing
             Dim CPUSpeed As Integer
             Try
                 CPUKey = Registry.LocalMachine. _
@@ -270,6 +275,8 @@ Public Class clsSystemInfo
                 End If
             Catch ex As Exception
                 Return ""
+            Finally
+                If CPUKey IsNot Nothing Then CPUKey.Close()
             End Try
         End Get
     End Property
@@ -280,13 +287,15 @@ Public Class clsSystemInfo
     ''' <remarks></remarks>
     Public ReadOnly Property CPUName() As String
         Get
-            Dim CPUKey As Microsoft.Win32.RegistryKey
+            Dim CPUKey As Microsoft.Win32.RegistryKey = Nothing
             Try
                 CPUKey = Registry.LocalMachine. _
                 OpenSubKey("HARDWARE\DESCRIPTION\System\CentralProcessor\0")
                 Return CStr(CPUKey.GetValue("ProcessorNameString", ""))
             Catch ex As Exception
                 Return ""
+            Finally
+                If CPUKey IsNot Nothing Then CPUKey.Close()
             End Try
         End Get
     End Property
