@@ -44,6 +44,7 @@ Public Class clsTableCheck
     Public Function ClearTableObjects() As Boolean
         _Fields.Clear()
         _Commands.Clear()
+        Return True
     End Function
     ''' <summary>
     ''' erzeugt innerhalb der Klasse ein Objekt zur Abspeicherung der Felder
