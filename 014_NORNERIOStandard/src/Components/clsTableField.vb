@@ -112,11 +112,11 @@ Public Class clsTableField
         Me.AdditionalSQL = ""
         Try
             Me.FieldName = FieldName
+            Me.SQLFieldType = SQLFieldType
             ' Type.GetType returns Nothing for a name it cannot resolve, without throwing.
             ' "System.String" resolves, while "String" gives Nothing, which the catch does not
             ' replace.
             Me.DataType = Type.GetType(DataTypeName)
-            Me.SQLFieldType = SQLFieldType
         Catch ex As Exception
             ' Only reached when resolving throws. The field then falls back to String.
             Me.DataType = System.Type.GetType("System.String")
