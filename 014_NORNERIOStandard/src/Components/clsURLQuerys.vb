@@ -43,7 +43,9 @@ Namespace Components
                 Dim oInfo As New Query
                 oInfo.IsDone = False
                 oInfo.URL = URL
-                _Querys.Add(oInfo)
+                SyncLock _Querys
+                    _Querys.Add(oInfo)
+                End SyncLock
                 Return True
             Catch ex As Exception
             End Try
@@ -74,7 +76,12 @@ Namespace Components
 
         Private Sub _BackWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _BackWorker.DoWork
             Try
-                For Each oQuery In _Querys
+                Dim aQuerys As Query()
+                SyncLock _Querys
+                    aQuerys = _Querys.ToArray
+                End SyncLock
+                For i As Integer = 0 To aQuerys.Length - 1
+                    Dim oQuery As Query = aQuerys(i)
                     If oQuery.IsDone = True Then
                     Else
                         Dim _WebRequest As HttpWebRequest
@@ -88,6 +95,9 @@ Namespace Components
                         ' Only the call itself matters; the response body is never read.
                         oResponse.Close()
                         oQuery.IsDone = True
+                        SyncLock _Querys
+                            _Querys(i) = oQuery
+                        End SyncLock
                     End If
                 Next
                 _IsDoWork = False
