@@ -36,7 +36,7 @@ Namespace Components
                 _Timer = New Timers.Timer
 
                 With _Timer
-                    .Interval = 10000
+                    .Interval = _TimerInterval
                     .Start()
                 End With
 
@@ -147,16 +147,21 @@ Namespace Components
             ' Beschreibung: Startet den Updatemanager, der sich automatisch selber in den Systray legt.
 
             '**************************************************************
+            Dim rkey As RegistryKey = Nothing
             Try
 
                 ' Pfad des Updatemanagers aus der Registry holen
-                Dim rkey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software")
+                rkey = Registry.LocalMachine.OpenSubKey("Software")
                 If rkey Is Nothing Then Exit Sub
 
+                Dim rkeyParent As RegistryKey = rkey
                 rkey = rkey.OpenSubKey("melrevik GmbH")
+                rkeyParent.Close()
                 If rkey Is Nothing Then Exit Sub
 
+                rkeyParent = rkey
                 rkey = rkey.OpenSubKey("UpdateManager")
+                rkeyParent.Close()
 
                 ' stimmt der Eintrag, dann wird der Updatemanager gestartet
                 ' Der Parameter "-h" sorgt dafür, dass er im Systray startet
@@ -173,6 +178,8 @@ Namespace Components
 
             Catch ex As Exception
 
+            Finally
+                If rkey IsNot Nothing Then rkey.Close()
             End Try
 
         End Sub
