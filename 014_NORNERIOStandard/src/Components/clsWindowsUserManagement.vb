@@ -57,7 +57,7 @@ Namespace Components
         ''' GroupName, both trimmed and upper-cased. A match counts with or without the prefix.
         ''' </summary>
         Public Function IsCurrentUserInGroup(GroupName As String) As Boolean
-            Dim oIdentity As System.Security.Principal.WindowsIdentity = System.Security.Principal.WindowsIdentity.GetCurrent()
+            Using oIdentity As System.Security.Principal.WindowsIdentity = System.Security.Principal.WindowsIdentity.GetCurrent()
             Dim sGroup As String
 
             For i As Integer = 0 To oIdentity.Groups.Count - 1
@@ -79,6 +79,7 @@ Namespace Components
                     Return True
                 End If
             Next
+            End Using
 
             Return False
         End Function
@@ -89,26 +90,30 @@ Namespace Components
         ''' yields False.
         ''' </summary>
         Public Function IsComputerUserMemberOf(UserName As String, GroupName As String) As Boolean
-            Dim oUserPrincipal As UserPrincipal = UserPrincipal.FindByIdentity(New PrincipalContext(ContextType.Machine), UserName)
-            Dim oPrincipale As New PrincipalContext(ContextType.Machine)
+            Using oUserContext As New PrincipalContext(ContextType.Machine)
+            Using oUserPrincipal As UserPrincipal = UserPrincipal.FindByIdentity(oUserContext, UserName)
+            Using oPrincipale As New PrincipalContext(ContextType.Machine)
 
             Try
-                ' GroupName is matched as a user principal name, not as a plain group name.
-                Return oUserPrincipal.IsMemberOf(oPrincipale, IdentityType.UserPrincipalName, GroupName)
+                ' GroupName is matched as a plain group name.
+                Return oUserPrincipal.IsMemberOf(oPrincipale, IdentityType.Name, GroupName)
             Catch
                 Return False
             End Try
+            End Using
+            End Using
+            End Using
         End Function
 
         ''' <summary>
-        ''' Lists group names from GetAuthorizationGroups against the local machine context. On any
+        ''' Lists group names from GetAuthorizationGroups against the machine context of RechnerName. On any
         ''' failure it returns whatever was collected so far, possibly nothing.
         ''' </summary>
         Public Function GetComputerUserMemberOf(RechnerName As String, UserName As String) As Collection
             Dim oColl As New Collection
 
             Try
-                Dim oUser As UserPrincipal = UserPrincipal.FindByIdentity(New PrincipalContext(ContextType.Machine), UserName)
+                Dim oUser As UserPrincipal = UserPrincipal.FindByIdentity(New PrincipalContext(ContextType.Machine, RechnerName), UserName)
                 Dim arGroup As PrincipalSearchResult(Of Principal) = oUser.GetAuthorizationGroups
 
                 For i As Integer = 0 To arGroup.Count - 1
@@ -127,12 +132,16 @@ Namespace Components
             Dim oColl As New Collection
 
             Try
-                Dim oUser As UserPrincipal = UserPrincipal.FindByIdentity(New PrincipalContext(ContextType.Domain, Domain), UserName)
-                Dim arGroup As PrincipalSearchResult(Of Principal) = oUser.GetAuthorizationGroups
+                Using oContext As New PrincipalContext(ContextType.Domain, Domain)
+                Using oUser As UserPrincipal = UserPrincipal.FindByIdentity(oContext, UserName)
+                Using arGroup As PrincipalSearchResult(Of Principal) = oUser.GetAuthorizationGroups
 
                 For i As Integer = 0 To arGroup.Count - 1
                     oColl.Add(arGroup(i).Name)
                 Next
+                End Using
+                End Using
+                End Using
             Catch ex As Exception
             End Try
 
@@ -175,12 +184,12 @@ Namespace Components
                 ' WinNT.
                 Select Case oNetwork.Status
                     Case BaseClasses.clsNetworkInformation.JoinStatus.DomainJoined
-                        oDirect = New System.DirectoryServices.DirectoryEntry("LDAP://" & sComputerName & "/CN=Users,DC=Domain,DC=com")
+                        oDirect = New System.DirectoryServices.DirectoryEntry("LDAP://" & sComputerName & "/CN=Users," & GetDefaultNamingContext(sComputerName))
 
                         oDirectEntries = oDirect.Children
                         ' A name that isn't found also ends in False, whether Find returns Nothing
                         ' or throws into the catch.
-                        oDirectEntry = oDirectEntries.Find(sUserName)
+                        oDirectEntry = oDirectEntries.Find("CN=" & sUserName)
 
                         If oDirectEntry Is Nothing Then
                             Return False
@@ -261,7 +270,7 @@ Namespace Components
             Try
                 Select Case oNetwork.Status
                     Case BaseClasses.clsNetworkInformation.JoinStatus.DomainJoined
-                        oDirect = New System.DirectoryServices.DirectoryEntry("LDAP://" & oNetwork.DomainName & "/CN=Computers,DC=Domain,DC=com")
+                        oDirect = New System.DirectoryServices.DirectoryEntry("LDAP://" & oNetwork.DomainName & "/CN=Computers," & GetDefaultNamingContext(oNetwork.DomainName))
 
                         oDirectEntries = oDirect.Children
 
@@ -440,12 +449,13 @@ Namespace Components
         ''' collected so far.
         ''' </summary>
         Public Function GetAllDomainComputers(DomainName As String) As Collection
-            Dim oDirect As New System.DirectoryServices.DirectoryEntry("LDAP://" & DomainName & "/CN=Computers,DC=Domain,DC=com")
+            Dim oDirect As New System.DirectoryServices.DirectoryEntry
             Dim oDirectEntries As System.DirectoryServices.DirectoryEntries
             Dim oDirectEntry As System.DirectoryServices.DirectoryEntry
             Dim oColl As New Collection
 
             Try
+                oDirect.Path = "LDAP://" & DomainName & "/CN=Computers," & GetDefaultNamingContext(DomainName)
                 oDirectEntries = oDirect.Children
 
                 For Each oDirectEntry In oDirectEntries
@@ -457,6 +467,12 @@ Namespace Components
             End Try
 
             Return oColl
+        End Function
+
+        Private Function GetDefaultNamingContext(Server As String) As String
+            Using oRootDse As New System.DirectoryServices.DirectoryEntry("LDAP://" & Server & "/RootDSE")
+                Return CStr(oRootDse.Properties("defaultNamingContext").Value)
+            End Using
         End Function
     End Class
 End Namespace
