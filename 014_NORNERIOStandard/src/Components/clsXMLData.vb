@@ -129,9 +129,9 @@ Namespace Components
                     Return False
                 End If
 
-                ' The value is parsed as an XML fragment. A bare "&" or "<" throws, and the method
-                ' returns False; markup in the value becomes child elements.
-                oRootNode.InnerXml = DataItemValue
+                ' The value is stored as text. Special characters are escaped when the file is
+                ' written.
+                oRootNode.InnerText = DataItemValue
                 oDoc.Save(FileName)
 
                 Return True
