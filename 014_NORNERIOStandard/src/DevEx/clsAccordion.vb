@@ -317,7 +317,7 @@ Public Class clsContextMenu
                               Optional ByRef ClickHandler As EventHandler = Nothing
                               ) As DevExpress.Utils.Menu.DXPopupMenu
 
-        Dim btn As New Menu.DXMenuItem(Text)
+        Dim btn As Menu.DXMenuItem = If(Checked, CType(New Menu.DXMenuCheckItem(Text, True), Menu.DXMenuItem), New Menu.DXMenuItem(Text))
         With btn
             ' The Integer stored here is the key that GetMenuItem searches for.
             .Tag = MenuConstants
@@ -326,6 +326,7 @@ Public Class clsContextMenu
             If ShortcutKeys <> Keys.None Then .Shortcut = CType(ShortcutKeys, Shortcut)
             .ImageOptions.Image = _Res.GetImage(ImageEnum16)
             .Visible = Visible
+            .Enabled = Enabled
             .BeginGroup = Separator
         End With
 
