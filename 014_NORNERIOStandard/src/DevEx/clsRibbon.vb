@@ -586,6 +586,7 @@ Namespace DevEx
 				' Down shows the item as pressed. It has a visible effect for items created with
 				' BarButtonStyle.Check, as the style menus do.
 				.Down = Checked
+				.Enabled = Enabled
 			End With
 
             If ClickHandler IsNot Nothing Then
@@ -638,6 +639,7 @@ Namespace DevEx
 				.Visibility = Visibility
 				.ButtonStyle = ButtonStyle
 				.Down = Checked
+				.Enabled = Enabled
 			End With
 
             If ClickHandler IsNot Nothing Then
@@ -684,6 +686,7 @@ Namespace DevEx
                 .Visibility = Visibility
                 .ButtonStyle = ButtonStyle
                 .Down = Checked
+                .Enabled = Enabled
             End With
 
             If ClickHandler IsNot Nothing Then
@@ -1420,8 +1423,9 @@ Namespace DevEx
 
 
 
-			' The WXICompact entries start at "WB"; the family shares a section with the entries
-			' above it because its first item passes Separator False.
+			' The WXICompact entries start at "WA"; as the first family in the menu, its first item
+			' passes Separator False.
+			AddDropMenuItem(btnGrp, "WXICompact Calmness", eStyles.WXICompactCalmness, 0, eIcons16.Blank, tooltip, Windows.Forms.Keys.None, "WA", BarItemVisibility.Always, True, False, False, BarButtonStyle.Check, ClickHandler)
 			AddDropMenuItem(btnGrp, "WXICompact Clearness", eStyles.WXICompactClearness, 0, eIcons16.Blank, tooltip, Windows.Forms.Keys.None, "WB", BarItemVisibility.Always, True, False, False, BarButtonStyle.Check, ClickHandler)
 			AddDropMenuItem(btnGrp, "WXICompact Darkness", eStyles.WXICompactDarkness, 0, eIcons16.Blank, tooltip, Windows.Forms.Keys.None, "WC", BarItemVisibility.Always, True, False, False, BarButtonStyle.Check, ClickHandler)
 			AddDropMenuItem(btnGrp, "WXICompact Default", eStyles.WXICompactDefault, 0, eIcons16.Blank, tooltip, Windows.Forms.Keys.None, "WD", BarItemVisibility.Always, True, False, False, BarButtonStyle.Check, ClickHandler)
