@@ -57,7 +57,7 @@ Public Class clsRibbon
                         Dim oContainer As KryptonRibbonGroupContainer = objGroup.Items.Item(c)
                         Dim oItem As KryptonRibbonGroupTriple = TryCast(oContainer, KryptonRibbonGroupTriple)
                         If oItem IsNot Nothing Then
-                            If oItem.Tag.ToString = Tag.ToString Then
+                            If oItem.Tag IsNot Nothing AndAlso oItem.Tag.ToString = Tag.ToString Then
                                 If TypeOf oItem Is KryptonRibbonGroupTriple Then
                                     Return oItem
                                 End If
@@ -150,11 +150,10 @@ Public Class clsRibbon
                         Return Nothing
                     End If
                     For j = 0 To oMenuItems.Items.Count - 1
-                        ' A searched block is expected to hold only KryptonContextMenuItem
-                        ' entries, each carrying a Tag. The CType here and the ToString below are
-                        ' applied to every entry until a match is found.
-                        Dim oMenuItem As KryptonContextMenuItem = CType(oMenuItems.Items.Item(j), KryptonContextMenuItem)
-                        If oMenuItem.Tag.ToString = Tag.ToString Then
+                        ' Entries of a searched block that are not KryptonContextMenuItem, or
+                        ' that carry no Tag, are skipped until a match is found.
+                        Dim oMenuItem As KryptonContextMenuItem = TryCast(oMenuItems.Items.Item(j), KryptonContextMenuItem)
+                        If oMenuItem IsNot Nothing AndAlso oMenuItem.Tag IsNot Nothing AndAlso oMenuItem.Tag.ToString = Tag.ToString Then
                             Return oMenuItem
                         End If
                     Next
@@ -1013,17 +1012,17 @@ Public Class clsRibbon
         ''' <remarks></remarks>
         Public Function ContainsGroup(ByVal oTab As KryptonRibbonTab, ByVal Tag As Object) As Boolean
             ' A group matches on equal ToString text first and, failing that, numerically. The
-            ' numeric test runs only when clsGlobalFunctions.IsNumber accepts the search tag's
-            ' text. CInt then converts both Tags, so a group tagged "07" matches a search for 7
+            ' numeric test runs only when clsGlobalFunctions.IsNumber accepts the text of both
+            ' Tags. CInt then converts both Tags, so a group tagged "07" matches a search for 7
             ' even though the texts differ.
             For Each oGroup As KryptonRibbonGroup In oTab.Groups
-                If oGroup.Tag.ToString = Tag.ToString Then
+                If oGroup.Tag IsNot Nothing AndAlso oGroup.Tag.ToString = Tag.ToString Then
                     Return True
                 End If
-                If clsGlobalFunctions.IsNumber(Tag.ToString) Then
-                    ' The group's Tag must convert to Integer here, because CInt is applied to it
-                    ' whenever the search tag passed the IsNumber test. Both Tags also have
-                    ' ToString called on them in the line above, so neither may be Nothing.
+                If oGroup.Tag IsNot Nothing AndAlso clsGlobalFunctions.IsNumber(Tag.ToString) AndAlso clsGlobalFunctions.IsNumber(oGroup.Tag.ToString) Then
+                    ' CInt is applied to the group's Tag only when its text also passed the
+                    ' IsNumber test. Groups without a Tag are skipped. The search Tag has
+                    ' ToString called on it, so it may not be Nothing.
                     If CInt(oGroup.Tag) = CInt(Tag) Then
                         Return True
                     End If
