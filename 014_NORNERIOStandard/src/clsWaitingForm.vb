@@ -7,13 +7,31 @@ Public Class clsWaitingForm
 
     Private waitSplash As System.Windows.Forms.Form
     Private waitLocation As Point
+    Private closeLock As New Object
+    Private closeRequested As Boolean
+    Private handleReady As Boolean
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If waitSplash.IsHandleCreated Then
+        Dim closeNow As Boolean
+        SyncLock closeLock
+            closeRequested = True
+            closeNow = handleReady
+        End SyncLock
+        If closeNow Then
             ' Invoke runs stopThread on the thread that owns the splash handle, since the form
             ' must be closed on its own thread.
             waitSplash.Invoke(New MethodInvoker(AddressOf stopThread))
         End If
+    End Sub
+
+    Private Sub splashHandleCreated(sender As Object, e As EventArgs)
+        Dim closeNow As Boolean
+        SyncLock closeLock
+            handleReady = True
+            closeNow = closeRequested
+        End SyncLock
+        ' Dispose came before the handle existed, so close once the message loop runs.
+        If closeNow Then waitSplash.BeginInvoke(New MethodInvoker(AddressOf stopThread))
     End Sub
 
     Private Sub stopThread()
@@ -37,6 +55,7 @@ Public Class clsWaitingForm
                         .Location = waitLocation
                     End If
                     .TopMost = True
+                    AddHandler .HandleCreated, AddressOf splashHandleCreated
                 End With
             End If
             If waitSplash IsNot Nothing Then
