@@ -293,15 +293,19 @@ Public Class frmCreateSupport
             End With
             With txtBereich
                 .Clear()
-                ' Any exception from here on skips the rest of the setup, including restoring the
-                ' saved contact details and setting MaxFileSize.
-                ds = _CreateSupport.GetSupportGroups(SupportSoftware)
-
+                ' If the support groups cannot be loaded, the user is told and the rest of the
+                ' setup, including restoring the saved contact details and setting MaxFileSize, still runs.
                 .AddItem("", "- keine Auswahl -")
-                For Each oDataRow As DataRow In ds.Tables(0).Rows
-                    ' Null IDs become "0" and null names become "".
-                    .AddItem(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRow("ID_SupportGroup"), 0).ToString, NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRow("SupportGroup"), "").ToString)
-                Next
+                Try
+                    ds = _CreateSupport.GetSupportGroups(SupportSoftware)
+
+                    For Each oDataRow As DataRow In ds.Tables(0).Rows
+                        ' Null IDs become "0" and null names become "".
+                        .AddItem(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRow("ID_SupportGroup"), 0).ToString, NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRow("SupportGroup"), "").ToString)
+                    Next
+                Catch ex As Exception
+                    MessageBox.Show("Die Supportbereiche konnten nicht geladen werden.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                End Try
                 .IsSorted = True
                 .Value = ""
                 .Refresh()
@@ -345,13 +349,14 @@ Public Class frmCreateSupport
                 .RestoreDirectory = True
                 .Multiselect = True
                 ' Files are added one by one. When the size limit is reached, the remaining
-                ' selected files are not added and the grid is not refreshed.
+                ' selected files are not added and the grid shows the files added so far.
                 If .ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 For Each sFile In .FileNames
                     Dim eResult As NORNERIO.Standard.Controls.FileListStyle.eAddFileResult = FileList.AddFile(sFile)
                     Select Case eResult
                         Case NORNERIO.Standard.Controls.FileListStyle.eAddFileResult.FileSizeReached
                             MessageBox.Show("Die maximale Dateigröße für die Anlagen wurde erreicht.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            FileList.RefreshGrid()
                             Exit Sub
                     End Select
                 Next
@@ -359,6 +364,8 @@ Public Class frmCreateSupport
             End With
         Catch ex As Exception
 
+        Finally
+            oDialog.Dispose()
         End Try
     End Sub
 
