@@ -104,6 +104,8 @@ Public Class frmEditCaption
 
         Catch ex As Exception
 
+        Finally
+            FontDialog.Dispose()
         End Try
 
     End Sub
