@@ -217,7 +217,7 @@ Public Class frmEditTable
 
         Try
             ' The filter extender is detached while the grid gets a new data source and attached
-            ' again afterwards. If anything throws first, it stays detached.
+            ' again afterwards. If anything throws first, it is attached again when the error is shown.
             FilterExtender.DataGridView = Nothing
 
             sSQL = "SELECT * FROM " & mTableName
@@ -260,7 +260,8 @@ Public Class frmEditTable
 
             FilterExtender.DataGridView = DataGridView
         Catch ex As Exception
-
+            FilterExtender.DataGridView = DataGridView
+            MessageBox.Show(ex.Message, mAppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -306,7 +307,7 @@ Public Class frmEditTable
             ' If the key is still the placeholder when editing ends, the unsaved row is taken out
             ' of the grid.
             If (sTemp = "0") Or (sTemp = Guid.Empty.ToString) Then
-                For Col = 0 To DataGridView.Rows.Count - 1
+                For Col = DataGridView.Rows.Count - 1 To 0 Step -1
                     If DataGridView.Rows(Col).Cells(mIndexColumn).Value.ToString = sTemp Then
                         DataGridView.Rows.RemoveAt(Col)
                     End If
@@ -521,6 +522,7 @@ Public Class frmEditTable
         ' mActiveCell is set only when CellBeginEdit accepted an editable column, so other cells
         ' are never written to the database.
         If mActiveCell Is Nothing Then Exit Sub
+        mActiveCell = Nothing
 
         Dim iRow As Integer, sTemp As String
 
@@ -529,7 +531,7 @@ Public Class frmEditTable
 
             ' A row with a real key gets an UPDATE, and the old value comes back from Tag if it
             ' fails. A placeholder row is inserted instead: on failure it is removed, and on
-            ' success every placeholder key in the grid is replaced by the key SaveData returned.
+            ' success the row's placeholder key is replaced by the key SaveData returned.
             If (sTemp <> "0") And (sTemp <> Guid.Empty.ToString) Then
                 If SaveData(sTemp, DataGridView.Columns(e.ColumnIndex).Name, DataGridView.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString) = False Then
                     DataGridView.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = DataGridView.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag
@@ -538,14 +540,14 @@ Public Class frmEditTable
 
             Else
                 If SaveData(sTemp, DataGridView.Columns(e.ColumnIndex).Name, DataGridView.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString) = False Then
-                    For iRow = 0 To DataGridView.Rows.Count - 1
+                    For iRow = DataGridView.Rows.Count - 1 To 0 Step -1
                         If DataGridView.Rows(iRow).Cells(mIndexColumn).Value.ToString = sTemp Then
                             DataGridView.Rows.RemoveAt(iRow)
                         End If
                     Next
                 Else
                     For iRow = 0 To DataGridView.Rows.Count - 1
-                        If (DataGridView.Rows(iRow).Cells(mIndexColumn).Value.ToString = "0") Or (DataGridView.Rows(iRow).Cells(mIndexColumn).Value.ToString = Guid.Empty.ToString) Then
+                        If (iRow = e.RowIndex) And ((DataGridView.Rows(iRow).Cells(mIndexColumn).Value.ToString = "0") Or (DataGridView.Rows(iRow).Cells(mIndexColumn).Value.ToString = Guid.Empty.ToString)) Then
                             DataGridView.Rows(iRow).Cells(mIndexColumn).Value = sTemp
                         End If
                     Next
