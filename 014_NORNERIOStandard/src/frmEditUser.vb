@@ -179,7 +179,9 @@ Public Class frmEditUser
 
         ' The list is never empty here, because the new-user entry is always added; on an empty
         ' table it is the first item.
-        lst_User.Items(0).Selected = True
+        If lst_User.SelectedItems.Count = 0 Then
+            lst_User.Items(0).Selected = True
+        End If
 
         Me.Cursor = Cursors.Default
     End Sub
@@ -194,8 +196,10 @@ Public Class frmEditUser
         lst_User.Cursor = Cursors.WaitCursor
         Application.DoEvents()
 
-        lstUserRights.Clear()
-        FillUserRights()
+        If IDUser = 0 OrElse Not IDUser = mIDUser Then
+            lstUserRights.Clear()
+            FillUserRights()
+        End If
         Application.DoEvents()
 
         Dim lvItem As ListViewItem
@@ -424,12 +428,14 @@ Public Class frmEditUser
         If optDataBaseAuth.Checked = True Then
             If strPass1 = "" Then
                 MsgBox("Bitte geben Sie ein Kennwort für den Datenbankbenutzer ein.", MsgBoxStyle.Exclamation, mAppTitle)
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
             If Not strPass1 = strPass2 Then
                 MsgBox("Bitte geben Sie zweimal das gleich Kennwort an.", MsgBoxStyle.Exclamation, mAppTitle)
                 txtPass2.Clear()
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
@@ -444,6 +450,7 @@ Public Class frmEditUser
                         If MessageBox.Show("Der angegebene Benutzername konnte nicht überprüft werden." & vbNewLine & vbNewLine & _
                                                "Wollen Sie diesen Benutzer trotzdem hinzufügen?", _
                                            mAppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then
+                            Me.Cursor = Cursors.Default
                             Exit Sub
                         End If
                     End If
@@ -467,10 +474,10 @@ Public Class frmEditUser
                 MessageBox.Show("Der angegebene Benutzer kann ich der aktuellen Datenbank nicht erzeugt werden." & vbNewLine & _
                                 "Ggf. ist der Benutzer bereits vorhanden.", _
                                 mAppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
-            FillUsers(user.IDUser)
         Else
             'Update existing User
             With user
@@ -501,6 +508,10 @@ Public Class frmEditUser
                 End If
             End If
         Next i
+
+        If mIDUser = 0 Then
+            FillUsers(user.IDUser)
+        End If
 
         UpdateListItem(user)
         Me.Cursor = Cursors.Default
@@ -547,7 +558,7 @@ Public Class frmEditUser
 #Region "Form Routinen"
 
     Private Sub btnSearchUser_Click(sender As System.Object, e As System.EventArgs) Handles btnSearchUser.Click
-        Dim usf As New frmUserManagement(mAppHelpPath, mHelpTopicIdSearchUser)
+        Using usf As New frmUserManagement(mAppHelpPath, mHelpTopicIdSearchUser)
         With usf
             .MultiSelect = False
             .ShowDialog(Me)
@@ -585,6 +596,7 @@ Public Class frmEditUser
                 End If
             End If
         End With
+        End Using
     End Sub
 
     Private Sub btnCheckUserName_Click(sender As System.Object, e As System.EventArgs) Handles btnCheckUserName.Click
@@ -645,6 +657,7 @@ Public Class frmEditUser
         ' While the selection moves from one item to another, this event can fire with nothing
         ' selected; that pass is ignored.
         If lst_User.SelectedItems.Count = 0 Then
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
         lvItem = lst_User.SelectedItems(0)
