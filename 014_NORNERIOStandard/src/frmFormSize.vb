@@ -28,10 +28,15 @@ Public Class frmFormSize
         ' Invalid input leaves the dialog open without any message, and nothing is saved or
         ' applied.
         If IsNumeric(txt_Width.Text) And IsNumeric(txt_Height.Text) Then
+            Dim _Size As Size
+            Try
+                _Size = New Size(CInt(txt_Width.Text), CInt(txt_Height.Text))
+            Catch ex As OverflowException
+                Exit Sub
+            End Try
             Dim Registry As New clsRegistry
             Registry.Save34uAppSetting("FormSizer", "Width", txt_Width.Text)
             Registry.Save34uAppSetting("FormSizer", "Height", txt_Height.Text)
-            Dim _Size As New Size(CInt(txt_Width.Text), CInt(txt_Height.Text))
             ' Size is the outer window size, including the border and title bar, not the client
             ' area.
             _Form.Size = _Size
