@@ -138,6 +138,7 @@ Public Class frmInputExtStyle
                 Char1 = OldText.Substring(j, 1)
                 If Not _AllowedChars.ToLower.Contains(Char1.ToLower) Then
                     NewText = NewText.Replace(Char1, String.Empty)
+                    If j < Me.txtInputText.SelectionStart Then i -= 1
                     RC = True
                 End If
             Next
