@@ -606,8 +606,8 @@ Public Class frmProgressStyle
             Dim tmpCount As Integer = GridViewLogs.Rows.Add()
             Dim tmpRow As Integer = 0
 
-            ' "hh" is the 12-hour clock without AM/PM, so 14:05:09 is stored as "02:05:09".
-            GridViewLogs.Rows(tmpCount).Cells("Uhrzeit").Value = Format(Now, "hh:mm:ss")
+            ' "HH" is the 24-hour clock, so 14:05:09 is stored as "14:05:09".
+            GridViewLogs.Rows(tmpCount).Cells("Uhrzeit").Value = Format(Now, "HH:mm:ss")
             GridViewLogs.Rows(tmpCount).Cells("Log").Value = LogText
 
             Select Case Type
@@ -692,6 +692,7 @@ Public Class frmProgressStyle
             IO.File.Delete(tmpLogfile)
             If IO.File.Exists(tmpLogfile) Then
                 MessageBox.Show("Die Log Datei konnte nicht gespeichert werden, da bereits eine Datei mit diesem Namen vorhanden ist.", Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
             End If
         End If
 
@@ -737,10 +738,9 @@ Public Class frmProgressStyle
 
         Try
 
-            ' This uses the handle stored in the hWndOwner property. FromHandle returns Nothing
-            ' for a handle that is not a control in this process, so the form is then shown
-            ' without an owner. Exceptions are swallowed.
-            Dim tmpForm As Windows.Forms.IWin32Window = Windows.Forms.Control.FromHandle(New IntPtr(_hWndOwner))
+            ' FromHandle returns Nothing for a handle that is not a control in this process, so
+            ' the form is then shown without an owner. Exceptions are swallowed.
+            Dim tmpForm As Windows.Forms.IWin32Window = Windows.Forms.Control.FromHandle(New IntPtr(hWndOwner))
             Me.Show(tmpForm)
         Catch ex As Exception
 
