@@ -250,6 +250,9 @@ Public Class frmSendMail
             Me.Text = "E-Mail versenden"
 
             MessageBox.Show("Die E-Mail konnte nicht gesendet werden.", _AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            myMessage.Dispose()
+            mySmtpClient.Dispose()
         End Try
 
     End Sub
