@@ -58,12 +58,12 @@ Public Class frmUserManagement
             Dim Domaene As String
             Dim Computer As String
 
-            ' Same "Name (kind)" parsing as SetSearchProperties, but without a Try, so combo
-            ' text lacking "(" throws here.
+            ' Same "Name (kind)" parsing as SetSearchProperties, but without a Try. The kind
+            ' part is read only when the combo text contains "(".
             Dim splitstr As String() = Split(cboComputer.Text.ToString.Trim, "(")
 
             Domaene = splitstr(0).ToString.Trim
-            Computer = splitstr(1).ToString.Replace(")", "").Trim.ToUpper
+            If splitstr.Length > 1 Then Computer = splitstr(1).ToString.Replace(")", "").Trim.ToUpper
 
             For i As Integer = 0 To DataGridView.SelectedRows.Count - 1
 
@@ -268,6 +268,8 @@ Public Class frmUserManagement
 
         ' With no location, the table has already been cleared and stays empty.
         If mDomaene = "" Then
+            DataGridView.Visible = True
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
 
@@ -328,6 +330,8 @@ Public Class frmUserManagement
 
             Catch ex As Exception
 
+            Finally
+                If oUser IsNot Nothing Then oUser.Dispose()
             End Try
 
         Next
@@ -397,7 +401,7 @@ Public Class frmUserManagement
 
                 Next
 
-                If curFound = False Then
+                If curFound = False And cboComputer.Items.Count > 0 Then
                     cboComputer.SelectedItem = cboComputer.Items.Item(0)
                 End If
             End If
@@ -521,7 +525,7 @@ Public Class frmUserManagement
 
     Private Sub SetFilterText()
 
-        Dim bs As New BindingSource
+        Dim bs As BindingSource = TryCast(DataGridView.DataSource, BindingSource)
         Dim sWhere As String = ""
         Dim scurText As String = txtSearch.Text.Trim
 
@@ -543,16 +547,17 @@ Public Class frmUserManagement
             sWhere = "User LIKE '%" & sEscaped.ToString & "%'"
         End If
 
-        bs.DataSource = mDatatable
+        If bs Is Nothing Then
+            bs = New BindingSource
+            bs.DataSource = mDatatable
+            DataGridView.DataSource = bs
+        End If
         bs.Filter = sWhere
 
         ' Selecting the first match gives SelectedUserName and SelectedUserType a value
         ' without a click.
         If bs.Count > 0 Then
-            DataGridView.DataSource = bs
             DataGridView.Rows(0).Selected = True
-        Else
-            DataGridView.DataSource = bs
         End If
 
     End Sub
