@@ -112,11 +112,11 @@ Public Class frmUserManagementStyle
             Dim sDomainType As String
             Dim objAllNames As New Collection
 
-            ' Requires the combo text to contain "(", as in "Name (kind)". Domain entries are
+            ' Reads the combo text as "Name (kind)". Domain entries are
             ' returned as "Name\User" and local or workgroup entries as the bare user cell.
             Tmp = Split(cboComputer.Text.ToString().Trim(), "(")
             sDomain = Tmp(0).ToString.Trim
-            sDomainType = Tmp(1).ToString.Replace(")", "").Trim.ToUpper
+            If Tmp.Length > 1 Then sDomainType = Tmp(1).ToString.Replace(")", "").Trim.ToUpper
 
             For icount As Integer = 0 To Me.DataGridView.SelectedRows.Count - 1
                 Select Case UserType
@@ -412,6 +412,8 @@ Public Class frmUserManagementStyle
                 End If
             Catch ex As Exception
 
+            Finally
+                If objUserEntry IsNot Nothing Then objUserEntry.Dispose()
             End Try
 
 
@@ -588,7 +590,8 @@ Public Class frmUserManagementStyle
     ''' setzt Filter text in Datatable (Gridview)
     ''' </summary>
     Private Sub SetFilterText()
-        Dim objdatasource As New BindingSource
+        Dim objdatasource As BindingSource = TryCast(DataGridView.DataSource, BindingSource)
+        If objdatasource Is Nothing Then objdatasource = New BindingSource
         Dim sFilterText As String = ""
         Dim sFilerStr As String
 
@@ -703,7 +706,7 @@ Public Class frmUserManagementStyle
                 Next
 
                 ' Falls back to the first entry of the sorted list.
-                If GefundenBool = False Then
+                If GefundenBool = False And cboComputer.Items.Count > 0 Then
                     cboComputer.SelectedItem = cboComputer.Items(0)
                 End If
             End If
