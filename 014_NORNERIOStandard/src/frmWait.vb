@@ -73,7 +73,7 @@ Public Class frmWait
             ' Control.FromHandle returns Nothing for a window not owned by this process's
             ' controls; the form then shows without an owner. Exceptions are swallowed, so a
             ' failed show leaves it hidden.
-            parentHandle = Control.FromHandle(New IntPtr(_hWndOwner))
+            parentHandle = Control.FromHandle(New IntPtr(hWndOwner))
             Me.Show(parentHandle)
         Catch ex As Exception
 
