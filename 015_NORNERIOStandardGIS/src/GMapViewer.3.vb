@@ -330,6 +330,7 @@ Partial Public Class GMapViewer
         _Fundpunkt_X = 0
         _Fundpunkt_Y = 0
         Me.RefreshFundpunkt()
+        Me.RefreshButtons()
     End Sub
 
     Private Sub CheckLayerPositions(ByVal oPositionKeys As List(Of String))
@@ -505,6 +506,7 @@ Partial Public Class GMapViewer
             If Me.GMapControl.Overlays(i) Is OverlayFundpunkt Then Continue For
             Me.GMapControl.Overlays.Remove(Me.GMapControl.Overlays(i))
         Next
+        _OverlaySelection = Nothing
 
         Me.DotSpatialMapControl?.Layers?.Clear()
 
@@ -529,6 +531,7 @@ Partial Public Class GMapViewer
         Next
 
         If _Overlays.ContainsKey(LayerKey.Trim.ToLower) Then
+            Me.GMapControl.Overlays.Remove(_Overlays.Item(LayerKey.Trim.ToLower).OverlayCenter)
             _Overlays.Item(LayerKey.Trim.ToLower).Dispose()
             _Overlays.Remove(LayerKey.Trim.ToLower)
         End If
@@ -667,7 +670,16 @@ Partial Public Class GMapViewer
 
         Me.GMapControl?.Dispose()
         Me.DotSpatialMapControl?.Dispose()
+        MyBase.Dispose()
 
+    End Sub
+
+    Private Sub GMapViewer_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        For Each key As String In _Overlays.Keys
+            Me.Overlay(key)?.Dispose()
+        Next
+        _Overlays?.Clear()
+        _LayerPositions?.Clear()
     End Sub
 
     Public Sub ClearWMTSProvider()
