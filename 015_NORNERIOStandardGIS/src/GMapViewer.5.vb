@@ -29,7 +29,7 @@ Partial Public Class GMapViewer
 
       ' The setting holds the full path of the last export. Only its folder is reused as the start
       ' directory, and an empty value leaves the dialog default.
-      sPath = Me.Registry.Get34uAppSetting(AppTitle, Me.RegistryName, "LastSavePictureFile", "")
+      sPath = Me.Registry.Get34uFormSetting(AppTitle, Me.RegistryName, "LastSavePictureFile", "")
       If sPath <> "" Then
         Dim myFile As New IO.FileInfo(sPath)
         sPath = myFile.DirectoryName
@@ -57,6 +57,7 @@ Partial Public Class GMapViewer
       System.IO.File.Delete(sPath)
       If System.IO.File.Exists(sPath) Then
         MessageBox.Show("Das Kartenbild konnte nicht exportiert werden.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Exit Sub
       End If
     End If
 
