@@ -134,6 +134,7 @@ Partial Public Class MapViewer
         _Fundpunkt_Y = Nothing
 
         RefreshFundpunkt()
+        RefreshButtons()
 
     End Sub
     Private Sub CheckLayerPositions(oPositionKeys As List(Of String))
@@ -287,6 +288,7 @@ Partial Public Class MapViewer
             If MapControl.Ebenen(i) Is OverlayFundpunkt Then Continue For
             MapControl.Ebenen.Remove(MapControl.Ebenen(i))
         Next
+        _OverlaySelection = Nothing
 
         For Each Key As String In _Overlays.Keys
             ' Overlays are disposed only after their layers have left the map.
@@ -416,6 +418,15 @@ Partial Public Class MapViewer
         _Overlays?.Clear()
         _LayerPositions?.Clear()
         MapControl?.Dispose()
+        MyBase.Dispose()
+    End Sub
+
+    Private Sub MapViewer_OverlaysDisposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        For Each Key As String In _Overlays.Keys
+            Overlay(Key).Dispose()
+        Next
+        _Overlays?.Clear()
+        _LayerPositions?.Clear()
     End Sub
 
     Public Sub ClearWMTSProvider()
