@@ -204,7 +204,7 @@ Partial Public Class MapViewer
         ' equivalent to it.
         If EPSG <> cEPSGWGS Then
             If CoordSysWGS84.IsEqual(EPSG) = False Then
-                Proj.ProjectPoint(x, y, EPSG, cEPSGWGS)
+                If Proj.ProjectPoint(x, y, EPSG, cEPSGWGS) = False Then Return False
             End If
         End If
 
@@ -568,7 +568,7 @@ Partial Public Class MapViewer
             .FilterIndex = 1
             ' The full path of the last export is stored; only its folder is used as the start
             ' directory.
-            Dim vPath As String = Registry.Get34uAppSetting(AppTitle, RegistryName, "LastSavePictureFile", "")
+            Dim vPath As String = Registry.Get34uFormSetting(AppTitle, RegistryName, "LastSavePictureFile", "")
             If vPath <> "" Then
                 Dim vFile As New IO.FileInfo(vPath)
                 vPath = vFile.DirectoryName
@@ -591,7 +591,10 @@ Partial Public Class MapViewer
 
         If File.Exists(vFN) Then
             File.Delete(vFN)
-            If File.Exists(vFN) Then clsTaskDialog.ZeigeMeldung(Nothing, "Kartenbild nicht exportiert", "Das Kartenbild konnte nicht exportiert werden.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            If File.Exists(vFN) Then
+                clsTaskDialog.ZeigeMeldung(Nothing, "Kartenbild nicht exportiert", "Das Kartenbild konnte nicht exportiert werden.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                Exit Sub
+            End If
         End If
 
         ' Image must hand out an image this method may dispose. An extension not listed saves
