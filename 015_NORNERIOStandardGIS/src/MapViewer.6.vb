@@ -359,7 +359,7 @@ Partial Public Class MapViewer
             StatusleisteAnordnen()
         End If
 
-        lMaxZoom = Maps.MaxZoom(MapControl.Dienst.Kennung.ToString)
+        lMaxZoom = If(MapControl.Dienst Is Nothing, MapControl.MaxZoom, Maps.MaxZoom(MapControl.Dienst.Kennung.ToString))
 
         ' Only the upper limit is reapplied here; MinZoom stays as set in InitMap.
         If MapControl.Zoom > lMaxZoom Then
