@@ -308,8 +308,8 @@ Partial Public Class MapViewer
         ' block is skipped.
         If IsShowRasterBorder OrElse IsShowRasterHash OrElse IsShowRasterBorderBigX OrElse IsShowRasterNummbers OrElse IsShowRasterHashBigX Then
 
-            Dim PenLinie As New Pen(New SolidBrush(Color.FromArgb(255, 180, 180)), 0.5)
-            Dim PenKreuz As New Pen(New SolidBrush(Color.FromArgb(255, 0, 0)), 2)
+            Dim PenLinie As New Pen(Color.FromArgb(255, 180, 180), 0.5)
+            Dim PenKreuz As New Pen(Color.FromArgb(255, 0, 0), 2)
             Dim x1 As Point
             Dim x2 As Point
             Dim Raster_Nummern_Anzeigesystem As Integer = 0
@@ -435,6 +435,8 @@ Partial Public Class MapViewer
 
                 End If
             Next
+            PenLinie.Dispose()
+            PenKreuz.Dispose()
         End If
 
 
@@ -561,7 +563,9 @@ Partial Public Class MapViewer
                         Punkte.Add(New Point(MapControl.NachBildschirm(_MapUserPoints(0)).X, MapControl.NachBildschirm(_MapUserPoints(0)).Y))
 
                         'Messpunktefläche: selbe Farbe wie Kontur nur leicht transparent.
-                        e.Graphics.FillPolygon(New SolidBrush(Color.FromArgb(80, _MapUserColor.R, _MapUserColor.G, _MapUserColor.B)), Punkte.ToArray)
+                        Using Flaeche As New SolidBrush(Color.FromArgb(80, _MapUserColor.R, _MapUserColor.G, _MapUserColor.B))
+                            e.Graphics.FillPolygon(Flaeche, Punkte.ToArray)
+                        End Using
 
                         Using PenLinie As New Pen(_MapUserColor)
                             PenLinie.DashStyle = _MapUserDashStyle
