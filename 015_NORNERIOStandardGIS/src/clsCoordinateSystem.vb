@@ -196,7 +196,7 @@ Partial Public Class clsCoordinateSystem
 
             ' Any other extension is replaced by .prj, so passing a data file path reads its
             ' sidecar file in the same folder.
-            If (ext.ToLower <> ".prj") Then sPath = Path.GetDirectoryName(sPath) & "\" & Path.GetFileNameWithoutExtension(sPath) & ".prj"
+            If (ext.ToLower <> ".prj") Then sPath = Path.ChangeExtension(sPath, ".prj")
             ' A missing file returns False without changing the current system.
             If (Not File.Exists(sPath)) Then Return False
 
@@ -295,7 +295,7 @@ Partial Public Class clsCoordinateSystem
         Else
             Dim ext As String = Path.GetExtension(sPath)
             ' The output always gets the .prj extension next to the given path.
-            If (ext.ToLower <> ".prj") Then sPath = Path.GetDirectoryName(sPath) & "\" & Path.GetFileNameWithoutExtension(sPath) & ".prj"
+            If (ext.ToLower <> ".prj") Then sPath = Path.ChangeExtension(sPath, ".prj")
             ' An existing file is deleted first, so the new text replaces it completely.
             If (File.Exists(sPath)) Then File.Delete(sPath)
 
@@ -320,6 +320,7 @@ Partial Public Class clsCoordinateSystem
             If (Proj.ProjectPoint(Coordinate, PROJ4, clsCoordinateSystems.Proj4_WGS84) = False) Then Return False
         End If
         ' Bounds is compared against WGS84 coordinates here.
+        If (Bounds Is Nothing) Then Return False
         Return Bounds.Contains(Coordinate)
 
     End Function
@@ -334,6 +335,7 @@ Partial Public Class clsCoordinateSystem
     ''' No projection here, so the coordinate must already be in WGS84.
     ''' </summary>
     Public Function IsInBoundsExtendedWGS84(Coordinate As Coordinate) As Boolean
+        If (BoundsExtended Is Nothing) Then Return False
         Return BoundsExtended.Contains(Coordinate)
     End Function
     Public Function IsInBoundsExtended(Coordinate As Coordinate, PROJ4 As String) As Boolean
@@ -346,6 +348,7 @@ Partial Public Class clsCoordinateSystem
         End If
 
 
+        If (BoundsExtended Is Nothing) Then Return False
         Return BoundsExtended.Contains(Coordinate)
     End Function
 End Class
