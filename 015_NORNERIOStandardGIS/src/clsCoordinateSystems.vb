@@ -1138,7 +1138,7 @@ Partial Public Class clsCoordinateSystems
     Dim ext = Path.GetExtension(sPath)
 
     If ext.ToLower <> ".prj" Then
-      sPath = Path.GetDirectoryName(sPath) & "\" & Path.GetFileNameWithoutExtension(sPath) & ".prj"
+      sPath = Path.ChangeExtension(sPath, ".prj")
     End If
 
     If Not File.Exists(sPath) Then Return eKnownEPSGSystems.Unbekannt
@@ -1310,7 +1310,7 @@ Partial Public Class clsCoordinateSystems
     Dim EPSG_1 As Integer = GetEPSGFromProj4String(PROJ4_1)
     Dim EPSG_2 As Integer = GetEPSGFromProj4String(PROJ4_2)
 
-    If Not IsKnownSystem(EPSG_1) Then
+    If Not IsKnownSystem(EPSG_1) OrElse EPSG_1 = eKnownEPSGSystems.Unbekannt Then
       Return False
     End If
 
