@@ -115,6 +115,8 @@ Public Class clsDesktopFunctions
 
         ' Prüfen, ob die Datenbank erstellt worden ist
         If Not File.Exists(Filename.Trim) Then
+            Verbindung.Close()
+            Verbindung.Dispose()
             Return False
         End If
 
@@ -222,7 +224,11 @@ Public Class clsDesktopFunctions
                     End If
 
                     ' Bild laden
-                    BildduGitter = Image.FromFile(DateiInfo.FullName.Trim)
+                    Try
+                        BildduGitter = Image.FromFile(DateiInfo.FullName.Trim)
+                    Catch
+                        BildduGitter = Nothing
+                    End Try
 
                     ' Prüfen, ob das Bild geladen werden konnte
                     If BildduGitter Is Nothing Then
