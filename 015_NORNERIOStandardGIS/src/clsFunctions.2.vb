@@ -362,9 +362,9 @@ Partial Public Class clsFunctions
             ' not in that table.
             Dim l_Index As Integer = l_Feature.ParentFeatureSet.DataTable.Rows.IndexOf(l_Feature.DataRow)
 
-            ' SortedList.Add throws on a duplicate key, so two features that resolve to the
-            ' same row index raise an ArgumentException. The keys come out in ascending order.
-            l_UniqueIndices.Add(l_Index, l_Index)
+            ' Setting by key keeps one entry per row index when two features resolve to the
+            ' same row index. The keys come out in ascending order.
+            l_UniqueIndices(l_Index) = l_Index
 
         Next
 
