@@ -65,15 +65,19 @@ Partial Public Class clsFunctions
         ' Steps in Delta from the whole-degree floor up to the last cell that starts below the
         ' rounded-up maximum. For example, xMin 7, xMax 10 and Delta 0.25 give x = 7, 7.25 … 9.75,
         ' which is 12 columns.
-        For x = xMin To xMax - Delta Step Delta
-            For y = yMin To yMax - Delta Step Delta
+        Dim xSteps As Integer = CInt((xMax - xMin) / Delta)
+        Dim ySteps As Integer = CInt((yMax - yMin) / Delta)
+        For ix As Integer = 0 To xSteps - 1
+            Dim x As Double = xMin + ix * Delta
+            For iy As Integer = 0 To ySteps - 1
+                Dim y As Double = yMin + iy * Delta
                 sLess1 = " < "
                 sLess2 = " < "
                 ' Cells use a half-open upper bound so a record on a shared edge falls into
                 ' exactly one cell. Only the last column and row use <= so that records on the
                 ' outer grid edge are still matched.
-                If x = xMax - Delta Then sLess1 = " <= "
-                If y = yMax - Delta Then sLess2 = " <= "
+                If ix = xSteps - 1 Then sLess1 = " <= "
+                If iy = ySteps - 1 Then sLess2 = " <= "
                 oCoordinates(0) = New Coordinate(x, y)
                 oCoordinates(1) = New Coordinate(x, y + Delta)
                 oCoordinates(2) = New Coordinate(x + Delta, y + Delta)
