@@ -40,7 +40,7 @@ Public Class frmDatePicker
             MonthCalendar.SelectionEnd = value
         End Set
     End Property
-    Private Sub KryptonMonthCalendar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub KryptonMonthCalendar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown, MonthCalendar.KeyDown
         Select Case e.KeyCode
             Case Keys.Enter
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
