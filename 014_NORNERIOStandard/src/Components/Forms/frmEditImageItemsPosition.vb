@@ -100,6 +100,7 @@ Public Class frmEditImageItemsPosition
         Next
         PictureBox.Image.Dispose()
         PictureBox.Image = Nothing
+        MyBase.Dispose()
         GC.Collect()
     End Sub
     Private Sub PictureBox_MouseMove(sender As Object, e As Windows.Forms.MouseEventArgs) Handles PictureBox.MouseMove
@@ -207,9 +208,9 @@ Public Class frmEditImageItemsPosition
             ' neither moved nor drawn here.
             If Me.DisableFunctions Then Exit Sub
             For Each _Text In Me._ImageItemsText
-                ' The font size is scaled by SV so the text matches the zoomed picture. CInt
-                ' rounds it to a whole size.
-                Using f As New drawing.font(_Text.Font.FontFamily, CInt(_Text.Font.Size * SV), _Text.Font.Style, _Text.Font.Unit), b As New Drawing.SolidBrush(_Text.Color)
+                ' The font size is scaled by SV so the text matches the zoomed picture. The
+                ' scaled size is kept as a fraction.
+                Using f As New drawing.font(_Text.Font.FontFamily, CSng(_Text.Font.Size * SV), _Text.Font.Style, _Text.Font.Unit), b As New Drawing.SolidBrush(_Text.Color)
                 If _Text IsNot _Edit_Item Then
                     e.Graphics.DrawString(_Text.Text, f, b, _Text.Position)
                     Dim textpos As New Drawing.Point(_Text.Position.X - 3, _Text.Position.Y - 3)
