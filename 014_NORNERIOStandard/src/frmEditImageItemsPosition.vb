@@ -85,6 +85,7 @@ Partial Public Class frmEditImageItemsPosition
         Next
         PictureBox.Image.Dispose()
         PictureBox.Image = Nothing
+        MyBase.Dispose()
         GC.Collect()
     End Sub
     Private Sub PictureBox_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox.MouseMove
@@ -209,8 +210,8 @@ Partial Public Class frmEditImageItemsPosition
         Try
 
             For Each Item In _ImageItemsText
-                ' Font size is scaled and rounded to a whole number, so 12 at SV 0.25 becomes 3.
-                Using Font As New Font(Item.Font.FontFamily, CInt(Item.Font.Size * SV), Item.Font.Style, Item.Font.Unit), TextBrush As New SolidBrush(Item.Color)
+                ' Font size is scaled and rounded to a whole number, at least 1, so 12 at SV 0.25 becomes 3.
+                Using Font As New Font(Item.Font.FontFamily, Math.Max(1, CInt(Item.Font.Size * SV)), Item.Font.Style, Item.Font.Unit), TextBrush As New SolidBrush(Item.Color)
                 Dim _Point As Point
                 ' The dragged item is drawn at the live mouse position, not at its stored
                 ' Position.
