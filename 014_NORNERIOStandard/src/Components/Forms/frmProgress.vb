@@ -674,6 +674,7 @@ Public Class frmProgress
             System.IO.File.Delete(tFileName)
             If System.IO.File.Exists(tFileName) Then
                 MessageBox.Show("Die Log Datei konnte nicht gespeichert werden, da bereits eine Datei mit diesem Namen vorhanden ist.", Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
             End If
         End If
 
