@@ -279,7 +279,7 @@ Partial Public Class GMapViewer
          ' not per AppTitle, and the default is -1.
          Dim Wert As String = Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim().ToLower(), "ScaleHintMax", "-1")
          If Wert.Trim() = "" Then Return -1
-         Return Wert
+         Return Double.Parse(Wert.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
       End Get
       Set(value As Double)
          ' Dots are replaced by commas, so the stored text always uses a comma as decimal
@@ -293,7 +293,7 @@ Partial Public Class GMapViewer
       Get
          Dim Wert As String = Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim().ToLower(), "ScaleHintMin", "-1")
          If Wert.Trim() = "" Then Return -1
-         Return Wert
+         Return Double.Parse(Wert.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
       End Get
       Set(value As Double)
          Registry.Save34uFormSetting("WMS-ScaleHints", Key.Trim().ToLower(), "ScaleHintMin", value.ToString().Replace(".", ","))
