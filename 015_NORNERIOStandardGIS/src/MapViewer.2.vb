@@ -336,7 +336,7 @@ Partial Public Class MapViewer
         Get
             Dim Wert As String = Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim.ToLower, "ScaleHintMax", "-1")
             If Wert.Trim = "" Then Return -1
-            Return CDbl(Wert)
+            Return Double.Parse(Wert.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
         End Get
         Set(value As Double)
             ' The decimal point is written as a comma, for example 2500.5 becomes "2500,5".
@@ -348,7 +348,7 @@ Partial Public Class MapViewer
         Get
             Dim Wert As String = Registry.Get34uFormSetting("WMS-ScaleHints", Key.Trim.ToLower, "ScaleHintMin", "-1")
             If Wert.Trim = "" Then Return -1
-            Return CDbl(Wert)
+            Return Double.Parse(Wert.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
         End Get
         Set(value As Double)
             Registry.Save34uFormSetting("WMS-ScaleHints", Key.Trim.ToLower, "ScaleHintMin", value.ToString.Replace(".", ","))
