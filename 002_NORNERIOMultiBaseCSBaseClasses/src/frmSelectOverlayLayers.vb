@@ -332,7 +332,7 @@ Public Class frmSelectOverlayLayers
 
     Private Function ToScaleHint(ByVal Value As String) As Double
         If Value Is Nothing OrElse Value.Trim = "" Then Return -1
-        Return CDbl(Value)
+        Return Double.Parse(Value.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
     Public Sub RefreshList()

@@ -596,6 +596,7 @@ Public Class ctlProgress
             System.IO.File.Delete(Title)
             If System.IO.File.Exists(Title) Then
                 MessageBox.Show("Die Log Datei konnte nicht gespeichert werden, da bereits eine Datei mit diesem Namen vorhanden ist.", Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
             End If
         End If
 

@@ -198,6 +198,7 @@ Public Class frmLoginUser
             End If
         End If
 
+        Cursor = Cursors.Default
         Me.mUser = Nothing
         Return False
 

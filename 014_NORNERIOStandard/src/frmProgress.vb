@@ -356,6 +356,7 @@ Public Class frmProgress
             IO.File.Delete(filename)
             If IO.File.Exists(filename) Then
                 MessageBox.Show("Die Log Datei konnte nicht gespeichert werden, da bereits eine Datei mit diesem Namen vorhanden ist.", Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             End If
         End If
 

@@ -254,7 +254,7 @@ Partial Public Class GMapViewer
         ' they are.
         If Not EPSG = cEPSGWGS Then
             ' Muss zuvor koordinaten-transformiert sein
-            If Not CoordSysWGS84.Item(EPSG) Then Proj.ProjectPoint(x, y, EPSG, cEPSGWGS)
+            If Not CoordSysWGS84.Item(EPSG) Then If Not Proj.ProjectPoint(x, y, EPSG, cEPSGWGS) Then Return False
         End If
 
         Dim oOverlay As clsGMapOverlay = CreateOverlay(LayerKey, DotSpatial.Data.FeatureType.Point)

@@ -390,11 +390,11 @@ Public Class frmSelectOverlayLayers
       ' The default "-1" marks "no stored hint". The service's own value is used only if it is
       ' above zero. A cell stays DBNull while the value is still -1. For example, with no entry
       ' and ScaleHint_Min 5000 the cell shows 5000, but with ScaleHint_Min 0 it stays empty.
-      dblScaleHint = CDbl(_App.NetObjects.Registry.Get34uFormSetting("WMS-ScaleHints", kvpOverlayMap.Key.Trim.ToLower, "ScaleHintMin", "-1"))
+      dblScaleHint = Double.Parse(CStr(_App.NetObjects.Registry.Get34uFormSetting("WMS-ScaleHints", kvpOverlayMap.Key.Trim.ToLower, "ScaleHintMin", "-1")).Replace(",", "."), Global.System.Globalization.CultureInfo.InvariantCulture)
       If dblScaleHint = -1 AndAlso kvpOverlayMap.Value.ScaleHint_Min > 0 Then dblScaleHint = kvpOverlayMap.Value.ScaleHint_Min
       If dblScaleHint > -1 Then neueZeile.Item("ScaleHintMin") = dblScaleHint
 
-      dblScaleHint = CDbl(_App.NetObjects.Registry.Get34uFormSetting("WMS-ScaleHints", kvpOverlayMap.Key.Trim.ToLower, "ScaleHintMax", "-1"))
+      dblScaleHint = Double.Parse(CStr(_App.NetObjects.Registry.Get34uFormSetting("WMS-ScaleHints", kvpOverlayMap.Key.Trim.ToLower, "ScaleHintMax", "-1")).Replace(",", "."), Global.System.Globalization.CultureInfo.InvariantCulture)
       If dblScaleHint = -1 AndAlso kvpOverlayMap.Value.ScaleHint_Max > 0 Then dblScaleHint = kvpOverlayMap.Value.ScaleHint_Max
       If dblScaleHint > -1 Then neueZeile.Item("ScaleHintMax") = dblScaleHint
 

@@ -95,6 +95,8 @@ Public Class frmEditCaption
                 Me.txtInputText.ForeColor = Me._FontColor
             End If
         Catch ex As Exception
+        Finally
+            UFont.Dispose()
         End Try
     End Sub
 End Class

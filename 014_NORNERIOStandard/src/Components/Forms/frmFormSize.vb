@@ -37,11 +37,16 @@ Public Class frmFormSize
     Private Sub btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         ' If either field is not a number, nothing is saved and the dialog stays open.
         If clsGlobalFunctions.IsNumber(txt_Width.Text) = True And clsGlobalFunctions.IsNumber(txt_Height.Text) = True Then
+            Dim FormSize As Size
+            Try
+                FormSize = New Size(CInt(txt_Width.Text), CInt(txt_Height.Text))
+            Catch ex As OverflowException
+                Exit Sub
+            End Try
             Dim Reg As clsRegistry = New clsRegistry
             Reg.Save34uAppSetting("FormSizer", "Width", txt_Width.Text)
             Reg.Save34uAppSetting("FormSizer", "Height", txt_Height.Text)
 
-            Dim FormSize As Size = New Size(CInt(txt_Width.Text), CInt(txt_Height.Text))
             ' A maximized window ignores new width and height, so it is restored first.
             _Form.WindowState = Windows.Forms.FormWindowState.Normal
             ' The entered values are the inner size. Adding 14 and 38 for the frame turns 800 by

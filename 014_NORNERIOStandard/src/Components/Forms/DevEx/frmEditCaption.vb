@@ -136,6 +136,7 @@ Public Class frmEditCaption
             VorschauSetzen()
 
         End If
+        frm.Dispose()
 
     End Sub
 

@@ -345,7 +345,6 @@ Public Class frmEditUser
                 clsMeldung.Zeige("Der angegebene Benutzer kann ich der aktuellen Datenbank nicht erzeugt werden." & vbCrLf & "Ggf. ist der Benutzer bereits vorhanden.", mAppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
-            FillUsers(myDBUser.IDUser)
 
         Else
             With myDBUser
@@ -368,6 +367,7 @@ Public Class frmEditUser
         Next
         ' Ende Rechte
 
+        If mIDUser = 0 Then FillUsers(myDBUser.IDUser)
         Call UpdateListItem(myDBUser)
 
         Me.Cursor = Cursors.Default
@@ -428,7 +428,7 @@ Public Class frmEditUser
 
     Private Sub btnSearchUser_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSearchUser.Click
 
-        Dim myDialog As New frmUserManagement(mAppHelpPath, mHelpTopicIdSearchUser)
+        Using myDialog As New frmUserManagement(mAppHelpPath, mHelpTopicIdSearchUser)
         Dim myResult As Microsoft.VisualBasic.Collection
 
         With myDialog
@@ -466,6 +466,7 @@ Public Class frmEditUser
 
             End If
         End With
+        End Using
     End Sub
 
     Private Sub btnCheckUserName_Click(sender As Object, e As EventArgs) Handles btnCheckUserName.Click

@@ -290,6 +290,7 @@ Public Class frmInputExt
                     ch = Text.Substring(i, 1)
                     If Not _AllowedChars.ToLower.Contains(ch.ToLower) Then
                         NewText = NewText.Replace(ch, "")
+                        If i < Eingabefeld.SelectionStart Then StartPos -= 1
                         bIsValid = True
                     End If
                 Next
@@ -299,8 +300,8 @@ Public Class frmInputExt
                 ' that pass finds nothing left to remove and stops there.
                 Eingabefeld.Text = NewText
 
-                ' The caret goes back to its old index, not shifted by the characters removed in
-                ' front of it.
+                ' The caret goes back to its old index, less the characters removed in front of
+                ' it.
                 Eingabefeld.SelectionStart = StartPos
                 Eingabefeld.SelectionLength = 0
 

@@ -223,13 +223,15 @@ Public Class frmShowLogsSimple
             ' Log einfügen, da irgendwann auch Daten später eintreffen können
             lstItems.Items.Clear()
             For Each msg As String In _Logs
-                lstItems.Items.Add(msg)
+                Try
+                    lstItems.Items.Add(msg)
+                Catch exItem As Exception
+                    System.Diagnostics.Debug.WriteLine(exItem.ToString())
+                End Try
             Next
 
-            ' This is set only after a complete fill. If it throws, AddLog keeps buffering.
-            _IsShown = True
-
         Finally
+            _IsShown = True
             lstItems.EndUpdate()
         End Try
     End Sub

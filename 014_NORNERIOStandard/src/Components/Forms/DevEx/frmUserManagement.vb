@@ -381,9 +381,10 @@ Public Class frmUserManagement
         For IndexUser As Integer = 1 To mUsers.Count
 
             Dim mRow As DataRow
+            Dim entry As DirectoryEntry = Nothing
             Try
                 ' Items that are not a DirectoryEntry are skipped.
-                Dim entry As DirectoryEntry = TryCast(mUsers.Item(IndexUser), DirectoryEntry)
+                entry = TryCast(mUsers.Item(IndexUser), DirectoryEntry)
 
                 If entry IsNot Nothing Then
                     'Add a row to the datatable:
@@ -446,6 +447,8 @@ Public Class frmUserManagement
                 End If
             Catch ex As System.Security.Principal.IdentityNotMappedException
 
+            Finally
+                If entry IsNot Nothing Then entry.Dispose()
             End Try
 
         Next
@@ -510,7 +513,7 @@ Public Class frmUserManagement
                     Exit For
                 End If
             Next
-            If mGefunden = False Then
+            If mGefunden = False AndAlso Me.cboComputer.Properties.Items.Count > 0 Then
                 ' If there is no match, the alphabetically first entry is used.
                 Me.cboComputer.SelectedItem = Me.cboComputer.Properties.Items(0)
             End If
