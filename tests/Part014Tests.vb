@@ -56,6 +56,133 @@ Public Class Part014Tests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TransferDataInsertsRowsIntoPostgreSql()
+        Dim acc As New clsAccess
+        Dim cn = Connect()
+        Dim sTable As String = "t014_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            acc.Execute(cn, "CREATE TABLE " & sTable & " (id integer PRIMARY KEY, name varchar(20))")
+            Dim dt As New DataTable
+            dt.Columns.Add("id", GetType(Integer))
+            dt.Columns.Add("name", GetType(String))
+            dt.Rows.Add(1, "eins")
+            dt.Rows.Add(2, "zwei")
+            Assert.True(acc.TransferData(dt, cn, sTable))
+            Assert.Equal(2, CInt(acc.ExecuteScalar(cn, "SELECT COUNT(*) FROM " & sTable)))
+        Finally
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable)
+            cn.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SQLiteTriggerAndIndexAreFound()
+        Dim acc As New clsAccess
+        Using cn As New Data.SQLite.SQLiteConnection("Data Source=:memory:")
+            cn.Open()
+            Using cmd = cn.CreateCommand()
+                cmd.CommandText = "CREATE TABLE Orte (id INTEGER PRIMARY KEY, name TEXT, plz TEXT); CREATE INDEX I_Orte_Name ON Orte (name); CREATE TRIGGER TR_Orte AFTER INSERT ON Orte BEGIN UPDATE Orte SET plz='0' WHERE id=NEW.id; END"
+                cmd.ExecuteNonQuery()
+            End Using
+            Assert.True(acc.ExistTrigger(cn, "Orte", "TR_Orte"))
+            Assert.Equal("I_Orte_Name", acc.ExistIndex(cn, "Orte", "name"))
+            Assert.Equal("", acc.ExistIndex(cn, "Orte", "plz"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DMinOfADataTableSkipsNulls()
+        Dim dt As New DataTable
+        dt.Columns.Add("Jahr", GetType(Integer))
+        dt.Rows.Add(DBNull.Value)
+        dt.Rows.Add(2019)
+        dt.Rows.Add(2015)
+        Assert.Equal(2015, CInt(New clsAccess().DMin(dt, "Jahr")))
+    End Sub
+
+    <Fact>
+    Public Sub JsonTabelleKeepsKeysThatDifferOnlyInCase()
+        ' "a" and "A" are two keys: each gets its own column and keeps its value
+        Dim t As DataTable = clsJsonTabelle.AusText("[{""a"":""x"",""A"":""y""}]")
+        Assert.Equal(2, t.Columns.Count)
+        Assert.Equal("x", CStr(t.Rows(0)("a")))
+        Assert.Equal("y", CStr(t.Rows(0)("A")))
+    End Sub
+
+    <Fact>
+    Public Sub CsvExportOfAPlainGridIsReadBackWithItsFlags()
+        Dim sFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".csv")
+        Try
+            Using grid As New DataGridView
+                grid.Columns.Add("Name", "Name")
+                grid.Columns.Add("Aktiv", "Aktiv")
+                grid.Columns("Aktiv").ValueType = GetType(Boolean)
+                grid.Columns.Add("ID", "ID")
+                grid.Columns("ID").Visible = False
+                grid.Rows.Add("Kiel", True, 1)
+                grid.Rows.Add("Hamburg", False, 2)
+                Assert.True(New clsCSV().DataGridViewToCSV(grid, sFile))
+            End Using
+            Assert.Equal({"""Name"",""Aktiv""", "Kiel,True", "Hamburg,False"}, IO.File.ReadAllLines(sFile))
+            Dim dt = New clsCSV().CSVToDatatable(sFile, BooleanFields:=New List(Of String) From {"Aktiv"})
+            Assert.Equal({True, False}, dt.Rows.Cast(Of DataRow).Select(Function(r) CBool(r("Aktiv"))).ToArray())
+        Finally
+            If IO.File.Exists(sFile) Then IO.File.Delete(sFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PostgreSqlIndexIsFoundByNameWithoutSchema()
+        Dim acc As New clsAccess
+        Dim cn = Connect()
+        Dim sTable As String = "t014_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            acc.Execute(cn, "CREATE TABLE " & sTable & " (id integer, name varchar(20))")
+            acc.Execute(cn, "CREATE INDEX " & sTable & "_name ON " & sTable & " (name)")
+            ' the plain table name is looked up in the current schema, whose name is lower case
+            Assert.True(acc.ExistIndexByName(cn, sTable, sTable & "_name"))
+            Assert.False(acc.ExistIndexByName(cn, sTable, sTable & "_id"))
+        Finally
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable)
+            cn.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PostgreSqlTriggerIsDeletedByItsName()
+        Dim acc As New clsAccess
+        Dim cn = Connect()
+        Dim sTable As String = "t014_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            acc.Execute(cn, "CREATE TABLE " & sTable & " (id integer)")
+            acc.Execute(cn, "CREATE FUNCTION " & sTable & "_f() RETURNS trigger AS $$ BEGIN RETURN NEW; END $$ LANGUAGE plpgsql")
+            acc.Execute(cn, "CREATE TRIGGER " & sTable & "_trg BEFORE INSERT ON " & sTable & " FOR EACH ROW EXECUTE FUNCTION " & sTable & "_f()")
+            Assert.True(acc.ExistTrigger(cn, sTable, sTable & "_trg"))
+            Assert.True(acc.DeleteTrigger(cn, sTable & "_trg"))
+            Assert.False(acc.ExistTrigger(cn, sTable, sTable & "_trg"))
+        Finally
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable)
+            acc.Execute(cn, "DROP FUNCTION IF EXISTS " & sTable & "_f()")
+            cn.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CheckSqlAcceptsAnUpdateThatReturnsNoRows()
+        Dim acc As New clsAccess
+        Dim cn As Object = Connect()
+        Dim sTable As String = "t014_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            acc.Execute(cn, "CREATE TABLE " & sTable & " (id integer, name varchar(20))")
+            acc.Execute(cn, "INSERT INTO " & sTable & " VALUES (1, 'eins')")
+            Assert.Equal("", acc.CheckSQL(cn, "UPDATE " & sTable & " SET name='zwei'"))
+        Finally
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable)
+            cn.Close()
+        End Try
+    End Sub
+
 End Class
 
 <Collection("Part014")>
@@ -272,6 +399,49 @@ Public Class Part014UserTests
     End Sub
 
     <Fact>
+    Public Sub EditUserFormSavesTheRightsShownForTheUser()
+        Dim acc As New clsAccess
+        Dim cn = CType(acc.ConnectDataBase_ConnectionString("Provider=NPGSQL;" & TestDb.ConnectionString), Npgsql.NpgsqlConnection)
+        Dim sTable As String = "tusr014_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            acc.Execute(cn, "CREATE TABLE " & sTable & " (ID_User integer PRIMARY KEY, Username varchar(50), Password varchar(200), WinAuth integer, WinGroup integer, Remark varchar(200), LastLogin timestamp, Locked integer, LoginErrors integer)")
+            acc.Execute(cn, "CREATE TABLE " & sTable & "_Rights (ID_User integer, ID_Right integer, Operation integer, Status integer)")
+            Dim anna As New clsDatabaseUser(cn, sTable)
+            Assert.True(anna.CreateNewUser("Anna", "pw", False, False, ""))
+            Assert.True(anna.SetUserRight(6, clsDatabaseUser.Editing_Status.ReadWrite, 0))
+            Using frm As New NORNERIO.Standard.Components.Forms.frmEditUser(cn, sTable, "Test", New Hashtable From {{5, "Lesen"}, {6, "Schreiben"}})
+                Dim save = Sub() GetType(NORNERIO.Standard.Components.Forms.frmEditUser).GetMethod("SaveData", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {False})
+                frm.Show()
+                Application.DoEvents()
+                Dim users = CType(frm.Controls.Find("lst_User", True)(0), ListView)
+                Dim rights = CType(frm.Controls.Find("lstUserRights", True)(0), ListView)
+                ' Anna is shown first; a click on blank space and on Anna again must keep her rights
+                users.Items(0).Selected = False
+                users.Items(0).Selected = True
+                save()
+                Assert.Equal(CInt(clsDatabaseUser.Editing_Status.ReadWrite), anna.GetUserRight(6, 0))
+                ' a new user gets the rights checked for him, not those of the user listed first
+                users.Items(users.Items.Count - 1).Selected = True
+                frm.Controls.Find("txtAnmeldename", True)(0).Text = "Meier"
+                CType(frm.Controls.Find("optDataBaseAuth", True)(0), RadioButton).Checked = True
+                frm.Controls.Find("txtPass1", True)(0).Text = "geheim"
+                frm.Controls.Find("txtPass2", True)(0).Text = "geheim"
+                rights.Items.Cast(Of ListViewItem).Single(Function(i) CInt(i.Tag) = 5).Checked = True
+                save()
+                frm.Close()
+            End Using
+            Dim meier As New clsDatabaseUser(cn, sTable)
+            Assert.True(meier.LoadUser("Meier"))
+            Assert.Equal(CInt(clsDatabaseUser.Editing_Status.ReadWrite), meier.GetUserRight(5, 0))
+            Assert.Equal(CInt(clsDatabaseUser.Editing_Status.NoAccess), meier.GetUserRight(6, 0))
+        Finally
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable)
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable & "_Rights")
+            cn.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PdfViewerFormShowsAPdfWrittenBy021AndPagesThroughIt()
         Dim Dokument As New NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument()
         Dim Schrift As New Syncfusion.Pdf.Graphics.PdfStandardFont(Syncfusion.Pdf.Graphics.PdfFontFamily.Helvetica, 10)
@@ -330,6 +500,62 @@ Public Class Part014UserTests
             acc.FooterText = "3 Einträge"
             Assert.Equal("3 Einträge", acc.FooterText)
         End Using
+    End Sub
+
+End Class
+
+<Collection("Part014")>
+Public Class Part014GlobalFunctionTests
+
+    <Fact>
+    Public Sub FontSizeWithDecimalsIsReadBackUnderAnEnglishCulture()
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Using f As System.Drawing.Font = clsGlobalFunctions.GetFontFromString("Font: Name=Arial, Size=8.25, Units=3, GdiCharSet=1, GdiVerticalFont=0")
+                Assert.Equal(8.25F, f.Size)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FilterOnDateColumnsIsNoUpdateStatement()
+        Assert.False(clsGlobalFunctions.IsUpdateSQL("Date_Create > #01/01/2020# AND Date_Insert < #01/01/2021#"))
+    End Sub
+
+    <Fact>
+    Public Sub UserSearchReturnsSelectionForAComputerTypedWithoutKind()
+        Using frm As New Forms.frmUserManagement("", "")
+            frm.Controls.Find("cboComputer", True)(0).Text = "PC1"
+            Assert.Equal(0, frm.SelectedUsers(Forms.frmUserManagement.eUserType.Users).Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GridFieldRemovalKeepsAFieldEndingInTheSameName()
+        Dim grid As New clsDataGridView
+        Try
+            Assert.True(grid.InitGridViewFields(New ArrayList From {"FirstName", "Name"}, "Test014.Grid", "MBCS_Test014", "", True))
+            Assert.True(grid.RemoveGridViewField("Name", "Test014.Grid", "MBCS_Test014"))
+            Assert.True(grid.IsVisibleGridViewField("FirstName", "Test014.Grid", "MBCS_Test014"))
+            Assert.False(grid.IsVisibleGridViewField("Name", "Test014.Grid", "MBCS_Test014"))
+        Finally
+            Call New NORNERIO.Standard.BaseClasses.clsRegistry().Delete34uFormSetting("MBCS_Test014", "Test014.Grid", "FIELDS_")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub XmlDataSavesAndReadsBackAValueWithAmpersand()
+        Dim sFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "xml014_" & Guid.NewGuid.ToString("N") & ".xml")
+        Try
+            Dim xd As New clsXMLData
+            Assert.True(xd.SaveXMLData(sFile, "App\Fenster", "Titel", "Tom & Jerry <1>"))
+            Assert.Equal("Tom & Jerry <1>", xd.GetXMLData(sFile, "App\Fenster", "Titel"))
+        Finally
+            IO.File.Delete(sFile)
+        End Try
     End Sub
 
 End Class

@@ -223,4 +223,70 @@ Public Class Part015Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub IsEqualData_TwoDifferentUnknownProj4Strings_AreNotEqual()
+        Dim cs As New clsCoordinateSystems()
+        Assert.False(cs.IsEqualData("+proj=tmerc +lat_0=0 +lon_0=123 +k=1 +x_0=0 +y_0=0 +ellps=GRS80 +units=m +no_defs",
+                                    "+proj=tmerc +lat_0=0 +lon_0=45 +k=1 +x_0=0 +y_0=0 +ellps=GRS80 +units=m +no_defs"))
+    End Sub
+
+    <Fact>
+    Public Sub GetRectSQLs_DeltaOneTenth_CoversEveryCell()
+        Dim fac As New NetTopologySuite.Geometries.GeometryFactory()
+        Dim poly = fac.CreatePolygon(New NetTopologySuite.Geometries.Coordinate() {
+            New NetTopologySuite.Geometries.Coordinate(7.2, 50.2), New NetTopologySuite.Geometries.Coordinate(7.8, 50.2),
+            New NetTopologySuite.Geometries.Coordinate(7.8, 50.8), New NetTopologySuite.Geometries.Coordinate(7.2, 50.8),
+            New NetTopologySuite.Geometries.Coordinate(7.2, 50.2)})
+        ' the grid 7..8 x 50..51 in steps of 0.1 has 10 x 10 cells, one condition each
+        Dim f As New clsFunctions()
+        Dim sqls = f.GetRectSQLs(poly, Delta:=0.1)
+        Assert.Equal(100, sqls.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CoordinateSystem_FromUnknownCode_IsNeverInBounds()
+        ' an unknown code leaves the system empty, without bounds
+        Dim cs As New clsCoordinateSystem(12345)
+        Assert.False(cs.IsInBounds(10.0, 50.0, clsCoordinateSystems.Proj4_WGS84))
+        Assert.False(cs.IsInBoundsExtendedWGS84(10.0, 50.0))
+    End Sub
+
+    <Fact>
+    Public Sub GMapViewer_SelectionIsOnTheMapAgainAfterClearOverlays()
+        Using v As New GMapViewer With {.AppTitle = "MBCS_Test", .RegistryName = "Part015GMapViewer", .IsNoCheckWebConnection = True, .IsCacheUsed = False}
+            Dim map = CType(v.Controls.Find("GMapControl", True)(0), GMap.NET.WindowsForms.GMapControl)
+            Assert.True(map.Overlays.Contains(v.OverlaySelection))
+            v.ClearOverlays()
+            ' items selected after clearing must land on a layer the map draws
+            Assert.True(map.Overlays.Contains(v.OverlaySelection))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GMapViewer_RemoveOverlay_TakesItsCentersOffTheMap()
+        Using v As New GMapViewer With {.AppTitle = "MBCS_Test", .RegistryName = "Part015GMapViewer", .IsNoCheckWebConnection = True, .IsCacheUsed = False}
+            Dim map = CType(v.Controls.Find("GMapControl", True)(0), GMap.NET.WindowsForms.GMapControl)
+            Dim centers = v.CreateOverlay("Flaechen", DotSpatial.Data.FeatureType.Polygon).OverlayCenter
+            v.RemoveOverlay("Flaechen")
+            Assert.False(map.Overlays.Contains(centers))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MapViewer_ScaleHintWithDecimals_IsReadBackUnderAnEnglishCulture()
+        Dim Key As String = "part015_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Dim Reg As New NORNERIO.Standard.BaseClasses.clsRegistry
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Using v As New MapViewer()
+                v.ScaleHintMax(Key) = 2500.5
+                Assert.Equal(2500.5, v.ScaleHintMax(Key))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Reg.DeleteSubKey(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\WMS-ScaleHints\FormSettings", Key)
+        End Try
+    End Sub
+
 End Class
