@@ -8,7 +8,7 @@ Public Class Part001AnalysisWizardTests
         Return GetType(Part003NavigationTests).GetMethod(Name, Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, Args)
     End Function
 
-    ' Job (issue 10): on the Auswertung page the wizard, set up as the page's ShowAssistent sets it for a chart
+    ' Job: on the Auswertung page the wizard, set up as the page's ShowAssistent sets it for a chart
     ' analysis, is finished through its own Finish handler; the page then runs the analysis the wizard holds.
     <Fact>
     Public Sub AnalysisWizard_Finish_PageRunsTheChosenAnalysis()

@@ -43,7 +43,7 @@ Public Class Part001BeobachtungenEditTests
     End Function
 
     ' Job: two observations selected in the list, the list's wizard sets their count; the third keeps its count.
-    ' The count is the one the list shows (Anzahl_Min, issue 51.4).
+    ' The count is the one the list shows (Anzahl_Min).
     <Fact>
     Public Sub Wizard_FromList_SetsCountOfTheTwoSelectedObservations()
         Dim Main As frmMain = Nothing
@@ -63,7 +63,7 @@ Public Class Part001BeobachtungenEditTests
         End Try
     End Sub
 
-    ' Job (issue 45.5): a field picked with the mouse in the wizard's field list (the list sets it, then closes) shows
+    ' Job: a field picked with the mouse in the wizard's field list (the list sets it, then closes) shows
     ' the value field for it.
     <Fact>
     Public Sub Wizard_FieldPickedInItsList_ShowsTheValueField()
@@ -140,7 +140,7 @@ Public Class Part001BeobachtungenEditTests
         End Try
     End Sub
 
-    ' Job (issue 55.1): two observations selected in the list, the wizard sets their date; the list's month and
+    ' Job: two observations selected in the list, the wizard sets their date; the list's month and
     ' year columns (the stored Monat/Jahr) follow it, the third observation keeps its own.
     <Fact>
     Public Sub Wizard_FromList_DateSetsMonthAndYearOfTheTwoSelectedObservations()
@@ -155,7 +155,7 @@ Public Class Part001BeobachtungenEditTests
         End Try
     End Sub
 
-    ' Job (issue 55.2): the wizard's field "Geprüft" stores its date, checker and info text on the two selected
+    ' Job: the wizard's field "Geprüft" stores its date, checker and info text on the two selected
     ' observations.
     <Fact>
     Public Sub Wizard_FromList_GeprueftStoresDateCheckerAndText()
@@ -186,7 +186,7 @@ Public Class Part001BeobachtungenEditTests
         End Try
     End Sub
 
-    ' Job (issue 73.4): a field the wizard offers beyond its first short lists is stored on the two selected observations
+    ' Job: a field the wizard offers beyond its first short lists is stored on the two selected observations
     ' in the column its change log names: Beobachter, Einheit and Geschlecht picked by name from their lists, "Anzahl (Maximum)"
     ' and "Länge Flügel" (tblDatenZusatz, its rows added) typed; Ersteller, no column by that name, in the entry page's
     ' GUID_Creator, picked from the users. The third observation keeps its value.
@@ -221,7 +221,7 @@ Public Class Part001BeobachtungenEditTests
         End Try
     End Sub
 
-    ' Job (issue 76.4): on the two selected observations (all three with Einheit "Exemplare"), Einheit's list row
+    ' Job: on the two selected observations (all three with Einheit "Exemplare"), Einheit's list row
     ' "- keine Auswahl -" picked: the wizard asks "Feldwerte löschen?" as for a value left empty; Ja clears the unit
     ' of those two (no 0 stored), the third keeps its unit.
     <Fact>

@@ -126,7 +126,7 @@ Public Class Part001ImportFileTests
         IO.File.Delete(Datei)
     End Sub
 
-    ' Job (issue 76 item 2): on the Wertzuordnung page the user sets the species of a source value through "Artzuordnung
+    ' Job: on the Wertzuordnung page the user sets the species of a source value through "Artzuordnung
     ' festlegen", but the species search offers none and is left with OK: the value stays without a target, and Weiter
     ' asks "Import trotz fehlender Wertzuordnungen fortsetzen?" (a search without a hit mapped the value to 0, so the
     ' wizard went on without asking and the import skipped its rows silently).

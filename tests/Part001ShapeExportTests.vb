@@ -32,9 +32,8 @@ Public Class Part001ShapeExportTests
 
     ' Job: two observations go to a point shapefile (type Shape_Beobachtungen, field list as the dispatcher builds it,
     ' the wizard's "Favoriten" group checked) and come back as two points at their WGS84 coordinates with their
-    ' attribute fields, the Favoriten ones (Jahr, Bemerkung) filled from the record (issue 77.2: a text with umlauts whole
-    ' in its column narrowed to its length in characters), and with the "Orte" group checked too the place's Nummer
-    ' (issue 78).
+    ' attribute fields, the Favoriten ones (Jahr, Bemerkung) filled from the record (a text with umlauts whole
+    ' in its column narrowed to its length in characters), and with the "Orte" group checked too the place's Nummer.
     <Fact>
     Public Sub ShapeExport_TwoObservations_BecomePointsWithFields()
         Dim Cs As String = ""

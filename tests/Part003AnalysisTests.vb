@@ -9,7 +9,7 @@ Public Class Part003AnalysisTests
         Return GetType(Part003NavigationTests).GetMethod(Name, Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, Args)
     End Function
 
-    ' Job (issue 12): the Auswertung module runs one analysis - the month phenogram of the selected observations -
+    ' Job: the Auswertung module runs one analysis - the month phenogram of the selected observations -
     ' and shows it as a chart whose series holds one count per month.
     <Fact>
     Public Sub Auswertung_PhaenogrammMonat_CountsObservationsPerMonth()
@@ -45,7 +45,7 @@ Public Class Part003AnalysisTests
         End Try
     End Sub
 
-    ' Job (issue 51.5): an analysis' grid dragged by its scroll bar to its right end, then Import › Datenprüfung: the
+    ' Job: an analysis' grid dragged by its scroll bar to its right end, then Import › Datenprüfung: the
     ' grid shows the check's result (fewer columns) and paints it.
     <Fact>
     Public Sub Auswertung_GridScrolledRight_Datenpruefung_Paints()
@@ -104,7 +104,7 @@ Public Class Part003AnalysisTests
         Return Seen
     End Function
 
-    ' Job (issue 55.3): Auswertung › Anzahlliste counts the observations the Liste lists (two of three saved).
+    ' Job: Auswertung › Anzahlliste counts the observations the Liste lists (two of three saved).
     <Fact>
     Public Sub AuswertungTab_Anzahlliste_CountsObservationsOfTheListe()
         Dim Args As Object() = {""}
@@ -126,7 +126,7 @@ Public Class Part003AnalysisTests
         End Try
     End Sub
 
-    ' Job (issue 55.3): Auswertung › Anzahlliste with no observations listed tells why it shows nothing.
+    ' Job: Auswertung › Anzahlliste with no observations listed tells why it shows nothing.
     <Fact>
     Public Sub AuswertungTab_Anzahlliste_WithoutObservations_ShowsItsMessage()
         Dim Main = CType(Navigation("Start", {""}), frmMain)
@@ -139,7 +139,7 @@ Public Class Part003AnalysisTests
         End Try
     End Sub
 
-    ' Job (issue 58.2): after an Auswertung-tab analysis whose wizard chose "Gesamte Datenbank", the Liste tab's
+    ' Job: after an Auswertung-tab analysis whose wizard chose "Gesamte Datenbank", the Liste tab's
     ' GruppierteArtenliste counts the observations listed (two of three saved), not all of tblDaten.
     <Fact>
     Public Sub ListeTab_GruppierteArtenliste_AfterGesamteDatenbank_CountsTheListedRows()

@@ -98,7 +98,7 @@ Public Class Part003EingabeTests
         End Try
     End Sub
 
-    ' Job (issue 51.3): on the Eingabe page the species is picked from its list with the mouse, then a click into Anzahl
+    ' Job: on the Eingabe page the species is picked from its list with the mouse, then a click into Anzahl
     ' and the count typed: the field holds it (the list kept the program's keyboard after it closed; the keys went nowhere).
     ' The window runs its own message loop (ShowDialog), as the program does: Application.DoEvents passes every key on.
     <Fact>
@@ -183,16 +183,16 @@ Public Class Part003EingabeTests
         CType(B.Controls.Find("txtArt", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = "4001"
         CType(B.Controls.Find("txtBeobachter", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = Observer.ToString
         CType(B.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "01.05.2024"
-        Dim Timers = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten)(New List(Of String), Sub(k)
-                                                                                                                                   Fill(k)
-                                                                                                                                   CType(k.Controls.Find("WizardControl", True)(0), DevExpress.XtraWizard.WizardControl).PerformFinishClick()
-                                                                                                                               End Sub)
+        Dim Timers = CloudAndFileImportTests.Answer(Of NORNERIO.MultiBaseCS.UserControls.DevEx.frmKoordinaten)(New List(Of String), Sub(k)
+                                                                                                                                    Fill(k)
+                                                                                                                                    CType(k.Controls.Find("WizardControl", True)(0), DevExpress.XtraWizard.WizardControl).PerformFinishClick()
+                                                                                                                                End Sub)
         CType(GetType(NORNERIO.MultiBaseCS.UserControls.Beobachtung).GetProperty("cmdOrtRasterAssistent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(B), ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup).PerformClick()
         For Each T In Timers : T.Stop() : Next
         Return B
     End Function
 
-    ' Job (issue 70.1): a bird seen at its own point (Eingabe › Vögel, the Ort header's "Fundpunkt verorten" at UTM 33 of
+    ' Job: a bird seen at its own point (Eingabe › Vögel, the Ort header's "Fundpunkt verorten" at UTM 33 of
     ' 13.42 E / 52.53 N) stores the raster its tolerance calls for: "genau (bis 100m)" the quadrant and five digits of TK25
     ' and LAEA raster, "Raster (MTB)" the MTB alone.
     <Fact>
@@ -231,7 +231,7 @@ Public Class Part003EingabeTests
         End Try
     End Sub
 
-    ' Job (issue 85 item 3): Eingabe › Vögel, "Fundpunkt verorten" with TK25 sheet 4640 and Quadrant NO (2), OK, SaveData:
+    ' Job: Eingabe › Vögel, "Fundpunkt verorten" with TK25 sheet 4640 and Quadrant NO (2), OK, SaveData:
     ' the observation keeps its quadrant (Raster (Quadrant), MTBQ 2) and the field shows "4640 / NO / 2" after reloading
     ' (it was stored as Raster (MTB) without MTBQ).
     <Fact>
@@ -269,7 +269,7 @@ Public Class Part003EingabeTests
         End Try
     End Sub
 
-    ' Job (issue 80 item 2): Eingabe, Zusatzfelder, "Zusatzfeld hinzufügen / bearbeiten" of a saved observation: the field
+    ' Job: Eingabe, Zusatzfelder, "Zusatzfeld hinzufügen / bearbeiten" of a saved observation: the field
     ' lists the additional fields, a value is stored under the field picked there; a name typed into it adds a new field
     ' (the field was a plain text box showing "-1": no existing field could be picked); a yes/no field's value is picked from its list.
     <Fact>
@@ -294,7 +294,7 @@ Public Class Part003EingabeTests
                                         Dim Value = Dlg.Controls.Find("cboDetailValue", True)(0).Controls.OfType(Of DevExpress.XtraEditors.ComboBoxEdit)().Single(Function(c) c.Visible)
                                         Value.SelectedIndex = Value.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList().IndexOf("Ja")
                                     Else
-                                        Part028StandInTests.MouseClick(Combo)   ' a click into the field and a new name typed, taken when the field is left
+                                        StandInClickTests.MouseClick(Combo)   ' a click into the field and a new name typed, taken when the field is left
                                         Using x = Process.Start(New ProcessStartInfo("xdotool", "key ctrl+a type Wasserstand") With {.UseShellExecute = False})
                                             x.WaitForExit()
                                         End Using

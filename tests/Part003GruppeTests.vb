@@ -117,7 +117,7 @@ Public Class Part003GruppeTests
         End Try
     End Sub
 
-    ' Job (issue 45.7): Gruppenansicht › "Beobachtung hinzufügen" opens the group's observation dialog as fast as the
+    ' Job: Gruppenansicht › "Beobachtung hinzufügen" opens the group's observation dialog as fast as the
     ' other dialogs (the count field and the layout resized each other for many minutes while it was shown).
     <Fact>
     Public Sub Gruppenansicht_BeobachtungHinzufuegen_OpensWithinSeconds()
@@ -216,7 +216,7 @@ Public Class Part003GruppeTests
         Return Seen IsNot Nothing
     End Function
 
-    ' Job (issue 58.5): Gruppenansicht › the place's "…" button opens the place search; the place chosen there becomes
+    ' Job: Gruppenansicht › the place's "…" button opens the place search; the place chosen there becomes
     ' the group's place (the entries of the group view's menus ran no command before).
     <Fact>
     Public Sub Gruppenansicht_OrtSuchen_ChosenPlaceBecomesGroupPlace()
@@ -277,7 +277,7 @@ Public Class Part003GruppeTests
         Return Items.First(Function(i) i.Text = Text)
     End Function
 
-    ' Job (issue 58.5): Gruppenansicht › right click on an observation of the list › "Korrektureintrag hinzufügen" opens
+    ' Job: Gruppenansicht › right click on an observation of the list › "Korrektureintrag hinzufügen" opens
     ' the correction entry's editor for the selected observation.
     <Fact>
     Public Sub Gruppenansicht_ListKorrektureintrag_OpensEditorForSelectedRow()
@@ -303,7 +303,7 @@ Public Class Part003GruppeTests
         End Try
     End Sub
 
-    ' Job (issue 62.2): Gruppenansicht › right click on an observation › "Literatureintrag hinzufügen (Beobachtung)" › a
+    ' Job: Gruppenansicht › right click on an observation › "Literatureintrag hinzufügen (Beobachtung)" › a
     ' literature chosen and OK: the observation is linked to it (tblLiteraturMapping), as the Liste's same command does;
     ' its free-text Quelle stays empty.
     <Fact>
@@ -342,7 +342,7 @@ Public Class Part003GruppeTests
         End Try
     End Sub
 
-    ' Job (issue 62.3): Gruppenansicht › right click on the list › "Spaltenkonfiguration" › a column ticked and OK: the list
+    ' Job: Gruppenansicht › right click on the list › "Spaltenkonfiguration" › a column ticked and OK: the list
     ' shows the column, and a group list opened anew (as after a restart) shows it too.
     <Fact>
     Public Sub Gruppenansicht_Spaltenkonfiguration_TickedColumnIsShown()

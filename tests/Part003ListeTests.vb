@@ -101,7 +101,7 @@ Public Class Part003ListeTests
         End Try
     End Sub
 
-    ' Job (issue 62.4): Modulauswahl › Liste shows the observations of the database when it opens, with the commands that
+    ' Job: Modulauswahl › Liste shows the observations of the database when it opens, with the commands that
     ' need rows (Gruppierte Artenliste) enabled, without "Refresh" pressed first.
     <Fact>
     Public Sub Modulauswahl_Liste_ShowsRowsWhenOpened()
@@ -152,7 +152,7 @@ Public Class Part003ListeTests
         End Try
     End Sub
 
-    ' Job (issue 76.3): Liste opened as Admin; app menu › Benutzer wechseln to a second user (erika), then Liste › Refresh
+    ' Job: Liste opened as Admin; app menu › Benutzer wechseln to a second user (erika), then Liste › Refresh
     ' loads the list for her in the same run (her own filter table on the same PostgreSQL connection), without an error.
     <Fact>
     Public Sub BenutzerWechseln_ListeRefresh_LoadsForTheNewUser()

@@ -179,7 +179,7 @@ Public Class Part003MasterDataTests
     End Sub
 
     ' Job: Stammdaten › Beobachter, "Spaltenkonfiguration" (ribbon) or the grid menu's "Spaltenauswahl": a column ticked in
-    ' the column selector, then OK; the grid shows its columns in the order it keeps them (issue 59 item 3: "Ort" stood
+    ' the column selector, then OK; the grid shows its columns in the order it keeps them ("Ort" stood
     ' before "Nachname", "PLZ" after "Vorname").
     <Theory>
     <InlineData(False)>
@@ -228,7 +228,7 @@ Public Class Part003MasterDataTests
 
     ' Job: Stammdaten › Beobachter in a narrow window shows the observers from the first column with the horizontal
     ' scroll bar's thumb at the left; each click on the bar's right arrow scrolls one column on, and the thumb stands
-    ' where the shown columns are (issue 55 item 5).
+    ' where the shown columns are.
     <Fact>
     Public Sub Beobachter_ScrollBarArrow_StepsOneColumn()
         Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
@@ -386,7 +386,7 @@ Public Class Part003MasterDataTests
         Return Seen
     End Function
 
-    ' Job (issue 84): as the Admin account (Datenbankadministrator, group 4, loaded as the start loads it), Stammdaten ›
+    ' Job: as the Admin account (Datenbankadministrator, group 4, loaded as the start loads it), Stammdaten ›
     ' Beobachter "Eintrag löschen" deletes the selected observer after the question; Stammdaten › Benutzer refuses to
     ' delete the Admin row ("Der Benutzer [Admin] kann nicht gelöscht werden.") and the row stays; there, two users
     ' selected, the grid menu's "Ausgewählte Einträge bearbeiten": in its dialog the field Abteilung, "Kartierung" typed,
@@ -450,7 +450,7 @@ Public Class Part003MasterDataTests
         End Try
     End Sub
 
-    ' Job (issue 84): Stammdaten › Sammlung "Eintrag löschen": a user of the lower group Erfasser is refused ("Sie besitzen
+    ' Job: Stammdaten › Sammlung "Eintrag löschen": a user of the lower group Erfasser is refused ("Sie besitzen
     ' keine Berechtigung für diese Aktion.") and the collection stays; the Admin account's group 4 deletes it.
     <Fact>
     Public Sub Sammlung_Delete_ErfasserRefused_AdminAccountDeletes()

@@ -147,7 +147,7 @@ Public Class Part003OrteTests
         End Try
     End Sub
 
-    ' Job (issue 80 item 2): Orte, a place's menu, Geometrie, "Geometrie zuordnen (Geo-Datei)" with a polygon shapefile
+    ' Job: Orte, a place's menu, Geometrie, "Geometrie zuordnen (Geo-Datei)" with a polygon shapefile
     ' (Name, Nr): Attributfeld lists the file's columns and Attributwert the chosen column's values; the place gets the
     ' polygon of the value picked there (both were plain text boxes that opened no list); before that, the same with a
     ' GeoPackage, whose layer is picked from its list too.

@@ -176,7 +176,7 @@ Public Class Part003RibbonListeTests
         End Try
     End Sub
 
-    ' Job (issue 51.1): the list menu's "Umkreissuche" around the selected observation, with a radius typed into its
+    ' Job: the list menu's "Umkreissuche" around the selected observation, with a radius typed into its
     ' dialog (500 m), narrows the list to the observations within that radius (the 1000 m offered would keep the third).
     <Fact>
     Public Sub Umkreissuche_TypedRadius_ListKeepsObservationsWithin()
@@ -189,12 +189,12 @@ Public Class Part003RibbonListeTests
                                T.Stop()
                                Dim Dlg = Application.OpenForms.OfType(Of NORNERIO.Standard.Components.Forms.frmInput).FirstOrDefault(Function(x) x.Visible)
                                If Dlg IsNot Nothing Then
-                                   Part028StandInTests.MouseClick(FindAll(Dlg).First(Function(b) b.Visible AndAlso (TypeOf b Is TextBox OrElse TypeOf b Is ComboBox)))
+                                   StandInClickTests.MouseClick(FindAll(Dlg).First(Function(b) b.Visible AndAlso (TypeOf b Is TextBox OrElse TypeOf b Is ComboBox)))
                                    Using x = Process.Start(New ProcessStartInfo("xdotool", "key End BackSpace BackSpace BackSpace BackSpace BackSpace type 500") With {.UseShellExecute = False})
                                        x.WaitForExit()
                                    End Using
                                    For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
-                                   Part028StandInTests.MouseClick(Dlg.Controls.Find("cmdOK", True)(0))
+                                   StandInClickTests.MouseClick(Dlg.Controls.Find("cmdOK", True)(0))
                                Else
                                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList
                                        Seen.Add(f.GetType.Name) : f.Close()
@@ -236,7 +236,7 @@ Public Class Part003RibbonListeTests
         End Try
     End Sub
 
-    ' Job (issue 51.1): the tab's "Filtermarkierung" lists the observations marked in the user's filter table (PostgreSQL).
+    ' Job: the tab's "Filtermarkierung" lists the observations marked in the user's filter table (PostgreSQL).
     <Fact>
     Public Sub FiltermarkierungCommand_ListsMarkedObservations()
         Dim Cs As String = ""
@@ -291,7 +291,7 @@ Public Class Part003RibbonListeTests
         End Try
     End Sub
 
-    ' Job (issue 63.2): in a narrow window, "Spaltenkonfiguration" chosen from the tab's overflow list closes the list
+    ' Job: in a narrow window, "Spaltenkonfiguration" chosen from the tab's overflow list closes the list
     ' before the column selector opens, and a sub-menu's entry closes it too (the list stood painted over the page).
     <Fact>
     Public Sub OverflowListCommand_ClosesTheListBeforeItsDialog()

@@ -231,7 +231,7 @@ Public Class Part003RibbonMasterTests
     End Sub
 
     ' Job: the app menu's Hilfe entries Fehlerprotokoll and Aktionsprotokoll show the error and action log lists of the Stammdaten page,
-    ' also when Stammdaten was left showing the species tree (issue 76 item 5: the tree stayed).
+    ' also when Stammdaten was left showing the species tree (the tree stayed).
     <Fact>
     Public Sub AppMenu_Protokolle_ShowLogListsInStammdaten()
         Dim Main = Part003NavigationTests.Start()
@@ -253,7 +253,7 @@ Public Class Part003RibbonMasterTests
     End Sub
 
     ' Job: Stammdaten › Arten › Vögel, then › Artenbaum; ribbon › Artensuche › "Artensuche Voegel" opens the group's species
-    ' search and the tree goes to the species chosen there (issue 67 item 2: the ribbon kept the grid's disabled entries);
+    ' search and the tree goes to the species chosen there (the ribbon kept the grid's disabled entries);
     ' in the list, the grid menu's "Im Artenbaum anzeigen" goes to the tree at the selected species, or at the species of the
     ' row whose header was right-clicked.
     <Fact>
@@ -297,7 +297,7 @@ Public Class Part003RibbonMasterTests
             Assert.False(Page.IsGridVisible)
             Assert.Equal(2001, CType(Page.Controls.Find("Arten_Tree", True)(0), Arten_Tree).ID_Art_Selected)
             ' back in the list, a right click on the row header of the other species, then the grid menu's entry: the tree goes to
-            ' the species of the row clicked (issue 76 item 6: the row header kept the selection, the tree stayed at the Amsel)
+            ' the species of the row clicked (the row header kept the selection, the tree stayed at the Amsel)
             Main.Navigator.GetType.GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Main.Navigator, {New ToolStripMenuItem With {.Tag = CInt(eMenuConstants.cMenu_Stammdaten_Arten_Voegel)}, EventArgs.Empty})
             Dim Grid = CType(Page.Controls.Find("GridGroupingEx", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
             Dim Rows As DataGridView = Grid.TableControl

@@ -150,7 +150,7 @@ Public Class Part003RibbonPlacesTests
         End Try
     End Sub
 
-    ' Job (issue 66.1): a new place from the Orte tab, located with the Koordinaten-Assistent (UTM 33 of 13.42 E / 52.53 N),
+    ' Job: a new place from the Orte tab, located with the Koordinaten-Assistent (UTM 33 of 13.42 E / 52.53 N),
     ' stores the raster its tolerance calls for: the assistant's "genau (bis 100m)" the quadrant and five digits of TK25
     ' and LAEA raster, "Raster (Quadrant)" one digit, "Raster (MTB)" the MTB alone.
     <Fact>

@@ -243,7 +243,7 @@ Public Class Part003RibbonSpecialTests
     End Sub
 
     ' Job: on the Erweiterungen tab "Fischotter", then a place chosen, show the otter add-in's list of the place with the
-    ' record stored there (issue 76 item 1: the command chose the otter monitoring type, whose list has no FROM clause, and
+    ' record stored there (the command chose the otter monitoring type, whose list has no FROM clause, and
     ' ended in the exception dialog).
     <Fact>
     Public Sub Erweiterungen_Fischotter_ListsRecordsOfPlace()

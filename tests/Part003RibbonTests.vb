@@ -57,7 +57,7 @@ Public Class Part003RibbonTests
         End Try
     End Sub
 
-    ' Job (issue 45.6): text typed into the Eingabe page's date field that is no date ("31.02.2026") and saved with the
+    ' Job: text typed into the Eingabe page's date field that is no date ("31.02.2026") and saved with the
     ' ribbon's SaveData without leaving the field leaves the last valid date stored.
     <Fact>
     Public Sub Eingabe_ImpossibleDateSavedFromRibbon_KeepsTheLastValidDate()
@@ -79,7 +79,7 @@ Public Class Part003RibbonTests
         End Try
     End Sub
 
-    ' Job (issue 51.2): a date typed into the Eingabe page's date field and saved with the ribbon's SaveData without
+    ' Job: a date typed into the Eingabe page's date field and saved with the ribbon's SaveData without
     ' leaving the field is stored (the ribbon takes no focus, so the field is not left).
     <Fact>
     Public Sub Eingabe_DateTypedAndSavedFromRibbon_IsStored()

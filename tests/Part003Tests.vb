@@ -169,7 +169,7 @@ Public Class Part003Tests
         End Using
     End Sub
 
-    ' Job (issue 73.1): in a new database the session user Admin switches user management on (Optionen › Benutzerverwaltung,
+    ' Job: in a new database the session user Admin switches user management on (Optionen › Benutzerverwaltung,
     ' Admin's password) and saves; the next start asks for a login, refuses a wrong password (with a message, the dialog
     ' stays, the password field is emptied) and logs Admin in with the right one.
     <Fact>
@@ -251,7 +251,7 @@ Public Class Part003Tests
         End Try
     End Sub
 
-    ' Job (issue 45.2): the INI editor opens with two saved connections and lists them by their names, sorted.
+    ' Job: the INI editor opens with two saved connections and lists them by their names, sorted.
     <Fact>
     Public Sub EditIniFile_TwoSavedConnections_AreListedByName()
         Dim App As New clsApplication
@@ -390,7 +390,7 @@ Public Class Part003Tests
         End Using
     End Sub
 
-    ' Job (issue 62.1): Optionen > "Datenbankbenutzer" and "WebTileServer Kartencache" show their page (its designer's
+    ' Job: Optionen > "Datenbankbenutzer" and "WebTileServer Kartencache" show their page (its designer's
     ' resources were missing).
     <Theory>
     <InlineData("Datenbankbenutzer", "ctlDBUser")>
@@ -420,7 +420,7 @@ Public Class Part003Tests
         End Try
     End Sub
 
-    ' Job (issue 67.3): with the tile cache on the PostgreSQL server (admin INI "Verbindung WebTileServerCache"), Optionen >
+    ' Job: with the tile cache on the PostgreSQL server (admin INI "Verbindung WebTileServerCache"), Optionen >
     ' "WebTileServer Kartencache" lists per layer the tiles a map stored in the cache, and "Alle Kacheln löschen" removes
     ' the chosen layer's (its table "GMapNETcache" was missing).
     <Fact>
@@ -464,7 +464,7 @@ Public Class Part003Tests
         End Try
     End Sub
 
-    ' Job (issue 70.5): with the tile cache on the PostgreSQL server (admin INI "Verbindung WebTileServerCache"), Karte >
+    ' Job: with the tile cache on the PostgreSQL server (admin INI "Verbindung WebTileServerCache"), Karte >
     ' "Kartencache bearbeiten" opens the editor on the file cache and counts its tile.
     <Fact>
     Public Sub Karte_EditTileCache_ServerTileCache_ShowsFileCache()

@@ -63,7 +63,7 @@ Public Class Part005ServiceTests
         Assert.False(Connect(Cs).Database.Version.MustUpdateDataBase())
     End Sub
 
-    ' Job (issue 76.8): a work pass meets a Config.xml that can't be read; the reading error reaches the service's log
+    ' Job: a work pass meets a Config.xml that can't be read; the reading error reaches the service's log
     ' ("Error: ReadDataFromXML: ...") and the pass goes on with no database.
     <Fact>
     Public Sub WorkPass_UnreadableConfig_LogsTheReadingError()

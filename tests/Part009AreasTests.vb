@@ -124,7 +124,7 @@ Public Class Part009AreasTests
         Next
     End Function
 
-    ' Job (issue 45.1): a place of the tree's list is renamed through the one-value input dialog (menu "Umbenennen",
+    ' Job: a place of the tree's list is renamed through the one-value input dialog (menu "Umbenennen",
     ' 200002): the user clicks into the field, types, clicks OK, and the new name is stored.
     <Fact>
     Public Sub GebieteTree_RenamePlace_TypedNameIsStored()
@@ -152,12 +152,12 @@ Public Class Part009AreasTests
                                         Answer.Stop()
                                         Dim Box = Inner(Dlg.Controls.Find("txtValueText", True)(0)).OfType(Of TextBox).First()
                                         AddHandler Box.MouseDown, Sub() Hit = True
-                                        Part028StandInTests.MouseClick(Box)
+                                        StandInClickTests.MouseClick(Box)
                                         Using x = Process.Start(New ProcessStartInfo("xdotool", "key End type ' Nord'") With {.UseShellExecute = False})
                                             x.WaitForExit()
                                         End Using
                                         For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
-                                        Part028StandInTests.MouseClick(Dlg.Controls.Find("cmdOK", True)(0))
+                                        StandInClickTests.MouseClick(Dlg.Controls.Find("cmdOK", True)(0))
                                     End Sub
             Answer.Start()
             GetType(Gebiete_Tree).GetMethod("Menu_Clicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(T, {New ToolStripMenuItem With {.Tag = 200002}, EventArgs.Empty})

@@ -88,7 +88,7 @@ Public Class Part009ImportsTests
 
     ' Job: Korrekturliste and Importe in a window about 800 px wide: a click on the grid's right scroll arrow shows the next
     ' column first with the thumb at it, the left arrow goes back, and a drag of the thumb to the end shows the last column
-    ' whole (issue 59 item 4; at this width the thumb's end gives the bars one less than their end value).
+    ' whole (at this width the thumb's end gives the bars one less than their end value).
     <Fact>
     Public Sub ImporteAndKorrektur_ScrollBar_ReachesEveryColumn()
         Dim Cs As String = ""

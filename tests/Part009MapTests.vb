@@ -141,7 +141,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 62.1): Karte and WebTile-Karte, "Overlays" opens the overlay choice (its designer's resources were missing).
+    ' Job: Karte and WebTile-Karte, "Overlays" opens the overlay choice (its designer's resources were missing).
     <Theory>
     <InlineData(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)>
     <InlineData(clsEnums.eMenuConstants.cMenu_Modulauswahl_WebTileKarte)>
@@ -183,7 +183,7 @@ Public Class Part009MapTests
         Return CType(c, clsEnums.eMenuConstants)
     End Function
 
-    ' Job (issue 46.1): Karte, "Geo-Package hinzufügen" with a GeoPackage in a folder whose name has capital letters (as
+    ' Job: Karte, "Geo-Package hinzufügen" with a GeoPackage in a folder whose name has capital letters (as
     ' ~/Desktop): its one layer is shown with its points.
     <Fact>
     Public Sub Karte_AddGeoPackage_FolderWithCapitals_AddsLayer()
@@ -204,7 +204,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 50.1): Karte, "Geo-Package hinzufügen" with a GeoPackage of two layers: the layer dialog offers both in its
+    ' Job: Karte, "Geo-Package hinzufügen" with a GeoPackage of two layers: the layer dialog offers both in its
     ' list, and the layer the user picks there is shown with its points.
     <Fact>
     Public Sub Karte_AddGeoPackage_TwoLayers_PickedLayerIsAdded()
@@ -234,7 +234,7 @@ Public Class Part009MapTests
                                     Box.DroppedDown = True
                                     Box.SelectedIndex = Offered.IndexOf("Wiesen")
                                     Box.DroppedDown = False
-                                    Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                    StandInClickTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
                                 End Sub
         Try
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
@@ -253,7 +253,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 46.2): Karte, "Shape-Datei hinzufügen" with a shapefile in ETRS89 / UTM 32N: its points are shown, in place.
+    ' Job: Karte, "Shape-Datei hinzufügen" with a shapefile in ETRS89 / UTM 32N: its points are shown, in place.
     <Fact>
     Public Sub Karte_AddShapeFile_Utm_ShowsItsPoints()
         Dim Folder As String = Nothing
@@ -274,7 +274,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 46.3): WebTile-Karte, "Informationen": a click on a place shown in the map lists that place in the map's place info.
+    ' Job: WebTile-Karte, "Informationen": a click on a place shown in the map lists that place in the map's place info.
     <Fact>
     Public Sub WebTileKarte_Identify_ListsThePlaceClicked()
         Dim Folder As String = Nothing, Place = Guid.NewGuid
@@ -299,7 +299,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 46.5): WebTile-Karte, "Kartenprojekt speichern", then "Kartenprojekt öffnen" of that file: the project opens
+    ' Job: WebTile-Karte, "Kartenprojekt speichern", then "Kartenprojekt öffnen" of that file: the project opens
     ' complete, on its background map.
     <Fact>
     Public Sub WebTileKarte_Projekt_ReopensOnItsBackground()
@@ -326,7 +326,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 50.3): WebTile-Karte, "Geodaten hinzufügen" with a one-layer GeoPackage: its layer is shown with its points.
+    ' Job: WebTile-Karte, "Geodaten hinzufügen" with a one-layer GeoPackage: its layer is shown with its points.
     <Fact>
     Public Sub WebTileKarte_AddGeoPackage_AddsLayer()
         Dim Folder As String = Nothing
@@ -346,7 +346,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 55.4): Karte, "Geo-Package hinzufügen", then WebTile-Karte, "Geodaten hinzufügen", with a GeoPackage of a line
+    ' Job: Karte, "Geo-Package hinzufügen", then WebTile-Karte, "Geodaten hinzufügen", with a GeoPackage of a line
     ' layer (geometry type MULTILINESTRING): on each map its layer is shown with its three lines.
     <Fact>
     Public Sub KarteUndWebTileKarte_AddGeoPackage_LineLayer_AddsLayer()
@@ -372,7 +372,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 55.4): WebTile-Karte, "Geodaten hinzufügen" with a GeoPackage whose layer has a geometry type the reader does
+    ' Job: WebTile-Karte, "Geodaten hinzufügen" with a GeoPackage whose layer has a geometry type the reader does
     ' not take (GEOMETRYCOLLECTION): no "Specified cast is not valid" (the map is not reported incompletely updated).
     <Fact>
     Public Sub WebTileKarte_AddGeoPackage_UnreadGeometryType_NoCastError()
@@ -396,7 +396,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 46.10): Karte, "Informationen" reports on the layer chosen in the navigator's layer list: with two place
+    ' Job: Karte, "Informationen" reports on the layer chosen in the navigator's layer list: with two place
     ' layers, a click on the place of the chosen one (not the first) lists that place.
     <Fact>
     Public Sub Karte_Identify_UsesTheLayerChosenInTheLayerList()
@@ -436,7 +436,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 50.2): WebTile-Karte, "Beschriftung" on a point shapefile's layer, the field chosen in the label dialog
+    ' Job: WebTile-Karte, "Beschriftung" on a point shapefile's layer, the field chosen in the label dialog
     ' (the first it offers, "Name"; the colour magenta): the points' labels are drawn on the map.
     <Fact>
     Public Sub WebTileKarte_Beschriftung_DrawsThePointsLabels()
@@ -472,7 +472,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 76.7): WebTile-Karte, "Geodaten hinzufügen" of a GPX file with waypoints, its layer "track.gpx - Wegpunkte"
+    ' Job: WebTile-Karte, "Geodaten hinzufügen" of a GPX file with waypoints, its layer "track.gpx - Wegpunkte"
     ' chosen, "Informationen", a click on a waypoint: the panel's Feld and Wert columns take the widths the panel gives
     ' them (40 % / 60 % of the grid less its scroll bar).
     <Fact>
@@ -508,7 +508,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 50.2): Karte, "Beschriftung" on a point shapefile's layer, the field picked in the label field dialog
+    ' Job: Karte, "Beschriftung" on a point shapefile's layer, the field picked in the label field dialog
     ' ("Name"): the points' labels are drawn on the map (in the layer's dark grey).
     <Fact>
     Public Sub Karte_Beschriftung_DrawsThePointsLabels()
@@ -522,7 +522,7 @@ Public Class Part009MapTests
                                     Answer.Stop()
                                     Dim Box = Descendants(Of ComboBox)(f).First(Function(b) b.Visible)
                                     Box.SelectedIndex = Box.Items.Cast(Of Object).Select(Function(x) x.ToString).ToList.IndexOf("Name")
-                                    Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                    StandInClickTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
                                 End Sub
         Try
             Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Karte)
@@ -543,7 +543,7 @@ Public Class Part009MapTests
         End Try
     End Sub
 
-    ' Job (issue 50.5): Karte, "Shape-Datei hinzufügen" with a shapefile whose dBASE header names Windows ANSI (language
+    ' Job: Karte, "Shape-Datei hinzufügen" with a shapefile whose dBASE header names Windows ANSI (language
     ' driver 0x57) and that has no .cpg, then "Informationen" on its point: the place's name reads "Münster".
     <Fact>
     Public Sub Karte_AddShapeFile_AnsiHeaderWithoutCpg_IdentifyShowsUmlauts()

@@ -113,7 +113,7 @@ Public Class Part023Tests
                                                     Part009MapTests.Descendants(Of TextBox)(Buffer).First().Focus()
                                                     Buffer.Value = "50"
                                                     ' after the tick: Mono's timer does not tick in its own tick, and a refusal opens a message
-                                                    Dialog.BeginInvoke(Sub() Part028StandInTests.MouseClick(Dialog.Controls.Find("cmdOK", True)(0)))
+                                                    Dialog.BeginInvoke(Sub() StandInClickTests.MouseClick(Dialog.Controls.Find("cmdOK", True)(0)))
                                                 ElseIf Dialog IsNot Nothing Then
                                                     ' still open: the typed width was refused
                                                     Dialog.Close()
@@ -239,7 +239,7 @@ Public Class Part023Tests
                     Dim dt = Friendly(Of NORNERIO.Standard.DesktopGIS.Map_DataTable)(mc, "Map_DataTable")
                     Dim grid = Friendly(Of NORNERIO.Standard.Controls.GridGroupingEx)(dt, "GridGrouping")
                     Assert.Equal(5, grid.Table.FilteredRecords.Count)
-                    ' The count line (issue 81.2): the secondary header shows its description.
+                    ' The count line: the secondary header shows its description.
                     Assert.Contains(Part009MapTests.Descendants(Of Label)(Friendly(Of Control)(dt, "HeaderTable")), Function(l) l.Visible AndAlso l.Text = "5 Elemente (2 Elemente ausgewählt)")
                     dt.ShowOnlySelected = True
                     Assert.Equal({"P1", "P3"}, grid.Table.FilteredRecords.Select(Function(r) CStr(r("Name"))).OrderBy(Function(n) n).ToArray())
@@ -248,7 +248,7 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
-    ' Job (issue 81.1): in the attribute table "Bearbeitung starten", a value typed into a NR cell, "Änderungen übernehmen":
+    ' Job: in the attribute table "Bearbeitung starten", a value typed into a NR cell, "Änderungen übernehmen":
     ' the shapefile reads back with it; a value typed then dropped with "Änderungen verwerfen" is not written; out of the edit
     ' mode the cells are read-only again.
     <Fact>
@@ -281,7 +281,7 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
-    ' Job (issue 54.1): a layer chosen in the legend, "Kategorieen hinzufügen", the field "Name" picked in the dialog:
+    ' Job: a layer chosen in the legend, "Kategorieen hinzufügen", the field "Name" picked in the dialog:
     ' one category per name, and each point is drawn in its category's colour.
     <Fact>
     Public Sub MapControl_AddsCategoriesByPickedField()
@@ -317,7 +317,7 @@ Public Class Part023Tests
                                     Answer.Stop()
                                     Dim Box = Part009MapTests.Descendants(Of ComboBox)(f).First(Function(b) b.Visible)
                                     Box.SelectedIndex = Box.Items.Cast(Of Object).Select(Function(x) x.ToString).ToList.IndexOf(field)
-                                    Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                    StandInClickTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
                                 End Sub
         Answer.Start()
         Friendly(Of ToolStripButton)(mc, "devAddCategories").PerformClick()
@@ -328,7 +328,7 @@ Public Class Part023Tests
         Return layer.Symbology.Categories.Select(Function(c) c.FilterExpression & " " & c.Symbolizer.DrawColor.ToArgb()).ToArray()
     End Function
 
-    ' Job (issue 63.5): categories added, "Projekt speichern", "Projekt laden": the layer comes back with its categories and colours.
+    ' Job: categories added, "Projekt speichern", "Projekt laden": the layer comes back with its categories and colours.
     <Fact>
     Public Sub MapControl_ProjectKeepsCategories()
         WithMap(Sub(mc, shp)
@@ -344,7 +344,7 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
-    ' Job (issue 63.5): a layer with categories and labels saved as .dslx; "Darstellung laden" onto another layer gives it both.
+    ' Job: a layer with categories and labels saved as .dslx; "Darstellung laden" onto another layer gives it both.
     <Fact>
     Public Sub MapControl_DarstellungLadenCopiesCategoriesAndLabels()
         WithMap(Sub(mc, shp)
@@ -363,7 +363,7 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
-    ' Job (issue 63.5): "Beschriftung ein" from the layer's legend menu draws each point's name next to it; "aus" takes it away.
+    ' Job: "Beschriftung ein" from the layer's legend menu draws each point's name next to it; "aus" takes it away.
     <Fact>
     Public Sub MapControl_ShownLabelsDrawFieldText()
         WithMap(Sub(mc, shp)
@@ -424,7 +424,7 @@ Public Class Part023Tests
                                         Dim Feld = Part009MapTests.Descendants(Of DevExpress.XtraEditors.ButtonEdit)(Dialog.Controls.Find("txtFileName", True)(0)).First()
                                         Dialog.BeginInvoke(Sub() Feld.PerformClick(Feld.Properties.Buttons(0)))
                                     ElseIf Dialog IsNot Nothing Then
-                                        Part028StandInTests.MouseClick(Dialog.Controls.Find("cmdOK", True)(0))
+                                        StandInClickTests.MouseClick(Dialog.Controls.Find("cmdOK", True)(0))
                                     ElseIf f IsNot Nothing Then
                                         ' "Möchten Sie die neue Shape-Datei jetzt dem Projekt hinzufügen?"
                                         Part009MapTests.Descendants(Of Button)(f).First(Function(x) {"Ja", "Yes"}.Contains(x.Text.Replace("&", ""))).PerformClick()
@@ -454,7 +454,7 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
-    ' Issue 73.2: a square digitised in the first view of the new empty layer is stored as a square.
+    ' A square digitised in the first view of the new empty layer is stored as a square.
     <Fact>
     Public Sub MapControl_DigitisesPolygonIntoNewEmptyShapefile()
         WithMap(Sub(mc, shp)
@@ -477,7 +477,7 @@ Public Class Part023Tests
                         Assert.Equal(map.PixelToProj(pts(i)).X, stored(i).X, 6)
                         Assert.Equal(map.PixelToProj(pts(i)).Y, stored(i).Y, 6)
                     Next
-                    ' Issue 77.3: after a view is set and the window is resized, a square digitised is stored as a square too.
+                    ' After a view is set and the window is resized, a square digitised is stored as a square too.
                     Friendly(Of ToolStripButton)(mc, "cmdZoomAll").PerformClick()
                     mc.FindForm().Size = New Size(750, 600)
                     Application.DoEvents()
@@ -490,7 +490,7 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
-    ' Job (issue 70.4): "Neue Shape-Datei anlegen", a polygon digitised into it, Identify on it: the grid shows its field Id from the .dbf.
+    ' Job: "Neue Shape-Datei anlegen", a polygon digitised into it, Identify on it: the grid shows its field Id from the .dbf.
     <Fact>
     Public Sub MapControl_IdentifiesFieldOfFeatureInNewShapefile()
         WithMap(Sub(mc, shp)
@@ -512,7 +512,7 @@ Public Class Part023Tests
                 End Sub)
     End Sub
 
-    ' Job (issue 73.3): "Shape-Datei Attributfeld hinzufügen" (String, Feldgröße 20) on an own shapefile with Name C20 / Nr N5:
+    ' Job: "Shape-Datei Attributfeld hinzufügen" (String, Feldgröße 20) on an own shapefile with Name C20 / Nr N5:
     ' the saved .dbf has the new field as C20 and keeps the widths of its own fields.
     <Fact>
     Public Sub MapControl_AddedFieldAndOwnFieldsKeepTheirWidths()
@@ -537,7 +537,7 @@ Public Class Part023Tests
                                     Answer.Stop()
                                     CObj(f.Controls.Find("txtFieldName", True)(0)).Value = name
                                     CObj(f.Controls.Find("txtFieldSize", True)(0)).Value = size
-                                    Part028StandInTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
+                                    StandInClickTests.MouseClick(f.Controls.Find("cmdOK", True)(0))
                                 End Sub
         Answer.Start()
         Friendly(Of ToolStripButton)(mc, "cmdAddShapeField").PerformClick()
@@ -550,7 +550,7 @@ Public Class Part023Tests
         Return Enumerable.Range(0, (dbf(8) + dbf(9) * 256 - 33) \ 32).Select(Function(i) System.Text.Encoding.ASCII.GetString(dbf, 32 + i * 32, 11).TrimEnd(ChrW(0)) & " " & ChrW(dbf(43 + i * 32)) & dbf(48 + i * 32)).ToArray()
     End Function
 
-    ' Job (issue 77.1): "Shape-Datei Attributfeld hinzufügen" on an own polygon shapefile in Windows ANSI (language driver 0x57,
+    ' Job: "Shape-Datei Attributfeld hinzufügen" on an own polygon shapefile in Windows ANSI (language driver 0x57,
     ' no .cpg): the set is saved with the new field and reads back with its umlauts, whole.
     <Fact>
     Public Sub MapControl_AddsFieldToAnsiShapefileWithoutCpg()

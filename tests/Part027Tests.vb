@@ -258,7 +258,7 @@ Public Class Part027Tests
         End Using
     End Sub
 
-    ' Job (issue 28): choose the licence database by a mouse click on the ribbon's button. The ribbon is rebuilt while
+    ' Job: choose the licence database by a mouse click on the ribbon's button. The ribbon is rebuilt while
     ' that button has the focus; the manager goes on painting (the rebuild used to leave Mono's tab control without
     ' pages, whose painting then threw and ended the program).
     <Fact>
@@ -277,7 +277,7 @@ Public Class Part027Tests
                                            CType(f, NORNERIO.Standard.Components.Forms.frmConnectionString).SetConnectionString(LicDbConnection())
                                            ClickOK(f)
                                        End Sub)
-                    Part028StandInTests.MouseClick(drawn)
+                    StandInClickTests.MouseClick(drawn)
                     Assert.Equal(0, a.Left)
                 End Using
                 For i = 1 To 20

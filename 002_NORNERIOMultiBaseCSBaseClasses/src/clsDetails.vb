@@ -476,14 +476,12 @@ Public Class clsDetails
                 lSQL.Append("AND (tblUserFields.Flag_Deleted = 0 OR tblUserFields.Flag_Deleted IS NULL)")
         End Select
 
-        'Begin Fix Issue 250904
         Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
             Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite
                 lSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
             Case Else
 
         End Select
-        'End Fix
 
         _DatasetDetails = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
                                                             lSQL.ToString,

@@ -4,9 +4,9 @@ Imports NORNERIO.MultiBaseCS.Forms
 Imports NORNERIO.MultiBaseCS.UserControls
 Imports Npgsql
 
-''' <summary>Issue 29: faults met when the program is used by hand (questions, login, entry fields, species list,
+''' <summary>Faults met when the program is used by hand (questions, login, entry fields, species list,
 ''' connection errors, coordinate dialog, BirdBase/regions lookups, Monitoring and Referenzlistenpflege pages, place copy).</summary>
-Public Class Part029FaultTests
+Public Class EntryAndDialogFaultTests
 
     ''' <summary>Answers the modal windows that open while it runs (Answer gets each one); notes their titles and texts.</summary>
     Private Class Dialogs
@@ -65,7 +65,7 @@ Public Class Part029FaultTests
 
     ''' <summary>A new, empty MultiBaseCS database on the test server.</summary>
     Private Shared Function NewDatabase() As String
-        Dim Name = "mbcs_p029_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim Name = "mbcs_entry_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
             Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
@@ -110,7 +110,7 @@ Public Class Part029FaultTests
 
     ''' <summary>Starts the program as the README says (admin INI, no splash, no connection dialog).</summary>
     Private Shared Function StartMain(Cs As String) As frmMain
-        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_p029s_" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_entryfiles_" & Guid.NewGuid.ToString("N").Substring(0, 8))
         IO.Directory.CreateDirectory(Folder)
         IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
         Dim Flags = {"NoSplashScreen", "NoDataBaseConnectionDialog"}
@@ -130,7 +130,7 @@ Public Class Part029FaultTests
         End Using
     End Function
 
-    ' Job (item 1): a DevEx form's yes/no question shows the buttons asked for, and the user's "Ja" comes back.
+    ' Job: a DevEx form's yes/no question shows the buttons asked for, and the user's "Ja" comes back.
     <Fact>
     Public Sub ShowTaskDialog_XtraFormOwner_AnswersYes()
         Using Owner As New DevExpress.XtraEditors.XtraForm, Answer As New Dialogs(Sub(f)
@@ -149,7 +149,7 @@ Public Class Part029FaultTests
         Return c.Controls.OfType(Of Button).Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) AllButtons(x)))
     End Function
 
-    ' Job (item 2): in the login dialog the user is chosen from the list (read-only list: no typing, but choosable).
+    ' Job: in the login dialog the user is chosen from the list (read-only list: no typing, but choosable).
     <Fact>
     Public Sub Login_UserList_IsChoosable()
         Dim Cs As String = ""
@@ -172,7 +172,7 @@ Public Class Part029FaultTests
         End Using
     End Sub
 
-    ' Rule (item 3): an entry field shows its unit after the value only while IsEinheitVisible is on.
+    ' Rule: an entry field shows its unit after the value only while IsEinheitVisible is on.
     <Fact>
     Public Sub Eingabe_Unit_ShowsOnlyWhenVisible()
         Using f As New Form, txt As New NORNERIO.Standard.Controls.DevEx.EingabeText With {.Einheit = "Label1", .Top = 30}
@@ -186,7 +186,7 @@ Public Class Part029FaultTests
         End Using
     End Sub
 
-    ' Job (item 4): on the entry page a species picked from the species list fills the field.
+    ' Job: on the entry page a species picked from the species list fills the field.
     <Fact>
     Public Sub EntryPage_SpeciesPickedFromList_IsTaken()
         Dim Cs As String = ""
@@ -211,7 +211,7 @@ Public Class Part029FaultTests
         End Using
     End Sub
 
-    ' Job (item 4): the BatBase page's bat species list, built while the page was hidden, opens with the names only
+    ' Job: the BatBase page's bat species list, built while the page was hidden, opens with the names only
     ' (Mono built the grid's columns anew at its first show: every column showed, blank and narrow).
     <Fact>
     Public Sub BatBase_SpeciesList_ShowsTheNames()
@@ -258,7 +258,7 @@ Public Class Part029FaultTests
         End Try
     End Sub
 
-    ' Job (item 5): a connection that fails (wrong password) tells the user why, as the start's connection step asks.
+    ' Job: a connection that fails (wrong password) tells the user why, as the start's connection step asks.
     <Fact>
     Public Sub Connect_WrongPassword_ShowsWhy()
         Dim Cs = New NpgsqlConnectionStringBuilder(NewDatabase()) With {.Password = "falsch"}.ConnectionString
@@ -272,7 +272,7 @@ Public Class Part029FaultTests
         End Using
     End Sub
 
-    ' Job (item 6): "Fundpunkt verorten" from the entry page computes the point typed in UTM 33 and hands it to the
+    ' Job: "Fundpunkt verorten" from the entry page computes the point typed in UTM 33 and hands it to the
     ' page; Abbrechen closes the dialog and leaves the point.
     <Fact>
     Public Sub EntryPage_KoordinatenDialog_SetsPoint_CancelCloses()
@@ -315,7 +315,7 @@ Public Class Part029FaultTests
         End Try
     End Sub
 
-    ' Job (item 7): BirdBase's ring and series look-ups and the Regionen tree's parent list run (the look-ups get the transaction).
+    ' Job: BirdBase's ring and series look-ups and the Regionen tree's parent list run (the look-ups get the transaction).
     <Fact>
     Public Sub RingLookups_And_RegionParents_Run()
         Dim Cs As String = ""
@@ -329,7 +329,7 @@ Public Class Part029FaultTests
         Assert.Equal({"Oberfranken", "Bayern", "Räumliche Einheiten"}, List.Select(Function(r) r.Region).ToArray)
     End Sub
 
-    ' Rule (item 8): the Monitoring page's first paint without a known monitoring type leaves the grid empty.
+    ' Rule: the Monitoring page's first paint without a known monitoring type leaves the grid empty.
     <Fact>
     Public Sub Monitoring_FirstPaintWithoutType_LeavesGridEmpty()
         Dim Cs As String = ""
@@ -344,7 +344,7 @@ Public Class Part029FaultTests
         End Using
     End Sub
 
-    ' Rule (item 9): the Referenzlistenpflege page without a reference database says so (it does not end the program).
+    ' Rule: the Referenzlistenpflege page without a reference database says so (it does not end the program).
     <Fact>
     Public Sub ReferenzPflege_WithoutReferenceDatabase_SaysSo()
         Dim Main = StartMain(NewDatabase())
@@ -363,7 +363,7 @@ Public Class Part029FaultTests
         End Try
     End Sub
 
-    ' Job (item 10): "Ort duplizieren" in the place dialog stores a copy with the place's coordinates and place types.
+    ' Job: "Ort duplizieren" in the place dialog stores a copy with the place's coordinates and place types.
     <Fact>
     Public Sub EditOrt_Duplicate_CarriesCoordinatesAndTypes()
         Dim Cs As String = ""

@@ -4,9 +4,9 @@ Imports NORNERIO.MultiBaseCS.Forms
 Imports NORNERIO.MultiBaseCS.UserControls
 Imports Npgsql
 
-''' <summary>Issue 39 (faults seen by hand, round 2): deletes on PostgreSQL, the place search, the list's edit command,
+''' <summary>Faults seen by hand: deletes on PostgreSQL, the place search, the list's edit command,
 ''' the correction statuses, the list's SQL filter editor and the entry page's delete question.</summary>
-Public Class Part039FaultTests
+Public Class DeleteAndSearchFaultTests
 
     ''' <summary>Answers the modal windows that open while it runs (Answer gets each one); notes their titles and texts.</summary>
     Private Class Dialogs
@@ -80,7 +80,7 @@ Public Class Part039FaultTests
 
     ''' <summary>A session on a new database with its tables (as the program's start makes them).</summary>
     Private Shared Function NewSession(ByRef Cs As String) As clsApplication
-        Cs = NewDatabase("mbcs_p039s_")
+        Cs = NewDatabase("mbcs_search_")
         Dim App As New clsApplication
         Dim ErrorMsg As String = ""
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
@@ -90,8 +90,8 @@ Public Class Part039FaultTests
 
     ''' <summary>Starts the program as the README says (admin INI, no splash, no connection dialog) on a new database.</summary>
     Private Shared Function StartMain(ByRef Cs As String) As frmMain
-        Cs = NewDatabase("mbcs_p039_")
-        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_p039m_" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Cs = NewDatabase("mbcs_delete_")
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_deletefiles_" & Guid.NewGuid.ToString("N").Substring(0, 8))
         IO.Directory.CreateDirectory(Folder)
         IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
         Dim Flags = {"NoSplashScreen", "NoDataBaseConnectionDialog"}
@@ -145,7 +145,7 @@ Public Class Part039FaultTests
         Return CType(Page.Controls.Find("Beobachtungen_List", True)(0).Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
     End Function
 
-    ' Job (item 2): Liste, Papierkorb, an observation deleted for good on PostgreSQL: it is gone and recorded in
+    ' Job: Liste, Papierkorb, an observation deleted for good on PostgreSQL: it is gone and recorded in
     ' tblDeletedRecords as not yet sent (Flag_InService 0, a smallint).
     <Fact>
     Public Sub Papierkorb_DeleteForGood_RecordsDeletedGUID()
@@ -168,7 +168,7 @@ Public Class Part039FaultTests
         End Try
     End Sub
 
-    ' Job (item 4): Liste, EintragBearbeiten on one plain observation (ID_AddIn 0) opens the Eingabe page with it.
+    ' Job: Liste, EintragBearbeiten on one plain observation (ID_AddIn 0) opens the Eingabe page with it.
     <Fact>
     Public Sub Liste_EditItem_PlainObservation_OpensEingabe()
         Dim Main As frmMain = Nothing, Cs As String = Nothing, Daten = Guid.NewGuid
@@ -185,7 +185,7 @@ Public Class Part039FaultTests
         End Try
     End Sub
 
-    ' Job (item 8): Eingabe, Delete asks "... wirklich löschen?"; "Nein" keeps the observation out of the recycle bin.
+    ' Job: Eingabe, Delete asks "... wirklich löschen?"; "Nein" keeps the observation out of the recycle bin.
     <Fact>
     Public Sub Eingabe_Delete_AsksFirst()
         Dim Cs As String = Nothing
@@ -210,7 +210,7 @@ Public Class Part039FaultTests
         End Try
     End Sub
 
-    ' Job (item 3): Orte, Suchen: part of a place name typed with the default Suchfeld lists only the matching place;
+    ' Job: Orte, Suchen: part of a place name typed with the default Suchfeld lists only the matching place;
     ' choosing another Suchfeld filters the list again.
     <Fact>
     Public Sub SearchOrte_TypedText_ListsMatchingPlaces()
@@ -241,7 +241,7 @@ Public Class Part039FaultTests
         End Using
     End Sub
 
-    ' Job (item 6): Korrekturliste, a double click on an entry opens its editor with the status field inside the window;
+    ' Job: Korrekturliste, a double click on an entry opens its editor with the status field inside the window;
     ' a changed status is stored.
     <Fact>
     Public Sub Korrekturliste_DoubleClick_StatusInsideEditor_Stored()

@@ -1,12 +1,12 @@
 Imports System.IO
 
 ''' <summary>
-''' Issue 28: stand-in faults that stopped jobs done by hand (the tests before pressed buttons in code): the DevExpress
+''' Stand-in faults that stopped jobs done by hand (the tests before pressed buttons in code): the DevExpress
 ''' editor buttons, the dialog footer's layout, Krypton drop and header buttons, the servers started in the
 ''' background and the DotSpatial shape fields. A drawn button is pressed as the mouse does (press and release on it).
 ''' </summary>
-<Collection("Part028")>
-Public Class Part028StandInTests
+<Collection("StandInClickTests")>
+Public Class StandInClickTests
 
     Private Shared Iterator Function AllControls(c As Control) As IEnumerable(Of Control)
         For Each k As Control In c.Controls
@@ -169,7 +169,7 @@ Public Class Part028StandInTests
     ' mouse click on it opens the type list whose choice is stored.
     <Fact>
     Public Sub PlaceDialog_OrtstypenHeaderButtonAddsAType()
-        Dim Name = "mbcs_p028h_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim Name = "mbcs_click_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New Npgsql.NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
             Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using

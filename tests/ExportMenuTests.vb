@@ -4,9 +4,9 @@ Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.MultiBaseCS.Forms
 Imports Npgsql
 
-''' <summary>Issue 38, items 6-10: the Shape/Excel/Habides+/Darwin Core exports of the main window's Export menu and the
+''' <summary>The Shape/Excel/Habides+/Darwin Core exports of the main window's Export menu and the
 ''' universal file import's field mapping.</summary>
-Public Class Part038ExportTests
+Public Class ExportMenuTests
 
     Private Shared Sub Execute(Cs As String, Sql As String, ParamArray Values() As Object)
         Using c As New NpgsqlConnection(Cs)
@@ -65,13 +65,13 @@ Public Class Part038ExportTests
         End Try
     End Sub
 
-    ' Job (item 6): Export > Shape with the wizard's default precision ("genaue Koordinaten") keeps the observation at
+    ' Job: Export > Shape with the wizard's default precision ("genaue Koordinaten") keeps the observation at
     ' its own coordinates (it was put on its TK25 sheet's centre).
     <Fact>
     Public Sub ShapeExport_DefaultPrecision_KeepsExactPoint()
         Dim Cs As String = ""
         Dim Main = StartWithObservation(Cs)
-        Dim Dir = IO.Path.Combine(IO.Path.GetTempPath(), "p038s_" & Guid.NewGuid.ToString("N"))
+        Dim Dir = IO.Path.Combine(IO.Path.GetTempPath(), "exp_shape_" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(Dir)
         Dim File = IO.Path.Combine(Dir, "beob.shp")
         ' The wizard's default precision counts only while no finished wizard saved another one.
@@ -93,8 +93,8 @@ Public Class Part038ExportTests
         End Try
     End Sub
 
-    ' Job (item 7): Export > Excel writes the species' German and scientific names and author (the cells stayed empty);
-    ' with the groups "Beobachtung" and "Orte" ticked, the observation's place's Nummer under its header (issue 80.3: no rows
+    ' Job: Export > Excel writes the species' German and scientific names and author (the cells stayed empty);
+    ' with the groups "Beobachtung" and "Orte" ticked, the observation's place's Nummer under its header (no rows
     ' were written).
     <Fact>
     Public Sub ExcelExport_WritesSpeciesNamesAndAuthor()
@@ -102,7 +102,7 @@ Public Class Part038ExportTests
         Dim Main = StartWithObservation(Cs)
         Dim Ort = Guid.NewGuid
         Execute(Cs, "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Nummer, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@p0, 'Großer Garten', 'GG-12', 0, 0, 0, 1); UPDATE tblDaten SET GUID_Ort = @p0; INSERT INTO tblDaten (GUID_Daten, ID_Art, Datum, GUID_Ort) VALUES (@p1, 1001, @p2, @p0)", Ort, Guid.NewGuid, #5/1/2024#)   ' one without coordinates and LAEA cells
-        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "p038x_" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "exp_excel_" & Guid.NewGuid.ToString("N") & ".xlsx")
         Try
             ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_XLSX, Sub(f)
                                                                                 CType(f.Controls.Find("txtShapeFile", True)(0), Object).Value = File
@@ -126,13 +126,13 @@ Public Class Part038ExportTests
         End Try
     End Sub
 
-    ' Job (item 8): Export > Habides+: Fertigstellen on the last page closes the wizard with OK, so the file is written.
+    ' Job: Export > Habides+: Fertigstellen on the last page closes the wizard with OK, so the file is written.
     <Fact>
     Public Sub HabidesPlus_Finish_WritesFile()
         Dim Cs As String = ""
         Dim Main = Part003NavigationTests.Start(Cs)
         Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (3001, @p0, '3.0.0.3001', 'Lutra lutra', 'Fischotter', 3)", Guid.NewGuid)
-        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "p038h_" & Guid.NewGuid.ToString("N") & ".xml")
+        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "exp_habides_" & Guid.NewGuid.ToString("N") & ".xml")
         ' The wizard saves its fields on each step; they are put back afterwards.
         Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Form = "Assistents.frmAssiExportHabidesPlus"
         Dim Saved = Registry.Get34uFormSettingKeys(Title, Form).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Form, k, ""))
@@ -156,7 +156,7 @@ Public Class Part038ExportTests
         End Try
     End Sub
 
-    ' Job (item 9): the universal file import shows the file's columns with their mapped target field on the
+    ' Job: the universal file import shows the file's columns with their mapped target field on the
     ' Feldzuordnung page, and a changed mapping reaches the wizard's field mapping.
     <Fact>
     Public Sub FileImport_FieldMappingGrid_ShowsAndChangesMapping()
@@ -165,7 +165,7 @@ Public Class Part038ExportTests
         Dim Table As New DataTable("Beobachtungen")
         For Each Col In {"Art", "Datum", "Bemerkung"} : Table.Columns.Add(Col) : Next
         Table.Rows.Add("Hyla arborea", "2024-05-01", "Teich")
-        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p038i_" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "imp_mapping_" & Guid.NewGuid.ToString("N") & ".xlsx")
         Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
         Try
             Using Frm As New NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportFileBeobachtungen(Main.Application)
@@ -193,13 +193,13 @@ Public Class Part038ExportTests
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Part003NavigationTests_Descendants(x)))
     End Function
 
-    ' Job (item 10): Export > Darwin Core with "Aktueller Filter" exports the observations the Liste page's filter shows
+    ' Job: Export > Darwin Core with "Aktueller Filter" exports the observations the Liste page's filter shows
     ' (it said there was no data).
     <Fact>
     Public Sub DarwinCore_ActiveFilter_ExportsListObservations()
         Dim Cs As String = ""
         Dim Main = StartWithObservation(Cs)
-        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "p038d_" & Guid.NewGuid.ToString("N"), "dwc.zip")
+        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "exp_dwc_" & Guid.NewGuid.ToString("N"), "dwc.zip")
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(File))
         Try
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Liste)
@@ -225,7 +225,7 @@ Public Class Part038ExportTests
         End Try
     End Sub
 
-    ' Job (issue 62.1): Export > Naturgucker, Werbeo, Coleoweb, Ornitho and BirdBase (SDF, EURING) open their wizard (its
+    ' Job: Export > Naturgucker, Werbeo, Coleoweb, Ornitho and BirdBase (SDF, EURING) open their wizard (its
     ' designer's resources were missing).
     <Theory>
     <InlineData(eMenuConstants.cMenu_Export_REST_Naturgucker, "frmAssiExportNaturgucker")>
@@ -249,9 +249,9 @@ Public Class Part038ExportTests
         End Try
     End Sub
 
-    ' Job (issue 70 item 2): Export > Webservice, Werbeo with the wizard's "Aktueller Filter" (its default) maps the species
+    ' Job: Export > Webservice, Werbeo with the wizard's "Aktueller Filter" (its default) maps the species
     ' of the Liste page's filter and sends those observations (Weiter threw a NullReferenceException: the wizard opened
-    ' without the filter). Job (issue 66 item 2): portal and project are chosen from the lists the portal (the stand-in)
+    ' without the filter). Job: portal and project are chosen from the lists the portal (the stand-in)
     ' gives, and the observations reach that project (both fields were plain boxes showing "0").
     <Fact>
     Public Sub Werbeo_ActiveFilter_SendsListObservations()
@@ -259,7 +259,7 @@ Public Class Part038ExportTests
         Dim Main = StartWithFilteredListe(Cs)
         Dim Free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         Free.Start() : Dim Port = CType(Free.LocalEndpoint, Net.IPEndPoint).Port : Free.Stop()
-        Dim OldURL = Part030CloudShapeTests.SetSetting("WerbeoURL", "http://localhost:" & Port & "/werbeo/api/v1")
+        Dim OldURL = CloudAndFileImportTests.SetSetting("WerbeoURL", "http://localhost:" & Port & "/werbeo/api/v1")
         ' The wizard saves its login, options and species mapping; they are put back afterwards.
         Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle
         Dim Sections = {"Assistents.frmAssiExportWerbeo", "Assistents.frmAssiExportWerbeo_ArtMapping_3"}
@@ -273,7 +273,7 @@ Public Class Part038ExportTests
                 Dim Survey As New clsREST_Werbeo_Survey With {.name = "MBCS Frösche"}
                 Survey.AddTag("MBCS")
                 Rest.CreateSurvey(Rest.CheckLoginData("wb@example.org", "geheim"), 3, Survey, "")
-                Tm = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.Assistents.frmAssiExportWerbeo)(Seen,
+                Tm = CloudAndFileImportTests.Answer(Of NORNERIO.MultiBaseCS.Assistents.frmAssiExportWerbeo)(Seen,
                     Sub(f)
                         Dim W = CType(f.Controls.Find("WizardControl", True)(0), Syncfusion.Windows.Forms.Tools.WizardControl)
                         W.NextButton.PerformClick()
@@ -291,7 +291,7 @@ Public Class Part038ExportTests
                 Assert.Equal({77, 77, 77}, Srv.Occurrences.Select(Function(o) CInt(o("taxon")("id"))))
             Finally
                 For Each t In Tm : t.Dispose() : Next
-                Part030CloudShapeTests.SetSetting("WerbeoURL", OldURL)
+                CloudAndFileImportTests.SetSetting("WerbeoURL", OldURL)
                 For i = 0 To Sections.Length - 1
                     For Each Key In Registry.Get34uFormSettingKeys(Title, Sections(i))
                         If Saved(i).ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Sections(i), Key, Saved(i)(Key)) Else Registry.Delete34uFormSetting(Title, Sections(i), Key)
@@ -302,7 +302,7 @@ Public Class Part038ExportTests
         End Using
     End Sub
 
-    ' Job (issue 80 item 1): Import > Webservice, Werbeo: after the sign-in, portal and project are chosen from the lists
+    ' Job: Import > Webservice, Werbeo: after the sign-in, portal and project are chosen from the lists
     ' the portal (the stand-in) gives, and with a date range the project's occurrence is stored (both fields were plain
     ' boxes showing "0": "Bitte wählen Sie ein Portal für den Import aus.").
     <Fact>
@@ -311,7 +311,7 @@ Public Class Part038ExportTests
         Dim Main = Part003NavigationTests.Start(Cs)
         Dim Free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         Free.Start() : Dim Port = CType(Free.LocalEndpoint, Net.IPEndPoint).Port : Free.Stop()
-        Dim OldURL = Part030CloudShapeTests.SetSetting("WerbeoURL", "http://localhost:" & Port & "/werbeo/api/v1")
+        Dim OldURL = CloudAndFileImportTests.SetSetting("WerbeoURL", "http://localhost:" & Port & "/werbeo/api/v1")
         ' The wizard saves its login, choices and dates; they are put back afterwards.
         Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Section = "Assistents.frmAssiImportWerbeo"
         Dim Saved = Registry.Get34uFormSettingKeys(Title, Section).ToDictionary(Function(k) k, Function(k) Registry.Get34uFormSetting(Title, Section, k, ""))
@@ -338,7 +338,7 @@ Public Class Part038ExportTests
                 Survey.tags.Clear()   ' the import takes only projects without the MultiBaseCS tag
                 Rest.CreateSurvey(Token, 5, Survey, "")
                 Execute(Cs, "DELETE FROM tblDatenZusatz; DELETE FROM tblDaten")
-                Tm = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportWerbeo)(Seen,
+                Tm = CloudAndFileImportTests.Answer(Of NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportWerbeo)(Seen,
                     Sub(f)
                         Dim W = CType(f.Controls.Find("WizardControl", True)(0), NORNERIO.Standard.Controls.DevEx.WizardEx)
                         CType(f.Controls.Find("txtBenutzername", True)(0), Object).Value = "wb@example.org"
@@ -359,7 +359,7 @@ Public Class Part038ExportTests
                 Assert.Equal({Guid.Parse(B.GUID_Daten).ToString, "2001", "2024-05-01", "3"}, {Guid.Parse(Row(0).ToString).ToString, CStr(Row(1)), CDate(Row(2)).ToString("yyyy-MM-dd"), CStr(Row(3))})
             Finally
                 For Each t In Tm : t.Dispose() : Next
-                Part030CloudShapeTests.SetSetting("WerbeoURL", OldURL)
+                CloudAndFileImportTests.SetSetting("WerbeoURL", OldURL)
                 For Each Key In Registry.Get34uFormSettingKeys(Title, Section)
                     If Saved.ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Section, Key, Saved(Key)) Else Registry.Delete34uFormSetting(Title, Section, Key)
                 Next
@@ -368,7 +368,7 @@ Public Class Part038ExportTests
         End Using
     End Sub
 
-    ' Job (issue 70 item 3): Export > Shape and Export > MultiBaseCS-Datei with the wizards' "Aktueller Filter" (their
+    ' Job: Export > Shape and Export > MultiBaseCS-Datei with the wizards' "Aktueller Filter" (their
     ' default) export the observations of the Liste page's filter (both exported the whole database).
     <Fact>
     Public Sub ShapeAndMbcs_ActiveFilter_ExportListObservations()
@@ -390,7 +390,7 @@ Public Class Part038ExportTests
                                                                                 Dim Field As Object = f.Controls.Find("txtFileName", True)(0)
                                                                                 Mbce = IO.Path.Combine(Dir, "export" & IO.Path.GetExtension(CStr(Field.Value)))
                                                                                 Field.Value = Mbce
-                                                                                Part030MbcsTests.Finish(f)
+                                                                                MbcsFileMenuTests.Finish(f)
                                                                             End Sub)
             Using c As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & Mbce)
                 c.Open()
@@ -411,7 +411,7 @@ Public Class Part038ExportTests
         Combo.SelectedIndex = Combo.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList().IndexOf(Text)
     End Sub
 
-    ' Job (issue 66 item 4): Export > BirdBase, SDF-Datei to two new files typed into the file page's fields, then
+    ' Job: Export > BirdBase, SDF-Datei to two new files typed into the file page's fields, then
     ' "Fertigstellen" clicked: the wizard takes them (leaving a field said "Ungültige Datei", as for a file to open) and
     ' the ringing is written to the ringing file.
     <Fact>
@@ -429,7 +429,7 @@ Public Class Part038ExportTests
         Dim Seen As New List(Of String), Tm As Timer() = {}
         Try
             Main.Show()
-            Tm = Part030CloudShapeTests.Answer(Of NORNERIO.MultiBaseCS.Assistents.frmAssiExportBirdBase)(Seen,
+            Tm = CloudAndFileImportTests.Answer(Of NORNERIO.MultiBaseCS.Assistents.frmAssiExportBirdBase)(Seen,
                 Sub(f)
                     Dim W = CType(f.Controls.Find("WizardControl", True)(0), Syncfusion.Windows.Forms.Tools.WizardControl)
                     W.NextButton.PerformClick()

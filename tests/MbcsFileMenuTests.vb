@@ -3,8 +3,8 @@ Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.MultiBaseCS.Forms
 Imports Npgsql
 
-''' <summary>Issue 30, items 1-4: the MultiBaseCS file (.mbce) through the main window's Export and Import menus.</summary>
-Public Class Part030MbcsTests
+''' <summary>The MultiBaseCS file (.mbce) through the main window's Export and Import menus.</summary>
+Public Class MbcsFileMenuTests
 
     Private Shared Sub Execute(Cs As String, Sql As String, ParamArray Values() As Object)
         Using c As New NpgsqlConnection(Cs)
@@ -88,7 +88,7 @@ Public Class Part030MbcsTests
         Dim Cs As String = ""
         Dim Main = StartWithObservation(Cs, GUID_Daten, Herkunft)
         Try
-            Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "p030_" & Guid.NewGuid.ToString("N") & ".mbce")
+            Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "mbcsfile_" & Guid.NewGuid.ToString("N") & ".mbce")
             Dim Export As New NORNERIO.MultiBaseCS.Interfaces.clsExport_MBCS_MultiBaseCS(Main.Application) With {.FileName = FileName, .ShowProgress = False, .Properties = New NORNERIO.MultiBaseCS.Interfaces.clsExport_MBCS_MultiBaseCS_Properties}
             Export.GUIDs_Daten.Add(GUID_Daten)
             Assert.True(Export.StartExport() AndAlso Export.DoExport())
@@ -109,7 +109,7 @@ Public Class Part030MbcsTests
         Return Main
     End Function
 
-    ' Job (item 1): Import > "MultiBaseCS-Datei" asks for the file; the wizard is finished and the observation of the
+    ' Job: Import > "MultiBaseCS-Datei" asks for the file; the wizard is finished and the observation of the
     ' file, exported from another database, arrives.
     <Fact>
     Public Sub ImportMenu_MbcsFile_AsksForTheFileAndImportsIt()
@@ -126,7 +126,7 @@ Public Class Part030MbcsTests
         End Try
     End Sub
 
-    ' Job (issue 46 item 7): Import > "MultiBaseCS-Datei" into a new database with "target must be empty" ticked: the
+    ' Job: Import > "MultiBaseCS-Datei" into a new database with "target must be empty" ticked: the
     ' observation of the file arrives (the import's own record in tblImporte is no data of the target).
     <Fact>
     Public Sub ImportMenu_MbcsFile_TargetMustBeEmpty_ImportsIntoNewDatabase()
@@ -149,13 +149,13 @@ Public Class Part030MbcsTests
         End Try
     End Sub
 
-    ' Job (item 2): Export > "MultiBaseCS-Datei" with the file kind the wizard proposes writes an exchange file the
+    ' Job: Export > "MultiBaseCS-Datei" with the file kind the wizard proposes writes an exchange file the
     ' engine opens, holding the observation; ticking XML keeps the file's folder.
     <Fact>
     Public Sub ExportMenu_MbcsFile_ProposedKindIsWritten()
         Dim GUID_Daten As String = "", Cs As String = ""
         Dim Main = StartWithObservation(Cs, GUID_Daten)
-        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath(), "p030_" & Guid.NewGuid.ToString("N"))
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath(), "mbcsfile_" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(Folder)
         Dim Written As String = "", AfterXml As String = ""
         ' The wizard proposes the last file name it was finished with; without one, its own proposal.
@@ -188,7 +188,7 @@ Public Class Part030MbcsTests
         End Try
     End Sub
 
-    ' Job (item 3): the export wizard's output file field takes a typed name of a file that does not exist yet.
+    ' Job: the export wizard's output file field takes a typed name of a file that does not exist yet.
     <Fact>
     Public Sub ExportWizard_TypedNewOutputFile_IsAccepted()
         Dim Main = Part003NavigationTests.Start()
@@ -198,7 +198,7 @@ Public Class Part030MbcsTests
             Dim Seen = Answering("", Sub(f)
                                          Wizard(f).PerformNextClick()   ' to the file page
                                          Dim Field = f.Controls.Find("txtFileName", True)(0)
-                                         CObj(Field).Value = IO.Path.Combine(IO.Path.GetTempPath(), "p030_" & Guid.NewGuid.ToString("N") & ".mbce")
+                                         CObj(Field).Value = IO.Path.Combine(IO.Path.GetTempPath(), "mbcsfile_" & Guid.NewGuid.ToString("N") & ".mbce")
                                          ' The field's check as the user leaves it.
                                          Dim e As New System.ComponentModel.CancelEventArgs
                                          GetType(NORNERIO.Standard.Controls.DevEx.Eingabe).GetMethod("Editor_Validating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Field, {Field, e})
@@ -211,7 +211,7 @@ Public Class Part030MbcsTests
         End Try
     End Sub
 
-    ' Job (item 4): the import wizard's "Geänderte Herkunftszuordnung übernehmen" switched off: an observation the target
+    ' Job: the import wizard's "Geänderte Herkunftszuordnung übernehmen" switched off: an observation the target
     ' holds already gets the origin the file gives it back, not the target's replacement of that origin.
     <Fact>
     Public Sub ImportMenu_ChangedHerkunftOff_KeepsTheFilesOrigin()

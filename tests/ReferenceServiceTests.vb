@@ -2,8 +2,8 @@ Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.Forms
 Imports Npgsql
 
-''' <summary>Issue 39 item 1 (species route of a new database), issue 37 item 9 (reference service stand-in), issue 35 item 1 (session user without user management).</summary>
-Public Class Part039ReferenzTests
+''' <summary>The species route of a new database, the reference service stand-in, the session user without user management.</summary>
+Public Class ReferenceServiceTests
 
     Private Shared ReadOnly Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
 
@@ -63,7 +63,7 @@ Public Class Part039ReferenzTests
         Return CType(Parent.Controls.Find(Name, True).First, T)
     End Function
 
-    ' Job (issue 35.1): with user management off (a new database), the start makes the database's admin account the
+    ' Job: with user management off (a new database), the start makes the database's admin account the
     ' session user, so the rights checks of Stammdaten deletes (Admin group) and Korrektureintrag pass.
     <Fact>
     Public Sub Start_WithoutUserManagement_SessionUserIsAdmin()
@@ -80,7 +80,7 @@ Public Class Part039ReferenzTests
         End Try
     End Sub
 
-    ' Job (issue 39.1): the species route of a new database. With the reference service granting the rights, the project
+    ' Job: the species route of a new database. With the reference service granting the rights, the project
     ' database chosen as reference database in Optionen counts at once (no restart), and EintragNeu adds two taxa under
     ' the group of the new list selected in the tree (a group without species yet); ImportData then updates them from a file.
     <Fact>
@@ -130,7 +130,7 @@ Public Class Part039ReferenzTests
                 Next
                 Assert.Equal(2L, CLng(Scalar(Cs, "SELECT COUNT(*) FROM tblArten WHERE ID_Gruppe=1 AND Art_Wissenschaftlich LIKE 'Turdus %'")))
                 ' ImportData (ribbon) from a species file: the authors go onto the two new taxa (not yet published: negative IDs).
-                Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p039_" & Guid.NewGuid().ToString("N") & ".ods")
+                Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "referenz_" & Guid.NewGuid().ToString("N") & ".ods")
                 Dim ArtenDatei As New DataTable("tblArten")
                 ArtenDatei.Columns.Add("Art_Wissenschaftlich") : ArtenDatei.Columns.Add("Autor")
                 ArtenDatei.Rows.Add("Turdus merula", "Linnaeus, 1758") : ArtenDatei.Rows.Add("Turdus philomelos", "Brehm, 1831")
@@ -213,7 +213,7 @@ Public Class Part039ReferenzTests
         End Using
     End Sub
 
-    ' Job (issue 37.9): Hilfe > "Fehlende Art anlegen" sends the report to the reference service, where Referenzlistenpflege
+    ' Job: Hilfe > "Fehlende Art anlegen" sends the report to the reference service, where Referenzlistenpflege
     ' reads it (GetMissingSpeciesData). The dialog's OK runs outside the answering timer's tick (posted), because the
     ' "Artmeldung gesendet" box it opens is modal and Mono does not tick a timer again while its own tick is running.
     <Fact>

@@ -3,12 +3,12 @@ Imports NORNERIO.MultiBaseCS.Forms
 Imports NORNERIO.MultiBaseCS.UserControls
 Imports Npgsql
 
-''' <summary>Issue 40: the Liste page's context menu (009 Beobachtungen_List) runs the action its caption names.</summary>
-Public Class Part040ListeMenuTests
+''' <summary>The Liste page's context menu (009 Beobachtungen_List) runs the action its caption names.</summary>
+Public Class ListeContextMenuTests
 
     ''' <summary>Starts the main program on a new database (as Part003ListeTests does); Cs is that database.</summary>
     Private Shared Function StartMain(ByRef Cs As String) As frmMain
-        Dim Name = "mbcs_p040lm_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim Name = "mbcs_listmenu_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
             Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
@@ -115,7 +115,7 @@ Public Class Part040ListeMenuTests
         End Try
     End Sub
 
-    ' Job (issue 58.1): "Filtermarkierung einschalten" on the two selected observations, then the tab's special filter
+    ' Job: "Filtermarkierung einschalten" on the two selected observations, then the tab's special filter
     ' "Filtermarkierung" lists exactly those two (on PostgreSQL it reads the session's filter table); "ausschalten" on
     ' one of them leaves the other.
     <Fact>
@@ -220,7 +220,7 @@ Public Class Part040ListeMenuTests
         End Try
     End Sub
 
-    ' Job (issue 63.1): a click on a cell of the third observation, then Ctrl+click on a cell of the first selects both,
+    ' Job: a click on a cell of the third observation, then Ctrl+click on a cell of the first selects both,
     ' as on the row headers, so the list's commands take both.
     <Fact>
     Public Sub CtrlClickOnCells_SelectsBothRows()
@@ -240,7 +240,7 @@ Public Class Part040ListeMenuTests
         End Try
     End Sub
 
-    ' Job (issue 62.1): "Literatureinträge anzeigen" (Beobachtung, Art) opens the literature list with the literature linked
+    ' Job: "Literatureinträge anzeigen" (Beobachtung, Art) opens the literature list with the literature linked
     ' to the selected observation or to its species (its designer's resources were missing).
     <Theory>
     <InlineData("cCMenu_List_EditLiteraturMappingBeobachtung")>

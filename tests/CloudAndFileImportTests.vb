@@ -2,9 +2,9 @@ Imports System.Reflection
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports Npgsql
 
-''' <summary>Issue 30 items 5 and 6 through the Import menu of the started program: the cloud import wizard against the
+''' <summary>Through the Import menu of the started program: the cloud import wizard against the
 ''' local cloud stand-in, and the universal file import of a point shapefile.</summary>
-Public Class Part030CloudShapeTests
+Public Class CloudAndFileImportTests
 
     ''' <summary>Answers the modal forms the Import menu opens: one timer hands the wizard of type T to Fill (once); the other
     ''' (Mono fires no timer again while its tick runs) notes any other modal form (a message, also one shown while Fill
@@ -59,10 +59,10 @@ Public Class Part030CloudShapeTests
         Return Old
     End Function
 
-    ' Job (issue 30 item 5): Import > MultiBaseCS-Cloud signs in at the cloud service the settings name (the stand-in on a
+    ' Job: Import > MultiBaseCS-Cloud signs in at the cloud service the settings name (the stand-in on a
     ' free port): the connection check asks that address, so the wizard passes its sign-in page (no "-96, keine
     ' Internetverbindung") and, finished, the import's first transfer request reaches the stand-in. Its refusal
-    ' (issue 46 item 8) is shown in the program's message.
+    ' is shown in the program's message.
     <Fact>
     Public Sub CloudImportWizard_SignsInAtLocalCloudService()
         Dim Cs As String = ""
@@ -110,7 +110,7 @@ Public Class Part030CloudShapeTests
         End Try
     End Sub
 
-    ' Job (issue 46 item 8): Export > MultiBaseCS-Cloud of the database's observation; the cloud (stand-in) refuses the first
+    ' Job: Export > MultiBaseCS-Cloud of the database's observation; the cloud (stand-in) refuses the first
     ' upload: the program's message shows the refusal and the export's progress window is closed.
     <Fact>
     Public Sub CloudExport_RefusedUpload_ShowsMessageAndClosesProgress()
@@ -149,7 +149,7 @@ Public Class Part030CloudShapeTests
         End Try
     End Sub
 
-    ' Job (issue 30 item 6): Import > Universalimport with a point shapefile chosen: its point arrives as an observation
+    ' Job: Import > Universalimport with a point shapefile chosen: its point arrives as an observation
     ' of the mapped species, at the point's position.
     <Fact>
     Public Sub FileImportWizard_ShapefilePoints_BecomeObservations()
@@ -167,7 +167,7 @@ Public Class Part030CloudShapeTests
         Shape.DataTable.Columns.Add("Datum", GetType(String))
         Dim Pt = Shape.AddFeature(New NetTopologySuite.Geometries.Point(12.5, 51.3))
         Pt.DataRow("Art") = "Turdus merula" : Pt.DataRow("Datum") = "01.06.2024"
-        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p030_" & Guid.NewGuid.ToString("N").Substring(0, 8) & ".shp")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "cloudimport_" & Guid.NewGuid.ToString("N").Substring(0, 8) & ".shp")
         Shape.SaveAs(Datei, True)
         Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
@@ -201,7 +201,7 @@ Public Class Part030CloudShapeTests
         End Try
     End Sub
 
-    ' Job (issue 66 item 3): Import > Universalimport of a table whose coordinate columns have no name the wizard knows: the
+    ' Job: Import > Universalimport of a table whose coordinate columns have no name the wizard knows: the
     ' user chooses them from the lists of the file's columns that the X and Y fields offer (they were plain boxes), and
     ' the observation arrives at that position.
     <Fact>
@@ -261,7 +261,7 @@ Public Class Part030CloudShapeTests
         End Try
     End Sub
 
-    ' Job (issue 76 item 2): Import > Universalimport of a table whose species is mapped to a species without a category:
+    ' Job: Import > Universalimport of a table whose species is mapped to a species without a category:
     ' the import shows the engine's error list ("Es ist keine gültige Artangabe vorhanden.") and its summary, as the
     ' first commit's own caller has them shown, instead of "Der Import wurde erfolgreich abgeschlossen." having stored
     ' nothing.

@@ -1,8 +1,8 @@
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.Forms
 
-''' <summary>Issue 30 item 7: the data check (Import › Datenprüfung) shows its errors on the Auswertung page.</summary>
-Public Class Part030CheckTests
+''' <summary>The data check (Import › Datenprüfung) shows its errors on the Auswertung page.</summary>
+Public Class DataCheckMenuTests
 
     ''' <summary>Part003NavigationTests' Start (main window on a new database) and SaveObservations (saved through the Eingabe page).</summary>
     Private Shared Function Navigation(Name As String, Args() As Object) As Object

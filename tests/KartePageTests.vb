@@ -6,9 +6,9 @@ Imports NORNERIO.MultiBaseCS.Forms
 Imports NORNERIO.MultiBaseCS.UserControls
 Imports Npgsql
 
-''' <summary>Issue 38 items 1-5: the Karte page's identify, TK25 grid and WKT layer, the Auswertung over the whole
+''' <summary>The Karte page's identify, TK25 grid and WKT layer, the Auswertung over the whole
 ''' database, the map template made in the program and the tile cache editor's export.</summary>
-Public Class Part038MapsTests
+Public Class KartePageTests
 
     Private Shared Sub Execute(Cs As String, Sql As String, ParamArray Values() As Object)
         Using c As New NpgsqlConnection(Cs)
@@ -32,7 +32,7 @@ Public Class Part038MapsTests
         Return CType(Page.Controls.Find("GMapControl", True).First(), GMapControl)
     End Function
 
-    ' Job (38.1): Karte, "Informationen": a click on a place shown in the map lists that place in the map's place info.
+    ' Job: Karte, "Informationen": a click on a place shown in the map lists that place in the map's place info.
     <Fact>
     Public Sub Karte_Identify_ListsThePlaceClicked()
         Dim Main As frmMain = Nothing, Cs As String = Nothing
@@ -40,8 +40,8 @@ Public Class Part038MapsTests
             Dim Page = OpenKarte(Main, Cs)
             Dim Place = Guid.NewGuid
             Execute(Cs, "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, xWGS84, yWGS84, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@p0, 1, 'Celler Teich', 10.08, 52.62, 0, 0, 0, 1)", Place)
-            Main.Application.NetObjects.ListOfItems.AddItem("p038", Place.ToString("B"))
-            Assert.True(Page.Add_Orte("p038", "Teiche"))
+            Main.Application.NetObjects.ListOfItems.AddItem("karte_identify", Place.ToString("B"))
+            Assert.True(Page.Add_Orte("karte_identify", "Teiche"))
             Assert.True(Page.RefreshMap(True, False, False))
             Assert.True(Main.RunRibbonCommand(eMenuConstants.cMenu_WebTileKarte_Identify))
 
@@ -78,7 +78,7 @@ Public Class Part038MapsTests
         Return n
     End Function
 
-    ' Job (38.1): Karte, "TK25-Gitter" on: the TK25 sheets in view are drawn over the map; off again: gone.
+    ' Job: Karte, "TK25-Gitter" on: the TK25 sheets in view are drawn over the map; off again: gone.
     <Fact>
     Public Sub Karte_TK25Gitter_DrawsTheSheetsInView()
         Dim Main As frmMain = Nothing, Cs As String = Nothing
@@ -97,7 +97,7 @@ Public Class Part038MapsTests
         End Try
     End Sub
 
-    ' Job (38.2): Karte, "Geometrie hinzufügen (WKT)" with a text that is no geometry: the page warns once and goes on
+    ' Job: Karte, "Geometrie hinzufügen (WKT)" with a text that is no geometry: the page warns once and goes on
     ' (no layer added), the program is not ended.
     <Fact>
     Public Sub Karte_AddWKT_TextThatIsNoGeometry_Warns()
@@ -131,7 +131,7 @@ Public Class Part038MapsTests
         End Try
     End Sub
 
-    ' Job (38.3): Auswertung with "Gesamte Datenbank" (no list handed over): the grouped species list finds the
+    ' Job: Auswertung with "Gesamte Datenbank" (no list handed over): the grouped species list finds the
     ' observation entered, and the Rasterfrequenz counts it instead of refusing for want of data.
     <Fact>
     Public Sub Auswertung_GesamteDatenbank_FindsTheObservations()
@@ -170,12 +170,12 @@ Public Class Part038MapsTests
         End Try
     End Sub
 
-    ' Job (38.4): Kartenexport, "Kartenvorlage erstellen" from a georeferenced picture: the template holds its picture
+    ' Job: Kartenexport, "Kartenvorlage erstellen" from a georeferenced picture: the template holds its picture
     ' as the base map, which the export finds and loads.
     <Fact>
     Public Sub CreateTemplate_KeepsItsBackgroundPicture()
         Dim App As New clsApplication
-        Dim Img = IO.Path.Combine(IO.Path.GetTempPath, "maps_p038_" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Dim Img = IO.Path.Combine(IO.Path.GetTempPath, "maps_karte_" & Guid.NewGuid.ToString("N").Substring(0, 8))
         Dim Xml As String = Nothing
         Try
             Using b As New Bitmap(200, 100)
@@ -202,15 +202,15 @@ Public Class Part038MapsTests
         End Try
     End Sub
 
-    ' Job (38.5): "Kartencache bearbeiten", export of the local tile cache whose folder setting has no closing
+    ' Job: "Kartencache bearbeiten", export of the local tile cache whose folder setting has no closing
     ' separator (as the folder choice writes it): the tiles of the area end up in the export file.
     <Fact>
     Public Sub GMapEditor_Export_CacheFolderAsWritten_WritesTheTiles()
-        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "maps_p038_" & Guid.NewGuid().ToString("N"))
+        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "maps_karte_" & Guid.NewGuid().ToString("N"))
         Dim OutFile As String = IO.Path.Combine(Dir, "out.sdf")
         Dim Provider = NORNERIO.Standard.GIS.clsGMapMaps.ValidMapProvidersSorted().Values.First()
         Dim App As New clsApplication
-        Dim Name = "maps_p038_" & Guid.NewGuid.ToString("N").Substring(0, 8), ErrorMsg As String = ""
+        Dim Name = "maps_karte_" & Guid.NewGuid.ToString("N").Substring(0, 8), ErrorMsg As String = ""
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
             Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using

@@ -5,12 +5,12 @@ Imports NORNERIO.MultiBaseCS.UserControls
 Imports Npgsql
 
 ''' <summary>
-''' Issue 37 items 5-8 and 10-12: stand-ins and the Mono host seen failing by hand: the Syncfusion grid (columns shown
+''' Stand-ins and the Mono host seen failing by hand: the Syncfusion grid (columns shown
 ''' twice, the filter row), the message form's HTML text, EPSG 6933, the map server host after Response.End, the
 ''' progress log's icons, opening a file (xdg-open) and the cloud list.
 ''' </summary>
-<Collection("Part037")>
-Public Class Part037StandInTests
+<Collection("StandInAndMonoHostTests")>
+Public Class StandInAndMonoHostTests
 
     Private Shared Iterator Function AllControls(c As Control) As IEnumerable(Of Control)
         For Each k As Control In c.Controls
@@ -31,7 +31,7 @@ Public Class Part037StandInTests
 
     ''' <summary>A session on a new database with its tables (no main window).</summary>
     Private Shared Function NewSession(ByRef Cs As String) As clsApplication
-        Dim Name = "mbcs_p037_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim Name = "mbcs_monohost_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
             Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
@@ -60,13 +60,13 @@ Public Class Part037StandInTests
         End Try
     End Sub
 
-    ' Job (item 5): Auswertung > Rasterliste, then "Auswertung speichern": the page shows the table's columns (each
+    ' Job: Auswertung > Rasterliste, then "Auswertung speichern": the page shows the table's columns (each
     ' once, although the page adds those already shown again) and the grid's Excel export writes them.
     <Fact>
     Public Sub Auswertung_RangeListSaved_ColumnsShownOnce()
         Dim Cs As String = ""
         Dim Main = Part003NavigationTests.Start(Cs)
-        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "p037_" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath, "monohost_" & Guid.NewGuid.ToString("N") & ".xlsx")
         Try
             Main.Show()
             Main.Menu_Clicked(eMenuConstants.cMenu_Modulauswahl_Auswertung)
@@ -89,7 +89,7 @@ Public Class Part037StandInTests
         End Try
     End Sub
 
-    ' Job (item 5): Liste > "Filterzeile" shows a filter row over the list's columns; a value chosen there narrows the
+    ' Job: Liste > "Filterzeile" shows a filter row over the list's columns; a value chosen there narrows the
     ' list, "Filterzeile löschen" shows all again.
     <Fact>
     Public Sub Liste_Filterzeile_ValueChosenNarrowsList()
@@ -122,7 +122,7 @@ Public Class Part037StandInTests
         End Try
     End Sub
 
-    ' Job (item 6): the universal import's field mapping page with a column of the file left unassigned asks "Feldzuordnung
+    ' Job: the universal import's field mapping page with a column of the file left unassigned asks "Feldzuordnung
     ' prüfen"; the question's text (built as HTML) is shown, with the unassigned column.
     <Fact>
     Public Sub ImportFile_FeldzuordnungPruefen_ShowsItsText()
@@ -131,7 +131,7 @@ Public Class Part037StandInTests
         Dim Table As New DataTable("Beobachtungen")
         For Each Col In {"Art", "Datum", "Zusatzspalte"} : Table.Columns.Add(Col) : Next
         Table.Rows.Add("Turdus merula", "2024-05-01", "x")
-        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p037_" & Guid.NewGuid.ToString("N").Substring(0, 8) & ".xlsx")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "monohost_" & Guid.NewGuid.ToString("N").Substring(0, 8) & ".xlsx")
         Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
         Dim Shown As String = Nothing
         Using Frm As New NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportFileBeobachtungen(App)
@@ -159,7 +159,7 @@ Public Class Part037StandInTests
         Assert.Contains("Zusatzspalte", Shown)
     End Sub
 
-    ' Job (item 7): WebTile-Karte > "Punkt in Koordinatensystemen" puts the point into every known system, EPSG 6933
+    ' Job: WebTile-Karte > "Punkt in Koordinatensystemen" puts the point into every known system, EPSG 6933
     ' (cylindrical equal area, which ProjNET lacks) too.
     <Fact>
     Public Sub WebTileKarte_PointInCoordinateSystems_AllSystems()
@@ -186,7 +186,7 @@ Public Class Part037StandInTests
         End Try
     End Sub
 
-    ' Job (item 8): the map server refuses a GetMap from an address not in ValidIPs (its error answer ends with
+    ' Job: the map server refuses a GetMap from an address not in ValidIPs (its error answer ends with
     ' Response.End) and the host goes on serving.
     <Fact>
     Public Sub MapServer_AfterRefusedRequest_HostGoesOn()
@@ -200,7 +200,7 @@ Public Class Part037StandInTests
         End Using
     End Sub
 
-    ' Job (item 10): the progress window's log (Darwin Core import's value mapping) shows its icons: the PNG bytes the
+    ' Job: the progress window's log (Darwin Core import's value mapping) shows its icons: the PNG bytes the
     ' log entries hold are painted as pictures under Mono, without an exception.
     <Fact>
     Public Sub ProgressLog_IconsArePainted()
@@ -224,13 +224,13 @@ Public Class Part037StandInTests
         Assert.Empty(Errors)
     End Sub
 
-    ' Job (item 11): Bilder & Dokumente > "Datei öffnen" hands the selected file to the system (xdg-open) without ending
+    ' Job: Bilder & Dokumente > "Datei öffnen" hands the selected file to the system (xdg-open) without ending
     ' the program.
     <Fact>
     Public Sub FileManager_OpenSelectedFile_HandsItOn()
         Dim Cs As String = ""
         Dim Main = Part003NavigationTests.Start(Cs)
-        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "p037files_" & Guid.NewGuid.ToString("N"))
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "monohostfiles_" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(Folder)
         Dim FileName = IO.Path.Combine(Folder, "notiz.txt")
         IO.File.WriteAllText(FileName, "Teich")
@@ -256,7 +256,7 @@ Public Class Part037StandInTests
         End Try
     End Sub
 
-    ' Job (item 12): the cloud import's "Zugangsdaten prüfen" with a user name without its "#cloud" part offers the
+    ' Job: the cloud import's "Zugangsdaten prüfen" with a user name without its "#cloud" part offers the
     ' account's clouds; the one chosen completes the name, and the sign-in is checked with it.
     <Fact>
     Public Sub CloudImport_NameWithoutCloud_OffersTheClouds()

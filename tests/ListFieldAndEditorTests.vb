@@ -1,11 +1,11 @@
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports Npgsql
 
-''' <summary>Issues 36, 37, 39: list fields (010 Eingabe) filled with entries, and the DevExpress editors the forms use.</summary>
-Public Class Part036EingabeTests
+''' <summary>List fields (010 Eingabe) filled with entries, and the DevExpress editors the forms use.</summary>
+Public Class ListFieldAndEditorTests
 
     Private Shared Function NewSession() As clsApplication
-        Dim Name = "mbcs_e036_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim Name = "mbcs_listfield_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
             Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name & " TEMPLATE " & TestDb.ProjectTemplate, c) : cmd.ExecuteNonQuery() : End Using
@@ -33,7 +33,7 @@ Public Class Part036EingabeTests
         Combo.SelectedIndex = Combo.Properties.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList().IndexOf(Text)
     End Sub
 
-    ' Job (issue 36): a user group chosen in the user form is stored as its number.
+    ' Job: a user group chosen in the user form is stored as its number.
     <Fact>
     Public Sub EditUser_ChosenGroup_IsStoredAsItsNumber()
         Dim App = NewSession()
@@ -57,7 +57,7 @@ Public Class Part036EingabeTests
         End Using
     End Sub
 
-    ' Job (issue 36): a proxy mode chosen on the proxy page (010 ProxySettings) is stored and read back.
+    ' Job: a proxy mode chosen on the proxy page (010 ProxySettings) is stored and read back.
     <Fact>
     Public Sub ProxyPage_ChosenMode_IsReadBack()
         Dim App As New clsApplication
@@ -80,7 +80,7 @@ Public Class Part036EingabeTests
         End Try
     End Sub
 
-    ' Job (issue 39.5): the release wizard's mode is a list: it shows its placeholder entry, and the mode picked from it
+    ' Job: the release wizard's mode is a list: it shows its placeholder entry, and the mode picked from it
     ' is the wizard's mode.
     <Fact>
     Public Sub Herausgabe_Mode_IsPickedFromItsList()
@@ -98,7 +98,7 @@ Public Class Part036EingabeTests
         End Using
     End Sub
 
-    ' Job (issue 37.3): a date field (010 Eingabe, type Datum, as the entry page's date) does not take an impossible
+    ' Job: a date field (010 Eingabe, type Datum, as the entry page's date) does not take an impossible
     ' date: on leaving it the last valid date comes back.
     <Fact>
     Public Sub DateField_ImpossibleDate_KeepsTheLastValidOne()
@@ -113,7 +113,7 @@ Public Class Part036EingabeTests
         End Using
     End Sub
 
-    ' Job (issue 37.4): the INI editor's "Datenbankverbindungen" header button is drawn and a mouse click on it opens
+    ' Job: the INI editor's "Datenbankverbindungen" header button is drawn and a mouse click on it opens
     ' the connection dialog (003 DevEx frmEditIniFile, grpDatenbanken_CustomButtonClick).
     <Fact>
     Public Sub EditIniFile_HeaderButtonClick_OpensConnectionDialog()
@@ -151,7 +151,7 @@ Public Class Part036EingabeTests
         Assert.Equal("frmEditIniFileConnectionItem", Seen)
     End Sub
 
-    ' Job (issue 45.8): in the Koordinaten-Assistent's latitude ("Grad, Minute, Sekunde") a comma with the caret at the
+    ' Job: in the Koordinaten-Assistent's latitude ("Grad, Minute, Sekunde") a comma with the caret at the
     ' end (End key or a click after the text) throws nothing: the caret stays on the mask's last place and jumps past the
     ' next mark (txtBreite_KeyDown).
     <Fact>
@@ -172,7 +172,7 @@ Public Class Part036EingabeTests
         End Try
     End Sub
 
-    ' Job (issue 37.2): the Koordinaten-Assistent's latitude (009 DevEx frmKoordinaten, "Grad, Minute, Sekunde") typed
+    ' Job: the Koordinaten-Assistent's latitude (009 DevEx frmKoordinaten, "Grad, Minute, Sekunde") typed
     ' with Space/comma as the user jumps over the mask's literals (txtBreite_KeyDown), trailing ones included, is taken.
     <Fact>
     Public Sub Koordinaten_LatitudeTypedWithTrailingSeparators_IsTaken()
