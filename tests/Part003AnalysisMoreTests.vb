@@ -2,7 +2,7 @@ Imports Npgsql
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.Forms
 
-''' <summary>Part 003: the BatBase and list analyses of the Auswertung page (ctlAnalysis.14/.15/.21-.27).</summary>
+''' <summary>Part 003: the BatBase and list analyses of the Auswertung page (ctlAnalysis.WolfNutztierrisse/.15/.21-.27).</summary>
 Public Class Part003AnalysisMoreTests
 
     Private Shared Function Navigation(Name As String, Args() As Object) As Object

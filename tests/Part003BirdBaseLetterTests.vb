@@ -2,7 +2,7 @@ Imports Npgsql
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.Forms
 
-''' <summary>Part 003: BirdBase letters (frmCreateBrief), the ringer's ring list (frmCreateRingliste) and the wolf evidence analysis (ctlAnalysis.11).</summary>
+''' <summary>Part 003: BirdBase letters (frmCreateBrief), the ringer's ring list (frmCreateRingliste) and the wolf evidence analysis (ctlAnalysis.WolfNachweisarten).</summary>
 Public Class Part003BirdBaseLetterTests
 
     Private Shared Function Invoke(T As Type, Name As String, Args() As Object) As Object

@@ -19,7 +19,7 @@ Partial Public Class ctlFFHAnalysis
     Private Const cMenu_Export_PDF As Integer = 100002
 
 
-    ' set aside: repeat of the Mode property in ctlFFHAnalysis.2.vb
+    ' set aside: repeat of the Mode property in ctlFFHAnalysis.PropertiesInit.vb
 '    ''' <summary>
 '    ''' Heißt Arten/Reproduktionsnachweise/Bewertungen oder Einzelne Funddaten
 '    ''' </summary>
@@ -34,7 +34,7 @@ Partial Public Class ctlFFHAnalysis
         End Get
     End Property
 
-    ' set aside: repeat of the public properties in ctlFFHAnalysis.2.vb
+    ' set aside: repeat of the public properties in ctlFFHAnalysis.PropertiesInit.vb
 '    ''' <summary>
 '    ''' Private, so only this control can set or clear a cancel request.
 '    ''' </summary>

@@ -173,11 +173,11 @@ Partial Public Class frmEditGruppenbeobachtung
     Private Const cMenu_Art_Fields_Traegerbaum As Integer = 400021
     Private Const cMenu_Art_Fields_Deckung As Integer = 400022
     'Daten
-    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.3.vb:     Private Property _BeobachtungGroupBasis As clsBeobachtung
-    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.3.vb:     Private Property _GUID_Daten As String
-    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.3.vb:     Private Property _New_ID_Gruppe As Integer
-    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.3.vb:     Private Property _New_ID_SpezielleGruppe As Integer
-    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.3.vb:     Private Property _New_ID_Kategorie As Integer
-    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.3.vb:     Private Property _New_ID_Art As Integer
+    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.Properties.vb:     Private Property _BeobachtungGroupBasis As clsBeobachtung
+    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.Properties.vb:     Private Property _GUID_Daten As String
+    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.Properties.vb:     Private Property _New_ID_Gruppe As Integer
+    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.Properties.vb:     Private Property _New_ID_SpezielleGruppe As Integer
+    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.Properties.vb:     Private Property _New_ID_Kategorie As Integer
+    ' set aside: the backing field of the public property in frmEditGruppenbeobachtung.Properties.vb:     Private Property _New_ID_Art As Integer
 
 End Class

@@ -5,7 +5,7 @@ Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 ''' type the navigation walks, navigation (keeping the place), place search/edit/map, display mode and field visibility of ctlMonitoring.</summary>
 Partial Public Class frmMain
 
-    ''' <summary>The wolf evidence types in the order of the AddBeobachtung_* and MonitoringTyp_* members (clsEnums.7.vb).</summary>
+    ''' <summary>The wolf evidence types in the order of the AddBeobachtung_* and MonitoringTyp_* members (clsEnums.MenuConstants.vb).</summary>
     Private Shared ReadOnly _WolfTypes As eAddInType() = {eAddInType.Wolf_Heulen, eAddInType.Wolf_Kadaverfund_Wildtier, eAddInType.Wolf_Losung,
         eAddInType.Wolf_Sichtbeobachtung, eAddInType.Wolf_Spur, eAddInType.Wolf_Fotofalle, eAddInType.Wolf_Haare_Gewebe,
         eAddInType.Wolf_Kadaverfund_Nutztier, eAddInType.Wolf_Lebendfang, eAddInType.Wolf_Totfund, eAddInType.Wolf_Urin_Oestrusblut}

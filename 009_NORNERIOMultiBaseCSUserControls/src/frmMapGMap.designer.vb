@@ -288,9 +288,9 @@ Partial Public Class frmMapGMap
     Friend WithEvents KryptonRibbon As ComponentFactory.Krypton.Ribbon.KryptonRibbon
     Friend WithEvents Tab_Fundpunktanzeige As ComponentFactory.Krypton.Ribbon.KryptonRibbonTab
 
-    ' set aside: repeat of the field in frmMapGMap.2.vb: Private WithEvents _ContextMenuBundeslandauswahl As ContextMenuStrip
-    ' set aside: repeat of the field in frmMapGMap.2.vb: Private WithEvents _ContextMenuKartentypen As ContextMenuStrip
-    ' set aside: repeat of the field in frmMapGMap.2.vb: Private WithEvents _ContextMenuOverlays As ContextMenuStrip
-    ' set aside: repeat of the field in frmMapGMap.2.vb: Private WithEvents _ContextMenuDigitalisieren As ContextMenuStrip
+    ' set aside: repeat of the field in frmMapGMap.Properties.vb: Private WithEvents _ContextMenuBundeslandauswahl As ContextMenuStrip
+    ' set aside: repeat of the field in frmMapGMap.Properties.vb: Private WithEvents _ContextMenuKartentypen As ContextMenuStrip
+    ' set aside: repeat of the field in frmMapGMap.Properties.vb: Private WithEvents _ContextMenuOverlays As ContextMenuStrip
+    ' set aside: repeat of the field in frmMapGMap.Properties.vb: Private WithEvents _ContextMenuDigitalisieren As ContextMenuStrip
 
 End Class

@@ -143,48 +143,48 @@ Partial Public Class frmMapGMap
     ''' The overlay properties stay Nothing until they are assigned. Any code that runs before then
     ''' must not use them.
     ''' </summary>
-    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_FindSpots As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.Properties.vb: Private Property OL_FindSpots As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "Punkte"
-    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_Points As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.Properties.vb: Private Property OL_Points As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "Linien"
-    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_Lines As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.Properties.vb: Private Property OL_Lines As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "Polygone"
-    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_Polygons As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.Properties.vb: Private Property OL_Polygons As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "UserPunkte"
-    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_User_Points As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.Properties.vb: Private Property OL_User_Points As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "UserLinien"
-    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_User_Lines As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.Properties.vb: Private Property OL_User_Lines As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "UserPolygone"
-    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_User_Polygons As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.Properties.vb: Private Property OL_User_Polygons As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #End Region
 
 #Region "Sonstiges"
 
-    ' set aside: repeat of frmMapGMap.2.vb: Private Property MapControlModus As clsMap.eMapControlModus
+    ' set aside: repeat of frmMapGMap.Properties.vb: Private Property MapControlModus As clsMap.eMapControlModus
 
-    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawOnlyOne As Boolean
-    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawRects As Boolean
-    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawPolygons As Boolean
-    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawPoints As Boolean
-    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawLines As Boolean
+    ' set aside: repeat of frmMapGMap.Properties.vb: Overloads Property AllowUserDrawOnlyOne As Boolean
+    ' set aside: repeat of frmMapGMap.Properties.vb: Overloads Property AllowUserDrawRects As Boolean
+    ' set aside: repeat of frmMapGMap.Properties.vb: Overloads Property AllowUserDrawPolygons As Boolean
+    ' set aside: repeat of frmMapGMap.Properties.vb: Overloads Property AllowUserDrawPoints As Boolean
+    ' set aside: repeat of frmMapGMap.Properties.vb: Overloads Property AllowUserDrawLines As Boolean
 
-    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property ZoomToRaster As Integer
-    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowEdit As Boolean
-    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property IsShowBundeslaender As Boolean
+    ' set aside: repeat of frmMapGMap.Properties.vb: Overloads Property ZoomToRaster As Integer
+    ' set aside: repeat of frmMapGMap.Properties.vb: Overloads Property AllowEdit As Boolean
+    ' set aside: repeat of frmMapGMap.Properties.vb: Overloads Property IsShowBundeslaender As Boolean
 #End Region
 
 End Class

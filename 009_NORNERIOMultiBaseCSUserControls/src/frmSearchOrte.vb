@@ -130,7 +130,7 @@ Partial Public Class frmSearchOrte
 	Private Const cCMenu_AnsichtZusatzfelder As Integer = 2042
 
 	'Suchfelder ohne Wertefilter in Gebiete_Details.vb ausschließen
-	' set aside: repeat of the ReadOnly NoFilterColumns (frmSearchOrte.2.vb) over _NoFilterColumns (frmSearchOrte.5.vb)
+	' set aside: repeat of the ReadOnly NoFilterColumns (frmSearchOrte.Eigenschaften.vb) over _NoFilterColumns (frmSearchOrte.RefreshSpatialFilter.vb)
 	' Private Property NoFilterColumns As List(Of String)
 
 #End Region

@@ -4,7 +4,7 @@ Imports NORNERIO.Standard.BaseClasses
 ''' <summary>
 ''' Geschützte Registry-Einträge (Kennwörter): gespeichert wird nur die verschlüsselte Zeichenfolge.
 ''' </summary>
-Public Module Part015clsRegistryGeschuetzt
+Public Module clsRegistryGeschuetzt
 
     ''' <summary>Liest den verschlüsselten Eintrag und gibt ihn durch Entschluesseln zurück; fehlt er, DefaultSetting.</summary>
     <Extension>

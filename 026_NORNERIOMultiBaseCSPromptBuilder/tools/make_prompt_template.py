@@ -1,6 +1,6 @@
 #!/usr/bin/env python3
 """Writes src/prompt-vorlage-offline-ddl.txt: the filter prompt with the offline DDL of the
-project database, read from 008's table definitions (clsFields.2.vb, helpers in clsFields.vb),
+project database, read from 008's table definitions (clsFields.TableFields.vb, helpers in clsFields.vb),
 local (non-cloud) layout as clsTables.cIsCloudDB = False builds it.
 
 Usage: python3 tools/make_prompt_template.py [yyyy-MM-dd]   (default: today)
@@ -108,7 +108,7 @@ def field_columns(line, loopvars):
 
 
 def tables():
-    lines = (SRC008 / "clsFields.2.vb").read_text(encoding="utf-8-sig").splitlines()
+    lines = (SRC008 / "clsFields.TableFields.vb").read_text(encoding="utf-8-sig").splitlines()
     result, current, skip, loop = {}, None, False, None
     for raw in lines:
         line = raw.split("'")[0].strip() if not raw.strip().startswith("_Fields") else raw.strip()
@@ -166,7 +166,7 @@ def tables():
 def main():
     stand = sys.argv[1] if len(sys.argv) > 1 else datetime.date.today().isoformat()
     version = re.search(r"cTableVersion As Integer = (\d+)",
-                        (SRC008 / "clsTables.2.vb").read_text(encoding="utf-8-sig")).group(1)
+                        (SRC008 / "clsTables.TableVersionTriggers.vb").read_text(encoding="utf-8-sig")).group(1)
     out = [HEAD.replace("{version}", version).replace("{stand}", stand)]
     for name, cols in sorted(tables().items(), key=lambda kv: kv[0].lower()):
         out.append("CREATE TABLE %s (\n  %s\n);\n" % (name, ",\n  ".join(cols)))

@@ -40,12 +40,12 @@ Partial Public Class Regionen_Tree
         Kein = 3
     End Enum
 
-    ' set aside: declared twice (Regionen_Tree.2.vb): Public Enum eSearchStatus As Integer
-        ' set aside: declared twice (Regionen_Tree.2.vb): NichtVorhanden = 1
-        ' set aside: declared twice (Regionen_Tree.2.vb): TreeView = 2
-        ' set aside: declared twice (Regionen_Tree.2.vb): ListView = 3
-        ' set aside: declared twice (Regionen_Tree.2.vb): TreeViewANDListView = 4
-    ' set aside: declared twice (Regionen_Tree.2.vb): End Enum
+    ' set aside: declared twice (Regionen_Tree.InitUpdateItems.vb): Public Enum eSearchStatus As Integer
+        ' set aside: declared twice (Regionen_Tree.InitUpdateItems.vb): NichtVorhanden = 1
+        ' set aside: declared twice (Regionen_Tree.InitUpdateItems.vb): TreeView = 2
+        ' set aside: declared twice (Regionen_Tree.InitUpdateItems.vb): ListView = 3
+        ' set aside: declared twice (Regionen_Tree.InitUpdateItems.vb): TreeViewANDListView = 4
+    ' set aside: declared twice (Regionen_Tree.InitUpdateItems.vb): End Enum
 
 #Region "Befehle im Kotextmenü"
 

@@ -16,7 +16,7 @@ Partial Public Class ctlListeFilter
     ''' This must be set before StoreData runs. Every write goes through its NetObjects.Registry,
     ''' Version.AppTitle and Database.
     ''' </summary>
-    ' set aside: repeats the Application property of ctlListeFilter.2.vb
+    ' set aside: repeats the Application property of ctlListeFilter.PropertiesInit.vb
     ' Public Property Application As clsApplication
 
     ''' <summary>

@@ -1,5 +1,5 @@
 ' Stand-in for the Syncfusion chart members 003 frmEditFischkataster (length distribution chart) uses besides
-' those of Part003Chart.vb: the chart toolbar's item list and the per-point styles (tooltips) of a series.
+' those of Chart.vb: the chart toolbar's item list and the per-point styles (tooltips) of a series.
 Namespace Syncfusion.Windows.Forms.Chart
     Public Class ChartToolBarItem
     End Class

@@ -4,7 +4,7 @@ Imports GMap.NET.WindowsForms
 Imports GMap.NET.WindowsForms.Markers
 
 ' Selection and tile download of the GMap viewer, which 002 GMapViewer hands on (the WebTile
-' MapViewer has the same members in MapViewer.8.vb).
+' MapViewer has the same members in MapViewer.SelectionTiles.vb).
 Partial Public Class GMapViewer
 
     Public Sub ClearSelection()

@@ -1,4 +1,4 @@
-' Stand-in for System.Data.SqlServerCe (part of the SQLite hand-on in Part014SqlServerCe.vb), written from the MBCS import
+' Stand-in for System.Data.SqlServerCe (part of the SQLite hand-on in SqlCeConnection.vb), written from the MBCS import
 ' in part 005, which filters exchange-file tables by key ("GUID_Daten IN ('...')"): SQL Server Compact compares a
 ' uniqueidentifier column with a string literal as a GUID; SQLite holds GUIDs bound as parameters as 16-byte blobs, so
 ' such literals are handed on as the same blob.

@@ -7,15 +7,15 @@ Partial Public Class FFH_Bewertungen
 
 #Region "Kontextmenüs"
 
-    ' set aside: declared WithEvents in FFH_Bewertungen.2.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_Map As ContextMenuStrip
+    ' set aside: declared WithEvents in FFH_Bewertungen.Controls.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_Map As ContextMenuStrip
 
-    ' set aside: declared WithEvents in FFH_Bewertungen.2.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_Edit As ContextMenuStrip
+    ' set aside: declared WithEvents in FFH_Bewertungen.Controls.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_Edit As ContextMenuStrip
 
-    ' set aside: declared WithEvents in FFH_Bewertungen.2.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_Beobachtung As ContextMenuStrip
+    ' set aside: declared WithEvents in FFH_Bewertungen.Controls.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_Beobachtung As ContextMenuStrip
 
-    ' set aside: declared WithEvents in FFH_Bewertungen.2.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_List As ContextMenuStrip
+    ' set aside: declared WithEvents in FFH_Bewertungen.Controls.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_List As ContextMenuStrip
 
-    ' set aside: declared WithEvents in FFH_Bewertungen.2.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_List_Gesamtbewertung As ContextMenuStrip
+    ' set aside: declared WithEvents in FFH_Bewertungen.Controls.Designer.vb (its Opening handlers need that): Private Property _ContextMenu_List_Gesamtbewertung As ContextMenuStrip
 
     ''' <summary>
     ''' Builds all five context menus from scratch and binds two of them to the grids. _App,

@@ -9,7 +9,7 @@ Partial Public Class ctlFFHAnalysis
 
     '------------------------------------------------------------------------
 
-    ' set aside: repeat of the properties in ctlFFHAnalysis.2.vb
+    ' set aside: repeat of the properties in ctlFFHAnalysis.PropertiesInit.vb
 '    Public Property GUID_Ort As String
 '    Public Property Mode As clsEnums.eFFHMode
 '    Public Property Jahr As Integer

@@ -4,7 +4,7 @@ Imports NORNERIO.Standard.BaseClasses
 ''' <summary>
 ''' Geschützte Registry-Einträge der Assistenten (Kennwörter, Verbindungen): gespeichert wird nur die verschlüsselte Zeichenfolge.
 ''' </summary>
-Public Module Part001clsRegistryGeschuetzt
+Public Module clsRegistryGeschuetzt
 
     ''' <summary>Liest den verschlüsselten Eintrag; ohne Entschluesseln mit clsGlobalFunctions.Decrypt. Fehlt er, DefaultSetting.</summary>
     <Extension>

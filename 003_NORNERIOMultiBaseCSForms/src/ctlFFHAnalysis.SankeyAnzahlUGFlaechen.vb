@@ -23,7 +23,7 @@ Partial Public Class ctlFFHAnalysis
 #End Region
 
 #Region "public properties"
-    ' set aside: repeat of the properties in ctlFFHAnalysis.2.vb
+    ' set aside: repeat of the properties in ctlFFHAnalysis.PropertiesInit.vb
 '    Public Property GUID_Ort As String
 '    Public Property Mode As clsEnums.eFFHMode
 '        Get

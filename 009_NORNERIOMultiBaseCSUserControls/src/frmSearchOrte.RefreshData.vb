@@ -13,7 +13,7 @@ Imports GMap.NET.WindowsForms
 Partial Public Class frmSearchOrte
     Inherits KryptonForm
 
-    ' set aside: repeat of the WithEvents _SearchTimer in frmSearchOrte.2.vb
+    ' set aside: repeat of the WithEvents _SearchTimer in frmSearchOrte.Eigenschaften.vb
     ' Private _SearchTimer As New Timer
 #Region "Private Variablen"
     Private _LoadingInProgress As Boolean = False

@@ -21,11 +21,11 @@ Partial Public Class frmEditGruppenbeobachtung
     ''' bind to its events.
     ''' </summary>
     Private WithEvents _ContextMenu_Allgemein As New System.Windows.Forms.ContextMenuStrip
-    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.3.vb):     Private GUID_Daten As String = ""
-    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.3.vb):     Private New_ID_Gruppe As Long = 0
-    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.3.vb):     Private New_ID_SpezielleGruppe As Long = 0
-    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.3.vb):     Private New_ID_Kategorie As Long = 0
-    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.3.vb):     Private New_ID_Art As Long = 0
+    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.Properties.vb):     Private GUID_Daten As String = ""
+    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.Properties.vb):     Private New_ID_Gruppe As Long = 0
+    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.Properties.vb):     Private New_ID_SpezielleGruppe As Long = 0
+    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.Properties.vb):     Private New_ID_Kategorie As Long = 0
+    ' set aside: repeats the public property of the same name (frmEditGruppenbeobachtung.Properties.vb):     Private New_ID_Art As Long = 0
 #End Region
 
 #Region "Controls"

@@ -9,7 +9,7 @@ Partial Public Class frmEditZusatzBeobachtung
 	''' No member uses 10035, so the codes are not contiguous and a field cannot be derived from
 	''' an offset from 10001.
 	''' </summary>
-	' set aside: an empty repeat of txtDatum_Validating (frmEditZusatzBeobachtung.3.vb), which the date field's Validating runs
+	' set aside: an empty repeat of txtDatum_Validating (frmEditZusatzBeobachtung.ArtComboContextMenu.vb), which the date field's Validating runs
 	' Private Sub txtDatum_Validating() Handles Me.Validating
 	' End Sub
 #End Region

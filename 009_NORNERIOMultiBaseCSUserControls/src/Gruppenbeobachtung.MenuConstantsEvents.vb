@@ -5,7 +5,7 @@ Imports Syncfusion.Grouping
 Imports NORNERIO.MultiBaseCS.BaseClasses
 
 ''' <summary>
-''' Gaps of the group observation control that its files use but none holds, written from their callers:
+''' Members of the group observation control that its files use but none holds, written from their callers:
 ''' the control's own menu and command keys (its files name them eMenuConstants; the shared enum of
 ''' BaseClasses has none of them), the date check and the handlers of the designer's buttons and of
 ''' the observation grid, following the single-observation form and the observation list.
