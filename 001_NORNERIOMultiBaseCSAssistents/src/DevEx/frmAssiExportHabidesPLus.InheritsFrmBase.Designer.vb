@@ -1,6 +1,0 @@
-Namespace DevEx
-Partial Class frmAssiExportHabidesPlus
-    Inherits NORNERIO.Standard.Controls.DevEx.frmBase
-
-End Class
-End Namespace

@@ -1,4 +1,0 @@
-Partial Class frmAssiExportShape
-    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
-
-End Class

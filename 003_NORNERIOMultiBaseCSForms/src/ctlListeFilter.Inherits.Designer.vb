@@ -1,4 +1,0 @@
-Partial Class ctlListeFilter
-    Inherits System.Windows.Forms.UserControl
-
-End Class

@@ -1,6 +1,0 @@
-Partial Public Class Gebiete_Tree
-    Inherits System.Windows.Forms.UserControl
-
-
-
-End Class
