@@ -77,7 +77,7 @@ Public Class frmAssiExportFFH
         Get
             ' 0 is the "no Bundesland" value that the first page rejects. The combo offers it
             ' because IncludeNoItem is set.
-            If IsNumber(cboBundesland.Bundesland) = False Then Return CInt(0)
+            If IsNumber(cboBundesland.Bundesland) = False Then Return 0
 
             Return CInt(cboBundesland.Bundesland)
         End Get
@@ -660,7 +660,7 @@ Public Class frmAssiExportFFH
                 Exit Sub
             End If
 
-            If Bundesland = CInt(0) Then
+            If Bundesland = 0 Then
                 MsgBox("Bitte wählen Sie ein Bundesland für den Export aus.", MsgBoxStyle.Exclamation, _App.Version.AppTitle)
                 e.Cancel = True
                 Exit Sub

@@ -290,9 +290,9 @@ Partial Public Class frmAssiExportShape
 
         ' If none of the three options is checked, the key is not written and keeps its previous
         ' value. If several are checked, the last one written wins.
-        If opt_LowToleranz_NoExport.Checked Then .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "RasterFehlendeGenauigkeit", CInt(1))
-        If opt_LowToleranz_UseBeobachtung.Checked Then .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "RasterFehlendeGenauigkeit", CInt(2))
-        If opt_LowToleranz_UseRasterGenauigkeit.Checked Then .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "RasterFehlendeGenauigkeit", CInt(3))
+        If opt_LowToleranz_NoExport.Checked Then .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "RasterFehlendeGenauigkeit", 1)
+        If opt_LowToleranz_UseBeobachtung.Checked Then .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "RasterFehlendeGenauigkeit", 2)
+        If opt_LowToleranz_UseRasterGenauigkeit.Checked Then .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "RasterFehlendeGenauigkeit", 3)
 
         .Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "Puffer", CInt(cboBuffer.Value))
 

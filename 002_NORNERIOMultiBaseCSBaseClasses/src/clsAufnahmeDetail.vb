@@ -182,13 +182,13 @@ Public Class clsAufnahmeDetail
 						Case "0", "nein", "falsch"
 							If CBool(_Wert) Then
 								_ID_Referenz = 0
-								_Wert = CBool(False)
+								_Wert = False
 								_HasChanges = True
 							End If
 						Case "1", "-1", "ja", "wahr"
 							If Not CBool(_Wert) Then
 								_ID_Referenz = 0
-								_Wert = CBool(True)
+								_Wert = True
 								_HasChanges = True
 							End If
 					End Select

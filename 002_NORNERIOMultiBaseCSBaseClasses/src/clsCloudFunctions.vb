@@ -975,8 +975,8 @@ Public Class clsCloudFunctions
                           ' IsUnicodeField decides per table and column how FormatValue writes the
                           ' text literal.
                           strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRowDataset(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, NORNERIO.MultiBaseCS.Tables.clsFunctions.IsUnicodeField(CloudTable.TableName, C.ColumnName))
-                          If _App.Database.DBMS = 3 Then
-                            ' Only for DBMS 3, a memo field whose formatted value exceeds 4000
+                          If _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle Then
+                            ' Only for Oracle, a memo field whose formatted value exceeds 4000
                             ' characters is left out of the statement and handed to
                             ' OracleUpdateCLOB_Add instead. The raw text goes there with quotes
                             ' doubled, keyed by the GUID field. The length test is on strValue
@@ -1538,7 +1538,7 @@ Public Class clsCloudFunctions
 
                           'Befindet sich das Memofeld in der Liste von memofeldern, die im Update selbst nicht berücksichtigt werden können, wird nur geprüft, ob der bearbeitete String länger als 4000 Zeichen ist.
 
-                          If _App.Database.DBMS = 3 Then
+                          If _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle Then
                             If MemoFields.Contains(C.ColumnName.ToUpper) AndAlso strValue.Length > 4000 Then
                               strValue = DeleteMarker
                               _App.NetObjects.Functions.OracleUpdateCLOB_Add(CloudTable.TableName, C.ColumnName, oRowDataset(C.ColumnName).ToString().Replace("'", "''"), CloudTable.GUID_FieldName & " = " & Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oRowDataset(CloudTable.GUID_FieldName).ToString(), ""), _App.Database.OLEDBConnection))
@@ -2043,7 +2043,7 @@ Public Class clsCloudFunctions
 
                           'Befindet sich das Memofeld in der Liste von memofeldern, die im Update selbst nicht berücksichtigt werden können, wird nur geprüft, ob der bearbeitete String länger als 4000 Zeichen ist.
 
-                          If _App.Database.DBMS = 3 Then
+                          If _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle Then
                             If MemoFields.Contains(C.ColumnName.ToUpper) AndAlso strValue.Length > 4000 Then
                               strValue = DeleteMarker
                               _App.NetObjects.Functions.OracleUpdateCLOB_Add(CloudDependentTable.TableName, C.ColumnName, oRow(C.ColumnName).ToString().Replace("'", "''"), strDaten)
@@ -2130,7 +2130,7 @@ Public Class clsCloudFunctions
 
                           'Befindet sich das Memofeld in der Liste von memofeldern, die im Update selbst nicht berücksichtigt werden können, wird nur geprüft, ob der bearbeitete String länger als 4000 Zeichen ist.
 
-                          If _App.Database.DBMS = 3 Then
+                          If _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle Then
                             If MemoFields.Contains(C.ColumnName.ToUpper) AndAlso strValue.Length > 4000 Then
                               strValue = DeleteMarker
                               _App.NetObjects.Functions.OracleUpdateCLOB_Add(CloudDependentTable.TableName, C.ColumnName, oRow(C.ColumnName).ToString().Replace("'", "''"), strDaten)

@@ -460,7 +460,7 @@ Partial Public Class ctlFFHAnalysis
                             Num += 1
                         Next
                         If UseParts Then
-                            GUID_OrtN = Application.NetObjects.Functions.GetChildOrte(CStr(Row.Item("GUID_Ort").ToString), _App, "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (13))", False)
+                            GUID_OrtN = Application.NetObjects.Functions.GetChildOrte(Row.Item("GUID_Ort").ToString, _App, "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (13))", False)
                             ' GetChildOrte returns comma-separated GUIDs. Blank pieces are
                             ' skipped, so an empty result adds no parts.
                             GUID_OrtNParts = GUID_OrtN.Split(",")
@@ -494,7 +494,7 @@ Partial Public Class ctlFFHAnalysis
                 For Each Row As DataRow In Ds.Tables(0).Rows
                     'Geometriezähler
                     Num += 1
-                    GUID_OrtN = Application.NetObjects.Functions.GetChildOrte(CStr(Row.Item("GUID_Ort").ToString), _App, "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (13))", False)
+                    GUID_OrtN = Application.NetObjects.Functions.GetChildOrte(Row.Item("GUID_Ort").ToString, _App, "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (13))", False)
                     GUID_OrtNParts = GUID_OrtN.Split(",")
                     For Each GUID_Ort As String In GUID_OrtNParts
                         If GUID_Ort.Trim <> "" Then

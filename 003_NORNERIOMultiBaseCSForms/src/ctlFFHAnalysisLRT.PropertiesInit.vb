@@ -231,7 +231,7 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
         End With
 
         objClsControls.AddToolStripMenuItem(_ContextMenu,
-                                            CStr(cMenu_Export_PDF.ToString),
+                                            cMenu_Export_PDF.ToString,
                                             "Als PDF-Datei exportieren...",
                                             cMenu_Export_PDF,
                                             _App.NetObjects.RessourcenFiles.GetImage(eIcons16.PDF),
@@ -239,7 +239,7 @@ Partial Public Class ctlFFHAnalysisLRT : Inherits UserControl
                                             ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
         objClsControls.AddToolStripMenuItem(_ContextMenu,
-                                            CStr(cMenu_Export_XLS.ToString),
+                                            cMenu_Export_XLS.ToString,
                                             "Als XLS-Datei exportieren...",
                                             cMenu_Export_XLS,
                                             _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Excel),

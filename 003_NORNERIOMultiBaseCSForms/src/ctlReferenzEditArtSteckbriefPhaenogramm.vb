@@ -306,7 +306,7 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
 
         If CType(oData, Integer) > cCMenu_Basis_Referenz Then
             ' ID_Phaenogramm 0 opens the dialog for a new entry.
-            EditData(CType(oData, Integer) - cCMenu_Basis_Referenz, CInt(0))
+            EditData(CType(oData, Integer) - cCMenu_Basis_Referenz, 0)
         Else
             Select Case CType(oData, Integer)
                 Case cCMenu_EditData
@@ -526,10 +526,10 @@ Public Class ctlReferenzEditArtSteckbriefPhaenogramm
             e.Size = CInt((Me.GridGroupingEx.ClientSize.Width - (cColLeftAdd + cColRightAdd)) * 0.15)
             e.Handled = True
         ElseIf e.Index = 4 Then
-            e.Size = CInt(75)
+            e.Size = 75
             e.Handled = True
         ElseIf e.Index = 5 Then
-            e.Size = CInt(75)
+            e.Size = 75
             e.Handled = True
         ElseIf e.Index = 6 Then
             e.Size = CInt((Me.GridGroupingEx.ClientSize.Width - (cColLeftAdd + cColRightAdd)) * 0.45)

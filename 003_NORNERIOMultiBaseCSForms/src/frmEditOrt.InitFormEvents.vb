@@ -33,7 +33,7 @@ Partial Public Class frmEditOrt
     Dim IWidth As Integer = 0
 
     ' Without an application object or a database, nothing is set up and _IsInit stays False.
-    If _App Is Nothing OrElse _App.Database.DBMS = 0 Then Return
+    If _App Is Nothing OrElse _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt Then Return
     ' InitForm runs only once per form. The _IsInit flag also tells the splitter handler whether
     ' setup has finished.
     If _IsInit = True Then Return

@@ -320,7 +320,7 @@ Public Class clsFFHKBSParameter
                 ' The returned table's columns are checked first because DataRow.Item throws an
                 ' ArgumentException for a missing column.
                 If tmpData_Kriterium.Tables(0).Columns.Contains("ID_KBSGruppe") = True Then 'Testweise nicht vorhandene Spalte abfangen
-                    _ID_KBSGroup = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("ID_KBSGruppe"), CInt(0))
+                    _ID_KBSGroup = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("ID_KBSGruppe"), 0)
                 Else
                     _ID_KBSGroup = 0
                 End If
@@ -340,7 +340,7 @@ Public Class clsFFHKBSParameter
             ' Only a unique match is used. Zero or several rows leave Value 0, so duplicate
             ' ratings read as unrated.
             If tmpData_Value.Tables(0).Rows.Count = 1 Then
-                _Value = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("Bewertung"), CInt(0))
+                _Value = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("Bewertung"), 0)
                 _ValueDetail = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("Wert"), "")
                 ' ToString turns DBNull into an empty string before NZ sees it.
                 _GUID_Bewertung = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("GUID_Bewertung").ToString, "")

@@ -881,11 +881,11 @@ Public Class clsExport_BFN_Monitoring_Arten
         Select Case NZ(DS.Tables(0).Rows(0)("ID_LageFFHGebiet"), "0")
             ' Only the values 1, 2 and 3 write a Lage element. Any other value, including the
             ' default 0, writes none.
-            Case CInt(1).ToString
+            Case "1"
                 clsGlobalFunctions.WriteXMLElement(_XMLobj, "Lage", "1", "")
-            Case CInt(2).ToString
+            Case "2"
                 clsGlobalFunctions.WriteXMLElement(_XMLobj, "Lage", "2", "")
-            Case CInt(3).ToString
+            Case "3"
                 clsGlobalFunctions.WriteXMLElement(_XMLobj, "Lage", "3", "")
         End Select
         clsGlobalFunctions.WriteXMLElement(_XMLobj, "Lagebeschreibung", Lagebeschreibung, CStr(IIf(Me.Properties.IsTestExport, "...Lagebeschreibung...", "")))

@@ -268,9 +268,9 @@ Partial Public Class clsExport_CSV_Wolf
                             ' Bundesland, and if that is also 0 the row counts as 1. The SQL
                             ' filter only sees the stored column, so this check catches rows whose
                             ' effective value comes from the species.
-                            iVerwendung = CInt(NZ(dsDaten_1.Tables(0).Rows(K).Item("ID_Verwendung"), CInt(0)))
+                            iVerwendung = CInt(NZ(dsDaten_1.Tables(0).Rows(K).Item("ID_Verwendung"), 0))
                             If iVerwendung = 0 Then
-                                iVerwendung = _App.NetObjects.ArtData.ArtDataVerwendung(CInt(NZ(dsDaten_1.Tables(0).Rows(K).Item("ID_Art"), CInt(0)))).Get_ID_Verwendung(_App.System.Bundesland)
+                                iVerwendung = _App.NetObjects.ArtData.ArtDataVerwendung(CInt(NZ(dsDaten_1.Tables(0).Rows(K).Item("ID_Art"), 0))).Get_ID_Verwendung(_App.System.Bundesland)
                             End If
                             If iVerwendung = 0 Then iVerwendung = 1
                             ' Same rule as in the SQL: internal exports drop only 3, all other

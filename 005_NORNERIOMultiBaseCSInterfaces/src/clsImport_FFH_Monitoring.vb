@@ -925,7 +925,7 @@ Public Class clsImport_FFH_Monitoring
             .Store()
 
             ' 2. FFH-Datensatz in diesem Kontext ist immer ein Erfassungsdatensatz
-            .Details.Add(42, CInt(1).ToString, 0)
+            .Details.Add(42, "1", 0)
             ' Detail 42 is added only after the first Store has created the site record, and
             ' this second Store writes it.
             .Store()

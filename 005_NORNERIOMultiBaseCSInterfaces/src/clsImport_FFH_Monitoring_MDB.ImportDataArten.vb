@@ -309,7 +309,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             ' only when it is greater than 0.
             If lHabitatGroesse > 0 Then
                 If GUID_Empty(sGUID_Bewertung_Undefined) Then sGUID_Bewertung_Undefined = Guid.NewGuid.ToString
-                AddRowFFHBewertung(sGUID_Bewertung_Undefined, lSpecID, lIDKBS_Undefined, eFFHDataType.NumPersonen_Art, sGUID_Ort, lYear, CInt(0), CInt(0), lHabitatGroesse.ToString, "", "", "")
+                AddRowFFHBewertung(sGUID_Bewertung_Undefined, lSpecID, lIDKBS_Undefined, eFFHDataType.NumPersonen_Art, sGUID_Ort, lYear, 0, 0, lHabitatGroesse.ToString, "", "", "")
             End If
 
             dr = dt_Arten_Kartierdat.Select("ID='" & sID & "' AND Jahr=" & lYear)
@@ -336,7 +336,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                 If GUID_Empty(sGUID_Bewertung_Undefined) Then sGUID_Bewertung_Undefined = Guid.NewGuid.ToString
                 ' The survey dates are stored as text under the survey-date KBS with data type
                 ' AllgemeineBemerkung.
-                AddRowFFHBewertung(sGUID_Bewertung_Undefined, lSpecID, lIDKBS_Undefined, eFFHDataType.AllgemeineBemerkung, sGUID_Ort, lYear, CInt(0), CInt(0), s.ToString, "", "", "")
+                AddRowFFHBewertung(sGUID_Bewertung_Undefined, lSpecID, lIDKBS_Undefined, eFFHDataType.AllgemeineBemerkung, sGUID_Ort, lYear, 0, 0, s.ToString, "", "", "")
             End If
 
             sGUID_Bewertung_Undefined = ""
@@ -350,7 +350,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
 
             If sBemerkungen.Trim <> "" Then
                 If GUID_Empty(sGUID_Bewertung_Undefined) Then sGUID_Bewertung_Undefined = Guid.NewGuid.ToString
-                AddRowFFHBewertung(sGUID_Bewertung_Undefined, lSpecID, lIDKBS_Undefined, eFFHDataType.AllgemeineBemerkung, sGUID_Ort, lYear, CInt(0), CInt(0), sBemerkungen, "", "", "")
+                AddRowFFHBewertung(sGUID_Bewertung_Undefined, lSpecID, lIDKBS_Undefined, eFFHDataType.AllgemeineBemerkung, sGUID_Ort, lYear, 0, 0, sBemerkungen, "", "", "")
             End If
 
             sGUID_Bewertung_Undefined = ""

@@ -1903,7 +1903,7 @@ Public Class Gebiete_Details
         Else
             _ColSelection.ClearTypes()
         End If
-        _ColSelection.AddType(StandardTypeName, CInt(1))
+        _ColSelection.AddType(StandardTypeName, 1)
 
         'Aktuell verwendete Spalten
         '**************************

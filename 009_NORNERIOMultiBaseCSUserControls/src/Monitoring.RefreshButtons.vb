@@ -109,7 +109,7 @@ Partial Public Class Monitoring
                     ' If the date is not a full date, month and year are taken from the text. Both
                     ' are reset to 0 when that fails, so the heading check below drops the
                     ' Wolfsjahr.
-                    If Not BaseClasses.clsGlobalFunctions.GetMonatJahrFromText(CStr(Monitoring_Wolf_Allgemein.txtDatum.Value.ToString()), iMonat, iJahr) Then
+                    If Not BaseClasses.clsGlobalFunctions.GetMonatJahrFromText(Monitoring_Wolf_Allgemein.txtDatum.Value.ToString(), iMonat, iJahr) Then
                         iMonat = 0
                         iJahr = 0
                     End If

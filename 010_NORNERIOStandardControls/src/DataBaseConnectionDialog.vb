@@ -239,7 +239,7 @@ Public Class DataBaseConnectionDialog
         Dim stmp As ComponentFactory.Krypton.Toolkit.KryptonComboBox = sender
         If Not stmp Is Nothing Then
             ' Choosing the search entry starts a network search instead of naming a server.
-            If stmp.SelectedItem IsNot Nothing AndAlso CStr(stmp.SelectedItem.ToString) = cSuche Then
+            If stmp.SelectedItem IsNot Nothing AndAlso stmp.SelectedItem.ToString = cSuche Then
                 GetInstances()
                 cboDataBases.Items.Clear()
                 cboDataBases.Text = ""
@@ -383,7 +383,7 @@ Public Class DataBaseConnectionDialog
         Me.Cursor = Cursors.WaitCursor
 
         ' The search entry is replaced by the wait message while the search runs.
-        If CStr(cboServer.SelectedItem.ToString) = cSuche Then
+        If cboServer.SelectedItem.ToString = cSuche Then
             cboServer.Items.Clear()
             Dim stmp = cMsg
             cboServer.Items.Add(stmp)

@@ -237,17 +237,17 @@ Namespace DevEx
                 .Clear()
                 ' The literal values 0 to 2 are later cast to eBatBaseZeitraum and compared with
                 ' its members. They must keep matching the enum values.
-                .AddItem(CInt(0), "Sommer und Winter", , Nothing)
-                .AddItem(CInt(1), "Sommer", , Nothing)
-                .AddItem(CInt(2), "Winter", , Nothing)
+                .AddItem(0, "Sommer und Winter", , Nothing)
+                .AddItem(1, "Sommer", , Nothing)
+                .AddItem(2, "Winter", , Nothing)
             End With
 
             With cboWiederfund
                 .IsSorted = False
                 .Clear()
-                .AddItem(CInt(0), "Sommer und Winter", , Nothing)
-                .AddItem(CInt(1), "Sommer", , Nothing)
-                .AddItem(CInt(2), "Winter", , Nothing)
+                .AddItem(0, "Sommer und Winter", , Nothing)
+                .AddItem(1, "Sommer", , Nothing)
+                .AddItem(2, "Winter", , Nothing)
             End With
 
             With cboBeringungZuWiederfund
@@ -255,9 +255,9 @@ Namespace DevEx
                 .Clear()
                 ' The literal values 0 to 2 are cast to eBatBaseZeitraumModusBeriWF by
                 ' Zeitraum_ModusBeriWF, so they must keep matching that enum.
-                .AddItem(CInt(0), "Alle Wiederfunde", , Nothing)
-                .AddItem(CInt(1), "Nur Wiederfunde im gleichen Zeitraum", , Nothing)
-                .AddItem(CInt(2), "Nur Wiederfunde im anderen Zeitraum", , Nothing)
+                .AddItem(0, "Alle Wiederfunde", , Nothing)
+                .AddItem(1, "Nur Wiederfunde im gleichen Zeitraum", , Nothing)
+                .AddItem(2, "Nur Wiederfunde im anderen Zeitraum", , Nothing)
             End With
 
             With cboModusCSVAusgabe

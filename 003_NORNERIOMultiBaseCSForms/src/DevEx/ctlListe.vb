@@ -1765,7 +1765,7 @@ Public Class ctlListe
         If NZ(dsData.Tables(0).Rows(0)("Ringnummer"), "").ToString.Trim = "" Then Exit Sub
 
         ' Neue Ringnummer einstellen
-        _BirdBaseBeobachtungen.SetNewRingnummer(NZ(dsData.Tables(0).Rows(0)("Zentrale"), CStr("")), NZ(dsData.Tables(0).Rows(0)("Ringserie"), CStr("")), NZ(dsData.Tables(0).Rows(0)("Ringnummer"), CStr("")), False)
+        _BirdBaseBeobachtungen.SetNewRingnummer(NZ(dsData.Tables(0).Rows(0)("Zentrale"), ""), NZ(dsData.Tables(0).Rows(0)("Ringserie"), ""), NZ(dsData.Tables(0).Rows(0)("Ringnummer"), ""), False)
 
         objBeobachtung = _BirdBaseBeobachtungen.GetBeobachtung(GUID_Daten)
         If objBeobachtung Is Nothing Then Exit Sub

@@ -295,7 +295,7 @@ Public Class frmAddFFHBeobachtung
                 ' txtArt keeps the category in Tag as a string (see the end of this block), while
                 ' the other combos keep an Integer. The comparisons must stay consistent with what
                 ' each block stores.
-                If CStr(txtArt.Tag.ToString) <> ControlID_Kategorie Then
+                If txtArt.Tag.ToString <> ControlID_Kategorie Then
                     txtArt.ClearDataTable()
                 End If
             End If

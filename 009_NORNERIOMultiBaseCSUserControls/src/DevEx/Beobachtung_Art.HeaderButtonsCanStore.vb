@@ -463,7 +463,7 @@ Partial Public Class Beobachtung_Art
 
     Private Sub Anzahl_ValueChanged(Sender As Object) Handles Anzahl.ValueChanged
         ' The count control reports no previous value, so an empty string is passed.
-        RaiseEvent ValueChanged(Sender, CStr(""))
+        RaiseEvent ValueChanged(Sender, "")
     End Sub
 
     Private Sub Anzahl_ShowInputAnzahl() Handles Anzahl.ShowInputAnzahl

@@ -100,8 +100,8 @@ Namespace DevEx
             cboBioGeoReg.CheckAll()
 
             cboBundesland.Clear()
-            cboBundesland.AddItem(CInt(0), "alle Bundesländer", "", Nothing)
-            cboBundesland.AddItem(CInt(1), "ausgewähltes Bundesland", "", Nothing)
+            cboBundesland.AddItem(0, "alle Bundesländer", "", Nothing)
+            cboBundesland.AddItem(1, "ausgewähltes Bundesland", "", Nothing)
             cboBundesland.Value = 1
 
 			_IsLoading = False

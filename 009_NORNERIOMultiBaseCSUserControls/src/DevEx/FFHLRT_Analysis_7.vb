@@ -128,8 +128,8 @@ Public Class FFHLRT_Analysis_7
 
         ' The default is written as "True", and the handlers save "1" or "0". CBool accepts both
         ' forms.
-        chk_UseTGInfos.Checked = CBool(_App.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFHLRT_Analysis_7_UseTGInfos", CBool(True).ToString))
-        chk_UseUGBewertungen.Checked = CBool(_App.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFHLRT_Analysis_7_UseUGBewertungen", CBool(True).ToString))
+        chk_UseTGInfos.Checked = CBool(_App.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFHLRT_Analysis_7_UseTGInfos", True.ToString))
+        chk_UseUGBewertungen.Checked = CBool(_App.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFHLRT_Analysis_7_UseUGBewertungen", True.ToString))
 
         _IsLoading = False
     End Sub

@@ -473,7 +473,7 @@ Namespace DevEx
                 End With
                 ' A result other than 1 (OK) leaves the grid cell untouched and skips the refresh.
                 ' The Using block still disposes the form on this exit.
-                If (pBemerkungForm.ShowDialog(Me) <> 1) Then Exit Sub
+                If (pBemerkungForm.ShowDialog(Me) <> DialogResult.OK) Then Exit Sub
                 ' The text only goes into the grid cell; nothing is saved to the rating here.
                 Me.DataGrid_Bewertungen.Wert(Zeilennummer, "Gutachterlich_Begruendung_Grid") = pBemerkungForm.Value
             End Using
@@ -505,7 +505,7 @@ Namespace DevEx
                     .Height = 250
                     .MaxLength = 4000
                 End With
-                If (pBemerkungForm.ShowDialog(Me) <> 1) Then Exit Sub
+                If (pBemerkungForm.ShowDialog(Me) <> DialogResult.OK) Then Exit Sub
                 Me.DataGrid_Gesamtbewertung.Wert(Zeilennummer, "Gutachterlich_Begruendung_Grid") = pBemerkungForm.Value
             End Using
 
@@ -529,7 +529,7 @@ Namespace DevEx
                     .HeaderText = "Bemerkung bearbeiten"
                     .Height = 250
                 End With
-                If (pBemerkungForm.ShowDialog(Me) <> 1) Then Exit Sub
+                If (pBemerkungForm.ShowDialog(Me) <> DialogResult.OK) Then Exit Sub
                 Me.DataGrid_Bewertungen.Wert(Zeilennummer, "Bemerkung_Grid") = pBemerkungForm.Value
             End Using
 

@@ -172,7 +172,7 @@ Partial Public Class clsGlobalFunctions
                 sb.Insert(0, clsName & "." & methodName)
             End If
 
-            If i > CInt(2) Then
+            If i > 2 Then
                 Exit Do
             End If
 
