@@ -132,6 +132,8 @@ Public Class ExportMenuTests
         Dim Cs As String = ""
         Dim Main = Part003NavigationTests.Start(Cs)
         Execute(Cs, "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (3001, @p0, '3.0.0.3001', 'Lutra lutra', 'Fischotter', 3)", Guid.NewGuid)
+        Execute(Cs, "INSERT INTO tblUserRefList (ID_URef, ID_UF, ItemValue, Flag_Visible, Flag_Deleted) VALUES (9105, 105, 'Schutz der Fauna', 1, 0)")
+        Dim Grund As String = Nothing
         Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "exp_habides_" & Guid.NewGuid.ToString("N") & ".xml")
         ' The wizard saves its fields on each step; they are put back afterwards.
         Dim Registry = Main.Application.NetObjects.Registry, Title = Main.Application.Version.AppTitle, Form = "Assistents.frmAssiExportHabidesPlus"
@@ -140,6 +142,8 @@ Public Class ExportMenuTests
             Main.Show()
             ClickMenu(Main, "Export", eMenuConstants.cMenu_Export_XML_Habides_Plus, Sub(f)
                                                                                             CObj(f).IDs_Art = New List(Of Integer) From {3001}
+                                                                                            CObj(f).AddListItem(3, "9105")   ' a reason shows its text from the reasons list
+                                                                                            Grund = CType(f.Controls.Find("lstGrund", True)(0), ListBox).Items(0).ToString
                                                                                             CType(f.Controls.Find("txtFileName", True)(0), Object).Value = File
                                                                                             Dim W = CType(f.Controls.Find("WizardControl", True)(0), Syncfusion.Windows.Forms.Tools.WizardControl)
                                                                                             For i = 1 To W.WizardPages.Length - 1 : W.NextButton.PerformClick() : Next
@@ -147,6 +151,7 @@ Public Class ExportMenuTests
                                                                                             If f.Visible Then f.Close()
                                                                                         End Sub)
             Assert.Equal("Lutra lutra", XDocument.Load(File).Root.Element("derogation").Element("species").Value)
+            Assert.Equal("Schutz der Fauna", Grund)
         Finally
             For Each Key In Registry.Get34uFormSettingKeys(Title, Form)
                 If Saved.ContainsKey(Key) Then Registry.Save34uFormSetting(Title, Form, Key, Saved(Key)) Else Registry.Delete34uFormSetting(Title, Form, Key)

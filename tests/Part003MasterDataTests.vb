@@ -110,6 +110,48 @@ Public Class Part003MasterDataTests
         End Using
     End Sub
 
+    ' Job: Stammdaten › Benutzerdefinierte SQL-Statements, "SQL-Statement ausführen": a stored statement that is no
+    ' SELECT, INSERT, UPDATE or DELETE is refused to a user without the SQLUpdate right and handed on for one with it.
+    <Fact>
+    Public Sub UserSql_OtherStatement_NeedsUpdateRight()
+        Dim App = NewSession()
+        Using cmd As New NpgsqlCommand("INSERT INTO tblUserSQL (ID_SQL, SQLName, SQLStatement, ID_User, ID_TableType) VALUES (1, 'Leeren', 'TRUNCATE tblDaten', 1, 1)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim Raised As New List(Of String), Seen As New List(Of String)
+        App.Version.AppType = clsEnums.eAppType.Server   ' as the start sets it
+        Using Page As New ctlMasterData With {.Application = App}
+            AddHandler Page.ExecuteSQLStatement, Sub(s, t) Raised.Add(s)
+            Page.SetType(clsEnums.eMasterData.Benutzerdefiniertes_SQL_Statement)
+            Assert.True(Page.SelectRow(Page.GetRowIndex("1")))
+            For Each HasRight In {False, True}
+                App.User.SQLUpdate = HasRight
+                Using T = AnswerYes(Seen)
+                    GetType(ctlMasterData).GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Page, {New ToolStripMenuItem With {.Tag = 10026}, EventArgs.Empty})
+                End Using
+            Next
+        End Using
+        Assert.Equal({"Sie besitzen keine Berechtigung für diese Aktion."}, Seen)
+        Assert.Equal({"TRUNCATE tblDaten"}, Raised)
+    End Sub
+
+    ' Stammdaten › Beobachter, "Eintrag löschen": an official observer (owner above 0) is deleted for a user of its own
+    ' owner or of the special owner, and refused to others.
+    <Fact>
+    Public Sub OfficialObserver_DeletedByOwnerOrSpecialOwnerOnly()
+        Dim App = NewSession()
+        Dim A = Guid.NewGuid, B = Guid.NewGuid, Text = ""
+        Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, ID_Owner, Flag_Deleted, Flag_Visible) VALUES (@a, 701, 'Amt', 1, 0, 1), (@b, 702, 'Nordamt', 2, 0, 1)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("a", A) : cmd.Parameters.AddWithValue("b", B)
+            cmd.ExecuteNonQuery()
+        End Using
+        App.UserRights.ID_Owner = 0
+        Assert.False(New clsBeobachter(App, B.ToString).CanDelete(Text))
+        App.UserRights.ID_Owner = clsEnums.eSpecialOwner.otNorderen
+        Assert.True(New clsBeobachter(App, A.ToString).Delete("", True))
+        Assert.True(New clsBeobachter(App, A.ToString).Flag_Deleted)
+    End Sub
+
     ' Job: the master data page lists the species of a category; one species is hidden through its context menu.
     <Fact>
     Public Sub MasterData_ListsSpecies_HidesOne()

@@ -168,6 +168,21 @@ Public Class Part014Tests
         End Try
     End Sub
 
+    ' A MySQL connection file shown with its password masked (as the reference list maintenance shows it) gives no password.
+    <Fact>
+    Public Sub MySqlConnectionFileMasksItsPassword()
+        Dim File = IO.Path.Combine(IO.Path.GetTempPath(), "t014_" & Guid.NewGuid.ToString("N") & ".mysql")
+        IO.File.WriteAllText(File, "Server=db;Uid=nutzer;Pwd=geheim;Database=referenz")
+        Try
+            Dim Udl As New clsUDLData
+            Assert.True(Udl.FromData(File))
+            Assert.Equal("Server=db;Uid=nutzer;Pwd=****;Database=referenz", Udl.ConnectionString(False, True))
+            Assert.Contains("Pwd=geheim", Udl.ConnectionString(False, False))
+        Finally
+            IO.File.Delete(File)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub CheckSqlAcceptsAnUpdateThatReturnsNoRows()
         Dim acc As New clsAccess

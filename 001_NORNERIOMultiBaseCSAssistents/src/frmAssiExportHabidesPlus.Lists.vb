@@ -74,7 +74,7 @@ Partial Public Class frmAssiExportHabidesPlus
             If ListType = eListType.Species Then
                 Text = _App.NetObjects.ArtData.ArtData(ID).DisplayText
             Else
-                Text = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, ID, clsEnums.eSprache.German)
+                Text = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, ID, clsEnums.eSprache.German)
             End If
             Lst.Items.Add(New KryptonListItem(Text) With {.Tag = ID})
         Next

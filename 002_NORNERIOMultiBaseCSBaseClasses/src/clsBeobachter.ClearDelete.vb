@@ -297,8 +297,9 @@ Partial Public Class clsBeobachter
         Flag_Deleted = True
         Flag_Visible = False
       End If
-      ' The result of Store is what the caller gets back as the outcome of the delete.
-      Return Store(False, False)
+      ' The result of Store is what the caller gets back as the outcome of the delete. CanDelete
+      ' has already checked the owner, so Store does not check it again.
+      Return Store(False, True)
     Else
       ' When CanDelete refuses, nothing has been changed.
       Return False

@@ -193,7 +193,7 @@ Partial Public Class clsBeobachter
     ' An ID_Owner above zero marks an official observer, which only its own owner or otNorderen
     ' may delete.
     If ID_Owner > 0 Then
-      If ID_Owner <> _App.UserRights.ID_Owner AndAlso ID_Owner <> clsEnums.eSpecialOwner.otNorderen Then
+      If ID_Owner <> _App.UserRights.ID_Owner AndAlso _App.UserRights.ID_Owner <> clsEnums.eSpecialOwner.otNorderen Then
         CanDeleteText = "Der Beobachter ist ein offizieller Beobachter. Sie besitzen keine Rechte zum Löschen dieses offiziellen Beobachters."
         Return False
       End If

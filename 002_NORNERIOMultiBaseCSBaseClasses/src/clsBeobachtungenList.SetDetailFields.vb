@@ -182,8 +182,9 @@ Partial Public Class clsBeobachtungenList
 						Continue For
 					Case StdBase.Enums.eDBMS.eMySQL
 						' The match ignores case on MySQL and PostgreSQL. Single quotes in the
-						' item are doubled so it stays a valid string literal.
-						sql = "(SELECT Wert FROM tblDetails WHERE tblDetails.GUID_Daten=tblDaten.GUID_Daten AND UPPER(tblDetails.UserItem)=UPPER('" & wsR("UserItem").ToString.Replace("'", "''") & "'))"
+						' item are doubled and, as MySQL reads a backslash as an escape,
+						' backslashes too, so it stays a valid string literal.
+						sql = "(SELECT Wert FROM tblDetails WHERE tblDetails.GUID_Daten=tblDaten.GUID_Daten AND UPPER(tblDetails.UserItem)=UPPER('" & wsR("UserItem").ToString.Replace("'", "''").Replace("\", "\\") & "'))"
 					Case StdBase.Enums.eDBMS.ePostGreSQL
 						sql = "(SELECT Wert FROM tblDetails WHERE tblDetails.GUID_Daten=tblDaten.GUID_Daten AND UPPER(tblDetails.UserItem)=UPPER('" & wsR("UserItem").ToString.Replace("'", "''") & "'))"
 					Case Else

@@ -290,8 +290,8 @@ Partial Public Class ctlMasterData
 
                 ' The statement is classified only by its first keyword after trimming and
                 ' lower-casing, and each check runs only while the type is still unset, so the
-                ' first match wins. SELECT needs the SQLSelect right; INSERT, UPDATE and
-                ' DELETE all need SQLUpdate.
+                ' first match wins. SELECT needs the SQLSelect right; INSERT, UPDATE,
+                ' DELETE and any other statement need SQLUpdate.
                 eCmdType = Nothing
                 If eCmdType = Nothing Then
                     If sSQL.Trim.ToLower.StartsWith("insert") Then eCmdType = FilterBar.eCommandType.SQL_Insert
@@ -324,6 +324,12 @@ Partial Public Class ctlMasterData
                         End If
                     Case FilterBar.eCommandType.SQL_Update
                         If Not _App.User.SQLUpdate Then
+                            MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            Exit Sub
+                        End If
+                    Case Else
+                        ' Any other statement changes data or structure, so it needs SQLUpdate too.
+                        If sSQL.Trim <> "" AndAlso Not _App.User.SQLUpdate Then
                             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
                         End If

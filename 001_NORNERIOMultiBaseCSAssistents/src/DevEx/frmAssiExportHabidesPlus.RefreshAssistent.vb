@@ -40,7 +40,7 @@ Namespace DevEx
                 Case eListType.Region
                     lstRegionen.Items.Clear()
                     For Each _ID As Integer In _IDs_Regionen
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstRegionen.Items.Add(Item)
                     Next
@@ -48,7 +48,7 @@ Namespace DevEx
                 Case eListType.Grund
                     lstGrund.Items.Clear()
                     For Each _ID As Integer In _IDs_Grund
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstGrund.Items.Add(Item)
                     Next
@@ -56,7 +56,7 @@ Namespace DevEx
                 Case eListType.Begruendung
                     lstBegruendung.Items.Clear()
                     For Each _ID As Integer In _IDs_Begruendung
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstBegruendung.Items.Add(Item)
                     Next
@@ -64,7 +64,7 @@ Namespace DevEx
                 Case eListType.Taetigkeit
                     lstTaetigkeiten.Items.Clear()
                     For Each _ID As Integer In _IDs_Taetigkeit
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstTaetigkeiten.Items.Add(Item)
                     Next
@@ -72,7 +72,7 @@ Namespace DevEx
                 Case eListType.WeitereTaetigkeit
                     lstWeitereTaetigkeiten.Items.Clear()
                     For Each _ID As Integer In _IDs_WeitereTaetigkeit
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstWeitereTaetigkeiten.Items.Add(Item)
                     Next
@@ -80,7 +80,7 @@ Namespace DevEx
                 Case eListType.Befoerderungsmittel
                     lstBefoerderungsmittel.Items.Clear()
                     For Each _ID As Integer In _IDs_Befoerderungsmittel
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstBefoerderungsmittel.Items.Add(Item)
                     Next
@@ -88,7 +88,7 @@ Namespace DevEx
                 Case eListType.Methoden
                     lstMethoden.Items.Clear()
                     For Each _ID As Integer In _IDs_Methoden
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstMethoden.Items.Add(Item)
                     Next

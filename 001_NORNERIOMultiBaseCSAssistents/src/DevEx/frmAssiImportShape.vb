@@ -659,13 +659,14 @@ Public Class frmAssiImportShape
                     Exit Sub
                 End If
 
-                ' With exactly one feature the Finish button is enabled and Next is disabled, so
-                ' the reference system, field mapping and options pages are skipped. With any
-                ' other count it is the reverse. _DataTable is set here because CheckShapeFile
-                ' returns True only after assigning it.
+                ' With exactly one feature the Finish button is enabled as well, so the pages
+                ' after the field mapping can be skipped; Next stays on, as the field lists are
+                ' filled only on the way to the mapping page. With any other count only Next is
+                ' enabled. _DataTable is set here because CheckShapeFile returns True only after
+                ' assigning it.
                 If Me._DataTable.Rows.Count = 1 Then
                     Me.WizardControl.FertigErlaubt = True
-                    Me.WizardControl.WeiterErlaubt = False
+                    Me.WizardControl.WeiterErlaubt = True
                 Else
                     Me.WizardControl.FertigErlaubt = False
                     Me.WizardControl.WeiterErlaubt = True
@@ -748,11 +749,11 @@ Public Class frmAssiImportShape
 
     ''' <summary>
     ''' The check is repeated here because Finish can be reached straight from the file page when
-    ''' the file has a single feature.
+    ''' the file has a single feature; the field list is still empty then.
     ''' </summary>
     Private Sub WizardControl_Finish(sender As Object, e As EventArgs) Handles WizardControl.Finish
         'Prüfen, dass ein Feld für die Bezeichnung ausgewählt wurde
-        If Me.cboShapeField_Bezeichnung.Value = "- keine Auswahl -" Then
+        If Me.cboShapeField_Bezeichnung.Value = "- keine Auswahl -" OrElse Me.cboShapeField_Bezeichnung.Value = "" Then
             ' Kein Feld für die Bezeichnung ausgewählt
             clsTaskDialog.ZeigeMeldung(CObj(Nothing), "Kein Feld für die Ortsbezeichnung", "Es ist kein Shape-Feld für die Ortsbezeichnung festgelegt.", cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             Exit Sub

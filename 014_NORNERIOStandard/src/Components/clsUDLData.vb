@@ -55,8 +55,9 @@ Namespace Components
             Dim _Builder As System.Text.StringBuilder = New System.Text.StringBuilder
             Select Case DBMS
                 Case Enums.eDBMS.eMySQL
-                    ' MySQL returns the stored text unchanged, so neither flag has any effect for
-                    ' it.
+                    ' MySQL returns the stored text, so ExcludeProvider has no effect for it;
+                    ' MaskPassword writes "****" in place of a non-empty pwd value.
+                    If MaskPassword AndAlso Password.Trim <> "" Then Return System.Text.RegularExpressions.Regex.Replace(UDLContent, "(pwd=)[^;]*", "$1****", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                     Return UDLContent
             End Select
             ' Provider
