@@ -184,6 +184,7 @@ Public Class Part003PlacesEditTests
             Using W As New NORNERIO.MultiBaseCS.Assistents.frmAssiExportMap(Main.Application)
                 Dim Items As IEnumerable = CObj(W.Controls.Find("lstTemplates", True)(0)).Items
                 Assert.Contains(Title, Items.Cast(Of ListViewItem).Select(Function(x) x.Text))
+                Assert.Equal(New Size(200, 100), CType(W.Controls.Find("picTemplate", True)(0), PictureBox).Image.Size)
             End Using
         Finally
             Main?.Close() : Main?.Dispose()

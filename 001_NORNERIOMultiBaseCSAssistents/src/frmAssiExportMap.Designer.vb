@@ -450,6 +450,7 @@ Partial Class frmAssiExportMap
         Me.picTemplate.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.picTemplate.TabIndex = 0
         Me.picTemplate.TabStop = False
+        Me.picTemplate.WaitOnLoad = True
         '
         'txtTemplate
         '

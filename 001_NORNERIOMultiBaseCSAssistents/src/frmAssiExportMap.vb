@@ -320,18 +320,20 @@ Public Class frmAssiExportMap
         End With
 
         ' The preview image takes priority, the base map is the fallback, and otherwise the
-        ' picture stays empty.
+        ' picture stays empty. The picture box loads at once (WaitOnLoad), as a second template loaded
+        ' while the first picture is still read in the background would fail; GDI+ reads the path as
+        ' given, so it takes this system's separator.
         picTemplate.ImageLocation = ""
         If ExportProperties.Vorschaukarte_Path.Trim <> "" Then
             If File.Exists(ExportProperties.Vorschaukarte_Path.Trim) Then
-                picTemplate.ImageLocation = ExportProperties.Vorschaukarte_Path
+                picTemplate.ImageLocation = ExportProperties.Vorschaukarte_Path.Replace("\"c, IO.Path.DirectorySeparatorChar)
                 bPicLoaded = True
             End If
         End If
 
         If Not bPicLoaded And ExportProperties.Grundkarte_Path.Trim <> "" Then
             If File.Exists(ExportProperties.Grundkarte_Path.Trim) Then
-                picTemplate.ImageLocation = ExportProperties.Grundkarte_Path
+                picTemplate.ImageLocation = ExportProperties.Grundkarte_Path.Replace("\"c, IO.Path.DirectorySeparatorChar)
             End If
         End If
 
