@@ -48,6 +48,22 @@ Public Class Part002CloudSyncTests
         Assert.True(S.StartSync())
     End Sub
 
+    ' Job: with "sync all recordings" the upload takes the recordings' data rows and the recordings they belong to.
+    <Fact>
+    Public Sub CloudSync_UploadAllRecordings_TakesRecordingOfItsData()
+        Dim S = Sync("anna#7", "geheim")
+        S.IsSyncAllAufnahme = True
+        Dim App = S.Application
+        If Not App.Database.IsConnectionOpen Then App.Database.OLEDBConnection.Open()
+        Dim G = Function(x As String) NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(x, App.Database.OLEDBConnection, ",", True)
+        Dim Recording = Guid.NewGuid.ToString
+        App.Database.Execute("INSERT INTO tblAufnahme (GUID_Aufnahme, GUID_Ort, Flag_Service) VALUES (" & G(Recording) & ", " & G(Guid.NewGuid.ToString) & ", 0)")
+        App.Database.Execute("INSERT INTO tblDaten (GUID_Daten, GUID_Group, ID_Art, Flag_Service) VALUES (" & G(Guid.NewGuid.ToString) & ", " & G(Recording) & ", 1, 0)")
+        GetType(clsCloudSync).GetMethod("UploadDataToCloudInit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(S, Nothing)
+        If Not App.Database.IsConnectionOpen Then App.Database.OLEDBConnection.Open()
+        Assert.True(Convert.ToBoolean(App.Database.ExecuteScalar("SELECT Flag_Service FROM tblAufnahme WHERE GUID_Aufnahme=" & G(Recording))))
+    End Sub
+
     ' Job: the upload stamps the observations the cloud took; their locks are lifted for that and put back. A lock the
     ' user switched off (type 0, its type kept in ID_Locktype_Tmp to switch it on again) stays off and keeps its type.
     <Fact>

@@ -189,15 +189,17 @@ Public Class Part002DataTests
     End Sub
 
     ' Job: a place deleted without replacement loses its own file links only; a file that is also linked to
-    ' another record stays linked there.
+    ' another record stays linked there. Its child places go with it, hidden ones too.
     <Fact>
     Public Sub Ort_DeletedWithoutReplacement_KeepsFileLinkOfOtherRecord()
         Dim App = NewSession()
         Dim Ort = Guid.NewGuid
         Dim Other = Guid.NewGuid
         Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Teich', 0, 0, 0, 1); " &
-                                       "INSERT INTO tblFilesMapping (GUID_FileMapping, GUID_Parent, GUID_File) VALUES (@m1, @o, @f), (@m2, @d, @f)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+                                       "INSERT INTO tblFilesMapping (GUID_FileMapping, GUID_Parent, GUID_File) VALUES (@m1, @o, @f), (@m2, @d, @f); " &
+                                       "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, Flag_Visible, ID_Verwendung, Flag_Group, Geometrietyp, GUID_Parent) VALUES (@c, 2, 'Ufer', 0, 0, 0, 0, 1, @o)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
             cmd.Parameters.AddWithValue("o", Ort)
+            cmd.Parameters.AddWithValue("c", Guid.NewGuid)
             cmd.Parameters.AddWithValue("d", Other)
             cmd.Parameters.AddWithValue("f", Guid.NewGuid)
             cmd.Parameters.AddWithValue("m1", Guid.NewGuid)
@@ -214,6 +216,7 @@ Public Class Part002DataTests
                 Assert.Equal(0L, Convert.ToInt64(r(1)))
             End Using
         End Using
+        Assert.Equal(0, CInt(App.Database.DCount("*", "tblGeometrie", "Flag_Deleted=0 AND Ortsbezeichnung='Ufer'")))
     End Sub
 
     ' Job: the export field list built for chosen records (not for all records) offers the count types those

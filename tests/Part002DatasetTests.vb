@@ -37,6 +37,7 @@ Public Class Part002DatasetTests
             Assert.True(Data.LoadConnection(App.Database.OLEDBConnection))
             Dim File = IO.Path.Combine(Dir, "export.xml")
             Assert.True(Data.WriteXML(File))
+            Assert.Contains("Kartierung 2024", Data.GetXMLString())
 
             Dim DB As clsApplication_Database = Nothing
             Dim Loaded As clsDataBaseDataset = Nothing

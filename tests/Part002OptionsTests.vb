@@ -48,6 +48,52 @@ Public Class Part002OptionsTests
         Assert.Equal(Not Expected, NORNERIO.Standard.Controls.DevEx.GridEx.TabUeberspringtSpalten)
     End Sub
 
+    ' Job: the BatBase record-card settings are stored and read back by the next session, the recovery's sex flag too.
+    <Fact>
+    Public Sub BatBaseSettings_AreStoredAndReadBack()
+        Dim Path = "Software\melrevik GmbH\MultiBaseCS\Settings\BatBaseSettings"
+        Dim Saved As New Dictionary(Of String, Object)
+        Using Key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Path)
+            For Each Name In Key.GetValueNames : Saved(Name) = Key.GetValue(Name) : Next
+        End Using
+        Try
+            Dim Settings As New clsBatBaseSettings(New clsApplication)
+            Dim Expected = Not Settings.IsWiederfundRememGeschlecht
+            Settings.IsWiederfundRememGeschlecht = Expected
+            Settings.Store()
+            Assert.Equal(Expected, New clsBatBaseSettings(New clsApplication).IsWiederfundRememGeschlecht)
+        Finally
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(Path, False)
+            Using Key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Path)
+                For Each Value In Saved : Key.SetValue(Value.Key, Value.Value) : Next
+            End Using
+        End Try
+    End Sub
+
+    ' Job: the application configuration saved to a file (SaveApplicationConfig) holds each option as it is set, the
+    ' subgenus search field too.
+    <Fact>
+    Public Sub ApplicationConfig_SavedToFile_HoldsSubgenusSearchOption()
+        Dim App = Part002DataTests.NewSession()
+        Dim Path = "Software\melrevik GmbH\" & App.Version.AppTitle & "\Settings\SearchFieldsArten"
+        Dim File = IO.Path.GetTempFileName
+        Dim Saved As Object
+        Using Key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Path)
+            Saved = Key.GetValue("UseArtSubgenus")
+            Key.SetValue("UseArtSubgenus", "0")
+        End Using
+        Try
+            Assert.True(App.SaveApplicationConfig(File))
+            Dim Item = XDocument.Load(File).Descendants("ApplicationConfigItem").Single(Function(x) x.Element("Caption").Value = "Artbezeichnung Wissenschaftlich (mit Untergattung)")
+            Assert.Equal("0", Item.Element("ConfigValue").Value)
+        Finally
+            Using Key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Path)
+                If Saved Is Nothing Then Key.DeleteValue("UseArtSubgenus", False) Else Key.SetValue("UseArtSubgenus", Saved)
+            End Using
+            IO.File.Delete(File)
+        End Try
+    End Sub
+
     ' Job: the DevEx licence page refreshes the licence through the licence server (local stand-in), which refuses.
     <Fact>
     Public Sub DevEx_LicencePage_RefreshIsRefusedByTheServer()

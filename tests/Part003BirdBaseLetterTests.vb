@@ -112,6 +112,26 @@ Public Class Part003BirdBaseLetterTests
         End Using
     End Sub
 
+    ' Job: the ring stock of a ringer (the table of a letter to the ringer) counts a lost ring as written off and in the total.
+    <Fact>
+    Public Sub RingerStock_CountsLostRingAsWrittenOff()
+        Dim App = CType(Invoke(GetType(Part003BirdBaseTests), "NewSession", {}), clsApplication)
+        Dim Ringer = Guid.NewGuid
+        Dim S As New clsRingserie(App) With {.Zentrale = "DEW", .Ringserie = "X", .ID_AddIn = clsEnums.eAddInType.Birdbase}
+        Assert.True(S.Store())
+        Assert.Equal(3, S.Ringe.CreateRinge(101, 103, 1, "", Nothing))
+        Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@b, 'Beringer', 0, 1); " &
+                                       "UPDATE tblRinge SET GUID_Beobachter=@b, Date_Ausgabe=@d; UPDATE tblRinge SET ID_Ringverwendung=521 WHERE Ringnummer='103'", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("b", Ringer) : cmd.Parameters.AddWithValue("d", New Date(2025, 3, 1))
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim Rows = New clsBeobachter(App, Ringer.ToString).DataTable_Ringbestand.Rows.Cast(Of DataRow)
+        Dim Total = Function(Caption As String) CStr(Rows.Single(Function(r) CStr(If(TypeOf r("Spalte4") Is String, r("Spalte4"), "")) = Caption)("Spalte6"))
+        Assert.Equal("3", Total("Gesamtbestand:"))
+        Assert.Equal("1", Total("davon abgeschrieben:"))
+        Assert.Equal("2", Total("verfügbar:"))
+    End Sub
+
     ' Job: the wolf evidence analysis (Wolf Nachweisarten) counts the records of each evidence type per C rating;
     ' quality 3 counts as false whatever the rating, other types fall under "sonstiges", the last row totals all.
     <Fact>

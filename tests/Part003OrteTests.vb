@@ -40,7 +40,8 @@ Public Class Part003OrteTests
         End Using
     End Function
 
-    ' Job: the module Orte opens from the main window and its list shows the places of the project database.
+    ' Job: the module Orte opens from the main window and its list shows the places of the project database,
+    ' with the quadrant of the map sheet written out.
     <Fact>
     Public Sub MainWindow_ModuleOrte_ListsPlaces()
         Dim Cs As String = Nothing
@@ -48,7 +49,7 @@ Public Class Part003OrteTests
         Try
             Using c As New NpgsqlConnection(Cs)
                 c.Open()
-                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 'Teich am Wald', 0, 0, 0, 1)", c)
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, MTBQ) VALUES (@o, 'Teich am Wald', 0, 0, 0, 1, 2)", c)
                     cmd.Parameters.AddWithValue("o", Guid.NewGuid) : cmd.ExecuteNonQuery()
                 End Using
             End Using
@@ -59,7 +60,8 @@ Public Class Part003OrteTests
             Page.RefreshList()
             Dim List = Page.Controls.Find("Gebiete_List", True)(0)
             Dim Grid = CType(List.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
-            Assert.Contains("Teich am Wald", Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(x) CStr(x.Item("Ortsbezeichnung"))))
+            Dim Teich = Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Single(Function(x) CStr(x.Item("Ortsbezeichnung")) = "Teich am Wald")
+            Assert.Equal("NO", CStr(Teich.Item("Quadrant")))
         Finally
             Main.Close()
             Main.Dispose()

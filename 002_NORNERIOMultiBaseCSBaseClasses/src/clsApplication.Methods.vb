@@ -485,8 +485,10 @@ Partial Public Class clsApplication
                 sSQL.Append("NVL(Flag_Deleted,0) = 0")
             Case Is = eDBMS.ePostGreSQL
                 sSQL.Append("COALESCE(Flag_Deleted,0) = 0")
-            Case Is = eDBMS.eSQLServer, eDBMS.eAccess
+            Case Is = eDBMS.eSQLServer
                 sSQL.Append("ISNULL(Flag_Deleted,0) = 0")
+            Case Is = eDBMS.eAccess
+                sSQL.Append("IIF(Flag_Deleted IS NULL,0,Flag_Deleted) = 0")
             Case Else
                 sSQL.Append("Flag_Deleted=0")
         End Select
@@ -572,8 +574,10 @@ Partial Public Class clsApplication
                 sSQL.Append("NVL(Flag_Deleted,0) = 0")
             Case Is = eDBMS.ePostGreSQL
                 sSQL.Append("COALESCE(Flag_Deleted,0) = 0")
-            Case Is = eDBMS.eSQLServer, eDBMS.eAccess
+            Case Is = eDBMS.eSQLServer
                 sSQL.Append("ISNULL(Flag_Deleted,0) = 0")
+            Case Is = eDBMS.eAccess
+                sSQL.Append("IIF(Flag_Deleted IS NULL,0,Flag_Deleted) = 0")
             Case Else
                 sSQL.Append("Flag_Deleted=0")
         End Select

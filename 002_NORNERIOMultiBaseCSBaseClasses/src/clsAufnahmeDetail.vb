@@ -178,15 +178,15 @@ Public Class clsAufnahmeDetail
 					End If
 				Case CInt(clsUserFieldTypes.eUserFieldType.Time) : _Wert = value.Trim : _HasChanges = True : _ID_Referenz = 0
 				Case CInt(clsUserFieldTypes.eUserFieldType.boolean)
-					Select Case _Wert.Trim.ToLower
+					Select Case value.Trim.ToLower
 						Case "0", "nein", "falsch"
-							If CBool(_Wert) Then
+							If _Wert.Trim = "" OrElse CBool(_Wert) Then
 								_ID_Referenz = 0
 								_Wert = False
 								_HasChanges = True
 							End If
 						Case "1", "-1", "ja", "wahr"
-							If Not CBool(_Wert) Then
+							If _Wert.Trim = "" OrElse Not CBool(_Wert) Then
 								_ID_Referenz = 0
 								_Wert = True
 								_HasChanges = True

@@ -1934,7 +1934,7 @@ Public Class clsBatBaseBeobachtungen
     If (HasBeringung) Then sqlGUID_Daten.Append(clsGlobalFunctions.FormatGUID(Beringung_GUID_Daten, _App.Database.OLEDBConnection, ",", True))
 
     If (Wiederfunde_Count > 0) Then
-      For iW = 0 To Wiederfunde_Count
+      For iW = 0 To Wiederfunde_Count - 1
         If (sqlGUID_Daten.Length > 0) Then sqlGUID_Daten.Append(",")
         sqlGUID_Daten.Append(clsGlobalFunctions.FormatGUID(Wiederfund_GUID_Daten(iW), _App.Database.OLEDBConnection, ",", True))
       Next

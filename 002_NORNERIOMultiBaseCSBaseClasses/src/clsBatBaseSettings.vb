@@ -113,6 +113,7 @@ Public Class clsBatBaseSettings
             Me.IsWiederfundRememFinder = .Get34uAppSetting(cAppTitle, cSection, "IsWiederfundRememFinder", Me.IsWiederfundRememFinder)
             Me.IsWiederfundRememOrt = .Get34uAppSetting(cAppTitle, cSection, "IsWiederfundRememOrt", Me.IsWiederfundRememOrt)
             Me.IsWiederfundRememQuartier = .Get34uAppSetting(cAppTitle, cSection, "IsWiederfundRememQuartier", Me.IsWiederfundRememQuartier)
+            Me.IsWiederfundRememGeschlecht = .Get34uAppSetting(cAppTitle, cSection, "IsWiederfundRememGeschlecht", Me.IsWiederfundRememGeschlecht)
 
 
             Me.AnschriftZentrale = .Get34uAppSetting(cAppTitle, cSection, "AnschriftZentrale", Me.AnschriftZentrale)
@@ -169,6 +170,7 @@ Public Class clsBatBaseSettings
             .Save34uAppSetting(cAppTitle, cSection, "IsWiederfundRememOrt", IIf(Me.IsWiederfundRememOrt, "1", "0"))
             .Save34uAppSetting(cAppTitle, cSection, "IsWiederfundRememDatum", IIf(Me.IsWiederfundRememDatum, "1", "0"))
             .Save34uAppSetting(cAppTitle, cSection, "IsWiederfundRememQuartier", IIf(Me.IsWiederfundRememQuartier, "1", "0"))
+            .Save34uAppSetting(cAppTitle, cSection, "IsWiederfundRememGeschlecht", IIf(Me.IsWiederfundRememGeschlecht, "1", "0"))
 
             .Save34uAppSetting(cAppTitle, cSection, "AnschriftZentrale", Me.AnschriftZentrale)
 

@@ -48,7 +48,8 @@ Partial Public Class clsBeobachter
     sqlString.Append("FROM tblRinge ")
     sqlString.Append("INNER JOIN tblRingserien ON tblRingserien.GUID_Ringserie = tblRinge.GUID_Ringserie ")
     'WHERE
-    sqlString.Append("WHERE GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND (ID_Ringverwendung IS NULL OR ID_Ringverwendung <> " & clsEnums.eRingverwendung.Verloren & ") ")
+    ' Lost rings are read too: AddRing counts them apart, for the written-off and overall totals.
+    sqlString.Append("WHERE GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " ")
     'ORDERBY
     sqlString.Append("ORDER BY Ringserie,Ringnummer,Date_Ausgabe")
 

@@ -83,7 +83,7 @@ Partial Public Class clsBeobachtungenList
 				Case 8 'Bezugsdaten (Referenz)
 					Select Case _App.Database.DBMS
 						Case StdBase.Enums.eDBMS.ADO_Netz
-							sql = "(SELECT MAX(ID_Referenz) + ' [u.a.]' FROM tblMonitoringDaten WHERE tblMonitoringDaten.GUID_Daten=tblDaten.GUID_Daten AND tblMonitoringDaten.ID_Parameter=" & wsR.Item("ID_Parameter") & ")"
+							sql = "(SELECT CAST(MAX(ID_Referenz) AS varchar(4000)) + ' [u.a.]' FROM tblMonitoringDaten WHERE tblMonitoringDaten.GUID_Daten=tblDaten.GUID_Daten AND tblMonitoringDaten.ID_Parameter=" & wsR.Item("ID_Parameter") & ")"
 						Case Else
 							sql = "(SELECT MAX(ID_Referenz) || ' [u.a.]' FROM tblMonitoringDaten WHERE tblMonitoringDaten.GUID_Daten=tblDaten.GUID_Daten AND tblMonitoringDaten.ID_Parameter=" & wsR.Item("ID_Parameter") & ")"
 					End Select

@@ -142,8 +142,8 @@ Partial Public Class clsCloudSync
                 _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, "tblGeometrie", "Flag_Service", clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ", Date_Service_Upload = NULL", "Flag_Service=0 AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0)", 5000, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, Nothing, True)
             End If
 
-            ' This flags the tblDaten rows that have a GUID_Group, not tblAufnahme rows. The
-            ' tblAufnahme case below then skips its own dependency flags.
+            ' This flags the tblDaten rows that have a GUID_Group; the tblAufnahme case below
+            ' then flags their recordings.
             If _IsSyncAllAufnahme Then
                 _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, "tblDaten", "Flag_Service", clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ", Date_Service_Upload = NULL", "Flag_Service=0 AND NOT GUID_Group IS NULL AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", 5000, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, Nothing, True)
             End If
@@ -271,13 +271,10 @@ Partial Public Class clsCloudSync
 
                     Case eCloudTables.tblAufnahme
 
-                        ' With _IsSyncAllAufnahme set, recordings referenced by flagged data
-                        ' are not flagged here; the grouped data rows were flagged by the
-                        ' sync-all update instead.
-                        If Not _IsSyncAllAufnahme Then
-                            _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, "tblAufnahme", "Flag_Service", clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL", "GUID_Aufnahme IN (SELECT DISTINCT GUID_Group FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ") AND Flag_Service=0", 1000, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, Nothing, True)
-                            _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, "tblAufnahme", "Flag_Service", clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL", "GUID_Aufnahme IN (SELECT DISTINCT GUID_Group FROM tblTrash WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ") AND Flag_Service=0", 1000, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, Nothing, True)
-                        End If
+                        ' Recordings referenced by flagged data rows are flagged in every mode,
+                        ' including the rows that the sync-all-recordings update flagged above.
+                        _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, "tblAufnahme", "Flag_Service", clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL", "GUID_Aufnahme IN (SELECT DISTINCT GUID_Group FROM tblDaten WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ") AND Flag_Service=0", 1000, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, Nothing, True)
+                        _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, "tblAufnahme", "Flag_Service", clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL", "GUID_Aufnahme IN (SELECT DISTINCT GUID_Group FROM tblTrash WHERE Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ") AND Flag_Service=0", 1000, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, Nothing, True)
 
                         _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, "tblAufnahme", "Date_Changed", clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False), "Date_Changed IS NULL", 1000, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, Nothing, True)
                         _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, "tblAufnahme", "Date_Create", clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False), "Date_Create IS NULL", 1000, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, Nothing, True)

@@ -755,9 +755,9 @@ Partial Public Class clsComboBoxDatasets
                 SQL = "SELECT tblFFHLRT.ID_LRT AS ID_LRT,tblFFHLRT.Bezeichnung AS Bezeichnung, Flag_Deleted AS Flag_Deleted, CodeFFH AS CodeFFH, (SELECT COUNT(*) FROM tblFFHLRTBewertung WHERE tblFFHLRTBewertung.ID_LRT=tblFFHLRT.ID_LRT) AS Anzahl_Bewertungen, 1 AS STDTableRow FROM tblFFHLRT ORDER BY Bezeichnung"
             Case eComboDatasetTyp.Literatur
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eMySQL
-                        ' On these two systems Titel is cast to varchar(MAX) before sorting. The
-                        ' other systems sort by the column as it is.
+                    Case Enums.eDBMS.eSQLServer
+                        ' On SQL Server Titel is cast to varchar(MAX) before sorting. The other
+                        ' systems sort by the column as it is.
                         SQL = "SELECT tblLiteratur.GUID_Literatur AS GUID_Literatur,tblLiteratur.Titel AS Titel, tblLiteratur.Autor AS Autor, Flag_Deleted AS Flag_Deleted, Flag_Visible AS Flag_Visible, 1 AS STDTableRow FROM tblLiteratur ORDER BY CAST(Titel AS varchar(MAX))"
                     Case Else
                         SQL = "SELECT tblLiteratur.GUID_Literatur AS GUID_Literatur,tblLiteratur.Titel AS Titel, tblLiteratur.Autor AS Autor, Flag_Deleted AS Flag_Deleted, Flag_Visible AS Flag_Visible, 1 AS STDTableRow FROM tblLiteratur ORDER BY Titel"

@@ -253,9 +253,11 @@ Partial Public Class clsDataMaintenance
 
                 Case Else ' eDBMS.eAccess, eDBMS.eAccess
 
-                    strSQL.Append("UPDATE TOP (5000) d SET d.Erfassungsname = RTRIM(LTRIM(ISNULL(a.Art_wissenschaftlich, '') + ' ' + ISNULL(a.Autor, ''))), d.Date_Changed=GETDATE() ")
-                    strSQL.Append("FROM tblDaten AS d INNER JOIN tblArten AS a ON d.ID_Art = a.ID_Art ")
-                    strSQL.Append("WHERE ISNULL(d.Erfassungsname,'')='' AND d.ID_Art < 9999991 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
+                    ' Access has no UPDATE TOP, so one statement fills every row; the loop below
+                    ' then ends on its next pass.
+                    strSQL.Append("UPDATE tblDaten AS d INNER JOIN tblArten AS a ON d.ID_Art = a.ID_Art ")
+                    strSQL.Append("SET d.Erfassungsname = TRIM(IIF(a.Art_wissenschaftlich IS NULL, '', a.Art_wissenschaftlich) & ' ' & IIF(a.Autor IS NULL, '', a.Autor)), d.Date_Changed=NOW() ")
+                    strSQL.Append("WHERE (d.Erfassungsname IS NULL OR d.Erfassungsname='') AND d.ID_Art < 9999991 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
 
             End Select
 
@@ -326,9 +328,9 @@ Partial Public Class clsDataMaintenance
 
                 Case Else ' eDBMS.eAccess, eDBMS.eAccess
 
-                    strSQL.Append("UPDATE TOP (5000) d SET d.Erfassungsname = RTRIM(LTRIM(ISNULL(a.Wert, ''))), d.Date_Changed=GETDATE() ")
-                    strSQL.Append("FROM tblDaten AS d INNER JOIN tblDetails AS a ON d.GUID_Daten = a.GUID_Daten AND a.ID_UF=3 ")
-                    strSQL.Append("WHERE ISNULL(d.Erfassungsname,'')='' AND d.ID_Art BETWEEN 9999991 AND 9999997 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
+                    strSQL.Append("UPDATE tblDaten AS d INNER JOIN tblDetails AS a ON d.GUID_Daten = a.GUID_Daten ")
+                    strSQL.Append("SET d.Erfassungsname = TRIM(IIF(a.Wert IS NULL, '', a.Wert)), d.Date_Changed=NOW() ")
+                    strSQL.Append("WHERE a.ID_UF=3 AND (d.Erfassungsname IS NULL OR d.Erfassungsname='') AND d.ID_Art BETWEEN 9999991 AND 9999997 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
 
             End Select
 

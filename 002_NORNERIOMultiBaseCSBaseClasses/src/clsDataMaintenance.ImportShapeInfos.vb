@@ -248,10 +248,10 @@ Partial Public Class clsDataMaintenance
             sbSQL.Clear()
             sbSQL.Append("SELECT ")
             Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eAccess, Enums.eDBMS.eMySQL ' 1, 2, 7
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eAccess ' 1, 2
                     ' Batch size is 25000 rows: TOP here, ROWNUM for Oracle and LIMIT for
-                    ' PostgreSQL further down. A DBMS with none of these reads all matching rows
-                    ' in the first batch, and the next query returns none.
+                    ' PostgreSQL and MySQL further down. A DBMS with none of these reads all
+                    ' matching rows in the first batch, and the next query returns none.
                     sbSQL.Append("TOP (25000) ")
             End Select
             sbSQL.Append("tblDaten.xWGS84 AS xWGS84, tblDaten.yWGS84 AS yWGS84, tblDaten.Merkmal AS Merkmal, tblDaten.Region AS Region, tblDaten.Ortsbezeichnung AS Ortsbezeichnung, tblDaten.Biotop AS Biotop, tblDaten.GUID_Daten AS GUID_Daten, ")
@@ -279,17 +279,15 @@ Partial Public Class clsDataMaintenance
                 ' WHERE always gets a condition.
                 sbSQL.Append("(" & sbFilterWHere.ToString() & ") AND ID_Daten > " & lngIDPoint & " ")
             End If
-            Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.eOracle '3
-                    sbSQL.Append("AND ROWNUM < 25001 ")
-            End Select
-
             sbSQL.Append("ORDER BY ID_Daten")
 
             Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.ePostGreSQL '4
+                Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL '4, 5
                     sbSQL.Append(" LIMIT 25000")
-
+                Case Enums.eDBMS.eOracle '3
+                    ' ROWNUM is assigned before ORDER BY at the same query level, so the batch
+                    ' is cut from the sorted query.
+                    sbSQL.Insert(0, "SELECT * FROM (").Append(") WHERE ROWNUM < 25001")
             End Select
             ds = Me.DataBase.GetDataset(sbSQL.ToString())
 

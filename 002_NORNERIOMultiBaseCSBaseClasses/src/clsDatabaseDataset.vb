@@ -483,8 +483,10 @@ Public Class clsDataBaseDataset
 
         Next
 
-        ' GetXml writes the data without schema.
+        ' GetXml writes the data without schema. The stored tables are taken out of the set
+        ' again, so the next call can add them to another set.
         XMLString = oData.GetXml
+        oData.Tables.Clear()
 
         oData?.Dispose()
         oData = Nothing
@@ -564,6 +566,8 @@ Public Class clsDataBaseDataset
 
             End If
 
+            ' The stored tables leave the set, so a later call can add them to another set.
+            oData.Tables.Clear()
             oData?.Dispose()
             oData = Nothing
 

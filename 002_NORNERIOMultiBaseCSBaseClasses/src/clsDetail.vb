@@ -697,13 +697,13 @@ Public Class clsDetail
             Add_Wert = False
             Exit Function
         End If
-        ' _Wert is written directly, so the type rules of the Wert setter do not apply and
-        ' _HasChanges keeps its previous state.
+        ' _Wert is written directly, so the type rules of the Wert setter do not apply.
         If _Wert = "" Then
             _Wert = Wert.Trim
         Else
             _Wert = _Wert & ", " & Wert.Trim
         End If
+        _HasChanges = True
         Add_Wert = True
 
     End Function

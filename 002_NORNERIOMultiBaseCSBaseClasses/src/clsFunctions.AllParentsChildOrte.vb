@@ -407,7 +407,7 @@ Partial Public Class clsFunctions
         ' receives. ListParents is cleared by that call and ListResult is not.
         ListResult = StringToGUIDList(GUIDsParent)
 
-        ListChildren = GetAllChildOrteList(ListParents, Application, IncludeDisabled, False)
+        ListChildren = GetAllChildOrteList(ListParents, Application, IncludeDisabled, IncludeInvisible)
 
         For Each _GUIDs As String In ListResult
             If ListChildren.Contains(_GUIDs) = False Then

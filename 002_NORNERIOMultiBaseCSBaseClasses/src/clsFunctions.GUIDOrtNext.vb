@@ -27,7 +27,7 @@ Partial Public Class clsFunctions
       If(ID_AddIn_IN_SQL.Trim = "", "", " AND ID_AddIn IN (" & ID_AddIn_IN_SQL & ")") & " ORDER BY " & Order
     Select Case App.Database.DBMS
       Case Enums.eDBMS.eOracle : SQL = "SELECT GUID_Ort FROM (SELECT " & SQL & ") WHERE ROWNUM < 2"
-      Case Enums.eDBMS.ePostGreSQL : SQL = "SELECT " & SQL & " LIMIT 1"
+      Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL : SQL = "SELECT " & SQL & " LIMIT 1"
       Case Else : SQL = "SELECT TOP (1) " & SQL
     End Select
 

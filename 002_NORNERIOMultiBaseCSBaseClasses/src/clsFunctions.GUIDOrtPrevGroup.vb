@@ -62,8 +62,8 @@ Partial Public Class clsFunctions
             strSQL.Append("tblGeometrie.ID_Ort < (SELECT ID_Ort FROM tblGeometrie WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, App.Database.OLEDBConnection, ",", True) & "))) AND ")
             strSQL.Append("ID_AddIn IN (" & ID_AddIn_IN_SQL & ") ORDER BY tblGeometrie.Ortsbezeichnung DESC,tblGeometrie.ID_Ort DESC) WHERE ROWNUM < 2")
           End If
-        ' PostgreSQL keeps the single-query form and caps it with LIMIT 1.
-        Case Enums.eDBMS.ePostGreSQL
+        ' PostgreSQL and MySQL keep the single-query form and cap it with LIMIT 1.
+        Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL
           If ID_AddIn_IN_SQL.Trim = "" Then
             strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort WHERE ")
             strSQL.Append("tblGeometrie.Flag_Deleted=0 AND (tblGeometrie.Ortsbezeichnung < (SELECT Ortsbezeichnung FROM tblGeometrie WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, App.Database.OLEDBConnection, ",", True) & ") OR ")
@@ -109,7 +109,7 @@ Partial Public Class clsFunctions
             strSQL.Append("tblGeometrie.Flag_Deleted=0 AND tblGeometrie.GUID_Ort < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, App.Database.OLEDBConnection, ",", True) & " AND ")
             strSQL.Append("ID_AddIn IN (" & ID_AddIn_IN_SQL & ") ORDER BY tblGeometrie.GUID_Ort DESC) WHERE ROWNUM < 2")
           End If
-        Case Enums.eDBMS.ePostGreSQL
+        Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL
           If ID_AddIn_IN_SQL.Trim = "" Then
             strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort WHERE ")
             strSQL.Append("tblGeometrie.Flag_Deleted=0 AND tblGeometrie.GUID_Ort < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, App.Database.OLEDBConnection, ",", True) & " ")

@@ -832,6 +832,8 @@ Public Class clsOrteList
 
     SQL.Append("tblGeometrie.xWGS84 AS " & SQLFELDBegrenzer & "xWGS84" & SQLWERTBegrenzer)
     SQL.Append(", tblGeometrie.yWGS84 AS " & SQLFELDBegrenzer & "yWGS84" & SQLWERTBegrenzer)
+    ' MTBQ is no list field of its own; it fills the Quadrant column after loading.
+    SQL.Append(", tblGeometrie.MTBQ AS " & SQLFELDBegrenzer & "MTBQ" & SQLWERTBegrenzer)
 
     For i As Integer = 0 To _AllFields.Count - 1
 

@@ -400,8 +400,6 @@ Public Class clsREST_Artenfinder
 		Token = CheckLoginData(LoginName, PasswordSHA1)
 		If Token.Trim = "" Then Exit Sub
 
-		CancelRequested = False
-
 		Headers.Add("X-Auth-User", LoginName)
 		Headers.Add("X-Auth-Token", Token)
 
