@@ -294,4 +294,26 @@ Public Class Part002DataTests
         Assert.Empty(Table.Rows)
     End Sub
 
+    ' Job: a spatial filter (clsSpatialQuery_Daten.Filter_Database) on a SQL Server Compact database marks the record
+    ' inside the area in tblDaten.Flag_Filter, as on Access (it handed the record to the filter table, which CE has not).
+    <Fact>
+    Public Sub SpatialQuery_CompactDatabase_FlagsRecordInsideArea()
+        Dim SdfFile = IO.Path.Combine(IO.Path.GetTempPath(), "p002sq_" & Guid.NewGuid.ToString("N") & ".sdf")
+        Dim App As New clsApplication
+        With App.NetObjects.Access
+            Assert.True(.CreateDatabase(SdfFile, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact))
+            Dim Conn = .ConnectDatabase(SdfFile, "", True, False)
+            .Execute(Conn, "CREATE TABLE tblDaten(GUID_Daten uniqueidentifier, xWGS84 float, yWGS84 float, Flag_Filter bit)", 0, Nothing)
+            .Execute(Conn, "INSERT INTO tblDaten VALUES ('6f9619ff-8b86-d011-b42d-00c04fc964ff', 10.5, 52.5, 0)", 0, Nothing)
+            Conn.Close()
+        End With
+        App.Database.ConnectDataBase(SdfFile, ShowError:=False)
+        Dim Query As New clsSpatialQuery_Daten(App)
+        Assert.True(Query.AddGeometry(New NetTopologySuite.IO.WKTReader().Read("POLYGON ((10 52, 11 52, 11 53, 10 53, 10 52))"), 4326))
+        Assert.True(Query.Filter_Database())
+        Assert.Equal(1, CInt(App.Database.DLookup("COUNT(*)", "tblDaten", "Flag_Filter=1")))
+        App.Database.CloseConnection()
+        IO.File.Delete(SdfFile)
+    End Sub
+
 End Class

@@ -17,7 +17,8 @@ Public Class Part003BirdBaseEntryTests
     End Function
 
     ' Job: BirdBase entering a ringing record. A new ringing (ring set by the caller as ctlBirdBase
-    ' does) gets species, date, place, ringer and age in the dialog; OK stores it.
+    ' does) gets species, date, place, ringer and age in the dialog; OK stores it. Its processing status shows in
+    ' its box also when it has a special mark.
     <Fact>
     Public Sub EnterRingingRecord_OK_IsStoredAndReadBack()
         Dim Name = "mbcs_bbentry_" & Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -38,7 +39,8 @@ Public Class Part003BirdBaseEntryTests
         Exec(App, "INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@p0, 'Beringer', 0, 1)", Ringer)
         Exec(App, "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@p0, 1, 'Teich', 0, 0, 0, 1, 8.5, 52.1)", Ort)
 
-        Dim B As New clsBirdBaseBeobachtung(App) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345"}
+        Dim B As New clsBirdBaseBeobachtung(App) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345",
+            .Sonderkennzeichen = "AB", .ID_Bearbeitungsstatus = clsEnums.eBearbeitungsstatus.DatensatzVollstaendig}
         Dim GUID_Daten As String
         Using frm As New NORNERIO.MultiBaseCS.Forms.BirdBase.frmEditBeobachtung(App)
             frm.Beobachtung = B
@@ -46,6 +48,7 @@ Public Class Part003BirdBaseEntryTests
             frm.RefreshForm(False)
             frm.Show()
             System.Windows.Forms.Application.DoEvents()
+            Assert.Equal("539", CStr(Ctl(frm, "txtBearbeitungsstatus").Value))
             Ctl(frm, "txtArt").Value = "1"
             Ctl(frm, "txtAlter").Value = "1"
             Ctl(frm, "txtDatum").Value = #5/1/2024#.ToShortDateString

@@ -57,6 +57,22 @@ Public Class Part003BirdBaseTests
         Assert.Equal(7, R.MaxDigits)
     End Sub
 
+    ' Job: in the bird edition (BirdData) with the BirdBase place right, a BirdBase ring series can be edited in its dialog.
+    <Fact>
+    Public Sub EditRingserie_BirdBaseSeriesInBirdData_IsEditable()
+        Dim App = NewSession()
+        App.Version.AppType = clsEnums.eAppType.BirdData
+        App.UserRights.AllowEditBirdBaseOrte = True
+        Dim S = NewRingserie(App, clsEnums.eAddInType.Birdbase)
+        Using frm As New BirdBase.frmEditRingserie
+            frm.Application = App
+            frm.GUID_Ringserie = S.GUID_Ringserie
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Assert.False(Field(frm, "txtBemerkung").IsReadOnly)
+        End Using
+    End Sub
+
     ' Job: the ring stock of a BirdBase series lists the rings created in it (on PostgreSQL the list
     ' query filtered on tblRingserien without joining it).
     <Fact>
@@ -89,6 +105,48 @@ Public Class Part003BirdBaseTests
             System.Windows.Forms.Application.DoEvents()
             Dim Grid = Field(frm, "GridGroupingZentrale")
             Assert.Equal(2, CInt(Grid.Table.Records.Count))
+        End Using
+    End Sub
+
+    ' Job: in the ring issue dialog a lost ring of a ringer is marked found from the ringer grid ("wiederherstellen");
+    ' the ringer is then due for a ring list ("Ringausgabe abschließen" becomes active).
+    <Fact>
+    Public Sub Ringausgabe_RingerRingFound_RingerDueForRingList()
+        Dim App = NewSession()
+        Dim S = NewRingserie(App, clsEnums.eAddInType.Birdbase), Ringer = Guid.NewGuid
+        Assert.Equal(1, S.Ringe.CreateRinge(301, 301, 1, "", Nothing))
+        Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@b, 'Beringer', 0, 1); " &
+                                       "UPDATE tblRinge SET GUID_Beobachter=@b, Date_Ausgabe=@d, ID_Ringverwendung=521", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("b", Ringer) : cmd.Parameters.AddWithValue("d", New Date(2025, 3, 1))
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim Seen As New List(Of String)
+        Using frm As New BirdBase.frmRingausgabe
+            frm.Application = App
+            frm.Init_GUID_Beobachter = Ringer.ToString
+            frm.Init_GUID_Ringserie = S.GUID_Ringserie
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim WasShowLost = frm.IsShowVerlorenBeringer
+            Try
+                frm.IsShowVerlorenBeringer = True ' the ringer grid shows the lost rings (a form setting, restored below)
+                Dim Button = Function(Tag As Integer) CType(frm.GetType.GetField("_Ribbon", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm).GetRibbonGroupButtonFromTag(Field(frm, "KryptonRibbon"), Tag), ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton)
+                Dim Grid = Field(frm, "GridGroupingBeringer")
+                Grid.Table.SelectedRecords.Add(Grid.Table.Records(0))
+                Using T As New Timer With {.Interval = 200}
+                    AddHandler T.Tick, Sub()
+                                           For Each m In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox) AndAlso x.Visible).ToList()
+                                               Seen.Add(CStr(m.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m)))
+                                               m.Close()
+                                           Next
+                                       End Sub
+                    T.Start()
+                    Button(10004).PerformClick() ' Ringe wiederherstellen (ringer grid)
+                End Using
+                Assert.True(Button(10012).Enabled, String.Join(" | ", Seen)) ' Ringausgabe abschließen
+            Finally
+                frm.IsShowVerlorenBeringer = WasShowLost
+            End Try
         End Using
     End Sub
 

@@ -99,7 +99,8 @@ Public Class Part003ReferenzTests
                 Using c As New NpgsqlConnection(Cs)
                     c.Open()
                     Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS_Referenz (ID INT); INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel'); INSERT INTO tblArtengruppen (ID_Gruppe, Gruppe, Gruppe_wiss) VALUES (1, 'Drosseln', 'Turdidae'); " &
-                                                   "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Gruppe, Flag_Visible) VALUES (2001, @g, '4.1', 'Turdus merula', 'Amsel', 4, 1, 1)", c)
+                                                   "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, ID_Gruppe, Flag_Visible) VALUES (2001, @g, '4.1', 'Turdus merula', 'Amsel', 4, 1, 1); " &
+                                                   "INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, ID_Parent, ID_Kategorie, ID_Gruppe, Flag_Visible) VALUES (2004, gen_random_uuid(), '4.1.2004', 'Turdus merula merula', 2001, 4, 1, 1), (1005, gen_random_uuid(), '4.1.2004.1005', 'Turdus merula aterrimus', 2004, 4, 1, 1)", c)
                         cmd.Parameters.AddWithValue("g", Guid.NewGuid)
                         cmd.ExecuteNonQuery()
                     End Using
@@ -139,6 +140,11 @@ Public Class Part003ReferenzTests
                 Ticker.Stop()
                 Assert.StartsWith("frmAssiImportReferenzDataBase", Seen.GetType.Name)
                 Assert.Equal("Linnaeus, 1758", txtAutor.Value)
+                ' The import gave the taxon its full code 4.1.0.2001; its descendants' codes take it in place of the old prefix 4.1.
+                Using c As New NpgsqlConnection(Cs), cmd As New NpgsqlCommand("SELECT string_agg(SystemCode, ' ' ORDER BY ID_Art) FROM tblArten WHERE ID_Art IN (1005, 2001)", c)
+                    c.Open()
+                    Assert.Equal("4.1.0.2001.2004.1005 4.1.0.2001", CStr(cmd.ExecuteScalar))
+                End Using
 
                 ' Another node (the category) is chosen in the tree.
                 Dim Tree = Find(Of TreeView)(Arten, "trvArten")
@@ -156,6 +162,18 @@ Public Class Part003ReferenzTests
                 Main.Close()
                 Main.Dispose()
             End Try
+        End Using
+    End Sub
+
+    ' Rule: the protection status section of the species page without a species leaves its Remove header button
+    ' disabled, so it cannot be clicked on no species.
+    <Fact>
+    Public Sub ReferenzPflege_SchutzstatusWithoutSpecies_RemoveButtonDisabled()
+        Dim App = Part002DataTests.NewSession()
+        Using Ctl As New DevEx.ctlReferenzEditArtDataSchutzstatus With {.Application = App, .ReferenzEditor = New clsReferenzEditor(App)}
+            Ctl.RefreshData()
+            Dim Root = Find(Of DevExpress.XtraLayout.LayoutControl)(Ctl, "LayoutMain").Root
+            Assert.False(NORNERIO.Standard.Controls.DevEx.Kopfschaltflaechen.Knopf(Root, "Entfernen").Enabled)
         End Using
     End Sub
 

@@ -85,6 +85,27 @@ Public Class Part003Tests
         End Try
     End Sub
 
+    ' Job: the explorer page keeps the folder the user opened (double-click on a subfolder) when a view setting changes.
+    <Fact>
+    Public Sub Explorer_OpenedSubfolder_StaysOnNavigationPaneChange()
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_expl_" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        Dim Subfolder = IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "Sub")).FullName
+        IO.File.WriteAllText(IO.Path.Combine(Subfolder, "a.txt"), "")
+        Try
+            Using Page As New frmExplorer With {.CurrentFolder = Folder}
+                Page.Show()
+                Dim List = Page.Controls.OfType(Of ListView).Single
+                List.Items(0).Selected = True
+                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(List, {EventArgs.Empty})
+                Page.NavigationVisible = False
+                Assert.Equal(Subfolder, Page.CurrentFolder)
+                Assert.Equal({"a.txt"}, List.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+            End Using
+        Finally
+            IO.Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
     ' Job: the app menu dispatches "INI-Datei bearbeiten" to the INI file dialog, which opens over the main window.
     <Fact>
     Public Sub AppMenu_EditIniFile_OpensIniFileDialog()

@@ -85,4 +85,13 @@ Public Class Part004Tests
         Assert.Equal(1, System.Text.RegularExpressions.Regex.Matches(Content.ToString, "Triturus cristatus").Count)
         Assert.Equal(1, System.Text.RegularExpressions.Regex.Matches(Content.ToString, "Triturus carnifex").Count)
     End Sub
+
+    ' Job: renewing MTB/MTBQ over a list of blank record GUIDs finishes without error.
+    <Fact>
+    Public Sub DataFunctions_RenewMtbMtbq_BlankGuids_ReturnsTrue()
+        Dim Cs As String = Nothing
+        Dim DataFunctions As New NORNERIO.MultiBaseCS.FunctionClasses.clsDataFunctions With {.Application = NewSession(Cs), .UseTransaction = True,
+            .WorkMode = NORNERIO.MultiBaseCS.FunctionClasses.clsDataFunctions.eWorkMode.Renew_MTB_MTBQ, .GUID_Daten = New List(Of String) From {"", " "}}
+        Assert.True(DataFunctions.DoWork())
+    End Sub
 End Class

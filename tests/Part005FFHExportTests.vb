@@ -175,6 +175,11 @@ Public Class Part005FFHExportTests
             Dim Werte = Doc.Descendants("Werte").Single()
             Assert.Equal("815", Werte.Element("ParamID").Value)
             Assert.Equal("12", Werte.Element("ParamWert").Value)
+            ' Sachsen-Anhalt is written as ST, not as Sachsen (SN).
+            Export.Properties.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen_Anhalt
+            Assert.True(Export.StartExport())
+            Assert.True(Export.DoExport(False))
+            Assert.Equal("ST", XDocument.Load(Export.FileName).Root.Element("BiogeografischeRegion").Attribute("Bundesland").Value)
         Finally
             IO.File.Delete(Export.FileName)
         End Try
@@ -207,6 +212,15 @@ Public Class Part005FFHExportTests
                 End Using
                 Assert.Contains("1355", Text.ToString)
                 Assert.Contains("10kmE", Text.ToString)
+                ' Sachsen-Anhalt keeps its own outline and code: a record near Magdeburg is listed with ST.
+                Execute(Cs, "UPDATE tblDaten SET xWGS84=11.6, yWGS84=52.1, LAEACellCode=NULL")
+                Export.Properties.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen_Anhalt
+                Export.FileName = IO.Path.Combine(Folder, "verbreitung_st.xlsx")
+                Assert.True(Export.StartExport())
+                Assert.True(Export.DoExport())
+                Using Zip = IO.Compression.ZipFile.OpenRead(Export.FileName)
+                    Assert.Contains(Zip.Entries, Function(e) e.FullName.EndsWith(".xml") AndAlso New IO.StreamReader(e.Open()).ReadToEnd().Contains(">ST<"))
+                End Using
             Finally
                 IO.Directory.Delete(Folder, True)
             End Try

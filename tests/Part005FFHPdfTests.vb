@@ -96,4 +96,26 @@ Public Class Part005FFHPdfTests
         Assert.Contains("(Kennarten)", Text)
     End Sub
 
+    ' Job: FFH-PDF (LRT) summary: a study area whose assessment of the period names no habitat type (ID_LRT 0) gets no
+    ' document, and the export reports the failure.
+    <Fact>
+    Public Sub LRT_Zusammenfassung_AssessmentWithoutHabitatType_ReportsFailure()
+        Dim App = NewSession()
+        App.Database.Execute("UPDATE tblFFHLRTBewertung SET ID_LRT=0")
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "p005ffhpdf_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Folder)
+        Using Main As New Form
+            App.System.MainWindow = Main
+            Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport_FFH_PDF(App) With {.ShowProgress = False, .Properties = New NORNERIO.MultiBaseCS.Interfaces.clsExport_FFH_PDF_Properties With {
+                .ExportType = clsEnums.eFFHExportType.LRT, .ExportPDFType = clsEnums.eFFHExportPDFType.Zusammenfassung, .ExportModus = clsEnums.eFFHMode.FFHMonitoring, .Jahr = 2020, .FolderPath = Folder, .Bundesland = Sachsen}}
+            Try
+                Assert.True(Exp.StartExport())
+                Assert.False(Exp.DoExport())
+                Assert.True(Exp.HasErrors)
+            Finally
+                IO.Directory.Delete(Folder, True)
+            End Try
+        End Using
+    End Sub
+
 End Class

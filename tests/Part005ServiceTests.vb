@@ -118,4 +118,13 @@ Public Class Part005ServiceTests
         Assert.Equal(clsEnums.eWorkerItemStatus.HasError, New clsWorkerItem(Connect(Cs), Item.GUID_WorkerItem).ID_Status)
     End Sub
 
+    ' Job: a new worker item stored the first time keeps its start date (the INSERT wrote NULL for it).
+    <Fact>
+    Public Sub WorkerItem_NewItemStored_KeepsDateStarted()
+        Dim Cs = NewDatabase()
+        Dim Item As New clsWorkerItem(Connect(Cs)) With {.ID_WorkerTyp = clsEnums.eWorkerItemType.Import_MBCS_File, .DateStarted = New Date(2024, 5, 1, 10, 30, 0)}
+        Assert.True(Item.Store())
+        Assert.Equal(New Date(2024, 5, 1, 10, 30, 0), New clsWorkerItem(Connect(Cs), Item.GUID_WorkerItem).DateStarted.GetValueOrDefault)
+    End Sub
+
 End Class

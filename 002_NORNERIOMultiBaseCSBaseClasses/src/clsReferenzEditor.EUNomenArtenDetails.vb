@@ -37,13 +37,13 @@ Partial Public Class clsReferenzEditor
         vLastWhereClause = vfrmInput.Value
         If vLastWhereClause.Trim = "" Then
             Select Case Me.Application.NetObjects.Access.DBMS(Me.DataBase.Connection)
-                Case Enums.eDBMS.eMySQL
+                Case Enums.eDBMS.eOracle
                     vStr = "SELECT tblArten.ID_Art, tblArten.Art_Wissenschaftlich, tblArten.Art_Deutsch, tblArtenMemos.Synonyme " &
                                 "FROM tblArten LEFT OUTER JOIN " &
                                 "tblArtenMemos ON tblArten.ID_Art = tblArtenMemos.ID_Art " &
                                 "WHERE ROWNUM < 1001 " &
                                 "ORDER BY tblArten.ID_Art"
-                Case Enums.eDBMS.eSQLite
+                Case Enums.eDBMS.eSQLite, Enums.eDBMS.eMySQL, Enums.eDBMS.ePostGreSQL
                     vStr = "SELECT tblArten.ID_Art, tblArten.Art_Wissenschaftlich, tblArten.Art_Deutsch, tblArtenMemos.Synonyme " &
                            "FROM tblArten LEFT OUTER JOIN " &
                            "tblArtenMemos ON tblArten.ID_Art = tblArtenMemos.ID_Art " &
@@ -57,13 +57,13 @@ Partial Public Class clsReferenzEditor
         Else
             Me.Application.NetObjects.Registry.Save34uFormSetting(Me.Application.Version.AppTitle, clsReferenzEditor.cRegistryName, "LastWhereClauseEUNomen", vLastWhereClause)
             Select Case Me.Application.NetObjects.Access.DBMS(Me.DataBase.Connection)
-                Case Enums.eDBMS.eMySQL
+                Case Enums.eDBMS.eOracle
                     vStr = "SELECT tblArten.ID_Art, tblArten.Art_Wissenschaftlich, tblArten.Art_Deutsch, tblArtenMemos.Synonyme " &
                                "FROM tblArten LEFT OUTER JOIN " &
                                "tblArtenMemos ON tblArten.ID_Art = tblArtenMemos.ID_Art " &
                                "WHERE " & vLastWhereClause & " AND ROWNUM < 1001 " &
                                "ORDER BY tblArten.ID_Art"
-                Case Enums.eDBMS.eSQLite
+                Case Enums.eDBMS.eSQLite, Enums.eDBMS.eMySQL, Enums.eDBMS.ePostGreSQL
                     vStr = "SELECT tblArten.ID_Art, tblArten.Art_Wissenschaftlich, tblArten.Art_Deutsch, tblArtenMemos.Synonyme " &
                            "FROM tblArten LEFT OUTER JOIN " &
                            "tblArtenMemos ON tblArten.ID_Art = tblArtenMemos.ID_Art " &

@@ -696,12 +696,19 @@ Partial Public Class clsReferenzEditor
 
                                 strSQL.Clear()
 
-                                ' Rewrites the old SystemCode to the new one in every row whose
-                                ' code starts with the old code, so the species and everything
-                                ' under it move together. All those rows also get the new category
-                                ' and group. For example, old "A01" and new "B03" turn "A01" into
-                                ' "B03" and "A0107" into "B0307". A group of 0 is written as NULL.
-                                strSQL.Append("UPDATE tblArten SET SystemCode=REPLACE(SystemCode,'" & oArtNodeData_Old.SystemCode.Replace("'", "''") & "','" & oArtNodeData_New.SystemCode.Replace("'", "''") & "'),")
+                                ' Puts the new SystemCode in place of the old code's prefix in every
+                                ' other row whose code starts with the old code, so everything under
+                                ' the species moves with it (its own row already holds the new code).
+                                ' All those rows also get the new category and group. For example, old
+                                ' "A01" and new "B03" turn "A01A01" into "B03A01". A group of 0 is
+                                ' written as NULL.
+                                Dim sNewCode As String = "'" & oArtNodeData_New.SystemCode.Replace("'", "''") & "'", iRest As Integer = oArtNodeData_Old.SystemCode.Length + 1
+                                Select Case Application.Database.DBMS
+                                    Case Enums.eDBMS.eAccess : strSQL.Append("UPDATE tblArten SET SystemCode=" & sNewCode & " & Mid(SystemCode," & iRest & "),")
+                                    Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact : strSQL.Append("UPDATE tblArten SET SystemCode=" & sNewCode & " + SUBSTRING(SystemCode," & iRest & ",4000),")
+                                    Case Enums.eDBMS.eMySQL : strSQL.Append("UPDATE tblArten SET SystemCode=CONCAT(" & sNewCode & ",SUBSTRING(SystemCode," & iRest & ")),")
+                                    Case Else : strSQL.Append("UPDATE tblArten SET SystemCode=" & sNewCode & " || SUBSTR(SystemCode," & iRest & "),")
+                                End Select
                                 strSQL.Append("ID_Kategorie = " & oArtNodeData_New.ID_Kategorie & ",")
 
                                 If oArtNodeData_New.ID_Gruppe > 0 Then
@@ -718,9 +725,9 @@ Partial Public Class clsReferenzEditor
                                 ' are upper-cased there to match the other databases.
                                 Select Case Application.Database.DBMS
                                     Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eOracle
-                                        strSQL.Append("WHERE UPPER(SystemCode) LIKE UPPER('" & oArtNodeData_Old.SystemCode.Replace("'", "''") & "%')")
+                                        strSQL.Append("WHERE UPPER(SystemCode) LIKE UPPER('" & oArtNodeData_Old.SystemCode.Replace("'", "''") & "%') AND ID_Art<>" & intID_Art)
                                     Case Else
-                                        strSQL.Append("WHERE SystemCode LIKE '" & oArtNodeData_Old.SystemCode.Replace("'", "''") & "%'")
+                                        strSQL.Append("WHERE SystemCode LIKE '" & oArtNodeData_Old.SystemCode.Replace("'", "''") & "%' AND ID_Art<>" & intID_Art)
                                 End Select
                                 Application.NetObjects.Access.Execute(DataBase.Connection, strSQL.ToString,, DataBase.Transaction)
 

@@ -477,9 +477,9 @@ Public Class clsSpatialQuery_Daten
                             End If
                         End While
 
-                    ' Access sets Flag_Filter on tblDaten for the whole extent in one UPDATE,
+                    ' Access and SQL Server CE set Flag_Filter on tblDaten for the whole extent in one UPDATE,
                     ' with no batching and no filter table.
-                    Case eDBMS.eAccess
+                    Case eDBMS.eAccess, eDBMS.eSQLServerCompact
                         sWhere.Clear()
                         sWhere.Append("UPDATE tblDaten SET Flag_Filter=1 ")
                         sWhere.Append("WHERE " & sWhere_xWGS84_yWGS84)
@@ -629,7 +629,7 @@ Public Class clsSpatialQuery_Daten
                     End If
 
                     Select Case Application.Database.DBMS
-                        Case eDBMS.eAccess
+                        Case eDBMS.eAccess, eDBMS.eSQLServerCompact
                             Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "UPDATE tblDaten SET Flag_Filter=1 WHERE GUID_Daten=(" & FormatGUID(GUID_Daten, Application.Database.OLEDBConnection, ",", True) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
 
                         Case Else

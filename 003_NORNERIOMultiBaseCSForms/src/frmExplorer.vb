@@ -66,7 +66,7 @@ Public Class frmExplorer
             ExplorerBrowser.Navigate(KnownFolders.UsersFiles)
         Else
             ' Any failure to parse or open the path falls back to the user's files. The stored
-            ' path stays unchanged until LocationChanged records the folder actually shown.
+            ' path stays unchanged until NavigationComplete records the folder actually shown.
             Try
                 ExplorerBrowser.Navigate(ShellObject.FromParsingName(_CurrentFolder))
             Catch ex As Exception
@@ -83,7 +83,7 @@ Public Class frmExplorer
         ExplorerBrowser.Refresh()
     End Sub
 
-    Private Sub ExplorerBrowser_LocationChanged(sender As Object, e As EventArgs) Handles ExplorerBrowser.LocationChanged
+    Private Sub ExplorerBrowser_LocationChanged(sender As Object, e As EventArgs) Handles ExplorerBrowser.NavigationComplete
         ' This assigns the field rather than CurrentFolder, because the property setter would call
         ' RefreshExplorer and navigate again from inside the navigation event.
         _CurrentFolder = ExplorerBrowser.NavigationLog.CurrentLocation.ToString

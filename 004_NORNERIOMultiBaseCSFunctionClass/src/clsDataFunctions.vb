@@ -241,7 +241,7 @@ Public Class clsDataFunctions
             Next
 
             'Letzten SQL-Auszug verarbeiten
-            If DoWork_Renew_MTB_MTBQ_Ext("SELECT xWGS84,yWGS84,MTB,MTBQ,ID_Daten FROM tblDaten WHERE GUID_Daten IN (" & oSB.ToString & ")") = False Then
+            If oSB.Length > 0 AndAlso DoWork_Renew_MTB_MTBQ_Ext("SELECT xWGS84,yWGS84,MTB,MTBQ,ID_Daten FROM tblDaten WHERE GUID_Daten IN (" & oSB.ToString & ")") = False Then
                 StopWork(False)
                 Return False
             End If

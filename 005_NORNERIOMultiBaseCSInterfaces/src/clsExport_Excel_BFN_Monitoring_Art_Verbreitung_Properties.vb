@@ -12,11 +12,6 @@ Public Class clsExport_Excel_BFN_Monitoring_Art_Verbreitung_Properties
     End Get
     Set(value As Enums.eBundeslaender)
       _Bundesland = value
-      ' Sachsen_Anhalt is stored as Sachsen, so the getter never returns Sachsen_Anhalt and the
-      ' two values can't be told apart afterwards.
-      If _Bundesland = Enums.eBundeslaender.Sachsen_Anhalt Then
-        _Bundesland = Enums.eBundeslaender.Sachsen
-      End If
     End Set
   End Property
 

@@ -526,6 +526,7 @@ Public Class clsExport_FFH_PDF
 
       StopExport()
       _WorkState = clsEnums.eExportState.NoWork
+      _HasErrors = True
       RaiseEvent WorkDone()
 
     End If
@@ -536,7 +537,7 @@ Public Class clsExport_FFH_PDF
       .SetProgressState(TaskbarProgressBarState.NoProgress, _App.System.MainWindow.Handle)
     End With
 
-    Return True
+    Return blnOK
 
   End Function
 

@@ -735,6 +735,8 @@ Friend Class clsExport_MDB_BatBase
          oDatasets.WhereClause = "tblDaten.GUID_Daten IN (" & ObservationIDs.ToString & ") AND NOT tblDaten.Ringnummer IS NULL AND NOT tblDaten.Datum IS NULL AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.BatBase
          oDataset = oDatasets.Dataset
          Call DoWork_Datasets(oDataset, lCountQueryItems)
+         ' A cancel inside the batch has already stopped the export and set NoWork.
+         If WorkState = clsEnums.eExportState.NoWork Then Return False
          ObservationIDs.Clear()
          ' The count restarts, so the next batch corrects the progress only for its own keys.
          lCountQueryItems = 0
@@ -776,6 +778,7 @@ Friend Class clsExport_MDB_BatBase
          oDatasets.WhereClause = "tblDaten.Ringnummer IN (" & ObservationIDs.ToString & ") AND NOT tblDaten.Datum IS NULL AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.BatBase
          oDataset = oDatasets.Dataset
          Call DoWork_Datasets(oDataset, lCountQueryItems)
+         If WorkState = clsEnums.eExportState.NoWork Then Return False
          ObservationIDs.Clear()
          lCountQueryItems = 0
        End If

@@ -10,11 +10,6 @@ Public Class clsExport_XML_BFN_Monitoring_LRT_Properties
     End Get
     Set(value As Enums.eBundeslaender)
       _Bundesland = value
-      ' As in the Verbreitung Excel properties, Sachsen_Anhalt is mapped to Sachsen, so the getter
-      ' never returns Sachsen_Anhalt.
-      If _Bundesland = Enums.eBundeslaender.Sachsen_Anhalt Then
-        _Bundesland = Enums.eBundeslaender.Sachsen
-      End If
     End Set
   End Property
   Property BioReg As BaseClasses.clsEnums.eBioGeogrRegion = BaseClasses.clsEnums.eBioGeogrRegion.Alle

@@ -79,6 +79,7 @@ Namespace Microsoft.WindowsAPICodePack.Controls.WindowsForms
         Public ReadOnly Property NavigationOptions As New ExplorerBrowserNavigationOptions
         Public ReadOnly Property ContentOptions As New ExplorerBrowserContentOptions
         Public ReadOnly Property NavigationLog As New ExplorerBrowserNavigationLog
+        Public Event NavigationComplete As EventHandler
 
         Public Sub New()
             View = View.List
@@ -88,6 +89,7 @@ Namespace Microsoft.WindowsAPICodePack.Controls.WindowsForms
         Public Sub Navigate(ShellObject As Microsoft.WindowsAPICodePack.Shell.ShellObject)
             NavigationLog.CurrentLocation = ShellObject
             ShowLocation()
+            RaiseEvent NavigationComplete(Me, EventArgs.Empty)
         End Sub
 
         Private Sub ShowLocation()

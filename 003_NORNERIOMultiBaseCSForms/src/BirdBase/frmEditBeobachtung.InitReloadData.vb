@@ -432,7 +432,7 @@ Namespace BirdBase
 
             CheckCombo(txtSonderkennzeichenInhalt, _Beobachtung.ID_InhaltSonderkennzeichen)
             CheckCombo(txtSonderkennzeichenArt, _Beobachtung.ID_ArtSonderkennzeichen)
-            CheckCombo(txtBearbeitungsstatus, _Beobachtung.Sonderkennzeichen)
+            CheckCombo(txtBearbeitungsstatus, _Beobachtung.ID_Bearbeitungsstatus)
             CheckCombo(txtToleranz, _Beobachtung.ID_Toleranz)
 
             ReloadDataAlias()

@@ -29,7 +29,7 @@ Public Class frmEditRingserie
                     If Not Application.UserRights.AllowEditBatBaseOrte Then Return False
                     Return True
                 Case eAddInType.BirdBase
-                    If Not Application.Version.AppType = eAppType.BatBaseCS_DB Then Return False
+                    If Not Application.Version.AppType = eAppType.BirdData Then Return False
                     If Not Application.UserRights.AllowEditBirdBaseOrte Then Return False
 
                     Return True

@@ -170,8 +170,10 @@ Partial Public Class frmRingausgabe
                     SB.Append("Es wurden keine Ringe als gefunden markiert.")
                 Case 1
                     SB.Append("Es wurde 1 Ring als gefunden markiert.")
+                    Add_GUID_Beobachter_Ausgabe(GUID_Beobachter)
                 Case Else
                     SB.Append("Es wurden " & cNewCount & " Ringe als gefunden markiert.")
+                    Add_GUID_Beobachter_Ausgabe(GUID_Beobachter)
             End Select
 
         Else
@@ -181,12 +183,8 @@ Partial Public Class frmRingausgabe
                     SB.Append("Es wurden keine Ringe als gefunden markiert.")
                 Case 1
                     SB.Append("Es wurde 1 Ring als gefunden markiert.")
-                    ' Here the call sits on the central-grid branch and uses GUID_Beobachter,
-                    ' which may be empty there.
-                    Add_GUID_Beobachter_Ausgabe(GUID_Beobachter)
                 Case Else
                     SB.Append("Es wurden " & cNewCount & " Ringe als gefunden markiert.")
-                    Add_GUID_Beobachter_Ausgabe(GUID_Beobachter)
             End Select
         End If
 

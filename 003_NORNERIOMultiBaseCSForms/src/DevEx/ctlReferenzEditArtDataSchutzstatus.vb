@@ -196,7 +196,7 @@ Public Class ctlReferenzEditArtDataSchutzstatus
 
         Try
             If ReferenzEditor Is Nothing Then Return
-            If ArtNode Is Nothing Then Return
+            If ArtNode Is Nothing Then RefreshButtonsIntern() : Return
             ' If the species cannot be selected in the editor, the previous rows remain.
             If Not ReferenzEditor.Arten_SetItem(ArtNode.ID_Art) Then Return
 

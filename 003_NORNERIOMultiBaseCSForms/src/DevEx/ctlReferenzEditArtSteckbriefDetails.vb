@@ -558,7 +558,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
 
             ' Do_SetList has to run first, because List_Table supplies the table name and key
             ' field used on the next lines.
-            ReferenzEditor.Do_SetList(eTables.KartierMethode, 0, 0)
+            ReferenzEditor.Do_SetList(eTables.tblArtenDetails, 0, 0)
             ' Limits the IDs to this species, this state and the detail types of the current
             ' group. All three values are integers, so only digits go into the filter text.
             IDValues = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_Bundesland=" & CInt(ID_Bundesland) & " AND ID_Referenz IN (SELECT ID_Referenz FROM tblArtenDetailTyp WHERE ID_ArtenDetailGruppe=" & ID_ArtenDetailGruppe & ")")
@@ -609,7 +609,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
             _App.BusyStart("ReferenzCancelData")
 
 
-            ReferenzEditor.Do_SetList(eTables.KartierMethode, 0, 0)
+            ReferenzEditor.Do_SetList(eTables.tblArtenDetails, 0, 0)
             IDValues = ReferenzEditor.DataBase_GetSyncIDValues(ReferenzEditor.List_Table.TableName, ReferenzEditor.List_Table.KeyFieldName, "ID_Art=" & ArtNode.ID_Art & " AND ID_Bundesland=" & CInt(ID_Bundesland) & " AND ID_Referenz IN (SELECT ID_Referenz FROM tblArtenDetailTyp WHERE ID_ArtenDetailGruppe=" & ID_ArtenDetailGruppe & ")")
 
             ' Same batching as CommitData, 51 IDs per full batch plus a final remainder, but each

@@ -180,7 +180,7 @@ Partial Class frmEditFischkatasterBeifang
         txtBemerkung.Name = "txtBemerkung"
         txtBemerkung.Size = New Size(470, 21)
         txtBemerkung.TabIndex = 8
-        txtBemerkung.Type = Standard.Controls.DevEx.Eingabe.eType.Number
+        txtBemerkung.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' Root
         ' 

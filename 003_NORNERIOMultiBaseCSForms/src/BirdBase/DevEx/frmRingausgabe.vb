@@ -2152,8 +2152,10 @@ Public Class frmRingausgabe
           sb.Append("Es wurden keine Ringe als gefunden markiert.")
         Case 1
           sb.Append("Es wurde 1 Ring als gefunden markiert.")
+          Me.Add_GUID_Beobachter_Ausgabe(Me.GUID_Beobachter)
         Case Else
           sb.Append("Es wurden " & iFehler & " Ringe als gefunden markiert.")
+          Me.Add_GUID_Beobachter_Ausgabe(Me.GUID_Beobachter)
       End Select
 
     Else
@@ -2165,10 +2167,8 @@ Public Class frmRingausgabe
           sb.Append("Es wurden keine Ringe als gefunden markiert.")
         Case 1
           sb.Append("Es wurde 1 Ring als gefunden markiert.")
-          Me.Add_GUID_Beobachter_Ausgabe(Me.GUID_Beobachter)
         Case Else
           sb.Append("Es wurden " & iFehler & " Ringe als gefunden markiert.")
-          Me.Add_GUID_Beobachter_Ausgabe(Me.GUID_Beobachter)
       End Select
 
     End If
