@@ -58,6 +58,8 @@ Public Class ListeContextMenuTests
         Grid.Table.SelectedRecords.AddRange(Grid.Table.FilteredRecords.Take(2))
         Selected = Page.SelectedListItems_List
         Assert.Equal(2, Selected.Count)
+        Dim Held = Page.SelectedListItems   ' a later list read leaves a held one intact
+        Assert.Equal(3, Page.FilterdListItems.Count) : Assert.Equal(2, Held.Count)
         Dim L = CType(Page.Controls.Find("Beobachtungen_List", True)(0), Beobachtungen_List)
         CountDone(L)
         Return L

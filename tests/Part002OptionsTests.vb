@@ -62,6 +62,10 @@ Public Class Part002OptionsTests
             Settings.IsWiederfundRememGeschlecht = Expected
             Settings.Store()
             Assert.Equal(Expected, New clsBatBaseSettings(New clsApplication).IsWiederfundRememGeschlecht)
+            ' so too by the settings class of the options part
+            Dim Options As New NORNERIO.MultiBaseCS.Options.clsBatBaseSettings(New clsApplication) With {.IsWiederfundRememGeschlecht = True}
+            Options.Store()
+            Assert.True(New NORNERIO.MultiBaseCS.Options.clsBatBaseSettings(New clsApplication).IsWiederfundRememGeschlecht)
         Finally
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(Path, False)
             Using Key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Path)

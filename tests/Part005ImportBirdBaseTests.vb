@@ -132,6 +132,9 @@ Public Class Part005ImportBirdBaseTests
                 Page.FolderMode = P005.clsEnums.eTypeBirdBaseStatus.Geprueft_OK
                 Assert.True(1 = Page.NumRows, String.Join(vbLf, IO.Directory.GetFiles(Basis, "*.log", IO.SearchOption.AllDirectories).Select(Function(f) IO.File.ReadAllText(f))))
                 SelectAll(Page)
+                ' an earlier run of this file that broke off before any row reached tblDaten left its record uncommitted
+                Dim Broken As New clsImport(App) With {.FileName = "BAB12001.sdf", .ID_Importtyp = clsEnums.eImportTypes.BirdBaseSDF}
+                Broken.Store()
                 Page.DoImportFiles()
                 Using c As New NpgsqlConnection(Cs)
                     c.Open()
@@ -151,7 +154,7 @@ Public Class Part005ImportBirdBaseTests
                     Using cmd As New NpgsqlCommand("SELECT Aktenzeichen FROM tblDatenZusatz", c)
                         Assert.EndsWith("1/" & Now.Year, CStr(cmd.ExecuteScalar()))
                     End Using
-                    Using cmd As New NpgsqlCommand("SELECT FileName, Flag_Commit FROM tblImporte", c)
+                    Using cmd As New NpgsqlCommand("SELECT FileName, Flag_Commit FROM tblImporte ORDER BY ID_Import DESC", c)
                         Using r = cmd.ExecuteReader()
                             Assert.True(r.Read())
                             Assert.Equal("BAB12001.sdf", CStr(r(0)))

@@ -122,6 +122,35 @@ Public Class Part005MbcsTests
         IO.File.Delete(FileName)
     End Sub
 
+    ' Rule: a ringing whose ring the target already holds is skipped by the import of a loaded exchange file, and so is
+    ' its dependent data (here its tblDatenZusatz row), while the other centre's ringing of the file comes with its own
+    ' and gets the first case number of the other centres' counter, not the home one's.
+    <Fact>
+    Public Sub MbcsDatasetImport_RingingAlreadyThere_SkipsItsDependentData()
+        Dim CsA As String = "", CsB As String = ""
+        Dim AppA = NewSession(CsA)
+        Dim Ring = "UPDATE tblDaten SET ID_AddIn=14, ID_Fundtyp=540, Zentrale='DEW', Ringserie='X', Ringnummer='912345' WHERE Bemerkung LIKE '%beringt'"
+        Dim B = AddObservation(AppA, CsA, "Amsel beringt")
+        Dim B2 As New clsBeobachtung(AppA) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 2), .Bemerkung = "Amsel gesehen"}
+        Assert.True(B2.Store())
+        AppA.Database.Execute(Ring & "; UPDATE tblDaten SET ID_AddIn=14, ID_Fundtyp=540, Zentrale='DEH', Ringserie='X', Ringnummer='912346' WHERE Bemerkung='Amsel gesehen'")
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "p005_" & Guid.NewGuid.ToString("N") & ".mbce")
+        Dim Export As New clsExport_MBCS_MultiBaseCS(AppA) With {.FileName = FileName, .ShowProgress = False, .Properties = New clsExport_MBCS_MultiBaseCS_Properties}
+        Export.GUIDs_Daten.Add(B.GUID_Daten) : Export.GUIDs_Daten.Add(B2.GUID_Daten)
+        Assert.True(Export.StartExport() AndAlso Export.DoExport())
+        Dim AppB = NewSession(CsB)
+        AddObservation(AppB, CsB, "schon beringt")
+        AppB.Database.Execute(Ring & "; INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Zentrale, ID_Personentyp, Flag_Deleted, Flag_Visible) VALUES ('" & Guid.NewGuid.ToString & "', 'Vogelwarte', 'DEW', 3, 0, 1)")
+        AppB.Database.Execute("UPDATE tblDatenZusatz SET ID_Vorgang=5, Aktenzeichen='BH5/" & Now.Year & "'") ' the home centre's counter stands at 5
+        AppB.UserRights.AllowEditBirdBaseOrte = True
+        Dim Import As New clsImport_MBCS_MultiBaseCS(AppB) With {.FileName = FileName, .ShowProgress = False}
+        Assert.True(AppB.NetObjects.Functions.SetImportDataBase(AppB, FileName, True, Import.Properties.DataBase, Import.Properties.Dataset, False, ""))
+        Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+        Assert.Equal("2 2", AppB.Database.GetDataset("SELECT (SELECT COUNT(*) FROM tblDaten), (SELECT COUNT(*) FROM tblDatenZusatz)").Tables(0).Rows(0).ItemArray.Aggregate("", Function(a, v) (a & " " & CStr(v)).Trim))
+        Assert.Equal("BA1/" & Now.Year, CStr(AppB.Database.GetDataset("SELECT Aktenzeichen FROM tblDatenZusatz WHERE GUID_Daten='" & Guid.Parse(B2.GUID_Daten).ToString & "'").Tables(0).Rows(0)(0)))
+        IO.File.Delete(FileName)
+    End Sub
+
     ' Job: Import menu > MultiBaseCS-Datei: the import dispatcher brings the exchange file's observation into the
     ' database and ends the import when the engine reports it done (the session is no longer busy).
     <Fact>

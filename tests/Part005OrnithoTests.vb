@@ -68,6 +68,7 @@ Public Class Part005OrnithoTests
                 .StartDatum = New DateTime(2024, 1, 1) : .EndDatum = New DateTime(2024, 12, 31)
             End With
             Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+            Assert.Equal("1_6", New clsMapping_Ornitho().Get_Ornitho_Habitat_ID("Grünland überschwemmt")) ' habitat text back to its ornitho.de key
             Dim Row = AppB.Database.GetDataset("SELECT ID_Art, Datum, Anzahl_Min, xWGS84, yWGS84, GUID_Daten, GUID_Beobachter FROM tblDaten").Tables(0).Rows.Cast(Of DataRow).Single()
             Assert.Equal({"3001", "2024-05-01", "2", "13.4", "52.5", Guid.Parse(B.GUID_Daten).ToString, Guid.Parse(GB).ToString},
                          {CStr(Row(0)), CDate(Row(1)).ToString("yyyy-MM-dd"), CStr(Row(2)), CDbl(Row(3)).ToString(Globalization.CultureInfo.InvariantCulture), CDbl(Row(4)).ToString(Globalization.CultureInfo.InvariantCulture), Row(5).ToString, Row(6).ToString})

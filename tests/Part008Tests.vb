@@ -93,6 +93,11 @@ Public Class Part008Tests
                 Assert.Equal(CLng(nTriggers), CLng(Scalar(cn, "SELECT count(*) FROM pg_trigger WHERE NOT tgisinternal")))
                 Assert.Equal(1L, CLng(Scalar(cn, "SELECT count(*) FROM pg_indexes WHERE indexname = lower(@p0)", "Index_Kombi_Daten")))
                 Assert.Equal(CLng(nViews), CLng(Scalar(cn, "SELECT count(*) FROM pg_views WHERE schemaname = current_schema()")))
+                ' a table without primary key whose last field is GEOMETRY (left out here)
+                Dim geo = (New clsTables).Table(clsTables.eTables.tblAlter)
+                geo.TableName = "tblGeoOhneSchluessel" : geo.KeyFieldName = "" : geo.GUIDFieldName = ""
+                geo.Fields(geo.Fields.Count - 1).FieldSQLType = "GEOMETRY"
+                Assert.True(clsFunctions.CreateTable(geo, cn))
             End Sub)
     End Sub
 

@@ -114,6 +114,13 @@ Public Class Part009AreasTests
             T.TreeView_Init()
             Assert.Contains("Gebiet", Names(T))
             Assert.DoesNotContain("Teich", Names(T))
+            ' The GPX export (100012) of the fixed root folder "Orte und Gebiete" exports nothing.
+            Dim Exported As Boolean
+            AddHandler T.ExportGPXFile, Sub(g) Exported = True
+            Dim Tree = CType(T.Controls.Find("trvGebiete", True)(0), TreeView)
+            Tree.SelectedNode = Tree.Nodes.Find(Root, False)(0)
+            GetType(Gebiete_Tree).GetMethod("Menu_Clicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(T, {New ToolStripMenuItem With {.Tag = 100012}, EventArgs.Empty})
+            Assert.False(Exported)
         End Using
     End Sub
 

@@ -66,6 +66,10 @@ Public Class Part009EntryTests
                 Assert.Equal(Observer, Guid.Parse(Loaded.GUID_Beobachter))
                 Assert.Equal(Place, Guid.Parse(Loaded.GUID_Ort))
                 Assert.Equal(New DateTime(2024, 5, 1), Loaded.Datum.Value.Date)
+                ' The stored record with its species cleared is refused with the species message.
+                Field(Of NORNERIO.Standard.Controls.FilterTextBox)(B, "txtArt").Value = ""
+                Assert.False(B.Beobachtung_Store(False, ErrorMsg))
+                Assert.Contains("Artnamen", ErrorMsg)
             End Using
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Culture

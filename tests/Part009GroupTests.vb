@@ -81,6 +81,11 @@ Public Class Part009GroupTests
                     Next
                     Assert.Equal(Place, Guid.Parse(Reader.GUID_Ort))
                 End Using
+                ' In a geographic display system the shape info line is refreshed too (cleared: no shapefile is set).
+                App.Optionen.ViewSettings.EPSG = 4326
+                Field(Of NORNERIO.Standard.Controls.Eingabe)(G, "txtShapeInfo").Value = "alt"
+                G.RefreshDataFundpunkt(10.5, 52.3)
+                Assert.Equal("", Field(Of NORNERIO.Standard.Controls.Eingabe)(G, "txtShapeInfo").Value)
             End Using
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Culture

@@ -52,6 +52,7 @@ Public Class Part009SearchTests
             Invoke(F, "FormFooter_OKButtonClick")
             Assert.Equal(DialogResult.OK, F.DialogResult)
             Assert.Equal({2001}, F.Selected_ID_Arts.ToArray)
+            Assert.Equal("4.0.0.2001", F.Selected_Path)
         End Using
     End Sub
 

@@ -457,6 +457,22 @@ Public Class Part010Tests
         End Try
     End Sub
 
+    ' Fault: a layout pass of a DropDownList with a data source and value member left its loading flag set, so a later
+    ' resize no longer laid out the control (its unit label stayed where it was).
+    <Fact>
+    Public Sub EingabeDev_DropDownListWithDataSource_FollowsResize()
+        Dim e As New NORNERIO.Standard.Controls.DevEx.EingabeDev With {.Type = NORNERIO.Standard.Controls.DevEx.EingabeDev.eType.DropDownList, .IsEinheitVisible = True}
+        Dim t As New DataTable : t.Columns.Add("ID") : t.Columns.Add("Name") : t.Rows.Add("1", "Rotmilan")
+        e.SetDataSource(t, "ID", "Name")
+        Using f = Auf(e)
+            Dim lbl = DirectCast(Mitglied(e, "lblEinheit"), Control)
+            e.Width = 200
+            Dim Links = lbl.Left
+            e.Width = 300
+            Assert.Equal(Links + 100, lbl.Left)
+        End Using
+    End Sub
+
     ' Job: the paint-API watch switches on once and off again.
     <Fact>
     Public Sub PaintApiDiagnose_OnAndOff()
@@ -915,6 +931,7 @@ Public Class Part010Tests
             Next
             Assert.Equal({CObj(7)}, geklickt.ToArray)
             Assert.Equal({"UND Verknüpfung"}, eingefuegt.ToArray)
+            Assert.Equal("Filter-Assistent", fb.SyntaxItems(1).ShortText)
         End Using
     End Sub
 

@@ -215,6 +215,12 @@ Public Class clsImport_Cloud
 
 
 		Me.ImportErrors.Clear()
+		' The counters belong to this run, so MaxItems and the results do not count an earlier run.
+		_Counter_Inserted.Clear()
+		_Counter_Updated.Clear()
+		_Counter_IsLocked.Clear()
+		_Counter_Skipped_Update.Clear()
+		_Counter_Deleted.Clear()
 		' Uses the same filter as the page request for tblDaten. Keep the two filters
 		' identical, or NumToWork and the progress maximum will not reflect the rows actually
 		' fetched.

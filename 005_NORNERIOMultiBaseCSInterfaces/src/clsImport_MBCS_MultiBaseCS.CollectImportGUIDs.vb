@@ -673,9 +673,10 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If ods IsNot Nothing Then
                         sb.Clear()
                         For Each Row As DataRow In ods.Tables(0).Rows
+                            ' A NULL species becomes 0 in the list. A species already in the list is
+                            ' not added again, so rows with 5, NULL and 5 give "5,0".
+                            If ("," & sb.ToString & ",").Contains("," & clsGlobalFunctions.NZ(Row("ID_Art"), 0).ToString & ",") Then Continue For
                             If sb.Length > 0 Then sb.Append(",")
-                            ' A NULL species becomes 0 in the list. Duplicates are not removed, so
-                            ' rows with 5, NULL and 5 give "5,0,5".
                             sb.Append(clsGlobalFunctions.NZ(Row("ID_Art"), 0))
                         Next
                         ' With no tblDaten rows the list stays empty and the mapping lookup is

@@ -162,10 +162,12 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     DatenblockGUIDs.Replace(FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True) + ",", "")
                                 End If
                             Case eImportType.Dataset
-                                If DatenblockGUIDs.ToString().Contains("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True)) Then
-                                    DatenblockGUIDs.Replace("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True), "")
+                                ' Same Convert expression as the block list holds for a dataset source.
+                                Dim sConvert As String = "Convert('" + clsGlobalFunctions.FormatGUID_Std(_GUIDs_Temp_Exclude.Item(k)).Replace("{", "").Replace("}", "") + "', 'System.Guid')"
+                                If DatenblockGUIDs.ToString().Contains("," + sConvert) Then
+                                    DatenblockGUIDs.Replace("," + sConvert, "")
                                 Else
-                                    DatenblockGUIDs.Replace(FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True) + ",", "")
+                                    DatenblockGUIDs.Replace(sConvert + ",", "")
                                 End If
                             Case eImportType.DataBase
                                 If DatenblockGUIDs.ToString().Contains("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), Cnn, ",", True)) Then

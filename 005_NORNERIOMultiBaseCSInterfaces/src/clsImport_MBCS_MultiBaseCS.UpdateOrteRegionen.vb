@@ -119,9 +119,9 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                 ' All four counters are read once before the loop and then only advanced
                 ' locally, so numbers given out in this run are consecutive without further
                 ' reads.
-                iID_BSKO = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.Beringung, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
+                iID_BSKO = oBirdBaseFunctions.GetNextID_Vorgang(False, eFundTyp.Beringung, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
                 iID_EFGO = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.Wiederfund, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
-                iID_EFKO = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.Wiederfund, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
+                iID_EFKO = oBirdBaseFunctions.GetNextID_Vorgang(False, eFundTyp.Wiederfund, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
 
                 '___ Nun alle GUIDs, die noch keine Aktenzeichen haben, durchgehen und gleich setzen
                 For Each oRowDaten As DataRow In oDataSet.Tables(0).Rows

@@ -186,9 +186,9 @@ Public Class clsMapping_Ornitho
 
     ''' <summary>
     ''' Matches the MBCS habitat text against the table values and returns the "1_n" key found.
-    ''' Texts are case-sensitive.
+    ''' Texts are case-sensitive. The return type is String, so the Return 0 lines yield "0".
     ''' </summary>
-    Public Function Get_Ornitho_Habitat_ID(ByVal MBCS_Biotop As String) As Integer
+    Public Function Get_Ornitho_Habitat_ID(ByVal MBCS_Biotop As String) As String
 
         'Prüft, ob MBCS_Biotop-String in der Mappingtabelle abgebildet ist
         'und liefert die zugehörige OrnithoHabitat-ID zurück

@@ -93,7 +93,7 @@ Partial Public Class ctlImportBirdBase
                             sGUIDSearch = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Me._App.NetObjects.Access.DLookup(Me._App.Database.OLEDBConnection,
                                                                              "GUID_Import",
                                                                              "tblImporte",
-                                                                             "ID_Importtyp=" & 19 & " AND UPPER(FileName)=UPPER('" & foundFile.Name.Replace("'", "''") & "')",
+                                                                             "ID_Importtyp=" & 19 & " AND UPPER(FileName)=UPPER('" & foundFile.Name.Replace("'", "''") & "') AND Flag_Commit <> 0",
                                                                              0, Nothing, True),
                                                                              "").ToString
 
@@ -103,7 +103,7 @@ Partial Public Class ctlImportBirdBase
                             sGUIDSearch = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Me._App.NetObjects.Access.DLookup(Me._App.Database.OLEDBConnection,
                                                                              "GUID_Import",
                                                                              "tblImporte",
-                                                                             "ID_Importtyp=" & 19 & " AND FileName='" & foundFile.Name.Replace("'", "''") & "'",
+                                                                             "ID_Importtyp=" & 19 & " AND FileName='" & foundFile.Name.Replace("'", "''") & "' AND Flag_Commit <> 0",
                                                                              0, Nothing, True),
                                                                              "").ToString
 

@@ -92,15 +92,16 @@ Partial Public Class ctlImportBirdBase
 
                 Select Case _App.Database.DBMS
                     Case eDBMS.eSQLServer, eDBMS.eSQLServer
-                        ' Duplicate check by file name alone, against tblImporte rows of type
-                        ' BirdBaseSDF. On SQL Server both sides are upper-cased, so "Abc.sdf"
+                        ' Duplicate check by file name alone, against committed tblImporte rows of
+                        ' type BirdBaseSDF; a record left uncommitted by a failed run does not
+                        ' count. On SQL Server both sides are upper-cased, so "Abc.sdf"
                         ' matches "ABC.SDF". Other DBMS compare the name as stored. Single quotes
                         ' are doubled so the name stays inside the SQL literal, for example
                         ' O'Hara.sdf becomes 'O''Hara.sdf'.
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", _
                                                      "tblImporte", "ID_Importtyp=" & _
                                                      eImportTypes.BirdBaseSDF & _
-                                                     " AND UPPER(FileName)=UPPER('" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "')", _
+                                                     " AND UPPER(FileName)=UPPER('" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "') AND Flag_Commit <> 0", _
                                                      0, Nothing, True) > 0 Then
                             Return -3 ' Fehler Datei bereits eingelesen
                         End If
@@ -108,7 +109,7 @@ Partial Public Class ctlImportBirdBase
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", _
                                                      "tblImporte", "ID_Importtyp=" & _
                                                      eImportTypes.BirdBaseSDF & _
-                                                     " AND FileName='" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "'", _
+                                                     " AND FileName='" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "' AND Flag_Commit <> 0", _
                                                      0, Nothing, True) > 0 Then
                             Return -3 ' Fehler Datei bereits eingelesen
                         End If
@@ -134,7 +135,7 @@ Partial Public Class ctlImportBirdBase
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", _
                                                    "tblImporte", "ID_Importtyp=" & _
                                                    eImportTypes.BirdBaseSDF & _
-                                                   " AND UPPER(FileName)=UPPER('" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "')", _
+                                                   " AND UPPER(FileName)=UPPER('" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "') AND Flag_Commit <> 0", _
                                                    0, Nothing, True) > 0 Then
                             Return -3 ' Fehler Datei bereits eingelesen
                         End If
@@ -142,7 +143,7 @@ Partial Public Class ctlImportBirdBase
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", _
                                                      "tblImporte", "ID_Importtyp=" & _
                                                      eImportTypes.BirdBaseSDF & _
-                                                     " AND FileName='" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "'", _
+                                                     " AND FileName='" & Replace(System.IO.Path.GetFileName(Dateipfad), "'", "''") & "' AND Flag_Commit <> 0", _
                                                      0, Nothing, True) > 0 Then
                             Return -3 ' Fehler Datei bereits eingelesen
                         End If

@@ -569,7 +569,7 @@ Partial Public Class ctlImportBirdBase
 
 #Region "Get_GUID_Import()"
     ''' <summary>
-    ''' Finds an earlier import of this file by its name.
+    ''' Finds an earlier committed import of this file by its name.
     ''' </summary>
     Private Function Get_GUID_Import(ByVal Filename As String) As String
         Dim GUID_Import As String
@@ -590,9 +590,9 @@ Partial Public Class ctlImportBirdBase
                     ' Single quotes are doubled for the SQL literal. For example, "O'Neil.csv"
                     ' becomes 'O''Neil.csv'. Only imports of the five listed import types are
                     ' searched.
-                    GUID_Import = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Import", "tblImporte", "ID_Importtyp IN (" & clsEnums.eImportTypes.BirdBaseLarus & "," & clsEnums.eImportTypes.BirdBaseICora & "," & clsEnums.eImportTypes.BirdBaseLarusKlein & "," & clsEnums.eImportTypes.BirdBaseSDF & "," & clsEnums.eImportTypes.BirdBaseAixGalericulata & ")" & " AND UPPER(FileName)=UPPER('" & Path.GetFileName(Filename).Replace("'", "''") & "')", 0, Nothing, True), "").ToString
+                    GUID_Import = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Import", "tblImporte", "ID_Importtyp IN (" & clsEnums.eImportTypes.BirdBaseLarus & "," & clsEnums.eImportTypes.BirdBaseICora & "," & clsEnums.eImportTypes.BirdBaseLarusKlein & "," & clsEnums.eImportTypes.BirdBaseSDF & "," & clsEnums.eImportTypes.BirdBaseAixGalericulata & ")" & " AND UPPER(FileName)=UPPER('" & Path.GetFileName(Filename).Replace("'", "''") & "') AND Flag_Commit <> 0", 0, Nothing, True), "").ToString
                 Case Else
-                    GUID_Import = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Import", "tblImporte", "ID_Importtyp IN (" & clsEnums.eImportTypes.BirdBaseLarus & "," & clsEnums.eImportTypes.BirdBaseICora & "," & clsEnums.eImportTypes.BirdBaseLarusKlein & "," & clsEnums.eImportTypes.BirdBaseSDF & "," & clsEnums.eImportTypes.BirdBaseAixGalericulata & ")" & " AND FileName='" & Path.GetFileName(Filename).Replace("'", "''") & "'", 0, Nothing, True), "").ToString
+                    GUID_Import = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Import", "tblImporte", "ID_Importtyp IN (" & clsEnums.eImportTypes.BirdBaseLarus & "," & clsEnums.eImportTypes.BirdBaseICora & "," & clsEnums.eImportTypes.BirdBaseLarusKlein & "," & clsEnums.eImportTypes.BirdBaseSDF & "," & clsEnums.eImportTypes.BirdBaseAixGalericulata & ")" & " AND FileName='" & Path.GetFileName(Filename).Replace("'", "''") & "' AND Flag_Commit <> 0", 0, Nothing, True), "").ToString
             End Select
             ' An empty string means no matching import was found or the lookup failed.
             Return GUID_Import

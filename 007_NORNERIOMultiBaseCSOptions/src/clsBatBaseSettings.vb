@@ -359,6 +359,7 @@ Public Class clsBatBaseSettings
             _IsWiederfundRememFinder = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsWiederfundRememFinder", CStr(_IsWiederfundRememFinder)))
             _IsWiederfundRememOrt = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsWiederfundRememOrt", CStr(_IsWiederfundRememOrt)))
             _IsWiederfundRememQuartier = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsWiederfundRememQuartier", CStr(_IsWiederfundRememQuartier)))
+            _IsWiederfundRememGeschlecht = CBool(_App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "IsWiederfundRememGeschlecht", CStr(_IsWiederfundRememGeschlecht)))
             ' String settings are taken as stored, with no trimming or validation. An empty stored
             ' value replaces the default text.
             _AnschriftZentrale = _App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "AnschriftZentrale", _AnschriftZentrale)
@@ -415,6 +416,7 @@ Public Class clsBatBaseSettings
             _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "IsWiederfundRememOrt", CStr(_IsWiederfundRememOrt))
             _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "IsWiederfundRememDatum", CStr(_IsWiederfundRememDatum))
             _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "IsWiederfundRememQuartier", CStr(_IsWiederfundRememQuartier))
+            _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "IsWiederfundRememGeschlecht", CStr(_IsWiederfundRememGeschlecht))
             _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "AnschriftZentrale", _AnschriftZentrale)
             _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "EMailBetreff", _EMailBetreff)
             _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "EMailBody", _EMailBody)

@@ -680,7 +680,7 @@ Partial Public Class frmOptions
     ''' Flags the species list for a refresh that the caller reads through RefreshArtenliste after
     ''' the dialog closes.
     ''' </summary>
-    Private Sub ctlAnsicht_ChangeArtSettings()
+    Private Sub ctlAnsicht_ChangeArtSettings() Handles ctlAnsicht.ChangeArtSettings
         Me._RefreshArtenliste = True
     End Sub
 

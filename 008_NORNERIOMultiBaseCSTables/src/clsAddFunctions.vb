@@ -203,7 +203,8 @@ Public Class clsFunctions
             End Select
 
             ' The separator is added only between fields. If the last field was skipped as
-            ' GEOMETRY, the previous field's ", " remains at the end.
+            ' GEOMETRY, the previous field's ", " remains at the end: the primary key below takes
+            ' it, and without one it is taken off.
             If i < oFields.Count - 1 Then oSB.Append(", ")
         Next
 
@@ -212,6 +213,8 @@ Public Class clsFunctions
             ' separator left by a skipped last field is not doubled.
             If Not oSB.ToString().Trim().EndsWith(",") Then oSB.Append(", ")
             oSB.Append("PRIMARY KEY (" & oTable.PrimaryKeyDefinition.Trim() & ")")
+        ElseIf oSB.ToString().Trim().EndsWith(",") Then
+            oSB.Length = oSB.ToString().TrimEnd().Length - 1
         End If
 
         oSB.Append(")")

@@ -187,7 +187,7 @@ Partial Public Class Beobachtung
         If Not IsModified Then
             ' The two sub-count boxes are compared with stored fields chosen by the species
             ' category (6 or 7 versus any other).
-            Select Case Application.NetObjects.ArtData.ArtData(CInt([txtArt].Value)).ID_Kategorie
+            Select Case Application.NetObjects.ArtData.ArtData(If(NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber([txtArt].Value), CInt([txtArt].Value), 0)).ID_Kategorie
                 Case 6, 7
                     If Not NORNERIO.Standard.Components.clsGlobalFunctions.Is_Equal(_Beobachtung.AnzahlMaennlich, [txtAnzahlMaennlich].Value) Then IsModified = True
                     If Not NORNERIO.Standard.Components.clsGlobalFunctions.Is_Equal(_Beobachtung.AnzahlWeiblich, [txtAnzahlWeiblich].Value) Then IsModified = True
@@ -221,7 +221,7 @@ Partial Public Class Beobachtung
                 Select Case CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ([txtEinheit].Value.Trim, 0))
                     Case 20, 33
                     Case Else
-                        Select Case Application.NetObjects.ArtData.ArtData(CInt([txtArt].Value)).ID_Kategorie
+                        Select Case Application.NetObjects.ArtData.ArtData(If(NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber([txtArt].Value), CInt([txtArt].Value), 0)).ID_Kategorie
                             Case 6, 7
                                 Errors.Add("Die Summe der Werte aus den Feldern Anzahl blühend und Anzahl nicht blühend übersteigt den Wert aus dem Feld Anzahl.")
                                 CanStore = False

@@ -23,10 +23,9 @@ Partial Public Class Beobachtungen_List
     ''' </summary>
     Public ReadOnly Property ListItems As List(Of clsBeobachtungData)
         Get
-            ' Clear runs on the old instance before it is dropped, which also empties the list an
-            ' earlier caller still holds.
+            ' The old instance is only dropped, so the list an earlier caller still holds keeps its
+            ' items.
             If Not _BeobachtungenData Is Nothing Then
-                _BeobachtungenData.Clear()
                 _BeobachtungenData = Nothing
             End If
 
@@ -102,10 +101,9 @@ Partial Public Class Beobachtungen_List
     ''' </summary>
     Public ReadOnly Property FilterdListItems As List(Of clsBeobachtungData)
         Get
-            ' Replacing the shared list empties any result an earlier call to ListItems or
-            ' SelectedListItems returned.
+            ' Replacing the shared list leaves any result an earlier call to ListItems or
+            ' SelectedListItems returned unchanged.
             If Not _BeobachtungenData Is Nothing Then
-                _BeobachtungenData.Clear()
                 _BeobachtungenData = Nothing
             End If
 
@@ -179,10 +177,9 @@ Partial Public Class Beobachtungen_List
     ''' </summary>
     Public ReadOnly Property SelectedListItems As List(Of clsBeobachtungData)
         Get
-            ' Replacing the shared list empties any result an earlier call to ListItems or
-            ' FilterdListItems returned.
+            ' Replacing the shared list leaves any result an earlier call to ListItems or
+            ' FilterdListItems returned unchanged.
             If Not _BeobachtungenData Is Nothing Then
-                _BeobachtungenData.Clear()
                 _BeobachtungenData = Nothing
             End If
 

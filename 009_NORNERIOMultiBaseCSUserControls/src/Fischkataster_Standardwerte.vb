@@ -153,7 +153,7 @@ Public Class Fischkataster_Standardwerte
         If oFilterTextBox Is txtHerausgabe Then
 
             If txtHerausgabe.DataTable Is Nothing Or _
-               _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, txtHerkunft.Ticks) Then
+               _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, txtHerausgabe.Ticks) Then
 
                 oColumnList.Clear()
                 oColumnList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe))

@@ -617,6 +617,8 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
 
@@ -649,6 +651,8 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
 
@@ -673,6 +677,8 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+
                 ' The list holds the normalized GUID of the selected node only; children are not
                 ' included for this export.
                 guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort))
@@ -692,6 +698,8 @@ Partial Public Class Gebiete_Tree
 
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
+
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort))
 
@@ -843,6 +851,8 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+
                 guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort))
 
                 Select Case s
@@ -861,6 +871,8 @@ Partial Public Class Gebiete_Tree
 
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
+
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"

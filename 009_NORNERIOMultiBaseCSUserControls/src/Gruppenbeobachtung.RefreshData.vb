@@ -517,6 +517,18 @@ Partial Public Class Gruppenbeobachtung
                 yWGS84 = _Fundpunkt.Y
             End If
 
+            ' Shape info is queried with the WGS84 point, before the display projection below
+            ' changes it, only when the option is on and the service reports that it can answer.
+            ' Otherwise the field is cleared.
+            ShapeInfo_RefreshOK = Optionen.ViewControlSettingsGroup.IsShapeInformationen
+            If ShapeInfo_RefreshOK = True Then ShapeInfo_RefreshOK = _App.ShapeInfo.CanGetShapeInfo
+
+            If ShapeInfo_RefreshOK = True Then
+                txtShapeInfo.Value = _App.ShapeInfo.GetShapeInfo(xWGS84, yWGS84, True)
+            Else
+                txtShapeInfo.Value = ""
+            End If
+
             ' A point at exactly 0/0 counts as no point: both coordinate fields are cleared and no
             ' projection is tried.
             If xWGS84 <> 0 Or yWGS84 <> 0 Then
@@ -585,17 +597,6 @@ Partial Public Class Gruppenbeobachtung
                 txtX.Value = ""
                 txtY.Value = ""
 
-            End If
-
-            ' Shape info is queried only when the option is on and the service reports that it can
-            ' answer. Otherwise the field is cleared.
-            ShapeInfo_RefreshOK = Optionen.ViewControlSettingsGroup.IsShapeInformationen
-            If ShapeInfo_RefreshOK = True Then ShapeInfo_RefreshOK = _App.ShapeInfo.CanGetShapeInfo
-
-            If ShapeInfo_RefreshOK = True Then
-                txtShapeInfo.Value = _App.ShapeInfo.GetShapeInfo(xWGS84, yWGS84, True)
-            Else
-                txtShapeInfo.Value = ""
             End If
 
         End If

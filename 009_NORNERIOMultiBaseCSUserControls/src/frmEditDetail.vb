@@ -518,7 +518,7 @@ Public Class frmEditDetail
         End If
         Application.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsGlobal)
         Application.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsUser)
-        Return True
+        Return Not (ERROR1 Or ERROR2)
     End Function
 
     Private Sub FormFooter_OKButtonClick() Handles FormFooter.OKButtonClick

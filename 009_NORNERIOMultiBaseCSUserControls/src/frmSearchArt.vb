@@ -570,11 +570,13 @@ Public Class frmSearchArt
 
     ''' <summary>
     ''' Non-numeric IDs are skipped, but every system code is kept, so the two lists can differ in
-    ''' length.
+    ''' length. Paths run with the system codes: each is the row's system code ending in its ID_Art.
     ''' </summary>
     Private Sub SetSelectedItemsFromList()
         Selected_ID_Arts.Clear()
         Selected_SystemCodes.Clear()
+        Selected_Paths.Clear()
+        Dim IDs As List(Of String) = lstArten.SelectedValuesList("ID_Art")
 
         For Each ID_Art In lstArten.SelectedValuesList("ID_Art")
             If IsNumber(ID_Art) Then
@@ -584,6 +586,7 @@ Public Class frmSearchArt
 
         For Each SysCode In lstArten.SelectedValuesList("SystemCode")
             Selected_SystemCodes.Add(CStr(SysCode))
+            Selected_Paths.Add(New clsArtNodeData With {.SystemCode = CStr(SysCode), .ID_Art = CInt(Val(IDs(Selected_Paths.Count)))}.Path)
         Next
     End Sub
 

@@ -45,11 +45,10 @@ Public Class KorrekturElemente
         Set(value As clsBeobachtung)
             _Beobachtung = value
 
-            ' Observation and location exclude each other, so setting an observation disposes and
-            ' clears the location. Otherwise RefreshGrid, which checks the observation first,
-            ' could keep a stale location.
+            ' Observation and location exclude each other, so setting an observation clears the
+            ' location; the caller's location object itself is left alone. Otherwise RefreshGrid,
+            ' which checks the observation first, could keep a stale location.
             If (Not _Beobachtung Is Nothing) Then
-                _Ort?.Dispose()
                 _Ort = Nothing
             End If
         End Set

@@ -58,13 +58,13 @@ Partial Public Class Monitoring
                             Case 1
                                 ToleranzResult = clsEnums.eToleranz.xlToleranz_Raster100km
                             Case 2
-                                ToleranzResult = clsEnums.eToleranz.xlToleranz_100m
+                                ToleranzResult = clsEnums.eToleranz.xlToleranz_Raster10km
                             Case 3
                                 ToleranzResult = clsEnums.eToleranz.xlToleranz_Feldbuchnummer
                             Case 4
                                 ToleranzResult = clsEnums.eToleranz.xlToleranz_Raster1km
                             Case 5
-                                ToleranzResult = clsEnums.eToleranz.xlToleranz_Raster10km
+                                ToleranzResult = clsEnums.eToleranz.xlToleranz_100m
                             Case Else
                                 ToleranzResult = clsEnums.eToleranz.xlToleranz_Minuten
                         End Select

@@ -86,7 +86,7 @@ Public Class Zusatzmodule_Daten
 		txtBemerkung.Value = Ort.Bemerkung
 		txtNummer.Value = Ort.Nummer
 		txtNaturraum.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Naturraum, CType(Ort.ID_Naturraum, String), clsEnums.eSprache.German)
-		txtEinzugsgebiet.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Naturraum, CType(Ort.ID_Einzugsgebiet, String), clsEnums.eSprache.German)
+		txtEinzugsgebiet.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Einzugsgebiet, CType(Ort.ID_Einzugsgebiet, String), clsEnums.eSprache.German)
 
 		ResumeLayout()
 	End Sub

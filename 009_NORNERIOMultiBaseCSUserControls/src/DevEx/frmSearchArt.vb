@@ -800,9 +800,12 @@ Partial Public Class frmSearchArt
     Private Sub SetSelectedItemsFromList()
         Selected_ID_Arts.Clear()
         Selected_SystemCodes.Clear()
+        Selected_Paths.Clear()
+        Dim IDs As List(Of String) = lstArten.SelectedValuesList("ID_Art")
 
         ' Non-numeric IDs are skipped, but every SystemCode is taken. The two lists can therefore
-        ' differ in length, and equal indexes do not necessarily refer to the same row.
+        ' differ in length, and equal indexes do not necessarily refer to the same row. Paths run
+        ' with the SystemCodes: each is the row's SystemCode ending in its ID_Art.
         For Each s As String In lstArten.SelectedValuesList("ID_Art")
             If Not IsNumber(s) Then
                 Continue For
@@ -812,6 +815,7 @@ Partial Public Class frmSearchArt
         Next
         For Each s As String In lstArten.SelectedValuesList("SystemCode")
             Selected_SystemCodes.Add(s)
+            Selected_Paths.Add(New clsArtNodeData With {.SystemCode = s, .ID_Art = CInt(Val(IDs(Selected_Paths.Count)))}.Path)
         Next
     End Sub
 

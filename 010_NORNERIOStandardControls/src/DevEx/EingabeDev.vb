@@ -1334,6 +1334,7 @@ Public Class EingabeDev
                             _DisplayText = _Value
                         Case eType.DropDownList, eType.DropDownListExt
                             Value = FirstListItem
+                            _IsLoading = False
                             Exit Sub
                     End Select
                 End If

@@ -16,11 +16,11 @@ Public Class FilterBarSyntaxItem
                 If _Index < 0 Or _Index >= _ComboBox.Properties.Items.Count Then
                     Return ""
                 Else
-                    ' Only an entry that is a Windows Forms ComboBox gives its text. Any other
+                    ' Only an entry that is a ComboBoxItem gives its text. Any other
                     ' entry, a bad position or no editor gives "".
-                    Dim ComboBox1 As System.Windows.Forms.ComboBox = TryCast(_ComboBox.Properties.Items(_Index), System.Windows.Forms.ComboBox)
-                    If Not ComboBox1 Is Nothing Then
-                        Return ComboBox1.Text
+                    Dim CBI As ComboBoxItem = TryCast(_ComboBox.Properties.Items(_Index), ComboBoxItem)
+                    If Not CBI Is Nothing Then
+                        Return CBI.DisplayText
                     Else
                         Return ""
                     End If
@@ -33,10 +33,10 @@ Public Class FilterBarSyntaxItem
             If Not _ComboBox Is Nothing Then
                 If _Index >= 0 And _Index < _ComboBox.Properties.Items.Count Then
                     ' The write does nothing for a bad position, no editor, or an entry that is
-                    ' not a Windows Forms ComboBox.
-                    Dim ComboBox1 As System.Windows.Forms.ComboBox = TryCast(_ComboBox.Properties.Items(_Index), System.Windows.Forms.ComboBox)
-                    If Not ComboBox1 Is Nothing Then
-                        ComboBox1.Text = Value
+                    ' not a ComboBoxItem.
+                    Dim CBI As ComboBoxItem = TryCast(_ComboBox.Properties.Items(_Index), ComboBoxItem)
+                    If Not CBI Is Nothing Then
+                        CBI.DisplayText = Value
                     End If
                 End If
             End If
@@ -48,11 +48,11 @@ Public Class FilterBarSyntaxItem
                 If _Index < 0 Or _Index >= _ComboBox.Properties.Items.Count Then
                     Return ""
                 Else
-                    ' The query syntax is the entry's Tag turned to text. The setter below stores
-                    ' the new string in that same Tag.
-                    Dim ComboBox1 As System.Windows.Forms.ComboBox = TryCast(_ComboBox.Properties.Items(_Index), System.Windows.Forms.ComboBox)
-                    If Not ComboBox1 Is Nothing Then
-                        Return ComboBox1.Tag.ToString
+                    ' The query syntax is the entry's Value turned to text. The setter below stores
+                    ' the new string in that same Value.
+                    Dim CBI As ComboBoxItem = TryCast(_ComboBox.Properties.Items(_Index), ComboBoxItem)
+                    If Not CBI Is Nothing Then
+                        Return CBI.Value.ToString
                     Else
                         Return ""
                     End If
@@ -64,9 +64,9 @@ Public Class FilterBarSyntaxItem
         Set(Value As String)
             If Not _ComboBox Is Nothing Then
                 If _Index >= 0 And _Index < _ComboBox.Properties.Items.Count Then
-                    Dim ComboBox1 As System.Windows.Forms.ComboBox = TryCast(_ComboBox.Properties.Items(_Index), System.Windows.Forms.ComboBox)
-                    If Not ComboBox1 Is Nothing Then
-                        ComboBox1.Tag = Value
+                    Dim CBI As ComboBoxItem = TryCast(_ComboBox.Properties.Items(_Index), ComboBoxItem)
+                    If Not CBI Is Nothing Then
+                        CBI.Value = Value
                     End If
                 End If
             End If
